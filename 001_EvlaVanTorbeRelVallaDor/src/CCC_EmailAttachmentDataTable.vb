@@ -1,0 +1,3 @@
+Partial Public Class CCC_EmailAttachmentDataTable
+
+End Class

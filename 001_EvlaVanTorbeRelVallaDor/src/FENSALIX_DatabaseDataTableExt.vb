@@ -1,0 +1,7 @@
+Partial Public Class FENSALIX_DatabaseDataTable
+
+End Class
+
+Partial Public Class FENSALIX_DatabaseRow
+
+End Class

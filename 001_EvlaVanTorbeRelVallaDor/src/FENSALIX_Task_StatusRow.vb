@@ -1,0 +1,6 @@
+Option Strict On
+Option Explicit On
+
+Partial Public Class FENSALIX_Task_StatusRow
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class FENSALIX_TeamsMessageDataTable
+
+    Inherits baseFENSALIX_TeamsMessageDataTable
+End Class

@@ -1,0 +1,77 @@
+Imports System.Guid
+Imports EvlaVan.TorbeRel.VallaDor.DataAccess
+
+''' <summary>
+'''Represents strongly named DataRow class.
+''' </summary>
+<Global.System.Diagnostics.DebuggerStepThrough()>
+Partial Public Class FENSALIX_vPermissionsRow
+    Inherits FENSALIXTypedDataRowBase(Of baseFENSALIX_vPermissionsDataTable)
+
+    ''' <summary>
+    ''' Rows are created only by the table's row factory, because a DataRowBuilder cannot be
+    ''' obtained anywhere else.
+    ''' </summary>
+    Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+        MyBase.New(rb)
+    End Sub
+
+    Public Property DataSourceID() As System.Nullable(Of Guid)
+        Get
+            Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Guid))(Me.GetItemData(Me.Table.DataSourceIDColumn))
+        End Get
+        Set(value As System.Nullable(Of Guid))
+            SetRowItemData(Me, Me.Table.DataSourceIDColumn, value)
+        End Set
+    End Property
+
+    Public Property ObjectName() As String
+        Get
+            Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ObjectNameColumn))
+        End Get
+        Set(value As String)
+            SetRowItemData(Me, Me.Table.ObjectNameColumn, value)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Int16 limits the permissions value to -32768 through 32767, so a wider value cannot be
+    ''' assigned through this property.
+    ''' </summary>
+    Public Property RowPermissions() As System.Nullable(Of System.Int16)
+        Get
+            Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of System.Int16))(Me.GetItemData(Me.Table.RowPermissionsColumn))
+        End Get
+        Set(value As System.Nullable(Of System.Int16))
+            SetRowItemData(Me, Me.Table.RowPermissionsColumn, value)
+        End Set
+    End Property
+
+    Public Property RowPrimaryKeyValue() As String
+        Get
+            Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.RowPrimaryKeyValueColumn))
+        End Get
+        Set(value As String)
+            SetRowItemData(Me, Me.Table.RowPrimaryKeyValueColumn, value)
+        End Set
+    End Property
+
+    Public Property RowTables() As String
+        Get
+            Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.RowTablesColumn))
+        End Get
+        Set(value As String)
+            SetRowItemData(Me, Me.Table.RowTablesColumn, value)
+        End Set
+    End Property
+
+    Public Property RowValues() As String
+        Get
+            Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.RowValuesColumn))
+        End Get
+        Set(value As String)
+            SetRowItemData(Me, Me.Table.RowValuesColumn, value)
+        End Set
+    End Property
+
+End Class

@@ -1,0 +1,122 @@
+Imports EvlaVan.TorbeRel.VallaDor
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class CCCHelpTopicContextDetailsForm
+    Inherits CCCbaseDetailsForm(Of CCC_HelpTopicContextRow, CCCDataSet)
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim HelpTopicIDCccFieldProps As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites
+        Dim ContextNameCccFieldProps As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites
+        Me.HelpTopicIDCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.ContextNameCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.grpContextFilter = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
+        Me.optAll = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.optContext = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        CType(Me.grpContextFilter, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.grpContextFilter.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'DetailsToolbar
+        '
+        Me.DetailsToolbar.Location = New System.Drawing.Point(3, 122)
+        Me.DetailsToolbar.Size = New System.Drawing.Size(599, 38)
+        '
+        'HelpTopicIDCccField
+        '
+        Me.HelpTopicIDCccField.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.HelpTopicIDCccField.ColumnNameForBinding = "HelpTopicID"
+        Me.HelpTopicIDCccField.Location = New System.Drawing.Point(6, 6)
+        Me.HelpTopicIDCccField.Name = "HelpTopicIDCccField"
+        Me.HelpTopicIDCccField.ShowFindButtonOverride = True
+        Me.HelpTopicIDCccField.Size = New System.Drawing.Size(593, 21)
+        Me.HelpTopicIDCccField.TabIndex = 1001
+        Me.HelpTopicIDCccField.Tag = HelpTopicIDCccFieldProps
+        '
+        'ContextNameCccField
+        '
+        Me.ContextNameCccField.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ContextNameCccField.ColumnNameForBinding = "ContextName"
+        Me.ContextNameCccField.KeepNotInListValueOnLeave = True
+        Me.ContextNameCccField.Location = New System.Drawing.Point(6, 37)
+        Me.ContextNameCccField.Name = "ContextNameCccField"
+        Me.ContextNameCccField.Size = New System.Drawing.Size(581, 21)
+        Me.ContextNameCccField.TabIndex = 1002
+        Me.ContextNameCccField.Tag = ContextNameCccFieldProps
+        '
+        'grpContextFilter
+        '
+        Me.grpContextFilter.BindableValue = Nothing
+        Me.grpContextFilter.Controls.Add(Me.optAll)
+        Me.grpContextFilter.Controls.Add(Me.ContextNameCccField)
+        Me.grpContextFilter.Controls.Add(Me.optContext)
+        Me.grpContextFilter.Location = New System.Drawing.Point(6, 33)
+        Me.grpContextFilter.Name = "grpContextFilter"
+        Me.grpContextFilter.Size = New System.Drawing.Size(593, 65)
+        Me.grpContextFilter.TabIndex = 1003
+        Me.grpContextFilter.Text = "Context Filter"
+        '
+        'optAll
+        '
+        Me.optAll.Location = New System.Drawing.Point(117, 12)
+        Me.optAll.Name = "optAll"
+        Me.optAll.Size = New System.Drawing.Size(92, 23)
+        Me.optAll.TabIndex = 1
+        Me.optAll.Text = "All Contexts"
+        '
+        'optContext
+        '
+        Me.optContext.Checked = True
+        Me.optContext.Location = New System.Drawing.Point(6, 12)
+        Me.optContext.Name = "optContext"
+        Me.optContext.Size = New System.Drawing.Size(104, 23)
+        Me.optContext.TabIndex = 0
+        Me.optContext.TabStop = True
+        Me.optContext.Text = "Current Context"
+        '
+        'CCCHelpTopicContextDetailsForm
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(605, 163)
+        Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.IgnoreMeImNotHereEvenForHelp
+        Me.Controls.Add(Me.grpContextFilter)
+        Me.Controls.Add(Me.HelpTopicIDCccField)
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.All
+        Me.Name = "CCCHelpTopicContextDetailsForm"
+        Me.ShowDetailsToolbar = True
+        Me.Text = "CCCHelpTopicContextDetailsForm"
+        Me.Controls.SetChildIndex(Me.DetailsToolbar, 0)
+        Me.Controls.SetChildIndex(Me.HelpTopicIDCccField, 0)
+        Me.Controls.SetChildIndex(Me.grpContextFilter, 0)
+        CType(Me.grpContextFilter, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.grpContextFilter.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents HelpTopicIDCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents ContextNameCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents grpContextFilter As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
+    Friend WithEvents optAll As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Friend WithEvents optContext As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+End Class

@@ -1,0 +1,50 @@
+''' <summary>
+''' Toolbar command that previews a report as a document message with default settings. It is shown
+''' only for document reports while messaging is enabled.
+''' </summary>
+Public Class CCCPreviewDocumentMessageCommand
+    Inherits CCCbaseReportToolbarCommand
+
+    Public Sub New()
+        Me.SetProperties("Quick Preview Document", _
+                        "Preview the Document Message using the Default settings", _
+                        BrivaBexResourcesLibrary.Toolbar_PreviewDocument)
+    End Sub
+
+    Protected Overrides Sub ExecuteInnerCore(ByVal Report As VallaDor.CCCReportDataSet, _
+                                            ByVal UserViewReport As VallaDor.CCCDataViewDataSet, _
+                                            ByVal UserViewDataSource As VallaDor.CCCDataViewDataSet, _
+                                            ByVal ctl As Control)
+        CCCReportLibrary.QuickPreviewDocumentMessage(Report, UserViewReport, UserViewDataSource, ctl)
+    End Sub
+
+    Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.CCCReportDataSet)
+        MyBase.LogFeatureUsage(Report)
+
+        With VallaDor.CCCObjectFactory.CreateObject(Of VallaDor.CCCFeatureUsageLibrary)(Me)
+            .StartTime = VallaDor.CCCDateTimeLibrary.Now
+            .EndTime = VallaDor.CCCDateTimeLibrary.Now
+            ' Start and end are both taken at call time. Report must hold at least one Report row,
+            ' or Item(0) throws.
+            .LogFeatureUsage(Report.Report.Item(0).ReportName, _
+                             VallaDor.FeatureUsageType.PrintingAndPreview)
+        End With
+    End Sub
+
+    Public Overrides Function GetIsVisible() As Boolean
+        Dim blnVisible = MyBase.GetIsVisible()
+
+        ' When IsVisible is False, the command stays hidden whatever the base result.
+        If IsVisible Then
+            ' HasValue is tested first because IsDocument is nullable. AndAlso stops before .Value
+            ' is read, and a null hides the command.
+            blnVisible = blnVisible AndAlso IsMessage _
+                AndAlso Toolbar.ReportDataRow.IsDocument.HasValue AndAlso Toolbar.ReportDataRow.IsDocument.Value _
+                      AndAlso VallaDor.CCCFeatures.IsMessagingEnabled
+        Else
+            blnVisible = False
+        End If
+
+        Return blnVisible
+    End Function
+End Class

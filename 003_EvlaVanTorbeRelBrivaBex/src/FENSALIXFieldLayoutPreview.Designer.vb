@@ -1,0 +1,52 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FENSALIXFieldLayoutPreview
+    Inherits CCCbaseForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.ctl = New TorbeRel.BrivaBex.FENSALIXFieldLayoutControl()
+        Me.SuspendLayout()
+        '
+        'ctl
+        '
+        Me.ctl.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+        Or System.Windows.Forms.AnchorStyles.Left) _
+        Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ctl.BackColor = System.Drawing.SystemColors.Window
+        Me.ctl.FieldLayout = Nothing
+        Me.ctl.Location = New System.Drawing.Point(6, 6)
+        Me.ctl.Name = "ctl"
+        Me.ctl.Size = New System.Drawing.Size(629, 383)
+        Me.ctl.TabIndex = 1
+        '
+        'FENSALIXFieldLayoutPreview
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(641, 395)
+        Me.Controls.Add(Me.ctl)
+        Me.MaximiseWhenOpening = False
+        Me.Name = "FENSALIXFieldLayoutPreview"
+        Me.Text = "FENSALIXFieldLayoutPreview"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ctl As FENSALIXFieldLayoutControl
+End Class

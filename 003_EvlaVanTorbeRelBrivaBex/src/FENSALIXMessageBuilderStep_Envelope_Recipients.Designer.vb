@@ -1,0 +1,86 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FENSALIXMessageBuilderStep_Envelope_Recipients
+    Inherits FENSALIXBaseWizardStep
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.grdRecipients = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
+        Me.ReceipantUpDown = New EvlaVan.TorbeRel.BrivaBex.FENSALIXUpDown()
+        Me.SuspendLayout()
+        '
+        'grdRecipients
+        '
+        Me.grdRecipients.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.grdRecipients.BackColor = System.Drawing.Color.Transparent
+        '
+        '
+        '
+        '
+        '
+        '
+        Me.grdRecipients.BulkUpdatesCommand.IsEnabled = False
+        Me.grdRecipients.BulkUpdatesCommand.IsVisible = False
+        Me.grdRecipients.DisplayDataSourceOptionsCommand.IsVisible = False
+        Me.grdRecipients.ExportToExcelCommand.IsVisible = False
+        Me.grdRecipients.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.grdRecipients.Location = New System.Drawing.Point(13, 13)
+        Me.grdRecipients.Name = "grdRecipients"
+        Me.grdRecipients.Size = New System.Drawing.Size(665, 396)
+        Me.grdRecipients.SizeColumnstoFitGrid = True
+        Me.grdRecipients.TabIndex = 4
+        '
+        '
+        '
+        '
+        '
+        '
+        Me.grdRecipients.ViewSettingsCommand.AllowChangeColumns = False
+        Me.grdRecipients.ViewSettingsCommand.AllowConditionalFormatting = False
+        Me.grdRecipients.ViewSettingsCommand.AllowFiltering = False
+        Me.grdRecipients.ViewSettingsCommand.AllowSavingLoadingViews = False
+        Me.grdRecipients.ViewSettingsCommand.AllowSettingsRestoreDefault = False
+        Me.grdRecipients.ViewSettingsCommand.AllowSorting = False
+        '
+        'ReceipantUpDown
+        '
+        Me.ReceipantUpDown.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ReceipantUpDown.BackColor = System.Drawing.Color.Transparent
+        Me.ReceipantUpDown.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ReceipantUpDown.Location = New System.Drawing.Point(677, 13)
+        Me.ReceipantUpDown.MaximumSize = New System.Drawing.Size(26, 52)
+        Me.ReceipantUpDown.MinimumSize = New System.Drawing.Size(26, 52)
+        Me.ReceipantUpDown.Name = "ReceipantUpDown"
+        Me.ReceipantUpDown.Size = New System.Drawing.Size(26, 52)
+        Me.ReceipantUpDown.TabIndex = 39
+        '
+        'FENSALIXMessageBuilderStep_Envelope_Recipients
+        '
+        Me.Controls.Add(Me.ReceipantUpDown)
+        Me.Controls.Add(Me.grdRecipients)
+        Me.Name = "FENSALIXMessageBuilderStep_Envelope_Recipients"
+        Me.Size = New System.Drawing.Size(706, 425)
+        Me.StepDescription = "Envelope Recipients : List of receipients to send this envelope."
+        Me.StepName = "Recipients"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Public WithEvents grdRecipients As FENSALIXWinDataGrid
+    Protected WithEvents ReceipantUpDown As FENSALIXUpDown
+End Class

@@ -1,0 +1,39 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FENSALIXPercentExpressionWizardForm
+    Inherits FENSALIXBaseDataEntryWizardForm
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        '
+        'FENSALIXPercentExpressionWizardForm
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(860, 538)
+        Me.DisplayFullAuditDetails = Global.EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Hidden
+        Me.MinimumSize = New System.Drawing.Size(650, 550)
+        Me.Name = "FENSALIXPercentExpressionWizardForm"
+        Me.Text = "Percentage Expression Wizard"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,7 @@
+''' <summary>
+''' Has no code of its own; behaviour comes from the base form.
+''' </summary>
+Public Class FENSALIXValueListValueDetailsForm
+    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_ValueListValueRow, VallaDor.FENSALIXDataSet)
+
+End Class

@@ -1,0 +1,10 @@
+Imports Common = EvlaVan.TorbeRel.VallaDor
+
+Public Interface ICCCLineFormatPanel
+    ''' <summary>
+    ''' blnIsAdHocImport flags an ad hoc import. ValidateFields returns the broken rules found.
+    ''' </summary>
+    Sub Initialise(ByVal LineFormat As Common.FENSALIX_FileImportDefinition_LineFormatRow, ByVal ImportDefinition As Common.FENSALIXFileImportDefinitionDataSet, ByVal blnIsAdHocImport As Boolean)
+    Function ValidateFields() As Common.FENSALIXBrokenRulesList
+    Sub InitialiseRequiredFieldsForMultiTable(ByVal IsMultline As Boolean)
+End Interface
