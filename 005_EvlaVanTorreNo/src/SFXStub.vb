@@ -29,7 +29,7 @@ Public Class SFXStub
     Private Shared Function Resolver(ByVal sender As Object, ByVal args As ResolveEventArgs) As Reflection.Assembly
 
         ' Only Ionic.Zip is loaded from resources; any other unresolved assembly fails here.
-        If (Not args.Name.Contains("Ionic.Zip")) Then
+        If (Not args.Name.Contains("Ionic.Zip") AndAlso Not args.Name.StartsWith("DotNetZip,")) Then
             Throw New Exception("Cannot resolve assembly " & args.Name)
         End If
 
@@ -131,7 +131,8 @@ Public Class SFXStub
 
             ' The dialog stays up until the child is ready for input. A child without a message
             ' loop makes WaitForInputIdle throw, which is reported as "Could not start".
-            While Not p.WaitForInputIdle()
+            ' Mono never reports input idle: there the dialog stays until the child exits.
+            While Not p.HasExited AndAlso Not p.WaitForInputIdle()
                 Threading.Thread.Sleep(100)
             End While
 
