@@ -6,7 +6,7 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build BackEnd.slnx
 passed=0; failed=0; status=0
-for t in tests/*/*.Tests.vbproj; do
+for t in $(grep -oE 'tests/[^"]*\.Tests\.vbproj' BackEnd.slnx); do
   out=$(mktemp)
   dotnet test "$t" --no-build 2>&1 | tee "$out" || status=1
   p=$(grep -oE 'Passed: +[0-9]+' "$out" | grep -oE '[0-9]+' | paste -sd+ | bc || true)

@@ -9,7 +9,7 @@ Imports CoreToCCC
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_Report_MessageAttachmentDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Report_MessageAttachmentRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Report_MessageAttachmentRow, DataAccess.FENSALIXDataTableAdapter)
 
     Private columnFileID As CCCDataColumn
 
@@ -155,7 +155,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_Report_MessageAttachmentRow
-    Inherits CCCTypedDataRowBase(Of CCC_Report_MessageAttachmentDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_Report_MessageAttachmentDataTable)
 
     Protected Friend Sub New(ByVal rb As DataRowBuilder)
         MyBase.New(rb)
@@ -210,7 +210,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_Report_TemplateDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Report_TemplateRow, CCC_Report_TemplateDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Report_TemplateRow, CCC_Report_TemplateDataTableAdapter)
 
     Private columnDefaultFontName As CCCDataColumn
 

@@ -703,7 +703,7 @@ Public Class CCCDataSetLibrary
         Return lst.ToArray
     End Function
 
-    Public Overloads Shared Sub AddFilterForRelatedChildData(ByVal Filter As DataSource.CCC_DataView_FilterExpressionDataTable, ByVal Relation As DataRelation)
+    Public Overloads Shared Sub AddFilterForRelatedChildData(ByVal Filter As CCC_DataView_FilterExpressionDataTable, ByVal Relation As DataRelation)
         'This routine creates a filter that shows the child records (the LoanNeed for a Assessment Parent)
         'by mathcing the ChildColumn names to the ParentColumn in the current rows
         CCCCheck.CheckNotNothing(Relation, "Relation")
@@ -711,7 +711,7 @@ Public Class CCCDataSetLibrary
         AddFilterForRelatedRows(Filter, Relation.ParentTable.Select, Relation.ParentColumns, Relation.ChildColumns)
     End Sub
 
-    Public Overloads Shared Sub AddFilterForRelatedChildDataRow(ByVal Filter As DataSource.CCC_DataView_FilterExpressionDataTable, ByVal Relation As DataRelation, ByVal row As DataRow)
+    Public Overloads Shared Sub AddFilterForRelatedChildDataRow(ByVal Filter As CCC_DataView_FilterExpressionDataTable, ByVal Relation As DataRelation, ByVal row As DataRow)
         'This routine creates a filter that shows the child records (the LoanNeed for a Assessment Parent)
         'by mathcing the ChildColumn names to the ParentColumn in a single current rows
         CCCCheck.CheckNotNothing(Relation, "Relation")
@@ -721,7 +721,7 @@ Public Class CCCDataSetLibrary
         AddFilterForRelatedRows(Filter, lst.ToArray, Relation.ParentColumns, Relation.ChildColumns)
     End Sub
 
-    Public Overloads Shared Sub AddFilterForRelatedParentData(ByVal Filter As DataSource.CCC_DataView_FilterExpressionDataTable, ByVal Relation As DataRelation)
+    Public Overloads Shared Sub AddFilterForRelatedParentData(ByVal Filter As CCC_DataView_FilterExpressionDataTable, ByVal Relation As DataRelation)
         'This routine creates a filter that shows the parent records (the Current Assessment for a LoanNeed child)
         'by mathcing the ParentColumn names to the ChildColumn in the current rows
         CCCCheck.CheckNotNothing(Relation, "Relation")
@@ -729,11 +729,11 @@ Public Class CCCDataSetLibrary
         AddFilterForRelatedRows(Filter, Relation.ChildTable.Select, Relation.ChildColumns, Relation.ParentColumns)
     End Sub
 
-    Public Overloads Shared Sub AddFilterForRelatedRows(ByVal Filter As DataSource.CCC_DataView_FilterExpressionDataTable, ByVal MainRows() As DataRow, ByVal MainColumn As DataColumn, ByVal RelatedColumn As DataColumn)
+    Public Overloads Shared Sub AddFilterForRelatedRows(ByVal Filter As CCC_DataView_FilterExpressionDataTable, ByVal MainRows() As DataRow, ByVal MainColumn As DataColumn, ByVal RelatedColumn As DataColumn)
         AddFilterForRelatedRows(Filter, MainRows, New DataColumn() {MainColumn}, New DataColumn() {RelatedColumn})
     End Sub
 
-    Public Overloads Shared Sub AddFilterForRelatedRows_Row(ByVal Filter As DataSource.CCC_DataView_FilterExpressionDataTable, ByVal MainRows() As DataRow, ByVal MainColumn As DataColumn, ByVal RelatedColumn As DataColumn)
+    Public Overloads Shared Sub AddFilterForRelatedRows_Row(ByVal Filter As CCC_DataView_FilterExpressionDataTable, ByVal MainRows() As DataRow, ByVal MainColumn As DataColumn, ByVal RelatedColumn As DataColumn)
         AddFilterForRelatedRows(Filter, MainRows, New DataColumn() {MainColumn}, New DataColumn() {RelatedColumn})
     End Sub
 
@@ -742,7 +742,7 @@ Public Class CCCDataSetLibrary
     ''' values for several. Several columns build one bracket of ANDed equalities per row, with the
     ''' brackets ORed together.
     ''' </summary>
-    Public Overloads Shared Sub AddFilterForRelatedRows(ByVal Filter As DataSource.CCC_DataView_FilterExpressionDataTable, ByVal MainRows() As DataRow, ByVal MainColumns() As DataColumn, ByVal RelatedColumns() As DataColumn)
+    Public Overloads Shared Sub AddFilterForRelatedRows(ByVal Filter As CCC_DataView_FilterExpressionDataTable, ByVal MainRows() As DataRow, ByVal MainColumns() As DataColumn, ByVal RelatedColumns() As DataColumn)
         'This routine creates a filter that shows the child/parent records 
         'by mathcing the ChildColumn names to the ParentColumn in the current rows
         '

@@ -1,15 +1,11 @@
 Option Strict Off
 Option Explicit On
 
-Partial Public Class CCCDatabaseSchemaDataSet
+Partial Public Class FENSALIXDatabaseSchemaDataSet
     Inherits Global.System.Data.DataSet
     
     Partial Public Class DBTablesDataTable
         Inherits Global.System.Data.TypedTableBase(Of DBTablesRow)
-        
-        Private columnObjectName As Global.System.Data.DataColumn
-        
-        Private columnIsView As Global.System.Data.DataColumn
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event DBTablesRowDeleting As DBTablesRowChangeEventHandler

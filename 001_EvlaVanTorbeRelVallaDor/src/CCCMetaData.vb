@@ -3046,7 +3046,7 @@ Public Class CCCMetaData
 
 	End Function
 
-	Protected Shared m_lstDataSourcesFromDLLs As CCCMetaDataList(Of CCCDataSourceDataSet) = New CCCMetaDataList(Of CCCDataSourceDataSet)()
+	Protected Shared m_lstDataSourcesFromDLLs As FENSALIXMetaDataList(Of CCCDataSourceDataSet) = New CCCMetaDataList(Of CCCDataSourceDataSet)()
 	Protected Shared m_lstFixedDataSources As ConcurrentDictionary(Of Guid, CCCDataSourceDataSet) = New ConcurrentDictionary(Of Guid, CCCDataSourceDataSet)()
 	Private Shared m_IsAlreadyLoadingFromDLL As Boolean
 
@@ -3072,7 +3072,7 @@ Public Class CCCMetaData
 
 	End Sub
 
-	Protected Overridable Sub LoadDataSourcesLoadedFromDLLsInner(DataSourcesFromDLLs As CCCMetaDataList(Of CCCDataSourceDataSet))
+	Protected Overridable Sub LoadDataSourcesLoadedFromDLLsInner(DataSourcesFromDLLs As FENSALIXMetaDataList(Of CCCDataSourceDataSet))
 
 		Dim lstAssemblies As List(Of Assembly) = CCCObjectFactory.FindAssemblies(AssemblyType.Business)
 

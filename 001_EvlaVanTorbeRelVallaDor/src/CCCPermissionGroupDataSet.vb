@@ -2,7 +2,7 @@
 ''' A dataset that holds permission group information and allows it to be loaded
 ''' </summary>
 Public Class CCCPermissionGroupDataSet
-  Inherits TorbeRel.VallaDor.CCCDataSet
+  Inherits TorbeRel.VallaDor.FENSALIXDataSet
 
   ''' <summary>
   ''' Group is the parent of its object actions and users. GroupGroup gets no relation because

@@ -6,7 +6,7 @@ Imports EvlaVan.Data.Common
 ''' data views.
 ''' </summary>
 Public Class CCCReportDataSetBasic
-  Inherits TorbeRel.VallaDor.CCCDataSet
+  Inherits TorbeRel.VallaDor.FENSALIXDataSet
 
   Protected Overrides Sub InitClass()
     EnsureTableIsAdded(CCCObjectFactory.CreateObject(Of CCC_ReportDataTable)(Me))

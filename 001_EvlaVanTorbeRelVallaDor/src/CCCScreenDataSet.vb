@@ -2,7 +2,7 @@
 ''' A dataset that holds screen information and allows it to be loaded
 ''' </summary>
 Public Class CCCScreenDataSet
-  Inherits TorbeRel.VallaDor.CCCDataSet
+  Inherits TorbeRel.VallaDor.FENSALIXDataSet
 
   Protected Overrides Sub InitClass()
     EnsureTableIsAdded(CCCObjectFactory.CreateObject(Of CCC_ScreenDataTable)(Me))

@@ -5,7 +5,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 '''</summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_ActionDataUpdateColumnDataTable
-	Inherits CCCTypedDataTableBase(Of CCC_ActionDataUpdateColumnRow, CCCDataTableAdapter)
+	Inherits FENSALIXTypedDataTableBase(Of CCC_ActionDataUpdateColumnRow, FENSALIXDataTableAdapter)
 
 	Private columnActionDataUpdateColumnID As CCCDataColumn
 
@@ -299,7 +299,7 @@ End Class
 '''</summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_ActionDataUpdateColumnRow
-	Inherits CCCTypedDataRowBase(Of CCC_ActionDataUpdateColumnDataTable)
+	Inherits FENSALIXTypedDataRowBase(Of CCC_ActionDataUpdateColumnDataTable)
 
 	Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
 		MyBase.New(rb)

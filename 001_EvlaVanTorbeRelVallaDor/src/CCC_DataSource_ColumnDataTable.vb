@@ -438,7 +438,7 @@ Public Class CCC_DataSource_ColumnDataTable
                       CBool(IIf(ExcludeType, Not (dsc.ColumnType.Value = ColumnType), dsc.ColumnType.Value = ColumnType)))
     End Function
 
-    Private m_Index As CCCDataTableIndex(Of CCC_DataSource_ColumnRow, String)
+    Private m_Index As FENSALIXDataTableIndex(Of CCC_DataSource_ColumnRow, String)
 
     Public Function SelectOrdered() As IEnumerable(Of CCC_DataSource_ColumnRow)
         Return (From dsc In Me _

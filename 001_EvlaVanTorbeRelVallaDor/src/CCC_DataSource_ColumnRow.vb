@@ -7,7 +7,7 @@ Option Strict On
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough> _
 Public Class CCC_DataSource_ColumnRow
-    Inherits CCCTypedDataRowBase(Of CCC_DataSource_ColumnDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_DataSource_ColumnDataTable)
      Implements ICCCAvailableColumn
 
     ''' <summary>

@@ -3,7 +3,7 @@
 ''' </summary>
 <Global.System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_DataSource_OLEDBUpdateRow
-    Inherits CCCTypedDataRowBase(Of CCC_DataSource_OLEDBUpdateDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_DataSource_OLEDBUpdateDataTable)
 
 
     'Instatiate the row from the row builder. Note that this is accessible only within the package

@@ -3,7 +3,7 @@
 ''' </summary>
 <DebuggerStepThrough()>
 Public Class CCC_DataSource_OfflineInfoRow
-    Inherits CCCTypedDataRowBase(Of CCC_DataSource_OfflineInfoDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_DataSource_OfflineInfoDataTable)
 
 
     ''' <summary>

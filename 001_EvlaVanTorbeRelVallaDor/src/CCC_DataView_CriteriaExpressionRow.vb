@@ -3,7 +3,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_DataView_CriteriaExpressionRow
-	Inherits CCCTypedDataRowBase(Of CCC_DataView_CriteriaExpressionDataTable)
+	Inherits FENSALIXTypedDataRowBase(Of CCC_DataView_CriteriaExpressionDataTable)
 
 	''' <summary>
 	''' These three values live on the row object rather than in table columns. Row state tracking,

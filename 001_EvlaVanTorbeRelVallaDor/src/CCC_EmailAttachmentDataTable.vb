@@ -1,3 +1,3 @@
-Partial Public Class CCC_EmailAttachmentDataTable
+Partial Public Class FENSALIX_EmailAttachmentDataTable
 
 End Class

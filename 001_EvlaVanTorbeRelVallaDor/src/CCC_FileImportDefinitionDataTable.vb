@@ -10,7 +10,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 ''' </summary>
 <DebuggerStepThrough()>
 Public Class CCC_FileImportDefinitionRow
-  Inherits CCCTypedDataRowBase(Of CCC_FileImportDefinitionDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of CCC_FileImportDefinitionDataTable)
 
   Protected Friend Sub New(ByVal rb As DataRowBuilder)
     MyBase.New(rb)
@@ -349,7 +349,7 @@ End Class
 ''' definitions.
 ''' </summary>
 Public Class CCC_FileImportDefinitionDataTableAdapter
-  Inherits Global.EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter
+  Inherits Global.EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter
 
 
   ''' <summary>

@@ -4,7 +4,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_FileImportDefinition_FieldDataTable
-	Inherits CCCTypedDataTableBase(Of CCC_FileImportDefinition_FieldRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+	Inherits FENSALIXTypedDataTableBase(Of CCC_FileImportDefinition_FieldRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
 
   Private columnDataSourceColumnName As CCCDataColumn
   Private columnFieldLength As CCCDataColumn
@@ -392,7 +392,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_FileImportDefinition_FieldRow
-	Inherits CCCTypedDataRowBase(Of CCC_FileImportDefinition_FieldDataTable)
+	Inherits FENSALIXTypedDataRowBase(Of CCC_FileImportDefinition_FieldDataTable)
 
 	''' <summary>
 	''' Rows are created through the table's NewRowFromBuilder rather than directly. The builder

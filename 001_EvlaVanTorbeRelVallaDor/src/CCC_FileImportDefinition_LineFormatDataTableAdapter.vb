@@ -3,9 +3,9 @@ Imports System
 Imports System.Data
 
 Public Class CCC_FileImportDefinition_LineFormatDataTableAdapter
-    Inherits DataAccess.CCCDataTableAdapter
+    Inherits DataAccess.FENSALIXDataTableAdapter
 
-    Public Overrides Sub Load(ByVal data As CCCDataTable, ByVal dataView As CCCDataViewDataSet, ByVal cmd As DataAccess.CCCDataCommandParameters, ByVal StartRowIndex? As Integer, ByVal MaximumNumberOfRows? As Integer)
+    Public Overrides Sub Load(ByVal data As CCCDataTable, ByVal dataView As CCCDataViewDataSet, ByVal cmd As DataAccess.FENSALIXDataCommandParameters, ByVal StartRowIndex? As Integer, ByVal MaximumNumberOfRows? As Integer)
         MyBase.Load(data, dataView, cmd, StartRowIndex, MaximumNumberOfRows)
 
         ' Other table types get only the base load.

@@ -5,7 +5,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()>
   Public Class CCC_FileImportDefinition_LineFormatRow
-    Inherits CCCTypedDataRowBase(Of CCC_FileImportDefinition_LineFormatDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_FileImportDefinition_LineFormatDataTable)
 
     ''' <summary>
     ''' Rows are built by their table from the builder and are not created directly.

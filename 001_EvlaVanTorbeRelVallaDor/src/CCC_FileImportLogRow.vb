@@ -4,7 +4,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()>
   Public Class CCC_FileImportLogRow
-    Inherits CCCTypedDataRowBase(Of CCC_FileImportLogDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_FileImportLogDataTable)
 
     Protected Friend Sub New(ByVal rb As DataRowBuilder)
       MyBase.New(rb)

@@ -29,7 +29,7 @@ Public Class CCC_HelpTopicContextDataTable
 
     End Function
 
-    Public Overrides Function CreateLookup(ByVal Column As EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataColumn, ByVal Row As CCC_HelpTopicContextRow, ByVal ViewFromGrid As EvlaVan.TorbeRel.VallaDor.CCCDataViewDataSet, ByVal LookupDatabaseLogicalName As String) As CCCLookup
+    Public Overrides Function CreateLookup(ByVal Column As EvlaVan.TorbeRel.VallaDor.CCCDataColumn, ByVal Row As CCC_HelpTopicContextRow, ByVal ViewFromGrid As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal LookupDatabaseLogicalName As String) As CCCLookup
 
         Dim CCCLookup As CCCLookup = MyBase.CreateLookup(Column, Row, ViewFromGrid, LookupDatabaseLogicalName)
 

@@ -9,7 +9,7 @@ Public Class CCC_HelpTopicDataTableAdapter
     ''' are loaded before MyBase.Delete because their ContentText can no longer be read once the
     ''' rows are gone.
     ''' </summary>
-    Public Overrides Sub Delete(ByVal data As EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTable, ByVal filter As EvlaVan.TorbeRel.VallaDor.CCCDataViewDataSet, ByVal IncludeChildData As Boolean)
+    Public Overrides Sub Delete(ByVal data As EvlaVan.TorbeRel.VallaDor.CCCDataTable, ByVal filter As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal IncludeChildData As Boolean)
 
         'Delete CCC_HelpTopicContext
         Dim htcTable As CCC_HelpTopicContextDataTable = CCCObjectFactory.CreateObject(Of CCC_HelpTopicContextDataTable)()
@@ -84,7 +84,7 @@ Public Class CCC_HelpTopicDataTableAdapter
     ''' MyBase.Save runs first, so the deleted flag is stored before the images are checked. A
     ''' topic counts only when IsDeleted goes from False to True.
     ''' </summary>
-    Public Overrides Sub Save(ByVal data As EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTable, ByVal rows() As System.Data.DataRow)
+    Public Overrides Sub Save(ByVal data As EvlaVan.TorbeRel.VallaDor.CCCDataTable, ByVal rows() As System.Data.DataRow)
 
         MyBase.Save(data, rows)
 
@@ -144,7 +144,7 @@ Public Class CCC_HelpTopicDataTableAdapter
     ''' Developer-only topics get the Developer level only when the view filters on ContextName.
     ''' Other loads return HelpContextLevel as stored.
     ''' </summary>
-    Public Overrides Sub Load(ByVal data As EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTable, ByVal dataView As EvlaVan.TorbeRel.VallaDor.CCCDataViewDataSet, ByVal cmd As EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters, ByVal StartRowIndex As System.Nullable(Of Integer), ByVal MaximumNumberOfRows As System.Nullable(Of Integer))
+    Public Overrides Sub Load(ByVal data As EvlaVan.TorbeRel.VallaDor.CCCDataTable, ByVal dataView As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal cmd As EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters, ByVal StartRowIndex As System.Nullable(Of Integer), ByVal MaximumNumberOfRows As System.Nullable(Of Integer))
 
         MyBase.Load(data, dataView, cmd, StartRowIndex, MaximumNumberOfRows)
 

@@ -6,7 +6,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 ''' </summary>
 <Diagnostics.DebuggerStepThrough>
 Public Class CCC_HelpTopicRow
-    Inherits CCCTypedDataRowBase(Of CCC_HelpTopicDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_HelpTopicDataTable)
 
     ''' <summary>
     ''' Takes the DataRowBuilder that ADO.NET passes when the table creates a row, so new rows

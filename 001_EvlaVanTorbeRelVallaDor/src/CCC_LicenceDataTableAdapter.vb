@@ -58,7 +58,7 @@ Public Class CCC_LicenceDataTableAdapter
 
 	End Sub
 
-	Public Overrides Sub Load(ByVal data As CCCDataTable, ByVal dataView As EvlaVan.TorbeRel.VallaDor.CCCDataViewDataSet, ByVal cmd As EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters, ByVal StartRowIndex As System.Nullable(Of Integer), ByVal MaximumNumberOfRows As System.Nullable(Of Integer))
+	Public Overrides Sub Load(ByVal data As CCCDataTable, ByVal dataView As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal cmd As EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters, ByVal StartRowIndex As System.Nullable(Of Integer), ByVal MaximumNumberOfRows As System.Nullable(Of Integer))
 		MyBase.Load(data, dataView, cmd, StartRowIndex, MaximumNumberOfRows)
 		' Format the FormattedLicenceKey and Status columns
 		Dim tblLicence As CCC_LicenceDataTable = TryCast(data, CCC_LicenceDataTable)

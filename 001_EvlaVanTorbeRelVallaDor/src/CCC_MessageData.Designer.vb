@@ -2,7 +2,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_MessageDataDataTable
-  Inherits CCCTypedDataTableBase(Of CCC_MessageDataRow, CCC_MessageDataDataTableAdapter)
+  Inherits FENSALIXTypedDataTableBase(Of CCC_MessageDataRow, CCC_MessageDataDataTableAdapter)
 
   Private columnCreatedDate As CCCDataColumn
   Private columnDataSourceID As CCCDataColumn
@@ -248,7 +248,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_MessageDataRow
-  Inherits CCCTypedDataRowBase(Of CCC_MessageDataDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of CCC_MessageDataDataTable)
 
   Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
     MyBase.New(rb)

@@ -13,7 +13,7 @@ Imports EvlaVan.TorbeRel
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_Permission_GroupGroupDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Permission_GroupGroupRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Permission_GroupGroupRow, DataAccess.FENSALIXDataTableAdapter)
 
 #Region " Column Members "
 
@@ -274,7 +274,7 @@ End Class
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_Permission_GroupGroupRow
-    Inherits CCCTypedDataRowBase(Of CCC_Permission_GroupGroupDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_Permission_GroupGroupDataTable)
 
     Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)

@@ -8,7 +8,7 @@ Imports System.Linq
 ''' </summary>
 <Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_RecentRecordRow
-    Inherits CCCTypedDataRowBase(Of CCC_RecentRecordDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_RecentRecordDataTable)
     ''' <summary>
     ''' Rows are created only by the owning table's row builder, never directly by callers.
     ''' </summary>
@@ -103,7 +103,7 @@ End Class
 ''' save.
 ''' </summary>
 Public Class CCC_RecentRecordDataTableAdapter
-    Inherits DataAccess.CCCDataTableAdapter
+    Inherits DataAccess.FENSALIXDataTableAdapter
 
 
     ''' <summary>
@@ -143,7 +143,7 @@ Public Class CCC_RecentRecordDataTableAdapter
 
     End Sub
 
-    Public Overrides Sub Load(data As CCCDataTable, dataView As DataAccess.CCCDataViewDataSet, cmd As DataAccess.CCCDataCommandParameters, StartRowIndex As Integer?, MaximumNumberOfRows As Integer?)
+    Public Overrides Sub Load(data As CCCDataTable, dataView As FENSALIXDataViewDataSet, cmd As DataAccess.FENSALIXDataCommandParameters, StartRowIndex As Integer?, MaximumNumberOfRows As Integer?)
 
         Dim recentRecords As CCC_RecentRecordDataTable = CType(data, CCC_RecentRecordDataTable)
 

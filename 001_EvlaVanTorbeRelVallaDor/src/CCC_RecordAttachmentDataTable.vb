@@ -89,7 +89,7 @@ Public Class CCC_RecordAttachmentDataTable
     ''' group pairs a data source ID with the row's key. Only the first primary-key column of each
     ''' table is compared. Related rows that are Nothing are skipped.
     ''' </summary>
-    Public Sub AddFilterForDataRows(ByVal v As DataAccess.CCCDataViewDataSet, ByVal MainDataRow As CCCDataRow, ByVal RelatedRows() As CCCDataRow)
+    Public Sub AddFilterForDataRows(ByVal v As FENSALIXDataViewDataSet, ByVal MainDataRow As CCCDataRow, ByVal RelatedRows() As CCCDataRow)
         If RelatedRows Is Nothing OrElse RelatedRows.Length = 0 Then
             v.Filters.SetColumnFilter(DataSourceIDColumn, MainDataRow.Table.DataSourceID)
             If MainDataRow IsNot Nothing Then
@@ -117,12 +117,12 @@ Public Class CCC_RecordAttachmentDataTable
     ''' <summary>
     ''' Attachments take no defaults from metadata.
     ''' </summary>
-    Public Overrides Sub DefaultValuesFromMetaData(ByVal Row As DataAccess.CCCDataRow)
+    Public Overrides Sub DefaultValuesFromMetaData(ByVal Row As FENSALIXDataRow)
         Return
     End Sub
 
     'Use this section to set default values that need read only column data from the parent or dependancies as example
-    Public Overrides Sub SetLinkedColumns(ByVal Row As DataAccess.CCCDataRow, ByVal ColumnsAlreadyLoaded() As DataAccess.CCCDataColumn, ByVal LinkedColumnsNeeded() As DataAccess.CCCDataColumn)
+    Public Overrides Sub SetLinkedColumns(ByVal Row As FENSALIXDataRow, ByVal ColumnsAlreadyLoaded() As CCCDataColumn, ByVal LinkedColumnsNeeded() As CCCDataColumn)
         ' Attachments have no linked columns to fill.
         Return
     End Sub

@@ -7,7 +7,7 @@ Imports System.Drawing.Image
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough>
 Public Class CCC_RecordAttachmentRow
-	Inherits CCCTypedDataRowBase(Of CCC_RecordAttachmentDataTable)
+	Inherits FENSALIXTypedDataRowBase(Of CCC_RecordAttachmentDataTable)
 
 	''' <summary>
 	''' ADO.NET hands out a DataRowBuilder only when the owning table creates a row. Rows of

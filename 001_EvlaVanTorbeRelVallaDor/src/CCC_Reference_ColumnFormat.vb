@@ -38,7 +38,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class baseCCC_Reference_ColumnFormatDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Reference_ColumnFormatRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Reference_ColumnFormatRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
 
     Private columnColumnFormatExpression As CCCDataColumn
     Private columnDataType As CCCDataColumn
@@ -151,7 +151,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class CCC_Reference_ColumnFormatRow
-    Inherits CCCTypedDataRowBase(Of CCC_Reference_ColumnFormatDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_Reference_ColumnFormatDataTable)
 
     Protected Friend Sub New(rb As System.Data.DataRowBuilder)
         MyBase.New(rb)

@@ -60,7 +60,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class baseCCC_Reference_ColumnTypeDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Reference_ColumnTypeRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Reference_ColumnTypeRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
 
     Private columnCaption As CCCDataColumn
     Private columnDataViewFilterExpressionTypeID As CCCDataColumn
@@ -168,7 +168,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class CCC_Reference_ColumnTypeRow
-    Inherits CCCTypedDataRowBase(Of CCC_Reference_ColumnTypeDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_Reference_ColumnTypeDataTable)
 
     Protected Friend Sub New(rb As System.Data.DataRowBuilder)
         MyBase.New(rb)

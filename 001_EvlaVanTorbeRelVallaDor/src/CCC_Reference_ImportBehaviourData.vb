@@ -23,6 +23,6 @@ End Class
 
 
 Partial Public Class CCC_Reference_ImportBehaviourRow
-  Inherits CCCTypedDataRowBase(Of CCC_Reference_ImportBehaviourDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of CCC_Reference_ImportBehaviourDataTable)
 
 End Class

@@ -47,6 +47,6 @@ End Class
 
 
 Partial Public Class CCC_Reference_SystemValueRow
-  Inherits CCCTypedDataRowBase(Of CCC_Reference_SystemValueDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of CCC_Reference_SystemValueDataTable)
 
 End Class

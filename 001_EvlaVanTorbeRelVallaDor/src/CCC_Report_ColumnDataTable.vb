@@ -9,7 +9,7 @@ Public Class CCC_Report_ColumnDataTable
 	Inherits baseCCC_Report_ColumnDataTable
 
 
-	Private m_CaptionIndex As CCCDataTableIndex(Of CCC_Report_ColumnRow, String)
+	Private m_CaptionIndex As FENSALIXDataTableIndex(Of CCC_Report_ColumnRow, String)
 
 	<Obsolete("Use CCCObjectFactory to create this DataTable")>
 	Public Sub New()

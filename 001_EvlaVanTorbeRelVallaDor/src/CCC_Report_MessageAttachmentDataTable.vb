@@ -82,7 +82,7 @@ Public Class CCC_Report_MessageAttachmentDataTable
 #Region " CCM - No Code "
     Public Overrides Sub DefaultValuesFromMetaData(ByVal Row As CCCDataRow)
     End Sub
-    Public Overrides Sub SetLinkedColumns(ByVal Row As CoreToCCC.CCCDataRow, ByVal ColumnsAlreadyLoaded() As CoreToCCC.CCCDataColumn, ByVal LinkedColumnsNeeded() As CoreToCCC.CCCDataColumn)
+    Public Overrides Sub SetLinkedColumns(ByVal Row As FENSALIXDataRow, ByVal ColumnsAlreadyLoaded() As CCCDataColumn, ByVal LinkedColumnsNeeded() As CCCDataColumn)
     End Sub
 #End Region
 

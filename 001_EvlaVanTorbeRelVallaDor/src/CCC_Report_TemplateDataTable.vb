@@ -193,7 +193,7 @@ Public Class CCC_Report_TemplateDataTable
 #End Region
 
 #Region " CCM - No Code "
-    Public Overrides Sub SetLinkedColumns(ByVal Row As CoreToCCC.CCCDataRow, ByVal ColumnsAlreadyLoaded() As CoreToCCC.CCCDataColumn, ByVal LinkedColumnsNeeded() As CoreToCCC.CCCDataColumn)
+    Public Overrides Sub SetLinkedColumns(ByVal Row As FENSALIXDataRow, ByVal ColumnsAlreadyLoaded() As CCCDataColumn, ByVal LinkedColumnsNeeded() As CCCDataColumn)
     End Sub
 #End Region
 

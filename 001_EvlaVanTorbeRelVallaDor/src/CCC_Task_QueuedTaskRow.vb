@@ -7,7 +7,7 @@ Imports System
 ''' </summary>
 <DebuggerStepThrough()>
 Public Class CCC_Task_QueuedTaskRow
-	Inherits CCCTypedDataRowBase(Of CCC_Task_QueuedTaskDataTable)
+	Inherits FENSALIXTypedDataRowBase(Of CCC_Task_QueuedTaskDataTable)
 
 
 	''' <summary>

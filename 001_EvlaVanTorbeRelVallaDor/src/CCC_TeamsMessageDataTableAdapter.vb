@@ -1,5 +1,5 @@
 Public Class CCC_TeamsMessageDataTableAdapter
-	Inherits EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter
+	Inherits EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter
 
 	''' <summary>
 	''' Deletes every row whose PendingID equals the argument; if no rows match, nothing is

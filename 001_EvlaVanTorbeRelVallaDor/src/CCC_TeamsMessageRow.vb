@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class CCC_TeamsMessageRow
-	Inherits CCCTypedDataRowBase(Of CCC_TeamsMessageDataTable)
+	Inherits FENSALIXTypedDataRowBase(Of CCC_TeamsMessageDataTable)
 
 	''' <summary>
 	''' Rows come only from the table's DataRowBuilder, so callers get them through the table

@@ -3,7 +3,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_WebPartRow
-    Inherits CCCTypedDataRowBase(Of CCC_WebPartDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_WebPartDataTable)
 
     ''' <summary>
     ''' Rows are built by their table through a DataRowBuilder, so callers get rows from the

@@ -1,6 +1,6 @@
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_Web_ErrorDataTable
-    Inherits EvlaVan.TorbeRel.VallaDor.CCCTypedDataTableBase(Of CCC_Web_ErrorRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+    Inherits EvlaVan.TorbeRel.VallaDor.FENSALIXTypedDataTableBase(Of CCC_Web_ErrorRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
 
     Private Shadows columnAllXml As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Private Shadows columnApplication As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
@@ -267,7 +267,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_Web_ErrorRow
-    Inherits CCCTypedDataRowBase(Of CCC_Web_ErrorDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_Web_ErrorDataTable)
 
     Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)

@@ -37,7 +37,7 @@ Public Class CCC_vReferencedFilesDataTable
    ''' </summary>
    <System.Diagnostics.DebuggerStepThrough()> _
    Public Class baseCCC_vReferencedFilesDataTable
-       Inherits CCCTypedDataTableBase(Of CCC_vReferencedFilesRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+       Inherits FENSALIXTypedDataTableBase(Of CCC_vReferencedFilesRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
        
        ''' <summary>
        ''' Each cached column is re-resolved by name once its Table is no longer this table, for
@@ -264,7 +264,7 @@ Public Class CCC_vReferencedFilesDataTable
    ''' </summary>
    <System.Diagnostics.DebuggerStepThrough()> _
    Public Class CCC_vReferencedFilesRow
-       Inherits CCCTypedDataRowBase(Of CCC_vReferencedFilesDataTable)
+       Inherits FENSALIXTypedDataRowBase(Of CCC_vReferencedFilesDataTable)
        
        Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
            MyBase.New(rb)

@@ -4,7 +4,7 @@ Option Explicit On
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class baseCCC_VersionDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_VersionRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_VersionRow, DataAccess.FENSALIXDataTableAdapter)
 
     Private columnBuild As CCCDataColumn
     Private columnDateBuilt As CCCDataColumn
@@ -263,7 +263,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>
 Partial Public Class CCC_VersionRow
-    Inherits CCCTypedDataRowBase(Of CCC_VersionDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_VersionDataTable)
 
     Protected Friend Sub New(ByVal rb As DataRowBuilder)
         MyBase.New(rb)

@@ -4,7 +4,7 @@ Imports System.Data.DataTableExtensions
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class CCC_EnvelopeRecipientRow
-    Inherits CCCTypedDataRowBase(Of CCC_EnvelopeRecipientDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_EnvelopeRecipientDataTable)
 
     Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)
@@ -200,7 +200,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class baseCCC_EnvelopeRecipient_SigningStatusDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_EnvelopeRecipient_SigningStatusRow, CCC_EnvelopeRecipient_SigningStatusDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_EnvelopeRecipient_SigningStatusRow, CCC_EnvelopeRecipient_SigningStatusDataTableAdapter)
 
     Private columnEnvelopeRecipientSigningStatusID As CCCDataColumn
     Private columnIsCompleted As CCCDataColumn
@@ -332,7 +332,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class CCC_EnvelopeRecipient_SigningStatusRow
-    Inherits CCCTypedDataRowBase(Of CCC_EnvelopeRecipient_SigningStatusDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_EnvelopeRecipient_SigningStatusDataTable)
 
     Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)
@@ -402,7 +402,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class baseCCC_Envelope_AttachmentDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Envelope_AttachmentRow, CCC_Envelope_AttachmentDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Envelope_AttachmentRow, CCC_Envelope_AttachmentDataTableAdapter)
 
     Private columnEnvelopeAttachmentID As CCCDataColumn
     Private columnEnvelopeID As CCCDataColumn

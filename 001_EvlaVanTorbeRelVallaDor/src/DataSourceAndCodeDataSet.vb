@@ -7,7 +7,7 @@ Option Strict On
 ''' </summary>
 Public Class DataSourceAndCodeDataTable
   Inherits CCC_DataSourceDataTable
-  Private index As CCCDataTableIndex(Of DataSourceAndCodeRow, String)
+  Private index As FENSALIXDataTableIndex(Of DataSourceAndCodeRow, String)
   Public HasCodeColumn As CCCDataColumn
   Public CodePathColumn As CCCDataColumn
   Public CodeDesignerPathColumn As CCCDataColumn

@@ -14,7 +14,7 @@ Public Class CCC_Reference_TextCaseDataTableAdapter
 
 #Region "  Load "
 
-  Public Overrides Sub Load(data As CCCDataTable, dataView As CCCDataViewDataSet, cmd As DataAccess.CCCDataCommandParameters, StartRowIndex As System.Nullable(Of Integer), MaximumNumberOfRows As System.Nullable(Of Integer))
+  Public Overrides Sub Load(data As CCCDataTable, dataView As CCCDataViewDataSet, cmd As DataAccess.FENSALIXDataCommandParameters, StartRowIndex As System.Nullable(Of Integer), MaximumNumberOfRows As System.Nullable(Of Integer))
 
     ' Load data
     MyBase.Load(data, dataView, cmd, StartRowIndex, MaximumNumberOfRows)
@@ -403,7 +403,7 @@ Public Class CCC_RecordAttachmentDataTableAdapter
   ''' A row is kept if the user may view all confidential attachments, created the row, or holds
   ''' "Open" on that attachment.
   ''' </summary>
-  Public Overrides Sub Load(data As CCCDataTable, dataView As CCCDataViewDataSet, cmd As DataAccess.CCCDataCommandParameters, StartRowIndex As System.Nullable(Of Integer), MaximumNumberOfRows As System.Nullable(Of Integer))
+  Public Overrides Sub Load(data As CCCDataTable, dataView As CCCDataViewDataSet, cmd As DataAccess.FENSALIXDataCommandParameters, StartRowIndex As System.Nullable(Of Integer), MaximumNumberOfRows As System.Nullable(Of Integer))
 
     Dim AttachmentTable As CCC_RecordAttachmentDataTable = data
 

@@ -3,7 +3,7 @@ Imports System.Data
 #Region "COLUMN CHANGING"
 
 Public Class FENSALIXDataRowDataColumnChangeEventArgs
-    Inherits FENSALIXDataColumnChangeEventArgs(Of FENSALIXDataRow)
+    Inherits CCCDataColumnChangeEventArgs(Of FENSALIXDataRow)
     Private ReadOnly IsValueDifferentFromOriginalValue As Boolean
     ''' <summary>
     ''' Stores whether the new value differs from the original; the field is private, so only

@@ -7,18 +7,6 @@ Partial Public Class FENSALIXDatabaseSchemaDataSet
     Partial Public Class DBForeignKeysDataTable
         Inherits Global.System.Data.TypedTableBase(Of DBForeignKeysRow)
         
-        Private columnForeignKeyName As Global.System.Data.DataColumn
-        
-        Private columnUniqueKeyName As Global.System.Data.DataColumn
-        
-        Private columnForeignKeyTableName As Global.System.Data.DataColumn
-        
-        Private columnUniqueKeyTableName As Global.System.Data.DataColumn
-        
-        Private columnForeignKeyColumns As Global.System.Data.DataColumn
-        
-        Private columnUniqueKeyColumns As Global.System.Data.DataColumn
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Protected Overrides Function CreateInstance() As Global.System.Data.DataTable

@@ -191,7 +191,7 @@ Public Class FENSALIXDocumentLibrary
 	''' <param name="IncludePageBreak">Indicates whether the function should include page break with the repeat separator.</param>
 	''' <param name="ReportColumns"></param>
 	''' <returns></returns>
-	Public Shared Function GenerateRepeatSectionText(SelectedText As String, IncludePageBreak As Boolean, ReportColumns() As FENSALIXStructureDataSet.FENSALIX_Report_ColumnRow) As String
+	Public Shared Function GenerateRepeatSectionText(SelectedText As String, IncludePageBreak As Boolean, ReportColumns() As FENSALIX_Report_ColumnRow) As String
 		Dim repeatseparator As String
 		If IncludePageBreak Then
 			repeatseparator = "<cmd.repeatseparator>" & "<cmd.newpage>"
@@ -674,7 +674,7 @@ Public Class FENSALIXDocumentLibrary
 	''' Chooses the combined file name. It is the report name when all documents share one
 	''' report, and a GUID otherwise.
 	''' </summary>
-	Private Shared Function GetReportNameFromDocumentList(ByVal lst As IEnumerable(Of FENSALIXStructureDataSet.FENSALIX_DocumentRow)) As String
+	Private Shared Function GetReportNameFromDocumentList(ByVal lst As IEnumerable(Of FENSALIX_DocumentRow)) As String
 		If lst Is Nothing Then Return Guid.NewGuid.ToString
 
 		Dim ReportName As String = Nothing
@@ -710,7 +710,7 @@ Public Class FENSALIXDocumentLibrary
 	''' <param name="docs"></param>
 	''' <returns></returns>
 	''' <remarks></remarks>
-	Public Shared Function SaveDocumentsToFiles(ByVal docs As IEnumerable(Of FENSALIXStructureDataSet.FENSALIX_DocumentRow)) As String()
+	Public Shared Function SaveDocumentsToFiles(ByVal docs As IEnumerable(Of FENSALIX_DocumentRow)) As String()
 		' Nothing gives an empty array, not Nothing.
 		If docs IsNot Nothing Then
 			Dim datRich As New List(Of FENSALIXStructureDataSet.FENSALIX_DocumentRow)
@@ -778,7 +778,7 @@ Public Class FENSALIXDocumentLibrary
 
 	End Function
 
-	Private Shared Function GetReportNameFromDocumentList(ByVal lst As IEnumerable(Of FENSALIXStructureDataSet.FENSALIX_EnvelopeRow)) As String
+	Private Shared Function GetReportNameFromDocumentList(ByVal lst As IEnumerable(Of FENSALIX_EnvelopeRow)) As String
 		If lst Is Nothing Then Return Guid.NewGuid.ToString
 
 		Dim ReportName As String = Nothing
@@ -810,7 +810,7 @@ Public Class FENSALIXDocumentLibrary
 	''' <param name="docs"></param>
 	''' <returns></returns>
 	''' <remarks></remarks>
-	Public Shared Function SaveDocumentsToFiles(ByVal docs As IEnumerable(Of FENSALIXStructureDataSet.FENSALIX_EnvelopeRow)) As String()
+	Public Shared Function SaveDocumentsToFiles(ByVal docs As IEnumerable(Of FENSALIX_EnvelopeRow)) As String()
 		' Unlike the document overload, envelopes get no PrintedDate stamp and no status
 		' update.
 		If docs IsNot Nothing Then
@@ -871,7 +871,7 @@ Public Class FENSALIXDocumentLibrary
 	''' <param name="OutputStream"></param>
 	''' <param name="DocumentType"></param>
 	''' <remarks></remarks>
-	Public Shared Sub CombineDocs(ByVal DocumentDataTable As FENSALIXStructureDataSet.FENSALIX_DocumentDataTable, ByVal OutputStream As Stream, ByVal DocumentType As TextFormat)
+	Public Shared Sub CombineDocs(ByVal DocumentDataTable As FENSALIX_DocumentDataTable, ByVal OutputStream As Stream, ByVal DocumentType As TextFormat)
 		FENSALIXCheck.CheckNotNothing(DocumentDataTable, "DocumentDataTable")
 		FENSALIXCheck.CheckNotNothing(OutputStream, "OutputStream")
 
@@ -1453,7 +1453,7 @@ Public Class FENSALIXDocumentLibrary
 		NoQuotesModifier = 2
 	End Enum
 
-	Public Shared Function ReplaceSystemValuesInExpression(ByVal Expression As String, ByVal SystemValue As FENSALIXStructureDataSet.FENSALIX_Reference_SystemValueRow, ByVal Value As String, ByVal ProcessForModifier As SystemValueModifierType?) As String
+	Public Shared Function ReplaceSystemValuesInExpression(ByVal Expression As String, ByVal SystemValue As FENSALIX_Reference_SystemValueRow, ByVal Value As String, ByVal ProcessForModifier As SystemValueModifierType?) As String
 		' Each tag form is replaced for both the ID and the name. A Nothing modifier processes
 		' all three forms.
 		If SystemValue Is Nothing OrElse Len(Expression) = 0 Then Return Expression
@@ -1495,7 +1495,7 @@ Public Class FENSALIXDocumentLibrary
 		Return Expression
 	End Function
 
-	Public Shared Function ReplaceSystemValuesInExpression(ByVal Expression As String, ByVal SystemValue As FENSALIXStructureDataSet.FENSALIX_Reference_SystemValueRow, ByVal Value As String, ByVal CodeDataType As String, ByVal DocumentParser As FENSALIXDocumentParser) As String
+	Public Shared Function ReplaceSystemValuesInExpression(ByVal Expression As String, ByVal SystemValue As FENSALIX_Reference_SystemValueRow, ByVal Value As String, ByVal CodeDataType As String, ByVal DocumentParser As FENSALIXDocumentParser) As String
 		If SystemValue Is Nothing OrElse Len(Expression) = 0 Then Return Expression
 
 		' The ID forms go through the typed overload, which honours format specifiers. The

@@ -5,7 +5,7 @@ Imports System.Text
 Public Class FENSALIXLoginEncryptionLibrary
 
 	''StackOverflow discusses the password iterations and initial vector issue at: https://stackoverflow.com/questions/23712403/aes-encryption-decryption-problem
-	Private Shared m_Seeds() As String _
+	Friend Shared m_Seeds() As String _
 	= {"SEED_PLACEHOLDER_01" _
 	, "SEED_PLACEHOLDER_02" _
 	, "SEED_PLACEHOLDER_03" _
@@ -27,9 +27,9 @@ Public Class FENSALIXLoginEncryptionLibrary
 	, "SEED_PLACEHOLDER_19" _
 	, "SEED_PLACEHOLDER_20"}
 
-	Private Shared m_passwordIterations As Integer = 2
-	Private Shared m_initVector As String = "@1B2c3D4e5F6g7H8"
-	Private Shared m_keySize As Integer = 256
+	Friend Shared m_passwordIterations As Integer = 2
+	Friend Shared m_initVector As String = "@1B2c3D4e5F6g7H8"
+	Friend Shared m_keySize As Integer = 256
 	Private Shared m_Random As New Random()
 
 	Private Shared Function EncryptText(ByVal plainText As String _

@@ -173,7 +173,7 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
 
   End Sub
 
-  Protected Overridable Sub CustomAutoUpdateColumn(ByVal e As FENSALIXDataColumnChangeEventArgs(Of R))
+  Protected Overridable Sub CustomAutoUpdateColumn(ByVal e As CCCDataColumnChangeEventArgs(Of R))
 
   End Sub
 

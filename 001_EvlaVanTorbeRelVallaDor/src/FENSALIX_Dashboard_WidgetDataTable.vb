@@ -427,7 +427,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 	''' </summary>
 	''' <param name="xml"></param>
 	''' <returns></returns>
-	Public Shared Function DeSerializeCriteriaFromXML(ByVal xml As String) As List(Of FENSALIXCriteria.FENSALIXCriteriaValue)
+	Public Shared Function DeSerializeCriteriaFromXML(ByVal xml As String) As List(Of CCCCriteriaValue)
 		' XmlSerializer expects the root element ArrayOfFENSALIXCriteriaValue for a List of
 		' FENSALIXCriteriaValue. Malformed XML throws from Deserialize instead of returning an
 		' empty list.

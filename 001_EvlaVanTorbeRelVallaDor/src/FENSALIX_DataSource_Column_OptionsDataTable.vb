@@ -412,7 +412,7 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
 
     End Function
 
-    Protected Overrides Sub CustomAutoUpdateColumn(ByVal e As FENSALIXDataColumnChangeEventArgs(Of FENSALIX_DataSource_Column_OptionsRow))
+    Protected Overrides Sub CustomAutoUpdateColumn(ByVal e As CCCDataColumnChangeEventArgs(Of FENSALIX_DataSource_Column_OptionsRow))
 
         If e.Column Is Me.TextFieldFormatColumn Then
             ' Auto-update is switched off while DateTimeOptions and UICodeDataType are set, so

@@ -76,7 +76,7 @@ Partial Public Class FENSALIX_DataSource_LinkDataTable
 		View.SortOrders.SetColumnSortOrder(SortDirection.Ascending, data.DataSourceColumnNameColumn)
 	End Sub
 
-	Protected Overrides Sub CustomAutoUpdateColumn(e As FENSALIXDataColumnChangeEventArgs(Of FENSALIX_DataSource_LinkRow))
+	Protected Overrides Sub CustomAutoUpdateColumn(e As CCCDataColumnChangeEventArgs(Of FENSALIX_DataSource_LinkRow))
 		If e.Column Is Me.ParentDataSourceIDColumn Then
 			' Changing the parent data source replaces the parent key fields with that source's
 			' primary key.

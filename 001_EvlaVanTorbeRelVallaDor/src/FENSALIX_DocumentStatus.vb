@@ -36,7 +36,7 @@ Public Class FENSALIX_DocumentStatusDataTable
    ''' <summary>
    ''' Left empty, so no linked columns are filled for this table.
    ''' </summary>
-   Public Overrides Sub SetLinkedColumns(ByVal Row As TorbeRel.VallaDor.FENSALIXDataRow, ByVal ColumnsAlreadyLoaded() As TorbeRel.VallaDor.FENSALIXDataColumn, ByVal LinkedColumnsNeeded() As TorbeRel.VallaDor.FENSALIXDataColumn)
+   Public Overrides Sub SetLinkedColumns(ByVal Row As TorbeRel.VallaDor.FENSALIXDataRow, ByVal ColumnsAlreadyLoaded() As TorbeRel.VallaDor.CCCDataColumn, ByVal LinkedColumnsNeeded() As TorbeRel.VallaDor.CCCDataColumn)
 
    End Sub
 

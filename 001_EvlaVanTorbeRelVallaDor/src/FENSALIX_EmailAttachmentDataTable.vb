@@ -83,7 +83,7 @@ Public Class FENSALIX_EmailAttachmentDataTable
 
   End Function
 
-  Public Overrides Sub DefaultValuesFromMetaData(ByVal Row As DataAccess.FENSALIXDataRow)
+  Public Overrides Sub DefaultValuesFromMetaData(ByVal Row As FENSALIXDataRow)
   End Sub
 
   Public Shared Function GetAttachmentByEmailId(EmailID As Guid) As FENSALIX_EmailAttachmentDataTable

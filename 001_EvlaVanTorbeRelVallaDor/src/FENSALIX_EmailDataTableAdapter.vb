@@ -20,7 +20,7 @@ Public Class FENSALIX_EmailDataTableAdapter
 
   End Sub
 
-  Public Overrides Sub Save(ByVal data As DataAccess.FENSALIXDataTable, ByVal rows() As DataRow)
+  Public Overrides Sub Save(ByVal data As CCCDataTable, ByVal rows() As DataRow)
     For Each row As FENSALIX_EmailRow In rows
       ' The preview is taken from the raw body before sanitising. Left returns the whole text when
       ' it is shorter than 1000 characters.
@@ -40,7 +40,7 @@ Public Class FENSALIX_EmailDataTableAdapter
     MyBase.Save(data, rows)
   End Sub
 
-  Public Overrides Sub Delete(ByVal data As DataAccess.FENSALIXDataTable, ByVal filter As DataAccess.FENSALIXDataViewDataSet, ByVal IncludeChildData As Boolean)
+  Public Overrides Sub Delete(ByVal data As CCCDataTable, ByVal filter As FENSALIXDataViewDataSet, ByVal IncludeChildData As Boolean)
     ' The attachment and message deletes below must run before MyBase.Delete, because their
     ' filters reach the emails through links to the view that filter selects.
     Dim DT As FENSALIX_EmailAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailAttachmentDataTable)(Me)

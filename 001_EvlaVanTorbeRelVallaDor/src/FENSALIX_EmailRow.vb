@@ -6,7 +6,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough>
 Public Class FENSALIX_EmailRow
-  Inherits DataAccess.FENSALIXTypedDataRowBase(Of FENSALIX_EmailDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of FENSALIX_EmailDataTable)
 
   ''' <summary>
   ''' Only the table can supply a DataRowBuilder, so rows come from the table's NewRow and never

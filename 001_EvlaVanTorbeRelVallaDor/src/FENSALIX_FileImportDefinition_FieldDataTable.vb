@@ -49,7 +49,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
     ''' Setting a field as unique forces it to be required. Clearing the unique flag leaves
     ''' IsRequiredField unchanged.
     ''' </summary>
-    Protected Overrides Sub CustomAutoUpdateColumn(ByVal e As FENSALIXDataColumnChangeEventArgs(Of FENSALIX_FileImportDefinition_FieldRow))
+    Protected Overrides Sub CustomAutoUpdateColumn(ByVal e As CCCDataColumnChangeEventArgs(Of FENSALIX_FileImportDefinition_FieldRow))
         If e.Column Is IsOneOfUniqueFieldsColumn AndAlso e.Row.IsOneOfUniqueFields Then
             If Not e.Row.IsRequiredField Then
                 e.Row.IsRequiredField = True

@@ -396,7 +396,7 @@ Public Class FENSALIX_OperationalStatisticDataTable
 
     End Sub
 
-    Public Overrides Sub SetLinkedColumns(ByVal Row As FENSALIXDataRow, ByVal ColumnsAlreadyLoaded() As DataAccess.FENSALIXDataColumn, ByVal LinkedColumnsNeeded() As DataAccess.FENSALIXDataColumn)
+    Public Overrides Sub SetLinkedColumns(ByVal Row As FENSALIXDataRow, ByVal ColumnsAlreadyLoaded() As CCCDataColumn, ByVal LinkedColumnsNeeded() As CCCDataColumn)
 
         ' Do not call base class
 

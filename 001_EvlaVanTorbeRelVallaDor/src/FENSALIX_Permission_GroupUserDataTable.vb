@@ -73,7 +73,7 @@ Public Class FENSALIX_Permission_GroupUserDataTable
 		End If
 	End Function
 
-	Protected Overrides Sub CustomAutoUpdateColumn(e As FENSALIXDataColumnChangeEventArgs(Of FENSALIX_Permission_GroupUserRow))
+	Protected Overrides Sub CustomAutoUpdateColumn(e As CCCDataColumnChangeEventArgs(Of FENSALIX_Permission_GroupUserRow))
 		MyBase.CustomAutoUpdateColumn(e)
 		If e.Column.ColumnName = "PermissionGroupID" Then
 			' The name is only refreshed when a group ID is set. Clearing the ID leaves the old

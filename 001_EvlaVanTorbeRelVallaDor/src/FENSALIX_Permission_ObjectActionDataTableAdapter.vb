@@ -6,7 +6,7 @@ Imports FENSALIXDataAccess = EvlaVan.TorbeRel.VallaDor.DataAccess
 ''' _FENSALIX_Report.
 ''' </summary>
 Public Class FENSALIX_Permission_ObjectActionDataTableAdapter
-        Inherits FENSALIXDataAccess.FENSALIXDataTableAdapter
+        Inherits DataAccess.FENSALIXDataTableAdapter
 #Region " Permission Actions "
         '''<summary>Deletes the permission actions associated with all reports</summary>
         Public Sub DeleteOldReportActions()

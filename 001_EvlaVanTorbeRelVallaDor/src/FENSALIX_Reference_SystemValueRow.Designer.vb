@@ -10,13 +10,8 @@ Imports System.Data.SqlTypes
 '''<summary>
 '''Represents strongly named DataRow class.
 '''</summary>
-<System.Diagnostics.DebuggerStepThrough()>  _
-Public Class FENSALIX_Reference_SystemValueRow
+Partial Public Class CCC_Reference_SystemValueRow
 Inherits FENSALIXTypedDataRowBase(Of FENSALIX_Reference_SystemValueDataTable)
-
-Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
-MyBase.New(rb)
-End Sub
 
 Public Property AddQuotesByDefault() As System.Nullable(Of Boolean)
 Get

@@ -142,12 +142,12 @@ End Class
 Public Class baseFENSALIX_SMSReceivedDataTable
     Inherits FENSALIXTypedDataTableBase(Of FENSALIX_SMSReceivedRow, FENSALIX_SMSReceivedDataTableAdapter)
 
-    Private columnCategories As DataAccess.FENSALIXDataColumn
-    Private columnMessage As DataAccess.FENSALIXDataColumn
-    Private columnMobileNo As DataAccess.FENSALIXDataColumn
-    Private columnReceivedDate As DataAccess.FENSALIXDataColumn
-    Private columnSMSReceivedID As DataAccess.FENSALIXDataColumn
-    Private columnUniqueMessageID As DataAccess.FENSALIXDataColumn
+    Private columnCategories As CCCDataColumn
+    Private columnMessage As CCCDataColumn
+    Private columnMobileNo As CCCDataColumn
+    Private columnReceivedDate As CCCDataColumn
+    Private columnSMSReceivedID As CCCDataColumn
+    Private columnUniqueMessageID As CCCDataColumn
 
     Protected Overrides Sub OnColumnChanged(e As System.Data.DataColumnChangeEventArgs)
         MyBase.OnColumnChanged(e)
@@ -169,7 +169,7 @@ Public Class baseFENSALIX_SMSReceivedDataTable
     ''' Categories, Message and UniqueMessageID are looked up again when the cached column is
     ''' Nothing or belongs to another table. The other column accessors return the field unchanged.
     ''' </summary>
-    Public ReadOnly Property CategoriesColumn() As DataAccess.FENSALIXDataColumn
+    Public ReadOnly Property CategoriesColumn() As CCCDataColumn
         Get
             If columnCategories Is Nothing OrElse columnCategories.Table IsNot Me Then
                 columnCategories = FindColumn("Categories", True)
@@ -178,7 +178,7 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         End Get
     End Property
 
-    Public ReadOnly Property MessageColumn() As DataAccess.FENSALIXDataColumn
+    Public ReadOnly Property MessageColumn() As CCCDataColumn
         Get
             If columnMessage Is Nothing OrElse columnMessage.Table IsNot Me Then
                 columnMessage = FindColumn("Message", True)
@@ -187,25 +187,25 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         End Get
     End Property
 
-    Public ReadOnly Property MobileNoColumn() As DataAccess.FENSALIXDataColumn
+    Public ReadOnly Property MobileNoColumn() As CCCDataColumn
         Get
             Return columnMobileNo
         End Get
     End Property
 
-    Public ReadOnly Property ReceivedDateColumn() As DataAccess.FENSALIXDataColumn
+    Public ReadOnly Property ReceivedDateColumn() As CCCDataColumn
         Get
             Return columnReceivedDate
         End Get
     End Property
 
-    Public ReadOnly Property SMSReceivedIDColumn() As DataAccess.FENSALIXDataColumn
+    Public ReadOnly Property SMSReceivedIDColumn() As CCCDataColumn
         Get
             Return columnSMSReceivedID
         End Get
     End Property
 
-    Public ReadOnly Property UniqueMessageIDColumn() As DataAccess.FENSALIXDataColumn
+    Public ReadOnly Property UniqueMessageIDColumn() As CCCDataColumn
         Get
             If columnUniqueMessageID Is Nothing OrElse columnUniqueMessageID.Table IsNot Me Then
                 columnUniqueMessageID = FindColumn("UniqueMessageID", True)

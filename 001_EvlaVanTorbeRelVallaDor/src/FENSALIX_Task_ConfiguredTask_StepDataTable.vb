@@ -36,7 +36,7 @@ Public Class FENSALIX_Task_ConfiguredTask_StepDataTable
         End If
 
     End Sub
-    Protected Overrides Sub CustomAutoUpdateColumn(e As FENSALIXDataColumnChangeEventArgs(Of FENSALIX_Task_ConfiguredTask_StepRow))
+    Protected Overrides Sub CustomAutoUpdateColumn(e As CCCDataColumnChangeEventArgs(Of FENSALIX_Task_ConfiguredTask_StepRow))
         MyBase.CustomAutoUpdateColumn(e)
         ' ActionType is display text derived from the enum name of ActionTypeID.
         If e.Column Is ActionTypeIDColumn Then

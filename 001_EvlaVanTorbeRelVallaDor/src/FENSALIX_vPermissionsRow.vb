@@ -4,36 +4,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 ''' <summary>
 '''Represents strongly named DataRow class.
 ''' </summary>
-<Global.System.Diagnostics.DebuggerStepThrough()>
 Partial Public Class FENSALIX_vPermissionsRow
-    Inherits FENSALIXTypedDataRowBase(Of baseFENSALIX_vPermissionsDataTable)
-
-    ''' <summary>
-    ''' Rows are created only by the table's row factory, because a DataRowBuilder cannot be
-    ''' obtained anywhere else.
-    ''' </summary>
-    Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
-        MyBase.New(rb)
-    End Sub
-
-    Public Property DataSourceID() As System.Nullable(Of Guid)
-        Get
-            Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Guid))(Me.GetItemData(Me.Table.DataSourceIDColumn))
-        End Get
-        Set(value As System.Nullable(Of Guid))
-            SetRowItemData(Me, Me.Table.DataSourceIDColumn, value)
-        End Set
-    End Property
-
-    Public Property ObjectName() As String
-        Get
-            Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ObjectNameColumn))
-        End Get
-        Set(value As String)
-            SetRowItemData(Me, Me.Table.ObjectNameColumn, value)
-        End Set
-    End Property
-
     ''' <summary>
     ''' Int16 limits the permissions value to -32768 through 32767, so a wider value cannot be
     ''' assigned through this property.

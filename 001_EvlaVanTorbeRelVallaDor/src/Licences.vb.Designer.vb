@@ -102,7 +102,7 @@ End Class
 #Region "Base Generated CCC_LicenceDataTable and CCC_LicenceRow"
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_LicenceDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_LicenceRow, CCC_LicenceDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_LicenceRow, CCC_LicenceDataTableAdapter)
     Private columnExpires As CCCDataColumn
     Private columnFormattedLicenceKey As CCCDataColumn
     Private columnIsModuleActive As CCCDataColumn
@@ -385,7 +385,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_LicenceRow
-    Inherits CCCTypedDataRowBase(Of CCC_LicenceDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_LicenceDataTable)
 
 	Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
 		MyBase.New(rb)

@@ -2,7 +2,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class CCC_Report_TemplateRow
-    Inherits CCCTypedDataRowBase(Of CCC_Report_TemplateDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_Report_TemplateDataTable)
 
     ''' <summary>
     ''' Only code in this assembly or a derived type can call this; rows come from the table through

@@ -94,7 +94,7 @@ End Class
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class baseCCC_SystemSignatureDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_SystemSignatureRow,
+    Inherits FENSALIXTypedDataTableBase(Of CCC_SystemSignatureRow,
                             CCCDataTableAdapter)
 
     Private columnDefaultHTMLSignature As CCCDataColumn
@@ -349,7 +349,7 @@ End Class
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class CCC_SystemSignatureRow
-    Inherits CCCTypedDataRowBase(Of CCC_SystemSignatureDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_SystemSignatureDataTable)
 
     Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)

@@ -7,7 +7,7 @@ Imports System.Xml.Serialization
 '''</summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_AzureADChannel_ObjectDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_AzureADChannel_ObjectRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_AzureADChannel_ObjectRow, DataAccess.FENSALIXDataTableAdapter)
 
     ''' <summary>
     ''' Each field caches one column of this table. InitClass sets all of them, and InitVars

@@ -4,7 +4,7 @@
 ''' </summary>
 <Global.System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_DataSource_OLEDBUpdateDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_DataSource_OLEDBUpdateRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_DataSource_OLEDBUpdateRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
 
 #Region "Variables"
 

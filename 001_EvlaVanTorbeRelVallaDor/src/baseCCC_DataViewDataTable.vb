@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 '''</summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_DataViewDataTable
-  Inherits CCCTypedDataTableBase(Of CCC_DataViewRow, CCC_DataViewDataTableAdapter)
+  Inherits FENSALIXTypedDataTableBase(Of CCC_DataViewRow, CCC_DataViewDataTableAdapter)
 
   ''' <summary>
   ''' Typed DataTable for CCC_DataView rows. Each column is held in a field that InitClass sets

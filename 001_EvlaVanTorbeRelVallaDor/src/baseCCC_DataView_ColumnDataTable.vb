@@ -9,7 +9,7 @@ Imports System.Security.Permissions
 ''' </summary>
 <Global.System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_DataView_ColumnDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_DataView_ColumnRow, CCC_DataView_ColumnDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_DataView_ColumnRow, CCC_DataView_ColumnDataTableAdapter)
 
     Private columnAutoAdjustFieldWidth As CCCDataColumn
     Private columnCaption As CCCDataColumn

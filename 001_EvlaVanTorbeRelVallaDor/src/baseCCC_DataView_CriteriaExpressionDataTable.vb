@@ -4,7 +4,7 @@
 '''</summary>
 <System.Diagnostics.DebuggerStepThrough()>  _
 Public Class baseCCC_DataView_CriteriaExpressionDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_DataView_CriteriaExpressionRow, CCC_DataView_CriteriaExpressionDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_DataView_CriteriaExpressionRow, CCC_DataView_CriteriaExpressionDataTableAdapter)
     
     ''' <summary>
     ''' Column fields are created in InitClass and re-bound by name in InitVars. Some accessor

@@ -1,6 +1,6 @@
 <Global.System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_DataView_FilterExpressionDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_DataView_FilterExpressionRow, CCC_DataView_FilterExpressionDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_DataView_FilterExpressionRow, CCC_DataView_FilterExpressionDataTableAdapter)
 
     Private columnDataViewFilterExpressionID As CCCDataColumn
     Private columnDataViewID As CCCDataColumn

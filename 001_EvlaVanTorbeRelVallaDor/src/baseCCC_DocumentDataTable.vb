@@ -10,7 +10,7 @@ Imports System.Data.SqlTypes
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_DocumentDataTable
-	Inherits CCCTypedDataTableBase(Of CCC_DocumentRow, CCC_DocumentDataTableAdapter)
+	Inherits FENSALIXTypedDataTableBase(Of CCC_DocumentRow, CCC_DocumentDataTableAdapter)
 	
 	Private columnBody As CCCDataColumn
 	Private columnBodyFormatID As CCCDataColumn

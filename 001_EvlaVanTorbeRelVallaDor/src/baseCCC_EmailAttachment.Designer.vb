@@ -1,6 +1,6 @@
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_EmailAttachmentDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_EmailAttachmentRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_EmailAttachmentRow, DataAccess.FENSALIXDataTableAdapter)
 
     Private columnEmailAttachmentID As CCCDataColumn
     Private columnEmailID As CCCDataColumn
@@ -185,7 +185,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class CCC_EmailAttachmentRow
-    Inherits CCCTypedDataRowBase(Of CCC_EmailAttachmentDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_EmailAttachmentDataTable)
 
     Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)

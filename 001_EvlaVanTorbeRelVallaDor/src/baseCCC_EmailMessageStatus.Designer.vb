@@ -1,6 +1,6 @@
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_EmailMessageStatusDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_EmailMessageStatusRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_EmailMessageStatusRow, DataAccess.FENSALIXDataTableAdapter)
 
     Private columnDescription As CCCDataColumn
     Private columnEmailMessageStatusID As CCCDataColumn
@@ -90,7 +90,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class CCC_EmailMessageStatusRow
-    Inherits CCCTypedDataRowBase(Of CCC_EmailMessageStatusDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_EmailMessageStatusDataTable)
 
     Protected Friend Sub New(ByVal rb As System.Data.DataRowBuilder)
         MyBase.New(rb)

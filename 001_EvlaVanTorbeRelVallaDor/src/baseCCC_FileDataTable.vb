@@ -4,7 +4,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_FileDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_FileRow, CCC_FileDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_FileRow, CCC_FileDataTableAdapter)
 
     ''' <summary>
     ''' Cached column references. InitClass and InitVars set them, and some getters refresh them

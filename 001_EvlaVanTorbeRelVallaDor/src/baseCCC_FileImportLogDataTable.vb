@@ -3,7 +3,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()>
   Public Class baseCCC_FileImportLogDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_FileImportLogRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_FileImportLogRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
 
     ''' <summary>
     ''' Column fields are set by InitClass. InitVars rebinds them when they point at another table's

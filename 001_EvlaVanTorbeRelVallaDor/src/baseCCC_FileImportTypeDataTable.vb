@@ -6,7 +6,7 @@ Option Strict On
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()>
 Public Class baseCCC_FileImportTypeDataTable
-  Inherits CCCTypedDataTableBase(Of CCC_FileImportTypeRow, CCC_FileImportTypeDataTableAdapter)
+  Inherits FENSALIXTypedDataTableBase(Of CCC_FileImportTypeRow, CCC_FileImportTypeDataTableAdapter)
 
   ''' <summary>
   ''' Fields caching this table's columns. The getters for CountOfDefinition,

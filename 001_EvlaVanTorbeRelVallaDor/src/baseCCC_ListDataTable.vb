@@ -3,7 +3,7 @@
 ''' </summary>
 <Global.System.Diagnostics.DebuggerStepThrough()>  _
 Public Class baseCCC_ListDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_ListRow, CCC_ListDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_ListRow, CCC_ListDataTableAdapter)
 
     ''' <summary>
     ''' Holds the cached column references. Some are returned as they are, and others are refreshed

@@ -4,7 +4,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_NotificationDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_NotificationRow, CCC_NotificationDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_NotificationRow, CCC_NotificationDataTableAdapter)
 
     Private columnCreatedBy As CCCDataColumn
     Private columnCreatedDate As CCCDataColumn

@@ -4,7 +4,7 @@
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class baseCCC_Reference_FilterOperatorDataTable
-  Inherits CCCTypedDataTableBase(Of CCC_Reference_FilterOperatorRow, DataAccess.CCCDataTableAdapter)
+  Inherits FENSALIXTypedDataTableBase(Of CCC_Reference_FilterOperatorRow, DataAccess.FENSALIXDataTableAdapter)
 
 #Region " Column Variables "
 
@@ -227,7 +227,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class CCC_Reference_FilterOperatorRow
-  Inherits CCCTypedDataRowBase(Of CCC_Reference_FilterOperatorDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of CCC_Reference_FilterOperatorDataTable)
 
 #Region " Primary Key Columns "
 

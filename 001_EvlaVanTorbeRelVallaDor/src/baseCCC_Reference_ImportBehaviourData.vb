@@ -4,7 +4,7 @@
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class baseCCC_Reference_ImportBehaviourDataTable
-  Inherits CCCTypedDataTableBase(Of CCC_Reference_ImportBehaviourRow, DataAccess.CCCDataTableAdapter)
+  Inherits FENSALIXTypedDataTableBase(Of CCC_Reference_ImportBehaviourRow, DataAccess.FENSALIXDataTableAdapter)
 
 #Region " Column Variables "
 
@@ -146,7 +146,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class CCC_Reference_ImportBehaviourRow
-  Inherits CCCTypedDataRowBase(Of CCC_Reference_ImportBehaviourDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of CCC_Reference_ImportBehaviourDataTable)
 
 #Region " Primary Key Columns "
 

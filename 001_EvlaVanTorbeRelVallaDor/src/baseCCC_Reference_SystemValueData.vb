@@ -4,7 +4,7 @@
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class baseCCC_Reference_SystemValueDataTable
-  Inherits CCCTypedDataTableBase(Of CCC_Reference_SystemValueRow, DataAccess.CCCDataTableAdapter)
+  Inherits FENSALIXTypedDataTableBase(Of CCC_Reference_SystemValueRow, DataAccess.FENSALIXDataTableAdapter)
 
 #Region " Column Variables "
 
@@ -334,7 +334,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough>
 Public Class CCC_Reference_SystemValueRow
-  Inherits CCCTypedDataRowBase(Of CCC_Reference_SystemValueDataTable)
+  Inherits FENSALIXTypedDataRowBase(Of CCC_Reference_SystemValueDataTable)
 
 #Region " Primary Key Columns "
 

@@ -1,6 +1,6 @@
 <Global.System.Diagnostics.DebuggerStepThrough()>  _
 Public Class baseCCC_Report_ColumnDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Report_ColumnRow, EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Report_ColumnRow, EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataTableAdapter)
 
     Private columnAutoAdjustFieldWidth As CCCDataColumn
 

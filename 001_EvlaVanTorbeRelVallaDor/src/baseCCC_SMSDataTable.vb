@@ -4,7 +4,7 @@
 ''' </summary>
 <DebuggerStepThrough()> _
 Public Class baseCCC_SMSDataTable
-	Inherits CCCTypedDataTableBase(Of CCC_SMSRow, CCC_SMSDataTableAdapter)
+	Inherits FENSALIXTypedDataTableBase(Of CCC_SMSRow, CCC_SMSDataTableAdapter)
 
 	Private columnCreatedBy As CCCDataColumn
 	Private columnCreatedDate As CCCDataColumn

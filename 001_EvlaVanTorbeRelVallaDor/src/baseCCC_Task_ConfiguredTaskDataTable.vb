@@ -7,7 +7,7 @@
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_Task_ConfiguredTaskDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Task_ConfiguredTaskRow, CCC_Task_ConfiguredTaskDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Task_ConfiguredTaskRow, CCC_Task_ConfiguredTaskDataTableAdapter)
 
     ''' <summary>
     ''' Cached references to this table's 59 columns. InitClass fills them. Most accessors below

@@ -7,7 +7,7 @@ Option Infer Off
 ''' instead of into them.
 ''' </summary>
 <Diagnostics.DebuggerStepThrough()>
-Public Class baseCCC_Task_QueuedScriptDataTable : Inherits CCCTypedDataTableBase(Of CCC_Task_QueuedScriptRow, CCC_Task_QueuedScriptDataTableAdapter)
+Public Class baseCCC_Task_QueuedScriptDataTable : Inherits FENSALIXTypedDataTableBase(Of CCC_Task_QueuedScriptRow, CCC_Task_QueuedScriptDataTableAdapter)
 
 #Region " Variables "
 

@@ -9,7 +9,7 @@ Option Explicit On
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_Task_QueuedTaskDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_Task_QueuedTaskRow, CCC_Task_QueuedTaskDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_Task_QueuedTaskRow, CCC_Task_QueuedTaskDataTableAdapter)
 
     Private columnConfiguredTaskID As CCCDataColumn
     Private columnCreatedBy As CCCDataColumn

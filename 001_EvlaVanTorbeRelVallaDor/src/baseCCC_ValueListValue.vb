@@ -10,7 +10,7 @@ Imports System.Diagnostics
 <DebuggerStepThrough()> _
 Public Class baseCCC_ValueListValueDataTable
 
-    Inherits CCCTypedDataTableBase(Of CCC_ValueListValueRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_ValueListValueRow, DataAccess.FENSALIXDataTableAdapter)
 
     Private columnDescription As CCCDataColumn
     Private columnIsEnabled As CCCDataColumn
@@ -250,7 +250,7 @@ End Class
 ''' </summary>
 <DebuggerStepThrough()> _
 Public Class CCC_ValueListValueRow
-    Inherits CCCTypedDataRowBase(Of CCC_ValueListValueDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_ValueListValueDataTable)
 
     Protected Friend Sub New(ByVal rb As DataRowBuilder)
         MyBase.New(rb)

@@ -10,7 +10,7 @@ Imports System.Diagnostics
 <DebuggerStepThrough()> _
 Public Class baseCCC_vDashboard_SystemUserDataTable
 
-    Inherits CCCTypedDataTableBase(Of CCC_vDashboard_SystemUserRow, DataAccess.CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_vDashboard_SystemUserRow, DataAccess.FENSALIXDataTableAdapter)
 
     Private columnName As CCCDataColumn
     Private columnPermissionGroup As CCCDataColumn
@@ -165,7 +165,7 @@ End Class
 
 <DebuggerStepThrough()> _
 Public Class CCC_vDashboard_SystemUserRow
-    Inherits CCCTypedDataRowBase(Of CCC_vDashboard_SystemUserDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_vDashboard_SystemUserDataTable)
 
     Protected Friend Sub New(ByVal rb As DataRowBuilder)
         MyBase.New(rb)

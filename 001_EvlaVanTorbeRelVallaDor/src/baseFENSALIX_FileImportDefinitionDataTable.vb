@@ -7,7 +7,7 @@ Imports EvlaVan.TorbeRel.FENSALIXUiGenerator
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseFENSALIX_FileImportDefinitionDataTable
-  Inherits Global.EvlaVan.TorbeRel.FENSALIXUiGenerator.FENSALIXTypedDataTableBase(Of FENSALIX_FileImportDefinitionRow, FENSALIX_FileImportDefinitionDataTableAdapter)
+  Inherits FENSALIXTypedDataTableBase(Of FENSALIX_FileImportDefinitionRow, FENSALIX_FileImportDefinitionDataTableAdapter)
 
   ''' <summary>
   ''' Cached column references. InitClass fills them, and InitVars or the accessors refresh them

@@ -3,23 +3,23 @@
 Public Class baseFENSALIX_RecentRecordDataTable
   Inherits EvlaVan.TorbeRel.VallaDor.FENSALIXTypedDataTableBase(Of FENSALIX_RecentRecordRow, FENSALIX_RecentRecordDataTableAdapter)
   
-  Private columnDataSource As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnDataSource As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnDataSourceID As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnDataSourceID As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnLastAccessed As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnLastAccessed As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnLastModifiedDate As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnLastModifiedDate As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnPKKeyValue As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnPKKeyValue As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnRecentRecordID As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnRecentRecordID As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnRowDescription As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnRowDescription As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnSystemUserID As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnSystemUserID As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
-  Private columnSystemUserName As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Private columnSystemUserName As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
   
   Protected Overrides Sub OnColumnChanged(ByVal e As Global.System.Data.DataColumnChangeEventArgs)
       MyBase.OnColumnChanged(e)
@@ -39,7 +39,7 @@ Public Class baseFENSALIX_RecentRecordDataTable
   End Property
   
   '''<summary>Gets the DataSource column</summary>
-  Public ReadOnly Property DataSourceColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property DataSourceColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       If (Me.columnDataSource Is Nothing OrElse Not (Object.ReferenceEquals(Me.columnDataSource.Table, Me))) Then
         Me.columnDataSource = MyBase.FindColumn("DataSource", True)
@@ -49,21 +49,21 @@ Public Class baseFENSALIX_RecentRecordDataTable
   End Property
   
   '''<summary>Gets the DataSourceID column</summary>
-  Public ReadOnly Property DataSourceIDColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property DataSourceIDColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       Return columnDataSourceID
     End Get
   End Property
   
   '''<summary>Gets the LastAccessed column</summary>
-  Public ReadOnly Property LastAccessedColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property LastAccessedColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       Return columnLastAccessed
     End Get
   End Property
   
   '''<summary>Gets the LastModifiedDate column</summary>
-  Public ReadOnly Property LastModifiedDateColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property LastModifiedDateColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       If (Me.columnLastModifiedDate Is Nothing OrElse Not (Object.ReferenceEquals(Me.columnLastModifiedDate.Table, Me))) Then
         Me.columnLastModifiedDate = MyBase.FindColumn("LastModifiedDate", True)
@@ -73,7 +73,7 @@ Public Class baseFENSALIX_RecentRecordDataTable
   End Property
   
   '''<summary>Gets the PKKeyValue column</summary>
-  Public ReadOnly Property PKKeyValueColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property PKKeyValueColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       If (Me.columnPKKeyValue Is Nothing OrElse Not (Object.ReferenceEquals(Me.columnPKKeyValue.Table, Me))) Then
         Me.columnPKKeyValue = MyBase.FindColumn("PKKeyValue", True)
@@ -83,28 +83,28 @@ Public Class baseFENSALIX_RecentRecordDataTable
   End Property
   
   '''<summary>Gets the RecentRecordID column</summary>
-  Public ReadOnly Property RecentRecordIDColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property RecentRecordIDColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       Return columnRecentRecordID
     End Get
   End Property
   
   '''<summary>Gets the RowDescription column</summary>
-  Public ReadOnly Property RowDescriptionColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property RowDescriptionColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       Return columnRowDescription
     End Get
   End Property
   
   '''<summary>Gets the SystemUserID column</summary>
-  Public ReadOnly Property SystemUserIDColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property SystemUserIDColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       Return columnSystemUserID
     End Get
   End Property
   
   '''<summary>Gets the SystemUserName column</summary>
-  Public ReadOnly Property SystemUserNameColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+  Public ReadOnly Property SystemUserNameColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Get
       If (Me.columnSystemUserName Is Nothing OrElse Not (Object.ReferenceEquals(Me.columnSystemUserName.Table, Me))) Then
         Me.columnSystemUserName = MyBase.FindColumn("SystemUserName", True)

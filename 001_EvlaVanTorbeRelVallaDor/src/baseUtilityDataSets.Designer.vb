@@ -10,7 +10,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 ''' </summary>
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class baseCCC_FieldLayoutGridDataTable
-    Inherits CCCTypedDataTableBase(Of CCC_FieldLayoutGridRow, CCCDataTableAdapter)
+    Inherits FENSALIXTypedDataTableBase(Of CCC_FieldLayoutGridRow, FENSALIXDataTableAdapter)
 
     Private columnCreatedBy As CCCDataColumn
     Private columnCreatedDate As CCCDataColumn
@@ -293,7 +293,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()> _
 Public Class CCC_FieldLayoutGridRow
-    Inherits CCCTypedDataRowBase(Of CCC_FieldLayoutGridDataTable)
+    Inherits FENSALIXTypedDataRowBase(Of CCC_FieldLayoutGridDataTable)
 
     Protected Friend Sub New(ByVal rb As DataRowBuilder)
         MyBase.New(rb)

@@ -112,7 +112,7 @@ Public Class ConfigureVirtualDirectoryTask
                         System.IO.Directory.Delete(m_OldPath, True)
                     Catch ex As Exception
                         FENSALIXApplicationLoggingLibrary.WriteApplicationLogEntry("Error occurred deleting old VirtualDirectory path. " + ex.Message,
-                                        LogMessageType.ErrorMsg)
+                                        LogMessageType.Error)
                     End Try
                 End If
 
@@ -160,11 +160,11 @@ Public Class ConfigureVirtualDirectoryTask
                     Catch ex As Exception
                         ' A failure while reading the path is logged and treated as not moving.
                         FENSALIXApplicationLoggingLibrary.WriteApplicationLogEntry("Error occurred getting virtual directory property 'Path'. " + ex.Message,
-                                LogMessageType.ErrorMsg)
+                                LogMessageType.Error)
                     End Try
                 Else
                     FENSALIXApplicationLoggingLibrary.WriteApplicationLogEntry("Directory Entry property collection for 'Path' has no items. Value could not be returned.",
-                             LogMessageType.WarningMsg)
+                             LogMessageType.Warning)
                 End If
 
             End If

@@ -38,7 +38,7 @@ Public Class DeploymentApplicationStartup
 
     End Sub
 
-    Public Overrides Sub InitialiseApplication_DatabaseConnections()
+    Public Overrides Sub ReInitialiseDatabaseConnections()
 
     End Sub
 

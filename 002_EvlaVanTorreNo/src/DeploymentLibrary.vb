@@ -507,7 +507,7 @@ Public Class DeploymentLibrary
         Dim strTitle As String = "Overwrite Worker Service"
 
         Dim btnReply As FENSALIXButtonOption = FENSALIXMessagePresentation.ShowAskCustomQuestion(strMessage, strTitle, Wizard, Wizard.WizardNextButton,
-                                 MessageIconType.Question,
+                                 MessageIconType.QuestionMessage,
                                  New FENSALIXButtonOption("Overwrite", "Uninstall the existing service, remove any existing settings and re-install the service"),
                                  New FENSALIXButtonOption("Cancel", "Stay on this step and optionally change the selected installation components"),
                                  Nothing, Nothing, Nothing)
@@ -526,7 +526,7 @@ Public Class DeploymentLibrary
 
 
         Dim btnReply As FENSALIXButtonOption = FENSALIXMessagePresentation.ShowAskCustomQuestion(strMessage, strTitle, Wizard, Wizard.WizardNextButton,
-                                                MessageIconType.Question,
+                                                MessageIconType.QuestionMessage,
                                                 New FENSALIXButtonOption("Overwrite", "Uninstall the existing application and re-install"),
                                                 New FENSALIXButtonOption("Cancel", "Stay on this step and optionally change the selected installation components"),
                                                 Nothing, Nothing, Nothing)
@@ -544,7 +544,7 @@ Public Class DeploymentLibrary
 
 
         Dim btnReply As FENSALIXButtonOption = FENSALIXMessagePresentation.ShowAskCustomQuestion(strMessage, strTitle, Wizard, Wizard.WizardNextButton,
-                                                MessageIconType.Question,
+                                                MessageIconType.QuestionMessage,
                                                 New FENSALIXButtonOption("Server Is Clustered/Local", "The server is 'Clustered' or the specified SQL Server Instance is LOCAL to this machine"),
                                                 New FENSALIXButtonOption("Cancel", "Stay on this step and choose a LOCAL SQL Server Instance instead"),
                                                 Nothing, Nothing, Nothing)

@@ -119,7 +119,7 @@ Public Class Website
 
             ' AppPoolId is written only when IISManager reports a version above IIS 6. Otherwise
             ' the pool name is ignored.
-            If IISManager.IISVersion > IISVersion.IISVersion6 Then SetDirectoryPropertyValue(NewVirDir, "AppPoolId", ApplicationPoolName)
+            If IISManager.IISVersion > IISVersion.IIS6 Then SetDirectoryPropertyValue(NewVirDir, "AppPoolId", ApplicationPoolName)
 
 
             ' Pools whose name starts with "ProAPIWebAPI" (case-sensitive) always get anonymous

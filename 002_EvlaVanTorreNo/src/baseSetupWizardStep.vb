@@ -111,7 +111,7 @@ Public Class baseSetupWizardStep
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As EvlaVan.TorbeRel.BrivaBex.WizardArgs)
         MyBase.OnWizardValidateStep(sender, e)
         ' Going back never validates or saves, so the values on this step are left as they are.
-        If e.Direction = EvlaVan.TorbeRel.BrivaBex.NavigationDirection.Next Then
+        If e.Direction = EvlaVan.TorbeRel.BrivaBex.NavigationDirection.Forward Then
             ' Only validate forward
             ValidateControls(Me.Controls, e.BrokenRules)
             ' Install is updated only when there are no errors (warnings are allowed). A step with

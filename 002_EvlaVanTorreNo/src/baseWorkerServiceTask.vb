@@ -83,7 +83,7 @@ Public MustInherit Class baseWorkerServiceTask
                     If Vars.CheckCondition(ErrorOnTimeout) Then
                         Throw New FENSALIXTechnicalException("Failed to execute the Worker Service task", ex)
                     Else
-                        FENSALIXApplicationLoggingLibrary.WriteApplicationLogEntry(ex.Message, LogMessageType.ErrorMsg)
+                        FENSALIXApplicationLoggingLibrary.WriteApplicationLogEntry(ex.Message, LogMessageType.Error)
                     End If
                 Catch exLog As Exception
 

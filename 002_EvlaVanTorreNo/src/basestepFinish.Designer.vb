@@ -23,11 +23,11 @@ Partial Class basestepFinish
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim ControlExtensionProperites8 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
-        Me.lblSuccess = New EvlaVan.TorbeRel.BrivaBex.iwLabel()
+        Me.lblSuccess = New EvlaVan.TorreNo.iwLabel()
         Me.grpLogging = New Janus.Windows.EditControls.UIGroupBox()
         Me.btnOpenfolder = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.lblLogFileLocation = New System.Windows.Forms.Label()
-        Me.IwLabel1 = New EvlaVan.TorbeRel.BrivaBex.iwLabel()
+        Me.IwLabel1 = New EvlaVan.TorreNo.iwLabel()
         CType(Me.grpLogging, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpLogging.SuspendLayout()
         Me.SuspendLayout()
@@ -109,9 +109,9 @@ Partial Class basestepFinish
 
     End Sub
 
-    Public WithEvents lblSuccess As EvlaVan.TorbeRel.BrivaBex.iwLabel
+    Public WithEvents lblSuccess As EvlaVan.TorreNo.iwLabel
     Public WithEvents grpLogging As Janus.Windows.EditControls.UIGroupBox
     Public WithEvents btnOpenfolder As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Public WithEvents lblLogFileLocation As System.Windows.Forms.Label
-    Public WithEvents IwLabel1 As EvlaVan.TorbeRel.BrivaBex.iwLabel
+    Public WithEvents IwLabel1 As EvlaVan.TorreNo.iwLabel
 End Class

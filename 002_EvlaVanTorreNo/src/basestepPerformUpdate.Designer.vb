@@ -22,7 +22,7 @@ Partial Class basestepPerformUpdate
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.lblUpgrade = New EvlaVan.TorbeRel.BrivaBex.iwLabel()
+        Me.lblUpgrade = New EvlaVan.TorreNo.iwLabel()
         Me.prgOverallProgress = New Janus.Windows.EditControls.UIProgressBar()
         Me.lblOverallProgress = New System.Windows.Forms.Label()
         Me.prgTaskProgress = New Janus.Windows.EditControls.UIProgressBar()
@@ -94,7 +94,7 @@ Partial Class basestepPerformUpdate
 
     End Sub
 
-    Public WithEvents lblUpgrade As EvlaVan.TorbeRel.BrivaBex.iwLabel
+    Public WithEvents lblUpgrade As EvlaVan.TorreNo.iwLabel
     Public WithEvents prgOverallProgress As Janus.Windows.EditControls.UIProgressBar
     Public WithEvents lblOverallProgress As System.Windows.Forms.Label
     Public WithEvents prgTaskProgress As Janus.Windows.EditControls.UIProgressBar

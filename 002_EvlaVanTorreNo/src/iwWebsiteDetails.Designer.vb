@@ -26,10 +26,10 @@ Partial Class iwWebsiteDetails
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
-        Me.chkEnableSSL = New EvlaVan.TorbeRel.BrivaBex.iwCheckBox
-        Me.cboWebSite = New EvlaVan.TorbeRel.BrivaBex.iwWebsiteCombo
-        Me.txtWebPath = New EvlaVan.TorbeRel.BrivaBex.iwWebFolderPath
-        Me.chkIISUseWinAuth = New EvlaVan.TorbeRel.BrivaBex.iwCheckBox
+        Me.chkEnableSSL = New EvlaVan.TorreNo.iwCheckBox
+        Me.cboWebSite = New EvlaVan.TorreNo.iwWebsiteCombo
+        Me.txtWebPath = New EvlaVan.TorreNo.iwWebFolderPath
+        Me.chkIISUseWinAuth = New EvlaVan.TorreNo.iwCheckBox
         Me.SuspendLayout()
         '
         'lblEnableSSL
@@ -146,9 +146,9 @@ Partial Class iwWebsiteDetails
     Protected WithEvents Label3 As System.Windows.Forms.Label
     Protected WithEvents Label2 As System.Windows.Forms.Label
     Protected WithEvents Label1 As System.Windows.Forms.Label
-    Public WithEvents chkEnableSSL As EvlaVan.TorbeRel.BrivaBex.iwCheckBox
-    Public WithEvents cboWebSite As EvlaVan.TorbeRel.BrivaBex.iwWebsiteCombo
-    Public WithEvents txtWebPath As EvlaVan.TorbeRel.BrivaBex.iwWebFolderPath
-    Public WithEvents chkIISUseWinAuth As EvlaVan.TorbeRel.BrivaBex.iwCheckBox
+    Public WithEvents chkEnableSSL As EvlaVan.TorreNo.iwCheckBox
+    Public WithEvents cboWebSite As EvlaVan.TorreNo.iwWebsiteCombo
+    Public WithEvents txtWebPath As EvlaVan.TorreNo.iwWebFolderPath
+    Public WithEvents chkIISUseWinAuth As EvlaVan.TorreNo.iwCheckBox
 
 End Class

@@ -22,13 +22,13 @@ Partial Class CCCActiveDirectoryImportConfigurationPanel_FilterForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.tabUsersGroups = New EvlaVan.TorbeRel.BrivaBex.CCCTab()
+        Me.tabUsersGroups = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pgGroups = New Janus.Windows.UI.Tab.UITabPage()
-        Me.grdGroups = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdGroups = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pgUsers = New Janus.Windows.UI.Tab.UITabPage()
-        Me.grdUsers = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
-        Me.btnOK = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.btnCancel = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.grdUsers = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
+        Me.btnOK = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.btnCancel = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         CType(Me.tabUsersGroups, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tabUsersGroups.SuspendLayout()
         Me.pgGroups.SuspendLayout()
@@ -156,9 +156,9 @@ Partial Class CCCActiveDirectoryImportConfigurationPanel_FilterForm
     End Sub
     Friend WithEvents tabUsersGroups As CCCTab
     Friend WithEvents pgGroups As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents grdGroups As EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid
+    Friend WithEvents grdGroups As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Friend WithEvents pgUsers As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents grdUsers As EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid
+    Friend WithEvents grdUsers As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Friend WithEvents btnOK As CCCButton
     Friend WithEvents btnCancel As CCCButton
 End Class

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCAssignGroupToGroup
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_Permission_GroupGroupRow, EvlaVan.TorbeRel.VallaDor.CCCDataSet)
+    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_Permission_GroupGroupRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

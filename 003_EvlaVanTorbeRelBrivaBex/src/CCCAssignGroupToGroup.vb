@@ -1,7 +1,7 @@
 Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class CCCAssignGroupToGroup
-    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_Permission_GroupGroupRow, VallaDor.CCCDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_Permission_GroupGroupRow, VallaDor.FENSALIXDataSet)
 
     Public Sub New()
         InitializeComponent()
@@ -33,9 +33,9 @@ Public Class CCCAssignGroupToGroup
 
     End Function
 
-    Protected Friend Overrides Function ValidateForm() As VallaDor.CCCBrokenRulesList
+    Protected Friend Overrides Function ValidateForm() As VallaDor.FENSALIXBrokenRulesList
         ' Base rules are kept, and the checks below add to that list.
-        Dim ValidationErrors As VallaDor.CCCBrokenRulesList = MyBase.ValidateForm()
+        Dim ValidationErrors As VallaDor.FENSALIXBrokenRulesList = MyBase.ValidateForm()
 
         If CCCBlankLibrary.IsBlank(Me.ChildPermissionGroupIDCCCField.Value) Then
             ValidationErrors.Add("No Permission Group is selected")

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCAssignObjectActionToGroup
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_Permission_GroupObjectActionRow, EvlaVan.TorbeRel.VallaDor.CCCPermissionObjectDataSet)
+    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Permission_GroupObjectActionRow, EvlaVan.TorbeRel.VallaDor.FENSALIXPermissionObjectDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

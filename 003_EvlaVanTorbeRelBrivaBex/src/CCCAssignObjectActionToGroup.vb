@@ -1,7 +1,7 @@
 Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class CCCAssignObjectActionToGroup
-    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_Permission_GroupObjectActionRow, VallaDor.CCCPermissionObjectDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_Permission_GroupObjectActionRow, VallaDor.FENSALIXPermissionObjectDataSet)
 
     Public Sub New()
         InitializeComponent()

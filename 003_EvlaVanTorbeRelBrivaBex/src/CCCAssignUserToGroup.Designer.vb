@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCAssignUserToGroup
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_Permission_GroupUserRow, EvlaVan.TorbeRel.VallaDor.CCCDataSet)
+    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Permission_GroupUserRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -47,7 +47,7 @@ Partial Class CCCAssignUserToGroup
         '
         'CCC_Permission_GroupUserDataTableBindingSource
         '
-        Me.CCC_Permission_GroupUserDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_Permission_GroupUserDataTable)
+        Me.CCC_Permission_GroupUserDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_Permission_GroupUserDataTable)
         '
         'CCCAssignUserToGroup
         '

@@ -1,14 +1,14 @@
 Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class CCCAssignUserToGroup
-    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_Permission_GroupUserRow, VallaDor.CCCDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_Permission_GroupUserRow, VallaDor.FENSALIXDataSet)
 
     Public Sub New()
         InitializeComponent()
 
     End Sub
 
-    Public Overloads Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.CCC_Permission_GroupUserRow, Optional ByVal MakeFieldsReadOnly As Boolean = False)
+    Public Overloads Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_Permission_GroupUserRow, Optional ByVal MakeFieldsReadOnly As Boolean = False)
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
 
         ' Only new records get the filter. An existing row's lookup is left unfiltered.
@@ -16,7 +16,7 @@ Public Class CCCAssignUserToGroup
 
             ' Set the Permission Group lookup to exclude the AllUsersGroup
             Dim L As CCCLookup = Me.PermissionGroupIDCCCField.Lookup
-            Dim PermissionGroupDataTable As VallaDor.CCC_Permission_GroupDataTable = TryCast(L.DataTable, VallaDor.CCC_Permission_GroupDataTable)
+            Dim PermissionGroupDataTable As VallaDor.FENSALIX_Permission_GroupDataTable = TryCast(L.DataTable, VallaDor.FENSALIX_Permission_GroupDataTable)
             Dim AllUsersGroup As System.Guid = CCCPermissionsLibrary.GetAllUsersGroupID()
 
             ' An empty ID means there is no all-users group to hide, and TryCast yields Nothing
@@ -39,7 +39,7 @@ Public Class CCCAssignUserToGroup
         ' Assumes a non-blank value. StoreChangesIfValid checks for blank before calling here.
         Dim PermissionGroup As System.Guid = CType(Me.PermissionGroupIDCCCField.Value, System.Guid)
 
-        Dim UserForGroup = CCCObjectFactory.CreateObject(Of VallaDor.CCC_Permission_GroupUserDataTable)(Me)
+        Dim UserForGroup = CCCObjectFactory.CreateObject(Of VallaDor.FENSALIX_Permission_GroupUserDataTable)(Me)
         Dim TempDV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(UserForGroup)
         TempDV.Columns.AddAllColumns(True, False)
         TempDV.Filters.SetColumnFilter(UserForGroup.PermissionGroupIDColumn, PermissionGroup, FilterOperator.Equals)
@@ -55,10 +55,10 @@ Public Class CCCAssignUserToGroup
     ''' These checks run before the base store. Either failure returns early, so nothing is stored,
     ''' and base rules are reported only once both checks pass.
     ''' </summary>
-    Protected Friend Overrides Function StoreChangesIfValid(ByVal IgnoreDataConflicts As Boolean) As VallaDor.CCCBrokenRulesList
+    Protected Friend Overrides Function StoreChangesIfValid(ByVal IgnoreDataConflicts As Boolean) As VallaDor.FENSALIXBrokenRulesList
 
         ' Create a temporary BrokenRulesList
-        Dim ValidationErrors As New VallaDor.CCCBrokenRulesList
+        Dim ValidationErrors As New VallaDor.FENSALIXBrokenRulesList
 
         If CCCBlankLibrary.IsBlank(Me.PermissionGroupIDCCCField.Value) Then
             ValidationErrors.Add("No Permission Group is selected")

@@ -24,8 +24,8 @@ Partial Class CCCBrowseDataSet
     Private Sub InitializeComponent()
         Me.cboSelectTable = New Janus.Windows.EditControls.UIComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.CccWinDataGrid1 = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
-        Me.btnReValidateData = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.CccWinDataGrid1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
+        Me.btnReValidateData = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.SuspendLayout()
         '
         'cboSelectTable
@@ -90,6 +90,6 @@ Partial Class CCCBrowseDataSet
     End Sub
     Friend WithEvents cboSelectTable As Janus.Windows.EditControls.UIComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents CccWinDataGrid1 As EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid
-    Friend WithEvents btnReValidateData As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents CccWinDataGrid1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
+    Friend WithEvents btnReValidateData As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
 End Class

@@ -48,7 +48,7 @@ Partial Class CCCCategoryDetailsForm
         '
         'CCC_CategoryDataTableBindingSource
         '
-        Me.CCC_CategoryDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_CategoryDataTable)
+        Me.CCC_CategoryDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_CategoryDataTable)
         '
         'ApplyCommand
         '

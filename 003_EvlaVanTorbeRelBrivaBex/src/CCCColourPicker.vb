@@ -53,7 +53,7 @@ Partial Public Class CCCColourPicker
         ' This runs for every SelectedColor change, including setting Value in code. Handlers run
         ' before the caption is updated, so they still see the old text.
         OnValueChanged(e)
-        btnColour.Text = VallaDor.CCCColourLibrary.GetColourDescription(btnColour.SelectedColor)
+        btnColour.Text = VallaDor.FENSALIXColourLibrary.GetColourDescription(btnColour.SelectedColor)
     End Sub
 
     Private Sub btnColour_MoreColoursButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnColour.MoreColorsButtonClick
@@ -91,7 +91,7 @@ Partial Public Class CCCColourPicker
                 Return True
             ElseIf My.Computer.Clipboard.ContainsText Then
                 Dim Txt As String = My.Computer.Clipboard.GetText
-                If VallaDor.CCCGeneralRegExLibrary.IsNumberRegEx.IsMatch(Txt) Then
+                If VallaDor.FENSALIXGeneralRegExLibrary.IsNumberRegEx.IsMatch(Txt) Then
                     Return True
                 End If
             Else

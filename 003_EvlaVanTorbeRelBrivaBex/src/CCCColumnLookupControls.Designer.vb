@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class CCCColumnLookupControls
-    Inherits CCCbaseDetailsFormUserControl(Of EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow, Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSetEditable)
+    Inherits CCCbaseDetailsFormUserControl(Of EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow, Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSetEditable)
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

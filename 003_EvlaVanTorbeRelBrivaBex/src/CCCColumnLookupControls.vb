@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class CCCColumnLookupControls
-    Inherits CCCbaseDetailsFormUserControl(Of EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow, Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSetEditable)
+    Inherits CCCbaseDetailsFormUserControl(Of EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow, Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSetEditable)
 
     Protected Overrides Sub InitialiseFormForDataRow(Row As CCC_DataSource_ColumnRow, MakeFieldsReadOnly As Boolean)
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)

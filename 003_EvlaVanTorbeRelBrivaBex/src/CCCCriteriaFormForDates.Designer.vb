@@ -25,50 +25,50 @@ Partial Class CCCCriteriaFormForDates
         Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites
         Dim ControlExtensionProperites2 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites
         Dim ControlExtensionProperites3 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites
-        Me.CccGroupBox1 = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
+        Me.CccGroupBox1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
         Me.pnlEquals = New System.Windows.Forms.Panel
-        Me.calenderDuringDateTime = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-        Me.optBlank = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.txtEqualsPeriodNumber = New EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
+        Me.calenderDuringDateTime = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+        Me.optBlank = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.txtEqualsPeriodNumber = New EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
         Me.cmbEqualsAgoAhead = New System.Windows.Forms.ComboBox
-        Me.optEqualsDuring = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.optEqualsDuring = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.cmbEqualsPeriods = New System.Windows.Forms.ComboBox
-        Me.optEqualsPeriods = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.CalendeEqualsDate = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-        Me.optEqualsDate = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.optEqualsPeriods = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.CalendeEqualsDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+        Me.optEqualsDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.pnlFrom = New System.Windows.Forms.Panel
-        Me.txtFromPeriodNumber = New EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
+        Me.txtFromPeriodNumber = New EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
         Me.cmbFromAgoAhead = New System.Windows.Forms.ComboBox
-        Me.optFromDate = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.optFromPeriod = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.optFromDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.optFromPeriod = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.cmbFromPeriod = New System.Windows.Forms.ComboBox
-        Me.CalenderFromDate = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
+        Me.CalenderFromDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
         Me.pnlTo = New System.Windows.Forms.Panel
-        Me.txtToPeriodNumber = New EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
-        Me.optToDate = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.txtToPeriodNumber = New EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
+        Me.optToDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.cmbToAgoAhead = New System.Windows.Forms.ComboBox
-        Me.optToPeriod = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.optToPeriod = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.cmbToPeriod = New System.Windows.Forms.ComboBox
-        Me.CalenderToDate = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
+        Me.CalenderToDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
         Me.pnlBetween = New System.Windows.Forms.Panel
-        Me.txtBetweenPeriodTo = New EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
-        Me.txtBetweenPeriodFrom = New EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
+        Me.txtBetweenPeriodTo = New EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
+        Me.txtBetweenPeriodFrom = New EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
         Me.cmbBetweenAgoAheadTo = New System.Windows.Forms.ComboBox
         Me.cmbBetweenAgoAheadFrom = New System.Windows.Forms.ComboBox
-        Me.CalendarBetweenInDay = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-        Me.optBetweenInDay = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.CalendarBetweenInDay = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+        Me.optBetweenInDay = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.Label7 = New System.Windows.Forms.Label
         Me.Label6 = New System.Windows.Forms.Label
         Me.cmbBetweenPeriodTo = New System.Windows.Forms.ComboBox
         Me.cmbBetweenPeriodFrom = New System.Windows.Forms.ComboBox
-        Me.optBetweenPeriods = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.CalenderBetweenTimeFrom = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-        Me.optBetweenDates = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.CalenderBetweenTimeTo = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-        Me.optBetweenTop = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.optToTop = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.optFromTop = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.CccGroupBox3 = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
+        Me.optBetweenPeriods = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.CalenderBetweenTimeFrom = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+        Me.optBetweenDates = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.CalenderBetweenTimeTo = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+        Me.optBetweenTop = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.optToTop = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.optFromTop = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.CccGroupBox3 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
         Me.pnlAdditionalPeriods = New System.Windows.Forms.Panel
         Me.cmbAdditional = New System.Windows.Forms.ComboBox
         Me.Label9 = New System.Windows.Forms.Label
@@ -76,11 +76,11 @@ Partial Class CCCCriteriaFormForDates
         Me.chkBoxAdditionalValues = New System.Windows.Forms.CheckedListBox
         Me.pnlAdditionalTime = New System.Windows.Forms.Panel
         Me.Label8 = New System.Windows.Forms.Label
-        Me.CalenderAdditionTimeTo = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-        Me.CalenderAdditionTimeFrom = New EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
+        Me.CalenderAdditionTimeTo = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+        Me.CalenderAdditionTimeFrom = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
         Me.chkAdditionalTime = New System.Windows.Forms.CheckBox
-        Me.CccGroupBox2 = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
-        Me.optEqualsTop = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.CccGroupBox2 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
+        Me.optEqualsTop = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         CType(Me.CccGroupBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.CccGroupBox1.SuspendLayout()
         Me.pnlEquals.SuspendLayout()
@@ -729,44 +729,44 @@ Partial Class CCCCriteriaFormForDates
         Me.ResumeLayout(False)
 
     End Sub
-    Public WithEvents CccGroupBox1 As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
-    Public WithEvents CalenderBetweenTimeFrom As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-    Public WithEvents optBetweenDates As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-    Public WithEvents CalenderBetweenTimeTo As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-    Public WithEvents optFromPeriod As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Public WithEvents CccGroupBox1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
+    Public WithEvents CalenderBetweenTimeFrom As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+    Public WithEvents optBetweenDates As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents CalenderBetweenTimeTo As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+    Public WithEvents optFromPeriod As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
 
-    Friend WithEvents optBetweenTop As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Friend WithEvents optBetweenTop As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
 
-    Friend WithEvents optToTop As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Friend WithEvents optToTop As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
 
-    Friend WithEvents optFromTop As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-    Friend WithEvents CccGroupBox3 As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
+    Friend WithEvents optFromTop As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+    Friend WithEvents CccGroupBox3 As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
 
-    Public WithEvents CalenderFromDate As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-    Public WithEvents optFromDate As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Public WithEvents CalenderFromDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+    Public WithEvents optFromDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents cmbFromPeriod As System.Windows.Forms.ComboBox
     Friend WithEvents pnlTo As System.Windows.Forms.Panel
 
-    Public WithEvents optToDate As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-    Public WithEvents optToPeriod As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Public WithEvents optToDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents optToPeriod As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents cmbToPeriod As System.Windows.Forms.ComboBox
-    Public WithEvents CalenderToDate As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
+    Public WithEvents CalenderToDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
     Friend WithEvents pnlFrom As System.Windows.Forms.Panel
 
     Friend WithEvents pnlBetween As System.Windows.Forms.Panel
-    Public WithEvents optBetweenInDay As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Public WithEvents optBetweenInDay As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
 
     Friend WithEvents cmbBetweenPeriodTo As System.Windows.Forms.ComboBox
     Friend WithEvents cmbBetweenPeriodFrom As System.Windows.Forms.ComboBox
-    Public WithEvents optBetweenPeriods As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Public WithEvents optBetweenPeriods As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Public WithEvents CalenderAdditionTimeFrom As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-    Public WithEvents CalenderAdditionTimeTo As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
+    Public WithEvents CalenderAdditionTimeFrom As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+    Public WithEvents CalenderAdditionTimeTo As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
     Friend WithEvents cmbAdditional As System.Windows.Forms.ComboBox
     Friend WithEvents Label9 As System.Windows.Forms.Label
-    Public WithEvents CalendarBetweenInDay As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
+    Public WithEvents CalendarBetweenInDay As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
     Friend WithEvents cmbBetweenAgoAheadTo As System.Windows.Forms.ComboBox
     Friend WithEvents cmbBetweenAgoAheadFrom As System.Windows.Forms.ComboBox
     Friend WithEvents cmbToAgoAhead As System.Windows.Forms.ComboBox
@@ -774,22 +774,22 @@ Partial Class CCCCriteriaFormForDates
     Friend WithEvents chkAdditionalPeriods As System.Windows.Forms.CheckBox
     Friend WithEvents chkAdditionalTime As System.Windows.Forms.CheckBox
     Friend WithEvents chkBoxAdditionalValues As System.Windows.Forms.CheckedListBox
-    Friend WithEvents CccGroupBox2 As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
-    Friend WithEvents optEqualsTop As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Friend WithEvents CccGroupBox2 As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
+    Friend WithEvents optEqualsTop As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents pnlEquals As System.Windows.Forms.Panel
     Friend WithEvents cmbEqualsAgoAhead As System.Windows.Forms.ComboBox
-    Public WithEvents calenderDuringDateTime As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-    Public WithEvents optEqualsDuring As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Public WithEvents calenderDuringDateTime As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+    Public WithEvents optEqualsDuring As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents cmbEqualsPeriods As System.Windows.Forms.ComboBox
-    Public WithEvents optEqualsPeriods As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-    Public WithEvents CalendeEqualsDate As EvlaVan.TorbeRel.BrivaBex.CCCCalendarCombo
-    Public WithEvents optEqualsDate As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Public WithEvents optEqualsPeriods As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents CalendeEqualsDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXCalendarCombo
+    Public WithEvents optEqualsDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents pnlAdditionalPeriods As System.Windows.Forms.Panel
     Friend WithEvents pnlAdditionalTime As System.Windows.Forms.Panel
-    Friend WithEvents txtEqualsPeriodNumber As EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
-    Friend WithEvents txtToPeriodNumber As EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
-    Friend WithEvents txtBetweenPeriodTo As EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
-    Friend WithEvents txtBetweenPeriodFrom As EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
-    Friend WithEvents txtFromPeriodNumber As EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown
-    Public WithEvents optBlank As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Friend WithEvents txtEqualsPeriodNumber As EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
+    Friend WithEvents txtToPeriodNumber As EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
+    Friend WithEvents txtBetweenPeriodTo As EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
+    Friend WithEvents txtBetweenPeriodFrom As EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
+    Friend WithEvents txtFromPeriodNumber As EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown
+    Public WithEvents optBlank As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
 End Class

@@ -23,12 +23,12 @@ Partial Class CCCCriteriaPanel
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.CccPanel1 = New TorbeRel.BrivaBex.CCCPanel(Me.components)
-        Me.btnCollapseAll = New TorbeRel.BrivaBex.CCCButton()
-        Me.btnExpandAll = New TorbeRel.BrivaBex.CCCButton()
-        Me.btnClearAll = New TorbeRel.BrivaBex.CCCButton()
-        Me.DataViewPickerControl = New TorbeRel.BrivaBex.CCCDataViewPickerControl()
-        Me.CccPanel2 = New TorbeRel.BrivaBex.CCCColumnPickerPanel()
+        Me.CccPanel1 = New TorbeRel.BrivaBex.FENSALIXPanel(Me.components)
+        Me.btnCollapseAll = New TorbeRel.BrivaBex.FENSALIXButton()
+        Me.btnExpandAll = New TorbeRel.BrivaBex.FENSALIXButton()
+        Me.btnClearAll = New TorbeRel.BrivaBex.FENSALIXButton()
+        Me.DataViewPickerControl = New TorbeRel.BrivaBex.FENSALIXDataViewPickerControl()
+        Me.CccPanel2 = New TorbeRel.BrivaBex.FENSALIXColumnPickerPanel()
         Me.lblCriteria = New System.Windows.Forms.Label()
         Me.lblColumns = New System.Windows.Forms.Label()
         Me.SuspendLayout()
@@ -152,12 +152,12 @@ Partial Class CCCCriteriaPanel
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents CccPanel1 As TorbeRel.BrivaBex.CCCPanel
-    Friend WithEvents btnCollapseAll As TorbeRel.BrivaBex.CCCButton
-    Friend WithEvents btnExpandAll As TorbeRel.BrivaBex.CCCButton
-    Friend WithEvents btnClearAll As TorbeRel.BrivaBex.CCCButton
-    Friend WithEvents DataViewPickerControl As TorbeRel.BrivaBex.CCCDataViewPickerControl
-    Friend WithEvents CccPanel2 As TorbeRel.BrivaBex.CCCColumnPickerPanel
+    Friend WithEvents CccPanel1 As TorbeRel.BrivaBex.FENSALIXPanel
+    Friend WithEvents btnCollapseAll As TorbeRel.BrivaBex.FENSALIXButton
+    Friend WithEvents btnExpandAll As TorbeRel.BrivaBex.FENSALIXButton
+    Friend WithEvents btnClearAll As TorbeRel.BrivaBex.FENSALIXButton
+    Friend WithEvents DataViewPickerControl As TorbeRel.BrivaBex.FENSALIXDataViewPickerControl
+    Friend WithEvents CccPanel2 As TorbeRel.BrivaBex.FENSALIXColumnPickerPanel
     Friend WithEvents lblCriteria As System.Windows.Forms.Label
     Friend WithEvents lblColumns As System.Windows.Forms.Label
 End Class

@@ -28,8 +28,8 @@ Public Class CCCCriteriaPanel
         RaiseEvent DoApplySystemView(Me, e)
     End Sub
 
-    Public Event DataViewChanged As CCCDataViewChangedEventArgs.CCCDataViewChangedEventHandler
-    Public Event DataViewColumnsChanged As CCCDataViewChangedEventArgs.CCCDataViewChangedEventHandler
+    Public Event DataViewChanged As CCCDataViewChangedEventArgs.FENSALIXDataViewChangedEventHandler
+    Public Event DataViewColumnsChanged As CCCDataViewChangedEventArgs.FENSALIXDataViewChangedEventHandler
 
     Protected Overridable Sub OnDataViewChanged(ByVal e As CCCDataViewChangedEventArgs)
 

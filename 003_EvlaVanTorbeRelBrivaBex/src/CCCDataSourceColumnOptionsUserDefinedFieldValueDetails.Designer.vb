@@ -40,7 +40,7 @@ Partial Class CCCDataSourceColumnOptionsUserDefinedFieldValueDetails
         '
         'CCC_UserDefinedFieldLookupValuesDataTableBindingSource
         '
-        Me.CCC_UserDefinedFieldLookupValuesDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_UserDefinedFieldLookupValuesDataTable)
+        Me.CCC_UserDefinedFieldLookupValuesDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_UserDefinedFieldLookupValuesDataTable)
         '
         'ValueCCCField
         '

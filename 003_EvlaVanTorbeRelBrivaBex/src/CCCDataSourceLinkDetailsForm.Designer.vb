@@ -37,14 +37,14 @@ Partial Class CCCDataSourceLinkDetailsForm
 		Me.fldChildDataSourceLinkName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
 		Me.lblFormReadOnly = New System.Windows.Forms.Label()
 		Me.AllowJoinsBothWaysCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-		Me.btnSetChildLink = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-		Me.btnSetParentLink = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+		Me.btnSetChildLink = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+		Me.btnSetParentLink = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
 		Me.fldParentMicroService = New EvlaVan.TorbeRel.BrivaBex.CCCField()
 		Me.fldChildMicroService = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-		Me.btnSetParentMS = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-		Me.btnSetChildMS = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-		Me.btnSetParentLinkCaption = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-		Me.btnSetChildLinkCaption = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+		Me.btnSetParentMS = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+		Me.btnSetChildMS = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+		Me.btnSetParentLinkCaption = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+		Me.btnSetChildLinkCaption = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
 		Me.ParentLinkUsesDBColumnsCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
 		Me.TableJoinOptionField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
 		Me.ChildLinkUsesDBColumnsCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
@@ -58,7 +58,7 @@ Partial Class CCCDataSourceLinkDetailsForm
 		'
 		'CCC_DataSource_LinkDataTableBindingSource
 		'
-		Me.CCC_DataSource_LinkDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_DataSource_LinkDataTable)
+		Me.CCC_DataSource_LinkDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_LinkDataTable)
 		'
 		'ParentDataSourceIDCCCField
 		'
@@ -77,7 +77,7 @@ Partial Class CCCDataSourceLinkDetailsForm
 		Me.ParentKeyFieldsCCCField.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
 		Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
 		Me.ParentKeyFieldsCCCField.ColumnNameForBinding = "ParentKeyFields"
-		Me.ParentKeyFieldsCCCField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType.DropDown
+		Me.ParentKeyFieldsCCCField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType.DropDown
 		Me.ParentKeyFieldsCCCField.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.ParentKeyFieldsCCCField.LabelWidth = 170
 		Me.ParentKeyFieldsCCCField.Location = New System.Drawing.Point(6, 33)
@@ -102,7 +102,7 @@ Partial Class CCCDataSourceLinkDetailsForm
 		Me.ChildKeyFieldsCCCField.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
 		Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
 		Me.ChildKeyFieldsCCCField.ColumnNameForBinding = "ChildKeyFields"
-		Me.ChildKeyFieldsCCCField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType.DropDown
+		Me.ChildKeyFieldsCCCField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType.DropDown
 		Me.ChildKeyFieldsCCCField.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.ChildKeyFieldsCCCField.LabelWidth = 170
 		Me.ChildKeyFieldsCCCField.Location = New System.Drawing.Point(6, 198)
@@ -323,7 +323,7 @@ Partial Class CCCDataSourceLinkDetailsForm
 		'
 		'TableJoinOptionField
 		'
-		Me.TableJoinOptionField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType.CheckBox
+		Me.TableJoinOptionField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType.CheckBox
 		Me.TableJoinOptionField.CustomDataControlTooltipTextShowIcon = True
 		Me.TableJoinOptionField.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.CCC_DataSource_LinkDataTableBindingSource, "TableJoinOption", True))
 		Me.TableJoinOptionField.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

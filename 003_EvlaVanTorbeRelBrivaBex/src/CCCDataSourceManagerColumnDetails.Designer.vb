@@ -36,13 +36,13 @@ Partial Class CCCDataSourceManagerColumnDetails
     Dim UiComboBoxItem11 As Janus.Windows.EditControls.UIComboBoxItem = New Janus.Windows.EditControls.UIComboBoxItem()
     Dim UiComboBoxItem12 As Janus.Windows.EditControls.UIComboBoxItem = New Janus.Windows.EditControls.UIComboBoxItem()
     Me.CCC_DataSource_ColumnDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-    Me.UiTab1 = New EvlaVan.TorbeRel.BrivaBex.CCCTab()
+    Me.UiTab1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
     Me.UiTabPage1 = New Janus.Windows.UI.Tab.UITabPage()
     Me.DefaultValueCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.DefaultFieldOrderCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.CccColumnLookupControls1 = New EvlaVan.TorbeRel.BrivaBex.CCCColumnLookupControls()
     Me.IsDescriptionColumnCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-    Me.CccColumnTypeControls1 = New EvlaVan.TorbeRel.BrivaBex.CCCColumnTypeControls()
+    Me.CccColumnTypeControls1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXColumnTypeControls()
     Me.MaxTextLengthCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.DateTimeOptionsCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.CodeDataTypeLabel = New System.Windows.Forms.Label()
@@ -52,7 +52,7 @@ Partial Class CCCDataSourceManagerColumnDetails
     Me.fldDataSourceColumnName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.DataSourceCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.UiTabPage2 = New Janus.Windows.UI.Tab.UITabPage()
-    Me.CccColumnFormatControls1 = New EvlaVan.TorbeRel.BrivaBex.CCCColumnFormatControls()
+    Me.CccColumnFormatControls1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXColumnFormatControls()
     Me.CccField1 = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.Label11 = New System.Windows.Forms.Label()
     Me.DescriptiveTextCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
@@ -169,7 +169,7 @@ Partial Class CCCDataSourceManagerColumnDetails
     '
     'DateTimeOptionsCCCField
     '
-    Me.DateTimeOptionsCCCField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType.UICombo
+    Me.DateTimeOptionsCCCField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType.UICombo
     Me.DateTimeOptionsCCCField.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.CCC_DataSource_ColumnDataTableBindingSource, "DateTimeOptions", True))
     Me.DateTimeOptionsCCCField.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
     Me.DateTimeOptionsCCCField.LabelWidth = 120
@@ -377,7 +377,7 @@ Partial Class CCCDataSourceManagerColumnDetails
   End Sub
 
   Friend WithEvents CCC_DataSource_ColumnDataTableBindingSource As System.Windows.Forms.BindingSource
-  Friend WithEvents UiTab1 As EvlaVan.TorbeRel.BrivaBex.CCCTab
+  Friend WithEvents UiTab1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
   Friend WithEvents UiTabPage1 As Janus.Windows.UI.Tab.UITabPage
   Friend WithEvents MaxTextLengthCCCField As EvlaVan.TorbeRel.BrivaBex.CCCField
   Friend WithEvents DateTimeOptionsCCCField As EvlaVan.TorbeRel.BrivaBex.CCCField
@@ -391,8 +391,8 @@ Partial Class CCCDataSourceManagerColumnDetails
   Friend WithEvents CccField1 As EvlaVan.TorbeRel.BrivaBex.CCCField
   Friend WithEvents Label11 As System.Windows.Forms.Label
   Friend WithEvents DescriptiveTextCCCField As EvlaVan.TorbeRel.BrivaBex.CCCField
-  Friend WithEvents CccColumnFormatControls1 As EvlaVan.TorbeRel.BrivaBex.CCCColumnFormatControls
-  Friend WithEvents CccColumnTypeControls1 As EvlaVan.TorbeRel.BrivaBex.CCCColumnTypeControls
+  Friend WithEvents CccColumnFormatControls1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXColumnFormatControls
+  Friend WithEvents CccColumnTypeControls1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXColumnTypeControls
   Friend WithEvents IsDescriptionColumnCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
   Friend WithEvents CccColumnLookupControls1 As EvlaVan.TorbeRel.BrivaBex.CCCColumnLookupControls
   Friend WithEvents DefaultFieldOrderCCCField As CCCField

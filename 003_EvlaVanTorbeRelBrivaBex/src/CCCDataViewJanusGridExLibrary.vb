@@ -20,7 +20,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     Public Shared Sub AddColumns( _
        ByVal DataGrid As GridEX, _
-       ByVal view As VallaDor.CCCDataViewDataSet, _
+       ByVal view As VallaDor.FENSALIXDataViewDataSet, _
        ByVal table As DataTable, _
        ByVal AllowEdit As Boolean, _
        ByVal HideSystemFormatting As Boolean, _
@@ -33,17 +33,17 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     Public Shared Sub AddColumnsForHeadings( _
        ByVal DataGrid As GridEX, _
        ByVal Report As VallaDor.CCCReportDataSet, _
-       ByVal view As VallaDor.CCCDataViewDataSet, _
+       ByVal view As VallaDor.FENSALIXDataViewDataSet, _
        ByVal table As DataTable, _
        ByVal HideSystemFormatting As Boolean)
         GetInstance().AddColumnsForHeadingsCore(DataGrid, Report, view, table, HideSystemFormatting)
     End Sub
 
-    Public Shared Function AddColumn(ByVal t As GridEXTable, ByVal viewcol As VallaDor.CCC_DataView_ColumnRow, ByVal HideSystemFormatting As Boolean) As GridEXColumn
+    Public Shared Function AddColumn(ByVal t As GridEXTable, ByVal viewcol As VallaDor.FENSALIX_DataView_ColumnRow, ByVal HideSystemFormatting As Boolean) As GridEXColumn
         Return AddColumn(t, viewcol, HideSystemFormatting, False)
     End Function
 
-    Public Shared Function AddColumn(ByVal t As GridEXTable, ByVal viewcol As VallaDor.CCC_DataView_ColumnRow, ByVal HideSystemFormatting As Boolean, ByVal IgnorePermissions As Boolean) As GridEXColumn
+    Public Shared Function AddColumn(ByVal t As GridEXTable, ByVal viewcol As VallaDor.FENSALIX_DataView_ColumnRow, ByVal HideSystemFormatting As Boolean, ByVal IgnorePermissions As Boolean) As GridEXColumn
         Return GetInstance().AddColumnCore(t, viewcol, HideSystemFormatting, IgnorePermissions, False)
     End Function
 
@@ -52,7 +52,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     ''' </summary>
     ''' <param name="DataGrid"></param>
     ''' <param name="view"></param>
-    Public Shared Sub AddFormatConditions(ByVal DataGrid As GridEX, ByVal table As VallaDor.CCCDataTable, ByVal view As VallaDor.CCCDataViewDataSet)
+    Public Shared Sub AddFormatConditions(ByVal DataGrid As GridEX, ByVal table As VallaDor.CCCDataTable, ByVal view As VallaDor.FENSALIXDataViewDataSet)
         GetInstance().AddFormatConditionsCore(DataGrid, table, view)
     End Sub
 
@@ -74,7 +74,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     ''' <param name="DataGrid"></param>
     ''' <param name="view"></param>
     Public Shared Sub AddSortKeys(ByVal DataGrid As GridEX, _
-                                  ByVal view As VallaDor.CCCDataViewDataSet)
+                                  ByVal view As VallaDor.FENSALIXDataViewDataSet)
         GetInstance.AddSortKeysCore(DataGrid, view)
     End Sub
 
@@ -117,7 +117,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     Protected Overridable Sub AddColumnsCore( _
        ByVal DataGrid As GridEX, _
-       ByVal view As VallaDor.CCCDataViewDataSet, _
+       ByVal view As VallaDor.FENSALIXDataViewDataSet, _
        ByVal table As DataTable, _
        ByVal AllowEdit As Boolean, _
        ByVal HideSystemFormatting As Boolean, _
@@ -210,7 +210,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         ' column for them. Their visibility still comes from the view row.
         view.Columns.AddPKColumns()
 
-        Dim viewcol As VallaDor.CCC_DataView_ColumnRow
+        Dim viewcol As VallaDor.FENSALIX_DataView_ColumnRow
         For Each viewcol In view.Columns.SelectOrdered
             Dim gridCol As GridEXColumn = AddColumnCore(root, viewcol, HideSystemFormatting, False, CAFControlsCellFormatting)
 
@@ -273,7 +273,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         Next
     End Sub
 
-    Protected Overridable Sub AddColumnSets(ByVal GridTable As GridEXTable, ByVal CCCView As VallaDor.CCCDataViewDataSet)
+    Protected Overridable Sub AddColumnSets(ByVal GridTable As GridEXTable, ByVal CCCView As VallaDor.FENSALIXDataViewDataSet)
         ' Column sets are rebuilt from scratch on every call.
         GridTable.ColumnSets.Clear()
 
@@ -287,7 +287,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
         Dim gridCol As GridEXColumn
         For Each gridCol In GridTable.Columns
-            Dim viewCol As VallaDor.CCC_DataView_ColumnRow
+            Dim viewCol As VallaDor.FENSALIX_DataView_ColumnRow
             Dim ColumnSetName As String = String.Empty
             viewCol = CCCView.Columns.FindByDataViewColumnName(gridCol.Key)
             If viewCol IsNot Nothing Then
@@ -296,7 +296,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
             ' A visible column with no column set name gets a one-column set of its own, keyed
             ' by the view row's primary key. This keeps it in its current place in the order.
-            If viewCol IsNot Nothing AndAlso VallaDor.CCCBlankLibrary.IsBlank(ColumnSetName) Then
+            If viewCol IsNot Nothing AndAlso VallaDor.FENSALIXBlankLibrary.IsBlank(ColumnSetName) Then
                 'for fields without a column set so that they keep existing column set
                 If viewCol.IsVisible Then
                     gridCol = GridTable.Columns(viewCol.DataViewColumnName)
@@ -374,7 +374,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     Protected Overridable Sub AddColumnsForHeadingsCore( _
        ByVal DataGrid As GridEX, _
        ByVal Report As VallaDor.CCCReportDataSet, _
-       ByVal view As VallaDor.CCCDataViewDataSet, _
+       ByVal view As VallaDor.FENSALIXDataViewDataSet, _
        ByVal table As DataTable, _
        ByVal HideSystemFormatting As Boolean _
       )
@@ -398,15 +398,15 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         DataGrid.RootTable.HideColumnsWhenGrouped = InheritableBoolean.True
 
 
-        Dim LevelList As New List(Of List(Of VallaDor.CCC_Report_ColumnRow))
+        Dim LevelList As New List(Of List(Of VallaDor.FENSALIX_Report_ColumnRow))
         Dim LastLevel As Integer = 0
         ' Only visible columns whose aggregation is explicitly None can become heading
         ' columns. A column with no aggregation value is excluded.
-        For Each viewCol As VallaDor.CCC_DataView_ColumnRow _
+        For Each viewCol As VallaDor.FENSALIX_DataView_ColumnRow _
            In view.Columns.SelectVisibleColumns _
               .Where(Function(r) (r.ColumnTotalAggregationTypeID.HasValue AndAlso r.ColumnTotalAggregationTypeID.Value = VallaDor.AggregateFunction.None))
 
-            Dim ReportCol As VallaDor.CCC_Report_ColumnRow = Report.Columns.FindByCaption(viewCol.DataViewColumnName)
+            Dim ReportCol As VallaDor.FENSALIX_Report_ColumnRow = Report.Columns.FindByCaption(viewCol.DataViewColumnName)
             ' Consecutive columns at the same heading level share a group, and a change of
             ' level starts a new group. For example, levels 1,1,2,1 give three groups: [a,b],
             ' [c] and [d].
@@ -415,7 +415,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                 LevelList(LevelList.Count - 1).Add(ReportCol)
             Else
                 'Report heading has changed so must create a new one
-                LevelList.Add(New List(Of VallaDor.CCC_Report_ColumnRow)(New VallaDor.CCC_Report_ColumnRow() {ReportCol}))
+                LevelList.Add(New List(Of VallaDor.FENSALIX_Report_ColumnRow)(New VallaDor.FENSALIX_Report_ColumnRow() {ReportCol}))
             End If
             ' A column with no heading level counts as level 0 when the next column is
             ' compared.
@@ -434,8 +434,8 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                 Dim ColGrid As New List(Of GridEXColumn)
                 Dim grouporder As VallaDor.SortDirection? = Nothing
 
-                For Each ReportCol As VallaDor.CCC_Report_ColumnRow In LevelList(i)
-                    Dim viewCol As VallaDor.CCC_DataView_ColumnRow = view.Columns.FindByDataViewColumnName(ReportCol.Caption)
+                For Each ReportCol As VallaDor.FENSALIX_Report_ColumnRow In LevelList(i)
+                    Dim viewCol As VallaDor.FENSALIX_DataView_ColumnRow = view.Columns.FindByDataViewColumnName(ReportCol.Caption)
                     If viewCol IsNot Nothing Then
                         Dim GridCol As GridEXColumn = AddColumn(DataGrid.RootTable, viewCol, HideSystemFormatting)
                         'hide the columns as they are going to be custom grouped
@@ -473,8 +473,8 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
             Next
         End If
 
-        For Each col As VallaDor.CCC_DataView_ColumnRow In view.Columns.SelectOrdered
-            Dim ReportCol As VallaDor.CCC_Report_ColumnRow = Report.Columns.FindByCaption(col.Caption)
+        For Each col As VallaDor.FENSALIX_DataView_ColumnRow In view.Columns.SelectOrdered
+            Dim ReportCol As VallaDor.FENSALIX_Report_ColumnRow = Report.Columns.FindByCaption(col.Caption)
             ' Only report columns without a heading level are added as ordinary visible
             ' columns. The heading columns were already added, hidden, above.
             If ReportCol IsNot Nothing AndAlso ReportCol.ReportHeadingLevel Is Nothing Then
@@ -503,7 +503,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     Protected Overridable Function AddColumnCore( _
        ByVal t As GridEXTable, _
-       ByVal viewcol As VallaDor.CCC_DataView_ColumnRow, _
+       ByVal viewcol As VallaDor.FENSALIX_DataView_ColumnRow, _
        ByVal HideSystemFormatting As Boolean, _
        ByVal IgnorePermissions As Boolean, _
        ByVal CAFControlsCellFormatting As Boolean _
@@ -516,7 +516,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
         col = viewcol.AvailableColumn
         If col Is Nothing Then
-            Throw New VallaDor.CCCTechnicalException(String.Format( _
+            Throw New VallaDor.FENSALIXTechnicalException(String.Format( _
                "Could not find data source/report column information for view column: {0}", _
                viewcol.Caption))
         End If
@@ -594,7 +594,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         ElseIf col.ColumnWidth IsNot Nothing Then
             colGrid.Width = col.ColumnWidth
         Else
-            colGrid.Width = VallaDor.CCCFieldLibrary.GuessColumnWidthForCaption(colGrid.Caption)
+            colGrid.Width = VallaDor.FENSALIXFieldLibrary.GuessColumnWidthForCaption(colGrid.Caption)
         End If
 
         If Not HideSystemFormatting Then SetColumnFormatting(colGrid, viewcol)
@@ -627,7 +627,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         Return colGrid
     End Function
 
-    Private Shared Function ShouldCustomDrawGridColumn(ByVal col As GridEXColumn, viewcol As VallaDor.CCC_DataView_ColumnRow) As Boolean
+    Private Shared Function ShouldCustomDrawGridColumn(ByVal col As GridEXColumn, viewcol As VallaDor.FENSALIX_DataView_ColumnRow) As Boolean
         If col.ColumnType = ColumnType.Text AndAlso Not viewcol.UseIndicatorIcon.GetValueOrDefault AndAlso Not GridHasCollapisbleSections(col.GridEX) Then
             Return True
         End If
@@ -743,7 +743,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                 ' This assumes each grid row is bound to a DataRowView over a CCCDataRow. Any
                 ' other binding throws and is caught below, leaving the cell to default
                 ' drawing.
-                Dim r As VallaDor.CCCDataRow = CType(CType(e.Row.DataRow, DataRowView).Row, VallaDor.CCCDataRow)
+                Dim r As VallaDor.FENSALIXDataRow = CType(CType(e.Row.DataRow, DataRowView).Row, VallaDor.FENSALIXDataRow)
 
                 'when is the column ever null?
                 If r.Table.Columns.Contains(e.Column.DataMember) Then
@@ -875,7 +875,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                                                   , newFormatFlag)
                         End If
                     Catch ex As Exception
-                        VallaDor.CCCApplicationLoggingLibrary.WriteException(ex)
+                        VallaDor.FENSALIXApplicationLoggingLibrary.WriteException(ex)
                     Finally
                         ' This disposes whichever font CellFormatStyle holds at this point,
                         ' either the default Tahoma or the one created by
@@ -887,7 +887,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
             End If
 
         Catch ex As Exception
-            VallaDor.CCCApplicationLoggingLibrary.WriteException(ex)
+            VallaDor.FENSALIXApplicationLoggingLibrary.WriteException(ex)
 
         Finally
             ' e.Handled is set in Finally so it always reflects what was drawn. If anything
@@ -899,7 +899,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     Protected Overridable Sub SetColumnType(ByVal col As VallaDor.ICCCAvailableColumn, ByVal colGrid As GridEXColumn)
 
-        Dim Format As String = VallaDor.CCCFieldLibrary.GetFormat(col)
+        Dim Format As String = VallaDor.FENSALIXFieldLibrary.GetFormat(col)
         With colGrid
             ' A display format wins, except for Boolean report columns. For example, the
             ' format "N2" becomes the format string "{0:N2}".
@@ -930,7 +930,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     End Sub
 
 
-    Protected Overridable Sub SetColumnFormatting(ByVal colGrid As GridEXColumn, ByVal viewcol As VallaDor.CCC_DataView_ColumnRow)
+    Protected Overridable Sub SetColumnFormatting(ByVal colGrid As GridEXColumn, ByVal viewcol As VallaDor.FENSALIX_DataView_ColumnRow)
         With colGrid
             Dim col As VallaDor.ICCCAvailableColumn = viewcol.AvailableColumn
 
@@ -1048,7 +1048,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     End Function
 
 
-    Protected Overridable Sub MakeColumnEditable(ByVal GridCol As GridEXColumn, ByVal viewcol As VallaDor.CCC_DataView_ColumnRow, ByVal CustomEditorProvider As ICCCGridColumnCustomEditorProvider, ByVal ViewFromGrid As VallaDor.CCCDataViewDataSet)
+    Protected Overridable Sub MakeColumnEditable(ByVal GridCol As GridEXColumn, ByVal viewcol As VallaDor.FENSALIX_DataView_ColumnRow, ByVal CustomEditorProvider As ICCCGridColumnCustomEditorProvider, ByVal ViewFromGrid As VallaDor.FENSALIXDataViewDataSet)
         'THIS FUNCTION SETS EDIT CONTROLS ONLY FOR EDITABLE COLUMNS
 
         Call VallaDor.CCCCheck.CheckNotNothing(GridCol, "GridCol")
@@ -1056,7 +1056,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
         Dim EditableCol As VallaDor.ICCCAvailableColumn = viewcol.AvailableColumn
 
-        Dim coltype As Type = VallaDor.CCCFieldLibrary.CCCConvertDataTypeFromString(EditableCol.CodeDataType)
+        Dim coltype As Type = VallaDor.FENSALIXFieldLibrary.CCCConvertDataTypeFromString(EditableCol.CodeDataType)
 
         If coltype Is Nothing Then coltype = GetType(String)
 
@@ -1077,7 +1077,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     End Sub
 
-    Protected Overridable Sub InitialiseGridColumnCustomEditor(ByVal GridCol As GridEXColumn, ByVal EditableColumn As VallaDor.ICCCAvailableColumn, ByVal CustomEditorProvider As ICCCGridColumnCustomEditorProvider, ByVal ViewFromGrid As VallaDor.CCCDataViewDataSet)
+    Protected Overridable Sub InitialiseGridColumnCustomEditor(ByVal GridCol As GridEXColumn, ByVal EditableColumn As VallaDor.ICCCAvailableColumn, ByVal CustomEditorProvider As ICCCGridColumnCustomEditorProvider, ByVal ViewFromGrid As VallaDor.FENSALIXDataViewDataSet)
         'We may allow the CustomEditorProvider to provide a custom editor.
         Dim eventArgs As New CCCCreateGridColumnCustomEditorEventArgs(Nothing, GridCol.GridEX, EditableColumn.ColumnName, EditableColumn)
 
@@ -1087,20 +1087,20 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         If eventArgs.EditableColumnCustomEditor Is Nothing Then
             'We are not using a custom editor from the CustomEditorProvider.
 
-            Dim coltype As Type = VallaDor.CCCFieldLibrary.CCCConvertDataTypeFromString(EditableColumn.CodeDataType)
+            Dim coltype As Type = VallaDor.FENSALIXFieldLibrary.CCCConvertDataTypeFromString(EditableColumn.CodeDataType)
 
             If coltype Is Nothing Then coltype = GetType(String)
 
-            Dim ControlType As VallaDor.CCCFieldType = VallaDor.CCCFieldLibrary.GetControlType(coltype)
+            Dim ControlType As VallaDor.FENSALIXFieldType = VallaDor.FENSALIXFieldLibrary.GetControlType(coltype)
 
             With GridCol
                 Select Case ControlType
-                    Case VallaDor.CCCFieldType.CCCDateField
+                    Case VallaDor.FENSALIXFieldType.CCCDateField
                         .EditType = EditType.CalendarCombo
                         .ColumnType = ColumnType.CheckBox
 
-                    Case VallaDor.CCCFieldType.CCCTextField
-                        If VallaDor.CCCBlankLibrary.IsBlank(EditableColumn.LookupDataSourceName) Then
+                    Case VallaDor.FENSALIXFieldType.CCCTextField
+                        If VallaDor.FENSALIXBlankLibrary.IsBlank(EditableColumn.LookupDataSourceName) Then
                             'enter directly. Can we have maxlength?
                             If String.Equals(EditableColumn.ColumnName, VallaDor.CCCDataTable.CategoryColumnName, StringComparison.OrdinalIgnoreCase) Then
                                 .EditType = EditType.Custom
@@ -1123,7 +1123,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                         End If
 
 
-                    Case VallaDor.CCCFieldType.CCCNumberField
+                    Case VallaDor.FENSALIXFieldType.CCCNumberField
                         ' Numbers with a lookup type use the custom editor. Other numbers use
                         ' a masked text box.
                         If EditableColumn.LookupType Is Nothing Then
@@ -1133,7 +1133,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                             .EditType = EditType.Custom
                         End If
 
-                    Case VallaDor.CCCFieldType.CCCPercentageField
+                    Case VallaDor.FENSALIXFieldType.CCCPercentageField
                         .EditType = EditType.TextBox
                         .InputMask = "Number"
 
@@ -1147,7 +1147,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
                 If .EditType = EditType.Custom Then
                     'set-up editing. This may include the creation of the control
-                    Dim CustomEditor As CCCGridColumnCustomEditor = VallaDor.CCCObjectFactory.CreateObject(Of CCCGridColumnCustomEditor)(Me)
+                    Dim CustomEditor As CCCGridColumnCustomEditor = VallaDor.FENSALIXObjectFactory.CreateObject(Of CCCGridColumnCustomEditor)(Me)
                     ' The custom editor is created through the object factory and bound to the
                     ' grid, the column name and the view.
                     CustomEditor.Initialise(GridCol.GridEX, EditableColumn.ColumnName, ViewFromGrid)
@@ -1164,7 +1164,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     End Sub
 
     Private Overloads Sub AddFormatForSearchScoreValue( _
-        ByVal dstViewSearch As VallaDor.CCCDataViewDataSet, _
+        ByVal dstViewSearch As VallaDor.FENSALIXDataViewDataSet, _
         ByVal intMinScore As Integer, _
         ByVal intMaxScore As Integer, _
         ByVal R As Byte, ByVal G As Byte, ByVal B As Byte, ByVal IsBold As Boolean, _
@@ -1179,7 +1179,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     End Sub
 
     Private Overloads Sub AddFormatForSearchScoreValue( _
-       ByVal dstViewSearch As VallaDor.CCCDataViewDataSet, _
+       ByVal dstViewSearch As VallaDor.FENSALIXDataViewDataSet, _
        ByVal intMinScore As Integer, _
        ByVal intMaxScore As Integer, _
        ByVal Colour As System.Drawing.Color, ByVal IsBold As Boolean, _
@@ -1192,7 +1192,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         Call VallaDor.CCCCheck.CheckCondition(intMinScore <= intMaxScore, "intMinScore must be no greater than intMaxScore")
 
         'Adds formatting for records within a search range
-        Dim dstTemp As VallaDor.CCCDataViewDataSet = VallaDor.CCCDataViewDataSet.CreateDataView(table)
+        Dim dstTemp As VallaDor.FENSALIXDataViewDataSet = VallaDor.FENSALIXDataViewDataSet.CreateDataView(table)
 
         ' Both filters are joined with And, so a row must lie inside the whole range.
         dstTemp.Filters.AddRow( _
@@ -1206,15 +1206,15 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
            Color.Empty, Colour, IsBold, False, False, dstTemp, "")
     End Sub
 
-    Protected Overridable Sub AddFormatConditionsCore(ByVal DataGrid As GridEX, ByVal table As VallaDor.CCCDataTable, ByVal UserView As VallaDor.CCCDataViewDataSet)
-        Dim formats As IEnumerable(Of VallaDor.CCC_DataView_ConditionalFormattingExpressionRow)
-        Dim view As VallaDor.CCCDataViewDataSet
-        Dim reportDef As VallaDor.CCCReportDataTable
+    Protected Overridable Sub AddFormatConditionsCore(ByVal DataGrid As GridEX, ByVal table As VallaDor.CCCDataTable, ByVal UserView As VallaDor.FENSALIXDataViewDataSet)
+        Dim formats As IEnumerable(Of VallaDor.FENSALIX_DataView_ConditionalFormattingExpressionRow)
+        Dim view As VallaDor.FENSALIXDataViewDataSet
+        Dim reportDef As VallaDor.FENSALIXReportDataTable
 
         If table IsNot Nothing AndAlso DataGrid IsNot Nothing AndAlso DataGrid.RootTable IsNot Nothing AndAlso UserView IsNot Nothing Then
 
             Dim ShouldTurnOffSystemFormatting As Boolean = UserView.GetMainDataViewRow.ShouldTurnOffSystemFormatting.GetValueOrDefault
-            reportDef = TryCast(table, VallaDor.CCCReportDataTable)
+            reportDef = TryCast(table, VallaDor.FENSALIXReportDataTable)
 
             ' Report tables are given the merged report view only while system formatting is
             ' on. Otherwise the user's view is used as it is.
@@ -1230,7 +1230,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
             Else
                 formats = view.Formats.SelectOrdered
             End If
-            For Each format As VallaDor.CCC_DataView_ConditionalFormattingExpressionRow In formats
+            For Each format As VallaDor.FENSALIX_DataView_ConditionalFormattingExpressionRow In formats
                 AddFormatCondition(DataGrid, table, view, format)
             Next
         End If
@@ -1238,11 +1238,11 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     Protected Overridable Sub AddFormatCondition(ByVal DataGrid As GridEX, _
                                                  ByVal table As VallaDor.CCCDataTable, _
-                                                 ByVal view As VallaDor.CCCDataViewDataSet, _
-                                                 ByVal row As VallaDor.CCC_DataView_ConditionalFormattingExpressionRow)
+                                                 ByVal view As VallaDor.FENSALIXDataViewDataSet, _
+                                                 ByVal row As VallaDor.FENSALIX_DataView_ConditionalFormattingExpressionRow)
         ' The expression column is added to the data table before the grid column that binds
         ' to it is looked up or created.
-        VallaDor.CCCDataTableConditionalFormatLibrary.AddFormatExpressionToTable(table, view, row)
+        VallaDor.FENSALIXDataTableConditionalFormatLibrary.AddFormatExpressionToTable(table, view, row)
 
         Dim expressionColumn As GridEXColumn = AddColumnForFormatCondition(DataGrid, row)
         Dim GridFormatCondition As GridEXFormatCondition = CreateFormatCondition(row, expressionColumn)
@@ -1252,20 +1252,20 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         If Len(row.ColumnList) > 0 Then
             Dim colnamelist() As String = row.ColumnList.Split(","c)
             For Each colName As String In colnamelist
-                Dim col As VallaDor.CCC_DataView_ColumnRow = view.Columns.FindByDataViewColumnName(colName)
+                Dim col As VallaDor.FENSALIX_DataView_ColumnRow = view.Columns.FindByDataViewColumnName(colName)
                 If col IsNot Nothing Then
                     AddFormatConditionToGridColumn(DataGrid, GridFormatCondition, col)
                 End If
             Next
         Else
-            Dim colArray As VallaDor.CCC_DataView_ColumnRow() = view.Columns.Select
-            For Each col As VallaDor.CCC_DataView_ColumnRow In colArray
+            Dim colArray As VallaDor.FENSALIX_DataView_ColumnRow() = view.Columns.Select
+            For Each col As VallaDor.FENSALIX_DataView_ColumnRow In colArray
                 AddFormatConditionToGridColumn(DataGrid, GridFormatCondition, col)
             Next
         End If
     End Sub
 
-    Private Shared Sub AddFormatConditionToGridColumn(ByVal DataGrid As GridEX, ByVal format As GridEXFormatCondition, ByVal ViewColumn As VallaDor.CCC_DataView_ColumnRow)
+    Private Shared Sub AddFormatConditionToGridColumn(ByVal DataGrid As GridEX, ByVal format As GridEXFormatCondition, ByVal ViewColumn As VallaDor.FENSALIX_DataView_ColumnRow)
         Dim colName As String = ViewColumn.DataViewColumnName
         colName = colName.Trim()
         ' Brackets and surrounding spaces are removed so that a name such as "[Amount]"
@@ -1298,11 +1298,11 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     Protected Overridable Function AddColumnForFormatCondition( _
      ByVal DataGrid As GridEX, _
-     ByVal row As VallaDor.CCC_DataView_ConditionalFormattingExpressionRow _
+     ByVal row As VallaDor.FENSALIX_DataView_ConditionalFormattingExpressionRow _
     ) As GridEXColumn
 
         Dim expressionColumnName As String
-        expressionColumnName = VallaDor.CCCDataTableConditionalFormatLibrary.GetExpressionName(row)
+        expressionColumnName = VallaDor.FENSALIXDataTableConditionalFormatLibrary.GetExpressionName(row)
 
         Dim expressionColumn As GridEXColumn
 
@@ -1323,7 +1323,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     End Function
 
     Protected Overridable Function CreateFormatCondition( _
-     ByVal row As VallaDor.CCC_DataView_ConditionalFormattingExpressionRow, _
+     ByVal row As VallaDor.FENSALIX_DataView_ConditionalFormattingExpressionRow, _
      ByVal expressionColumn As GridEXColumn _
     ) As GridEXFormatCondition
         Dim format As New GridEXFormatCondition
@@ -1359,7 +1359,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         ' Conditions are removed before the expression columns they filter on.
         DataGrid.RootTable.FormatConditions.Clear()
 
-        For Each colName As String In VallaDor.CCCDataTableConditionalFormatLibrary.GetConditionColumnNames(Table)
+        For Each colName As String In VallaDor.FENSALIXDataTableConditionalFormatLibrary.GetConditionColumnNames(Table)
             If DataGrid.RootTable.Columns.Contains(colName) Then
                 DataGrid.RootTable.Columns.Remove(colName)
             End If
@@ -1367,7 +1367,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
     End Sub
 
-    Protected Overridable Sub AddSortKeysCore(ByVal m_DataGrid As GridEX, ByVal m_view As VallaDor.CCCDataViewDataSet)
+    Protected Overridable Sub AddSortKeysCore(ByVal m_DataGrid As GridEX, ByVal m_view As VallaDor.FENSALIXDataViewDataSet)
         Dim col As GridEXColumn
         If m_DataGrid IsNot Nothing AndAlso m_DataGrid.RootTable IsNot Nothing AndAlso m_view IsNot Nothing Then
             ' When the view has search expressions, the only sort key is the search score,
@@ -1383,7 +1383,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                 m_DataGrid.RootTable.SortKeys.Add(New GridEXSortKey(col, Janus.Windows.GridEX.SortOrder.Descending))
 
             Else
-                Dim sortOrderRow As VallaDor.CCC_DataView_SortOrderExpressionRow
+                Dim sortOrderRow As VallaDor.FENSALIX_DataView_SortOrderExpressionRow
 
                 m_DataGrid.RootTable.SortKeys.Clear()
                 For Each sortOrderRow In m_view.SortOrders.SelectOrderedUserEditable()
@@ -1392,7 +1392,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                     Else
                         ' A sort column missing from the grid is first added to the view's
                         ' columns, then built as a grid column.
-                        Dim NewColumnRow As VallaDor.CCC_DataView_ColumnRow = m_view.Columns.EnsureColumnIsSelected(False, False, sortOrderRow.DataSourceColumnName)
+                        Dim NewColumnRow As VallaDor.FENSALIX_DataView_ColumnRow = m_view.Columns.EnsureColumnIsSelected(False, False, sortOrderRow.DataSourceColumnName)
                         col = AddColumn(m_DataGrid.RootTable, NewColumnRow, False)
                     End If
 

@@ -1,7 +1,7 @@
 Option Explicit On
 Imports EvlaVan.TorbeRel.VallaDor
 
-Partial Public Class CCCDataViewSettings
+Partial Public Class FENSALIXDataViewSettings
 	Inherits CCCDataViewSettingsInner
 
 #Region " Advanced Dataviews Tab "
@@ -15,11 +15,11 @@ Partial Public Class CCCDataViewSettings
 		Dim blnFoundDefaultViewPermission As Boolean = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "ManageDefaultViews", "Allow", "Action", True, Nothing)
 		If Not blnFoundDefaultViewPermission Then
 			grdDefaultViews.Visible = False
-			UserToFilterForDefaultViewCccTooltip.Visible = False
+			UserToFilterForDefaultViewFensalixTooltip.Visible = False
 			lblDefaultViewsPermission.Visible = True
 		Else
 			grdDefaultViews.Visible = True
-			UserToFilterForDefaultViewCccTooltip.Visible = True
+			UserToFilterForDefaultViewFensalixTooltip.Visible = True
 			lblDefaultViewsPermission.Visible = False
 			Dim datCCCDefaultViews As CCC_DataView_DefaultViewDataTable = CCCObjectFactory.CreateObject(Of CCC_DataView_DefaultViewDataTable)(Me)
 
@@ -83,7 +83,7 @@ Partial Public Class CCCDataViewSettings
 
 			' Overrides the True set above, so the tooltip shows only while a user is
 			' selected.
-			UserToFilterForDefaultViewCccTooltip.Visible = odr IsNot Nothing
+			UserToFilterForDefaultViewFensalixTooltip.Visible = odr IsNot Nothing
 			grdDefaultViews.SetDataSource(datCCCDefaultViews, odv)
 
 		End If
@@ -313,7 +313,7 @@ Partial Public Class CCCDataViewSettings
 				strToolTip = "(No view selected)"
 			End If
 
-			CccDataViewInfo1.ToolTip = strToolTip
+			FensalixDataViewInfo1.ToolTip = strToolTip
 		End If
 
 	End Sub
@@ -458,10 +458,10 @@ Partial Public Class CCCDataViewSettings
 				Me.txtInfoFiltering.Text &= strCriteriaText
 			End If
 
-			Me.CccHelpButton1.Visible = odr.IncludeInHelp.GetValueOrDefault()
+			Me.FensalixHelpButton1.Visible = odr.IncludeInHelp.GetValueOrDefault()
 			' The help topic is keyed by the data source ID as text. A missing ID gives the
 			' empty Guid's text.
-			Me.CccHelpButton1.HelpTopicURL = osd.DataSourceRow.DataSourceID.GetValueOrDefault().ToString
+			Me.FensalixHelpButton1.HelpTopicURL = osd.DataSourceRow.DataSourceID.GetValueOrDefault().ToString
 
 			txtCurrentContext.Text = GetCurrentScreenDescription()
 
@@ -472,8 +472,8 @@ Partial Public Class CCCDataViewSettings
 	Private Function GetCurrentScreenDescription() As String
 		GetCurrentScreenDescription = m_ContextName
 		Dim dlkpScreen As CCC_ScreenDataTable = Nothing
-		If ViewContextCccField.Lookup IsNot Nothing Then
-			dlkpScreen = TryCast(ViewContextCccField.Lookup.DataTable, CCC_ScreenDataTable)
+		If ViewContextFensalixField.Lookup IsNot Nothing Then
+			dlkpScreen = TryCast(ViewContextFensalixField.Lookup.DataTable, CCC_ScreenDataTable)
 		End If
 
 		If dlkpScreen IsNot Nothing Then

@@ -1,6 +1,6 @@
 Imports EvlaVan.TorbeRel.VallaDor
 
-Partial Public Class CCCDataViewSettings
+Partial Public Class FENSALIXDataViewSettings
     Inherits CCCDataViewSettingsInner
 
     ''' <summary>
@@ -41,7 +41,7 @@ Partial Public Class CCCDataViewSettings
         End If
     End Sub
 
-    Private Sub SortOrderUpDown_UpDown(sender As Object, e As CCCUpDown.CCCUpDownEventArgs) Handles SortOrderUpDown.UpDown
+    Private Sub SortOrderUpDown_UpDown(sender As Object, e As CCCUpDown.FENSALIXUpDownEventArgs) Handles SortOrderUpDown.UpDown
         SetAsEdited()
         'save the grid colum info automatically as being customised
         If grdSortOrder.RecordCount > 1 Then
@@ -52,7 +52,7 @@ Partial Public Class CCCDataViewSettings
     ''' <summary>
     ''' The grid position is saved before the rebuild and restored to the nearest row afterwards.
     ''' </summary>
-    Private Sub ctlAllocSort_AllocateUnallocate(sender As Object, e As CCCAllocateUnallocate.CCCAllocateUnallocateEventArgs) Handles ctlAllocSort.AllocateUnallocate
+    Private Sub ctlAllocSort_AllocateUnallocate(sender As Object, e As CCCAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles ctlAllocSort.AllocateUnallocate
         SetAsEdited()
         If e.Direction = CCCDataSetLibrary.CCCMoveAllocatedRows.MoveRight Then
             Dim i As Integer = GridSortOrderAvailableColumns.grdSearch.DataGrid.Row
@@ -90,7 +90,7 @@ Partial Public Class CCCDataViewSettings
     ''' A double click does the same as allocating to the right.
     ''' </summary>
     Private Sub GridSortOrderAvailableColumns_ColumnDoubleClicked(sender As Object, e As EventArgs) Handles GridSortOrderAvailableColumns.ColumnDoubleClicked
-        Dim CCCAllocateUnallocateEventArgs As New CCCAllocateUnallocate.CCCAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.MoveRight)
+        Dim CCCAllocateUnallocateEventArgs As New CCCAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.MoveRight)
         Me.ctlAllocSort_AllocateUnallocate(sender, CCCAllocateUnallocateEventArgs)
     End Sub
 
@@ -124,11 +124,11 @@ Partial Public Class CCCDataViewSettings
 
     Protected Overridable Sub SetupConditionalFormatting()
         If m_AllowConditionalFormatting = True Then
-            CccDataViewSettings_ConditionalFormattingPanel1.MyDataView = DataSet
+            FensalixDataViewSettings_ConditionalFormattingPanel1.MyDataView = DataSet
         End If
     End Sub
 
-    Private Sub CccDataViewSettings_ConditionalFormattingPanel1_EditedView(sender As Object, e As EventArgs) Handles CccDataViewSettings_ConditionalFormattingPanel1.EditedView
+    Private Sub CccDataViewSettings_ConditionalFormattingPanel1_EditedView(sender As Object, e As EventArgs) Handles FensalixDataViewSettings_ConditionalFormattingPanel1.EditedView
         SetAsEdited()
     End Sub
 
@@ -218,7 +218,7 @@ Partial Public Class CCCDataViewSettings
             OKCommand.CommandDescription = Advice & "."
             OKCommand.CommandName = "Apply Selected"
             OKCommand.IsEnabled = True
-            CccTooltipOKInfo.Tooltip = ""
+            FensalixTooltipOKInfo.Tooltip = ""
         Else
             If SavesChangesToDatabase Then
                 Dim Advice = "Save Current edited Data View Definition to the Database"
@@ -229,7 +229,7 @@ Partial Public Class CCCDataViewSettings
                 OKCommand.CommandName = "Save View"
                 If GetCanSave() = True Then
                     OKCommand.IsEnabled = True
-                    CccTooltipOKInfo.Tooltip = ""
+                    FensalixTooltipOKInfo.Tooltip = ""
                 Else
                     OKCommand.IsEnabled = False
                     Dim Context As String = ""
@@ -241,9 +241,9 @@ Partial Public Class CCCDataViewSettings
                         Context = "My"
                     End If
                     If optViewSaveCurrent.Checked = True Then
-                        CccTooltipOKInfo.Tooltip = "You do not have permission to be able to Edit '" & Context & " Saved Views'"
+                        FensalixTooltipOKInfo.Tooltip = "You do not have permission to be able to Edit '" & Context & " Saved Views'"
                     Else
-                        CccTooltipOKInfo.Tooltip = "You do not have permission to be able to Create New '" & Context & " Saved Views'"
+                        FensalixTooltipOKInfo.Tooltip = "You do not have permission to be able to Create New '" & Context & " Saved Views'"
                     End If
                 End If
             Else
@@ -254,7 +254,7 @@ Partial Public Class CCCDataViewSettings
                 OKCommand.CommandDescription = Advice & "."
                 OKCommand.CommandName = "Apply Changes"
                 OKCommand.IsEnabled = True
-                CccTooltipOKInfo.Tooltip = ""
+                FensalixTooltipOKInfo.Tooltip = ""
             End If
         End If
         ' SetProperties pushes the command changes to the toolbar button.
@@ -493,15 +493,15 @@ Step2:
         If Len(CurrentScreenDescription) > 0 Then
             CurrentScreenDescription = "Current Screen: " & CurrentScreenDescription
         End If
-        CurrentScreenCccTooltip.Tooltip = CurrentScreenDescription
+        CurrentScreenFensalixTooltip.Tooltip = CurrentScreenDescription
         UpdateContext()
         UpdateNewCurrentOptions()
         Dim UserDataTable = CCCObjectFactory.CreateObject(Of CCC_SystemUserDataTable)(Me)
         Dim DefaultDataSet = CCCDataViewDataSet.CreateDataViewDefault(UserDataTable, True)
         Dim l As New CCCLookup(UserDataTable, DefaultDataSet, UserDataTable.SystemUserIDColumn)
-        UserNameCccField.Lookup = l
+        UserNameFensalixField.Lookup = l
         'Add User Defined Screen if contextname exists and is not in the system screen table
-        Dim ScreenDT = TryCast(ViewContextCccField.Lookup.DataTable, CCC_ScreenDataTable)
+        Dim ScreenDT = TryCast(ViewContextFensalixField.Lookup.DataTable, CCC_ScreenDataTable)
         ' A context name that is missing from the screen table is added to the lookup so the
         ' context field can show it.
         If ScreenDT IsNot Nothing AndAlso Len(m_ContextName) > 0 Then
@@ -531,7 +531,7 @@ Step2:
             End If
         ElseIf optViewSettingsSomeoneElse.Checked Then
             ' For another user, the owner is the Guid held in the user name lookup field.
-            DataRow.SystemUserID = CCCDataTypeConverter.Convert(Of Guid)(UserNameCccField.Value)
+            DataRow.SystemUserID = CCCDataTypeConverter.Convert(Of Guid)(UserNameFensalixField.Value)
             DataRow.IsFixed = False
             DataRow.IsSharedView = False
         Else

@@ -75,7 +75,7 @@ Partial Class CCCDatabaseDetailsForm
         '
         'CCC_DatabaseDataTableBindingSource
         '
-        Me.CCC_DatabaseDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_DatabaseDataTable)
+        Me.CCC_DatabaseDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_DatabaseDataTable)
         '
         'fldServerName
         '
@@ -341,11 +341,11 @@ Partial Class CCCDatabaseDetailsForm
     Friend WithEvents fldPassword As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents btnTest As Janus.Windows.EditControls.UIButton
     Friend WithEvents lblTestStatus As System.Windows.Forms.Label
-    Friend WithEvents grpLoginDetails As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
-    Friend WithEvents optWindowsLogin As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-    Friend WithEvents optSQLLogin As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-    Friend WithEvents chkUseCompassDefaultLogin As EvlaVan.TorbeRel.BrivaBex.CCCCheckBox
-    Friend WithEvents grpDBDetails As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
+    Friend WithEvents grpLoginDetails As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
+    Friend WithEvents optWindowsLogin As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+    Friend WithEvents optSQLLogin As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+    Friend WithEvents chkUseCompassDefaultLogin As EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox
+    Friend WithEvents grpDBDetails As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
     Public WithEvents CCC_DatabaseDataTableBindingSource As BindingSource
     Friend WithEvents IsEnabledCccField As CCCField
     Friend WithEvents IsFixedCccField As CCCField

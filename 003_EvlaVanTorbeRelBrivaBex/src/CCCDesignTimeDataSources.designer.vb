@@ -46,7 +46,7 @@ Partial Class CCCDesignTimeDataSources
         Me.grdDataSources.Location = New System.Drawing.Point(3, 3)
         Me.grdDataSources.Name = "grdDataSources"
         Me.grdDataSources.NewRecordCommand.DataEntryFormName = "CCCDataSourceAdd"
-        Me.grdDataSources.SearchPanelType = BrivaBex.CCCWinDataGrid.SearchPanelMode.ModeSearch
+        Me.grdDataSources.SearchPanelType = BrivaBex.FENSALIXWinDataGrid.SearchPanelMode.ModeSearch
         Me.grdDataSources.Size = New System.Drawing.Size(983, 727)
         Me.grdDataSources.TabIndex = 2
         Me.grdDataSources.ViewDetailsCommand.DataEntryFormName = "CCCDataSourceDetailsForm"

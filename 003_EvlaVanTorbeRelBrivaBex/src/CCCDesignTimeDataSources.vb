@@ -454,7 +454,7 @@ Public Class CCCDesignTimeDataSources
                                 Dim tablegen As CCCDataTableGenerator = CCCObjectFactory.CreateObject(Of CCCDataTableGenerator)(Me)
                                 tablegen.initialise(rows(I))
                                 sql = tablegen.GenerateDataTableMetaDataSQL(writer)
-                                CCCbaseSharedReplaceableLibrary(Of BrivaBexDesignTimeLibrary).GetInstance().DataCommandLibrary.CommandExecute(New DataAccess.CCCDataCommandParameters(sql, CommandType.Text, "_CCC_DataSource", Nothing))
+                                CCCbaseSharedReplaceableLibrary(Of BrivaBexDesignTimeLibrary).GetInstance().DataCommandLibrary.CommandExecute(New DataAccess.FENSALIXDataCommandParameters(sql, CommandType.Text, "_CCC_DataSource", Nothing))
                             End If
                         Next
                     Else
@@ -1029,7 +1029,7 @@ Public Class CCCDesignTimeDataSources
                     End With
                 ElseIf frm.optSP.Checked Then
                     Dim selectedObjects As System.Data.DataRow() = frm.GetSelectedDBObjects()
-                    For Each sp As EvlaVan.TorbeRel.VallaDor.CCCDatabaseSchemaDataSet.DBTablesRow In selectedObjects
+                    For Each sp As EvlaVan.TorbeRel.VallaDor.FENSALIXDatabaseSchemaDataSet.DBTablesRow In selectedObjects
                         With DataSourceTable()
                             Dim row As DataSourceAndCodeRow = .NewRow
                             row.DatabaseName = selectedDatabase.LogicalDatabaseName
@@ -1048,7 +1048,7 @@ Public Class CCCDesignTimeDataSources
 
                 Else
                     Dim selectedObjects As System.Data.DataRow() = frm.GetSelectedDBObjects()
-                    For Each t As EvlaVan.TorbeRel.VallaDor.CCCDatabaseSchemaDataSet.DBTablesRow In selectedObjects
+                    For Each t As EvlaVan.TorbeRel.VallaDor.FENSALIXDatabaseSchemaDataSet.DBTablesRow In selectedObjects
                         With DataSourceTable()
                             Dim row As DataSourceAndCodeRow = .NewRow
 

@@ -31,19 +31,19 @@ Partial Class CCCDeveloperContextPanel
         Dim ControlExtensionProperites6 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Dim ControlExtensionProperites7 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Dim ControlExtensionProperites8 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
-        Me.btnSave = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.btnSave = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.ScreenNameCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.CCC_ScreenDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.grpScreenDetails = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
+        Me.grpScreenDetails = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.TypeCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.ScreenCaptionCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-        Me.grdAlternateDataSources = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdAlternateDataSources = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.lblAdditional = New System.Windows.Forms.Label()
         Me.lblNoScreenWarning = New System.Windows.Forms.Label()
         Me.IsPrimaryCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.DataSourceIDCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-        Me.CccGroupBox1 = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.CccTooltip1 = New EvlaVan.TorbeRel.BrivaBex.CCCTooltip()
+        Me.CccGroupBox1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.CccTooltip1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
         CType(Me.CCC_ScreenDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.grpScreenDetails, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpScreenDetails.SuspendLayout()
@@ -77,7 +77,7 @@ Partial Class CCCDeveloperContextPanel
         '
         'CCC_ScreenDataTableBindingSource
         '
-        Me.CCC_ScreenDataTableBindingSource.DataSource = GetType(Global.EvlaVan.TorbeRel.VallaDor.CCC_ScreenDataTable)
+        Me.CCC_ScreenDataTableBindingSource.DataSource = GetType(Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_ScreenDataTable)
         '
         'grpScreenDetails
         '

@@ -970,7 +970,7 @@ Public Class CCCField
     ''' Creates the edit control for the given control type.
     ''' </summary>
     Protected Overridable Function CreateEditControl(ByVal ColumnName As String,
-                                                     ByVal ControlType As VallaDor.CCCFieldType,
+                                                     ByVal ControlType As VallaDor.FENSALIXFieldType,
                                            ByVal LookupType As VallaDor.LookupType?,
                                            ByVal LookupDatabaseLogicalName As String,
                                            ByVal LookupDataSourceName As String,
@@ -1025,7 +1025,7 @@ Public Class CCCField
                     End If
 
                     cmbValue = CCCFieldFactory.CreateEditControl(ColumnName,
-                                                            VallaDor.CCCFieldType.DontShowValue,
+                                                            VallaDor.FENSALIXFieldType.DontShowValue,
                             LookupType,
                             LookupDatabaseLogicalName,
                             LookupDataSourceName,
@@ -1075,7 +1075,7 @@ Public Class CCCField
                         CccSpellCheckButton1.Visible = False
                     End If
                     Return CCCFieldFactory.CreateEditControl(ColumnName,
-                                                            VallaDor.CCCFieldType.DontShowValue,
+                                                            VallaDor.FENSALIXFieldType.DontShowValue,
                             LookupType,
                             LookupDatabaseLogicalName,
                             LookupDataSourceName,
@@ -1561,7 +1561,7 @@ Public Class CCCField
             ' overwritten by the Left assignments below.
             If btnFind Is Nothing Then
 
-                btnFind = New BrivaBex.CCCButton
+                btnFind = New BrivaBex.FENSALIXButton
                 btnFind.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
                 btnFind.Location = New System.Drawing.Point(422, 1)
                 btnFind.Name = "btnFind"

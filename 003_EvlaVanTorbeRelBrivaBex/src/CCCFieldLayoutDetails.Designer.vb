@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCFieldLayoutDetails
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_FieldLayoutRow, EvlaVan.TorbeRel.VallaDor.CCCFieldLayoutDataSet)
+    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_FieldLayoutRow, EvlaVan.TorbeRel.VallaDor.CCCFieldLayoutDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -29,28 +29,28 @@ Partial Class CCCFieldLayoutDetails
         Dim FieldLayoutOrderCccField_ExtenderProperites As Global.EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New Global.EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Dim FieldLayoutAreaIDCccField_ExtenderProperites As Global.EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New Global.EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Dim FieldLayoutSystemIDdCccField_ExtenderProperites As Global.EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New Global.EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
-        Me.tabDetails = New EvlaVan.TorbeRel.BrivaBex.CCCTab()
+        Me.tabDetails = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.UiTabPage1 = New Janus.Windows.UI.Tab.UITabPage()
         Me.ScreenExtraInfoCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-        Me.btnPermissions = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.TooltipFieldLayoutArea = New EvlaVan.TorbeRel.BrivaBex.CCCTooltip()
+        Me.btnPermissions = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.TooltipFieldLayoutArea = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
         Me.pnlFields = New System.Windows.Forms.Panel()
-        Me.btnAddDefault = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.ColumnUpDown = New EvlaVan.TorbeRel.BrivaBex.CCCUpDown()
+        Me.btnAddDefault = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.ColumnUpDown = New EvlaVan.TorbeRel.BrivaBex.FENSALIXUpDown()
         Me.lblDataSource = New System.Windows.Forms.Label()
-        Me.btnPreview = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.ColumnAllocateUnallocate = New EvlaVan.TorbeRel.BrivaBex.CCCAllocateUnallocate()
-        Me.cboDataSources = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnComboSearchable()
-        Me.grdDataSourceColumns = New EvlaVan.TorbeRel.BrivaBex.CCCAvailableColumnListNew()
-        Me.grdFields = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.btnPreview = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.ColumnAllocateUnallocate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXAllocateUnallocate()
+        Me.cboDataSources = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable()
+        Me.grdDataSourceColumns = New EvlaVan.TorbeRel.BrivaBex.FENSALIXAvailableColumnListNew()
+        Me.grdFields = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.IsEnabledCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FieldLayoutOrderCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FieldLayoutAreaIDCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FieldLayoutNameCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.tabGrids = New Janus.Windows.UI.Tab.UITabPage()
-        Me.GridUpDown = New EvlaVan.TorbeRel.BrivaBex.CCCUpDown()
+        Me.GridUpDown = New EvlaVan.TorbeRel.BrivaBex.FENSALIXUpDown()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.grdGrids = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdGrids = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.IsFixedCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.tabDetails, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tabDetails.SuspendLayout()
@@ -368,21 +368,21 @@ Partial Class CCCFieldLayoutDetails
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents tabDetails As EvlaVan.TorbeRel.BrivaBex.CCCTab
+    Friend WithEvents tabDetails As EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
     Friend WithEvents UiTabPage1 As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents FieldLayoutNameCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
-    Friend WithEvents grdFields As EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid
+    Friend WithEvents grdFields As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Friend WithEvents FieldLayoutAreaIDCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
-    Public WithEvents grdDataSourceColumns As EvlaVan.TorbeRel.BrivaBex.CCCAvailableColumnListNew
-    Protected WithEvents ColumnAllocateUnallocate As EvlaVan.TorbeRel.BrivaBex.CCCAllocateUnallocate
-    Friend WithEvents cboDataSources As EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnComboSearchable
+    Public WithEvents grdDataSourceColumns As EvlaVan.TorbeRel.BrivaBex.FENSALIXAvailableColumnListNew
+    Protected WithEvents ColumnAllocateUnallocate As EvlaVan.TorbeRel.BrivaBex.FENSALIXAllocateUnallocate
+    Friend WithEvents cboDataSources As EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable
     Friend WithEvents FieldLayoutOrderCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents IsEnabledCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents pnlFields As System.Windows.Forms.Panel
-    Friend WithEvents TooltipFieldLayoutArea As EvlaVan.TorbeRel.BrivaBex.CCCTooltip
-    Friend WithEvents btnPreview As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents TooltipFieldLayoutArea As EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
+    Friend WithEvents btnPreview As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Friend WithEvents lblDataSource As System.Windows.Forms.Label
-    Friend WithEvents btnPermissions As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents btnPermissions As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Friend WithEvents tabGrids As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents grdGrids As CCCWinDataGrid
     Friend WithEvents Label1 As Label

@@ -251,7 +251,7 @@ Public Class CCCFieldLayoutDetails
 
     Protected Overridable Sub SetUpAvailableColumnList()
 
-        Dim dataSourceID As Guid? = EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of Guid?)(cboDataSources.SelectedValue)
+        Dim dataSourceID As Guid? = EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of Guid?)(cboDataSources.SelectedValue)
 
         If dataSourceID IsNot Nothing Then
 
@@ -305,7 +305,7 @@ Public Class CCCFieldLayoutDetails
 
     End Sub
 
-    Sub ColumnAllocateUnallocate_AllocateUnallocate(sender As Object, e As CCCAllocateUnallocate.CCCAllocateUnallocateEventArgs) Handles ColumnAllocateUnallocate.AllocateUnallocate
+    Sub ColumnAllocateUnallocate_AllocateUnallocate(sender As Object, e As CCCAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles ColumnAllocateUnallocate.AllocateUnallocate
         'Add or Remove Columns
 
         If UserEditPermission Then
@@ -369,7 +369,7 @@ Public Class CCCFieldLayoutDetails
 
     End Sub
 
-    Private Sub ColumnUpDown_UpDown(sender As Object, e As CCCUpDown.CCCUpDownEventArgs) Handles ColumnUpDown.UpDown
+    Private Sub ColumnUpDown_UpDown(sender As Object, e As CCCUpDown.FENSALIXUpDownEventArgs) Handles ColumnUpDown.UpDown
 
         If UserEditPermission Then
             Dim r As CCC_FieldLayoutFieldRow = TryCast(grdFields.SelectedRow, CCC_FieldLayoutFieldRow)
@@ -651,7 +651,7 @@ Public Class CCCFieldLayoutDetails
 
     End Sub
 
-    Private Sub GridUpDown_UpDown(sender As Object, e As CCCUpDown.CCCUpDownEventArgs) Handles GridUpDown.UpDown
+    Private Sub GridUpDown_UpDown(sender As Object, e As CCCUpDown.FENSALIXUpDownEventArgs) Handles GridUpDown.UpDown
         If UserEditPermission Then
             Dim t As CCC_FieldLayoutGridDataTable = grdGrids.GetTable(Of CCC_FieldLayoutGridDataTable)()
             ' Grids are reordered by TabOrder across the whole list, not per tab.

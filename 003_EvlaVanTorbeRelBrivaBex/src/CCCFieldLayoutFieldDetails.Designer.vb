@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCFieldLayoutFieldDetails
-    Inherits CCCbaseDetailsForm(Of TorbeRel.VallaDor.CCC_FieldLayoutFieldRow, TorbeRel.VallaDor.CCCFieldLayoutDataSet)
+    Inherits CCCbaseDetailsForm(Of TorbeRel.VallaDor.FENSALIX_FieldLayoutFieldRow, TorbeRel.VallaDor.CCCFieldLayoutDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -34,16 +34,16 @@ Partial Class CCCFieldLayoutFieldDetails
         Me.KeepOnPreviousLineCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.IsRequiredFieldCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.IsReadOnlyFieldCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-        Me.grpDataSourceColumnOverride = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.grpWidthType = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.optWidthAuto = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.optWidth100 = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
+        Me.grpDataSourceColumnOverride = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.grpWidthType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.optWidthAuto = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optWidth100 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
         Me.OverrideCaptionCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-        Me.grpType = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.optTypeIsSpace = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.optTypeIsField = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
+        Me.grpType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.optTypeIsSpace = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optTypeIsField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
         Me.lblDataSourceColumnName = New System.Windows.Forms.Label()
-        Me.cboDataSourceColumnName = New EvlaVan.TorbeRel.BrivaBex.CCCAvailableColumnComboNew()
+        Me.cboDataSourceColumnName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXAvailableColumnComboNew()
         Me.TabNameCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.grpDataSourceColumnOverride, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpDataSourceColumnOverride.SuspendLayout()
@@ -220,7 +220,7 @@ Partial Class CCCFieldLayoutFieldDetails
         'TabNameCccField
         '
         Me.TabNameCccField.ColumnNameForBinding = "TabName"
-        Me.TabNameCccField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType.ComboBoxSearchable
+        Me.TabNameCccField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType.ComboBoxSearchable
         Me.TabNameCccField.CustomDataControlTooltipTextShowIcon = True
         Me.TabNameCccField.KeepNotInListValueOnLeave = True
         Me.TabNameCccField.Location = New System.Drawing.Point(6, 13)

@@ -28,9 +28,9 @@ Partial Class CCCHelpTopicContextDetailsForm
         Dim ContextNameCccFieldProps As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites
         Me.HelpTopicIDCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField
         Me.ContextNameCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField
-        Me.grpContextFilter = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
-        Me.optAll = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-        Me.optContext = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+        Me.grpContextFilter = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
+        Me.optAll = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+        Me.optContext = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         CType(Me.grpContextFilter, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpContextFilter.SuspendLayout()
         Me.SuspendLayout()
@@ -116,7 +116,7 @@ Partial Class CCCHelpTopicContextDetailsForm
 
     Friend WithEvents HelpTopicIDCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents ContextNameCccField As EvlaVan.TorbeRel.BrivaBex.CCCField
-    Friend WithEvents grpContextFilter As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
-    Friend WithEvents optAll As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
-    Friend WithEvents optContext As EvlaVan.TorbeRel.BrivaBex.CCCRadioButton
+    Friend WithEvents grpContextFilter As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
+    Friend WithEvents optAll As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
+    Friend WithEvents optContext As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
 End Class

@@ -22,10 +22,10 @@ Partial Class CCCHistoricalSnapshotsForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim ControlExtensionProperites2 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites
+        Dim ControlExtensionProperites2 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites
         Me.Label4 = New System.Windows.Forms.Label
-        Me.grdTimebasedSnapshot = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid
-        Me.btnClose = New BrivaBex.CCCButton
+        Me.grdTimebasedSnapshot = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
+        Me.btnClose = New BrivaBex.FENSALIXButton
         Me.SuspendLayout()
         '
         'Label4
@@ -88,6 +88,6 @@ Partial Class CCCHistoricalSnapshotsForm
 
     End Sub
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Public WithEvents grdTimebasedSnapshot As EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid
-    Friend WithEvents btnClose As BrivaBex.CCCButton
+    Public WithEvents grdTimebasedSnapshot As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
+    Friend WithEvents btnClose As BrivaBex.FENSALIXButton
 End Class

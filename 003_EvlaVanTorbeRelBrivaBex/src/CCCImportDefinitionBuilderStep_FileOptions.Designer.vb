@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCImportDefinitionBuilderStep_FileOptions
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCBaseWizardStep
+    Inherits EvlaVan.TorbeRel.BrivaBex.FENSALIXBaseWizardStep
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -25,28 +25,28 @@ Partial Class CCCImportDefinitionBuilderStep_FileOptions
         Me.components = New System.ComponentModel.Container()
         Dim cboImportSourceType_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CCCImportDefinitionBuilderStep_FileOptions))
-        Me.grpFileType = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.optMultipleLine = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.optSingleLine = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.CccFileOptions_FileType1 = New EvlaVan.TorbeRel.BrivaBex.CCCFileOptions_FileType()
-        Me.OLEDBType_Connection = New EvlaVan.TorbeRel.BrivaBex.CCCFileOptions_OLEDBType()
-        Me.grpImportSource = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.CccRequiredFieldIcon1 = New EvlaVan.TorbeRel.BrivaBex.CCCRequiredFieldIcon()
-        Me.cboImportSourceType = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnCombo()
+        Me.grpFileType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.optMultipleLine = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optSingleLine = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.CccFileOptions_FileType1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileOptions_FileType()
+        Me.OLEDBType_Connection = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileOptions_OLEDBType()
+        Me.grpImportSource = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.CccRequiredFieldIcon1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon()
+        Me.cboImportSourceType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo()
         Me.lblImportSourceType = New System.Windows.Forms.Label()
-        Me.chkIsFixed = New EvlaVan.TorbeRel.BrivaBex.CCCCheckBox()
-        Me.grpAdvanced = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.chkAllowMultipleFilesPerSession = New EvlaVan.TorbeRel.BrivaBex.CCCCheckBox()
-        Me.grpWhenImporting = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.optWhenImportingUserCannotModifyConnectionString = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.optWhenImportingAllowUserToModifyConnectionString = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.optWhenImportingPromptForConnection = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.grpDevelopmentEnvironmentOnly = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.txtOptionPanel = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
+        Me.chkIsFixed = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox()
+        Me.grpAdvanced = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.chkAllowMultipleFilesPerSession = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox()
+        Me.grpWhenImporting = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.optWhenImportingUserCannotModifyConnectionString = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optWhenImportingAllowUserToModifyConnectionString = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optWhenImportingPromptForConnection = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.grpDevelopmentEnvironmentOnly = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.txtOptionPanel = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txtCustomController = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
-        Me.chkCustomController = New EvlaVan.TorbeRel.BrivaBex.CCCCheckBox()
-        Me.CccFileOptions_XmlType1 = New EvlaVan.TorbeRel.BrivaBex.CCCFileOptions_XmlType()
+        Me.txtCustomController = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
+        Me.chkCustomController = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox()
+        Me.CccFileOptions_XmlType1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileOptions_XmlType()
         CType(Me.grpFileType, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpFileType.SuspendLayout()
         CType(Me.grpImportSource, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -344,5 +344,5 @@ Partial Class CCCImportDefinitionBuilderStep_FileOptions
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents CccFileOptions_XmlType1 As CCCFileOptions_XmlType
     Friend WithEvents chkAllowMultipleFilesPerSession As CCCCheckBox
-    Friend WithEvents CccRequiredFieldIcon1 As EvlaVan.TorbeRel.BrivaBex.CCCRequiredFieldIcon
+    Friend WithEvents CccRequiredFieldIcon1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon
 End Class

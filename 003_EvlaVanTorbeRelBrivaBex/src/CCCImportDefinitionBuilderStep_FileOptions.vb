@@ -14,7 +14,7 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
         End Get
     End Property
 
-    Public ReadOnly Property MyImportDefinition() As Global.EvlaVan.TorbeRel.VallaDor.CCCFileImportDefinitionDataSet
+    Public ReadOnly Property MyImportDefinition() As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXFileImportDefinitionDataSet
         Get
             Return Me.MyWizard.ImportDefinition
         End Get

@@ -25,19 +25,19 @@ Partial Class CCCImportDefinitionBuilder_XmlLineFormat
         Me.components = New System.ComponentModel.Container()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.lblFieldMappings = New System.Windows.Forms.Label()
-        Me.grdField = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
-        Me.CccTooltip1 = New EvlaVan.TorbeRel.BrivaBex.CCCTooltip()
+        Me.grdField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
+        Me.CccTooltip1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
         Me.grpImportLineOptions = New Janus.Windows.EditControls.UIGroupBox()
-        Me.ImportDataSourceDestinationPicker = New EvlaVan.TorbeRel.BrivaBex.CCCImportDataSourceDestinationPicker()
+        Me.ImportDataSourceDestinationPicker = New EvlaVan.TorbeRel.BrivaBex.FENSALIXImportDataSourceDestinationPicker()
         Me.CCC_FileImportDefinition_LineFormatDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.cfcTableFormatDescription = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.lblTableFormatName = New System.Windows.Forms.Label()
         Me.grpOLEDBSource = New Janus.Windows.EditControls.UIGroupBox()
-        Me.CccGroupBox1 = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
+        Me.CccGroupBox1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.XmlTopParentElementCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.XmlXpathForRecordCccField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
-        Me.grpDevelopmentEnvironmentOnly = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
+        Me.grpDevelopmentEnvironmentOnly = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.txtCustomParser = New Janus.Windows.GridEX.EditControls.EditBox()
         Me.chkCustomParser = New Janus.Windows.EditControls.UICheckBox()
         Me.TableLayoutPanel1.SuspendLayout()
@@ -147,7 +147,7 @@ Partial Class CCCImportDefinitionBuilder_XmlLineFormat
         '
         'CCC_FileImportDefinition_LineFormatDataTableBindingSource
         '
-        Me.CCC_FileImportDefinition_LineFormatDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatDataTable)
+        Me.CCC_FileImportDefinition_LineFormatDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatDataTable)
         '
         'TableLayoutPanel2
         '
@@ -172,7 +172,7 @@ Partial Class CCCImportDefinitionBuilder_XmlLineFormat
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cfcTableFormatDescription.AutoWidth = False
         Me.cfcTableFormatDescription.CaptionOverride = Nothing
-        Me.cfcTableFormatDescription.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType._String
+        Me.cfcTableFormatDescription.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType._String
         Me.cfcTableFormatDescription.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.CCC_FileImportDefinition_LineFormatDataTableBindingSource, "Description", True))
         Me.cfcTableFormatDescription.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cfcTableFormatDescription.Location = New System.Drawing.Point(0, 16)
@@ -222,7 +222,7 @@ Partial Class CCCImportDefinitionBuilder_XmlLineFormat
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.XmlTopParentElementCccField.AutoWidth = False
         Me.XmlTopParentElementCccField.CaptionOverride = Nothing
-        Me.XmlTopParentElementCccField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType._String
+        Me.XmlTopParentElementCccField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType._String
         Me.XmlTopParentElementCccField.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.CCC_FileImportDefinition_LineFormatDataTableBindingSource, "XmlTopParentElement", True))
         Me.XmlTopParentElementCccField.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.XmlTopParentElementCccField.LabelWidth = 169
@@ -238,7 +238,7 @@ Partial Class CCCImportDefinitionBuilder_XmlLineFormat
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.XmlXpathForRecordCccField.AutoWidth = False
         Me.XmlXpathForRecordCccField.CaptionOverride = Nothing
-        Me.XmlXpathForRecordCccField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType._String
+        Me.XmlXpathForRecordCccField.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType._String
         Me.XmlXpathForRecordCccField.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.CCC_FileImportDefinition_LineFormatDataTableBindingSource, "XmlXpathForRecord", True))
         Me.XmlXpathForRecordCccField.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.XmlXpathForRecordCccField.IsRequiredFieldOverride = True

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCIndicatorSelectionDetailsForm
-    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_Report_Column_IndicatorIconRow, EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
+    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_Column_IndicatorIconRow, EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -32,63 +32,63 @@ Partial Class CCCMessageBuilderStep_EmailLayout
         Me.pnlTextContainer = New System.Windows.Forms.Panel()
         Me.HtmlTextBox1 = New EvlaVan.TorbeRel.BrivaBex.HTMLEditBox()
         Me.txtPlainText = New EvlaVan.TorbeRel.BrivaBex.PlainTextEditBox()
-        Me.CccTab1 = New EvlaVan.TorbeRel.BrivaBex.CCCTab()
+        Me.CccTab1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pagMessageDetails = New Janus.Windows.UI.Tab.UITabPage()
         Me.tblPanelButtons = New System.Windows.Forms.TableLayoutPanel()
         Me.lblCommand = New System.Windows.Forms.Label()
         Me.lblField = New System.Windows.Forms.Label()
         Me.btnAddDataField = New Janus.Windows.EditControls.UIButton()
-        Me.cboDataField = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnComboSearchable()
-        Me.cboCommand = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnComboSearchable()
+        Me.cboDataField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable()
+        Me.cboCommand = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable()
         Me.btnAddSection = New Janus.Windows.EditControls.UIButton()
         Me.btnAddCommand = New Janus.Windows.EditControls.UIButton()
-        Me.btnSubReports = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.CccRequiredFieldIcon2 = New EvlaVan.TorbeRel.BrivaBex.CCCRequiredFieldIcon()
-        Me.CccRequiredFieldIcon1 = New EvlaVan.TorbeRel.BrivaBex.CCCRequiredFieldIcon()
+        Me.btnSubReports = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.CccRequiredFieldIcon2 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon()
+        Me.CccRequiredFieldIcon1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon()
         Me.chkSendMeAnEmailOnError = New Janus.Windows.EditControls.UICheckBox()
         Me.chkIncludeSignature = New Janus.Windows.EditControls.UICheckBox()
-        Me.btnSubject = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.btnToAddress = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.btnSubject = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.btnToAddress = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.txtEmailSubject = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
+        Me.txtEmailSubject = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.lblToAddress = New System.Windows.Forms.Label()
-        Me.txtToAddress = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
+        Me.txtToAddress = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.pagAdvanced = New Janus.Windows.UI.Tab.UITabPage()
-        Me.CccFileAttachmentPicker1 = New EvlaVan.TorbeRel.BrivaBex.CCCFileAttachmentPicker()
-        Me.CccRequiredFieldIcon3 = New EvlaVan.TorbeRel.BrivaBex.CCCRequiredFieldIcon()
-        Me.btnFromAddress = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.CccFileAttachmentPicker1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileAttachmentPicker()
+        Me.CccRequiredFieldIcon3 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon()
+        Me.btnFromAddress = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.cboFromEmailAddress = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnCombo()
-        Me.btnBCCAddress = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.txtBCC = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
-        Me.btnCCAddress = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.cboFromEmailAddress = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo()
+        Me.btnBCCAddress = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.txtBCC = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
+        Me.btnCCAddress = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.txtCC = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
+        Me.txtCC = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.btnImportEmail = New Janus.Windows.EditControls.UIButton()
         Me.btnExportEmail = New Janus.Windows.EditControls.UIButton()
         Me.chkCcUser = New Janus.Windows.EditControls.UICheckBox()
-        Me.grpEmailFormat = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
+        Me.grpEmailFormat = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.UiRadioButton2 = New Janus.Windows.EditControls.UIRadioButton()
         Me.UiRadioButton3 = New Janus.Windows.EditControls.UIRadioButton()
         Me.pagEnvelopeDetails = New Janus.Windows.UI.Tab.UITabPage()
-        Me.CccFileAttachmentPicker2 = New EvlaVan.TorbeRel.BrivaBex.CCCFileAttachmentPicker()
+        Me.CccFileAttachmentPicker2 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileAttachmentPicker()
         Me.chkSendMeAnEmailOnError_Envelope = New Janus.Windows.EditControls.UICheckBox()
         Me.chkIncludeSignature_Envelope = New Janus.Windows.EditControls.UICheckBox()
         Me.tblPanelButtons_Envelope = New System.Windows.Forms.TableLayoutPanel()
         Me.lblCommand_Envelope = New System.Windows.Forms.Label()
         Me.lblField_Envelope = New System.Windows.Forms.Label()
         Me.btnAddDataField_Envelope = New Janus.Windows.EditControls.UIButton()
-        Me.cboDataField_Envelope = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnComboSearchable()
-        Me.cboCommand_Envelope = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnComboSearchable()
+        Me.cboDataField_Envelope = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable()
+        Me.cboCommand_Envelope = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable()
         Me.btnAddSection_Envelope = New Janus.Windows.EditControls.UIButton()
         Me.btnAddCommand_Envelope = New Janus.Windows.EditControls.UIButton()
-        Me.btnSubReports_Envelope = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.CccRequiredFieldIcon2_Envelope = New EvlaVan.TorbeRel.BrivaBex.CCCRequiredFieldIcon()
-        Me.btnSubject_Envelope = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.btnSubReports_Envelope = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.CccRequiredFieldIcon2_Envelope = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon()
+        Me.btnSubject_Envelope = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txtEmailSubject_Envelope = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
-        Me.grpEmailFormat_Envelope = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
+        Me.txtEmailSubject_Envelope = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
+        Me.grpEmailFormat_Envelope = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.UiRadioButton2_Envelope = New Janus.Windows.EditControls.UIRadioButton()
         Me.UiRadioButton3_Envelope = New Janus.Windows.EditControls.UIRadioButton()
         Me.TopRebar1 = New Janus.Windows.UI.CommandBars.UIRebar()
@@ -1043,17 +1043,17 @@ Partial Class CCCMessageBuilderStep_EmailLayout
     Friend WithEvents CccTab1 As CCCTab
     Friend WithEvents pagMessageDetails As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents txtEmailSubject As EvlaVan.TorbeRel.BrivaBex.CCCEditBox
+    Friend WithEvents txtEmailSubject As EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox
     Friend WithEvents lblToAddress As System.Windows.Forms.Label
-    Friend WithEvents txtToAddress As EvlaVan.TorbeRel.BrivaBex.CCCEditBox
+    Friend WithEvents txtToAddress As EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox
     Friend WithEvents pagAdvanced As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents btnImportEmail As Janus.Windows.EditControls.UIButton
     Friend WithEvents btnExportEmail As Janus.Windows.EditControls.UIButton
     Public WithEvents chkCcUser As Janus.Windows.EditControls.UICheckBox
-    Public WithEvents txtBCC As EvlaVan.TorbeRel.BrivaBex.CCCEditBox
+    Public WithEvents txtBCC As EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox
     Public WithEvents Label3 As System.Windows.Forms.Label
     Public WithEvents Label4 As System.Windows.Forms.Label
-    Public WithEvents txtCC As EvlaVan.TorbeRel.BrivaBex.CCCEditBox
+    Public WithEvents txtCC As EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox
     Friend WithEvents grpEmailFormat As CCCGroupBox
     Friend WithEvents UiRadioButton2 As Janus.Windows.EditControls.UIRadioButton
     Friend WithEvents UiRadioButton3 As Janus.Windows.EditControls.UIRadioButton
@@ -1062,7 +1062,7 @@ Partial Class CCCMessageBuilderStep_EmailLayout
     Friend WithEvents HtmlTextBox1 As EvlaVan.TorbeRel.BrivaBex.HTMLEditBox
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents btnToAddress As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents btnToAddress As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Public WithEvents UiCommandManager1 As Janus.Windows.UI.CommandBars.UICommandManager
     Friend WithEvents BottomRebar1 As Janus.Windows.UI.CommandBars.UIRebar
     Friend WithEvents TopRebar1 As Janus.Windows.UI.CommandBars.UIRebar
@@ -1073,20 +1073,20 @@ Partial Class CCCMessageBuilderStep_EmailLayout
     Friend WithEvents AddWithFormat As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents Add1 As Janus.Windows.UI.CommandBars.UICommand
     Friend WithEvents AddWithFormat1 As Janus.Windows.UI.CommandBars.UICommand
-    Friend WithEvents btnSubject As EvlaVan.TorbeRel.BrivaBex.CCCButton
-    Friend WithEvents btnCCAddress As EvlaVan.TorbeRel.BrivaBex.CCCButton
-    Friend WithEvents btnBCCAddress As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents btnSubject As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
+    Friend WithEvents btnCCAddress As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
+    Friend WithEvents btnBCCAddress As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Friend WithEvents chkIncludeSignature As Janus.Windows.EditControls.UICheckBox
     Public WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents cboFromEmailAddress As EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnCombo
-    Friend WithEvents btnFromAddress As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents cboFromEmailAddress As EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo
+    Friend WithEvents btnFromAddress As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Friend WithEvents chkSendMeAnEmailOnError As Janus.Windows.EditControls.UICheckBox
     Friend WithEvents CccRequiredFieldIcon2 As CCCRequiredFieldIcon
     Friend WithEvents CccRequiredFieldIcon1 As CCCRequiredFieldIcon
     Friend WithEvents CccRequiredFieldIcon3 As CCCRequiredFieldIcon
     Friend WithEvents btnAddDataField As Janus.Windows.EditControls.UIButton
     Friend WithEvents cboDataField As CCCMultiColumnComboSearchable
-    Friend WithEvents btnSubReports As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents btnSubReports As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Friend WithEvents btnAddCommand As Janus.Windows.EditControls.UIButton
     Friend WithEvents btnAddSection As Janus.Windows.EditControls.UIButton
     Friend WithEvents cboCommand As CCCMultiColumnComboSearchable

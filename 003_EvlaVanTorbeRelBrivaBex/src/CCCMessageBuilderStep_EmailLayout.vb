@@ -1262,7 +1262,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
 
         'Now populate the rowtable                       
 
-        ccc_filestore = New EvlaVan.TorbeRel.BrivaBex.CCCFileAttachmentPicker
+        ccc_filestore = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileAttachmentPicker
         If MyReportDefinition.ReportRow.IsEnvelope Then
             ccc_filestore = CccFileAttachmentPicker2
         Else

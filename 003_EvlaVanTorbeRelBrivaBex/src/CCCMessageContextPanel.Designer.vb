@@ -23,7 +23,7 @@ Partial Class CCCMessageContextPanel
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CCCMessageContextPanel))
-        Me.btnOtherCmd = New EvlaVan.TorbeRel.BrivaBex.CCCMultiCommandButton()
+        Me.btnOtherCmd = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiCommandButton()
         Me.SuspendLayout()
         '
         'btnCentral
@@ -64,7 +64,7 @@ Partial Class CCCMessageContextPanel
         Me.PerformLayout()
 
     End Sub
-    Public WithEvents btnOtherCmd As BrivaBex.CCCMultiCommandButton
+    Public WithEvents btnOtherCmd As BrivaBex.FENSALIXMultiCommandButton
 
 
 End Class

@@ -2,7 +2,7 @@ Imports Janus.Windows.EditControls
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCMessageSenderStep_PreviewData
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCBaseWizardStep
+    Inherits EvlaVan.TorbeRel.BrivaBex.FENSALIXBaseWizardStep
 
     'Component overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,7 +21,7 @@ Partial Class CCCMessageSenderStep_PreviewData
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.grdData = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdData = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.btnExcludeSentData = New Janus.Windows.EditControls.UIButton()
         Me.lblOnlineOfflineInfo = New System.Windows.Forms.Label()
         Me.btnExcludeSentPeople = New Janus.Windows.EditControls.UIButton()

@@ -19,9 +19,9 @@ Partial Class CCCMessageSenderStep_PreviewNotifications
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.grdNotifications = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdNotifications = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.lblPreviewRows = New System.Windows.Forms.Label()
-        Me.UpDownPreviewLines = New EvlaVan.TorbeRel.BrivaBex.CCCIntegerUpDown()
+        Me.UpDownPreviewLines = New EvlaVan.TorbeRel.BrivaBex.FENSALIXIntegerUpDown()
         Me.SuspendLayout()
         '
         'grdNotifications

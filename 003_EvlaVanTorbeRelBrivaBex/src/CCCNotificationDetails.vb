@@ -143,7 +143,7 @@ Public Class CCCNotificationDetails
     End Sub
 
     Protected Overridable Sub OpenURL(strUrl As String)
-        Call BrivaBex.CCCShellLibrary.OpenFile(strUrl)
+        Call BrivaBex.FENSALIXShellLibrary.OpenFile(strUrl)
     End Sub
 
 End Class

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCOtherDataDeleteConfigurationPanel
-    Inherits CCCbaseActionConfigurationPanel(Of EvlaVan.TorbeRel.VallaDor.CCCOtherDataDeleteActionData)
+    Inherits CCCbaseActionConfigurationPanel(Of EvlaVan.TorbeRel.VallaDor.FENSALIXOtherDataDeleteActionData)
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

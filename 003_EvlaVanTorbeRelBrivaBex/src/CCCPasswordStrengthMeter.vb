@@ -56,7 +56,7 @@ Public Class CCCPasswordStrengthMeter
 
     Private Sub UpdateStrength()
 
-        m_intPasswordScore = VallaDor.CCCPasswordQualityLibrary.FindPasswordScore(m_strUsername, _
+        m_intPasswordScore = VallaDor.FENSALIXPasswordQualityLibrary.FindPasswordScore(m_strUsername, _
                                                                       m_strPassword)
 
         ' The score goes straight into the bar, so it must stay within the bar's range (0 to 100

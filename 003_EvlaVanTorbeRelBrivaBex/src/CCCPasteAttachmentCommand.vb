@@ -28,7 +28,7 @@ Public Class CCCPasteAttachmentCommand
         CCCCheck.CheckCondition(LinkedDataRow.Table.PrimaryKey.Length = 1, "This class only supports 1 primary key")
 
         'add the attachments. if any errors occur then advise the user...
-        Dim BrokenRules As EvlaVan.TorbeRel.VallaDor.CCCBrokenRulesList
+        Dim BrokenRules As EvlaVan.TorbeRel.VallaDor.FENSALIXBrokenRulesList
 
         BrokenRules = CCCAttachmentLibrary.AddAttachmentsFromClipboard(LinkedDataRow)
 

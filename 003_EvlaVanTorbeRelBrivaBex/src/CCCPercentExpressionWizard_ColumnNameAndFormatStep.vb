@@ -1,7 +1,7 @@
 Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class CCCPercentExpressionWizard_ColumnNameAndFormatStep
-    Inherits BrivaBex.CCCBaseWizardStep
+    Inherits BrivaBex.FENSALIXBaseWizardStep
 
     ''' <summary>
     ''' Sample value for the preview only. With two decimals it shows as 49.70%, whether the format

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCPermissionActionDetails
-    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_Permission_ObjectActionRow, VallaDor.CCCPermissionObjectDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_Permission_ObjectActionRow, VallaDor.FENSALIXPermissionObjectDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -36,14 +36,14 @@ Partial Class CCCPermissionActionDetails
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.grdObjectGroups = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdObjectGroups = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.Panel4 = New System.Windows.Forms.Panel()
-        Me.grdUserGroups = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdUserGroups = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.AllocUnAllocPermission = New EvlaVan.TorbeRel.BrivaBex.CCCAllocateUnallocate()
+        Me.AllocUnAllocPermission = New EvlaVan.TorbeRel.BrivaBex.FENSALIXAllocateUnallocate()
         Me.pagUsers = New Janus.Windows.UI.Tab.UITabPage()
         Me.lblUsersOutOfDate = New System.Windows.Forms.Label()
-        Me.grdUsers = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdUsers = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.lblUsers = New System.Windows.Forms.Label()
         Me.CccFielDescription = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.tabObject, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -103,7 +103,7 @@ Partial Class CCCPermissionActionDetails
         '
         'CCC_Permission_ObjectActionDataTableBindingSource
         '
-        Me.CCC_Permission_ObjectActionDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_Permission_ObjectActionDataTable)
+        Me.CCC_Permission_ObjectActionDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_Permission_ObjectActionDataTable)
         '
         'fldIsFixed
         '

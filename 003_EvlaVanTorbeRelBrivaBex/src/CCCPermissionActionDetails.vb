@@ -116,7 +116,7 @@ Public Class CCCPermissionActionDetails
 
     End Sub
 
-    Protected Friend Overrides Function StoreChangesIfValid(IgnoreDataConflicts As Boolean) As VallaDor.CCCBrokenRulesList
+    Protected Friend Overrides Function StoreChangesIfValid(IgnoreDataConflicts As Boolean) As VallaDor.FENSALIXBrokenRulesList
         Dim MyBrokenRulesList As CCCBrokenRulesList = MyBase.StoreChangesIfValid(IgnoreDataConflicts)
 
         ' The permission cache is reset only when the rules pass and the save really goes to the
@@ -211,7 +211,7 @@ Public Class CCCPermissionActionDetails
 
     End Sub
 
-    Private Sub AllocUnAllocPermission_AllocateUnallocate(sender As Object, e As CCCAllocateUnallocate.CCCAllocateUnallocateEventArgs) Handles AllocUnAllocPermission.AllocateUnallocate
+    Private Sub AllocUnAllocPermission_AllocateUnallocate(sender As Object, e As CCCAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles AllocUnAllocPermission.AllocateUnallocate
         Dim Table As CCC_Permission_GroupObjectActionDataTable
 
         Table = CCCObjectFactory.CreateObject(Of CCC_Permission_GroupObjectActionDataTable)

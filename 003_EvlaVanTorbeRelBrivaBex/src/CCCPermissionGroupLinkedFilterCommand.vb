@@ -42,7 +42,7 @@ Public Class CCCPermissionGroupLinkedFilterCommand
     Return "Filter to only show users that are allocated to the selected permission groups."
   End Function
 
-  Protected Overrides Function GetLinkedFilterFormDataViewDataSet(ByVal Table As EvlaVan.TorbeRel.VallaDor.CCCDataTable) As EvlaVan.TorbeRel.VallaDor.CCCDataViewDataSet
+  Protected Overrides Function GetLinkedFilterFormDataViewDataSet(ByVal Table As EvlaVan.TorbeRel.VallaDor.CCCDataTable) As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet
     Dim ds As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(Table)
     ds.Columns.AddPKColumns()
     Dim data As CCC_Permission_GroupDataTable = DirectCast(Table, CCC_Permission_GroupDataTable)

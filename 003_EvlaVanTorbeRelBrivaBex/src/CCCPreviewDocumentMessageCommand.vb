@@ -12,8 +12,8 @@ Public Class CCCPreviewDocumentMessageCommand
     End Sub
 
     Protected Overrides Sub ExecuteInnerCore(ByVal Report As VallaDor.CCCReportDataSet, _
-                                            ByVal UserViewReport As VallaDor.CCCDataViewDataSet, _
-                                            ByVal UserViewDataSource As VallaDor.CCCDataViewDataSet, _
+                                            ByVal UserViewReport As VallaDor.FENSALIXDataViewDataSet, _
+                                            ByVal UserViewDataSource As VallaDor.FENSALIXDataViewDataSet, _
                                             ByVal ctl As Control)
         CCCReportLibrary.QuickPreviewDocumentMessage(Report, UserViewReport, UserViewDataSource, ctl)
     End Sub
@@ -21,9 +21,9 @@ Public Class CCCPreviewDocumentMessageCommand
     Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.CCCReportDataSet)
         MyBase.LogFeatureUsage(Report)
 
-        With VallaDor.CCCObjectFactory.CreateObject(Of VallaDor.CCCFeatureUsageLibrary)(Me)
-            .StartTime = VallaDor.CCCDateTimeLibrary.Now
-            .EndTime = VallaDor.CCCDateTimeLibrary.Now
+        With VallaDor.FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIXFeatureUsageLibrary)(Me)
+            .StartTime = VallaDor.FENSALIXDateTimeLibrary.Now
+            .EndTime = VallaDor.FENSALIXDateTimeLibrary.Now
             ' Start and end are both taken at call time. Report must hold at least one Report row,
             ' or Item(0) throws.
             .LogFeatureUsage(Report.Report.Item(0).ReportName, _
@@ -40,7 +40,7 @@ Public Class CCCPreviewDocumentMessageCommand
             ' is read, and a null hides the command.
             blnVisible = blnVisible AndAlso IsMessage _
                 AndAlso Toolbar.ReportDataRow.IsDocument.HasValue AndAlso Toolbar.ReportDataRow.IsDocument.Value _
-                      AndAlso VallaDor.CCCFeatures.IsMessagingEnabled
+                      AndAlso VallaDor.FENSALIXFeatures.IsMessagingEnabled
         Else
             blnVisible = False
         End If

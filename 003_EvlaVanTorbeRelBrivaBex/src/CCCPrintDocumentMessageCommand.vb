@@ -12,8 +12,8 @@ Public Class CCCPrintDocumentMessageCommand
     End Sub
 
     Protected Overrides Sub ExecuteInnerCore(ByVal Report As VallaDor.CCCReportDataSet, _
-                                             ByVal UserViewReport As VallaDor.CCCDataViewDataSet, _
-                                             ByVal UserViewDataSource As VallaDor.CCCDataViewDataSet, _
+                                             ByVal UserViewReport As VallaDor.FENSALIXDataViewDataSet, _
+                                             ByVal UserViewDataSource As VallaDor.FENSALIXDataViewDataSet, _
                                              ByVal ctl As Control)
         CCCReportLibrary.QuickPrintDocumentMessage(Report, UserViewReport, UserViewDataSource, ctl)
     End Sub
@@ -21,9 +21,9 @@ Public Class CCCPrintDocumentMessageCommand
     Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.CCCReportDataSet)
         MyBase.LogFeatureUsage(Report)
 
-        With VallaDor.CCCObjectFactory.CreateObject(Of VallaDor.CCCFeatureUsageLibrary)(Me)
-            .StartTime = VallaDor.CCCDateTimeLibrary.Now
-            .EndTime = VallaDor.CCCDateTimeLibrary.Now
+        With VallaDor.FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIXFeatureUsageLibrary)(Me)
+            .StartTime = VallaDor.FENSALIXDateTimeLibrary.Now
+            .EndTime = VallaDor.FENSALIXDateTimeLibrary.Now
             ' Start and end are both taken at call time. Report must hold at least one Report row,
             ' or Item(0) throws.
             .LogFeatureUsage(Report.Report.Item(0).ReportName, _

@@ -2,7 +2,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCReportActionConfigurationPanel
-    Inherits BrivaBex.CCCReportActionConfigurationPanelInner
+    Inherits BrivaBex.FENSALIXReportActionConfigurationPanelInner
 
     'Control overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -28,59 +28,59 @@ Partial Class CCCReportActionConfigurationPanel
         Dim cboFromEmailAddress_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CCCReportActionConfigurationPanel))
         Dim cboRenderFormat_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
-        Me.CccTab1 = New BrivaBex.CCCTab()
+        Me.CccTab1 = New BrivaBex.FENSALIXTab()
         Me.pagReportCriteria = New Janus.Windows.UI.Tab.UITabPage()
         Me.pnlCriteria = New BrivaBex.CCCCriteriaPanel()
         Me.pagLinks = New Janus.Windows.UI.Tab.UITabPage()
-        Me.CccReportMessageLinkPanel1 = New BrivaBex.CCCReportMessageLinkPanel()
+        Me.CccReportMessageLinkPanel1 = New BrivaBex.FENSALIXReportMessageLinkPanel()
         Me.pagEmail = New Janus.Windows.UI.Tab.UITabPage()
-        Me.tabEmailDetails = New BrivaBex.CCCTab()
+        Me.tabEmailDetails = New BrivaBex.FENSALIXTab()
         Me.pgEmailDetails = New Janus.Windows.UI.Tab.UITabPage()
-        Me.txtToAddress = New BrivaBex.CCCEditBox()
+        Me.txtToAddress = New BrivaBex.FENSALIXEditBox()
         Me.lblToAddress = New System.Windows.Forms.Label()
-        Me.txtEmailSubject = New BrivaBex.CCCEditBox()
+        Me.txtEmailSubject = New BrivaBex.FENSALIXEditBox()
         Me.lblSubject = New System.Windows.Forms.Label()
         Me.pgAdvanced = New Janus.Windows.UI.Tab.UITabPage()
-        Me.btnFromAddress = New BrivaBex.CCCButton()
+        Me.btnFromAddress = New BrivaBex.FENSALIXButton()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.cboFromEmailAddress = New BrivaBex.CCCMultiColumnCombo()
-        Me.txtCCAddress = New BrivaBex.CCCEditBox()
+        Me.cboFromEmailAddress = New BrivaBex.FENSALIXMultiColumnCombo()
+        Me.txtCCAddress = New BrivaBex.FENSALIXEditBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txtBccAddress = New BrivaBex.CCCEditBox()
+        Me.txtBccAddress = New BrivaBex.FENSALIXEditBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.txtPlainText = New BrivaBex.PlainTextEditBox()
         Me.txtHTML = New BrivaBex.HTMLEditBox()
-        Me.grpEmailFormat = New BrivaBex.CCCGroupBox()
+        Me.grpEmailFormat = New BrivaBex.FENSALIXGroupBox()
         Me.optEmailFormatHTML = New Janus.Windows.EditControls.UIRadioButton()
         Me.optEmailFormatPlainText = New Janus.Windows.EditControls.UIRadioButton()
         Me.pagFile = New Janus.Windows.UI.Tab.UITabPage()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lblFile = New System.Windows.Forms.Label()
-        Me.btnSelectFile = New BrivaBex.CCCButton()
-        Me.txtFilename = New BrivaBex.CCCEditBox()
-        Me.grpReportSendMode = New BrivaBex.CCCGroupBox()
+        Me.btnSelectFile = New BrivaBex.FENSALIXButton()
+        Me.txtFilename = New BrivaBex.FENSALIXEditBox()
+        Me.grpReportSendMode = New BrivaBex.FENSALIXGroupBox()
         Me.optOnlySendWhenThereIsData = New Janus.Windows.EditControls.UIRadioButton()
         Me.optAlwaysSend = New Janus.Windows.EditControls.UIRadioButton()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
-        Me.tabStandardAdvanced = New BrivaBex.CCCTab()
+        Me.tabStandardAdvanced = New BrivaBex.FENSALIXTab()
         Me.pagStandardSettings = New Janus.Windows.UI.Tab.UITabPage()
-        Me.grpReportFormat = New BrivaBex.CCCGroupBox()
-        Me.cboRenderFormat = New BrivaBex.CCCMultiColumnCombo()
-        Me.optReportFormatDocument = New BrivaBex.CCCRadioButton()
-        Me.optReportFormatExport = New BrivaBex.CCCRadioButton()
-        Me.optReportFormatPaper = New BrivaBex.CCCRadioButton()
-        Me.grpOutput = New BrivaBex.CCCGroupBox()
-        Me.optOutputReportToFile = New BrivaBex.CCCRadioButton()
-        Me.optOutputReportToEmail = New BrivaBex.CCCRadioButton()
+        Me.grpReportFormat = New BrivaBex.FENSALIXGroupBox()
+        Me.cboRenderFormat = New BrivaBex.FENSALIXMultiColumnCombo()
+        Me.optReportFormatDocument = New BrivaBex.FENSALIXRadioButton()
+        Me.optReportFormatExport = New BrivaBex.FENSALIXRadioButton()
+        Me.optReportFormatPaper = New BrivaBex.FENSALIXRadioButton()
+        Me.grpOutput = New BrivaBex.FENSALIXGroupBox()
+        Me.optOutputReportToFile = New BrivaBex.FENSALIXRadioButton()
+        Me.optOutputReportToEmail = New BrivaBex.FENSALIXRadioButton()
         Me.pagAdvancedSettings = New Janus.Windows.UI.Tab.UITabPage()
-        Me.CccTooltip1 = New BrivaBex.CCCTooltip()
+        Me.CccTooltip1 = New BrivaBex.FENSALIXTooltip()
         Me.lblPasswordForZippedFile1_LeaveBlank = New System.Windows.Forms.Label()
         Me.lblPasswordForZippedFile2 = New System.Windows.Forms.Label()
-        Me.txtPasswordForZippedFile2 = New BrivaBex.CCCEditBox()
-        Me.txtPasswordForZippedFile1 = New BrivaBex.CCCEditBox()
+        Me.txtPasswordForZippedFile2 = New BrivaBex.FENSALIXEditBox()
+        Me.txtPasswordForZippedFile1 = New BrivaBex.FENSALIXEditBox()
         Me.lblPasswordForZippedFile1 = New System.Windows.Forms.Label()
-        Me.chkShouldZipGeneratedFile = New BrivaBex.CCCCheckBox()
+        Me.chkShouldZipGeneratedFile = New BrivaBex.FENSALIXCheckBox()
         CType(Me.CccTab1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.CccTab1.SuspendLayout()
         Me.pagReportCriteria.SuspendLayout()
@@ -748,58 +748,58 @@ Partial Class CCCReportActionConfigurationPanel
 
     End Sub
 
-    Friend WithEvents CccTab1 As BrivaBex.CCCTab
+    Friend WithEvents CccTab1 As BrivaBex.FENSALIXTab
     Friend WithEvents pagReportCriteria As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents pagEmail As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents pagFile As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents grpEmailFormat As BrivaBex.CCCGroupBox
+    Friend WithEvents grpEmailFormat As BrivaBex.FENSALIXGroupBox
     Friend WithEvents optEmailFormatHTML As Janus.Windows.EditControls.UIRadioButton
     Friend WithEvents optEmailFormatPlainText As Janus.Windows.EditControls.UIRadioButton
     Friend WithEvents txtHTML As BrivaBex.HTMLEditBox
     Friend WithEvents txtPlainText As BrivaBex.PlainTextEditBox
-    Friend WithEvents btnSelectFile As BrivaBex.CCCButton
-    Friend WithEvents txtFilename As BrivaBex.CCCEditBox
+    Friend WithEvents btnSelectFile As BrivaBex.FENSALIXButton
+    Friend WithEvents txtFilename As BrivaBex.FENSALIXEditBox
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents pnlCriteria As BrivaBex.CCCCriteriaPanel
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents lblFile As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents pagLinks As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents CccReportMessageLinkPanel1 As BrivaBex.CCCReportMessageLinkPanel
-    Friend WithEvents tabEmailDetails As BrivaBex.CCCTab
+    Friend WithEvents CccReportMessageLinkPanel1 As BrivaBex.FENSALIXReportMessageLinkPanel
+    Friend WithEvents tabEmailDetails As BrivaBex.FENSALIXTab
     Friend WithEvents pgEmailDetails As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents pgAdvanced As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents txtToAddress As BrivaBex.CCCEditBox
+    Friend WithEvents txtToAddress As BrivaBex.FENSALIXEditBox
     Friend WithEvents lblToAddress As System.Windows.Forms.Label
-    Friend WithEvents txtEmailSubject As BrivaBex.CCCEditBox
+    Friend WithEvents txtEmailSubject As BrivaBex.FENSALIXEditBox
     Friend WithEvents lblSubject As System.Windows.Forms.Label
-    Friend WithEvents txtCCAddress As BrivaBex.CCCEditBox
+    Friend WithEvents txtCCAddress As BrivaBex.FENSALIXEditBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txtBccAddress As BrivaBex.CCCEditBox
+    Friend WithEvents txtBccAddress As BrivaBex.FENSALIXEditBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents grpReportSendMode As BrivaBex.CCCGroupBox
+    Friend WithEvents grpReportSendMode As BrivaBex.FENSALIXGroupBox
     Friend WithEvents optOnlySendWhenThereIsData As Janus.Windows.EditControls.UIRadioButton
     Friend WithEvents optAlwaysSend As Janus.Windows.EditControls.UIRadioButton
-    Friend WithEvents tabStandardAdvanced As BrivaBex.CCCTab
+    Friend WithEvents tabStandardAdvanced As BrivaBex.FENSALIXTab
     Friend WithEvents pagStandardSettings As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents grpReportFormat As BrivaBex.CCCGroupBox
-    Friend WithEvents cboRenderFormat As BrivaBex.CCCMultiColumnCombo
-    Friend WithEvents optReportFormatDocument As BrivaBex.CCCRadioButton
-    Friend WithEvents optReportFormatExport As BrivaBex.CCCRadioButton
-    Friend WithEvents optReportFormatPaper As BrivaBex.CCCRadioButton
-    Friend WithEvents grpOutput As BrivaBex.CCCGroupBox
-    Friend WithEvents optOutputReportToFile As BrivaBex.CCCRadioButton
-    Friend WithEvents optOutputReportToEmail As BrivaBex.CCCRadioButton
+    Friend WithEvents grpReportFormat As BrivaBex.FENSALIXGroupBox
+    Friend WithEvents cboRenderFormat As BrivaBex.FENSALIXMultiColumnCombo
+    Friend WithEvents optReportFormatDocument As BrivaBex.FENSALIXRadioButton
+    Friend WithEvents optReportFormatExport As BrivaBex.FENSALIXRadioButton
+    Friend WithEvents optReportFormatPaper As BrivaBex.FENSALIXRadioButton
+    Friend WithEvents grpOutput As BrivaBex.FENSALIXGroupBox
+    Friend WithEvents optOutputReportToFile As BrivaBex.FENSALIXRadioButton
+    Friend WithEvents optOutputReportToEmail As BrivaBex.FENSALIXRadioButton
     Friend WithEvents pagAdvancedSettings As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents txtPasswordForZippedFile2 As BrivaBex.CCCEditBox
-    Friend WithEvents txtPasswordForZippedFile1 As BrivaBex.CCCEditBox
+    Friend WithEvents txtPasswordForZippedFile2 As BrivaBex.FENSALIXEditBox
+    Friend WithEvents txtPasswordForZippedFile1 As BrivaBex.FENSALIXEditBox
     Friend WithEvents lblPasswordForZippedFile1 As System.Windows.Forms.Label
-    Friend WithEvents chkShouldZipGeneratedFile As BrivaBex.CCCCheckBox
+    Friend WithEvents chkShouldZipGeneratedFile As BrivaBex.FENSALIXCheckBox
     Friend WithEvents lblPasswordForZippedFile2 As System.Windows.Forms.Label
     Friend WithEvents lblPasswordForZippedFile1_LeaveBlank As System.Windows.Forms.Label
-    Friend WithEvents CccTooltip1 As BrivaBex.CCCTooltip
-    Friend WithEvents btnFromAddress As BrivaBex.CCCButton
+    Friend WithEvents CccTooltip1 As BrivaBex.FENSALIXTooltip
+    Friend WithEvents btnFromAddress As BrivaBex.FENSALIXButton
     Public WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents cboFromEmailAddress As BrivaBex.CCCMultiColumnCombo
+    Friend WithEvents cboFromEmailAddress As BrivaBex.FENSALIXMultiColumnCombo
 
 End Class

@@ -21,15 +21,15 @@ Partial Class CCCReportBuilderSelectionForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CCCReportBuilderSelectionForm))
-        Me.tabReportType = New EvlaVan.TorbeRel.BrivaBex.CCCTab()
+        Me.tabReportType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pgReport = New Janus.Windows.UI.Tab.UITabPage()
-        Me.btnOtherReportCmds = New EvlaVan.TorbeRel.BrivaBex.CCCMultiCommandButton()
-        Me.grdReports = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.btnOtherReportCmds = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiCommandButton()
+        Me.grdReports = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pgMessage = New Janus.Windows.UI.Tab.UITabPage()
-        Me.infoMaxMessageRateExceeded = New EvlaVan.TorbeRel.BrivaBex.CCCTooltip()
+        Me.infoMaxMessageRateExceeded = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
         Me.lblMaxMessageRateExceeded = New System.Windows.Forms.Label()
-        Me.btnOtherMessageCmds = New EvlaVan.TorbeRel.BrivaBex.CCCMultiCommandButton()
-        Me.grdMessages = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.btnOtherMessageCmds = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiCommandButton()
+        Me.grdMessages = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.lblSendingPaused = New System.Windows.Forms.Label()
         CType(Me.tabReportType, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tabReportType.SuspendLayout()
@@ -188,14 +188,14 @@ Partial Class CCCReportBuilderSelectionForm
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents tabReportType As EvlaVan.TorbeRel.BrivaBex.CCCTab
+    Friend WithEvents tabReportType As EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
     Protected WithEvents pgReport As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents pgMessage As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents btnOtherReportCmds As EvlaVan.TorbeRel.BrivaBex.CCCMultiCommandButton
-    Friend WithEvents btnOtherMessageCmds As EvlaVan.TorbeRel.BrivaBex.CCCMultiCommandButton
-    Public WithEvents grdReports As EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid
+    Friend WithEvents btnOtherReportCmds As EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiCommandButton
+    Friend WithEvents btnOtherMessageCmds As EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiCommandButton
+    Public WithEvents grdReports As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Public WithEvents grdMessages As CCCWinDataGrid
     Friend WithEvents lblSendingPaused As System.Windows.Forms.Label
-    Friend WithEvents infoMaxMessageRateExceeded As EvlaVan.TorbeRel.BrivaBex.CCCTooltip
+    Friend WithEvents infoMaxMessageRateExceeded As EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
     Friend WithEvents lblMaxMessageRateExceeded As System.Windows.Forms.Label
 End Class

@@ -44,7 +44,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                     'allow for variable gauge heights
                     'increment for height if different types of gauge
                     'then set the height of the chart to the largest gauge size
-                    For Each c As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow In MyReportDefinition.Columns
+                    For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
                         If c.ChartAggregationTypeID Is Nothing = False Then
                             Dim GaugeHeight As Decimal
                             If c.ChartAggregationTypeID.Value <> AggregateFunction.None Then
@@ -65,7 +65,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                                 LargestGaugeHeight = GaugeHeight
                             End If
                         End If 'If c.ChartAggregationTypeID Is Nothing = False Then
-                    Next 'For Each c As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow In MyReportDefinition.Columns
+                    Next 'For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
 
                     If LargestGaugeHeight Is Nothing Then
                         LargestGaugeHeight = m_Height_Other
@@ -289,7 +289,7 @@ Public Class CCCReportBuilderStep_ChartLayout
             Call ValidateChartCaptionsDoNotMatchCaptionsAndChartCaptionsAreUnique(MyReportDefinition.Columns, e.BrokenRules)
 
 
-            For Each c As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow In MyReportDefinition.Columns
+            For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
                 If blnIsGauge = False Then
                     'check nothing silly in the ChartCaption if assigned
                     'only care if there is chart caption - if not won't be used in any recordset
@@ -310,7 +310,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                         End If
                     End If
                 End If 'If blnIsGauge = False Then
-            Next 'For Each c As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow In MyReportDefinition.Columns
+            Next 'For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
 
             'Setting Values on DrillThroughParameter Fields
             e.BrokenRules.AddRange(CCCRDLChart.ValidateWriteDrillThroughParameters(MyReportDefinition))
@@ -424,12 +424,12 @@ Public Class CCCReportBuilderStep_ChartLayout
             ' ChartColumnGaugeTypeID
             ' ========================
             'Forceably Set to NULL for Non Gauge based Reports
-            For Each c As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow In MyReportDefinition.Columns
+            For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
                 c.ChartColumnGaugeTypeID = Nothing
             Next
         Else
             'Set all null entries to "Default"/"Auto" ChartColumnGaugeTypeID
-            For Each c As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow In MyReportDefinition.Columns
+            For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
                 If c.ChartColumnGaugeTypeID Is Nothing Then
                     c.ChartColumnGaugeTypeID = ChartColumnGaugeType.Auto
                 End If
@@ -476,7 +476,7 @@ Public Class CCCReportBuilderStep_ChartLayout
             'check gauge options and untick the Y Axis toggle if set
             If CCCRDLLibrary.IsGauge(MyReportDefinition.Report.Item(0).ChartTypeID.GetValueOrDefault) = True Then
                 'set all
-                For Each c As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow In MyReportDefinition.Columns
+                For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
                     If c.ChartAggregationTypeID Is Nothing = False Then
                         If c.ChartAggregationTypeID.Value = AggregateFunction.None Then
                             c.ChartAggregationTypeID = Nothing
@@ -1066,7 +1066,7 @@ Public Class CCCReportBuilderStep_ChartLayout
     ''' <summary>
     ''' Requires GridSelected to be set. With no current grid row it returns Nothing.
     ''' </summary>
-    Public Property SelectedRow() As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow
+    Public Property SelectedRow() As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow
         Get
             Dim g As Janus.Windows.GridEX.GridEX = m_grdSelected
             If g.Row >= 0 Then
@@ -1075,7 +1075,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                 Return Nothing
             End If
         End Get
-        Set(ByVal Value As EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnRow)
+        Set(ByVal Value As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow)
             m_grdSelected.Row = CCCJanusGridExLibrary.GetGridPositionFromDataRow(m_grdSelected, Value)
         End Set
     End Property

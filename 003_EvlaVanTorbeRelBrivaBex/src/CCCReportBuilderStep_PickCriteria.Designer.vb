@@ -26,8 +26,8 @@ Partial Class CCCReportBuilderStep_PickCriteria
         Me.lblCriteria = New System.Windows.Forms.Label()
         Me.grdSelectedScreens = New CCCWinDataGrid()
         Me.lblOtherScreens = New System.Windows.Forms.Label()
-        Me.grpScreenContext = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.CccContextStringPicker1 = New EvlaVan.TorbeRel.BrivaBex.CCCContextStringPicker()
+        Me.grpScreenContext = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.CccContextStringPicker1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXContextStringPicker()
         CType(Me.grpScreenContext, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpScreenContext.SuspendLayout()
         Me.SuspendLayout()
@@ -178,6 +178,6 @@ Partial Class CCCReportBuilderStep_PickCriteria
     Protected WithEvents lblCriteria As System.Windows.Forms.Label
     Protected WithEvents grdSelectedScreens As CCCWinDataGrid
     Protected WithEvents lblOtherScreens As System.Windows.Forms.Label
-    Protected WithEvents CccContextStringPicker1 As EvlaVan.TorbeRel.BrivaBex.CCCContextStringPicker
-    Protected Friend WithEvents grpScreenContext As EvlaVan.TorbeRel.BrivaBex.CCCGroupBox
+    Protected WithEvents CccContextStringPicker1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXContextStringPicker
+    Protected Friend WithEvents grpScreenContext As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
 End Class

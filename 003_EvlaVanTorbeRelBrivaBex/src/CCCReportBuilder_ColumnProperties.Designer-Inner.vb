@@ -1,4 +1,4 @@
-Partial Public Class CCCReportBuilder_ColumnProperties
+Partial Public Class FENSALIXReportBuilder_ColumnProperties
     Inherits CCCReportBuilder_ColumnPropertiesInner
 
     ''' <summary>
@@ -7,10 +7,10 @@ Partial Public Class CCCReportBuilder_ColumnProperties
     ''' handlers stay on the old instance. Protected lets derived classes reach the controls.
     ''' </summary>
     Protected WithEvents lblLabelFontName As System.Windows.Forms.Label
-    Protected WithEvents fpLabelFont As BrivaBex.CCCFontPicker
+    Protected WithEvents fpLabelFont As BrivaBex.FENSALIXFontPicker
     Protected WithEvents lblHeightInfo As System.Windows.Forms.Label
     Protected WithEvents grpColumnSize As Janus.Windows.EditControls.UIGroupBox
-    Protected WithEvents tabFormat As BrivaBex.CCCTab
+    Protected WithEvents tabFormat As BrivaBex.FENSALIXTab
     Protected WithEvents pgColumn As Janus.Windows.UI.Tab.UITabPage
     Protected WithEvents pgTotals As Janus.Windows.UI.Tab.UITabPage
     Protected WithEvents grpFormat As Janus.Windows.EditControls.UIGroupBox
@@ -30,20 +30,20 @@ Partial Public Class CCCReportBuilder_ColumnProperties
     Protected WithEvents optDisplayColumnValue As CCCRadioButton
     Protected WithEvents lblReportColumnExpressionTextChart As System.Windows.Forms.Label
     Protected WithEvents lblReportColumnExpressionText As System.Windows.Forms.Label
-    Protected WithEvents lblTextToDisplayInReportHelp As BrivaBex.CCCTooltip
+    Protected WithEvents lblTextToDisplayInReportHelp As BrivaBex.FENSALIXTooltip
     Protected WithEvents tabIndicatorIcons As Janus.Windows.UI.Tab.UITabPage
     Protected WithEvents CccIndicatorSelectionPanel1 As CCCIndicatorSelectionPanel
-    Protected WithEvents grpShowAs As BrivaBex.CCCGroupBox
+    Protected WithEvents grpShowAs As BrivaBex.FENSALIXGroupBox
     ''' <summary>
     ''' These are among the ways a value can be shown: text, indicator icon, link or image.
     ''' optShowAsLink and optShowAsImage are declared further down.
     ''' </summary>
-    Protected WithEvents optShowAsIndicatorIcon As BrivaBex.CCCRadioButton
-    Protected WithEvents optShowAsText As BrivaBex.CCCRadioButton
+    Protected WithEvents optShowAsIndicatorIcon As BrivaBex.FENSALIXRadioButton
+    Protected WithEvents optShowAsText As BrivaBex.FENSALIXRadioButton
     Protected WithEvents TableLayoutPanelColumnTypeAttributes As System.Windows.Forms.TableLayoutPanel
-    Protected WithEvents lblDataTypeCccRequiredFieldIcon As BrivaBex.CCCRequiredFieldIcon
-    Protected WithEvents CccRequiredFieldIcon2 As BrivaBex.CCCRequiredFieldIcon
-    Protected WithEvents grpHeadings As BrivaBex.CCCGroupBox
+    Protected WithEvents lblDataTypeCccRequiredFieldIcon As BrivaBex.FENSALIXRequiredFieldIcon
+    Protected WithEvents CccRequiredFieldIcon2 As BrivaBex.FENSALIXRequiredFieldIcon
+    Protected WithEvents grpHeadings As BrivaBex.FENSALIXGroupBox
     Protected WithEvents ReportHeadingLevelCccField As BrivaBex.CCCField
     Protected WithEvents ReportAllocatedSubReportIDCccField As BrivaBex.CCCField
     Protected WithEvents LabelWidthCccField As BrivaBex.CCCField
@@ -53,7 +53,7 @@ Partial Public Class CCCReportBuilder_ColumnProperties
     Protected WithEvents IsFixedCccField As BrivaBex.CCCField
     Protected WithEvents CaptionCccField As BrivaBex.CCCField
     Protected WithEvents ColumnAggregationTypeIDCccField As BrivaBex.CCCField
-    Protected WithEvents optShowAsLink As BrivaBex.CCCRadioButton
+    Protected WithEvents optShowAsLink As BrivaBex.FENSALIXRadioButton
     ''' <summary>
     ''' Protected Friend lets both derived classes and any code in this assembly reach the totals
     ''' controls.

@@ -1,4 +1,4 @@
-Partial Class CCCReportBuilder_ColumnProperties
+Partial Class FENSALIXReportBuilder_ColumnProperties
     Inherits CCCReportBuilder_ColumnPropertiesInner
 
     Private Sub InitializeComponent()
@@ -15,7 +15,7 @@ Partial Class CCCReportBuilder_ColumnProperties
         Dim UIComboBoxItem10 As Janus.Windows.EditControls.UIComboBoxItem = New Janus.Windows.EditControls.UIComboBoxItem()
         Dim UIComboBoxItem11 As Janus.Windows.EditControls.UIComboBoxItem = New Janus.Windows.EditControls.UIComboBoxItem()
         Dim UIComboBoxItem12 As Janus.Windows.EditControls.UIComboBoxItem = New Janus.Windows.EditControls.UIComboBoxItem()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CCCReportBuilder_ColumnProperties))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FENSALIXReportBuilder_ColumnProperties))
         Dim cboTextStandardFormats_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
         Dim cboTextStandardFormats_TotalColumn_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
         Me.ReportColumnDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
@@ -520,7 +520,7 @@ Partial Class CCCReportBuilder_ColumnProperties
         Me.CccFieldImageDisplay.AutoWidth = False
         Me.CccFieldImageDisplay.CaptionOverride = "Image Display:"
         Me.CccFieldImageDisplay.ColumnNameForBinding = "ImageDisplay"
-        Me.CccFieldImageDisplay.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.CCCFieldType.PictureSmall
+        Me.CccFieldImageDisplay.ControlTypeOverride = EvlaVan.TorbeRel.VallaDor.FENSALIXFieldType.PictureSmall
         Me.CccFieldImageDisplay.CustomDataControlTooltipTextShowIcon = True
         Me.CccFieldImageDisplay.LabelWidth = 80
         Me.CccFieldImageDisplay.Location = New System.Drawing.Point(80, 48)

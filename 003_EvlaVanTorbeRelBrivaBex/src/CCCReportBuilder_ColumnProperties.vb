@@ -1,7 +1,7 @@
 Imports EvlaVan.TorbeRel.VallaDor
 Imports EvlaVan.TorbeRel.BrivaBex.BrivaBexStandardAppearanceLibrary
 
-Partial Public Class CCCReportBuilder_ColumnProperties
+Partial Public Class FENSALIXReportBuilder_ColumnProperties
     Inherits CCCReportBuilder_ColumnPropertiesInner
 
     Protected WithEvents CccFieldImageDisplay As CCCField
@@ -190,7 +190,6 @@ Partial Public Class CCCReportBuilder_ColumnProperties
 
     End Sub
 
-    Private m_EditPercentageByWizardCommand As CCCEditPercentageByWizardCommand
     Public ReadOnly Property EditPercentageByWizardCommand As CCCEditPercentageByWizardCommand
         Get
             ' The command is built on first access and then reused, so WizardFinished is

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCReportBuilder_CriteriaLinkDetails
-    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_DataView_CriteriaLinkRow, VallaDor.CCCReportDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_DataView_CriteriaLinkRow, VallaDor.CCCReportDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

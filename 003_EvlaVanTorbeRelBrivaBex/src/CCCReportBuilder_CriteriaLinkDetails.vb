@@ -4,7 +4,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 ''' Allows user to link this criteria's lookup list to the value(s) entered for another criteria.
 ''' </summary>
 Public Class CCCReportBuilder_CriteriaLinkDetails
-    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_DataView_CriteriaLinkRow, VallaDor.CCCReportDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_DataView_CriteriaLinkRow, VallaDor.CCCReportDataSet)
 
     ''' <summary>
     ''' Order matters: UserViews must be taken from the calling form before the lookups are built.
@@ -125,7 +125,7 @@ Public Class CCCReportBuilder_CriteriaLinkDetails
 
         Dim reportDs = TryCast(Me.DataSet.GetMostOriginalDataSet(), CCCReportDataSet)
 
-        Dim criteriaTbl As VallaDor.CCC_DataView_CriteriaExpressionDataTable = reportDs.Criteria
+        Dim criteriaTbl As VallaDor.FENSALIX_DataView_CriteriaExpressionDataTable = reportDs.Criteria
 
         Dim dvDs = CCCDataViewDataSet.CreateDataViewDefault(criteriaTbl)
         Dim lu As New CCCLookup(criteriaTbl, dvDs, criteriaTbl.CriteriaNameColumn)
@@ -196,7 +196,7 @@ Public Class CCCReportBuilder_CriteriaLinkDetails
         Me.SetHelpText()
     End Sub
 
-    Protected Friend Overrides Function ValidateForm() As VallaDor.CCCBrokenRulesList
+    Protected Friend Overrides Function ValidateForm() As VallaDor.FENSALIXBrokenRulesList
         Dim brokenRules = MyBase.ValidateForm()
 
         ' The type check runs only when the base rules all pass and UserViews is set.

@@ -33,10 +33,10 @@ Partial Class CCCReportBuilder_SystemValueFormat
         Me.txtText = New Janus.Windows.GridEX.EditControls.EditBox()
         Me.grpText = New Janus.Windows.EditControls.UIGroupBox()
         Me.grpPreview = New Janus.Windows.EditControls.UIGroupBox()
-        Me.btnPreview = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.btnPreview = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.txtPreview = New Janus.Windows.GridEX.EditControls.EditBox()
-        Me.btnOK = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.btnCancel = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
+        Me.btnOK = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.btnCancel = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         CType(Me.grpFormat, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpFormat.SuspendLayout()
         CType(Me.cboTextStandardFormats, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -214,8 +214,8 @@ Partial Class CCCReportBuilder_SystemValueFormat
     Friend WithEvents txtText As Janus.Windows.GridEX.EditControls.EditBox
     Friend WithEvents grpText As Janus.Windows.EditControls.UIGroupBox
     Friend WithEvents grpPreview As Janus.Windows.EditControls.UIGroupBox
-    Friend WithEvents btnOK As EvlaVan.TorbeRel.BrivaBex.CCCButton
-    Friend WithEvents btnCancel As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents btnOK As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
+    Friend WithEvents btnCancel As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Friend WithEvents txtPreview As Janus.Windows.GridEX.EditControls.EditBox
-    Friend WithEvents btnPreview As EvlaVan.TorbeRel.BrivaBex.CCCButton
+    Friend WithEvents btnPreview As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
 End Class

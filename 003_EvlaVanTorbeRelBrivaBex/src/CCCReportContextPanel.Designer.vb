@@ -22,12 +22,12 @@ Partial Class CCCReportContextPanel
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.grpRowsToUse = New EvlaVan.TorbeRel.BrivaBex.CCCGroupBox()
-        Me.optSelectedRows = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.optAllRows = New EvlaVan.TorbeRel.BrivaBex.CCCRadioButton()
-        Me.optSelectedRowsTooltip = New EvlaVan.TorbeRel.BrivaBex.CCCTooltip()
-        Me.btnCentral = New EvlaVan.TorbeRel.BrivaBex.CCCButton()
-        Me.grdContextItem = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grpRowsToUse = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.optSelectedRows = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optAllRows = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optSelectedRowsTooltip = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
+        Me.btnCentral = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.grdContextItem = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         CType(Me.grpRowsToUse, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpRowsToUse.SuspendLayout()
         Me.SuspendLayout()

@@ -219,7 +219,7 @@ Public Class CCCReportContextPanel
             ' One identifier is shared by every row added in this pass.
             Dim PrintableUID As Guid = Guid.NewGuid
             For Each pritem As ICCCPrintableItem In m_CurrentPrintableItems
-                Dim ReportRow As EvlaVan.TorbeRel.VallaDor.CCC_vReportsWithDataSourceLinksDataRow = DirectCast(Me.grdContextItem.DataTable, EvlaVan.TorbeRel.VallaDor.CCC_vReportsWithDataSourceLinksDataTable).AddRow(PrintableUID, pritem, pritem.ItemDescription)
+                Dim ReportRow As EvlaVan.TorbeRel.VallaDor.CCC_vReportsWithDataSourceLinksDataRow = DirectCast(Me.grdContextItem.DataTable, EvlaVan.TorbeRel.VallaDor.FENSALIX_vReportsWithDataSourceLinksDataTable).AddRow(PrintableUID, pritem, pritem.ItemDescription)
                 ReportRow.Tooltip = pritem.ItemTooltip
             Next
         End If
@@ -361,7 +361,7 @@ Public Class CCCMessageHistoryCommand
     ''' </summary>
     Protected ReadOnly Property MyContext() As EvlaVan.TorbeRel.BrivaBex.ICCCApplicationContext
         Get
-            Return BrivaBex.CCCApplicationContext.GetCurrentContext
+            Return BrivaBex.FENSALIXApplicationContext.GetCurrentContext
         End Get
     End Property
 End Class

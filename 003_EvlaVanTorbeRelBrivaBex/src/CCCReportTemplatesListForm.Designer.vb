@@ -23,8 +23,8 @@ Partial Class CCCReportTemplatesListForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CCCReportTemplatesListForm))
-        Me.grdTemplates = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
-        Me.btnOtherReportCmds = New EvlaVan.TorbeRel.BrivaBex.CCCMultiCommandButton()
+        Me.grdTemplates = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
+        Me.btnOtherReportCmds = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiCommandButton()
         Me.SuspendLayout()
         '
         'grdTemplates

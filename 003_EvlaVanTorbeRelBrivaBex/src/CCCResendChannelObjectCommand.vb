@@ -82,7 +82,7 @@ Public Class CCCResendChannelObjectCommand
 	Protected Overridable Function GetSelectedRowsAsTable() As CCC_AzureADChannel_ObjectDataTable
 		Dim AzureADChannelObjectIDs As New Text.StringBuilder
 
-		For Each AzureADChannelObjectDR As EvlaVan.TorbeRel.VallaDor.CCC_AzureADChannel_ObjectRow In Grid.SelectedRows
+		For Each AzureADChannelObjectDR As EvlaVan.TorbeRel.VallaDor.FENSALIX_AzureADChannel_ObjectRow In Grid.SelectedRows
 			Dim AzureADChannelObjectID As Guid = AzureADChannelObjectDR.AzureADChannelObjectID.Value
 			' A comma goes before every ID but the first, so two rows give "id1,id2". The whole
 			' list is passed as one filter value.

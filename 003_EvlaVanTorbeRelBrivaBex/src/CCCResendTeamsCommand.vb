@@ -50,7 +50,7 @@ Public Class CCCResendTeamsCommand
 
         ' Selected IDs are joined with commas and loaded back from storage, so the status check
         ' uses stored values.
-        For Each AzureADTeamsDR As EvlaVan.TorbeRel.VallaDor.CCC_AzureADTeamsRow In Grid.SelectedRows
+        For Each AzureADTeamsDR As EvlaVan.TorbeRel.VallaDor.FENSALIX_AzureADTeamsRow In Grid.SelectedRows
             Dim AzureADTeamsID As Guid = AzureADTeamsDR.AzureADTeamsID.Value
             If AzureADTeamsIDs.Length > 0 Then AzureADTeamsIDs.Append(",")
             AzureADTeamsIDs.Append(AzureADTeamsID.ToString)

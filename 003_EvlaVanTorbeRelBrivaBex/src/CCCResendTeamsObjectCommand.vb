@@ -83,7 +83,7 @@ Public Class CCCResendTeamsObjectCommand
 	Protected Overridable Function GetSelectedRowsAsTable() As CCC_AzureADTeams_ObjectDataTable
 		Dim AzureADTeamsObjectIDs As New Text.StringBuilder
 
-		For Each AzureADTeamsObjectDR As EvlaVan.TorbeRel.VallaDor.CCC_AzureADTeams_ObjectRow In Grid.SelectedRows
+		For Each AzureADTeamsObjectDR As EvlaVan.TorbeRel.VallaDor.FENSALIX_AzureADTeams_ObjectRow In Grid.SelectedRows
 			Dim AzureADTeamsObjectID As Guid = AzureADTeamsObjectDR.AzureADTeamsObjectID.Value
 			If AzureADTeamsObjectIDs.Length > 0 Then AzureADTeamsObjectIDs.Append(",")
 			AzureADTeamsObjectIDs.Append(AzureADTeamsObjectID.ToString)

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCSMSReceivedDetails
-    Inherits CCCBaseDetailsForm(Of VallaDor.CCC_SMSReceivedRow, VallaDor.CCCDataSet)
+    Inherits CCCBaseDetailsForm(Of VallaDor.FENSALIX_SMSReceivedRow, VallaDor.FENSALIXDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -62,7 +62,7 @@ Partial Class CCCSMSReceivedDetails
         '
         'CCC_SMSDataTableBindingSource
         '
-        Me.CCC_SMSDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_SMSReceivedDataTable)
+        Me.CCC_SMSDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_SMSReceivedDataTable)
         '
         'CccField2
         '

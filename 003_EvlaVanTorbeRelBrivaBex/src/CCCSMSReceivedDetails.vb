@@ -1,12 +1,12 @@
 Public Class CCCSMSReceivedDetails
-    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.CCC_SMSReceivedRow, VallaDor.CCCDataSet)
+    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.FENSALIX_SMSReceivedRow, VallaDor.FENSALIXDataSet)
 
     Dim m_AllowEditSMS As Boolean = False
     Dim m_AllowDisplayError As Boolean = False
     Dim m_blnTextChanged As Boolean = False
 
     Public Overrides Sub InitialiseFormForDataRowCore(ByVal Row As Object, ByVal MakeFieldsReadOnly As Boolean)
-        Dim r As VallaDor.CCC_SMSReceivedRow = CType(Row, VallaDor.CCC_SMSReceivedRow)
+        Dim r As VallaDor.FENSALIX_SMSReceivedRow = CType(Row, VallaDor.FENSALIX_SMSReceivedRow)
         txtSMSMessage.ScrollBars = ScrollBars.Vertical
         txtSMSMessage.Text = r.Message
 

@@ -38,7 +38,7 @@ Public Class CCCShowListCommand
 			End If
 
 			If context.IsGrid Then
-				Dim view As TorbeRel.VallaDor.CCCDataViewDataSet = context.GetFilter()
+				Dim view As TorbeRel.VallaDor.FENSALIXDataViewDataSet = context.GetFilter()
 				' Existing user expressions are cleared first, so the list filter replaces
 				' them rather than narrowing them.
 				view.Filters.RemoveAllUserExpressions(False)
@@ -56,7 +56,7 @@ Public Class CCCShowListCommand
 	''' <summary>
 	''' Overridable so a subclass can build a different filter row for the list id.
 	''' </summary>
-	Protected Overridable Function GetFilterRow(ByVal view As TorbeRel.VallaDor.CCCDataViewDataSet, ByVal ListID As Guid) As CCC_DataView_FilterExpressionRow
+	Protected Overridable Function GetFilterRow(ByVal view As TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal ListID As Guid) As CCC_DataView_FilterExpressionRow
 		Return view.Filters.AddRow(ListID, FilterOperator.ForeignIn)
 	End Function
 

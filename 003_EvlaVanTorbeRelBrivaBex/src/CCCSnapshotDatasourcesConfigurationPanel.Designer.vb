@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCSnapshotDatasourcesConfigurationPanel
-    Inherits CCCbaseActionConfigurationPanel(Of EvlaVan.TorbeRel.VallaDor.CCCSnapshotDatasourcesActionData)
+    Inherits CCCbaseActionConfigurationPanel(Of EvlaVan.TorbeRel.VallaDor.FENSALIXSnapshotDatasourcesActionData)
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

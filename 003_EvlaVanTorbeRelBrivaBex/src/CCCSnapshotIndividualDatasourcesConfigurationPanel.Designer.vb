@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCSnapshotIndividualDatasourcesConfigurationPanel
-    Inherits CCCbaseActionConfigurationPanel(Of EvlaVan.TorbeRel.VallaDor.CCCSnapshotIndividualDatasourcesActionData)
+    Inherits CCCbaseActionConfigurationPanel(Of EvlaVan.TorbeRel.VallaDor.FENSALIXSnapshotIndividualDatasourcesActionData)
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,7 +23,7 @@ Partial Class CCCSnapshotIndividualDatasourcesConfigurationPanel
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.lblDataSource = New System.Windows.Forms.Label
-        Me.cboDataSourceID = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnComboSearchable
+        Me.cboDataSourceID = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable
         Me.SuspendLayout()
         '
         'cboDataSourceID

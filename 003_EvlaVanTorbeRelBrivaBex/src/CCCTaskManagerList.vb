@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports EvlaVan.TorbeRel.VallaDor
-Imports EvlaVan.TorbeRel.VallaDor.CCCTaskLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCTask
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXTaskLibrary
+Imports EvlaVan.TorbeRel.BrivaBex.FENSALIXTask
 Imports Janus.Windows.GridEX
 Imports System.Linq
 

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCTeamsDetails
-    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.CCC_AzureADTeamsRow, VallaDor.CCCAzureADTeamsDataSet)
+    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.FENSALIX_AzureADTeamsRow, VallaDor.CCCAzureADTeamsDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -22,13 +22,13 @@ Partial Class CCCTeamsDetails
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.tabTeams = New BrivaBex.CCCTab()
+        Me.tabTeams = New BrivaBex.FENSALIXTab()
         Me.pagChannel = New Janus.Windows.UI.Tab.UITabPage()
         Me.btnResendChannelCmd = New BrivaBex.CCCCommandButton()
-        Me.grdChannels = New BrivaBex.CCCWinDataGrid()
+        Me.grdChannels = New BrivaBex.FENSALIXWinDataGrid()
         Me.pagOwner = New Janus.Windows.UI.Tab.UITabPage()
         Me.btnResendOwnerCmd = New BrivaBex.CCCCommandButton()
-        Me.grdOwners = New BrivaBex.CCCWinDataGrid()
+        Me.grdOwners = New BrivaBex.FENSALIXWinDataGrid()
         CType(Me.tabTeams, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tabTeams.SuspendLayout()
         Me.pagChannel.SuspendLayout()

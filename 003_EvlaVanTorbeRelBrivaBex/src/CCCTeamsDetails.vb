@@ -1,10 +1,10 @@
 Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class CCCTeamsDetails
-    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_AzureADTeamsRow,
+    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_AzureADTeamsRow,
                                     VallaDor.CCCAzureADTeamsDataSet)
 
-    Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.CCC_AzureADTeamsRow, MakeFieldsReadOnly As Boolean)
+    Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_AzureADTeamsRow, MakeFieldsReadOnly As Boolean)
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
 
         Me.Text = "Team Details (" & Row.TeamName & ")"

@@ -23,7 +23,7 @@ Partial Class CCCTextEditForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim ControlExtensionProperites1 As CCCTools.ControlExtensionProperites = New CCCTools.ControlExtensionProperites()
-        Me.CccEditBox1 = New EvlaVan.TorbeRel.BrivaBex.CCCEditBox()
+        Me.CccEditBox1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.SuspendLayout()
         '
         'CccEditBox1
@@ -51,5 +51,5 @@ Partial Class CCCTextEditForm
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents CccEditBox1 As EvlaVan.TorbeRel.BrivaBex.CCCEditBox
+    Friend WithEvents CccEditBox1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox
 End Class

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCTriggerActionConfigurationPanel
-    Inherits BrivaBex.CCCbaseActionConfigurationPanel(Of VallaDor.CCCTriggerActionData)
+    Inherits BrivaBex.CCCbaseActionConfigurationPanel(Of VallaDor.FENSALIXTriggerActionData)
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -26,9 +26,9 @@ Partial Class CCCTriggerActionConfigurationPanel
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CCCTriggerActionConfigurationPanel))
         Dim cboApplicationTriggerID_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.cboDatabase = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnCombo()
+        Me.cboDatabase = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.cboApplicationTriggerID = New EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnCombo()
+        Me.cboApplicationTriggerID = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo()
         Me.Label3 = New System.Windows.Forms.Label()
         CType(Me.cboDatabase, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cboApplicationTriggerID, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -98,8 +98,8 @@ Partial Class CCCTriggerActionConfigurationPanel
 
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents cboDatabase As EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnCombo
+    Friend WithEvents cboDatabase As EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents cboApplicationTriggerID As EvlaVan.TorbeRel.BrivaBex.CCCMultiColumnCombo
+    Friend WithEvents cboApplicationTriggerID As EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo
     Friend WithEvents Label3 As System.Windows.Forms.Label
 End Class

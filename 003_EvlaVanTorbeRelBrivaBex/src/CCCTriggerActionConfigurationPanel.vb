@@ -14,12 +14,12 @@ Public Class CCCTriggerActionConfigurationPanel
     End Sub
 
 
-    Public Overrides Sub Initialise(ByVal TaskStepRow As TorbeRel.VallaDor.CCC_Task_ConfiguredTask_StepRow)
+    Public Overrides Sub Initialise(ByVal TaskStepRow As TorbeRel.VallaDor.FENSALIX_Task_ConfiguredTask_StepRow)
         Call MyBase.Initialise(TaskStepRow)
 
         ' Offers only enabled databases that support tasks, keyed by logical name, which
         ' LoadApplicationTasks uses to find connection details.
-        Dim DBT As CCC_DatabaseDataTable = TorbeRel.VallaDor.CCCObjectFactory.CreateObject(Of CCC_DatabaseDataTable)(Me)
+        Dim DBT As CCC_DatabaseDataTable = TorbeRel.VallaDor.FENSALIXObjectFactory.CreateObject(Of CCC_DatabaseDataTable)(Me)
         Dim DBDV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataViewDefault(DBT)
         DBDV.Filters.SetColumnFilter(DBT.SupportsTasksColumn, True)
         DBDV.Filters.SetColumnFilter(DBT.IsEnabledColumn, True)
@@ -57,7 +57,7 @@ Public Class CCCTriggerActionConfigurationPanel
     End Sub
     Private Sub LoadApplicationTasks()
         If cboDatabase.SelectedValue IsNot Nothing Then
-            Dim ATT As CCC_Task_ApplicationTriggerDataTable = TorbeRel.VallaDor.CCCObjectFactory.CreateObject(Of CCC_Task_ApplicationTriggerDataTable)(Me)
+            Dim ATT As CCC_Task_ApplicationTriggerDataTable = TorbeRel.VallaDor.FENSALIXObjectFactory.CreateObject(Of CCC_Task_ApplicationTriggerDataTable)(Me)
             Dim dv As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(ATT)
             dv.Columns.EnsureColumnsAreSelected(True, False, ATT.DescriptionColumn)
             dv.SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Ascending, ATT.DescriptionColumn)

@@ -107,11 +107,11 @@ Public Class CCCbaseActionConfigurationPanel
     ''' Flag set first so events stay quiet; cached data is dropped so it is re-read from the new
     ''' row; lookups are built before values are copied in. The flag is cleared even on failure.
     ''' </summary>
-    Public Sub InitialisePanel(ByVal TaskStepRow As TorbeRel.VallaDor.CCC_Task_ConfiguredTask_StepRow)
+    Public Sub InitialisePanel(ByVal TaskStepRow As TorbeRel.VallaDor.FENSALIX_Task_ConfiguredTask_StepRow)
         Try
             m_blnIsInitialising = True
             m_ConfiguredTaskStepRow = TaskStepRow
-            m_TaskDataSet = TryCast(TaskStepRow.Table.DataSet, TorbeRel.VallaDor.CCCConfiguredTaskDataSet)
+            m_TaskDataSet = TryCast(TaskStepRow.Table.DataSet, TorbeRel.VallaDor.FENSALIXConfiguredTaskDataSet)
             m_ActionData = Nothing
 
             Initialise(TaskStepRow)
@@ -121,7 +121,7 @@ Public Class CCCbaseActionConfigurationPanel
             Try
                 CopyValuesFromActionDataIntoControls()
             Catch ex As Exception
-                Throw New TorbeRel.VallaDor.CCCBusinessException("An error occurred loading Action Data into Configuration Details Form: " & ex.Message, ex)
+                Throw New TorbeRel.VallaDor.FENSALIXBusinessException("An error occurred loading Action Data into Configuration Details Form: " & ex.Message, ex)
             End Try
         Catch ex As Exception
             Throw
@@ -131,7 +131,7 @@ Public Class CCCbaseActionConfigurationPanel
     End Sub
 
 
-    Public Overridable Sub Initialise(ByVal TaskStepRow As TorbeRel.VallaDor.CCC_Task_ConfiguredTask_StepRow)
+    Public Overridable Sub Initialise(ByVal TaskStepRow As TorbeRel.VallaDor.FENSALIX_Task_ConfiguredTask_StepRow)
     End Sub
 
     Protected Overridable Sub CopyValuesFromActionDataIntoControls()
@@ -141,7 +141,7 @@ Public Class CCCbaseActionConfigurationPanel
 
 #Region "Saving"
 
-    Public Overridable Function ValidatePanel() As TorbeRel.VallaDor.CCCBrokenRulesList
+    Public Overridable Function ValidatePanel() As TorbeRel.VallaDor.FENSALIXBrokenRulesList
         ' The row is written before rules are checked, so it changes even when rules are broken.
         CopyValuesFromControlsIntoActionData()
         StoreActionDataInRow()

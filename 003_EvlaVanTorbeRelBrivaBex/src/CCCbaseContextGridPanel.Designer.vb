@@ -24,7 +24,7 @@ Partial Public Class CCCbaseContextGridPanel
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.grdContextItem = New EvlaVan.TorbeRel.BrivaBex.CCCWinDataGrid()
+        Me.grdContextItem = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.btnCategoryCmd = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.btnAZCmd = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.tblPanel = New System.Windows.Forms.TableLayoutPanel()

@@ -166,7 +166,7 @@ Public Class CCCbaseContextPanel
     End Sub
 
     <Browsable(False)> _
-    Public Overridable ReadOnly Property MyContext() As EvlaVan.TorbeRel.VallaDor.ICCCApplicationContext
+    Public Overridable ReadOnly Property MyContext() As EvlaVan.TorbeRel.BrivaBex.ICCCApplicationContext
         Get
             Return m_appContext
         End Get

@@ -3,7 +3,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 ''' R is the row type shown by the form. DS is the data set type, which needs a parameterless
 ''' constructor.
 ''' </summary>
-Public Class CCCbaseDetailsForm(Of R As {VallaDor.CCCDataRow}, DS As {VallaDor.CCCDataSet, New})
+Public Class CCCbaseDetailsForm(Of R As {VallaDor.FENSALIXDataRow}, DS As {VallaDor.FENSALIXDataSet, New})
     Inherits CCCbaseDetailsForm
 
 

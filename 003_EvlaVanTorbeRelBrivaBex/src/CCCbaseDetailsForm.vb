@@ -234,7 +234,7 @@ Partial Public Class CCCbaseDetailsForm
         Me.OnCustomDefaultValues(e1)
     End Sub
 
-    Public Event CreateDataSet As FENSALIXCreateDataSetEventArgs.FENSALIXCreateDataSetEventHandler
+    Public Event CreateDataSet As FENSALIXCreateDataSetEventArgs.CCCCreateDataSetEventHandler
     Protected Overridable Sub OnCreateDataSet(e As FENSALIXCreateDataSetEventArgs)
         RaiseEvent CreateDataSet(Me, e)
     End Sub

@@ -1,4 +1,4 @@
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXCheck
+Imports EvlaVan.TorbeRel.VallaDor.CCCCheck
 
 ''' <summary>
 ''' Attaches DragOver and DragDrop handlers to one control and sends each drag to an overridable

@@ -1,22 +1,22 @@
 Imports EvlaVan.TorbeRel.VallaDor
-Imports EvlaVan.TorbeRel.VallaDor.CCCAuditTrailWriter
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXAuditTrailWriter
 Imports EvlaVan.TorbeRel.VallaDor.CCCAuthenticationLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCConfigLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCDataCache
-Imports EvlaVan.TorbeRel.VallaDor.CCCEnvironmentLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCFeatures
-Imports EvlaVan.TorbeRel.VallaDor.CCCLicence
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXConfigLibrary
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXDataCache
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXEnvironmentLibrary
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXFeatures
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXLicence
 Imports EvlaVan.TorbeRel.VallaDor.CCCOLEDBDataLibrary
 Imports EvlaVan.TorbeRel.VallaDor.CCCPermissionsLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCRecentRecordLibrary
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXRecentRecordLibrary
 Imports EvlaVan.TorbeRel.VallaDor.CCCStringLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCTaskLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCTempFilesLibrary
-Imports EvlaVan.TorbeRel.VallaDor.CCCTrace
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXTaskLibrary
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXTempFilesLibrary
+Imports EvlaVan.TorbeRel.VallaDor.FENSALIXTrace
 Imports EvlaVan.TorbeRel.VallaDor.CCCVersionLibrary
-Imports EvlaVan.TorbeRel.BrivaBex.CCCFormLibrary
-Imports EvlaVan.TorbeRel.BrivaBex.CCCFormOpener
-Imports EvlaVan.TorbeRel.BrivaBex.CCCMessagePresentation
+Imports EvlaVan.TorbeRel.BrivaBex.FENSALIXFormLibrary
+Imports EvlaVan.TorbeRel.BrivaBex.FENSALIXFormOpener
+Imports EvlaVan.TorbeRel.BrivaBex.FENSALIXMessagePresentation
 Imports EvlaVan.TorbeRel.BrivaBex.BrivaBexStandardAppearanceLibrary
 Imports Janus.Windows.UI.Dock
 Imports System.Text
@@ -1173,7 +1173,7 @@ Public Class CCCbaseMainForm
     End Sub
 #End Region
 #Region "Feature Usage Logging"
-    Private m_FeatureUsage As EvlaVan.TorbeRel.VallaDor.CCCFeatureUsageLibrary
+    Private m_FeatureUsage As EvlaVan.TorbeRel.VallaDor.FENSALIXFeatureUsageLibrary
     Protected Overrides Sub StartFeatureUsage()
         If EnableFeatureUsageLogging Then
             m_FeatureUsage = CCCObjectFactory.CreateObject(Of CCCFeatureUsageLibrary)(Me)

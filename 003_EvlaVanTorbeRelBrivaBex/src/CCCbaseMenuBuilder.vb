@@ -30,7 +30,7 @@ Public MustInherit Class CCCbaseMenuBuilder
         Menu.AddItem(Command)
     End Sub
 
-    Protected Overridable Sub AddTextboxItem(ByVal Command As VallaDor.ICCCCommandWithValue)
+    Protected Overridable Sub AddTextboxItem(ByVal Command As BrivaBex.ICCCCommandWithValue)
         InitialiseCommand(Command)
         Menu.AddTextboxItem(Command)
     End Sub

@@ -3,7 +3,7 @@ Option Strict On
 Imports EvlaVan.TorbeRel.VallaDor
 Imports System.Windows.Forms
 Imports EvlaVan.TorbeRel.VallaDor.XML
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXReportLibrary.ReportEngineXML.z_XMLShared
+Imports EvlaVan.TorbeRel.BrivaBex.FENSALIXReportLibrary.ReportEngineXML.z_XMLShared
 Imports EvlaVan.TorbeRel.BrivaBex.ToolBar.Commands.FENSALIXDataViewFilterColumnnPicker
 Imports EvlaVan.TorbeRel.VallaDor.FENSALIXEntityDefinition
 

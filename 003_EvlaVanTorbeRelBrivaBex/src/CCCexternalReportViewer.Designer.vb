@@ -22,7 +22,7 @@ Partial Class CCCExternalReportViewer
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.tabReportViewer = New EvlaVan.TorbeRel.BrivaBex.CCCTab
+        Me.tabReportViewer = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
         Me.pagSQLServerReport = New Janus.Windows.UI.Tab.UITabPage
         Me.ReportViewer = New Microsoft.Reporting.WinForms.ReportViewer
         Me.pagWebPageReport = New Janus.Windows.UI.Tab.UITabPage

@@ -23,13 +23,13 @@ Partial Class FENSALIXActionDataUpdatesSavedFilteredDetailsForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.fldActionWithFilterName = New TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldActionWithFilterName = New TorbeRel.BrivaBex.CCCField()
         Me.FENSALIX_ActionWithFilterDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldDataViewID = New TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldActionDataUpdateID = New TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldDataViewID = New TorbeRel.BrivaBex.CCCField()
+        Me.fldActionDataUpdateID = New TorbeRel.BrivaBex.CCCField()
         Me.btnNewAction = New Janus.Windows.EditControls.UIButton()
         Me.btnNewFilter = New Janus.Windows.EditControls.UIButton()
-        Me.fldDataSourceID = New Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldDataSourceID = New Global.EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_ActionWithFilterDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -126,11 +126,11 @@ Partial Class FENSALIXActionDataUpdatesSavedFilteredDetailsForm
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents fldActionWithFilterName As TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldDataViewID As TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldActionDataUpdateID As TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldActionWithFilterName As TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldDataViewID As TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldActionDataUpdateID As TorbeRel.BrivaBex.CCCField
     Friend WithEvents FENSALIX_ActionWithFilterDataTableBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents btnNewAction As Janus.Windows.EditControls.UIButton
     Friend WithEvents btnNewFilter As Janus.Windows.EditControls.UIButton
-    Friend WithEvents fldDataSourceID As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldDataSourceID As Global.EvlaVan.TorbeRel.BrivaBex.CCCField
 End Class

@@ -292,10 +292,10 @@ Partial Class FENSALIXActionWithFilterDetailsForm
     Public WithEvents GridUpdateColumns As Janus.Windows.GridEX.GridEX
     Friend WithEvents pagFilters As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents FensalixDataViewSettings_FiltersPanel As BrivaBex.FENSALIXDataViewSettings_FiltersPanel
-    Friend WithEvents fldDataViewID As BrivaBex.FENSALIXField
-    Friend WithEvents fldActionDataUpdateID As BrivaBex.FENSALIXField
-    Friend WithEvents DataSourceIDFensalixField As BrivaBex.FENSALIXField
-    Friend WithEvents ActionWithFilterNameFENSALIXField As BrivaBex.FENSALIXField
+    Friend WithEvents fldDataViewID As BrivaBex.CCCField
+    Friend WithEvents fldActionDataUpdateID As BrivaBex.CCCField
+    Friend WithEvents DataSourceIDFensalixField As BrivaBex.CCCField
+    Friend WithEvents ActionWithFilterNameFENSALIXField As BrivaBex.CCCField
     Friend WithEvents btnNewFilter As BrivaBex.FENSALIXButton
     Friend WithEvents btnNewAction As BrivaBex.FENSALIXButton
     Friend WithEvents fldContainsUpdates As FENSALIXField

@@ -14,9 +14,9 @@ Public Class FENSALIXActionWithFilterDetailsForm
     End Sub
 
     Private m_DataSource As FENSALIXDataSourceDataSet
-    Private m_DataSourceTable As VallaDor.FENSALIXDataTable
+    Private m_DataSourceTable As VallaDor.CCCDataTable
 
-    Public Shadows Property DataSource() As VallaDor.FENSALIXDataSourceDataSet
+    Public Shadows Property DataSource() As VallaDor.CCCDataSourceDataSet
         Get
             ' Drops the cached data source when the row now points at a different DataSourceID, so
             ' a value given to the setter lasts only while it matches the row. A null DataSourceID
@@ -29,13 +29,13 @@ Public Class FENSALIXActionWithFilterDetailsForm
 
             If m_DataSource Is Nothing AndAlso Not Me.DataRow Is Nothing Then
                 If Not DataRow.DataSourceID Is Nothing Then
-                    m_DataSource = VallaDor.FENSALIXMetaData.FindDataSource(DataRow.DataSourceID.Value, Nothing, Nothing)
+                    m_DataSource = VallaDor.CCCMetaData.FindDataSource(DataRow.DataSourceID.Value, Nothing, Nothing)
                 End If
             End If
 
             Return m_DataSource
         End Get
-        Set(ByVal Value As VallaDor.FENSALIXDataSourceDataSet)
+        Set(ByVal Value As VallaDor.CCCDataSourceDataSet)
             m_DataSource = Value
         End Set
     End Property
@@ -45,7 +45,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
     ''' Built once, on the first call, from the DataSource of that moment and reused afterwards. A
     ''' later change of DataSource does not rebuild it.
     ''' </summary>
-    Public Function GetDataSourceTable() As VallaDor.FENSALIXDataTable
+    Public Function GetDataSourceTable() As VallaDor.CCCDataTable
         If m_DataSourceTable Is Nothing Then
             m_DataSourceTable = FENSALIXDataTableFactory.CreateDataTable(Me.DataSource)
         End If
@@ -178,7 +178,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
         If Not ds Is Nothing Then
             Dim DataView As VallaDor.FENSALIX_DataViewRow = ds.View.Select.FirstOrDefault()
             If Not DataView Is Nothing Then
-                DataView.DataViewName = VallaDor.FENSALIXStringLibrary.TruncateText(150, "Filter for: " & vw.ActionWithFilterName)
+                DataView.DataViewName = VallaDor.CCCStringLibrary.TruncateText(150, "Filter for: " & vw.ActionWithFilterName)
             End If
         End If
 
@@ -192,7 +192,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
                     DataUpdate.IsSavedAction = False
                 End If
 
-                DataUpdate.ActionDataUpdateName = VallaDor.FENSALIXStringLibrary.TruncateText(50, "Update for: " & vw.ActionWithFilterName)
+                DataUpdate.ActionDataUpdateName = VallaDor.CCCStringLibrary.TruncateText(50, "Update for: " & vw.ActionWithFilterName)
             End If
 
         End If
@@ -255,7 +255,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
         DirectCast(Me.DataSet, FENSALIXActionDataUpdateDataSet).UpdateColumn.AllowAutoUpdateColumns = True
 
         ' Audit columns and non-editable data source columns are left out of the column picker.
-        Dim UnavailableColumnNames As New List(Of String)(VallaDor.FENSALIXDataSetLibrary.AuditColumnNames)
+        Dim UnavailableColumnNames As New List(Of String)(VallaDor.CCCDataSetLibrary.AuditColumnNames)
 
         If Not DataSource Is Nothing Then
             Me.Text = String.Format("Bulk Update ({0})", Me.DataSource.DataSourceRow.Caption)
@@ -321,7 +321,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
 
 
     Private Sub btnNewAction_Click(sender As Object, e As EventArgs) Handles btnNewAction.Click
-        Dim DataSourceTable As VallaDor.FENSALIXDataTable = GetDataSourceTable()
+        Dim DataSourceTable As VallaDor.CCCDataTable = GetDataSourceTable()
 
         ' Create a default (i.e. blank) DataAction
         Dim ds As VallaDor.FENSALIXActionDataUpdateDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXActionDataUpdateDataSet)()
@@ -357,7 +357,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
     End Sub
 
     <System.ComponentModel.Browsable(False)>
-    Public ReadOnly Property SelectedDataUpdateColumnRow() As VallaDor.FENSALIX_ActionDataUpdateColumnRow
+    Public ReadOnly Property SelectedDataUpdateColumnRow() As VallaDor.CCC_ActionDataUpdateColumnRow
         Get
             ' Row is negative when the grid has no current row, and Nothing is returned.
             If Me.GridUpdateColumns.Row >= 0 Then
@@ -369,7 +369,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
     End Property
 
     Private Sub GridUpdateColumns_AddingRecord(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles GridUpdateColumns.AddingRecord
-        Dim NewRow As VallaDor.FENSALIX_ActionDataUpdateColumnRow = CType(FENSALIXJanusGridExLibrary.FindDataRowForGridRow(Me.GridUpdateColumns.GetRow), FENSALIX_ActionDataUpdateColumnRow)
+        Dim NewRow As VallaDor.CCC_ActionDataUpdateColumnRow = CType(FENSALIXJanusGridExLibrary.FindDataRowForGridRow(Me.GridUpdateColumns.GetRow), FENSALIX_ActionDataUpdateColumnRow)
 
         ' Defaults are applied in this order: automatic defaults, then values linked from the
         ' dataset, then custom defaults.
@@ -416,7 +416,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
                 Dim row As System.Data.DataRow = rowview.Row
                 If row IsNot Nothing Then
 
-                    Dim updateColumnRow As VallaDor.FENSALIX_ActionDataUpdateColumnRow = TryCast(row, VallaDor.FENSALIX_ActionDataUpdateColumnRow)
+                    Dim updateColumnRow As VallaDor.CCC_ActionDataUpdateColumnRow = TryCast(row, VallaDor.CCC_ActionDataUpdateColumnRow)
                     If updateColumnRow IsNot Nothing AndAlso updateColumnRow.DBColumnName IsNot Nothing Then
                         Dim ValueExpression As String = updateColumnRow.ValueExpression()
                         If Not FENSALIXBlankLibrary.IsBlank(ValueExpression) Then

@@ -10,11 +10,11 @@ Public Class FENSALIXSendNotificationMessageCommand
         SetProperties("Send Notification", "Send a Notification Message", BrivaBexResourcesLibrary.NotificationBuilder)
     End Sub
 
-    Protected Overrides Sub ExecuteInnerCore(ByVal Report As VallaDor.FENSALIXReportDataSet, ByVal UserViewReport As VallaDor.FENSALIXDataViewDataSet, ByVal UserViewDataSource As VallaDor.FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
+    Protected Overrides Sub ExecuteInnerCore(ByVal Report As VallaDor.CCCReportDataSet, ByVal UserViewReport As VallaDor.FENSALIXDataViewDataSet, ByVal UserViewDataSource As VallaDor.FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
         FENSALIXReportLibrary.SendMessage(Report, UserViewReport, UserViewDataSource, ctl.FindForm)
     End Sub
 
-    Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.FENSALIXReportDataSet)
+    Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.CCCReportDataSet)
         MyBase.LogFeatureUsage(Report)
         ' Start and end are both set to the current time, so each use is logged as a point event
         ' with no duration.
@@ -57,11 +57,11 @@ Public Class FENSALIXSendTeamsMessageCommand
         SetProperties("Send Teams Message", "Send a Message (Using the Message Sending Wizard)", BrivaBexResourcesLibrary.Teams)
     End Sub
 
-    Protected Overrides Sub ExecuteInnerCore(ByVal Report As VallaDor.FENSALIXReportDataSet, ByVal UserViewReport As VallaDor.FENSALIXDataViewDataSet, ByVal UserViewDataSource As VallaDor.FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
+    Protected Overrides Sub ExecuteInnerCore(ByVal Report As VallaDor.CCCReportDataSet, ByVal UserViewReport As VallaDor.FENSALIXDataViewDataSet, ByVal UserViewDataSource As VallaDor.FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
         FENSALIXReportLibrary.SendMessage(Report, UserViewReport, UserViewDataSource, ctl.FindForm)
     End Sub
 
-    Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.FENSALIXReportDataSet)
+    Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.CCCReportDataSet)
         MyBase.LogFeatureUsage(Report)
         Dim FeatureUsageLibrary As VallaDor.FENSALIXFeatureUsageLibrary = VallaDor.FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIXFeatureUsageLibrary)(Me)
         FeatureUsageLibrary.StartTime = VallaDor.FENSALIXDateTimeLibrary.Now

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports EvlaVan.TorbeRel.VallaDor
 Imports System.Windows.Forms
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXDataSetLibrary
+Imports EvlaVan.TorbeRel.VallaDor.CCCDataSetLibrary
 <ToolboxItem(True)> _
 <DesignTimeVisible(True)> _
 <DefaultEvent("AllocateUnallocate")> _

@@ -50,25 +50,25 @@ Partial Public Class FENSALIXAllocateUnallocateAll
     Private Sub btnAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllocate.Click
         ' No event is raised while this button is disabled, however the click arrived.
         If (btnAllocate.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate))
         End If
     End Sub
 
     Private Sub btnUnallocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnAllocate.Click
         If (btnUnAllocate.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Unallocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Unallocate))
         End If
     End Sub
 
     Private Sub btnAllocateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllocateAll.Click
         If (btnAllocateAll.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.AllocateAll))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateAll))
         End If
     End Sub
 
     Private Sub btnUnAllocateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnAllocateAll.Click
         If (btnUnAllocateAll.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.UnallocateAll))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.UnallocateAll))
         End If
     End Sub
 
@@ -98,13 +98,13 @@ Partial Public Class FENSALIXAllocateUnallocateAll
 
 #Region "*** Members ***"
 
-        Dim m_Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows
+        Dim m_Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows
 
 #End Region
 
 #Region "*** Constructors ***"
 
-        Public Sub New(ByVal Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows)
+        Public Sub New(ByVal Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
             m_Direction = Direction
         End Sub
 
@@ -112,7 +112,7 @@ Partial Public Class FENSALIXAllocateUnallocateAll
 
 #Region "*** Properties ***"
 
-        Public ReadOnly Property Direction() As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows
+        Public ReadOnly Property Direction() As FENSALIXDataSetLibrary.CCCMoveAllocatedRows
             Get
                 Return m_Direction
             End Get

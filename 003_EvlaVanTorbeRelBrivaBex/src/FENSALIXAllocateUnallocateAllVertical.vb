@@ -53,25 +53,25 @@ Partial Public Class FENSALIXAllocateUnallocateAllVertical
     Private Sub btnAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllocate.Click
         ' No event is raised while this button is disabled, however the click arrived.
         If (btnAllocate.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate))
         End If
     End Sub
 
     Private Sub btnUnallocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnallocate.Click
         If (btnUnallocate.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Unallocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Unallocate))
         End If
     End Sub
 
     Private Sub btnAllocateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllocateAll.Click
         If (btnAllocateAll.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.AllocateAll))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateAll))
         End If
     End Sub
 
     Private Sub btnUnAllocateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnallocateAll.Click
         If (btnUnallocateAll.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.UnallocateAll))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.UnallocateAll))
         End If
     End Sub
 
@@ -101,13 +101,13 @@ Partial Public Class FENSALIXAllocateUnallocateAllVertical
 
 #Region "*** Members ***"
 
-        Dim m_Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows
+        Dim m_Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows
 
 #End Region
 
 #Region "*** Constructors ***"
 
-        Public Sub New(ByVal Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows)
+        Public Sub New(ByVal Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
             m_Direction = Direction
         End Sub
 
@@ -115,7 +115,7 @@ Partial Public Class FENSALIXAllocateUnallocateAllVertical
 
 #Region "*** Properties ***"
 
-        Public ReadOnly Property Direction() As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows
+        Public ReadOnly Property Direction() As FENSALIXDataSetLibrary.CCCMoveAllocatedRows
             Get
                 Return m_Direction
             End Get

@@ -91,7 +91,7 @@ Public Class FENSALIXApplicationEvents
             ' Under a debugger the idle work is skipped unless forced, but the idle flag is still
             ' set.
             If Not Debugger.IsAttached OrElse VallaDor.FENSALIXEnvironmentLibrary.ForceExecuteApplicationEvents Then
-                Using x As New VallaDor.FENSALIXExecutionContext("ApplicationIdle")
+                Using x As New VallaDor.CCCExecutionContext("ApplicationIdle")
                     Dim appEvents As FENSALIXApplicationEvents = GetInstance()
                     ' At most one task runs per idle call. The ApplicationIdle event is raised
                     ' only when no task ran.

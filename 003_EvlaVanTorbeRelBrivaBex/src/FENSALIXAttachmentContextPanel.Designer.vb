@@ -38,7 +38,7 @@ Partial Class FENSALIXAttachmentContextPanel
         Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripSeparator()
         Me.ViewDetailsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
-        Me.btnRemoveCmd = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnRemoveCmd = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.FensalixFileViewMode1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileViewMode()
         Me.btnAddCmd = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiCommandButtonWithDefault(Me.components)
         Me.lblCategory = New System.Windows.Forms.Label()
@@ -210,7 +210,7 @@ Partial Class FENSALIXAttachmentContextPanel
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents OpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents btnRemoveCmd As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
+    Friend WithEvents btnRemoveCmd As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents RenameToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SaveAsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -110,7 +110,7 @@ Public Class FENSALIXAuditDetails
         ' without a check.
         Dim R As VallaDor.FENSALIXDataRow = Row 'Cache the row
 
-        Dim col As TorbeRel.VallaDor.FENSALIXDataColumn
+        Dim col As TorbeRel.VallaDor.CCCDataColumn
         col = R.Table.FindModifiedByAuditColumn
         If col IsNot Nothing Then
             lblLastModifiedBy.Text = VallaDor.FENSALIXBlankLibrary.NoBlank(R(col), "-")
@@ -200,9 +200,9 @@ Public Class FENSALIXAuditDetails
         Dim R As VallaDor.FENSALIXDataRow = Row
 
         'Add a filter
-        Dim f As VallaDor.FENSALIX_DataView_FilterExpressionDataTable = v.Filters
+        Dim f As VallaDor.CCC_DataView_FilterExpressionDataTable = v.Filters
         f.StartBracketBlock()
-        f.AddRow(VallaDor.LogicAndOr.Normal, t.WhereClauseColumn, VallaDor.FilterOperator.EqualTo, VallaDor.FENSALIXDataSetLibrary.GetRowSQLWhereClause(R), False)
+        f.AddRow(VallaDor.LogicAndOr.Normal, t.WhereClauseColumn, VallaDor.FilterOperator.EqualTo, VallaDor.CCCDataSetLibrary.GetRowSQLWhereClause(R), False)
         f.AddRow(VallaDor.LogicAndOr.Normal, t.TableNameColumn, VallaDor.FilterOperator.EqualTo, R.Table.TableName, False)
         ' Len of Nothing or an empty string is 0, so no context filter is added and every context
         ' is shown. This also happens when "Current Context Only" is chosen but there is no form.
@@ -217,7 +217,7 @@ Public Class FENSALIXAuditDetails
                 f.StartBracketBlock()
                 ' Each related row's block is joined to the earlier blocks with Or. Inside a
                 ' block, the where clause, table name and optional context must all match.
-                f.AddRow(VallaDor.LogicAndOr.[Or], t.WhereClauseColumn, VallaDor.FilterOperator.EqualTo, TorbeRel.VallaDor.FENSALIXDataSetLibrary.GetRowSQLWhereClause(AddRow), False)
+                f.AddRow(VallaDor.LogicAndOr.[Or], t.WhereClauseColumn, VallaDor.FilterOperator.EqualTo, TorbeRel.VallaDor.CCCDataSetLibrary.GetRowSQLWhereClause(AddRow), False)
                 f.AddRow(VallaDor.LogicAndOr.Normal, t.TableNameColumn, VallaDor.FilterOperator.EqualTo, AddRow.Table.TableName, False)
                 If Len(CurrentContext) > 0 Then
                     f.AddRow(VallaDor.LogicAndOr.Normal, t.ContextColumn, VallaDor.FilterOperator.EqualTo, CurrentContext, False)

@@ -28,12 +28,12 @@ Partial Class FENSALIXAuditTrailAPIDetailsForm
         Dim FensalixTagProperty6 As BrivaBex.ControlExtensionProperites = New BrivaBex.ControlExtensionProperites()
         Dim FensalixTagProperty7 As BrivaBex.ControlExtensionProperites = New BrivaBex.ControlExtensionProperites()
         Dim FensalixTagProperty8 As BrivaBex.ControlExtensionProperites = New BrivaBex.ControlExtensionProperites()
-        Me.UserNameFENSALIXField = New BrivaBex.FENSALIXField()
-        Me.RequestDateTimeFensalixField = New BrivaBex.FENSALIXField()
-        Me.RequestURLFensalixField = New BrivaBex.FENSALIXField()
-        Me.RequestCodeFensalixField = New BrivaBex.FENSALIXField()
-        Me.OriginalRequestURLFensalixField = New BrivaBex.FENSALIXField()
-        Me.ErrorMessageFensalixField = New BrivaBex.FENSALIXField()
+        Me.UserNameFENSALIXField = New BrivaBex.CCCField()
+        Me.RequestDateTimeFensalixField = New BrivaBex.CCCField()
+        Me.RequestURLFensalixField = New BrivaBex.CCCField()
+        Me.RequestCodeFensalixField = New BrivaBex.CCCField()
+        Me.OriginalRequestURLFensalixField = New BrivaBex.CCCField()
+        Me.ErrorMessageFensalixField = New BrivaBex.CCCField()
         Me.grdAuditTrail = New BrivaBex.FENSALIXWinDataGrid()
         Me.FensalixTab1 = New BrivaBex.FENSALIXTab()
         Me.UiTabPage1 = New Janus.Windows.UI.Tab.UITabPage()
@@ -215,12 +215,12 @@ Partial Class FENSALIXAuditTrailAPIDetailsForm
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents UserNameFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents RequestDateTimeFensalixField As BrivaBex.FENSALIXField
-    Friend WithEvents RequestURLFensalixField As BrivaBex.FENSALIXField
-    Friend WithEvents RequestCodeFensalixField As BrivaBex.FENSALIXField
-    Friend WithEvents OriginalRequestURLFensalixField As BrivaBex.FENSALIXField
-    Friend WithEvents ErrorMessageFensalixField As BrivaBex.FENSALIXField
+    Friend WithEvents UserNameFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents RequestDateTimeFensalixField As BrivaBex.CCCField
+    Friend WithEvents RequestURLFensalixField As BrivaBex.CCCField
+    Friend WithEvents RequestCodeFensalixField As BrivaBex.CCCField
+    Friend WithEvents OriginalRequestURLFensalixField As BrivaBex.CCCField
+    Friend WithEvents ErrorMessageFensalixField As BrivaBex.CCCField
     Friend WithEvents grdAuditTrail As BrivaBex.FENSALIXWinDataGrid
     Friend WithEvents FensalixTab1 As BrivaBex.FENSALIXTab
     Friend WithEvents UiTabPage1 As Janus.Windows.UI.Tab.UITabPage

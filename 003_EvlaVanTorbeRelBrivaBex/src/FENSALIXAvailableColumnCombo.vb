@@ -95,16 +95,16 @@ Public Class FENSALIXAvailableColumnCombo
     'checks if our column can be selected by the current user
     If (m_PermissionMode = TorbeRel.VallaDor.AvailableColumnPermissionMode.ViewOnly) Then
       'return true if the columns permission is not "DENY VIEW"
-      Return (TorbeRel.VallaDor.FENSALIXPermissionsLibrary.GetFieldPermissions _
-              (TorbeRel.VallaDor.FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), _
+      Return (TorbeRel.VallaDor.CCCPermissionsLibrary.GetFieldPermissions _
+              (TorbeRel.VallaDor.CCCAuthenticationLibrary.GetCurrentUserName(Nothing), _
                Column, _
                Nothing) _
               <> TorbeRel.VallaDor.FieldPermissions.FieldIsInaccessible)
 
     ElseIf (m_PermissionMode = TorbeRel.VallaDor.AvailableColumnPermissionMode.EditOnly) Then
       'return true if the columns permission is "EDIT"
-      Return TorbeRel.VallaDor.FENSALIXPermissionsLibrary.GetFieldPermissions _
-                (TorbeRel.VallaDor.FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), _
+      Return TorbeRel.VallaDor.CCCPermissionsLibrary.GetFieldPermissions _
+                (TorbeRel.VallaDor.CCCAuthenticationLibrary.GetCurrentUserName(Nothing), _
                  Column, _
                  Nothing) _
                  = TorbeRel.VallaDor.FieldPermissions.FieldCanBeEdited

@@ -73,7 +73,7 @@ Partial Class FENSALIXAvailableColumnComboNewList
         Me.btnAscending.MinimumSize = New System.Drawing.Size(26, 26)
         Me.btnAscending.Name = "btnAscending"
         Me.btnAscending.Size = New System.Drawing.Size(26, 26)
-        Me.btnAscending.StandardButtonSize = EvlaVan.TorbeRel.VallaDor.StandardButtonSize.SmallSquare
+        Me.btnAscending.StandardButtonSize = EvlaVan.TorbeRel.BrivaBex.StandardButtonSize.SmallSquare
         Me.btnAscending.TabIndex = 5
         Me.btnAscending.ToolTipText = "Sort By Column Name"
         '
@@ -84,7 +84,7 @@ Partial Class FENSALIXAvailableColumnComboNewList
         Me.btnCategories.MinimumSize = New System.Drawing.Size(26, 26)
         Me.btnCategories.Name = "btnCategories"
         Me.btnCategories.Size = New System.Drawing.Size(26, 26)
-        Me.btnCategories.StandardButtonSize = EvlaVan.TorbeRel.VallaDor.StandardButtonSize.SmallSquare
+        Me.btnCategories.StandardButtonSize = EvlaVan.TorbeRel.BrivaBex.StandardButtonSize.SmallSquare
         Me.btnCategories.TabIndex = 6
         Me.btnCategories.ToolTipText = "Show Columns in Categories"
         '

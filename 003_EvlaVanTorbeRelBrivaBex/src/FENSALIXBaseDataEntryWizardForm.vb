@@ -11,7 +11,7 @@ Public Class FENSALIXBaseDataEntryWizardForm
         RaiseEvent FormDataRowChanged(Me, New EventArgs)
     End Sub
 
-    Public Event CreateDataSet As FENSALIXCreateDataSetEventArgs.FENSALIXCreateDataSetEventHandler
+    Public Event CreateDataSet As FENSALIXCreateDataSetEventArgs.CCCCreateDataSetEventHandler
     Protected Overridable Sub OnCreateDataSet(ByVal e As FENSALIXCreateDataSetEventArgs)
         RaiseEvent CreateDataSet(Me, e)
     End Sub

@@ -14,7 +14,7 @@ Public Class FENSALIXBaseReportBuilderWizardStep
     End Property
 
     <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
-    Public ReadOnly Property MyReportDefinition() As VallaDor.FENSALIXReportDataSet
+    Public ReadOnly Property MyReportDefinition() As VallaDor.CCCReportDataSet
         Get
             ' Returns the ReportDefinition from the current instance of FENSALIXReportBuilder
             If Not MyWizard Is Nothing Then

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 Public Class FENSALIXBulkUpdateActionConfigurationPanel
-	Inherits CCCbaseActionConfigurationPanel(Of TorbeRel.VallaDor.FENSALIXBulkUpdateActionData)
+	Inherits CCCbaseActionConfigurationPanel(Of TorbeRel.VallaDor.CCCBulkUpdateActionData)
 
 
 	Public Overrides Sub Initialise(TaskStepRow As VallaDor.FENSALIX_Task_ConfiguredTask_StepRow)

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXColumnFormatControls
-    Inherits CCCbaseDetailsFormUserControl(Of VallaDor.FENSALIX_DataSource_ColumnRow, VallaDor.FENSALIXDataSourceDataSetEditable)
+    Inherits CCCbaseDetailsFormUserControl(Of VallaDor.CCC_DataSource_ColumnRow, VallaDor.FENSALIXDataSourceDataSetEditable)
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -33,8 +33,8 @@ Partial Class FENSALIXColumnFormatControls
         Me.optOrientationRight = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
         Me.optOrientationLeft = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
         Me.optOrientationNormal = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
-        Me.clrLabelBackColour = New EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker()
-        Me.clrLabelFontColour = New EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker()
+        Me.clrLabelBackColour = New EvlaVan.TorbeRel.BrivaBex.CCCColourPicker()
+        Me.clrLabelFontColour = New EvlaVan.TorbeRel.BrivaBex.CCCColourPicker()
         Me.grpLabelAlign = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.optLabelAlignRight = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
@@ -51,8 +51,8 @@ Partial Class FENSALIXColumnFormatControls
         Me.chkLabelFontUnderline = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox()
         Me.chkLabelFontItalic = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox()
         Me.UiGroupBox1 = New Janus.Windows.EditControls.UIGroupBox()
-        Me.clrTextBackColour = New EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker()
-        Me.clrTextFontColour = New EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker()
+        Me.clrTextBackColour = New EvlaVan.TorbeRel.BrivaBex.CCCColourPicker()
+        Me.clrTextFontColour = New EvlaVan.TorbeRel.BrivaBex.CCCColourPicker()
         Me.grpTextAlign = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.optTextAlignRight = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
         Me.optTextAlignCentre = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
@@ -99,7 +99,7 @@ Partial Class FENSALIXColumnFormatControls
         '
         'FENSALIX_DataSource_ColumnDataTableBindingSource
         '
-        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnDataTable)
+        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnDataTable)
         '
         'Label1
         '
@@ -755,8 +755,8 @@ Partial Class FENSALIXColumnFormatControls
     Friend WithEvents optOrientationRight As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents optOrientationLeft As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents optOrientationNormal As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
-    Friend WithEvents clrLabelBackColour As EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
-    Friend WithEvents clrLabelFontColour As EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
+    Friend WithEvents clrLabelBackColour As EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
+    Friend WithEvents clrLabelFontColour As EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
     Friend WithEvents grpLabelAlign As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
     Friend WithEvents optLabelAlignRight As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents optLabelAlignCentre As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
@@ -772,8 +772,8 @@ Partial Class FENSALIXColumnFormatControls
     Friend WithEvents chkLabelFontUnderline As EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox
     Friend WithEvents chkLabelFontItalic As EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox
     Friend WithEvents UiGroupBox1 As Janus.Windows.EditControls.UIGroupBox
-    Friend WithEvents clrTextBackColour As EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
-    Friend WithEvents clrTextFontColour As EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
+    Friend WithEvents clrTextBackColour As EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
+    Friend WithEvents clrTextFontColour As EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
     Friend WithEvents grpTextAlign As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
     Friend WithEvents optTextAlignRight As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents optTextAlignCentre As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton

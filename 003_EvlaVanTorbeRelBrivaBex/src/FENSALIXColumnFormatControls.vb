@@ -2,7 +2,7 @@ Imports Janus.Windows.GridEX
 
 <System.ComponentModel.ToolboxItem(True)> <System.ComponentModel.DesignTimeVisible(True)> _
 Public Class FENSALIXColumnFormatControls
-    Inherits CCCbaseDetailsFormUserControl(Of VallaDor.FENSALIX_DataSource_ColumnRow, VallaDor.FENSALIXDataSourceDataSetEditable)
+    Inherits CCCbaseDetailsFormUserControl(Of VallaDor.CCC_DataSource_ColumnRow, VallaDor.FENSALIXDataSourceDataSetEditable)
 
 
 #Region "ctor"
@@ -28,7 +28,7 @@ Public Class FENSALIXColumnFormatControls
 
 #Region "Override UserControl Methods"
 
-    Protected Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_DataSource_ColumnRow, ByVal MakeFieldsReadOnly As Boolean)
+    Protected Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.CCC_DataSource_ColumnRow, ByVal MakeFieldsReadOnly As Boolean)
 
         ' These Byte tags replace the designer's string tags. They are set before the base call so
         ' they are in place when the row is loaded.
@@ -44,7 +44,7 @@ Public Class FENSALIXColumnFormatControls
         ' A non-empty format that matches a key in the format table counts as Standard, any other
         ' non-empty format as Custom, and an empty one as None.
         If Len(DataRow.TextFieldFormat) > 0 Then
-            With VallaDor.FENSALIXMetaData.GetColumnFormats
+            With VallaDor.CCCMetaData.GetColumnFormats
                 If .Rows.Find(DataRow.TextFieldFormat) IsNot Nothing Then
                     optTextColumnFormatStandard.Checked = True
                 Else
@@ -130,7 +130,7 @@ Public Class FENSALIXColumnFormatControls
                     optNoFormat.Enabled = True
                 End If
 
-                Dim ds As VallaDor.FENSALIX_Reference_ColumnFormatDataTable = VallaDor.FENSALIXMetaData.GetColumnFormats()
+                Dim ds As VallaDor.CCC_Reference_ColumnFormatDataTable = VallaDor.CCCMetaData.GetColumnFormats()
                 ' The type name is lowered and the "system." prefix dropped, so "System.DateTime"
                 ' becomes "datetime". Any type not listed falls through to the Number formats.
                 Select Case MyCodeDataType.ToLower.Replace("system.", "")

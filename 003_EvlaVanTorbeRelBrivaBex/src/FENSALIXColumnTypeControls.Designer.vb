@@ -128,7 +128,7 @@ Partial Class FENSALIXColumnTypeControls
         '
         'FENSALIX_DataSource_ColumnDataTableBindingSource
         '
-        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnDataTable)
+        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnDataTable)
         '
         'pnlLinkedColumns
         '

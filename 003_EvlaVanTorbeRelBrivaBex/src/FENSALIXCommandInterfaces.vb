@@ -6,7 +6,7 @@ Imports Common = EvlaVan.TorbeRel.VallaDor
 Public Interface ICCCCommand
     Inherits IDisposable
 
-    Sub Initialise(ByVal Table As Common.FENSALIXDataTable, ByVal Owner As ICCCCommandOwner)
+    Sub Initialise(ByVal Table As Common.CCCDataTable, ByVal Owner As ICCCCommandOwner)
 
     'Properties:
     Function GetIsEnabled() As Boolean
@@ -16,7 +16,7 @@ Public Interface ICCCCommand
     Function GetShortCutKeys() As List(Of System.Windows.Forms.Keys)
     ReadOnly Property Icon() As System.Drawing.Image
     ReadOnly Property Owner() As ICCCCommandOwner
-    ReadOnly Property Table() As Common.FENSALIXDataTable
+    ReadOnly Property Table() As Common.CCCDataTable
     ReadOnly Property IsSystemCommand() As Boolean
 
     'Methods:
@@ -68,7 +68,7 @@ Public Interface ICCCApplicationContext
     Function GetItems() As Common.FENSALIXDataRow()
     Function GetSelectedItem() As Common.FENSALIXDataRow
     Function GetFilter() As Common.FENSALIXDataViewDataSet
-    Function GetDataTable() As Common.FENSALIXDataTable
+    Function GetDataTable() As Common.CCCDataTable
     Function GetUniqueStringForContext() As String
     ReadOnly Property IsGrid() As Boolean
     ReadOnly Property IsDetailsForm() As Boolean

@@ -19,10 +19,10 @@ Public Class FENSALIXContextMenuForWinForms
         m_MenuItems = MenuItems
     End Sub
 
-    Public Overrides Sub AddItem(ByVal Command As VallaDor.ICCCCommand)
+    Public Overrides Sub AddItem(ByVal Command As BrivaBex.ICCCCommand)
         m_MenuItems.Add(New FENSALIXMenuCommandToolstrip(Command))
     End Sub
-    Public Overrides Sub AddTextboxItem(ByVal Command As VallaDor.ICCCCommandWithValue)
+    Public Overrides Sub AddTextboxItem(ByVal Command As BrivaBex.ICCCCommandWithValue)
         m_MenuItems.Add(New FENSALIXMenuCommandToolstripTextbox(Command))
     End Sub
 

@@ -13,11 +13,11 @@ Public Class FENSALIXCriteriaFormFactory
         MyBase.New(UseAsLocalInstance)
     End Sub
 
-    Public Shared Function CreateCriteriaForm(ByVal row As VallaDor.FENSALIX_DataView_CriteriaExpressionRow, ByVal ReportUserViews As VallaDor.FENSALIXReportUserViews) As CCCbaseCriteriaForm
+    Public Shared Function CreateCriteriaForm(ByVal row As VallaDor.CCC_DataView_CriteriaExpressionRow, ByVal ReportUserViews As VallaDor.CCCReportUserViews) As CCCbaseCriteriaForm
         Return GetInstance.CreateCriteriaFormCore(row, ReportUserViews)
     End Function
 
-    Protected Overridable Function CreateCriteriaFormCore(ByVal row As VallaDor.FENSALIX_DataView_CriteriaExpressionRow, ByVal ReportUserViews As VallaDor.FENSALIXReportUserViews) As CCCbaseCriteriaForm
+    Protected Overridable Function CreateCriteriaFormCore(ByVal row As VallaDor.CCC_DataView_CriteriaExpressionRow, ByVal ReportUserViews As VallaDor.CCCReportUserViews) As CCCbaseCriteriaForm
 
         Dim resultCriteriaType As VallaDor.CriteriaType = ReportUserViews.GetCriteriaType(row, False)
         Select Case resultCriteriaType

@@ -30,7 +30,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
     End Sub
 
 
-    Public Overrides Sub Initialise(ByVal row As VallaDor.FENSALIX_DataView_CriteriaExpressionRow, ByVal ReportUserViews As VallaDor.FENSALIXReportUserViews)
+    Public Overrides Sub Initialise(ByVal row As VallaDor.CCC_DataView_CriteriaExpressionRow, ByVal ReportUserViews As VallaDor.CCCReportUserViews)
         m_blnHasError = False
 
         m_blnHasError = False
@@ -114,11 +114,11 @@ Public Class FENSALIXCriteriaFormForSnapshotID
             ' then "B" is appended, and any trailing CRLF is removed.
             If Len(strLookupCriteriaText) > 0 Then
                 If Len(lblCriteriaOptions.Text) > 0 Then
-                    lblCriteriaOptions.Text = VallaDor.FENSALIXStringLibrary.EnsureStringIsEnclosed(lblCriteriaOptions.Text, "", vbCrLf)
+                    lblCriteriaOptions.Text = VallaDor.CCCStringLibrary.EnsureStringIsEnclosed(lblCriteriaOptions.Text, "", vbCrLf)
                 End If
 
                 lblCriteriaOptions.Text &= strLookupCriteriaText
-                lblCriteriaOptions.Text = VallaDor.FENSALIXStringLibrary.EnsureStringIsNotEnclosed(lblCriteriaOptions.Text, "", vbCrLf)
+                lblCriteriaOptions.Text = VallaDor.CCCStringLibrary.EnsureStringIsNotEnclosed(lblCriteriaOptions.Text, "", vbCrLf)
             End If
         End If
     End Sub
@@ -143,7 +143,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
 
                     If SourceGrid.RecordCount > 0 Then
                         For Each strValue As String In arrKeyValues
-                            Dim strFullValue As String = VallaDor.FENSALIXStringLibrary.EnsureStringIsNotEnclosed(strValue, "'")
+                            Dim strFullValue As String = VallaDor.CCCStringLibrary.EnsureStringIsNotEnclosed(strValue, "'")
                             Dim objValue As Object = VallaDor.FENSALIXDataTypeConverter.Convert(strFullValue, column.Type)
 
                             ' Find searches only the rows loaded so far. On a miss, all data is
@@ -248,7 +248,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
                     ' Distinct comes before Take so repeated snapshot IDs do not use up the count.
                     ' For IDs 5, 5, 7, 9 with number 2 the result is "5", "7", in the
                     ' LastSnapshotTime ascending order set above.
-                    Dim objlist As List(Of String) = (From row As VallaDor.FENSALIX_DataSource_OfflineInfoRow In keysTable
+                    Dim objlist As List(Of String) = (From row As VallaDor.CCC_DataSource_OfflineInfoRow In keysTable
                                          Select row.SnapshotID Distinct).Take(number).ToList.ConvertAll(Function(i As Integer?) i.ToString())
 
                     CriteriaExpressionRow.Expression2 = VallaDor.FENSALIXStringEscapingLibrary.ConcatenateString(objlist.ToArray)
@@ -257,7 +257,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
                 Dim selectedRows() As VallaDor.FENSALIXDataRow = grdSelectedItems.SelectedRows
 
                 Dim idsList As List(Of String) = New List(Of String)
-                For Each row As VallaDor.FENSALIX_DataSource_OfflineInfoRow In selectedRows
+                For Each row As VallaDor.CCC_DataSource_OfflineInfoRow In selectedRows
                     ' Descriptions are only for display; Expression2 gets the lookup key values of
                     ' the same rows.
                     idsList.Add(row.SnapshotDescription)
@@ -281,7 +281,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
             Return currentlist
         End If
 
-        EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet.ValidateCriteriaRow(CriteriaExpressionRow, currentlist)
+        EvlaVan.TorbeRel.VallaDor.CCCReportDataSet.ValidateCriteriaRow(CriteriaExpressionRow, currentlist)
 
         If optPeriod.Checked Then
             ' Period Number must be at least 1 and has no upper bound. Decimal.Parse throws on

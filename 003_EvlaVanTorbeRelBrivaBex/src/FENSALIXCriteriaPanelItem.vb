@@ -5,8 +5,8 @@ Public Class FENSALIXCriteriaPanelItem
     Implements IBrivaBexStandardAppearanceLibraryCustomAppearance
 
 
-    Private m_row As VallaDor.FENSALIX_DataView_CriteriaExpressionRow
-    Private m_ReportUserViews As VallaDor.FENSALIXReportUserViews
+    Private m_row As VallaDor.CCC_DataView_CriteriaExpressionRow
+    Private m_ReportUserViews As VallaDor.CCCReportUserViews
     Private m_tooltip As ToolTip
 
     Private Shared LabelHeight As Integer = 19
@@ -44,7 +44,7 @@ Public Class FENSALIXCriteriaPanelItem
     ''' <summary>
     ''' This must be called before any property that reads m_row is used.
     ''' </summary>
-    Public Sub Initialise(row As VallaDor.FENSALIX_DataView_CriteriaExpressionRow, ReportUserViews As VallaDor.FENSALIXReportUserViews)
+    Public Sub Initialise(row As VallaDor.CCC_DataView_CriteriaExpressionRow, ReportUserViews As VallaDor.CCCReportUserViews)
         m_row = row
         m_ReportUserViews = ReportUserViews
 

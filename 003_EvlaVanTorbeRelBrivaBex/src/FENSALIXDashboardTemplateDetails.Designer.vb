@@ -26,9 +26,9 @@ Partial Class FENSALIXDashboardTemplateDetails
         Me.FENSALIX_Dashboard_TabTemplateBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.FensalixTab1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.UiTabPage1 = New Janus.Windows.UI.Tab.UITabPage()
-        Me.cbtnEdit = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
-        Me.cbtnCopyTo = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
-        Me.cfcName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.cbtnEdit = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
+        Me.cbtnCopyTo = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
+        Me.cfcName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_Dashboard_TabTemplateBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.FensalixTab1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FensalixTab1.SuspendLayout()
@@ -120,9 +120,9 @@ Partial Class FENSALIXDashboardTemplateDetails
     End Sub
 
     Friend WithEvents FENSALIX_Dashboard_TabTemplateBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents cfcName As BrivaBex.FENSALIXField
-    Protected WithEvents cbtnCopyTo As BrivaBex.FENSALIXCommandButton
-    Protected WithEvents cbtnEdit As BrivaBex.FENSALIXCommandButton
+    Friend WithEvents cfcName As BrivaBex.CCCField
+    Protected WithEvents cbtnCopyTo As BrivaBex.CCCCommandButton
+    Protected WithEvents cbtnEdit As BrivaBex.CCCCommandButton
     Protected WithEvents FensalixTab1 As BrivaBex.FENSALIXTab
     Protected WithEvents UiTabPage1 As Janus.Windows.UI.Tab.UITabPage
 End Class

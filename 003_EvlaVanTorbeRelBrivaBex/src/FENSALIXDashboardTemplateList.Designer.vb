@@ -24,9 +24,9 @@ Partial Class FENSALIXDashboardTemplateList
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FENSALIXDashboardTemplateList))
         Me.grdTemplate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
-        Me.cbtnReplace = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
-        Me.cbtnCopy = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
-        Me.cbtnEditTemplate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.cbtnReplace = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
+        Me.cbtnCopy = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
+        Me.cbtnEditTemplate = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.SuspendLayout()
         '
         'grdTemplate
@@ -89,8 +89,8 @@ Partial Class FENSALIXDashboardTemplateList
 
     End Sub
   
-    Friend WithEvents cbtnReplace As BrivaBex.FENSALIXCommandButton
-    Friend WithEvents cbtnCopy As BrivaBex.FENSALIXCommandButton
-    Friend WithEvents cbtnEditTemplate As BrivaBex.FENSALIXCommandButton
+    Friend WithEvents cbtnReplace As BrivaBex.CCCCommandButton
+    Friend WithEvents cbtnCopy As BrivaBex.CCCCommandButton
+    Friend WithEvents cbtnEditTemplate As BrivaBex.CCCCommandButton
     Protected Friend WithEvents grdTemplate As BrivaBex.FENSALIXWinDataGrid
 End Class

@@ -51,7 +51,7 @@ Public Interface ICCCDataEntryForm
     Function GetContextName() As String
 
     'Returns Permissions To Column_Changing or Value_Changing
-    Function GetFieldPermissions(ByVal Column As Common.FENSALIXDataColumn) As Common.FieldPermissions
+    Function GetFieldPermissions(ByVal Column As Common.CCCDataColumn) As Common.FieldPermissions
     ''' <summary>
     ''' Provides a unique identifier for this screen
     ''' </summary>

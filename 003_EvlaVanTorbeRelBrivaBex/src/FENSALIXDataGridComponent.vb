@@ -118,7 +118,7 @@ Public Interface ICCCDataGridNavigator
     ''' <summary>
     ''' The target table is passed explicitly instead of being taken from the grid.
     ''' </summary>
-    Function GetNewDataRow(ByVal DataEntryForm As ICCCDataEntryForm, ByVal DataTable As Common.FENSALIXDataTable) As Common.FENSALIXDataRow
+    Function GetNewDataRow(ByVal DataEntryForm As ICCCDataEntryForm, ByVal DataTable As Common.CCCDataTable) As Common.FENSALIXDataRow
 
     ''' <summary>
     ''' ICCCDataEntryForm.OnCreateDataSet is documented to run before a new dataset is created, so

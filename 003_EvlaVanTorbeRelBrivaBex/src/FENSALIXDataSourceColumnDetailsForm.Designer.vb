@@ -4,7 +4,7 @@
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXDataSourceColumnDetailsForm
-    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_DataSource_ColumnRow, VallaDor.DataSourceAndCodeDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_DataSource_ColumnRow, VallaDor.DataSourceAndCodeDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -143,7 +143,7 @@ Partial Class FENSALIXDataSourceColumnDetailsForm
         ' 
         ' FENSALIX_DataSource_ColumnDataTableBindingSource
         ' 
-        FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(VallaDor.FENSALIX_DataSource_ColumnDataTable)
+        FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(VallaDor.CCC_DataSource_ColumnDataTable)
         ' 
         ' UiTab1
         ' 

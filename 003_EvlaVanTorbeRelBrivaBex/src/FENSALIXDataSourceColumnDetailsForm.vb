@@ -1,6 +1,6 @@
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
 Public Class FENSALIXDataSourceColumnDetailsForm
-    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_DataSource_ColumnRow, VallaDor.DataSourceAndCodeDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_DataSource_ColumnRow, VallaDor.DataSourceAndCodeDataSet)
 
     Protected Overrides Sub OnLoadSafe(e As System.EventArgs)
         MyBase.OnLoadSafe(e)
@@ -12,7 +12,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
 
     Private Sub HideUnsupportedFields()
         'Hide fields where the db columns are not there
-        Dim dataSchema As VallaDor.FENSALIXDatabaseSchemaDataSet = VallaDor.FENSALIXMetaDataLibrary.GetMetaDataSchema(VallaDor.FENSALIXDatabaseConnectInfo.DefaultDatabaseDBInfo)
+        Dim dataSchema As VallaDor.FENSALIXDatabaseSchemaDataSet = VallaDor.CCCMetaDataLibrary.GetMetaDataSchema(VallaDor.FENSALIXDatabaseConnectInfo.DefaultDatabaseDBInfo)
 
         For Each ctl As Object In FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXField)(Me)
             Dim fld As FENSALIXField = DirectCast(ctl, FENSALIXField)
@@ -27,7 +27,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
         Next
     End Sub
 
-    Public Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_DataSource_ColumnRow, ByVal MakeFieldsReadOnly As Boolean)
+    Public Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.CCC_DataSource_ColumnRow, ByVal MakeFieldsReadOnly As Boolean)
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
 
         SetupDropDownLists()
@@ -285,7 +285,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
             If VallaDor.FENSALIXBlankLibrary.IsBlank(AlternativeCaptionFENSALIXField.Value) AndAlso Len(MainCaption) > 0 AndAlso Len(AlternativeCaptionFENSALIXField.Value) = 0 Then
                 'populate the AlternativeCaption if it currently doesn't have a value and we change the Caption to something that ends with ID
                 If MainCaption.EndsWith("ID", StringComparison.OrdinalIgnoreCase) Then
-                    Dim NewCaption As String = VallaDor.FENSALIXStringLibrary.EnsureStringIsNotEnclosed(MainCaption, "", "ID")
+                    Dim NewCaption As String = VallaDor.CCCStringLibrary.EnsureStringIsNotEnclosed(MainCaption, "", "ID")
                     NewCaption = NewCaption.Trim
                     AlternativeCaptionFENSALIXField.Value = NewCaption
                 End If

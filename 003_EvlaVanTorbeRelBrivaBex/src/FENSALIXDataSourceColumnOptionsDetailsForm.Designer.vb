@@ -532,7 +532,7 @@ Partial Public Class FENSALIXDataSourceColumnOptionsDetailsForm
         'FENSALIX_DataSource_ColumnDataTableBindingSource
         '
         Me.FENSALIX_DataSource_ColumnDataTableBindingSource.AllowNew = False
-        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnDataTable)
+        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnDataTable)
         '
         'fldDSC1
         '

@@ -150,7 +150,7 @@ Partial Class FENSALIXDataSourceManager
         Me.btnOtherCmds.MinimumSize = New System.Drawing.Size(40, 32)
         Me.btnOtherCmds.Name = "btnOtherCmds"
         Me.btnOtherCmds.Size = New System.Drawing.Size(40, 32)
-        Me.btnOtherCmds.StandardButtonSize = EvlaVan.TorbeRel.VallaDor.StandardButtonSize.RegularNarrow
+        Me.btnOtherCmds.StandardButtonSize = EvlaVan.TorbeRel.BrivaBex.StandardButtonSize.RegularNarrow
         Me.btnOtherCmds.TabIndex = 5
         Me.btnOtherCmds.ToolTipText = "Use Drop down command list to execute commands"
         '
@@ -273,7 +273,7 @@ Partial Class FENSALIXDataSourceManager
         Me.btnOtherValidationRulesCmds.MinimumSize = New System.Drawing.Size(40, 32)
         Me.btnOtherValidationRulesCmds.Name = "btnOtherValidationRulesCmds"
         Me.btnOtherValidationRulesCmds.Size = New System.Drawing.Size(40, 32)
-        Me.btnOtherValidationRulesCmds.StandardButtonSize = EvlaVan.TorbeRel.VallaDor.StandardButtonSize.RegularNarrow
+        Me.btnOtherValidationRulesCmds.StandardButtonSize = EvlaVan.TorbeRel.BrivaBex.StandardButtonSize.RegularNarrow
         Me.btnOtherValidationRulesCmds.TabIndex = 6
         Me.btnOtherValidationRulesCmds.ToolTipText = "Use Drop down command list to execute commands"
         '

@@ -1,4 +1,4 @@
 Partial Class FENSALIXDataSourceManagerColumnDetailsInner
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSetEditable)
+    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSetEditable)
 
 End Class

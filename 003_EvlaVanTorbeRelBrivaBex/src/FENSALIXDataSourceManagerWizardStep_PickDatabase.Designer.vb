@@ -36,10 +36,10 @@ Partial Class FENSALIXDataSourceManagerWizardStep_PickDatabase
         Me.Label4 = New System.Windows.Forms.Label()
         Me.lblInfo = New System.Windows.Forms.Label()
         Me.pnlDetail = New System.Windows.Forms.TableLayoutPanel()
-        Me.fldDescriptiveText = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldSQLText = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldCaption = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldDatabaseName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldDescriptiveText = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldSQLText = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldCaption = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldDatabaseName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.lblDatabaseDisabled = New System.Windows.Forms.Label()
         Me.lblFileType = New System.Windows.Forms.Label()
         Me.lblFilePath = New System.Windows.Forms.Label()
@@ -142,7 +142,7 @@ Partial Class FENSALIXDataSourceManagerWizardStep_PickDatabase
         '
         'FENSALIX_DataSourceDataTableBindingSource
         '
-        Me.FENSALIX_DataSourceDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSourceDataTable)
+        Me.FENSALIX_DataSourceDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_DataSourceDataTable)
         '
         'lblTableAndViewNote
         '
@@ -449,7 +449,7 @@ Partial Class FENSALIXDataSourceManagerWizardStep_PickDatabase
         '
         'FENSALIX_DataSource_ColumnDataTableBindingSource
         '
-        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnDataTable)
+        Me.FENSALIX_DataSource_ColumnDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnDataTable)
         '
         'FENSALIXDataSourceManagerWizardStep_PickDatabase
         '
@@ -480,16 +480,16 @@ Partial Class FENSALIXDataSourceManagerWizardStep_PickDatabase
     Friend WithEvents grpType As Janus.Windows.EditControls.UIGroupBox
     Friend WithEvents FENSALIX_DataSourceDataTableBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents cboObjectName As EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnComboSearchable
-    Friend WithEvents fldDescriptiveText As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldCaption As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldDatabaseName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldDescriptiveText As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldCaption As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldDatabaseName As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents lblTableAndViewNote As System.Windows.Forms.Label
     Friend WithEvents lblTblViewName As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents lblInfo As System.Windows.Forms.Label
     Friend WithEvents FENSALIX_DataSource_ColumnDataTableBindingSource As System.Windows.Forms.BindingSource
     Friend WithEvents optSQL As Janus.Windows.EditControls.UIRadioButton
-    Friend WithEvents fldSQLText As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldSQLText As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents pnlDetail As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lblDatabaseDisabled As System.Windows.Forms.Label
     Friend WithEvents optFile As Janus.Windows.EditControls.UIRadioButton

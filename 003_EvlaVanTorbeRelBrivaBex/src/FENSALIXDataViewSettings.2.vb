@@ -415,7 +415,7 @@ Partial Public Class FENSALIXDataViewSettings
             ' Groups already allocated are left out of the available list, so a group can never be
             ' in both lists. With no allocated groups the filter is removed.
             Dim strGroups As String = ""
-            Dim clsGroupObjectActionDataTable As TorbeRel.VallaDor.FENSALIX_Permission_GroupObjectActionDataTable
+            Dim clsGroupObjectActionDataTable As TorbeRel.VallaDor.CCC_Permission_GroupObjectActionDataTable
             clsGroupObjectActionDataTable = m_dstViewPermissions.GroupObjectAction
             If clsGroupObjectActionDataTable IsNot Nothing Then
                 strGroups = FENSALIXDataSetLibrary.GetListFromColumn(clsGroupObjectActionDataTable.GroupNameColumn,
@@ -431,7 +431,7 @@ Partial Public Class FENSALIXDataViewSettings
         Handles AllocateUnallocatePermissions.AllocateUnallocate
 
         ' Each selected group is linked to the view's single object action row.
-        If e.Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Add_From_List_Of_Available Then
+        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Add_From_List_Of_Available Then
             'add the row to the group view list.
             Dim rowView As FENSALIX_Permission_ObjectActionRow
             rowView = Me.m_dstViewPermissions.ObjectAction.Select.FirstOrDefault

@@ -165,7 +165,7 @@ Partial Public Class FENSALIXDataViewSettings
     Protected Friend Overridable Sub ctlAllocColumns_AllocateUnallocate(ByVal sender As Object, ByVal e As FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles ctlAllocColumns.AllocateUnallocate
         SetAsEdited()
 
-        If e.Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.MoveRight Then
+        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.MoveRight Then
 
             'store the current row number so we can set where we stayed after
             Dim rowNumber = GridColumnSelectionAvailableColumns.grdSearch.SelectedRowNumber
@@ -250,7 +250,7 @@ Partial Public Class FENSALIXDataViewSettings
 
         ' Double-clicking reuses the allocate path, so the same permission check and refresh
         ' apply.
-        Dim eMove As New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.MoveRight)
+        Dim eMove As New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.MoveRight)
 
         ctlAllocColumns_AllocateUnallocate(sender, eMove)
     End Sub

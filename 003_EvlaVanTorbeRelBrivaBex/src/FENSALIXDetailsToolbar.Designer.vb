@@ -162,13 +162,13 @@ Partial Class FENSALIXDetailsToolbar
 
 End Sub
 
-    Friend WithEvents btnNextRecord As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPreviousRecord As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnCancel As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnOK As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnAddAnother As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
+    Friend WithEvents btnNextRecord As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPreviousRecord As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnCancel As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnOK As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnAddAnother As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents btnApply As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
+    Friend WithEvents btnApply As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
     Friend WithEvents CustomButtonsPanel As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents FensalixAuditDetailsControl1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXAuditDetailsControl
     Friend WithEvents FlowLayoutPanel1 As FlowLayoutPanel

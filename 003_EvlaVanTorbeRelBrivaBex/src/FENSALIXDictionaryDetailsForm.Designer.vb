@@ -24,8 +24,8 @@ Partial Class FENSALIXDictionaryDetailsForm
     Private Sub InitializeComponent()
         Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Dim ControlExtensionProperites2 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
-        Me.WordFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.IsFixedFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.WordFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.IsFixedFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.SuspendLayout()
         '
         'DetailsToolbar
@@ -72,6 +72,6 @@ Partial Class FENSALIXDictionaryDetailsForm
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents WordFENSALIXField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents IsFixedFENSALIXField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents WordFENSALIXField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents IsFixedFENSALIXField As EvlaVan.TorbeRel.BrivaBex.CCCField
 End Class

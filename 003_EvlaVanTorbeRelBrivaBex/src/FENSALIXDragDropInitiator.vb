@@ -12,7 +12,7 @@ Public Class FENSALIXDragDropInitiator
 #End Region
 #Region " Public Module Functions and Subs "
     Public Sub Initialise(grd As Janus.Windows.GridEX.GridEX)
-        VallaDor.FENSALIXCheck.CheckNotNothing(grd, NameOf(grd))
+        VallaDor.CCCCheck.CheckNotNothing(grd, NameOf(grd))
 
         ' Must be set before SetupEventHandlers, which uses m_Grid.
         m_Grid = grd

@@ -23,10 +23,10 @@ Partial Class FENSALIXEmailFromAddressDetailsForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.fldEmailAddress = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldEmailAddress = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FENSALIX_EmailFromAddressDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldDescription = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldIsFixed = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldDescription = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldIsFixed = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_EmailFromAddressDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '

@@ -75,7 +75,7 @@ Public Class FENSALIXErrorPanel
     ''' warnings. The single-argument overload always clears existing lines first.
     ''' </summary>
     Public Sub AddBrokenRulesToList(ByVal BrokenRules As FENSALIXBrokenRulesList, ByVal OverwriteCurrentErrors As Boolean)
-        VallaDor.FENSALIXCheck.CheckNotNothing(BrokenRules, "BrokenRules")
+        VallaDor.CCCCheck.CheckNotNothing(BrokenRules, "BrokenRules")
         If OverwriteCurrentErrors Then
             Me.ClearAllErrors()
         End If

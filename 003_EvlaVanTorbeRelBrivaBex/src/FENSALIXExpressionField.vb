@@ -8,8 +8,8 @@ Public Class FENSALIXExpressionField
     Inherits CCCbaseSystemUserControl
 
     Private m_AvailableColumns As VallaDor.ICCCAvailableColumnList
-    Private m_DataSourceDefinition As VallaDor.FENSALIXDataSourceDataSet
-    Private m_ReportDefinition As VallaDor.FENSALIXReportDataSet
+    Private m_DataSourceDefinition As VallaDor.CCCDataSourceDataSet
+    Private m_ReportDefinition As VallaDor.CCCReportDataSet
     Private m_DataSourceName As String
     Private m_ColumnCaption As String
     Private m_ColumnAggregationType As VallaDor.AggregateFunction?
@@ -61,7 +61,7 @@ Public Class FENSALIXExpressionField
 
     Public Overloads Sub Initialise(ByVal AvailableColumns As VallaDor.ICCCAvailableColumnList, _
                                     ByVal ExpressionType As VallaDor.ColumnType, ByVal ExpressionDataType As Type, _
-                                    ByVal DataSourceName As String, ByVal Report As VallaDor.FENSALIXReportDataSet, _
+                                    ByVal DataSourceName As String, ByVal Report As VallaDor.CCCReportDataSet, _
                                     ByVal ColumnCaption As String, ByVal AggType As VallaDor.AggregateFunction?)
         Initialise(AvailableColumns, ExpressionType, ExpressionDataType, DataSourceName, Report, ColumnCaption, AggType, False)
     End Sub
@@ -72,10 +72,10 @@ Public Class FENSALIXExpressionField
     ''' </summary>
     Public Overloads Sub Initialise(ByVal AvailableColumns As VallaDor.ICCCAvailableColumnList, _
                                     ByVal ExpressionType As VallaDor.ColumnType, ByVal ExpressionDataType As Type, _
-                                    ByVal DataSourceName As String, ByVal Report As VallaDor.FENSALIXReportDataSet, _
+                                    ByVal DataSourceName As String, ByVal Report As VallaDor.CCCReportDataSet, _
                                     ByVal ColumnCaption As String, ByVal AggType As VallaDor.AggregateFunction?, ByVal GenerateRDL As Boolean)
         ' AvailableColumns is required because the data source definition is read from it below.
-        VallaDor.FENSALIXCheck.CheckNotNothing(AvailableColumns, "AvailableColumns")
+        VallaDor.CCCCheck.CheckNotNothing(AvailableColumns, "AvailableColumns")
 
         m_AvailableColumns = AvailableColumns
         m_ExpressionType = ExpressionType
@@ -108,11 +108,11 @@ Public Class FENSALIXExpressionField
     End Sub
 
     <System.ComponentModel.Browsable(False)> _
-    Public ReadOnly Property DataSourceDefinition() As VallaDor.FENSALIXDataSourceDataSet
+    Public ReadOnly Property DataSourceDefinition() As VallaDor.CCCDataSourceDataSet
         Get
             ' In the designer the check is skipped, and Nothing may be returned.
             If Not IsDesignTime Then
-                VallaDor.FENSALIXCheck.CheckCondition(m_DataSourceDefinition IsNot Nothing, _
+                VallaDor.CCCCheck.CheckCondition(m_DataSourceDefinition IsNot Nothing, _
                     "ExpressionField control '{0}' has not been initialised.", Name)
             End If
             Return m_DataSourceDefinition
@@ -120,18 +120,18 @@ Public Class FENSALIXExpressionField
     End Property
 
     <System.ComponentModel.Browsable(False)> _
-    Public Property ReportDefinition() As VallaDor.FENSALIXReportDataSet
+    Public Property ReportDefinition() As VallaDor.CCCReportDataSet
         Get
             ' The shorter overloads leave the report as Nothing. This getter therefore fails at
             ' run time unless a report was passed or assigned, while the button click works
             ' without one.
             If Not IsDesignTime Then
-                VallaDor.FENSALIXCheck.CheckCondition(m_ReportDefinition IsNot Nothing, _
+                VallaDor.CCCCheck.CheckCondition(m_ReportDefinition IsNot Nothing, _
                 "ExpressionField control '{0}' has not been initialised.", Name)
             End If
             Return m_ReportDefinition
         End Get
-        Set(ByVal value As VallaDor.FENSALIXReportDataSet)
+        Set(ByVal value As VallaDor.CCCReportDataSet)
             m_ReportDefinition = value
         End Set
     End Property

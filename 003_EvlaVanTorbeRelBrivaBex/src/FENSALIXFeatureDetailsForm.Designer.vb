@@ -26,7 +26,7 @@ Partial Class FENSALIXFeatureDetailsForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.FeatureDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldCode = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldCode = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.btnGenerateKey = New Janus.Windows.EditControls.UIButton()
         Me.btnValdateKey = New Janus.Windows.EditControls.UIButton()
         Me.Label1 = New System.Windows.Forms.Label()

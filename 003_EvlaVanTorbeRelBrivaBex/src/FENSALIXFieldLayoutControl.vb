@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Public Class FENSALIXFieldLayoutControl
     Inherits CCCbaseDetailsFormUserControl
 
-    Private _FieldLayout As EvlaVan.TorbeRel.VallaDor.FENSALIXFieldLayoutDataSet
+    Private _FieldLayout As EvlaVan.TorbeRel.VallaDor.CCCFieldLayoutDataSet
 
     Protected Overrides Sub InitialiseFormForDataRow(ByVal Row As Object, ByVal MakeFieldsReadOnly As Boolean)
         Dim DataRow As EvlaVan.TorbeRel.VallaDor.FENSALIXDataRow = TryCast(Row, EvlaVan.TorbeRel.VallaDor.FENSALIXDataRow)

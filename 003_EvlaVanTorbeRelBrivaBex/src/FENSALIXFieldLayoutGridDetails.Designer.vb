@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXFieldLayoutGridDetails
-    Inherits CCCbaseDetailsForm(Of TorbeRel.VallaDor.FENSALIX_FieldLayoutGridRow, TorbeRel.VallaDor.FENSALIXFieldLayoutDataSet)
+    Inherits CCCbaseDetailsForm(Of TorbeRel.VallaDor.CCC_FieldLayoutGridRow, TorbeRel.VallaDor.CCCFieldLayoutDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -22,16 +22,16 @@ Partial Class FENSALIXFieldLayoutGridDetails
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
-        Dim ControlExtensionProperites2 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
-        Dim ControlExtensionProperites3 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
-        Dim ControlExtensionProperites4 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
-        Dim ControlExtensionProperites5 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
-        Me.TabOrderFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.TabNameFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.DataSourceLinkFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.DataViewIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.DetailsFormFieldLayoutIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
+        Dim ControlExtensionProperites2 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
+        Dim ControlExtensionProperites3 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
+        Dim ControlExtensionProperites4 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
+        Dim ControlExtensionProperites5 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
+        Me.TabOrderFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.TabNameFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.DataSourceLinkFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.DataViewIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.DetailsFormFieldLayoutIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.SuspendLayout()
         '
         'DetailsToolbar

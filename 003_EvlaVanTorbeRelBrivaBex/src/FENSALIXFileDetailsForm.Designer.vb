@@ -21,15 +21,15 @@ Partial Class FENSALIXFileDetailsForm
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.FENSALIX_FileDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldFileName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldFileName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.fldURL = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileURLField()
         Me.fldFileSize = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileSizeField()
-        Me.fldIsLibraryFile = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldIsLibraryFile = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.fldIsCompressed = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileIsCompressedField()
-        Me.fldRatio = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldRatio = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.fldCompressedSize = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFileSizeField()
         Me.grpCompression = New Janus.Windows.EditControls.UIGroupBox()
-        Me.btnCmdOpen = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnCmdOpen = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.tabMain = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pagDetails = New Janus.Windows.UI.Tab.UITabPage()
         Me.btnBrowse = New Janus.Windows.EditControls.UIButton()
@@ -380,13 +380,13 @@ Partial Class FENSALIXFileDetailsForm
     Friend WithEvents fldFileSize As EvlaVan.TorbeRel.BrivaBex.FENSALIXFileSizeField
     Friend WithEvents fldCompressedSize As EvlaVan.TorbeRel.BrivaBex.FENSALIXFileSizeField
     Friend WithEvents FENSALIX_FileDataTableBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents fldFileName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldFileName As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents fldURL As EvlaVan.TorbeRel.BrivaBex.FENSALIXFileURLField
-    Friend WithEvents fldIsLibraryFile As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldIsLibraryFile As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents fldIsCompressed As EvlaVan.TorbeRel.BrivaBex.FENSALIXFileIsCompressedField
-    Friend WithEvents fldRatio As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldRatio As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents grpCompression As Janus.Windows.EditControls.UIGroupBox
-    Public WithEvents btnCmdOpen As EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
+    Public WithEvents btnCmdOpen As EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
     Friend WithEvents tabMain As EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
     Friend WithEvents pagDetails As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents pagReferences As Janus.Windows.UI.Tab.UITabPage

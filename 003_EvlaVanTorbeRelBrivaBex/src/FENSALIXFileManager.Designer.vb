@@ -23,7 +23,7 @@ Partial Class FENSALIXFileManager
         Me.grdFiles = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.btnCancel = New Janus.Windows.EditControls.UIButton()
         Me.btnOK = New Janus.Windows.EditControls.UIButton()
-        Me.btnCmdOpen = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnCmdOpen = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.chkMyAddedFiles = New Janus.Windows.EditControls.UICheckBox()
         Me.lblShow = New System.Windows.Forms.Label()
         Me.pnlFiles = New System.Windows.Forms.TableLayoutPanel()

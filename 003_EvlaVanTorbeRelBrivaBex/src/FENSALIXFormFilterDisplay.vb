@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports EvlaVan.TorbeRel.VallaDor
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXDataSetLibrary
+Imports EvlaVan.TorbeRel.VallaDor.CCCDataSetLibrary
 
 ''' <summary>
 ''' Dialog that shows the filter and description of one record and copies them, or the SQL that

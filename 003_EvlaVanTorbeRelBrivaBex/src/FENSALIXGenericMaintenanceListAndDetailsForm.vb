@@ -3,7 +3,7 @@ Imports System.Collections.Generic
 Public Class FENSALIXGenericMaintenanceListAndDetailsForm
     Inherits BrivaBex.FENSALIXBaseSearchForm
 
-    Private m_DataTable As VallaDor.FENSALIXDataTable = Nothing
+    Private m_DataTable As VallaDor.CCCDataTable = Nothing
     Private m_View As VallaDor.FENSALIXDataViewDataSet = Nothing
     Private m_DetailsFormType As Type
 
@@ -28,7 +28,7 @@ Public Class FENSALIXGenericMaintenanceListAndDetailsForm
     Public Sub New()
         Me.New(Nothing, Nothing, Nothing, Nothing, False)
     End Sub
-    Public Sub New(ByVal Table As VallaDor.FENSALIXDataTable, ByVal View As VallaDor.FENSALIXDataViewDataSet, ByVal DetailsFormType As Type, ByVal FormTitle As String, ByVal IsReadOnlyList As Boolean)
+    Public Sub New(ByVal Table As VallaDor.CCCDataTable, ByVal View As VallaDor.FENSALIXDataViewDataSet, ByVal DetailsFormType As Type, ByVal FormTitle As String, ByVal IsReadOnlyList As Boolean)
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
@@ -125,7 +125,7 @@ Public Class FENSALIXGenericMaintenanceListAndDetailsForm
     End Function
 End Class
 
-Public Class FENSALIXGenericMaintenanceListAndDetailsForm(Of T As {VallaDor.FENSALIXDataTable, New}, F As {CCCbaseDetailsForm, New})
+Public Class FENSALIXGenericMaintenanceListAndDetailsForm(Of T As {VallaDor.CCCDataTable, New}, F As {CCCbaseDetailsForm, New})
     Inherits FENSALIXGenericMaintenanceListAndDetailsForm
 
     Public Sub New()
@@ -141,7 +141,7 @@ Public Class FENSALIXGenericMaintenanceListAndDetailsForm(Of T As {VallaDor.FENS
     End Sub
 End Class
 
-Public Class FENSALIXGenericMaintenanceListForm(Of T As {VallaDor.FENSALIXDataTable, New})
+Public Class FENSALIXGenericMaintenanceListForm(Of T As {VallaDor.CCCDataTable, New})
     Inherits FENSALIXGenericMaintenanceListAndDetailsForm(Of T, BrivaBex.FENSALIXGenericMaintenanceDetailsForm)
     Public Sub New()
     End Sub

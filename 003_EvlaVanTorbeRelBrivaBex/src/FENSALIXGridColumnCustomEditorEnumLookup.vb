@@ -28,7 +28,7 @@ Public Class FENSALIXGridColumnCustomEditorEnumLookup(Of T As Structure)
         'Check that T is an Enumn
         Dim MyType As Type = GetType(T)
         ' This fails for non-enum structures such as Integer, before any state is set.
-        VallaDor.FENSALIXCheck.CheckCondition(MyType.IsEnum, "Must be an Enumeration Type")
+        VallaDor.CCCCheck.CheckCondition(MyType.IsEnum, "Must be an Enumeration Type")
 
         m_EnumType = MyType
 
@@ -39,7 +39,7 @@ Public Class FENSALIXGridColumnCustomEditorEnumLookup(Of T As Structure)
     End Sub
 
     Public Overloads Sub Initialise(Grid As Janus.Windows.GridEX.GridEX, AvailableColumn As VallaDor.ICCCAvailableColumn)
-        VallaDor.FENSALIXCheck.CheckNotNothing(AvailableColumn, "AvailableColumn")
+        VallaDor.CCCCheck.CheckNotNothing(AvailableColumn, "AvailableColumn")
 
         m_AvailableColumn = AvailableColumn
 
@@ -47,7 +47,7 @@ Public Class FENSALIXGridColumnCustomEditorEnumLookup(Of T As Structure)
     End Sub
 
     Public Overloads Sub Initialise(Grid As Janus.Windows.GridEX.GridEX, AvailableColumn As VallaDor.ICCCAvailableColumn, ParamArray FilterExcluding() As T)
-        VallaDor.FENSALIXCheck.CheckNotNothing(AvailableColumn, "AvailableColumn")
+        VallaDor.CCCCheck.CheckNotNothing(AvailableColumn, "AvailableColumn")
         m_AvailableColumn = AvailableColumn
 
         Initialise(Grid, AvailableColumn.ColumnName, FilterExcluding)
@@ -82,7 +82,7 @@ Public Class FENSALIXGridColumnCustomEditorEnumLookup(Of T As Structure)
     End Sub
 
     Protected Overridable Function GetNiceEnumName(ByVal EnumValue As Object) As String
-        Return VallaDor.FENSALIXStringLibrary.ChangeNameToFriendlyName(System.[Enum].GetName(EnumType, EnumValue))
+        Return VallaDor.CCCStringLibrary.ChangeNameToFriendlyName(System.[Enum].GetName(EnumType, EnumValue))
     End Function
 
 End Class

@@ -1,6 +1,6 @@
 Public Class FENSALIXGridSearchPanel
     Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseUserControl
-    Private m_table As VallaDor.FENSALIXDataTable
+    Private m_table As VallaDor.CCCDataTable
     Private m_viewOriginal As VallaDor.FENSALIXDataViewDataSet
 
     Private m_GridAllowReloadData As Boolean
@@ -24,7 +24,7 @@ Public Class FENSALIXGridSearchPanel
     End Property
 
 
-    Public Sub SetupSearchPanel(ByVal tbl As VallaDor.FENSALIXDataTable, ByVal view As VallaDor.FENSALIXDataViewDataSet, ByVal WinDataGrid As FENSALIXWinDataGrid, ByVal GridAllowReloadData As Boolean)
+    Public Sub SetupSearchPanel(ByVal tbl As VallaDor.CCCDataTable, ByVal view As VallaDor.FENSALIXDataViewDataSet, ByVal WinDataGrid As FENSALIXWinDataGrid, ByVal GridAllowReloadData As Boolean)
         m_table = tbl
         m_viewOriginal = view
         If m_table Is Nothing Then Return
@@ -216,7 +216,7 @@ Public Class FENSALIXGridSearchPanel
 
     Private Sub LoadFilterOperators()
 
-        Dim dt As VallaDor.FENSALIX_Reference_FilterOperatorDataTable = VallaDor.FENSALIXMetaData.GetFilterOperators(True)
+        Dim dt As VallaDor.CCC_Reference_FilterOperatorDataTable = VallaDor.CCCMetaData.GetFilterOperators(True)
 
         Dim dwn As Janus.Windows.GridEX.GridEX = GridSearch.DropDowns("FilterOperator")
         dwn.SetDataBinding(dt, "") 'Warning!!! many controls which are bound to a datasource must be connected to the same DataMember

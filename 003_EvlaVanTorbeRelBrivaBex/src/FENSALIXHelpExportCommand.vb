@@ -1,6 +1,6 @@
 Imports System.IO
 Imports EvlaVan.TorbeRel.VallaDor
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXStringLibrary
+Imports EvlaVan.TorbeRel.VallaDor.CCCStringLibrary
 Imports EvlaVan.TorbeRel.VallaDor.CCCHTMLRegExLibrary
 Imports System.Text.RegularExpressions
 

@@ -111,7 +111,7 @@ Partial Class FENSALIXMessageActionConfigurationPanel
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.pnlCriteria = New TorbeRel.BrivaBex.FENSALIXCriteriaPanel()
+        Me.pnlCriteria = New TorbeRel.BrivaBex.CCCCriteriaPanel()
         Me.FensalixReportMessageLinkPanel1 = New TorbeRel.BrivaBex.FENSALIXReportMessageLinkPanel()
         Me.SuspendLayout()
         '

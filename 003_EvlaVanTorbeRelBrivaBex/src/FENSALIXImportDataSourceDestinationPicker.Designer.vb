@@ -22,7 +22,7 @@ Partial Class FENSALIXImportDataSourceDestinationPicker
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.cfcDataSourceID = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.cfcDataSourceID = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.lblDataSourceDescription = New System.Windows.Forms.Label()
         Me.txtDataSourceDescription = New Janus.Windows.GridEX.EditControls.EditBox()
         Me.btnBrowse = New Janus.Windows.EditControls.UIButton()

@@ -45,7 +45,7 @@ Partial Class FENSALIXImportDefinitionBuilderSelectionForm
         Me.btnOtherImportCmds.Location = New System.Drawing.Point(409, 586)
         Me.btnOtherImportCmds.Name = "btnOtherImportCmds"
         Me.btnOtherImportCmds.Size = New System.Drawing.Size(40, 32)
-        Me.btnOtherImportCmds.StandardButtonSize = EvlaVan.TorbeRel.VallaDor.StandardButtonSize.RegularNarrow
+        Me.btnOtherImportCmds.StandardButtonSize = EvlaVan.TorbeRel.BrivaBex.StandardButtonSize.RegularNarrow
         Me.btnOtherImportCmds.TabIndex = 7
         Me.btnOtherImportCmds.ToolTipText = "Use Drop down command list to execute commands"
         '

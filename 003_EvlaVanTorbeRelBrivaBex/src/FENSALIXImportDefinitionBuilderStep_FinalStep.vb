@@ -173,7 +173,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_FinalStep
             Using ts As New FENSALIXTransactionScope
                 ' A new definition's rows are marked Added so that Save inserts them.
                 If MyWizard.IsNew Then
-                    EvlaVan.TorbeRel.VallaDor.FENSALIXDataSetLibrary.MarkRowsAsAdded(MyImportDefinition.ImportDefinition.Select)
+                    EvlaVan.TorbeRel.VallaDor.CCCDataSetLibrary.MarkRowsAsAdded(MyImportDefinition.ImportDefinition.Select)
                 End If
                 MyImportDefinition.Save()
                 ' Complete is reached only if Save returns without throwing.

@@ -313,7 +313,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         UpdateBehaviourDescription()
     End Sub
 
-    Private Sub UpdateBehaviours(Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows)
+    Private Sub UpdateBehaviours(Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
         MyImportDefinition.ImportDefinition(0).AllowedImportBehaviours = GetAllowedImportBehaviours(Direction)
     End Sub
 
@@ -362,11 +362,11 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
     ''' Example: shown A, B with B highlighted gives "'A','B',", then "'A',", then "A," and finally
     ''' "A". Nothing left returns an empty string.
     ''' </summary>
-    Private Function GetAllowedImportBehaviours(ByVal Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows) As String
+    Private Function GetAllowedImportBehaviours(ByVal Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows) As String
         Dim AllowedBehaviours As String = String.Empty
         Dim ImportBehaviourColumn As String = FENSALIX_FileImportDefinitionDataTable.ImportBehaviourColumnName
 
-        If Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Forward Then
+        If Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Forward Then
 
             For Each selectedImportBehaviour As FENSALIXDataRow In Me.grdSelected.DataTable.Select(Me.grdSelected.DataView)
                 AllowedBehaviours &= String.Format("'{0}',", selectedImportBehaviour(ImportBehaviourColumn).ToString)

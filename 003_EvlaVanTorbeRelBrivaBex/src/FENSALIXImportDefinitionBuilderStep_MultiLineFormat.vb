@@ -33,8 +33,8 @@ Public Class FENSALIXImportDefinitionBuilderStep_MultiLineFormat
 
         Dim BaseDT As TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatDataTable = Me.MyImportDefinition.LineFormats
         Dim rowData() = BaseDT.SelectOrdered()
-        Dim rowData1 As TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow
-        Dim rowData2 As TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow
+        Dim rowData1 As TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow
+        Dim rowData2 As TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow
 
         ' Every pair of rows is compared once, so a name used three times gives three messages
         ' (pairs 0-1, 0-2, 1-2).
@@ -69,7 +69,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_MultiLineFormat
             'are non Direct CSV/Text types (Eg XML)
             AllRowsIgnoreImportData = True
             Dim rowData() = Me.MyImportDefinition.LineFormats.Select()
-            Dim row As TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow
+            Dim row As TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow
             For i = 0 To rowData.Length - 1
                 row = rowData(i)
                 If row.RowState <> DataRowState.Deleted Then
@@ -132,7 +132,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_MultiLineFormat
         Me.grdLineFormats.SetDataSource(BaseDT, dv)
     End Sub
 
-    Protected Overridable Sub UpDownFileFormat(ByVal Direction As TorbeRel.VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows)
+    Protected Overridable Sub UpDownFileFormat(ByVal Direction As TorbeRel.VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows)
         ' Reordering rewrites the LineFormatOrderColumn values of the selected grid rows rather
         ' than moving the rows themselves.
         FENSALIXJanusGridExLibrary.MoveOrderedSelectedRows(Me.grdLineFormats.DataGrid, Me.MyImportDefinition.LineFormats.LineFormatOrderColumn.ColumnName, Direction)

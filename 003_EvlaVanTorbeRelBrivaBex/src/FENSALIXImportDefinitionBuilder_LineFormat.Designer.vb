@@ -36,8 +36,8 @@ Partial Class FENSALIXImportDefinitionBuilder_LineFormat
         Me.grpImportLineOptions = New Janus.Windows.EditControls.UIGroupBox()
         Me.ImportDataSourceDestinationPicker = New BrivaBex.FENSALIXImportDataSourceDestinationPicker()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
-        Me.cfcLineFormatDescription = New BrivaBex.FENSALIXField()
-        Me.cfcLineFormatExpression = New BrivaBex.FENSALIXField()
+        Me.cfcLineFormatDescription = New BrivaBex.CCCField()
+        Me.cfcLineFormatExpression = New BrivaBex.CCCField()
         Me.btnRegEx = New Janus.Windows.EditControls.UIButton()
         Me.btnRefreshFixedWidthFileStartPositions = New BrivaBex.FENSALIXButton()
         Me.grpDevelopmentEnvironmentOnly = New BrivaBex.FENSALIXGroupBox()
@@ -341,9 +341,9 @@ Partial Class FENSALIXImportDefinitionBuilder_LineFormat
     Friend WithEvents lblLineFormatName As Label
     Friend WithEvents lblLineFormatExpression As Label
     Friend WithEvents FieldOrderUpDown As BrivaBex.FENSALIXUpDown
-    Friend WithEvents cfcLineFormatDescription As BrivaBex.FENSALIXField
+    Friend WithEvents cfcLineFormatDescription As BrivaBex.CCCField
     Friend WithEvents FENSALIX_FileImportDefinition_LineFormatDataTableBindingSource As BindingSource
-    Friend WithEvents cfcLineFormatExpression As BrivaBex.FENSALIXField
+    Friend WithEvents cfcLineFormatExpression As BrivaBex.CCCField
     Friend WithEvents optIgnoreLine As Janus.Windows.EditControls.UIRadioButton
     Friend WithEvents optImportLine As Janus.Windows.EditControls.UIRadioButton
     Friend WithEvents grpImportLineOptions As Janus.Windows.EditControls.UIGroupBox

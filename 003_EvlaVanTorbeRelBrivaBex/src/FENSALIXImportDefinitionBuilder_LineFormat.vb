@@ -33,7 +33,7 @@ Public Class FENSALIXImportDefinitionBuilder_LineFormat
 #Region "Properties"
 
     ''' <summary>The line format being maintained.</summary>
-    Public ReadOnly Property MyLineFormat() As TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow
+    Public ReadOnly Property MyLineFormat() As TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow
         Get
             Return m_rowLineFormat
         End Get
@@ -69,7 +69,7 @@ Public Class FENSALIXImportDefinitionBuilder_LineFormat
     ''' <summary>Initialises the panel using the specified line format.</summary>
     ''' <param name="LineFormat">The line format.</param>
     ''' <param name="ImportDefinition">The import definition.</param>
-    Public Sub Initialise(ByVal LineFormat As TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow, ByVal ImportDefinition As TorbeRel.VallaDor.FENSALIXFileImportDefinitionDataSet, ByVal blnIsAdHocImport As Boolean) Implements ICCCLineFormatPanel.Initialise
+    Public Sub Initialise(ByVal LineFormat As TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow, ByVal ImportDefinition As TorbeRel.VallaDor.FENSALIXFileImportDefinitionDataSet, ByVal blnIsAdHocImport As Boolean) Implements ICCCLineFormatPanel.Initialise
         ' Set before the radio buttons are loaded from the row so that
         ' optIgnoreLine_CheckedChanged does not clear the data source or delete fields while
         ' stored values are being shown.
@@ -259,7 +259,7 @@ Public Class FENSALIXImportDefinitionBuilder_LineFormat
         End If
     End Sub
 
-    Private Sub SetupCustomImportController(ByVal LineFormatRow As EvlaVan.TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow)
+    Private Sub SetupCustomImportController(ByVal LineFormatRow As EvlaVan.TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow)
         With LineFormatRow
             ' Len returns 0 for Nothing, so a null or empty name both mean no custom parser.
             If Len(.CodeImportParserName) = 0 Then
@@ -350,7 +350,7 @@ Public Class FENSALIXImportDefinitionBuilder_LineFormat
     Dim m_blnIsInitialising As Boolean = True
 
     ''' <summary>The currently selected line format.</summary>
-    Private m_rowLineFormat As TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow
+    Private m_rowLineFormat As TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow
 
     ''' <summary>The import definition being maintained.</summary>
     Private m_dstImportDefinition As TorbeRel.VallaDor.FENSALIXFileImportDefinitionDataSet

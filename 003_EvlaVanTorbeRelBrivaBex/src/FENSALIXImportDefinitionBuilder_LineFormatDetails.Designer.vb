@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXImportDefinitionBuilder_LineFormatDetails
-    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_FileImportDefinition_LineFormatRow, EvlaVan.TorbeRel.VallaDor.FENSALIXFileImportDefinitionDataSet)
+    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_FileImportDefinition_LineFormatRow, EvlaVan.TorbeRel.VallaDor.FENSALIXFileImportDefinitionDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -31,7 +31,7 @@ Partial Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
         Me.ImportDataSourceDestinationPicker = New EvlaVan.TorbeRel.BrivaBex.FENSALIXImportDataSourceDestinationPicker()
         Me.FENSALIX_FileImportDefinition_LineFormatDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
-        Me.cfcTableFormatDescription = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.cfcTableFormatDescription = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.lblTableFormatName = New System.Windows.Forms.Label()
         Me.grpOLEDBSource = New Janus.Windows.EditControls.UIGroupBox()
         Me.OLEDBTableSource1 = New EvlaVan.TorbeRel.BrivaBex.CCCOLEDBTableSource()
@@ -332,7 +332,7 @@ Partial Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
     Friend WithEvents grdField As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Friend WithEvents grpImportLineOptions As Janus.Windows.EditControls.UIGroupBox
     Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents cfcTableFormatDescription As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents cfcTableFormatDescription As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents lblTableFormatName As System.Windows.Forms.Label
     Friend WithEvents grpOLEDBSource As Janus.Windows.EditControls.UIGroupBox
     Friend WithEvents optQuery As Janus.Windows.EditControls.UIRadioButton

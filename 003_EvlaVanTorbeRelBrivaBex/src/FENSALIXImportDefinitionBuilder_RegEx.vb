@@ -1,4 +1,4 @@
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXStringLibrary
+Imports EvlaVan.TorbeRel.VallaDor.CCCStringLibrary
 
 Public Class FENSALIXImportDefinitionBuilder_RegEx
 

@@ -58,6 +58,6 @@ Public Class FENSALIXImportWizardStep_FinalStep
         If importer.UsesTempTables Then
             Return ""
         End If
-        Return TorbeRel.VallaDor.FENSALIXDataSetLibrary.SummariseDataSetChanges(importer.DataSet)
+        Return TorbeRel.VallaDor.CCCDataSetLibrary.SummariseDataSetChanges(importer.DataSet)
     End Function
 End Class

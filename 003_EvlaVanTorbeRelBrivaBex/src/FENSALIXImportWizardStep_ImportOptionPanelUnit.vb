@@ -183,7 +183,7 @@ Public Class FENSALIXImportWizardStep_ImportOptionPanelUnit
             ' The comma-separated list is turned into friendly names before splitting, so entries
             ' match the combo values. For example, "X, Y" gives "X" and " Y", and the second is
             ' trimmed below.
-            Dim ImportBehaviours As String() = EvlaVan.TorbeRel.VallaDor.FENSALIXStringLibrary.ChangeNameToFriendlyName(Me.MyImportDefinition.ImportDefinition(0).AllowedImportBehaviours).Split(CChar(","))
+            Dim ImportBehaviours As String() = EvlaVan.TorbeRel.VallaDor.CCCStringLibrary.ChangeNameToFriendlyName(Me.MyImportDefinition.ImportDefinition(0).AllowedImportBehaviours).Split(CChar(","))
             Dim ImportBehaviourText As String = ""
             Dim CurrentImportBehaviourString As String = ""
             Dim CurrentImportBehaviourText As String = ""
@@ -201,7 +201,7 @@ Public Class FENSALIXImportWizardStep_ImportOptionPanelUnit
                 BehaviourString = BehaviourString.Trim()
                 strArray.Add(BehaviourString)
                 ' Compared in friendly form because the list entries are already friendly names.
-                If BehaviourString = EvlaVan.TorbeRel.VallaDor.FENSALIXStringLibrary.ChangeNameToFriendlyName(ImportBehaviourText) Then
+                If BehaviourString = EvlaVan.TorbeRel.VallaDor.CCCStringLibrary.ChangeNameToFriendlyName(ImportBehaviourText) Then
                     CurrentImportBehaviourString = BehaviourString
                 End If
             Next

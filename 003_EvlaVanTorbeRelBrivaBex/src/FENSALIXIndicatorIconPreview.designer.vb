@@ -24,7 +24,7 @@ Partial Class FENSALIXIndicatorIconPreview
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
+        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Me.ReportViewer = New Microsoft.Reporting.WinForms.ReportViewer()
         Me.ContextMenuStripCAFDevelOptions = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ExportRDLToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()

@@ -2,7 +2,7 @@ Imports Janus.Windows.GridEX
 Imports Janus.Windows.GridEX.EditControls
 Imports Janus.Windows.EditControls
 Imports EvlaVan.TorbeRel.VallaDor
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXDataSetLibrary
+Imports EvlaVan.TorbeRel.VallaDor.CCCDataSetLibrary
 
 Public Class FENSALIXJanusGridExLibrary
 

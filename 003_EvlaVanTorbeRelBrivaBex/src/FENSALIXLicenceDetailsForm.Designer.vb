@@ -23,14 +23,14 @@ Partial Class FENSALIXLicenceDetailsForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Me.fldProductName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+        Me.fldProductName = New EvlaVan.TorbeRel.BrivaBex.CCCField
         Me.FENSALIX_LicenceDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldOrganisationCode = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.fldOrganisationDescription = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.fldLicenceKey = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+        Me.fldOrganisationCode = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.fldOrganisationDescription = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.fldLicenceKey = New EvlaVan.TorbeRel.BrivaBex.CCCField
         Me.grpLicenceStatus = New Janus.Windows.EditControls.UIGroupBox
-        Me.fldKeyStatus = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.fldKeyExpiry = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+        Me.fldKeyStatus = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.fldKeyExpiry = New EvlaVan.TorbeRel.BrivaBex.CCCField
         Me.lblChangeInfo = New System.Windows.Forms.Label
         CType(Me.FENSALIX_LicenceDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.grpLicenceStatus, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -56,7 +56,7 @@ Partial Class FENSALIXLicenceDetailsForm
         '
         'FENSALIX_LicenceDataTableBindingSource
         '
-        Me.FENSALIX_LicenceDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_LicenceDataTable)
+        Me.FENSALIX_LicenceDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_LicenceDataTable)
         '
         'fldOrganisationCode
         '
@@ -167,13 +167,13 @@ Partial Class FENSALIXLicenceDetailsForm
 
     End Sub
     Friend WithEvents FENSALIX_LicenceDataTableBindingSource As System.Windows.Forms.BindingSource
-    Public WithEvents fldProductName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldOrganisationCode As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldOrganisationDescription As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldLicenceKey As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Public WithEvents fldProductName As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldOrganisationCode As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldOrganisationDescription As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldLicenceKey As EvlaVan.TorbeRel.BrivaBex.CCCField
     Public WithEvents grpLicenceStatus As Janus.Windows.EditControls.UIGroupBox
-    Public WithEvents fldKeyStatus As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldKeyExpiry As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Public WithEvents fldKeyStatus As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldKeyExpiry As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents lblChangeInfo As System.Windows.Forms.Label
 
 End Class

@@ -23,14 +23,14 @@ Partial Class FENSALIXLoginAuditDetails
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.fldUserName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldUserName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FENSALIX_LoginAuditDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldDateTime = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldIsSuccess = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldErrorMessage = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldSource = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldSystemType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldDateTime = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldIsSuccess = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldErrorMessage = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldSource = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldSystemType = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldType = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_LoginAuditDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -143,12 +143,12 @@ Partial Class FENSALIXLoginAuditDetails
 
     End Sub
 
-    Friend WithEvents fldUserName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldDateTime As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldIsSuccess As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldErrorMessage As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldUserName As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldDateTime As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldIsSuccess As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldErrorMessage As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents FENSALIX_LoginAuditDataTableBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents fldSource As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldSystemType As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldType As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldSource As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldSystemType As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldType As EvlaVan.TorbeRel.BrivaBex.CCCField
 End Class

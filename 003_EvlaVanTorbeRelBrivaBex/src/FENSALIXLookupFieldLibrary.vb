@@ -9,14 +9,14 @@ Imports EvlaVan.TorbeRel.VallaDor
 Public Class FENSALIXLookupFieldLibrary
     Public Shared Sub LoadComboBox(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal l As VallaDor.FENSALIXLookup)
         ' check that this object has been passed
-        VallaDor.FENSALIXCheck.CheckNotNothing(cbo, "cbo")
+        VallaDor.CCCCheck.CheckNotNothing(cbo, "cbo")
         ' check that the lookup dataview has been built as we will automatically load the data if it has not 
         ' already been loaded
-        VallaDor.FENSALIXCheck.CheckNotNothing(l, "l")
+        VallaDor.CCCCheck.CheckNotNothing(l, "l")
 
         ' The value member must be in the view before anything is loaded, because the dropdown
         ' binds its value to that column.
-        VallaDor.FENSALIXCheck.CheckCondition(l.DataView.Columns.ContainsColumn(l.LookupValueMember), "The LookupValueMember specified in the lookup must also be contained in the DataView")
+        VallaDor.CCCCheck.CheckCondition(l.DataView.Columns.ContainsColumn(l.LookupValueMember), "The LookupValueMember specified in the lookup must also be contained in the DataView")
 
         ' Data is loaded only once per lookup table. Binding is suspended so the dropdown does not
         ' react to each row while the table is cleared and reloaded.
@@ -70,11 +70,11 @@ Public Class FENSALIXLookupFieldLibrary
 
     Private Shared Sub InitialiseComboBox(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal l As VallaDor.FENSALIXLookup)
         ' check that this object has been passed
-        VallaDor.FENSALIXCheck.CheckNotNothing(cbo, "cbo")
+        VallaDor.CCCCheck.CheckNotNothing(cbo, "cbo")
         ' check that the lookup dataview has been built as we will automatically load the data if it has not 
         ' already been loaded
-        VallaDor.FENSALIXCheck.CheckNotNothing(l, "l")
-        VallaDor.FENSALIXCheck.CheckCondition(l.DataView.Columns.ContainsColumn(l.LookupValueMember), "The LookupValueMember specified in the lookup must also be contained in the DataView")
+        VallaDor.CCCCheck.CheckNotNothing(l, "l")
+        VallaDor.CCCCheck.CheckCondition(l.DataView.Columns.ContainsColumn(l.LookupValueMember), "The LookupValueMember specified in the lookup must also be contained in the DataView")
 
         cbo.ValueMember = l.LookupValueMember
 
@@ -82,7 +82,7 @@ Public Class FENSALIXLookupFieldLibrary
 
         ' At least one visible column is required, because the first visible column becomes the
         ' display member and is the one cleaned of line breaks.
-        VallaDor.FENSALIXCheck.CheckCondition(colVisibleColumns.Length > 0, "No Visible columns have been specified for the lookup for drop down list '{0}'. Check metadata for data source '{1}'.", cbo.Name, l.DataTable.DataSourceName)
+        VallaDor.CCCCheck.CheckCondition(colVisibleColumns.Length > 0, "No Visible columns have been specified for the lookup for drop down list '{0}'. Check metadata for data source '{1}'.", cbo.Name, l.DataTable.DataSourceName)
 
         ' check if we need to replace any carraige returns with spaces
         If l.DataTable.Columns(colVisibleColumns(0).DataViewColumnName).DataType = GetType(String) Then
@@ -108,8 +108,8 @@ Public Class FENSALIXLookupFieldLibrary
     End Sub
 
     Public Shared Sub BuildColumnDropDownList(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal AvailableColumns As VallaDor.ICCCAvailableColumnList, ByVal ColumnName As String, ByVal ColumnDataType As System.Type)
-        VallaDor.FENSALIXCheck.CheckNotNothing(cbo, "cbo")
-        VallaDor.FENSALIXCheck.CheckNotNothing(AvailableColumns, "AvailableColumns")
+        VallaDor.CCCCheck.CheckNotNothing(cbo, "cbo")
+        VallaDor.CCCCheck.CheckNotNothing(AvailableColumns, "AvailableColumns")
         cbo.AutoSize = False
 
         Dim sFilter As String = ""
@@ -187,11 +187,11 @@ Public Class FENSALIXLookupFieldLibrary
     ''' <param name="DataSourceID">ID of the datasource to find the lists for</param>
     ''' <remarks></remarks>
     Public Shared Sub BuildFilterListDropDownList(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal DataSourceID As System.Guid)
-        VallaDor.FENSALIXCheck.CheckNotNothing(cbo, "cbo")
+        VallaDor.CCCCheck.CheckNotNothing(cbo, "cbo")
         cbo.AutoSize = False
         cbo.ComboStyle = Janus.Windows.GridEX.ComboStyle.DropDownList
 
-        Dim tableLists As VallaDor.FENSALIX_ListDataTable = VallaDor.FENSALIXListLibrary.FindLists(DataSourceID)
+        Dim tableLists As VallaDor.CCC_ListDataTable = VallaDor.FENSALIXListLibrary.FindLists(DataSourceID)
 
         ' An empty filter selects every list, sorted by list name.
         cbo.SetDataBinding(tableLists.Select("", tableLists.ListNameColumn.ColumnName), "")
@@ -213,7 +213,7 @@ Public Class FENSALIXLookupFieldLibrary
 
 
     Public Shared Sub BuildSentMessagesListDropDownList(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal DataSourceID As System.Guid)
-        VallaDor.FENSALIXCheck.CheckNotNothing(cbo, "cbo")
+        VallaDor.CCCCheck.CheckNotNothing(cbo, "cbo")
         cbo.AutoSize = False
         cbo.ComboStyle = Janus.Windows.GridEX.ComboStyle.DropDownList
 
@@ -274,7 +274,7 @@ Public Class FENSALIXLookupFieldLibrary
     End Function
 
     Public Shared Sub BuildExpressionTypeDropDownList(ByVal ForExistsClause As Boolean, ByVal GridAllowReloadData As Boolean, ByVal ForSQLExpression As Boolean, ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo)
-        VallaDor.FENSALIXCheck.CheckNotNothing(cbo, "cbo")
+        VallaDor.CCCCheck.CheckNotNothing(cbo, "cbo")
 
         cbo.AutoSize = False
         cbo.ComboStyle = Janus.Windows.GridEX.ComboStyle.DropDownList
@@ -300,7 +300,7 @@ Public Class FENSALIXLookupFieldLibrary
         cbo.DisplayMember = "Caption"
     End Sub
 
-    Public Shared Sub BuildColumnDropDownList(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal DataSourceDefinition As VallaDor.FENSALIXDataSourceDataSet)
+    Public Shared Sub BuildColumnDropDownList(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal DataSourceDefinition As VallaDor.CCCDataSourceDataSet)
         BuildColumnDropDownList(cbo, DataSourceDefinition, "", Nothing)
     End Sub
 
@@ -308,8 +308,8 @@ Public Class FENSALIXLookupFieldLibrary
     ''' Unlike the ICCCAvailableColumnList overload, this one filters only when both ColumnName and
     ''' ColumnDataType are given. Otherwise every column is listed.
     ''' </summary>
-    Public Shared Sub BuildColumnDropDownList(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal DataSourceDefinition As VallaDor.FENSALIXDataSourceDataSet, ByVal ColumnName As String, ByVal ColumnDataType As System.Type)
-        VallaDor.FENSALIXCheck.CheckNotNothing(cbo, "cbo")
+    Public Shared Sub BuildColumnDropDownList(ByVal cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal DataSourceDefinition As VallaDor.CCCDataSourceDataSet, ByVal ColumnName As String, ByVal ColumnDataType As System.Type)
+        VallaDor.CCCCheck.CheckNotNothing(cbo, "cbo")
         cbo.AutoSize = False
         cbo.ComboStyle = Janus.Windows.GridEX.ComboStyle.DropDownList
 

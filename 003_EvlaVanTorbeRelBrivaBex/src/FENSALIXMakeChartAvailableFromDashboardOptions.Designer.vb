@@ -25,7 +25,7 @@ Partial Class FENSALIXMakeChartAvailableFromDashboardOptions
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
+        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Me.chkDashboards = New Janus.Windows.EditControls.UICheckBox()
         Me.lblAlternateFullScreenReport = New System.Windows.Forms.Label()
         Me.lblAlternateReport = New System.Windows.Forms.Label()

@@ -2,8 +2,8 @@ Imports System.ComponentModel
 
 Public MustInherit Class FENSALIXMenu
 
-    Public MustOverride Sub AddItem(ByVal Command As VallaDor.ICCCCommand)
-    Public MustOverride Sub AddTextboxItem(ByVal Command As VallaDor.ICCCCommandWithValue)
+    Public MustOverride Sub AddItem(ByVal Command As BrivaBex.ICCCCommand)
+    Public MustOverride Sub AddTextboxItem(ByVal Command As BrivaBex.ICCCCommandWithValue)
     Public MustOverride Sub AddSeparator()
     Public MustOverride Function AddSubmenu(ByVal Caption As String, ByVal Icon As System.Drawing.Image) As FENSALIXMenu
 

@@ -5,19 +5,19 @@
 Public Class FENSALIXMenuCommandJanus
     Inherits Janus.Windows.UI.CommandBars.UICommand
 
-    Private WithEvents m_cmd As VallaDor.ICCCCommand
+    Private WithEvents m_cmd As BrivaBex.ICCCCommand
 
-    Public Sub New(ByVal Command As VallaDor.ICCCCommand)
+    Public Sub New(ByVal Command As BrivaBex.ICCCCommand)
         Me.Command = Command
         Me.CommandType = Janus.Windows.UI.CommandBars.CommandType.Command
         Me.CommandStyle = Janus.Windows.UI.CommandBars.CommandStyle.TextImage
     End Sub
 
-    Public Property Command() As VallaDor.ICCCCommand
+    Public Property Command() As BrivaBex.ICCCCommand
         Get
             Return m_cmd
         End Get
-        Set(ByVal value As VallaDor.ICCCCommand)
+        Set(ByVal value As BrivaBex.ICCCCommand)
             m_cmd = value
             ' Refreshes at once; later changes arrive through PropertiesChanged, because m_cmd is
             ' declared WithEvents.

@@ -6,17 +6,17 @@ Public Class FENSALIXMenuCommandToolstrip
     Inherits ToolStripMenuItem
     Implements ICCCCommandButton
 
-    Private WithEvents m_cmd As VallaDor.ICCCCommand
+    Private WithEvents m_cmd As BrivaBex.ICCCCommand
 
-    Public Sub New(ByVal Command As VallaDor.ICCCCommand)
+    Public Sub New(ByVal Command As BrivaBex.ICCCCommand)
         Me.Command = Command
     End Sub
 
-    Public Property Command() As VallaDor.ICCCCommand
+    Public Property Command() As BrivaBex.ICCCCommand
         Get
             Return m_cmd
         End Get
-        Set(ByVal value As VallaDor.ICCCCommand)
+        Set(ByVal value As BrivaBex.ICCCCommand)
             m_cmd = value
             SetProperties()
         End Set
@@ -64,7 +64,7 @@ Public Class FENSALIXMenuCommandToolstrip
 
             ' Only commands that implement ICCCCommandChecked set Checked; other commands keep the
             ' item's current value.
-            Dim cmdchecked As VallaDor.ICCCCommandChecked = TryCast(m_cmd, VallaDor.ICCCCommandChecked)
+            Dim cmdchecked As BrivaBex.ICCCCommandChecked = TryCast(m_cmd, BrivaBex.ICCCCommandChecked)
             If cmdchecked IsNot Nothing Then
                 Me.Checked = cmdchecked.Checked
             End If

@@ -188,7 +188,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_Recipients : Inherits FENSALIXB
     Private Sub ReceipantUpDown_UpDown(sender As Object, e As FENSALIXUpDown.FENSALIXUpDownEventArgs) Handles ReceipantUpDown.UpDown
         UpDownReceipant(e.Direction)
     End Sub
-    Protected Overridable Sub UpDownReceipant(Direction As FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows)
+    Protected Overridable Sub UpDownReceipant(Direction As FENSALIXDataSetLibrary.CCCMoveOrderedRows)
         ' Reordering works on the SequenceNumber column of the selected grid rows.
         FENSALIXJanusGridExLibrary.MoveOrderedSelectedRows(Me.grdRecipients.DataGrid, MyReportDefinition.Report_EnvelopeRecipients.SequenceNumberColumn.ColumnName, Direction)
     End Sub

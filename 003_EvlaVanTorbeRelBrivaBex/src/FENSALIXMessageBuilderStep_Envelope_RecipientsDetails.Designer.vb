@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
-    Inherits FensalixBaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_EnvelopeRecipientRow, EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet)
+    Inherits FensalixBaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_EnvelopeRecipientRow, EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -24,7 +24,7 @@ Partial Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.FENSALIX_Report_EnvelopeRecipientDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldRole = New BrivaBex.FENSALIXField()
+        Me.fldRole = New BrivaBex.CCCField()
         Me.FensalixRequiredFieldIcon1 = New BrivaBex.FENSALIXRequiredFieldIcon()
         Me.btnEmailAddress = New BrivaBex.FENSALIXButton()
         Me.lblEmailAddress = New System.Windows.Forms.Label()
@@ -292,7 +292,7 @@ Partial Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
 
     End Sub
     Friend WithEvents FENSALIX_Report_EnvelopeRecipientDataTableBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents fldRole As BrivaBex.FENSALIXField
+    Friend WithEvents fldRole As BrivaBex.CCCField
     Friend WithEvents FensalixRequiredFieldIcon1 As FENSALIXRequiredFieldIcon
     Friend WithEvents btnEmailAddress As FENSALIXButton
     Friend WithEvents lblEmailAddress As System.Windows.Forms.Label

@@ -4,7 +4,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
 
     Public Property AreRulesBroken As Boolean = False
 
-    Public Property MyReportDefinition As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet
+    Public Property MyReportDefinition As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet
 
     ''' <summary>
     ''' ''' opens the FENSALIX message Field Editor to enabble the user to select a data field that should be included in the 'To Email' field

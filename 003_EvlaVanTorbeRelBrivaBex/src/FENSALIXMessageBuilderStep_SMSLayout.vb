@@ -70,7 +70,7 @@ Public Class FENSALIXMessageBuilderStep_SMSLayout
 			Return MyBase.MyWizard
 		End Get
 	End Property
-	Public ReadOnly Property MyReportDefinition() As TorbeRel.VallaDor.FENSALIXReportDataSet
+	Public ReadOnly Property MyReportDefinition() As TorbeRel.VallaDor.CCCReportDataSet
 		Get
 			Return MyWizard.ReportDefinition
 		End Get

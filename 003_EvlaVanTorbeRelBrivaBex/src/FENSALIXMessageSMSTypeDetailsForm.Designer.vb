@@ -38,24 +38,24 @@ Partial Class FENSALIXMessageSMSTypeDetailsForm
         Dim ControlExtensionProperites13 As ControlExtensionProperites = New ControlExtensionProperites()
         Dim ControlExtensionProperites14 As ControlExtensionProperites = New ControlExtensionProperites()
         Dim ControlExtensionProperites15 As ControlExtensionProperites = New ControlExtensionProperites()
-        Me.SystemSettingsNeededFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ResponsesForServerErrorFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ResponsesForMessageWarningFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.CodeFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.DescriptionFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.HeadersFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.URLFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ContentTypeFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.RequestStringFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.IsFixedFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.SystemSettingsNeededFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ResponsesForServerErrorFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ResponsesForMessageWarningFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.CodeFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.DescriptionFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.HeadersFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.URLFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ContentTypeFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.RequestStringFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.IsFixedFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FensalixTab1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.tabDetails = New Janus.Windows.UI.Tab.UITabPage()
         Me.UiTabPage1 = New Janus.Windows.UI.Tab.UITabPage()
-        Me.fldReceivedMessageMessageElementName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldReceivedMessagePhoneElementName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldReceivedMessageTimestampElementName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldReceiveMessageURL = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.UsesMSISDNFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldReceivedMessageMessageElementName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldReceivedMessagePhoneElementName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldReceivedMessageTimestampElementName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldReceiveMessageURL = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.UsesMSISDNFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FensalixGroupBox1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         tabResponses = New Janus.Windows.UI.Tab.UITabPage()
         tabResponses.SuspendLayout()
@@ -356,23 +356,23 @@ Partial Class FENSALIXMessageSMSTypeDetailsForm
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents CodeFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents DescriptionFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents HeadersFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents URLFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents ContentTypeFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents RequestStringFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents IsFixedFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents CodeFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents DescriptionFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents HeadersFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents URLFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents ContentTypeFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents RequestStringFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents IsFixedFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents FensalixTab1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
     Friend WithEvents tabDetails As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents ResponsesForMessageWarningFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents ResponsesForServerErrorFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents SystemSettingsNeededFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents UsesMSISDNFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents ResponsesForMessageWarningFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents ResponsesForServerErrorFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents SystemSettingsNeededFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents UsesMSISDNFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents UiTabPage1 As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents fldReceiveMessageURL As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldReceivedMessageTimestampElementName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldReceivedMessagePhoneElementName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldReceivedMessageMessageElementName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldReceiveMessageURL As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldReceivedMessageTimestampElementName As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldReceivedMessagePhoneElementName As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldReceivedMessageMessageElementName As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents FensalixGroupBox1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
 End Class

@@ -159,7 +159,7 @@ Public Class FENSALIXMessageSenderStep_Envelope_Recipients
         Me.UpDownReceipant(e.Direction)
     End Sub
 
-    Protected Overridable Sub UpDownReceipant(ByVal Direction As FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows)
+    Protected Overridable Sub UpDownReceipant(ByVal Direction As FENSALIXDataSetLibrary.CCCMoveOrderedRows)
         FENSALIXJanusGridExLibrary.MoveOrderedSelectedRows(Me.grdRecipients.DataGrid, Me.MyReportDefinition.EnvelopeRecipients.SequenceNumColumn.ColumnName, Direction)
     End Sub
 #End Region

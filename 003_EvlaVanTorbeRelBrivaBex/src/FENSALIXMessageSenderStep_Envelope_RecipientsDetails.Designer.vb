@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXMessageSenderStep_Envelope_RecipientsDetails
-    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.FENSALIX_EnvelopeRecipientRow, VallaDor.FENSALIXReportDataSet)
+    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.CCC_EnvelopeRecipientRow, VallaDor.CCCReportDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,7 +23,7 @@ Partial Class FENSALIXMessageSenderStep_Envelope_RecipientsDetails
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.FENSALIX_EnvelopeRecipientDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldRole = New BrivaBex.FENSALIXField()
+        Me.fldRole = New BrivaBex.CCCField()
         Me.FensalixRequiredFieldIcon1 = New BrivaBex.FENSALIXRequiredFieldIcon()
         Me.btnEmailAddress = New BrivaBex.FENSALIXButton()
         Me.lblEmailAddress = New System.Windows.Forms.Label()
@@ -291,7 +291,7 @@ Partial Class FENSALIXMessageSenderStep_Envelope_RecipientsDetails
 
     End Sub
     Friend WithEvents FENSALIX_EnvelopeRecipientDataTableBindingSource As Windows.Forms.BindingSource
-    Friend WithEvents fldRole As BrivaBex.FENSALIXField
+    Friend WithEvents fldRole As BrivaBex.CCCField
     Friend WithEvents FensalixRequiredFieldIcon1 As BrivaBex.FENSALIXRequiredFieldIcon
     Friend WithEvents btnEmailAddress As BrivaBex.FENSALIXButton
     Friend WithEvents lblEmailAddress As Windows.Forms.Label

@@ -7,7 +7,7 @@ Public Class FENSALIXMessageSenderStep_Send
         End Get
     End Property
 
-    Public ReadOnly Property MyReportDefinition() As VallaDor.FENSALIXReportDataSet
+    Public ReadOnly Property MyReportDefinition() As VallaDor.CCCReportDataSet
         Get
             Return MyWizard.ReportDefinition
         End Get

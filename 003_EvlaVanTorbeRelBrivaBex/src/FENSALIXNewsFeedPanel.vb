@@ -8,16 +8,16 @@ Public Class FENSALIXNewsFeedPanel
 
 #Region " NewsFeedDataTable [Property]"
 
-    Private _NewsFeedDataTable As VallaDor.FENSALIXDataTable
+    Private _NewsFeedDataTable As VallaDor.CCCDataTable
 
     <System.ComponentModel.Browsable(False)>
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
-    Public Property NewsFeedDataTable() As VallaDor.FENSALIXDataTable
+    Public Property NewsFeedDataTable() As VallaDor.CCCDataTable
         Get
             Return _NewsFeedDataTable
         End Get
 
-        Set(ByVal value As VallaDor.FENSALIXDataTable)
+        Set(ByVal value As VallaDor.CCCDataTable)
             _NewsFeedDataTable = value
         End Set
     End Property
@@ -77,7 +77,7 @@ Public Class FENSALIXNewsFeedPanel
 
 #Region " Handler: grdNewsFeed.ViewDetailsCommandExecuting(s,e) | grdNewsFeed.DoubleClickColumn(s,e) "
 
-    Private Sub grdNewsFeed_DoubleClickColumn(ByVal sender As Object, ByVal e As TorbeRel.BrivaBex.FENSALIXColumnClickedEventArgs) Handles grdNewsFeed.DoubleClickColumn
+    Private Sub grdNewsFeed_DoubleClickColumn(ByVal sender As Object, ByVal e As TorbeRel.BrivaBex.CCCColumnClickedEventArgs) Handles grdNewsFeed.DoubleClickColumn
         ' Marked handled so a double-click only opens the item's link.
         e.Handled = True
         VisitWebPage()

@@ -25,20 +25,20 @@ Partial Class FENSALIXNoteDetails
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FENSALIXNoteDetails))
         Me.FENSALIX_NoteDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldIsConfidential = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldIsAlert = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldNote = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldAssignedTo = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldIsConfidential = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldIsAlert = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldNote = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldAssignedTo = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.grpTODO = New Janus.Windows.EditControls.UIGroupBox()
-        Me.fldIsCompleted = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldCompleteDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldDueDate = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.CategoriesFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldIsCompleted = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldCompleteDate = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldDueDate = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.CategoriesFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.tabMain = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pgDetails = New Janus.Windows.UI.Tab.UITabPage()
-        Me.DataSourceFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ColourFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.RowDescriptionFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.DataSourceFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ColourFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.RowDescriptionFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.FensalixTooltip1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
         Me.pgPermissionGroups = New Janus.Windows.UI.Tab.UITabPage()
         Me.FensalixTooltip2 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
@@ -341,23 +341,23 @@ Partial Class FENSALIXNoteDetails
 End Sub
 
     Friend WithEvents FENSALIX_NoteDataTableBindingSource As System.Windows.Forms.BindingSource
-    Public WithEvents fldIsAlert As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldNote As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldIsConfidential As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldAssignedTo As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Public WithEvents fldIsAlert As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldNote As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldIsConfidential As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldAssignedTo As EvlaVan.TorbeRel.BrivaBex.CCCField
     Public WithEvents grpTODO As Janus.Windows.EditControls.UIGroupBox
-    Public WithEvents fldDueDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldIsCompleted As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents fldCompleteDate As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents CategoriesFENSALIXField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Public WithEvents fldDueDate As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldIsCompleted As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents fldCompleteDate As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents CategoriesFENSALIXField As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents tabMain As EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
     Friend WithEvents pgDetails As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents pgPermissionGroups As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents FensalixTooltip1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
     Friend WithEvents FensalixTooltip2 As EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
     Public WithEvents grdObjectGroups As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
-    Public WithEvents RowDescriptionFENSALIXField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents ColourFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Public WithEvents DataSourceFensalixField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Public WithEvents RowDescriptionFENSALIXField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents ColourFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Public WithEvents DataSourceFensalixField As EvlaVan.TorbeRel.BrivaBex.CCCField
 
 End Class

@@ -289,7 +289,7 @@ Public Class FENSALIXNoteList
         If mf IsNot Nothing AndAlso mf.PanelIsOpen Then
             'If the context panels are open, only put alerts in them if this child is selected in the panels.
 
-            retValue = (mf.SelectedPanel = CCCbaseMainForm.FENSALIXPanelPage.Notes)
+            retValue = (mf.SelectedPanel = CCCbaseMainForm.CCCPanelPage.Notes)
         Else
             retValue = False
         End If

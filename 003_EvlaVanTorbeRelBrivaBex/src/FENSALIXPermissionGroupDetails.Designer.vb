@@ -24,8 +24,8 @@ Partial Class FENSALIXPermissionGroupDetails
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.FENSALIX_Permission_GroupDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.GroupNameFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.IsFixedFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.GroupNameFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.IsFixedFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.tabDetails = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pagPermissionGroupDetails = New Janus.Windows.UI.Tab.UITabPage()
         Me.pagParentChildGroups = New Janus.Windows.UI.Tab.UITabPage()
@@ -57,7 +57,7 @@ Partial Class FENSALIXPermissionGroupDetails
         Me.grdAvailableItems = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.allocItems = New EvlaVan.TorbeRel.BrivaBex.FENSALIXAllocateUnallocate()
-        Me.FensalixFieldDescription = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.FensalixFieldDescription = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_Permission_GroupDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.tabDetails, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tabDetails.SuspendLayout()
@@ -611,8 +611,8 @@ Partial Class FENSALIXPermissionGroupDetails
 
     End Sub
     Friend WithEvents FENSALIX_Permission_GroupDataTableBindingSource As System.Windows.Forms.BindingSource
-    Public WithEvents GroupNameFENSALIXField As BrivaBex.FENSALIXField
-    Public WithEvents IsFixedFENSALIXField As BrivaBex.FENSALIXField
+    Public WithEvents GroupNameFENSALIXField As BrivaBex.CCCField
+    Public WithEvents IsFixedFENSALIXField As BrivaBex.CCCField
     Public WithEvents tabDetails As BrivaBex.FENSALIXTab
     Public WithEvents pagPermissionGroupDetails As Janus.Windows.UI.Tab.UITabPage
     Public WithEvents pagUsers As Janus.Windows.UI.Tab.UITabPage
@@ -644,5 +644,5 @@ Partial Class FENSALIXPermissionGroupDetails
     Public WithEvents Label7 As System.Windows.Forms.Label
     Public WithEvents grdParentGroups As BrivaBex.FENSALIXWinDataGrid
     Public WithEvents btnShowPermissions As Janus.Windows.EditControls.UIButton
-    Public WithEvents FensalixFieldDescription As BrivaBex.FENSALIXField
+    Public WithEvents FensalixFieldDescription As BrivaBex.CCCField
 End Class

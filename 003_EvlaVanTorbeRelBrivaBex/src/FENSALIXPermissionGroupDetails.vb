@@ -114,7 +114,7 @@ Public Class FENSALIXPermissionGroupDetails
 
 
     Private Sub grdChildGroups_CustomDefaultValues(ByVal sender As Object, ByVal e As FENSALIXDataRowEventArgs) Handles grdChildGroups.CustomDefaultValues
-        Dim rowChildGroup As VallaDor.FENSALIX_Permission_GroupGroupRow = TryCast(e.Row, VallaDor.FENSALIX_Permission_GroupGroupRow)
+        Dim rowChildGroup As VallaDor.CCC_Permission_GroupGroupRow = TryCast(e.Row, VallaDor.CCC_Permission_GroupGroupRow)
 
         If (rowChildGroup IsNot Nothing) Then
             ' A new link row from this grid always has the current group as its parent.
@@ -157,7 +157,7 @@ Public Class FENSALIXPermissionGroupDetails
     End Sub
 
     Private Sub grdParentGroups_CustomDefaultValues(ByVal sender As Object, ByVal e As FENSALIXDataRowEventArgs) Handles grdParentGroups.CustomDefaultValues
-        Dim rowParentGroup As VallaDor.FENSALIX_Permission_GroupGroupRow = TryCast(e.Row, VallaDor.FENSALIX_Permission_GroupGroupRow)
+        Dim rowParentGroup As VallaDor.CCC_Permission_GroupGroupRow = TryCast(e.Row, VallaDor.CCC_Permission_GroupGroupRow)
 
         If (rowParentGroup IsNot Nothing) Then
             ' A new link row from this grid always has the current group as its child.
@@ -263,7 +263,7 @@ Public Class FENSALIXPermissionGroupDetails
 
         ' Copies the display columns from each selected user into a new mapping row so the grid
         ' shows them without a reload.
-        If (e.Direction = VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.MoveAllocated) Then
+        If (e.Direction = VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.MoveAllocated) Then
 
             Dim rowsSelected As VallaDor.FENSALIXDataRow() = Me.grdAvailableUsers.SelectedRows
             For intRow As Integer = 0 To rowsSelected.Length - 1
@@ -365,7 +365,7 @@ Public Class FENSALIXPermissionGroupDetails
 
         With Me.grdGroupItems
 
-            Dim tblActions As VallaDor.FENSALIX_Permission_GroupObjectActionDataTable = .GetTable(Of VallaDor.FENSALIX_Permission_GroupObjectActionDataTable)()
+            Dim tblActions As VallaDor.CCC_Permission_GroupObjectActionDataTable = .GetTable(Of VallaDor.CCC_Permission_GroupObjectActionDataTable)()
             Dim View As VallaDor.FENSALIXDataViewDataSet = .GetViewDefault(tblActions)
 
             If .GetHasBeenInitialised = False Then
@@ -387,7 +387,7 @@ Public Class FENSALIXPermissionGroupDetails
         End With
 
     End Sub
-    Protected Overridable Sub SetupPermissionGroupActionsGrid_Filters(ByVal t As VallaDor.FENSALIX_Permission_GroupObjectActionDataTable, ByVal v As VallaDor.FENSALIXDataViewDataSet)
+    Protected Overridable Sub SetupPermissionGroupActionsGrid_Filters(ByVal t As VallaDor.CCC_Permission_GroupObjectActionDataTable, ByVal v As VallaDor.FENSALIXDataViewDataSet)
 
         v.Filters.SetColumnFilter(t.PermissionGroupIDColumn, Me.DataRow.PermissionGroupID.Value)
         Dim strObjectType As String = Me.FensalixPermissionObjectTypePickerAllocated.SelectedObjectType
@@ -431,8 +431,8 @@ Public Class FENSALIXPermissionGroupDetails
         ' current group.
         v.Filters.RemoveAllNonUserExpressions()
 
-        Dim tblGroupUser As VallaDor.FENSALIX_Permission_GroupObjectActionDataTable = _
-            FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIX_Permission_GroupObjectActionDataTable)(Me)
+        Dim tblGroupUser As VallaDor.CCC_Permission_GroupObjectActionDataTable = _
+            FENSALIXObjectFactory.CreateObject(Of VallaDor.CCC_Permission_GroupObjectActionDataTable)(Me)
 
         Dim View2 As VallaDor.FENSALIXDataViewDataSet = _
             VallaDor.FENSALIXDataViewDataSet.CreateDataView(tblGroupUser)
@@ -478,11 +478,11 @@ Public Class FENSALIXPermissionGroupDetails
 
         Try
 
-            Dim tblActions As VallaDor.FENSALIX_Permission_GroupObjectActionDataTable = FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIX_Permission_GroupObjectActionDataTable)(Me)
+            Dim tblActions As VallaDor.CCC_Permission_GroupObjectActionDataTable = FENSALIXObjectFactory.CreateObject(Of VallaDor.CCC_Permission_GroupObjectActionDataTable)(Me)
 
             ' Copies the display fields from each selected action into a new group-action row, all
             ' saved together in one call.
-            If (e.Direction = VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.MoveAllocated) Then
+            If (e.Direction = VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.MoveAllocated) Then
 
                 Dim rowsSelected As VallaDor.FENSALIXDataRow() = Me.grdAvailableItems.SelectedRows
                 For intRow As Integer = 0 To rowsSelected.Length - 1

@@ -25,7 +25,7 @@ Partial Class FENSALIXPermissionObjectTypePicker
         Me.components = New System.ComponentModel.Container()
         Dim GridEXLayout1 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FENSALIXPermissionObjectTypePicker))
-        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites = New EvlaVan.TorbeRel.VallaDor.ControlExtensionProperites()
+        Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Me.cboObjectType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXMultiColumnCombo()
         CType(Me.cboObjectType, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()

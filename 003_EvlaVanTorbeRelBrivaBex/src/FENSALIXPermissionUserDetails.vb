@@ -347,7 +347,7 @@ Public Class FENSALIXPermissionUserDetails
         Dim row As FENSALIX_Permission_GroupUserRow = Nothing
         ' New memberships are saved straight away, independent of the form's Save, and the group
         ' cache is cleared so both grids reload current data.
-        If e.Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate Then
+        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate Then
             For Each selectedRow As FENSALIXDataRow In grdAvailabelGroups.SelectedRows
                 Dim NewRow As FENSALIX_Permission_GroupUserRow = table.NewRow
                 NewRow.SystemUserID = DataRow.SystemUserID

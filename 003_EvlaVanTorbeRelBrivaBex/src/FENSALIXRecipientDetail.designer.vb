@@ -30,7 +30,7 @@ Partial Class FENSALIXRecipientDetail
         Dim ControlExtensionProperites4 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Dim ControlExtensionProperites5 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
         Me.FENSALIX_EnvelopeRecipientDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.cfcSubject = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.cfcSubject = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.lblBody = New System.Windows.Forms.Label()
         Me.btnNameText = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.lblNameText = New System.Windows.Forms.Label()
@@ -43,7 +43,7 @@ Partial Class FENSALIXRecipientDetail
         Me.tblPanel = New System.Windows.Forms.TableLayoutPanel()
         Me.pnlBody = New System.Windows.Forms.Panel()
         Me.EditBox1 = New Janus.Windows.GridEX.EditControls.EditBox()
-        Me.cfcRole = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.cfcRole = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_EnvelopeRecipientDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tblPanel.SuspendLayout()
         Me.pnlBody.SuspendLayout()
@@ -296,7 +296,7 @@ Partial Class FENSALIXRecipientDetail
     End Sub
     Friend WithEvents FENSALIX_EnvelopeRecipientDataTableBindingSource As System.Windows.Forms.BindingSource
     Public WithEvents tblPanel As System.Windows.Forms.TableLayoutPanel
-    Public WithEvents cfcSubject As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Public WithEvents cfcSubject As EvlaVan.TorbeRel.BrivaBex.CCCField
     Public WithEvents lblBody As System.Windows.Forms.Label
     Friend WithEvents btnNameText As EvlaVan.TorbeRel.BrivaBex.FENSALIXButton
     Friend WithEvents lblNameText As System.Windows.Forms.Label
@@ -306,7 +306,7 @@ Partial Class FENSALIXRecipientDetail
     Friend WithEvents txtEmailAddress As EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox
     Friend WithEvents FensalixRequiredFieldIcon1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon
     Friend WithEvents FensalixRequiredFieldIcon2 As EvlaVan.TorbeRel.BrivaBex.FENSALIXRequiredFieldIcon
-    Friend WithEvents cfcRole As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents cfcRole As EvlaVan.TorbeRel.BrivaBex.CCCField
     Public WithEvents EditBox1 As Janus.Windows.GridEX.EditControls.EditBox
     Public WithEvents pnlBody As System.Windows.Forms.Panel
 End Class

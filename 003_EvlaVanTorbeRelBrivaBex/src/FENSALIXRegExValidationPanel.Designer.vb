@@ -50,8 +50,8 @@ Partial Class FENSALIXRegExValidationPanel
         Me.lblDefaultValidationRuleType = New System.Windows.Forms.Label()
         Me.lblDefaultRuleEnforcementLevel = New System.Windows.Forms.Label()
         Me.FensalixTooltip1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
-        Me.fldMessage = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldRegEx = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldMessage = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldRegEx = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.chkUseDefaultRegexValidation = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCheckBox()
         Me.grpValidationRuleType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
         Me.optRegexGoodFilter = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
@@ -362,8 +362,8 @@ Partial Class FENSALIXRegExValidationPanel
     Friend WithEvents optRegexOverridable As TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents optRegexWarning As TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents fldRegEx As TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldMessage As TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldRegEx As TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldMessage As TorbeRel.BrivaBex.CCCField
     Friend WithEvents FensalixTooltip1 As TorbeRel.BrivaBex.FENSALIXTooltip
     Friend WithEvents grpDefaultValidation As TorbeRel.BrivaBex.FENSALIXGroupBox
     Friend WithEvents lblDefaultMessage As System.Windows.Forms.Label

@@ -16,7 +16,7 @@ Public Class FENSALIXRegExValidationPanel
   ' called before this control is dispayed.  This method can be called again at any point to show different validation information.
   ' 'ValidatePanel' must be called to ensure the control validates the contents, it will update the underlying row.
 
-  Private m_DataSourceColumnRow As VallaDor.FENSALIX_DataSource_ColumnRow = Nothing
+  Private m_DataSourceColumnRow As VallaDor.CCC_DataSource_ColumnRow = Nothing
   ''' <summary>
   ''' Nothing here means design-time tool mode. Every Row* property then targets
   ''' m_DataSourceColumnRow.
@@ -25,7 +25,7 @@ Public Class FENSALIXRegExValidationPanel
   Private m_blnIsInitialising As Boolean = False
 
 
-  Public Overloads Sub InitialiseForDataSourceColumnOptions(ByVal DataSourceColumnRow As VallaDor.FENSALIX_DataSource_ColumnRow, _
+  Public Overloads Sub InitialiseForDataSourceColumnOptions(ByVal DataSourceColumnRow As VallaDor.CCC_DataSource_ColumnRow, _
                                                              ByVal DataSourceColumnOptionsRow As VallaDor.FENSALIX_DataSource_Column_OptionsRow)
     ' If anything fails, both rows are cleared so IsInitialised stays false and the handlers do
     ' nothing. The exception is then rethrown to the caller.
@@ -62,7 +62,7 @@ Public Class FENSALIXRegExValidationPanel
   ''' With no options row, edits go straight to the column row and the Use Default option is
   ''' hidden.
   ''' </summary>
-  Public Overloads Sub InitialiseForDesignTimeTool(ByVal DataSourceColumnRow As VallaDor.FENSALIX_DataSource_ColumnRow)
+  Public Overloads Sub InitialiseForDesignTimeTool(ByVal DataSourceColumnRow As VallaDor.CCC_DataSource_ColumnRow)
     Try
       ' set initialisation flag
       m_blnIsInitialising = True
@@ -111,8 +111,8 @@ Public Class FENSALIXRegExValidationPanel
   ''' as they are.
   ''' </summary>
   Private Sub InitialiseFENSALIXFields()
-    Dim BoundColumn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
-    Dim BoundColumnMessage As EvlaVan.TorbeRel.VallaDor.FENSALIXDataColumn
+    Dim BoundColumn As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
+    Dim BoundColumnMessage As EvlaVan.TorbeRel.VallaDor.CCCDataColumn
     Dim DefaultRow As VallaDor.FENSALIXDataRow
 
     If IsDesignTimeTool Then

@@ -36,7 +36,7 @@ Public Class FENSALIXReportAllocatedLinkDetailsForm
 	End Sub
 End Class
 Public Class FENSALIXReportAllocatedLinkDetailsFormInner
-	Inherits CCCbaseDetailsForm(Of FENSALIX.FENSALIX_Report_AllocatedLinkRow, FENSALIX.FENSALIXReportDataSet)
+	Inherits CCCbaseDetailsForm(Of FENSALIX.FENSALIX_Report_AllocatedLinkRow, FENSALIX.CCCReportDataSet)
 
 	Public Sub New()
 		MyBase.New()

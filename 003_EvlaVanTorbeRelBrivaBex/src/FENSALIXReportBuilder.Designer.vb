@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXReportBuilder
-    Inherits EvlaVan.TorbeRel.VallaDor.FENSALIXBaseDataEntryWizardForm
+    Inherits EvlaVan.TorbeRel.BrivaBex.FENSALIXBaseDataEntryWizardForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

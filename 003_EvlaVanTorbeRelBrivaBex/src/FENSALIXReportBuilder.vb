@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class FENSALIXReportBuilder
-    Inherits EvlaVan.TorbeRel.VallaDor.FENSALIXBaseDataEntryWizardForm
+    Inherits EvlaVan.TorbeRel.BrivaBex.FENSALIXBaseDataEntryWizardForm
     Implements ICCCMessageWizard
 
 
@@ -19,11 +19,11 @@ Public Class FENSALIXReportBuilder
     ''' <summary>
     ''' a shortcut to the report definition currently being edited (it also resides in the datatable)
     ''' </summary>
-    Public ReadOnly Property ReportDefinition() As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet
+    Public ReadOnly Property ReportDefinition() As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet
         Get
             ' The cast throws if DataSet is not a report data set. OnCreateDataSet always supplies
             ' one.
-            Return CType(DataSet, EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet)
+            Return CType(DataSet, EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
         End Get
     End Property
 
@@ -69,14 +69,14 @@ Public Class FENSALIXReportBuilder
         End Get
     End Property
 
-    Private m_ReportUserViews As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews
+    Private m_ReportUserViews As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews
     Private m_rowReport As EvlaVan.TorbeRel.VallaDor.FENSALIX_ReportRow
 
     ''' <summary>
     ''' This replaces the views but not the cached m_rowReport, so the next ReportDataSet read may
     ''' trigger a reload.
     ''' </summary>
-    Protected Friend Overridable Sub SetCriteria(ByVal ReportUserViews As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews)
+    Protected Friend Overridable Sub SetCriteria(ByVal ReportUserViews As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews)
         m_ReportUserViews = ReportUserViews
     End Sub
 
@@ -85,11 +85,11 @@ Public Class FENSALIXReportBuilder
     ''' Reading ReportDataSet may itself replace m_ReportUserViews before the criteria are set up
     ''' again here.
     ''' </summary>
-    Private Function GetUserViews() As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews
+    Private Function GetUserViews() As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews
         If m_ReportUserViews Is Nothing Then
-            Dim dstReport As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet = ReportDataSet
+            Dim dstReport As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet = ReportDataSet
             If dstReport IsNot Nothing Then
-                Dim ruvReportUserViews As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews = dstReport.InitialiseAndSetupCriteria(Nothing,
+                Dim ruvReportUserViews As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews = dstReport.InitialiseAndSetupCriteria(Nothing,
                  Nothing, True)
                 If ruvReportUserViews IsNot Nothing Then
                     m_ReportUserViews = ruvReportUserViews
@@ -165,7 +165,7 @@ Public Class FENSALIXReportBuilder
     <Browsable(False)>
     Public ReadOnly Property UserViewForReport() As FENSALIXDataViewDataSet
         Get
-            Dim ruvReportUserViews As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews = GetUserViews()
+            Dim ruvReportUserViews As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews = GetUserViews()
             If ruvReportUserViews IsNot Nothing Then
                 Return ruvReportUserViews.UserDataViewReport
             Else
@@ -176,7 +176,7 @@ Public Class FENSALIXReportBuilder
     <Browsable(False)>
     Public ReadOnly Property UserViewForReportDataSource() As FENSALIXDataViewDataSet
         Get
-            Dim ruvReportUserViews As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews = GetUserViews()
+            Dim ruvReportUserViews As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews = GetUserViews()
             If ruvReportUserViews IsNot Nothing Then
                 Return ruvReportUserViews.UserDataViewDataSource
             Else

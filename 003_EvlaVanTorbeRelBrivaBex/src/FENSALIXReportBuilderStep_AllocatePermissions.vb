@@ -358,7 +358,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
   Private Sub AllocateUnallocatePermissions_AllocateUnallocateOpen(sender As Object, e As FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles AllocateUnallocatePermissionsOpen.AllocateUnallocate
     Dim objIDToUse As Guid?
 
-    If e.Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate Then
+    If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate Then
 
       objIDToUse = m_dstReportPermissions.FindSinglePermissionObjectActionIDForActionName("Open")
       ' Selected rows in the available grid are group rows; in the allocated grid they are group
@@ -381,7 +381,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
   Private Sub AllocateUnallocatePermissions_AllocateUnallocateEdit(sender As Object, e As FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles AllocateUnallocatePermissionsEdit.AllocateUnallocate
     Dim objIDToUse As Guid?
 
-    If e.Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate Then
+    If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate Then
 
       objIDToUse = m_dstReportPermissions.FindSinglePermissionObjectActionIDForActionName("Edit")
       ' Edit allocations are skipped when this report has no Edit object action.

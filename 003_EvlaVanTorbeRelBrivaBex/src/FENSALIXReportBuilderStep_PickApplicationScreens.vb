@@ -185,8 +185,8 @@ Public Class FENSALIXReportBuilderStep_PickApplicationScreens
         SetupGrids()
     End Sub
 
-    Private Sub AllocateUnallocateApplicationScreens(Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows)
-        If Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.MoveAllocated Then
+    Private Sub AllocateUnallocateApplicationScreens(Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
+        If Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.MoveAllocated Then
             Dim LinkData As FENSALIX_vDataSourceLinkRow
             Dim drv = FENSALIXJanusGridExLibrary.GetDataRowsFromSelectedItems(grdAvailableScreens.SelectedItems)
             For Each drw As DataRow In drv

@@ -46,10 +46,10 @@ Partial Class FENSALIXReportBuilderStep_PickColumns
         Me.ColumnUpDown = New EvlaVan.TorbeRel.BrivaBex.FENSALIXUpDown()
         Me.tabColumnType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pagReportColumns = New Janus.Windows.UI.Tab.UITabPage()
-        Me.btnAddStat = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnAddStat = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.grdReportColumns = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pagStatColumns = New Janus.Windows.UI.Tab.UITabPage()
-        Me.btnAddPercentage = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnAddPercentage = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.grdStatColumns = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pnlTotals = New System.Windows.Forms.Panel()
         Me.lblDefaultFrozenColumns = New System.Windows.Forms.Label()
@@ -651,8 +651,8 @@ Partial Class FENSALIXReportBuilderStep_PickColumns
     Protected WithEvents pagStatColumns As Janus.Windows.UI.Tab.UITabPage
     Protected WithEvents grdStatColumns As TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Protected WithEvents pnlPickColumnsInner As System.Windows.Forms.SplitContainer
-    Protected WithEvents btnAddStat As TorbeRel.BrivaBex.FENSALIXCommandButton
-    Protected WithEvents btnAddPercentage As TorbeRel.BrivaBex.FENSALIXCommandButton
+    Protected WithEvents btnAddStat As TorbeRel.BrivaBex.CCCCommandButton
+    Protected WithEvents btnAddPercentage As TorbeRel.BrivaBex.CCCCommandButton
     Protected WithEvents pnlHeadings As System.Windows.Forms.Panel
     Protected WithEvents grdHeadings As TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Protected WithEvents lblNewPage As System.Windows.Forms.Label

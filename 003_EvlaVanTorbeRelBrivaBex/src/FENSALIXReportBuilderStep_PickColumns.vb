@@ -434,14 +434,14 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         Me.SetupPreviewColumns()
     End Sub
 
-    Protected Overridable Sub AllocateUnallocateReportColumns(Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows)
+    Protected Overridable Sub AllocateUnallocateReportColumns(Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
         Dim blnIsStatAllocation As Boolean = False
         If (Me.ActiveGrid Is Me.grdStatColumns) Then
             blnIsStatAllocation = True
         End If
 
         Dim clnBrokenRules As New FENSALIXBrokenRulesList
-        If (Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate) Then
+        If (Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate) Then
 
             For Each selAvailColumn As ICCCAvailableColumn In Me.grdDataSourceColumns.grdSearch.SelectedRows()
                 ' Statistical allocation turns down string columns without a maximum text length.
@@ -505,7 +505,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         End If
     End Sub
 
-    Protected Overridable Sub UpDownReportColumn(Direction As FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows)
+    Protected Overridable Sub UpDownReportColumn(Direction As FENSALIXDataSetLibrary.CCCMoveOrderedRows)
         FENSALIXJanusGridExLibrary.MoveOrderedSelectedRows(Me.ActiveGrid.DataGrid, Me.MyReportDefinition.Columns.ReportColumnOrderColumn.ColumnName, Direction)
     End Sub
 
@@ -825,7 +825,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
     End Sub
 
     Private Sub grdDataSourceColumns_DoubleClick(sender As Object, e As System.EventArgs) Handles grdDataSourceColumns.ColumnDoubleClicked
-        Me.AllocateUnallocateReportColumns(FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate)
+        Me.AllocateUnallocateReportColumns(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate)
 
         SetUpAvailableColumnList()
         Me.SetupPreviewColumns()
@@ -979,8 +979,8 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         Return True
     End Function
 
-    Protected Overridable Sub AllocateUnallocateHeadings(Direction As FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows)
-        If (Direction = FENSALIXDataSetLibrary.FENSALIXMoveAllocatedRows.Allocate) Then
+    Protected Overridable Sub AllocateUnallocateHeadings(Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
+        If (Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate) Then
             Dim intHeadingLevel As Byte
             ' Newly allocated heading columns join the highest level already in use, or level 1 if
             ' there are none. They never start a new level. For example, if the current maximum is
@@ -1021,7 +1021,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         Next item
 
         If Not (SelectedItems.Count = 0) Then
-            If e.Direction = FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows.Down Then
+            If e.Direction = FENSALIXDataSetLibrary.CCCMoveOrderedRows.Down Then
 
                 Dim bottomselected As Integer = SelectedItems(SelectedItems.Count - 1).Position
                 If (bottomselected + 1) <= grd.RowCount() - 1 Then

@@ -2,7 +2,7 @@ Option Explicit On
 
 Imports Janus.Windows.GridEX
 Imports EvlaVan.TorbeRel.VallaDor
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXDataSetLibrary
+Imports EvlaVan.TorbeRel.VallaDor.CCCDataSetLibrary
 
 Public Class FENSALIXReportBuilderStep_PickSubreports
     Inherits FENSALIXBaseReportBuilderWizardStep

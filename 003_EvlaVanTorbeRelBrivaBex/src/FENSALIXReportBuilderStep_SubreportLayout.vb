@@ -4,7 +4,7 @@ Public Class FENSALIXReportBuilderStep_SubreportLayout
     Private m_blnIsInitialising As Boolean = True
     Private m_DefaultTemplate As String = "StdA4PortraitTemplate"
 
-    Public ReadOnly Property ReportDefinition As VallaDor.FENSALIXReportDataSet
+    Public ReadOnly Property ReportDefinition As VallaDor.CCCReportDataSet
         Get
             ' MyWizard must be a FENSALIXReportBuilder, or this cast throws.
             Return CType(MyWizard, FENSALIXReportBuilder).ReportDefinition
@@ -144,7 +144,7 @@ Public Class FENSALIXReportBuilderStep_SubreportLayout
         objNotesForm = VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilder_ReportPaperLastPageNotes)(Me)
         ' The notes form edits a copy of the report row. The preview is refreshed in the
         ' ChildFormClosed handler once the form closes.
-        objReportRow = VallaDor.FENSALIXReportDataSet.CreateReportDataSetCopyForOriginalReportRow(ReportDefinition.Report(0))
+        objReportRow = VallaDor.CCCReportDataSet.CreateReportDataSetCopyForOriginalReportRow(ReportDefinition.Report(0))
         objNotesForm.InitialiseFormForDataRow(objReportRow, False)
 
         OpenChildForm(objNotesForm)

@@ -26,8 +26,8 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         End If
 
 
-        FensalixAvailableColumnCombo1.Initialise(m_AvailableColumns, Nothing, AvailableColumnPermissionMode.Normal, True)
-        FensalixAvailableColumnComboDenominator.Initialise(m_AvailableColumns, Nothing, AvailableColumnPermissionMode.Normal, True)
+        CccAvailableColumnCombo1.Initialise(m_AvailableColumns, Nothing, AvailableColumnPermissionMode.Normal, True)
+        CccAvailableColumnComboDenominator.Initialise(m_AvailableColumns, Nothing, AvailableColumnPermissionMode.Normal, True)
 
 
         Dim CodeDataType As String
@@ -71,7 +71,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
             DBTableName = ReportDataSet.GetDataSourceDefinition.GetDBObjectName
         End If
 
-        FensalixExpressionField1.Initialise(m_AvailableColumns, DataRow.ColumnExpressionType.GetValueOrDefault, specificdbtype, DBTableName, DataSet.OriginalDataSet, DataRow.Caption, DataRow.ColumnAggregationTypeID)
+        CccExpressionField1.Initialise(m_AvailableColumns, DataRow.ColumnExpressionType.GetValueOrDefault, specificdbtype, DBTableName, DataSet.OriginalDataSet, DataRow.Caption, DataRow.ColumnAggregationTypeID)
         fldLinkExpression.Initialise(m_AvailableColumns, DataRow.ColumnExpressionType.GetValueOrDefault, specificdbtype, DBTableName, DataSet.OriginalDataSet, DataRow.Caption, DataRow.ColumnAggregationTypeID)
 
         If Not FENSALIXBlankLibrary.IsBlank(DataRow.TextFieldFormat) Then
@@ -118,8 +118,8 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
 
         'Fix bar 242 Change control font becomes bold when cursors enter for every combo box
-        BrivaBexStandardAppearanceLibrary.SetStandardFormAppearance(FensalixAvailableColumnCombo1)
-        BrivaBexStandardAppearanceLibrary.SetStandardFormAppearance(FensalixAvailableColumnComboDenominator)
+        BrivaBexStandardAppearanceLibrary.SetStandardFormAppearance(CccAvailableColumnCombo1)
+        BrivaBexStandardAppearanceLibrary.SetStandardFormAppearance(CccAvailableColumnComboDenominator)
     End Sub
 
 #End Region
@@ -134,16 +134,16 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         ' Update the preview
         If ValidateColumnType().IsAllValid Then
 
-            FensalixReportBuilderColumnPreview1.Initialise(DataSet)
-            FensalixReportBuilderColumnPreview1.AddColumn(DataRow)
-            FensalixReportBuilderColumnPreview1.PreviewColumns()
+            CccReportBuilderColumnPreview1.Initialise(DataSet)
+            CccReportBuilderColumnPreview1.AddColumn(DataRow)
+            CccReportBuilderColumnPreview1.PreviewColumns()
 
         End If
 
     End Sub
 
-    Private Sub FensalixReportBuilderColumnPreview1_ColumnSettingsUpdated(sender As Object, e As FENSALIXReportBuilderColumnPreview.FENSALIXReportColumnEventArgs) Handles FensalixReportBuilderColumnPreview1.ColumnSettingsUpdated
-        FieldWidthFensalixField.Update()
+    Private Sub FensalixReportBuilderColumnPreview1_ColumnSettingsUpdated(sender As Object, e As FENSALIXReportBuilderColumnPreview.FENSALIXReportColumnEventArgs) Handles CccReportBuilderColumnPreview1.ColumnSettingsUpdated
+        FieldWidthCccField.Update()
     End Sub
 
 #Region "Setting the Column Properties"
@@ -163,10 +163,10 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 #End Region
 
 
-    Private Sub LabelSameAsTextFensalixField_ValueChanged(sender As Object, e As EventArgs) Handles LabelSameAsTextFensalixField.ValueChanged
+    Private Sub LabelSameAsTextFensalixField_ValueChanged(sender As Object, e As EventArgs) Handles LabelSameAsTextCccField.ValueChanged
         If Created Then
             ' An empty value counts as false, which leaves the label attributes enabled.
-            grpLabelAttributes.Enabled = Not FENSALIXDataTypeConverter.Convert(Of Boolean?)(LabelSameAsTextFensalixField.Value).GetValueOrDefault
+            grpLabelAttributes.Enabled = Not FENSALIXDataTypeConverter.Convert(Of Boolean?)(LabelSameAsTextCccField.Value).GetValueOrDefault
 
             PreviewColumn()
         End If
@@ -230,7 +230,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 #Region "Setting the Aggregate Function and Data Type to visible if and only if showing Values"
 
 
-    Private Sub FensalixAvailableColumnCombo1_SelectedValueChanged(sender As Object, e As EventArgs) Handles FensalixAvailableColumnCombo1.SelectedValueChanged
+    Private Sub FensalixAvailableColumnCombo1_SelectedValueChanged(sender As Object, e As EventArgs) Handles CccAvailableColumnCombo1.SelectedValueChanged
         If Created AndAlso Not IsInitialisingFormForDataRow Then
 
             ' If the OnValueChanged property is changed from this control
@@ -249,15 +249,15 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
 
             If Me.cboCodeDataType.SelectedValue IsNot "System.Byte()" Then
-                FensalixFieldImageDisplay.Enabled = False
-                FensalixFieldImageDisplay.IsReadOnlyOverride = True
+                CccFieldImageDisplay.Enabled = False
+                CccFieldImageDisplay.IsReadOnlyOverride = True
                 ' The option is unchecked as well as disabled, so a disabled option cannot stay
                 ' selected.
                 Me.optShowAsImage.Checked = False
                 Me.optShowAsImage.Enabled = False
             Else
-                FensalixFieldImageDisplay.Enabled = True
-                FensalixFieldImageDisplay.IsReadOnlyOverride = False
+                CccFieldImageDisplay.Enabled = True
+                CccFieldImageDisplay.IsReadOnlyOverride = False
                 Me.optShowAsImage.Enabled = True
             End If
 
@@ -345,7 +345,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         Dim ds As FENSALIXDataSourceDataSet = Me.DataSet.GetDataSourceDefinition
 
         If Me.ShowAsIndicatorIcon Then
-            brc.AddRange(Me.FensalixIndicatorSelectionPanel1.Validate())
+            brc.AddRange(Me.CccIndicatorSelectionPanel1.Validate())
 
             If Not DataRow.HasIndicatorIconsSet(False) Then
                 brc.Add("Add Indicator Icons is checked but no indicator icons have been added", EnforcementLevel.Incorrect)
@@ -421,10 +421,10 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
 #End Region
 
-    Private Sub cboColumnAggregationType_ValueChanged(sender As System.Object, e As System.EventArgs) Handles ColumnAggregationTypeIDFensalixField.ValueChanged
+    Private Sub cboColumnAggregationType_ValueChanged(sender As System.Object, e As System.EventArgs) Handles ColumnAggregationTypeIDCccField.ValueChanged
         If Created AndAlso Not IsInitialisingFormForDataRow Then
 
-            If Me.ColumnAggregationTypeIDFensalixField.Enabled Then
+            If Me.ColumnAggregationTypeIDCccField.Enabled Then
 
                 Dim CodeDataType As String = GetCodeDataTypeForSelectedColumn()
                 If Len(CodeDataType) > 0 Then
@@ -432,13 +432,13 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 End If
 
                 If Me.cboCodeDataType.SelectedValue IsNot "System.Byte()" Then
-                    FensalixFieldImageDisplay.Enabled = False
-                    FensalixFieldImageDisplay.IsReadOnlyOverride = True
+                    CccFieldImageDisplay.Enabled = False
+                    CccFieldImageDisplay.IsReadOnlyOverride = True
                     Me.optShowAsImage.Checked = False
                     Me.optShowAsImage.Enabled = False
                 Else
-                    FensalixFieldImageDisplay.Enabled = True
-                    FensalixFieldImageDisplay.IsReadOnlyOverride = False
+                    CccFieldImageDisplay.Enabled = True
+                    CccFieldImageDisplay.IsReadOnlyOverride = False
                     Me.optShowAsImage.Enabled = True
                 End If
 
@@ -458,7 +458,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
         Try
             ' A conversion failure leaves the name empty, so the method returns "".
-            fldName = FENSALIXDataTypeConverter.Convert(Of String)(Me.FensalixAvailableColumnCombo1.SelectedValue)
+            fldName = FENSALIXDataTypeConverter.Convert(Of String)(Me.CccAvailableColumnCombo1.SelectedValue)
         Catch ex As Exception
         End Try
 
@@ -476,7 +476,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 ' so they are consistent
                 Dim aggFunction As AggregateFunction = 0
                 Try
-                    aggFunction = FENSALIXDataTypeConverter.TryConvert(Of AggregateFunction)(Me.ColumnAggregationTypeIDFensalixField.Value)
+                    aggFunction = FENSALIXDataTypeConverter.TryConvert(Of AggregateFunction)(Me.ColumnAggregationTypeIDCccField.Value)
                 Catch ex As Exception
 
                 End Try
@@ -485,7 +485,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 ' column.
                 If aggFunction <> 0 Then
 
-                    SavedDataType = FENSALIXFieldLibrary.GetDataTypeForAggregateFunction(CByte(Me.ColumnAggregationTypeIDFensalixField.Value), Row)
+                    SavedDataType = FENSALIXFieldLibrary.GetDataTypeForAggregateFunction(CByte(Me.ColumnAggregationTypeIDCccField.Value), Row)
 
                 Else
                     SavedDataType = Row.CodeDataType
@@ -501,9 +501,9 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
     End Function
 #Region "Report Column Expression Text"
 
-    Private Sub ColumnTotalSameAsTextFieldFormatFensalixField_ValueChanged(sender As Object, e As EventArgs) Handles ColumnTotalSameAsTextFieldFormatFensalixField.ValueChanged
+    Private Sub ColumnTotalSameAsTextFieldFormatFensalixField_ValueChanged(sender As Object, e As EventArgs) Handles ColumnTotalSameAsTextFieldFormatCccField.ValueChanged
         If Created Then
-            If FENSALIXDataTypeConverter.TryConvert(Of Boolean?)(ColumnTotalSameAsTextFieldFormatFensalixField.Value) Then
+            If FENSALIXDataTypeConverter.TryConvert(Of Boolean?)(ColumnTotalSameAsTextFieldFormatCccField.Value) Then
                 DataRow.TextFieldColumnTotalsFormat = String.Empty
             End If
 

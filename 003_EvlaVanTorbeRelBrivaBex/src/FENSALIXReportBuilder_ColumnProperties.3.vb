@@ -4,25 +4,6 @@ Imports EvlaVan.TorbeRel.VallaDor.WinUILib
 Partial Public Class FENSALIXReportBuilder_ColumnProperties
     Inherits FENSALIXReportBuilder_ColumnPropertiesInner
 
-    Protected WithEvents tabFormat As FENSALIXTab
-    Protected WithEvents pgAdvanced As Janus.Windows.UI.Tab.UITabPage
-    Protected WithEvents ReportColumnExpressionTextChart As FENSALIXReportColumnExpressionText
-    Protected WithEvents ReportColumnExpressionText As FENSALIXReportColumnExpressionText
-    Protected WithEvents chkUseTheSameExpressionForTheChart As FENSALIXCheckBox
-    Protected WithEvents optDisplayExpression As FENSALIXRadioButton
-    Protected WithEvents optDisplayColumnValue As FENSALIXRadioButton
-    Protected WithEvents lblReportColumnExpressionTextChart As System.Windows.Forms.Label
-    Protected WithEvents lblReportColumnExpressionText As System.Windows.Forms.Label
-    Protected WithEvents tabIndicatorIcons As Janus.Windows.UI.Tab.UITabPage
-    Protected WithEvents optShowAsIndicatorIcon As FENSALIXRadioButton
-    Protected WithEvents ReportAllocatedSubReportIDFensalixField As FENSALIXField
-    Protected WithEvents CaptionFensalixField As FENSALIXField
-    Protected WithEvents optShowAsLink As FENSALIXRadioButton
-    Protected WithEvents LabelSameAsTextFensalixField As FENSALIXField
-    Protected WithEvents ColumnTotalSameAsTextFieldFormatFensalixField As FENSALIXField
-    Protected WithEvents optShowAsImage As FENSALIXRadioButton
-    Protected WithEvents FensalixFieldImageDisplay As FENSALIXField
-    Protected WithEvents FensalixFieldImageHeight As FENSALIXField
 
 #Region " Form Specific Functions and Subs "
 
@@ -76,13 +57,13 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         ' this line needs to run: ReportColumnRow added a foreign key for column to allocated sub report
         DataSet.UpdateOriginalDataSetAllocatedSubReportColumns()
         ' The sub-report picker appears only on paper reports. A null IsPaper counts as not paper.
-        ReportAllocatedSubReportIDFensalixField.Visible = DataSet.ReportRow.IsPaper.GetValueOrDefault()
+        ReportAllocatedSubReportIDCccField.Visible = DataSet.ReportRow.IsPaper.GetValueOrDefault()
     End Sub
 
-    Private Sub ReportAllocatedSubReportIDFensalixField_FindButtonClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportAllocatedSubReportIDFensalixField.FindButtonClicked
+    Private Sub ReportAllocatedSubReportIDFensalixField_FindButtonClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportAllocatedSubReportIDCccField.FindButtonClicked
         Dim SubReportListForm As FENSALIXReportBuilder_SubReportList = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilder_SubReportList)(Me)
         Dim aSubReport As FENSALIX_Report_AllocatedSubReportRow = DataSet.AllocatedSubReports
-        Dim aSubReportDataControl As FENSALIXMultiColumnComboSearchable = TryCast(ReportAllocatedSubReportIDFensalixField.DataControl, FENSALIXMultiColumnComboSearchable)
+        Dim aSubReportDataControl As FENSALIXMultiColumnComboSearchable = TryCast(ReportAllocatedSubReportIDCccField.DataControl, FENSALIXMultiColumnComboSearchable)
         If aSubReportDataControl IsNot Nothing Then
             aSubReport = aSubReportDataControl.GetSelectedRow(Of FENSALIX_Report_AllocatedSubReportRow)()
         End If
@@ -96,7 +77,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         If TypeOf sender Is FENSALIXReportBuilder_SubReportList Then
             ' Runs for any closing sub-report list, so the field always mirrors the row's current
             ' sub-report ID.
-            ReportAllocatedSubReportIDFensalixField.Value = DataRow.ReportAllocatedSubReportID
+            ReportAllocatedSubReportIDCccField.Value = DataRow.ReportAllocatedSubReportID
         End If
     End Sub
 
@@ -132,8 +113,8 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 pgAdvanced.TabVisible = Not ShowAsIndicatorIcon
                 grpTextAttributes.Enabled = Not ShowAsIndicatorIcon
                 tabFormat.Enabled = Not ShowAsIndicatorIcon
-                ColumnTotalSameAsTextFieldFormatFensalixField.Enabled = Not ShowAsIndicatorIcon
-                LabelSameAsTextFensalixField.Enabled = Not ShowAsIndicatorIcon ' as soon as an icon is not displayed as text the label is N/A
+                ColumnTotalSameAsTextFieldFormatCccField.Enabled = Not ShowAsIndicatorIcon
+                LabelSameAsTextCccField.Enabled = Not ShowAsIndicatorIcon ' as soon as an icon is not displayed as text the label is N/A
                 ' LabelSameAsText is only ever cleared here. Switching back away from an icon does
                 ' not restore it.
                 If ShowAsIndicatorIcon Then
@@ -164,16 +145,16 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
     Private Sub optShowAsIndicatorIcon_CheckedChanged(sender As Object, e As System.EventArgs) Handles optShowAsIndicatorIcon.CheckedChanged
     End Sub
 
-    Private Sub ReportHeadingLevelFensalixField_ValueChanged(sender As Object, e As System.EventArgs) Handles ReportHeadingLevelFensalixField.ValueChanged
+    Private Sub ReportHeadingLevelFensalixField_ValueChanged(sender As Object, e As System.EventArgs) Handles ReportHeadingLevelCccField.ValueChanged
         If Not Created Then Exit Sub
         If IsInitialisingFormForDataRow Then Exit Sub
         SetupButtons_Heading()
     End Sub
 
-    Private Sub CaptionFensalixField_FindButtonClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CaptionFensalixField.FindButtonClicked
+    Private Sub CaptionFensalixField_FindButtonClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles CaptionCccField.FindButtonClicked
         Dim frm As FENSALIXTextEditForm = FENSALIXObjectFactory.CreateObject(Of FENSALIXTextEditForm)(Me)
-        Dim ctl As FENSALIXEditBox = TryCast(CaptionFensalixField.DataControl, FENSALIXEditBox)
-        frm.Initialise(ctl, CaptionFensalixField.GetCaption)
+        Dim ctl As FENSALIXEditBox = TryCast(CaptionCccField.DataControl, FENSALIXEditBox)
+        frm.Initialise(ctl, CaptionCccField.GetCaption)
         OpenChildForm(frm)
     End Sub
 
@@ -189,27 +170,27 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
     ''' last.
     ''' </summary>
     Private Sub optShowAsImage_CheckedChanged(sender As Object, e As System.EventArgs) Handles optShowAsImage.CheckedChanged, optShowAsText.CheckedChanged, optShowAsLink.CheckedChanged, optShowAsIndicatorIcon.CheckedChanged
-        FensalixFieldImageHeight.Visible = optShowAsImage.Checked
-        FensalixFieldImageDisplay.Visible = optShowAsImage.Checked
+        CccFieldImageHeight.Visible = optShowAsImage.Checked
+        CccFieldImageDisplay.Visible = optShowAsImage.Checked
 
         lblLinkExpression.Visible = optShowAsLink.Checked
         fldLinkExpression.Visible = optShowAsLink.Checked
         LinkExpressionToolTip.Visible = optShowAsLink.Checked
     End Sub
 
-    Private Sub FensalixFieldImageDisplay_ValueChanged(sender As Object, e As EventArgs) Handles FensalixFieldImageDisplay.ValueChanged
-        If Not FensalixFieldImageDisplay.Value Is Nothing Then
+    Private Sub FensalixFieldImageDisplay_ValueChanged(sender As Object, e As EventArgs) Handles CccFieldImageDisplay.ValueChanged
+        If Not CccFieldImageDisplay.Value Is Nothing Then
             ' An exact, case-sensitive match on the value's text. Only "Original_Size" disables
             ' the height field.
-            If FensalixFieldImageDisplay.Value.ToString.Equals("Original_Size") Then
-                FensalixFieldImageHeight.Enabled = False
+            If CccFieldImageDisplay.Value.ToString.Equals("Original_Size") Then
+                CccFieldImageHeight.Enabled = False
             Else
-                FensalixFieldImageHeight.Enabled = True
+                CccFieldImageHeight.Enabled = True
             End If
         Else
             ' An empty display choice is replaced with MaintainAspectRatio, so the field never
             ' stays empty.
-            FensalixFieldImageDisplay.Value = ImageDisplay.MaintainAspectRatio
+            CccFieldImageDisplay.Value = ImageDisplay.MaintainAspectRatio
         End If
 
     End Sub

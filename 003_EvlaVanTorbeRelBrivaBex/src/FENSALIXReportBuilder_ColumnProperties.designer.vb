@@ -2,7 +2,7 @@ Partial Class FENSALIXReportBuilder_ColumnProperties
     Inherits FENSALIXReportBuilder_ColumnPropertiesInner
 
     Protected WithEvents tabAttributes As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
-    Protected WithEvents FensalixReportBuilderColumnPreview1 As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXReportBuilderColumnPreview
+    Protected WithEvents CccReportBuilderColumnPreview1 As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXReportBuilderColumnPreview
     Protected WithEvents lblInfoImage As Global.System.Windows.Forms.Label
     Protected WithEvents grpColumnType As Global.Janus.Windows.EditControls.UIGroupBox
     Protected WithEvents lblColumnType As Global.System.Windows.Forms.Label
@@ -11,13 +11,13 @@ Partial Class FENSALIXReportBuilder_ColumnProperties
     Protected WithEvents ReportColumnDataTableBindingSource As Global.System.Windows.Forms.BindingSource
     Protected WithEvents Label1 As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
     Protected WithEvents Label2 As Global.System.Windows.Forms.Label
-    Protected WithEvents FensalixAvailableColumnCombo1 As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXAvailableColumnComboNew
+    Protected WithEvents CccAvailableColumnCombo1 As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXAvailableColumnComboNew
     Protected WithEvents lblDataType As Global.System.Windows.Forms.Label
     Protected WithEvents pagColumnType As Global.Janus.Windows.UI.Tab.UITabPage
     Protected WithEvents Label4 As Global.System.Windows.Forms.Label
     Protected WithEvents cboColumnType As Global.Janus.Windows.EditControls.UIComboBox
     Protected WithEvents cboCodeDataType As Global.Janus.Windows.EditControls.UIComboBox
-    Protected WithEvents FensalixExpressionField1 As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXExpressionField
+    Protected WithEvents CccExpressionField1 As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXExpressionField
     Protected WithEvents pgFormat As Global.Janus.Windows.UI.Tab.UITabPage
     Protected WithEvents grpTextAttributes As Global.Janus.Windows.EditControls.UIGroupBox
     Protected WithEvents grpFormat_TotalColumn As Global.Janus.Windows.EditControls.UIGroupBox
@@ -30,8 +30,8 @@ Partial Class FENSALIXReportBuilder_ColumnProperties
     Protected WithEvents optTextAlignRight As Global.Janus.Windows.EditControls.UIRadioButton
     Protected WithEvents optTextAlignCentre As Global.Janus.Windows.EditControls.UIRadioButton
     Protected WithEvents optTextAlignLeft As Global.Janus.Windows.EditControls.UIRadioButton
-    Protected WithEvents clrTextBackColour As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
-    Protected WithEvents clrTextFontColour As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
+    Protected WithEvents clrTextBackColour As Global.EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
+    Protected WithEvents clrTextFontColour As Global.EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
     Protected WithEvents lblFontColour As Global.System.Windows.Forms.Label
     Protected WithEvents lblBackColour As Global.System.Windows.Forms.Label
     Protected WithEvents lblFontStyle As Global.System.Windows.Forms.Label
@@ -55,8 +55,8 @@ Partial Class FENSALIXReportBuilder_ColumnProperties
     Protected WithEvents optLabelAlignRight As Global.Janus.Windows.EditControls.UIRadioButton
     Protected WithEvents optLabelAlignCentre As Global.Janus.Windows.EditControls.UIRadioButton
     Protected WithEvents optLabelAlignLeft As Global.Janus.Windows.EditControls.UIRadioButton
-    Protected WithEvents clrLabelBackColour As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
-    Protected WithEvents clrLabelFontColour As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXColourPicker
+    Protected WithEvents clrLabelBackColour As Global.EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
+    Protected WithEvents clrLabelFontColour As Global.EvlaVan.TorbeRel.BrivaBex.CCCColourPicker
     Protected WithEvents lblLabelFontColour As Global.System.Windows.Forms.Label
     Protected WithEvents lblLabelBackColour As Global.System.Windows.Forms.Label
     Protected WithEvents lblLabelFontStyle As Global.System.Windows.Forms.Label

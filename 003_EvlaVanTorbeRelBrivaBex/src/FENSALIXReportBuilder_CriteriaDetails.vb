@@ -5,7 +5,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 ''' values are picked, min/max counts, default value and links to other criteria.
 ''' </summary>
 Public Class FENSALIXReportBuilder_CriteriaDetails
-    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_DataView_CriteriaExpressionRow, FENSALIXReportDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_DataView_CriteriaExpressionRow, FENSALIXReportDataSet)
 
     Private m_UserViews As FENSALIXReportUserViews
     Private m_OriginalReport As FENSALIXReportDataSet
@@ -64,7 +64,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
 
     End Sub
 
-    Public Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_DataView_CriteriaExpressionRow, ByVal MakeFieldsReadOnly As Boolean)
+    Public Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.CCC_DataView_CriteriaExpressionRow, ByVal MakeFieldsReadOnly As Boolean)
 
         ' A row with no CriteriaTypeID gets Auto before the base call binds the controls, so the
         ' picker-type group box is bound to a value rather than null.
@@ -375,7 +375,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
             If DBInfo.IsCAFMainDataBase() Then
 
 
-                dt = FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIX_DataSourceDataTable)()
+                dt = FENSALIXObjectFactory.CreateObject(Of VallaDor.CCC_DataSourceDataTable)()
                 Try
                     dv = VallaDor.FENSALIXDataViewDataSet.CreateDataView(dt)
                     dv.Columns.AddPKColumns()

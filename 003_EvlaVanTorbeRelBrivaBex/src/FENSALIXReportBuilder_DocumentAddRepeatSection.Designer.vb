@@ -107,7 +107,7 @@ Partial Class FENSALIXReportBuilder_DocumentAddRepeatSection
         '
         'FENSALIX_Report_ColumnBindingSource
         '
-        Me.FENSALIX_Report_ColumnBindingSource.DataSource = GetType(Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnDataTable)
+        Me.FENSALIX_Report_ColumnBindingSource.DataSource = GetType(Global.EvlaVan.TorbeRel.VallaDor.CCC_Report_ColumnDataTable)
         '
         'optRepeatOnTheseFields
         '

@@ -94,7 +94,7 @@ Public Class FENSALIXReportBuilder_EditMatrixReportColumns
 
     End Sub
 
-    Protected Overridable Sub UpDownReportColumn(Direction As FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows)
+    Protected Overridable Sub UpDownReportColumn(Direction As FENSALIXDataSetLibrary.CCCMoveOrderedRows)
 
         Dim UpdateRows = True
 
@@ -104,7 +104,7 @@ Public Class FENSALIXReportBuilder_EditMatrixReportColumns
         For Each item As GridEXSelectedItem In SelectedItems
             If item.RowType <> Janus.Windows.GridEX.RowType.Record Then Exit Sub
         Next
-        If Direction = FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows.Down Then
+        If Direction = FENSALIXDataSetLibrary.CCCMoveOrderedRows.Down Then
             ' Moving down is blocked when the last selected row is at the end of the grid or the
             ' next row is a group header, so columns never leave their group.
             AdjacentRow = SelectedItems(SelectedItems.Count - 1).Position + 1

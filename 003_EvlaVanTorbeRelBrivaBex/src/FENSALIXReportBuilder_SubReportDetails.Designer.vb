@@ -22,12 +22,12 @@ Partial Class FENSALIXReportBuilder_SubReportDetails
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.fldSubReportID = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.fldIncludeCaption = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.fldAlternativeCaption = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.fldIncludeNotes = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+        Me.fldSubReportID = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.fldIncludeCaption = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.fldAlternativeCaption = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.fldIncludeNotes = New EvlaVan.TorbeRel.BrivaBex.CCCField
         Me.fldIndent = New EvlaVan.TorbeRel.BrivaBex.FENSALIXFieldSubReportIndent
-        Me.fldLink = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+        Me.fldLink = New EvlaVan.TorbeRel.BrivaBex.CCCField
         Me.grpOptions = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
         Me.lblLine = New System.Windows.Forms.Label
         Me.pnlType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
@@ -36,7 +36,7 @@ Partial Class FENSALIXReportBuilder_SubReportDetails
         Me.optSubreport = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.optSeparatedSubreport = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
         Me.lblLinkColumnName = New System.Windows.Forms.Label
-        Me.fldLinkColumnName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+        Me.fldLinkColumnName = New EvlaVan.TorbeRel.BrivaBex.CCCField
         Me.grpReportSource = New Janus.Windows.EditControls.UIGroupBox
         Me.ttpReportLocationOtherDatabase = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
         Me.ttpReportLocationMainDatabase = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
@@ -54,10 +54,10 @@ Partial Class FENSALIXReportBuilder_SubReportDetails
         Me.Label1 = New System.Windows.Forms.Label
         Me.FensalixTooltip1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
         Me.pnlLinkFields = New System.Windows.Forms.Panel
-        Me.ChildKeyFieldsFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.ParentKeyFieldsFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.ChildDataSourceIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-        Me.ParentDataSourceIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+        Me.ChildKeyFieldsFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.ParentKeyFieldsFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.ChildDataSourceIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField
+        Me.ParentDataSourceIDFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField
         CType(Me.grpOptions, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpOptions.SuspendLayout()
         CType(Me.pnlType, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -549,16 +549,16 @@ Partial Class FENSALIXReportBuilder_SubReportDetails
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents fldSubReportID As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldIncludeCaption As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldAlternativeCaption As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldIncludeNotes As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldSubReportID As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldIncludeCaption As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldAlternativeCaption As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldIncludeNotes As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents fldIndent As EvlaVan.TorbeRel.BrivaBex.FENSALIXFieldSubReportIndent
-    Friend WithEvents fldLink As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldLink As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents grpOptions As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
     Friend WithEvents lblLine As System.Windows.Forms.Label
     Friend WithEvents pnlType As EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox
-    Friend WithEvents fldLinkColumnName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldLinkColumnName As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents optSubreport As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents optSeparatedSubreport As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton
     Friend WithEvents optLinkedReport As EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton

@@ -107,7 +107,7 @@ Public Class FENSALIXReportBuilder_SubReportList
     ''' Reordering rewrites the SubReportOrder column of the selected rows, so order is kept in the
     ''' data rather than by grid position.
     ''' </summary>
-    Protected Overridable Sub ReOrderSubReport(ByVal Direction As FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows)
+    Protected Overridable Sub ReOrderSubReport(ByVal Direction As FENSALIXDataSetLibrary.CCCMoveOrderedRows)
 
         FENSALIXJanusGridExLibrary.MoveOrderedSelectedRows(grdSubReports.DataGrid, m_MyReportDefinition.AllocatedSubReports.SubReportOrderColumn.ColumnName, Direction)
 

@@ -29,17 +29,17 @@ Partial Class FENSALIXReportGaugeShapesDetails
     Dim GaugeOffsetFensalixField_ExtensionProperties As TorbeRel.BrivaBex.ControlExtensionProperites = New TorbeRel.BrivaBex.ControlExtensionProperites()
     Dim GaugeMarginFensalixField_ExtensionProperties As TorbeRel.BrivaBex.ControlExtensionProperites = New TorbeRel.BrivaBex.ControlExtensionProperites()
     Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FENSALIXReportGaugeShapesDetails))
-    Me.NameFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
+    Me.NameFensalixField = New TorbeRel.BrivaBex.CCCField()
     Me.FENSALIX_Report_GaugeShapeDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
     Me.CustomImageFensalixImageField = New TorbeRel.BrivaBex.FENSALIXImageField()
-    Me.IsFixedFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
-    Me.GaugeOffsetFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
+    Me.IsFixedFensalixField = New TorbeRel.BrivaBex.CCCField()
+    Me.GaugeOffsetFensalixField = New TorbeRel.BrivaBex.CCCField()
     Me.grpLinearGaugeShape = New TorbeRel.BrivaBex.FENSALIXGroupBox()
-    Me.GaugeMarginFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
+    Me.GaugeMarginFensalixField = New TorbeRel.BrivaBex.CCCField()
     Me.optLinearCustom = New TorbeRel.BrivaBex.FENSALIXRadioButton()
     Me.optLinearVertical = New TorbeRel.BrivaBex.FENSALIXRadioButton()
     Me.optLinearHorizontal = New TorbeRel.BrivaBex.FENSALIXRadioButton()
-    Me.GaugeAspectRatioFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
+    Me.GaugeAspectRatioFensalixField = New TorbeRel.BrivaBex.CCCField()
     Me.grpRadialGaugeShape = New TorbeRel.BrivaBex.FENSALIXGroupBox()
     Me.Label3 = New System.Windows.Forms.Label()
     Me.optCustom = New TorbeRel.BrivaBex.FENSALIXRadioButton()
@@ -47,9 +47,9 @@ Partial Class FENSALIXReportGaugeShapesDetails
     Me.opt90NW = New TorbeRel.BrivaBex.FENSALIXRadioButton()
     Me.opt180 = New TorbeRel.BrivaBex.FENSALIXRadioButton()
     Me.opt360 = New TorbeRel.BrivaBex.FENSALIXRadioButton()
-    Me.GaugeRadialStartAngleFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
-    Me.GaugeRadialSweepAngleFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
-    Me.GaugeRadiusFensalixField = New TorbeRel.BrivaBex.FENSALIXField()
+    Me.GaugeRadialStartAngleFensalixField = New TorbeRel.BrivaBex.CCCField()
+    Me.GaugeRadialSweepAngleFensalixField = New TorbeRel.BrivaBex.CCCField()
+    Me.GaugeRadiusFensalixField = New TorbeRel.BrivaBex.CCCField()
     CType(Me.FENSALIX_Report_GaugeShapeDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
     CType(Me.grpLinearGaugeShape, System.ComponentModel.ISupportInitialize).BeginInit()
     Me.grpLinearGaugeShape.SuspendLayout()
@@ -336,16 +336,16 @@ Partial Class FENSALIXReportGaugeShapesDetails
     Me.ResumeLayout(False)
 
   End Sub
-  Friend WithEvents NameFensalixField As TorbeRel.BrivaBex.FENSALIXField
+  Friend WithEvents NameFensalixField As TorbeRel.BrivaBex.CCCField
   Friend WithEvents CustomImageFensalixImageField As TorbeRel.BrivaBex.FENSALIXImageField
   Friend WithEvents FENSALIX_Report_GaugeShapeDataTableBindingSource As System.Windows.Forms.BindingSource
-  Friend WithEvents IsFixedFensalixField As TorbeRel.BrivaBex.FENSALIXField
-  Friend WithEvents GaugeOffsetFensalixField As TorbeRel.BrivaBex.FENSALIXField
+  Friend WithEvents IsFixedFensalixField As TorbeRel.BrivaBex.CCCField
+  Friend WithEvents GaugeOffsetFensalixField As TorbeRel.BrivaBex.CCCField
   Friend WithEvents grpLinearGaugeShape As TorbeRel.BrivaBex.FENSALIXGroupBox
   Friend WithEvents optLinearCustom As TorbeRel.BrivaBex.FENSALIXRadioButton
   Friend WithEvents optLinearVertical As TorbeRel.BrivaBex.FENSALIXRadioButton
   Friend WithEvents optLinearHorizontal As TorbeRel.BrivaBex.FENSALIXRadioButton
-  Friend WithEvents GaugeAspectRatioFensalixField As TorbeRel.BrivaBex.FENSALIXField
+  Friend WithEvents GaugeAspectRatioFensalixField As TorbeRel.BrivaBex.CCCField
   Friend WithEvents grpRadialGaugeShape As TorbeRel.BrivaBex.FENSALIXGroupBox
   Friend WithEvents Label3 As System.Windows.Forms.Label
   Friend WithEvents optCustom As TorbeRel.BrivaBex.FENSALIXRadioButton
@@ -353,8 +353,8 @@ Partial Class FENSALIXReportGaugeShapesDetails
   Friend WithEvents opt90NW As TorbeRel.BrivaBex.FENSALIXRadioButton
   Friend WithEvents opt180 As TorbeRel.BrivaBex.FENSALIXRadioButton
   Friend WithEvents opt360 As TorbeRel.BrivaBex.FENSALIXRadioButton
-  Friend WithEvents GaugeRadialStartAngleFensalixField As TorbeRel.BrivaBex.FENSALIXField
-  Friend WithEvents GaugeRadialSweepAngleFensalixField As TorbeRel.BrivaBex.FENSALIXField
-  Friend WithEvents GaugeMarginFensalixField As TorbeRel.BrivaBex.FENSALIXField
-  Friend WithEvents GaugeRadiusFensalixField As TorbeRel.BrivaBex.FENSALIXField
+  Friend WithEvents GaugeRadialStartAngleFensalixField As TorbeRel.BrivaBex.CCCField
+  Friend WithEvents GaugeRadialSweepAngleFensalixField As TorbeRel.BrivaBex.CCCField
+  Friend WithEvents GaugeMarginFensalixField As TorbeRel.BrivaBex.CCCField
+  Friend WithEvents GaugeRadiusFensalixField As TorbeRel.BrivaBex.CCCField
 End Class

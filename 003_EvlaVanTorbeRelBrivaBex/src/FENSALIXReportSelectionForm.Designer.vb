@@ -28,7 +28,7 @@ Partial Class FENSALIXReportSelectionForm
         Me.cntReport = New System.Windows.Forms.SplitContainer()
         Me.lblBlueLine = New System.Windows.Forms.Label()
         Me.lblCriteriaPanel = New System.Windows.Forms.Label()
-        Me.FensalixCriteriaPanel1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCriteriaPanel()
+        Me.FensalixCriteriaPanel1 = New EvlaVan.TorbeRel.BrivaBex.CCCCriteriaPanel()
         Me.lblGreyMask = New System.Windows.Forms.Label()
         Me.ToolbarPanel = New System.Windows.Forms.Panel()
         CType(Me.cntReport, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -2,12 +2,12 @@ Public Class FENSALIXReportSelectionForm
 
     Public WithEvents ReportToolbar As FENSALIXReportToolbar
 
-    Private m_ReportUserViews As VallaDor.FENSALIXReportUserViews
+    Private m_ReportUserViews As VallaDor.CCCReportUserViews
 
     ' 11/01/2013 TA 1192: These variables allow saving the criteria values for reports
     Private m_CriteriaValues As New VallaDor.FENSALIXCriteriaValues
 
-    Private m_CriteriaValuesBeforeRefresh As List(Of VallaDor.FENSALIXCriteriaValue)
+    Private m_CriteriaValuesBeforeRefresh As List(Of VallaDor.CCCCriteriaValue)
     Private m_CriteriaValuesBeforeRefreshReportID As Guid?
 
 #Region "Menu Item handlers"
@@ -107,12 +107,12 @@ Public Class FENSALIXReportSelectionForm
     ' 11/01/2013 TA 1192: This method stores the criteria values before they are lost due to refresh of cache.
     Private Sub StoreCriteriaValuesBeforeRefresh()
         If m_ReportUserViews IsNot Nothing Then
-            Dim NewCriteriaValues As New List(Of VallaDor.FENSALIXCriteriaValue)
+            Dim NewCriteriaValues As New List(Of VallaDor.CCCCriteriaValue)
             If m_ReportUserViews.UserDataViewDataSource IsNot Nothing Then
-                VallaDor.FENSALIXCriteriaValue.GetValuesFromCriteria(m_ReportUserViews.UserDataViewDataSource.Criteria, NewCriteriaValues)
+                VallaDor.CCCCriteriaValue.GetValuesFromCriteria(m_ReportUserViews.UserDataViewDataSource.Criteria, NewCriteriaValues)
             End If
             If m_ReportUserViews.UserDataViewReport IsNot Nothing Then
-                VallaDor.FENSALIXCriteriaValue.GetValuesFromCriteria(m_ReportUserViews.UserDataViewReport.Criteria, NewCriteriaValues)
+                VallaDor.CCCCriteriaValue.GetValuesFromCriteria(m_ReportUserViews.UserDataViewReport.Criteria, NewCriteriaValues)
             End If
             Me.m_CriteriaValuesBeforeRefresh = NewCriteriaValues
             Me.m_CriteriaValuesBeforeRefreshReportID = Me.m_ReportUserViews.ReportID
@@ -127,10 +127,10 @@ Public Class FENSALIXReportSelectionForm
                 ' report. A missing ID on both sides also counts as a match.
                 If Me.m_CriteriaValuesBeforeRefreshReportID.GetValueOrDefault() = m_ReportUserViews.ReportID.GetValueOrDefault() Then
                     If (Me.m_ReportUserViews.UserDataViewDataSource IsNot Nothing) Then
-                        VallaDor.FENSALIXCriteriaValue.UpdateCriteriaWithValues(Me.m_ReportUserViews.UserDataViewDataSource.Criteria, Me.m_CriteriaValuesBeforeRefresh)
+                        VallaDor.CCCCriteriaValue.UpdateCriteriaWithValues(Me.m_ReportUserViews.UserDataViewDataSource.Criteria, Me.m_CriteriaValuesBeforeRefresh)
                     End If
                     If (Me.m_ReportUserViews.UserDataViewReport IsNot Nothing) Then
-                        VallaDor.FENSALIXCriteriaValue.UpdateCriteriaWithValues(Me.m_ReportUserViews.UserDataViewReport.Criteria, Me.m_CriteriaValuesBeforeRefresh)
+                        VallaDor.CCCCriteriaValue.UpdateCriteriaWithValues(Me.m_ReportUserViews.UserDataViewReport.Criteria, Me.m_CriteriaValuesBeforeRefresh)
                     End If
                 End If
             End If
@@ -168,12 +168,12 @@ Public Class FENSALIXReportSelectionForm
 #Region "Report List"
 
     <System.ComponentModel.Browsable(False)> _
-    Public ReadOnly Property SelectedReport() As VallaDor.FENSALIXReportDataSet
+    Public ReadOnly Property SelectedReport() As VallaDor.CCCReportDataSet
         Get
             ' Returns Nothing when no row is selected, so SelectedReportID is not read without a
             ' row.
             If Me.grdReports.SelectedRow Is Nothing Then Return Nothing
-            Return VallaDor.FENSALIXMetaData.FindReportOrReplacement(SelectedReportID)
+            Return VallaDor.CCCMetaData.FindReportOrReplacement(SelectedReportID)
         End Get
     End Property
 
@@ -208,7 +208,7 @@ Public Class FENSALIXReportSelectionForm
     End Sub
 
     Protected Overridable Sub SetupReport()
-        Dim ReportDS As VallaDor.FENSALIXReportDataSet = Me.SelectedReport
+        Dim ReportDS As VallaDor.CCCReportDataSet = Me.SelectedReport
         If ReportDS IsNot Nothing Then
             Try
                 ' Setup the criteria panel for the selection
@@ -276,7 +276,7 @@ Public Class FENSALIXReportSelectionForm
                         ' was given the first time.
                         If Len(dataSourceCell.Text) = 0 Then
                             Dim bPopulateText As Boolean = False
-                            Dim ds As VallaDor.FENSALIXDataSourceDataSet = VallaDor.FENSALIXMetaData.FindDataSource(VallaDor.FENSALIXDataTypeConverter.Convert(Of Guid)(e.Row.Cells("DataSourceID").Value), Nothing, Nothing)
+                            Dim ds As VallaDor.CCCDataSourceDataSet = VallaDor.CCCMetaData.FindDataSource(VallaDor.FENSALIXDataTypeConverter.Convert(Of Guid)(e.Row.Cells("DataSourceID").Value), Nothing, Nothing)
                             If ds IsNot Nothing Then
                                 ' The caption is used only when the data source set holds at least
                                 ' one row. Otherwise the cell is shown in red as "(Invalid

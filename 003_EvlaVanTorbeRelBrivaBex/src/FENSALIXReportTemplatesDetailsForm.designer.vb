@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXReportTemplatesDetailsForm
-    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.FENSALIX_Report_TemplateRow, VallaDor.FENSALIXDataSet)
+    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.CCC_Report_TemplateRow, VallaDor.FENSALIXDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -27,18 +27,18 @@ Partial Class FENSALIXReportTemplatesDetailsForm
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
         Me.tabTemplate = New BrivaBex.FENSALIXTab()
         Me.pagDetails = New Janus.Windows.UI.Tab.UITabPage()
-        Me.cfcIsFixed = New BrivaBex.FENSALIXField()
-        Me.cfcFontSize = New BrivaBex.FENSALIXField()
+        Me.cfcIsFixed = New BrivaBex.CCCField()
+        Me.cfcFontSize = New BrivaBex.CCCField()
         Me.btnExportRDL = New Janus.Windows.EditControls.UIButton()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.ReportBuilderLink = New System.Windows.Forms.LinkLabel()
         Me.btnImportRDL = New Janus.Windows.EditControls.UIButton()
         Me.ReportViewer = New Microsoft.Reporting.WinForms.ReportViewer()
-        Me.cfcTemplateName = New BrivaBex.FENSALIXField()
+        Me.cfcTemplateName = New BrivaBex.CCCField()
         Me.lblFont = New System.Windows.Forms.Label()
         Me.cboFontPicker = New BrivaBex.FENSALIXFontPicker()
         Me.pagXML = New Janus.Windows.UI.Tab.UITabPage()
-        Me.cfcTemplate = New BrivaBex.FENSALIXField()
+        Me.cfcTemplate = New BrivaBex.CCCField()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
         CType(Me.FENSALIX_Report_TemplateDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.tabTemplate, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -54,7 +54,7 @@ Partial Class FENSALIXReportTemplatesDetailsForm
         '
         'FENSALIX_Report_TemplateDataTableBindingSource
         '
-        Me.FENSALIX_Report_TemplateDataTableBindingSource.DataSource = GetType(VallaDor.FENSALIX_Report_TemplateDataTable)
+        Me.FENSALIX_Report_TemplateDataTableBindingSource.DataSource = GetType(VallaDor.CCC_Report_TemplateDataTable)
         '
         'OpenFileDialog1
         '
@@ -268,7 +268,7 @@ Partial Class FENSALIXReportTemplatesDetailsForm
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents tabTemplate As BrivaBex.FENSALIXTab
     Friend WithEvents pagDetails As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents cfcTemplateName As BrivaBex.FENSALIXField
+    Friend WithEvents cfcTemplateName As BrivaBex.CCCField
     Friend WithEvents lblFont As System.Windows.Forms.Label
     Friend WithEvents cboFontPicker As BrivaBex.FENSALIXFontPicker
     Friend WithEvents pagXML As Janus.Windows.UI.Tab.UITabPage

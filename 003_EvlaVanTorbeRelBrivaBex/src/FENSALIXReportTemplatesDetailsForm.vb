@@ -26,7 +26,7 @@ Public Class FENSALIXReportTemplatesDetailsForm
 
     End Sub
 
-    Public Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_Report_TemplateRow, ByVal MakeFieldsReadOnly As Boolean)
+    Public Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.CCC_Report_TemplateRow, ByVal MakeFieldsReadOnly As Boolean)
         ' Read-only if the caller asks for it, or if the row is fixed outside development. A null
         ' IsFixed counts as not fixed.
         m_IsFormReadOnly = MakeFieldsReadOnly OrElse (Row.IsFixed.GetValueOrDefault AndAlso Not FENSALIXEnvironmentLibrary.IsDevelopmentEnvironment)
@@ -49,7 +49,7 @@ Public Class FENSALIXReportTemplatesDetailsForm
         ' that has been clicked on within the report builder
         Dim ReportBuilderParent As FENSALIXReportBuilderSelectionForm = TryCast(Me.CallingForm, FENSALIXReportBuilderSelectionForm)
         If ReportBuilderParent IsNot Nothing Then
-            Dim ReportTemplateData As VallaDor.FENSALIX_Report_TemplateRow = CType(ReportBuilderParent.grdReports.SelectedRow, VallaDor.FENSALIX_Report_TemplateRow)
+            Dim ReportTemplateData As VallaDor.CCC_Report_TemplateRow = CType(ReportBuilderParent.grdReports.SelectedRow, VallaDor.CCC_Report_TemplateRow)
 
             ' If this report is new, use the data
             ' and store it within the datarow

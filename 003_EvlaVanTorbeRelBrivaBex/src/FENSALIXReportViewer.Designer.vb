@@ -26,7 +26,7 @@ Partial Class FENSALIXReportViewer
         Me.pnlCriteria = New System.Windows.Forms.SplitContainer()
         Me.lblNotifyReqCriteria = New System.Windows.Forms.Label()
         Me.imgWarning = New System.Windows.Forms.PictureBox()
-        Me.FensalixCriteriaPanel1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCriteriaPanel()
+        Me.FensalixCriteriaPanel1 = New EvlaVan.TorbeRel.BrivaBex.CCCCriteriaPanel()
         Me.pnlMain = New Janus.Windows.UI.Dock.UIPanelGroup()
         Me.pnlMainContainer = New Janus.Windows.UI.Dock.UIPanelInnerContainer()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -398,7 +398,7 @@ Partial Class FENSALIXReportViewer
     Friend WithEvents uiPanelCriteria As Janus.Windows.UI.Dock.UIPanel
     Friend WithEvents uiPanelCriteriaContainer As Janus.Windows.UI.Dock.UIPanelInnerContainer
     Friend WithEvents pnlMain As Janus.Windows.UI.Dock.UIPanelGroup
-    Friend WithEvents FensalixCriteriaPanel1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXCriteriaPanel
+    Friend WithEvents FensalixCriteriaPanel1 As EvlaVan.TorbeRel.BrivaBex.CCCCriteriaPanel
     Friend WithEvents pnlMainContainer As Janus.Windows.UI.Dock.UIPanelInnerContainer
     Friend WithEvents tabFormat As BrivaBex.FENSALIXTab
     Friend WithEvents pagPaper As Janus.Windows.UI.Tab.UITabPage

@@ -6,13 +6,13 @@ Public Class FENSALIXReportViewer
     Implements ICCCReportViewer
     Implements ICCCCommandOwner
 
-    Private m_ReportUserViews As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews
+    Private m_ReportUserViews As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews
     ''' <summary>
     ''' Set only when the report is opened with a main data source link filter. It holds copies of
     ''' the views passed in so that applying a system view restores those criteria. Otherwise it is
     ''' Nothing.
     ''' </summary>
-    Private m_ReportUserViewsDefault As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews 'only need to use this if we are viewing report within report context panel
+    Private m_ReportUserViewsDefault As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews 'only need to use this if we are viewing report within report context panel
     Private m_PreventDefaultViewsLoading As Boolean = False
     Private m_IsReportOpenedFromReportContextPanel As Boolean = False
     ''' <summary>
@@ -20,7 +20,7 @@ Public Class FENSALIXReportViewer
     ''' SpreadSheet_Chart_Report leave it False. It is passed to every paper load.
     ''' </summary>
     Private m_blnShouldShowChartOrDashboardFormat As Boolean = False
-    Public ReadOnly Property ReportUserViews As EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews
+    Public ReadOnly Property ReportUserViews As EvlaVan.TorbeRel.VallaDor.CCCReportUserViews
         Get
             Return m_ReportUserViews
         End Get
@@ -49,10 +49,10 @@ Public Class FENSALIXReportViewer
         imgWarning.Image = BrivaBexResourcesLibrary.ExclamationSmall
     End Sub
 
-    Public Sub Initialise(ByVal Report As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet, ByVal UserViewForReport As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal UserViewForReportDatasource As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal Format As EvlaVan.TorbeRel.VallaDor.ReportFormat, ByVal EnsureViewsAreLoaded As Boolean, ByVal PreventDefaultViewsLoading As Boolean)
-        EvlaVan.TorbeRel.VallaDor.FENSALIXCheck.CheckNotNothing(Report, "Report")
+    Public Sub Initialise(ByVal Report As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet, ByVal UserViewForReport As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal UserViewForReportDatasource As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal Format As EvlaVan.TorbeRel.VallaDor.ReportFormat, ByVal EnsureViewsAreLoaded As Boolean, ByVal PreventDefaultViewsLoading As Boolean)
+        EvlaVan.TorbeRel.VallaDor.CCCCheck.CheckNotNothing(Report, "Report")
         'don't need to check anything else here as we do it below.
-        m_ReportUserViews = New EvlaVan.TorbeRel.VallaDor.FENSALIXReportUserViews(Report, UserViewForReport, UserViewForReportDatasource)
+        m_ReportUserViews = New EvlaVan.TorbeRel.VallaDor.CCCReportUserViews(Report, UserViewForReport, UserViewForReportDatasource)
         m_PreventDefaultViewsLoading = PreventDefaultViewsLoading
         ' True only when a data source view was passed and it has a main data source link filter
         ' row. In that case both passed views are copied below, so neither may be Nothing.
@@ -60,7 +60,7 @@ Public Class FENSALIXReportViewer
             AndAlso m_ReportUserViews.UserDataViewDataSource.FindMainDataSourceLinkFilterRow IsNot Nothing
         If m_IsReportOpenedFromReportContextPanel Then
             'Need to copy the downstream dataset so that when a SYSTEM view is applied we revert back to original criteria.
-            m_ReportUserViewsDefault = New VallaDor.FENSALIXReportUserViews(Report, UserViewForReport.Copy, UserViewForReportDatasource.Copy)
+            m_ReportUserViewsDefault = New VallaDor.CCCReportUserViews(Report, UserViewForReport.Copy, UserViewForReportDatasource.Copy)
         Else
             m_ReportUserViewsDefault = Nothing
         End If
@@ -191,7 +191,7 @@ Public Class FENSALIXReportViewer
     ''' IsViewedFromReportBuilder becomes PreventDefaultViewsLoading, and views are always ensured
     ''' loaded.
     ''' </summary>
-    Public Sub Initialise(ByVal Report As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet, ByVal UserViewForReport As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal UserViewForReportDatasource As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal Format As EvlaVan.TorbeRel.VallaDor.ReportFormat, ByVal IsViewedFromReportBuilder As Boolean)
+    Public Sub Initialise(ByVal Report As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet, ByVal UserViewForReport As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal UserViewForReportDatasource As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal Format As EvlaVan.TorbeRel.VallaDor.ReportFormat, ByVal IsViewedFromReportBuilder As Boolean)
         Me.Initialise(Report, UserViewForReport, UserViewForReportDatasource, Format, True, IsViewedFromReportBuilder)
     End Sub
     Friend WithEvents ReportToolbar As EvlaVan.TorbeRel.BrivaBex.FENSALIXReportToolbar
@@ -240,7 +240,7 @@ Public Class FENSALIXReportViewer
             Try
                 If Me.IsRequiredCriteriaValid Then
 
-                    Dim Report As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet = Me.m_ReportUserViews.Report
+                    Dim Report As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet = Me.m_ReportUserViews.Report
 
                     Dim FENSALIXDataViewDataSet As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet = Me.m_ReportUserViews.UserDataViewReport(False)
                     Dim ColDT As EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnDataTable = Nothing
@@ -432,7 +432,7 @@ Public Class FENSALIXReportViewer
     ''' the Shown handler validates again.
     ''' </summary>
     Protected Overridable Sub InitialiseDataViewPanels()
-        EvlaVan.TorbeRel.VallaDor.FENSALIXCheck.CheckNotNothing(Me.m_ReportUserViews.UserDataViewReport, "UserViewForReport")
+        EvlaVan.TorbeRel.VallaDor.CCCCheck.CheckNotNothing(Me.m_ReportUserViews.UserDataViewReport, "UserViewForReport")
         Me.FensalixCriteriaPanel1.Initialise(Me.m_ReportUserViews, True)
         If Me.FensalixCriteriaPanel1.CriteriaCount = 0 Then
             Me.uiPanelCriteria.AutoHide = True
@@ -449,7 +449,7 @@ Public Class FENSALIXReportViewer
     ''' </summary>
     Protected Overridable Sub EnsureReportViewsAreLoaded(ByVal PreventDefaultViewsLoading As Boolean)
 
-        EvlaVan.TorbeRel.VallaDor.FENSALIXCheck.CheckNotNothing(Me.m_ReportUserViews, "Report and views")
+        EvlaVan.TorbeRel.VallaDor.CCCCheck.CheckNotNothing(Me.m_ReportUserViews, "Report and views")
 
         If Me.m_ReportUserViews.UserDataViewReport Is Nothing Then
             Me.m_ReportUserViews.UserDataViewReport = Me.m_ReportUserViews.Report.CreateDefaultUserViewForReport(False)
@@ -535,7 +535,7 @@ Public Class FENSALIXReportViewer
     ''' is used and there are no allocated sub reports; then the label gets no "*" and no click
     ''' handler.
     ''' </summary>
-    Private Function GetExtraInfoForSnapshotOrLiveData(ByVal Report As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet) As String
+    Private Function GetExtraInfoForSnapshotOrLiveData(ByVal Report As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet) As String
         Dim sb As New StringBuilder
         If Report.DoAllOLEDBSourceFilesExist = False Then
             sb.Append("At least one of the report's data sources (main report or sub report) is based on an external file which was not found. Data may not be available or up to date.")
@@ -904,7 +904,7 @@ Public Class FENSALIXReportViewer
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         m_helper.BackToParentReport()
         m_helper.ResetReportViewer(False)
-        Dim Report As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet = Nothing
+        Dim Report As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet = Nothing
         Dim UserViewForReport As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet = Nothing
         Dim UserViewForReportDatasource As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet = Nothing
 
@@ -917,7 +917,7 @@ Public Class FENSALIXReportViewer
             UserViewForReportDatasource = _ReportDataItem.UserViewForParentReportDataSource
         End If
 
-        EvlaVan.TorbeRel.VallaDor.FENSALIXCheck.CheckCondition(Report IsNot Nothing, "Could not load parent report")
+        EvlaVan.TorbeRel.VallaDor.CCCCheck.CheckCondition(Report IsNot Nothing, "Could not load parent report")
 
         m_helper.LoadReportDefinition(Report, UserViewForReport, UserViewForReportDatasource, _ReportDataLoader, EvlaVan.TorbeRel.VallaDor.RDLDataRegion.MainReport)
 
@@ -926,7 +926,7 @@ Public Class FENSALIXReportViewer
     ''' <summary>
     ''' Hidden when the tooltip is Nothing or empty.
     ''' </summary>
-    Private Sub SetupReportToolTipDisplay(ByVal Report As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet)
+    Private Sub SetupReportToolTipDisplay(ByVal Report As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
         Dim strTooltip As String = Nothing
         If Report IsNot Nothing Then
             strTooltip = Report.ReportRow.Tooltip

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXScreenAlternateDataSourceDetailsForm
-    Inherits CCCbaseDetailsForm(Of TorbeRel.VallaDor.FENSALIX_Screen_AlternateDataSourceRow, TorbeRel.VallaDor.FENSALIXScreenDataSet)
+    Inherits CCCbaseDetailsForm(Of TorbeRel.VallaDor.FENSALIX_Screen_AlternateDataSourceRow, TorbeRel.VallaDor.CCCScreenDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,11 +23,11 @@ Partial Class FENSALIXScreenAlternateDataSourceDetailsForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim ControlExtensionProperites1 As TorbeRel.VallaDor.ControlExtensionProperites = New TorbeRel.VallaDor.ControlExtensionProperites()
-        Dim ControlExtensionProperites2 As TorbeRel.VallaDor.ControlExtensionProperites = New TorbeRel.VallaDor.ControlExtensionProperites()
+        Dim ControlExtensionProperites1 As TorbeRel.BrivaBex.ControlExtensionProperites = New TorbeRel.BrivaBex.ControlExtensionProperites()
+        Dim ControlExtensionProperites2 As TorbeRel.BrivaBex.ControlExtensionProperites = New TorbeRel.BrivaBex.ControlExtensionProperites()
         Me.FENSALIX_Screen_AlternateDataSourceDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.FensalixField1 = New TorbeRel.BrivaBex.FENSALIXField()
-        Me.FensalixField2 = New TorbeRel.BrivaBex.FENSALIXField()
+        Me.FensalixField1 = New TorbeRel.BrivaBex.CCCField()
+        Me.FensalixField2 = New TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_Screen_AlternateDataSourceDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -76,6 +76,6 @@ Partial Class FENSALIXScreenAlternateDataSourceDetailsForm
     End Sub
 
     Friend WithEvents FENSALIX_Screen_AlternateDataSourceDataTableBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents FensalixField1 As TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents FensalixField2 As TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents FensalixField1 As TorbeRel.BrivaBex.CCCField
+    Friend WithEvents FensalixField2 As TorbeRel.BrivaBex.CCCField
 End Class

@@ -24,20 +24,20 @@ Partial Class FENSALIXScriptManager_ScriptTaskHistoryDetails
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.FENSALIX_Task_QueuedScriptHistoryDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.RowDescriptionFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ScriptTypeFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ScriptNameFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.QueuedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.StartDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.EndDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.DurationFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.StatusIDCCCField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ErrorTextFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.InfoTextFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.RowDescriptionFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ScriptTypeFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ScriptNameFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.QueuedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.StartDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.EndDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.DurationFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.StatusIDCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ErrorTextFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.InfoTextFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.tabDetails = New Janus.Windows.UI.Tab.UITab()
         Me.pgInfo = New Janus.Windows.UI.Tab.UITabPage()
         Me.pgScript = New Janus.Windows.UI.Tab.UITabPage()
-        Me.ScriptFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.ScriptFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         CType(Me.FENSALIX_Task_QueuedScriptHistoryDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.tabDetails, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tabDetails.SuspendLayout()
@@ -244,18 +244,18 @@ Partial Class FENSALIXScriptManager_ScriptTaskHistoryDetails
 
     End Sub
     Friend WithEvents FENSALIX_Task_QueuedScriptHistoryDataTableBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents RowDescriptionFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents ScriptTypeFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents ScriptNameFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents QueuedDateFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents StartDateFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents EndDateFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents DurationFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents StatusIDCCCField As BrivaBex.FENSALIXField
-    Friend WithEvents ErrorTextFENSALIXField As BrivaBex.FENSALIXField
-    Friend WithEvents InfoTextFENSALIXField As BrivaBex.FENSALIXField
+    Friend WithEvents RowDescriptionFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents ScriptTypeFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents ScriptNameFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents QueuedDateFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents StartDateFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents EndDateFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents DurationFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents StatusIDCCCField As BrivaBex.CCCField
+    Friend WithEvents ErrorTextFENSALIXField As BrivaBex.CCCField
+    Friend WithEvents InfoTextFENSALIXField As BrivaBex.CCCField
     Friend WithEvents tabDetails As Janus.Windows.UI.Tab.UITab
     Friend WithEvents pgInfo As Janus.Windows.UI.Tab.UITabPage
     Friend WithEvents pgScript As Janus.Windows.UI.Tab.UITabPage
-    Friend WithEvents ScriptFENSALIXField As BrivaBex.FENSALIXField
+    Friend WithEvents ScriptFENSALIXField As BrivaBex.CCCField
 End Class

@@ -26,9 +26,9 @@ Partial Class FENSALIXSnapshotIndexDetailsForm
     Dim ControlExtensionProperites1 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
     Dim ControlExtensionProperites2 As EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites = New EvlaVan.TorbeRel.BrivaBex.ControlExtensionProperites()
     Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FENSALIXSnapshotIndexDetailsForm))
-    Me.IndexColumnNamesFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+    Me.IndexColumnNamesFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.FENSALIX_DataSource_SnapshotIndexDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-    Me.IndexNameFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+    Me.IndexNameFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
     Me.FensalixTooltip1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip()
     Me.lblInfo = New System.Windows.Forms.Label()
     CType(Me.FENSALIX_DataSource_SnapshotIndexDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -116,9 +116,9 @@ Partial Class FENSALIXSnapshotIndexDetailsForm
     Me.ResumeLayout(False)
 
   End Sub
-  Friend WithEvents IndexColumnNamesFENSALIXField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+  Friend WithEvents IndexColumnNamesFENSALIXField As EvlaVan.TorbeRel.BrivaBex.CCCField
   Friend WithEvents FENSALIX_DataSource_SnapshotIndexDataTableBindingSource As System.Windows.Forms.BindingSource
-  Friend WithEvents IndexNameFENSALIXField As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+  Friend WithEvents IndexNameFENSALIXField As EvlaVan.TorbeRel.BrivaBex.CCCField
   Friend WithEvents FensalixTooltip1 As EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
   Friend WithEvents lblInfo As System.Windows.Forms.Label
 End Class

@@ -120,7 +120,7 @@ Public Class FENSALIXSpellCheckCore
 	Private Function TruncateTextIfNecessary(ByRef Value As String, MaxLength As Integer) As Boolean
 		If (MaxLength > 0) AndAlso (Len(Value) > MaxLength) Then
 			If ShowTextWillBeTruncatedMessage() = True Then
-				Value = TorbeRel.VallaDor.FENSALIXStringLibrary.TruncateText(MaxLength, Value, False)
+				Value = TorbeRel.VallaDor.CCCStringLibrary.TruncateText(MaxLength, Value, False)
 				Return True
 			Else
 				Return False

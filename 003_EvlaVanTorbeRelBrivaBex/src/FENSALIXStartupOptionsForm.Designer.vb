@@ -36,43 +36,43 @@ Partial Class FENSALIXStartupOptionsForm
         Dim txtOtherDBLocation_Settings As ControlExtensionProperites = New ControlExtensionProperites()
         Dim btnCancel_Settings As ControlExtensionProperites = New ControlExtensionProperites()
         Dim btnDefaults_Settings As ControlExtensionProperites = New ControlExtensionProperites()
-        Me.btnOK = New EvlaVan.TorbeRel.VallaDor.FENSALIXButton()
-        Me.FensalixTab1 = New EvlaVan.TorbeRel.VallaDor.FENSALIXTab()
+        Me.btnOK = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.FensalixTab1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.UiTabPage1 = New Janus.Windows.UI.Tab.UITabPage()
         Me.chkCreateDatabase = New System.Windows.Forms.CheckBox()
         Me.chkEnsureUserNameExists = New System.Windows.Forms.CheckBox()
-        Me.btnCheckChanges = New EvlaVan.TorbeRel.VallaDor.FENSALIXButton()
+        Me.btnCheckChanges = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         Me.chkRunUpgradeScripts = New System.Windows.Forms.CheckBox()
-        Me.grpDatabaseNameChanges = New EvlaVan.TorbeRel.VallaDor.FENSALIXGroupBox()
-        Me.btnUnitTests = New EvlaVan.TorbeRel.VallaDor.FENSALIXButton()
-        Me.txtDBNameMain = New EvlaVan.TorbeRel.VallaDor.FENSALIXEditBox()
+        Me.grpDatabaseNameChanges = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.btnUnitTests = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.txtDBNameMain = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.txtDBNameOffline = New EvlaVan.TorbeRel.VallaDor.FENSALIXEditBox()
-        Me.txtDBNameMessageStore = New EvlaVan.TorbeRel.VallaDor.FENSALIXEditBox()
+        Me.txtDBNameOffline = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
+        Me.txtDBNameMessageStore = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.chkCheckDBVersions = New System.Windows.Forms.CheckBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txtDBPassword = New EvlaVan.TorbeRel.VallaDor.FENSALIXEditBox()
+        Me.txtDBPassword = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.txtDBUserName = New EvlaVan.TorbeRel.VallaDor.FENSALIXEditBox()
+        Me.txtDBUserName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.chkShowDevelPanel = New System.Windows.Forms.CheckBox()
         Me.chkForceExecuteApplicationEvents = New System.Windows.Forms.CheckBox()
         Me.chkIgnoreIsDevelopmentEnvironment = New System.Windows.Forms.CheckBox()
-        Me.grpDBLocation = New EvlaVan.TorbeRel.VallaDor.FENSALIXGroupBox()
-        Me.txtTestDBLocation = New EvlaVan.TorbeRel.VallaDor.FENSALIXEditBox()
-        Me.optDBTest = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.txtOtherDBLocation = New EvlaVan.TorbeRel.VallaDor.FENSALIXEditBox()
-        Me.optDBOther = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.optDBLocal = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.optDBServer = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.grpLoginType = New EvlaVan.TorbeRel.VallaDor.FENSALIXGroupBox()
-        Me.optLoginDefault = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.optLoginFormLDAP = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.optLoginForm = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.optLoginWindows = New EvlaVan.TorbeRel.VallaDor.FENSALIXRadioButton()
-        Me.btnCancel = New EvlaVan.TorbeRel.VallaDor.FENSALIXButton()
-        Me.btnDefaults = New EvlaVan.TorbeRel.VallaDor.FENSALIXButton()
+        Me.grpDBLocation = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.txtTestDBLocation = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
+        Me.optDBTest = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.txtOtherDBLocation = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
+        Me.optDBOther = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optDBLocal = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optDBServer = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.grpLoginType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXGroupBox()
+        Me.optLoginDefault = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optLoginFormLDAP = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optLoginForm = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.optLoginWindows = New EvlaVan.TorbeRel.BrivaBex.FENSALIXRadioButton()
+        Me.btnCancel = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
+        Me.btnDefaults = New EvlaVan.TorbeRel.BrivaBex.FENSALIXButton()
         CType(Me.FensalixTab1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FensalixTab1.SuspendLayout()
         Me.UiTabPage1.SuspendLayout()
@@ -536,39 +536,39 @@ Partial Class FENSALIXStartupOptionsForm
 
     Public WithEvents FensalixTab1 As FENSALIXTab
     Public WithEvents UiTabPage1 As Janus.Windows.UI.Tab.UITabPage
-    Public WithEvents grpLoginType As TorbeRel.VallaDor.FENSALIXGroupBox
-    Public WithEvents optLoginFormLDAP As TorbeRel.VallaDor.FENSALIXRadioButton
-    Public WithEvents optLoginForm As TorbeRel.VallaDor.FENSALIXRadioButton
-    Public WithEvents optLoginWindows As TorbeRel.VallaDor.FENSALIXRadioButton
-    Public WithEvents grpDBLocation As TorbeRel.VallaDor.FENSALIXGroupBox
-    Public WithEvents optDBLocal As TorbeRel.VallaDor.FENSALIXRadioButton
-    Public WithEvents optDBServer As TorbeRel.VallaDor.FENSALIXRadioButton
-    Public WithEvents optDBOther As TorbeRel.VallaDor.FENSALIXRadioButton
-    Public WithEvents txtOtherDBLocation As TorbeRel.VallaDor.FENSALIXEditBox
+    Public WithEvents grpLoginType As TorbeRel.BrivaBex.FENSALIXGroupBox
+    Public WithEvents optLoginFormLDAP As TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents optLoginForm As TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents optLoginWindows As TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents grpDBLocation As TorbeRel.BrivaBex.FENSALIXGroupBox
+    Public WithEvents optDBLocal As TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents optDBServer As TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents optDBOther As TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents txtOtherDBLocation As TorbeRel.BrivaBex.FENSALIXEditBox
     Public WithEvents btnOK As FENSALIXButton
     Public WithEvents chkShowDevelPanel As System.Windows.Forms.CheckBox
     Public WithEvents chkForceExecuteApplicationEvents As System.Windows.Forms.CheckBox
     Public WithEvents chkIgnoreIsDevelopmentEnvironment As System.Windows.Forms.CheckBox
-    Public WithEvents btnCancel As TorbeRel.VallaDor.FENSALIXButton
-    Public WithEvents optLoginDefault As TorbeRel.VallaDor.FENSALIXRadioButton
-    Public WithEvents btnDefaults As TorbeRel.VallaDor.FENSALIXButton
-    Public WithEvents txtTestDBLocation As TorbeRel.VallaDor.FENSALIXEditBox
-    Public WithEvents optDBTest As TorbeRel.VallaDor.FENSALIXRadioButton
+    Public WithEvents btnCancel As TorbeRel.BrivaBex.FENSALIXButton
+    Public WithEvents optLoginDefault As TorbeRel.BrivaBex.FENSALIXRadioButton
+    Public WithEvents btnDefaults As TorbeRel.BrivaBex.FENSALIXButton
+    Public WithEvents txtTestDBLocation As TorbeRel.BrivaBex.FENSALIXEditBox
+    Public WithEvents optDBTest As TorbeRel.BrivaBex.FENSALIXRadioButton
     Public WithEvents Label2 As System.Windows.Forms.Label
-    Public WithEvents txtDBPassword As TorbeRel.VallaDor.FENSALIXEditBox
+    Public WithEvents txtDBPassword As TorbeRel.BrivaBex.FENSALIXEditBox
     Public WithEvents Label1 As System.Windows.Forms.Label
-    Public WithEvents txtDBUserName As TorbeRel.VallaDor.FENSALIXEditBox
+    Public WithEvents txtDBUserName As TorbeRel.BrivaBex.FENSALIXEditBox
     Public WithEvents chkCheckDBVersions As System.Windows.Forms.CheckBox
-    Public WithEvents grpDatabaseNameChanges As TorbeRel.VallaDor.FENSALIXGroupBox
-    Public WithEvents txtDBNameMain As TorbeRel.VallaDor.FENSALIXEditBox
+    Public WithEvents grpDatabaseNameChanges As TorbeRel.BrivaBex.FENSALIXGroupBox
+    Public WithEvents txtDBNameMain As TorbeRel.BrivaBex.FENSALIXEditBox
     Public WithEvents Label6 As System.Windows.Forms.Label
     Public WithEvents Label3 As System.Windows.Forms.Label
-    Public WithEvents txtDBNameOffline As TorbeRel.VallaDor.FENSALIXEditBox
-    Public WithEvents txtDBNameMessageStore As TorbeRel.VallaDor.FENSALIXEditBox
+    Public WithEvents txtDBNameOffline As TorbeRel.BrivaBex.FENSALIXEditBox
+    Public WithEvents txtDBNameMessageStore As TorbeRel.BrivaBex.FENSALIXEditBox
     Public WithEvents Label4 As System.Windows.Forms.Label
     Public WithEvents chkRunUpgradeScripts As System.Windows.Forms.CheckBox
-    Public WithEvents btnCheckChanges As TorbeRel.VallaDor.FENSALIXButton
-    Public WithEvents btnUnitTests As TorbeRel.VallaDor.FENSALIXButton
+    Public WithEvents btnCheckChanges As TorbeRel.BrivaBex.FENSALIXButton
+    Public WithEvents btnUnitTests As TorbeRel.BrivaBex.FENSALIXButton
     Public WithEvents chkEnsureUserNameExists As System.Windows.Forms.CheckBox
     Public WithEvents chkCreateDatabase As System.Windows.Forms.CheckBox
 End Class

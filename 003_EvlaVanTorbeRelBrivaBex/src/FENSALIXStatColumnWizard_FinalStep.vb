@@ -69,12 +69,12 @@ Public Class FENSALIXStatColumnWizard_FinalStep
     ''' Builds a parenthesised subquery that aggregates the child rows joined to the main report
     ''' data source through Column.Link.
     ''' </summary>
-    Private Shared Function BuildSQL(ByVal Column As EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceLinkedAvailableColumn _
+    Private Shared Function BuildSQL(ByVal Column As EvlaVan.TorbeRel.VallaDor.CCCDataSourceLinkedAvailableColumn _
                                      , ByVal AggregateFunction As EvlaVan.TorbeRel.VallaDor.AggregateFunction _
                                      , ByVal Filter As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet _
-                                     , ByVal ReportDefinition As EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet _
+                                     , ByVal ReportDefinition As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet _
                                      ) As String
-        Dim datasourceDefn As EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet = ReportDefinition.GetDataSourceDefinition
+        Dim datasourceDefn As EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet = ReportDefinition.GetDataSourceDefinition
         Dim sb As New System.Text.StringBuilder()
         ' Complete is reached only after the statement is fully built, so an exception leaves the
         ' scope uncompleted when Using disposes it.
@@ -91,7 +91,7 @@ Public Class FENSALIXStatColumnWizard_FinalStep
             End If
 
             ' Generate entire SELECT statement
-            Dim dataView As EvlaVan.TorbeRel.VallaDor.FENSALIXDataTable = EvlaVan.TorbeRel.VallaDor.FENSALIXDataTableFactory.CreateDataTable(Filter.GetDataSourceDefinition())
+            Dim dataView As EvlaVan.TorbeRel.VallaDor.CCCDataTable = EvlaVan.TorbeRel.VallaDor.FENSALIXDataTableFactory.CreateDataTable(Filter.GetDataSourceDefinition())
             Dim mainTableAlias As String = languageWriter.GetDBObjectAlias(datasourceDefn)
             Dim childTableAlias As String = languageWriter.GetDBObjectAlias(dataView.DataSourceDefinition)
             ' Column is used here for every aggregate, Count included, so it must be set before

@@ -24,21 +24,21 @@ Partial Class FENSALIXTaskManager_QueuedTaskHistoryDetails
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.FENSALIX_Task_QueuedTaskHistoryDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.DescriptionFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.TriggerTypeIDCCCField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.StartedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.EndedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.QueuedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.StatusIDCCCField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.ErrorMessageFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.TraceMessageFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.StatusSummaryTextFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.DescriptionFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.TriggerTypeIDCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.StartedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.EndedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.QueuedDateFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.StatusIDCCCField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.ErrorMessageFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.TraceMessageFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.StatusSummaryTextFENSALIXField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.lblDuration = New System.Windows.Forms.Label()
         Me.txtDuration = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.FensalixTab1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pagDetails = New Janus.Windows.UI.Tab.UITabPage()
-        Me.RowDescriptionFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.RowPrimaryKeyValuesFensalixField = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.RowDescriptionFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.RowPrimaryKeyValuesFensalixField = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.pagTrace = New Janus.Windows.UI.Tab.UITabPage()
         Me.pagRelatedData_Scripts = New Janus.Windows.UI.Tab.UITabPage()
         Me.grdScripts = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
@@ -70,7 +70,7 @@ Partial Class FENSALIXTaskManager_QueuedTaskHistoryDetails
         '
         'FENSALIX_Task_QueuedTaskHistoryDataTableBindingSource
         '
-        Me.FENSALIX_Task_QueuedTaskHistoryDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_Task_QueuedTaskHistoryDataTable)
+        Me.FENSALIX_Task_QueuedTaskHistoryDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_Task_QueuedTaskHistoryDataTable)
         '
         'DescriptionFENSALIXField
         '
@@ -348,7 +348,7 @@ Partial Class FENSALIXTaskManager_QueuedTaskHistoryDetails
         '
         'FENSALIX_EmailDataTableBindingSource
         '
-        Me.FENSALIX_EmailDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_EmailDataTable)
+        Me.FENSALIX_EmailDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_EmailDataTable)
         '
         'pagRelatedData_SMS
         '

@@ -55,7 +55,7 @@ Public Class FENSALIXTaskManager_TaskWizard
         If ConfigurationScreen IsNot Nothing Then Me.ScreenContext = ConfigurationScreen.ScreenContext
     End Sub
 
-    Protected Overrides Sub OnCreateDataSet(ByVal e As TorbeRel.VallaDor.FENSALIXCreateDataSetEventArgs)
+    Protected Overrides Sub OnCreateDataSet(ByVal e As TorbeRel.BrivaBex.CCCCreateDataSetEventArgs)
         e.DataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXConfiguredTaskDataSet)
     End Sub
 

@@ -21,17 +21,17 @@ Partial Class FENSALIXTeamsExplorer
     Private Sub InitializeComponent()
         Me.tabTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pagActiveTeams = New Janus.Windows.UI.Tab.UITabPage()
-        Me.btnResendActiveTeamsCmd = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnResendActiveTeamsCmd = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.grdActiveTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pagPendingTeams = New Janus.Windows.UI.Tab.UITabPage()
         Me.tabPendingTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXTab()
         Me.pagPendingScheduledTeams = New Janus.Windows.UI.Tab.UITabPage()
         Me.grdPendingScheduledTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pagPendingInactiveTeams = New Janus.Windows.UI.Tab.UITabPage()
-        Me.btnScheduleTeamsCmd = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnScheduleTeamsCmd = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.grdPendingInactiveTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pagFailedTeams = New Janus.Windows.UI.Tab.UITabPage()
-        Me.btnResendFailedTeamsCmd = New EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton()
+        Me.btnResendFailedTeamsCmd = New EvlaVan.TorbeRel.BrivaBex.CCCCommandButton()
         Me.grdFailedTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pagExpiredTeams = New Janus.Windows.UI.Tab.UITabPage()
         Me.grdExpiredTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
@@ -284,16 +284,16 @@ Partial Class FENSALIXTeamsExplorer
 
     End Sub
 
-    Public WithEvents btnResendEmailCmd As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Public WithEvents btnSMSStatusReceivedCommand As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnRefreshEmailHistory As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPreview As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPrint As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPreviewDocHistory As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPrintDocHistory As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPauseResumeSendingEmails As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPrintEnvelopeHistory As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnPauseResumeSendingEnvelope As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
+    Public WithEvents btnResendEmailCmd As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Public WithEvents btnSMSStatusReceivedCommand As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnRefreshEmailHistory As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPreview As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPrint As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPreviewDocHistory As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPrintDocHistory As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPauseResumeSendingEmails As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPrintEnvelopeHistory As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnPauseResumeSendingEnvelope As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
     Friend WithEvents infoMaxEnvelopeRateExceeded As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXTooltip
     Friend WithEvents lblMaxEnvelopeRateExceeded As System.Windows.Forms.Label
     Friend WithEvents tabTeams As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXTab
@@ -309,8 +309,8 @@ Partial Class FENSALIXTeamsExplorer
     Public WithEvents grdPendingScheduledTeams As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Friend WithEvents pagPendingInactiveTeams As Janus.Windows.UI.Tab.UITabPage
     Public WithEvents grdPendingInactiveTeams As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
-    Friend WithEvents btnResendActiveTeamsCmd As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnResendFailedTeamsCmd As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
-    Friend WithEvents btnScheduleTeamsCmd As Global.EvlaVan.TorbeRel.BrivaBex.FENSALIXCommandButton
+    Friend WithEvents btnResendActiveTeamsCmd As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnResendFailedTeamsCmd As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
+    Friend WithEvents btnScheduleTeamsCmd As Global.EvlaVan.TorbeRel.BrivaBex.CCCCommandButton
 
 End Class

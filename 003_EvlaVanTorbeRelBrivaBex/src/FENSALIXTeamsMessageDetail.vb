@@ -16,9 +16,9 @@ Public Class FENSALIXTeamsMessageDetail
 
 
     Private blnTextChanged As Boolean = False
-    Public Overloads ReadOnly Property DataRow() As VallaDor.FENSALIX_TeamsMessageRow
+    Public Overloads ReadOnly Property DataRow() As VallaDor.CCC_TeamsMessageRow
         Get
-            Return DirectCast(MyBase.DataRow, VallaDor.FENSALIX_TeamsMessageRow)
+            Return DirectCast(MyBase.DataRow, VallaDor.CCC_TeamsMessageRow)
         End Get
     End Property
 
@@ -31,7 +31,7 @@ Public Class FENSALIXTeamsMessageDetail
         MakeFieldsReadOnly = Not Me.AllowEditTeamsMessage
 
 
-        Dim myDataRow As VallaDor.FENSALIX_TeamsMessageRow = DirectCast(Row, VallaDor.FENSALIX_TeamsMessageRow)
+        Dim myDataRow As VallaDor.CCC_TeamsMessageRow = DirectCast(Row, VallaDor.CCC_TeamsMessageRow)
 
         WebBrowser1.Visible = Not Me.AllowEditTeamsMessage
         HtmlEditBoxBody.Visible = AllowEditTeamsMessage

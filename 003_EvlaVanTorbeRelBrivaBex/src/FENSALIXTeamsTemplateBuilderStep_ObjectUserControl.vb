@@ -21,7 +21,7 @@ Friend Class FENSALIXTeamsTemplateBuilderStep_ObjectUserControl
     ''' </summary>
     Private m_blnIsInitialised As Boolean
 
-    Public Event DataChanged As FENSALIXDataForTeamChangedEventArgs.FENSALIXDataForTeamChangedEventHandler
+    Public Event DataChanged As FENSALIXDataForTeamChangedEventArgs.CCCDataForTeamChangedEventHandler
 
     Private m_AzureADChannelObjectID As Guid?
 

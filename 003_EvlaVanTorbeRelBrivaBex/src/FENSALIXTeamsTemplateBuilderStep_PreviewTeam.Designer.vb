@@ -26,7 +26,7 @@ Partial Class FENSALIXTeamsTemplateBuilderStep_PreviewTeam
         Me.lblLoadingDataHeading = New System.Windows.Forms.Label()
         Me.ProgressBarLoadingData = New System.Windows.Forms.ProgressBar()
         Me.lblLoadingData = New System.Windows.Forms.Label()
-        Me.grdTeams = New EvlaVan.TorbeRel.VallaDor.FENSALIXWinDataGrid()
+        Me.grdTeams = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.pnlLoadingData.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -129,7 +129,7 @@ Partial Class FENSALIXTeamsTemplateBuilderStep_PreviewTeam
 
     End Sub
 
-    Public WithEvents grdTeams As EvlaVan.TorbeRel.VallaDor.FENSALIXWinDataGrid
+    Public WithEvents grdTeams As EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid
     Friend WithEvents pnlLoadingData As Panel
     Friend WithEvents lblLoadingDataHeading As Label
     Friend WithEvents ProgressBarLoadingData As ProgressBar

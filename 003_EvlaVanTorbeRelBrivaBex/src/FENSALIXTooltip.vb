@@ -1,5 +1,5 @@
 Imports EvlaVan.TorbeRel.BrivaBex.BrivaBexResourcesLibrary
-Imports EvlaVan.TorbeRel.VallaDor.FENSALIXStringLibrary
+Imports EvlaVan.TorbeRel.VallaDor.CCCStringLibrary
 Imports EvlaVan.TorbeRel.VallaDor.FENSALIXEnvironmentLibrary
 Imports System.ComponentModel
 

@@ -15,8 +15,8 @@ Public Class FENSALIXTwoFactorAuthentication
     Private Sub btnVerify_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnVerify.Click
         ' A blank code is rejected here and is never passed to the verification library.
         If FENSALIXBlankLibrary.IsBlank(CType(txtAuthenticationCode.Text, Object)) = False Then
-            Dim strCurrentUser As String = EvlaVan.TorbeRel.VallaDor.FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing)
-            Dim blnIsVerified As Boolean = EvlaVan.TorbeRel.VallaDor.FENSALIXTwoFactorAuthenticationLibrary.VerifyVerificationCode(New EvlaVan.TorbeRel.VallaDor.FENSALIXAuthenticationLibrary().GetUserFromFullUserName(strCurrentUser), txtAuthenticationCode.Text)
+            Dim strCurrentUser As String = EvlaVan.TorbeRel.VallaDor.CCCAuthenticationLibrary.GetCurrentUserName(Nothing)
+            Dim blnIsVerified As Boolean = EvlaVan.TorbeRel.VallaDor.FENSALIXTwoFactorAuthenticationLibrary.VerifyVerificationCode(New EvlaVan.TorbeRel.VallaDor.CCCAuthenticationLibrary().GetUserFromFullUserName(strCurrentUser), txtAuthenticationCode.Text)
 
             If blnIsVerified Then
                 ' OK is set only after the code verifies, so callers must check DialogResult

@@ -26,11 +26,11 @@
 
     Public Event UpDown As UpDownEventHandler
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
-        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows.Up))
+        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows.Up))
     End Sub
 
     Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
-        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows.Down))
+        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows.Down))
     End Sub
 
     ''' <summary>
@@ -39,12 +39,12 @@
     Public Class FENSALIXUpDownEventArgs
         Inherits EventArgs
 
-        Private m_Direction As VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows
-        Public Sub New(ByVal Direction As VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows)
+        Private m_Direction As VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows
+        Public Sub New(ByVal Direction As VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows)
             m_Direction = Direction
         End Sub
 
-        Public ReadOnly Property Direction() As VallaDor.FENSALIXDataSetLibrary.FENSALIXMoveOrderedRows
+        Public ReadOnly Property Direction() As VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows
             Get
                 Return m_Direction
             End Get

@@ -32,7 +32,7 @@ Public Class FENSALIXUpdatePromptNew
             ' When XML files are the definitive metadata, the stored definition is copied into its
             ' own dataset once and cached on the row. Later refreshes reuse that copy instead of
             ' reloading it.
-            If VallaDor.FENSALIXDesignTimeLibrary.UseXMLFilesAsDefinativeSourceOfMetaData Then
+            If VallaDor.CCCDesignTimeLibrary.UseXMLFilesAsDefinativeSourceOfMetaData Then
                 If ds.OriginalDataSource Is Nothing Then
                     ds_original = New VallaDor.DataSourceAndCodeDataSet
                     ds_original.DataSource.ImportRow(ds)
@@ -46,7 +46,7 @@ Public Class FENSALIXUpdatePromptNew
             End If
             Dim dt As VallaDor.FENSALIXDataSourceDataSetEditable.DataSourceDataTable = ds_original.DataSource
 
-            Dim tDSC As VallaDor.FENSALIX_DataSource_ColumnDataTable = ds_original.Columns
+            Dim tDSC As VallaDor.CCC_DataSource_ColumnDataTable = ds_original.Columns
             Dim schema As VallaDor.FENSALIXDatabaseSchemaDataSet
             If ds.DataSourceObjectType = VallaDor.DataSourceObjectType.SQLView Then
                 Dim sqltext As String = ds.SQLText
@@ -88,18 +88,18 @@ Public Class FENSALIXUpdatePromptNew
         Me.txtColumnUpdates.Text = sb.ToString.TrimStart(vbCrLf.ToCharArray)
     End Sub
 
-    Public Sub UpdateDataSourceColumns(ByVal row As VallaDor.DataSourceAndCodeRow, ByVal tDSC As VallaDor.FENSALIX_DataSource_ColumnDataTable, ByVal lstChanges As VallaDor.FENSALIXDataSourceChangeList, ByVal schema As VallaDor.FENSALIXDatabaseSchemaDataSet, ByVal PerformUpdates As Boolean)
+    Public Sub UpdateDataSourceColumns(ByVal row As VallaDor.DataSourceAndCodeRow, ByVal tDSC As VallaDor.CCC_DataSource_ColumnDataTable, ByVal lstChanges As VallaDor.FENSALIXDataSourceChangeList, ByVal schema As VallaDor.FENSALIXDatabaseSchemaDataSet, ByVal PerformUpdates As Boolean)
         With Me
-            VallaDor.FENSALIXMetaDataLibrary.UpdateDataSourceColumns(row, tDSC, lstChanges, schema, PerformUpdates, .AddNewColumns.Checked, .UpdateDataType.Checked, .UpdateMaxTextLength.Checked, .UpdateIsPK.Checked, .UpdateIsAutonumber.Checked, .UpdateIsDbRequired.Checked, .UpdateDataTimeOptions.Checked, .UpdateCaption.Checked, .UpdateLookups.Checked, .UpdateShouldTruncate.Checked, .UpdateIsDescriptionColumn.Checked, True)
+            VallaDor.CCCMetaDataLibrary.UpdateDataSourceColumns(row, tDSC, lstChanges, schema, PerformUpdates, .AddNewColumns.Checked, .UpdateDataType.Checked, .UpdateMaxTextLength.Checked, .UpdateIsPK.Checked, .UpdateIsAutonumber.Checked, .UpdateIsDbRequired.Checked, .UpdateDataTimeOptions.Checked, .UpdateCaption.Checked, .UpdateLookups.Checked, .UpdateShouldTruncate.Checked, .UpdateIsDescriptionColumn.Checked, True)
         End With
 
 
     End Sub
 
-    Public Sub UpdateDataSourceLinks(ByVal row As VallaDor.DataSourceAndCodeRow, ByVal tDSC As VallaDor.FENSALIX_DataSource_ColumnDataTable, ByVal lstChanges As VallaDor.FENSALIXDataSourceChangeList, ByVal schema As VallaDor.FENSALIXDatabaseSchemaDataSet, ByVal PerformUpdates As Boolean)
+    Public Sub UpdateDataSourceLinks(ByVal row As VallaDor.DataSourceAndCodeRow, ByVal tDSC As VallaDor.CCC_DataSource_ColumnDataTable, ByVal lstChanges As VallaDor.FENSALIXDataSourceChangeList, ByVal schema As VallaDor.FENSALIXDatabaseSchemaDataSet, ByVal PerformUpdates As Boolean)
         ' Foreign key links are only compared or applied when "Add new Links" is ticked.
         If Me.UpdateAddLinks.Checked Then
-            VallaDor.FENSALIXMetaDataLibrary.UpdateFKs(row, PerformUpdates, lstChanges)
+            VallaDor.CCCMetaDataLibrary.UpdateFKs(row, PerformUpdates, lstChanges)
         End If
     End Sub
 

@@ -22,7 +22,7 @@
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim ControlExtensionProperites1 As ControlExtensionProperites = New ControlExtensionProperites()
-        Me.FensalixField1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.FensalixField1 = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.grdValues = New EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid()
         Me.SuspendLayout()
         '

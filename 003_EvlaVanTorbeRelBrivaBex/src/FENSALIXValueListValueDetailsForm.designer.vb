@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class FENSALIXValueListValueDetailsForm
-    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_ValueListValueRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
+    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_ValueListValueRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -24,9 +24,9 @@
         Dim ControlExtensionProperites1 As ControlExtensionProperites = New ControlExtensionProperites()
         Dim ControlExtensionProperites2 As ControlExtensionProperites = New ControlExtensionProperites()
         Dim ControlExtensionProperites3 As ControlExtensionProperites = New ControlExtensionProperites()
-        Me.FensalixField1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.FensalixField2 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.FensalixField3 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.FensalixField1 = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.FensalixField2 = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.FensalixField3 = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.SuspendLayout()
         '
         'DetailsToolbar

@@ -2,6 +2,6 @@
 ''' Has no code of its own; behaviour comes from the base form.
 ''' </summary>
 Public Class FENSALIXValueListValueDetailsForm
-    Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_ValueListValueRow, VallaDor.FENSALIXDataSet)
+    Inherits CCCbaseDetailsForm(Of VallaDor.CCC_ValueListValueRow, VallaDor.FENSALIXDataSet)
 
 End Class

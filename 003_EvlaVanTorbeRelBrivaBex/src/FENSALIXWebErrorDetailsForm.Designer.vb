@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXWebErrorDetailsForm
-    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Web_ErrorRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
+    Inherits EvlaVan.TorbeRel.BrivaBex.CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_Web_ErrorRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -22,15 +22,15 @@ Partial Class FENSALIXWebErrorDetailsForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.fldType = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldSource = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldHost = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldUser = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldStatusCode = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldTime = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldApplication = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldURL = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldMessage = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldType = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldSource = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldHost = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldUser = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldStatusCode = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldTime = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldApplication = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldURL = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldMessage = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.SuspendLayout()
         '
         'fldType
@@ -156,13 +156,13 @@ Partial Class FENSALIXWebErrorDetailsForm
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents fldType As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldSource As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldHost As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldUser As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldStatusCode As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldTime As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldApplication As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldURL As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldMessage As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldType As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldSource As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldHost As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldUser As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldStatusCode As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldTime As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldApplication As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldURL As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldMessage As EvlaVan.TorbeRel.BrivaBex.CCCField
 End Class

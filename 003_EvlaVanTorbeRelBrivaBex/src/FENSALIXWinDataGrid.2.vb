@@ -447,13 +447,13 @@ Partial Public Class FENSALIXWinDataGrid
 
 #Region "Column click events"
 
-    Public Event ClickColumn As FENSALIXColumnClickedEventArgs.FENSALIXColumnClickedEventHandler
+    Public Event ClickColumn As FENSALIXColumnClickedEventArgs.CCCColumnClickedEventHandler
 
     Protected Overridable Sub OnClickColumn(e As FENSALIXColumnClickedEventArgs)
         RaiseEvent ClickColumn(Me, e)
     End Sub
 
-    Public Event DoubleClickColumn As FENSALIXColumnClickedEventArgs.FENSALIXColumnClickedEventHandler
+    Public Event DoubleClickColumn As FENSALIXColumnClickedEventArgs.CCCColumnClickedEventHandler
 
     Protected Overridable Sub OnDoubleClickColumn(e As FENSALIXColumnClickedEventArgs)
         RaiseEvent DoubleClickColumn(Me, e)

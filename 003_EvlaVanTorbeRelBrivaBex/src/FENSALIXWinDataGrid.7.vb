@@ -124,7 +124,7 @@ Partial Public Class FENSALIXWinDataGrid
 #End Region
 
     <System.ComponentModel.Browsable(False)>
-    Public ReadOnly Property DataTable() As TorbeRel.VallaDor.FENSALIXDataTable
+    Public ReadOnly Property DataTable() As TorbeRel.VallaDor.CCCDataTable
         Get
             Return Me.m_table
         End Get
@@ -165,7 +165,7 @@ Partial Public Class FENSALIXWinDataGrid
         If Me.bindingSource IsNot Nothing Then
             ' Accepts a BindingSource over a FENSALIXDataTable, or over a DataView whose Table is
             ' one. Anything else leaves m_table unchanged.
-            Dim ds As TorbeRel.VallaDor.FENSALIXDataTable = TryCast(Me.bindingSource.DataSource, FENSALIXDataTable)
+            Dim ds As TorbeRel.VallaDor.CCCDataTable = TryCast(Me.bindingSource.DataSource, FENSALIXDataTable)
             If ds Is Nothing Then
                 Dim dv As System.Data.DataView = TryCast(Me.bindingSource.DataSource, System.Data.DataView)
                 If dv IsNot Nothing Then
@@ -204,7 +204,7 @@ Partial Public Class FENSALIXWinDataGrid
     <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property DataSet() As TorbeRel.VallaDor.FENSALIXDataSet
         Get
-            Dim dt As TorbeRel.VallaDor.FENSALIXDataTable = Me.DataTable
+            Dim dt As TorbeRel.VallaDor.CCCDataTable = Me.DataTable
             If dt Is Nothing Then
                 Return Nothing
             End If
@@ -502,7 +502,7 @@ Partial Public Class FENSALIXWinDataGrid
             Me.AddColumns()
             Me.AddSortKeys()
 
-            Me.DataViewPickerControlInitialise(CType(Nothing, TorbeRel.VallaDor.FENSALIXDataTable), CType(Nothing, TorbeRel.VallaDor.FENSALIXDataViewDataSet), Me)
+            Me.DataViewPickerControlInitialise(CType(Nothing, TorbeRel.VallaDor.CCCDataTable), CType(Nothing, TorbeRel.VallaDor.FENSALIXDataViewDataSet), Me)
 
             Me.RefreshSearchPanel()
 
@@ -874,7 +874,7 @@ Partial Public Class FENSALIXWinDataGrid
                 If Me.ViewSettingsCommand.GetIsVisible Then
                     Me.DataViewPickerControlInitialise(m_table, m_view, Me)
                 Else
-                    Me.DataViewPickerControlInitialise(CType(Nothing, TorbeRel.VallaDor.FENSALIXDataTable), CType(Nothing, TorbeRel.VallaDor.FENSALIXDataViewDataSet), Me)
+                    Me.DataViewPickerControlInitialise(CType(Nothing, TorbeRel.VallaDor.CCCDataTable), CType(Nothing, TorbeRel.VallaDor.FENSALIXDataViewDataSet), Me)
                 End If
                 SetUpControls(True)
             Catch ex3 As Exception

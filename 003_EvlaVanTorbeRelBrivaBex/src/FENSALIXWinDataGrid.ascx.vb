@@ -146,7 +146,7 @@ Public Class FENSALIXGridFindPanel
         Set(ByVal value As TorbeRel.VallaDor.ComparisonMethod)
             ' The friendly name must equal one of the item texts exactly, because the Description
             ' column is the value member.
-            cboMatchKind.Value = TorbeRel.VallaDor.FENSALIXStringLibrary.ChangeNameToFriendlyName([Enum].GetName(GetType(TorbeRel.VallaDor.ComparisonMethod), value))
+            cboMatchKind.Value = TorbeRel.VallaDor.CCCStringLibrary.ChangeNameToFriendlyName([Enum].GetName(GetType(TorbeRel.VallaDor.ComparisonMethod), value))
         End Set
     End Property
 

@@ -5,5 +5,5 @@ Public Interface ICCCBindableControl
     ''' <summary>
     ''' The column, the read-only flag and the row being edited are supplied together.
     ''' </summary>
-    Sub InitialiseControl(ByVal dataColumn As VallaDor.FENSALIXDataColumn, ByVal MakeFieldReadOnly As Boolean, ByVal Row As Common.FENSALIXDataRow)
+    Sub InitialiseControl(ByVal dataColumn As VallaDor.CCCDataColumn, ByVal MakeFieldReadOnly As Boolean, ByVal Row As Common.FENSALIXDataRow)
 End Interface

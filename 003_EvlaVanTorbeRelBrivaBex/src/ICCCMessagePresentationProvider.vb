@@ -27,7 +27,7 @@ Public Interface ICCCMessagePresentationProvider
     ''' caller type can be passed.
     ''' </summary>
     Sub ShowExceptionMessageCore(ByVal ex As Exception, ByVal CallingForm As Object, ByVal CallingControl As Object)
-    Function ShowDataConflictMessageCore(ByVal ex As Common.FENSALIXDataConflictException, ByVal CallingForm As Object, ByVal CallingControl As Object, ByVal PromptForOverwrite As Boolean) As Boolean
+    Function ShowDataConflictMessageCore(ByVal ex As Common.CCCDataConflictException, ByVal CallingForm As Object, ByVal CallingControl As Object, ByVal PromptForOverwrite As Boolean) As Boolean
 
     Sub ShowStatusNotificationCore(ByVal Title As String, ByVal StatusMessage As String)
 

@@ -150,7 +150,7 @@ Public Class FENSALIXRegExValidationList
             ' The first DataSource row is used, so the dataset must hold at least one row.
             v.Filters.SetColumnFilter(dt.DataSourceIDColumn, DataSource.DataSource(0).DataSourceID.Value)
         End If
-        Dim auditColNames = VallaDor.FENSALIXDataSetLibrary.AuditColumnNames
+        Dim auditColNames = VallaDor.CCCDataSetLibrary.AuditColumnNames
         Dim auditColNamesStr = String.Join(",", auditColNames)
         ' The NotIn filter is skipped when there are no audit column names.
         If Len(auditColNamesStr) > 0 Then

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class TorbeRelValuesDetails
-    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Reference_SystemValueRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
+    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.CCC_Reference_SystemValueRow, EvlaVan.TorbeRel.VallaDor.FENSALIXDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -36,10 +36,10 @@ Partial Class TorbeRelValuesDetails
         Dim UIComboBoxItem11 As Janus.Windows.EditControls.UIComboBoxItem = New Janus.Windows.EditControls.UIComboBoxItem()
         Dim UIComboBoxItem12 As Janus.Windows.EditControls.UIComboBoxItem = New Janus.Windows.EditControls.UIComboBoxItem()
         Me.FENSALIX_Reference_SystemValueDataTableBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.fldSystemValueID = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldSystemValue = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldSystemValueName = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
-        Me.fldIsEditable = New EvlaVan.TorbeRel.BrivaBex.FENSALIXField()
+        Me.fldSystemValueID = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldSystemValue = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldSystemValueName = New EvlaVan.TorbeRel.BrivaBex.CCCField()
+        Me.fldIsEditable = New EvlaVan.TorbeRel.BrivaBex.CCCField()
         Me.CodeDataTypeLabel = New System.Windows.Forms.Label()
         Me.cboCodeDataType = New Janus.Windows.EditControls.UIComboBox()
         CType(Me.FENSALIX_Reference_SystemValueDataTableBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -53,7 +53,7 @@ Partial Class TorbeRelValuesDetails
         '
         'FENSALIX_Reference_SystemValueDataTableBindingSource
         '
-        Me.FENSALIX_Reference_SystemValueDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.FENSALIX_Reference_SystemValueDataTable)
+        Me.FENSALIX_Reference_SystemValueDataTableBindingSource.DataSource = GetType(EvlaVan.TorbeRel.VallaDor.CCC_Reference_SystemValueDataTable)
         '
         'fldSystemValueID
         '
@@ -206,10 +206,10 @@ Partial Class TorbeRelValuesDetails
 
     End Sub
     Friend WithEvents FENSALIX_Reference_SystemValueDataTableBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents fldSystemValueID As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldSystemValue As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldSystemValueName As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
-    Friend WithEvents fldIsEditable As EvlaVan.TorbeRel.BrivaBex.FENSALIXField
+    Friend WithEvents fldSystemValueID As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldSystemValue As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldSystemValueName As EvlaVan.TorbeRel.BrivaBex.CCCField
+    Friend WithEvents fldIsEditable As EvlaVan.TorbeRel.BrivaBex.CCCField
     Friend WithEvents CodeDataTypeLabel As System.Windows.Forms.Label
     Friend WithEvents cboCodeDataType As Janus.Windows.EditControls.UIComboBox
 End Class

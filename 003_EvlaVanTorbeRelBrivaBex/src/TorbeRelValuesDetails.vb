@@ -10,7 +10,7 @@ Public Class TorbeRelValuesDetails
     End Sub
 
     Public Overrides Sub InitialiseFormForDataRowCore(ByVal Row As Object, ByVal MakeFieldsReadOnly As Boolean)
-        Dim regRow As VallaDor.FENSALIX_Reference_SystemValueRow = Row
+        Dim regRow As VallaDor.CCC_Reference_SystemValueRow = Row
         ' CAF rows are treated as outside development even when running in development.
         Dim blnIsDevelopmentEnvironment As Boolean = VallaDor.FENSALIXEnvironmentLibrary.IsDevelopmentEnvironment() AndAlso Not regRow.IsCAF.Value
         Dim blnAllowEditSpecificSystemValueFields As Boolean = blnIsDevelopmentEnvironment AndAlso regRow.IsFixed.Value

@@ -35,7 +35,7 @@ Public Class TorbeRelValuesList
         SetupDeveloperOnlyOptions()
 
         'Setup system values:
-        Dim DT As Common.FENSALIX_Reference_SystemValueDataTable = Common.FENSALIXObjectFactory.CreateObject(Of Common.FENSALIX_Reference_SystemValueDataTable)(Me)
+        Dim DT As Common.CCC_Reference_SystemValueDataTable = Common.FENSALIXObjectFactory.CreateObject(Of Common.CCC_Reference_SystemValueDataTable)(Me)
         Dim DV As Common.FENSALIXDataViewDataSet = Common.FENSALIXDataViewDataSet.CreateDataView(DT)
         ' The fixed tab shows IsEditable, and IsCAF stays hidden.
         DV.Columns.EnsureColumnsAreSelected(IsSelected:=True _
@@ -54,7 +54,7 @@ Public Class TorbeRelValuesList
         grdSystemValues_GridRefreshed(grdSystemValues, New EventArgs)
 
         ' This is a separate table instance, so the two grids never share rows.
-        Dim DTUserValues As Common.FENSALIX_Reference_SystemValueDataTable = Common.FENSALIXObjectFactory.CreateObject(Of Common.FENSALIX_Reference_SystemValueDataTable)(Me)
+        Dim DTUserValues As Common.CCC_Reference_SystemValueDataTable = Common.FENSALIXObjectFactory.CreateObject(Of Common.CCC_Reference_SystemValueDataTable)(Me)
         Dim DVUserValues As Common.FENSALIXDataViewDataSet = Common.FENSALIXDataViewDataSet.CreateDataViewDefault(DTUserValues)
         ' IsEditable is not shown on the user tab.
         DVUserValues.Columns.EnsureColumnsAreSelected(IsSelected:=True _
@@ -83,11 +83,11 @@ Public Class TorbeRelValuesList
     ''' CAF values are reloaded on every call. Only SystemValue is copied, and only for IDs found in
     ''' CAF. Rows with no match keep their loaded value.
     ''' </summary>
-    Private Sub UpdateWithValues(ByVal SystemValues As Common.FENSALIX_Reference_SystemValueDataTable)
-        Dim CAF As Common.FENSALIX_Reference_SystemValueDataTable = Common.FENSALIXMetaData.GetSystemValues(Nothing)
+    Private Sub UpdateWithValues(ByVal SystemValues As Common.CCC_Reference_SystemValueDataTable)
+        Dim CAF As Common.CCC_Reference_SystemValueDataTable = Common.CCCMetaData.GetSystemValues(Nothing)
 
-        For Each SV As Common.FENSALIX_Reference_SystemValueRow In SystemValues.Select
-            Dim CAFValue As Common.FENSALIX_Reference_SystemValueRow = CAF.FindBySystemValueID(SV.SystemValueID)
+        For Each SV As Common.CCC_Reference_SystemValueRow In SystemValues.Select
+            Dim CAFValue As Common.CCC_Reference_SystemValueRow = CAF.FindBySystemValueID(SV.SystemValueID)
 
             If CAFValue IsNot Nothing Then
                 'If the individual system value is captured from CAF, set the value from there:
@@ -100,7 +100,7 @@ Public Class TorbeRelValuesList
     ''' New fixed rows default to IsFixed True, so they match this tab's filter.
     ''' </summary>
     Private Sub grdSystemValues_CustomDefaultValues(sender As Object, e As FENSALIXDataRowEventArgs) Handles grdSystemValues.CustomDefaultValues
-        Dim DR As Common.FENSALIX_Reference_SystemValueRow = e.Row
+        Dim DR As Common.CCC_Reference_SystemValueRow = e.Row
         DR.IsFixed = True
         DR.IsEditable = False
     End Sub
@@ -110,7 +110,7 @@ Public Class TorbeRelValuesList
     ''' filter.
     ''' </summary>
     Private Sub grdUserValues_CustomDefaultValues(sender As Object, e As FENSALIXDataRowEventArgs) Handles grdUserValues.CustomDefaultValues
-        Dim DR As Common.FENSALIX_Reference_SystemValueRow = e.Row
+        Dim DR As Common.CCC_Reference_SystemValueRow = e.Row
         DR.IsFixed = False
         DR.IsEditable = True
     End Sub

@@ -30,7 +30,7 @@ Public Class FENSALIXWebAPICallLibrary
     End Function
 
     Public Shared Function GetProProductAPIAddress(Product As ProProduct?) As String
-        If Product IsNot Nothing AndAlso Product.HasValue AndAlso Product.Value <> ProProduct.None Then
+        If Product IsNot Nothing AndAlso Product.HasValue AndAlso Product.Value <> ProProduct.Unknown Then
             Dim ReturnValue As String = ProSuiteSettings.GetAPIAddress(Product.Value)
 
             If String.IsNullOrWhiteSpace(ReturnValue) Then

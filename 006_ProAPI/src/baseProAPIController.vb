@@ -196,9 +196,9 @@ Partial Public Class baseProAPIController
                             Dim dateText As String = resultValue.ToString()
                             Dim parsedDate As DateTime = DateTime.MinValue
 
-                            ' Dates are tried first with the current culture, so a value that
-                            ' parses as both date and number is formatted as a date.
-                            If DateTime.TryParse(dateText, parsedDate) Then
+                            ' Dates are tried first with the current culture; a number is never
+                            ' taken for a date ("1200.5" would parse as one).
+                            If Not IsNumeric(dateText) AndAlso DateTime.TryParse(dateText, parsedDate) Then
                                 Dim dateValue As DateTime = DateTime.Parse(resultValue.ToString())
                                 prop.Value = dateValue.ToString(formatText)
                             ElseIf IsNumeric(resultValue.ToString()) Then

@@ -24,11 +24,11 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     End Sub
 
 #Region "Public Interface"
-    Public Shared Sub ProcessOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Public Shared Sub ProcessOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         GetInstance.ProcessOfflineDataSnapshotCore(DataSource)
     End Sub
 
-    Public Shared Function ProcessOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByRef strErrorMessage As String) As Boolean
+    Public Shared Function ProcessOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByRef strErrorMessage As String) As Boolean
         Return GetInstance.ProcessOfflineDataSnapshotCore(DataSource, strErrorMessage)
     End Function
 
@@ -38,7 +38,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' </summary>
     ''' <param name="DataSource"></param>
     ''' <remarks></remarks>
-    Protected Sub RemoveOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Protected Sub RemoveOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         RemoveOfflineDataSnapshot(DataSource, "")
     End Sub
 
@@ -48,7 +48,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' <param name="DataSource">The data source.</param>
     ''' <param name="strErrorMessage">any errors are returned back in the ref parameter <paramref name="strErrorMessage"></paramref>.</param>
     ''' <remarks>This function ensures that any snapshotted data is removed.  It also ensures that any failure of the remove process is captured up and converted to a user frendly message.</remarks>
-    Protected Overridable Sub RemoveOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByRef strErrorMessage As String)
+    Protected Overridable Sub RemoveOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByRef strErrorMessage As String)
         strErrorMessage = Nothing
         Dim strDataSourceCaption As String = DataSource.DataSourceRow.Caption
         Dim strStep As String = ""
@@ -65,18 +65,18 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End Try
     End Sub
 
-    Protected Sub CreateOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Protected Sub CreateOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         CreateOfflineDataSnapshot(DataSource, "")
     End Sub
 
-    Protected Sub CreateOfflineDataSnapshotFromStoredProc(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Protected Sub CreateOfflineDataSnapshotFromStoredProc(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         CreateOfflineDataSnapshotFromStoredProc(DataSource, "")
     End Sub
 
     ''' <summary>
     ''' Runs the data source's own snapshot stored procedure instead of building the table here.
     ''' </summary>
-    Protected Overridable Sub CreateOfflineDataSnapshotFromStoredProc(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByRef strErrorMessage As String)
+    Protected Overridable Sub CreateOfflineDataSnapshotFromStoredProc(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByRef strErrorMessage As String)
         GetInstance.CreateOfflineDataSnapshotFromStoredProcCore(DataSource, strErrorMessage)
     End Sub
 
@@ -86,7 +86,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' <param name="DataSource">The data source.</param>
     ''' <param name="strErrorMessage">any errors are returned back in the ref parameter <paramref name="strErrorMessage"></paramref>.</param>
     ''' <remarks>This function ensures that snapshotted data is created in a seperate database and stores that seperate database reference in a seperate table.  It also ensures that any failure of the create process is captured up and converted to a user frendly message.</remarks>
-    Protected Overridable Sub CreateOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByRef strErrorMessage As String)
+    Protected Overridable Sub CreateOfflineDataSnapshot(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByRef strErrorMessage As String)
         strErrorMessage = Nothing
         Dim strDataSourceCaption As String = DataSource.DataSourceRow.Caption
         Dim strTempTableName As String = DataSource.GetOfflineDBObjectName_TempName
@@ -201,7 +201,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         UpdateOfflineInfo(DataSource, strErrorMessage, UtcNow.Subtract(SnapshotStartTime), snapShotId)
     End Sub
 
-    Public Overloads Sub DeleteAnyExistingOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Public Overloads Sub DeleteAnyExistingOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         DeleteAnyExistingOfflineData(DataSource, CStr(Nothing))
     End Sub
 
@@ -209,7 +209,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' A blank override means the data source's own offline object. The drop runs in a suppressed
     ''' scope so it is not part of any caller transaction.
     ''' </summary>
-    Public Overridable Overloads Sub DeleteAnyExistingOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal DBObjectNameOverride As String)
+    Public Overridable Overloads Sub DeleteAnyExistingOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DBObjectNameOverride As String)
         Dim strDBObjectName As String = DBObjectNameOverride
         If FENSALIXBlankLibrary.IsBlank(strDBObjectName) Then
             strDBObjectName = DataSource.GetOfflineDBObjectName
@@ -223,7 +223,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End Using
     End Sub
 
-    Public Shared Function DoesSnapshotDatabaseTableExist(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet) As Boolean
+    Public Shared Function DoesSnapshotDatabaseTableExist(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet) As Boolean
         Dim strDBObjectName As String = DataSource.GetOfflineDBObjectName
         Dim params As New FENSALIXDataCommandParameters("", CommandType.Text, Nothing, Nothing)
         params.CommandText = "SELECT Count(*) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = @TableName"
@@ -250,11 +250,11 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return blnExists
     End Function
 
-    Public Overloads Sub CreateOfflineDataSnapshot_MakeNewTable(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Public Overloads Sub CreateOfflineDataSnapshot_MakeNewTable(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         CreateOfflineDataSnapshot_MakeNewTable(DataSource, Nothing)
     End Sub
 
-    Public Overridable Overloads Sub CreateOfflineDataSnapshot_MakeNewTable(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal DBObjectNameOverride As String)
+    Public Overridable Overloads Sub CreateOfflineDataSnapshot_MakeNewTable(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DBObjectNameOverride As String)
         Using scopeAsSuppress As New FENSALIXTransactionScope(TransactionScopeOption.Suppress)
             Dim tblOffline As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(DataSource, False)
             Dim params As New FENSALIXDataCommandParameters("", CommandType.Text, "SCHEMA", Nothing)
@@ -266,7 +266,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         AlterSnapshotIDColumn(DataSource, DBObjectNameOverride)
     End Sub
 
-    Public Overridable Overloads Sub CreateOfflineDataSnapshot_MakeColumnsNullable(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal DBObjectNameOverride As String)
+    Public Overridable Overloads Sub CreateOfflineDataSnapshot_MakeColumnsNullable(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DBObjectNameOverride As String)
         Dim strDBObjectName As String = DBObjectNameOverride
         If FENSALIXBlankLibrary.IsBlank(strDBObjectName) Then
             strDBObjectName = DataSource.GetOfflineDBObjectName
@@ -298,7 +298,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End Using
     End Sub
 
-    Public Overridable Sub CreateOfflineDataSnapshot_DropIndexesIfExists(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Public Overridable Sub CreateOfflineDataSnapshot_DropIndexesIfExists(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         Using scopeAsSuppress As New FENSALIXTransactionScope(FENSALIXDatabaseConnectInfoList.GetOfflineDatabaseConnectInfo(DataSource), TransactionScopeOption.Suppress)
             Dim DBOBjectName As String = DataSource.GetOfflineDBObjectName
             Dim params As New FENSALIXDataCommandParameters("", CommandType.Text, "SCHEMA", Nothing)
@@ -318,7 +318,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End Using
     End Sub
 
-    Public Overloads Sub CreateOfflineDataSnapshot_AddIndexes(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal AddPrimaryKeys As Boolean)
+    Public Overloads Sub CreateOfflineDataSnapshot_AddIndexes(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal AddPrimaryKeys As Boolean)
         CreateOfflineDataSnapshot_AddIndexes(DataSource, Nothing, AddPrimaryKeys)
     End Sub
 
@@ -326,7 +326,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' The whole step is wrapped in a Try with an empty Catch, so the calling step never sees a
     ''' failure to add keys or indexes.
     ''' </summary>
-    Public Overridable Overloads Sub CreateOfflineDataSnapshot_AddIndexes(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal DBObjectNameOverride As String, ByVal AddPrimaryKeys As Boolean)
+    Public Overridable Overloads Sub CreateOfflineDataSnapshot_AddIndexes(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DBObjectNameOverride As String, ByVal AddPrimaryKeys As Boolean)
         Try
             Using scopeAsSuppress As New FENSALIXTransactionScope(FENSALIXDatabaseConnectInfoList.GetOfflineDatabaseConnectInfo(DataSource), TransactionScopeOption.Suppress)
                 Dim tblOffline As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(DataSource, False)
@@ -400,7 +400,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return lst.ToArray
     End Function
 
-    Public Overridable Sub AlterSnapshotIDColumn(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal DBObjectNameOverride As String)
+    Public Overridable Sub AlterSnapshotIDColumn(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DBObjectNameOverride As String)
         Using scopeAsSuppress As New FENSALIXTransactionScope(FENSALIXDatabaseConnectInfoList.GetOfflineDatabaseConnectInfo(DataSource), TransactionScopeOption.Suppress)
             Dim strDBObjectName As String = DBObjectNameOverride
             If FENSALIXBlankLibrary.IsBlank(DBObjectNameOverride) Then
@@ -515,11 +515,11 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End Using
     End Sub
 
-    Public Overloads Sub CopyOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal TABLE_NAME_CopyTo As String, ByVal DataSourceID As Global.System.Guid)
+    Public Overloads Sub CopyOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal TABLE_NAME_CopyTo As String, ByVal DataSourceID As Global.System.Guid)
         CopyOfflineData(DataSource, TABLE_NAME_CopyTo, Nothing, DataSourceID)
     End Sub
 
-    Public Overloads Sub CopyOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal SnapshotID As Int32?, ByVal DataSourceID As Global.System.Guid)
+    Public Overloads Sub CopyOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal SnapshotID As Int32?, ByVal DataSourceID As Global.System.Guid)
         CopyOfflineData(DataSource, Nothing, SnapshotID, DataSourceID)
     End Sub
 
@@ -527,7 +527,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' A blank TABLE_NAME_CopyTo copies within the data source's own table. The source is always
     ''' the data source's main offline object, and SnapshotID may be Nothing.
     ''' </summary>
-    Public Overridable Overloads Sub CopyOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal TABLE_NAME_CopyTo As String, ByVal SnapshotID As Int32?, ByVal DataSourceID As Global.System.Guid)
+    Public Overridable Overloads Sub CopyOfflineData(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal TABLE_NAME_CopyTo As String, ByVal SnapshotID As Int32?, ByVal DataSourceID As Global.System.Guid)
         Dim strDBObjectName As String = DataSource.GetOfflineDBObjectName
         Dim tblOffline As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(DataSource, False)
         If FENSALIXBlankLibrary.IsBlank(TABLE_NAME_CopyTo) Then
@@ -563,7 +563,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return DoesTableExist
     End Function
 
-    Public Shared Function GetIsSnapshotOverdue(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet) As Boolean
+    Public Shared Function GetIsSnapshotOverdue(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet) As Boolean
         Dim isOverdue As Boolean
         If Not DoesSnapshotDatabaseTableExist(DataSource) Then
             isOverdue = True
@@ -617,7 +617,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End Set
     End Property
 
-    Private Shared Function IsOfflineInfoOK(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet) As Boolean
+    Private Shared Function IsOfflineInfoOK(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet) As Boolean
         Dim OK As Boolean
 
         Dim tblOfflineInfo As FENSALIX_DataSource_OfflineInfoDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataSource_OfflineInfoDataTable)()
@@ -671,7 +671,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return OK
     End Function
 
-    Private Shared Function IsOfflineInfoUpToDate(ByVal rowSnapShot As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_OfflineInfoRow) As Boolean
+    Private Shared Function IsOfflineInfoUpToDate(ByVal rowSnapShot As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSource_OfflineInfoRow) As Boolean
         FENSALIXCheck.CheckNotNothing(rowSnapShot, "rowSnapShot")
         Dim Valid As Boolean
         ' A MaxAgeOfSnapshot of Nothing or 0 or less turns the age check off, and a row with no
@@ -693,18 +693,18 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return Valid
     End Function
 
-    Public Shared Function IsOfflineDataOKToUse(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet) As Boolean
+    Public Shared Function IsOfflineDataOKToUse(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet) As Boolean
         Return IsOfflineDataOKToUse(DataSource, False)
     End Function
 
-    Public Shared Function IsOnlineDataOKToUse(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet) As Boolean
+    Public Shared Function IsOnlineDataOKToUse(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet) As Boolean
         Dim intAvailableData As Global.EvlaVan.TorbeRel.VallaDor.DataToUse = DataSource.DataSourceRow.DataSourceAvailability.Value
         ' Live data is refused only when offline data is enabled and the data source is
         ' OfflineOnly. With the feature off, live data is always allowed.
         Return Not FENSALIXFeatures.IsOfflineDataEnabled OrElse intAvailableData <> TorbeRel.VallaDor.DataToUse.OfflineOnly
     End Function
 
-    Public Shared Function IsOfflineDataOKToUse(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, _
+    Public Shared Function IsOfflineDataOKToUse(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, _
                                                 ByVal blnCheckDataSourceSupportsOfflineData As Boolean) As Boolean
         If FENSALIXFeatures.IsOfflineDataEnabled Then
             Dim intAvailableData As Global.EvlaVan.TorbeRel.VallaDor.DataToUse = DataSource.DataSourceRow.DataSourceAvailability.Value
@@ -735,7 +735,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' <param name="Report">The report to check</param>
     ''' <returns></returns>
     ''' <remarks>The report passed in in which ShouldUseOfflineData = True and where the DataSource of the report is available offline</remarks>
-    Public Shared Function IsOfflineDataOKToUse(ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet) As Boolean
+    Public Shared Function IsOfflineDataOKToUse(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet) As Boolean
         Return IsOfflineDataOKToUse(Report, False)
     End Function
 
@@ -747,7 +747,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' before saying that offline data isn't OK to use</param>
     ''' <returns>The report is found where ShouldUseOfflineData = True and where the DataSource of the report is available offline</returns>
     ''' <remarks></remarks>
-    Public Shared Function IsOfflineDataOKToUse(ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet, _
+    Public Shared Function IsOfflineDataOKToUse(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet, _
                                                 ByVal blnCheckReportDataSourceSupportsOfflineData As Boolean) As Boolean
         If FENSALIXFeatures.IsOfflineDataEnabled Then
             If Report.Report.Count = 1 AndAlso Report.ReportRow.DataSourceID.HasValue AndAlso Not Report.DataSourceDefinition Is Nothing Then
@@ -764,8 +764,8 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' Sub-reports are named with their main report. The data source shows as "Unknown" when the
     ''' report has none.
     ''' </summary>
-    Private Shared Function BuildValidationMessageForNoOfflineDataAvailable(ByVal OriginalReport As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet, _
-                                                       ByVal Report As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet) As String
+    Private Shared Function BuildValidationMessageForNoOfflineDataAvailable(ByVal OriginalReport As Global.EvlaVan.TorbeRel.VallaDor.CCCReportDataSet, _
+                                                       ByVal Report As Global.EvlaVan.TorbeRel.VallaDor.CCCReportDataSet) As String
         Dim strReportOrMessageForSubOrDrillthroughReport As String = "Report"
         If Report.ReportRow.IsMessage.GetValueOrDefault Then strReportOrMessageForSubOrDrillthroughReport = "Message"
         Dim strReportOrMessageForMainReport As String = "Report"
@@ -789,8 +789,8 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return sb.ToString
     End Function
 
-    Private Shared Function BuildValidationMessageForNoOnlineDataAvailable(ByVal OriginalReport As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet, _
-                                                       ByVal Report As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet) As String
+    Private Shared Function BuildValidationMessageForNoOnlineDataAvailable(ByVal OriginalReport As Global.EvlaVan.TorbeRel.VallaDor.CCCReportDataSet, _
+                                                       ByVal Report As Global.EvlaVan.TorbeRel.VallaDor.CCCReportDataSet) As String
 
         Dim strReportOrMessage As String = "Report"
         If Report.ReportRow.IsMessage.GetValueOrDefault Then strReportOrMessage = "Message"
@@ -822,7 +822,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' Warning messages go back if the user will see different results depending on which snapshot they view from.
     ''' </returns>
     ''' <remarks>The error messages say that if ShouldUseOfflineData = True but the DataSource of the report or the DataSource of a Sub/Drill-through report doesn't allow offline info then the data is not valid and reflect that in the returned broken rules list</remarks>
-    Public Shared Function ValidateReportOrMessageDataToUseIsOK(ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet) As FENSALIXBrokenRulesList
+    Public Shared Function ValidateReportOrMessageDataToUseIsOK(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet) As FENSALIXBrokenRulesList
         Return ValidateReportOrMessageDataToUseIsOK(Nothing, Report)
     End Function
 
@@ -836,7 +836,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' Warning messages go back if the user will see different results depending on which snapshot they view from.
     ''' </returns>
     ''' <remarks>The error messages say that if ShouldUseOfflineData = True but the DataSource of the report or the DataSource of a Sub/Drill-through report doesn't allow offline info then the data is not valid and reflect that in the returned broken rules list</remarks>
-    Private Shared Function ValidateReportOrMessageDataToUseIsOK(ByVal OriginalReport As TorbeRel.VallaDor.FENSALIXReportDataSet, ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet) As FENSALIXBrokenRulesList
+    Private Shared Function ValidateReportOrMessageDataToUseIsOK(ByVal OriginalReport As TorbeRel.VallaDor.CCCReportDataSet, ByVal Report As TorbeRel.VallaDor.CCCReportDataSet) As FENSALIXBrokenRulesList
         ' Returns errors when a report or any of its sub-reports cannot get the data it is set to
         ' use, and warnings for snapshot frequency mismatches in the report builder.
         FENSALIXCheck.CheckNotNothing(Report, "Report")
@@ -934,7 +934,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' This function determines whether the data will actually be returned from the offline data or from the live data when the report is run.</returns>
     ''' <remarks>Offline data can only be used if ShouldUseOfflineData is set to true and the data saved to offline data and is OK.
     ''' The code here checks whether offline data is OK to use.</remarks>
-    Public Shared Function ShouldUseOfflineData(ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet) As Boolean
+    Public Shared Function ShouldUseOfflineData(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet) As Boolean
         Dim blnUseOfflineData As Boolean = False
         Dim drReport As FENSALIX_ReportRow = Report.ReportRow
         If drReport.ReportDataToUse = TorbeRel.VallaDor.ReportDataToUse.UseSnapshottedData Then
@@ -958,7 +958,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     End Function
 
 #Region "Sub Class Overridables"
-    Public Sub ProcessOfflineDataSnapshotCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Public Sub ProcessOfflineDataSnapshotCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         ProcessOfflineDataSnapshotCore(DataSource, "")
     End Sub
 
@@ -980,7 +980,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' In the new code path this always returns True, and strErrorMessage is left alone. Any error
     ''' is recorded only in the offline info rows.
     ''' </summary>
-    Public Overridable Function ProcessOfflineDataSnapshotCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByRef strErrorMessage As String) As Boolean
+    Public Overridable Function ProcessOfflineDataSnapshotCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByRef strErrorMessage As String) As Boolean
         If GetUseNewOfflineCode() Then
             OfflineDoSnapshot(DataSource, True)
             Return True
@@ -1021,7 +1021,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return False
     End Function
 
-    Public Overridable Sub CreateOfflineDataSnapshotFromStoredProcCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByRef strErrorMessage As String)
+    Public Overridable Sub CreateOfflineDataSnapshotFromStoredProcCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByRef strErrorMessage As String)
         strErrorMessage = Nothing
         Dim strDataSourceCaption As String = DataSource.DataSourceRow.Caption
         Dim strStep As String = "creating snapshotted data snapshot"
@@ -1040,7 +1040,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' The procedure named on the data source is run against the offline database with the
     ''' long-operation timeout, outside any ambient transaction.
     ''' </summary>
-    Public Overridable Sub ExecuteOfflineDataSnapshotFromStoredProcCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet)
+    Public Overridable Sub ExecuteOfflineDataSnapshotFromStoredProcCore(ByVal DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet)
         With DataSource.DataSourceRow
             Using scopeAsSuppress As New FENSALIXTransactionScope(FENSALIXDatabaseConnectInfoList.GetOfflineDatabaseConnectInfo(DataSource), TransactionScopeOption.Suppress)
                 Dim params As New FENSALIXDataCommandParameters(.SnapshotStoredProcedureName, CommandType.StoredProcedure, "SCHEMA", Nothing)
@@ -1058,7 +1058,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return False
     End Function
 
-    Public Overridable Sub BuildSQLForCreatingOfflineData_UpdateView(ByVal Datatable As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataTable, ByVal view As FENSALIXDataViewDataSet)
+    Public Overridable Sub BuildSQLForCreatingOfflineData_UpdateView(ByVal Datatable As Global.EvlaVan.TorbeRel.VallaDor.CCCDataTable, ByVal view As FENSALIXDataViewDataSet)
         ' For sub-classing
     End Sub
 
@@ -1086,7 +1086,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End If
     End Sub
 
-    Public Shared Sub AddOrRemoveFilterOnSnapshotIDAsAppropriate(ByVal UseOfflineData As Boolean, ByVal DataSource As TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal DataView As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet)
+    Public Shared Sub AddOrRemoveFilterOnSnapshotIDAsAppropriate(ByVal UseOfflineData As Boolean, ByVal DataSource As TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DataView As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet)
         If DataSource.FindByColumnName(TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName) IsNot Nothing Then
             If UseOfflineData Then
                 Dim drCol As TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow = DataView.Columns.EnsureColumnIsSelected(False, False, TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName)
@@ -1113,7 +1113,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End If
     End Sub
 
-    Public Shared Sub AddOrRemoveFilterOnSnapshotIDAsAppropriate(ByVal UseOfflineData As Boolean, ByVal DataSource As TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal DataView As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal SnapshotID As Object)
+    Public Shared Sub AddOrRemoveFilterOnSnapshotIDAsAppropriate(ByVal UseOfflineData As Boolean, ByVal DataSource As TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DataView As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal SnapshotID As Object)
         If DataSource.FindByColumnName(TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName) IsNot Nothing Then
             If UseOfflineData Then
                 Dim drCol As TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow = DataView.Columns.EnsureColumnIsSelected(False, False, TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName)
@@ -1175,7 +1175,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return SnapshotID
     End Function
 
-    Public Shared Function GetSnapshotIDsFromFilters(ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet, _
+    Public Shared Function GetSnapshotIDsFromFilters(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet, _
                                                   ByVal UserViewForReport As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, _
                                                   ByVal UserViewForReportDatasource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet) As String
         Dim SnapshotID As String = ""
@@ -1226,7 +1226,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' The hidden filters on both views and the report are always removed before deciding whether
     ''' to add one back.
     ''' </summary>
-    Public Shared Sub AddHiddenSnapshotIDFilter(ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet, _
+    Public Shared Sub AddHiddenSnapshotIDFilter(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet, _
                                                 ByVal UserViewForReport As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, _
                                                 ByVal UserViewForReportDatasource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet)
 
@@ -1278,7 +1278,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End If
     End Sub
 
-    Public Shared Function HasAnySnapshotIDFilters(ByVal Report As TorbeRel.VallaDor.FENSALIXReportDataSet, _
+    Public Shared Function HasAnySnapshotIDFilters(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet, _
                                                         ByVal UserViewForReport As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, _
                                                         ByVal UserViewForReportDatasource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet) As Boolean
         Dim SnapshotIDFromFilters As String = GetSnapshotIDsFromCriteria(UserViewForReport, UserViewForReportDatasource)
@@ -1304,13 +1304,13 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End If
     End Sub
 
-    Public Shared Sub RemoveHiddenSnapshotIDFilter(ByVal Report As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet)
+    Public Shared Sub RemoveHiddenSnapshotIDFilter(ByVal Report As Global.EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
         If Report IsNot Nothing Then
             RemoveHiddenSnapshotIDFilter(CType(Report.Filters, Global.EvlaVan.TorbeRel.VallaDor.baseFENSALIX_DataView_FilterExpressionDataTable))
         End If
     End Sub
 
-    Private Shared Sub RemoveHiddenSnapshotIDFilter(ByVal Filters As Global.EvlaVan.TorbeRel.VallaDor.baseFENSALIX_DataView_FilterExpressionDataTable)
+    Private Shared Sub RemoveHiddenSnapshotIDFilter(ByVal Filters As Global.EvlaVan.TorbeRel.VallaDor.baseCCC_DataView_FilterExpressionDataTable)
         ' Only fixed, non-editable filters, the ones this class adds, are removed. SnapshotID
         ' filters the user typed in stay. ToArray is taken before deleting so the rows are not
         ' changed while being enumerated.
@@ -1372,7 +1372,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' FromLive copies from the live source. Otherwise the manual snapshot copies the current
     ''' nightly rows.
     ''' </summary>
-    Public Overridable Sub OfflineDoManualSnapshot(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal FromLive As Boolean, ByVal ManualSnapshotName As String, ByVal ManualSnapshotDesc As String)
+    Public Overridable Sub OfflineDoManualSnapshot(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal FromLive As Boolean, ByVal ManualSnapshotName As String, ByVal ManualSnapshotDesc As String)
         Dim t As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(ds, False)
         Dim uProps As FENSALIXUserProps = ds.UserProps
         Dim SnapshotStartTime As DateTime = UtcNow
@@ -1402,7 +1402,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End Try
     End Sub
 
-    Public Overridable Sub OfflineDoSnapshot(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal AllowProcessHistoricSnapshots As Boolean)
+    Public Overridable Sub OfflineDoSnapshot(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal AllowProcessHistoricSnapshots As Boolean)
         Dim SnapshotStartTime As DateTime = UtcNow
         Dim NightlySnapshotID As Int32 = 0
         Try
@@ -1471,7 +1471,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         OfflineSummaryUpdateInfo(t, view, SnapshotID)
     End Sub
 
-    Public Overridable Sub OfflineUpdateInfo(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal ErrorMessage As String, ByVal TimeTaken As TimeSpan, ByVal SnapshotID As Int32, Optional ByVal ManualSnapshotName As String = Nothing, Optional ByVal ManualSnapshotDesc As String = Nothing, Optional ByVal IsInitialCall As Boolean = False)
+    Public Overridable Sub OfflineUpdateInfo(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal ErrorMessage As String, ByVal TimeTaken As TimeSpan, ByVal SnapshotID As Int32, Optional ByVal ManualSnapshotName As String = Nothing, Optional ByVal ManualSnapshotDesc As String = Nothing, Optional ByVal IsInitialCall As Boolean = False)
         Dim tblOfflineInfo As FENSALIX_DataSource_OfflineInfoDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataSource_OfflineInfoDataTable)(Me)
         tblOfflineInfo.UserProps = ds.UserProps
         Dim oflinfo As FENSALIX_DataSource_OfflineInfoRow = tblOfflineInfo.NewRow()
@@ -1530,7 +1530,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' <summary>
     ''' Deletes only the info row for this snapshot ID and data source.
     ''' </summary>
-    Public Overridable Sub OfflineRemoveInfo(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet, ByVal SnapshotID As Int32)
+    Public Overridable Sub OfflineRemoveInfo(ByVal ds As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal SnapshotID As Int32)
         Dim tblOfflineInfo As FENSALIX_DataSource_OfflineInfoDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataSource_OfflineInfoDataTable)(Me)
         tblOfflineInfo.UserProps = ds.UserProps
         Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblOfflineInfo)
@@ -2017,7 +2017,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     ''' Maps SQL Server type names to CLR type names. Several SQL types share one CLR name, which is
     ''' why GetDBColumnType uses this list directly only when exactly one entry matches.
     ''' </summary>
-    Public Overridable Function GetDBColumnTypes() As System.Collections.Generic.List(Of Global.EvlaVan.TorbeRel.VallaDor.FENSALIXColumnTypeMapping)
+    Public Overridable Function GetDBColumnTypes() As System.Collections.Generic.List(Of Global.EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXColumnTypeMapping)
         Dim ColumnTypes As List(Of FENSALIXColumnTypeMapping) = New List(Of FENSALIXColumnTypeMapping)
         ColumnTypes.Add(New FENSALIXColumnTypeMapping("varbinary", "System.Byte()"))
         ColumnTypes.Add(New FENSALIXColumnTypeMapping("binary", "System.Byte()"))
@@ -2053,12 +2053,12 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Return ColumnTypes
     End Function
 
-    Public Overridable Function GetDBColumnDefaultValue(ByVal DSC As TorbeRel.VallaDor.FENSALIX_DataSource_ColumnRow) As String
+    Public Overridable Function GetDBColumnDefaultValue(ByVal DSC As TorbeRel.VallaDor.CCC_DataSource_ColumnRow) As String
         'empty string means use the normal default for the type
         Return ""
     End Function
 
-    Public Overridable Function GetDBColumnType(ByVal DSC As TorbeRel.VallaDor.FENSALIX_DataSource_ColumnRow, ByVal DS As TorbeRel.VallaDor.FENSALIX_DataSourceRow, ByVal IsAggregatedValue As Boolean) As String
+    Public Overridable Function GetDBColumnType(ByVal DSC As TorbeRel.VallaDor.CCC_DataSource_ColumnRow, ByVal DS As TorbeRel.VallaDor.FENSALIX_DataSourceRow, ByVal IsAggregatedValue As Boolean) As String
         Dim UserProps As TorbeRel.VallaDor.FENSALIXUserProps = DSC.Table.UserProps
 
         Dim strColumnType As String = ""

@@ -13,7 +13,7 @@ Namespace My
 
                 '*****Required for BrivaBexLibrary.InitialiseApplication in .NET 2.0
 
-                BrivaBex.BrivaBexLibrary.ApplicationStartup = VallaDor.CCCObjectFactory.CreateObject(Of DeploymentApplicationStartup)()
+                BrivaBex.BrivaBexLibrary.ApplicationStartup = VallaDor.FENSALIXObjectFactory.CreateObject(Of DeploymentApplicationStartup)()
 
                 Dim currAssembly As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()
                 BrivaBex.BrivaBexLibrary.InitialiseApplication(Me, currAssembly, currAssembly)
@@ -21,7 +21,7 @@ Namespace My
             Catch ex As Exception
                 ' Any startup failure is shown, then the event is cancelled so the application
                 ' exits without creating the main form.
-                BrivaBex.CCCMessagePresentation.ShowMessage(ex.Message, "Exiting Setup", Nothing, Nothing, BrivaBex.MessageIconType.None, BrivaBex.MessageType.OK)
+                BrivaBex.FENSALIXMessagePresentation.ShowMessage(ex.Message, "Exiting Setup", Nothing, Nothing, BrivaBex.MessageIconType.NoIconMessage, BrivaBex.MessageType.DialogMessage)
                 e.Cancel = True
                 ' The splash screen is hidden only if one exists, so it does not stay open after
                 ' the cancel.

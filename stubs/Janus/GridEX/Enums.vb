@@ -1,0 +1,281 @@
+' Stands in for the Janus WinForms controls (not served): the enumerations of Janus.Windows.GridEX that the callers name.
+Namespace Windows.GridEX
+
+    Public Enum AggregateFunction
+        [Average]
+        [Count]
+        [Max]
+        [Min]
+        [None]
+        [StdDev]
+        [Sum]
+    End Enum
+
+    Public Enum AlphaMode
+        [Opaque]
+        [UseAlpha]
+    End Enum
+
+    Public Enum Appearance
+        [Flat]
+        [FlatBorderless]
+    End Enum
+
+    Public Enum BackgroundGradientMode
+        [Horizontal]
+        [None]
+        [Vertical]
+    End Enum
+
+    Public Enum BackgroundImageDrawMode
+        [Stretch]
+    End Enum
+
+    Public Enum BorderStyle
+        [FixedSingle]
+        [Flat]
+        [None]
+    End Enum
+
+    Public Enum BoundMode
+        [Bound]
+        [Unbound]
+    End Enum
+
+    Public Enum ButtonAppearance
+        [Classic]
+        [Cool]
+        [Cursor]
+        [Regular]
+        [Standard]
+        [XP]
+    End Enum
+
+    Public Enum ButtonStyle
+        [NoButton]
+        [ThreeStateButton]
+        [ButtonCell]
+        [Ellipsis]
+    End Enum
+
+    Public Enum CellSelectionMode
+        [SingleCell]
+    End Enum
+
+    Public Enum CellToolTip
+        [DataValue]
+        [UseToolTipText]
+    End Enum
+
+    Public Enum ColumnBoundMode
+        [Bound]
+        [Unbound]
+    End Enum
+
+    Public Enum ColumnType
+        [Text]
+        [CheckBox]
+        [Image]
+        [ImageAndText]
+        [Link]
+    End Enum
+
+    Public Enum ComboStyle
+        [Combo]
+        [DropDownList]
+    End Enum
+
+    Public Enum ConditionOperator
+        [BeginsWith]
+        [Contains]
+        [Equal]
+        [IsNull]
+        [NotEqual]
+        [NotIsNull]
+        [NotIsOneOf]
+        [GreaterThan]
+        [GreaterThanOrEqualTo]
+        [LessThan]
+        [LessThanOrEqualTo]
+        [Between]
+        [NotBetween]
+        [NotContains]
+        [EndsWith]
+        [Like]
+        [IsEmpty]
+        [NotIsEmpty]
+        [IsOneOf]
+    End Enum
+
+    Public Enum ControlThemedAreas
+        [ButtonsChevronDown]
+        [ButtonsChevronUp]
+        [ButtonsRegularDown]
+        [ListBox]
+    End Enum
+
+    Public Enum CustomGroupType
+        [ComposedColumns]
+        [Condition]
+        [ConditionalGroupRows]
+    End Enum
+
+    Public Enum EditMode
+        [EditOff]
+        [EditOn]
+    End Enum
+
+    Public Enum EditType
+        [NoEdit]
+        [TextBox]
+        [Combo]
+        [Custom]
+        [DropDownList]
+    End Enum
+
+    Public Enum EnterKeyBehavior
+        [MoveToNewCellOrBeginEdit]
+        [TabToNextCell]
+    End Enum
+
+    Public Enum FocusCellDisplayMode
+        [UseFormatStyle]
+        [UseSelectedFormatStyle]
+        [UseSelectedFormatting]
+    End Enum
+
+    Public Enum FocusStyle
+        [Solid]
+    End Enum
+
+    Public Enum FormatMode
+        [UseStringFormat]
+    End Enum
+
+    Public Enum GridArea
+        [Cell]
+        [ColumnHeader]
+        [ColumnHeaders]
+        [ColumnHeadersActive]
+        [Nowhere]
+        [Ungrid]
+        [RowHeader]
+    End Enum
+
+    Public Enum GridLineStyle
+        [Solid]
+    End Enum
+
+    Public Enum HideSelection
+        [Highlight]
+        [HighlightInactive]
+        [None]
+    End Enum
+
+    Public Enum HoverMode
+        [Highlight]
+    End Enum
+
+    Public Enum ImageHorizontalAlignment
+        [Center]
+        [Far]
+    End Enum
+
+    Public Enum InheritableBoolean
+        [Default]
+        [True]
+        [False]
+    End Enum
+
+    Public Enum LogicalOperator
+        [And]
+        [Or]
+    End Enum
+
+    Public Enum NewRowPosition
+        [BottomRow]
+    End Enum
+
+    Public Enum NumericEditNullBehavior
+        [AllowDBNull]
+        [SetToMinimumValue]
+        [SetValueToMinValue]
+        [SetZeroIfNothing]
+    End Enum
+
+    Public Enum NumericEditValueType
+        [Int32]
+    End Enum
+
+    Public Enum RowType
+        [ColumnHeader]
+        [Record]
+        [TotalRow]
+        [NewRecord]
+        [GroupHeader]
+        [GroupFooter]
+    End Enum
+
+    Public Enum ScrollBars
+        [Vertical]
+    End Enum
+
+    Public Enum SelectionMode
+        [MultipleSelection]
+        [SingleSelection]
+    End Enum
+
+    Public Enum SortOrder
+        [None]
+        [Ascending]
+        [Descending]
+    End Enum
+
+    Public Enum TextAlignment
+        [Center]
+        [Far]
+        [Near]
+    End Enum
+
+    Public Enum ThemedArea
+        [Buttons]
+        [Cards]
+        [CheckBoxes]
+        [ControlBorder]
+        [EditControls]
+        [FilterBar]
+        [GroupByBox]
+        [GroupRows]
+        [Headers]
+        [Headings]
+        [None]
+        [ScrollBars]
+        [TreeGliphs]
+    End Enum
+
+    Public Enum TriState
+        [Empty]
+        [True]
+        [False]
+    End Enum
+
+    Public Enum UpdateMode
+        [CellUpdate]
+    End Enum
+
+    Public Enum VisualStyle
+        [Office2003]
+        [Office2007]
+    End Enum
+
+    Public Enum GroupInterval
+        [Default]
+        [Value]
+        [Text]
+        [Date]
+        [Month]
+        [Year]
+        [Alphabetical]
+    End Enum
+
+End Namespace

@@ -1,0 +1,911 @@
+' Stands in for the Janus WinForms controls (not served): the GridEX grid, written on a DataGridView.
+' It binds its DataSource/DataMember through a private DataView, shows the columns of its RootTable,
+' sorts by the RootTable's groups and sort keys, filters by its FilterCondition and edits rows in place.
+' Group rows, card view and hierarchies are not drawn: grouped columns only sort the rows.
+Namespace Windows.GridEX
+
+    Public Delegate Sub RowLoadEventHandler(sender As Object, e As RowLoadEventArgs)
+
+    Public Class GridEX
+        Inherits DataGridView
+
+        Private m_RootTable As GridEXTable
+        Private m_DataSource As Object
+        Private m_DataMember As String = ""
+        Private m_View As DataView
+        Private m_BaseFilter As String = ""
+        Private m_UnboundTable As DataTable
+        Private m_Binding As Boolean
+        Private m_SelectedItems As GridEXSelectedItemCollection
+        Private ReadOnly m_RowCache As New Dictionary(Of Integer, GridEXRow)
+        Private m_AllowEdit As InheritableBoolean = InheritableBoolean.True
+        Private m_AllowAddNew As InheritableBoolean = InheritableBoolean.False
+        Private m_AllowDelete As InheritableBoolean = InheritableBoolean.False
+        Private m_SelectionMode As SelectionMode = SelectionMode.SingleSelection
+        Private m_RowHeaders As InheritableBoolean = InheritableBoolean.False
+        Private m_ColumnHeaders As InheritableBoolean = InheritableBoolean.True
+        Private m_BorderStyle As BorderStyle = BorderStyle.FixedSingle
+
+        Public Event FormattingRow As RowLoadEventHandler
+        Public Event LoadingRow As RowLoadEventHandler
+        Public Event CellUpdated As ColumnActionEventHandler
+        Public Event UpdatingCell As UpdatingCellEventHandler
+        Public Event CellEdited As ColumnActionEventHandler
+        Public Event EditingCell As EditingCellEventHandler
+        Public Event ColumnButtonClick As ColumnActionEventHandler
+        Public Event ColumnHeaderClick As ColumnActionEventHandler
+        Public Event RowDoubleClick As RowActionEventHandler
+        Public Event SizingColumn As SizingColumnEventHandler
+        Public Event RowCheckStateChanging As RowCheckStateChangingEventHandler
+        Public Event RowCheckStateChanged As RowCheckStateChangeEventHandler
+        Public Event RowExpanded As RowActionEventHandler
+        Public Event RowCollapsed As RowActionEventHandler
+        Public Event InitCustomEdit As InitCustomEditEventHandler
+        Public Event EndCustomEdit As EndCustomEditEventHandler
+        Public Event FetchCellToolTipText As FetchCellToolTipTextEventHandler
+        Public Event DrawGridArea As DrawGridAreaEventHandler
+
+        Public Sub New()
+            MyBase.New()
+            Me.AutoGenerateColumns = False
+            Me.AllowUserToAddRows = False
+            Me.AllowUserToDeleteRows = False
+            Me.AllowUserToResizeRows = False
+            Me.MultiSelect = False
+            MyBase.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            MyBase.RowHeadersVisible = False
+            Me.BackgroundColor = SystemColors.Window
+            Me.EditMode = EditMode.EditOn
+        End Sub
+
+#Region "Tables and binding"
+
+        <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
+        Public Property RootTable As GridEXTable
+            Get
+                If m_RootTable Is Nothing Then m_RootTable = New GridEXTable()
+                If m_RootTable.GridEX Is Nothing Then m_RootTable.AttachTo(Me)
+                Return m_RootTable
+            End Get
+            Set(value As GridEXTable)
+                m_RootTable = value
+                If value IsNot Nothing Then value.AttachTo(Me)
+                Me.BuildColumns()
+            End Set
+        End Property
+
+        Public Property DesignTimeLayout As GridEXLayout
+        Public Property BoundMode As BoundMode = BoundMode.Bound
+        Public Property Hierarchical As Boolean
+        Public Property SettingsKey As String
+
+        Public Shadows Property DataSource As Object
+            Get
+                Return m_DataSource
+            End Get
+            Set(value As Object)
+                m_DataSource = value
+                Me.Bind()
+            End Set
+        End Property
+
+        Public Shadows Property DataMember As String
+            Get
+                Return m_DataMember
+            End Get
+            Set(value As String)
+                m_DataMember = If(value, "")
+                Me.Bind()
+            End Set
+        End Property
+
+        Public Sub SetDataBinding(dataSource As Object, dataMember As String)
+            m_DataSource = dataSource
+            m_DataMember = If(dataMember, "")
+            Me.Bind()
+        End Sub
+
+        ''' <summary>Creates one column per field of the bound list, replacing the RootTable's columns.</summary>
+        Public Sub RetrieveStructure()
+            Dim list = Me.ResolveList()
+            Me.RootTable.Columns.ClearSilently()
+            If list Is Nothing Then Return
+            For Each p As PropertyDescriptor In ListBindingHelper.GetListItemProperties(list)
+                If GetType(IList).IsAssignableFrom(p.PropertyType) Then Continue For
+                Dim c As New GridEXColumn(p.Name) With {.DataMember = p.Name, .Caption = p.DisplayName, .Type = p.PropertyType}
+                If p.PropertyType Is GetType(Boolean) Then c.ColumnType = ColumnType.CheckBox
+                Me.RootTable.Columns.AddSilently(c)
+            Next
+            Me.BuildColumns()
+        End Sub
+
+        Private Function ResolveList() As IList
+            If m_DataSource Is Nothing Then Return Nothing
+            Try
+                Return TryCast(ListBindingHelper.GetList(m_DataSource, m_DataMember), IList)
+            Catch ex As ArgumentException
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>The DataView the grid shows, or Nothing when it is bound to another kind of list.</summary>
+        Friend ReadOnly Property View As DataView
+            Get
+                Return m_View
+            End Get
+        End Property
+
+        Private Sub Bind()
+            If m_Binding Then Return
+            m_Binding = True
+            Try
+                m_RowCache.Clear()
+                Dim list = Me.ResolveList()
+                m_View = Nothing
+                m_BaseFilter = ""
+                Dim source As Object = list
+                Dim dv = TryCast(list, DataView)
+                If dv IsNot Nothing Then
+                    m_BaseFilter = dv.RowFilter
+                    m_View = New DataView(dv.Table, dv.RowFilter, dv.Sort, dv.RowStateFilter)
+                    m_View.AllowNew = dv.AllowNew
+                    source = m_View
+                ElseIf TypeOf list Is IBindingList AndAlso m_DataSource IsNot Nothing AndAlso TypeOf m_DataSource Is BindingSource Then
+                    source = m_DataSource
+                End If
+                If list IsNot Nothing AndAlso Me.RootTable.Columns.Count = 0 Then Me.RetrieveStructure()
+                MyBase.DataSource = Nothing
+                Me.BuildColumns()
+                If source IsNot Nothing Then
+                    Me.ApplyViewSettingsCore()
+                    MyBase.DataSource = source
+                End If
+            Finally
+                m_Binding = False
+            End Try
+        End Sub
+
+        ''' <summary>Rebuilds the DataGridView columns from RootTable.Columns.</summary>
+        Friend Sub BuildColumns()
+            If m_RootTable Is Nothing Then Return
+            m_RowCache.Clear()
+            MyBase.Columns.Clear()
+            Dim ordered = m_RootTable.Columns.Cast(Of GridEXColumn)().OrderBy(Function(c) c.Position).ToList()
+            Dim itemProps As PropertyDescriptorCollection = Nothing
+            Dim list = If(m_UnboundTable Is Nothing, Me.ResolveList(), Nothing)
+            If list IsNot Nothing Then itemProps = ListBindingHelper.GetListItemProperties(list)
+            For Each c In ordered
+                Dim dc As DataGridViewColumn
+                Dim isBool = c.ColumnType = ColumnType.CheckBox OrElse (c.Type Is GetType(Boolean))
+                If itemProps IsNot Nothing AndAlso c.Type Is Nothing Then
+                    Dim p = itemProps.Find(If(c.DataMember, c.Key), True)
+                    If p IsNot Nothing Then c.Type = p.PropertyType : isBool = isBool OrElse p.PropertyType Is GetType(Boolean)
+                End If
+                If c.ColumnType = ColumnType.Image Then
+                    dc = New DataGridViewImageColumn()
+                ElseIf isBool Then
+                    dc = New DataGridViewCheckBoxColumn() With {.ThreeState = False}
+                ElseIf c.HasValueList AndAlso c.ValueList.Count > 0 Then
+                    Dim cc As New DataGridViewComboBoxColumn() With {.DisplayMember = "Text", .ValueMember = "Value", .DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing}
+                    For Each v As GridEXValueListItem In c.ValueList
+                        cc.Items.Add(v)
+                    Next
+                    dc = cc
+                Else
+                    dc = New DataGridViewTextBoxColumn()
+                End If
+                dc.Name = c.Key
+                If c.BoundMode = ColumnBoundMode.Bound AndAlso m_UnboundTable Is Nothing Then
+                    dc.DataPropertyName = If(String.IsNullOrEmpty(c.DataMember), c.Key, c.DataMember)
+                ElseIf m_UnboundTable IsNot Nothing Then
+                    dc.DataPropertyName = c.Key
+                End If
+                c.ApplyTo(dc)
+                dc.Tag = c
+                MyBase.Columns.Add(dc)
+            Next
+            Me.ApplyEditSettings()
+        End Sub
+
+        Friend Function DgvColumnOf(column As GridEXColumn) As DataGridViewColumn
+            For Each dc As DataGridViewColumn In MyBase.Columns
+                If dc.Tag Is column Then Return dc
+            Next
+            Return Nothing
+        End Function
+
+        Friend Function ColumnOf(dc As DataGridViewColumn) As GridEXColumn
+            If dc Is Nothing Then Return Nothing
+            Return TryCast(dc.Tag, GridEXColumn)
+        End Function
+
+        ''' <summary>Applies the RootTable's groups, sort keys and filter to the bound view.</summary>
+        Friend Sub ApplyViewSettings()
+            If m_Binding Then Return
+            m_RowCache.Clear()
+            Me.ApplyViewSettingsCore()
+            Me.Invalidate()
+        End Sub
+
+        Private Sub ApplyViewSettingsCore()
+            If m_View Is Nothing OrElse m_RootTable Is Nothing Then Return
+            Dim parts As New List(Of String)
+            For Each g As GridEXGroup In m_RootTable.Groups
+                If g.Column IsNot Nothing Then parts.Add(SortPart(g.Column, g.SortOrder))
+            Next
+            For Each k As GridEXSortKey In m_RootTable.SortKeys
+                If k.Column IsNot Nothing Then parts.Add(SortPart(k.Column, k.SortOrder))
+            Next
+            Dim sortText = String.Join(", ", parts.Where(Function(p) p IsNot Nothing).ToArray())
+            Try
+                m_View.Sort = sortText
+            Catch ex As Exception
+                m_View.Sort = ""
+            End Try
+            Dim filter = m_BaseFilter
+            If m_RootTable.FilterCondition IsNot Nothing Then
+                Dim f = m_RootTable.FilterCondition.ToRowFilter(m_RootTable)
+                If f <> "" Then filter = If(filter = "", f, "(" & filter & ") AND (" & f & ")")
+            End If
+            Try
+                m_View.RowFilter = filter
+            Catch ex As Exception
+                m_View.RowFilter = m_BaseFilter
+            End Try
+        End Sub
+
+        Private Function SortPart(c As GridEXColumn, order As SortOrder) As String
+            Dim name = If(String.IsNullOrEmpty(c.DataMember), c.Key, c.DataMember)
+            If m_View Is Nothing OrElse Not m_View.Table.Columns.Contains(name) Then Return Nothing
+            Return "[" & name & "]" & If(order = SortOrder.Descending, " DESC", " ASC")
+        End Function
+
+        Public Sub Refetch()
+            m_RowCache.Clear()
+            If m_View IsNot Nothing Then Me.ApplyViewSettings()
+            Me.Invalidate()
+        End Sub
+
+        ''' <summary>Commits the row being edited to the data source.</summary>
+        Public Function UpdateData() As Boolean
+            If Me.IsCurrentCellInEditMode Then Me.EndEdit()
+            If MyBase.DataSource IsNot Nothing AndAlso Me.BindingContext IsNot Nothing Then
+                Dim cm = TryCast(Me.BindingContext(MyBase.DataSource), CurrencyManager)
+                If cm IsNot Nothing Then cm.EndCurrentEdit()
+            End If
+            Return True
+        End Function
+
+        ''' <summary>Unbound mode: adds a row holding the given values, one per column in order.</summary>
+        Public Function AddItem(ParamArray values As Object()) As GridEXRow
+            If values IsNot Nothing AndAlso values.Length = 1 AndAlso TypeOf values(0) Is Object() Then values = DirectCast(values(0), Object())
+            If m_UnboundTable Is Nothing Then
+                m_UnboundTable = New DataTable("Unbound")
+                For Each c As GridEXColumn In Me.RootTable.Columns
+                    m_UnboundTable.Columns.Add(c.Key, GetType(Object))
+                Next
+                m_DataSource = m_UnboundTable
+                m_DataMember = ""
+                Me.BuildColumns()
+                m_View = New DataView(m_UnboundTable)
+                MyBase.DataSource = m_View
+            End If
+            Dim r = m_UnboundTable.NewRow()
+            For i = 0 To Math.Min(values.Length, m_UnboundTable.Columns.Count) - 1
+                r(i) = If(values(i), DBNull.Value)
+            Next
+            m_UnboundTable.Rows.Add(r)
+            Return Me.GetRow(MyBase.Rows.Count - 1)
+        End Function
+
+        Public Sub ClearItems()
+            If m_UnboundTable IsNot Nothing Then m_UnboundTable.Rows.Clear()
+            m_RowCache.Clear()
+        End Sub
+
+#End Region
+
+#Region "Settings"
+
+        Public Property AllowEdit As InheritableBoolean
+            Get
+                Return m_AllowEdit
+            End Get
+            Set(value As InheritableBoolean)
+                m_AllowEdit = value
+                Me.ApplyEditSettings()
+            End Set
+        End Property
+
+        Public Property AllowAddNew As InheritableBoolean
+            Get
+                Return m_AllowAddNew
+            End Get
+            Set(value As InheritableBoolean)
+                m_AllowAddNew = value
+                Me.ApplyEditSettings()
+            End Set
+        End Property
+
+        Public Property AllowDelete As InheritableBoolean
+            Get
+                Return m_AllowDelete
+            End Get
+            Set(value As InheritableBoolean)
+                m_AllowDelete = value
+                Me.ApplyEditSettings()
+            End Set
+        End Property
+
+        Private Sub ApplyEditSettings()
+            MyBase.ReadOnly = (m_AllowEdit = InheritableBoolean.False)
+            If Not MyBase.ReadOnly Then
+                For Each dc As DataGridViewColumn In MyBase.Columns
+                    Dim c = ColumnOf(dc)
+                    If c IsNot Nothing Then dc.ReadOnly = c.IsReadOnly
+                Next
+            End If
+            Me.AllowUserToAddRows = (m_AllowAddNew = InheritableBoolean.True) AndAlso (m_View Is Nothing OrElse m_View.AllowNew)
+            Me.AllowUserToDeleteRows = (m_AllowDelete = InheritableBoolean.True)
+        End Sub
+
+        Public Shadows Property SelectionMode As SelectionMode
+            Get
+                Return m_SelectionMode
+            End Get
+            Set(value As SelectionMode)
+                m_SelectionMode = value
+                Me.MultiSelect = (value = SelectionMode.MultipleSelection)
+            End Set
+        End Property
+
+        Public Property RowHeaders As InheritableBoolean
+            Get
+                Return m_RowHeaders
+            End Get
+            Set(value As InheritableBoolean)
+                m_RowHeaders = value
+                MyBase.RowHeadersVisible = (value = InheritableBoolean.True)
+            End Set
+        End Property
+
+        Public Property ColumnHeaders As InheritableBoolean
+            Get
+                Return m_ColumnHeaders
+            End Get
+            Set(value As InheritableBoolean)
+                m_ColumnHeaders = value
+                MyBase.ColumnHeadersVisible = (value <> InheritableBoolean.False)
+            End Set
+        End Property
+
+        Public Shadows Property BorderStyle As BorderStyle
+            Get
+                Return m_BorderStyle
+            End Get
+            Set(value As BorderStyle)
+                m_BorderStyle = value
+                MyBase.BorderStyle = If(value = BorderStyle.None, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+            End Set
+        End Property
+
+        Public Shadows Property EditMode As EditMode
+            Get
+                Return If(MyBase.EditMode = DataGridViewEditMode.EditProgrammatically, EditMode.EditOff, EditMode.EditOn)
+            End Get
+            Set(value As EditMode)
+                MyBase.EditMode = If(value = EditMode.EditOff, DataGridViewEditMode.EditProgrammatically, DataGridViewEditMode.EditOnKeystrokeOrF2)
+            End Set
+        End Property
+
+        Public Property ColumnAutoResize As Boolean
+            Get
+                Return Me.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+            End Get
+            Set(value As Boolean)
+                Me.AutoSizeColumnsMode = If(value, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
+            End Set
+        End Property
+
+        Public Property AutomaticSort As Boolean = True
+        Public Property AlternatingColors As Boolean
+        Public Property GroupByBoxVisible As Boolean
+        Public Property ExpandableGroups As InheritableBoolean
+        Public Property AcceptsEscape As Boolean
+        Public Property AllowCardSizing As Boolean
+        Public Property AllowColumnDrag As Boolean
+        Public Property AutoEdit As Boolean
+        Public Property BackgroundImageDrawMode As BackgroundImageDrawMode
+        Public Property CellSelectionMode As CellSelectionMode
+        Public Property FocusCellDisplayMode As FocusCellDisplayMode
+        Public Property FocusStyle As FocusStyle
+        Public Property HideSelection As HideSelection
+        Public Property NewRowPosition As NewRowPosition
+        Public Shadows Property ScrollBars As ScrollBars
+        Public Property UpdateMode As UpdateMode
+        Public Property ThemedAreas As ThemedArea
+        Public Property VisualStyle As VisualStyle
+        Public Property TotalRow As InheritableBoolean
+        Public Property GroupIndent As Integer
+        Public Property FrozenColumns As Integer
+        Public Property TotalRowPosition As Object
+        Public Property EditorsControlStyle As New ControlStyle()
+        Public Property ControlStyle As New ControlStyle()
+        Public Property RowFormatStyle As New GridEXFormatStyle()
+        Public Property AlternatingRowFormatStyle As New GridEXFormatStyle()
+        Public Property HeaderFormatStyle As New GridEXFormatStyle()
+        Public Property SelectedFormatStyle As New GridEXFormatStyle()
+        Public Property SelectedInactiveFormatStyle As New GridEXFormatStyle()
+        Public Property FocusCellFormatStyle As New GridEXFormatStyle()
+        Public Property TableHeaderFormatStyle As New GridEXFormatStyle()
+
+#End Region
+
+#Region "Rows and positions"
+
+        ''' <summary>Position of the current row (-1 where there is none).</summary>
+        Public Property Row As Integer
+            Get
+                If MyBase.CurrentCell Is Nothing Then Return -1
+                Return MyBase.CurrentCell.RowIndex
+            End Get
+            Set(value As Integer)
+                Me.MoveTo(value)
+            End Set
+        End Property
+
+        Public Shadows ReadOnly Property CurrentRow As GridEXRow
+            Get
+                Dim p = Me.Row
+                If p < 0 Then Return Nothing
+                Return Me.GetRow(p)
+            End Get
+        End Property
+
+        Public Property CurrentColumn As GridEXColumn
+            Get
+                If MyBase.CurrentCell Is Nothing Then Return Nothing
+                Return ColumnOf(MyBase.Columns(MyBase.CurrentCell.ColumnIndex))
+            End Get
+            Set(value As GridEXColumn)
+                Dim dc = DgvColumnOf(value)
+                If dc Is Nothing OrElse Not dc.Visible Then Return
+                Dim r = Math.Max(Me.Row, 0)
+                If r < MyBase.Rows.Count Then MyBase.CurrentCell = MyBase.Rows(r).Cells(dc.Index)
+            End Set
+        End Property
+
+        ''' <summary>Rows shown (the new-row placeholder not counted).</summary>
+        Public Shadows ReadOnly Property RowCount As Integer
+            Get
+                Return MyBase.Rows.Count - If(MyBase.AllowUserToAddRows AndAlso MyBase.Rows.Count > 0, 1, 0)
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordCount As Integer
+            Get
+                Return Me.RowCount
+            End Get
+        End Property
+
+        Public Function GetRow() As GridEXRow
+            Return Me.CurrentRow
+        End Function
+
+        Public Function GetRow(position As Integer) As GridEXRow
+            If position < 0 OrElse position >= MyBase.Rows.Count Then Return Nothing
+            Dim r As GridEXRow = Nothing
+            If Not m_RowCache.TryGetValue(position, r) OrElse Not r.IsFor(MyBase.Rows(position)) Then
+                r = New GridEXRow(Me, position)
+                m_RowCache(position) = r
+            End If
+            Return r
+        End Function
+
+        Public Function GetRows() As GridEXRow()
+            Return Enumerable.Range(0, Me.RowCount).Select(Function(i) Me.GetRow(i)).ToArray()
+        End Function
+
+        Public Function GetDataRows() As GridEXRow()
+            Return Me.GetRows()
+        End Function
+
+        Public Function GetCheckedRows() As GridEXRow()
+            Return Me.GetRows().Where(Function(r) r.IsChecked).ToArray()
+        End Function
+
+        Public Sub CheckAllRecords()
+            For Each r In Me.GetRows()
+                r.IsChecked = True
+            Next
+        End Sub
+
+        Public Sub UnCheckAllRecords()
+            For Each r In Me.GetRows()
+                r.IsChecked = False
+            Next
+        End Sub
+
+        Public ReadOnly Property SelectedItems As GridEXSelectedItemCollection
+            Get
+                If m_SelectedItems Is Nothing Then m_SelectedItems = New GridEXSelectedItemCollection(Me)
+                Return m_SelectedItems
+            End Get
+        End Property
+
+        Public Function MoveTo(position As Integer) As Boolean
+            If position < 0 OrElse position >= MyBase.Rows.Count Then Return False
+            Dim col = If(MyBase.CurrentCell IsNot Nothing, MyBase.CurrentCell.ColumnIndex, FirstVisibleColumnIndex())
+            If col < 0 Then Return False
+            MyBase.CurrentCell = MyBase.Rows(position).Cells(col)
+            If Not Me.MultiSelect OrElse Not MyBase.Rows(position).Selected Then
+                MyBase.ClearSelection()
+                MyBase.Rows(position).Selected = True
+            End If
+            Return True
+        End Function
+
+        Public Function MoveTo(row As GridEXRow) As Boolean
+            If row Is Nothing Then Return False
+            Return Me.MoveTo(row.Position)
+        End Function
+
+        Private Function FirstVisibleColumnIndex() As Integer
+            For Each dc As DataGridViewColumn In MyBase.Columns
+                If dc.Visible Then Return dc.Index
+            Next
+            Return -1
+        End Function
+
+        Public Function MoveFirst() As Boolean
+            Return Me.MoveTo(0)
+        End Function
+
+        Public Function MoveLast() As Boolean
+            Return Me.MoveTo(Me.RowCount - 1)
+        End Function
+
+        Public Function MoveNext() As Boolean
+            Return Me.MoveTo(Me.Row + 1)
+        End Function
+
+        Public Function MovePrevious() As Boolean
+            Return Me.MoveTo(Me.Row - 1)
+        End Function
+
+        Public Sub EnsureVisible()
+            Me.EnsureVisible(Me.Row)
+        End Sub
+
+        Public Sub EnsureVisible(position As Integer)
+            If position < 0 OrElse position >= MyBase.Rows.Count Then Return
+            If Not MyBase.Rows(position).Displayed Then
+                Try
+                    MyBase.FirstDisplayedScrollingRowIndex = position
+                Catch ex As InvalidOperationException
+                End Try
+            End If
+        End Sub
+
+        Public Property FirstRow As Integer
+            Get
+                Return Math.Max(MyBase.FirstDisplayedScrollingRowIndex, 0)
+            End Get
+            Set(value As Integer)
+                Me.EnsureVisible(value)
+            End Set
+        End Property
+
+        Public ReadOnly Property LastVisibleRow As Integer
+            Get
+                Return Me.FirstRow + Math.Max(MyBase.DisplayedRowCount(False) - 1, 0)
+            End Get
+        End Property
+
+        Public Property VerticalScrollPosition As Integer
+            Get
+                Return Math.Max(MyBase.FirstDisplayedScrollingRowIndex, 0)
+            End Get
+            Set(value As Integer)
+                Me.EnsureVisible(value)
+            End Set
+        End Property
+
+        Public Shadows Property HorizontalScrollPosition As Integer
+            Get
+                Return MyBase.HorizontalScrollingOffset
+            End Get
+            Set(value As Integer)
+                Try
+                    MyBase.HorizontalScrollingOffset = Math.Max(value, 0)
+                Catch ex As ArgumentOutOfRangeException
+                End Try
+            End Set
+        End Property
+
+        ''' <summary>Moves to the next row (from startRow on, in the direction given) whose value in the column meets the condition.</summary>
+        Public Function Find(column As GridEXColumn, conditionOperator As ConditionOperator, value1 As Object, startRow As Integer, direction As Integer) As Boolean
+            Return Me.Find(column, conditionOperator, value1, Nothing, startRow, direction)
+        End Function
+
+        Public Function Find(column As GridEXColumn, conditionOperator As ConditionOperator, value1 As Object, value2 As Object, startRow As Integer, direction As Integer) As Boolean
+            If column Is Nothing Then Return False
+            Dim cond As New GridEXFilterCondition(column, conditionOperator, value1, value2)
+            Dim stepBy = If(direction < 0, -1, 1)
+            Dim i = Math.Max(startRow, 0)
+            While i >= 0 AndAlso i < Me.RowCount
+                If cond.Evaluate(Me.GetRow(i)) Then Return Me.MoveTo(i)
+                i += stepBy
+            End While
+            Return False
+        End Function
+
+        Public Sub ExpandRecords()
+        End Sub
+
+        Public Sub CollapseRecords()
+        End Sub
+
+        Public Sub ExpandGroups()
+        End Sub
+
+        Public Sub CollapseGroups()
+        End Sub
+
+#End Region
+
+#Region "Hit testing"
+
+        Public Shadows Function HitTest() As GridArea
+            Dim p = Me.PointToClient(Control.MousePosition)
+            Return Me.HitTest(p.X, p.Y)
+        End Function
+
+        Public Shadows Function HitTest(x As Integer, y As Integer) As GridArea
+            Dim h = MyBase.HitTest(x, y)
+            Select Case h.Type
+                Case DataGridViewHitTestType.Cell : Return GridArea.Cell
+                Case DataGridViewHitTestType.ColumnHeader : Return GridArea.ColumnHeader
+                Case DataGridViewHitTestType.RowHeader : Return GridArea.RowHeader
+                Case DataGridViewHitTestType.TopLeftHeader : Return GridArea.ColumnHeaders
+                Case Else : Return GridArea.Nowhere
+            End Select
+        End Function
+
+        Public Function ColumnFromPoint() As GridEXColumn
+            Dim p = Me.PointToClient(Control.MousePosition)
+            Return Me.ColumnFromPoint(p.X, p.Y)
+        End Function
+
+        Public Function ColumnFromPoint(x As Integer, y As Integer) As GridEXColumn
+            Dim h = MyBase.HitTest(x, y)
+            If h.ColumnIndex < 0 Then Return Nothing
+            Return ColumnOf(MyBase.Columns(h.ColumnIndex))
+        End Function
+
+        Public Function RowPositionFromPoint() As Integer
+            Dim p = Me.PointToClient(Control.MousePosition)
+            Return Me.RowPositionFromPoint(p.X, p.Y)
+        End Function
+
+        Public Function RowPositionFromPoint(x As Integer, y As Integer) As Integer
+            Return MyBase.HitTest(x, y).RowIndex
+        End Function
+
+#End Region
+
+#Region "Events from the DataGridView"
+
+        Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
+            m_RowCache.Clear()
+            MyBase.OnDataBindingComplete(e)
+        End Sub
+
+        Protected Overrides Sub OnSorted(e As EventArgs)
+            ' A header click sorted the view: keep the RootTable's sort keys in step.
+            m_RowCache.Clear()
+            If MyBase.SortedColumn IsNot Nothing AndAlso ColumnOf(MyBase.SortedColumn) IsNot Nothing Then
+                Me.RootTable.SortKeys.ClearSilently()
+                Me.RootTable.SortKeys.AddSilently(New GridEXSortKey(ColumnOf(MyBase.SortedColumn), If(MyBase.SortOrder = System.Windows.Forms.SortOrder.Descending, SortOrder.Descending, SortOrder.Ascending)))
+            End If
+            MyBase.OnSorted(e)
+        End Sub
+
+        Protected Overrides Sub OnColumnHeaderMouseClick(e As DataGridViewCellMouseEventArgs)
+            Dim c = If(e.ColumnIndex >= 0, ColumnOf(MyBase.Columns(e.ColumnIndex)), Nothing)
+            If c IsNot Nothing Then RaiseEvent ColumnHeaderClick(Me, New ColumnActionEventArgs(c))
+            If Me.AutomaticSort Then MyBase.OnColumnHeaderMouseClick(e)
+        End Sub
+
+        Protected Overrides Sub OnColumnAdded(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnAdded(e)
+            e.Column.SortMode = If(Me.AutomaticSort, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.Programmatic)
+        End Sub
+
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim r = Me.GetRow(e.RowIndex)
+            If r Is Nothing Then Return
+            r.EnsureFormatted()
+            If Me.AlternatingColors AndAlso e.RowIndex Mod 2 = 1 Then Me.AlternatingRowFormatStyle.ApplyTo(e.CellStyle)
+            If r.RowStyle IsNot Nothing Then r.RowStyle.ApplyTo(e.CellStyle)
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c IsNot Nothing Then
+                Dim cell = r.Cells(c)
+                If cell.FormatStyle IsNot Nothing Then cell.FormatStyle.ApplyTo(e.CellStyle)
+                If cell.ToolTipText IsNot Nothing Then MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = cell.ToolTipText
+            End If
+        End Sub
+
+        Friend Sub RaiseFormatting(row As GridEXRow)
+            Dim e As New RowLoadEventArgs(row)
+            RaiseEvent LoadingRow(Me, e)
+            RaiseEvent FormattingRow(Me, e)
+        End Sub
+
+        Protected Overrides Sub OnCellToolTipTextNeeded(e As DataGridViewCellToolTipTextNeededEventArgs)
+            MyBase.OnCellToolTipTextNeeded(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c Is Nothing Then Return
+            If c.CellToolTip = CellToolTip.UseToolTipText AndAlso c.ToolTipText IsNot Nothing Then e.ToolTipText = c.ToolTipText
+            Dim args As New FetchCellToolTipTextEventArgs(Me.GetRow(e.RowIndex).Cells(c), e.ToolTipText)
+            RaiseEvent FetchCellToolTipText(Me, args)
+            e.ToolTipText = args.Text
+        End Sub
+
+        Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c IsNot Nothing Then
+                Dim args As New EditingCellEventArgs(c, MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
+                RaiseEvent EditingCell(Me, args)
+                e.Cancel = args.Cancel
+                If Not e.Cancel AndAlso c.EditType = EditType.Custom Then
+                    e.Cancel = True
+                    Me.BeginCustomEdit(e.RowIndex, e.ColumnIndex, c)
+                End If
+            End If
+            MyBase.OnCellBeginEdit(e)
+        End Sub
+
+        Private m_CustomEdit As EndCustomEditEventArgs
+
+        ' A Custom column: the InitCustomEdit handler hands a control, shown over the cell until it loses focus.
+        Private Sub BeginCustomEdit(rowIndex As Integer, columnIndex As Integer, column As GridEXColumn)
+            If m_CustomEdit IsNot Nothing Then Return
+            Dim row = Me.GetRow(rowIndex)
+            Dim init As New InitCustomEditEventArgs(row, column, row.Cells(column).Value, Char.MinValue)
+            RaiseEvent InitCustomEdit(Me, init)
+            If init.Cancel OrElse init.EditControl Is Nothing Then Return
+            Dim ctl = init.EditControl
+            m_CustomEdit = New EndCustomEditEventArgs(row, column, ctl, init.Value)
+            ctl.Bounds = Me.GetCellDisplayRectangle(columnIndex, rowIndex, False)
+            Me.Controls.Add(ctl)
+            AddHandler ctl.Leave, AddressOf CustomEditLeave
+            ctl.Focus()
+        End Sub
+
+        Private Sub CustomEditLeave(sender As Object, e As EventArgs)
+            Dim args = m_CustomEdit
+            If args Is Nothing Then Return
+            m_CustomEdit = Nothing
+            RemoveHandler args.EditControl.Leave, AddressOf CustomEditLeave
+            Me.Controls.Remove(args.EditControl)
+            RaiseEvent EndCustomEdit(Me, args)
+            If args.DataChanged Then
+                args.Row.Cells(args.Column).Value = args.Value
+                RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(args.Column))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
+            MyBase.OnCellValidating(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse Not Me.IsCurrentCellInEditMode Then Return
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c Is Nothing Then Return
+            Dim args As New UpdatingCellEventArgs(c, MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, e.FormattedValue)
+            RaiseEvent UpdatingCell(Me, args)
+            e.Cancel = args.Cancel
+        End Sub
+
+        Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
+            MyBase.OnCellEndEdit(e)
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c IsNot Nothing Then RaiseEvent CellEdited(Me, New ColumnActionEventArgs(c))
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            m_RowCache.Remove(e.RowIndex)
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c IsNot Nothing Then RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(c))
+        End Sub
+
+        Protected Overrides Sub OnCurrentCellDirtyStateChanged(e As EventArgs)
+            MyBase.OnCurrentCellDirtyStateChanged(e)
+            ' Check boxes commit at once, as Janus does.
+            If Me.IsCurrentCellDirty AndAlso TypeOf MyBase.CurrentCell Is DataGridViewCheckBoxCell Then Me.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        End Sub
+
+        Protected Overrides Sub OnCellContentClick(e As DataGridViewCellEventArgs)
+            MyBase.OnCellContentClick(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c IsNot Nothing AndAlso c.ButtonStyle <> ButtonStyle.NoButton Then RaiseEvent ColumnButtonClick(Me, New ColumnActionEventArgs(c))
+        End Sub
+
+        Protected Overrides Sub OnCellDoubleClick(e As DataGridViewCellEventArgs)
+            MyBase.OnCellDoubleClick(e)
+            If e.RowIndex >= 0 Then RaiseEvent RowDoubleClick(Me, New RowActionEventArgs(Me.GetRow(e.RowIndex)))
+        End Sub
+
+        Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnWidthChanged(e)
+            Dim c = ColumnOf(e.Column)
+            If c Is Nothing Then Return
+            c.SetWidthSilently(e.Column.Width)
+            RaiseEvent SizingColumn(Me, New SizingColumnEventArgs(c, e.Column.Width))
+        End Sub
+
+        Protected Overrides Sub OnDataError(displayErrorDialogIfNoHandler As Boolean, e As DataGridViewDataErrorEventArgs)
+            ' The value typed does not fit the column: keep the cell in edit, as Janus does, without a dialog.
+            e.ThrowException = False
+            MyBase.OnDataError(False, e)
+        End Sub
+
+        Friend Sub RaiseRowCheckStateChanging(e As RowCheckStateChangingEventArgs)
+            RaiseEvent RowCheckStateChanging(Me, e)
+        End Sub
+
+        Friend Sub RaiseRowCheckStateChanged(row As GridEXRow)
+            RaiseEvent RowCheckStateChanged(Me, New RowCheckStateChangeEventArgs(row))
+        End Sub
+
+        Friend Sub RaiseRowExpandState(row As GridEXRow, expanded As Boolean)
+            If expanded Then
+                RaiseEvent RowExpanded(Me, New RowActionEventArgs(row))
+            Else
+                RaiseEvent RowCollapsed(Me, New RowActionEventArgs(row))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
+            If c Is Nothing Then Return
+            Using back As New SolidBrush(e.CellStyle.BackColor)
+                Dim args As New DrawGridAreaEventArgs(e.Graphics, e.CellBounds, GridArea.Cell, Me.GetRow(e.RowIndex), c, back)
+                RaiseEvent DrawGridArea(Me, args)
+                e.Handled = args.Handled
+            End Using
+        End Sub
+
+        Private ReadOnly m_Checked As New HashSet(Of Object)
+
+        Friend Function IsRowChecked(row As GridEXRow) As Boolean
+            Return row.DataRow IsNot Nothing AndAlso m_Checked.Contains(CheckKey(row))
+        End Function
+
+        Friend Sub SetRowChecked(row As GridEXRow, value As Boolean)
+            If row.DataRow Is Nothing Then Return
+            If value Then m_Checked.Add(CheckKey(row)) Else m_Checked.Remove(CheckKey(row))
+            Me.InvalidateRow(row.Position)
+        End Sub
+
+        Private Shared Function CheckKey(row As GridEXRow) As Object
+            Dim drv = TryCast(row.DataRow, DataRowView)
+            Return If(drv IsNot Nothing, CObj(drv.Row), row.DataRow)
+        End Function
+
+        Friend Sub ForgetRows()
+            m_RowCache.Clear()
+        End Sub
+
+#End Region
+
+    End Class
+
+End Namespace
