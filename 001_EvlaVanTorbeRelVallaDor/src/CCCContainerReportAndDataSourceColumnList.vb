@@ -13,7 +13,7 @@ Public Class CCCContainerReportAndDataSourceColumnList
 
 
 #Region "Properties"
-    Public ReadOnly Property DataSourceDefinition As CCCDataSourceDataSet
+    Public ReadOnly Property DataSourceDefinition As CCCDataSourceDataSet Implements ICCCAvailableColumnList.DataSourceDefinition
         Get
             Return Me.m_DataSource
         End Get

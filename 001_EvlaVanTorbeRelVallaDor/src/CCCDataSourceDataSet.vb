@@ -646,7 +646,7 @@ Public Class CCCDataSourceDataSet
         End Get
     End Property
 
-    Public ReadOnly Property IncludeSortOrderWhenColumnIsNotVisible As Boolean
+    Public ReadOnly Property IncludeSortOrderWhenColumnIsNotVisible As Boolean Implements ICCCAvailableColumnList.IncludeSortOrderWhenColumnIsNotVisible
         Get
             Return True
         End Get

@@ -3359,7 +3359,7 @@ Public Class CCCReportDataSet
         End Get
     End Property
 
-    Public ReadOnly Property IncludeSortOrderWhenColumnIsNotVisible As Boolean
+    Public ReadOnly Property IncludeSortOrderWhenColumnIsNotVisible As Boolean Implements ICCCAvailableColumnList.IncludeSortOrderWhenColumnIsNotVisible
         Get
 
             'When a column in a report is NOT visible then the column should be in the dimension/aggregate sql queries - normally

@@ -527,7 +527,7 @@ Public Class CCC_DataSource_ColumnDataTable
     ' Converts a CCCAvailableColumnRow to a CCC_DataSource_ColumnRow
     ' by simply initializing the row properties from the Column, but
     ' does not yet add the Row to the DataTable
-    Public Function NewRow(ByVal Column As ICCCAvailableColumn) As CCC_DataSource_ColumnRow
+    Public Shadows Function NewRow(ByVal Column As ICCCAvailableColumn) As CCC_DataSource_ColumnRow
         Dim row As CCC_DataSource_ColumnRow = NewRow()
 
         row.DataSourceColumnName = Column.ColumnName

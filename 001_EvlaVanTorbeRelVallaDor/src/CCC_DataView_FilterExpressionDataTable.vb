@@ -1066,7 +1066,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <returns>This function returns a new filter expression created with the given SQL</returns>
     ''' <remarks>This can be used to add filter based on system functions. e.g. Default this view to my emails</remarks>
     <Obsolete("Please use the new and better named NewSQLExpressionRow method.")>
-    Public Function NewRow(ExpressionServerSQL As String) As CCC_DataView_FilterExpressionRow
+    Public Overloads Function NewRow(ExpressionServerSQL As String) As CCC_DataView_FilterExpressionRow
         Return NewSQLExpressionRow(ExpressionServerSQL)
     End Function
 
@@ -1139,7 +1139,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <param name="Expression2Type">The value of Expression2Type</param>
     ''' <param name="IsUserEditable">True if the expression is editable by user only (not system data for DataDictionary)</param>
     ''' <returns>This functions returns a new filter expression row, built using the given parameters</returns>
-    Public Function NewRow(LogicAndOr As LogicAndOr,
+    Public Overloads Function NewRow(LogicAndOr As LogicAndOr,
                            Expression1 As String,
                            [Operator] As FilterOperator,
                            Expression2 As String,

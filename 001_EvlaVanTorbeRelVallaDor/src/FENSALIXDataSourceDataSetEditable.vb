@@ -117,7 +117,7 @@ Public Class FENSALIXDataSourceDataSetEditable
 		End Get
 	End Property
 
-	Public ReadOnly Property IncludeSortOrderWhenColumnIsNotVisible As Boolean
+	Public ReadOnly Property IncludeSortOrderWhenColumnIsNotVisible As Boolean Implements ICCCAvailableColumnList.IncludeSortOrderWhenColumnIsNotVisible
 		Get
 			Return True
 		End Get

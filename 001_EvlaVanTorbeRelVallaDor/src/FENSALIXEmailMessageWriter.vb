@@ -40,7 +40,7 @@ Public Class FENSALIXEmailMessageWriter
 #End Region
 
 #Region " InitialiseForProcessing"
-    Public Sub InitialiseForProcessing(MessageDefinition As FENSALIXReportDataSet,
+    Public Overloads Sub InitialiseForProcessing(MessageDefinition As FENSALIXReportDataSet,
                                        UserViewReport As FENSALIXDataViewDataSet,
                                        UserViewDataSource As FENSALIXDataViewDataSet,
                                        UseUserSignature As Boolean,

@@ -64,7 +64,7 @@ Public Class FENSALIXLookupFactory
         End Get
     End Property
 
-    Protected Friend Function GetUserProps(ByVal row As FENSALIXDataRow, ByVal ViewFromGrid As FENSALIXDataViewDataSet) As FENSALIXUserProps
+    Protected Friend Overloads Function GetUserProps(ByVal row As FENSALIXDataRow, ByVal ViewFromGrid As FENSALIXDataViewDataSet) As FENSALIXUserProps
         Return GetUserProps(row, ViewFromGrid, Column)
     End Function
 

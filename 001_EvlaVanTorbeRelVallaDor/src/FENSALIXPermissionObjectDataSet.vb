@@ -32,7 +32,7 @@ Public Class FENSALIXPermissionObjectDataSet
 
   '--- Message & Report
 
-  Public Shared Sub LoadForReport(ByVal Report As FENSALIXReportDataSet, ByVal IsMessage As Boolean, ByVal ObjectAction As FENSALIX_Permission_ObjectActionDataTable, ByVal GroupObjectAction As FENSALIX_Permission_GroupObjectActionDataTable)
+  Public Overloads Shared Sub LoadForReport(ByVal Report As FENSALIXReportDataSet, ByVal IsMessage As Boolean, ByVal ObjectAction As FENSALIX_Permission_ObjectActionDataTable, ByVal GroupObjectAction As FENSALIX_Permission_GroupObjectActionDataTable)
 
     '-- Calculate the actual list of actions to fetch
     Dim strObjectType As String
@@ -95,7 +95,7 @@ Public Class FENSALIXPermissionObjectDataSet
   End Sub
 
 
-  Public Shared Sub LoadForView(ByVal viewToLoadFor As FENSALIXDataViewDataSet, ByVal ObjectAction As FENSALIX_Permission_ObjectActionDataTable, ByVal GroupObjectAction As FENSALIX_Permission_GroupObjectActionDataTable)
+  Public Overloads Shared Sub LoadForView(ByVal viewToLoadFor As FENSALIXDataViewDataSet, ByVal ObjectAction As FENSALIX_Permission_ObjectActionDataTable, ByVal GroupObjectAction As FENSALIX_Permission_GroupObjectActionDataTable)
 
     Dim strObjectName As String = viewToLoadFor.DataViewPermissionName
 

@@ -92,19 +92,19 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
   Public Overloads Sub ImportRow(ByVal Row As R)
     MyBase.ImportRow(Row)
   End Sub
-  Public Overloads Function [Select](ByVal recordStates As DataViewRowState) As R()
+  Public Shadows Function [Select](ByVal recordStates As DataViewRowState) As R()
     Return CType(MyBase.Select(recordStates), R())
   End Function
-  Public Overloads Function [Select](ByVal filterExpression As String) As R()
+  Public Shadows Function [Select](ByVal filterExpression As String) As R()
     Return CType(MyBase.Select(filterExpression), R())
   End Function
-  Public Overloads Function [Select](ByVal filterExpression As String, ByVal sortExpression As String) As R()
+  Public Shadows Function [Select](ByVal filterExpression As String, ByVal sortExpression As String) As R()
     Return CType(MyBase.Select(filterExpression, sortExpression), R())
   End Function
-  Public Overloads Function [Select](ByVal filterExpression As String, ByVal sortExpression As String, ByVal recordStates As DataViewRowState) As R()
+  Public Shadows Function [Select](ByVal filterExpression As String, ByVal sortExpression As String, ByVal recordStates As DataViewRowState) As R()
     Return CType(MyBase.Select(filterExpression, sortExpression, recordStates), R())
   End Function
-  Public Overloads Function [Select](ByVal view As FENSALIXDataViewDataSet) As R()
+  Public Shadows Function [Select](ByVal view As FENSALIXDataViewDataSet) As R()
     Return CType(MyBase.Select(view), R())
   End Function
 
@@ -183,7 +183,7 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
     CustomDefaultValues(DirectCast(Row, R))
   End Sub
   <FENSALIXDuplicateOverridableMethodIgnore()>
-  Public Overridable Shadows Sub CustomDefaultValues(ByVal Row As R)
+  Public Overridable Overloads Sub CustomDefaultValues(ByVal Row As R)
     'DefaultValues implemented in DB Table
   End Sub
 
@@ -193,7 +193,7 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
     CustomValidateRow(DirectCast(Row, R))
   End Sub
   <FENSALIXDuplicateOverridableMethodIgnore()>
-  Public Overridable Shadows Sub CustomValidateRow(ByVal Row As R)
+  Public Overridable Overloads Sub CustomValidateRow(ByVal Row As R)
     'Data Validations implemented in DB Table
   End Sub
 
@@ -202,7 +202,7 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
     Return CreateLookup(Column, DirectCast(Row, R), ViewFromGrid, LookupDatabaseLogicalName)
   End Function
   <FENSALIXDuplicateOverridableMethodIgnore()>
-  Public Overridable Shadows Function CreateLookup(Column As FENSALIXDataColumn, Row As R, ViewFromGrid As FENSALIXDataViewDataSet, LookupDatabaseLogicalName As String) As FENSALIXLookup
+  Public Overridable Overloads Function CreateLookup(Column As FENSALIXDataColumn, Row As R, ViewFromGrid As FENSALIXDataViewDataSet, LookupDatabaseLogicalName As String) As FENSALIXLookup
     Return MyBase.CreateLookup(Column, Row, ViewFromGrid, LookupDatabaseLogicalName)
   End Function
 
@@ -212,7 +212,7 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
     PerformRowDataDrivenValidation(DirectCast(Row, R))
   End Sub
   <FENSALIXDuplicateOverridableMethodIgnore()>
-  Public Overridable Shadows Sub PerformRowDataDrivenValidation(Row As R)
+  Public Overridable Overloads Sub PerformRowDataDrivenValidation(Row As R)
     FENSALIXDataTableValidation.PerformDataDrivenValidation(Me, Row)
   End Sub
 

@@ -168,7 +168,7 @@ Public Class FENSALIX_Task_ConfiguredTask_StepDataTable
         End Select
     End Function
 
-    Public Overrides Function CreateLookup(Column As FENSALIXDataColumn, Row As FENSALIX_Task_ConfiguredTask_StepRow, ViewFromGrid As FENSALIXDataViewDataSet, Optional LookupDatabaseLogicalName As String = Nothing) As FENSALIXLookup
+    Public Overrides Function CreateLookup(Column As FENSALIXDataColumn, Row As FENSALIX_Task_ConfiguredTask_StepRow, ViewFromGrid As FENSALIXDataViewDataSet, LookupDatabaseLogicalName As String) As FENSALIXLookup
         Dim BasicLookup As FENSALIXLookup = Nothing
         Select Case Column.ColumnName
             Case ActionIDColumn.ColumnName
