@@ -27,7 +27,7 @@ Public Class CCCCopyTabTemplateCommand
 End Class
 
 Public Class CCCTabTemplateDataGridNavigator
-  Inherits CCCAutoDataGridNavigator(Of CCC_Dashboard_TabTemplateRow, CCC_Dashboard_TabTemplateDataTable)
+  Inherits FENSALIXAutoDataGridNavigator(Of CCC_Dashboard_TabTemplateRow, CCC_Dashboard_TabTemplateDataTable)
 
   Public Overrides Function GetNewDataRow(ByVal DataEntryForm As ICCCDataEntryForm, ByVal DataTable As CCCDataTable) As CCCDataRow
     Dim newTab As CCC_Dashboard_TabRow = CType(MyBase.GetNewDataRow(DataEntryForm, DataTable), CCC_Dashboard_TabRow)

@@ -874,11 +874,11 @@ Public Class CCCDesignTimeDataSources
 
     Private Sub grdDataSources_CreateGridColumnCustomEditor(sender As Object, e As CCCCreateGridColumnCustomEditorEventArgs) Handles grdDataSources.CreateGridColumnCustomEditor
         If e.EditableColumnName = DataSourceTable.CacheLevelColumn.ColumnName Then
-            Dim editor As CCCGridColumnCustomEditorEnumLookup(Of CacheLevel) = CCCObjectFactory.CreateObject(Of CCCGridColumnCustomEditorEnumLookup(Of CacheLevel))(Me)
+            Dim editor As FENSALIXGridColumnCustomEditorEnumLookup(Of CacheLevel) = CCCObjectFactory.CreateObject(Of FENSALIXGridColumnCustomEditorEnumLookup(Of CacheLevel))(Me)
             editor.Initialise(e.Grid, e.EditableColumnName)
             e.EditableColumnCustomEditor = editor
         ElseIf e.EditableColumnName = DataSourceTable.DataSourceAvailabilityColumn.ColumnName Then
-            Dim editor As CCCGridColumnCustomEditorEnumLookup(Of DataToUse) = CCCObjectFactory.CreateObject(Of CCCGridColumnCustomEditorEnumLookup(Of DataToUse))(Me)
+            Dim editor As FENSALIXGridColumnCustomEditorEnumLookup(Of DataToUse) = CCCObjectFactory.CreateObject(Of FENSALIXGridColumnCustomEditorEnumLookup(Of DataToUse))(Me)
             editor.Initialise(e.Grid, e.EditableColumnName)
             e.EditableColumnCustomEditor = editor
         End If

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Janus.Windows.GridEX
 
 Public Class CCCGridColumnCustomEditorTextCaseEnumLookup
-    Inherits CCCGridColumnCustomEditorEnumLookup(Of TextCase)
+    Inherits FENSALIXGridColumnCustomEditorEnumLookup(Of TextCase)
 #Region " Private Properties "
     Private m_dstDataSource As CCCDataSourceDataSetEditable
 #End Region

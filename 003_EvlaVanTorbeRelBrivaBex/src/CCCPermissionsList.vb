@@ -159,7 +159,7 @@ Public Class CCCPermissionsList
             ' The picker must be initialised before LoadActionsGrid runs, because
             ' CreateActionsDataView reads SelectedObjectType.
             Me.CccPermissionObjectTypePicker1.Initialise()
-            Dim O As CCCTypedDataTableBase(Of CCC_Permission_ObjectActionRow, CCC_Permission_ObjectActionDataTableAdapter) = CCCObjectFactory.CreateObject(Of CCC_Permission_ObjectActionDataTable)(Me)
+            Dim O As FENSALIXTypedDataTableBase(Of CCC_Permission_ObjectActionRow, CCC_Permission_ObjectActionDataTableAdapter) = CCCObjectFactory.CreateObject(Of CCC_Permission_ObjectActionDataTable)(Me)
             ' Report actions are ensured here, before LoadActionsGrid, so the first load already
             ' lists them.
             O.TableAdapter.EnsureReportActionsArePresent()

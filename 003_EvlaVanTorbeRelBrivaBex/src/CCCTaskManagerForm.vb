@@ -409,7 +409,7 @@ Public Class CCCTask_ApplicationActionMaintenanceCommand
     End Sub
 
     Protected Overrides Sub ExecuteCore(ByVal ctl As System.Windows.Forms.Control)
-        Dim tmApplicationActionsMaintenanceForm As New CCCGenericMaintenanceListForm(Of CCC_Task_ApplicationActionDataTable)()
+        Dim tmApplicationActionsMaintenanceForm As New FENSALIXGenericMaintenanceListForm(Of CCC_Task_ApplicationActionDataTable)()
         ' As this search is designed to be an administration type task we need to show all columns so set to more than 1.
         tmApplicationActionsMaintenanceForm.GridHeaderLines = 2
 
@@ -429,7 +429,7 @@ Public Class CCCTask_ApplicationTriggerMaintenanceCommand
 
     Protected Overrides Sub ExecuteCore(ByVal ctl As System.Windows.Forms.Control)
         ' GridHeaderLines is left at its default here, unlike the application action form.
-        Dim tmApplicationTriggersMaintenanceForm As New CCCGenericMaintenanceListForm(Of CCC_Task_ApplicationTriggerDataTable)()
+        Dim tmApplicationTriggersMaintenanceForm As New FENSALIXGenericMaintenanceListForm(Of CCC_Task_ApplicationTriggerDataTable)()
         CType(ctl.FindForm(), CCCbaseForm).OpenChildForm(tmApplicationTriggersMaintenanceForm)
     End Sub
 

@@ -174,7 +174,7 @@ Public Class CCCbaseActionConfigurationPanel(Of T As {CCCbaseActionData, New})
                     m_ActionData = New T
                 Else
                     Try
-                        m_ActionData = CCCActionDataLibrary(Of T).GetActionFromXML(ConfiguredTaskStepRow.ActionData)
+                        m_ActionData = FENSALIXActionDataLibrary(Of T).GetActionFromXML(ConfiguredTaskStepRow.ActionData)
                     Catch ex As Exception
                         ' Caches a default T so later reads do not fail again; a failing
                         ' constructor is ignored so the parse error is rethrown.
@@ -192,7 +192,7 @@ Public Class CCCbaseActionConfigurationPanel(Of T As {CCCbaseActionData, New})
 
     Protected Overrides Sub StoreActionDataInRow()
         If m_ActionData IsNot Nothing Then
-            ConfiguredTaskStepRow.ActionData = CCCActionDataLibrary(Of T).GetXMLFromAction(ActionData)
+            ConfiguredTaskStepRow.ActionData = FENSALIXActionDataLibrary(Of T).GetXMLFromAction(ActionData)
         Else
             ConfiguredTaskStepRow.ActionData = Nothing
         End If

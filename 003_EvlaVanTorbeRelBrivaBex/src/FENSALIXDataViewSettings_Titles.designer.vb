@@ -134,7 +134,6 @@ Partial Public Class FENSALIXDataViewSettings
         '----------------------------------------------------------
         Private m_cmdImportDataView As FENSALIXImportDataViewCommand
         Private m_cmdExportDataView As FENSALIXExportDataViewCommand
-        Private _NameOfViewOwner As String
 
 #End Region 'Shared
 

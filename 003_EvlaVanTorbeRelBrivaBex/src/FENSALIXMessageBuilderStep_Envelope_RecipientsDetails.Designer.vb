@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
-    Inherits FensalixBaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_EnvelopeRecipientRow, EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
+    Inherits CCCbaseDetailsForm(Of EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_EnvelopeRecipientRow, EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
