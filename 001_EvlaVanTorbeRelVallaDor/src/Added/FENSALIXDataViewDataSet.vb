@@ -255,6 +255,198 @@ Public Class FENSALIXDataViewDataSet
 
 #End Region
 
+#Region " Loading and saving "
+
+    ''' <summary>Loads the stored view with all its parts into this data set.</summary>
+    Public Overridable Sub Load(ByVal DataViewID As Guid)
+        Dim ViewTable As FENSALIX_DataViewDataTable = Me.View
+        Dim Selection As FENSALIXDataViewDataSet = CreateDataView(ViewTable)
+        Selection.Columns.AddAllColumns(False, False)
+        Selection.Filters.SetColumnFilter(ViewTable.DataViewIDColumn, DataViewID)
+        ViewTable.TableAdapter.Load(ViewTable, Selection)
+        FENSALIXCheck.CheckCondition(ViewTable.Rows.Count > 0, "Data view {0} was not found", DataViewID)
+        LoadRelatedChildData(ViewTable)
+        AcceptChanges()
+    End Sub
+
+    ''' <summary>Called before saving; a derived view may mark its tables validated or clear earlier errors.</summary>
+    Protected Overridable Sub SetIgnoreValidationIfNecessary()
+    End Sub
+
+    Public Overrides Sub Save()
+        SetIgnoreValidationIfNecessary()
+        MyBase.Save()
+    End Sub
+
+#End Region
+
+#Region " Checks "
+
+    ''' <summary>Checks the view has its main View row.</summary>
+    Public Sub RunChecks()
+        GetMainDataViewRow()
+    End Sub
+
+    ''' <summary>Checks the view has its main View row and is a view of the given data source.</summary>
+    Public Sub RunChecks(ByVal DataSourceID As Guid)
+        Dim MainRow As FENSALIX_DataViewRow = GetMainDataViewRow()
+        FENSALIXCheck.CheckCondition(Not MainRow.DataSourceID.HasValue OrElse MainRow.DataSourceID.Value = DataSourceID,
+                                     "The data view is not a view of data source {0}", DataSourceID)
+    End Sub
+
+    ''' <summary>A column the user may use: one the original view already selects, else one not hidden.</summary>
+    Public Shared Function IsValidAvailableColumn(ByVal Column As ICCCAvailableColumn, ByVal OriginalView As FENSALIXDataViewDataSet) As Boolean
+        If Column Is Nothing Then Return False
+        If OriginalView IsNot Nothing AndAlso OriginalView.Columns.FindByDataViewColumnName(Column.ColumnName) IsNot Nothing Then Return True
+        If Column.IsVisible = False Then Return False
+        Return True
+    End Function
+
+    ''' <summary>Adds a broken rule when ColumnName is not an available column of the view DataViewID belongs to.</summary>
+    Public Shared Sub ValidateColumnIsAvailable(ByVal ColumnName As String, ByVal DataViewID As Guid, ByVal Description As String, ByVal DataSet As DataSet, ByVal BrokenRules As FENSALIXBrokenRulesList, ByVal Level As EnforcementLevel)
+        If FENSALIXBlankLibrary.IsBlank(ColumnName) Then Exit Sub
+        Dim View = TryCast(DataSet, FENSALIXDataViewDataSet)
+        If View Is Nothing OrElse View.View.Rows.Count = 0 Then Exit Sub
+        If View.FindAvailableColumnInfo(ColumnName) Is Nothing Then
+            BrokenRules.Add(String.Format("{0} '{1}' is not an available column", Description, ColumnName), Level)
+        End If
+    End Sub
+
+#End Region
+
+#Region " Columns the SQL needs "
+
+    ''' <summary>The column the SQL writer treats as the identity column; none unless set.</summary>
+    Public Property IdentityColumnName As String
+
+    ''' <summary>
+    ''' Every available column a filter or sort order names is added to the view's columns (not
+    ''' shown), so the select provides it.
+    ''' </summary>
+    Public Sub EnsureAllReferencedColumnsAreAdded(ByVal SQLLanguageWriter As Object)
+        Dim Names As New List(Of String)
+        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.Rows
+            If Filter.RowState <> DataRowState.Deleted Then Names.Add(Filter.Expression1)
+        Next
+        For Each Sort As FENSALIX_DataView_SortOrderExpressionRow In SortOrders.Rows
+            If Sort.RowState <> DataRowState.Deleted Then Names.Add(Sort.DataSourceColumnName)
+        Next
+        Dim ToAdd As New List(Of ICCCAvailableColumn)
+        For Each Name As String In Names
+            If FENSALIXBlankLibrary.IsBlank(Name) OrElse Columns.FindByDataViewColumnName(Name) IsNot Nothing Then Continue For
+            Dim Info As ICCCAvailableColumn = FindAvailableColumnInfo(Name)
+            If Info IsNot Nothing AndAlso Not ToAdd.Contains(Info) Then ToAdd.Add(Info)
+        Next
+        If ToAdd.Count > 0 Then Columns.EnsureColumnsAreSelected(False, False, ToAdd.ToArray())
+    End Sub
+
+    ''' <summary>True when a filter searches for text (with a value, unless IncludeBlankFilters).</summary>
+    Public Function DoesFilterContainSearch(Optional ByVal IncludeBlankFilters As Boolean = False) As Boolean
+        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.Rows
+            If Filter.RowState = DataRowState.Deleted Then Continue For
+            If Filter._Operator.HasValue AndAlso Filter._Operator.Value = FilterOperator.OperatorSearchFor AndAlso
+               (IncludeBlankFilters OrElse FENSALIXBlankLibrary.IsNotBlank(Filter.Expression2)) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Values the SQL's local value tags are replaced with, by name.</summary>
+    Public ReadOnly Property LocalValues As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+
+    Public ReadOnly Property HasLocalValues As Boolean
+        Get
+            Return LocalValues.Count > 0
+        End Get
+    End Property
+
+    ''' <summary>Takes the other view's local values (a value of the same name is replaced).</summary>
+    Public Sub CopyLocalValues(ByVal FromView As FENSALIXDataViewDataSet)
+        If FromView Is Nothing Then Exit Sub
+        For Each Item In FromView.LocalValues
+            LocalValues(Item.Key) = Item.Value
+        Next
+    End Sub
+
+    ''' <summary>SQL statements run before the select (e.g. filling a temporary table), in order, each once.</summary>
+    Public ReadOnly Property SQLNeededBeforeSelect As New List(Of String)
+    ''' <summary>SQL statements run after the select (e.g. dropping a temporary table), in order, each once.</summary>
+    Public ReadOnly Property SQLNeededAfterSelect As New List(Of String)
+
+    Private Shared Sub EnsureStatementsArePresent(ByVal Target As List(Of String), ByVal Statements As IEnumerable(Of String))
+        If Statements Is Nothing Then Exit Sub
+        For Each Statement As String In Statements
+            If FENSALIXBlankLibrary.IsNotBlank(Statement) AndAlso Not Target.Contains(Statement) Then Target.Add(Statement)
+        Next
+    End Sub
+
+    Public Sub EnsureSQLNeededBeforeSelectIsPresent(ByVal Statements As IEnumerable(Of String))
+        EnsureStatementsArePresent(SQLNeededBeforeSelect, Statements)
+    End Sub
+
+    Public Sub EnsureSQLNeededAfterSelectIsPresent(ByVal Statements As IEnumerable(Of String))
+        EnsureStatementsArePresent(SQLNeededAfterSelect, Statements)
+    End Sub
+
+    Public Function GetSQLNeededBeforeSelect() As String
+        Return String.Join(vbNewLine, SQLNeededBeforeSelect)
+    End Function
+
+    Public Function GetSQLNeededAfterSelect() As String
+        Return String.Join(vbNewLine, SQLNeededAfterSelect)
+    End Function
+
+    ''' <summary>A view of the row's table filtered to the row's primary key (its original key when changed).</summary>
+    Public Shared Function CreateDataViewForPrimaryKey(ByVal Row As FENSALIXDataRow, ByVal IncludeColumns As Boolean) As FENSALIXDataViewDataSet
+        FENSALIXCheck.CheckNotNothing(Row, "Row")
+        Dim Table As FENSALIXDataTable = DirectCast(Row.Table, FENSALIXDataTable)
+        FENSALIXCheck.CheckCondition(Table.PrimaryKey.Length > 0, "The table has no primary key")
+        Dim Result As FENSALIXDataViewDataSet = CreateDataView(Table)
+        If IncludeColumns Then
+            Result.Columns.AddAllColumns(False, False)
+        Else
+            Result.Columns.AddPKColumns()
+        End If
+        Dim Version As DataRowVersion = If(Row.HasVersion(DataRowVersion.Original), DataRowVersion.Original, DataRowVersion.Default)
+        For Each KeyColumn As DataColumn In Table.PrimaryKey
+            Result.Filters.SetColumnFilter(KeyColumn, Row(KeyColumn, Version))
+        Next
+        Return Result
+    End Function
+
+#End Region
+
+#Region " Descriptions "
+
+    ''' <summary>
+    ''' The view's filters as text, e.g. "Surname Equals Smith And (Age Greater Than 18)"; the
+    ''' display text a filter row holds is used when set. Fixed filters only with IncludeFixedFilters.
+    ''' </summary>
+    Public Function GetFilterDescription(ByVal IncludeFixedFilters As Boolean) As String
+        Dim Rows As New List(Of FENSALIX_DataView_FilterExpressionRow)
+        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.Rows
+            If Filter.RowState = DataRowState.Deleted Then Continue For
+            If Filter.IsPartOfFixedFilter.GetValueOrDefault() AndAlso Not IncludeFixedFilters Then Continue For
+            Rows.Add(Filter)
+        Next
+        Rows.Sort(Function(a, b) a.ExpressionOrder.GetValueOrDefault().CompareTo(b.ExpressionOrder.GetValueOrDefault()))
+        Dim Text As New System.Text.StringBuilder
+        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Rows
+            If Text.Length > 0 Then Text.Append(" ").Append(If(Filter.ExpressionAndOr.HasValue, Filter.ExpressionAndOr.Value.ToString(), "And")).Append(" ")
+            Text.Append(Filter.StartBrackets)
+            If FENSALIXBlankLibrary.IsNotBlank(Filter.ExpressionDisplayText) Then
+                Text.Append(Filter.ExpressionDisplayText)
+            Else
+                Text.Append(GetColumnCaption(Filter.Expression1))
+                If Filter._Operator.HasValue Then Text.Append(" ").Append(Filter._Operator.Value.ToString().Replace("Operator", ""))
+                If FENSALIXBlankLibrary.IsNotBlank(Filter.Expression2) Then Text.Append(" ").Append(Filter.Expression2)
+            End If
+            Text.Append(Filter.EndBrackets)
+        Next
+        Return Text.ToString()
+    End Function
+
+#End Region
+
 #Region " ICCCDataViewDataSet "
 
     Public Function ExportFilter(ByVal DataViewID As Guid) As FENSALIXDataViewDataSet Implements ICCCDataViewDataSet.ExportFilter
