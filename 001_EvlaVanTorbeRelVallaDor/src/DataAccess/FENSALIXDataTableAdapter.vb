@@ -210,7 +210,7 @@ Namespace DataAccess
 
       Dim DBInfo As FENSALIXDatabaseConnectInfo = data.GetDBInfoQueryWillBeExecutedUsing()
       If cmd Is Nothing Then
-        Dim SQL As String = SQLLanguageWriter.BuildSelectQuerySQLWithAggregates(data, data.DataSourceDefinition, dataView, data.UseOfflineData, data.GetDBInfoDataWillComeFrom(), data.RowLoadLimit, DBInfo, StartRowIndex, MaximumNumberOfRows, AggregateLevelCollapsedByDefault, ParentAggregateToggleValues)
+        Dim SQL As String = SQLLanguageWriter.BuildSelectQuerySQLWithAggregates(data, data.DataSourceDefinition, dataView, data.UseOfflineData, data.GetDBInfoDataWillComeFrom(), DBInfo, StartRowIndex, MaximumNumberOfRows, AggregateLevelCollapsedByDefault, ParentAggregateToggleValues)
         cmd = CreateFENSALIXDataCommandParameters(SQL, CommandType.Text, data.DataSourceName, data.UserProps)
         AddFilterParameters(cmd, data, dataView)
         data.JustBuiltSelectCommandText(cmd.CommandText)
@@ -364,7 +364,7 @@ Namespace DataAccess
         View.Columns.EnsureColumnIsSelected(False, False, col.ColumnName)
       Next
       For Each pk As DataColumn In Table.PrimaryKey
-        View.Filters.SetColumnFilter(pk.ColumnName, Row.Item(pk, FENSALIXDataSetLibrary.GetAppropriateRowversion(Row)))
+        View.Filters.SetColumnFilter(pk, Row.Item(pk, FENSALIXDataSetLibrary.GetAppropriateRowversion(Row)))
       Next
       Copy.TableAdapter.Load(Copy, View)
       If Copy.Rows.Count = 0 Then Exit Sub
@@ -608,21 +608,21 @@ Namespace DataAccess
       Notes.UserProps = Table.UserProps
       Dim vNotes As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Notes)
       vNotes.Filters.SetColumnFilter(Notes.DataSourceIDColumn, Table.DataSourceID)
-      vNotes.Filters.SetColumnFilter(Notes.RowPrimaryKeyValueColumn, Keys, FilterOperator.InList)
+      vNotes.Filters.SetColumnFilter(Notes.RowPrimaryKeyValueColumn, Keys, FilterOperator.OperatorInList)
       Notes.TableAdapter.Delete(Notes, vNotes)
 
       Dim Attachments As FENSALIX_RecordAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RecordAttachmentDataTable)(Me)
       Attachments.UserProps = Table.UserProps
       Dim vAttachments As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Attachments)
       vAttachments.Filters.SetColumnFilter(Attachments.DataSourceIDColumn, Table.DataSourceID)
-      vAttachments.Filters.SetColumnFilter(Attachments.RowPrimaryKeyValueColumn, Keys, FilterOperator.InList)
+      vAttachments.Filters.SetColumnFilter(Attachments.RowPrimaryKeyValueColumn, Keys, FilterOperator.OperatorInList)
       Attachments.TableAdapter.Delete(Attachments, vAttachments)
 
       Dim Recent As FENSALIX_RecentRecordDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RecentRecordDataTable)(Me)
       Recent.UserProps = Table.UserProps
       Dim vRecent As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Recent)
       vRecent.Filters.SetColumnFilter(Recent.DataSourceIDColumn, Table.DataSourceID)
-      vRecent.Filters.SetColumnFilter(Recent.PKKeyValueColumn, Keys, FilterOperator.InList)
+      vRecent.Filters.SetColumnFilter(Recent.PKKeyValueColumn, Keys, FilterOperator.OperatorInList)
       Recent.TableAdapter.Delete(Recent, vRecent)
     End Sub
 
@@ -837,7 +837,7 @@ Namespace DataAccess
       For Each rowColumn As FENSALIX_DataSource_ColumnRow In DataSource.Columns.Select()
         Dim col As ICCCAvailableColumn = DataSource.FindByColumnName(rowColumn.DataSourceColumnName)
         If col IsNot Nothing AndAlso SQLLanguageWriter.SQLLanguageFormatter.ShouldColumnBeAvailableOffline(col, DataSource) AndAlso FENSALIXDataViewDataSet.IsValidAvailableColumn(col, View) Then
-          View.Columns.EnsureColumnIsSelected(False, False, rowColumn)
+          View.Columns.EnsureColumnIsSelected(False, False, rowColumn.DataSourceColumnName)
         End If
       Next
       Return View

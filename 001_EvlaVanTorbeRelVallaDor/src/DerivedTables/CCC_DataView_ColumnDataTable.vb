@@ -1,5 +1,6 @@
 ''' <summary>
 ''' Data table of the columns a data view selects, in their order, with caption, width and totals.
+''' The columns are picked from the view's available column list (its data source or report).
 ''' </summary>
 Public Class CCC_DataView_ColumnDataTable
     Inherits baseCCC_DataView_ColumnDataTable
@@ -12,5 +13,303 @@ Public Class CCC_DataView_ColumnDataTable
     Protected Sub New(ByVal ThisOverloadIgnoresObsoleteWarning As Boolean)
         MyBase.New()
     End Sub
+
+#Region " View and available columns "
+
+    Public Shadows ReadOnly Property DataSet() As FENSALIXDataViewDataSet
+        Get
+            Return TryCast(MyBase.DataSet, FENSALIXDataViewDataSet)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Set by callers that want no name index; FindByDataViewColumnName scans the rows either way.
+    ''' </summary>
+    Public Property UseDataViewColumnNameIndex As Boolean = True
+
+    ''' <summary>
+    ''' The columns the view can select, or Nothing when the table belongs to no view.
+    ''' </summary>
+    Public Function GetAvailableColumnList() As ICCCAvailableColumnList
+        If Me.DataSet Is Nothing Then Return Nothing
+        Return Me.DataSet.GetAvailableColumnList()
+    End Function
+
+    Public Function FindAvailableColumn(ByVal ColumnName As String) As ICCCAvailableColumn
+        Dim List As ICCCAvailableColumnList = GetAvailableColumnList()
+        If List Is Nothing OrElse FENSALIXBlankLibrary.IsBlank(ColumnName) Then Return Nothing
+        Return List.FindByColumnName(ColumnName)
+    End Function
+
+    Private Function GetAvailableColumns() As IEnumerable(Of ICCCAvailableColumn)
+        Dim List As ICCCAvailableColumnList = GetAvailableColumnList()
+        If List Is Nothing Then Return New ICCCAvailableColumn() {}
+        Return List.GetAllColumns()
+    End Function
+
+#End Region
+
+#Region " Finding and selecting rows "
+
+    Private Function CurrentRows() As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return Me.Rows.Cast(Of CCC_DataView_ColumnRow)().Where(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.RowState <> DataRowState.Detached)
+    End Function
+
+    Public Function FindByDataViewColumnName(ByVal DataViewColumnName As String) As CCC_DataView_ColumnRow
+        If DataViewColumnName Is Nothing Then Return Nothing
+        Return CurrentRows().FirstOrDefault(Function(r) String.Equals(r.DataViewColumnName, DataViewColumnName, StringComparison.OrdinalIgnoreCase))
+    End Function
+
+    Public Function FindByCaption(ByVal Caption As String) As CCC_DataView_ColumnRow
+        If Caption Is Nothing Then Return Nothing
+        Return CurrentRows().FirstOrDefault(Function(r) String.Equals(r.Caption, Caption, StringComparison.OrdinalIgnoreCase))
+    End Function
+
+    Public Function ContainsColumn(ByVal DataViewColumnName As String) As Boolean
+        Return FindByDataViewColumnName(DataViewColumnName) IsNot Nothing
+    End Function
+
+    ''' <summary>The rows in column order (rows without an order last, in the order added).</summary>
+    Public Function SelectOrdered() As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return CurrentRows().OrderBy(Function(r) r.DataViewColumnOrder.GetValueOrDefault(Short.MaxValue)).ToList()
+    End Function
+
+    Public Function SelectVisibleColumns() As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return SelectOrdered().Where(Function(r) r.IsVisible.GetValueOrDefault()).ToList()
+    End Function
+
+    Public Function SelectGroupingColumnsOrdered() As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return SelectOrdered().Where(Function(r) r.IsGroupingColumn.GetValueOrDefault()).ToList()
+    End Function
+
+    ''' <summary>The selected description columns of the data source, visible ones only unless asked.</summary>
+    Public Function SelectDescriptiveColumns(ByVal IncludeHiddenColumns As Boolean) As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return SelectOrdered().Where(Function(r) r.AvailableColumn IsNot Nothing AndAlso r.AvailableColumn.IsDescriptionColumn.GetValueOrDefault() _
+                                         AndAlso (IncludeHiddenColumns OrElse r.IsVisible.GetValueOrDefault())).ToList()
+    End Function
+
+    Private Shared Function ColumnTypeOf(ByVal DataSourceDefinition As FENSALIXDataSourceDataSet, ByVal Row As CCC_DataView_ColumnRow) As ColumnType?
+        Dim Col As ICCCAvailableColumn = Nothing
+        If DataSourceDefinition IsNot Nothing Then Col = DataSourceDefinition.FindByColumnName(Row.DataViewColumnName)
+        If Col Is Nothing Then Col = Row.AvailableColumn
+        If Col Is Nothing Then Return Nothing
+        Return Col.ColumnType
+    End Function
+
+    ''' <summary>The selected columns that are not expressions (worked out by neither ADO.NET nor SQL).</summary>
+    Public Function SelectNonExpressionColumns(ByVal DataSourceDefinition As FENSALIXDataSourceDataSet) As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return SelectOrdered().Where(Function(r)
+                                         Dim t As ColumnType? = ColumnTypeOf(DataSourceDefinition, r)
+                                         Return t <> ColumnType.ExpressionColumn AndAlso t <> ColumnType.SQLOnlyExpressionColumn
+                                     End Function).ToList()
+    End Function
+
+    ''' <summary>The selected columns whose expression is worked out by the SQL.</summary>
+    Public Function SelectSQLExpressionColumns(ByVal DataSourceDefinition As FENSALIXDataSourceDataSet) As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return SelectOrdered().Where(Function(r) ColumnTypeOf(DataSourceDefinition, r) = ColumnType.SQLOnlyExpressionColumn).ToList()
+    End Function
+
+    ''' <summary>
+    ''' The selected columns the SQL reads: all but those ADO.NET works out after loading, and
+    ''' the SQL expression columns only when IncludeSQLExpressionColumns is set.
+    ''' </summary>
+    Public Function SelectNonADONETExpressionColumns(ByVal DataSourceDefinition As FENSALIXDataSourceDataSet, ByVal IncludeSQLExpressionColumns As Boolean) As IEnumerable(Of CCC_DataView_ColumnRow)
+        Return SelectOrdered().Where(Function(r)
+                                         Dim t As ColumnType? = ColumnTypeOf(DataSourceDefinition, r)
+                                         If t = ColumnType.ExpressionColumn Then Return False
+                                         Return IncludeSQLExpressionColumns OrElse t <> ColumnType.SQLOnlyExpressionColumn
+                                     End Function).ToList()
+    End Function
+
+    ''' <summary>
+    ''' The available columns to be read by the SQL by default that the view does not select yet.
+    ''' </summary>
+    Public Function GetColumnsThatShouldBeAutoAdded(ByVal View As FENSALIXDataViewDataSet) As IEnumerable(Of ICCCAvailableColumn)
+        Dim List As ICCCAvailableColumnList = If(View IsNot Nothing, View.GetAvailableColumnList(), GetAvailableColumnList())
+        If List Is Nothing Then Return New ICCCAvailableColumn() {}
+        Dim Target As CCC_DataView_ColumnDataTable = If(View IsNot Nothing, View.Columns, Me)
+        Return List.GetAllColumns().Where(Function(c) c.ShouldIncludeInSQLByDefault AndAlso Not Target.ContainsColumn(c.ColumnName)).ToList()
+    End Function
+
+#End Region
+
+#Region " Adding and removing columns "
+
+    Private Function NextColumnOrder() As Short
+        Dim Rows As List(Of CCC_DataView_ColumnRow) = CurrentRows().ToList()
+        If Rows.Count = 0 Then Return 1
+        Return CShort(Rows.Max(Function(r) r.DataViewColumnOrder.GetValueOrDefault()) + 1)
+    End Function
+
+    ''' <summary>
+    ''' The row of the column, added (visible, after the others, with the caption, width and
+    ''' settings of the available column) when the view does not select it yet.
+    ''' </summary>
+    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ColumnName As String) As CCC_DataView_ColumnRow
+        FENSALIXCheck.CheckNotBlank(ColumnName, "ColumnName")
+        Dim Row As CCC_DataView_ColumnRow = FindByDataViewColumnName(ColumnName)
+        If Row Is Nothing Then
+            Row = Me.NewRow()
+            Dim Col As ICCCAvailableColumn = FindAvailableColumn(ColumnName)
+            Row.DataViewColumnID = Guid.NewGuid()
+            If Me.DataSet IsNot Nothing AndAlso Me.DataSet.GetMainDataViewRow() IsNot Nothing Then Row.DataViewID = Me.DataSet.GetMainDataViewRow().DataViewID
+            Row.DataViewColumnName = If(Col IsNot Nothing, Col.ColumnName, ColumnName)
+            Row.Caption = If(Col IsNot Nothing AndAlso Len(Col.Caption) > 0, Col.Caption, ColumnName)
+            Row.DataViewColumnOrder = NextColumnOrder()
+            Row.IsVisible = True
+            Row.IsFixed = False
+            Row.IsEditable = Col IsNot Nothing AndAlso Col.IsEditable
+            If Col IsNot Nothing Then
+                Row.ColumnWidth = Col.ColumnWidth
+                Row.ChartColumnType = Col.ChartColumnType
+                Row.UseIndicatorIcon = Col.UseIndicatorIcon
+                Row.IncludeInChart = Col.IncludeInChartByDefault
+                Row.ColumnTotalAggregationTypeID = Col.ColumnTotalAggregationTypeID
+            End If
+            Row.AvailableColumn = Col
+            Me.AddRow(Row)
+            ' A lookup column also brings the columns that describe the looked-up row.
+            If includeLookupDescriptions AndAlso Col IsNot Nothing AndAlso Len(Col.LookupDataSourceName) > 0 Then
+                For Each Linked As ICCCAvailableColumn In GetAvailableColumns().Where(Function(c) c.ColumnType = ColumnType.LinkedColumn AndAlso c.ColumnName.StartsWith(Col.ColumnName, StringComparison.OrdinalIgnoreCase) AndAlso c.IsDescriptionColumn.GetValueOrDefault())
+                    If Not ContainsColumn(Linked.ColumnName) Then EnsureColumnIsSelected(False, False, Linked.ColumnName)
+                Next
+            End If
+        End If
+        Return Row
+    End Function
+
+    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As DataColumn) As CCC_DataView_ColumnRow
+        FENSALIXCheck.CheckNotNothing(Column, "Column")
+        Return EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Column.ColumnName)
+    End Function
+
+    Public Sub EnsureColumnsAreSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ParamArray Columns() As Object)
+        For Each Column As Object In Columns
+            If TypeOf Column Is DataColumn Then
+                EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, DirectCast(Column, DataColumn))
+            Else
+                EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, CStr(Column))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Selects a column the view needs for its SQL: a column not yet selected is added hidden.
+    ''' </summary>
+    Private Sub EnsureColumnIsIncluded(ByVal Col As ICCCAvailableColumn)
+        Dim Existed As Boolean = ContainsColumn(Col.ColumnName)
+        Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(False, False, Col.ColumnName)
+        If Not Existed AndAlso Not Col.IsVisible Then Row.SetColumnAsHiddenButIncludeInSQLByDefault(False)
+    End Sub
+
+    ''' <summary>
+    ''' Selects every available column; hidden ones (kept for ordering and SQL) only when
+    ''' includeOrderingColumns, and the descriptions of looked-up rows only when
+    ''' includeLookupDescriptions.
+    ''' </summary>
+    Public Sub AddAllColumns(Optional ByVal includeOrderingColumns As Boolean = False, Optional ByVal includeLookupDescriptions As Boolean = False)
+        For Each Col As ICCCAvailableColumn In GetAvailableColumns().ToList()
+            If Col.ColumnType = ColumnType.LinkedColumn AndAlso Not includeLookupDescriptions Then Continue For
+            If Not Col.IsVisible AndAlso Not includeOrderingColumns AndAlso Not Col.IsPrimaryKey.GetValueOrDefault() Then Continue For
+            EnsureColumnIsIncluded(Col)
+        Next
+    End Sub
+
+    ''' <summary>Selects the primary key columns (hidden where the data source hides them).</summary>
+    Public Sub AddPKColumns()
+        For Each Col As ICCCAvailableColumn In GetAvailableColumns().Where(Function(c) c.IsPrimaryKey.GetValueOrDefault()).ToList()
+            EnsureColumnIsIncluded(Col)
+        Next
+    End Sub
+
+    ''' <summary>Selects the columns stored in the database table itself.</summary>
+    Public Sub AddDBColumns(Optional ByVal includeOrderingColumns As Boolean = False, Optional ByVal includeLookupDescriptions As Boolean = False)
+        For Each Col As ICCCAvailableColumn In GetAvailableColumns().Where(Function(c) c.ColumnType = ColumnType.DBColumn).ToList()
+            Dim Existed As Boolean = ContainsColumn(Col.ColumnName)
+            Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Col.ColumnName)
+            If Not Existed AndAlso Not Col.IsVisible Then Row.SetColumnAsHiddenButIncludeInSQLByDefault(False)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Selects the columns that describe a row (with its primary key, unless IncludePKColumns is
+    ''' False); where the data source marks none, its first visible column.
+    ''' </summary>
+    Public Sub AddDescriptionColumns(Optional ByVal IncludePKColumns As Boolean = True)
+        If IncludePKColumns Then AddPKColumns()
+        Dim Described As List(Of ICCCAvailableColumn) = GetAvailableColumns().Where(Function(c) c.IsDescriptionColumn.GetValueOrDefault()).ToList()
+        If Described.Count = 0 Then
+            Dim First As ICCCAvailableColumn = GetAvailableColumns().FirstOrDefault(Function(c) c.IsVisible AndAlso Not c.IsPrimaryKey.GetValueOrDefault())
+            If First IsNot Nothing Then Described.Add(First)
+        End If
+        For Each Col As ICCCAvailableColumn In Described
+            EnsureColumnIsSelected(False, False, Col.ColumnName)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Selects the columns the data source shows by default with the primary key; the
+    ''' description columns where it names none.
+    ''' </summary>
+    Public Sub AddDefaultColumns()
+        Dim Defaults As List(Of ICCCAvailableColumn) = GetAvailableColumns().Where(Function(c) c.ShouldShowByDefault.GetValueOrDefault()).ToList()
+        If Defaults.Count = 0 Then
+            AddDescriptionColumns(True)
+        Else
+            AddPKColumns()
+            For Each Col As ICCCAvailableColumn In Defaults
+                EnsureColumnIsSelected(False, False, Col.ColumnName)
+            Next
+        End If
+        For Each Col As ICCCAvailableColumn In GetColumnsThatShouldBeAutoAdded(Me.DataSet)
+            EnsureColumnIsIncluded(Col)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The columns a row needs when it is loaded to be edited: every column of the table, and the
+    ''' linked columns too when AddLinkedColumns is set.
+    ''' </summary>
+    Public Sub AddViewColumnsForLoadingRowToEdit(ByVal AddLinkedColumns As Boolean)
+        AddPKColumns()
+        AddDBColumns(False, False)
+        If AddLinkedColumns Then
+            For Each Col As ICCCAvailableColumn In GetAvailableColumns().Where(Function(c) c.ColumnType = ColumnType.LinkedColumn).ToList()
+                EnsureColumnIsIncluded(Col)
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Copies the rows (in the given order) after the columns already selected; a column the
+    ''' view selects already is left as it is.
+    ''' </summary>
+    Public Sub ImportColumnRows(ByVal Rows As IEnumerable(Of CCC_DataView_ColumnRow), ByVal GenerateNewPKValues As Boolean)
+        If Rows Is Nothing Then Return
+        For Each Source As CCC_DataView_ColumnRow In Rows.ToList()
+            If ContainsColumn(Source.DataViewColumnName) Then Continue For
+            Dim Row As CCC_DataView_ColumnRow = Me.NewRow()
+            For Each Col As DataColumn In Me.Columns
+                If Source.Table.Columns.Contains(Col.ColumnName) AndAlso Not Col.ReadOnly Then Row(Col) = Source(Col.ColumnName)
+            Next
+            If GenerateNewPKValues OrElse Not Row.DataViewColumnID.HasValue Then Row.DataViewColumnID = Guid.NewGuid()
+            If Me.DataSet IsNot Nothing AndAlso Me.DataSet.GetMainDataViewRow() IsNot Nothing Then Row.DataViewID = Me.DataSet.GetMainDataViewRow().DataViewID
+            Row.DataViewColumnOrder = NextColumnOrder()
+            Me.AddRow(Row)
+        Next
+    End Sub
+
+    Public Overloads Sub RemoveRow(ByVal DataViewColumnName As String)
+        Dim Row As CCC_DataView_ColumnRow = FindByDataViewColumnName(DataViewColumnName)
+        If Row IsNot Nothing Then Me.RemoveRow(Row)
+    End Sub
+
+    Public Sub RemoveVisibleColumns()
+        For Each Row As CCC_DataView_ColumnRow In SelectVisibleColumns().ToList()
+            Me.RemoveRow(Row)
+        Next
+    End Sub
+
+#End Region
 
 End Class
