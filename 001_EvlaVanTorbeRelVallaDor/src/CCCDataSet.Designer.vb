@@ -74,31 +74,31 @@ Public Class baseCCC_Report_MessageAttachmentDataTable
             Me.columnFileID = CType(MyBase.Columns("FileID"), CCCDataColumn)
             If (Not (Me.columnFileID) Is Nothing) Then
                 Me.columnFileID.DataSourceColumnID = New Guid("59c1f9ec-337d-4f9b-912f-de0bbe1e6f15")
-                Me.columnFileID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnFileID.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnFileID.DBIsRequired = True
             End If
             Me.columnIsEmbeddedResource = CType(MyBase.Columns("IsEmbeddedResource"), CCCDataColumn)
             If (Not (Me.columnIsEmbeddedResource) Is Nothing) Then
                 Me.columnIsEmbeddedResource.DataSourceColumnID = New Guid("8720ff09-9185-4c57-aaf8-27630e542b82")
-                Me.columnIsEmbeddedResource.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnIsEmbeddedResource.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnIsEmbeddedResource.DBIsRequired = True
             End If
             Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), CCCDataColumn)
             If (Not (Me.columnLastModifiedDate) Is Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("c64473b5-7bcb-4da0-a2a3-532aa5663587")
-                Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             Me.columnReportID = CType(MyBase.Columns("ReportID"), CCCDataColumn)
             If (Not (Me.columnReportID) Is Nothing) Then
                 Me.columnReportID.DataSourceColumnID = New Guid("eac6d232-3c2b-45a1-aa7c-7ddcaad9319b")
-                Me.columnReportID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnReportID.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnReportID.DBIsRequired = True
             End If
             Me.columnReportMessageAttachmentID = CType(MyBase.Columns("ReportMessageAttachmentID"), CCCDataColumn)
             If (Not (Me.columnReportMessageAttachmentID) Is Nothing) Then
                 Me.columnReportMessageAttachmentID.DataSourceColumnID = New Guid("164a9bbd-239e-413e-99e5-2e79ca03ca43")
-                Me.columnReportMessageAttachmentID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnReportMessageAttachmentID.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnReportMessageAttachmentID.DBIsRequired = True
             End If
         End If
@@ -108,23 +108,23 @@ Public Class baseCCC_Report_MessageAttachmentDataTable
         Me.CanRemoveColumnsNotNeeded = true
         Me.columnFileID = New CCCDataColumn("FileID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("59c1f9ec-337d-4f9b-912f-de0bbe1e6f15"))
         MyBase.Columns.Add(Me.columnFileID)
-        Me.columnFileID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnFileID.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnFileID.DBIsRequired = True
         Me.columnIsEmbeddedResource = New CCCDataColumn("IsEmbeddedResource", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("8720ff09-9185-4c57-aaf8-27630e542b82"))
         MyBase.Columns.Add(Me.columnIsEmbeddedResource)
-        Me.columnIsEmbeddedResource.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnIsEmbeddedResource.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnIsEmbeddedResource.DBIsRequired = True
         Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("c64473b5-7bcb-4da0-a2a3-532aa5663587"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnLastModifiedDate.DBIsRequired = False
         Me.columnReportID = New CCCDataColumn("ReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("eac6d232-3c2b-45a1-aa7c-7ddcaad9319b"))
         MyBase.Columns.Add(Me.columnReportID)
-        Me.columnReportID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnReportID.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnReportID.DBIsRequired = True
         Me.columnReportMessageAttachmentID = New CCCDataColumn("ReportMessageAttachmentID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("164a9bbd-239e-413e-99e5-2e79ca03ca43"))
         MyBase.Columns.Add(Me.columnReportMessageAttachmentID)
-        Me.columnReportMessageAttachmentID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnReportMessageAttachmentID.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnReportMessageAttachmentID.DBIsRequired = True
         Me.columnReportMessageAttachmentID.AllowDBNull = false
         Me.Constraints.Add(New UniqueConstraint("PK_CCC_Report_MessageAttachment", New DataColumn() {Me.columnReportMessageAttachmentID}, True))
@@ -305,49 +305,49 @@ Public Class baseCCC_Report_TemplateDataTable
             Me.columnDefaultFontName = CType(MyBase.Columns("DefaultFontName"), CCCDataColumn)
             If (Not (Me.columnDefaultFontName) Is Nothing) Then
                 Me.columnDefaultFontName.DataSourceColumnID = New Guid("337b04a2-2ae9-4062-87b3-0df15e0709bb")
-                Me.columnDefaultFontName.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnDefaultFontName.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnDefaultFontName.DBIsRequired = False
             End If
             Me.columnDefaultFontSize = CType(MyBase.Columns("DefaultFontSize"), CCCDataColumn)
             If (Not (Me.columnDefaultFontSize) Is Nothing) Then
                 Me.columnDefaultFontSize.DataSourceColumnID = New Guid("c839b452-06cf-4525-8b3c-75a671a102f0")
-                Me.columnDefaultFontSize.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnDefaultFontSize.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnDefaultFontSize.DBIsRequired = False
             End If
             Me.columnIsCAF = CType(MyBase.Columns("IsCAF"), CCCDataColumn)
             If (Not (Me.columnIsCAF) Is Nothing) Then
                 Me.columnIsCAF.DataSourceColumnID = New Guid("15ac91a9-8072-4169-8646-bea6819654d4")
-                Me.columnIsCAF.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnIsCAF.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnIsCAF.DBIsRequired = True
             End If
             Me.columnIsFixed = CType(MyBase.Columns("IsFixed"), CCCDataColumn)
             If (Not (Me.columnIsFixed) Is Nothing) Then
                 Me.columnIsFixed.DataSourceColumnID = New Guid("dab6be1f-ccb0-44d3-bbcf-14e9da8810b5")
-                Me.columnIsFixed.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnIsFixed.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnIsFixed.DBIsRequired = True
             End If
             Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), CCCDataColumn)
             If (Not (Me.columnLastModifiedDate) Is Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("8dd68395-da23-41da-8e78-aa9185f98a67")
-                Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             Me.columnReportTemplateID = CType(MyBase.Columns("ReportTemplateID"), CCCDataColumn)
             If (Not (Me.columnReportTemplateID) Is Nothing) Then
                 Me.columnReportTemplateID.DataSourceColumnID = New Guid("4ac7f22b-9045-474b-8aee-dd4bcdfd8ca0")
-                Me.columnReportTemplateID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnReportTemplateID.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnReportTemplateID.DBIsRequired = True
             End If
             Me.columnTemplateName = CType(MyBase.Columns("TemplateName"), CCCDataColumn)
             If (Not (Me.columnTemplateName) Is Nothing) Then
                 Me.columnTemplateName.DataSourceColumnID = New Guid("bc9f3e52-ccca-4d95-90b6-4cb4fbfdec56")
-                Me.columnTemplateName.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnTemplateName.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnTemplateName.DBIsRequired = True
             End If
             Me.columnTemplateRDL = CType(MyBase.Columns("TemplateRDL"), CCCDataColumn)
             If (Not (Me.columnTemplateRDL) Is Nothing) Then
                 Me.columnTemplateRDL.DataSourceColumnID = New Guid("46a5d943-f7ee-4d06-989d-8fd92bec94d6")
-                Me.columnTemplateRDL.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+                Me.columnTemplateRDL.ColumnType = CType(1, Nullable(Of ColumnType))
                 Me.columnTemplateRDL.DBIsRequired = True
             End If
         End If
@@ -357,28 +357,28 @@ Public Class baseCCC_Report_TemplateDataTable
         Me.CanRemoveColumnsNotNeeded = true
         Me.columnDefaultFontName = New CCCDataColumn("DefaultFontName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("337b04a2-2ae9-4062-87b3-0df15e0709bb"))
         MyBase.Columns.Add(Me.columnDefaultFontName)
-        Me.columnDefaultFontName.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnDefaultFontName.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnDefaultFontName.DBIsRequired = False
         Me.columnDefaultFontName.MaxLength = 32
         Me.columnDefaultFontSize = New CCCDataColumn("DefaultFontSize", GetType(System.Int16), Nothing, System.Data.MappingType.Element, New Guid("c839b452-06cf-4525-8b3c-75a671a102f0"))
         MyBase.Columns.Add(Me.columnDefaultFontSize)
-        Me.columnDefaultFontSize.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnDefaultFontSize.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnDefaultFontSize.DBIsRequired = False
         Me.columnIsCAF = New CCCDataColumn("IsCAF", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("15ac91a9-8072-4169-8646-bea6819654d4"))
         MyBase.Columns.Add(Me.columnIsCAF)
-        Me.columnIsCAF.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnIsCAF.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnIsCAF.DBIsRequired = True
         Me.columnIsFixed = New CCCDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("dab6be1f-ccb0-44d3-bbcf-14e9da8810b5"))
         MyBase.Columns.Add(Me.columnIsFixed)
-        Me.columnIsFixed.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnIsFixed.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnIsFixed.DBIsRequired = True
         Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("8dd68395-da23-41da-8e78-aa9185f98a67"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnLastModifiedDate.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnLastModifiedDate.DBIsRequired = False
         Me.columnReportTemplateID = New CCCDataColumn("ReportTemplateID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("4ac7f22b-9045-474b-8aee-dd4bcdfd8ca0"))
         MyBase.Columns.Add(Me.columnReportTemplateID)
-        Me.columnReportTemplateID.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnReportTemplateID.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnReportTemplateID.DBIsRequired = True
         Me.columnReportTemplateID.AutoIncrement = true
         Me.columnReportTemplateID.AutoIncrementSeed = -1
@@ -386,12 +386,12 @@ Public Class baseCCC_Report_TemplateDataTable
         Me.columnReportTemplateID.AllowDBNull = false
         Me.columnTemplateName = New CCCDataColumn("TemplateName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("bc9f3e52-ccca-4d95-90b6-4cb4fbfdec56"))
         MyBase.Columns.Add(Me.columnTemplateName)
-        Me.columnTemplateName.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnTemplateName.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnTemplateName.DBIsRequired = True
         Me.columnTemplateName.MaxLength = 50
         Me.columnTemplateRDL = New CCCDataColumn("TemplateRDL", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("46a5d943-f7ee-4d06-989d-8fd92bec94d6"))
         MyBase.Columns.Add(Me.columnTemplateRDL)
-        Me.columnTemplateRDL.ColumnType = CType(1, Nullable(Of CoreToCCC.ColumnType))
+        Me.columnTemplateRDL.ColumnType = CType(1, Nullable(Of ColumnType))
         Me.columnTemplateRDL.DBIsRequired = True
         Me.Constraints.Add(New UniqueConstraint("PK_CCC_Report_Template", New DataColumn() {Me.columnReportTemplateID}, True))
         Me.InitVars()

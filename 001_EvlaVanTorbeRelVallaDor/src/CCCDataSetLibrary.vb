@@ -306,7 +306,7 @@ Public Class CCCDataSetLibrary
                 ' columns. A plain DataTable gets Nothing back when no name matches.
                 If Tbl IsNot Nothing AndAlso Tbl.DataSourceDefinition IsNot Nothing AndAlso Tbl.DataSourceDefinition.Columns IsNot Nothing Then
                     For Each ColumnName In ColumnNames
-                        Dim ColInfo As DataSource.CCC_DataSource_ColumnRow = Tbl.DataSourceDefinition.Columns.FindByDataSourceColumnName(ColumnName)
+                        Dim ColInfo As CCC_DataSource_ColumnRow = Tbl.DataSourceDefinition.Columns.FindByDataSourceColumnName(ColumnName)
                         If ColInfo IsNot Nothing Then
                             ' The column added is the first name, in list order, that the data
                             ' source definition knows. Later names are not added.
@@ -1210,7 +1210,7 @@ Public Class CCCDataSetLibrary
         Dim DestTable As CCCDataTable = TryCast(DestinationRow.Table, CCCDataTable)
         If SourceTable IsNot Nothing AndAlso DestTable IsNot Nothing Then
             ' Only the view's current column rows are used.
-            For Each col As DataSource.CCC_DataView_ColumnRow In View.Columns.Select
+            For Each col As FENSALIX_DataView_ColumnRow In View.Columns.Select
                 Dim DestinationColumn As CCCDataColumn = DestTable.FindColumn(col.DataViewColumnName, True)
                 Dim SourceColumn As CCCDataColumn = SourceTable.FindColumn(col.DataViewColumnName, True)
                 If DestinationColumn IsNot Nothing AndAlso SourceColumn IsNot Nothing AndAlso Len(SourceColumn.Expression) = 0 Then
@@ -1861,7 +1861,7 @@ Public Class CCCDataSetLibrary
     Public Shared Function GetValueFromView(Of T)(ByVal ColumnName As String, ByVal View As CCCDataViewDataSet) As T
         Dim Item As T = Nothing
         If View IsNot Nothing Then
-            Dim Filter As DataSource.CCC_DataView_FilterExpressionRow = View.Filters.GetColumnFilter(ColumnName, False)
+            Dim Filter As FENSALIX_DataView_FilterExpressionRow = View.Filters.GetColumnFilter(ColumnName, False)
             If Filter IsNot Nothing Then
                 Item = CCCDataTypeConverter.Convert(Of T)(Filter.Expression2)
             End If

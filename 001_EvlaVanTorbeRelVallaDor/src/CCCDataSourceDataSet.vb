@@ -1129,10 +1129,10 @@ Public Class CCCDataSourceDataSet
 
         Dim data As CCCDataCommandLibrary = CCCObjectFactory.CreateObject(Of CCCDataCommandLibrary)(Me)
         data.SetDBInfo(DBInfo)
-        Dim command As New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters(strSQL, DataAccess.CommandType.Text, Nothing, Nothing)
+        Dim command As New EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters(strSQL, DataAccess.CommandType.Text, Nothing, Nothing)
         ' The name is cleaned, enclosed and prefixed with [dbo]. before it is passed to OBJECT_ID
         ' as a parameter. Only user tables count.
-        command.Parameters = {New CCCDataCommandParameters.CCCDataCommandParameter("TableName", "[dbo]." & TableName, DataAccess.ParameterDirection.Input)}
+        command.Parameters = {New DataAccess.FENSALIXDataCommandParameters.FENSALIXDataCommandParameter("TableName", "[dbo]." & TableName, DataAccess.ParameterDirection.Input)}
         Dim objResult As Object = data.CommandExecuteScalar(command)
 
         ' No row means the table does not exist.
@@ -1153,7 +1153,7 @@ Public Class CCCDataSourceDataSet
 
         Dim data As CCCDataCommandLibrary = CCCObjectFactory.CreateObject(Of CCCDataCommandLibrary)(Me)
         data.SetDBInfo(DBInfo)
-        Dim command As New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters(
+        Dim command As New EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters(
            "IF EXISTS (SELECT * FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = '" & SanitisedTableName & "') " &
            "DROP TABLE " & TableName, DataAccess.CommandType.Text, Nothing, Nothing)
         data.CommandExecute(command)
@@ -1167,7 +1167,7 @@ Public Class CCCDataSourceDataSet
         Dim intParameterAt As Integer = 0
         For Each colCol As CCC_DataSource_ColumnRow In Me.Columns
             ' Stored columns are included except byte arrays. Binary columns are never copied.
-            If colCol.ColumnType = ColumnType.Stored AndAlso Not String.Equals(colCol.CodeDataType, "System.Byte[]", StringComparison.OrdinalIgnoreCase) Then
+            If colCol.ColumnType = ColumnType.DBColumn AndAlso Not String.Equals(colCol.CodeDataType, "System.Byte[]", StringComparison.OrdinalIgnoreCase) Then
                 Dim oleParam As New CCCOLEDBDataSourceQueryParameter
                 oleParam.DataSourceColumnName = colCol.DataSourceColumnName
                 ' Parameter numbers count only the included columns. Example: Stored A, a
@@ -1310,7 +1310,7 @@ Public Class CCCDataSourceDataSet
             ' This filter must match the one in GetOLEDBQueryParameters. The INSERT lists exactly
             ' those columns, so a column created here but not inserted stays NULL, and a column
             ' inserted but not created makes the INSERT fail.
-            If colCol.ColumnType = ColumnType.Stored AndAlso Not String.Equals(colCol.CodeDataType, "System.Byte[]", StringComparison.OrdinalIgnoreCase) Then
+            If colCol.ColumnType = ColumnType.DBColumn AndAlso Not String.Equals(colCol.CodeDataType, "System.Byte[]", StringComparison.OrdinalIgnoreCase) Then
                 If blnIsFirstColumn = False Then
                     strSQL.Append(",")
                 End If
@@ -1332,7 +1332,7 @@ Public Class CCCDataSourceDataSet
 
         data = CCCObjectFactory.CreateObject(Of CCCDataCommandLibrary)(Me)
         data.SetDBInfo(DBInfo)
-        command = New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters(strSQL.ToString, DataAccess.CommandType.Text, Nothing, Nothing)
+        command = New EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters(strSQL.ToString, DataAccess.CommandType.Text, Nothing, Nothing)
         data.CommandExecute(command)
     End Sub
 
@@ -1402,7 +1402,7 @@ Public Class CCCDataSourceDataSet
             ' One INSERT runs per source row, reusing one command text with a fresh parameter set
             ' each time.
             While dr.Read()
-                Dim tempParams As New List(Of CCCDataCommandParameters.CCCDataCommandParameter)
+                Dim tempParams As New List(Of DataAccess.FENSALIXDataCommandParameters.FENSALIXDataCommandParameter)
                 For Each datCol As CCCOLEDBDataSourceQueryParameter In arlParams
                     Dim intOrdinal As Integer
                     Dim objValue As Object
@@ -1422,7 +1422,7 @@ Public Class CCCDataSourceDataSet
                     Else
                         objValue = dr.GetValue(intOrdinal)
                     End If
-                    tempParams.Add(New CCCDataCommandParameters.CCCDataCommandParameter(datCol.ParameterName, objValue, DataAccess.ParameterDirection.Input))
+                    tempParams.Add(New DataAccess.FENSALIXDataCommandParameters.FENSALIXDataCommandParameter(datCol.ParameterName, objValue, DataAccess.ParameterDirection.Input))
                 Next
 
                 comTemp.Parameters = tempParams.ToArray

@@ -2206,7 +2206,7 @@ Public Class CCCDataTable
                     If AllowSavingOfAddedFields = True Then
                         .ColumnType = ColumnType.DBColumn
                     Else
-                        .ColumnType = ColumnType.None
+                        .ColumnType = ColumnType.DBColumn
                     End If
                     .DataSourceID = DataSourceDefinition.DataSourceRow.DataSourceID
                     .DataSourceColumnID = Guid.NewGuid

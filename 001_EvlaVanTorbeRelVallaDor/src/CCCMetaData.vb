@@ -381,7 +381,7 @@ Public Class CCCMetaData
 
 		EnsureCCCDataSourcesLoaded()	' We don't worry about Data Sources in other than the main database.
 
-		Dim DataSourceLoader As CCCMetaDataLoader(Of CCCDataSourceDataSet) = Nothing
+		Dim DataSourceLoader As FENSALIXMetaDataLoader(Of CCCDataSourceDataSet) = Nothing
 
 		' We also make sure that any data source requested is the Main Database data source before searching for any special CAF or CCC Data Source.
 		Dim strMainSystemDatabase As String = CCCDatabaseConnectInfo.MainSystemDatabaseDBInfo.LogicalDatabaseName
@@ -1906,7 +1906,7 @@ Public Class CCCMetaData
 		Dim result As Guid? = Nothing
 
 		' DLL-embedded names match case-insensitively and are checked before any database.
-		For Each kvItem As CCCMetaDataLoader(Of CCCDataSourceDataSet) In m_lstDataSourcesFromDLLs.Values
+		For Each kvItem As FENSALIXMetaDataLoader(Of CCCDataSourceDataSet) In m_lstDataSourcesFromDLLs.Values
 			If String.Equals(kvItem.MetaDataName, DataSourceName, StringComparison.OrdinalIgnoreCase) Then
 				Return kvItem.UniqueID
 			End If
@@ -3046,7 +3046,7 @@ Public Class CCCMetaData
 
 	End Function
 
-	Protected Shared m_lstDataSourcesFromDLLs As FENSALIXMetaDataList(Of CCCDataSourceDataSet) = New CCCMetaDataList(Of CCCDataSourceDataSet)()
+	Protected Shared m_lstDataSourcesFromDLLs As FENSALIXMetaDataList(Of CCCDataSourceDataSet) = New FENSALIXMetaDataList(Of CCCDataSourceDataSet)()
 	Protected Shared m_lstFixedDataSources As ConcurrentDictionary(Of Guid, CCCDataSourceDataSet) = New ConcurrentDictionary(Of Guid, CCCDataSourceDataSet)()
 	Private Shared m_IsAlreadyLoadingFromDLL As Boolean
 

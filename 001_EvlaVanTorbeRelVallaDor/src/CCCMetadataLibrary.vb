@@ -165,7 +165,7 @@ Public Class CCCMetaDataLibrary
 
 			' Keys are lowercased and prefixed with the database name when there is one, so
 			' 'Sales.Orders' and 'sales.orders' are queried once.
-			If DSCRow.ColumnType = ColumnType.LinkedDatabaseColumn AndAlso Len(DSCRow.LinkLinkedTable) > 0 Then
+			If DSCRow.ColumnType = ColumnType.DBColumn AndAlso Len(DSCRow.LinkLinkedTable) > 0 Then
 				Dim TableName As String = DSCRow.LinkLinkedTable.ToLower()
 				If Len(DSCRow.LinkDatabaseName) > 0 Then
 					TableName = DSCRow.LinkDatabaseName.ToLower() & "." & TableName
@@ -333,7 +333,7 @@ Public Class CCCMetaDataLibrary
 			Dim rowNewDSC As CCC_DataSource_ColumnRow = tDSC.NewRow()
 			rowNewDSC.DataSourceColumnName = col.ColumnName
 			rowNewDSC.CodeDataType = col.CodeDataType
-			rowNewDSC.ColumnType = ColumnType.DatabaseColumn
+			rowNewDSC.ColumnType = ColumnType.DBColumn
 			rowNewDSC.Caption = CCCFieldLibrary.ChangeDBColumnNameToCaption(col.ColumnName)
 			' For example, caption 'Customer ID' gives the alternative caption 'Customer'. The
 			' test ignores case.
@@ -400,7 +400,7 @@ Public Class CCCMetaDataLibrary
 			' ------------------------------------------------------------------------------
 			' If we don't find the column, then either delete it
 			' ------------------------------------------------------------------------------
-			If dsColumn.ColumnType = ColumnType.DatabaseColumn Then
+			If dsColumn.ColumnType = ColumnType.DBColumn Then
 				' Only plain database columns are removed when their schema column is gone.
 				' Linked columns fall through to the linked lookup, and other column types are
 				' left untouched. The change is logged even when PerformUpdates is False, so a
@@ -410,7 +410,7 @@ Public Class CCCMetaDataLibrary
 					dsColumn.Delete()
 				End If
 				colSchemaMain = Nothing
-			ElseIf dsColumn.ColumnType = ColumnType.LinkedDatabaseColumn Then
+			ElseIf dsColumn.ColumnType = ColumnType.DBColumn Then
 
 
 				' A linked column is matched against the linked table's schema, not the data
@@ -1290,14 +1290,14 @@ Public Class CCCMetaDataLibrary
 	Public Shared Sub DeleteDataSource(ByVal DataSourceID As Guid, ByVal DeleteMainRecord As Boolean)
 		Dim library As CCCMetaDataLibrary = CCCbaseSharedReplaceableLibrary(Of CCCMetaDataLibrary).GetInstance()
 
-		Dim deleteExists As New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters("SELECT DataSourceID FROM _CCC_DataSource WHERE DataSourceID=@DataSourceID", CommandType.Text, Nothing, Nothing)
+		Dim deleteExists As New EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters("SELECT DataSourceID FROM _CCC_DataSource WHERE DataSourceID=@DataSourceID", CommandType.Text, Nothing, Nothing)
 		deleteExists.AddParameter("@DataSourceID", DataSourceID)
 		Dim dsid As Guid? = library.DataCommandLibrary.CommandExecuteScalar(Of Guid?)(deleteExists)
 
 		' The delete procedure runs only if the data source row exists. A missing ID is a
 		' silent no-op.
 		If dsid.HasValue = True Then
-			Dim deleteDS As New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters("_CCC_DataSourceDefinitionDelete", CommandType.StoredProcedure, "SCHEMA", Nothing)
+			Dim deleteDS As New EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters("_CCC_DataSourceDefinitionDelete", CommandType.StoredProcedure, "SCHEMA", Nothing)
 			deleteDS.AddParameter("@DataSourceID", DataSourceID)
 			deleteDS.AddParameter("@DeleteMainRecord", DeleteMainRecord)
 			library.DataCommandLibrary.CommandExecute(deleteDS)
@@ -1321,7 +1321,7 @@ Public Class CCCMetaDataLibrary
 
 			'Get the version information
 			Using ts As New CCCTransactionScope(DBInfo)
-				Dim cmd As New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCDataCommandParameters(sSQL, CommandType.Text, "", Nothing)
+				Dim cmd As New EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters(sSQL, CommandType.Text, "", Nothing)
 				Dim tDB As DataTable = DataCommandLibrary.CommandExecuteDataTable(cmd)
 				If tDB.Rows.Count = 1 Then
 					Dim dbRow As DataRow = tDB.Rows(0)

@@ -430,8 +430,8 @@ END"
                                           UserProps As CCCUserProps, v As CCCVersion)
 
         DBInfo = CCCDatabaseConnectInfo.GetAPIDBInfoWithDBSuffix(DBInfo, UserProps)
-        Dim cmdLib As DataAccess.CCCDataCommandLibrary = GetCmdLib(DBInfo)
-        Dim cmdParameters As DataAccess.CCCDataCommandParameters = New DataAccess.CCCDataCommandParameters("", DataAccess.CommandType.Text, VersionTableName, Nothing)
+        Dim cmdLib As DataAccess.FENSALIXDataCommandLibrary = GetCmdLib(DBInfo)
+        Dim cmdParameters As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters("", DataAccess.CommandType.Text, VersionTableName, Nothing)
         Dim sqlScope As String = ""
         ' A blank LogicalName leaves the UPDATE without a WHERE, so every row in the version
         ' table gets these numbers.
@@ -523,18 +523,18 @@ END"
                                                                         Optional DatabaseAreaLogicalName As String = "") As CCCDataTable
         Dim dt As CCCDataTable = New CCCDataTable
 
-        Dim cmdlib As DataAccess.CCCDataCommandLibrary = GetCmdLib(DBInfo)
+        Dim cmdlib As DataAccess.FENSALIXDataCommandLibrary = GetCmdLib(DBInfo)
 
         Using tranScope As CCCTransactionScope = New CCCTransactionScope(DBInfo, DataAccess.TransactionScopeOption.Suppress)
             Dim sql As String = "SELECT * FROM " & VersionTableName
             If CCCBlankLibrary.IsNotBlank(DatabaseAreaLogicalName) Then
                 sql &= " WHERE LogicalName = '" & Replace(DatabaseAreaLogicalName, "'", "''") & "'"
             End If
-            Dim cmdPara As DataAccess.CCCDataCommandParameters = New DataAccess.CCCDataCommandParameters(sql, DataAccess.CommandType.Text, Nothing, Nothing)
+            Dim cmdPara As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters(sql, DataAccess.CommandType.Text, Nothing, Nothing)
             cmdlib.CommandExecuteFillDataTable(cmdPara, dt, DBInfo, DBInfo)
             If CCCBlankLibrary.IsNotBlank(DatabaseAreaLogicalName) AndAlso dt.Rows.Count = 0 Then
                 Dim cmd As String = GetEmptyVersionRecordInsert(DBInfo, DatabaseAreaLogicalName)
-                Dim cmdPara2 As DataAccess.CCCDataCommandParameters = New DataAccess.CCCDataCommandParameters(cmd, DataAccess.CommandType.Text, Nothing, Nothing)
+                Dim cmdPara2 As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters(cmd, DataAccess.CommandType.Text, Nothing, Nothing)
                 cmdlib.CommandExecute(cmdPara2)
                 cmdlib.CommandExecuteFillDataTable(cmdPara, dt, DBInfo, DBInfo)
             End If
@@ -586,8 +586,8 @@ CREATE TABLE `" & VersionTableName & "` (
         End If
 
         Using scope As CCCTransactionScope = New CCCTransactionScope(DBInfo, DataAccess.TransactionScopeOption.Suppress)
-            Dim cmdLib As DataAccess.CCCDataCommandLibrary = GetCmdLib(DBInfo)
-            Dim cmdPara As DataAccess.CCCDataCommandParameters = New DataAccess.CCCDataCommandParameters(sql, DataAccess.CommandType.Text, Nothing, Nothing)
+            Dim cmdLib As DataAccess.FENSALIXDataCommandLibrary = GetCmdLib(DBInfo)
+            Dim cmdPara As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters(sql, DataAccess.CommandType.Text, Nothing, Nothing)
             cmdLib.CommandExecute(cmdPara)
             scope.Complete()
         End Using
@@ -595,7 +595,7 @@ CREATE TABLE `" & VersionTableName & "` (
     End Sub
 
     Protected Shared Function GetCmdLib(DBInfo As CCCDatabaseConnectInfo) As CCCDataCommandLibrary
-        Dim cmdLib As DataAccess.CCCDataCommandLibrary = CCCObjectFactory.CreateObject(Of CCCDataCommandLibrary)
+        Dim cmdLib As DataAccess.FENSALIXDataCommandLibrary = CCCObjectFactory.CreateObject(Of CCCDataCommandLibrary)
         cmdLib.SetDBInfo(DBInfo)
         Return cmdLib
     End Function
@@ -1304,7 +1304,7 @@ CREATE TABLE `" & VersionTableName & "` (
         Dim IsMySQL As Boolean = GetIsMySQL(DBInfo)
 
         Dim resultList As List(Of String) = New List(Of String)
-        Dim cmdPara As DataAccess.CCCDataCommandParameters = New DataAccess.CCCDataCommandParameters("", DataAccess.CommandType.Text, "", Nothing)
+        Dim cmdPara As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters("", DataAccess.CommandType.Text, "", Nothing)
         cmdPara.OriginalFileName = OriginalFileName
 
         Dim SplitterMySQL As String = vbCrLf & "$$" & vbCrLf
@@ -1729,10 +1729,10 @@ CREATE TABLE `" & VersionTableName & "` (
 
         Dim IsMySQL As Boolean = GetIsMySQL(DBInfo)
 
-        Dim cmdlib As DataAccess.CCCDataCommandLibrary = CCCObjectFactory.CreateObject(Of DataAccess.CCCDataCommandLibrary)
+        Dim cmdlib As DataAccess.FENSALIXDataCommandLibrary = CCCObjectFactory.CreateObject(Of DataAccess.FENSALIXDataCommandLibrary)
         cmdlib.SetDBInfo(DBInfo)
 
-        Dim cmdPara As DataAccess.CCCDataCommandParameters = New DataAccess.CCCDataCommandParameters("", DataAccess.CommandType.Text, "", Nothing)
+        Dim cmdPara As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters("", DataAccess.CommandType.Text, "", Nothing)
         cmdPara.OriginalFileName = OriginalFileName
 
         If IsSQLAlreadyAllOK = False Then
@@ -1842,7 +1842,7 @@ CREATE TABLE `" & VersionTableName & "` (
     Public Shared Function ExecSQLFillDataTableCore(ByVal sql As String, ByVal DBInfo As CCCDatabaseConnectInfo, ByVal OriginalFileName As String, ByVal issues As CCCBrokenRulesList, t As DataTable) As DataTable
         Dim IsMySQL As Boolean = GetIsMySQL(DBInfo)
 
-        Dim cmdlib As DataAccess.CCCDataCommandLibrary = CCCObjectFactory.CreateObject(Of DataAccess.CCCDataCommandLibrary)
+        Dim cmdlib As DataAccess.FENSALIXDataCommandLibrary = CCCObjectFactory.CreateObject(Of DataAccess.FENSALIXDataCommandLibrary)
         cmdlib.SetDBInfo(DBInfo)
 
         If CCCFeatures.UseMultiTenantID = False Then
@@ -1851,7 +1851,7 @@ CREATE TABLE `" & VersionTableName & "` (
             sql = CCCDatabaseSciptLibrary.UncommentTenantIDLines(sql)
         End If
 
-        Dim cmdPara As DataAccess.CCCDataCommandParameters = New DataAccess.CCCDataCommandParameters("", DataAccess.CommandType.Text, "", Nothing)
+        Dim cmdPara As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters("", DataAccess.CommandType.Text, "", Nothing)
         cmdPara.OriginalFileName = OriginalFileName
 
         cmdPara.CommandText = Trim(sql)

@@ -449,7 +449,7 @@ Public Class CCC_DataSource_ColumnDataTable
     Public Function FindByDataSourceColumnName(ByVal DataSourceColumnName As String) As CCC_DataSource_ColumnRow
         ' The index is built once, on the first lookup.
         If m_Index Is Nothing Then
-            m_Index = New CCCDataTableIndex(Of CCC_DataSource_ColumnRow, String)(Me, DataSourceColumnNameColumn, False)
+            m_Index = New FENSALIXDataTableIndex(Of CCC_DataSource_ColumnRow, String)(Me, DataSourceColumnNameColumn, False)
         End If
         Return m_Index.Find(DataSourceColumnName)
     End Function

@@ -92,49 +92,49 @@ Public Class baseCCC_MessageDataDataTable
       Me.columnCreatedDate = Columns("CreatedDate")
       If (Not Me.columnCreatedDate Is Nothing) Then
         Me.columnCreatedDate.DataSourceColumnID = New Guid("9c6114f4-05be-42e8-9e6b-f64b85748d32")
-        Me.columnCreatedDate.ColumnType = ColumnType.Data
+        Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
         Me.columnCreatedDate.DBIsRequired = False
       End If
       Me.columnDataSourceID = Columns("DataSourceID")
       If (Not Me.columnDataSourceID Is Nothing) Then
         Me.columnDataSourceID.DataSourceColumnID = New Guid("9363d506-099d-4d1e-b6dd-3a003a3f2b5b")
-        Me.columnDataSourceID.ColumnType = ColumnType.Data
+        Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = True
       End If
       Me.columnMessageDataID = Columns("MessageDataID")
       If (Not Me.columnMessageDataID Is Nothing) Then
         Me.columnMessageDataID.DataSourceColumnID = New Guid("1ff50329-199c-4c36-a640-2ebadac4be1c")
-        Me.columnMessageDataID.ColumnType = ColumnType.Data
+        Me.columnMessageDataID.ColumnType = ColumnType.DBColumn
         Me.columnMessageDataID.DBIsRequired = True
       End If
       Me.columnMessageID = Columns("MessageID")
       If (Not Me.columnMessageID Is Nothing) Then
         Me.columnMessageID.DataSourceColumnID = New Guid("f9fc30b1-436c-44cc-b282-e6f30bb087cb")
-        Me.columnMessageID.ColumnType = ColumnType.Data
+        Me.columnMessageID.ColumnType = ColumnType.DBColumn
         Me.columnMessageID.DBIsRequired = False
       End If
       Me.columnPendingID = Columns("PendingID")
       If (Not Me.columnPendingID Is Nothing) Then
         Me.columnPendingID.DataSourceColumnID = New Guid("e30b5f7a-e90d-4739-b2b3-daca97caa1b9")
-        Me.columnPendingID.ColumnType = ColumnType.Data
+        Me.columnPendingID.ColumnType = ColumnType.DBColumn
         Me.columnPendingID.DBIsRequired = False
       End If
       Me.columnReportID = Columns("ReportID")
       If (Not Me.columnReportID Is Nothing) Then
         Me.columnReportID.DataSourceColumnID = New Guid("6f739f8b-6998-44bc-bb2d-dcdb5704ff13")
-        Me.columnReportID.ColumnType = ColumnType.Data
+        Me.columnReportID.ColumnType = ColumnType.DBColumn
         Me.columnReportID.DBIsRequired = True
       End If
       Me.columnReportName = Columns("ReportName")
       If (Not Me.columnReportName Is Nothing) Then
         Me.columnReportName.DataSourceColumnID = New Guid("28de9e18-fde1-494b-8575-b36bb1f1cac6")
-        Me.columnReportName.ColumnType = ColumnType.Data
+        Me.columnReportName.ColumnType = ColumnType.DBColumn
         Me.columnReportName.DBIsRequired = True
       End If
       Me.columnRowPrimaryKeyValue = Columns("RowPrimaryKeyValue")
       If (Not Me.columnRowPrimaryKeyValue Is Nothing) Then
         Me.columnRowPrimaryKeyValue.DataSourceColumnID = New Guid("2cddf751-e626-4aa7-ae8a-ddeb298b07d4")
-        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.Data
+        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
         Me.columnRowPrimaryKeyValue.DBIsRequired = True
       End If
     End If
@@ -148,21 +148,21 @@ Public Class baseCCC_MessageDataDataTable
     If (Me.columnCreatedDate Is Nothing) Then
       Me.columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("9c6114f4-05be-42e8-9e6b-f64b85748d32"))
       Columns.Add(Me.columnCreatedDate)
-      Me.columnCreatedDate.ColumnType = ColumnType.Data
+      Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
       Me.columnCreatedDate.DBIsRequired = False
     End If
     Me.columnDataSourceID = FindColumn("DataSourceID", False)
     If (Me.columnDataSourceID Is Nothing) Then
       Me.columnDataSourceID = New CCCDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("9363d506-099d-4d1e-b6dd-3a003a3f2b5b"))
       Columns.Add(Me.columnDataSourceID)
-      Me.columnDataSourceID.ColumnType = ColumnType.Data
+      Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
       Me.columnDataSourceID.DBIsRequired = True
     End If
     Me.columnMessageDataID = FindColumn("MessageDataID", False)
     If (Me.columnMessageDataID Is Nothing) Then
       Me.columnMessageDataID = New CCCDataColumn("MessageDataID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("1ff50329-199c-4c36-a640-2ebadac4be1c"))
       Columns.Add(Me.columnMessageDataID)
-      Me.columnMessageDataID.ColumnType = ColumnType.Data
+      Me.columnMessageDataID.ColumnType = ColumnType.DBColumn
       Me.columnMessageDataID.DBIsRequired = True
       Me.columnMessageDataID.AllowDBNull = False
     End If
@@ -170,28 +170,28 @@ Public Class baseCCC_MessageDataDataTable
     If (Me.columnMessageID Is Nothing) Then
       Me.columnMessageID = New CCCDataColumn("MessageID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("f9fc30b1-436c-44cc-b282-e6f30bb087cb"))
       Columns.Add(Me.columnMessageID)
-      Me.columnMessageID.ColumnType = ColumnType.Data
+      Me.columnMessageID.ColumnType = ColumnType.DBColumn
       Me.columnMessageID.DBIsRequired = False
     End If
     Me.columnPendingID = FindColumn("PendingID", False)
     If (Me.columnPendingID Is Nothing) Then
       Me.columnPendingID = New CCCDataColumn("PendingID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("e30b5f7a-e90d-4739-b2b3-daca97caa1b9"))
       Columns.Add(Me.columnPendingID)
-      Me.columnPendingID.ColumnType = ColumnType.Data
+      Me.columnPendingID.ColumnType = ColumnType.DBColumn
       Me.columnPendingID.DBIsRequired = False
     End If
     Me.columnReportID = FindColumn("ReportID", False)
     If (Me.columnReportID Is Nothing) Then
       Me.columnReportID = New CCCDataColumn("ReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("6f739f8b-6998-44bc-bb2d-dcdb5704ff13"))
       Columns.Add(Me.columnReportID)
-      Me.columnReportID.ColumnType = ColumnType.Data
+      Me.columnReportID.ColumnType = ColumnType.DBColumn
       Me.columnReportID.DBIsRequired = True
     End If
     Me.columnReportName = FindColumn("ReportName", False)
     If (Me.columnReportName Is Nothing) Then
       Me.columnReportName = New CCCDataColumn("ReportName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("28de9e18-fde1-494b-8575-b36bb1f1cac6"))
       Columns.Add(Me.columnReportName)
-      Me.columnReportName.ColumnType = ColumnType.Data
+      Me.columnReportName.ColumnType = ColumnType.DBColumn
       Me.columnReportName.DBIsRequired = True
       Me.columnReportName.MaxLength = 100
     End If
@@ -199,7 +199,7 @@ Public Class baseCCC_MessageDataDataTable
     If (Me.columnRowPrimaryKeyValue Is Nothing) Then
       Me.columnRowPrimaryKeyValue = New CCCDataColumn("RowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("2cddf751-e626-4aa7-ae8a-ddeb298b07d4"))
       Columns.Add(Me.columnRowPrimaryKeyValue)
-      Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.Data
+      Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
       Me.columnRowPrimaryKeyValue.DBIsRequired = True
       Me.columnRowPrimaryKeyValue.MaxLength = 100
     End If

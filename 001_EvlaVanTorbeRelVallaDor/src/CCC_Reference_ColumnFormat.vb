@@ -89,19 +89,19 @@ Public Class baseCCC_Reference_ColumnFormatDataTable
             columnColumnFormatExpression = CType(Columns("ColumnFormatExpression"), CCCDataColumn)
             If columnColumnFormatExpression IsNot Nothing Then
                 columnColumnFormatExpression.DataSourceColumnID = New Guid("7afd7a47-4be1-4c42-8e4f-65e737633c46")
-                columnColumnFormatExpression.ColumnType = ColumnType.DatabaseColumn
+                columnColumnFormatExpression.ColumnType = ColumnType.DBColumn
                 columnColumnFormatExpression.DBIsRequired = True
             End If
             columnDataType = CType(Columns("DataType"), CCCDataColumn)
             If columnDataType IsNot Nothing Then
                 columnDataType.DataSourceColumnID = New Guid("23d8930d-f867-4f9e-8901-e60a48c100df")
-                columnDataType.ColumnType = ColumnType.DatabaseColumn
+                columnDataType.ColumnType = ColumnType.DBColumn
                 columnDataType.DBIsRequired = True
             End If
             columnDescription = CType(Columns("Description"), CCCDataColumn)
             If columnDescription IsNot Nothing Then
                 columnDescription.DataSourceColumnID = New Guid("a648a533-26df-466b-a250-c547e01e94fc")
-                columnDescription.ColumnType = ColumnType.DatabaseColumn
+                columnDescription.ColumnType = ColumnType.DBColumn
                 columnDescription.DBIsRequired = True
             End If
         End If
@@ -111,7 +111,7 @@ Public Class baseCCC_Reference_ColumnFormatDataTable
         CanRemoveColumnsNotNeeded = True
         columnColumnFormatExpression = New CCCDataColumn("ColumnFormatExpression", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("7afd7a47-4be1-4c42-8e4f-65e737633c46"))
         Columns.Add(columnColumnFormatExpression)
-        columnColumnFormatExpression.ColumnType = ColumnType.DatabaseColumn
+        columnColumnFormatExpression.ColumnType = ColumnType.DBColumn
         columnColumnFormatExpression.DBIsRequired = True
         columnColumnFormatExpression.MaxLength = 50
         ' Only this column forbids nulls explicitly. Being the primary-key column below, it
@@ -119,12 +119,12 @@ Public Class baseCCC_Reference_ColumnFormatDataTable
         columnColumnFormatExpression.AllowDBNull = False
         columnDataType = New CCCDataColumn("DataType", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("23d8930d-f867-4f9e-8901-e60a48c100df"))
         Columns.Add(columnDataType)
-        columnDataType.ColumnType = ColumnType.DatabaseColumn
+        columnDataType.ColumnType = ColumnType.DBColumn
         columnDataType.DBIsRequired = True
         columnDataType.MaxLength = 30
         columnDescription = New CCCDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("a648a533-26df-466b-a250-c547e01e94fc"))
         Columns.Add(columnDescription)
-        columnDescription.ColumnType = ColumnType.DatabaseColumn
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = True
         columnDescription.MaxLength = 50
         ' Primary key on ColumnFormatExpression. FindByColumnFormatExpression depends on it,

@@ -108,19 +108,19 @@ Public Class baseCCC_Reference_ColumnTypeDataTable
             columnCaption = CType(Columns("Caption"), CCCDataColumn)
             If columnCaption IsNot Nothing Then
                 columnCaption.DataSourceColumnID = New Guid("f7a10a4b-cb43-48f6-a2e5-827d21f0c6f5")
-                columnCaption.ColumnType = ColumnType.DatabaseColumn
+                columnCaption.ColumnType = ColumnType.DBColumn
                 columnCaption.DBIsRequired = True
             End If
             columnDataViewFilterExpressionTypeID = CType(Columns("DataViewFilterExpressionTypeID"), CCCDataColumn)
             If columnDataViewFilterExpressionTypeID IsNot Nothing Then
                 columnDataViewFilterExpressionTypeID.DataSourceColumnID = New Guid("ded99094-8c90-482a-b1c9-0218a3342e46")
-                columnDataViewFilterExpressionTypeID.ColumnType = ColumnType.DatabaseColumn
+                columnDataViewFilterExpressionTypeID.ColumnType = ColumnType.DBColumn
                 columnDataViewFilterExpressionTypeID.DBIsRequired = True
             End If
             columnForExistsClause = CType(Columns("ForExistsClause"), CCCDataColumn)
             If columnForExistsClause IsNot Nothing Then
                 columnForExistsClause.DataSourceColumnID = New Guid("e6e38bc5-1817-4040-84a7-9904a9902fb9")
-                columnForExistsClause.ColumnType = ColumnType.DatabaseColumn
+                columnForExistsClause.ColumnType = ColumnType.DBColumn
                 columnForExistsClause.DBIsRequired = True
             End If
         End If
@@ -130,20 +130,20 @@ Public Class baseCCC_Reference_ColumnTypeDataTable
         CanRemoveColumnsNotNeeded = True
         columnCaption = New CCCDataColumn("Caption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("f7a10a4b-cb43-48f6-a2e5-827d21f0c6f5"))
         Columns.Add(columnCaption)
-        columnCaption.ColumnType = ColumnType.DatabaseColumn
+        columnCaption.ColumnType = ColumnType.DBColumn
         columnCaption.DBIsRequired = True
         columnCaption.MaxLength = 50
         ' Short column. FindByDataViewFilterExpressionTypeID takes a Short, and BuildLookup
         ' compares this column to 3 and 5.
         columnDataViewFilterExpressionTypeID = New CCCDataColumn("DataViewFilterExpressionTypeID", GetType(Short), Nothing, System.Data.MappingType.Element, New Guid("ded99094-8c90-482a-b1c9-0218a3342e46"))
         Columns.Add(columnDataViewFilterExpressionTypeID)
-        columnDataViewFilterExpressionTypeID.ColumnType = ColumnType.DatabaseColumn
+        columnDataViewFilterExpressionTypeID.ColumnType = ColumnType.DBColumn
         columnDataViewFilterExpressionTypeID.DBIsRequired = True
         columnDataViewFilterExpressionTypeID.AllowDBNull = False
         ' Byte column that BuildLookup filters against 0 and 1.
         columnForExistsClause = New CCCDataColumn("ForExistsClause", GetType(Byte), Nothing, System.Data.MappingType.Element, New Guid("e6e38bc5-1817-4040-84a7-9904a9902fb9"))
         Columns.Add(columnForExistsClause)
-        columnForExistsClause.ColumnType = ColumnType.DatabaseColumn
+        columnForExistsClause.ColumnType = ColumnType.DBColumn
         columnForExistsClause.DBIsRequired = True
         ' Primary key on the type ID. FindByDataViewFilterExpressionTypeID depends on it, and
         ' a duplicate ID throws a ConstraintException.

@@ -324,7 +324,7 @@ Public Class CCC_Report_ColumnDataTable
 			' The index is built on first use and dropped by ClearCaptionIndex whenever a
 			' caption changes.
 			If m_CaptionIndex Is Nothing Then
-				m_CaptionIndex = New CCCDataTableIndex(Of CCC_Report_ColumnRow, String)(Me, CaptionColumn, False)
+				m_CaptionIndex = New FENSALIXDataTableIndex(Of CCC_Report_ColumnRow, String)(Me, CaptionColumn, False)
 			End If
 			' Quotes are stripped before all three lookups, so "'Total'" finds the column
 			' captioned Total.

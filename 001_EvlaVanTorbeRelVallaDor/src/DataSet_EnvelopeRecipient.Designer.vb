@@ -254,25 +254,25 @@ Public Class baseCCC_EnvelopeRecipient_SigningStatusDataTable
             columnEnvelopeRecipientSigningStatusID = DirectCast(Columns("EnvelopeRecipientSigningStatusID"), CCCDataColumn)
             If columnEnvelopeRecipientSigningStatusID IsNot Nothing Then
                 columnEnvelopeRecipientSigningStatusID.DataSourceColumnID = New Guid("69dca08b-2d92-4d2e-a051-adce1eaa70a8")
-                columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.Standard
+                columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeRecipientSigningStatusID.DBIsRequired = True
             End If
             columnIsCompleted = DirectCast(Columns("IsCompleted"), CCCDataColumn)
             If columnIsCompleted IsNot Nothing Then
                 columnIsCompleted.DataSourceColumnID = New Guid("b285c886-3dfa-494d-a0ef-7027647007e0")
-                columnIsCompleted.ColumnType = ColumnType.Standard
+                columnIsCompleted.ColumnType = ColumnType.DBColumn
                 columnIsCompleted.DBIsRequired = True
             End If
             columnProviderID = DirectCast(Columns("ProviderID"), CCCDataColumn)
             If columnProviderID IsNot Nothing Then
                 columnProviderID.DataSourceColumnID = New Guid("abd5badb-3fe9-41ec-9c2d-44653fb1609f")
-                columnProviderID.ColumnType = ColumnType.Standard
+                columnProviderID.ColumnType = ColumnType.DBColumn
                 columnProviderID.DBIsRequired = False
             End If
             columnStatus = DirectCast(Columns("Status"), CCCDataColumn)
             If columnStatus IsNot Nothing Then
                 columnStatus.DataSourceColumnID = New Guid("14a2ab7a-800e-44b0-8a0c-c40d2aa75b52")
-                columnStatus.ColumnType = ColumnType.Standard
+                columnStatus.ColumnType = ColumnType.DBColumn
                 columnStatus.DBIsRequired = True
             End If
         End If
@@ -284,7 +284,7 @@ Public Class baseCCC_EnvelopeRecipient_SigningStatusDataTable
         If columnEnvelopeRecipientSigningStatusID Is Nothing Then
             columnEnvelopeRecipientSigningStatusID = New CCCDataColumn("EnvelopeRecipientSigningStatusID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("69dca08b-2d92-4d2e-a051-adce1eaa70a8"))
             Columns.Add(columnEnvelopeRecipientSigningStatusID)
-            columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.Standard
+            columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.DBColumn
             columnEnvelopeRecipientSigningStatusID.DBIsRequired = True
             columnEnvelopeRecipientSigningStatusID.AllowDBNull = False
         End If
@@ -292,21 +292,21 @@ Public Class baseCCC_EnvelopeRecipient_SigningStatusDataTable
         If columnIsCompleted Is Nothing Then
             columnIsCompleted = New CCCDataColumn("IsCompleted", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("b285c886-3dfa-494d-a0ef-7027647007e0"))
             Columns.Add(columnIsCompleted)
-            columnIsCompleted.ColumnType = ColumnType.Standard
+            columnIsCompleted.ColumnType = ColumnType.DBColumn
             columnIsCompleted.DBIsRequired = True
         End If
         columnProviderID = FindColumn("ProviderID", False)
         If columnProviderID Is Nothing Then
             columnProviderID = New CCCDataColumn("ProviderID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("abd5badb-3fe9-41ec-9c2d-44653fb1609f"))
             Columns.Add(columnProviderID)
-            columnProviderID.ColumnType = ColumnType.Standard
+            columnProviderID.ColumnType = ColumnType.DBColumn
             columnProviderID.DBIsRequired = False
         End If
         columnStatus = FindColumn("Status", False)
         If columnStatus Is Nothing Then
             columnStatus = New CCCDataColumn("Status", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("14a2ab7a-800e-44b0-8a0c-c40d2aa75b52"))
             Columns.Add(columnStatus)
-            columnStatus.ColumnType = ColumnType.Standard
+            columnStatus.ColumnType = ColumnType.DBColumn
             columnStatus.DBIsRequired = True
             columnStatus.MaxLength = 50
         End If
@@ -482,37 +482,37 @@ Public Class baseCCC_Envelope_AttachmentDataTable
             columnEnvelopeAttachmentID = DirectCast(Columns("EnvelopeAttachmentID"), CCCDataColumn)
             If columnEnvelopeAttachmentID IsNot Nothing Then
                 columnEnvelopeAttachmentID.DataSourceColumnID = New Guid("54fad63f-40e7-4245-b9b8-231fa11abf55")
-                columnEnvelopeAttachmentID.ColumnType = ColumnType.Standard
+                columnEnvelopeAttachmentID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeAttachmentID.DBIsRequired = True
             End If
             columnEnvelopeID = DirectCast(Columns("EnvelopeID"), CCCDataColumn)
             If columnEnvelopeID IsNot Nothing Then
                 columnEnvelopeID.DataSourceColumnID = New Guid("d16c49c3-8401-4cc7-b151-51f101cb7f19")
-                columnEnvelopeID.ColumnType = ColumnType.Standard
+                columnEnvelopeID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeID.DBIsRequired = False
             End If
             columnFileID = DirectCast(Columns("FileID"), CCCDataColumn)
             If columnFileID IsNot Nothing Then
                 columnFileID.DataSourceColumnID = New Guid("cd22dc33-60f8-4960-8ffe-03aeb890d660")
-                columnFileID.ColumnType = ColumnType.Standard
+                columnFileID.ColumnType = ColumnType.DBColumn
                 columnFileID.DBIsRequired = False
             End If
             columnOriginalFileName = DirectCast(Columns("OriginalFileName"), CCCDataColumn)
             If columnOriginalFileName IsNot Nothing Then
                 columnOriginalFileName.DataSourceColumnID = New Guid("4d1fbf6b-759d-4e7f-9e09-df664a38c858")
-                columnOriginalFileName.ColumnType = ColumnType.Linked
+                columnOriginalFileName.ColumnType = ColumnType.DBColumn
                 columnOriginalFileName.DBIsRequired = False
             End If
             columnReportName = DirectCast(Columns("ReportName"), CCCDataColumn)
             If columnReportName IsNot Nothing Then
                 columnReportName.DataSourceColumnID = New Guid("82bab7df-cf79-42f6-a698-b3ce596c61b6")
-                columnReportName.ColumnType = ColumnType.Linked
+                columnReportName.ColumnType = ColumnType.DBColumn
                 columnReportName.DBIsRequired = False
             End If
             columnRowDescription = DirectCast(Columns("RowDescription"), CCCDataColumn)
             If columnRowDescription IsNot Nothing Then
                 columnRowDescription.DataSourceColumnID = New Guid("e092b671-4722-4f89-beeb-4b5084e09147")
-                columnRowDescription.ColumnType = ColumnType.Linked
+                columnRowDescription.ColumnType = ColumnType.DBColumn
                 columnRowDescription.DBIsRequired = False
             End If
         End If
@@ -524,7 +524,7 @@ Public Class baseCCC_Envelope_AttachmentDataTable
         If columnEnvelopeAttachmentID Is Nothing Then
             columnEnvelopeAttachmentID = New CCCDataColumn("EnvelopeAttachmentID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("54fad63f-40e7-4245-b9b8-231fa11abf55"))
             Columns.Add(columnEnvelopeAttachmentID)
-            columnEnvelopeAttachmentID.ColumnType = ColumnType.Standard
+            columnEnvelopeAttachmentID.ColumnType = ColumnType.DBColumn
             columnEnvelopeAttachmentID.DBIsRequired = True
             columnEnvelopeAttachmentID.AllowDBNull = False
         End If
@@ -532,21 +532,21 @@ Public Class baseCCC_Envelope_AttachmentDataTable
         If columnEnvelopeID Is Nothing Then
             columnEnvelopeID = New CCCDataColumn("EnvelopeID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("d16c49c3-8401-4cc7-b151-51f101cb7f19"))
             Columns.Add(columnEnvelopeID)
-            columnEnvelopeID.ColumnType = ColumnType.Standard
+            columnEnvelopeID.ColumnType = ColumnType.DBColumn
             columnEnvelopeID.DBIsRequired = False
         End If
         columnFileID = FindColumn("FileID", False)
         If columnFileID Is Nothing Then
             columnFileID = New CCCDataColumn("FileID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("cd22dc33-60f8-4960-8ffe-03aeb890d660"))
             Columns.Add(columnFileID)
-            columnFileID.ColumnType = ColumnType.Standard
+            columnFileID.ColumnType = ColumnType.DBColumn
             columnFileID.DBIsRequired = False
         End If
         columnOriginalFileName = FindColumn("OriginalFileName", False)
         If columnOriginalFileName Is Nothing Then
             columnOriginalFileName = New CCCDataColumn("OriginalFileName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("4d1fbf6b-759d-4e7f-9e09-df664a38c858"))
             Columns.Add(columnOriginalFileName)
-            columnOriginalFileName.ColumnType = ColumnType.Linked
+            columnOriginalFileName.ColumnType = ColumnType.DBColumn
             columnOriginalFileName.DBIsRequired = False
             columnOriginalFileName.MaxLength = 255
         End If
@@ -554,7 +554,7 @@ Public Class baseCCC_Envelope_AttachmentDataTable
         If columnReportName Is Nothing Then
             columnReportName = New CCCDataColumn("ReportName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("82bab7df-cf79-42f6-a698-b3ce596c61b6"))
             Columns.Add(columnReportName)
-            columnReportName.ColumnType = ColumnType.Linked
+            columnReportName.ColumnType = ColumnType.DBColumn
             columnReportName.DBIsRequired = False
             columnReportName.MaxLength = 150
         End If
@@ -562,7 +562,7 @@ Public Class baseCCC_Envelope_AttachmentDataTable
         If columnRowDescription Is Nothing Then
             columnRowDescription = New CCCDataColumn("RowDescription", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("e092b671-4722-4f89-beeb-4b5084e09147"))
             Columns.Add(columnRowDescription)
-            columnRowDescription.ColumnType = ColumnType.Linked
+            columnRowDescription.ColumnType = ColumnType.DBColumn
             columnRowDescription.DBIsRequired = False
             columnRowDescription.MaxLength = 255
         End If

@@ -48,7 +48,7 @@ Public Class DataSourceAndCodeDataTable
     End If
     ' The name index is built after the columns exist. FindByDataSourceName depends on it, so
     ' rows cannot be looked up before this line.
-    index = New CCCDataTableIndex(Of DataSourceAndCodeRow, String)(Me, DataSourceNameColumn, False)
+    index = New FENSALIXDataTableIndex(Of DataSourceAndCodeRow, String)(Me, DataSourceNameColumn, False)
   End Sub
 
   ''' <summary>
@@ -98,7 +98,7 @@ Public Class DataSourceAndCodeDataTable
   ''' leave HasChanged as it was.
   ''' </summary>
   Protected Overrides Sub CustomAutoUpdateColumn(e As CCCDataColumnChangeEventArgs(Of CCC_DataSourceRow))
-    If e.Column.DataSourceColumnInfo.ColumnType = ColumnType.UserDefined Then
+    If e.Column.DataSourceColumnInfo.ColumnType = ColumnType.DBColumn Then
       CType(e.Row, DataSourceAndCodeRow).HasChanged = True
     End If
   End Sub

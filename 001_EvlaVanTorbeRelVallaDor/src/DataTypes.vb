@@ -76,31 +76,31 @@ Public Class baseFENSALIX_ActionLogRowValueDataTable
         ' These GUIDs and flags must match the ones set in InitClass, or a re-bound table
         ' describes its columns differently from a new one.
         Me.columnActionLogRowID.DataSourceColumnID = Guid.Parse("dfe959d1-ebbf-48d5-89b9-9c231b05a317")
-        Me.columnActionLogRowID.ColumnType = ColumnType.Expression
+        Me.columnActionLogRowID.ColumnType = ColumnType.DBColumn
         Me.columnActionLogRowID.DBIsRequired = True
       End If
       Me.columnActionLogRowValueID = CType(Columns("ActionLogRowValueID"), FENSALIXDataColumn)
       If Me.columnActionLogRowValueID IsNot Nothing Then
         Me.columnActionLogRowValueID.DataSourceColumnID = Guid.Parse("69703f27-943f-4c53-9ff9-7ff5efd9b852")
-        Me.columnActionLogRowValueID.ColumnType = ColumnType.Expression
+        Me.columnActionLogRowValueID.ColumnType = ColumnType.DBColumn
         Me.columnActionLogRowValueID.DBIsRequired = True
       End If
       Me.columnDBColumnName = CType(Columns("DBColumnName"), FENSALIXDataColumn)
       If Me.columnDBColumnName IsNot Nothing Then
         Me.columnDBColumnName.DataSourceColumnID = Guid.Parse("cf347769-1d1f-49e0-aafe-af4354cf0a9c")
-        Me.columnDBColumnName.ColumnType = ColumnType.Expression
+        Me.columnDBColumnName.ColumnType = ColumnType.DBColumn
         Me.columnDBColumnName.DBIsRequired = True
       End If
       Me.columnNewValue = CType(Columns("NewValue"), FENSALIXDataColumn)
       If Me.columnNewValue IsNot Nothing Then
         Me.columnNewValue.DataSourceColumnID = Guid.Parse("1875adbb-0a56-4b2d-9324-d194cf41c4a5")
-        Me.columnNewValue.ColumnType = ColumnType.Expression
+        Me.columnNewValue.ColumnType = ColumnType.DBColumn
         Me.columnNewValue.DBIsRequired = False
       End If
       Me.columnOldValue = CType(Columns("OldValue"), FENSALIXDataColumn)
       If Me.columnOldValue IsNot Nothing Then
         Me.columnOldValue.DataSourceColumnID = Guid.Parse("d122269d-5742-4256-aaad-d0dec277c38e")
-        Me.columnOldValue.ColumnType = ColumnType.Expression
+        Me.columnOldValue.ColumnType = ColumnType.DBColumn
         Me.columnOldValue.DBIsRequired = False
       End If
     End If
@@ -110,29 +110,29 @@ Public Class baseFENSALIX_ActionLogRowValueDataTable
     Me.CanRemoveColumnsNotNeeded = True
     Me.columnActionLogRowID = New FENSALIXDataColumn("ActionLogRowID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("dfe959d1-ebbf-48d5-89b9-9c231b05a317"))
     Me.Columns.Add(Me.columnActionLogRowID)
-    Me.columnActionLogRowID.ColumnType = ColumnType.Expression
+    Me.columnActionLogRowID.ColumnType = ColumnType.DBColumn
     Me.columnActionLogRowID.DBIsRequired = True
     Me.columnActionLogRowValueID = New FENSALIXDataColumn("ActionLogRowValueID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("69703f27-943f-4c53-9ff9-7ff5efd9b852"))
     Me.Columns.Add(Me.columnActionLogRowValueID)
-    Me.columnActionLogRowValueID.ColumnType = ColumnType.Expression
+    Me.columnActionLogRowValueID.ColumnType = ColumnType.DBColumn
     Me.columnActionLogRowValueID.DBIsRequired = True
     ' Only the key column refuses nulls. The other DBIsRequired columns still accept DBNull in
     ' this table.
     Me.columnActionLogRowValueID.AllowDBNull = False
     Me.columnDBColumnName = New FENSALIXDataColumn("DBColumnName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("cf347769-1d1f-49e0-aafe-af4354cf0a9c"))
     Me.Columns.Add(Me.columnDBColumnName)
-    Me.columnDBColumnName.ColumnType = ColumnType.Expression
+    Me.columnDBColumnName.ColumnType = ColumnType.DBColumn
     Me.columnDBColumnName.DBIsRequired = True
     ' 128 characters is the limit for a column name. Old and new values are cut off at 1000.
     Me.columnDBColumnName.MaxLength = 128
     Me.columnNewValue = New FENSALIXDataColumn("NewValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("1875adbb-0a56-4b2d-9324-d194cf41c4a5"))
     Me.Columns.Add(Me.columnNewValue)
-    Me.columnNewValue.ColumnType = ColumnType.Expression
+    Me.columnNewValue.ColumnType = ColumnType.DBColumn
     Me.columnNewValue.DBIsRequired = False
     Me.columnNewValue.MaxLength = 1000
     Me.columnOldValue = New FENSALIXDataColumn("OldValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d122269d-5742-4256-aaad-d0dec277c38e"))
     Me.Columns.Add(Me.columnOldValue)
-    Me.columnOldValue.ColumnType = ColumnType.Expression
+    Me.columnOldValue.ColumnType = ColumnType.DBColumn
     Me.columnOldValue.DBIsRequired = False
     Me.columnOldValue.MaxLength = 1000
     ' ActionLogRowValueID is the primary key, so FindByActionLogRowValueID can use Rows.Find,

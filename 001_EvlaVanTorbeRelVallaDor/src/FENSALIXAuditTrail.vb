@@ -134,7 +134,7 @@ Public Class FENSALIXAuditTrail
 									' Only User columns are recorded. Plain DataColumns and
 									' columns without source info are skipped even when
 									' changed.
-									If currentdatasourcecolumn.ColumnType = ColumnType.User Then
+									If currentdatasourcecolumn.ColumnType = ColumnType.DBColumn Then
 										Dim originalvalue As String = row.Item(currentcolumn, DataRowVersion.Original).ToString
 										Dim currentvalue As String = row.Item(currentcolumn, DataRowVersion.Current).ToString
 

@@ -356,7 +356,7 @@ Public Class FENSALIXDataTableFactory
 		Dim dtColumn As New FENSALIXDataColumn(IIf(Len(strColumnNameOverride) > 0, strColumnNameOverride, dsCol.DataSourceColumnName), DataType, Nothing, MappingType.Element, dsCol.DataSourceColumnID.GetValueOrDefault())
 		' An expression is attached only when expressions are requested, the column is
 		' calculated, and its text is not blank.
-		If (UseADOExpressionColumns) AndAlso dsCol.ColumnType = ColumnType.CalculatedExpression Then
+		If (UseADOExpressionColumns) AndAlso dsCol.ColumnType = ColumnType.DBColumn Then
 			If (Not FENSALIXBlankLibrary.IsBlank(dsCol.ColumnExpressionText)) Then
 				dtColumn.Expression = dsCol.ColumnExpressionText
 			End If

@@ -291,7 +291,7 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 	''' <param name="Columns">Columns - the column collection from the dataview</param>
 	''' <param name="dbinfo">dbinfo - the database to query</param>
 	''' <param name="TableName">TableName - the table listed in the schema layer that cooresponds with the dataview</param>
-	Public Sub AddDataViewColumnsThatExistInSchema(ByVal Columns As DataSets.FENSALIX_DataView_ColumnDataTable, ByVal dbinfo As TorbeRel.VallaDor.FENSALIXDatabaseConnectInfo, ByVal TableName As String)
+	Public Sub AddDataViewColumnsThatExistInSchema(ByVal Columns As FENSALIX_DataView_ColumnDataTable, ByVal dbinfo As TorbeRel.VallaDor.FENSALIXDatabaseConnectInfo, ByVal TableName As String)
 		Dim schema As FENSALIXDatabaseSchemaDataSet = GetSchema(dbinfo, TableName, True)
 		AddDataViewColumnsThatExistInSchema(Columns, schema)
 	End Sub
@@ -307,7 +307,7 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 	''' </summary>
 	''' <param name="Columns">Columns - the column collection from the dataview</param>
 	''' <param name="schema">schema - the schema of the table that cooresponds with the dataview</param>
-	Public Sub AddDataViewColumnsThatExistInSchema(ByVal Columns As DataSets.FENSALIX_DataView_ColumnDataTable, ByVal schema As FENSALIXDatabaseSchemaDataSet)
+	Public Sub AddDataViewColumnsThatExistInSchema(ByVal Columns As FENSALIX_DataView_ColumnDataTable, ByVal schema As FENSALIXDatabaseSchemaDataSet)
 		' With no table row this does nothing. The remove overload instead clears every column
 		' in that case.
 		If schema.DBTables.Count > 0 Then
@@ -331,7 +331,7 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 	''' <param name="Columns">Columns - the column collection from the dataview</param>
 	''' <param name="dbinfo">dbinfo - the database to query</param>
 	''' <param name="TableName">TableName - the table listed in the schema layer that cooresponds with the dataview</param>
-	Public Sub RemoveDataViewColumnsThatDoNotExistInSchema(ByVal Columns As DataSets.FENSALIX_DataView_ColumnDataTable, ByVal dbinfo As TorbeRel.VallaDor.FENSALIXDatabaseConnectInfo, ByVal TableName As String)
+	Public Sub RemoveDataViewColumnsThatDoNotExistInSchema(ByVal Columns As FENSALIX_DataView_ColumnDataTable, ByVal dbinfo As TorbeRel.VallaDor.FENSALIXDatabaseConnectInfo, ByVal TableName As String)
 		Dim Schema = GetSchema(dbinfo, TableName, True)
 		RemoveDataViewColumnsThatDoNotExistInSchema(Columns, Schema)
 
@@ -343,7 +343,7 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 	''' </summary>
 	''' <param name="Columns">Columns - the column collection from the dataview</param>
 	''' <param name="schema">Schema describing the data fields available for this column when it is queried</param>
-	Public Sub RemoveDataViewColumnsThatDoNotExistInSchema(ByVal Columns As DataSets.FENSALIX_DataView_ColumnDataTable, ByVal schema As FENSALIXDatabaseSchemaDataSet)
+	Public Sub RemoveDataViewColumnsThatDoNotExistInSchema(ByVal Columns As FENSALIX_DataView_ColumnDataTable, ByVal schema As FENSALIXDatabaseSchemaDataSet)
 		' An empty schema removes every column, including ones that are not database columns.
 		If schema.DBTables.Count = 0 Then
 			Columns.Clear()
@@ -352,7 +352,7 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 			' Select returns an array, so removing rows inside the loop does not disturb the
 			' iteration. Only DBColumn-type columns are removed. Other column types stay even
 			' when the schema lacks them.
-			For Each drw As DataSets.FENSALIX_DataView_ColumnRow In Columns.Select
+			For Each drw As FENSALIX_DataView_ColumnRow In Columns.Select
 				If FENSALIXDataSourceDataSet.FindDataSourceColumn(drw.AvailableColumn).ColumnType = ColumnType.DBColumn _
 				   AndAlso schema.DBColumns.FindByColumnName(ViewName, drw.DataViewColumnName) Is Nothing Then
 					'Column does not exist in schema, remove it from the dataview
@@ -360,7 +360,7 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 				End If
 			Next
 
-			For Each drw As DataSets.FENSALIX_DataView_ColumnRow In Columns.Select
+			For Each drw As FENSALIX_DataView_ColumnRow In Columns.Select
 				Dim ColInfo = FENSALIXDataSourceDataSet.FindDataSourceColumn(drw.AvailableColumn)
 				Select Case ColInfo.ColumnType
 					Case ColumnType.InvalidColumn

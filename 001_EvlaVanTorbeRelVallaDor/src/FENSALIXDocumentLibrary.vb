@@ -172,7 +172,7 @@ Public Class FENSALIXDocumentLibrary
 	''' <returns></returns>
 	''' <remarks></remarks>
 	Public Shared Function GetFileExtension(ByVal ReportDefinition As FENSALIXReportDataSet) As String
-		Dim reportDefinitionRow As FENSALIXStructureDataSet.FENSALIX_ReportRow
+		Dim reportDefinitionRow As FENSALIX_ReportRow
 		reportDefinitionRow = ReportDefinition.Report(0)
 
 		' A report with no document type gets "txt".
@@ -205,7 +205,7 @@ Public Class FENSALIXDocumentLibrary
 		End If
 
 		Dim lstCaptions As New Text.StringBuilder
-		For Each column As FENSALIXStructureDataSet.FENSALIX_Report_ColumnRow In ReportColumns
+		For Each column As FENSALIX_Report_ColumnRow In ReportColumns
 			If lstCaptions.Length > 0 Then lstCaptions.Append(",")
 			lstCaptions.Append(column.Caption)
 		Next
@@ -276,9 +276,9 @@ Public Class FENSALIXDocumentLibrary
 		'Add all fields
 		Dim list As New List(Of String)
 		'Add all columns
-		Dim Columns() As FENSALIXStructureDataSet.FENSALIX_Report_ColumnRow
+		Dim Columns() As FENSALIX_Report_ColumnRow
 		Columns = ReportDefinition.Columns.SelectVisibleOrdered("")
-		For Each Column As FENSALIXStructureDataSet.FENSALIX_Report_ColumnRow In Columns
+		For Each Column As FENSALIX_Report_ColumnRow In Columns
 			If blnIgnoreHiddenFields Then
 				' A column with no ShowByDefault value counts as hidden.
 				If Not Column.ShowByDefault.GetValueOrDefault Then Continue For
@@ -297,7 +297,7 @@ Public Class FENSALIXDocumentLibrary
 				' list.
 				If FENSALIXExecutionContext.ContainsScreen("FENSALIXMessageSender") Then
 					'Add the Envelope Recipient lines if we are on the Send Message screen
-					For Each Recipient As FENSALIXStructureDataSet.FENSALIX_EnvelopeRecipientRow In ReportDefinition.EnvelopeRecipients.Select
+					For Each Recipient As CCC_EnvelopeRecipientRow In ReportDefinition.EnvelopeRecipients.Select
 						list.Add(String.Format("<envelope:Recipient {0} {1}>", Count, "Name"))
 						list.Add(String.Format("<envelope:Recipient {0} {1}>", Count, "Initials"))
 						list.Add(String.Format("<envelope:Recipient {0} {1}>", Count, "Signature"))
@@ -306,7 +306,7 @@ Public Class FENSALIXDocumentLibrary
 					Next
 				Else
 					'Add the Report Envelope Recipient lines if we are on the Document Handler screen
-					For Each Recipient As FENSALIXStructureDataSet.FENSALIX_Report_EnvelopeRecipientRow In ReportDefinition.Report_EnvelopeRecipients.Select
+					For Each Recipient As FENSALIX_Report_EnvelopeRecipientRow In ReportDefinition.Report_EnvelopeRecipients.Select
 						list.Add(String.Format("<envelope:Recipient {0} {1}>", Count, "Name"))
 						list.Add(String.Format("<envelope:Recipient {0} {1}>", Count, "Initials"))
 						list.Add(String.Format("<envelope:Recipient {0} {1}>", Count, "Signature"))
@@ -318,14 +318,14 @@ Public Class FENSALIXDocumentLibrary
 		End If
 
 		'Add Sub Reports
-		For Each AllocatedSubReportsRow As FENSALIXStructureDataSet.FENSALIX_Report_AllocatedSubReportRow In ReportDefinition.AllocatedSubReports.SelectOrdered(FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType.SubReport)
+		For Each AllocatedSubReportsRow As FENSALIX_Report_AllocatedSubReportRow In ReportDefinition.AllocatedSubReports.SelectOrdered(FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType.SubReport)
 			' Drillthrough sub-reports are not offered as fields.
 			If AllocatedSubReportsRow.IsDrillthroughReport Then Continue For
 			list.Add(String.Format("<SubReport:{0}>", AllocatedSubReportsRow.ReportName))
 		Next
 
 		'Add System Values
-		For Each Sysval As FENSALIXStructureDataSet.FENSALIX_Reference_SystemValueRow In ReportDefinition.SystemValues
+		For Each Sysval As CCC_Reference_SystemValueRow In ReportDefinition.SystemValues
 			list.Add(String.Format("<systemvalue:{0}>", Sysval.SystemValueID))
 		Next
 
@@ -357,7 +357,7 @@ Public Class FENSALIXDocumentLibrary
 			'Add all columns
 
 			Dim columns = ReportDefinition.Columns.SelectVisibleOrdered("")
-			For Each Column As FENSALIXStructureDataSet.FENSALIX_Report_ColumnRow In columns
+			For Each Column As FENSALIX_Report_ColumnRow In columns
 				If blnIgnoreHiddenFields Then
 					If Not Column.ShowByDefault.GetValueOrDefault Then Continue For
 				End If
@@ -372,7 +372,7 @@ Public Class FENSALIXDocumentLibrary
 
 		'Add System Values
 		If Not found Then
-			For Each Sysval As FENSALIXStructureDataSet.FENSALIX_Reference_SystemValueRow In ReportDefinition.SystemValues
+			For Each Sysval As CCC_Reference_SystemValueRow In ReportDefinition.SystemValues
 				If String.Format("<systemvalue:{0}>", Sysval.SystemValueID) = strFieldCaption Then
 					returnedType = Sysval.CodeDataType
 					found = True
@@ -680,7 +680,7 @@ Public Class FENSALIXDocumentLibrary
 		Dim ReportName As String = Nothing
 		Dim ReportID As Guid? = Nothing
 
-		For Each doc As FENSALIXStructureDataSet.FENSALIX_DocumentRow In lst
+		For Each doc As FENSALIX_DocumentRow In lst
 			' The first document sets the report. A later document from another report clears
 			' the name.
 			If (ReportID Is Nothing) OrElse Not (ReportID.HasValue) Then
@@ -713,13 +713,13 @@ Public Class FENSALIXDocumentLibrary
 	Public Shared Function SaveDocumentsToFiles(ByVal docs As IEnumerable(Of FENSALIX_DocumentRow)) As String()
 		' Nothing gives an empty array, not Nothing.
 		If docs IsNot Nothing Then
-			Dim datRich As New List(Of FENSALIXStructureDataSet.FENSALIX_DocumentRow)
-			Dim datPlain As New List(Of FENSALIXStructureDataSet.FENSALIX_DocumentRow)
-			Dim datXml As New List(Of FENSALIXStructureDataSet.FENSALIX_DocumentRow)
+			Dim datRich As New List(Of FENSALIX_DocumentRow)
+			Dim datPlain As New List(Of FENSALIX_DocumentRow)
+			Dim datXml As New List(Of FENSALIX_DocumentRow)
 
 			Dim lstFiles As New List(Of String)
 
-			For Each doc As FENSALIXStructureDataSet.FENSALIX_DocumentRow In docs
+			For Each doc As FENSALIX_DocumentRow In docs
 				' One timestamp per document is set before combining. The status update below
 				' records the same PrintedDate.
 				doc.PrintedDate = FENSALIXDateTimeLibrary.Now
@@ -764,7 +764,7 @@ Public Class FENSALIXDocumentLibrary
 
 			'Ensure the Printed Status is updated for the fax or printed document 
 			'so that in the tooltip text newly printed and reprinted documents can be shown.
-			For Each doc As FENSALIXStructureDataSet.FENSALIX_DocumentRow In docs
+			For Each doc As FENSALIX_DocumentRow In docs
 				' A document with no status or status 0 becomes Printed; any other becomes
 				' Reprinted. docs is enumerated a second time here, so it must yield the same
 				' rows again.
@@ -784,7 +784,7 @@ Public Class FENSALIXDocumentLibrary
 		Dim ReportName As String = Nothing
 		Dim ReportID As Guid? = Nothing
 
-		For Each doc As FENSALIXStructureDataSet.FENSALIX_EnvelopeRow In lst
+		For Each doc As FENSALIX_EnvelopeRow In lst
 			If (ReportID Is Nothing) OrElse Not (ReportID.HasValue) Then
 				ReportID = doc.ReportID
 				ReportName = doc.ReportName
@@ -814,13 +814,13 @@ Public Class FENSALIXDocumentLibrary
 		' Unlike the document overload, envelopes get no PrintedDate stamp and no status
 		' update.
 		If docs IsNot Nothing Then
-			Dim datRich As New List(Of FENSALIXStructureDataSet.FENSALIX_EnvelopeRow)
-			Dim datPlain As New List(Of FENSALIXStructureDataSet.FENSALIX_EnvelopeRow)
-			Dim datXml As New List(Of FENSALIXStructureDataSet.FENSALIX_EnvelopeRow)
+			Dim datRich As New List(Of FENSALIX_EnvelopeRow)
+			Dim datPlain As New List(Of FENSALIX_EnvelopeRow)
+			Dim datXml As New List(Of FENSALIX_EnvelopeRow)
 
 			Dim lstFiles As New List(Of String)
 
-			For Each doc As FENSALIXStructureDataSet.FENSALIX_EnvelopeRow In docs
+			For Each doc As FENSALIX_EnvelopeRow In docs
 				'Set the printed by user name
 				If Len(doc.CreatedBy) = 0 Then
 					doc.CreatedBy = doc.Table.GetCurrentUserName
@@ -1265,7 +1265,7 @@ Public Class FENSALIXDocumentLibrary
 			Case Else
 				' Check for custom system values
 				Dim SystemValueValue As Object = Nothing
-				For Each dr As FENSALIXStructureDataSet.FENSALIX_Reference_SystemValueRow In Report.SystemValues
+				For Each dr As CCC_Reference_SystemValueRow In Report.SystemValues
 					' A custom value matches by ID or by name, case-insensitively. The first
 					' matching row wins.
 					If String.Equals(strTagText, String.Format("systemvalue:{0}", dr.SystemValueID), StringComparison.OrdinalIgnoreCase) OrElse String.Equals(strTagText, String.Format("systemvalue:{0}", dr.SystemValueName), StringComparison.OrdinalIgnoreCase) Then
@@ -1305,7 +1305,7 @@ Public Class FENSALIXDocumentLibrary
 	Public Shared Function ReplaceSingleValueTags(ByVal SourceDocumentText As String, ByVal DocumentParser As FENSALIXDocumentParser, ByVal Report As FENSALIXReportDataSet, ByVal ReportDataView As FENSALIXDataViewDataSet, ByVal UserViewForReport As FENSALIXDataViewDataSet, ByVal UserViewForReportDataSource As FENSALIXDataViewDataSet, ByVal ProcessDocumentPrintedValues As Boolean, ByVal UserProps As FENSALIXUserProps) As String
 		' Supported system values: <systemvalue:***>
 
-		Dim SystemValueTable As FENSALIXStructureDataSet.FENSALIX_Reference_SystemValueDataTable = Nothing
+		Dim SystemValueTable As CCC_Reference_SystemValueDataTable = Nothing
 
 		' Without a report, system values come from metadata for the given user.
 		If Report IsNot Nothing Then
@@ -1314,7 +1314,7 @@ Public Class FENSALIXDocumentLibrary
 			SystemValueTable = FENSALIXMetaData.GetSystemValues(UserProps)
 		End If
 
-		For Each SystemValueValue As FENSALIXStructureDataSet.FENSALIX_Reference_SystemValueRow In SystemValueTable
+		For Each SystemValueValue As CCC_Reference_SystemValueRow In SystemValueTable
 			' Custom system values are replaced before the built-in names. A custom value
 			' whose name or ID equals a built-in name such as ReportTitle takes its place.
 			SourceDocumentText = ReplaceSystemValuesInExpression(SourceDocumentText, SystemValueValue, SystemValueValue.SystemValue, SystemValueValue.CodeDataType, DocumentParser)

@@ -580,7 +580,7 @@ Public Class FENSALIXExportLibrary
 
                   'Ensure that the Caption and name are the same 
                   c.Caption = ColumnName
-                  c.ColumnType = ColumnType.Other
+                  c.ColumnType = ColumnType.DBColumn
                   c.DBIsRequired = False
 
 

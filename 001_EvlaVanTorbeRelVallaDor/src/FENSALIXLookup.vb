@@ -602,7 +602,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
                     'for the 'ValueMember' column (ie the Primary Key column)
 
                     If (cc IsNot Nothing) AndAlso (dsc IsNot Nothing) AndAlso
-                            dsc.ColumnType = ColumnType.Link AndAlso
+                            dsc.ColumnType = ColumnType.DBColumn AndAlso
                             dsc.LinkColumnToUseFromLinkedTable = ViewColName AndAlso
                             dsc.LinkLinkedTable = Lookup.DataTable.TableName Then
 

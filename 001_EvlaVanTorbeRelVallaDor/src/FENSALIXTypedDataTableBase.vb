@@ -151,14 +151,14 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
                 ClearValidationErrors()
               End If
               If Me.AllowAutoUpdateColumns Then
-                Me.CustomAutoUpdateColumn(New FENSALIXDataColumnChangeEventArgs(Of R)(e))
+                Me.CustomAutoUpdateColumn(New CCCDataColumnChangeEventArgs(Of R)(e))
               End If
             Else
               ' Non-database columns get automatic updates only when this flag and
               ' AllowAutoUpdateColumns are both set.
               If IncludeNoneDBColumnsInAutoUpdateColumns Then
                 If Me.AllowAutoUpdateColumns Then
-                  Me.CustomAutoUpdateColumn(New FENSALIXDataColumnChangeEventArgs(Of R)(e))
+                  Me.CustomAutoUpdateColumn(New CCCDataColumnChangeEventArgs(Of R)(e))
                 End If
               End If
             End If

@@ -163,7 +163,7 @@ Public Class baseFENSALIX_Dashboard_DashboardTabTemplateDataTable
       columnDashboardTabTemplateID = DirectCast(Columns("DashboardTabTemplateID"), FENSALIXDataColumn)
       If columnDashboardTabTemplateID IsNot Nothing Then
         columnDashboardTabTemplateID.DataSourceColumnID = New Guid("dffc9f78-87e3-4721-8d23-5a7409c4dfff")
-        columnDashboardTabTemplateID.ColumnType = ColumnType.Standard
+        columnDashboardTabTemplateID.ColumnType = ColumnType.DBColumn
         columnDashboardTabTemplateID.DBIsRequired = True
       End If
       columnDashboardTemplateID = DirectCast(Columns("DashboardTemplateID"), FENSALIXDataColumn)
@@ -171,32 +171,32 @@ Public Class baseFENSALIX_Dashboard_DashboardTabTemplateDataTable
         ' This ID is separate from the one on the template table's DashboardTemplateID column, and
         ' it must equal the ID used in InitClass.
         columnDashboardTemplateID.DataSourceColumnID = New Guid("30d1356a-e731-428a-995e-74ac8efda279")
-        columnDashboardTemplateID.ColumnType = ColumnType.Standard
+        columnDashboardTemplateID.ColumnType = ColumnType.DBColumn
         columnDashboardTemplateID.DBIsRequired = True
       End If
       columnIsLocked = DirectCast(Columns("IsLocked"), FENSALIXDataColumn)
       If columnIsLocked IsNot Nothing Then
         columnIsLocked.DataSourceColumnID = New Guid("3df1b2d5-e350-44f1-a428-6ab931bbfffc")
-        columnIsLocked.ColumnType = ColumnType.Standard
+        columnIsLocked.ColumnType = ColumnType.DBColumn
         columnIsLocked.DBIsRequired = True
       End If
       columnTabOrder = DirectCast(Columns("TabOrder"), FENSALIXDataColumn)
       If columnTabOrder IsNot Nothing Then
         columnTabOrder.DataSourceColumnID = New Guid("09dce6d3-de71-49b7-85cf-927bc3b871ef")
-        columnTabOrder.ColumnType = ColumnType.Standard
+        columnTabOrder.ColumnType = ColumnType.DBColumn
         columnTabOrder.DBIsRequired = True
       End If
       columnTabTemplateID = DirectCast(Columns("TabTemplateID"), FENSALIXDataColumn)
       If columnTabTemplateID IsNot Nothing Then
         columnTabTemplateID.DataSourceColumnID = New Guid("25e5cb44-0429-4b2a-9a8c-093d41bcadb8")
-        columnTabTemplateID.ColumnType = ColumnType.Standard
+        columnTabTemplateID.ColumnType = ColumnType.DBColumn
         columnTabTemplateID.DBIsRequired = True
       End If
       columnTemplateName = DirectCast(Columns("TemplateName"), FENSALIXDataColumn)
       If columnTemplateName IsNot Nothing Then
         columnTemplateName.DataSourceColumnID = New Guid("54b991cc-513b-440e-a3b4-d351cce9a510")
         ' TemplateName is the only Lookup column here, and it is not required.
-        columnTemplateName.ColumnType = ColumnType.Lookup
+        columnTemplateName.ColumnType = ColumnType.DBColumn
         columnTemplateName.DBIsRequired = False
       End If
     End If
@@ -206,29 +206,29 @@ Public Class baseFENSALIX_Dashboard_DashboardTabTemplateDataTable
     CanRemoveColumnsNotNeeded = True
     columnDashboardTabTemplateID = New FENSALIXDataColumn("DashboardTabTemplateID", GetType(Guid), Nothing, MappingType.Element, New Guid("dffc9f78-87e3-4721-8d23-5a7409c4dfff"))
     Columns.Add(columnDashboardTabTemplateID)
-    columnDashboardTabTemplateID.ColumnType = ColumnType.Standard
+    columnDashboardTabTemplateID.ColumnType = ColumnType.DBColumn
     columnDashboardTabTemplateID.DBIsRequired = True
     ' The key column rejects DBNull, so a new row needs an ID before it is added.
     columnDashboardTabTemplateID.AllowDBNull = False
     columnDashboardTemplateID = New FENSALIXDataColumn("DashboardTemplateID", GetType(Guid), Nothing, MappingType.Element, New Guid("30d1356a-e731-428a-995e-74ac8efda279"))
     Columns.Add(columnDashboardTemplateID)
-    columnDashboardTemplateID.ColumnType = ColumnType.Standard
+    columnDashboardTemplateID.ColumnType = ColumnType.DBColumn
     columnDashboardTemplateID.DBIsRequired = True
     columnIsLocked = New FENSALIXDataColumn("IsLocked", GetType(Boolean), Nothing, MappingType.Element, New Guid("3df1b2d5-e350-44f1-a428-6ab931bbfffc"))
     Columns.Add(columnIsLocked)
-    columnIsLocked.ColumnType = ColumnType.Standard
+    columnIsLocked.ColumnType = ColumnType.DBColumn
     columnIsLocked.DBIsRequired = True
     columnTabOrder = New FENSALIXDataColumn("TabOrder", GetType(Integer), Nothing, MappingType.Element, New Guid("09dce6d3-de71-49b7-85cf-927bc3b871ef"))
     Columns.Add(columnTabOrder)
-    columnTabOrder.ColumnType = ColumnType.Standard
+    columnTabOrder.ColumnType = ColumnType.DBColumn
     columnTabOrder.DBIsRequired = True
     columnTabTemplateID = New FENSALIXDataColumn("TabTemplateID", GetType(Guid), Nothing, MappingType.Element, New Guid("25e5cb44-0429-4b2a-9a8c-093d41bcadb8"))
     Columns.Add(columnTabTemplateID)
-    columnTabTemplateID.ColumnType = ColumnType.Standard
+    columnTabTemplateID.ColumnType = ColumnType.DBColumn
     columnTabTemplateID.DBIsRequired = True
     columnTemplateName = New FENSALIXDataColumn("TemplateName", GetType(String), Nothing, MappingType.Element, New Guid("54b991cc-513b-440e-a3b4-d351cce9a510"))
     Columns.Add(columnTemplateName)
-    columnTemplateName.ColumnType = ColumnType.Lookup
+    columnTemplateName.ColumnType = ColumnType.DBColumn
     columnTemplateName.DBIsRequired = False
     ' ADO.NET rejects a template name longer than 25 characters when it is assigned.
     columnTemplateName.MaxLength = 25

@@ -160,43 +160,43 @@ Public Class baseFENSALIX_Dashboard_DashboardTemplateDataTable
       If columnCreatedBy IsNot Nothing Then
         ' Each of these IDs must equal the one given to the same column in InitClass.
         columnCreatedBy.DataSourceColumnID = New Guid("c42ac845-81be-4183-b6b7-5659359908f3")
-        columnCreatedBy.ColumnType = ColumnType.Standard
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
       End If
       columnCreatedDate = DirectCast(Columns("CreatedDate"), FENSALIXDataColumn)
       If columnCreatedDate IsNot Nothing Then
         columnCreatedDate.DataSourceColumnID = New Guid("21e6befb-b003-466d-b6fa-54e2e9a983f1")
-        columnCreatedDate.ColumnType = ColumnType.Standard
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = False
       End If
       columnDashboardTemplateID = DirectCast(Columns("DashboardTemplateID"), FENSALIXDataColumn)
       If columnDashboardTemplateID IsNot Nothing Then
         columnDashboardTemplateID.DataSourceColumnID = New Guid("27651262-97f4-4532-9fea-1a818ff83106")
-        columnDashboardTemplateID.ColumnType = ColumnType.Standard
+        columnDashboardTemplateID.ColumnType = ColumnType.DBColumn
         columnDashboardTemplateID.DBIsRequired = True
       End If
       columnIsDefault = DirectCast(Columns("IsDefault"), FENSALIXDataColumn)
       If columnIsDefault IsNot Nothing Then
         columnIsDefault.DataSourceColumnID = New Guid("ad557806-293c-4e37-84ee-bfb997734962")
-        columnIsDefault.ColumnType = ColumnType.Standard
+        columnIsDefault.ColumnType = ColumnType.DBColumn
         columnIsDefault.DBIsRequired = True
       End If
       columnLastModifiedBy = DirectCast(Columns("LastModifiedBy"), FENSALIXDataColumn)
       If columnLastModifiedBy IsNot Nothing Then
         columnLastModifiedBy.DataSourceColumnID = New Guid("18e55c9b-9dc0-4445-933c-84c7b2a6d0aa")
-        columnLastModifiedBy.ColumnType = ColumnType.Standard
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = False
       End If
       columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
       If columnLastModifiedDate IsNot Nothing Then
         columnLastModifiedDate.DataSourceColumnID = New Guid("7c487aeb-8b90-4de4-9443-199f93e45b08")
-        columnLastModifiedDate.ColumnType = ColumnType.Standard
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
       End If
       columnName = DirectCast(Columns("Name"), FENSALIXDataColumn)
       If columnName IsNot Nothing Then
         columnName.DataSourceColumnID = New Guid("649dee37-9fde-4434-ae37-e6ed9bd96243")
-        columnName.ColumnType = ColumnType.Standard
+        columnName.ColumnType = ColumnType.DBColumn
         columnName.DBIsRequired = True
       End If
     End If
@@ -207,36 +207,36 @@ Public Class baseFENSALIX_Dashboard_DashboardTemplateDataTable
     CanRemoveColumnsNotNeeded = True
     columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(String), Nothing, MappingType.Element, New Guid("c42ac845-81be-4183-b6b7-5659359908f3"))
     Columns.Add(columnCreatedBy)
-    columnCreatedBy.ColumnType = ColumnType.Standard
+    columnCreatedBy.ColumnType = ColumnType.DBColumn
     columnCreatedBy.DBIsRequired = False
     ' ADO.NET rejects a string longer than MaxLength when it is assigned to this column.
     columnCreatedBy.MaxLength = 50
     columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("21e6befb-b003-466d-b6fa-54e2e9a983f1"))
     Columns.Add(columnCreatedDate)
-    columnCreatedDate.ColumnType = ColumnType.Standard
+    columnCreatedDate.ColumnType = ColumnType.DBColumn
     columnCreatedDate.DBIsRequired = False
     columnDashboardTemplateID = New FENSALIXDataColumn("DashboardTemplateID", GetType(Guid), Nothing, MappingType.Element, New Guid("27651262-97f4-4532-9fea-1a818ff83106"))
     Columns.Add(columnDashboardTemplateID)
-    columnDashboardTemplateID.ColumnType = ColumnType.Standard
+    columnDashboardTemplateID.ColumnType = ColumnType.DBColumn
     columnDashboardTemplateID.DBIsRequired = True
     ' The key column rejects DBNull, so a new row needs an ID before it is added.
     columnDashboardTemplateID.AllowDBNull = False
     columnIsDefault = New FENSALIXDataColumn("IsDefault", GetType(Boolean), Nothing, MappingType.Element, New Guid("ad557806-293c-4e37-84ee-bfb997734962"))
     Columns.Add(columnIsDefault)
-    columnIsDefault.ColumnType = ColumnType.Standard
+    columnIsDefault.ColumnType = ColumnType.DBColumn
     columnIsDefault.DBIsRequired = True
     columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(String), Nothing, MappingType.Element, New Guid("18e55c9b-9dc0-4445-933c-84c7b2a6d0aa"))
     Columns.Add(columnLastModifiedBy)
-    columnLastModifiedBy.ColumnType = ColumnType.Standard
+    columnLastModifiedBy.ColumnType = ColumnType.DBColumn
     columnLastModifiedBy.DBIsRequired = False
     columnLastModifiedBy.MaxLength = 50
     columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("7c487aeb-8b90-4de4-9443-199f93e45b08"))
     Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.Standard
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
     columnName = New FENSALIXDataColumn("Name", GetType(String), Nothing, MappingType.Element, New Guid("649dee37-9fde-4434-ae37-e6ed9bd96243"))
     Columns.Add(columnName)
-    columnName.ColumnType = ColumnType.Standard
+    columnName.ColumnType = ColumnType.DBColumn
     columnName.DBIsRequired = True
     columnName.MaxLength = 250
     ' The True argument makes DashboardTemplateID the primary key. FindByDashboardTemplateID

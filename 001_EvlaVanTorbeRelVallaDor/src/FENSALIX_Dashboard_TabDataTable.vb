@@ -451,49 +451,49 @@ Public Class baseFENSALIX_Dashboard_TabDataTable
             columnCaption = CType(MyBase.Columns("Caption"), FENSALIXDataColumn)
             If Not (columnCaption Is Nothing) Then
                 columnCaption.DataSourceColumnID = New Guid("26ee62e1-aa65-4351-8687-8954c59694c5")
-                columnCaption.ColumnType = ColumnType.BaseTable
+                columnCaption.ColumnType = ColumnType.DBColumn
                 columnCaption.DBIsRequired = New Boolean?(True)
             End If
 
             columnIsLocked = CType(MyBase.Columns("IsLocked"), FENSALIXDataColumn)
             If Not (columnIsLocked Is Nothing) Then
                 columnIsLocked.DataSourceColumnID = New Guid("0c78cb91-d8b8-43bf-80f3-40155708464f")
-                columnIsLocked.ColumnType = ColumnType.BaseTable
+                columnIsLocked.ColumnType = ColumnType.DBColumn
                 columnIsLocked.DBIsRequired = New Boolean?(True)
             End If
 
             columnIsTabTemplate = CType(MyBase.Columns("IsTabTemplate"), FENSALIXDataColumn)
             If Not (columnIsTabTemplate Is Nothing) Then
                 columnIsTabTemplate.DataSourceColumnID = New Guid("0cb2f833-4890-4e3a-adba-b8146b2eccfd")
-                columnIsTabTemplate.ColumnType = ColumnType.BaseTable
+                columnIsTabTemplate.ColumnType = ColumnType.DBColumn
                 columnIsTabTemplate.DBIsRequired = New Boolean?(True)
             End If
 
             columnOriginalTabTemplateID = CType(MyBase.Columns("OriginalTabTemplateID"), FENSALIXDataColumn)
             If Not (columnOriginalTabTemplateID Is Nothing) Then
                 columnOriginalTabTemplateID.DataSourceColumnID = New Guid("41660d0b-d8a5-4341-8216-89fa2f5c52c9")
-                columnOriginalTabTemplateID.ColumnType = ColumnType.BaseTable
+                columnOriginalTabTemplateID.ColumnType = ColumnType.DBColumn
                 columnOriginalTabTemplateID.DBIsRequired = New Boolean?(False)
             End If
 
             columnSystemUserID = CType(MyBase.Columns("SystemUserID"), FENSALIXDataColumn)
             If Not (columnSystemUserID Is Nothing) Then
                 columnSystemUserID.DataSourceColumnID = New Guid("3ecc918b-255c-434c-b901-9259d2d8aa3f")
-                columnSystemUserID.ColumnType = ColumnType.BaseTable
+                columnSystemUserID.ColumnType = ColumnType.DBColumn
                 columnSystemUserID.DBIsRequired = New Boolean?(False)
             End If
 
             columnTabID = CType(MyBase.Columns("TabID"), FENSALIXDataColumn)
             If Not (columnTabID Is Nothing) Then
                 columnTabID.DataSourceColumnID = New Guid("5c2d9fd9-54be-45b4-8f06-741c902dcb97")
-                columnTabID.ColumnType = ColumnType.BaseTable
+                columnTabID.ColumnType = ColumnType.DBColumn
                 columnTabID.DBIsRequired = New Boolean?(True)
             End If
 
             columnTabOrder = CType(MyBase.Columns("TabOrder"), FENSALIXDataColumn)
             If Not (columnTabOrder Is Nothing) Then
                 columnTabOrder.DataSourceColumnID = New Guid("26383c9e-ef77-4700-acba-0345879cffb9")
-                columnTabOrder.ColumnType = ColumnType.BaseTable
+                columnTabOrder.ColumnType = ColumnType.DBColumn
                 columnTabOrder.DBIsRequired = New Boolean?(True)
             End If
 
@@ -502,14 +502,14 @@ Public Class baseFENSALIX_Dashboard_TabDataTable
                 columnTabTemplateID.DataSourceColumnID = New Guid("ee94f979-8ce4-40df-b803-987af8097dc4")
                 ' TabTemplateID and TemplateName are calculated columns, not columns of the
                 ' base table.
-                columnTabTemplateID.ColumnType = ColumnType.CalculatedColumn
+                columnTabTemplateID.ColumnType = ColumnType.DBColumn
                 columnTabTemplateID.DBIsRequired = New Boolean?(False)
             End If
 
             columnTemplateName = CType(MyBase.Columns("TemplateName"), FENSALIXDataColumn)
             If Not (columnTemplateName Is Nothing) Then
                 columnTemplateName.DataSourceColumnID = New Guid("10db941a-90af-4eab-9781-db3045a71e58")
-                columnTemplateName.ColumnType = ColumnType.CalculatedColumn
+                columnTemplateName.ColumnType = ColumnType.DBColumn
                 columnTemplateName.DBIsRequired = New Boolean?(False)
             End If
 
@@ -523,34 +523,34 @@ Public Class baseFENSALIX_Dashboard_TabDataTable
         Me.CanRemoveColumnsNotNeeded = True
         columnCaption = New FENSALIXDataColumn("Caption", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("26ee62e1-aa65-4351-8687-8954c59694c5"))
         MyBase.Columns.Add(columnCaption)
-        columnCaption.ColumnType = ColumnType.BaseTable
+        columnCaption.ColumnType = ColumnType.DBColumn
         columnCaption.DBIsRequired = New Boolean?(True)
         ' Captions are limited to 25 characters. This includes the "Tab 1" default.
         columnCaption.MaxLength = 25
 
         columnIsLocked = New FENSALIXDataColumn("IsLocked", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("0c78cb91-d8b8-43bf-80f3-40155708464f"))
         MyBase.Columns.Add(columnIsLocked)
-        columnIsLocked.ColumnType = ColumnType.BaseTable
+        columnIsLocked.ColumnType = ColumnType.DBColumn
         columnIsLocked.DBIsRequired = New Boolean?(True)
 
         columnIsTabTemplate = New FENSALIXDataColumn("IsTabTemplate", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("0cb2f833-4890-4e3a-adba-b8146b2eccfd"))
         MyBase.Columns.Add(columnIsTabTemplate)
-        columnIsTabTemplate.ColumnType = ColumnType.BaseTable
+        columnIsTabTemplate.ColumnType = ColumnType.DBColumn
         columnIsTabTemplate.DBIsRequired = New Boolean?(True)
 
         columnOriginalTabTemplateID = New FENSALIXDataColumn("OriginalTabTemplateID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("41660d0b-d8a5-4341-8216-89fa2f5c52c9"))
         MyBase.Columns.Add(columnOriginalTabTemplateID)
-        columnOriginalTabTemplateID.ColumnType = ColumnType.BaseTable
+        columnOriginalTabTemplateID.ColumnType = ColumnType.DBColumn
         columnOriginalTabTemplateID.DBIsRequired = New Boolean?(False)
 
         columnSystemUserID = New FENSALIXDataColumn("SystemUserID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("3ecc918b-255c-434c-b901-9259d2d8aa3f"))
         MyBase.Columns.Add(columnSystemUserID)
-        columnSystemUserID.ColumnType = ColumnType.BaseTable
+        columnSystemUserID.ColumnType = ColumnType.DBColumn
         columnSystemUserID.DBIsRequired = New Boolean?(False)
 
         columnTabID = New FENSALIXDataColumn("TabID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("5c2d9fd9-54be-45b4-8f06-741c902dcb97"))
         MyBase.Columns.Add(columnTabID)
-        columnTabID.ColumnType = ColumnType.BaseTable
+        columnTabID.ColumnType = ColumnType.DBColumn
         columnTabID.DBIsRequired = New Boolean?(True)
         ' TabID is the only column here that rejects DBNull at the DataTable level, because it
         ' is the primary key.
@@ -558,17 +558,17 @@ Public Class baseFENSALIX_Dashboard_TabDataTable
 
         columnTabOrder = New FENSALIXDataColumn("TabOrder", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("26383c9e-ef77-4700-acba-0345879cffb9"))
         MyBase.Columns.Add(columnTabOrder)
-        columnTabOrder.ColumnType = ColumnType.BaseTable
+        columnTabOrder.ColumnType = ColumnType.DBColumn
         columnTabOrder.DBIsRequired = New Boolean?(True)
 
         columnTabTemplateID = New FENSALIXDataColumn("TabTemplateID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("ee94f979-8ce4-40df-b803-987af8097dc4"))
         MyBase.Columns.Add(columnTabTemplateID)
-        columnTabTemplateID.ColumnType = ColumnType.CalculatedColumn
+        columnTabTemplateID.ColumnType = ColumnType.DBColumn
         columnTabTemplateID.DBIsRequired = New Boolean?(False)
 
         columnTemplateName = New FENSALIXDataColumn("TemplateName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("10db941a-90af-4eab-9781-db3045a71e58"))
         MyBase.Columns.Add(columnTemplateName)
-        columnTemplateName.ColumnType = ColumnType.CalculatedColumn
+        columnTemplateName.ColumnType = ColumnType.DBColumn
         columnTemplateName.DBIsRequired = New Boolean?(False)
         columnTemplateName.MaxLength = 25
 

@@ -440,7 +440,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 				Return CType(x.Deserialize(reader), List(Of FENSALIXCriteriaValue))
 			End Using
 		Else
-			Return New List(Of FENSALIXCriteria.FENSALIXCriteriaValue)
+			Return New List(Of CCCCriteriaValue)
 		End If
 	End Function
 

@@ -103,28 +103,28 @@ Public Class baseFENSALIX_DataSource_OfflineSummaryInfoDataTable
                 ' Must equal the Guid used when InitClass creates the column, so the column
                 ' identity stays the same after rebinding.
                 Me.columnDataSourceID.DataSourceColumnID = New Guid("82f79fd7-f7a9-4b9b-903c-90a95768d61b")
-                Me.columnDataSourceID.ColumnType = ColumnType.Database
+                Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceID.DBIsRequired = True
             End If
 
             Me.columnLastSnapshotTime = DirectCast(Me.Columns.Item("LastSnapshotTime"), FENSALIXDataColumn)
             If Me.columnLastSnapshotTime IsNot Nothing Then
                 Me.columnLastSnapshotTime.DataSourceColumnID = New Guid("4e27d194-ba98-4cbc-8b2d-9baed425a70f")
-                Me.columnLastSnapshotTime.ColumnType = ColumnType.Database
+                Me.columnLastSnapshotTime.ColumnType = ColumnType.DBColumn
                 Me.columnLastSnapshotTime.DBIsRequired = False
             End If
 
             Me.columnOfflineSummaryCode = DirectCast(Me.Columns.Item("OfflineSummaryCode"), FENSALIXDataColumn)
             If Me.columnOfflineSummaryCode IsNot Nothing Then
                 Me.columnOfflineSummaryCode.DataSourceColumnID = New Guid("82b05b6c-b091-41af-a9f5-bab8b338c541")
-                Me.columnOfflineSummaryCode.ColumnType = ColumnType.Database
+                Me.columnOfflineSummaryCode.ColumnType = ColumnType.DBColumn
                 Me.columnOfflineSummaryCode.DBIsRequired = True
             End If
 
             Me.columnSnapshotID = DirectCast(Me.Columns.Item("SnapshotID"), FENSALIXDataColumn)
             If Me.columnSnapshotID IsNot Nothing Then
                 Me.columnSnapshotID.DataSourceColumnID = New Guid("66360126-2764-42d4-b40e-8073956c1314")
-                Me.columnSnapshotID.ColumnType = ColumnType.Database
+                Me.columnSnapshotID.ColumnType = ColumnType.DBColumn
                 Me.columnSnapshotID.DBIsRequired = True
             End If
 
@@ -140,7 +140,7 @@ Public Class baseFENSALIX_DataSource_OfflineSummaryInfoDataTable
         If Me.columnDataSourceID Is Nothing Then
             Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, MappingType.Element, New Guid("82f79fd7-f7a9-4b9b-903c-90a95768d61b"))
             Me.Columns.Add(Me.columnDataSourceID)
-            Me.columnDataSourceID.ColumnType = ColumnType.Database
+            Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
             Me.columnDataSourceID.DBIsRequired = True
             ' All three key columns reject DBNull in the table. LastSnapshotTime is the only
             ' optional column.
@@ -151,7 +151,7 @@ Public Class baseFENSALIX_DataSource_OfflineSummaryInfoDataTable
         If Me.columnLastSnapshotTime Is Nothing Then
             Me.columnLastSnapshotTime = New FENSALIXDataColumn("LastSnapshotTime", GetType(DateTime), Nothing, MappingType.Element, New Guid("4e27d194-ba98-4cbc-8b2d-9baed425a70f"))
             Me.Columns.Add(Me.columnLastSnapshotTime)
-            Me.columnLastSnapshotTime.ColumnType = ColumnType.Database
+            Me.columnLastSnapshotTime.ColumnType = ColumnType.DBColumn
             Me.columnLastSnapshotTime.DBIsRequired = False
         End If
 
@@ -159,7 +159,7 @@ Public Class baseFENSALIX_DataSource_OfflineSummaryInfoDataTable
         If Me.columnOfflineSummaryCode Is Nothing Then
             Me.columnOfflineSummaryCode = New FENSALIXDataColumn("OfflineSummaryCode", GetType(String), Nothing, MappingType.Element, New Guid("82b05b6c-b091-41af-a9f5-bab8b338c541"))
             Me.Columns.Add(Me.columnOfflineSummaryCode)
-            Me.columnOfflineSummaryCode.ColumnType = ColumnType.Database
+            Me.columnOfflineSummaryCode.ColumnType = ColumnType.DBColumn
             Me.columnOfflineSummaryCode.DBIsRequired = True
             ' Codes longer than 50 characters raise an ArgumentException when assigned.
             Me.columnOfflineSummaryCode.MaxLength = 50
@@ -170,7 +170,7 @@ Public Class baseFENSALIX_DataSource_OfflineSummaryInfoDataTable
         If Me.columnSnapshotID Is Nothing Then
             Me.columnSnapshotID = New FENSALIXDataColumn("SnapshotID", GetType(Int32), Nothing, MappingType.Element, New Guid("66360126-2764-42d4-b40e-8073956c1314"))
             Me.Columns.Add(Me.columnSnapshotID)
-            Me.columnSnapshotID.ColumnType = ColumnType.Database
+            Me.columnSnapshotID.ColumnType = ColumnType.DBColumn
             Me.columnSnapshotID.DBIsRequired = True
             Me.columnSnapshotID.AllowDBNull = False
         End If

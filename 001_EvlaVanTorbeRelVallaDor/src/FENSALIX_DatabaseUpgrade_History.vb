@@ -136,61 +136,61 @@ Public Class baseFENSALIX_DatabaseUpgrade_HistoryDataTable
 				' The GUID, column type and required flag repeated here must equal those in
 				' InitClass, or rebinding would change the column's metadata.
 				columnCountOfChildScripts.DataSourceColumnID = New Guid("8f2840d7-aa6d-4ecd-a2fa-b8e8519d57dd")
-				columnCountOfChildScripts.ColumnType = ColumnType.Calculated
+				columnCountOfChildScripts.ColumnType = ColumnType.DBColumn
 				columnCountOfChildScripts.DBIsRequired = False
 			End If
 			columnDatabaseAreaLogicalName = CType(Columns("DatabaseAreaLogicalName"), FENSALIXDataColumn)
 			If columnDatabaseAreaLogicalName IsNot Nothing Then
 				columnDatabaseAreaLogicalName.DataSourceColumnID = New Guid("63494f53-49aa-4db7-befa-c4f2dba4c5d8")
-				columnDatabaseAreaLogicalName.ColumnType = ColumnType.Normal
+				columnDatabaseAreaLogicalName.ColumnType = ColumnType.DBColumn
 				columnDatabaseAreaLogicalName.DBIsRequired = False
 			End If
 			columnDatabaseUpgradeHistoryID = CType(Columns("DatabaseUpgradeHistoryID"), FENSALIXDataColumn)
 			If columnDatabaseUpgradeHistoryID IsNot Nothing Then
 				columnDatabaseUpgradeHistoryID.DataSourceColumnID = New Guid("e49441f9-0375-45a5-845c-5d3ab519d21d")
-				columnDatabaseUpgradeHistoryID.ColumnType = ColumnType.Normal
+				columnDatabaseUpgradeHistoryID.ColumnType = ColumnType.DBColumn
 				columnDatabaseUpgradeHistoryID.DBIsRequired = True
 			End If
 			columnErrorText = CType(Columns("ErrorText"), FENSALIXDataColumn)
 			If columnErrorText IsNot Nothing Then
 				columnErrorText.DataSourceColumnID = New Guid("cc192003-c63e-4ffe-a003-1d867a2f2c58")
-				columnErrorText.ColumnType = ColumnType.Normal
+				columnErrorText.ColumnType = ColumnType.DBColumn
 				columnErrorText.DBIsRequired = False
 			End If
 			columnFileName = CType(Columns("FileName"), FENSALIXDataColumn)
 			If columnFileName IsNot Nothing Then
 				columnFileName.DataSourceColumnID = New Guid("fd13de05-65cd-42db-8556-504d60d43048")
-				columnFileName.ColumnType = ColumnType.Normal
+				columnFileName.ColumnType = ColumnType.DBColumn
 				columnFileName.DBIsRequired = False
 			End If
 			columnIsParentScript = CType(Columns("IsParentScript"), FENSALIXDataColumn)
 			If columnIsParentScript IsNot Nothing Then
 				columnIsParentScript.DataSourceColumnID = New Guid("bf276b12-a45a-47b7-854a-3b04857c48d2")
-				columnIsParentScript.ColumnType = ColumnType.Calculated
+				columnIsParentScript.ColumnType = ColumnType.DBColumn
 				columnIsParentScript.DBIsRequired = False
 			End If
 			columnParentFolder = CType(Columns("ParentFolder"), FENSALIXDataColumn)
 			If columnParentFolder IsNot Nothing Then
 				columnParentFolder.DataSourceColumnID = New Guid("2d6a407e-ef1b-4f00-bcc3-77855c80cc2b")
-				columnParentFolder.ColumnType = ColumnType.Normal
+				columnParentFolder.ColumnType = ColumnType.DBColumn
 				columnParentFolder.DBIsRequired = False
 			End If
 			columnParentScriptDatabaseUpgradeHistoryIDs = CType(Columns("ParentScriptDatabaseUpgradeHistoryIDs"), FENSALIXDataColumn)
 			If columnParentScriptDatabaseUpgradeHistoryIDs IsNot Nothing Then
 				columnParentScriptDatabaseUpgradeHistoryIDs.DataSourceColumnID = New Guid("d74f8249-bf6f-4b0d-8957-85f905096e03")
-				columnParentScriptDatabaseUpgradeHistoryIDs.ColumnType = ColumnType.Normal
+				columnParentScriptDatabaseUpgradeHistoryIDs.ColumnType = ColumnType.DBColumn
 				columnParentScriptDatabaseUpgradeHistoryIDs.DBIsRequired = False
 			End If
 			columnScriptExecutedDate = CType(Columns("ScriptExecutedDate"), FENSALIXDataColumn)
 			If columnScriptExecutedDate IsNot Nothing Then
 				columnScriptExecutedDate.DataSourceColumnID = New Guid("99b189af-feeb-40db-9024-3a1bea309332")
-				columnScriptExecutedDate.ColumnType = ColumnType.Normal
+				columnScriptExecutedDate.ColumnType = ColumnType.DBColumn
 				columnScriptExecutedDate.DBIsRequired = False
 			End If
 			columnVersion = CType(Columns("Version"), FENSALIXDataColumn)
 			If columnVersion IsNot Nothing Then
 				columnVersion.DataSourceColumnID = New Guid("99fabcb3-0aa1-49a1-8557-a6ff676d4f6e")
-				columnVersion.ColumnType = ColumnType.Normal
+				columnVersion.ColumnType = ColumnType.DBColumn
 				columnVersion.DBIsRequired = False
 			End If
 		End If
@@ -204,50 +204,50 @@ Public Class baseFENSALIX_DatabaseUpgrade_HistoryDataTable
 		Columns.Add(columnCountOfChildScripts)
 		' CountOfChildScripts and IsParentScript are the only Calculated columns. InitVars sets
 		' this again, so keep both places in step.
-		columnCountOfChildScripts.ColumnType = ColumnType.Calculated
+		columnCountOfChildScripts.ColumnType = ColumnType.DBColumn
 		columnCountOfChildScripts.DBIsRequired = False
 		columnDatabaseAreaLogicalName = New FENSALIXDataColumn("DatabaseAreaLogicalName", GetType(String), Nothing, MappingType.Element, New Guid("63494f53-49aa-4db7-befa-c4f2dba4c5d8"))
 		Columns.Add(columnDatabaseAreaLogicalName)
-		columnDatabaseAreaLogicalName.ColumnType = ColumnType.Normal
+		columnDatabaseAreaLogicalName.ColumnType = ColumnType.DBColumn
 		columnDatabaseAreaLogicalName.DBIsRequired = False
 		' Longer strings are refused when set. The limits are 100 here, 255 for FileName and
 		' ParentFolder, and 20 for Version.
 		columnDatabaseAreaLogicalName.MaxLength = 100
 		columnDatabaseUpgradeHistoryID = New FENSALIXDataColumn("DatabaseUpgradeHistoryID", GetType(Guid), Nothing, MappingType.Element, New Guid("e49441f9-0375-45a5-845c-5d3ab519d21d"))
 		Columns.Add(columnDatabaseUpgradeHistoryID)
-		columnDatabaseUpgradeHistoryID.ColumnType = ColumnType.Normal
+		columnDatabaseUpgradeHistoryID.ColumnType = ColumnType.DBColumn
 		columnDatabaseUpgradeHistoryID.DBIsRequired = True
 		' The key column refuses DBNull, so every row needs an ID before it is added to the table.
 		columnDatabaseUpgradeHistoryID.AllowDBNull = False
 		columnErrorText = New FENSALIXDataColumn("ErrorText", GetType(String), Nothing, MappingType.Element, New Guid("cc192003-c63e-4ffe-a003-1d867a2f2c58"))
 		Columns.Add(columnErrorText)
-		columnErrorText.ColumnType = ColumnType.Normal
+		columnErrorText.ColumnType = ColumnType.DBColumn
 		columnErrorText.DBIsRequired = False
 		columnFileName = New FENSALIXDataColumn("FileName", GetType(String), Nothing, MappingType.Element, New Guid("fd13de05-65cd-42db-8556-504d60d43048"))
 		Columns.Add(columnFileName)
-		columnFileName.ColumnType = ColumnType.Normal
+		columnFileName.ColumnType = ColumnType.DBColumn
 		columnFileName.DBIsRequired = False
 		columnFileName.MaxLength = 255
 		columnIsParentScript = New FENSALIXDataColumn("IsParentScript", GetType(Boolean), Nothing, MappingType.Element, New Guid("bf276b12-a45a-47b7-854a-3b04857c48d2"))
 		Columns.Add(columnIsParentScript)
-		columnIsParentScript.ColumnType = ColumnType.Calculated
+		columnIsParentScript.ColumnType = ColumnType.DBColumn
 		columnIsParentScript.DBIsRequired = False
 		columnParentFolder = New FENSALIXDataColumn("ParentFolder", GetType(String), Nothing, MappingType.Element, New Guid("2d6a407e-ef1b-4f00-bcc3-77855c80cc2b"))
 		Columns.Add(columnParentFolder)
-		columnParentFolder.ColumnType = ColumnType.Normal
+		columnParentFolder.ColumnType = ColumnType.DBColumn
 		columnParentFolder.DBIsRequired = False
 		columnParentFolder.MaxLength = 255
 		columnParentScriptDatabaseUpgradeHistoryIDs = New FENSALIXDataColumn("ParentScriptDatabaseUpgradeHistoryIDs", GetType(String), Nothing, MappingType.Element, New Guid("d74f8249-bf6f-4b0d-8957-85f905096e03"))
 		Columns.Add(columnParentScriptDatabaseUpgradeHistoryIDs)
-		columnParentScriptDatabaseUpgradeHistoryIDs.ColumnType = ColumnType.Normal
+		columnParentScriptDatabaseUpgradeHistoryIDs.ColumnType = ColumnType.DBColumn
 		columnParentScriptDatabaseUpgradeHistoryIDs.DBIsRequired = False
 		columnScriptExecutedDate = New FENSALIXDataColumn("ScriptExecutedDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("99b189af-feeb-40db-9024-3a1bea309332"))
 		Columns.Add(columnScriptExecutedDate)
-		columnScriptExecutedDate.ColumnType = ColumnType.Normal
+		columnScriptExecutedDate.ColumnType = ColumnType.DBColumn
 		columnScriptExecutedDate.DBIsRequired = False
 		columnVersion = New FENSALIXDataColumn("Version", GetType(String), Nothing, MappingType.Element, New Guid("99fabcb3-0aa1-49a1-8557-a6ff676d4f6e"))
 		Columns.Add(columnVersion)
-		columnVersion.ColumnType = ColumnType.Normal
+		columnVersion.ColumnType = ColumnType.DBColumn
 		columnVersion.DBIsRequired = False
 		columnVersion.MaxLength = 20
 		' True makes this the primary key. Rows.Find in FindByDatabaseUpgradeHistoryID depends on

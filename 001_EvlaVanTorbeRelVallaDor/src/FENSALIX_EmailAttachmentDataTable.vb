@@ -67,7 +67,7 @@ Public Class FENSALIX_EmailAttachmentDataTable
   Public Shared Function FindAttachmentByEmailAttachmentID(ByVal EmailAttachmentID As Guid) As FENSALIX_EmailAttachmentRow
 
     Dim dt As FENSALIX_EmailAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailAttachmentDataTable)()
-    Dim vw As DataAccess.FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(dt)
+    Dim vw As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(dt)
 
     vw.Columns.AddAllColumns(False, False)
     vw.Filters.SetColumnFilter(dt.EmailAttachmentIDColumn, EmailAttachmentID)
@@ -89,7 +89,7 @@ Public Class FENSALIX_EmailAttachmentDataTable
   Public Shared Function GetAttachmentByEmailId(EmailID As Guid) As FENSALIX_EmailAttachmentDataTable
     Dim dt As FENSALIX_EmailAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailAttachmentDataTable)()
 
-    Dim VIW As DataAccess.FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(dt)
+    Dim VIW As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(dt)
 
     VIW.Columns.AddAllColumns(False, False)
     VIW.Filters.SetColumnFilter(dt.EmailIDColumn, EmailID, FilterOperator.Equal)

@@ -115,55 +115,55 @@ Public Class baseFENSALIX_FeatureUsageDataTable
             Me.column_Date = CType(MyBase.Columns("Date"), FENSALIXDataColumn)
             If Not (Me.column_Date Is Nothing) Then
                 Me.column_Date.DataSourceColumnID = New System.Guid("40c1657d-a862-4f0d-a0f7-df79ad66c291")
-                Me.column_Date.ColumnType = ColumnType.Standard
+                Me.column_Date.ColumnType = ColumnType.DBColumn
                 Me.column_Date.DBIsRequired = True
             End If
             Me.columnDuration = CType(MyBase.Columns("Duration"), FENSALIXDataColumn)
             If Not (Me.columnDuration Is Nothing) Then
                 Me.columnDuration.DataSourceColumnID = New System.Guid("b1aa5db6-8fd5-48c0-9215-d03e98b5c6b2")
-                Me.columnDuration.ColumnType = ColumnType.Standard
+                Me.columnDuration.ColumnType = ColumnType.DBColumn
                 Me.columnDuration.DBIsRequired = False
             End If
             Me.columnFeatureCaption = CType(MyBase.Columns("FeatureCaption"), FENSALIXDataColumn)
             If Not (Me.columnFeatureCaption Is Nothing) Then
                 Me.columnFeatureCaption.DataSourceColumnID = New System.Guid("b0aaf02d-5da6-4050-aebe-78c2b51f1523")
-                Me.columnFeatureCaption.ColumnType = ColumnType.Custom
+                Me.columnFeatureCaption.ColumnType = ColumnType.DBColumn
                 Me.columnFeatureCaption.DBIsRequired = False
             End If
             Me.columnFeatureName = CType(MyBase.Columns("FeatureName"), FENSALIXDataColumn)
             If Not (Me.columnFeatureName Is Nothing) Then
                 Me.columnFeatureName.DataSourceColumnID = New System.Guid("862160f4-711d-4116-b414-65d1f42a77d7")
-                Me.columnFeatureName.ColumnType = ColumnType.Standard
+                Me.columnFeatureName.ColumnType = ColumnType.DBColumn
                 Me.columnFeatureName.DBIsRequired = True
             End If
             Me.columnFeatureSource = CType(MyBase.Columns("FeatureSource"), FENSALIXDataColumn)
             If Not (Me.columnFeatureSource Is Nothing) Then
                 Me.columnFeatureSource.DataSourceColumnID = New System.Guid("05383eff-4653-4f39-9fec-2d8a97467db9")
-                Me.columnFeatureSource.ColumnType = ColumnType.Standard
+                Me.columnFeatureSource.ColumnType = ColumnType.DBColumn
                 Me.columnFeatureSource.DBIsRequired = True
             End If
             Me.columnFeatureType = CType(MyBase.Columns("FeatureType"), FENSALIXDataColumn)
             If Not (Me.columnFeatureType Is Nothing) Then
                 Me.columnFeatureType.DataSourceColumnID = New System.Guid("63109a52-0616-4c85-8d15-f236c3e62035")
-                Me.columnFeatureType.ColumnType = ColumnType.Standard
+                Me.columnFeatureType.ColumnType = ColumnType.DBColumn
                 Me.columnFeatureType.DBIsRequired = True
             End If
             Me.columnFeatureUsageID = CType(MyBase.Columns("FeatureUsageID"), FENSALIXDataColumn)
             If Not (Me.columnFeatureUsageID Is Nothing) Then
                 Me.columnFeatureUsageID.DataSourceColumnID = New System.Guid("95734c87-1b8f-4f8d-811c-218ba0e371fc")
-                Me.columnFeatureUsageID.ColumnType = ColumnType.Standard
+                Me.columnFeatureUsageID.ColumnType = ColumnType.DBColumn
                 Me.columnFeatureUsageID.DBIsRequired = True
             End If
             Me.columnTimesAccessed = CType(MyBase.Columns("TimesAccessed"), FENSALIXDataColumn)
             If Not (Me.columnTimesAccessed Is Nothing) Then
                 Me.columnTimesAccessed.DataSourceColumnID = New System.Guid("6fb77b1f-f8d8-4737-9aa5-e9709294df2f")
-                Me.columnTimesAccessed.ColumnType = ColumnType.Standard
+                Me.columnTimesAccessed.ColumnType = ColumnType.DBColumn
                 Me.columnTimesAccessed.DBIsRequired = True
             End If
             Me.columnUserName = CType(MyBase.Columns("UserName"), FENSALIXDataColumn)
             If Not (Me.columnUserName Is Nothing) Then
                 Me.columnUserName.DataSourceColumnID = New System.Guid("bc04d060-2c22-4a70-94cc-632a0b2b03a1")
-                Me.columnUserName.ColumnType = ColumnType.Standard
+                Me.columnUserName.ColumnType = ColumnType.DBColumn
                 Me.columnUserName.DBIsRequired = True
             End If
         End If
@@ -174,45 +174,45 @@ Public Class baseFENSALIX_FeatureUsageDataTable
 
         Me.column_Date = New FENSALIXDataColumn("Date", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("40c1657d-a862-4f0d-a0f7-df79ad66c291"))
         MyBase.Columns.Add(Me.column_Date)
-        Me.column_Date.ColumnType = ColumnType.Standard
+        Me.column_Date.ColumnType = ColumnType.DBColumn
         Me.column_Date.DBIsRequired = True
         Me.columnDuration = New FENSALIXDataColumn("Duration", GetType(System.Decimal), Nothing, System.Data.MappingType.Element, New System.Guid("b1aa5db6-8fd5-48c0-9215-d03e98b5c6b2"))
         MyBase.Columns.Add(Me.columnDuration)
-        Me.columnDuration.ColumnType = ColumnType.Standard
+        Me.columnDuration.ColumnType = ColumnType.DBColumn
         Me.columnDuration.DBIsRequired = False
         Me.columnFeatureCaption = New FENSALIXDataColumn("FeatureCaption", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("b0aaf02d-5da6-4050-aebe-78c2b51f1523"))
         MyBase.Columns.Add(Me.columnFeatureCaption)
-        Me.columnFeatureCaption.ColumnType = ColumnType.Custom
+        Me.columnFeatureCaption.ColumnType = ColumnType.DBColumn
         Me.columnFeatureCaption.DBIsRequired = False
         Me.columnFeatureCaption.MaxLength = 128
         Me.columnFeatureName = New FENSALIXDataColumn("FeatureName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("862160f4-711d-4116-b414-65d1f42a77d7"))
         MyBase.Columns.Add(Me.columnFeatureName)
-        Me.columnFeatureName.ColumnType = ColumnType.Standard
+        Me.columnFeatureName.ColumnType = ColumnType.DBColumn
         Me.columnFeatureName.DBIsRequired = True
         Me.columnFeatureName.MaxLength = 128
         Me.columnFeatureSource = New FENSALIXDataColumn("FeatureSource", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("05383eff-4653-4f39-9fec-2d8a97467db9"))
         MyBase.Columns.Add(Me.columnFeatureSource)
-        Me.columnFeatureSource.ColumnType = ColumnType.Standard
+        Me.columnFeatureSource.ColumnType = ColumnType.DBColumn
         Me.columnFeatureSource.DBIsRequired = True
         Me.columnFeatureSource.MaxLength = 50
         Me.columnFeatureType = New FENSALIXDataColumn("FeatureType", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("63109a52-0616-4c85-8d15-f236c3e62035"))
         MyBase.Columns.Add(Me.columnFeatureType)
-        Me.columnFeatureType.ColumnType = ColumnType.Standard
+        Me.columnFeatureType.ColumnType = ColumnType.DBColumn
         Me.columnFeatureType.DBIsRequired = True
         Me.columnFeatureType.MaxLength = 20
         Me.columnFeatureUsageID = New FENSALIXDataColumn("FeatureUsageID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("95734c87-1b8f-4f8d-811c-218ba0e371fc"))
         MyBase.Columns.Add(Me.columnFeatureUsageID)
-        Me.columnFeatureUsageID.ColumnType = ColumnType.Standard
+        Me.columnFeatureUsageID.ColumnType = ColumnType.DBColumn
         Me.columnFeatureUsageID.DBIsRequired = True
         ' Only the key column refuses DBNull at the DataTable level.
         Me.columnFeatureUsageID.AllowDBNull = False
         Me.columnTimesAccessed = New FENSALIXDataColumn("TimesAccessed", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("6fb77b1f-f8d8-4737-9aa5-e9709294df2f"))
         MyBase.Columns.Add(Me.columnTimesAccessed)
-        Me.columnTimesAccessed.ColumnType = ColumnType.Standard
+        Me.columnTimesAccessed.ColumnType = ColumnType.DBColumn
         Me.columnTimesAccessed.DBIsRequired = True
         Me.columnUserName = New FENSALIXDataColumn("UserName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("bc04d060-2c22-4a70-94cc-632a0b2b03a1"))
         MyBase.Columns.Add(Me.columnUserName)
-        Me.columnUserName.ColumnType = ColumnType.Standard
+        Me.columnUserName.ColumnType = ColumnType.DBColumn
         Me.columnUserName.DBIsRequired = True
         Me.columnUserName.MaxLength = 50
 

@@ -198,49 +198,49 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
                 ' Changing one in only one place gives the same column two different source
                 ' IDs.
                 Me.columnAvailableCredits.DataSourceColumnID = New Guid("0f37b96f-2643-4591-9b27-6527c5e4b02d")
-                Me.columnAvailableCredits.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnAvailableCredits.ColumnType = CType(1, ColumnType)
                 Me.columnAvailableCredits.DBIsRequired = False
             End If
             Me.columnFirmware = CType(Columns("Firmware"), FENSALIXDataColumn)
             If (Me.columnFirmware IsNot Nothing) Then
                 Me.columnFirmware.DataSourceColumnID = New Guid("d2042b7d-51bd-484d-b30b-7051be0d05c8")
-                Me.columnFirmware.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnFirmware.ColumnType = CType(1, ColumnType)
                 Me.columnFirmware.DBIsRequired = False
             End If
             Me.columnIMEI = CType(Columns("IMEI"), FENSALIXDataColumn)
             If (Me.columnIMEI IsNot Nothing) Then
                 Me.columnIMEI.DataSourceColumnID = New Guid("3d8f5b7b-d16e-47c8-a9a8-101ce4a6a7dc")
-                Me.columnIMEI.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnIMEI.ColumnType = CType(1, ColumnType)
                 Me.columnIMEI.DBIsRequired = False
             End If
             Me.columnIMSI = CType(Columns("IMSI"), FENSALIXDataColumn)
             If (Me.columnIMSI IsNot Nothing) Then
                 Me.columnIMSI.DataSourceColumnID = New Guid("7add5323-7d2e-4557-88ea-67cd3c550d65")
-                Me.columnIMSI.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnIMSI.ColumnType = CType(1, ColumnType)
                 Me.columnIMSI.DBIsRequired = False
             End If
             Me.columnLastChecked = CType(Columns("LastChecked"), FENSALIXDataColumn)
             If (Me.columnLastChecked IsNot Nothing) Then
                 Me.columnLastChecked.DataSourceColumnID = New Guid("e4f008f1-ed5a-4e99-b8cf-d35a1e3e8468")
-                Me.columnLastChecked.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnLastChecked.ColumnType = CType(1, ColumnType)
                 Me.columnLastChecked.DBIsRequired = False
             End If
             Me.columnManufacturer = CType(Columns("Manufacturer"), FENSALIXDataColumn)
             If (Me.columnManufacturer IsNot Nothing) Then
                 Me.columnManufacturer.DataSourceColumnID = New Guid("aca48972-17c3-4d77-a7d0-edb6841b369c")
-                Me.columnManufacturer.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnManufacturer.ColumnType = CType(1, ColumnType)
                 Me.columnManufacturer.DBIsRequired = False
             End If
             Me.columnModel = CType(Columns("Model"), FENSALIXDataColumn)
             If (Me.columnModel IsNot Nothing) Then
                 Me.columnModel.DataSourceColumnID = New Guid("5e109cc7-3faf-43bb-a05b-bef34beda558")
-                Me.columnModel.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnModel.ColumnType = CType(1, ColumnType)
                 Me.columnModel.DBIsRequired = False
             End If
             Me.columnModemStatusID = CType(Columns("ModemStatusID"), FENSALIXDataColumn)
             If (Me.columnModemStatusID IsNot Nothing) Then
                 Me.columnModemStatusID.DataSourceColumnID = New Guid("0d109fd5-d10f-443a-9987-2c2b120a47f9")
-                Me.columnModemStatusID.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnModemStatusID.ColumnType = CType(1, ColumnType)
                 ' ModemStatusID and StatusType are the only columns marked required for the
                 ' database; every other column is marked not required.
                 Me.columnModemStatusID.DBIsRequired = True
@@ -248,31 +248,31 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
             Me.columnNetwork = CType(Columns("Network"), FENSALIXDataColumn)
             If (Me.columnNetwork IsNot Nothing) Then
                 Me.columnNetwork.DataSourceColumnID = New Guid("ade9f676-f931-47bb-b737-d7dd2d5f562c")
-                Me.columnNetwork.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnNetwork.ColumnType = CType(1, ColumnType)
                 Me.columnNetwork.DBIsRequired = False
             End If
             Me.columnOwnNumber = CType(Columns("OwnNumber"), FENSALIXDataColumn)
             If (Me.columnOwnNumber IsNot Nothing) Then
                 Me.columnOwnNumber.DataSourceColumnID = New Guid("21cd7180-f210-426c-8f1a-d3fab26cd5bc")
-                Me.columnOwnNumber.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnOwnNumber.ColumnType = CType(1, ColumnType)
                 Me.columnOwnNumber.DBIsRequired = False
             End If
             Me.columnSignalStrength = CType(Columns("SignalStrength"), FENSALIXDataColumn)
             If (Me.columnSignalStrength IsNot Nothing) Then
                 Me.columnSignalStrength.DataSourceColumnID = New Guid("b3637ef8-1c66-44f1-a2b8-39475bd862f3")
-                Me.columnSignalStrength.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnSignalStrength.ColumnType = CType(1, ColumnType)
                 Me.columnSignalStrength.DBIsRequired = False
             End If
             Me.columnStatusType = CType(Columns("StatusType"), FENSALIXDataColumn)
             If (Me.columnStatusType IsNot Nothing) Then
                 Me.columnStatusType.DataSourceColumnID = New Guid("76021b95-189b-43f5-938f-8d932635e79b")
-                Me.columnStatusType.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnStatusType.ColumnType = CType(1, ColumnType)
                 Me.columnStatusType.DBIsRequired = True
             End If
             Me.columnTextToolsNetworkStatus = CType(Columns("TextToolsNetworkStatus"), FENSALIXDataColumn)
             If (Me.columnTextToolsNetworkStatus IsNot Nothing) Then
                 Me.columnTextToolsNetworkStatus.DataSourceColumnID = New Guid("c3b8fb3d-9aa4-46df-8bde-166bdb96150b")
-                Me.columnTextToolsNetworkStatus.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+                Me.columnTextToolsNetworkStatus.ColumnType = CType(1, ColumnType)
                 Me.columnTextToolsNetworkStatus.DBIsRequired = False
             End If
         End If
@@ -290,7 +290,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
             ' created here. A column that FindColumn returned keeps its own settings.
             Me.columnAvailableCredits = New FENSALIXDataColumn("AvailableCredits", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("0f37b96f-2643-4591-9b27-6527c5e4b02d"))
             Me.Columns.Add(Me.columnAvailableCredits)
-            Me.columnAvailableCredits.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnAvailableCredits.ColumnType = CType(1, ColumnType)
             Me.columnAvailableCredits.DBIsRequired = False
             ' MaxLength is 255 characters for AvailableCredits and TextToolsNetworkStatus and
             ' 50 for the other text columns. A longer string is rejected when it is set.
@@ -300,7 +300,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
         If (Me.columnFirmware Is Nothing) Then
             Me.columnFirmware = New FENSALIXDataColumn("Firmware", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("d2042b7d-51bd-484d-b30b-7051be0d05c8"))
             Me.Columns.Add(Me.columnFirmware)
-            Me.columnFirmware.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnFirmware.ColumnType = CType(1, ColumnType)
             Me.columnFirmware.DBIsRequired = False
             Me.columnFirmware.MaxLength = 50
         End If
@@ -308,7 +308,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
         If (Me.columnIMEI Is Nothing) Then
             Me.columnIMEI = New FENSALIXDataColumn("IMEI", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("3d8f5b7b-d16e-47c8-a9a8-101ce4a6a7dc"))
             Me.Columns.Add(Me.columnIMEI)
-            Me.columnIMEI.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnIMEI.ColumnType = CType(1, ColumnType)
             Me.columnIMEI.DBIsRequired = False
             Me.columnIMEI.MaxLength = 50
         End If
@@ -316,7 +316,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
         If (Me.columnIMSI Is Nothing) Then
             Me.columnIMSI = New FENSALIXDataColumn("IMSI", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("7add5323-7d2e-4557-88ea-67cd3c550d65"))
             Me.Columns.Add(Me.columnIMSI)
-            Me.columnIMSI.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnIMSI.ColumnType = CType(1, ColumnType)
             Me.columnIMSI.DBIsRequired = False
             Me.columnIMSI.MaxLength = 50
         End If
@@ -326,14 +326,14 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
             ' Date?.
             Me.columnLastChecked = New FENSALIXDataColumn("LastChecked", GetType(Date), Nothing, Global.System.Data.MappingType.Element, New Guid("e4f008f1-ed5a-4e99-b8cf-d35a1e3e8468"))
             Me.Columns.Add(Me.columnLastChecked)
-            Me.columnLastChecked.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnLastChecked.ColumnType = CType(1, ColumnType)
             Me.columnLastChecked.DBIsRequired = False
         End If
         Me.columnManufacturer = MyBase.FindColumn("Manufacturer", False)
         If (Me.columnManufacturer Is Nothing) Then
             Me.columnManufacturer = New FENSALIXDataColumn("Manufacturer", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("aca48972-17c3-4d77-a7d0-edb6841b369c"))
             Me.Columns.Add(Me.columnManufacturer)
-            Me.columnManufacturer.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnManufacturer.ColumnType = CType(1, ColumnType)
             Me.columnManufacturer.DBIsRequired = False
             Me.columnManufacturer.MaxLength = 50
         End If
@@ -341,7 +341,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
         If (Me.columnModel Is Nothing) Then
             Me.columnModel = New FENSALIXDataColumn("Model", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("5e109cc7-3faf-43bb-a05b-bef34beda558"))
             Me.Columns.Add(Me.columnModel)
-            Me.columnModel.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnModel.ColumnType = CType(1, ColumnType)
             Me.columnModel.DBIsRequired = False
             Me.columnModel.MaxLength = 50
         End If
@@ -349,7 +349,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
         If (Me.columnModemStatusID Is Nothing) Then
             Me.columnModemStatusID = New FENSALIXDataColumn("ModemStatusID", GetType(Integer), Nothing, Global.System.Data.MappingType.Element, New Guid("0d109fd5-d10f-443a-9987-2c2b120a47f9"))
             Me.Columns.Add(Me.columnModemStatusID)
-            Me.columnModemStatusID.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnModemStatusID.ColumnType = CType(1, ColumnType)
             Me.columnModemStatusID.DBIsRequired = True
             ' A negative seed and step give rows added in memory the keys -1, -2, -3 and so
             ' on. They therefore stay apart from any key of zero or above.
@@ -363,7 +363,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
         If (Me.columnNetwork Is Nothing) Then
             Me.columnNetwork = New FENSALIXDataColumn("Network", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("ade9f676-f931-47bb-b737-d7dd2d5f562c"))
             Me.Columns.Add(Me.columnNetwork)
-            Me.columnNetwork.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnNetwork.ColumnType = CType(1, ColumnType)
             Me.columnNetwork.DBIsRequired = False
             Me.columnNetwork.MaxLength = 50
         End If
@@ -371,7 +371,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
         If (Me.columnOwnNumber Is Nothing) Then
             Me.columnOwnNumber = New FENSALIXDataColumn("OwnNumber", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("21cd7180-f210-426c-8f1a-d3fab26cd5bc"))
             Me.Columns.Add(Me.columnOwnNumber)
-            Me.columnOwnNumber.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnOwnNumber.ColumnType = CType(1, ColumnType)
             Me.columnOwnNumber.DBIsRequired = False
             Me.columnOwnNumber.MaxLength = 50
         End If
@@ -381,7 +381,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
             ' column.
             Me.columnSignalStrength = New FENSALIXDataColumn("SignalStrength", GetType(Byte), Nothing, Global.System.Data.MappingType.Element, New Guid("b3637ef8-1c66-44f1-a2b8-39475bd862f3"))
             Me.Columns.Add(Me.columnSignalStrength)
-            Me.columnSignalStrength.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnSignalStrength.ColumnType = CType(1, ColumnType)
             Me.columnSignalStrength.DBIsRequired = False
         End If
         Me.columnStatusType = MyBase.FindColumn("StatusType", False)
@@ -390,14 +390,14 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
             ' ModemStatusType enum.
             Me.columnStatusType = New FENSALIXDataColumn("StatusType", GetType(Integer), Nothing, Global.System.Data.MappingType.Element, New Guid("76021b95-189b-43f5-938f-8d932635e79b"))
             Me.Columns.Add(Me.columnStatusType)
-            Me.columnStatusType.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnStatusType.ColumnType = CType(1, ColumnType)
             Me.columnStatusType.DBIsRequired = True
         End If
         Me.columnTextToolsNetworkStatus = MyBase.FindColumn("TextToolsNetworkStatus", False)
         If (Me.columnTextToolsNetworkStatus Is Nothing) Then
             Me.columnTextToolsNetworkStatus = New FENSALIXDataColumn("TextToolsNetworkStatus", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Guid("c3b8fb3d-9aa4-46df-8bde-166bdb96150b"))
             Me.Columns.Add(Me.columnTextToolsNetworkStatus)
-            Me.columnTextToolsNetworkStatus.ColumnType = CType(1, EvlaVan.TorbeRel.VallaDor.FENSALIXDataEnums.ColumnType)
+            Me.columnTextToolsNetworkStatus.ColumnType = CType(1, ColumnType)
             Me.columnTextToolsNetworkStatus.DBIsRequired = False
             Me.columnTextToolsNetworkStatus.MaxLength = 255
         End If

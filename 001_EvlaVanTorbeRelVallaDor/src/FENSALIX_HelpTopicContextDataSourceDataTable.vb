@@ -198,43 +198,43 @@ Public Class baseFENSALIX_HelpTopicContextDataSourceDataTable
         If columnDataSourceCaption IsNot Nothing Then
             ' The GUIDs, types and required flags here must match InitClass for each column.
             columnDataSourceCaption.DataSourceColumnID = New Guid("f058cfc1-e367-42ea-b5eb-1bf8a7a600da")
-            columnDataSourceCaption.ColumnType = ColumnType.Standard
+            columnDataSourceCaption.ColumnType = ColumnType.DBColumn
             columnDataSourceCaption.DBIsRequired = False
         End If
         columnDataSourceID = CType(Columns("DataSourceID"), FENSALIXDataColumn)
         If columnDataSourceID IsNot Nothing Then
             columnDataSourceID.DataSourceColumnID = New Guid("6e00727a-a3b9-47a4-9434-63fe00dabfee")
-            columnDataSourceID.ColumnType = ColumnType.Full
+            columnDataSourceID.ColumnType = ColumnType.DBColumn
             columnDataSourceID.DBIsRequired = True
         End If
         columnHelpTopicContextDataSourceID = CType(Columns("HelpTopicContextDataSourceID"), FENSALIXDataColumn)
         If columnHelpTopicContextDataSourceID IsNot Nothing Then
             columnHelpTopicContextDataSourceID.DataSourceColumnID = New Guid("4f3cc1db-9e16-4013-9d49-ca1eef1f5800")
-            columnHelpTopicContextDataSourceID.ColumnType = ColumnType.Full
+            columnHelpTopicContextDataSourceID.ColumnType = ColumnType.DBColumn
             columnHelpTopicContextDataSourceID.DBIsRequired = True
         End If
         columnHelpTopicID = CType(Columns("HelpTopicID"), FENSALIXDataColumn)
         If columnHelpTopicID IsNot Nothing Then
             columnHelpTopicID.DataSourceColumnID = New Guid("6383279e-81fd-4781-bd32-895591c70526")
-            columnHelpTopicID.ColumnType = ColumnType.Full
+            columnHelpTopicID.ColumnType = ColumnType.DBColumn
             columnHelpTopicID.DBIsRequired = True
         End If
         columnHelpTopicIsDevelOnly = CType(Columns("HelpTopicIsDevelOnly"), FENSALIXDataColumn)
         If columnHelpTopicIsDevelOnly IsNot Nothing Then
             columnHelpTopicIsDevelOnly.DataSourceColumnID = New Guid("1eaf3247-9412-407b-825e-3f156f6ff9be")
-            columnHelpTopicIsDevelOnly.ColumnType = ColumnType.Standard
+            columnHelpTopicIsDevelOnly.ColumnType = ColumnType.DBColumn
             columnHelpTopicIsDevelOnly.DBIsRequired = False
         End If
         columnHelpTopicTitle = CType(Columns("HelpTopicTitle"), FENSALIXDataColumn)
         If columnHelpTopicTitle IsNot Nothing Then
             columnHelpTopicTitle.DataSourceColumnID = New Guid("4d41f002-b21b-4e4d-93ef-a9b8c22d9547")
-            columnHelpTopicTitle.ColumnType = ColumnType.Standard
+            columnHelpTopicTitle.ColumnType = ColumnType.DBColumn
             columnHelpTopicTitle.DBIsRequired = False
         End If
         columnLastModifiedDate = CType(Columns("LastModifiedDate"), FENSALIXDataColumn)
         If columnLastModifiedDate IsNot Nothing Then
             columnLastModifiedDate.DataSourceColumnID = New Guid("5634c4a4-823d-4625-83da-0a69d5e20bcd")
-            columnLastModifiedDate.ColumnType = ColumnType.Full
+            columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             columnLastModifiedDate.DBIsRequired = False
         End If
     End Sub
@@ -244,38 +244,38 @@ Public Class baseFENSALIX_HelpTopicContextDataSourceDataTable
 		CanRemoveColumnsNotNeeded = True
         columnDataSourceCaption = New FENSALIXDataColumn("DataSourceCaption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("f058cfc1-e367-42ea-b5eb-1bf8a7a600da"))
         MyBase.Columns.Add(columnDataSourceCaption)
-        columnDataSourceCaption.ColumnType = ColumnType.Standard
+        columnDataSourceCaption.ColumnType = ColumnType.DBColumn
         columnDataSourceCaption.DBIsRequired = False
         ' Captions longer than 128 characters are rejected by ADO.NET when assigned. Titles are
         ' limited to 150 characters below.
         columnDataSourceCaption.MaxLength = 128
         columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("6e00727a-a3b9-47a4-9434-63fe00dabfee"))
         MyBase.Columns.Add(columnDataSourceID)
-        columnDataSourceID.ColumnType = ColumnType.Full
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = True
         columnHelpTopicContextDataSourceID = New FENSALIXDataColumn("HelpTopicContextDataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("4f3cc1db-9e16-4013-9d49-ca1eef1f5800"))
         MyBase.Columns.Add(columnHelpTopicContextDataSourceID)
-        columnHelpTopicContextDataSourceID.ColumnType = ColumnType.Full
+        columnHelpTopicContextDataSourceID.ColumnType = ColumnType.DBColumn
         columnHelpTopicContextDataSourceID.DBIsRequired = True
         ' Only the key column refuses DBNull in memory. DataSourceID and HelpTopicID are
         ' DBIsRequired but still accept DBNull here.
         columnHelpTopicContextDataSourceID.AllowDBNull = False
         columnHelpTopicID = New FENSALIXDataColumn("HelpTopicID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("6383279e-81fd-4781-bd32-895591c70526"))
         MyBase.Columns.Add(columnHelpTopicID)
-        columnHelpTopicID.ColumnType = ColumnType.Full
+        columnHelpTopicID.ColumnType = ColumnType.DBColumn
         columnHelpTopicID.DBIsRequired = True
         columnHelpTopicIsDevelOnly = New FENSALIXDataColumn("HelpTopicIsDevelOnly", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("1eaf3247-9412-407b-825e-3f156f6ff9be"))
         MyBase.Columns.Add(columnHelpTopicIsDevelOnly)
-        columnHelpTopicIsDevelOnly.ColumnType = ColumnType.Standard
+        columnHelpTopicIsDevelOnly.ColumnType = ColumnType.DBColumn
         columnHelpTopicIsDevelOnly.DBIsRequired = False
         columnHelpTopicTitle = New FENSALIXDataColumn("HelpTopicTitle", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("4d41f002-b21b-4e4d-93ef-a9b8c22d9547"))
         MyBase.Columns.Add(columnHelpTopicTitle)
-        columnHelpTopicTitle.ColumnType = ColumnType.Standard
+        columnHelpTopicTitle.ColumnType = ColumnType.DBColumn
         columnHelpTopicTitle.DBIsRequired = False
         columnHelpTopicTitle.MaxLength = 150
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("5634c4a4-823d-4625-83da-0a69d5e20bcd"))
         MyBase.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.Full
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
 		' Make the HelpTopicContextDataSourceID column the primary key column of the FENSALIX_HelpTopicContextDataSource table.

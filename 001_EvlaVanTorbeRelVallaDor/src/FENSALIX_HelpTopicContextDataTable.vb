@@ -125,43 +125,43 @@ Public Class baseFENSALIX_HelpTopicContextDataTable
             ' These GUIDs, column types and required flags must match the ones given in InitClass,
             ' or a rebound column would carry different metadata.
             columnContextName.DataSourceColumnID = New Guid("787bdf76-108f-4fe8-afe0-1caad8330253")
-            columnContextName.ColumnType = ColumnType.Full
+            columnContextName.ColumnType = ColumnType.DBColumn
             columnContextName.DBIsRequired = True
         End If
         columnHelpContextLevel = CType(Columns("HelpContextLevel"), FENSALIXDataColumn)
         If columnHelpContextLevel IsNot Nothing Then
             columnHelpContextLevel.DataSourceColumnID = New Guid("57e09ce3-5a64-4d33-9e5b-5dbae88a324a")
-            columnHelpContextLevel.ColumnType = ColumnType.Standard
+            columnHelpContextLevel.ColumnType = ColumnType.DBColumn
             columnHelpContextLevel.DBIsRequired = False
         End If
         columnHelpTopicContextID = CType(Columns("HelpTopicContextID"), FENSALIXDataColumn)
         If columnHelpTopicContextID IsNot Nothing Then
             columnHelpTopicContextID.DataSourceColumnID = New Guid("c72b2dfb-8411-4640-84a0-ab3aeec9b6b8")
-            columnHelpTopicContextID.ColumnType = ColumnType.Full
+            columnHelpTopicContextID.ColumnType = ColumnType.DBColumn
             columnHelpTopicContextID.DBIsRequired = True
         End If
         columnHelpTopicID = CType(Columns("HelpTopicID"), FENSALIXDataColumn)
         If columnHelpTopicID IsNot Nothing Then
             columnHelpTopicID.DataSourceColumnID = New Guid("788a6926-c7e1-45fa-bd08-6a76d09d9b39")
-            columnHelpTopicID.ColumnType = ColumnType.Full
+            columnHelpTopicID.ColumnType = ColumnType.DBColumn
             columnHelpTopicID.DBIsRequired = True
         End If
         columnHelpTopicIsDevelOnly = CType(Columns("HelpTopicIsDevelOnly"), FENSALIXDataColumn)
         If columnHelpTopicIsDevelOnly IsNot Nothing Then
             columnHelpTopicIsDevelOnly.DataSourceColumnID = New Guid("91e0dd4a-5913-4a7a-ba33-8a7b3dfe771d")
-            columnHelpTopicIsDevelOnly.ColumnType = ColumnType.Standard
+            columnHelpTopicIsDevelOnly.ColumnType = ColumnType.DBColumn
             columnHelpTopicIsDevelOnly.DBIsRequired = False
         End If
         columnHelpTopicTitle = CType(Columns("HelpTopicTitle"), FENSALIXDataColumn)
         If columnHelpTopicTitle IsNot Nothing Then
             columnHelpTopicTitle.DataSourceColumnID = New Guid("07df4c52-c83f-48fe-895f-b64dadc1157a")
-            columnHelpTopicTitle.ColumnType = ColumnType.Standard
+            columnHelpTopicTitle.ColumnType = ColumnType.DBColumn
             columnHelpTopicTitle.DBIsRequired = False
         End If
         columnLastModifiedDate = CType(Columns("LastModifiedDate"), FENSALIXDataColumn)
         If columnLastModifiedDate IsNot Nothing Then
             columnLastModifiedDate.DataSourceColumnID = New Guid("d13b78ad-e778-4376-b474-fd1a3f051e51")
-            columnLastModifiedDate.ColumnType = ColumnType.Full
+            columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             columnLastModifiedDate.DBIsRequired = False
         End If
     End Sub
@@ -171,38 +171,38 @@ Public Class baseFENSALIX_HelpTopicContextDataTable
 		CanRemoveColumnsNotNeeded = True
         columnContextName = New FENSALIXDataColumn("ContextName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("787bdf76-108f-4fe8-afe0-1caad8330253"))
         MyBase.Columns.Add(columnContextName)
-        columnContextName.ColumnType = ColumnType.Full
+        columnContextName.ColumnType = ColumnType.DBColumn
         columnContextName.DBIsRequired = True
         ' DataColumn.MaxLength makes ADO.NET reject a longer string with an exception when it is
         ' assigned, not when it is saved.
         columnContextName.MaxLength = 150
         columnHelpContextLevel = New FENSALIXDataColumn("HelpContextLevel", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("57e09ce3-5a64-4d33-9e5b-5dbae88a324a"))
         MyBase.Columns.Add(columnHelpContextLevel)
-        columnHelpContextLevel.ColumnType = ColumnType.Standard
+        columnHelpContextLevel.ColumnType = ColumnType.DBColumn
         columnHelpContextLevel.DBIsRequired = False
         columnHelpTopicContextID = New FENSALIXDataColumn("HelpTopicContextID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("c72b2dfb-8411-4640-84a0-ab3aeec9b6b8"))
         MyBase.Columns.Add(columnHelpTopicContextID)
-        columnHelpTopicContextID.ColumnType = ColumnType.Full
+        columnHelpTopicContextID.ColumnType = ColumnType.DBColumn
         columnHelpTopicContextID.DBIsRequired = True
         ' Only the key column refuses DBNull in memory. The other DBIsRequired columns keep
         ' AllowDBNull at its default of True.
         columnHelpTopicContextID.AllowDBNull = False
         columnHelpTopicID = New FENSALIXDataColumn("HelpTopicID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("788a6926-c7e1-45fa-bd08-6a76d09d9b39"))
         MyBase.Columns.Add(columnHelpTopicID)
-        columnHelpTopicID.ColumnType = ColumnType.Full
+        columnHelpTopicID.ColumnType = ColumnType.DBColumn
         columnHelpTopicID.DBIsRequired = True
         columnHelpTopicIsDevelOnly = New FENSALIXDataColumn("HelpTopicIsDevelOnly", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("91e0dd4a-5913-4a7a-ba33-8a7b3dfe771d"))
         MyBase.Columns.Add(columnHelpTopicIsDevelOnly)
-        columnHelpTopicIsDevelOnly.ColumnType = ColumnType.Standard
+        columnHelpTopicIsDevelOnly.ColumnType = ColumnType.DBColumn
         columnHelpTopicIsDevelOnly.DBIsRequired = False
         columnHelpTopicTitle = New FENSALIXDataColumn("HelpTopicTitle", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("07df4c52-c83f-48fe-895f-b64dadc1157a"))
         MyBase.Columns.Add(columnHelpTopicTitle)
-        columnHelpTopicTitle.ColumnType = ColumnType.Standard
+        columnHelpTopicTitle.ColumnType = ColumnType.DBColumn
         columnHelpTopicTitle.DBIsRequired = False
         columnHelpTopicTitle.MaxLength = 150
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("d13b78ad-e778-4376-b474-fd1a3f051e51"))
         MyBase.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.Full
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
 		' Make the HelpTopicContextID column the primary key column of the FENSALIX_HelpTopicContext table.

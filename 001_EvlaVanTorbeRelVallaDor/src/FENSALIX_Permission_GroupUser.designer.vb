@@ -124,55 +124,55 @@ Public Class baseFENSALIX_Permission_GroupUserDataTable
             Me.columnIsFixed = CType(MyBase.Columns("IsFixed"), FENSALIXDataColumn)
             If (Me.columnIsFixed IsNot Nothing) Then
                 Me.columnIsFixed.DataSourceColumnID = New System.Guid("62fcd1ee-e071-47f8-9aa8-a0c350b5ac8c")
-                Me.columnIsFixed.ColumnType = ColumnType.Numeric
+                Me.columnIsFixed.ColumnType = ColumnType.DBColumn
                 Me.columnIsFixed.DBIsRequired = True
             End If
             Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If (Me.columnLastModifiedDate IsNot Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("f059f9ff-66ee-4471-b812-63ab07e5a830")
-                Me.columnLastModifiedDate.ColumnType = ColumnType.Numeric
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             Me.columnPermissionGroupID = CType(MyBase.Columns("PermissionGroupID"), FENSALIXDataColumn)
             If (Me.columnPermissionGroupID IsNot Nothing) Then
                 Me.columnPermissionGroupID.DataSourceColumnID = New System.Guid("709a039d-d371-4050-8084-b1b3ad83544c")
-                Me.columnPermissionGroupID.ColumnType = ColumnType.Numeric
+                Me.columnPermissionGroupID.ColumnType = ColumnType.DBColumn
                 Me.columnPermissionGroupID.DBIsRequired = True
             End If
             Me.columnPermissionGroupName = CType(MyBase.Columns("PermissionGroupName"), FENSALIXDataColumn)
             If (Me.columnPermissionGroupName IsNot Nothing) Then
                 Me.columnPermissionGroupName.DataSourceColumnID = New System.Guid("55335464-34ff-4a51-b41f-4fa92821256e")
-                Me.columnPermissionGroupName.ColumnType = ColumnType.String
+                Me.columnPermissionGroupName.ColumnType = ColumnType.DBColumn
                 Me.columnPermissionGroupName.DBIsRequired = False
             End If
             Me.columnPermissionGroupUserID = CType(MyBase.Columns("PermissionGroupUserID"), FENSALIXDataColumn)
             If (Me.columnPermissionGroupUserID IsNot Nothing) Then
                 Me.columnPermissionGroupUserID.DataSourceColumnID = New System.Guid("7fb960f7-5e1c-452e-ae8a-91640cfab657")
-                Me.columnPermissionGroupUserID.ColumnType = ColumnType.Numeric
+                Me.columnPermissionGroupUserID.ColumnType = ColumnType.DBColumn
                 Me.columnPermissionGroupUserID.DBIsRequired = True
             End If
             Me.columnSystemUserID = CType(MyBase.Columns("SystemUserID"), FENSALIXDataColumn)
             If (Me.columnSystemUserID IsNot Nothing) Then
                 Me.columnSystemUserID.DataSourceColumnID = New System.Guid("ad5647bf-49a3-4cbb-90f0-2263dce5af12")
-                Me.columnSystemUserID.ColumnType = ColumnType.Numeric
+                Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
                 Me.columnSystemUserID.DBIsRequired = False
             End If
             Me.columnUserFirstNames = CType(MyBase.Columns("UserFirstNames"), FENSALIXDataColumn)
             If (Me.columnUserFirstNames IsNot Nothing) Then
                 Me.columnUserFirstNames.DataSourceColumnID = New System.Guid("b75ff8ff-e150-4f20-a242-84658ebef70a")
-                Me.columnUserFirstNames.ColumnType = ColumnType.String
+                Me.columnUserFirstNames.ColumnType = ColumnType.DBColumn
                 Me.columnUserFirstNames.DBIsRequired = False
             End If
             Me.columnUserName = CType(MyBase.Columns("UserName"), FENSALIXDataColumn)
             If (Me.columnUserName IsNot Nothing) Then
                 Me.columnUserName.DataSourceColumnID = New System.Guid("5f6ff580-b355-4b9a-8d55-278c3e98f8e3")
-                Me.columnUserName.ColumnType = ColumnType.String
+                Me.columnUserName.ColumnType = ColumnType.DBColumn
                 Me.columnUserName.DBIsRequired = False
             End If
             Me.columnUserSurname = CType(MyBase.Columns("UserSurname"), FENSALIXDataColumn)
             If (Me.columnUserSurname IsNot Nothing) Then
                 Me.columnUserSurname.DataSourceColumnID = New System.Guid("1e5030ed-d59e-4caa-be3c-87c05adbb82f")
-                Me.columnUserSurname.ColumnType = ColumnType.String
+                Me.columnUserSurname.ColumnType = ColumnType.DBColumn
                 Me.columnUserSurname.DBIsRequired = False
             End If
         End If
@@ -182,43 +182,43 @@ Public Class baseFENSALIX_Permission_GroupUserDataTable
         Me.CanRemoveColumnsNotNeeded = True
         Me.columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("62fcd1ee-e071-47f8-9aa8-a0c350b5ac8c"))
         MyBase.Columns.Add(Me.columnIsFixed)
-        Me.columnIsFixed.ColumnType = ColumnType.Numeric
+        Me.columnIsFixed.ColumnType = ColumnType.DBColumn
         Me.columnIsFixed.DBIsRequired = True
         Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("f059f9ff-66ee-4471-b812-63ab07e5a830"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Numeric
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
         Me.columnPermissionGroupID = New FENSALIXDataColumn("PermissionGroupID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("709a039d-d371-4050-8084-b1b3ad83544c"))
         MyBase.Columns.Add(Me.columnPermissionGroupID)
-        Me.columnPermissionGroupID.ColumnType = ColumnType.Numeric
+        Me.columnPermissionGroupID.ColumnType = ColumnType.DBColumn
         Me.columnPermissionGroupID.DBIsRequired = True
         Me.columnPermissionGroupName = New FENSALIXDataColumn("PermissionGroupName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("55335464-34ff-4a51-b41f-4fa92821256e"))
         MyBase.Columns.Add(Me.columnPermissionGroupName)
-        Me.columnPermissionGroupName.ColumnType = ColumnType.String
+        Me.columnPermissionGroupName.ColumnType = ColumnType.DBColumn
         Me.columnPermissionGroupName.DBIsRequired = False
         Me.columnPermissionGroupName.MaxLength = 50
         Me.columnPermissionGroupUserID = New FENSALIXDataColumn("PermissionGroupUserID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("7fb960f7-5e1c-452e-ae8a-91640cfab657"))
         MyBase.Columns.Add(Me.columnPermissionGroupUserID)
-        Me.columnPermissionGroupUserID.ColumnType = ColumnType.Numeric
+        Me.columnPermissionGroupUserID.ColumnType = ColumnType.DBColumn
         Me.columnPermissionGroupUserID.DBIsRequired = True
         Me.columnPermissionGroupUserID.AllowDBNull = False
         Me.columnSystemUserID = New FENSALIXDataColumn("SystemUserID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("ad5647bf-49a3-4cbb-90f0-2263dce5af12"))
         MyBase.Columns.Add(Me.columnSystemUserID)
-        Me.columnSystemUserID.ColumnType = ColumnType.Numeric
+        Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
         Me.columnSystemUserID.DBIsRequired = False
         Me.columnUserFirstNames = New FENSALIXDataColumn("UserFirstNames", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("b75ff8ff-e150-4f20-a242-84658ebef70a"))
         MyBase.Columns.Add(Me.columnUserFirstNames)
-        Me.columnUserFirstNames.ColumnType = ColumnType.String
+        Me.columnUserFirstNames.ColumnType = ColumnType.DBColumn
         Me.columnUserFirstNames.DBIsRequired = False
         Me.columnUserFirstNames.MaxLength = 50
         Me.columnUserName = New FENSALIXDataColumn("UserName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("5f6ff580-b355-4b9a-8d55-278c3e98f8e3"))
         MyBase.Columns.Add(Me.columnUserName)
-        Me.columnUserName.ColumnType = ColumnType.String
+        Me.columnUserName.ColumnType = ColumnType.DBColumn
         Me.columnUserName.DBIsRequired = False
         Me.columnUserName.MaxLength = 50
         Me.columnUserSurname = New FENSALIXDataColumn("UserSurname", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("1e5030ed-d59e-4caa-be3c-87c05adbb82f"))
         MyBase.Columns.Add(Me.columnUserSurname)
-        Me.columnUserSurname.ColumnType = ColumnType.String
+        Me.columnUserSurname.ColumnType = ColumnType.DBColumn
         Me.columnUserSurname.DBIsRequired = False
         Me.columnUserSurname.MaxLength = 50
         Me.Constraints.Add(New UniqueConstraint("PK_FENSALIX_Permission_GroupUser", New DataColumn() {Me.columnPermissionGroupUserID}, True))

@@ -77,7 +77,7 @@ Public Class baseFENSALIX_Permission_ObjectDataTable
 
       If Not (Me.columnCaption Is Nothing) Then
         Me.columnCaption.DataSourceColumnID = New Guid("66d57bfc-6df7-4c54-a45b-2199219986ea")
-        Me.columnCaption.ColumnType = ColumnType.Standard
+        Me.columnCaption.ColumnType = ColumnType.DBColumn
         Me.columnCaption.DBIsRequired = True
       End If
 
@@ -85,7 +85,7 @@ Public Class baseFENSALIX_Permission_ObjectDataTable
 
       If Not (Me.columnDataSourceID Is Nothing) Then
         Me.columnDataSourceID.DataSourceColumnID = New Guid("410965bf-c030-4db0-834e-2753ccc4bd27")
-        Me.columnDataSourceID.ColumnType = ColumnType.Standard
+        Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = True
       End If
 
@@ -93,7 +93,7 @@ Public Class baseFENSALIX_Permission_ObjectDataTable
 
       If Not (Me.columnLastModifiedDate Is Nothing) Then
         Me.columnLastModifiedDate.DataSourceColumnID = New Guid("a1c8741c-8de0-4037-8fab-045df276c9ad")
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
       End If
 
@@ -101,7 +101,7 @@ Public Class baseFENSALIX_Permission_ObjectDataTable
 
       If Not (Me.columnObjectID Is Nothing) Then
         Me.columnObjectID.DataSourceColumnID = New Guid("014114c0-8465-4233-b7d5-f50e44900f4a")
-        Me.columnObjectID.ColumnType = ColumnType.Standard
+        Me.columnObjectID.ColumnType = ColumnType.DBColumn
         Me.columnObjectID.DBIsRequired = True
       End If
 
@@ -109,7 +109,7 @@ Public Class baseFENSALIX_Permission_ObjectDataTable
 
       If Not (Me.columnObjectName Is Nothing) Then
         Me.columnObjectName.DataSourceColumnID = New Guid("414679b7-bdd8-41ae-ba41-501fc6751861")
-        Me.columnObjectName.ColumnType = ColumnType.Standard
+        Me.columnObjectName.ColumnType = ColumnType.DBColumn
         Me.columnObjectName.DBIsRequired = True
       End If
 
@@ -117,7 +117,7 @@ Public Class baseFENSALIX_Permission_ObjectDataTable
 
       If Not (Me.columnObjectType Is Nothing) Then
         Me.columnObjectType.DataSourceColumnID = New Guid("0ed3b55a-9598-471d-98c6-b3c4ac993aef")
-        Me.columnObjectType.ColumnType = ColumnType.Standard
+        Me.columnObjectType.ColumnType = ColumnType.DBColumn
         Me.columnObjectType.DBIsRequired = True
       End If
 
@@ -129,35 +129,35 @@ Public Class baseFENSALIX_Permission_ObjectDataTable
 
     Me.columnCaption = New FENSALIXDataColumn("Caption", GetType(System.String), Nothing, MappingType.Element, New Guid("66d57bfc-6df7-4c54-a45b-2199219986ea"))
     MyBase.Columns.Add(Me.columnCaption)
-    Me.columnCaption.ColumnType = ColumnType.Standard
+    Me.columnCaption.ColumnType = ColumnType.DBColumn
     Me.columnCaption.DBIsRequired = True
     Me.columnCaption.MaxLength = 100
 
     Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("410965bf-c030-4db0-834e-2753ccc4bd27"))
     MyBase.Columns.Add(Me.columnDataSourceID)
-    Me.columnDataSourceID.ColumnType = ColumnType.Standard
+    Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
     Me.columnDataSourceID.DBIsRequired = True
 
     Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("a1c8741c-8de0-4037-8fab-045df276c9ad"))
     MyBase.Columns.Add(Me.columnLastModifiedDate)
-    Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+    Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     Me.columnLastModifiedDate.DBIsRequired = False
 
     Me.columnObjectID = New FENSALIXDataColumn("ObjectID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("014114c0-8465-4233-b7d5-f50e44900f4a"))
     MyBase.Columns.Add(Me.columnObjectID)
-    Me.columnObjectID.ColumnType = ColumnType.Standard
+    Me.columnObjectID.ColumnType = ColumnType.DBColumn
     Me.columnObjectID.DBIsRequired = True
     Me.columnObjectID.AllowDBNull = False
 
     Me.columnObjectName = New FENSALIXDataColumn("ObjectName", GetType(System.String), Nothing, MappingType.Element, New Guid("414679b7-bdd8-41ae-ba41-501fc6751861"))
     MyBase.Columns.Add(Me.columnObjectName)
-    Me.columnObjectName.ColumnType = ColumnType.Standard
+    Me.columnObjectName.ColumnType = ColumnType.DBColumn
     Me.columnObjectName.DBIsRequired = True
     Me.columnObjectName.MaxLength = 128
 
     Me.columnObjectType = New FENSALIXDataColumn("ObjectType", GetType(System.String), Nothing, MappingType.Element, New Guid("0ed3b55a-9598-471d-98c6-b3c4ac993aef"))
     MyBase.Columns.Add(Me.columnObjectType)
-    Me.columnObjectType.ColumnType = ColumnType.Standard
+    Me.columnObjectType.ColumnType = ColumnType.DBColumn
     Me.columnObjectType.DBIsRequired = True
     Me.columnObjectType.MaxLength = 20
 

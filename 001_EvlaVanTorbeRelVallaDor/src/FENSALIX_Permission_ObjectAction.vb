@@ -215,7 +215,7 @@ Public Class baseFENSALIX_Permission_ObjectActionDataTable
                 ' This identifier must stay equal to the one passed to the column constructor in
                 ' InitClass. The same holds for every column identifier in this method.
                 Me.columnActionName.DataSourceColumnID = New Guid("e4d0d880-5b72-44fd-ae76-a013c67512ae")
-                Me.columnActionName.ColumnType = ColumnType.String
+                Me.columnActionName.ColumnType = ColumnType.DBColumn
                 Me.columnActionName.DBIsRequired = True
             End If
             ' On rebinding, only DataSourceColumnID, ColumnType and DBIsRequired are applied.
@@ -223,103 +223,103 @@ Public Class baseFENSALIX_Permission_ObjectActionDataTable
             Me.columnDataSource = CType(Me.Columns("DataSource"), FENSALIXDataColumn)
             If Me.columnDataSource IsNot Nothing Then
                 Me.columnDataSource.DataSourceColumnID = New Guid("321f88d5-67df-4c7f-a7de-4b4810abcf03")
-                Me.columnDataSource.ColumnType = ColumnType.Calculated
+                Me.columnDataSource.ColumnType = ColumnType.DBColumn
                 Me.columnDataSource.DBIsRequired = False
             End If
             Me.columnDataSourceID = CType(Me.Columns("DataSourceID"), FENSALIXDataColumn)
             If Me.columnDataSourceID IsNot Nothing Then
                 Me.columnDataSourceID.DataSourceColumnID = New Guid("8d684f02-6929-44ba-8a4c-d08b72ca8c66")
-                Me.columnDataSourceID.ColumnType = ColumnType.String
+                Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceID.DBIsRequired = True
             End If
             Me.columnDescription = CType(Me.Columns("Description"), FENSALIXDataColumn)
             If Me.columnDescription IsNot Nothing Then
                 Me.columnDescription.DataSourceColumnID = New Guid("a47ad579-ba8d-448f-a4a1-4ac3a54f40a0")
-                Me.columnDescription.ColumnType = ColumnType.String
+                Me.columnDescription.ColumnType = ColumnType.DBColumn
                 Me.columnDescription.DBIsRequired = False
             End If
             Me.columnDescriptionCaption = CType(Me.Columns("DescriptionCaption"), FENSALIXDataColumn)
             If Me.columnDescriptionCaption IsNot Nothing Then
                 Me.columnDescriptionCaption.DataSourceColumnID = New Guid("275b1534-93fa-4861-b7f2-de859c836894")
-                Me.columnDescriptionCaption.ColumnType = ColumnType.DescriptionCaption
+                Me.columnDescriptionCaption.ColumnType = ColumnType.DBColumn
                 Me.columnDescriptionCaption.DBIsRequired = False
             End If
             Me.columnIsCAF = CType(Me.Columns("IsCAF"), FENSALIXDataColumn)
             If Me.columnIsCAF IsNot Nothing Then
                 Me.columnIsCAF.DataSourceColumnID = New Guid("164de2f0-f311-4f5a-84dc-8a1c6bb14f7a")
-                Me.columnIsCAF.ColumnType = ColumnType.String
+                Me.columnIsCAF.ColumnType = ColumnType.DBColumn
                 Me.columnIsCAF.DBIsRequired = True
             End If
             Me.columnIsFixed = CType(Me.Columns("IsFixed"), FENSALIXDataColumn)
             If Me.columnIsFixed IsNot Nothing Then
                 Me.columnIsFixed.DataSourceColumnID = New Guid("fd6c43b9-f04e-4d1e-a9ed-5e7cbb96d861")
-                Me.columnIsFixed.ColumnType = ColumnType.String
+                Me.columnIsFixed.ColumnType = ColumnType.DBColumn
                 Me.columnIsFixed.DBIsRequired = True
             End If
             Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If Me.columnLastModifiedDate IsNot Nothing Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("5da47e1f-994c-47c4-be23-b0cc671f0230")
-                Me.columnLastModifiedDate.ColumnType = ColumnType.String
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             Me.columnLocation = CType(Me.Columns("Location"), FENSALIXDataColumn)
             If Me.columnLocation IsNot Nothing Then
                 Me.columnLocation.DataSourceColumnID = New Guid("64dc08b3-684b-4a6e-ae40-00c0e4deede8")
-                Me.columnLocation.ColumnType = ColumnType.DescriptionCaption
+                Me.columnLocation.ColumnType = ColumnType.DBColumn
                 Me.columnLocation.DBIsRequired = False
             End If
             Me.columnObjectCaption = CType(Me.Columns("ObjectCaption"), FENSALIXDataColumn)
             If Me.columnObjectCaption IsNot Nothing Then
                 Me.columnObjectCaption.DataSourceColumnID = New Guid("3d4b2d03-0461-4111-9939-29b1f9403ddc")
-                Me.columnObjectCaption.ColumnType = ColumnType.DescriptionCaption
+                Me.columnObjectCaption.ColumnType = ColumnType.DBColumn
                 Me.columnObjectCaption.DBIsRequired = False
             End If
             Me.columnObjectCaptionInner = CType(Me.Columns("ObjectCaptionInner"), FENSALIXDataColumn)
             If Me.columnObjectCaptionInner IsNot Nothing Then
                 Me.columnObjectCaptionInner.DataSourceColumnID = New Guid("67c909e9-9b98-4462-891b-e73b52d9928d")
-                Me.columnObjectCaptionInner.ColumnType = ColumnType.Calculated
+                Me.columnObjectCaptionInner.ColumnType = ColumnType.DBColumn
                 Me.columnObjectCaptionInner.DBIsRequired = False
             End If
             Me.columnObjectDescription = CType(Me.Columns("ObjectDescription"), FENSALIXDataColumn)
             If Me.columnObjectDescription IsNot Nothing Then
                 Me.columnObjectDescription.DataSourceColumnID = New Guid("f5395bb2-eafc-45f5-b023-63738734ec97")
-                Me.columnObjectDescription.ColumnType = ColumnType.Calculated
+                Me.columnObjectDescription.ColumnType = ColumnType.DBColumn
                 Me.columnObjectDescription.DBIsRequired = False
             End If
             Me.columnObjectName = CType(Me.Columns("ObjectName"), FENSALIXDataColumn)
             If Me.columnObjectName IsNot Nothing Then
                 Me.columnObjectName.DataSourceColumnID = New Guid("b2ce2941-161e-4c08-b72f-fa5097f6d9f3")
-                Me.columnObjectName.ColumnType = ColumnType.String
+                Me.columnObjectName.ColumnType = ColumnType.DBColumn
                 Me.columnObjectName.DBIsRequired = True
             End If
             Me.columnObjectType = CType(Me.Columns("ObjectType"), FENSALIXDataColumn)
             If Me.columnObjectType IsNot Nothing Then
                 Me.columnObjectType.DataSourceColumnID = New Guid("d302c502-9b5d-40b9-8c60-3b96a68b2389")
-                Me.columnObjectType.ColumnType = ColumnType.String
+                Me.columnObjectType.ColumnType = ColumnType.DBColumn
                 Me.columnObjectType.DBIsRequired = True
             End If
             Me.columnPermissionObjectActionID = CType(Me.Columns("PermissionObjectActionID"), FENSALIXDataColumn)
             If Me.columnPermissionObjectActionID IsNot Nothing Then
                 Me.columnPermissionObjectActionID.DataSourceColumnID = New Guid("bb047b47-3ba2-4d17-9c26-3a0610ee5e18")
-                Me.columnPermissionObjectActionID.ColumnType = ColumnType.String
+                Me.columnPermissionObjectActionID.ColumnType = ColumnType.DBColumn
                 Me.columnPermissionObjectActionID.DBIsRequired = True
             End If
             Me.columnRecordAttachmentCaption = CType(Me.Columns("RecordAttachmentCaption"), FENSALIXDataColumn)
             If Me.columnRecordAttachmentCaption IsNot Nothing Then
                 Me.columnRecordAttachmentCaption.DataSourceColumnID = New Guid("6ee9290b-aa29-4796-96c4-fce19dacb199")
-                Me.columnRecordAttachmentCaption.ColumnType = ColumnType.Calculated
+                Me.columnRecordAttachmentCaption.ColumnType = ColumnType.DBColumn
                 Me.columnRecordAttachmentCaption.DBIsRequired = False
             End If
             Me.columnScreen = CType(Me.Columns("Screen"), FENSALIXDataColumn)
             If Me.columnScreen IsNot Nothing Then
                 Me.columnScreen.DataSourceColumnID = New Guid("6adfbf02-1ec3-4254-9833-7ea8be9ae097")
-                Me.columnScreen.ColumnType = ColumnType.Calculated
+                Me.columnScreen.ColumnType = ColumnType.DBColumn
                 Me.columnScreen.DBIsRequired = False
             End If
             Me.columnScreenID = CType(Me.Columns("ScreenID"), FENSALIXDataColumn)
             If Me.columnScreenID IsNot Nothing Then
                 Me.columnScreenID.DataSourceColumnID = New Guid("0a339e33-f0f8-4ae6-95c4-09a1408c9a50")
-                Me.columnScreenID.ColumnType = ColumnType.String
+                Me.columnScreenID.ColumnType = ColumnType.DBColumn
                 Me.columnScreenID.DBIsRequired = True
             End If
         End If
@@ -333,7 +333,7 @@ Public Class baseFENSALIX_Permission_ObjectActionDataTable
         ' DescriptionCaption mark the other columns.
         Me.columnActionName = New FENSALIXDataColumn("ActionName", GetType(String), Nothing, MappingType.Element, New Guid("e4d0d880-5b72-44fd-ae76-a013c67512ae"))
         Me.Columns.Add(Me.columnActionName)
-        Me.columnActionName.ColumnType = ColumnType.String
+        Me.columnActionName.ColumnType = ColumnType.DBColumn
         Me.columnActionName.DBIsRequired = True
         ' ADO.NET rejects a string longer than MaxLength when it is set, so ActionName holds at
         ' most 50 characters. Columns given no MaxLength, such as Description and
@@ -342,79 +342,79 @@ Public Class baseFENSALIX_Permission_ObjectActionDataTable
 
         Me.columnDataSource = New FENSALIXDataColumn("DataSource", GetType(String), Nothing, MappingType.Element, New Guid("321f88d5-67df-4c7f-a7de-4b4810abcf03"))
         Me.Columns.Add(Me.columnDataSource)
-        Me.columnDataSource.ColumnType = ColumnType.Calculated
+        Me.columnDataSource.ColumnType = ColumnType.DBColumn
         Me.columnDataSource.DBIsRequired = False
         Me.columnDataSource.MaxLength = 128
 
         Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, MappingType.Element, New Guid("8d684f02-6929-44ba-8a4c-d08b72ca8c66"))
         Me.Columns.Add(Me.columnDataSourceID)
-        Me.columnDataSourceID.ColumnType = ColumnType.String
+        Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = True
 
         Me.columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, MappingType.Element, New Guid("a47ad579-ba8d-448f-a4a1-4ac3a54f40a0"))
         Me.Columns.Add(Me.columnDescription)
-        Me.columnDescription.ColumnType = ColumnType.String
+        Me.columnDescription.ColumnType = ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = False
 
         Me.columnDescriptionCaption = New FENSALIXDataColumn("DescriptionCaption", GetType(String), Nothing, MappingType.Element, New Guid("275b1534-93fa-4861-b7f2-de859c836894"))
         Me.Columns.Add(Me.columnDescriptionCaption)
-        Me.columnDescriptionCaption.ColumnType = ColumnType.DescriptionCaption
+        Me.columnDescriptionCaption.ColumnType = ColumnType.DBColumn
         Me.columnDescriptionCaption.DBIsRequired = False
         Me.columnDescriptionCaption.MaxLength = 4000
 
         Me.columnIsCAF = New FENSALIXDataColumn("IsCAF", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("164de2f0-f311-4f5a-84dc-8a1c6bb14f7a"))
         Me.Columns.Add(Me.columnIsCAF)
-        Me.columnIsCAF.ColumnType = ColumnType.String
+        Me.columnIsCAF.ColumnType = ColumnType.DBColumn
         Me.columnIsCAF.DBIsRequired = True
 
         Me.columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("fd6c43b9-f04e-4d1e-a9ed-5e7cbb96d861"))
         Me.Columns.Add(Me.columnIsFixed)
-        Me.columnIsFixed.ColumnType = ColumnType.String
+        Me.columnIsFixed.ColumnType = ColumnType.DBColumn
         Me.columnIsFixed.DBIsRequired = True
 
         Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("5da47e1f-994c-47c4-be23-b0cc671f0230"))
         Me.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = ColumnType.String
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
 
         Me.columnLocation = New FENSALIXDataColumn("Location", GetType(String), Nothing, MappingType.Element, New Guid("64dc08b3-684b-4a6e-ae40-00c0e4deede8"))
         Me.Columns.Add(Me.columnLocation)
-        Me.columnLocation.ColumnType = ColumnType.DescriptionCaption
+        Me.columnLocation.ColumnType = ColumnType.DBColumn
         Me.columnLocation.DBIsRequired = False
         Me.columnLocation.MaxLength = 4000
 
         Me.columnObjectCaption = New FENSALIXDataColumn("ObjectCaption", GetType(String), Nothing, MappingType.Element, New Guid("3d4b2d03-0461-4111-9939-29b1f9403ddc"))
         Me.Columns.Add(Me.columnObjectCaption)
-        Me.columnObjectCaption.ColumnType = ColumnType.DescriptionCaption
+        Me.columnObjectCaption.ColumnType = ColumnType.DBColumn
         Me.columnObjectCaption.DBIsRequired = False
         Me.columnObjectCaption.MaxLength = 500
 
         Me.columnObjectCaptionInner = New FENSALIXDataColumn("ObjectCaptionInner", GetType(String), Nothing, MappingType.Element, New Guid("67c909e9-9b98-4462-891b-e73b52d9928d"))
         Me.Columns.Add(Me.columnObjectCaptionInner)
-        Me.columnObjectCaptionInner.ColumnType = ColumnType.Calculated
+        Me.columnObjectCaptionInner.ColumnType = ColumnType.DBColumn
         Me.columnObjectCaptionInner.DBIsRequired = False
         Me.columnObjectCaptionInner.MaxLength = 437
 
         Me.columnObjectDescription = New FENSALIXDataColumn("ObjectDescription", GetType(String), Nothing, MappingType.Element, New Guid("f5395bb2-eafc-45f5-b023-63738734ec97"))
         Me.Columns.Add(Me.columnObjectDescription)
-        Me.columnObjectDescription.ColumnType = ColumnType.Calculated
+        Me.columnObjectDescription.ColumnType = ColumnType.DBColumn
         Me.columnObjectDescription.DBIsRequired = False
 
         Me.columnObjectName = New FENSALIXDataColumn("ObjectName", GetType(String), Nothing, MappingType.Element, New Guid("b2ce2941-161e-4c08-b72f-fa5097f6d9f3"))
         Me.Columns.Add(Me.columnObjectName)
-        Me.columnObjectName.ColumnType = ColumnType.String
+        Me.columnObjectName.ColumnType = ColumnType.DBColumn
         Me.columnObjectName.DBIsRequired = True
         Me.columnObjectName.MaxLength = 128
 
         Me.columnObjectType = New FENSALIXDataColumn("ObjectType", GetType(String), Nothing, MappingType.Element, New Guid("d302c502-9b5d-40b9-8c60-3b96a68b2389"))
         Me.Columns.Add(Me.columnObjectType)
-        Me.columnObjectType.ColumnType = ColumnType.String
+        Me.columnObjectType.ColumnType = ColumnType.DBColumn
         Me.columnObjectType.DBIsRequired = True
         Me.columnObjectType.MaxLength = 20
 
         Me.columnPermissionObjectActionID = New FENSALIXDataColumn("PermissionObjectActionID", GetType(Guid), Nothing, MappingType.Element, New Guid("bb047b47-3ba2-4d17-9c26-3a0610ee5e18"))
         Me.Columns.Add(Me.columnPermissionObjectActionID)
-        Me.columnPermissionObjectActionID.ColumnType = ColumnType.String
+        Me.columnPermissionObjectActionID.ColumnType = ColumnType.DBColumn
         Me.columnPermissionObjectActionID.DBIsRequired = True
         ' This is the only column that sets AllowDBNull to False. The other DBIsRequired columns
         ' keep the ADO.NET default, which allows DBNull in the table.
@@ -422,18 +422,18 @@ Public Class baseFENSALIX_Permission_ObjectActionDataTable
 
         Me.columnRecordAttachmentCaption = New FENSALIXDataColumn("RecordAttachmentCaption", GetType(String), Nothing, MappingType.Element, New Guid("6ee9290b-aa29-4796-96c4-fce19dacb199"))
         Me.Columns.Add(Me.columnRecordAttachmentCaption)
-        Me.columnRecordAttachmentCaption.ColumnType = ColumnType.Calculated
+        Me.columnRecordAttachmentCaption.ColumnType = ColumnType.DBColumn
         Me.columnRecordAttachmentCaption.DBIsRequired = False
 
         Me.columnScreen = New FENSALIXDataColumn("Screen", GetType(String), Nothing, MappingType.Element, New Guid("6adfbf02-1ec3-4254-9833-7ea8be9ae097"))
         Me.Columns.Add(Me.columnScreen)
-        Me.columnScreen.ColumnType = ColumnType.Calculated
+        Me.columnScreen.ColumnType = ColumnType.DBColumn
         Me.columnScreen.DBIsRequired = False
         Me.columnScreen.MaxLength = 100
 
         Me.columnScreenID = New FENSALIXDataColumn("ScreenID", GetType(Guid), Nothing, MappingType.Element, New Guid("0a339e33-f0f8-4ae6-95c4-09a1408c9a50"))
         Me.Columns.Add(Me.columnScreenID)
-        Me.columnScreenID.ColumnType = ColumnType.String
+        Me.columnScreenID.ColumnType = ColumnType.DBColumn
         Me.columnScreenID.DBIsRequired = True
 
         ' The constraint is added after the key column is in Columns, because it refers to that

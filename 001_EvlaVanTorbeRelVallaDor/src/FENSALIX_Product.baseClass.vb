@@ -59,7 +59,7 @@ Public Class baseFENSALIX_ProductDataTable
       If Not (Me.columnCode Is Nothing) Then
 
         Me.columnCode.DataSourceColumnID = New Guid("45d8b58a-ddf3-4ecb-9dd2-6112ae9d1fbf")
-        Me.columnCode.ColumnType = ColumnType.Standard
+        Me.columnCode.ColumnType = ColumnType.DBColumn
         Me.columnCode.DBIsRequired = True
       End If
 
@@ -67,7 +67,7 @@ Public Class baseFENSALIX_ProductDataTable
 
       If Not (Me.columnLastModifiedDate Is Nothing) Then
         Me.columnLastModifiedDate.DataSourceColumnID = New Guid("90f18641-44be-4404-8434-48203be65920")
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
       End If
 
@@ -75,7 +75,7 @@ Public Class baseFENSALIX_ProductDataTable
 
       If Not (Me.columnObjectItem Is Nothing) Then
         Me.columnObjectItem.DataSourceColumnID = New Guid("c8e7ae11-9114-4f43-9a9c-30d1359df775")
-        Me.columnObjectItem.ColumnType = ColumnType.Standard
+        Me.columnObjectItem.ColumnType = ColumnType.DBColumn
         Me.columnObjectItem.DBIsRequired = True
       End If
 
@@ -88,19 +88,19 @@ Public Class baseFENSALIX_ProductDataTable
 
     Me.columnCode = New FENSALIXDataColumn("Code", GetType(System.String), Nothing, MappingType.Element, New Guid("45d8b58a-ddf3-4ecb-9dd2-6112ae9d1fbf"))
     MyBase.Columns.Add(Me.columnCode)
-    Me.columnCode.ColumnType = ColumnType.Standard
+    Me.columnCode.ColumnType = ColumnType.DBColumn
     Me.columnCode.DBIsRequired = True
     Me.columnCode.MaxLength = 50
     Me.columnCode.AllowDBNull = False
 
     Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("90f18641-44be-4404-8434-48203be65920"))
     MyBase.Columns.Add(Me.columnLastModifiedDate)
-    Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+    Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     Me.columnLastModifiedDate.DBIsRequired = False
 
     Me.columnObjectItem = New FENSALIXDataColumn("ObjectItem", GetType(System.String), Nothing, MappingType.Element, New Guid("c8e7ae11-9114-4f43-9a9c-30d1359df775"))
     MyBase.Columns.Add(Me.columnObjectItem)
-    Me.columnObjectItem.ColumnType = ColumnType.Standard
+    Me.columnObjectItem.ColumnType = ColumnType.DBColumn
     Me.columnObjectItem.DBIsRequired = True
     Me.columnObjectItem.MaxLength = 50
     Me.columnObjectItem.AllowDBNull = False

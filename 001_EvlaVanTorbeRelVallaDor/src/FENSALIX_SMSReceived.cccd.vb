@@ -221,37 +221,37 @@ Public Class baseFENSALIX_SMSReceivedDataTable
     ''' </summary>
     Public Overrides Sub InitVars()
         If columnCategories.Table IsNot Me Then
-            columnCategories = CType(Columns("Categories"), DataAccess.FENSALIXDataColumn)
+            columnCategories = CType(Columns("Categories"), CCCDataColumn)
             If columnCategories IsNot Nothing Then
                 columnCategories.DataSourceColumnID = New System.Guid("83e9aeeb-bb45-402d-a1e9-aefd5d7d5932")
                 columnCategories.ColumnType = DataAccess.ColumnType.Normal
                 columnCategories.DBIsRequired = False
             End If
-            columnMessage = CType(Columns("Message"), DataAccess.FENSALIXDataColumn)
+            columnMessage = CType(Columns("Message"), CCCDataColumn)
             If columnMessage IsNot Nothing Then
                 columnMessage.DataSourceColumnID = New System.Guid("93c6ef78-fada-43b8-9957-2689804b04e6")
                 columnMessage.ColumnType = DataAccess.ColumnType.Normal
                 columnMessage.DBIsRequired = False
             End If
-            columnMobileNo = CType(Columns("MobileNo"), DataAccess.FENSALIXDataColumn)
+            columnMobileNo = CType(Columns("MobileNo"), CCCDataColumn)
             If columnMobileNo IsNot Nothing Then
                 columnMobileNo.DataSourceColumnID = New System.Guid("f8b8a116-b8b7-4a48-bdf6-aa92f95eea70")
                 columnMobileNo.ColumnType = DataAccess.ColumnType.Normal
                 columnMobileNo.DBIsRequired = False
             End If
-            columnReceivedDate = CType(Columns("ReceivedDate"), DataAccess.FENSALIXDataColumn)
+            columnReceivedDate = CType(Columns("ReceivedDate"), CCCDataColumn)
             If columnReceivedDate IsNot Nothing Then
                 columnReceivedDate.DataSourceColumnID = New System.Guid("93d267c1-1546-4f9d-ac42-4d804fa66310")
                 columnReceivedDate.ColumnType = DataAccess.ColumnType.Normal
                 columnReceivedDate.DBIsRequired = False
             End If
-            columnSMSReceivedID = CType(Columns("SMSReceivedID"), DataAccess.FENSALIXDataColumn)
+            columnSMSReceivedID = CType(Columns("SMSReceivedID"), CCCDataColumn)
             If columnSMSReceivedID IsNot Nothing Then
                 columnSMSReceivedID.DataSourceColumnID = New System.Guid("858b451d-b7a8-42bc-9779-07b792be0579")
                 columnSMSReceivedID.ColumnType = DataAccess.ColumnType.Normal
                 columnSMSReceivedID.DBIsRequired = True
             End If
-            columnUniqueMessageID = CType(Columns("UniqueMessageID"), DataAccess.FENSALIXDataColumn)
+            columnUniqueMessageID = CType(Columns("UniqueMessageID"), CCCDataColumn)
             If columnUniqueMessageID IsNot Nothing Then
                 columnUniqueMessageID.DataSourceColumnID = New System.Guid("51af03b0-0188-4b89-b997-06dedb292304")
                 columnUniqueMessageID.ColumnType = DataAccess.ColumnType.Normal
@@ -268,7 +268,7 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         ' when none is found.
         columnCategories = FindColumn("Categories", False)
         If columnCategories Is Nothing Then
-            columnCategories = New DataAccess.FENSALIXDataColumn("Categories", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("83e9aeeb-bb45-402d-a1e9-aefd5d7d5932"))
+            columnCategories = New CCCDataColumn("Categories", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("83e9aeeb-bb45-402d-a1e9-aefd5d7d5932"))
             Me.Columns.Add(columnCategories)
             columnCategories.ColumnType = DataAccess.ColumnType.Normal
             columnCategories.DBIsRequired = False
@@ -276,14 +276,14 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         End If
         columnMessage = FindColumn("Message", False)
         If columnMessage Is Nothing Then
-            columnMessage = New DataAccess.FENSALIXDataColumn("Message", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("93c6ef78-fada-43b8-9957-2689804b04e6"))
+            columnMessage = New CCCDataColumn("Message", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("93c6ef78-fada-43b8-9957-2689804b04e6"))
             Me.Columns.Add(columnMessage)
             columnMessage.ColumnType = DataAccess.ColumnType.Normal
             columnMessage.DBIsRequired = False
         End If
         columnMobileNo = FindColumn("MobileNo", False)
         If columnMobileNo Is Nothing Then
-            columnMobileNo = New DataAccess.FENSALIXDataColumn("MobileNo", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("f8b8a116-b8b7-4a48-bdf6-aa92f95eea70"))
+            columnMobileNo = New CCCDataColumn("MobileNo", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("f8b8a116-b8b7-4a48-bdf6-aa92f95eea70"))
             Me.Columns.Add(columnMobileNo)
             columnMobileNo.ColumnType = DataAccess.ColumnType.Normal
             columnMobileNo.DBIsRequired = False
@@ -291,14 +291,14 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         End If
         columnReceivedDate = FindColumn("ReceivedDate", False)
         If columnReceivedDate Is Nothing Then
-            columnReceivedDate = New DataAccess.FENSALIXDataColumn("ReceivedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("93d267c1-1546-4f9d-ac42-4d804fa66310"))
+            columnReceivedDate = New CCCDataColumn("ReceivedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("93d267c1-1546-4f9d-ac42-4d804fa66310"))
             Me.Columns.Add(columnReceivedDate)
             columnReceivedDate.ColumnType = DataAccess.ColumnType.Normal
             columnReceivedDate.DBIsRequired = False
         End If
         columnSMSReceivedID = FindColumn("SMSReceivedID", False)
         If columnSMSReceivedID Is Nothing Then
-            columnSMSReceivedID = New DataAccess.FENSALIXDataColumn("SMSReceivedID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("858b451d-b7a8-42bc-9779-07b792be0579"))
+            columnSMSReceivedID = New CCCDataColumn("SMSReceivedID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("858b451d-b7a8-42bc-9779-07b792be0579"))
             Me.Columns.Add(columnSMSReceivedID)
             columnSMSReceivedID.ColumnType = DataAccess.ColumnType.Normal
             columnSMSReceivedID.DBIsRequired = True
@@ -308,7 +308,7 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         End If
         columnUniqueMessageID = FindColumn("UniqueMessageID", False)
         If columnUniqueMessageID Is Nothing Then
-            columnUniqueMessageID = New DataAccess.FENSALIXDataColumn("UniqueMessageID", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("51af03b0-0188-4b89-b997-06dedb292304"))
+            columnUniqueMessageID = New CCCDataColumn("UniqueMessageID", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("51af03b0-0188-4b89-b997-06dedb292304"))
             Me.Columns.Add(columnUniqueMessageID)
             columnUniqueMessageID.ColumnType = DataAccess.ColumnType.Normal
             columnUniqueMessageID.DBIsRequired = False

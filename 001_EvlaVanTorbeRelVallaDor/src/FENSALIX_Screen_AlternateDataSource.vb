@@ -102,43 +102,43 @@ Public Class baseFENSALIX_Screen_AlternateDataSourceDataTable
       ' still bound.
       If columnDataSourceCaption IsNot Nothing Then
         columnDataSourceCaption.DataSourceColumnID = New Guid("e3170500-daf0-4d0c-8f47-901d4de6d919")
-        columnDataSourceCaption.ColumnType = ColumnType.Lookup
+        columnDataSourceCaption.ColumnType = ColumnType.DBColumn
         columnDataSourceCaption.DBIsRequired = False
       End If
       columnDataSourceID = DirectCast(Columns("DataSourceID"), FENSALIXDataColumn)
       If columnDataSourceID IsNot Nothing Then
         columnDataSourceID.DataSourceColumnID = New Guid("0aab2dfe-8917-46a4-b817-44bbff0f4a56")
-        columnDataSourceID.ColumnType = ColumnType.Data
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = True
       End If
       columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
       If columnLastModifiedDate IsNot Nothing Then
         columnLastModifiedDate.DataSourceColumnID = New Guid("2b1b3166-50a1-4013-b60a-047ce21c1ee0")
-        columnLastModifiedDate.ColumnType = ColumnType.Data
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
       End If
       columnScreenAlternateDataSourceID = DirectCast(Columns("ScreenAlternateDataSourceID"), FENSALIXDataColumn)
       If columnScreenAlternateDataSourceID IsNot Nothing Then
         columnScreenAlternateDataSourceID.DataSourceColumnID = New Guid("03a6d3fb-2792-4a83-a548-652c196bd840")
-        columnScreenAlternateDataSourceID.ColumnType = ColumnType.Data
+        columnScreenAlternateDataSourceID.ColumnType = ColumnType.DBColumn
         columnScreenAlternateDataSourceID.DBIsRequired = True
       End If
       columnScreenCaption = DirectCast(Columns("ScreenCaption"), FENSALIXDataColumn)
       If columnScreenCaption IsNot Nothing Then
         columnScreenCaption.DataSourceColumnID = New Guid("3f25e2e9-06ab-4544-b9b6-5c230fc8ec63")
-        columnScreenCaption.ColumnType = ColumnType.Lookup
+        columnScreenCaption.ColumnType = ColumnType.DBColumn
         columnScreenCaption.DBIsRequired = False
       End If
       columnScreenID = DirectCast(Columns("ScreenID"), FENSALIXDataColumn)
       If columnScreenID IsNot Nothing Then
         columnScreenID.DataSourceColumnID = New Guid("3c500420-c9f8-42f6-a730-b4daf8a280f4")
-        columnScreenID.ColumnType = ColumnType.Data
+        columnScreenID.ColumnType = ColumnType.DBColumn
         columnScreenID.DBIsRequired = True
       End If
       columnScreenName = DirectCast(Columns("ScreenName"), FENSALIXDataColumn)
       If columnScreenName IsNot Nothing Then
         columnScreenName.DataSourceColumnID = New Guid("c17a8935-fec8-4cd3-9005-4a3d94e9b2fe")
-        columnScreenName.ColumnType = ColumnType.Lookup
+        columnScreenName.ColumnType = ColumnType.DBColumn
         columnScreenName.DBIsRequired = False
       End If
     End If
@@ -153,38 +153,38 @@ Public Class baseFENSALIX_Screen_AlternateDataSourceDataTable
     CanRemoveColumnsNotNeeded = True
     columnDataSourceCaption = New FENSALIXDataColumn("DataSourceCaption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("e3170500-daf0-4d0c-8f47-901d4de6d919"))
     Columns.Add(columnDataSourceCaption)
-    columnDataSourceCaption.ColumnType = ColumnType.Lookup
+    columnDataSourceCaption.ColumnType = ColumnType.DBColumn
     columnDataSourceCaption.DBIsRequired = False
     ' A DataColumn with MaxLength rejects a longer string when the value is set. The limit here
     ' is 128 characters, and 100 for ScreenCaption and ScreenName.
     columnDataSourceCaption.MaxLength = 128
     columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("0aab2dfe-8917-46a4-b817-44bbff0f4a56"))
     Columns.Add(columnDataSourceID)
-    columnDataSourceID.ColumnType = ColumnType.Data
+    columnDataSourceID.ColumnType = ColumnType.DBColumn
     columnDataSourceID.DBIsRequired = True
     columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("2b1b3166-50a1-4013-b60a-047ce21c1ee0"))
     Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.Data
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
     columnScreenAlternateDataSourceID = New FENSALIXDataColumn("ScreenAlternateDataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("03a6d3fb-2792-4a83-a548-652c196bd840"))
     Columns.Add(columnScreenAlternateDataSourceID)
-    columnScreenAlternateDataSourceID.ColumnType = ColumnType.Data
+    columnScreenAlternateDataSourceID.ColumnType = ColumnType.DBColumn
     columnScreenAlternateDataSourceID.DBIsRequired = True
     ' Only the key column refuses DBNull in memory. The other required columns are marked
     ' through DBIsRequired alone.
     columnScreenAlternateDataSourceID.AllowDBNull = False
     columnScreenCaption = New FENSALIXDataColumn("ScreenCaption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("3f25e2e9-06ab-4544-b9b6-5c230fc8ec63"))
     Columns.Add(columnScreenCaption)
-    columnScreenCaption.ColumnType = ColumnType.Lookup
+    columnScreenCaption.ColumnType = ColumnType.DBColumn
     columnScreenCaption.DBIsRequired = False
     columnScreenCaption.MaxLength = 100
     columnScreenID = New FENSALIXDataColumn("ScreenID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("3c500420-c9f8-42f6-a730-b4daf8a280f4"))
     Columns.Add(columnScreenID)
-    columnScreenID.ColumnType = ColumnType.Data
+    columnScreenID.ColumnType = ColumnType.DBColumn
     columnScreenID.DBIsRequired = True
     columnScreenName = New FENSALIXDataColumn("ScreenName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("c17a8935-fec8-4cd3-9005-4a3d94e9b2fe"))
     Columns.Add(columnScreenName)
-    columnScreenName.ColumnType = ColumnType.Lookup
+    columnScreenName.ColumnType = ColumnType.DBColumn
     columnScreenName.DBIsRequired = False
     columnScreenName.MaxLength = 100
     ' The True argument makes this unique constraint the table's primary key, which is what

@@ -112,25 +112,25 @@ Public Class baseFENSALIX_SystemSettingTypeDataTable
                 ' These IDs must match the ones given in InitClass, or a rebound column would
                 ' carry a different source column ID than the one it was created with.
                 columnCode.DataSourceColumnID = New System.Guid("99dd6035-1dbb-43b2-8b1c-2ca8f5482d70")
-                columnCode.ColumnType = ColumnType.Normal
+                columnCode.ColumnType = ColumnType.DBColumn
                 columnCode.DBIsRequired = False
             End If
             columnDescription = CType(Columns("Description"), FENSALIXDataColumn)
             If columnDescription IsNot Nothing Then
                 columnDescription.DataSourceColumnID = New System.Guid("56994a02-53d3-4c91-89e1-21715b7e2d01")
-                columnDescription.ColumnType = ColumnType.Normal
+                columnDescription.ColumnType = ColumnType.DBColumn
                 columnDescription.DBIsRequired = True
             End If
             columnLastModifiedDate = CType(Columns("LastModifiedDate"), FENSALIXDataColumn)
             If columnLastModifiedDate IsNot Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New System.Guid("c3118f1a-3995-476d-992f-a303ffe3bcb5")
-                columnLastModifiedDate.ColumnType = ColumnType.Normal
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
             columnSystemSettingTypeID = CType(Columns("SystemSettingTypeID"), FENSALIXDataColumn)
             If columnSystemSettingTypeID IsNot Nothing Then
                 columnSystemSettingTypeID.DataSourceColumnID = New System.Guid("d3953c4d-5ce5-4eb1-adc1-76498b708569")
-                columnSystemSettingTypeID.ColumnType = ColumnType.Normal
+                columnSystemSettingTypeID.ColumnType = ColumnType.DBColumn
                 columnSystemSettingTypeID.DBIsRequired = True
             End If
         End If
@@ -140,25 +140,25 @@ Public Class baseFENSALIX_SystemSettingTypeDataTable
         CanRemoveColumnsNotNeeded = True
         columnCode = New FENSALIXDataColumn("Code", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("99dd6035-1dbb-43b2-8b1c-2ca8f5482d70"))
         Columns.Add(columnCode)
-        columnCode.ColumnType = ColumnType.Normal
+        columnCode.ColumnType = ColumnType.DBColumn
         columnCode.DBIsRequired = False
         ' DataColumn.MaxLength is enforced for string columns, so setting a 51-character Code
         ' is rejected by ADO.NET.
         columnCode.MaxLength = 50
         columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("56994a02-53d3-4c91-89e1-21715b7e2d01"))
         Columns.Add(columnDescription)
-        columnDescription.ColumnType = ColumnType.Normal
+        columnDescription.ColumnType = ColumnType.DBColumn
         ' DBIsRequired is set but AllowDBNull is left at its default, so the DataTable itself
         ' still accepts a null Description.
         columnDescription.DBIsRequired = True
         columnDescription.MaxLength = 50
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("c3118f1a-3995-476d-992f-a303ffe3bcb5"))
         Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.Normal
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         columnSystemSettingTypeID = New FENSALIXDataColumn("SystemSettingTypeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d3953c4d-5ce5-4eb1-adc1-76498b708569"))
         Columns.Add(columnSystemSettingTypeID)
-        columnSystemSettingTypeID.ColumnType = ColumnType.Normal
+        columnSystemSettingTypeID.ColumnType = ColumnType.DBColumn
         columnSystemSettingTypeID.DBIsRequired = True
         ' The key column refuses DBNull at the DataTable level, not only through DBIsRequired.
         columnSystemSettingTypeID.AllowDBNull = False

@@ -102,19 +102,19 @@ Public Class baseFENSALIX_SystemSettingAreaDataTable
         ' Each DataSourceColumnID here must be the same Guid that InitClass gives the column.
         ' Otherwise a rebound column would carry a different ID than a freshly built one.
         Me.columnDescription.DataSourceColumnID = New System.Guid("ead9b155-2c1f-4c04-b46d-f6ed432fd935")
-        Me.columnDescription.ColumnType = ColumnType.Value
+        Me.columnDescription.ColumnType = ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = True
       End If
       Me.columnLastModifiedDate = DirectCast(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If Not Me.columnLastModifiedDate Is Nothing Then
         Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("9d0cdbc7-1c05-4a02-ac30-978b92c6aa47")
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Value
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
       End If
       Me.columnSystemSettingAreaID = DirectCast(MyBase.Columns("SystemSettingAreaID"), FENSALIXDataColumn)
       If Not Me.columnSystemSettingAreaID Is Nothing Then
         Me.columnSystemSettingAreaID.DataSourceColumnID = New System.Guid("02ca8178-303a-412c-b0cd-4e1852c3cb60")
-        Me.columnSystemSettingAreaID.ColumnType = ColumnType.Value
+        Me.columnSystemSettingAreaID.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingAreaID.DBIsRequired = True
       End If
     End If
@@ -127,7 +127,7 @@ Public Class baseFENSALIX_SystemSettingAreaDataTable
 
     Me.columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("ead9b155-2c1f-4c04-b46d-f6ed432fd935"))
     MyBase.Columns.Add(Me.columnDescription)
-    Me.columnDescription.ColumnType = ColumnType.Value
+    Me.columnDescription.ColumnType = ColumnType.DBColumn
     Me.columnDescription.DBIsRequired = True
     ' DataColumn enforces MaxLength on string values, so assigning a Description longer than 50
     ' characters raises an error.
@@ -135,12 +135,12 @@ Public Class baseFENSALIX_SystemSettingAreaDataTable
 
     Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("9d0cdbc7-1c05-4a02-ac30-978b92c6aa47"))
     MyBase.Columns.Add(Me.columnLastModifiedDate)
-    Me.columnLastModifiedDate.ColumnType = ColumnType.Value
+    Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     Me.columnLastModifiedDate.DBIsRequired = False
 
     Me.columnSystemSettingAreaID = New FENSALIXDataColumn("SystemSettingAreaID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("02ca8178-303a-412c-b0cd-4e1852c3cb60"))
     MyBase.Columns.Add(Me.columnSystemSettingAreaID)
-    Me.columnSystemSettingAreaID.ColumnType = ColumnType.Value
+    Me.columnSystemSettingAreaID.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingAreaID.DBIsRequired = True
     ' This is the key column, so null is refused at the DataTable level, not only flagged as
     ' DBIsRequired.
@@ -323,32 +323,32 @@ Public Class baseFENSALIX_SystemSettingOptionDataTable
       Me.columnDescription = DirectCast(MyBase.Columns("Description"), FENSALIXDataColumn)
       If Not Me.columnDescription Is Nothing Then
         Me.columnDescription.DataSourceColumnID = New System.Guid("a0d18c66-dd06-41a6-a2cc-4c2d5c010a56")
-        Me.columnDescription.ColumnType = ColumnType.Value
+        Me.columnDescription.ColumnType = ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = True
       End If
       Me.columnLastModifiedDate = DirectCast(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If Not Me.columnLastModifiedDate Is Nothing Then
         Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("7420a5ef-30ac-4983-a724-9559abae92f9")
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Value
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
       End If
       Me.columnSettingOption = DirectCast(MyBase.Columns("SettingOption"), FENSALIXDataColumn)
       If Not Me.columnSettingOption Is Nothing Then
         Me.columnSettingOption.DataSourceColumnID = New System.Guid("f7f4b864-b9cf-4a9d-ae6b-b873a9d474cc")
-        Me.columnSettingOption.ColumnType = ColumnType.Value
+        Me.columnSettingOption.ColumnType = ColumnType.DBColumn
         Me.columnSettingOption.DBIsRequired = True
       End If
       ' Rebound by name like the other columns. Its Guid must match the one used in InitClass.
       Me.columnSystemSettingID = DirectCast(MyBase.Columns("SystemSettingID"), FENSALIXDataColumn)
       If Not Me.columnSystemSettingID Is Nothing Then
         Me.columnSystemSettingID.DataSourceColumnID = New System.Guid("00859b48-3931-460f-9458-9ef6238ab76f")
-        Me.columnSystemSettingID.ColumnType = ColumnType.Value
+        Me.columnSystemSettingID.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingID.DBIsRequired = False
       End If
       Me.columnSystemSettingOptionID = DirectCast(MyBase.Columns("SystemSettingOptionID"), FENSALIXDataColumn)
       If Not Me.columnSystemSettingOptionID Is Nothing Then
         Me.columnSystemSettingOptionID.DataSourceColumnID = New System.Guid("a2688eb5-c59b-4a4b-bf8d-a1dd20698c13")
-        Me.columnSystemSettingOptionID.ColumnType = ColumnType.Value
+        Me.columnSystemSettingOptionID.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingOptionID.DBIsRequired = True
       End If
     End If
@@ -359,31 +359,31 @@ Public Class baseFENSALIX_SystemSettingOptionDataTable
 
     Me.columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("a0d18c66-dd06-41a6-a2cc-4c2d5c010a56"))
     MyBase.Columns.Add(Me.columnDescription)
-    Me.columnDescription.ColumnType = ColumnType.Value
+    Me.columnDescription.ColumnType = ColumnType.DBColumn
     Me.columnDescription.DBIsRequired = True
     ' Descriptions on options may be up to 100 characters, double the 50 allowed on areas.
     Me.columnDescription.MaxLength = 100
 
     Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("7420a5ef-30ac-4983-a724-9559abae92f9"))
     MyBase.Columns.Add(Me.columnLastModifiedDate)
-    Me.columnLastModifiedDate.ColumnType = ColumnType.Value
+    Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     Me.columnLastModifiedDate.DBIsRequired = False
 
     Me.columnSettingOption = New FENSALIXDataColumn("SettingOption", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("f7f4b864-b9cf-4a9d-ae6b-b873a9d474cc"))
     MyBase.Columns.Add(Me.columnSettingOption)
-    Me.columnSettingOption.ColumnType = ColumnType.Value
+    Me.columnSettingOption.ColumnType = ColumnType.DBColumn
     Me.columnSettingOption.DBIsRequired = True
     ' SettingOption values longer than 100 characters are rejected by the DataColumn.
     Me.columnSettingOption.MaxLength = 100
 
     Me.columnSystemSettingID = New FENSALIXDataColumn("SystemSettingID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("00859b48-3931-460f-9458-9ef6238ab76f"))
     MyBase.Columns.Add(Me.columnSystemSettingID)
-    Me.columnSystemSettingID.ColumnType = ColumnType.Value
+    Me.columnSystemSettingID.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingID.DBIsRequired = False
 
     Me.columnSystemSettingOptionID = New FENSALIXDataColumn("SystemSettingOptionID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("a2688eb5-c59b-4a4b-bf8d-a1dd20698c13"))
     MyBase.Columns.Add(Me.columnSystemSettingOptionID)
-    Me.columnSystemSettingOptionID.ColumnType = ColumnType.Value
+    Me.columnSystemSettingOptionID.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingOptionID.DBIsRequired = True
     ' This is the key column of the option table, so null is refused here as well.
     Me.columnSystemSettingOptionID.AllowDBNull = False
@@ -642,37 +642,37 @@ Public Class baseFENSALIX_SettingDataTable
       Me.columnContextKey = DirectCast(MyBase.Columns("ContextKey"), FENSALIXDataColumn)
       If Not Me.columnContextKey Is Nothing Then
         Me.columnContextKey.DataSourceColumnID = New System.Guid("89fc6cb0-0bf3-4b08-acdf-f0f201465716")
-        Me.columnContextKey.ColumnType = ColumnType.Value
+        Me.columnContextKey.ColumnType = ColumnType.DBColumn
         Me.columnContextKey.DBIsRequired = True
       End If
       Me.columnLastModifiedDate = DirectCast(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If Not Me.columnLastModifiedDate Is Nothing Then
         Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("ef452f15-6207-42b5-ad83-67403192cc95")
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Value
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
       End If
       Me.columnSettingID = DirectCast(MyBase.Columns("SettingID"), FENSALIXDataColumn)
       If Not Me.columnSettingID Is Nothing Then
         Me.columnSettingID.DataSourceColumnID = New System.Guid("f8fdf739-dcca-44f9-9ddb-21a1e7163ca7")
-        Me.columnSettingID.ColumnType = ColumnType.Value
+        Me.columnSettingID.ColumnType = ColumnType.DBColumn
         Me.columnSettingID.DBIsRequired = True
       End If
       Me.columnSettingName = DirectCast(MyBase.Columns("SettingName"), FENSALIXDataColumn)
       If Not Me.columnSettingName Is Nothing Then
         Me.columnSettingName.DataSourceColumnID = New System.Guid("c9d56cdb-1f24-47b0-9a52-051a27d68171")
-        Me.columnSettingName.ColumnType = ColumnType.Value
+        Me.columnSettingName.ColumnType = ColumnType.DBColumn
         Me.columnSettingName.DBIsRequired = True
       End If
       Me.columnSettingUserName = DirectCast(MyBase.Columns("SettingUserName"), FENSALIXDataColumn)
       If Not Me.columnSettingUserName Is Nothing Then
         Me.columnSettingUserName.DataSourceColumnID = New System.Guid("6d1f002c-7dc6-464f-9dd5-b659d810340e")
-        Me.columnSettingUserName.ColumnType = ColumnType.Value
+        Me.columnSettingUserName.ColumnType = ColumnType.DBColumn
         Me.columnSettingUserName.DBIsRequired = True
       End If
       Me.columnSettingValue = DirectCast(MyBase.Columns("SettingValue"), FENSALIXDataColumn)
       If Not Me.columnSettingValue Is Nothing Then
         Me.columnSettingValue.DataSourceColumnID = New System.Guid("0f51ffd8-94e8-4311-a1e9-e6b6eafec9e8")
-        Me.columnSettingValue.ColumnType = ColumnType.Value
+        Me.columnSettingValue.ColumnType = ColumnType.DBColumn
         Me.columnSettingValue.DBIsRequired = False
       End If
     End If
@@ -683,33 +683,33 @@ Public Class baseFENSALIX_SettingDataTable
 
     Me.columnContextKey = New FENSALIXDataColumn("ContextKey", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("89fc6cb0-0bf3-4b08-acdf-f0f201465716"))
     MyBase.Columns.Add(Me.columnContextKey)
-    Me.columnContextKey.ColumnType = ColumnType.Value
+    Me.columnContextKey.ColumnType = ColumnType.DBColumn
     Me.columnContextKey.DBIsRequired = True
     ' Stored context keys are limited to 16 characters.
     Me.columnContextKey.MaxLength = 16
 
     Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("ef452f15-6207-42b5-ad83-67403192cc95"))
     MyBase.Columns.Add(Me.columnLastModifiedDate)
-    Me.columnLastModifiedDate.ColumnType = ColumnType.Value
+    Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     Me.columnLastModifiedDate.DBIsRequired = False
 
     Me.columnSettingID = New FENSALIXDataColumn("SettingID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("f8fdf739-dcca-44f9-9ddb-21a1e7163ca7"))
     MyBase.Columns.Add(Me.columnSettingID)
-    Me.columnSettingID.ColumnType = ColumnType.Value
+    Me.columnSettingID.ColumnType = ColumnType.DBColumn
     Me.columnSettingID.DBIsRequired = True
     ' SettingID is the key, so it refuses null in the DataTable.
     Me.columnSettingID.AllowDBNull = False
 
     Me.columnSettingName = New FENSALIXDataColumn("SettingName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("c9d56cdb-1f24-47b0-9a52-051a27d68171"))
     MyBase.Columns.Add(Me.columnSettingName)
-    Me.columnSettingName.ColumnType = ColumnType.Value
+    Me.columnSettingName.ColumnType = ColumnType.DBColumn
     Me.columnSettingName.DBIsRequired = True
     ' Setting names are limited to 64 characters.
     Me.columnSettingName.MaxLength = 64
 
     Me.columnSettingUserName = New FENSALIXDataColumn("SettingUserName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("6d1f002c-7dc6-464f-9dd5-b659d810340e"))
     MyBase.Columns.Add(Me.columnSettingUserName)
-    Me.columnSettingUserName.ColumnType = ColumnType.Value
+    Me.columnSettingUserName.ColumnType = ColumnType.DBColumn
     Me.columnSettingUserName.DBIsRequired = True
     ' User names are limited to 255 characters. A global setting row is one whose user name
     ' equals the empty string used in the loader's filter.
@@ -717,7 +717,7 @@ Public Class baseFENSALIX_SettingDataTable
 
     Me.columnSettingValue = New FENSALIXDataColumn("SettingValue", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("0f51ffd8-94e8-4311-a1e9-e6b6eafec9e8"))
     MyBase.Columns.Add(Me.columnSettingValue)
-    Me.columnSettingValue.ColumnType = ColumnType.Value
+    Me.columnSettingValue.ColumnType = ColumnType.DBColumn
     ' SettingValue is the only text column with no MaxLength and no DBIsRequired, so it may be
     ' null or of any length here.
     Me.columnSettingValue.DBIsRequired = False

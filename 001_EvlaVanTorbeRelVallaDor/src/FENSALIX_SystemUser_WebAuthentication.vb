@@ -91,13 +91,13 @@ Public Class baseFENSALIX_SystemUser_WebAuthenticationDataTable
             columnAuthenticationToken = CType(Columns("AuthenticationToken"), FENSALIXDataColumn)
             If columnAuthenticationToken IsNot Nothing Then
                 columnAuthenticationToken.DataSourceColumnID = New System.Guid("74fef85d-7eb6-49c8-81ce-4780239e604c")
-                columnAuthenticationToken.ColumnType = ColumnType.Normal
+                columnAuthenticationToken.ColumnType = ColumnType.DBColumn
                 columnAuthenticationToken.DBIsRequired = True
             End If
             columnSystemUserID = CType(Columns("SystemUserID"), FENSALIXDataColumn)
             If columnSystemUserID IsNot Nothing Then
                 columnSystemUserID.DataSourceColumnID = New System.Guid("c81a51fb-b431-4e08-bca7-ba9d12523b1f")
-                columnSystemUserID.ColumnType = ColumnType.Normal
+                columnSystemUserID.ColumnType = ColumnType.DBColumn
                 columnSystemUserID.DBIsRequired = True
             End If
         End If
@@ -107,13 +107,13 @@ Public Class baseFENSALIX_SystemUser_WebAuthenticationDataTable
         CanRemoveColumnsNotNeeded = True
         columnAuthenticationToken = New FENSALIXDataColumn("AuthenticationToken", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("74fef85d-7eb6-49c8-81ce-4780239e604c"))
         Columns.Add(columnAuthenticationToken)
-        columnAuthenticationToken.ColumnType = ColumnType.Normal
+        columnAuthenticationToken.ColumnType = ColumnType.DBColumn
         columnAuthenticationToken.DBIsRequired = True
         ' Tokens longer than 250 characters are rejected by the DataColumn when set.
         columnAuthenticationToken.MaxLength = 250
         columnSystemUserID = New FENSALIXDataColumn("SystemUserID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("c81a51fb-b431-4e08-bca7-ba9d12523b1f"))
         Columns.Add(columnSystemUserID)
-        columnSystemUserID.ColumnType = ColumnType.Normal
+        columnSystemUserID.ColumnType = ColumnType.DBColumn
         columnSystemUserID.DBIsRequired = True
         columnSystemUserID.AllowDBNull = False
         ' The primary key on SystemUserID allows one token per user. A second row for the same

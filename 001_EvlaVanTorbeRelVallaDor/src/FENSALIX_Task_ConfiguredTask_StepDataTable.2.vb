@@ -179,112 +179,112 @@ Public Class baseFENSALIX_Task_ConfiguredTask_StepDataTable
                 ' one place needs the same change in the other, or a rebound column carries a
                 ' different DataSourceColumnID than a freshly built one.
                 columnActionData.DataSourceColumnID = New Guid("eba82c95-2d32-458a-8c3d-43e3fb141c49")
-                columnActionData.ColumnType = ColumnType.String
+                columnActionData.ColumnType = ColumnType.DBColumn
                 columnActionData.DBIsRequired = False
             End If
 
             columnActionDescription = CType(Columns.Item("ActionDescription"), FENSALIXDataColumn)
             If (columnActionDescription IsNot Nothing) Then
                 columnActionDescription.DataSourceColumnID = New Guid("06e76ae2-c28e-4ef6-a4ff-b80c9a71a72b")
-                columnActionDescription.ColumnType = ColumnType.String
+                columnActionDescription.ColumnType = ColumnType.DBColumn
                 columnActionDescription.DBIsRequired = False
             End If
 
             columnActionID = CType(Columns.Item("ActionID"), FENSALIXDataColumn)
             If (columnActionID IsNot Nothing) Then
                 columnActionID.DataSourceColumnID = New Guid("b2a079bc-67e9-4cc0-8b76-9071741b8927")
-                columnActionID.ColumnType = ColumnType.String
+                columnActionID.ColumnType = ColumnType.DBColumn
                 columnActionID.DBIsRequired = False
             End If
 
             columnActionType = CType(Columns.Item("ActionType"), FENSALIXDataColumn)
             If (columnActionType IsNot Nothing) Then
                 columnActionType.DataSourceColumnID = New Guid("eaba846b-a6ca-48f7-a919-fd99c37da3cb")
-                columnActionType.ColumnType = ColumnType.Variable
+                columnActionType.ColumnType = ColumnType.DBColumn
                 columnActionType.DBIsRequired = False
             End If
 
             columnActionTypeID = CType(Columns.Item("ActionTypeID"), FENSALIXDataColumn)
             If (columnActionTypeID IsNot Nothing) Then
                 columnActionTypeID.DataSourceColumnID = New Guid("dda3a4cd-3f40-4d76-b1e5-05b668f32735")
-                columnActionTypeID.ColumnType = ColumnType.String
+                columnActionTypeID.ColumnType = ColumnType.DBColumn
                 columnActionTypeID.DBIsRequired = True
             End If
 
             columnConfiguredTaskID = CType(Columns.Item("ConfiguredTaskID"), FENSALIXDataColumn)
             If (columnConfiguredTaskID IsNot Nothing) Then
                 columnConfiguredTaskID.DataSourceColumnID = New Guid("14f11b33-8522-486b-a6e4-8cf932fbbb23")
-                columnConfiguredTaskID.ColumnType = ColumnType.String
+                columnConfiguredTaskID.ColumnType = ColumnType.DBColumn
                 columnConfiguredTaskID.DBIsRequired = True
             End If
 
             columnConfiguredTaskStepID = CType(Columns.Item("ConfiguredTaskStepID"), FENSALIXDataColumn)
             If (columnConfiguredTaskStepID IsNot Nothing) Then
                 columnConfiguredTaskStepID.DataSourceColumnID = New Guid("bf2b3837-c8ae-4812-9f08-e05fc01d9e9a")
-                columnConfiguredTaskStepID.ColumnType = ColumnType.String
+                columnConfiguredTaskStepID.ColumnType = ColumnType.DBColumn
                 columnConfiguredTaskStepID.DBIsRequired = True
             End If
 
             columnCreatedBy = CType(Columns.Item("CreatedBy"), FENSALIXDataColumn)
             If (columnCreatedBy IsNot Nothing) Then
                 columnCreatedBy.DataSourceColumnID = New Guid("5837187c-e420-49fe-a8b2-fd0de1f7f575")
-                columnCreatedBy.ColumnType = ColumnType.String
+                columnCreatedBy.ColumnType = ColumnType.DBColumn
                 columnCreatedBy.DBIsRequired = False
             End If
 
             columnCreatedDate = CType(Columns.Item("CreatedDate"), FENSALIXDataColumn)
             If (columnCreatedDate IsNot Nothing) Then
                 columnCreatedDate.DataSourceColumnID = New Guid("d1a7fd01-fef5-468b-b715-9d3c438567b6")
-                columnCreatedDate.ColumnType = ColumnType.String
+                columnCreatedDate.ColumnType = ColumnType.DBColumn
                 columnCreatedDate.DBIsRequired = False
             End If
 
             columnDescription = CType(Columns.Item("Description"), FENSALIXDataColumn)
             If (columnDescription IsNot Nothing) Then
                 columnDescription.DataSourceColumnID = New Guid("acd54225-74e2-4d3d-963b-6aa693de792a")
-                columnDescription.ColumnType = ColumnType.String
+                columnDescription.ColumnType = ColumnType.DBColumn
                 columnDescription.DBIsRequired = False
             End If
 
             columnExecutionOrder = CType(Columns.Item("ExecutionOrder"), FENSALIXDataColumn)
             If (columnExecutionOrder IsNot Nothing) Then
                 columnExecutionOrder.DataSourceColumnID = New Guid("bfbe496f-f455-4c5e-9f3e-3adae9b233af")
-                columnExecutionOrder.ColumnType = ColumnType.String
+                columnExecutionOrder.ColumnType = ColumnType.DBColumn
                 columnExecutionOrder.DBIsRequired = True
             End If
 
             columnIsEnabled = CType(Columns.Item("IsEnabled"), FENSALIXDataColumn)
             If (columnIsEnabled IsNot Nothing) Then
                 columnIsEnabled.DataSourceColumnID = New Guid("026731fb-764c-495c-a6ac-71e7f7c29549")
-                columnIsEnabled.ColumnType = ColumnType.String
+                columnIsEnabled.ColumnType = ColumnType.DBColumn
                 columnIsEnabled.DBIsRequired = True
             End If
 
             columnLastModifiedBy = CType(Columns.Item("LastModifiedBy"), FENSALIXDataColumn)
             If (columnLastModifiedBy IsNot Nothing) Then
                 columnLastModifiedBy.DataSourceColumnID = New Guid("b1d0057d-5b26-4f63-83b1-91eea2d4aa4b")
-                columnLastModifiedBy.ColumnType = ColumnType.String
+                columnLastModifiedBy.ColumnType = ColumnType.DBColumn
                 columnLastModifiedBy.DBIsRequired = False
             End If
 
             columnLastModifiedDate = CType(Columns.Item("LastModifiedDate"), FENSALIXDataColumn)
             If (columnLastModifiedDate IsNot Nothing) Then
                 columnLastModifiedDate.DataSourceColumnID = New Guid("15813e11-bc55-4f2b-96b8-ac6a061e1298")
-                columnLastModifiedDate.ColumnType = ColumnType.String
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
 
             columnShouldContinueToNextStepWhenError = CType(Columns.Item("ShouldContinueToNextStepWhenError"), FENSALIXDataColumn)
             If (columnShouldContinueToNextStepWhenError IsNot Nothing) Then
                 columnShouldContinueToNextStepWhenError.DataSourceColumnID = New Guid("fc4e0e86-ca3b-4ecd-ae40-5f2a4760c026")
-                columnShouldContinueToNextStepWhenError.ColumnType = ColumnType.String
+                columnShouldContinueToNextStepWhenError.ColumnType = ColumnType.DBColumn
                 columnShouldContinueToNextStepWhenError.DBIsRequired = True
             End If
 
             columnTriggerDataSourceLinkID = CType(Columns.Item("TriggerDataSourceLinkID"), FENSALIXDataColumn)
             If (columnTriggerDataSourceLinkID IsNot Nothing) Then
                 columnTriggerDataSourceLinkID.DataSourceColumnID = New Guid("22d744bb-f9f6-4951-be21-71766155b1d4")
-                columnTriggerDataSourceLinkID.ColumnType = ColumnType.String
+                columnTriggerDataSourceLinkID.ColumnType = ColumnType.DBColumn
                 columnTriggerDataSourceLinkID.DBIsRequired = False
             End If
 
@@ -295,22 +295,22 @@ Public Class baseFENSALIX_Task_ConfiguredTask_StepDataTable
         CanRemoveColumnsNotNeeded = True
         columnActionData = New FENSALIXDataColumn("ActionData", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("eba82c95-2d32-458a-8c3d-43e3fb141c49"))
         Me.Columns.Add(columnActionData)
-        columnActionData.ColumnType = ColumnType.String
+        columnActionData.ColumnType = ColumnType.DBColumn
         columnActionData.DBIsRequired = False
         columnActionDescription = New FENSALIXDataColumn("ActionDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("06e76ae2-c28e-4ef6-a4ff-b80c9a71a72b"))
         Me.Columns.Add(columnActionDescription)
-        columnActionDescription.ColumnType = ColumnType.String
+        columnActionDescription.ColumnType = ColumnType.DBColumn
         columnActionDescription.DBIsRequired = False
         ' A string longer than MaxLength is rejected when assigned. Here 255 characters are
         ' accepted and 256 fail.
         columnActionDescription.MaxLength = 255
         columnActionID = New FENSALIXDataColumn("ActionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("b2a079bc-67e9-4cc0-8b76-9071741b8927"))
         Me.Columns.Add(columnActionID)
-        columnActionID.ColumnType = ColumnType.String
+        columnActionID.ColumnType = ColumnType.DBColumn
         columnActionID.DBIsRequired = False
         columnActionType = New FENSALIXDataColumn("ActionType", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("eaba846b-a6ca-48f7-a919-fd99c37da3cb"))
         Me.Columns.Add(columnActionType)
-        columnActionType.ColumnType = ColumnType.Variable
+        columnActionType.ColumnType = ColumnType.DBColumn
         columnActionType.DBIsRequired = False
         ' ActionType values are capped at 30 characters.
         columnActionType.MaxLength = 30
@@ -318,57 +318,57 @@ Public Class baseFENSALIX_Task_ConfiguredTask_StepDataTable
         ' the stored number is the enum's underlying value.
         columnActionTypeID = New FENSALIXDataColumn("ActionTypeID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("dda3a4cd-3f40-4d76-b1e5-05b668f32735"))
         Me.Columns.Add(columnActionTypeID)
-        columnActionTypeID.ColumnType = ColumnType.String
+        columnActionTypeID.ColumnType = ColumnType.DBColumn
         columnActionTypeID.DBIsRequired = True
         columnConfiguredTaskID = New FENSALIXDataColumn("ConfiguredTaskID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("14f11b33-8522-486b-a6e4-8cf932fbbb23"))
         Me.Columns.Add(columnConfiguredTaskID)
-        columnConfiguredTaskID.ColumnType = ColumnType.String
+        columnConfiguredTaskID.ColumnType = ColumnType.DBColumn
         columnConfiguredTaskID.DBIsRequired = True
         columnConfiguredTaskStepID = New FENSALIXDataColumn("ConfiguredTaskStepID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("bf2b3837-c8ae-4812-9f08-e05fc01d9e9a"))
         Me.Columns.Add(columnConfiguredTaskStepID)
-        columnConfiguredTaskStepID.ColumnType = ColumnType.String
+        columnConfiguredTaskStepID.ColumnType = ColumnType.DBColumn
         columnConfiguredTaskStepID.DBIsRequired = True
         ' Only the key column gets AllowDBNull = False, so only it rejects DBNull at the DataTable
         ' level. The other columns keep the default of True whatever their DBIsRequired value.
         columnConfiguredTaskStepID.AllowDBNull = False
         columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("5837187c-e420-49fe-a8b2-fd0de1f7f575"))
         Me.Columns.Add(columnCreatedBy)
-        columnCreatedBy.ColumnType = ColumnType.String
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
         ' Audit user names are capped at 50 characters; LastModifiedBy below uses the same limit.
         columnCreatedBy.MaxLength = 50
         columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("d1a7fd01-fef5-468b-b715-9d3c438567b6"))
         Me.Columns.Add(columnCreatedDate)
-        columnCreatedDate.ColumnType = ColumnType.String
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = False
         columnDescription = New FENSALIXDataColumn("Description", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("acd54225-74e2-4d3d-963b-6aa693de792a"))
         Me.Columns.Add(columnDescription)
-        columnDescription.ColumnType = ColumnType.String
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = False
         columnExecutionOrder = New FENSALIXDataColumn("ExecutionOrder", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("bfbe496f-f455-4c5e-9f3e-3adae9b233af"))
         Me.Columns.Add(columnExecutionOrder)
-        columnExecutionOrder.ColumnType = ColumnType.String
+        columnExecutionOrder.ColumnType = ColumnType.DBColumn
         columnExecutionOrder.DBIsRequired = True
         columnIsEnabled = New FENSALIXDataColumn("IsEnabled", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("026731fb-764c-495c-a6ac-71e7f7c29549"))
         Me.Columns.Add(columnIsEnabled)
-        columnIsEnabled.ColumnType = ColumnType.String
+        columnIsEnabled.ColumnType = ColumnType.DBColumn
         columnIsEnabled.DBIsRequired = True
         columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("b1d0057d-5b26-4f63-83b1-91eea2d4aa4b"))
         Me.Columns.Add(columnLastModifiedBy)
-        columnLastModifiedBy.ColumnType = ColumnType.String
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = False
         columnLastModifiedBy.MaxLength = 50
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("15813e11-bc55-4f2b-96b8-ac6a061e1298"))
         Me.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.String
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         columnShouldContinueToNextStepWhenError = New FENSALIXDataColumn("ShouldContinueToNextStepWhenError", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("fc4e0e86-ca3b-4ecd-ae40-5f2a4760c026"))
         Me.Columns.Add(columnShouldContinueToNextStepWhenError)
-        columnShouldContinueToNextStepWhenError.ColumnType = ColumnType.String
+        columnShouldContinueToNextStepWhenError.ColumnType = ColumnType.DBColumn
         columnShouldContinueToNextStepWhenError.DBIsRequired = True
         columnTriggerDataSourceLinkID = New FENSALIXDataColumn("TriggerDataSourceLinkID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("22d744bb-f9f6-4951-be21-71766155b1d4"))
         Me.Columns.Add(columnTriggerDataSourceLinkID)
-        columnTriggerDataSourceLinkID.ColumnType = ColumnType.String
+        columnTriggerDataSourceLinkID.ColumnType = ColumnType.DBColumn
         columnTriggerDataSourceLinkID.DBIsRequired = False
 
         ' Passing True makes this constraint the table's primary key, which Rows.Find in

@@ -78,25 +78,25 @@ Public Class baseFENSALIX_Task_StatusDataTable
             columnDescription = DirectCast(Columns("Description"), FENSALIXDataColumn)
             If columnDescription IsNot Nothing Then
                 columnDescription.DataSourceColumnID = New System.Guid("dd2afeb6-4c5f-4c53-ab13-b5269b8d625d")
-                columnDescription.ColumnType = ColumnType.Standard
+                columnDescription.ColumnType = ColumnType.DBColumn
                 columnDescription.DBIsRequired = True
             End If
             columnIsError = DirectCast(Columns("IsError"), FENSALIXDataColumn)
             If columnIsError IsNot Nothing Then
                 columnIsError.DataSourceColumnID = New System.Guid("b6f470f5-d359-414c-afbf-70a4560fd4f5")
-                columnIsError.ColumnType = ColumnType.Standard
+                columnIsError.ColumnType = ColumnType.DBColumn
                 columnIsError.DBIsRequired = True
             End If
             columnIsWarning = DirectCast(Columns("IsWarning"), FENSALIXDataColumn)
             If columnIsWarning IsNot Nothing Then
                 columnIsWarning.DataSourceColumnID = New System.Guid("adb68430-ba77-45bf-bcfd-de3b3c641c3a")
-                columnIsWarning.ColumnType = ColumnType.Standard
+                columnIsWarning.ColumnType = ColumnType.DBColumn
                 columnIsWarning.DBIsRequired = True
             End If
             columnStatusID = DirectCast(Columns("StatusID"), FENSALIXDataColumn)
             If columnStatusID IsNot Nothing Then
                 columnStatusID.DataSourceColumnID = New System.Guid("0e8ec00b-139b-4de9-9b36-7292f5f301f3")
-                columnStatusID.ColumnType = ColumnType.Standard
+                columnStatusID.ColumnType = ColumnType.DBColumn
                 columnStatusID.DBIsRequired = True
             End If
         End If
@@ -106,20 +106,20 @@ Public Class baseFENSALIX_Task_StatusDataTable
         CanRemoveColumnsNotNeeded = True
         columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("dd2afeb6-4c5f-4c53-ab13-b5269b8d625d"))
         Columns.Add(columnDescription)
-        columnDescription.ColumnType = ColumnType.Standard
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = True
         columnDescription.MaxLength = 50
         columnIsError = New FENSALIXDataColumn("IsError", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("b6f470f5-d359-414c-afbf-70a4560fd4f5"))
         Columns.Add(columnIsError)
-        columnIsError.ColumnType = ColumnType.Standard
+        columnIsError.ColumnType = ColumnType.DBColumn
         columnIsError.DBIsRequired = True
         columnIsWarning = New FENSALIXDataColumn("IsWarning", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("adb68430-ba77-45bf-bcfd-de3b3c641c3a"))
         Columns.Add(columnIsWarning)
-        columnIsWarning.ColumnType = ColumnType.Standard
+        columnIsWarning.ColumnType = ColumnType.DBColumn
         columnIsWarning.DBIsRequired = True
         columnStatusID = New FENSALIXDataColumn("StatusID", GetType(Integer), Nothing, System.Data.MappingType.Element, New System.Guid("0e8ec00b-139b-4de9-9b36-7292f5f301f3"))
         Columns.Add(columnStatusID)
-        columnStatusID.ColumnType = ColumnType.Standard
+        columnStatusID.ColumnType = ColumnType.DBColumn
         columnStatusID.DBIsRequired = True
         columnStatusID.AllowDBNull = False
         Constraints.Add(New System.Data.UniqueConstraint("PK_FENSALIX_Task_Status", New System.Data.DataColumn() {columnStatusID}, True))

@@ -98,37 +98,37 @@ Public Class baseFENSALIX_TenantMappingDataTable
             columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
             If columnLastModifiedDate IsNot Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New System.Guid("012ae8aa-7a9e-4637-a461-334a3bf8f4e8")
-                columnLastModifiedDate.ColumnType = ColumnType.Standard
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
             columnTenantMappingEmailSuffix = DirectCast(Columns("TenantMappingEmailSuffix"), FENSALIXDataColumn)
             If columnTenantMappingEmailSuffix IsNot Nothing Then
                 columnTenantMappingEmailSuffix.DataSourceColumnID = New System.Guid("ef90d84a-b145-4de7-b4fa-e9654f350c84")
-                columnTenantMappingEmailSuffix.ColumnType = ColumnType.Standard
+                columnTenantMappingEmailSuffix.ColumnType = ColumnType.DBColumn
                 columnTenantMappingEmailSuffix.DBIsRequired = True
             End If
             columnTenantMappingID = DirectCast(Columns("TenantMappingID"), FENSALIXDataColumn)
             If columnTenantMappingID IsNot Nothing Then
                 columnTenantMappingID.DataSourceColumnID = New System.Guid("1ebdac42-54f9-4787-bd85-615f7df3fcef")
-                columnTenantMappingID.ColumnType = ColumnType.Standard
+                columnTenantMappingID.ColumnType = ColumnType.DBColumn
                 columnTenantMappingID.DBIsRequired = True
             End If
             columnUserDBSuffix = DirectCast(Columns("UserDBSuffix"), FENSALIXDataColumn)
             If columnUserDBSuffix IsNot Nothing Then
                 columnUserDBSuffix.DataSourceColumnID = New System.Guid("455e39d7-603f-4a60-b239-3aff4b9ddfca")
-                columnUserDBSuffix.ColumnType = ColumnType.Standard
+                columnUserDBSuffix.ColumnType = ColumnType.DBColumn
                 columnUserDBSuffix.DBIsRequired = True
             End If
             columnUserTenant = DirectCast(Columns("UserTenant"), FENSALIXDataColumn)
             If columnUserTenant IsNot Nothing Then
                 columnUserTenant.DataSourceColumnID = New System.Guid("0218d174-685d-4192-b91c-d23aff07bf4e")
-                columnUserTenant.ColumnType = ColumnType.Standard
+                columnUserTenant.ColumnType = ColumnType.DBColumn
                 columnUserTenant.DBIsRequired = True
             End If
             columnWorkplaceRef = DirectCast(Columns("WorkplaceRef"), FENSALIXDataColumn)
             If columnWorkplaceRef IsNot Nothing Then
                 columnWorkplaceRef.DataSourceColumnID = New System.Guid("fd4a5c26-07e1-4451-9a60-761c249e1487")
-                columnWorkplaceRef.ColumnType = ColumnType.Standard
+                columnWorkplaceRef.ColumnType = ColumnType.DBColumn
                 columnWorkplaceRef.DBIsRequired = False
             End If
         End If
@@ -138,16 +138,16 @@ Public Class baseFENSALIX_TenantMappingDataTable
         CanRemoveColumnsNotNeeded = True
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("012ae8aa-7a9e-4637-a461-334a3bf8f4e8"))
         Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.Standard
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         columnTenantMappingEmailSuffix = New FENSALIXDataColumn("TenantMappingEmailSuffix", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("ef90d84a-b145-4de7-b4fa-e9654f350c84"))
         Columns.Add(columnTenantMappingEmailSuffix)
-        columnTenantMappingEmailSuffix.ColumnType = ColumnType.Standard
+        columnTenantMappingEmailSuffix.ColumnType = ColumnType.DBColumn
         columnTenantMappingEmailSuffix.DBIsRequired = True
         columnTenantMappingEmailSuffix.MaxLength = 100
         columnTenantMappingID = New FENSALIXDataColumn("TenantMappingID", GetType(Integer), Nothing, System.Data.MappingType.Element, New System.Guid("1ebdac42-54f9-4787-bd85-615f7df3fcef"))
         Columns.Add(columnTenantMappingID)
-        columnTenantMappingID.ColumnType = ColumnType.Standard
+        columnTenantMappingID.ColumnType = ColumnType.DBColumn
         columnTenantMappingID.DBIsRequired = True
         columnTenantMappingID.AutoIncrement = True
         columnTenantMappingID.AutoIncrementSeed = -1
@@ -155,16 +155,16 @@ Public Class baseFENSALIX_TenantMappingDataTable
         columnTenantMappingID.AllowDBNull = False
         columnUserDBSuffix = New FENSALIXDataColumn("UserDBSuffix", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("455e39d7-603f-4a60-b239-3aff4b9ddfca"))
         Columns.Add(columnUserDBSuffix)
-        columnUserDBSuffix.ColumnType = ColumnType.Standard
+        columnUserDBSuffix.ColumnType = ColumnType.DBColumn
         columnUserDBSuffix.DBIsRequired = True
         columnUserDBSuffix.MaxLength = 12
         columnUserTenant = New FENSALIXDataColumn("UserTenant", GetType(Integer), Nothing, System.Data.MappingType.Element, New System.Guid("0218d174-685d-4192-b91c-d23aff07bf4e"))
         Columns.Add(columnUserTenant)
-        columnUserTenant.ColumnType = ColumnType.Standard
+        columnUserTenant.ColumnType = ColumnType.DBColumn
         columnUserTenant.DBIsRequired = True
         columnWorkplaceRef = New FENSALIXDataColumn("WorkplaceRef", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("fd4a5c26-07e1-4451-9a60-761c249e1487"))
         Columns.Add(columnWorkplaceRef)
-        columnWorkplaceRef.ColumnType = ColumnType.Standard
+        columnWorkplaceRef.ColumnType = ColumnType.DBColumn
         columnWorkplaceRef.DBIsRequired = False
         columnWorkplaceRef.MaxLength = 200
         Constraints.Add(New System.Data.UniqueConstraint("PK_FENSALIX_TenantMapping", New System.Data.DataColumn() {columnTenantMappingID}, True))

@@ -178,63 +178,63 @@ Public Class baseFENSALIX_WebPartDataTable
             Me.columnDefaultZoneID = CType(Me.Columns("DefaultZoneID"), FENSALIXDataColumn)
             If (Me.columnDefaultZoneID IsNot Nothing) Then
                 Me.columnDefaultZoneID.DataSourceColumnID = New Guid("d642cddf-260a-4c3e-bed0-55147a2c9bac")
-                Me.columnDefaultZoneID.ColumnType = ColumnType.Database
+                Me.columnDefaultZoneID.ColumnType = ColumnType.DBColumn
                 Me.columnDefaultZoneID.DBIsRequired = False
             End If
 
             Me.columnHasSettings = CType(Me.Columns("HasSettings"), FENSALIXDataColumn)
             If (Me.columnHasSettings IsNot Nothing) Then
                 Me.columnHasSettings.DataSourceColumnID = New Guid("c7670799-418d-4725-bc68-29d892bc033d")
-                Me.columnHasSettings.ColumnType = ColumnType.Database
+                Me.columnHasSettings.ColumnType = ColumnType.DBColumn
                 Me.columnHasSettings.DBIsRequired = True
             End If
 
             Me.columnName = CType(Me.Columns("Name"), FENSALIXDataColumn)
             If (Me.columnName IsNot Nothing) Then
                 Me.columnName.DataSourceColumnID = New Guid("352718cd-1237-4024-830c-7ad79ee82ba5")
-                Me.columnName.ColumnType = ColumnType.Database
+                Me.columnName.ColumnType = ColumnType.DBColumn
                 Me.columnName.DBIsRequired = True
             End If
 
             Me.columnPath = CType(Me.Columns("Path"), FENSALIXDataColumn)
             If (Me.columnPath IsNot Nothing) Then
                 Me.columnPath.DataSourceColumnID = New Guid("c046cee5-500d-449c-8bab-e759ce2ca9dd")
-                Me.columnPath.ColumnType = ColumnType.Database
+                Me.columnPath.ColumnType = ColumnType.DBColumn
                 Me.columnPath.DBIsRequired = True
             End If
 
             Me.columnPermissionObjectName = CType(Me.Columns("PermissionObjectName"), FENSALIXDataColumn)
             If (Me.columnPermissionObjectName IsNot Nothing) Then
                 Me.columnPermissionObjectName.DataSourceColumnID = New Guid("6d233155-13c2-41d9-806f-173176a7e229")
-                Me.columnPermissionObjectName.ColumnType = ColumnType.Database
+                Me.columnPermissionObjectName.ColumnType = ColumnType.DBColumn
                 Me.columnPermissionObjectName.DBIsRequired = False
             End If
 
             Me.columnShowByDefault = CType(Me.Columns("ShowByDefault"), FENSALIXDataColumn)
             If (Me.columnShowByDefault IsNot Nothing) Then
                 Me.columnShowByDefault.DataSourceColumnID = New Guid("00fda638-4a39-4f64-aec5-2cdd0eb56ca6")
-                Me.columnShowByDefault.ColumnType = ColumnType.Database
+                Me.columnShowByDefault.ColumnType = ColumnType.DBColumn
                 Me.columnShowByDefault.DBIsRequired = True
             End If
 
             Me.columnTitle = CType(Me.Columns("Title"), FENSALIXDataColumn)
             If (Me.columnTitle IsNot Nothing) Then
                 Me.columnTitle.DataSourceColumnID = New Guid("18cd3663-039d-4d4b-92bf-5af0cfee28fb")
-                Me.columnTitle.ColumnType = ColumnType.Database
+                Me.columnTitle.ColumnType = ColumnType.DBColumn
                 Me.columnTitle.DBIsRequired = True
             End If
 
             Me.columnWebPartID = CType(Me.Columns("WebPartID"), FENSALIXDataColumn)
             If (Me.columnWebPartID IsNot Nothing) Then
                 Me.columnWebPartID.DataSourceColumnID = New Guid("042708ce-bc1c-43cd-bc0a-5b3bad71a2d6")
-                Me.columnWebPartID.ColumnType = ColumnType.Database
+                Me.columnWebPartID.ColumnType = ColumnType.DBColumn
                 Me.columnWebPartID.DBIsRequired = True
             End If
 
             Me.columnWebPartOrder = CType(Me.Columns("WebPartOrder"), FENSALIXDataColumn)
             If (Me.columnWebPartOrder IsNot Nothing) Then
                 Me.columnWebPartOrder.DataSourceColumnID = New Guid("497552aa-32cf-4e9d-a485-96dc0839972a")
-                Me.columnWebPartOrder.ColumnType = ColumnType.Database
+                Me.columnWebPartOrder.ColumnType = ColumnType.DBColumn
                 Me.columnWebPartOrder.DBIsRequired = True
             End If
         End If
@@ -246,46 +246,46 @@ Public Class baseFENSALIX_WebPartDataTable
         Me.CanRemoveColumnsNotNeeded = True
         Me.columnDefaultZoneID = New FENSALIXDataColumn("DefaultZoneID", GetType(System.String), Nothing, MappingType.Element, New Guid("d642cddf-260a-4c3e-bed0-55147a2c9bac"))
         Me.Columns.Add(CType(Me.columnDefaultZoneID, DataColumn))
-        Me.columnDefaultZoneID.ColumnType = ColumnType.Database
+        Me.columnDefaultZoneID.ColumnType = ColumnType.DBColumn
         Me.columnDefaultZoneID.DBIsRequired = False
         Me.columnDefaultZoneID.MaxLength = 255
 
         Me.columnHasSettings = New FENSALIXDataColumn("HasSettings", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("c7670799-418d-4725-bc68-29d892bc033d"))
         Me.Columns.Add(CType(Me.columnHasSettings, DataColumn))
-        Me.columnHasSettings.ColumnType = ColumnType.Database
+        Me.columnHasSettings.ColumnType = ColumnType.DBColumn
         Me.columnHasSettings.DBIsRequired = True
 
         Me.columnName = New FENSALIXDataColumn("Name", GetType(System.String), Nothing, MappingType.Element, New Guid("352718cd-1237-4024-830c-7ad79ee82ba5"))
         Me.Columns.Add(CType(Me.columnName, DataColumn))
-        Me.columnName.ColumnType = ColumnType.Database
+        Me.columnName.ColumnType = ColumnType.DBColumn
         Me.columnName.DBIsRequired = True
         Me.columnName.MaxLength = 64
         Me.columnPath = New FENSALIXDataColumn("Path", GetType(System.String), Nothing, MappingType.Element, New Guid("c046cee5-500d-449c-8bab-e759ce2ca9dd"))
         Me.Columns.Add(CType(Me.columnPath, DataColumn))
-        Me.columnPath.ColumnType = ColumnType.Database
+        Me.columnPath.ColumnType = ColumnType.DBColumn
         Me.columnPath.DBIsRequired = True
         Me.columnPath.MaxLength = 255
 
         Me.columnPermissionObjectName = New FENSALIXDataColumn("PermissionObjectName", GetType(System.String), Nothing, MappingType.Element, New Guid("6d233155-13c2-41d9-806f-173176a7e229"))
         Me.Columns.Add(CType(Me.columnPermissionObjectName, DataColumn))
-        Me.columnPermissionObjectName.ColumnType = ColumnType.Database
+        Me.columnPermissionObjectName.ColumnType = ColumnType.DBColumn
         Me.columnPermissionObjectName.DBIsRequired = False
         Me.columnPermissionObjectName.MaxLength = 128
 
         Me.columnShowByDefault = New FENSALIXDataColumn("ShowByDefault", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("00fda638-4a39-4f64-aec5-2cdd0eb56ca6"))
         Me.Columns.Add(CType(Me.columnShowByDefault, DataColumn))
-        Me.columnShowByDefault.ColumnType = ColumnType.Database
+        Me.columnShowByDefault.ColumnType = ColumnType.DBColumn
         Me.columnShowByDefault.DBIsRequired = True
 
         Me.columnTitle = New FENSALIXDataColumn("Title", GetType(System.String), Nothing, MappingType.Element, New Guid("18cd3663-039d-4d4b-92bf-5af0cfee28fb"))
         Me.Columns.Add(CType(Me.columnTitle, DataColumn))
-        Me.columnTitle.ColumnType = ColumnType.Database
+        Me.columnTitle.ColumnType = ColumnType.DBColumn
         Me.columnTitle.DBIsRequired = True
         Me.columnTitle.MaxLength = 64
 
         Me.columnWebPartID = New FENSALIXDataColumn("WebPartID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("042708ce-bc1c-43cd-bc0a-5b3bad71a2d6"))
         Me.Columns.Add(CType(Me.columnWebPartID, DataColumn))
-        Me.columnWebPartID.ColumnType = ColumnType.Database
+        Me.columnWebPartID.ColumnType = ColumnType.DBColumn
         Me.columnWebPartID.DBIsRequired = True
         ' The key column rejects DBNull, so every row must carry a WebPartID before it is
         ' added.
@@ -293,7 +293,7 @@ Public Class baseFENSALIX_WebPartDataTable
 
         Me.columnWebPartOrder = New FENSALIXDataColumn("WebPartOrder", GetType(System.Int32), Nothing, MappingType.Element, New Guid("497552aa-32cf-4e9d-a485-96dc0839972a"))
         Me.Columns.Add(CType(Me.columnWebPartOrder, DataColumn))
-        Me.columnWebPartOrder.ColumnType = ColumnType.Database
+        Me.columnWebPartOrder.ColumnType = ColumnType.DBColumn
         Me.columnWebPartOrder.DBIsRequired = True
         ' The True argument makes WebPartID the primary key. FindByWebPartID depends on that,
         ' because Rows.Find needs a primary key.

@@ -187,73 +187,73 @@ Public Class baseFENSALIX_vDashboard_Widget_ReportDataTable
             Me.columnAltLinkedReportDatabase = CType(MyBase.Columns("AltLinkedReportDatabase"), FENSALIXDataColumn)
             If (Not (Me.columnAltLinkedReportDatabase) Is Nothing) Then
                 columnAltLinkedReportDatabase.DataSourceColumnID = New Guid("5fd81b54-8e20-47e7-b591-ed21294e2e49")
-                columnAltLinkedReportDatabase.ColumnType = ColumnType.DbColumn
+                columnAltLinkedReportDatabase.ColumnType = ColumnType.DBColumn
                 columnAltLinkedReportDatabase.DBIsRequired = False
             End If
             Me.columnAltReportSourceID = CType(MyBase.Columns("AltReportSourceID"), FENSALIXDataColumn)
             If (Not (Me.columnAltReportSourceID) Is Nothing) Then
                 columnAltReportSourceID.DataSourceColumnID = New Guid("55737fb1-294f-40b8-9304-1fe0cdebbda5")
-                columnAltReportSourceID.ColumnType = ColumnType.DbColumn
+                columnAltReportSourceID.ColumnType = ColumnType.DBColumn
                 columnAltReportSourceID.DBIsRequired = False
             End If
             Me.columnAltSQLReportPath = CType(MyBase.Columns("AltSQLReportPath"), FENSALIXDataColumn)
             If (Not (Me.columnAltSQLReportPath) Is Nothing) Then
                 columnAltSQLReportPath.DataSourceColumnID = New Guid("4ce81ca7-41af-43fc-8e6a-7ca48067fe66")
-                columnAltSQLReportPath.ColumnType = ColumnType.DbColumn
+                columnAltSQLReportPath.ColumnType = ColumnType.DBColumn
                 columnAltSQLReportPath.DBIsRequired = False
             End If
             Me.columnAltSQLReportServer = CType(MyBase.Columns("AltSQLReportServer"), FENSALIXDataColumn)
             If (Not (Me.columnAltSQLReportServer) Is Nothing) Then
                 columnAltSQLReportServer.DataSourceColumnID = New Guid("869d718c-2678-4512-9432-6cdcfcb9482d")
-                columnAltSQLReportServer.ColumnType = ColumnType.DbColumn
+                columnAltSQLReportServer.ColumnType = ColumnType.DBColumn
                 columnAltSQLReportServer.DBIsRequired = False
             End If
             Me.columnCriteria = CType(MyBase.Columns("Criteria"), FENSALIXDataColumn)
             If (Not (Me.columnCriteria) Is Nothing) Then
                 columnCriteria.DataSourceColumnID = New Guid("7cfc040c-e51a-436c-b8eb-be7d54875617")
-                columnCriteria.ColumnType = ColumnType.DbColumn
+                columnCriteria.ColumnType = ColumnType.DBColumn
                 columnCriteria.DBIsRequired = False
             End If
             Me.columnDashboardAlternateReportID = CType(MyBase.Columns("DashboardAlternateReportID"), FENSALIXDataColumn)
             If (Not (Me.columnDashboardAlternateReportID) Is Nothing) Then
                 columnDashboardAlternateReportID.DataSourceColumnID = New Guid("c91c82df-b80f-4569-9905-d7a14bbdd0e8")
-                columnDashboardAlternateReportID.ColumnType = ColumnType.DbColumn
+                columnDashboardAlternateReportID.ColumnType = ColumnType.DBColumn
                 columnDashboardAlternateReportID.DBIsRequired = False
             End If
             Me.columnLinkedReportDatabase = CType(MyBase.Columns("LinkedReportDatabase"), FENSALIXDataColumn)
             If (Not (Me.columnLinkedReportDatabase) Is Nothing) Then
                 columnLinkedReportDatabase.DataSourceColumnID = New Guid("d23dfef6-6510-4b94-a09a-52b8160c3cc5")
-                columnLinkedReportDatabase.ColumnType = ColumnType.DbColumn
+                columnLinkedReportDatabase.ColumnType = ColumnType.DBColumn
                 columnLinkedReportDatabase.DBIsRequired = False
             End If
             Me.columnMaxScale = CType(MyBase.Columns("MaxScale"), FENSALIXDataColumn)
             If (Not (Me.columnMaxScale) Is Nothing) Then
                 columnMaxScale.DataSourceColumnID = New Guid("c71657b1-bd49-44c8-8863-346f2b57df57")
-                columnMaxScale.ColumnType = ColumnType.DbColumn
+                columnMaxScale.ColumnType = ColumnType.DBColumn
                 columnMaxScale.DBIsRequired = False
             End If
             Me.columnMinScale = CType(MyBase.Columns("MinScale"), FENSALIXDataColumn)
             If (Not (Me.columnMinScale) Is Nothing) Then
                 columnMinScale.DataSourceColumnID = New Guid("58b95131-2c9f-4e68-b9ee-ea3b618e957a")
-                columnMinScale.ColumnType = ColumnType.DbColumn
+                columnMinScale.ColumnType = ColumnType.DBColumn
                 columnMinScale.DBIsRequired = False
             End If
             Me.columnReportID = CType(MyBase.Columns("ReportID"), FENSALIXDataColumn)
             If (Not (Me.columnReportID) Is Nothing) Then
                 columnReportID.DataSourceColumnID = New Guid("7d217a03-9acb-4d40-b446-a96236a84d79")
-                columnReportID.ColumnType = ColumnType.DbColumn
+                columnReportID.ColumnType = ColumnType.DBColumn
                 columnReportID.DBIsRequired = False
             End If
             Me.columnReportSourceID = CType(MyBase.Columns("ReportSourceID"), FENSALIXDataColumn)
             If (Not (Me.columnReportSourceID) Is Nothing) Then
                 columnReportSourceID.DataSourceColumnID = New Guid("ef2df31f-660d-47b9-8352-61ca8c3df224")
-                columnReportSourceID.ColumnType = ColumnType.DbColumn
+                columnReportSourceID.ColumnType = ColumnType.DBColumn
                 columnReportSourceID.DBIsRequired = True
             End If
             Me.columnWidgetID = CType(MyBase.Columns("WidgetID"), FENSALIXDataColumn)
             If (Not (Me.columnWidgetID) Is Nothing) Then
                 columnWidgetID.DataSourceColumnID = New Guid("217e5a35-0aa6-4e2b-bd98-b3fa760beb69")
-                columnWidgetID.ColumnType = ColumnType.DbColumn
+                columnWidgetID.ColumnType = ColumnType.DBColumn
                 columnWidgetID.DBIsRequired = True
             End If
         End If
@@ -267,60 +267,60 @@ Public Class baseFENSALIX_vDashboard_Widget_ReportDataTable
         Me.CanRemoveColumnsNotNeeded = True
         Me.columnAltLinkedReportDatabase = New FENSALIXDataColumn("AltLinkedReportDatabase", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("5fd81b54-8e20-47e7-b591-ed21294e2e49"))
         MyBase.Columns.Add(Me.columnAltLinkedReportDatabase)
-        Me.columnAltLinkedReportDatabase.ColumnType = ColumnType.DbColumn
+        Me.columnAltLinkedReportDatabase.ColumnType = ColumnType.DBColumn
         Me.columnAltLinkedReportDatabase.DBIsRequired = False
         ' The length is set after the column is added. The two linked database columns allow 128
         ' characters, and the report path and server columns allow 255.
         Me.columnAltLinkedReportDatabase.MaxLength = 128
         Me.columnAltReportSourceID = New FENSALIXDataColumn("AltReportSourceID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("55737fb1-294f-40b8-9304-1fe0cdebbda5"))
         MyBase.Columns.Add(Me.columnAltReportSourceID)
-        Me.columnAltReportSourceID.ColumnType = ColumnType.DbColumn
+        Me.columnAltReportSourceID.ColumnType = ColumnType.DBColumn
         Me.columnAltReportSourceID.DBIsRequired = False
         Me.columnAltSQLReportPath = New FENSALIXDataColumn("AltSQLReportPath", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("4ce81ca7-41af-43fc-8e6a-7ca48067fe66"))
         MyBase.Columns.Add(Me.columnAltSQLReportPath)
-        Me.columnAltSQLReportPath.ColumnType = ColumnType.DbColumn
+        Me.columnAltSQLReportPath.ColumnType = ColumnType.DBColumn
         Me.columnAltSQLReportPath.DBIsRequired = False
         Me.columnAltSQLReportPath.MaxLength = 255
         Me.columnAltSQLReportServer = New FENSALIXDataColumn("AltSQLReportServer", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("869d718c-2678-4512-9432-6cdcfcb9482d"))
         MyBase.Columns.Add(Me.columnAltSQLReportServer)
-        Me.columnAltSQLReportServer.ColumnType = ColumnType.DbColumn
+        Me.columnAltSQLReportServer.ColumnType = ColumnType.DBColumn
         Me.columnAltSQLReportServer.DBIsRequired = False
         Me.columnAltSQLReportServer.MaxLength = 255
         ' Criteria gets no MaxLength, unlike the other string columns.
         Me.columnCriteria = New FENSALIXDataColumn("Criteria", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("7cfc040c-e51a-436c-b8eb-be7d54875617"))
         MyBase.Columns.Add(Me.columnCriteria)
-        Me.columnCriteria.ColumnType = ColumnType.DbColumn
+        Me.columnCriteria.ColumnType = ColumnType.DBColumn
         Me.columnCriteria.DBIsRequired = False
         Me.columnDashboardAlternateReportID = New FENSALIXDataColumn("DashboardAlternateReportID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("c91c82df-b80f-4569-9905-d7a14bbdd0e8"))
         MyBase.Columns.Add(Me.columnDashboardAlternateReportID)
-        Me.columnDashboardAlternateReportID.ColumnType = ColumnType.DbColumn
+        Me.columnDashboardAlternateReportID.ColumnType = ColumnType.DBColumn
         Me.columnDashboardAlternateReportID.DBIsRequired = False
         Me.columnLinkedReportDatabase = New FENSALIXDataColumn("LinkedReportDatabase", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("d23dfef6-6510-4b94-a09a-52b8160c3cc5"))
         MyBase.Columns.Add(Me.columnLinkedReportDatabase)
-        Me.columnLinkedReportDatabase.ColumnType = ColumnType.DbColumn
+        Me.columnLinkedReportDatabase.ColumnType = ColumnType.DBColumn
         Me.columnLinkedReportDatabase.DBIsRequired = False
         Me.columnLinkedReportDatabase.MaxLength = 128
         Me.columnMaxScale = New FENSALIXDataColumn("MaxScale", GetType(Decimal), Nothing, System.Data.MappingType.Element, New Guid("c71657b1-bd49-44c8-8863-346f2b57df57"))
         MyBase.Columns.Add(Me.columnMaxScale)
-        Me.columnMaxScale.ColumnType = ColumnType.DbColumn
+        Me.columnMaxScale.ColumnType = ColumnType.DBColumn
         Me.columnMaxScale.DBIsRequired = False
         Me.columnMinScale = New FENSALIXDataColumn("MinScale", GetType(Decimal), Nothing, System.Data.MappingType.Element, New Guid("58b95131-2c9f-4e68-b9ee-ea3b618e957a"))
         MyBase.Columns.Add(Me.columnMinScale)
-        Me.columnMinScale.ColumnType = ColumnType.DbColumn
+        Me.columnMinScale.ColumnType = ColumnType.DBColumn
         Me.columnMinScale.DBIsRequired = False
         Me.columnReportID = New FENSALIXDataColumn("ReportID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("7d217a03-9acb-4d40-b446-a96236a84d79"))
         MyBase.Columns.Add(Me.columnReportID)
-        Me.columnReportID.ColumnType = ColumnType.DbColumn
+        Me.columnReportID.ColumnType = ColumnType.DBColumn
         Me.columnReportID.DBIsRequired = False
         Me.columnReportSourceID = New FENSALIXDataColumn("ReportSourceID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("ef2df31f-660d-47b9-8352-61ca8c3df224"))
         MyBase.Columns.Add(Me.columnReportSourceID)
-        Me.columnReportSourceID.ColumnType = ColumnType.DbColumn
+        Me.columnReportSourceID.ColumnType = ColumnType.DBColumn
         ' ReportSourceID and WidgetID are the only columns flagged required. The flag is kept on
         ' the column and is not enforced by the row property types.
         Me.columnReportSourceID.DBIsRequired = True
         Me.columnWidgetID = New FENSALIXDataColumn("WidgetID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("217e5a35-0aa6-4e2b-bd98-b3fa760beb69"))
         MyBase.Columns.Add(Me.columnWidgetID)
-        Me.columnWidgetID.ColumnType = ColumnType.DbColumn
+        Me.columnWidgetID.ColumnType = ColumnType.DBColumn
         Me.columnWidgetID.DBIsRequired = True
         ' Runs after every column is added. Each field already belongs to this table at this
         ' point, so InitVars only confirms the bindings here.

@@ -214,56 +214,56 @@ Public Class baseCCC_SystemSignatureDataTable
             Me.columnDefaultHTMLSignature = CType(Me.Columns("DefaultHTMLSignature"), CCCDataColumn)
             If Me.columnDefaultHTMLSignature IsNot Nothing Then
                 Me.columnDefaultHTMLSignature.DataSourceColumnID = New Guid("79c76716-2728-4d28-b69a-90c4da06943e")
-                Me.columnDefaultHTMLSignature.ColumnType = ColumnType.HTML
+                Me.columnDefaultHTMLSignature.ColumnType = ColumnType.DBColumn
                 Me.columnDefaultHTMLSignature.DBIsRequired = False
             End If
 
             Me.columnDefaultPlainTextSignature = CType(Me.Columns("DefaultPlainTextSignature"), CCCDataColumn)
             If Me.columnDefaultPlainTextSignature IsNot Nothing Then
                 Me.columnDefaultPlainTextSignature.DataSourceColumnID = New Guid("062c8396-d91d-408f-9dea-b58db75172db")
-                Me.columnDefaultPlainTextSignature.ColumnType = ColumnType.HTML
+                Me.columnDefaultPlainTextSignature.ColumnType = ColumnType.DBColumn
                 Me.columnDefaultPlainTextSignature.DBIsRequired = False
             End If
 
             Me.columnDefaultRTFSignature = CType(Me.Columns("DefaultRTFSignature"), CCCDataColumn)
             If Me.columnDefaultRTFSignature IsNot Nothing Then
                 Me.columnDefaultRTFSignature.DataSourceColumnID = New Guid("03bc7edb-316d-4528-9a85-31fd901530cc")
-                Me.columnDefaultRTFSignature.ColumnType = ColumnType.HTML
+                Me.columnDefaultRTFSignature.ColumnType = ColumnType.DBColumn
                 Me.columnDefaultRTFSignature.DBIsRequired = False
             End If
 
             Me.columnGlobalHTMLSignature = CType(Me.Columns("GlobalHTMLSignature"), CCCDataColumn)
             If Me.columnGlobalHTMLSignature IsNot Nothing Then
                 Me.columnGlobalHTMLSignature.DataSourceColumnID = New Guid("a29892f6-a0d1-40f3-aa82-dec1759c0121")
-                Me.columnGlobalHTMLSignature.ColumnType = ColumnType.HTML
+                Me.columnGlobalHTMLSignature.ColumnType = ColumnType.DBColumn
                 Me.columnGlobalHTMLSignature.DBIsRequired = False
             End If
 
             Me.columnGlobalPlainTextSignature = CType(Me.Columns("GlobalPlainTextSignature"), CCCDataColumn)
             If Me.columnGlobalPlainTextSignature IsNot Nothing Then
                 Me.columnGlobalPlainTextSignature.DataSourceColumnID = New Guid("de5160a2-7db8-4930-80f2-3bbf30eec317")
-                Me.columnGlobalPlainTextSignature.ColumnType = ColumnType.HTML
+                Me.columnGlobalPlainTextSignature.ColumnType = ColumnType.DBColumn
                 Me.columnGlobalPlainTextSignature.DBIsRequired = False
             End If
 
             Me.columnGlobalRTFSignature = CType(Me.Columns("GlobalRTFSignature"), CCCDataColumn)
             If Me.columnGlobalRTFSignature IsNot Nothing Then
                 Me.columnGlobalRTFSignature.DataSourceColumnID = New Guid("8dcbdd24-13bc-4a48-81ed-02acbdc71df9")
-                Me.columnGlobalRTFSignature.ColumnType = ColumnType.HTML
+                Me.columnGlobalRTFSignature.ColumnType = ColumnType.DBColumn
                 Me.columnGlobalRTFSignature.DBIsRequired = False
             End If
 
             Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), CCCDataColumn)
             If Me.columnLastModifiedDate IsNot Nothing Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("021614a4-5a4d-4b7a-8ce4-87438d414ef1")
-                Me.columnLastModifiedDate.ColumnType = ColumnType.HTML
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
 
             Me.columnSystemSignatureID = CType(Me.Columns("SystemSignatureID"), CCCDataColumn)
             If Me.columnSystemSignatureID IsNot Nothing Then
                 Me.columnSystemSignatureID.DataSourceColumnID = New Guid("425f62ae-d009-4574-b6f7-2c3894c45622")
-                Me.columnSystemSignatureID.ColumnType = ColumnType.HTML
+                Me.columnSystemSignatureID.ColumnType = ColumnType.DBColumn
                 Me.columnSystemSignatureID.DBIsRequired = True
             End If
 
@@ -276,42 +276,42 @@ Public Class baseCCC_SystemSignatureDataTable
 
         Me.columnDefaultHTMLSignature = New CCCDataColumn("DefaultHTMLSignature", GetType(String), Nothing, MappingType.Element, New Guid("79c76716-2728-4d28-b69a-90c4da06943e"))
         Me.Columns.Add(Me.columnDefaultHTMLSignature)
-        Me.columnDefaultHTMLSignature.ColumnType = ColumnType.HTML
+        Me.columnDefaultHTMLSignature.ColumnType = ColumnType.DBColumn
         Me.columnDefaultHTMLSignature.DBIsRequired = False
 
         Me.columnDefaultPlainTextSignature = New CCCDataColumn("DefaultPlainTextSignature", GetType(String), Nothing, MappingType.Element, New Guid("062c8396-d91d-408f-9dea-b58db75172db"))
         Me.Columns.Add(Me.columnDefaultPlainTextSignature)
-        Me.columnDefaultPlainTextSignature.ColumnType = ColumnType.HTML
+        Me.columnDefaultPlainTextSignature.ColumnType = ColumnType.DBColumn
         Me.columnDefaultPlainTextSignature.DBIsRequired = False
 
         Me.columnDefaultRTFSignature = New CCCDataColumn("DefaultRTFSignature", GetType(String), Nothing, MappingType.Element, New Guid("03bc7edb-316d-4528-9a85-31fd901530cc"))
         Me.Columns.Add(Me.columnDefaultRTFSignature)
-        Me.columnDefaultRTFSignature.ColumnType = ColumnType.HTML
+        Me.columnDefaultRTFSignature.ColumnType = ColumnType.DBColumn
         Me.columnDefaultRTFSignature.DBIsRequired = False
 
         Me.columnGlobalHTMLSignature = New CCCDataColumn("GlobalHTMLSignature", GetType(String), Nothing, MappingType.Element, New Guid("a29892f6-a0d1-40f3-aa82-dec1759c0121"))
         Me.Columns.Add(Me.columnGlobalHTMLSignature)
-        Me.columnGlobalHTMLSignature.ColumnType = ColumnType.HTML
+        Me.columnGlobalHTMLSignature.ColumnType = ColumnType.DBColumn
         Me.columnGlobalHTMLSignature.DBIsRequired = False
 
         Me.columnGlobalPlainTextSignature = New CCCDataColumn("GlobalPlainTextSignature", GetType(String), Nothing, MappingType.Element, New Guid("de5160a2-7db8-4930-80f2-3bbf30eec317"))
         Me.Columns.Add(Me.columnGlobalPlainTextSignature)
-        Me.columnGlobalPlainTextSignature.ColumnType = ColumnType.HTML
+        Me.columnGlobalPlainTextSignature.ColumnType = ColumnType.DBColumn
         Me.columnGlobalPlainTextSignature.DBIsRequired = False
 
         Me.columnGlobalRTFSignature = New CCCDataColumn("GlobalRTFSignature", GetType(String), Nothing, MappingType.Element, New Guid("8dcbdd24-13bc-4a48-81ed-02acbdc71df9"))
         Me.Columns.Add(Me.columnGlobalRTFSignature)
-        Me.columnGlobalRTFSignature.ColumnType = ColumnType.HTML
+        Me.columnGlobalRTFSignature.ColumnType = ColumnType.DBColumn
         Me.columnGlobalRTFSignature.DBIsRequired = False
 
         Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(Date), Nothing, MappingType.Element, New Guid("021614a4-5a4d-4b7a-8ce4-87438d414ef1"))
         Me.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = ColumnType.HTML
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
 
         Me.columnSystemSignatureID = New CCCDataColumn("SystemSignatureID", GetType(Guid), Nothing, MappingType.Element, New Guid("425f62ae-d009-4574-b6f7-2c3894c45622"))
         Me.Columns.Add(Me.columnSystemSignatureID)
-        Me.columnSystemSignatureID.ColumnType = ColumnType.HTML
+        Me.columnSystemSignatureID.ColumnType = ColumnType.DBColumn
         Me.columnSystemSignatureID.DBIsRequired = True
         ' Together with the UniqueConstraint flagged as primary key, this makes SystemSignatureID
         ' the table's key. Adding a second row with the same id throws ConstraintException.

@@ -262,7 +262,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
                     ' InitClass. The two places set DataSourceColumnID independently and
                     ' nothing checks that they agree.
                     .DataSourceColumnID = New System.Guid("2723d9e6-15e7-4730-8ceb-8f995b461950")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = True
                 End With
             End If
@@ -270,7 +270,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADChannelObjectWebLink IsNot Nothing) Then
                 With columnAzureADChannelObjectWebLink
                     .DataSourceColumnID = New System.Guid("226b1849-8400-4ac0-a1a3-f5af03e92b91")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -278,7 +278,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADObjectTypeID IsNot Nothing) Then
                 With columnAzureADObjectTypeID
                     .DataSourceColumnID = New System.Guid("61601f83-9f0f-438b-8cf0-54947c15f6ff")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = True
                 End With
             End If
@@ -286,7 +286,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADProcessingStatus IsNot Nothing) Then
                 With columnAzureADProcessingStatus
                     .DataSourceColumnID = New System.Guid("19b2697f-9226-4d88-8040-2a1d0c49c989")
-                    .ColumnType = ColumnType.DomainValueColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -294,7 +294,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADProcessingStatusID IsNot Nothing) Then
                 With columnAzureADProcessingStatusID
                     .DataSourceColumnID = New System.Guid("8d56d114-5f12-4e8a-b11e-507330a89335")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = True
                 End With
             End If
@@ -302,7 +302,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADSendingStatus IsNot Nothing) Then
                 With columnAzureADSendingStatus
                     .DataSourceColumnID = New System.Guid("1aa14806-2cc1-4d5b-b4f8-f2d5b97cbb0b")
-                    .ColumnType = ColumnType.DomainValueColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -310,7 +310,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADSendingStatusID IsNot Nothing) Then
                 With columnAzureADSendingStatusID
                     .DataSourceColumnID = New System.Guid("434cee3e-7c17-423c-b63f-e4ec69297b36")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = True
                 End With
             End If
@@ -318,7 +318,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADTeamsID IsNot Nothing) Then
                 With columnAzureADTeamsID
                     .DataSourceColumnID = New System.Guid("1f85aa8c-23aa-4977-aa3c-d289b493cf26")
-                    .ColumnType = ColumnType.ParentPKColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -326,7 +326,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnAzureADTeamsObjectID IsNot Nothing) Then
                 With columnAzureADTeamsObjectID
                     .DataSourceColumnID = New System.Guid("3a469c19-cc51-4584-84bd-e9568337820c")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = True
                 End With
             End If
@@ -334,7 +334,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnChannelObjectName IsNot Nothing) Then
                 With columnChannelObjectName
                     .DataSourceColumnID = New System.Guid("80f53d28-3eb3-41f2-b20e-4f7e984ae116")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -342,7 +342,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnCreatedBy IsNot Nothing) Then
                 With columnCreatedBy
                     .DataSourceColumnID = New System.Guid("989550ce-9544-4cc6-a9e4-688b01b000e0")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -350,7 +350,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnCreatedDate IsNot Nothing) Then
                 With columnCreatedDate
                     .DataSourceColumnID = New System.Guid("d377cc33-88b2-46a4-baa0-a0a25e7bc7cd")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -358,7 +358,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnDeletedOn IsNot Nothing) Then
                 With columnDeletedOn
                     .DataSourceColumnID = New System.Guid("73da0d0e-9fdf-4e6f-ad40-38060f0fc69b")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -366,7 +366,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnErrorMessage IsNot Nothing) Then
                 With columnErrorMessage
                     .DataSourceColumnID = New System.Guid("af26f6a5-a90e-4395-8066-0450c4513dbf")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -374,7 +374,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnExternalAzureADChannelObjectID IsNot Nothing) Then
                 With columnExternalAzureADChannelObjectID
                     .DataSourceColumnID = New System.Guid("dc297a2b-21db-4637-8179-59e29b40594e")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -382,7 +382,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnExternalAzureADTeamsID IsNot Nothing) Then
                 With columnExternalAzureADTeamsID
                     .DataSourceColumnID = New System.Guid("64fb2cf4-5b64-431b-a7ec-71f3480cfaaa")
-                    .ColumnType = ColumnType.DomainValueColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -390,7 +390,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnExternalAzureADTeamsObjectID IsNot Nothing) Then
                 With columnExternalAzureADTeamsObjectID
                     .DataSourceColumnID = New System.Guid("e196853c-1109-46a0-979a-e6de2a66b63a")
-                    .ColumnType = ColumnType.ParentPKColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -398,7 +398,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnLastModifiedBy IsNot Nothing) Then
                 With columnLastModifiedBy
                     .DataSourceColumnID = New System.Guid("b28eeff1-6ecc-4f39-bf17-0db26e5781d8")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -406,7 +406,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnLastModifiedDate IsNot Nothing) Then
                 With columnLastModifiedDate
                     .DataSourceColumnID = New System.Guid("55f3376f-8557-42bb-856e-16c2078b0b6b")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -414,7 +414,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnObjectRowPrimaryKeyValue IsNot Nothing) Then
                 With columnObjectRowPrimaryKeyValue
                     .DataSourceColumnID = New System.Guid("1c813fc0-780c-4817-a330-2fc0a6e44da7")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = True
                 End With
             End If
@@ -422,7 +422,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnSentDate IsNot Nothing) Then
                 With columnSentDate
                     .DataSourceColumnID = New System.Guid("bb034426-daa2-4cd3-9dff-e529ddc4276e")
-                    .ColumnType = ColumnType.LiteralColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -430,7 +430,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             If (columnTeamsObjectName IsNot Nothing) Then
                 With columnTeamsObjectName
                     .DataSourceColumnID = New System.Guid("af45bbe7-0921-48e2-936d-b2a976ccfd0f")
-                    .ColumnType = ColumnType.ParentPKColumn
+                    .ColumnType = ColumnType.DBColumn
                     .DBIsRequired = False
                 End With
             End If
@@ -446,7 +446,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
         If (Me.columnAzureADChannelObjectID Is Nothing) Then
             Me.columnAzureADChannelObjectID = New CCCDataColumn("AzureADChannelObjectID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("2723d9e6-15e7-4730-8ceb-8f995b461950"))
             Columns.Add(Me.columnAzureADChannelObjectID)
-            columnAzureADChannelObjectID.ColumnType = ColumnType.LiteralColumn
+            columnAzureADChannelObjectID.ColumnType = ColumnType.DBColumn
             columnAzureADChannelObjectID.DBIsRequired = True
             ' Only the key column disallows nulls here. The other columns flagged DBIsRequired
             ' (object type, both status IDs, AzureADTeamsObjectID and
@@ -458,7 +458,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
         If (Me.columnAzureADChannelObjectWebLink Is Nothing) Then
             Me.columnAzureADChannelObjectWebLink = New CCCDataColumn("AzureADChannelObjectWebLink", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("226b1849-8400-4ac0-a1a3-f5af03e92b91"))
             Columns.Add(Me.columnAzureADChannelObjectWebLink)
-            columnAzureADChannelObjectWebLink.ColumnType = ColumnType.LiteralColumn
+            columnAzureADChannelObjectWebLink.ColumnType = ColumnType.DBColumn
             columnAzureADChannelObjectWebLink.DBIsRequired = False
             ' A string longer than MaxLength is rejected on assignment, so a 500-character
             ' link is accepted and a 501-character one throws. The limit is set only when the
@@ -471,14 +471,14 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             ' exception, and the row keeps its old value.
             Me.columnAzureADObjectTypeID = New CCCDataColumn("AzureADObjectTypeID", GetType(System.Byte), Nothing, System.Data.MappingType.Element, New System.Guid("61601f83-9f0f-438b-8cf0-54947c15f6ff"))
             Columns.Add(Me.columnAzureADObjectTypeID)
-            columnAzureADObjectTypeID.ColumnType = ColumnType.LiteralColumn
+            columnAzureADObjectTypeID.ColumnType = ColumnType.DBColumn
             columnAzureADObjectTypeID.DBIsRequired = True
         End If
         Me.columnAzureADProcessingStatus = FindColumn("AzureADProcessingStatus", False)
         If (Me.columnAzureADProcessingStatus Is Nothing) Then
             Me.columnAzureADProcessingStatus = New CCCDataColumn("AzureADProcessingStatus", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("19b2697f-9226-4d88-8040-2a1d0c49c989"))
             Columns.Add(Me.columnAzureADProcessingStatus)
-            columnAzureADProcessingStatus.ColumnType = ColumnType.DomainValueColumn
+            columnAzureADProcessingStatus.ColumnType = ColumnType.DBColumn
             columnAzureADProcessingStatus.DBIsRequired = False
             ' Status text is capped at 50 characters. Unlike the Byte ID beside it, it is an
             ' optional domain-value column.
@@ -491,14 +491,14 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             ' the narrower range; for example, 300 fits there but not here.
             Me.columnAzureADProcessingStatusID = New CCCDataColumn("AzureADProcessingStatusID", GetType(System.Byte), Nothing, System.Data.MappingType.Element, New System.Guid("8d56d114-5f12-4e8a-b11e-507330a89335"))
             Columns.Add(Me.columnAzureADProcessingStatusID)
-            columnAzureADProcessingStatusID.ColumnType = ColumnType.LiteralColumn
+            columnAzureADProcessingStatusID.ColumnType = ColumnType.DBColumn
             columnAzureADProcessingStatusID.DBIsRequired = True
         End If
         Me.columnAzureADSendingStatus = FindColumn("AzureADSendingStatus", False)
         If (Me.columnAzureADSendingStatus Is Nothing) Then
             Me.columnAzureADSendingStatus = New CCCDataColumn("AzureADSendingStatus", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("1aa14806-2cc1-4d5b-b4f8-f2d5b97cbb0b"))
             Columns.Add(Me.columnAzureADSendingStatus)
-            columnAzureADSendingStatus.ColumnType = ColumnType.DomainValueColumn
+            columnAzureADSendingStatus.ColumnType = ColumnType.DBColumn
             columnAzureADSendingStatus.DBIsRequired = False
             columnAzureADSendingStatus.MaxLength = 50
         End If
@@ -508,7 +508,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             ' two ID columns take values of different widths.
             Me.columnAzureADSendingStatusID = New CCCDataColumn("AzureADSendingStatusID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("434cee3e-7c17-423c-b63f-e4ec69297b36"))
             Columns.Add(Me.columnAzureADSendingStatusID)
-            columnAzureADSendingStatusID.ColumnType = ColumnType.LiteralColumn
+            columnAzureADSendingStatusID.ColumnType = ColumnType.DBColumn
             columnAzureADSendingStatusID.DBIsRequired = True
         End If
         Me.columnAzureADTeamsID = FindColumn("AzureADTeamsID", False)
@@ -518,14 +518,14 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             ' other two are strings.
             Me.columnAzureADTeamsID = New CCCDataColumn("AzureADTeamsID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("1f85aa8c-23aa-4977-aa3c-d289b493cf26"))
             Columns.Add(Me.columnAzureADTeamsID)
-            columnAzureADTeamsID.ColumnType = ColumnType.ParentPKColumn
+            columnAzureADTeamsID.ColumnType = ColumnType.DBColumn
             columnAzureADTeamsID.DBIsRequired = False
         End If
         Me.columnAzureADTeamsObjectID = FindColumn("AzureADTeamsObjectID", False)
         If (Me.columnAzureADTeamsObjectID Is Nothing) Then
             Me.columnAzureADTeamsObjectID = New CCCDataColumn("AzureADTeamsObjectID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("3a469c19-cc51-4584-84bd-e9568337820c"))
             Columns.Add(Me.columnAzureADTeamsObjectID)
-            columnAzureADTeamsObjectID.ColumnType = ColumnType.LiteralColumn
+            columnAzureADTeamsObjectID.ColumnType = ColumnType.DBColumn
             columnAzureADTeamsObjectID.DBIsRequired = True
         End If
         Me.columnChannelObjectName = FindColumn("ChannelObjectName", False)
@@ -534,14 +534,14 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             ' table accepts text of any length in them.
             Me.columnChannelObjectName = New CCCDataColumn("ChannelObjectName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("80f53d28-3eb3-41f2-b20e-4f7e984ae116"))
             Columns.Add(Me.columnChannelObjectName)
-            columnChannelObjectName.ColumnType = ColumnType.LiteralColumn
+            columnChannelObjectName.ColumnType = ColumnType.DBColumn
             columnChannelObjectName.DBIsRequired = False
         End If
         Me.columnCreatedBy = FindColumn("CreatedBy", False)
         If (Me.columnCreatedBy Is Nothing) Then
             Me.columnCreatedBy = New CCCDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("989550ce-9544-4cc6-a9e4-688b01b000e0"))
             Columns.Add(Me.columnCreatedBy)
-            columnCreatedBy.ColumnType = ColumnType.LiteralColumn
+            columnCreatedBy.ColumnType = ColumnType.DBColumn
             columnCreatedBy.DBIsRequired = False
             ' CreatedBy and LastModifiedBy are both capped at 50 characters, and a longer user
             ' name is rejected on assignment.
@@ -551,28 +551,28 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
         If (Me.columnCreatedDate Is Nothing) Then
             Me.columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("d377cc33-88b2-46a4-baa0-a0a25e7bc7cd"))
             Columns.Add(Me.columnCreatedDate)
-            columnCreatedDate.ColumnType = ColumnType.LiteralColumn
+            columnCreatedDate.ColumnType = ColumnType.DBColumn
             columnCreatedDate.DBIsRequired = False
         End If
         Me.columnDeletedOn = FindColumn("DeletedOn", False)
         If (Me.columnDeletedOn Is Nothing) Then
             Me.columnDeletedOn = New CCCDataColumn("DeletedOn", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("73da0d0e-9fdf-4e6f-ad40-38060f0fc69b"))
             Columns.Add(Me.columnDeletedOn)
-            columnDeletedOn.ColumnType = ColumnType.LiteralColumn
+            columnDeletedOn.ColumnType = ColumnType.DBColumn
             columnDeletedOn.DBIsRequired = False
         End If
         Me.columnErrorMessage = FindColumn("ErrorMessage", False)
         If (Me.columnErrorMessage Is Nothing) Then
             Me.columnErrorMessage = New CCCDataColumn("ErrorMessage", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("af26f6a5-a90e-4395-8066-0450c4513dbf"))
             Columns.Add(Me.columnErrorMessage)
-            columnErrorMessage.ColumnType = ColumnType.LiteralColumn
+            columnErrorMessage.ColumnType = ColumnType.DBColumn
             columnErrorMessage.DBIsRequired = False
         End If
         Me.columnExternalAzureADChannelObjectID = FindColumn("ExternalAzureADChannelObjectID", False)
         If (Me.columnExternalAzureADChannelObjectID Is Nothing) Then
             Me.columnExternalAzureADChannelObjectID = New CCCDataColumn("ExternalAzureADChannelObjectID", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("dc297a2b-21db-4637-8179-59e29b40594e"))
             Columns.Add(Me.columnExternalAzureADChannelObjectID)
-            columnExternalAzureADChannelObjectID.ColumnType = ColumnType.LiteralColumn
+            columnExternalAzureADChannelObjectID.ColumnType = ColumnType.DBColumn
             columnExternalAzureADChannelObjectID.DBIsRequired = False
             ' The external channel ID is capped at 255 characters, the same limit as
             ' ExternalAzureADTeamsObjectID.
@@ -582,7 +582,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
         If (Me.columnExternalAzureADTeamsID Is Nothing) Then
             Me.columnExternalAzureADTeamsID = New CCCDataColumn("ExternalAzureADTeamsID", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("64fb2cf4-5b64-431b-a7ec-71f3480cfaaa"))
             Columns.Add(Me.columnExternalAzureADTeamsID)
-            columnExternalAzureADTeamsID.ColumnType = ColumnType.DomainValueColumn
+            columnExternalAzureADTeamsID.ColumnType = ColumnType.DBColumn
             columnExternalAzureADTeamsID.DBIsRequired = False
             ' This domain-value column allows up to 4000 characters, far more than the other
             ' external IDs at 255.
@@ -592,7 +592,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
         If (Me.columnExternalAzureADTeamsObjectID Is Nothing) Then
             Me.columnExternalAzureADTeamsObjectID = New CCCDataColumn("ExternalAzureADTeamsObjectID", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("e196853c-1109-46a0-979a-e6de2a66b63a"))
             Columns.Add(Me.columnExternalAzureADTeamsObjectID)
-            columnExternalAzureADTeamsObjectID.ColumnType = ColumnType.ParentPKColumn
+            columnExternalAzureADTeamsObjectID.ColumnType = ColumnType.DBColumn
             columnExternalAzureADTeamsObjectID.DBIsRequired = False
             columnExternalAzureADTeamsObjectID.MaxLength = 255
         End If
@@ -600,7 +600,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
         If (Me.columnLastModifiedBy Is Nothing) Then
             Me.columnLastModifiedBy = New CCCDataColumn("LastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("b28eeff1-6ecc-4f39-bf17-0db26e5781d8"))
             Columns.Add(Me.columnLastModifiedBy)
-            columnLastModifiedBy.ColumnType = ColumnType.LiteralColumn
+            columnLastModifiedBy.ColumnType = ColumnType.DBColumn
             columnLastModifiedBy.DBIsRequired = False
             columnLastModifiedBy.MaxLength = 50
         End If
@@ -608,7 +608,7 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
         If (Me.columnLastModifiedDate Is Nothing) Then
             Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("55f3376f-8557-42bb-856e-16c2078b0b6b"))
             Columns.Add(Me.columnLastModifiedDate)
-            columnLastModifiedDate.ColumnType = ColumnType.LiteralColumn
+            columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             columnLastModifiedDate.DBIsRequired = False
         End If
         Me.columnObjectRowPrimaryKeyValue = FindColumn("ObjectRowPrimaryKeyValue", False)
@@ -617,21 +617,21 @@ Public Class baseCCC_AzureADChannel_ObjectDataTable
             ' AzureADChannelObjectID is, so ObjectRowPrimaryKeyValue may repeat across rows.
             Me.columnObjectRowPrimaryKeyValue = New CCCDataColumn("ObjectRowPrimaryKeyValue", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("1c813fc0-780c-4817-a330-2fc0a6e44da7"))
             Columns.Add(Me.columnObjectRowPrimaryKeyValue)
-            columnObjectRowPrimaryKeyValue.ColumnType = ColumnType.LiteralColumn
+            columnObjectRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
             columnObjectRowPrimaryKeyValue.DBIsRequired = True
         End If
         Me.columnSentDate = FindColumn("SentDate", False)
         If (Me.columnSentDate Is Nothing) Then
             Me.columnSentDate = New CCCDataColumn("SentDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("bb034426-daa2-4cd3-9dff-e529ddc4276e"))
             Columns.Add(Me.columnSentDate)
-            columnSentDate.ColumnType = ColumnType.LiteralColumn
+            columnSentDate.ColumnType = ColumnType.DBColumn
             columnSentDate.DBIsRequired = False
         End If
         Me.columnTeamsObjectName = FindColumn("TeamsObjectName", False)
         If (Me.columnTeamsObjectName Is Nothing) Then
             Me.columnTeamsObjectName = New CCCDataColumn("TeamsObjectName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("af45bbe7-0921-48e2-936d-b2a976ccfd0f"))
             Columns.Add(Me.columnTeamsObjectName)
-            columnTeamsObjectName.ColumnType = ColumnType.ParentPKColumn
+            columnTeamsObjectName.ColumnType = ColumnType.DBColumn
             columnTeamsObjectName.DBIsRequired = False
         End If
 

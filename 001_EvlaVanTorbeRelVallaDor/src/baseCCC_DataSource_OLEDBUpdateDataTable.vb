@@ -122,7 +122,7 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
             With columnDataSourceCaption
                 ' These Guids must agree with the ones passed in InitClass.
                 .DataSourceColumnID = New System.Guid("52b89bde-7fb0-4f1a-95e5-9e98196a99b4")
-                .ColumnType = ColumnType.Lookup
+                .ColumnType = ColumnType.DBColumn
                 .DBIsRequired = False
             End With
         End If
@@ -131,7 +131,7 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
         If (columnDataSourceID IsNot Nothing) Then
             With columnDataSourceID
                 .DataSourceColumnID = New System.Guid("89593f10-5c5c-4072-8018-c7041dca23bc")
-                .ColumnType = ColumnType.Data
+                .ColumnType = ColumnType.DBColumn
                 .DBIsRequired = True
             End With
         End If
@@ -140,7 +140,7 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
         If (columnLogicalDatabaseName IsNot Nothing) Then
             With columnLogicalDatabaseName
                 .DataSourceColumnID = New System.Guid("c0aca490-0a24-41f7-82fc-f2ffa19585a2")
-                .ColumnType = ColumnType.Data
+                .ColumnType = ColumnType.DBColumn
                 .DBIsRequired = True
             End With
         End If
@@ -149,7 +149,7 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
         If (columnOLEDBFileLastUpdatedUTC IsNot Nothing) Then
             With columnOLEDBFileLastUpdatedUTC
                 .DataSourceColumnID = New System.Guid("31cbf781-83b4-4ece-b9cf-a79db4efe492")
-                .ColumnType = ColumnType.Data
+                .ColumnType = ColumnType.DBColumn
                 .DBIsRequired = False
             End With
         End If
@@ -158,7 +158,7 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
         If (columnOLEDBPhysicalTableName IsNot Nothing) Then
             With columnOLEDBPhysicalTableName
                 .DataSourceColumnID = New System.Guid("7156f659-85ac-42b3-b7e7-b74530ef15af")
-                .ColumnType = ColumnType.Data
+                .ColumnType = ColumnType.DBColumn
                 .DBIsRequired = True
             End With
         End If
@@ -174,33 +174,33 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
 
         columnDataSourceCaption = New CCCDataColumn("DataSourceCaption", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("52b89bde-7fb0-4f1a-95e5-9e98196a99b4"))
         MyBase.Columns.Add(columnDataSourceCaption)
-        columnDataSourceCaption.ColumnType = ColumnType.Lookup
+        columnDataSourceCaption.ColumnType = ColumnType.DBColumn
         columnDataSourceCaption.DBIsRequired = False
         columnDataSourceCaption.MaxLength = 128
 
         columnDataSourceID = New CCCDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("89593f10-5c5c-4072-8018-c7041dca23bc"))
         MyBase.Columns.Add(columnDataSourceID)
-        columnDataSourceID.ColumnType = ColumnType.Data
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = True
         ' Key columns reject null in memory as well as being required in the database.
         columnDataSourceID.AllowDBNull = False
 
         columnLogicalDatabaseName = New CCCDataColumn("LogicalDatabaseName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("c0aca490-0a24-41f7-82fc-f2ffa19585a2"))
         MyBase.Columns.Add(columnLogicalDatabaseName)
-        columnLogicalDatabaseName.ColumnType = ColumnType.Data
+        columnLogicalDatabaseName.ColumnType = ColumnType.DBColumn
         columnLogicalDatabaseName.DBIsRequired = True
         columnLogicalDatabaseName.MaxLength = 128
         columnLogicalDatabaseName.AllowDBNull = False
 
         columnOLEDBFileLastUpdatedUTC = New CCCDataColumn("OLEDBFileLastUpdatedUTC", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("31cbf781-83b4-4ece-b9cf-a79db4efe492"))
         MyBase.Columns.Add(columnOLEDBFileLastUpdatedUTC)
-        columnOLEDBFileLastUpdatedUTC.ColumnType = ColumnType.Data
+        columnOLEDBFileLastUpdatedUTC.ColumnType = ColumnType.DBColumn
         ' Null is allowed because it marks a source that is not file-based.
         columnOLEDBFileLastUpdatedUTC.DBIsRequired = False
 
         columnOLEDBPhysicalTableName = New CCCDataColumn("OLEDBPhysicalTableName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("7156f659-85ac-42b3-b7e7-b74530ef15af"))
         MyBase.Columns.Add(columnOLEDBPhysicalTableName)
-        columnOLEDBPhysicalTableName.ColumnType = ColumnType.Data
+        columnOLEDBPhysicalTableName.ColumnType = ColumnType.DBColumn
         columnOLEDBPhysicalTableName.DBIsRequired = True
         columnOLEDBPhysicalTableName.MaxLength = 255
 #End Region 'DataSourceColumns

@@ -439,7 +439,7 @@ Public Class baseCCC_DataViewDataTable
         ' differently from a newly built one. MaxLength and AllowDBNull are not set here, so a
         ' rebound column keeps whatever values it already has.
         columnAppliesTo.DataSourceColumnID = New System.Guid("21f89f94-963b-4203-8d0e-72f3bf86785b")
-        columnAppliesTo.ColumnType = ColumnType.Bit
+        columnAppliesTo.ColumnType = ColumnType.DBColumn
         columnAppliesTo.DBIsRequired = false
       End If
       ' The remaining columns have no Table check of their own. Once AppliesTo has moved, every
@@ -448,247 +448,247 @@ Public Class baseCCC_DataViewDataTable
       Me.columnCreatedBy = CType(MyBase.Columns("CreatedBy"), CCCDataColumn)
       If (Me.columnCreatedBy IsNot Nothing) Then
         columnCreatedBy.DataSourceColumnID = New System.Guid("75dd4b83-2ff7-4bff-ac4c-8cd590c9a293")
-        columnCreatedBy.ColumnType = ColumnType.Text
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = false
       End If
       Me.columnCreatedDate = CType(MyBase.Columns("CreatedDate"), CCCDataColumn)
       If (Me.columnCreatedDate IsNot Nothing) Then
         columnCreatedDate.DataSourceColumnID = New System.Guid("9a45b67f-a603-4d05-91ef-6490e2eac113")
-        columnCreatedDate.ColumnType = ColumnType.Text
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = false
       End If
       Me.columnCustomFilterDescription = CType(MyBase.Columns("CustomFilterDescription"), CCCDataColumn)
       If (Me.columnCustomFilterDescription IsNot Nothing) Then
         columnCustomFilterDescription.DataSourceColumnID = New System.Guid("087db78a-2e7d-45a8-b204-601bf57c1871")
-        columnCustomFilterDescription.ColumnType = ColumnType.Text
+        columnCustomFilterDescription.ColumnType = ColumnType.DBColumn
         columnCustomFilterDescription.DBIsRequired = false
       End If
       Me.columnDataSourceCaption = CType(MyBase.Columns("DataSourceCaption"), CCCDataColumn)
       If (Me.columnDataSourceCaption IsNot Nothing) Then
         columnDataSourceCaption.DataSourceColumnID = New System.Guid("8a05d1c2-a592-4a7e-a735-e6bad370d44e")
-        columnDataSourceCaption.ColumnType = ColumnType.Message
+        columnDataSourceCaption.ColumnType = ColumnType.DBColumn
         columnDataSourceCaption.DBIsRequired = false
       End If
       Me.columnDataSourceID = CType(MyBase.Columns("DataSourceID"), CCCDataColumn)
       If (Me.columnDataSourceID IsNot Nothing) Then
         columnDataSourceID.DataSourceColumnID = New System.Guid("18fea1fc-5dc0-4137-8c31-e908cedfdd81")
-        columnDataSourceID.ColumnType = ColumnType.Text
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = true
       End If
       Me.columnDataViewID = CType(MyBase.Columns("DataViewID"), CCCDataColumn)
       If (Me.columnDataViewID IsNot Nothing) Then
         columnDataViewID.DataSourceColumnID = New System.Guid("6a404cbc-fc3b-48c0-b3ef-0fdb2a75c140")
-        columnDataViewID.ColumnType = ColumnType.Text
+        columnDataViewID.ColumnType = ColumnType.DBColumn
         columnDataViewID.DBIsRequired = true
       End If
       Me.columnDataViewInfo = CType(MyBase.Columns("DataViewInfo"), CCCDataColumn)
       If (Me.columnDataViewInfo IsNot Nothing) Then
         columnDataViewInfo.DataSourceColumnID = New System.Guid("07d0c58c-8a62-49bb-8737-cc4accbd29c4")
-        columnDataViewInfo.ColumnType = ColumnType.Text
+        columnDataViewInfo.ColumnType = ColumnType.DBColumn
         columnDataViewInfo.DBIsRequired = false
       End If
       Me.columnDataViewName = CType(MyBase.Columns("DataViewName"), CCCDataColumn)
       If (Me.columnDataViewName IsNot Nothing) Then
         columnDataViewName.DataSourceColumnID = New System.Guid("95b5e111-94b3-498a-8683-c100436b5d35")
-        columnDataViewName.ColumnType = ColumnType.Text
+        columnDataViewName.ColumnType = ColumnType.DBColumn
         columnDataViewName.DBIsRequired = true
       End If
       Me.columnFieldLayoutID = CType(MyBase.Columns("FieldLayoutID"), CCCDataColumn)
       If (Me.columnFieldLayoutID IsNot Nothing) Then
         columnFieldLayoutID.DataSourceColumnID = New System.Guid("fa05555e-2147-45b5-a483-0b430fe40f86")
-        columnFieldLayoutID.ColumnType = ColumnType.Text
+        columnFieldLayoutID.ColumnType = ColumnType.DBColumn
         columnFieldLayoutID.DBIsRequired = false
       End If
       Me.columnFrozenColumns = CType(MyBase.Columns("FrozenColumns"), CCCDataColumn)
       If (Me.columnFrozenColumns IsNot Nothing) Then
         columnFrozenColumns.DataSourceColumnID = New System.Guid("18c8f082-7137-4532-b743-7aac64a05a54")
-        columnFrozenColumns.ColumnType = ColumnType.Text
+        columnFrozenColumns.ColumnType = ColumnType.DBColumn
         columnFrozenColumns.DBIsRequired = false
       End If
       Me.columnIncludesColumns = CType(MyBase.Columns("IncludesColumns"), CCCDataColumn)
       If (Me.columnIncludesColumns IsNot Nothing) Then
         columnIncludesColumns.DataSourceColumnID = New System.Guid("a3217531-5b25-43e6-9934-ad17a350d18a")
-        columnIncludesColumns.ColumnType = ColumnType.Text
+        columnIncludesColumns.ColumnType = ColumnType.DBColumn
         columnIncludesColumns.DBIsRequired = true
       End If
       Me.columnIncludesConditionalFormatting = CType(MyBase.Columns("IncludesConditionalFormatting"), CCCDataColumn)
       If (Me.columnIncludesConditionalFormatting IsNot Nothing) Then
         columnIncludesConditionalFormatting.DataSourceColumnID = New System.Guid("d3fc52d3-7449-4983-a829-abecebaba786")
-        columnIncludesConditionalFormatting.ColumnType = ColumnType.Text
+        columnIncludesConditionalFormatting.ColumnType = ColumnType.DBColumn
         columnIncludesConditionalFormatting.DBIsRequired = true
       End If
       Me.columnIncludesCriteria = CType(MyBase.Columns("IncludesCriteria"), CCCDataColumn)
       If (Me.columnIncludesCriteria IsNot Nothing) Then
         columnIncludesCriteria.DataSourceColumnID = New System.Guid("5ec3739e-bee2-45b4-93dd-73d6b0a30f7e")
-        columnIncludesCriteria.ColumnType = ColumnType.Text
+        columnIncludesCriteria.ColumnType = ColumnType.DBColumn
         columnIncludesCriteria.DBIsRequired = true
       End If
       Me.columnIncludesFilter = CType(MyBase.Columns("IncludesFilter"), CCCDataColumn)
       If (Me.columnIncludesFilter IsNot Nothing) Then
         columnIncludesFilter.DataSourceColumnID = New System.Guid("a59d3b71-7bee-4995-919f-6653ae52a905")
-        columnIncludesFilter.ColumnType = ColumnType.Text
+        columnIncludesFilter.ColumnType = ColumnType.DBColumn
         columnIncludesFilter.DBIsRequired = true
       End If
       Me.columnIncludesSortOrder = CType(MyBase.Columns("IncludesSortOrder"), CCCDataColumn)
       If (Me.columnIncludesSortOrder IsNot Nothing) Then
         columnIncludesSortOrder.DataSourceColumnID = New System.Guid("579db829-649b-4084-aa34-5fcf51cd52fe")
-        columnIncludesSortOrder.ColumnType = ColumnType.Text
+        columnIncludesSortOrder.ColumnType = ColumnType.DBColumn
         columnIncludesSortOrder.DBIsRequired = true
       End If
       Me.columnIsAvailableInViewPicker = CType(MyBase.Columns("IsAvailableInViewPicker"), CCCDataColumn)
       If (Me.columnIsAvailableInViewPicker IsNot Nothing) Then
         columnIsAvailableInViewPicker.DataSourceColumnID = New System.Guid("4ebf1832-2183-40d4-9c96-fd46fe512567")
-        columnIsAvailableInViewPicker.ColumnType = ColumnType.Text
+        columnIsAvailableInViewPicker.ColumnType = ColumnType.DBColumn
         columnIsAvailableInViewPicker.DBIsRequired = true
       End If
       Me.columnIsDefaultView = CType(MyBase.Columns("IsDefaultView"), CCCDataColumn)
       If (Me.columnIsDefaultView IsNot Nothing) Then
         columnIsDefaultView.DataSourceColumnID = New System.Guid("b28d6f8a-2e85-440c-81df-56f4e1732da3")
-        columnIsDefaultView.ColumnType = ColumnType.Bit
+        columnIsDefaultView.ColumnType = ColumnType.DBColumn
         columnIsDefaultView.DBIsRequired = false
       End If
       Me.columnIsFilterFixed = CType(MyBase.Columns("IsFilterFixed"), CCCDataColumn)
       If (Me.columnIsFilterFixed IsNot Nothing) Then
         columnIsFilterFixed.DataSourceColumnID = New System.Guid("13635f1c-5f45-4313-8e34-3d207eb9d815")
-        columnIsFilterFixed.ColumnType = ColumnType.Text
+        columnIsFilterFixed.ColumnType = ColumnType.DBColumn
         columnIsFilterFixed.DBIsRequired = true
       End If
       Me.columnIsFixed = CType(MyBase.Columns("IsFixed"), CCCDataColumn)
       If (Me.columnIsFixed IsNot Nothing) Then
         columnIsFixed.DataSourceColumnID = New System.Guid("89ee7000-e751-45b7-b79e-76c8da694d93")
-        columnIsFixed.ColumnType = ColumnType.Text
+        columnIsFixed.ColumnType = ColumnType.DBColumn
         columnIsFixed.DBIsRequired = true
       End If
       Me.columnIsFixedDefaultView = CType(MyBase.Columns("IsFixedDefaultView"), CCCDataColumn)
       If (Me.columnIsFixedDefaultView IsNot Nothing) Then
         columnIsFixedDefaultView.DataSourceColumnID = New System.Guid("ec3d1c81-287c-4d8d-b1ae-21fa3314e71d")
-        columnIsFixedDefaultView.ColumnType = ColumnType.Bit
+        columnIsFixedDefaultView.ColumnType = ColumnType.DBColumn
         columnIsFixedDefaultView.DBIsRequired = false
       End If
       Me.columnIsMyDefaultView = CType(MyBase.Columns("IsMyDefaultView"), CCCDataColumn)
       If (Me.columnIsMyDefaultView IsNot Nothing) Then
         columnIsMyDefaultView.DataSourceColumnID = New System.Guid("2a6057c7-4fcb-43cd-bea0-f50c957ec54c")
-        columnIsMyDefaultView.ColumnType = ColumnType.Bit
+        columnIsMyDefaultView.ColumnType = ColumnType.DBColumn
         columnIsMyDefaultView.DBIsRequired = false
       End If
       Me.columnIsSavedView = CType(MyBase.Columns("IsSavedView"), CCCDataColumn)
       If (Me.columnIsSavedView IsNot Nothing) Then
         columnIsSavedView.DataSourceColumnID = New System.Guid("8764b1ee-a40e-4964-a65e-375c0775c53c")
-        columnIsSavedView.ColumnType = ColumnType.Text
+        columnIsSavedView.ColumnType = ColumnType.DBColumn
         columnIsSavedView.DBIsRequired = true
       End If
       Me.columnIsSharedDefaultView = CType(MyBase.Columns("IsSharedDefaultView"), CCCDataColumn)
       If (Me.columnIsSharedDefaultView IsNot Nothing) Then
         columnIsSharedDefaultView.DataSourceColumnID = New System.Guid("9ad78855-d6da-498f-ad3b-9d769f198450")
-        columnIsSharedDefaultView.ColumnType = ColumnType.Bit
+        columnIsSharedDefaultView.ColumnType = ColumnType.DBColumn
         columnIsSharedDefaultView.DBIsRequired = false
       End If
       Me.columnIsSharedView = CType(MyBase.Columns("IsSharedView"), CCCDataColumn)
       If (Me.columnIsSharedView IsNot Nothing) Then
         columnIsSharedView.DataSourceColumnID = New System.Guid("b9a9064b-52b1-4188-b0f3-0062a2e2ad8f")
-        columnIsSharedView.ColumnType = ColumnType.Bit
+        columnIsSharedView.ColumnType = ColumnType.DBColumn
         columnIsSharedView.DBIsRequired = false
       End If
       Me.columnIsSystemView = CType(MyBase.Columns("IsSystemView"), CCCDataColumn)
       If (Me.columnIsSystemView IsNot Nothing) Then
         columnIsSystemView.DataSourceColumnID = New System.Guid("e36a44b5-80cc-4d37-b85a-87821873bad2")
-        columnIsSystemView.ColumnType = ColumnType.Text
+        columnIsSystemView.ColumnType = ColumnType.DBColumn
         columnIsSystemView.DBIsRequired = false
       End If
       Me.columnIsUserSpecificView = CType(MyBase.Columns("IsUserSpecificView"), CCCDataColumn)
       If (Me.columnIsUserSpecificView IsNot Nothing) Then
         columnIsUserSpecificView.DataSourceColumnID = New System.Guid("611298f0-718b-4411-b058-a480232d51e7")
-        columnIsUserSpecificView.ColumnType = ColumnType.Bit
+        columnIsUserSpecificView.ColumnType = ColumnType.DBColumn
         columnIsUserSpecificView.DBIsRequired = false
       End If
       Me.columnIsVisible = CType(MyBase.Columns("IsVisible"), CCCDataColumn)
       If (Me.columnIsVisible IsNot Nothing) Then
         columnIsVisible.DataSourceColumnID = New System.Guid("2431aa64-0799-40e8-b44b-ae2334f16375")
-        columnIsVisible.ColumnType = ColumnType.Text
+        columnIsVisible.ColumnType = ColumnType.DBColumn
         columnIsVisible.DBIsRequired = true
       End If
       Me.columnLastModifiedBy = CType(MyBase.Columns("LastModifiedBy"), CCCDataColumn)
       If (Me.columnLastModifiedBy IsNot Nothing) Then
         columnLastModifiedBy.DataSourceColumnID = New System.Guid("8298050e-3316-47e0-8620-c80c3f561f31")
-        columnLastModifiedBy.ColumnType = ColumnType.Text
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = false
       End If
       Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), CCCDataColumn)
       If (Me.columnLastModifiedDate IsNot Nothing) Then
         columnLastModifiedDate.DataSourceColumnID = New System.Guid("9b970755-d5d7-47aa-b89f-8ede1d0909ad")
-        columnLastModifiedDate.ColumnType = ColumnType.Text
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = false
       End If
       Me.columnLinkedDataSourceDataViewID = CType(MyBase.Columns("LinkedDataSourceDataViewID"), CCCDataColumn)
       If (Me.columnLinkedDataSourceDataViewID IsNot Nothing) Then
         columnLinkedDataSourceDataViewID.DataSourceColumnID = New System.Guid("6aed70cc-ed20-4dda-815c-9eac7d71da4b")
-        columnLinkedDataSourceDataViewID.ColumnType = ColumnType.Text
+        columnLinkedDataSourceDataViewID.ColumnType = ColumnType.DBColumn
         columnLinkedDataSourceDataViewID.DBIsRequired = false
       End If
       Me.columnReplaceOption = CType(MyBase.Columns("ReplaceOption"), CCCDataColumn)
       If (Me.columnReplaceOption IsNot Nothing) Then
         columnReplaceOption.DataSourceColumnID = New System.Guid("7225382d-ccb0-41a5-add5-488d7d3c88c6")
-        columnReplaceOption.ColumnType = ColumnType.Bit
+        columnReplaceOption.ColumnType = ColumnType.DBColumn
         columnReplaceOption.DBIsRequired = false
       End If
       Me.columnReportID = CType(MyBase.Columns("ReportID"), CCCDataColumn)
       If (Me.columnReportID IsNot Nothing) Then
         columnReportID.DataSourceColumnID = New System.Guid("1d0406de-4110-4352-9271-08dfe805298f")
-        columnReportID.ColumnType = ColumnType.Text
+        columnReportID.ColumnType = ColumnType.DBColumn
         columnReportID.DBIsRequired = false
       End If
       Me.columnShouldHideGroupedColumns = CType(MyBase.Columns("ShouldHideGroupedColumns"), CCCDataColumn)
       If (Me.columnShouldHideGroupedColumns IsNot Nothing) Then
         columnShouldHideGroupedColumns.DataSourceColumnID = New System.Guid("46639667-2c3b-4f82-91e9-88a38e0a1750")
-        columnShouldHideGroupedColumns.ColumnType = ColumnType.Text
+        columnShouldHideGroupedColumns.ColumnType = ColumnType.DBColumn
         columnShouldHideGroupedColumns.DBIsRequired = true
       End If
       Me.columnShouldSizeColumnstoFitGrid = CType(MyBase.Columns("ShouldSizeColumnstoFitGrid"), CCCDataColumn)
       If (Me.columnShouldSizeColumnstoFitGrid IsNot Nothing) Then
         columnShouldSizeColumnstoFitGrid.DataSourceColumnID = New System.Guid("7211c1a1-c30b-4353-bb10-56873c8866cc")
-        columnShouldSizeColumnstoFitGrid.ColumnType = ColumnType.Text
+        columnShouldSizeColumnstoFitGrid.ColumnType = ColumnType.DBColumn
         columnShouldSizeColumnstoFitGrid.DBIsRequired = true
       End If
       Me.columnShouldTurnOffSystemFormatting = CType(MyBase.Columns("ShouldTurnOffSystemFormatting"), CCCDataColumn)
       If (Me.columnShouldTurnOffSystemFormatting IsNot Nothing) Then
         columnShouldTurnOffSystemFormatting.DataSourceColumnID = New System.Guid("d9301825-2983-4760-9669-39fc663a7fa4")
-        columnShouldTurnOffSystemFormatting.ColumnType = ColumnType.Text
+        columnShouldTurnOffSystemFormatting.ColumnType = ColumnType.DBColumn
         columnShouldTurnOffSystemFormatting.DBIsRequired = true
       End If
       Me.columnSystemUserID = CType(MyBase.Columns("SystemUserID"), CCCDataColumn)
       If (Me.columnSystemUserID IsNot Nothing) Then
         columnSystemUserID.DataSourceColumnID = New System.Guid("97d704bb-92ac-4ae3-a6f4-a95ab7561c62")
-        columnSystemUserID.ColumnType = ColumnType.Text
+        columnSystemUserID.ColumnType = ColumnType.DBColumn
         columnSystemUserID.DBIsRequired = false
       End If
       Me.columnUserName = CType(MyBase.Columns("UserName"), CCCDataColumn)
       If (Me.columnUserName IsNot Nothing) Then
         columnUserName.DataSourceColumnID = New System.Guid("52a45f65-a3bc-4eb3-820c-59b02a700a9c")
-        columnUserName.ColumnType = ColumnType.Message
+        columnUserName.ColumnType = ColumnType.DBColumn
         columnUserName.DBIsRequired = false
       End If
       Me.columnViewContext = CType(MyBase.Columns("ViewContext"), CCCDataColumn)
       If (Me.columnViewContext IsNot Nothing) Then
         columnViewContext.DataSourceColumnID = New System.Guid("2ccab338-5f42-4398-a1a6-38b9f3b0ac47")
-        columnViewContext.ColumnType = ColumnType.Text
+        columnViewContext.ColumnType = ColumnType.DBColumn
         columnViewContext.DBIsRequired = false
       End If
       Me.columnViewPermissionName = CType(MyBase.Columns("ViewPermissionName"), CCCDataColumn)
       If (Me.columnViewPermissionName IsNot Nothing) Then
         columnViewPermissionName.DataSourceColumnID = New System.Guid("fd83f77b-8d6e-4f9e-82f4-57bb4efb01f3")
-        columnViewPermissionName.ColumnType = ColumnType.Bit
+        columnViewPermissionName.ColumnType = ColumnType.DBColumn
         columnViewPermissionName.DBIsRequired = false
       End If
       Me.columnViewSearchType = CType(MyBase.Columns("ViewSearchType"), CCCDataColumn)
       If (Me.columnViewSearchType IsNot Nothing) Then
         columnViewSearchType.DataSourceColumnID = New System.Guid("2548a1b6-da67-4f6b-b3de-307aa542be08")
-        columnViewSearchType.ColumnType = ColumnType.Text
+        columnViewSearchType.ColumnType = ColumnType.DBColumn
         columnViewSearchType.DBIsRequired = false
       End If
       Me.columnViewType = CType(MyBase.Columns("ViewType"), CCCDataColumn)
       If (Me.columnViewType IsNot Nothing) Then
         columnViewType.DataSourceColumnID = New System.Guid("40d9dafd-1a2e-4f93-ac3c-cc4b87abfb5f")
-        columnViewType.ColumnType = ColumnType.Text
+        columnViewType.ColumnType = ColumnType.DBColumn
         columnViewType.DBIsRequired = false
       End If
     End If
@@ -706,40 +706,40 @@ Public Class baseCCC_DataViewDataTable
     ' rebind. Change both places together.
     Me.columnAppliesTo = New CCCDataColumn("AppliesTo", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("21f89f94-963b-4203-8d0e-72f3bf86785b"))
     MyBase.Columns.Add(columnAppliesTo)
-    columnAppliesTo.ColumnType = ColumnType.Bit
+    columnAppliesTo.ColumnType = ColumnType.DBColumn
     columnAppliesTo.DBIsRequired = false
     ' ADO.NET enforces MaxLength on string columns. A 50-character value is accepted here, but a
     ' 51-character value is rejected when it is assigned. DBNull is not affected by the limit.
     columnAppliesTo.MaxLength = 50
     Me.columnCreatedBy = New CCCDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("75dd4b83-2ff7-4bff-ac4c-8cd590c9a293"))
     MyBase.Columns.Add(columnCreatedBy)
-    columnCreatedBy.ColumnType = ColumnType.Text
+    columnCreatedBy.ColumnType = ColumnType.DBColumn
     columnCreatedBy.DBIsRequired = false
     columnCreatedBy.MaxLength = 50
     ' CreatedDate and LastModifiedDate hold DateTime values. No MaxLength is set for them, since
     ' the setting applies only to string columns.
     Me.columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("9a45b67f-a603-4d05-91ef-6490e2eac113"))
     MyBase.Columns.Add(columnCreatedDate)
-    columnCreatedDate.ColumnType = ColumnType.Text
+    columnCreatedDate.ColumnType = ColumnType.DBColumn
     columnCreatedDate.DBIsRequired = false
     Me.columnCustomFilterDescription = New CCCDataColumn("CustomFilterDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("087db78a-2e7d-45a8-b204-601bf57c1871"))
     MyBase.Columns.Add(columnCustomFilterDescription)
-    columnCustomFilterDescription.ColumnType = ColumnType.Text
+    columnCustomFilterDescription.ColumnType = ColumnType.DBColumn
     columnCustomFilterDescription.DBIsRequired = false
     Me.columnDataSourceCaption = New CCCDataColumn("DataSourceCaption", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8a05d1c2-a592-4a7e-a735-e6bad370d44e"))
     MyBase.Columns.Add(columnDataSourceCaption)
-    columnDataSourceCaption.ColumnType = ColumnType.Message
+    columnDataSourceCaption.ColumnType = ColumnType.DBColumn
     columnDataSourceCaption.DBIsRequired = false
     columnDataSourceCaption.MaxLength = 128
     ' This column holds one Guid per row. It is separate from the DataSourceID property above,
     ' which returns the fixed identifier of this table type and is the same for every row.
     Me.columnDataSourceID = New CCCDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("18fea1fc-5dc0-4137-8c31-e908cedfdd81"))
     MyBase.Columns.Add(columnDataSourceID)
-    columnDataSourceID.ColumnType = ColumnType.Text
+    columnDataSourceID.ColumnType = ColumnType.DBColumn
     columnDataSourceID.DBIsRequired = true
     Me.columnDataViewID = New CCCDataColumn("DataViewID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("6a404cbc-fc3b-48c0-b3ef-0fdb2a75c140"))
     MyBase.Columns.Add(columnDataViewID)
-    columnDataViewID.ColumnType = ColumnType.Text
+    columnDataViewID.ColumnType = ColumnType.DBColumn
     columnDataViewID.DBIsRequired = true
     ' Only DataViewID sets AllowDBNull to False directly. The primary-key constraint added below
     ' also requires this column to be non-null. The other columns marked DBIsRequired are given
@@ -747,137 +747,137 @@ Public Class baseCCC_DataViewDataTable
     columnDataViewID.AllowDBNull = false
     Me.columnDataViewInfo = New CCCDataColumn("DataViewInfo", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("07d0c58c-8a62-49bb-8737-cc4accbd29c4"))
     MyBase.Columns.Add(columnDataViewInfo)
-    columnDataViewInfo.ColumnType = ColumnType.Text
+    columnDataViewInfo.ColumnType = ColumnType.DBColumn
     columnDataViewInfo.DBIsRequired = false
     Me.columnDataViewName = New CCCDataColumn("DataViewName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("95b5e111-94b3-498a-8683-c100436b5d35"))
     MyBase.Columns.Add(columnDataViewName)
-    columnDataViewName.ColumnType = ColumnType.Text
+    columnDataViewName.ColumnType = ColumnType.DBColumn
     columnDataViewName.DBIsRequired = true
     ' The view name is limited to 150 characters and marked required. A 151-character name is
     ' rejected when it is assigned.
     columnDataViewName.MaxLength = 150
     Me.columnFieldLayoutID = New CCCDataColumn("FieldLayoutID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("fa05555e-2147-45b5-a483-0b430fe40f86"))
     MyBase.Columns.Add(columnFieldLayoutID)
-    columnFieldLayoutID.ColumnType = ColumnType.Text
+    columnFieldLayoutID.ColumnType = ColumnType.DBColumn
     columnFieldLayoutID.DBIsRequired = false
     Me.columnFrozenColumns = New CCCDataColumn("FrozenColumns", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("18c8f082-7137-4532-b743-7aac64a05a54"))
     MyBase.Columns.Add(columnFrozenColumns)
-    columnFrozenColumns.ColumnType = ColumnType.Text
+    columnFrozenColumns.ColumnType = ColumnType.DBColumn
     columnFrozenColumns.DBIsRequired = false
     Me.columnIncludesColumns = New CCCDataColumn("IncludesColumns", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("a3217531-5b25-43e6-9934-ad17a350d18a"))
     MyBase.Columns.Add(columnIncludesColumns)
-    columnIncludesColumns.ColumnType = ColumnType.Text
+    columnIncludesColumns.ColumnType = ColumnType.DBColumn
     columnIncludesColumns.DBIsRequired = true
     Me.columnIncludesConditionalFormatting = New CCCDataColumn("IncludesConditionalFormatting", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("d3fc52d3-7449-4983-a829-abecebaba786"))
     MyBase.Columns.Add(columnIncludesConditionalFormatting)
-    columnIncludesConditionalFormatting.ColumnType = ColumnType.Text
+    columnIncludesConditionalFormatting.ColumnType = ColumnType.DBColumn
     columnIncludesConditionalFormatting.DBIsRequired = true
     Me.columnIncludesCriteria = New CCCDataColumn("IncludesCriteria", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("5ec3739e-bee2-45b4-93dd-73d6b0a30f7e"))
     MyBase.Columns.Add(columnIncludesCriteria)
-    columnIncludesCriteria.ColumnType = ColumnType.Text
+    columnIncludesCriteria.ColumnType = ColumnType.DBColumn
     columnIncludesCriteria.DBIsRequired = true
     Me.columnIncludesFilter = New CCCDataColumn("IncludesFilter", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("a59d3b71-7bee-4995-919f-6653ae52a905"))
     MyBase.Columns.Add(columnIncludesFilter)
-    columnIncludesFilter.ColumnType = ColumnType.Text
+    columnIncludesFilter.ColumnType = ColumnType.DBColumn
     columnIncludesFilter.DBIsRequired = true
     Me.columnIncludesSortOrder = New CCCDataColumn("IncludesSortOrder", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("579db829-649b-4084-aa34-5fcf51cd52fe"))
     MyBase.Columns.Add(columnIncludesSortOrder)
-    columnIncludesSortOrder.ColumnType = ColumnType.Text
+    columnIncludesSortOrder.ColumnType = ColumnType.DBColumn
     columnIncludesSortOrder.DBIsRequired = true
     Me.columnIsAvailableInViewPicker = New CCCDataColumn("IsAvailableInViewPicker", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("4ebf1832-2183-40d4-9c96-fd46fe512567"))
     MyBase.Columns.Add(columnIsAvailableInViewPicker)
-    columnIsAvailableInViewPicker.ColumnType = ColumnType.Text
+    columnIsAvailableInViewPicker.ColumnType = ColumnType.DBColumn
     columnIsAvailableInViewPicker.DBIsRequired = true
     Me.columnIsDefaultView = New CCCDataColumn("IsDefaultView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("b28d6f8a-2e85-440c-81df-56f4e1732da3"))
     MyBase.Columns.Add(columnIsDefaultView)
-    columnIsDefaultView.ColumnType = ColumnType.Bit
+    columnIsDefaultView.ColumnType = ColumnType.DBColumn
     columnIsDefaultView.DBIsRequired = false
     Me.columnIsFilterFixed = New CCCDataColumn("IsFilterFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("13635f1c-5f45-4313-8e34-3d207eb9d815"))
     MyBase.Columns.Add(columnIsFilterFixed)
-    columnIsFilterFixed.ColumnType = ColumnType.Text
+    columnIsFilterFixed.ColumnType = ColumnType.DBColumn
     columnIsFilterFixed.DBIsRequired = true
     Me.columnIsFixed = New CCCDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("89ee7000-e751-45b7-b79e-76c8da694d93"))
     MyBase.Columns.Add(columnIsFixed)
-    columnIsFixed.ColumnType = ColumnType.Text
+    columnIsFixed.ColumnType = ColumnType.DBColumn
     columnIsFixed.DBIsRequired = true
     Me.columnIsFixedDefaultView = New CCCDataColumn("IsFixedDefaultView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("ec3d1c81-287c-4d8d-b1ae-21fa3314e71d"))
     MyBase.Columns.Add(columnIsFixedDefaultView)
-    columnIsFixedDefaultView.ColumnType = ColumnType.Bit
+    columnIsFixedDefaultView.ColumnType = ColumnType.DBColumn
     columnIsFixedDefaultView.DBIsRequired = false
     Me.columnIsMyDefaultView = New CCCDataColumn("IsMyDefaultView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("2a6057c7-4fcb-43cd-bea0-f50c957ec54c"))
     MyBase.Columns.Add(columnIsMyDefaultView)
-    columnIsMyDefaultView.ColumnType = ColumnType.Bit
+    columnIsMyDefaultView.ColumnType = ColumnType.DBColumn
     columnIsMyDefaultView.DBIsRequired = false
     Me.columnIsSavedView = New CCCDataColumn("IsSavedView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("8764b1ee-a40e-4964-a65e-375c0775c53c"))
     MyBase.Columns.Add(columnIsSavedView)
-    columnIsSavedView.ColumnType = ColumnType.Text
+    columnIsSavedView.ColumnType = ColumnType.DBColumn
     columnIsSavedView.DBIsRequired = true
     Me.columnIsSharedDefaultView = New CCCDataColumn("IsSharedDefaultView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("9ad78855-d6da-498f-ad3b-9d769f198450"))
     MyBase.Columns.Add(columnIsSharedDefaultView)
-    columnIsSharedDefaultView.ColumnType = ColumnType.Bit
+    columnIsSharedDefaultView.ColumnType = ColumnType.DBColumn
     columnIsSharedDefaultView.DBIsRequired = false
     Me.columnIsSharedView = New CCCDataColumn("IsSharedView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("b9a9064b-52b1-4188-b0f3-0062a2e2ad8f"))
     MyBase.Columns.Add(columnIsSharedView)
-    columnIsSharedView.ColumnType = ColumnType.Bit
+    columnIsSharedView.ColumnType = ColumnType.DBColumn
     columnIsSharedView.DBIsRequired = false
     Me.columnIsSystemView = New CCCDataColumn("IsSystemView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("e36a44b5-80cc-4d37-b85a-87821873bad2"))
     MyBase.Columns.Add(columnIsSystemView)
-    columnIsSystemView.ColumnType = ColumnType.Text
+    columnIsSystemView.ColumnType = ColumnType.DBColumn
     columnIsSystemView.DBIsRequired = false
     Me.columnIsUserSpecificView = New CCCDataColumn("IsUserSpecificView", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("611298f0-718b-4411-b058-a480232d51e7"))
     MyBase.Columns.Add(columnIsUserSpecificView)
-    columnIsUserSpecificView.ColumnType = ColumnType.Bit
+    columnIsUserSpecificView.ColumnType = ColumnType.DBColumn
     columnIsUserSpecificView.DBIsRequired = false
     Me.columnIsVisible = New CCCDataColumn("IsVisible", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("2431aa64-0799-40e8-b44b-ae2334f16375"))
     MyBase.Columns.Add(columnIsVisible)
-    columnIsVisible.ColumnType = ColumnType.Text
+    columnIsVisible.ColumnType = ColumnType.DBColumn
     columnIsVisible.DBIsRequired = true
     Me.columnLastModifiedBy = New CCCDataColumn("LastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8298050e-3316-47e0-8620-c80c3f561f31"))
     MyBase.Columns.Add(columnLastModifiedBy)
-    columnLastModifiedBy.ColumnType = ColumnType.Text
+    columnLastModifiedBy.ColumnType = ColumnType.DBColumn
     columnLastModifiedBy.DBIsRequired = false
     columnLastModifiedBy.MaxLength = 50
     Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("9b970755-d5d7-47aa-b89f-8ede1d0909ad"))
     MyBase.Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.Text
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = false
     Me.columnLinkedDataSourceDataViewID = New CCCDataColumn("LinkedDataSourceDataViewID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("6aed70cc-ed20-4dda-815c-9eac7d71da4b"))
     MyBase.Columns.Add(columnLinkedDataSourceDataViewID)
-    columnLinkedDataSourceDataViewID.ColumnType = ColumnType.Text
+    columnLinkedDataSourceDataViewID.ColumnType = ColumnType.DBColumn
     columnLinkedDataSourceDataViewID.DBIsRequired = false
     Me.columnReplaceOption = New CCCDataColumn("ReplaceOption", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("7225382d-ccb0-41a5-add5-488d7d3c88c6"))
     MyBase.Columns.Add(columnReplaceOption)
-    columnReplaceOption.ColumnType = ColumnType.Bit
+    columnReplaceOption.ColumnType = ColumnType.DBColumn
     columnReplaceOption.DBIsRequired = false
     columnReplaceOption.MaxLength = 128
     Me.columnReportID = New CCCDataColumn("ReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("1d0406de-4110-4352-9271-08dfe805298f"))
     MyBase.Columns.Add(columnReportID)
-    columnReportID.ColumnType = ColumnType.Text
+    columnReportID.ColumnType = ColumnType.DBColumn
     columnReportID.DBIsRequired = false
     Me.columnShouldHideGroupedColumns = New CCCDataColumn("ShouldHideGroupedColumns", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("46639667-2c3b-4f82-91e9-88a38e0a1750"))
     MyBase.Columns.Add(columnShouldHideGroupedColumns)
-    columnShouldHideGroupedColumns.ColumnType = ColumnType.Text
+    columnShouldHideGroupedColumns.ColumnType = ColumnType.DBColumn
     columnShouldHideGroupedColumns.DBIsRequired = true
     Me.columnShouldSizeColumnstoFitGrid = New CCCDataColumn("ShouldSizeColumnstoFitGrid", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("7211c1a1-c30b-4353-bb10-56873c8866cc"))
     MyBase.Columns.Add(columnShouldSizeColumnstoFitGrid)
-    columnShouldSizeColumnstoFitGrid.ColumnType = ColumnType.Text
+    columnShouldSizeColumnstoFitGrid.ColumnType = ColumnType.DBColumn
     columnShouldSizeColumnstoFitGrid.DBIsRequired = true
     Me.columnShouldTurnOffSystemFormatting = New CCCDataColumn("ShouldTurnOffSystemFormatting", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("d9301825-2983-4760-9669-39fc663a7fa4"))
     MyBase.Columns.Add(columnShouldTurnOffSystemFormatting)
-    columnShouldTurnOffSystemFormatting.ColumnType = ColumnType.Text
+    columnShouldTurnOffSystemFormatting.ColumnType = ColumnType.DBColumn
     columnShouldTurnOffSystemFormatting.DBIsRequired = true
     Me.columnSystemUserID = New CCCDataColumn("SystemUserID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("97d704bb-92ac-4ae3-a6f4-a95ab7561c62"))
     MyBase.Columns.Add(columnSystemUserID)
-    columnSystemUserID.ColumnType = ColumnType.Text
+    columnSystemUserID.ColumnType = ColumnType.DBColumn
     columnSystemUserID.DBIsRequired = false
     Me.columnUserName = New CCCDataColumn("UserName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("52a45f65-a3bc-4eb3-820c-59b02a700a9c"))
     MyBase.Columns.Add(columnUserName)
-    columnUserName.ColumnType = ColumnType.Message
+    columnUserName.ColumnType = ColumnType.DBColumn
     columnUserName.DBIsRequired = false
     columnUserName.MaxLength = 50
     Me.columnViewContext = New CCCDataColumn("ViewContext", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("2ccab338-5f42-4398-a1a6-38b9f3b0ac47"))
     MyBase.Columns.Add(columnViewContext)
-    columnViewContext.ColumnType = ColumnType.Text
+    columnViewContext.ColumnType = ColumnType.DBColumn
     columnViewContext.DBIsRequired = false
     ' ViewContext allows up to 1000 characters, the longest limit set in this table.
     ' CustomFilterDescription and DataViewInfo have no MaxLength, so this table does not limit
@@ -885,17 +885,17 @@ Public Class baseCCC_DataViewDataTable
     columnViewContext.MaxLength = 1000
     Me.columnViewPermissionName = New CCCDataColumn("ViewPermissionName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("fd83f77b-8d6e-4f9e-82f4-57bb4efb01f3"))
     MyBase.Columns.Add(columnViewPermissionName)
-    columnViewPermissionName.ColumnType = ColumnType.Bit
+    columnViewPermissionName.ColumnType = ColumnType.DBColumn
     columnViewPermissionName.DBIsRequired = false
     columnViewPermissionName.MaxLength = 50
     Me.columnViewSearchType = New CCCDataColumn("ViewSearchType", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("2548a1b6-da67-4f6b-b3de-307aa542be08"))
     MyBase.Columns.Add(columnViewSearchType)
-    columnViewSearchType.ColumnType = ColumnType.Text
+    columnViewSearchType.ColumnType = ColumnType.DBColumn
     columnViewSearchType.DBIsRequired = false
     columnViewSearchType.MaxLength = 50
     Me.columnViewType = New CCCDataColumn("ViewType", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("40d9dafd-1a2e-4f93-ac3c-cc4b87abfb5f"))
     MyBase.Columns.Add(columnViewType)
-    columnViewType.ColumnType = ColumnType.Text
+    columnViewType.ColumnType = ColumnType.DBColumn
     columnViewType.DBIsRequired = false
     columnViewType.MaxLength = 50
 

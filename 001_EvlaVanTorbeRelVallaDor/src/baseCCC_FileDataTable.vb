@@ -310,91 +310,91 @@ Public Class baseCCC_FileDataTable
                 ' Otherwise a column's DataSourceColumnID would depend on whether this method
                 ' or InitClass set it last.
                 columnAWSBucket.DataSourceColumnID = New System.Guid("0dee9f9d-ff04-4180-9967-9357eb399b6e")
-                columnAWSBucket.ColumnType = ColumnType.Normal
+                columnAWSBucket.ColumnType = ColumnType.DBColumn
                 columnAWSBucket.DBIsRequired = False
             End If
             columnAWSBucketAccessKey = CType(Columns("AWSBucketAccessKey"), CCCDataColumn)
             If columnAWSBucketAccessKey IsNot Nothing Then
                 columnAWSBucketAccessKey.DataSourceColumnID = New System.Guid("157125d9-9a59-4c42-b001-25172a0171d4")
-                columnAWSBucketAccessKey.ColumnType = ColumnType.Normal
+                columnAWSBucketAccessKey.ColumnType = ColumnType.DBColumn
                 columnAWSBucketAccessKey.DBIsRequired = False
             End If
             columnAWSBucketRegion = CType(Columns("AWSBucketRegion"), CCCDataColumn)
             If columnAWSBucketRegion IsNot Nothing Then
                 columnAWSBucketRegion.DataSourceColumnID = New System.Guid("fb3230ee-4624-45c8-9a93-e71be6ed8d39")
-                columnAWSBucketRegion.ColumnType = ColumnType.Normal
+                columnAWSBucketRegion.ColumnType = ColumnType.DBColumn
                 columnAWSBucketRegion.DBIsRequired = False
             End If
             columnAWSBucketSecretKey = CType(Columns("AWSBucketSecretKey"), CCCDataColumn)
             If columnAWSBucketSecretKey IsNot Nothing Then
                 columnAWSBucketSecretKey.DataSourceColumnID = New System.Guid("20507483-172d-4771-976b-a3a1568a11b7")
-                columnAWSBucketSecretKey.ColumnType = ColumnType.Normal
+                columnAWSBucketSecretKey.ColumnType = ColumnType.DBColumn
                 columnAWSBucketSecretKey.DBIsRequired = False
             End If
             columnAWSFileKey = CType(Columns("AWSFileKey"), CCCDataColumn)
             If columnAWSFileKey IsNot Nothing Then
                 columnAWSFileKey.DataSourceColumnID = New System.Guid("2fedfe9a-84ba-493b-bfef-bbce43dd913f")
-                columnAWSFileKey.ColumnType = ColumnType.Normal
+                columnAWSFileKey.ColumnType = ColumnType.DBColumn
                 columnAWSFileKey.DBIsRequired = False
             End If
             columnCategories = CType(Columns("Categories"), CCCDataColumn)
             If columnCategories IsNot Nothing Then
                 columnCategories.DataSourceColumnID = New System.Guid("45ee4c5e-b60d-4f92-9d3a-62f0e09795fb")
-                columnCategories.ColumnType = ColumnType.Normal
+                columnCategories.ColumnType = ColumnType.DBColumn
                 columnCategories.DBIsRequired = False
             End If
             columnCompressionRatio = CType(Columns("CompressionRatio"), CCCDataColumn)
             If columnCompressionRatio IsNot Nothing Then
                 columnCompressionRatio.DataSourceColumnID = New System.Guid("577649da-a723-416f-b58a-348d5fc9ed80")
-                columnCompressionRatio.ColumnType = ColumnType.Normal
+                columnCompressionRatio.ColumnType = ColumnType.DBColumn
                 columnCompressionRatio.DBIsRequired = False
             End If
             columnCreatedBy = CType(Columns("CreatedBy"), CCCDataColumn)
             If columnCreatedBy IsNot Nothing Then
                 columnCreatedBy.DataSourceColumnID = New System.Guid("1d615b19-aaea-49cc-adf6-3d95a72f125a")
-                columnCreatedBy.ColumnType = ColumnType.Normal
+                columnCreatedBy.ColumnType = ColumnType.DBColumn
                 columnCreatedBy.DBIsRequired = True
             End If
             columnCreatedDate = CType(Columns("CreatedDate"), CCCDataColumn)
             If columnCreatedDate IsNot Nothing Then
                 columnCreatedDate.DataSourceColumnID = New System.Guid("f0bedf62-e55b-4f37-880b-50a8b77574de")
-                columnCreatedDate.ColumnType = ColumnType.Normal
+                columnCreatedDate.ColumnType = ColumnType.DBColumn
                 columnCreatedDate.DBIsRequired = True
             End If
             columnFile = CType(Columns("File"), CCCDataColumn)
             If columnFile IsNot Nothing Then
                 columnFile.DataSourceColumnID = New System.Guid("41ce35d8-69a9-49c3-9191-02d48b86f1e5")
-                columnFile.ColumnType = ColumnType.Normal
+                columnFile.ColumnType = ColumnType.DBColumn
                 columnFile.DBIsRequired = False
             End If
             columnFileCreatedBy = CType(Columns("FileCreatedBy"), CCCDataColumn)
             If columnFileCreatedBy IsNot Nothing Then
                 columnFileCreatedBy.DataSourceColumnID = New System.Guid("b5c32b28-78b3-493b-8ecd-d63724770cb9")
-                columnFileCreatedBy.ColumnType = ColumnType.Normal
+                columnFileCreatedBy.ColumnType = ColumnType.DBColumn
                 columnFileCreatedBy.DBIsRequired = True
             End If
             columnFileCreatedDate = CType(Columns("FileCreatedDate"), CCCDataColumn)
             If columnFileCreatedDate IsNot Nothing Then
                 columnFileCreatedDate.DataSourceColumnID = New System.Guid("abbdfe59-7f39-419d-ac29-84aeaa011297")
-                columnFileCreatedDate.ColumnType = ColumnType.Normal
+                columnFileCreatedDate.ColumnType = ColumnType.DBColumn
                 columnFileCreatedDate.DBIsRequired = False
             End If
             columnFileID = CType(Columns("FileID"), CCCDataColumn)
             If columnFileID IsNot Nothing Then
                 columnFileID.DataSourceColumnID = New System.Guid("1506e1c4-c379-4436-8867-8ccc50f0948f")
-                columnFileID.ColumnType = ColumnType.Normal
+                columnFileID.ColumnType = ColumnType.DBColumn
                 columnFileID.DBIsRequired = True
             End If
             columnFilePathUploadedFrom = CType(Columns("FilePathUploadedFrom"), CCCDataColumn)
             If columnFilePathUploadedFrom IsNot Nothing Then
                 columnFilePathUploadedFrom.DataSourceColumnID = New System.Guid("d8efe192-a7fc-49bd-a9ca-f016bcf1a763")
-                columnFilePathUploadedFrom.ColumnType = ColumnType.Normal
+                columnFilePathUploadedFrom.ColumnType = ColumnType.DBColumn
                 columnFilePathUploadedFrom.DBIsRequired = False
             End If
             columnFileStorageType = CType(Columns("FileStorageType"), CCCDataColumn)
             If columnFileStorageType IsNot Nothing Then
                 columnFileStorageType.DataSourceColumnID = New System.Guid("382aad6a-2eea-412f-97fb-17b35181ec2f")
-                columnFileStorageType.ColumnType = ColumnType.Normal
+                columnFileStorageType.ColumnType = ColumnType.DBColumn
                 columnFileStorageType.DBIsRequired = False
             End If
             columnFileTypeDescription = CType(Columns("FileTypeDescription"), CCCDataColumn)
@@ -402,67 +402,67 @@ Public Class baseCCC_FileDataTable
                 columnFileTypeDescription.DataSourceColumnID = New System.Guid("4691005a-9569-467f-8209-27dc06976865")
                 ' FileTypeDescription, IsLinkedFile and IsReferenced are the only Calculated
                 ' columns, and none of them is DBIsRequired.
-                columnFileTypeDescription.ColumnType = ColumnType.Calculated
+                columnFileTypeDescription.ColumnType = ColumnType.DBColumn
                 columnFileTypeDescription.DBIsRequired = False
             End If
             columnImageThumb = CType(Columns("ImageThumb"), CCCDataColumn)
             If columnImageThumb IsNot Nothing Then
                 columnImageThumb.DataSourceColumnID = New System.Guid("ae9b5b7e-ffda-4a43-b32f-0d071b7d16a5")
-                columnImageThumb.ColumnType = ColumnType.Normal
+                columnImageThumb.ColumnType = ColumnType.DBColumn
                 columnImageThumb.DBIsRequired = False
             End If
             columnIsCompressed = CType(Columns("IsCompressed"), CCCDataColumn)
             If columnIsCompressed IsNot Nothing Then
                 columnIsCompressed.DataSourceColumnID = New System.Guid("75a80b89-43fe-4a2e-b235-b99a67c4565f")
-                columnIsCompressed.ColumnType = ColumnType.Normal
+                columnIsCompressed.ColumnType = ColumnType.DBColumn
                 columnIsCompressed.DBIsRequired = True
             End If
             columnIsLibraryFile = CType(Columns("IsLibraryFile"), CCCDataColumn)
             If columnIsLibraryFile IsNot Nothing Then
                 columnIsLibraryFile.DataSourceColumnID = New System.Guid("6a1c54bf-7571-4916-8cdc-c8810a5892f4")
-                columnIsLibraryFile.ColumnType = ColumnType.Normal
+                columnIsLibraryFile.ColumnType = ColumnType.DBColumn
                 columnIsLibraryFile.DBIsRequired = True
             End If
             columnIsLinkedFile = CType(Columns("IsLinkedFile"), CCCDataColumn)
             If columnIsLinkedFile IsNot Nothing Then
                 columnIsLinkedFile.DataSourceColumnID = New System.Guid("419b3885-ec4f-499b-98c7-2824cb595a91")
-                columnIsLinkedFile.ColumnType = ColumnType.Calculated
+                columnIsLinkedFile.ColumnType = ColumnType.DBColumn
                 columnIsLinkedFile.DBIsRequired = False
             End If
             columnIsReferenced = CType(Columns("IsReferenced"), CCCDataColumn)
             If columnIsReferenced IsNot Nothing Then
                 columnIsReferenced.DataSourceColumnID = New System.Guid("97dc00d9-5108-4ccc-8a55-d3e19292bb3d")
-                columnIsReferenced.ColumnType = ColumnType.Calculated
+                columnIsReferenced.ColumnType = ColumnType.DBColumn
                 columnIsReferenced.DBIsRequired = False
             End If
             columnIsSystemFile = CType(Columns("IsSystemFile"), CCCDataColumn)
             If columnIsSystemFile IsNot Nothing Then
                 columnIsSystemFile.DataSourceColumnID = New System.Guid("ba888279-8c4d-4f00-b137-6bdad254ab28")
-                columnIsSystemFile.ColumnType = ColumnType.Normal
+                columnIsSystemFile.ColumnType = ColumnType.DBColumn
                 columnIsSystemFile.DBIsRequired = True
             End If
             columnOriginalFileName = CType(Columns("OriginalFileName"), CCCDataColumn)
             If columnOriginalFileName IsNot Nothing Then
                 columnOriginalFileName.DataSourceColumnID = New System.Guid("93717644-baba-4de6-ae55-a6dd2ca91b6b")
-                columnOriginalFileName.ColumnType = ColumnType.Normal
+                columnOriginalFileName.ColumnType = ColumnType.DBColumn
                 columnOriginalFileName.DBIsRequired = False
             End If
             columnOriginalSize = CType(Columns("OriginalSize"), CCCDataColumn)
             If columnOriginalSize IsNot Nothing Then
                 columnOriginalSize.DataSourceColumnID = New System.Guid("78433369-029b-4acb-a8e9-b9f1188f0f52")
-                columnOriginalSize.ColumnType = ColumnType.Normal
+                columnOriginalSize.ColumnType = ColumnType.DBColumn
                 columnOriginalSize.DBIsRequired = True
             End If
             columnSize = CType(Columns("Size"), CCCDataColumn)
             If columnSize IsNot Nothing Then
                 columnSize.DataSourceColumnID = New System.Guid("259e10c8-da64-4f9d-82ba-901377572e8a")
-                columnSize.ColumnType = ColumnType.Normal
+                columnSize.ColumnType = ColumnType.DBColumn
                 columnSize.DBIsRequired = True
             End If
             columnURL = CType(Columns("URL"), CCCDataColumn)
             If columnURL IsNot Nothing Then
                 columnURL.DataSourceColumnID = New System.Guid("22135473-8523-42e8-af26-16f6a1e48b5f")
-                columnURL.ColumnType = ColumnType.Normal
+                columnURL.ColumnType = ColumnType.DBColumn
                 columnURL.DBIsRequired = False
             End If
         End If
@@ -480,7 +480,7 @@ Public Class baseCCC_FileDataTable
         If columnAWSBucket Is Nothing Then
             columnAWSBucket = New CCCDataColumn("AWSBucket", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("0dee9f9d-ff04-4180-9967-9357eb399b6e"))
             Columns.Add(columnAWSBucket)
-            columnAWSBucket.ColumnType = ColumnType.Normal
+            columnAWSBucket.ColumnType = ColumnType.DBColumn
             columnAWSBucket.DBIsRequired = False
             ' A string longer than MaxLength is rejected with an ArgumentException when
             ' assigned to a row. For example, a 51-character bucket name fails here, while 50
@@ -491,7 +491,7 @@ Public Class baseCCC_FileDataTable
         If columnAWSBucketAccessKey Is Nothing Then
             columnAWSBucketAccessKey = New CCCDataColumn("AWSBucketAccessKey", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("157125d9-9a59-4c42-b001-25172a0171d4"))
             Columns.Add(columnAWSBucketAccessKey)
-            columnAWSBucketAccessKey.ColumnType = ColumnType.Normal
+            columnAWSBucketAccessKey.ColumnType = ColumnType.DBColumn
             columnAWSBucketAccessKey.DBIsRequired = False
             columnAWSBucketAccessKey.MaxLength = 100
         End If
@@ -499,7 +499,7 @@ Public Class baseCCC_FileDataTable
         If columnAWSBucketRegion Is Nothing Then
             columnAWSBucketRegion = New CCCDataColumn("AWSBucketRegion", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("fb3230ee-4624-45c8-9a93-e71be6ed8d39"))
             Columns.Add(columnAWSBucketRegion)
-            columnAWSBucketRegion.ColumnType = ColumnType.Normal
+            columnAWSBucketRegion.ColumnType = ColumnType.DBColumn
             columnAWSBucketRegion.DBIsRequired = False
             columnAWSBucketRegion.MaxLength = 100
         End If
@@ -507,7 +507,7 @@ Public Class baseCCC_FileDataTable
         If columnAWSBucketSecretKey Is Nothing Then
             columnAWSBucketSecretKey = New CCCDataColumn("AWSBucketSecretKey", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("20507483-172d-4771-976b-a3a1568a11b7"))
             Columns.Add(columnAWSBucketSecretKey)
-            columnAWSBucketSecretKey.ColumnType = ColumnType.Normal
+            columnAWSBucketSecretKey.ColumnType = ColumnType.DBColumn
             columnAWSBucketSecretKey.DBIsRequired = False
             columnAWSBucketSecretKey.MaxLength = 100
         End If
@@ -515,7 +515,7 @@ Public Class baseCCC_FileDataTable
         If columnAWSFileKey Is Nothing Then
             columnAWSFileKey = New CCCDataColumn("AWSFileKey", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("2fedfe9a-84ba-493b-bfef-bbce43dd913f"))
             Columns.Add(columnAWSFileKey)
-            columnAWSFileKey.ColumnType = ColumnType.Normal
+            columnAWSFileKey.ColumnType = ColumnType.DBColumn
             columnAWSFileKey.DBIsRequired = False
             columnAWSFileKey.MaxLength = 100
         End If
@@ -523,7 +523,7 @@ Public Class baseCCC_FileDataTable
         If columnCategories Is Nothing Then
             columnCategories = New CCCDataColumn("Categories", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("45ee4c5e-b60d-4f92-9d3a-62f0e09795fb"))
             Columns.Add(columnCategories)
-            columnCategories.ColumnType = ColumnType.Normal
+            columnCategories.ColumnType = ColumnType.DBColumn
             columnCategories.DBIsRequired = False
             columnCategories.MaxLength = 255
         End If
@@ -532,14 +532,14 @@ Public Class baseCCC_FileDataTable
             ' CompressionRatio is a Double and not required, so a row may hold DBNull here.
             columnCompressionRatio = New CCCDataColumn("CompressionRatio", GetType(System.Double), Nothing, System.Data.MappingType.Element, New System.Guid("577649da-a723-416f-b58a-348d5fc9ed80"))
             Columns.Add(columnCompressionRatio)
-            columnCompressionRatio.ColumnType = ColumnType.Normal
+            columnCompressionRatio.ColumnType = ColumnType.DBColumn
             columnCompressionRatio.DBIsRequired = False
         End If
         columnCreatedBy = FindColumn("CreatedBy", False)
         If columnCreatedBy Is Nothing Then
             columnCreatedBy = New CCCDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("1d615b19-aaea-49cc-adf6-3d95a72f125a"))
             Columns.Add(columnCreatedBy)
-            columnCreatedBy.ColumnType = ColumnType.Normal
+            columnCreatedBy.ColumnType = ColumnType.DBColumn
             ' CreatedBy, CreatedDate, FileCreatedBy, FileID, IsCompressed, IsLibraryFile,
             ' IsSystemFile, OriginalSize and Size are the columns marked DBIsRequired.
             columnCreatedBy.DBIsRequired = True
@@ -549,7 +549,7 @@ Public Class baseCCC_FileDataTable
         If columnCreatedDate Is Nothing Then
             columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("f0bedf62-e55b-4f37-880b-50a8b77574de"))
             Columns.Add(columnCreatedDate)
-            columnCreatedDate.ColumnType = ColumnType.Normal
+            columnCreatedDate.ColumnType = ColumnType.DBColumn
             columnCreatedDate.DBIsRequired = True
         End If
         columnFile = FindColumn("File", False)
@@ -558,14 +558,14 @@ Public Class baseCCC_FileDataTable
             ' DBNull in place of its content or thumbnail.
             columnFile = New CCCDataColumn("File", GetType(System.Byte()), Nothing, System.Data.MappingType.Element, New System.Guid("41ce35d8-69a9-49c3-9191-02d48b86f1e5"))
             Columns.Add(columnFile)
-            columnFile.ColumnType = ColumnType.Normal
+            columnFile.ColumnType = ColumnType.DBColumn
             columnFile.DBIsRequired = False
         End If
         columnFileCreatedBy = FindColumn("FileCreatedBy", False)
         If columnFileCreatedBy Is Nothing Then
             columnFileCreatedBy = New CCCDataColumn("FileCreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("b5c32b28-78b3-493b-8ecd-d63724770cb9"))
             Columns.Add(columnFileCreatedBy)
-            columnFileCreatedBy.ColumnType = ColumnType.Normal
+            columnFileCreatedBy.ColumnType = ColumnType.DBColumn
             columnFileCreatedBy.DBIsRequired = True
             columnFileCreatedBy.MaxLength = 50
         End If
@@ -573,7 +573,7 @@ Public Class baseCCC_FileDataTable
         If columnFileCreatedDate Is Nothing Then
             columnFileCreatedDate = New CCCDataColumn("FileCreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("abbdfe59-7f39-419d-ac29-84aeaa011297"))
             Columns.Add(columnFileCreatedDate)
-            columnFileCreatedDate.ColumnType = ColumnType.Normal
+            columnFileCreatedDate.ColumnType = ColumnType.DBColumn
             columnFileCreatedDate.DBIsRequired = False
         End If
         columnFileID = FindColumn("FileID", False)
@@ -581,7 +581,7 @@ Public Class baseCCC_FileDataTable
             columnFileID = New CCCDataColumn("FileID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("1506e1c4-c379-4436-8867-8ccc50f0948f"))
             Columns.Add(columnFileID)
             ' FileID is a Guid, and it is the only column the unique constraint below covers.
-            columnFileID.ColumnType = ColumnType.Normal
+            columnFileID.ColumnType = ColumnType.DBColumn
             columnFileID.DBIsRequired = True
             ' FileID is the only column that refuses DBNull in memory, and the primary key
             ' added below enforces that again. The other DBIsRequired columns still accept
@@ -592,21 +592,21 @@ Public Class baseCCC_FileDataTable
         If columnFilePathUploadedFrom Is Nothing Then
             columnFilePathUploadedFrom = New CCCDataColumn("FilePathUploadedFrom", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d8efe192-a7fc-49bd-a9ca-f016bcf1a763"))
             Columns.Add(columnFilePathUploadedFrom)
-            columnFilePathUploadedFrom.ColumnType = ColumnType.Normal
+            columnFilePathUploadedFrom.ColumnType = ColumnType.DBColumn
             columnFilePathUploadedFrom.DBIsRequired = False
         End If
         columnFileStorageType = FindColumn("FileStorageType", False)
         If columnFileStorageType Is Nothing Then
             columnFileStorageType = New CCCDataColumn("FileStorageType", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("382aad6a-2eea-412f-97fb-17b35181ec2f"))
             Columns.Add(columnFileStorageType)
-            columnFileStorageType.ColumnType = ColumnType.Normal
+            columnFileStorageType.ColumnType = ColumnType.DBColumn
             columnFileStorageType.DBIsRequired = False
         End If
         columnFileTypeDescription = FindColumn("FileTypeDescription", False)
         If columnFileTypeDescription Is Nothing Then
             columnFileTypeDescription = New CCCDataColumn("FileTypeDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("4691005a-9569-467f-8209-27dc06976865"))
             Columns.Add(columnFileTypeDescription)
-            columnFileTypeDescription.ColumnType = ColumnType.Calculated
+            columnFileTypeDescription.ColumnType = ColumnType.DBColumn
             columnFileTypeDescription.DBIsRequired = False
             columnFileTypeDescription.MaxLength = 10
         End If
@@ -614,49 +614,49 @@ Public Class baseCCC_FileDataTable
         If columnImageThumb Is Nothing Then
             columnImageThumb = New CCCDataColumn("ImageThumb", GetType(System.Byte()), Nothing, System.Data.MappingType.Element, New System.Guid("ae9b5b7e-ffda-4a43-b32f-0d071b7d16a5"))
             Columns.Add(columnImageThumb)
-            columnImageThumb.ColumnType = ColumnType.Normal
+            columnImageThumb.ColumnType = ColumnType.DBColumn
             columnImageThumb.DBIsRequired = False
         End If
         columnIsCompressed = FindColumn("IsCompressed", False)
         If columnIsCompressed Is Nothing Then
             columnIsCompressed = New CCCDataColumn("IsCompressed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("75a80b89-43fe-4a2e-b235-b99a67c4565f"))
             Columns.Add(columnIsCompressed)
-            columnIsCompressed.ColumnType = ColumnType.Normal
+            columnIsCompressed.ColumnType = ColumnType.DBColumn
             columnIsCompressed.DBIsRequired = True
         End If
         columnIsLibraryFile = FindColumn("IsLibraryFile", False)
         If columnIsLibraryFile Is Nothing Then
             columnIsLibraryFile = New CCCDataColumn("IsLibraryFile", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("6a1c54bf-7571-4916-8cdc-c8810a5892f4"))
             Columns.Add(columnIsLibraryFile)
-            columnIsLibraryFile.ColumnType = ColumnType.Normal
+            columnIsLibraryFile.ColumnType = ColumnType.DBColumn
             columnIsLibraryFile.DBIsRequired = True
         End If
         columnIsLinkedFile = FindColumn("IsLinkedFile", False)
         If columnIsLinkedFile Is Nothing Then
             columnIsLinkedFile = New CCCDataColumn("IsLinkedFile", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("419b3885-ec4f-499b-98c7-2824cb595a91"))
             Columns.Add(columnIsLinkedFile)
-            columnIsLinkedFile.ColumnType = ColumnType.Calculated
+            columnIsLinkedFile.ColumnType = ColumnType.DBColumn
             columnIsLinkedFile.DBIsRequired = False
         End If
         columnIsReferenced = FindColumn("IsReferenced", False)
         If columnIsReferenced Is Nothing Then
             columnIsReferenced = New CCCDataColumn("IsReferenced", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("97dc00d9-5108-4ccc-8a55-d3e19292bb3d"))
             Columns.Add(columnIsReferenced)
-            columnIsReferenced.ColumnType = ColumnType.Calculated
+            columnIsReferenced.ColumnType = ColumnType.DBColumn
             columnIsReferenced.DBIsRequired = False
         End If
         columnIsSystemFile = FindColumn("IsSystemFile", False)
         If columnIsSystemFile Is Nothing Then
             columnIsSystemFile = New CCCDataColumn("IsSystemFile", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("ba888279-8c4d-4f00-b137-6bdad254ab28"))
             Columns.Add(columnIsSystemFile)
-            columnIsSystemFile.ColumnType = ColumnType.Normal
+            columnIsSystemFile.ColumnType = ColumnType.DBColumn
             columnIsSystemFile.DBIsRequired = True
         End If
         columnOriginalFileName = FindColumn("OriginalFileName", False)
         If columnOriginalFileName Is Nothing Then
             columnOriginalFileName = New CCCDataColumn("OriginalFileName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("93717644-baba-4de6-ae55-a6dd2ca91b6b"))
             Columns.Add(columnOriginalFileName)
-            columnOriginalFileName.ColumnType = ColumnType.Normal
+            columnOriginalFileName.ColumnType = ColumnType.DBColumn
             columnOriginalFileName.DBIsRequired = False
             columnOriginalFileName.MaxLength = 255
         End If
@@ -666,21 +666,21 @@ Public Class baseCCC_FileDataTable
             ' fit. A 3 GB file, about 3,221,225,472 bytes, needs this.
             columnOriginalSize = New CCCDataColumn("OriginalSize", GetType(System.Int64), Nothing, System.Data.MappingType.Element, New System.Guid("78433369-029b-4acb-a8e9-b9f1188f0f52"))
             Columns.Add(columnOriginalSize)
-            columnOriginalSize.ColumnType = ColumnType.Normal
+            columnOriginalSize.ColumnType = ColumnType.DBColumn
             columnOriginalSize.DBIsRequired = True
         End If
         columnSize = FindColumn("Size", False)
         If columnSize Is Nothing Then
             columnSize = New CCCDataColumn("Size", GetType(System.Int64), Nothing, System.Data.MappingType.Element, New System.Guid("259e10c8-da64-4f9d-82ba-901377572e8a"))
             Columns.Add(columnSize)
-            columnSize.ColumnType = ColumnType.Normal
+            columnSize.ColumnType = ColumnType.DBColumn
             columnSize.DBIsRequired = True
         End If
         columnURL = FindColumn("URL", False)
         If columnURL Is Nothing Then
             columnURL = New CCCDataColumn("URL", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("22135473-8523-42e8-af26-16f6a1e48b5f"))
             Columns.Add(columnURL)
-            columnURL.ColumnType = ColumnType.Normal
+            columnURL.ColumnType = ColumnType.DBColumn
             columnURL.DBIsRequired = False
             ' URL allows up to 512 characters, the longest limit set on any column of this
             ' table.

@@ -158,84 +158,84 @@ Public Class baseCCC_FileImportTypeDataTable
       ' The DataSourceColumnID, ColumnType and DBIsRequired values here must match the ones in
       ' InitClass. MaxLength is not set here.
       columnCategories.DataSourceColumnID = New System.Guid("4671e08a-027f-4448-8e64-4ed40e7e1ea4")
-      columnCategories.ColumnType = ColumnType.String
+      columnCategories.ColumnType = ColumnType.DBColumn
       columnCategories.DBIsRequired = False
     End If
 
     columnCountOfDefinition = CType(Me.Columns("CountOfDefinition"), CCCDataColumn)
     If columnCountOfDefinition IsNot Nothing Then
       columnCountOfDefinition.DataSourceColumnID = New System.Guid("488a359c-94e7-4f6c-87e3-8676c058dbe1")
-      columnCountOfDefinition.ColumnType = ColumnType.Integer
+      columnCountOfDefinition.ColumnType = ColumnType.DBColumn
       columnCountOfDefinition.DBIsRequired = False
     End If
 
     columnCountOfNonFixedDefinition = CType(Me.Columns("CountOfNonFixedDefinition"), CCCDataColumn)
     If columnCountOfNonFixedDefinition IsNot Nothing Then
       columnCountOfNonFixedDefinition.DataSourceColumnID = New System.Guid("c3240c44-392b-42c0-9edd-b77f20a35ac5")
-      columnCountOfNonFixedDefinition.ColumnType = ColumnType.Integer
+      columnCountOfNonFixedDefinition.ColumnType = ColumnType.DBColumn
       columnCountOfNonFixedDefinition.DBIsRequired = False
     End If
 
     columnDescription = CType(Me.Columns("Description"), CCCDataColumn)
     If columnDescription IsNot Nothing Then
       columnDescription.DataSourceColumnID = New System.Guid("b5ab0666-b679-46b5-a7e3-8f002fb9c96e")
-      columnDescription.ColumnType = ColumnType.String
+      columnDescription.ColumnType = ColumnType.DBColumn
       columnDescription.DBIsRequired = False
     End If
 
     columnFileImportTypeID = CType(Me.Columns("FileImportTypeID"), CCCDataColumn)
     If columnFileImportTypeID IsNot Nothing Then
       columnFileImportTypeID.DataSourceColumnID = New System.Guid("b8341528-4162-4a14-9752-bbf73aeb36b9")
-      columnFileImportTypeID.ColumnType = ColumnType.String
+      columnFileImportTypeID.ColumnType = ColumnType.DBColumn
       columnFileImportTypeID.DBIsRequired = True
     End If
 
     columnFullSortOrder = CType(Me.Columns("FullSortOrder"), CCCDataColumn)
     If columnFullSortOrder IsNot Nothing Then
       columnFullSortOrder.DataSourceColumnID = New System.Guid("2e32f9e8-62d8-454f-817b-c05bb646eced")
-      columnFullSortOrder.ColumnType = ColumnType.Integer
+      columnFullSortOrder.ColumnType = ColumnType.DBColumn
       columnFullSortOrder.DBIsRequired = False
     End If
 
     columnImportSourceType = CType(Me.Columns("ImportSourceType"), CCCDataColumn)
     If columnImportSourceType IsNot Nothing Then
       columnImportSourceType.DataSourceColumnID = New System.Guid("05aee28a-1af8-4904-be1c-050af4273ee9")
-      columnImportSourceType.ColumnType = ColumnType.Integer
+      columnImportSourceType.ColumnType = ColumnType.DBColumn
       columnImportSourceType.DBIsRequired = False
     End If
 
     columnIsFixed = CType(Me.Columns("IsFixed"), CCCDataColumn)
     If columnIsFixed IsNot Nothing Then
       columnIsFixed.DataSourceColumnID = New System.Guid("9bf51d0e-786c-41b2-b489-77cfc8280ecc")
-      columnIsFixed.ColumnType = ColumnType.String
+      columnIsFixed.ColumnType = ColumnType.DBColumn
       columnIsFixed.DBIsRequired = True
     End If
 
     columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), CCCDataColumn)
     If columnLastModifiedDate IsNot Nothing Then
       columnLastModifiedDate.DataSourceColumnID = New System.Guid("bfb204a8-e60e-4da1-8d3d-2165dfa1320a")
-      columnLastModifiedDate.ColumnType = ColumnType.String
+      columnLastModifiedDate.ColumnType = ColumnType.DBColumn
       columnLastModifiedDate.DBIsRequired = False
     End If
 
     columnName = CType(Me.Columns("Name"), CCCDataColumn)
     If columnName IsNot Nothing Then
       columnName.DataSourceColumnID = New System.Guid("d85d9e39-cfdd-4d30-93e9-d9e6489e4e35")
-      columnName.ColumnType = ColumnType.String
+      columnName.ColumnType = ColumnType.DBColumn
       columnName.DBIsRequired = True
     End If
 
     columnSortOrder = CType(Me.Columns("SortOrder"), CCCDataColumn)
     If columnSortOrder IsNot Nothing Then
       columnSortOrder.DataSourceColumnID = New System.Guid("7f5de437-04a1-4428-b6bb-1f8255edf8d0")
-      columnSortOrder.ColumnType = ColumnType.String
+      columnSortOrder.ColumnType = ColumnType.DBColumn
       columnSortOrder.DBIsRequired = False
     End If
 
     columnSystemTypeForImportDefinitionID = CType(Me.Columns("SystemTypeForImportDefinitionID"), CCCDataColumn)
     If columnSystemTypeForImportDefinitionID IsNot Nothing Then
       columnSystemTypeForImportDefinitionID.DataSourceColumnID = New System.Guid("805ffb49-2212-4da7-a9d6-61e06e9d54dc")
-      columnSystemTypeForImportDefinitionID.ColumnType = ColumnType.String
+      columnSystemTypeForImportDefinitionID.ColumnType = ColumnType.DBColumn
       columnSystemTypeForImportDefinitionID.DBIsRequired = True
     End If
 
@@ -249,67 +249,67 @@ Public Class baseCCC_FileImportTypeDataTable
 
     columnCategories = New CCCDataColumn("Categories", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("4671e08a-027f-4448-8e64-4ed40e7e1ea4"))
     Me.Columns.Add(columnCategories)
-    columnCategories.ColumnType = ColumnType.String
+    columnCategories.ColumnType = ColumnType.DBColumn
     columnCategories.DBIsRequired = False
     columnCategories.MaxLength = 255
 
     columnCountOfDefinition = New CCCDataColumn("CountOfDefinition", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("488a359c-94e7-4f6c-87e3-8676c058dbe1"))
     Me.Columns.Add(columnCountOfDefinition)
-    columnCountOfDefinition.ColumnType = ColumnType.Integer
+    columnCountOfDefinition.ColumnType = ColumnType.DBColumn
     columnCountOfDefinition.DBIsRequired = False
 
     columnCountOfNonFixedDefinition = New CCCDataColumn("CountOfNonFixedDefinition", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("c3240c44-392b-42c0-9edd-b77f20a35ac5"))
     Me.Columns.Add(columnCountOfNonFixedDefinition)
-    columnCountOfNonFixedDefinition.ColumnType = ColumnType.Integer
+    columnCountOfNonFixedDefinition.ColumnType = ColumnType.DBColumn
     columnCountOfNonFixedDefinition.DBIsRequired = False
 
     columnDescription = New CCCDataColumn("Description", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("b5ab0666-b679-46b5-a7e3-8f002fb9c96e"))
     Me.Columns.Add(columnDescription)
-    columnDescription.ColumnType = ColumnType.String
+    columnDescription.ColumnType = ColumnType.DBColumn
     columnDescription.DBIsRequired = False
     columnDescription.MaxLength = 255
 
     columnFileImportTypeID = New CCCDataColumn("FileImportTypeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("b8341528-4162-4a14-9752-bbf73aeb36b9"))
     Me.Columns.Add(columnFileImportTypeID)
-    columnFileImportTypeID.ColumnType = ColumnType.String
+    columnFileImportTypeID.ColumnType = ColumnType.DBColumn
     columnFileImportTypeID.DBIsRequired = True
     ' FileImportTypeID is the key, so it cannot hold DBNull.
     columnFileImportTypeID.AllowDBNull = False
 
     columnFullSortOrder = New CCCDataColumn("FullSortOrder", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("2e32f9e8-62d8-454f-817b-c05bb646eced"))
     Me.Columns.Add(columnFullSortOrder)
-    columnFullSortOrder.ColumnType = ColumnType.Integer
+    columnFullSortOrder.ColumnType = ColumnType.DBColumn
     columnFullSortOrder.DBIsRequired = False
 
     columnImportSourceType = New CCCDataColumn("ImportSourceType", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("05aee28a-1af8-4904-be1c-050af4273ee9"))
     Me.Columns.Add(columnImportSourceType)
-    columnImportSourceType.ColumnType = ColumnType.Integer
+    columnImportSourceType.ColumnType = ColumnType.DBColumn
     columnImportSourceType.DBIsRequired = False
 
     columnIsFixed = New CCCDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("9bf51d0e-786c-41b2-b489-77cfc8280ecc"))
     Me.Columns.Add(columnIsFixed)
-    columnIsFixed.ColumnType = ColumnType.String
+    columnIsFixed.ColumnType = ColumnType.DBColumn
     columnIsFixed.DBIsRequired = True
 
     columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("bfb204a8-e60e-4da1-8d3d-2165dfa1320a"))
     Me.Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.String
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
 
     columnName = New CCCDataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d85d9e39-cfdd-4d30-93e9-d9e6489e4e35"))
     Me.Columns.Add(columnName)
-    columnName.ColumnType = ColumnType.String
+    columnName.ColumnType = ColumnType.DBColumn
     columnName.DBIsRequired = True
     columnName.MaxLength = 128
 
     columnSortOrder = New CCCDataColumn("SortOrder", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("7f5de437-04a1-4428-b6bb-1f8255edf8d0"))
     Me.Columns.Add(columnSortOrder)
-    columnSortOrder.ColumnType = ColumnType.String
+    columnSortOrder.ColumnType = ColumnType.DBColumn
     columnSortOrder.DBIsRequired = False
 
     columnSystemTypeForImportDefinitionID = New CCCDataColumn("SystemTypeForImportDefinitionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("805ffb49-2212-4da7-a9d6-61e06e9d54dc"))
     Me.Columns.Add(columnSystemTypeForImportDefinitionID)
-    columnSystemTypeForImportDefinitionID.ColumnType = ColumnType.String
+    columnSystemTypeForImportDefinitionID.ColumnType = ColumnType.DBColumn
     columnSystemTypeForImportDefinitionID.DBIsRequired = True
 
     ' The final True makes FileImportTypeID the table's PrimaryKey. FindByFileImportTypeID depends

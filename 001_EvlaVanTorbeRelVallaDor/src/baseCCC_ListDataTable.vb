@@ -192,91 +192,91 @@ Public Class baseCCC_ListDataTable
                 ' those in InitClass. Both places must change together, or a clone will carry
                 ' different column metadata from the original.
                 Me.columnCreatedBy.DataSourceColumnID = New Guid("10ed6bab-787b-44fa-afb0-f2d92cec2ba6")
-                Me.columnCreatedBy.ColumnType = ColumnType.Element
+                Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
                 Me.columnCreatedBy.DBIsRequired = True
             End If
             Me.columnCreatedDate = CType(Me.Columns("CreatedDate"), CCCDataColumn)
             If (Not (Me.columnCreatedDate) Is Nothing) Then
                 Me.columnCreatedDate.DataSourceColumnID = New Guid("a5e34b76-1244-46d9-9f8c-64a7547a0b61")
-                Me.columnCreatedDate.ColumnType = ColumnType.Element
+                Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
                 Me.columnCreatedDate.DBIsRequired = False
             End If
             Me.columnDataSourceCaption = CType(Me.Columns("DataSourceCaption"), CCCDataColumn)
             If (Not (Me.columnDataSourceCaption) Is Nothing) Then
                 Me.columnDataSourceCaption.DataSourceColumnID = New Guid("1c3d08cc-1f79-42cb-96c6-6ce75d0040d1")
-                Me.columnDataSourceCaption.ColumnType = ColumnType.Lookup
+                Me.columnDataSourceCaption.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceCaption.DBIsRequired = False
             End If
             Me.columnDataSourceID = CType(Me.Columns("DataSourceID"), CCCDataColumn)
             If (Not (Me.columnDataSourceID) Is Nothing) Then
                 Me.columnDataSourceID.DataSourceColumnID = New Guid("470f623f-4b7e-43ca-8e59-958bf2c6c81b")
-                Me.columnDataSourceID.ColumnType = ColumnType.Element
+                Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceID.DBIsRequired = True
             End If
             Me.columnDataSourceName = CType(Me.Columns("DataSourceName"), CCCDataColumn)
             If (Not (Me.columnDataSourceName) Is Nothing) Then
                 Me.columnDataSourceName.DataSourceColumnID = New Guid("961ef0ab-68b0-4de8-8898-c6e2a32a01a6")
-                Me.columnDataSourceName.ColumnType = ColumnType.Lookup
+                Me.columnDataSourceName.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceName.DBIsRequired = False
             End If
             Me.columnDescription = CType(Me.Columns("Description"), CCCDataColumn)
             If (Not (Me.columnDescription) Is Nothing) Then
                 Me.columnDescription.DataSourceColumnID = New Guid("926abb38-ff0c-400f-a090-da0640f6d486")
-                Me.columnDescription.ColumnType = ColumnType.Element
+                Me.columnDescription.ColumnType = ColumnType.DBColumn
                 Me.columnDescription.DBIsRequired = False
             End If
             Me.columnIsShared = CType(Me.Columns("IsShared"), CCCDataColumn)
             If (Not (Me.columnIsShared) Is Nothing) Then
                 Me.columnIsShared.DataSourceColumnID = New Guid("e9e06259-2317-45c7-9f12-9ff04e1dacc7")
-                Me.columnIsShared.ColumnType = ColumnType.Element
+                Me.columnIsShared.ColumnType = ColumnType.DBColumn
                 Me.columnIsShared.DBIsRequired = True
             End If
             Me.columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"), CCCDataColumn)
             If (Not (Me.columnLastModifiedBy) Is Nothing) Then
                 Me.columnLastModifiedBy.DataSourceColumnID = New Guid("41b5b8ad-ef0b-4d55-add9-6761cc4062f6")
-                Me.columnLastModifiedBy.ColumnType = ColumnType.Element
+                Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedBy.DBIsRequired = False
             End If
             Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), CCCDataColumn)
             If (Not (Me.columnLastModifiedDate) Is Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("9f077609-e7bb-44ed-b894-4e783b4e5c9c")
-                Me.columnLastModifiedDate.ColumnType = ColumnType.Element
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             Me.columnListID = CType(Me.Columns("ListID"), CCCDataColumn)
             If (Not (Me.columnListID) Is Nothing) Then
                 Me.columnListID.DataSourceColumnID = New Guid("947dcd1f-acbf-4865-b4a2-3ac2af6b9f2d")
-                Me.columnListID.ColumnType = ColumnType.Element
+                Me.columnListID.ColumnType = ColumnType.DBColumn
                 Me.columnListID.DBIsRequired = True
             End If
             Me.columnListName = CType(Me.Columns("ListName"), CCCDataColumn)
             If (Not (Me.columnListName) Is Nothing) Then
                 Me.columnListName.DataSourceColumnID = New Guid("c7b64578-30fa-4086-ba35-c2ece29a5da3")
-                Me.columnListName.ColumnType = ColumnType.Element
+                Me.columnListName.ColumnType = ColumnType.DBColumn
                 Me.columnListName.DBIsRequired = True
             End If
             Me.columnListType = CType(Me.Columns("ListType"), CCCDataColumn)
             If (Not (Me.columnListType) Is Nothing) Then
                 Me.columnListType.DataSourceColumnID = New Guid("2007e7ad-ba2a-481c-98df-368c5fbbb4de")
-                Me.columnListType.ColumnType = ColumnType.ComboList
+                Me.columnListType.ColumnType = ColumnType.DBColumn
                 Me.columnListType.DBIsRequired = False
             End If
             Me.columnNumber = CType(Me.Columns("Number"), CCCDataColumn)
             If (Not (Me.columnNumber) Is Nothing) Then
                 Me.columnNumber.DataSourceColumnID = New Guid("f75ceb6c-3df9-45e7-96db-aafac90e1a2f")
-                Me.columnNumber.ColumnType = ColumnType.Lookup
+                Me.columnNumber.ColumnType = ColumnType.DBColumn
                 Me.columnNumber.DBIsRequired = False
             End If
             Me.columnOwnerSystemUserID = CType(Me.Columns("OwnerSystemUserID"), CCCDataColumn)
             If (Not (Me.columnOwnerSystemUserID) Is Nothing) Then
                 Me.columnOwnerSystemUserID.DataSourceColumnID = New Guid("e5bc3fb6-e7d5-41ff-a2ca-570379a6591d")
-                Me.columnOwnerSystemUserID.ColumnType = ColumnType.Element
+                Me.columnOwnerSystemUserID.ColumnType = ColumnType.DBColumn
                 Me.columnOwnerSystemUserID.DBIsRequired = True
             End If
             Me.columnOwnerUserName = CType(Me.Columns("OwnerUserName"), CCCDataColumn)
             If (Not (Me.columnOwnerUserName) Is Nothing) Then
                 Me.columnOwnerUserName.DataSourceColumnID = New Guid("b42c3e4c-901a-4ff0-922c-749a7a15fb97")
-                Me.columnOwnerUserName.ColumnType = ColumnType.Lookup
+                Me.columnOwnerUserName.ColumnType = ColumnType.DBColumn
                 Me.columnOwnerUserName.DBIsRequired = False
             End If
         End If
@@ -290,58 +290,58 @@ Public Class baseCCC_ListDataTable
         ' assigned to the same column in InitVars.
         Me.columnCreatedBy = New CCCDataColumn("CreatedBy", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("10ed6bab-787b-44fa-afb0-f2d92cec2ba6"))
         MyBase.Columns.Add(Me.columnCreatedBy)
-        Me.columnCreatedBy.ColumnType = ColumnType.Element
+        Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
         Me.columnCreatedBy.DBIsRequired = True
         Me.columnCreatedBy.MaxLength = 255
         Me.columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("a5e34b76-1244-46d9-9f8c-64a7547a0b61"))
         MyBase.Columns.Add(Me.columnCreatedDate)
-        Me.columnCreatedDate.ColumnType = ColumnType.Element
+        Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
         Me.columnCreatedDate.DBIsRequired = False
         Me.columnDataSourceCaption = New CCCDataColumn("DataSourceCaption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("1c3d08cc-1f79-42cb-96c6-6ce75d0040d1"))
         MyBase.Columns.Add(Me.columnDataSourceCaption)
-        Me.columnDataSourceCaption.ColumnType = ColumnType.Lookup
+        Me.columnDataSourceCaption.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceCaption.DBIsRequired = False
         ' DataSourceCaption and DataSourceName are both limited to 128 characters.
         Me.columnDataSourceCaption.MaxLength = 128
         Me.columnDataSourceID = New CCCDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("470f623f-4b7e-43ca-8e59-958bf2c6c81b"))
         MyBase.Columns.Add(Me.columnDataSourceID)
-        Me.columnDataSourceID.ColumnType = ColumnType.Element
+        Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = True
         Me.columnDataSourceName = New CCCDataColumn("DataSourceName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("961ef0ab-68b0-4de8-8898-c6e2a32a01a6"))
         MyBase.Columns.Add(Me.columnDataSourceName)
-        Me.columnDataSourceName.ColumnType = ColumnType.Lookup
+        Me.columnDataSourceName.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceName.DBIsRequired = False
         Me.columnDataSourceName.MaxLength = 128
         Me.columnDescription = New CCCDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("926abb38-ff0c-400f-a090-da0640f6d486"))
         MyBase.Columns.Add(Me.columnDescription)
-        Me.columnDescription.ColumnType = ColumnType.Element
+        Me.columnDescription.ColumnType = ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = False
         ' IsShared allows DBNull in memory, so a row may hold no value here. Lookups that filter
         ' on it have to treat a missing value as False.
         Me.columnIsShared = New CCCDataColumn("IsShared", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("e9e06259-2317-45c7-9f12-9ff04e1dacc7"))
         MyBase.Columns.Add(Me.columnIsShared)
-        Me.columnIsShared.ColumnType = ColumnType.Element
+        Me.columnIsShared.ColumnType = ColumnType.DBColumn
         Me.columnIsShared.DBIsRequired = True
         Me.columnLastModifiedBy = New CCCDataColumn("LastModifiedBy", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("41b5b8ad-ef0b-4d55-add9-6761cc4062f6"))
         MyBase.Columns.Add(Me.columnLastModifiedBy)
-        Me.columnLastModifiedBy.ColumnType = ColumnType.Element
+        Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedBy.DBIsRequired = False
         ' LastModifiedBy is limited to 50 characters, not the 255 allowed for CreatedBy.
         Me.columnLastModifiedBy.MaxLength = 50
         Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("9f077609-e7bb-44ed-b894-4e783b4e5c9c"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Element
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
         Me.columnListID = New CCCDataColumn("ListID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("947dcd1f-acbf-4865-b4a2-3ac2af6b9f2d"))
         MyBase.Columns.Add(Me.columnListID)
-        Me.columnListID.ColumnType = ColumnType.Element
+        Me.columnListID.ColumnType = ColumnType.DBColumn
         Me.columnListID.DBIsRequired = True
         ' ListID is the only column that refuses nulls in memory. Every other column keeps the
         ' DataColumn default of allowing DBNull, whatever its DBIsRequired flag says.
         Me.columnListID.AllowDBNull = False
         Me.columnListName = New CCCDataColumn("ListName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("c7b64578-30fa-4086-ba35-c2ece29a5da3"))
         MyBase.Columns.Add(Me.columnListName)
-        Me.columnListName.ColumnType = ColumnType.Element
+        Me.columnListName.ColumnType = ColumnType.DBColumn
         Me.columnListName.DBIsRequired = True
         ' ListName holds at most 255 characters. A copy adds the 8-character prefix "Copy of ", so
         ' any name longer than 247 characters goes past this limit when copied. For example, 250 +
@@ -349,21 +349,21 @@ Public Class baseCCC_ListDataTable
         Me.columnListName.MaxLength = 255
         Me.columnListType = New CCCDataColumn("ListType", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("2007e7ad-ba2a-481c-98df-368c5fbbb4de"))
         MyBase.Columns.Add(Me.columnListType)
-        Me.columnListType.ColumnType = ColumnType.ComboList
+        Me.columnListType.ColumnType = ColumnType.DBColumn
         Me.columnListType.DBIsRequired = False
         ' ListType is limited to 15 characters.
         Me.columnListType.MaxLength = 15
         Me.columnNumber = New CCCDataColumn("Number", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("f75ceb6c-3df9-45e7-96db-aafac90e1a2f"))
         MyBase.Columns.Add(Me.columnNumber)
-        Me.columnNumber.ColumnType = ColumnType.Lookup
+        Me.columnNumber.ColumnType = ColumnType.DBColumn
         Me.columnNumber.DBIsRequired = False
         Me.columnOwnerSystemUserID = New CCCDataColumn("OwnerSystemUserID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("e5bc3fb6-e7d5-41ff-a2ca-570379a6591d"))
         MyBase.Columns.Add(Me.columnOwnerSystemUserID)
-        Me.columnOwnerSystemUserID.ColumnType = ColumnType.Element
+        Me.columnOwnerSystemUserID.ColumnType = ColumnType.DBColumn
         Me.columnOwnerSystemUserID.DBIsRequired = True
         Me.columnOwnerUserName = New CCCDataColumn("OwnerUserName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("b42c3e4c-901a-4ff0-922c-749a7a15fb97"))
         MyBase.Columns.Add(Me.columnOwnerUserName)
-        Me.columnOwnerUserName.ColumnType = ColumnType.Lookup
+        Me.columnOwnerUserName.ColumnType = ColumnType.DBColumn
         Me.columnOwnerUserName.DBIsRequired = False
         ' OwnerUserName is limited to 50 characters, while CreatedBy, which is set from the same
         ' current user name, allows 255.

@@ -104,7 +104,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
         ' These identifiers and flags must match the ones given in InitClass. Otherwise a rebound
         ' column would differ from a freshly built one.
         columnDescription.DataSourceColumnID = New Guid("4fbddb2d-c496-4c54-9192-30a5bc670c68")
-        columnDescription.ColumnType = ColumnType.Generic
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = True
       End If
 
@@ -112,7 +112,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
       columnExpression = CType(MyBase.Columns("Expression"), CCCDataColumn)
       If columnExpression IsNot Nothing Then
         columnExpression.DataSourceColumnID = New Guid("b6c2207f-d909-4c9c-8acb-e592c5850d4b")
-        columnExpression.ColumnType = ColumnType.Generic
+        columnExpression.ColumnType = ColumnType.DBColumn
         columnExpression.DBIsRequired = True
       End If
 
@@ -120,7 +120,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
       columnIncludesNegative = CType(MyBase.Columns("IncludesNegative"), CCCDataColumn)
       If columnIncludesNegative IsNot Nothing Then
         columnIncludesNegative.DataSourceColumnID = New Guid("72d783aa-0f18-4ca8-8dab-69bfbfba1791")
-        columnIncludesNegative.ColumnType = ColumnType.Generic
+        columnIncludesNegative.ColumnType = ColumnType.DBColumn
         columnIncludesNegative.DBIsRequired = True
       End If
 
@@ -128,7 +128,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
       column_Operator = CType(MyBase.Columns("Operator"), CCCDataColumn)
       If column_Operator IsNot Nothing Then
         column_Operator.DataSourceColumnID = New Guid("d6ef153c-f951-463f-b845-356737e38a91")
-        column_Operator.ColumnType = ColumnType.Generic
+        column_Operator.ColumnType = ColumnType.DBColumn
         column_Operator.DBIsRequired = True
       End If
 
@@ -136,7 +136,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
       columnShortDescription = CType(MyBase.Columns("ShortDescription"), CCCDataColumn)
       If columnShortDescription IsNot Nothing Then
         columnShortDescription.DataSourceColumnID = New Guid("70fe8a0c-d0d6-46d1-81bc-768031dedfcc")
-        columnShortDescription.ColumnType = ColumnType.Generic
+        columnShortDescription.ColumnType = ColumnType.DBColumn
         columnShortDescription.DBIsRequired = True
       End If
 
@@ -153,7 +153,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
     ' Columns are added in a fixed order, and each is set up right after it is added.
     columnDescription = New CCCDataColumn("Description", GetType(String), Nothing, MappingType.Element, New Guid("4fbddb2d-c496-4c54-9192-30a5bc670c68"))
     MyBase.Columns.Add(columnDescription)
-    columnDescription.ColumnType = ColumnType.Generic
+    columnDescription.ColumnType = ColumnType.DBColumn
 
     columnDescription.DBIsRequired = True
 
@@ -162,7 +162,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
     columnDescription.MaxLength = 50
     columnExpression = New CCCDataColumn("Expression", GetType(String), Nothing, MappingType.Element, New Guid("b6c2207f-d909-4c9c-8acb-e592c5850d4b"))
     MyBase.Columns.Add(columnExpression)
-    columnExpression.ColumnType = ColumnType.Generic
+    columnExpression.ColumnType = ColumnType.DBColumn
 
     columnExpression.DBIsRequired = True
 
@@ -170,13 +170,13 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
     ' Boolean column, so no MaxLength is set.
     columnIncludesNegative = New CCCDataColumn("IncludesNegative", GetType(Boolean), Nothing, MappingType.Element, New Guid("72d783aa-0f18-4ca8-8dab-69bfbfba1791"))
     MyBase.Columns.Add(columnIncludesNegative)
-    columnIncludesNegative.ColumnType = ColumnType.Generic
+    columnIncludesNegative.ColumnType = ColumnType.DBColumn
 
     columnIncludesNegative.DBIsRequired = True
 
     column_Operator = New CCCDataColumn("Operator", GetType(String), Nothing, MappingType.Element, New Guid("d6ef153c-f951-463f-b845-356737e38a91"))
     MyBase.Columns.Add(column_Operator)
-    column_Operator.ColumnType = ColumnType.Generic
+    column_Operator.ColumnType = ColumnType.DBColumn
 
     column_Operator.DBIsRequired = True
 
@@ -186,7 +186,7 @@ Public Class baseCCC_Reference_FilterOperatorDataTable
     column_Operator.AllowDBNull = False
     columnShortDescription = New CCCDataColumn("ShortDescription", GetType(String), Nothing, MappingType.Element, New Guid("70fe8a0c-d0d6-46d1-81bc-768031dedfcc"))
     MyBase.Columns.Add(columnShortDescription)
-    columnShortDescription.ColumnType = ColumnType.Generic
+    columnShortDescription.ColumnType = ColumnType.DBColumn
 
     columnShortDescription.DBIsRequired = True
 

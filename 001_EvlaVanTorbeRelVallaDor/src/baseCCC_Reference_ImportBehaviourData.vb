@@ -74,7 +74,7 @@ Public Class baseCCC_Reference_ImportBehaviourDataTable
       If columnDescription IsNot Nothing Then
         ' The identifier and flags must match InitClass.
         columnDescription.DataSourceColumnID = New Guid("d5a14334-2120-4966-9577-a4f0fe9a7f1e")
-        columnDescription.ColumnType = ColumnType.Generic
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = True
       End If
 
@@ -82,7 +82,7 @@ Public Class baseCCC_Reference_ImportBehaviourDataTable
       columnImportBehaviour = CType(MyBase.Columns("ImportBehaviour"), CCCDataColumn)
       If columnImportBehaviour IsNot Nothing Then
         columnImportBehaviour.DataSourceColumnID = New Guid("834858c7-22c1-4e64-94b8-1f2891ff3301")
-        columnImportBehaviour.ColumnType = ColumnType.Generic
+        columnImportBehaviour.ColumnType = ColumnType.DBColumn
         columnImportBehaviour.DBIsRequired = True
       End If
 
@@ -98,7 +98,7 @@ Public Class baseCCC_Reference_ImportBehaviourDataTable
 
     columnDescription = New CCCDataColumn("Description", GetType(String), Nothing, MappingType.Element, New Guid("d5a14334-2120-4966-9577-a4f0fe9a7f1e"))
     MyBase.Columns.Add(columnDescription)
-    columnDescription.ColumnType = ColumnType.Generic
+    columnDescription.ColumnType = ColumnType.DBColumn
 
     columnDescription.DBIsRequired = True
 
@@ -107,7 +107,7 @@ Public Class baseCCC_Reference_ImportBehaviourDataTable
     columnDescription.MaxLength = 150
     columnImportBehaviour = New CCCDataColumn("ImportBehaviour", GetType(String), Nothing, MappingType.Element, New Guid("834858c7-22c1-4e64-94b8-1f2891ff3301"))
     MyBase.Columns.Add(columnImportBehaviour)
-    columnImportBehaviour.ColumnType = ColumnType.Generic
+    columnImportBehaviour.ColumnType = ColumnType.DBColumn
 
     columnImportBehaviour.DBIsRequired = True
 

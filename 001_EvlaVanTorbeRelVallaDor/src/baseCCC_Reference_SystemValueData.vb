@@ -147,7 +147,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       If columnAddQuotesByDefault IsNot Nothing Then
         ' Identifiers, column types and DBIsRequired flags in this block must match InitClass.
         columnAddQuotesByDefault.DataSourceColumnID = New Guid("1f5ee9ec-32f0-46fe-9c39-1feb17c67d1a")
-        columnAddQuotesByDefault.ColumnType = ColumnType.Generic
+        columnAddQuotesByDefault.ColumnType = ColumnType.DBColumn
         columnAddQuotesByDefault.DBIsRequired = True
       End If
 
@@ -155,7 +155,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       columnCodeDataType = CType(MyBase.Columns("CodeDataType"), CCCDataColumn)
       If columnCodeDataType IsNot Nothing Then
         columnCodeDataType.DataSourceColumnID = New Guid("c7e55bf9-df37-4a7e-be09-8932d4bc510d")
-        columnCodeDataType.ColumnType = ColumnType.Generic
+        columnCodeDataType.ColumnType = ColumnType.DBColumn
         ' CodeDataType, SystemValue, SystemValueName and SystemValueTag are the columns set not
         ' required.
         columnCodeDataType.DBIsRequired = False
@@ -165,7 +165,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       columnIsCAF = CType(MyBase.Columns("IsCAF"), CCCDataColumn)
       If columnIsCAF IsNot Nothing Then
         columnIsCAF.DataSourceColumnID = New Guid("bd682768-6d3b-4fa1-91d1-10b4e1bde92f")
-        columnIsCAF.ColumnType = ColumnType.Generic
+        columnIsCAF.ColumnType = ColumnType.DBColumn
         columnIsCAF.DBIsRequired = True
       End If
 
@@ -173,7 +173,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       columnIsEditable = CType(MyBase.Columns("IsEditable"), CCCDataColumn)
       If columnIsEditable IsNot Nothing Then
         columnIsEditable.DataSourceColumnID = New Guid("6dfaae9a-099d-44f0-a6a1-d90a3579428e")
-        columnIsEditable.ColumnType = ColumnType.Generic
+        columnIsEditable.ColumnType = ColumnType.DBColumn
         columnIsEditable.DBIsRequired = True
       End If
 
@@ -181,7 +181,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       columnIsFixed = CType(MyBase.Columns("IsFixed"), CCCDataColumn)
       If columnIsFixed IsNot Nothing Then
         columnIsFixed.DataSourceColumnID = New Guid("eee30c19-0f3f-4c83-a2eb-72c2aeb2c603")
-        columnIsFixed.ColumnType = ColumnType.Generic
+        columnIsFixed.ColumnType = ColumnType.DBColumn
         columnIsFixed.DBIsRequired = True
       End If
 
@@ -189,7 +189,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       columnSystemValue = CType(MyBase.Columns("SystemValue"), CCCDataColumn)
       If columnSystemValue IsNot Nothing Then
         columnSystemValue.DataSourceColumnID = New Guid("ba62b66e-6359-49f8-b53e-fd20bbdc271a")
-        columnSystemValue.ColumnType = ColumnType.Generic
+        columnSystemValue.ColumnType = ColumnType.DBColumn
         columnSystemValue.DBIsRequired = False
       End If
 
@@ -197,7 +197,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       columnSystemValueID = CType(MyBase.Columns("SystemValueID"), CCCDataColumn)
       If columnSystemValueID IsNot Nothing Then
         columnSystemValueID.DataSourceColumnID = New Guid("fee049c4-669f-4555-aee3-aed9c6a93f39")
-        columnSystemValueID.ColumnType = ColumnType.Generic
+        columnSystemValueID.ColumnType = ColumnType.DBColumn
         columnSystemValueID.DBIsRequired = True
       End If
 
@@ -205,7 +205,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       columnSystemValueName = CType(MyBase.Columns("SystemValueName"), CCCDataColumn)
       If columnSystemValueName IsNot Nothing Then
         columnSystemValueName.DataSourceColumnID = New Guid("4e33b3a8-592d-467d-a48c-419eed752b3e")
-        columnSystemValueName.ColumnType = ColumnType.Generic
+        columnSystemValueName.ColumnType = ColumnType.DBColumn
         columnSystemValueName.DBIsRequired = False
       End If
 
@@ -214,7 +214,7 @@ Public Class baseCCC_Reference_SystemValueDataTable
       If columnSystemValueTag IsNot Nothing Then
         columnSystemValueTag.DataSourceColumnID = New Guid("c0b35415-95ef-44c5-85d3-25eb4ca36064")
         ' Only SystemValueTag gets the RecordDeleted column type. InitClass sets the same value.
-        columnSystemValueTag.ColumnType = ColumnType.RecordDeleted
+        columnSystemValueTag.ColumnType = ColumnType.DBColumn
         columnSystemValueTag.DBIsRequired = False
       End If
 
@@ -231,13 +231,13 @@ Public Class baseCCC_Reference_SystemValueDataTable
     ' Boolean columns get no MaxLength.
     columnAddQuotesByDefault = New CCCDataColumn("AddQuotesByDefault", GetType(Boolean), Nothing, MappingType.Element, New Guid("1f5ee9ec-32f0-46fe-9c39-1feb17c67d1a"))
     MyBase.Columns.Add(columnAddQuotesByDefault)
-    columnAddQuotesByDefault.ColumnType = ColumnType.Generic
+    columnAddQuotesByDefault.ColumnType = ColumnType.DBColumn
 
     columnAddQuotesByDefault.DBIsRequired = True
 
     columnCodeDataType = New CCCDataColumn("CodeDataType", GetType(String), Nothing, MappingType.Element, New Guid("c7e55bf9-df37-4a7e-be09-8932d4bc510d"))
     MyBase.Columns.Add(columnCodeDataType)
-    columnCodeDataType.ColumnType = ColumnType.Generic
+    columnCodeDataType.ColumnType = ColumnType.DBColumn
 
     columnCodeDataType.DBIsRequired = False
 
@@ -245,19 +245,19 @@ Public Class baseCCC_Reference_SystemValueDataTable
     columnCodeDataType.MaxLength = 50
     columnIsCAF = New CCCDataColumn("IsCAF", GetType(Boolean), Nothing, MappingType.Element, New Guid("bd682768-6d3b-4fa1-91d1-10b4e1bde92f"))
     MyBase.Columns.Add(columnIsCAF)
-    columnIsCAF.ColumnType = ColumnType.Generic
+    columnIsCAF.ColumnType = ColumnType.DBColumn
 
     columnIsCAF.DBIsRequired = True
 
     columnIsEditable = New CCCDataColumn("IsEditable", GetType(Boolean), Nothing, MappingType.Element, New Guid("6dfaae9a-099d-44f0-a6a1-d90a3579428e"))
     MyBase.Columns.Add(columnIsEditable)
-    columnIsEditable.ColumnType = ColumnType.Generic
+    columnIsEditable.ColumnType = ColumnType.DBColumn
 
     columnIsEditable.DBIsRequired = True
 
     columnIsFixed = New CCCDataColumn("IsFixed", GetType(Boolean), Nothing, MappingType.Element, New Guid("eee30c19-0f3f-4c83-a2eb-72c2aeb2c603"))
     MyBase.Columns.Add(columnIsFixed)
-    columnIsFixed.ColumnType = ColumnType.Generic
+    columnIsFixed.ColumnType = ColumnType.DBColumn
 
     columnIsFixed.DBIsRequired = True
 
@@ -265,13 +265,13 @@ Public Class baseCCC_Reference_SystemValueDataTable
     ' SystemValueName.
     columnSystemValue = New CCCDataColumn("SystemValue", GetType(String), Nothing, MappingType.Element, New Guid("ba62b66e-6359-49f8-b53e-fd20bbdc271a"))
     MyBase.Columns.Add(columnSystemValue)
-    columnSystemValue.ColumnType = ColumnType.Generic
+    columnSystemValue.ColumnType = ColumnType.DBColumn
 
     columnSystemValue.DBIsRequired = False
 
     columnSystemValueID = New CCCDataColumn("SystemValueID", GetType(String), Nothing, MappingType.Element, New Guid("fee049c4-669f-4555-aee3-aed9c6a93f39"))
     MyBase.Columns.Add(columnSystemValueID)
-    columnSystemValueID.ColumnType = ColumnType.Generic
+    columnSystemValueID.ColumnType = ColumnType.DBColumn
 
     columnSystemValueID.DBIsRequired = True
 
@@ -280,13 +280,13 @@ Public Class baseCCC_Reference_SystemValueDataTable
     columnSystemValueID.AllowDBNull = False
     columnSystemValueName = New CCCDataColumn("SystemValueName", GetType(String), Nothing, MappingType.Element, New Guid("4e33b3a8-592d-467d-a48c-419eed752b3e"))
     MyBase.Columns.Add(columnSystemValueName)
-    columnSystemValueName.ColumnType = ColumnType.Generic
+    columnSystemValueName.ColumnType = ColumnType.DBColumn
 
     columnSystemValueName.DBIsRequired = False
 
     columnSystemValueTag = New CCCDataColumn("SystemValueTag", GetType(String), Nothing, MappingType.Element, New Guid("c0b35415-95ef-44c5-85d3-25eb4ca36064"))
     MyBase.Columns.Add(columnSystemValueTag)
-    columnSystemValueTag.ColumnType = ColumnType.RecordDeleted
+    columnSystemValueTag.ColumnType = ColumnType.DBColumn
 
     columnSystemValueTag.DBIsRequired = False
 

@@ -299,61 +299,61 @@ Public Class baseCCC_SMSDataTable
 				' constructor in InitClass. Otherwise the same column gets a different
 				' DataSourceColumnID depending on which path set it up.
 				columnCreatedBy.DataSourceColumnID = New Guid("a4a08518-79f5-4cd8-bcb4-e63e4883fed5")
-				columnCreatedBy.ColumnType = ColumnType.Other
+				columnCreatedBy.ColumnType = ColumnType.DBColumn
 				columnCreatedBy.DBIsRequired = False
 			End If
 			columnCreatedDate = CType(Me.Columns("CreatedDate"), CCCDataColumn)
 			If Not columnCreatedDate Is Nothing Then
 				columnCreatedDate.DataSourceColumnID = New Guid("ffbaaaa4-38eb-443f-b67c-5748e65d3f1e")
-				columnCreatedDate.ColumnType = ColumnType.Other
+				columnCreatedDate.ColumnType = ColumnType.DBColumn
 				columnCreatedDate.DBIsRequired = False
 			End If
 			columnDataSourceID = CType(Me.Columns("DataSourceID"), CCCDataColumn)
 			If Not columnDataSourceID Is Nothing Then
 				columnDataSourceID.DataSourceColumnID = New Guid("fdd574aa-e534-4da5-9bea-939db01ecc9f")
-				columnDataSourceID.ColumnType = ColumnType.Other
+				columnDataSourceID.ColumnType = ColumnType.DBColumn
 				columnDataSourceID.DBIsRequired = False
 			End If
 			columnDataSourceLinkID = CType(Me.Columns("DataSourceLinkID"), CCCDataColumn)
 			If Not columnDataSourceLinkID Is Nothing Then
 				columnDataSourceLinkID.DataSourceColumnID = New Guid("8a49f4cb-6b69-49c7-8355-a85cfd9ab09b")
-				columnDataSourceLinkID.ColumnType = ColumnType.Other
+				columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
 				columnDataSourceLinkID.DBIsRequired = False
 			End If
 			columnDelivered = CType(Me.Columns("Delivered"), CCCDataColumn)
 			If Not columnDelivered Is Nothing Then
 				columnDelivered.DataSourceColumnID = New Guid("52d36692-7f56-40a7-905d-c44ea47195fa")
-				columnDelivered.ColumnType = ColumnType.Other
+				columnDelivered.ColumnType = ColumnType.DBColumn
 				columnDelivered.DBIsRequired = False
 			End If
 			columnDeliveryReportRequired = CType(Me.Columns("DeliveryReportRequired"), CCCDataColumn)
 			If Not columnDeliveryReportRequired Is Nothing Then
 				columnDeliveryReportRequired.DataSourceColumnID = New Guid("1c967832-2661-4011-a4c3-f5ce68ac6776")
-				columnDeliveryReportRequired.ColumnType = ColumnType.Other
+				columnDeliveryReportRequired.ColumnType = ColumnType.DBColumn
 				columnDeliveryReportRequired.DBIsRequired = False
 			End If
 			columnDueDate = CType(Me.Columns("DueDate"), CCCDataColumn)
 			If Not columnDueDate Is Nothing Then
 				columnDueDate.DataSourceColumnID = New Guid("f8cce2a0-4e2b-4cc9-82cb-046fcc9e6c96")
-				columnDueDate.ColumnType = ColumnType.Other
+				columnDueDate.ColumnType = ColumnType.DBColumn
 				columnDueDate.DBIsRequired = False
 			End If
 			columnErrorMessage = CType(Me.Columns("ErrorMessage"), CCCDataColumn)
 			If Not columnErrorMessage Is Nothing Then
 				columnErrorMessage.DataSourceColumnID = New Guid("1dd03102-16fb-42c7-a652-7153b7ef1dc8")
-				columnErrorMessage.ColumnType = ColumnType.Other
+				columnErrorMessage.ColumnType = ColumnType.DBColumn
 				columnErrorMessage.DBIsRequired = False
 			End If
 			columnExpires = CType(Me.Columns("Expires"), CCCDataColumn)
 			If Not columnExpires Is Nothing Then
 				columnExpires.DataSourceColumnID = New Guid("78c64b5c-c40c-4eb4-9265-8a2eddab631f")
-				columnExpires.ColumnType = ColumnType.Other
+				columnExpires.ColumnType = ColumnType.DBColumn
 				columnExpires.DBIsRequired = False
 			End If
 			columnMessage = CType(Me.Columns("Message"), CCCDataColumn)
 			If Not columnMessage Is Nothing Then
 				columnMessage.DataSourceColumnID = New Guid("80a0f75f-6d1e-4380-9ae9-3b4b0d69de87")
-				columnMessage.ColumnType = ColumnType.Other
+				columnMessage.ColumnType = ColumnType.DBColumn
 				' Message, MobileNo, SMSID and SMSStatusID are the only columns flagged
 				' DBIsRequired. They must stay in step with InitClass.
 				columnMessage.DBIsRequired = True
@@ -361,67 +361,67 @@ Public Class baseCCC_SMSDataTable
 			columnMessageID = CType(Me.Columns("MessageID"), CCCDataColumn)
 			If Not columnMessageID Is Nothing Then
 				columnMessageID.DataSourceColumnID = New Guid("9529f0f7-8052-46a9-8ed5-b68f280eb157")
-				columnMessageID.ColumnType = ColumnType.Other
+				columnMessageID.ColumnType = ColumnType.DBColumn
 				columnMessageID.DBIsRequired = False
 			End If
 			columnMobileNo = CType(Me.Columns("MobileNo"), CCCDataColumn)
 			If Not columnMobileNo Is Nothing Then
 				columnMobileNo.DataSourceColumnID = New Guid("fc8c9c4b-8350-4400-a39c-24f02bda2759")
-				columnMobileNo.ColumnType = ColumnType.Other
+				columnMobileNo.ColumnType = ColumnType.DBColumn
 				columnMobileNo.DBIsRequired = True
 			End If
 			columnPendingID = CType(Me.Columns("PendingID"), CCCDataColumn)
 			If Not columnPendingID Is Nothing Then
 				columnPendingID.DataSourceColumnID = New Guid("34147675-3c6a-4808-913d-d7a94af11e4d")
-				columnPendingID.ColumnType = ColumnType.Other
+				columnPendingID.ColumnType = ColumnType.DBColumn
 				columnPendingID.DBIsRequired = False
 			End If
 			columnQueuedTaskID = CType(Me.Columns("QueuedTaskID"), CCCDataColumn)
 			If Not columnQueuedTaskID Is Nothing Then
 				columnQueuedTaskID.DataSourceColumnID = New Guid("61c87652-9259-42e5-9155-56a6017c640b")
-				columnQueuedTaskID.ColumnType = ColumnType.Other
+				columnQueuedTaskID.ColumnType = ColumnType.DBColumn
 				columnQueuedTaskID.DBIsRequired = False
 			End If
 			columnReportID = CType(Me.Columns("ReportID"), CCCDataColumn)
 			If Not columnReportID Is Nothing Then
 				columnReportID.DataSourceColumnID = New Guid("a56d19e5-aa7e-4b35-a7d1-a3c73af6e2ee")
-				columnReportID.ColumnType = ColumnType.Other
+				columnReportID.ColumnType = ColumnType.DBColumn
 				columnReportID.DBIsRequired = False
 			End If
 			columnReportName = CType(Me.Columns("ReportName"), CCCDataColumn)
 			If Not columnReportName Is Nothing Then
 				columnReportName.DataSourceColumnID = New Guid("d54d82bb-f5c3-4b8c-9f87-bcb0b6a61d1a")
-				columnReportName.ColumnType = ColumnType.Other
+				columnReportName.ColumnType = ColumnType.DBColumn
 				columnReportName.DBIsRequired = False
 			End If
 			columnResponse = CType(Me.Columns("Response"), CCCDataColumn)
 			If Not columnResponse Is Nothing Then
 				columnResponse.DataSourceColumnID = New Guid("608e32aa-df08-4c7d-8997-069fe0f5fdf8")
-				columnResponse.ColumnType = ColumnType.Other
+				columnResponse.ColumnType = ColumnType.DBColumn
 				columnResponse.DBIsRequired = False
 			End If
 			columnRowDescription = CType(Me.Columns("RowDescription"), CCCDataColumn)
 			If Not columnRowDescription Is Nothing Then
 				columnRowDescription.DataSourceColumnID = New Guid("08d03472-6536-4476-b44d-7f5aeb28636a")
-				columnRowDescription.ColumnType = ColumnType.Other
+				columnRowDescription.ColumnType = ColumnType.DBColumn
 				columnRowDescription.DBIsRequired = False
 			End If
 			columnRowPrimaryKeyValue = CType(Me.Columns("RowPrimaryKeyValue"), CCCDataColumn)
 			If Not columnRowPrimaryKeyValue Is Nothing Then
 				columnRowPrimaryKeyValue.DataSourceColumnID = New Guid("8b5379e6-636c-4efd-a368-a57dd3d9e529")
-				columnRowPrimaryKeyValue.ColumnType = ColumnType.Other
+				columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
 				columnRowPrimaryKeyValue.DBIsRequired = False
 			End If
 			columnSendErrorToEmailOnError = CType(Me.Columns("SendErrorToEmailOnError"), CCCDataColumn)
 			If Not columnSendErrorToEmailOnError Is Nothing Then
 				columnSendErrorToEmailOnError.DataSourceColumnID = New Guid("20b6ecf6-1f81-4bc5-a063-b46f8e35a62c")
-				columnSendErrorToEmailOnError.ColumnType = ColumnType.Other
+				columnSendErrorToEmailOnError.ColumnType = ColumnType.DBColumn
 				columnSendErrorToEmailOnError.DBIsRequired = False
 			End If
 			columnSentDate = CType(Me.Columns("SentDate"), CCCDataColumn)
 			If Not columnSentDate Is Nothing Then
 				columnSentDate.DataSourceColumnID = New Guid("ce6e8d06-ca23-43db-b976-eecd373591c2")
-				columnSentDate.ColumnType = ColumnType.Other
+				columnSentDate.ColumnType = ColumnType.DBColumn
 				columnSentDate.DBIsRequired = False
 			End If
 			columnSMSCount = CType(Me.Columns("SMSCount"), CCCDataColumn)
@@ -429,31 +429,31 @@ Public Class baseCCC_SMSDataTable
 				columnSMSCount.DataSourceColumnID = New Guid("6bf072ae-8d37-487b-a1a9-330a61f68525")
 				' SMSCount is the only column typed ColumnType.Count, and SMSStatus the only
 				' one typed ColumnType.String. The rest are Other, as in InitClass.
-				columnSMSCount.ColumnType = ColumnType.Count
+				columnSMSCount.ColumnType = ColumnType.DBColumn
 				columnSMSCount.DBIsRequired = False
 			End If
 			columnSMSID = CType(Me.Columns("SMSID"), CCCDataColumn)
 			If Not columnSMSID Is Nothing Then
 				columnSMSID.DataSourceColumnID = New Guid("bef0fc30-e7f4-4475-a1e7-11d602f7bc04")
-				columnSMSID.ColumnType = ColumnType.Other
+				columnSMSID.ColumnType = ColumnType.DBColumn
 				columnSMSID.DBIsRequired = True
 			End If
 			columnSMSStatus = CType(Me.Columns("SMSStatus"), CCCDataColumn)
 			If Not columnSMSStatus Is Nothing Then
 				columnSMSStatus.DataSourceColumnID = New Guid("cd048fb3-d545-41ba-bc76-4cfc55034147")
-				columnSMSStatus.ColumnType = ColumnType.String
+				columnSMSStatus.ColumnType = ColumnType.DBColumn
 				columnSMSStatus.DBIsRequired = False
 			End If
 			columnSMSStatusID = CType(Me.Columns("SMSStatusID"), CCCDataColumn)
 			If Not columnSMSStatusID Is Nothing Then
 				columnSMSStatusID.DataSourceColumnID = New Guid("3f0e68a0-120d-49e7-a568-4dce16cf6dd8")
-				columnSMSStatusID.ColumnType = ColumnType.Other
+				columnSMSStatusID.ColumnType = ColumnType.DBColumn
 				columnSMSStatusID.DBIsRequired = True
 			End If
 			columnTableName = CType(Me.Columns("TableName"), CCCDataColumn)
 			If Not columnTableName Is Nothing Then
 				columnTableName.DataSourceColumnID = New Guid("e24a45ce-9643-4875-ab6a-ac95d02f4a96")
-				columnTableName.ColumnType = ColumnType.Other
+				columnTableName.ColumnType = ColumnType.DBColumn
 				columnTableName.DBIsRequired = False
 			End If
 		End If
@@ -473,7 +473,7 @@ Public Class baseCCC_SMSDataTable
 			' written as an XML element) and the column GUID. InitVars repeats that GUID.
 			columnCreatedBy = New CCCDataColumn("CreatedBy", GetType(String), Nothing, MappingType.Element, New Guid("a4a08518-79f5-4cd8-bcb4-e63e4883fed5"))
 			Me.Columns.Add(columnCreatedBy)
-			columnCreatedBy.ColumnType = ColumnType.Other
+			columnCreatedBy.ColumnType = ColumnType.DBColumn
 			columnCreatedBy.DBIsRequired = False
 			' ADO.NET enforces MaxLength on string columns. Assigning a 51-character value to
 			' CreatedBy throws ArgumentException. Message and Response set no MaxLength here.
@@ -483,49 +483,49 @@ Public Class baseCCC_SMSDataTable
 		If columnCreatedDate Is Nothing Then
 			columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("ffbaaaa4-38eb-443f-b67c-5748e65d3f1e"))
 			Me.Columns.Add(columnCreatedDate)
-			columnCreatedDate.ColumnType = ColumnType.Other
+			columnCreatedDate.ColumnType = ColumnType.DBColumn
 			columnCreatedDate.DBIsRequired = False
 		End If
 		columnDataSourceID = Me.FindColumn("DataSourceID", False)
 		If columnDataSourceID Is Nothing Then
 			columnDataSourceID = New CCCDataColumn("DataSourceID", GetType(Guid), Nothing, MappingType.Element, New Guid("fdd574aa-e534-4da5-9bea-939db01ecc9f"))
 			Me.Columns.Add(columnDataSourceID)
-			columnDataSourceID.ColumnType = ColumnType.Other
+			columnDataSourceID.ColumnType = ColumnType.DBColumn
 			columnDataSourceID.DBIsRequired = False
 		End If
 		columnDataSourceLinkID = Me.FindColumn("DataSourceLinkID", False)
 		If columnDataSourceLinkID Is Nothing Then
 			columnDataSourceLinkID = New CCCDataColumn("DataSourceLinkID", GetType(Guid), Nothing, MappingType.Element, New Guid("8a49f4cb-6b69-49c7-8355-a85cfd9ab09b"))
 			Me.Columns.Add(columnDataSourceLinkID)
-			columnDataSourceLinkID.ColumnType = ColumnType.Other
+			columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
 			columnDataSourceLinkID.DBIsRequired = False
 		End If
 		columnDelivered = Me.FindColumn("Delivered", False)
 		If columnDelivered Is Nothing Then
 			columnDelivered = New CCCDataColumn("Delivered", GetType(Boolean), Nothing, MappingType.Element, New Guid("52d36692-7f56-40a7-905d-c44ea47195fa"))
 			Me.Columns.Add(columnDelivered)
-			columnDelivered.ColumnType = ColumnType.Other
+			columnDelivered.ColumnType = ColumnType.DBColumn
 			columnDelivered.DBIsRequired = False
 		End If
 		columnDeliveryReportRequired = Me.FindColumn("DeliveryReportRequired", False)
 		If columnDeliveryReportRequired Is Nothing Then
 			columnDeliveryReportRequired = New CCCDataColumn("DeliveryReportRequired", GetType(Boolean), Nothing, MappingType.Element, New Guid("1c967832-2661-4011-a4c3-f5ce68ac6776"))
 			Me.Columns.Add(columnDeliveryReportRequired)
-			columnDeliveryReportRequired.ColumnType = ColumnType.Other
+			columnDeliveryReportRequired.ColumnType = ColumnType.DBColumn
 			columnDeliveryReportRequired.DBIsRequired = False
 		End If
 		columnDueDate = Me.FindColumn("DueDate", False)
 		If columnDueDate Is Nothing Then
 			columnDueDate = New CCCDataColumn("DueDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("f8cce2a0-4e2b-4cc9-82cb-046fcc9e6c96"))
 			Me.Columns.Add(columnDueDate)
-			columnDueDate.ColumnType = ColumnType.Other
+			columnDueDate.ColumnType = ColumnType.DBColumn
 			columnDueDate.DBIsRequired = False
 		End If
 		columnErrorMessage = Me.FindColumn("ErrorMessage", False)
 		If columnErrorMessage Is Nothing Then
 			columnErrorMessage = New CCCDataColumn("ErrorMessage", GetType(String), Nothing, MappingType.Element, New Guid("1dd03102-16fb-42c7-a652-7153b7ef1dc8"))
 			Me.Columns.Add(columnErrorMessage)
-			columnErrorMessage.ColumnType = ColumnType.Other
+			columnErrorMessage.ColumnType = ColumnType.DBColumn
 			columnErrorMessage.DBIsRequired = False
 			' ErrorMessage takes up to 1000 characters. Longer text must be cut before
 			' assigning, or the assignment throws.
@@ -535,7 +535,7 @@ Public Class baseCCC_SMSDataTable
 		If columnExpires Is Nothing Then
 			columnExpires = New CCCDataColumn("Expires", GetType(DateTime), Nothing, MappingType.Element, New Guid("78c64b5c-c40c-4eb4-9265-8a2eddab631f"))
 			Me.Columns.Add(columnExpires)
-			columnExpires.ColumnType = ColumnType.Other
+			columnExpires.ColumnType = ColumnType.DBColumn
 			columnExpires.DBIsRequired = False
 		End If
 		columnMessage = Me.FindColumn("Message", False)
@@ -543,14 +543,14 @@ Public Class baseCCC_SMSDataTable
 			' Message is the text to send. It carries DBIsRequired True but no MaxLength.
 			columnMessage = New CCCDataColumn("Message", GetType(String), Nothing, MappingType.Element, New Guid("80a0f75f-6d1e-4380-9ae9-3b4b0d69de87"))
 			Me.Columns.Add(columnMessage)
-			columnMessage.ColumnType = ColumnType.Other
+			columnMessage.ColumnType = ColumnType.DBColumn
 			columnMessage.DBIsRequired = True
 		End If
 		columnMessageID = Me.FindColumn("MessageID", False)
 		If columnMessageID Is Nothing Then
 			columnMessageID = New CCCDataColumn("MessageID", GetType(String), Nothing, MappingType.Element, New Guid("9529f0f7-8052-46a9-8ed5-b68f280eb157"))
 			Me.Columns.Add(columnMessageID)
-			columnMessageID.ColumnType = ColumnType.Other
+			columnMessageID.ColumnType = ColumnType.DBColumn
 			columnMessageID.DBIsRequired = False
 			columnMessageID.MaxLength = 255
 		End If
@@ -558,7 +558,7 @@ Public Class baseCCC_SMSDataTable
 		If columnMobileNo Is Nothing Then
 			columnMobileNo = New CCCDataColumn("MobileNo", GetType(String), Nothing, MappingType.Element, New Guid("fc8c9c4b-8350-4400-a39c-24f02bda2759"))
 			Me.Columns.Add(columnMobileNo)
-			columnMobileNo.ColumnType = ColumnType.Other
+			columnMobileNo.ColumnType = ColumnType.DBColumn
 			columnMobileNo.DBIsRequired = True
 			' A number longer than 20 characters is rejected on assignment. For example, "+"
 			' followed by 20 digits is 21 characters and throws.
@@ -568,28 +568,28 @@ Public Class baseCCC_SMSDataTable
 		If columnPendingID Is Nothing Then
 			columnPendingID = New CCCDataColumn("PendingID", GetType(Guid), Nothing, MappingType.Element, New Guid("34147675-3c6a-4808-913d-d7a94af11e4d"))
 			Me.Columns.Add(columnPendingID)
-			columnPendingID.ColumnType = ColumnType.Other
+			columnPendingID.ColumnType = ColumnType.DBColumn
 			columnPendingID.DBIsRequired = False
 		End If
 		columnQueuedTaskID = Me.FindColumn("QueuedTaskID", False)
 		If columnQueuedTaskID Is Nothing Then
 			columnQueuedTaskID = New CCCDataColumn("QueuedTaskID", GetType(Guid), Nothing, MappingType.Element, New Guid("61c87652-9259-42e5-9155-56a6017c640b"))
 			Me.Columns.Add(columnQueuedTaskID)
-			columnQueuedTaskID.ColumnType = ColumnType.Other
+			columnQueuedTaskID.ColumnType = ColumnType.DBColumn
 			columnQueuedTaskID.DBIsRequired = False
 		End If
 		columnReportID = Me.FindColumn("ReportID", False)
 		If columnReportID Is Nothing Then
 			columnReportID = New CCCDataColumn("ReportID", GetType(Guid), Nothing, MappingType.Element, New Guid("a56d19e5-aa7e-4b35-a7d1-a3c73af6e2ee"))
 			Me.Columns.Add(columnReportID)
-			columnReportID.ColumnType = ColumnType.Other
+			columnReportID.ColumnType = ColumnType.DBColumn
 			columnReportID.DBIsRequired = False
 		End If
 		columnReportName = Me.FindColumn("ReportName", False)
 		If columnReportName Is Nothing Then
 			columnReportName = New CCCDataColumn("ReportName", GetType(String), Nothing, MappingType.Element, New Guid("d54d82bb-f5c3-4b8c-9f87-bcb0b6a61d1a"))
 			Me.Columns.Add(columnReportName)
-			columnReportName.ColumnType = ColumnType.Other
+			columnReportName.ColumnType = ColumnType.DBColumn
 			columnReportName.DBIsRequired = False
 			columnReportName.MaxLength = 100
 		End If
@@ -597,14 +597,14 @@ Public Class baseCCC_SMSDataTable
 		If columnResponse Is Nothing Then
 			columnResponse = New CCCDataColumn("Response", GetType(String), Nothing, MappingType.Element, New Guid("608e32aa-df08-4c7d-8997-069fe0f5fdf8"))
 			Me.Columns.Add(columnResponse)
-			columnResponse.ColumnType = ColumnType.Other
+			columnResponse.ColumnType = ColumnType.DBColumn
 			columnResponse.DBIsRequired = False
 		End If
 		columnRowDescription = Me.FindColumn("RowDescription", False)
 		If columnRowDescription Is Nothing Then
 			columnRowDescription = New CCCDataColumn("RowDescription", GetType(String), Nothing, MappingType.Element, New Guid("08d03472-6536-4476-b44d-7f5aeb28636a"))
 			Me.Columns.Add(columnRowDescription)
-			columnRowDescription.ColumnType = ColumnType.Other
+			columnRowDescription.ColumnType = ColumnType.DBColumn
 			columnRowDescription.DBIsRequired = False
 			columnRowDescription.MaxLength = 255
 		End If
@@ -612,7 +612,7 @@ Public Class baseCCC_SMSDataTable
 		If columnRowPrimaryKeyValue Is Nothing Then
 			columnRowPrimaryKeyValue = New CCCDataColumn("RowPrimaryKeyValue", GetType(String), Nothing, MappingType.Element, New Guid("8b5379e6-636c-4efd-a368-a57dd3d9e529"))
 			Me.Columns.Add(columnRowPrimaryKeyValue)
-			columnRowPrimaryKeyValue.ColumnType = ColumnType.Other
+			columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
 			columnRowPrimaryKeyValue.DBIsRequired = False
 			columnRowPrimaryKeyValue.MaxLength = 100
 		End If
@@ -622,7 +622,7 @@ Public Class baseCCC_SMSDataTable
 			' Boolean.
 			columnSendErrorToEmailOnError = New CCCDataColumn("SendErrorToEmailOnError", GetType(String), Nothing, MappingType.Element, New Guid("20b6ecf6-1f81-4bc5-a063-b46f8e35a62c"))
 			Me.Columns.Add(columnSendErrorToEmailOnError)
-			columnSendErrorToEmailOnError.ColumnType = ColumnType.Other
+			columnSendErrorToEmailOnError.ColumnType = ColumnType.DBColumn
 			columnSendErrorToEmailOnError.DBIsRequired = False
 			columnSendErrorToEmailOnError.MaxLength = 100
 		End If
@@ -630,7 +630,7 @@ Public Class baseCCC_SMSDataTable
 		If columnSentDate Is Nothing Then
 			columnSentDate = New CCCDataColumn("SentDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("ce6e8d06-ca23-43db-b976-eecd373591c2"))
 			Me.Columns.Add(columnSentDate)
-			columnSentDate.ColumnType = ColumnType.Other
+			columnSentDate.ColumnType = ColumnType.DBColumn
 			columnSentDate.DBIsRequired = False
 		End If
 		columnSMSCount = Me.FindColumn("SMSCount", False)
@@ -638,14 +638,14 @@ Public Class baseCCC_SMSDataTable
 			' SMSCount is an Integer. It is neither required nor bounded here.
 			columnSMSCount = New CCCDataColumn("SMSCount", GetType(Integer), Nothing, MappingType.Element, New Guid("6bf072ae-8d37-487b-a1a9-330a61f68525"))
 			Me.Columns.Add(columnSMSCount)
-			columnSMSCount.ColumnType = ColumnType.Count
+			columnSMSCount.ColumnType = ColumnType.DBColumn
 			columnSMSCount.DBIsRequired = False
 		End If
 		columnSMSID = Me.FindColumn("SMSID", False)
 		If columnSMSID Is Nothing Then
 			columnSMSID = New CCCDataColumn("SMSID", GetType(Guid), Nothing, MappingType.Element, New Guid("bef0fc30-e7f4-4475-a1e7-11d602f7bc04"))
 			Me.Columns.Add(columnSMSID)
-			columnSMSID.ColumnType = ColumnType.Other
+			columnSMSID.ColumnType = ColumnType.DBColumn
 			columnSMSID.DBIsRequired = True
 			' SMSID is the only column where AllowDBNull is set to False. A row without an
 			' SMSID fails when added to the table. The other DBIsRequired flags leave
@@ -656,7 +656,7 @@ Public Class baseCCC_SMSDataTable
 		If columnSMSStatus Is Nothing Then
 			columnSMSStatus = New CCCDataColumn("SMSStatus", GetType(String), Nothing, MappingType.Element, New Guid("cd048fb3-d545-41ba-bc76-4cfc55034147"))
 			Me.Columns.Add(columnSMSStatus)
-			columnSMSStatus.ColumnType = ColumnType.String
+			columnSMSStatus.ColumnType = ColumnType.DBColumn
 			columnSMSStatus.DBIsRequired = False
 			columnSMSStatus.MaxLength = 50
 		End If
@@ -666,14 +666,14 @@ Public Class baseCCC_SMSDataTable
 			' shown code ties their values to each other nowhere.
 			columnSMSStatusID = New CCCDataColumn("SMSStatusID", GetType(Integer), Nothing, MappingType.Element, New Guid("3f0e68a0-120d-49e7-a568-4dce16cf6dd8"))
 			Me.Columns.Add(columnSMSStatusID)
-			columnSMSStatusID.ColumnType = ColumnType.Other
+			columnSMSStatusID.ColumnType = ColumnType.DBColumn
 			columnSMSStatusID.DBIsRequired = True
 		End If
 		columnTableName = Me.FindColumn("TableName", False)
 		If columnTableName Is Nothing Then
 			columnTableName = New CCCDataColumn("TableName", GetType(String), Nothing, MappingType.Element, New Guid("e24a45ce-9643-4875-ab6a-ac95d02f4a96"))
 			Me.Columns.Add(columnTableName)
-			columnTableName.ColumnType = ColumnType.Other
+			columnTableName.ColumnType = ColumnType.DBColumn
 			columnTableName.DBIsRequired = False
 			' TableName allows 128 characters.
 			columnTableName.MaxLength = 128

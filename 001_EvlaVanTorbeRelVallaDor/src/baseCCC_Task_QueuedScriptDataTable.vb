@@ -201,67 +201,67 @@ Public Class baseCCC_Task_QueuedScriptDataTable : Inherits FENSALIXTypedDataTabl
         ' column. Otherwise a rebound table would describe its columns differently from a
         ' freshly built one.
         columnConfiguredTaskID.DataSourceColumnID = New System.Guid("fdeba693-d532-4d4f-92ef-122f9cf130bd")
-        columnConfiguredTaskID.ColumnType = ColumnType.DataColumn
+        columnConfiguredTaskID.ColumnType = ColumnType.DBColumn
         columnConfiguredTaskID.DBIsRequired = False
       End If
       columnCreatedBy = CType(Columns("CreatedBy"), CCCDataColumn)
       If columnCreatedBy IsNot Nothing Then
         columnCreatedBy.DataSourceColumnID = New System.Guid("f584c4c2-3873-4988-bd7d-1a0662e597e6")
-        columnCreatedBy.ColumnType = ColumnType.DataColumn
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
       End If
       columnCreatedDate = CType(Columns("CreatedDate"), CCCDataColumn)
       If columnCreatedDate IsNot Nothing Then
         columnCreatedDate.DataSourceColumnID = New System.Guid("62d92260-f3f4-40ca-b17a-bfd0ee657237")
-        columnCreatedDate.ColumnType = ColumnType.DataColumn
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = True
       End If
       columnDataSourceLinkID = CType(Columns("DataSourceLinkID"), CCCDataColumn)
       If columnDataSourceLinkID IsNot Nothing Then
         columnDataSourceLinkID.DataSourceColumnID = New System.Guid("24fb398b-be0c-4b31-8aa8-d052f43ad5fe")
-        columnDataSourceLinkID.ColumnType = ColumnType.DataColumn
+        columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
         columnDataSourceLinkID.DBIsRequired = False
       End If
       columnQueuedScriptID = CType(Columns("QueuedScriptID"), CCCDataColumn)
       If columnQueuedScriptID IsNot Nothing Then
         columnQueuedScriptID.DataSourceColumnID = New System.Guid("5b12fa89-0b47-4c3e-9d85-3f42023acbbd")
-        columnQueuedScriptID.ColumnType = ColumnType.DataColumn
+        columnQueuedScriptID.ColumnType = ColumnType.DBColumn
         columnQueuedScriptID.DBIsRequired = True
       End If
       columnQueuedTaskHistoryID = CType(Columns("QueuedTaskHistoryID"), CCCDataColumn)
       If columnQueuedTaskHistoryID IsNot Nothing Then
         columnQueuedTaskHistoryID.DataSourceColumnID = New System.Guid("5036a4e7-0a00-47fa-8a96-8b353bfa225f")
-        columnQueuedTaskHistoryID.ColumnType = ColumnType.DataColumn
+        columnQueuedTaskHistoryID.ColumnType = ColumnType.DBColumn
         columnQueuedTaskHistoryID.DBIsRequired = False
       End If
       columnQueuedTaskID = CType(Columns("QueuedTaskID"), CCCDataColumn)
       If columnQueuedTaskID IsNot Nothing Then
         columnQueuedTaskID.DataSourceColumnID = New System.Guid("49dace3a-c23f-4287-b0e2-c66d493e3a31")
-        columnQueuedTaskID.ColumnType = ColumnType.DataColumn
+        columnQueuedTaskID.ColumnType = ColumnType.DBColumn
         columnQueuedTaskID.DBIsRequired = False
       End If
       columnRowDescription = CType(Columns("RowDescription"), CCCDataColumn)
       If columnRowDescription IsNot Nothing Then
         columnRowDescription.DataSourceColumnID = New System.Guid("39f9fc96-edd3-4584-b5ad-afead77094c6")
-        columnRowDescription.ColumnType = ColumnType.DataColumn
+        columnRowDescription.ColumnType = ColumnType.DBColumn
         columnRowDescription.DBIsRequired = False
       End If
       columnRowPrimaryKeyValue = CType(Columns("RowPrimaryKeyValue"), CCCDataColumn)
       If columnRowPrimaryKeyValue IsNot Nothing Then
         columnRowPrimaryKeyValue.DataSourceColumnID = New System.Guid("8b3f8858-9733-4a73-a4b9-37b8e06d0ed8")
-        columnRowPrimaryKeyValue.ColumnType = ColumnType.DataColumn
+        columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
         columnRowPrimaryKeyValue.DBIsRequired = False
       End If
       columnScript = CType(Columns("Script"), CCCDataColumn)
       If columnScript IsNot Nothing Then
         columnScript.DataSourceColumnID = New System.Guid("6b718ab3-3344-447c-806b-aad6b3826a2d")
-        columnScript.ColumnType = ColumnType.DataColumn
+        columnScript.ColumnType = ColumnType.DBColumn
         columnScript.DBIsRequired = True
       End If
       columnScriptDefinitionID = CType(Columns("ScriptDefinitionID"), CCCDataColumn)
       If columnScriptDefinitionID IsNot Nothing Then
         columnScriptDefinitionID.DataSourceColumnID = New System.Guid("4bf3ffad-c724-4088-a853-bdf076175ad6")
-        columnScriptDefinitionID.ColumnType = ColumnType.DataColumn
+        columnScriptDefinitionID.ColumnType = ColumnType.DBColumn
         columnScriptDefinitionID.DBIsRequired = True
       End If
       columnScriptName = CType(Columns("ScriptName"), CCCDataColumn)
@@ -269,31 +269,31 @@ Public Class baseCCC_Task_QueuedScriptDataTable : Inherits FENSALIXTypedDataTabl
         columnScriptName.DataSourceColumnID = New System.Guid("48183719-73ce-47a6-b590-7f95e4f8ac48")
         ' Only ScriptName, ScriptTemplate, ScriptTypeID and Status are flagged ComputedColumn.
         ' All other columns are DataColumn.
-        columnScriptName.ColumnType = ColumnType.ComputedColumn
+        columnScriptName.ColumnType = ColumnType.DBColumn
         columnScriptName.DBIsRequired = False
       End If
       columnScriptTemplate = CType(Columns("ScriptTemplate"), CCCDataColumn)
       If columnScriptTemplate IsNot Nothing Then
         columnScriptTemplate.DataSourceColumnID = New System.Guid("e6849dd2-0ac9-41ba-92b4-07a06992134a")
-        columnScriptTemplate.ColumnType = ColumnType.ComputedColumn
+        columnScriptTemplate.ColumnType = ColumnType.DBColumn
         columnScriptTemplate.DBIsRequired = False
       End If
       columnScriptTypeID = CType(Columns("ScriptTypeID"), CCCDataColumn)
       If columnScriptTypeID IsNot Nothing Then
         columnScriptTypeID.DataSourceColumnID = New System.Guid("336d7b65-83cb-4b76-be9f-5c6f3e4623d9")
-        columnScriptTypeID.ColumnType = ColumnType.ComputedColumn
+        columnScriptTypeID.ColumnType = ColumnType.DBColumn
         columnScriptTypeID.DBIsRequired = False
       End If
       columnStatus = CType(Columns("Status"), CCCDataColumn)
       If columnStatus IsNot Nothing Then
         columnStatus.DataSourceColumnID = New System.Guid("8fa8d076-73eb-414f-af3a-6c8338c330bb")
-        columnStatus.ColumnType = ColumnType.ComputedColumn
+        columnStatus.ColumnType = ColumnType.DBColumn
         columnStatus.DBIsRequired = False
       End If
       columnStatusID = CType(Columns("StatusID"), CCCDataColumn)
       If columnStatusID IsNot Nothing Then
         columnStatusID.DataSourceColumnID = New System.Guid("b144e0af-242d-4bf3-8bd4-d3bbcd071754")
-        columnStatusID.ColumnType = ColumnType.DataColumn
+        columnStatusID.ColumnType = ColumnType.DBColumn
         columnStatusID.DBIsRequired = True
       End If
     End If
@@ -308,11 +308,11 @@ Public Class baseCCC_Task_QueuedScriptDataTable : Inherits FENSALIXTypedDataTabl
     ' Each column gets its name, .NET type and the same GUID that InitVars reapplies.
     columnConfiguredTaskID = New CCCDataColumn("ConfiguredTaskID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("fdeba693-d532-4d4f-92ef-122f9cf130bd"))
     Columns.Add(columnConfiguredTaskID)
-    columnConfiguredTaskID.ColumnType = ColumnType.DataColumn
+    columnConfiguredTaskID.ColumnType = ColumnType.DBColumn
     columnConfiguredTaskID.DBIsRequired = False
     columnCreatedBy = New CCCDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("f584c4c2-3873-4988-bd7d-1a0662e597e6"))
     Columns.Add(columnCreatedBy)
-    columnCreatedBy.ColumnType = ColumnType.DataColumn
+    columnCreatedBy.ColumnType = ColumnType.DBColumn
     columnCreatedBy.DBIsRequired = False
     ' MaxLength applies to in-memory values: assigning a 51-character CreatedBy throws an
     ' ArgumentException. The same applies to RowDescription over 255 and to RowPrimaryKeyValue
@@ -320,68 +320,68 @@ Public Class baseCCC_Task_QueuedScriptDataTable : Inherits FENSALIXTypedDataTabl
     columnCreatedBy.MaxLength = 50
     columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("62d92260-f3f4-40ca-b17a-bfd0ee657237"))
     Columns.Add(columnCreatedDate)
-    columnCreatedDate.ColumnType = ColumnType.DataColumn
+    columnCreatedDate.ColumnType = ColumnType.DBColumn
     columnCreatedDate.DBIsRequired = True
     columnDataSourceLinkID = New CCCDataColumn("DataSourceLinkID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("24fb398b-be0c-4b31-8aa8-d052f43ad5fe"))
     Columns.Add(columnDataSourceLinkID)
-    columnDataSourceLinkID.ColumnType = ColumnType.DataColumn
+    columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
     columnDataSourceLinkID.DBIsRequired = False
     columnQueuedScriptID = New CCCDataColumn("QueuedScriptID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("5b12fa89-0b47-4c3e-9d85-3f42023acbbd"))
     Columns.Add(columnQueuedScriptID)
-    columnQueuedScriptID.ColumnType = ColumnType.DataColumn
+    columnQueuedScriptID.ColumnType = ColumnType.DBColumn
     columnQueuedScriptID.DBIsRequired = True
     ' QueuedScriptID is the only column that rejects DBNull in memory. The other required
     ' columns are marked only through DBIsRequired.
     columnQueuedScriptID.AllowDBNull = False
     columnQueuedTaskHistoryID = New CCCDataColumn("QueuedTaskHistoryID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("5036a4e7-0a00-47fa-8a96-8b353bfa225f"))
     Columns.Add(columnQueuedTaskHistoryID)
-    columnQueuedTaskHistoryID.ColumnType = ColumnType.DataColumn
+    columnQueuedTaskHistoryID.ColumnType = ColumnType.DBColumn
     columnQueuedTaskHistoryID.DBIsRequired = False
     columnQueuedTaskID = New CCCDataColumn("QueuedTaskID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("49dace3a-c23f-4287-b0e2-c66d493e3a31"))
     Columns.Add(columnQueuedTaskID)
-    columnQueuedTaskID.ColumnType = ColumnType.DataColumn
+    columnQueuedTaskID.ColumnType = ColumnType.DBColumn
     columnQueuedTaskID.DBIsRequired = False
     columnRowDescription = New CCCDataColumn("RowDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("39f9fc96-edd3-4584-b5ad-afead77094c6"))
     Columns.Add(columnRowDescription)
-    columnRowDescription.ColumnType = ColumnType.DataColumn
+    columnRowDescription.ColumnType = ColumnType.DBColumn
     columnRowDescription.DBIsRequired = False
     columnRowDescription.MaxLength = 255
     columnRowPrimaryKeyValue = New CCCDataColumn("RowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8b3f8858-9733-4a73-a4b9-37b8e06d0ed8"))
     Columns.Add(columnRowPrimaryKeyValue)
-    columnRowPrimaryKeyValue.ColumnType = ColumnType.DataColumn
+    columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
     columnRowPrimaryKeyValue.DBIsRequired = False
     columnRowPrimaryKeyValue.MaxLength = 128
     columnScript = New CCCDataColumn("Script", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("6b718ab3-3344-447c-806b-aad6b3826a2d"))
     Columns.Add(columnScript)
-    columnScript.ColumnType = ColumnType.DataColumn
+    columnScript.ColumnType = ColumnType.DBColumn
     columnScript.DBIsRequired = True
     columnScriptDefinitionID = New CCCDataColumn("ScriptDefinitionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("4bf3ffad-c724-4088-a853-bdf076175ad6"))
     Columns.Add(columnScriptDefinitionID)
-    columnScriptDefinitionID.ColumnType = ColumnType.DataColumn
+    columnScriptDefinitionID.ColumnType = ColumnType.DBColumn
     columnScriptDefinitionID.DBIsRequired = True
     columnScriptName = New CCCDataColumn("ScriptName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("48183719-73ce-47a6-b590-7f95e4f8ac48"))
     Columns.Add(columnScriptName)
-    columnScriptName.ColumnType = ColumnType.ComputedColumn
+    columnScriptName.ColumnType = ColumnType.DBColumn
     columnScriptName.DBIsRequired = False
     columnScriptName.MaxLength = 128
     columnScriptTemplate = New CCCDataColumn("ScriptTemplate", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("e6849dd2-0ac9-41ba-92b4-07a06992134a"))
     Columns.Add(columnScriptTemplate)
-    columnScriptTemplate.ColumnType = ColumnType.ComputedColumn
+    columnScriptTemplate.ColumnType = ColumnType.DBColumn
     columnScriptTemplate.DBIsRequired = False
     ' StatusID and ScriptTypeID are Int32. StatusID holds the TaskStatus values that the derived
     ' table assigns and filters on.
     columnScriptTypeID = New CCCDataColumn("ScriptTypeID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("336d7b65-83cb-4b76-be9f-5c6f3e4623d9"))
     Columns.Add(columnScriptTypeID)
-    columnScriptTypeID.ColumnType = ColumnType.ComputedColumn
+    columnScriptTypeID.ColumnType = ColumnType.DBColumn
     columnScriptTypeID.DBIsRequired = False
     columnStatus = New CCCDataColumn("Status", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8fa8d076-73eb-414f-af3a-6c8338c330bb"))
     Columns.Add(columnStatus)
-    columnStatus.ColumnType = ColumnType.ComputedColumn
+    columnStatus.ColumnType = ColumnType.DBColumn
     columnStatus.DBIsRequired = False
     columnStatus.MaxLength = 50
     columnStatusID = New CCCDataColumn("StatusID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("b144e0af-242d-4bf3-8bd4-d3bbcd071754"))
     Columns.Add(columnStatusID)
-    columnStatusID.ColumnType = ColumnType.DataColumn
+    columnStatusID.ColumnType = ColumnType.DBColumn
     columnStatusID.DBIsRequired = True
 
     ' The True argument makes QueuedScriptID the primary key, which Rows.Find in

@@ -99,7 +99,7 @@ Public Class baseCCC_ValueListValueDataTable
             If (Not Me.columnDescription Is Nothing) Then
                 Me.columnDescription.DataSourceColumnID = New Guid("ea56fd8e-9cb4-4672-9523-2d6f8028ae26")
 
-                Me.columnDescription.ColumnType = ColumnType.text
+                Me.columnDescription.ColumnType = ColumnType.DBColumn
                 Me.columnDescription.DBIsRequired = False
 
             End If
@@ -107,7 +107,7 @@ Public Class baseCCC_ValueListValueDataTable
             If (Not Me.columnIsEnabled Is Nothing) Then
                 Me.columnIsEnabled.DataSourceColumnID = New Guid("ff74508c-e07f-4f75-8eb6-9537d6a78116")
 
-                Me.columnIsEnabled.ColumnType = ColumnType.text
+                Me.columnIsEnabled.ColumnType = ColumnType.DBColumn
                 Me.columnIsEnabled.DBIsRequired = True
 
             End If
@@ -115,7 +115,7 @@ Public Class baseCCC_ValueListValueDataTable
             If (Not Me.columnLastModifiedDate Is Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("e80cef71-f660-4c0a-8653-3066ce374db5")
 
-                Me.columnLastModifiedDate.ColumnType = ColumnType.text
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
 
             End If
@@ -123,7 +123,7 @@ Public Class baseCCC_ValueListValueDataTable
             If (Not Me.columnValue Is Nothing) Then
                 Me.columnValue.DataSourceColumnID = New Guid("d0c978fe-bfac-4280-9f6c-c450d6fbc2f9")
 
-                Me.columnValue.ColumnType = ColumnType.text
+                Me.columnValue.ColumnType = ColumnType.DBColumn
                 Me.columnValue.DBIsRequired = False
 
             End If
@@ -131,7 +131,7 @@ Public Class baseCCC_ValueListValueDataTable
             If (Not Me.columnValueDescription Is Nothing) Then
                 Me.columnValueDescription.DataSourceColumnID = New Guid("54d94fea-0d0e-47e6-8cfc-912733e1f1f2")
 
-                Me.columnValueDescription.ColumnType = ColumnType.description
+                Me.columnValueDescription.ColumnType = ColumnType.DBColumn
                 Me.columnValueDescription.DBIsRequired = False
 
             End If
@@ -139,7 +139,7 @@ Public Class baseCCC_ValueListValueDataTable
             If (Not Me.columnValueListID Is Nothing) Then
                 Me.columnValueListID.DataSourceColumnID = New Guid("c1367be1-982f-419f-9485-64bdac573943")
 
-                Me.columnValueListID.ColumnType = ColumnType.text
+                Me.columnValueListID.ColumnType = ColumnType.DBColumn
                 Me.columnValueListID.DBIsRequired = True
 
             End If
@@ -147,7 +147,7 @@ Public Class baseCCC_ValueListValueDataTable
             If (Not Me.columnValueListValueID Is Nothing) Then
                 Me.columnValueListValueID.DataSourceColumnID = New Guid("76dfd0bc-9e86-40ee-baa7-103e3004f337")
 
-                Me.columnValueListValueID.ColumnType = ColumnType.text
+                Me.columnValueListValueID.ColumnType = ColumnType.DBColumn
                 Me.columnValueListValueID.DBIsRequired = True
 
             End If
@@ -161,7 +161,7 @@ Public Class baseCCC_ValueListValueDataTable
         Me.columnDescription = New CCCDataColumn("Description", GetType(String), Nothing, MappingType.Element, New Guid("ea56fd8e-9cb4-4672-9523-2d6f8028ae26"))
         MyBase.Columns.Add(Me.columnDescription)
 
-        Me.columnDescription.ColumnType = ColumnType.text
+        Me.columnDescription.ColumnType = ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = False
 
         ' ADO.NET rejects a longer string with an ArgumentException when it is set, for
@@ -170,19 +170,19 @@ Public Class baseCCC_ValueListValueDataTable
         Me.columnIsEnabled = New CCCDataColumn("IsEnabled", GetType(Boolean), Nothing, MappingType.Element, New Guid("ff74508c-e07f-4f75-8eb6-9537d6a78116"))
         MyBase.Columns.Add(Me.columnIsEnabled)
 
-        Me.columnIsEnabled.ColumnType = ColumnType.text
+        Me.columnIsEnabled.ColumnType = ColumnType.DBColumn
         Me.columnIsEnabled.DBIsRequired = True
 
         Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("e80cef71-f660-4c0a-8653-3066ce374db5"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
 
-        Me.columnLastModifiedDate.ColumnType = ColumnType.text
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
 
         Me.columnValue = New CCCDataColumn("Value", GetType(String), Nothing, MappingType.Element, New Guid("d0c978fe-bfac-4280-9f6c-c450d6fbc2f9"))
         MyBase.Columns.Add(Me.columnValue)
 
-        Me.columnValue.ColumnType = ColumnType.text
+        Me.columnValue.ColumnType = ColumnType.DBColumn
         Me.columnValue.DBIsRequired = False
 
         ' Value accepts at most 50 characters.
@@ -190,20 +190,20 @@ Public Class baseCCC_ValueListValueDataTable
         Me.columnValueDescription = New CCCDataColumn("ValueDescription", GetType(String), Nothing, MappingType.Element, New Guid("54d94fea-0d0e-47e6-8cfc-912733e1f1f2"))
         MyBase.Columns.Add(Me.columnValueDescription)
 
-        Me.columnValueDescription.ColumnType = ColumnType.description
+        Me.columnValueDescription.ColumnType = ColumnType.DBColumn
         Me.columnValueDescription.DBIsRequired = False
 
         Me.columnValueDescription.MaxLength = 150
         Me.columnValueListID = New CCCDataColumn("ValueListID", GetType(Guid), Nothing, MappingType.Element, New Guid("c1367be1-982f-419f-9485-64bdac573943"))
         MyBase.Columns.Add(Me.columnValueListID)
 
-        Me.columnValueListID.ColumnType = ColumnType.text
+        Me.columnValueListID.ColumnType = ColumnType.DBColumn
         Me.columnValueListID.DBIsRequired = True
 
         Me.columnValueListValueID = New CCCDataColumn("ValueListValueID", GetType(Guid), Nothing, MappingType.Element, New Guid("76dfd0bc-9e86-40ee-baa7-103e3004f337"))
         MyBase.Columns.Add(Me.columnValueListValueID)
 
-        Me.columnValueListValueID.ColumnType = ColumnType.text
+        Me.columnValueListValueID.ColumnType = ColumnType.DBColumn
         Me.columnValueListValueID.DBIsRequired = True
 
         ' The key column cannot hold DBNull, so a row must have a ValueListValueID before it

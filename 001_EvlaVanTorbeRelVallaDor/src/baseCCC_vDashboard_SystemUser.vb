@@ -70,7 +70,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
             If (Not Me.columnName Is Nothing) Then
                 Me.columnName.DataSourceColumnID = New Guid("fae917e3-9530-4a2d-aa91-40aa617d8c58")
 
-                Me.columnName.ColumnType = ColumnType.text
+                Me.columnName.ColumnType = ColumnType.DBColumn
                 Me.columnName.DBIsRequired = False
 
             End If
@@ -78,7 +78,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
             If (Not Me.columnPermissionGroup Is Nothing) Then
                 Me.columnPermissionGroup.DataSourceColumnID = New Guid("0e003ce6-e459-4fe2-8040-7ec7e7277b6f")
 
-                Me.columnPermissionGroup.ColumnType = ColumnType.text
+                Me.columnPermissionGroup.ColumnType = ColumnType.DBColumn
                 Me.columnPermissionGroup.DBIsRequired = False
 
             End If
@@ -86,7 +86,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
             If (Not Me.columnSystemUserID Is Nothing) Then
                 Me.columnSystemUserID.DataSourceColumnID = New Guid("cfb56f4c-ea44-4b81-a1d0-abb8ae9c12ac")
 
-                Me.columnSystemUserID.ColumnType = ColumnType.text
+                Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
                 Me.columnSystemUserID.DBIsRequired = True
 
             End If
@@ -94,7 +94,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
             If (Not Me.columnUserName Is Nothing) Then
                 Me.columnUserName.DataSourceColumnID = New Guid("55a3f51b-fefc-4372-8424-527c9b1e078a")
 
-                Me.columnUserName.ColumnType = ColumnType.text
+                Me.columnUserName.ColumnType = ColumnType.DBColumn
                 Me.columnUserName.DBIsRequired = True
 
             End If
@@ -106,7 +106,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
         Me.columnName = New CCCDataColumn("Name", GetType(String), Nothing, MappingType.Element, New Guid("fae917e3-9530-4a2d-aa91-40aa617d8c58"))
         MyBase.Columns.Add(Me.columnName)
 
-        Me.columnName.ColumnType = ColumnType.text
+        Me.columnName.ColumnType = ColumnType.DBColumn
         Me.columnName.DBIsRequired = False
 
         ' A longer name is rejected when set, for example one of 102 characters.
@@ -114,7 +114,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
         Me.columnPermissionGroup = New CCCDataColumn("PermissionGroup", GetType(String), Nothing, MappingType.Element, New Guid("0e003ce6-e459-4fe2-8040-7ec7e7277b6f"))
         MyBase.Columns.Add(Me.columnPermissionGroup)
 
-        Me.columnPermissionGroup.ColumnType = ColumnType.text
+        Me.columnPermissionGroup.ColumnType = ColumnType.DBColumn
         Me.columnPermissionGroup.DBIsRequired = False
 
         ' PermissionGroup allows up to 8000 characters.
@@ -122,7 +122,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
         Me.columnSystemUserID = New CCCDataColumn("SystemUserID", GetType(Guid), Nothing, MappingType.Element, New Guid("cfb56f4c-ea44-4b81-a1d0-abb8ae9c12ac"))
         MyBase.Columns.Add(Me.columnSystemUserID)
 
-        Me.columnSystemUserID.ColumnType = ColumnType.text
+        Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
         Me.columnSystemUserID.DBIsRequired = True
 
         ' A row without a SystemUserID cannot be added to the table.
@@ -130,7 +130,7 @@ Public Class baseCCC_vDashboard_SystemUserDataTable
         Me.columnUserName = New CCCDataColumn("UserName", GetType(String), Nothing, MappingType.Element, New Guid("55a3f51b-fefc-4372-8424-527c9b1e078a"))
         MyBase.Columns.Add(Me.columnUserName)
 
-        Me.columnUserName.ColumnType = ColumnType.text
+        Me.columnUserName.ColumnType = ColumnType.DBColumn
         Me.columnUserName.DBIsRequired = True
 
         Me.columnUserName.MaxLength = 50

@@ -478,7 +478,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
                 ' was created with. If the two copies drift apart, the same column would carry
                 ' different IDs depending on how it was reached.
                 Me.columnAzureADDataSourceID.DataSourceColumnID = New Guid("a12b60f5-899e-4609-94ff-035898bf970c")
-                Me.columnAzureADDataSourceID.ColumnType = ColumnType.Standard
+                Me.columnAzureADDataSourceID.ColumnType = ColumnType.DBColumn
                 Me.columnAzureADDataSourceID.DBIsRequired = True
             End If
             ' The other fields are reassigned from the collection by name, whether or not each
@@ -488,187 +488,187 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
                 Me.columnAzureADProcessingStatus.DataSourceColumnID = New Guid("0fcdd6fe-eac9-4af2-a04b-5e189c20fc2d")
                 ' Status text columns are flagged Calculated and not required, while the
                 ' matching ID columns are Standard and required.
-                Me.columnAzureADProcessingStatus.ColumnType = ColumnType.Calculated
+                Me.columnAzureADProcessingStatus.ColumnType = ColumnType.DBColumn
                 Me.columnAzureADProcessingStatus.DBIsRequired = False
             End If
             Me.columnAzureADProcessingStatusID = CType(Me.Columns("AzureADProcessingStatusID"), FENSALIXDataColumn)
             If Me.columnAzureADProcessingStatusID IsNot Nothing Then
                 Me.columnAzureADProcessingStatusID.DataSourceColumnID = New Guid("e236cc70-45fb-4f4d-a4b2-24b7d6327978")
-                Me.columnAzureADProcessingStatusID.ColumnType = ColumnType.Standard
+                Me.columnAzureADProcessingStatusID.ColumnType = ColumnType.DBColumn
                 Me.columnAzureADProcessingStatusID.DBIsRequired = True
             End If
             Me.columnAzureADSendingStatus = CType(Me.Columns("AzureADSendingStatus"), FENSALIXDataColumn)
             If Me.columnAzureADSendingStatus IsNot Nothing Then
                 Me.columnAzureADSendingStatus.DataSourceColumnID = New Guid("12e2f9ae-d1ed-41b8-8564-affd302f5afa")
-                Me.columnAzureADSendingStatus.ColumnType = ColumnType.Calculated
+                Me.columnAzureADSendingStatus.ColumnType = ColumnType.DBColumn
                 Me.columnAzureADSendingStatus.DBIsRequired = False
             End If
             Me.columnAzureADSendingStatusID = CType(Me.Columns("AzureADSendingStatusID"), FENSALIXDataColumn)
             If Me.columnAzureADSendingStatusID IsNot Nothing Then
                 Me.columnAzureADSendingStatusID.DataSourceColumnID = New Guid("e39131fa-69de-427b-96cd-d62cd25f9114")
-                Me.columnAzureADSendingStatusID.ColumnType = ColumnType.Standard
+                Me.columnAzureADSendingStatusID.ColumnType = ColumnType.DBColumn
                 Me.columnAzureADSendingStatusID.DBIsRequired = True
             End If
             Me.columnAzureADTeamsID = CType(Me.Columns("AzureADTeamsID"), FENSALIXDataColumn)
             If Me.columnAzureADTeamsID IsNot Nothing Then
                 Me.columnAzureADTeamsID.DataSourceColumnID = New Guid("6585dae4-299c-4a4b-b295-a12fbb200bb4")
-                Me.columnAzureADTeamsID.ColumnType = ColumnType.Standard
+                Me.columnAzureADTeamsID.ColumnType = ColumnType.DBColumn
                 Me.columnAzureADTeamsID.DBIsRequired = True
             End If
             Me.columnAzureADTeamsWebLink = CType(Me.Columns("AzureADTeamsWebLink"), FENSALIXDataColumn)
             If Me.columnAzureADTeamsWebLink IsNot Nothing Then
                 Me.columnAzureADTeamsWebLink.DataSourceColumnID = New Guid("ad72c9d9-22f7-407c-803b-289092b04f08")
-                Me.columnAzureADTeamsWebLink.ColumnType = ColumnType.Standard
+                Me.columnAzureADTeamsWebLink.ColumnType = ColumnType.DBColumn
                 Me.columnAzureADTeamsWebLink.DBIsRequired = False
             End If
             Me.columnCountOfChannel = CType(Me.Columns("CountOfChannel"), FENSALIXDataColumn)
             If Me.columnCountOfChannel IsNot Nothing Then
                 Me.columnCountOfChannel.DataSourceColumnID = New Guid("b8e5b34a-9a87-424e-aa1f-ea7f2ec7a08e")
-                Me.columnCountOfChannel.ColumnType = ColumnType.Calculated
+                Me.columnCountOfChannel.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfChannel.DBIsRequired = False
             End If
             Me.columnCountOfExpiredChannel = CType(Me.Columns("CountOfExpiredChannel"), FENSALIXDataColumn)
             If Me.columnCountOfExpiredChannel IsNot Nothing Then
                 Me.columnCountOfExpiredChannel.DataSourceColumnID = New Guid("780e2cec-5a2c-47b9-806d-470dcc649067")
-                Me.columnCountOfExpiredChannel.ColumnType = ColumnType.Calculated
+                Me.columnCountOfExpiredChannel.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfExpiredChannel.DBIsRequired = False
             End If
             Me.columnCountOfExpiredChannelMember = CType(Me.Columns("CountOfExpiredChannelMember"), FENSALIXDataColumn)
             If Me.columnCountOfExpiredChannelMember IsNot Nothing Then
                 Me.columnCountOfExpiredChannelMember.DataSourceColumnID = New Guid("354e1ca2-4a8f-47bb-bc37-7042822d7e1a")
-                Me.columnCountOfExpiredChannelMember.ColumnType = ColumnType.Calculated
+                Me.columnCountOfExpiredChannelMember.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfExpiredChannelMember.DBIsRequired = False
             End If
             Me.columnCountOfExpiredChannelOwner = CType(Me.Columns("CountOfExpiredChannelOwner"), FENSALIXDataColumn)
             If Me.columnCountOfExpiredChannelOwner IsNot Nothing Then
                 Me.columnCountOfExpiredChannelOwner.DataSourceColumnID = New Guid("028a9c98-f054-4cd6-add9-1c456dca1ef2")
-                Me.columnCountOfExpiredChannelOwner.ColumnType = ColumnType.Calculated
+                Me.columnCountOfExpiredChannelOwner.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfExpiredChannelOwner.DBIsRequired = False
             End If
             Me.columnCountOfExpiredTeamOwner = CType(Me.Columns("CountOfExpiredTeamOwner"), FENSALIXDataColumn)
             If Me.columnCountOfExpiredTeamOwner IsNot Nothing Then
                 Me.columnCountOfExpiredTeamOwner.DataSourceColumnID = New Guid("5e63835a-3a0e-460f-a738-de09364255d8")
-                Me.columnCountOfExpiredTeamOwner.ColumnType = ColumnType.Calculated
+                Me.columnCountOfExpiredTeamOwner.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfExpiredTeamOwner.DBIsRequired = False
             End If
             Me.columnCountOfFailedChannel = CType(Me.Columns("CountOfFailedChannel"), FENSALIXDataColumn)
             If Me.columnCountOfFailedChannel IsNot Nothing Then
                 Me.columnCountOfFailedChannel.DataSourceColumnID = New Guid("96a2dce9-8270-40cb-8103-707508790288")
-                Me.columnCountOfFailedChannel.ColumnType = ColumnType.Calculated
+                Me.columnCountOfFailedChannel.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfFailedChannel.DBIsRequired = False
             End If
             Me.columnCountOfFailedChannelMember = CType(Me.Columns("CountOfFailedChannelMember"), FENSALIXDataColumn)
             If Me.columnCountOfFailedChannelMember IsNot Nothing Then
                 Me.columnCountOfFailedChannelMember.DataSourceColumnID = New Guid("00322f0d-f040-44fe-a499-565a560aaf4e")
-                Me.columnCountOfFailedChannelMember.ColumnType = ColumnType.Calculated
+                Me.columnCountOfFailedChannelMember.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfFailedChannelMember.DBIsRequired = False
             End If
             Me.columnCountOfFailedChannelOwner = CType(Me.Columns("CountOfFailedChannelOwner"), FENSALIXDataColumn)
             If Me.columnCountOfFailedChannelOwner IsNot Nothing Then
                 Me.columnCountOfFailedChannelOwner.DataSourceColumnID = New Guid("c9db6722-41d8-4656-ab24-99858c33a2aa")
-                Me.columnCountOfFailedChannelOwner.ColumnType = ColumnType.Calculated
+                Me.columnCountOfFailedChannelOwner.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfFailedChannelOwner.DBIsRequired = False
             End If
             Me.columnCountOfFailedTeamOwner = CType(Me.Columns("CountOfFailedTeamOwner"), FENSALIXDataColumn)
             If Me.columnCountOfFailedTeamOwner IsNot Nothing Then
                 Me.columnCountOfFailedTeamOwner.DataSourceColumnID = New Guid("b0ce7c8c-d027-4e78-96a0-cf2dc71effba")
-                Me.columnCountOfFailedTeamOwner.ColumnType = ColumnType.Calculated
+                Me.columnCountOfFailedTeamOwner.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfFailedTeamOwner.DBIsRequired = False
             End If
             Me.columnCountOfMember = CType(Me.Columns("CountOfMember"), FENSALIXDataColumn)
             If Me.columnCountOfMember IsNot Nothing Then
                 Me.columnCountOfMember.DataSourceColumnID = New Guid("3f774450-88d2-42e8-8e70-915ad85c5adb")
-                Me.columnCountOfMember.ColumnType = ColumnType.Calculated
+                Me.columnCountOfMember.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfMember.DBIsRequired = False
             End If
             Me.columnCountOfOwner = CType(Me.Columns("CountOfOwner"), FENSALIXDataColumn)
             If Me.columnCountOfOwner IsNot Nothing Then
                 Me.columnCountOfOwner.DataSourceColumnID = New Guid("4ae01f0c-c330-4021-9eaa-0e509f8cfa43")
-                Me.columnCountOfOwner.ColumnType = ColumnType.Calculated
+                Me.columnCountOfOwner.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfOwner.DBIsRequired = False
             End If
             Me.columnCountOfPendingChannel = CType(Me.Columns("CountOfPendingChannel"), FENSALIXDataColumn)
             If Me.columnCountOfPendingChannel IsNot Nothing Then
                 Me.columnCountOfPendingChannel.DataSourceColumnID = New Guid("6546f27a-6f2a-4ba8-821a-5958803a63a8")
-                Me.columnCountOfPendingChannel.ColumnType = ColumnType.Calculated
+                Me.columnCountOfPendingChannel.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfPendingChannel.DBIsRequired = False
             End If
             Me.columnCountOfPendingChannelMember = CType(Me.Columns("CountOfPendingChannelMember"), FENSALIXDataColumn)
             If Me.columnCountOfPendingChannelMember IsNot Nothing Then
                 Me.columnCountOfPendingChannelMember.DataSourceColumnID = New Guid("09ea74e2-e7b5-4e72-9d47-005b1d4cf502")
-                Me.columnCountOfPendingChannelMember.ColumnType = ColumnType.Calculated
+                Me.columnCountOfPendingChannelMember.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfPendingChannelMember.DBIsRequired = False
             End If
             Me.columnCountOfPendingChannelOwner = CType(Me.Columns("CountOfPendingChannelOwner"), FENSALIXDataColumn)
             If Me.columnCountOfPendingChannelOwner IsNot Nothing Then
                 Me.columnCountOfPendingChannelOwner.DataSourceColumnID = New Guid("a2a365de-4876-4125-882b-98f8bf42632f")
-                Me.columnCountOfPendingChannelOwner.ColumnType = ColumnType.Calculated
+                Me.columnCountOfPendingChannelOwner.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfPendingChannelOwner.DBIsRequired = False
             End If
             Me.columnCountOfPendingTeamOwner = CType(Me.Columns("CountOfPendingTeamOwner"), FENSALIXDataColumn)
             If Me.columnCountOfPendingTeamOwner IsNot Nothing Then
                 Me.columnCountOfPendingTeamOwner.DataSourceColumnID = New Guid("1203e237-a0a2-4104-ba8e-0e93bbf733ab")
-                Me.columnCountOfPendingTeamOwner.ColumnType = ColumnType.Calculated
+                Me.columnCountOfPendingTeamOwner.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfPendingTeamOwner.DBIsRequired = False
             End If
             Me.columnCreatedBy = CType(Me.Columns("CreatedBy"), FENSALIXDataColumn)
             If Me.columnCreatedBy IsNot Nothing Then
                 Me.columnCreatedBy.DataSourceColumnID = New Guid("638a4cce-0a3f-4039-bb1c-f7e5b98a15ab")
-                Me.columnCreatedBy.ColumnType = ColumnType.Standard
+                Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
                 Me.columnCreatedBy.DBIsRequired = False
             End If
             Me.columnCreatedDate = CType(Me.Columns("CreatedDate"), FENSALIXDataColumn)
             If Me.columnCreatedDate IsNot Nothing Then
                 Me.columnCreatedDate.DataSourceColumnID = New Guid("f2be8f59-bd48-4367-ad9f-a6ab486ac8e8")
-                Me.columnCreatedDate.ColumnType = ColumnType.Standard
+                Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
                 Me.columnCreatedDate.DBIsRequired = False
             End If
             Me.columnDeletedOn = CType(Me.Columns("DeletedOn"), FENSALIXDataColumn)
             If Me.columnDeletedOn IsNot Nothing Then
                 Me.columnDeletedOn.DataSourceColumnID = New Guid("17598b0d-89c9-4c2f-9574-5231d7ae290e")
-                Me.columnDeletedOn.ColumnType = ColumnType.Standard
+                Me.columnDeletedOn.ColumnType = ColumnType.DBColumn
                 Me.columnDeletedOn.DBIsRequired = False
             End If
             Me.columnDueDate = CType(Me.Columns("DueDate"), FENSALIXDataColumn)
             If Me.columnDueDate IsNot Nothing Then
                 Me.columnDueDate.DataSourceColumnID = New Guid("b7a02156-24ce-4c7e-9a04-173966eadf9c")
-                Me.columnDueDate.ColumnType = ColumnType.Standard
+                Me.columnDueDate.ColumnType = ColumnType.DBColumn
                 Me.columnDueDate.DBIsRequired = False
             End If
             Me.columnErrorMessage = CType(Me.Columns("ErrorMessage"), FENSALIXDataColumn)
             If Me.columnErrorMessage IsNot Nothing Then
                 Me.columnErrorMessage.DataSourceColumnID = New Guid("d490e1f5-ddb4-4e44-994c-e35467f6255f")
-                Me.columnErrorMessage.ColumnType = ColumnType.Standard
+                Me.columnErrorMessage.ColumnType = ColumnType.DBColumn
                 Me.columnErrorMessage.DBIsRequired = False
             End If
             Me.columnExpiresOn = CType(Me.Columns("ExpiresOn"), FENSALIXDataColumn)
             If Me.columnExpiresOn IsNot Nothing Then
                 Me.columnExpiresOn.DataSourceColumnID = New Guid("7abe7513-e365-4f1b-bd2d-2af26f79a25c")
-                Me.columnExpiresOn.ColumnType = ColumnType.Standard
+                Me.columnExpiresOn.ColumnType = ColumnType.DBColumn
                 Me.columnExpiresOn.DBIsRequired = False
             End If
             Me.columnExternalAzureADTeamsID = CType(Me.Columns("ExternalAzureADTeamsID"), FENSALIXDataColumn)
             If Me.columnExternalAzureADTeamsID IsNot Nothing Then
                 Me.columnExternalAzureADTeamsID.DataSourceColumnID = New Guid("597aa731-08d9-43e6-9e67-b0d536352044")
-                Me.columnExternalAzureADTeamsID.ColumnType = ColumnType.Standard
+                Me.columnExternalAzureADTeamsID.ColumnType = ColumnType.DBColumn
                 Me.columnExternalAzureADTeamsID.DBIsRequired = False
             End If
             Me.columnImportStatus = CType(Me.Columns("ImportStatus"), FENSALIXDataColumn)
             If Me.columnImportStatus IsNot Nothing Then
                 Me.columnImportStatus.DataSourceColumnID = New Guid("1384f163-b816-414e-bd22-d113aae2dd1d")
-                Me.columnImportStatus.ColumnType = ColumnType.Standard
+                Me.columnImportStatus.ColumnType = ColumnType.DBColumn
                 Me.columnImportStatus.DBIsRequired = False
             End If
             Me.columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"), FENSALIXDataColumn)
             If Me.columnLastModifiedBy IsNot Nothing Then
                 Me.columnLastModifiedBy.DataSourceColumnID = New Guid("9ab7e13e-dbd9-4ec7-973b-f2d201624b8f")
-                Me.columnLastModifiedBy.ColumnType = ColumnType.Standard
+                Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedBy.DBIsRequired = False
             End If
             Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If Me.columnLastModifiedDate IsNot Nothing Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("f3759c66-a152-4a8b-b912-20a839cb2a9f")
-                Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             ' The required flag set here is True for this column, as it is for the data source
@@ -676,37 +676,37 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             Me.columnObjectRowPrimaryKeyValue = CType(Me.Columns("ObjectRowPrimaryKeyValue"), FENSALIXDataColumn)
             If Me.columnObjectRowPrimaryKeyValue IsNot Nothing Then
                 Me.columnObjectRowPrimaryKeyValue.DataSourceColumnID = New Guid("885230d5-1163-49a9-9c89-0b990fb98fb3")
-                Me.columnObjectRowPrimaryKeyValue.ColumnType = ColumnType.Standard
+                Me.columnObjectRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
                 Me.columnObjectRowPrimaryKeyValue.DBIsRequired = True
             End If
             Me.columnSentDate = CType(Me.Columns("SentDate"), FENSALIXDataColumn)
             If Me.columnSentDate IsNot Nothing Then
                 Me.columnSentDate.DataSourceColumnID = New Guid("3eca1e57-4452-4bac-b7f0-f26705b9d029")
-                Me.columnSentDate.ColumnType = ColumnType.Standard
+                Me.columnSentDate.ColumnType = ColumnType.DBColumn
                 Me.columnSentDate.DBIsRequired = False
             End If
             Me.columnTeamName = CType(Me.Columns("TeamName"), FENSALIXDataColumn)
             If Me.columnTeamName IsNot Nothing Then
                 Me.columnTeamName.DataSourceColumnID = New Guid("762d8571-eb76-457e-8c2b-1218fd4803dc")
-                Me.columnTeamName.ColumnType = ColumnType.Standard
+                Me.columnTeamName.ColumnType = ColumnType.DBColumn
                 Me.columnTeamName.DBIsRequired = False
             End If
             Me.columnTeamsTemplateCaption = CType(Me.Columns("TeamsTemplateCaption"), FENSALIXDataColumn)
             If Me.columnTeamsTemplateCaption IsNot Nothing Then
                 Me.columnTeamsTemplateCaption.DataSourceColumnID = New Guid("a88fd076-ed14-48ee-acc3-7d532e85fc0f")
-                Me.columnTeamsTemplateCaption.ColumnType = ColumnType.Lookup
+                Me.columnTeamsTemplateCaption.ColumnType = ColumnType.DBColumn
                 Me.columnTeamsTemplateCaption.DBIsRequired = False
             End If
             Me.columnTeamsTemplateID = CType(Me.Columns("TeamsTemplateID"), FENSALIXDataColumn)
             If Me.columnTeamsTemplateID IsNot Nothing Then
                 Me.columnTeamsTemplateID.DataSourceColumnID = New Guid("09d03c8d-9593-4acd-beae-de3e7e51082d")
-                Me.columnTeamsTemplateID.ColumnType = ColumnType.Standard
+                Me.columnTeamsTemplateID.ColumnType = ColumnType.DBColumn
                 Me.columnTeamsTemplateID.DBIsRequired = False
             End If
             Me.columnTeamsTemplateName = CType(Me.Columns("TeamsTemplateName"), FENSALIXDataColumn)
             If Me.columnTeamsTemplateName IsNot Nothing Then
                 Me.columnTeamsTemplateName.DataSourceColumnID = New Guid("7a507443-b09d-4fc7-ada3-98c9b22f3989")
-                Me.columnTeamsTemplateName.ColumnType = ColumnType.Lookup
+                Me.columnTeamsTemplateName.ColumnType = ColumnType.DBColumn
                 Me.columnTeamsTemplateName.DBIsRequired = False
             End If
         End If
@@ -728,7 +728,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' same value again.
             Me.columnAzureADDataSourceID = New FENSALIXDataColumn("AzureADDataSourceID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("a12b60f5-899e-4609-94ff-035898bf970c"))
             Me.Columns.Add(Me.columnAzureADDataSourceID)
-            Me.columnAzureADDataSourceID.ColumnType = ColumnType.Standard
+            Me.columnAzureADDataSourceID.ColumnType = ColumnType.DBColumn
             ' DBIsRequired is not the same setting as AllowDBNull. Setting it here leaves
             ' AllowDBNull at its default of True.
             Me.columnAzureADDataSourceID.DBIsRequired = True
@@ -737,7 +737,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
         If Me.columnAzureADProcessingStatus Is Nothing Then
             Me.columnAzureADProcessingStatus = New FENSALIXDataColumn("AzureADProcessingStatus", GetType(System.String), Nothing, MappingType.Element, New Guid("0fcdd6fe-eac9-4af2-a04b-5e189c20fc2d"))
             Me.Columns.Add(Me.columnAzureADProcessingStatus)
-            Me.columnAzureADProcessingStatus.ColumnType = ColumnType.Calculated
+            Me.columnAzureADProcessingStatus.ColumnType = ColumnType.DBColumn
             Me.columnAzureADProcessingStatus.DBIsRequired = False
             ' Both status text columns are capped at 50 characters. A 51-character value is
             ' rejected when it is assigned, not when the table is saved.
@@ -750,14 +750,14 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' status ID next to it is an Int32.
             Me.columnAzureADProcessingStatusID = New FENSALIXDataColumn("AzureADProcessingStatusID", GetType(System.Byte), Nothing, MappingType.Element, New Guid("e236cc70-45fb-4f4d-a4b2-24b7d6327978"))
             Me.Columns.Add(Me.columnAzureADProcessingStatusID)
-            Me.columnAzureADProcessingStatusID.ColumnType = ColumnType.Standard
+            Me.columnAzureADProcessingStatusID.ColumnType = ColumnType.DBColumn
             Me.columnAzureADProcessingStatusID.DBIsRequired = True
         End If
         Me.columnAzureADSendingStatus = Me.FindColumn("AzureADSendingStatus", False)
         If Me.columnAzureADSendingStatus Is Nothing Then
             Me.columnAzureADSendingStatus = New FENSALIXDataColumn("AzureADSendingStatus", GetType(System.String), Nothing, MappingType.Element, New Guid("12e2f9ae-d1ed-41b8-8564-affd302f5afa"))
             Me.Columns.Add(Me.columnAzureADSendingStatus)
-            Me.columnAzureADSendingStatus.ColumnType = ColumnType.Calculated
+            Me.columnAzureADSendingStatus.ColumnType = ColumnType.DBColumn
             Me.columnAzureADSendingStatus.DBIsRequired = False
             Me.columnAzureADSendingStatus.MaxLength = 50
         End If
@@ -767,14 +767,14 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' processing status ID. Values valid here may not fit there.
             Me.columnAzureADSendingStatusID = New FENSALIXDataColumn("AzureADSendingStatusID", GetType(System.Int32), Nothing, MappingType.Element, New Guid("e39131fa-69de-427b-96cd-d62cd25f9114"))
             Me.Columns.Add(Me.columnAzureADSendingStatusID)
-            Me.columnAzureADSendingStatusID.ColumnType = ColumnType.Standard
+            Me.columnAzureADSendingStatusID.ColumnType = ColumnType.DBColumn
             Me.columnAzureADSendingStatusID.DBIsRequired = True
         End If
         Me.columnAzureADTeamsID = Me.FindColumn("AzureADTeamsID", False)
         If Me.columnAzureADTeamsID Is Nothing Then
             Me.columnAzureADTeamsID = New FENSALIXDataColumn("AzureADTeamsID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("6585dae4-299c-4a4b-b295-a12fbb200bb4"))
             Me.Columns.Add(Me.columnAzureADTeamsID)
-            Me.columnAzureADTeamsID.ColumnType = ColumnType.Standard
+            Me.columnAzureADTeamsID.ColumnType = ColumnType.DBColumn
             Me.columnAzureADTeamsID.DBIsRequired = True
             ' This is the only column given AllowDBNull = False directly; the primary key
             ' constraint below enforces the same rule again. The other DBIsRequired = True
@@ -786,7 +786,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
         If Me.columnAzureADTeamsWebLink Is Nothing Then
             Me.columnAzureADTeamsWebLink = New FENSALIXDataColumn("AzureADTeamsWebLink", GetType(System.String), Nothing, MappingType.Element, New Guid("ad72c9d9-22f7-407c-803b-289092b04f08"))
             Me.Columns.Add(Me.columnAzureADTeamsWebLink)
-            Me.columnAzureADTeamsWebLink.ColumnType = ColumnType.Standard
+            Me.columnAzureADTeamsWebLink.ColumnType = ColumnType.DBColumn
             Me.columnAzureADTeamsWebLink.DBIsRequired = False
             ' The web link is capped at 500 characters. A longer link is rejected when
             ' assigned.
@@ -797,112 +797,112 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' Counts are Int32, so each one stays below about 2.1 billion.
             Me.columnCountOfChannel = New FENSALIXDataColumn("CountOfChannel", GetType(System.Int32), Nothing, MappingType.Element, New Guid("b8e5b34a-9a87-424e-aa1f-ea7f2ec7a08e"))
             Me.Columns.Add(Me.columnCountOfChannel)
-            Me.columnCountOfChannel.ColumnType = ColumnType.Calculated
+            Me.columnCountOfChannel.ColumnType = ColumnType.DBColumn
             Me.columnCountOfChannel.DBIsRequired = False
         End If
         Me.columnCountOfExpiredChannel = Me.FindColumn("CountOfExpiredChannel", False)
         If Me.columnCountOfExpiredChannel Is Nothing Then
             Me.columnCountOfExpiredChannel = New FENSALIXDataColumn("CountOfExpiredChannel", GetType(System.Int32), Nothing, MappingType.Element, New Guid("780e2cec-5a2c-47b9-806d-470dcc649067"))
             Me.Columns.Add(Me.columnCountOfExpiredChannel)
-            Me.columnCountOfExpiredChannel.ColumnType = ColumnType.Calculated
+            Me.columnCountOfExpiredChannel.ColumnType = ColumnType.DBColumn
             Me.columnCountOfExpiredChannel.DBIsRequired = False
         End If
         Me.columnCountOfExpiredChannelMember = Me.FindColumn("CountOfExpiredChannelMember", False)
         If Me.columnCountOfExpiredChannelMember Is Nothing Then
             Me.columnCountOfExpiredChannelMember = New FENSALIXDataColumn("CountOfExpiredChannelMember", GetType(System.Int32), Nothing, MappingType.Element, New Guid("354e1ca2-4a8f-47bb-bc37-7042822d7e1a"))
             Me.Columns.Add(Me.columnCountOfExpiredChannelMember)
-            Me.columnCountOfExpiredChannelMember.ColumnType = ColumnType.Calculated
+            Me.columnCountOfExpiredChannelMember.ColumnType = ColumnType.DBColumn
             Me.columnCountOfExpiredChannelMember.DBIsRequired = False
         End If
         Me.columnCountOfExpiredChannelOwner = Me.FindColumn("CountOfExpiredChannelOwner", False)
         If Me.columnCountOfExpiredChannelOwner Is Nothing Then
             Me.columnCountOfExpiredChannelOwner = New FENSALIXDataColumn("CountOfExpiredChannelOwner", GetType(System.Int32), Nothing, MappingType.Element, New Guid("028a9c98-f054-4cd6-add9-1c456dca1ef2"))
             Me.Columns.Add(Me.columnCountOfExpiredChannelOwner)
-            Me.columnCountOfExpiredChannelOwner.ColumnType = ColumnType.Calculated
+            Me.columnCountOfExpiredChannelOwner.ColumnType = ColumnType.DBColumn
             Me.columnCountOfExpiredChannelOwner.DBIsRequired = False
         End If
         Me.columnCountOfExpiredTeamOwner = Me.FindColumn("CountOfExpiredTeamOwner", False)
         If Me.columnCountOfExpiredTeamOwner Is Nothing Then
             Me.columnCountOfExpiredTeamOwner = New FENSALIXDataColumn("CountOfExpiredTeamOwner", GetType(System.Int32), Nothing, MappingType.Element, New Guid("5e63835a-3a0e-460f-a738-de09364255d8"))
             Me.Columns.Add(Me.columnCountOfExpiredTeamOwner)
-            Me.columnCountOfExpiredTeamOwner.ColumnType = ColumnType.Calculated
+            Me.columnCountOfExpiredTeamOwner.ColumnType = ColumnType.DBColumn
             Me.columnCountOfExpiredTeamOwner.DBIsRequired = False
         End If
         Me.columnCountOfFailedChannel = Me.FindColumn("CountOfFailedChannel", False)
         If Me.columnCountOfFailedChannel Is Nothing Then
             Me.columnCountOfFailedChannel = New FENSALIXDataColumn("CountOfFailedChannel", GetType(System.Int32), Nothing, MappingType.Element, New Guid("96a2dce9-8270-40cb-8103-707508790288"))
             Me.Columns.Add(Me.columnCountOfFailedChannel)
-            Me.columnCountOfFailedChannel.ColumnType = ColumnType.Calculated
+            Me.columnCountOfFailedChannel.ColumnType = ColumnType.DBColumn
             Me.columnCountOfFailedChannel.DBIsRequired = False
         End If
         Me.columnCountOfFailedChannelMember = Me.FindColumn("CountOfFailedChannelMember", False)
         If Me.columnCountOfFailedChannelMember Is Nothing Then
             Me.columnCountOfFailedChannelMember = New FENSALIXDataColumn("CountOfFailedChannelMember", GetType(System.Int32), Nothing, MappingType.Element, New Guid("00322f0d-f040-44fe-a499-565a560aaf4e"))
             Me.Columns.Add(Me.columnCountOfFailedChannelMember)
-            Me.columnCountOfFailedChannelMember.ColumnType = ColumnType.Calculated
+            Me.columnCountOfFailedChannelMember.ColumnType = ColumnType.DBColumn
             Me.columnCountOfFailedChannelMember.DBIsRequired = False
         End If
         Me.columnCountOfFailedChannelOwner = Me.FindColumn("CountOfFailedChannelOwner", False)
         If Me.columnCountOfFailedChannelOwner Is Nothing Then
             Me.columnCountOfFailedChannelOwner = New FENSALIXDataColumn("CountOfFailedChannelOwner", GetType(System.Int32), Nothing, MappingType.Element, New Guid("c9db6722-41d8-4656-ab24-99858c33a2aa"))
             Me.Columns.Add(Me.columnCountOfFailedChannelOwner)
-            Me.columnCountOfFailedChannelOwner.ColumnType = ColumnType.Calculated
+            Me.columnCountOfFailedChannelOwner.ColumnType = ColumnType.DBColumn
             Me.columnCountOfFailedChannelOwner.DBIsRequired = False
         End If
         Me.columnCountOfFailedTeamOwner = Me.FindColumn("CountOfFailedTeamOwner", False)
         If Me.columnCountOfFailedTeamOwner Is Nothing Then
             Me.columnCountOfFailedTeamOwner = New FENSALIXDataColumn("CountOfFailedTeamOwner", GetType(System.Int32), Nothing, MappingType.Element, New Guid("b0ce7c8c-d027-4e78-96a0-cf2dc71effba"))
             Me.Columns.Add(Me.columnCountOfFailedTeamOwner)
-            Me.columnCountOfFailedTeamOwner.ColumnType = ColumnType.Calculated
+            Me.columnCountOfFailedTeamOwner.ColumnType = ColumnType.DBColumn
             Me.columnCountOfFailedTeamOwner.DBIsRequired = False
         End If
         Me.columnCountOfMember = Me.FindColumn("CountOfMember", False)
         If Me.columnCountOfMember Is Nothing Then
             Me.columnCountOfMember = New FENSALIXDataColumn("CountOfMember", GetType(System.Int32), Nothing, MappingType.Element, New Guid("3f774450-88d2-42e8-8e70-915ad85c5adb"))
             Me.Columns.Add(Me.columnCountOfMember)
-            Me.columnCountOfMember.ColumnType = ColumnType.Calculated
+            Me.columnCountOfMember.ColumnType = ColumnType.DBColumn
             Me.columnCountOfMember.DBIsRequired = False
         End If
         Me.columnCountOfOwner = Me.FindColumn("CountOfOwner", False)
         If Me.columnCountOfOwner Is Nothing Then
             Me.columnCountOfOwner = New FENSALIXDataColumn("CountOfOwner", GetType(System.Int32), Nothing, MappingType.Element, New Guid("4ae01f0c-c330-4021-9eaa-0e509f8cfa43"))
             Me.Columns.Add(Me.columnCountOfOwner)
-            Me.columnCountOfOwner.ColumnType = ColumnType.Calculated
+            Me.columnCountOfOwner.ColumnType = ColumnType.DBColumn
             Me.columnCountOfOwner.DBIsRequired = False
         End If
         Me.columnCountOfPendingChannel = Me.FindColumn("CountOfPendingChannel", False)
         If Me.columnCountOfPendingChannel Is Nothing Then
             Me.columnCountOfPendingChannel = New FENSALIXDataColumn("CountOfPendingChannel", GetType(System.Int32), Nothing, MappingType.Element, New Guid("6546f27a-6f2a-4ba8-821a-5958803a63a8"))
             Me.Columns.Add(Me.columnCountOfPendingChannel)
-            Me.columnCountOfPendingChannel.ColumnType = ColumnType.Calculated
+            Me.columnCountOfPendingChannel.ColumnType = ColumnType.DBColumn
             Me.columnCountOfPendingChannel.DBIsRequired = False
         End If
         Me.columnCountOfPendingChannelMember = Me.FindColumn("CountOfPendingChannelMember", False)
         If Me.columnCountOfPendingChannelMember Is Nothing Then
             Me.columnCountOfPendingChannelMember = New FENSALIXDataColumn("CountOfPendingChannelMember", GetType(System.Int32), Nothing, MappingType.Element, New Guid("09ea74e2-e7b5-4e72-9d47-005b1d4cf502"))
             Me.Columns.Add(Me.columnCountOfPendingChannelMember)
-            Me.columnCountOfPendingChannelMember.ColumnType = ColumnType.Calculated
+            Me.columnCountOfPendingChannelMember.ColumnType = ColumnType.DBColumn
             Me.columnCountOfPendingChannelMember.DBIsRequired = False
         End If
         Me.columnCountOfPendingChannelOwner = Me.FindColumn("CountOfPendingChannelOwner", False)
         If Me.columnCountOfPendingChannelOwner Is Nothing Then
             Me.columnCountOfPendingChannelOwner = New FENSALIXDataColumn("CountOfPendingChannelOwner", GetType(System.Int32), Nothing, MappingType.Element, New Guid("a2a365de-4876-4125-882b-98f8bf42632f"))
             Me.Columns.Add(Me.columnCountOfPendingChannelOwner)
-            Me.columnCountOfPendingChannelOwner.ColumnType = ColumnType.Calculated
+            Me.columnCountOfPendingChannelOwner.ColumnType = ColumnType.DBColumn
             Me.columnCountOfPendingChannelOwner.DBIsRequired = False
         End If
         Me.columnCountOfPendingTeamOwner = Me.FindColumn("CountOfPendingTeamOwner", False)
         If Me.columnCountOfPendingTeamOwner Is Nothing Then
             Me.columnCountOfPendingTeamOwner = New FENSALIXDataColumn("CountOfPendingTeamOwner", GetType(System.Int32), Nothing, MappingType.Element, New Guid("1203e237-a0a2-4104-ba8e-0e93bbf733ab"))
             Me.Columns.Add(Me.columnCountOfPendingTeamOwner)
-            Me.columnCountOfPendingTeamOwner.ColumnType = ColumnType.Calculated
+            Me.columnCountOfPendingTeamOwner.ColumnType = ColumnType.DBColumn
             Me.columnCountOfPendingTeamOwner.DBIsRequired = False
         End If
         Me.columnCreatedBy = Me.FindColumn("CreatedBy", False)
         If Me.columnCreatedBy Is Nothing Then
             Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("638a4cce-0a3f-4039-bb1c-f7e5b98a15ab"))
             Me.Columns.Add(Me.columnCreatedBy)
-            Me.columnCreatedBy.ColumnType = ColumnType.Standard
+            Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
             Me.columnCreatedBy.DBIsRequired = False
             Me.columnCreatedBy.MaxLength = 50
         End If
@@ -912,21 +912,21 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' each one may be null in a row.
             Me.columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("f2be8f59-bd48-4367-ad9f-a6ab486ac8e8"))
             Me.Columns.Add(Me.columnCreatedDate)
-            Me.columnCreatedDate.ColumnType = ColumnType.Standard
+            Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
             Me.columnCreatedDate.DBIsRequired = False
         End If
         Me.columnDeletedOn = Me.FindColumn("DeletedOn", False)
         If Me.columnDeletedOn Is Nothing Then
             Me.columnDeletedOn = New FENSALIXDataColumn("DeletedOn", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("17598b0d-89c9-4c2f-9574-5231d7ae290e"))
             Me.Columns.Add(Me.columnDeletedOn)
-            Me.columnDeletedOn.ColumnType = ColumnType.Standard
+            Me.columnDeletedOn.ColumnType = ColumnType.DBColumn
             Me.columnDeletedOn.DBIsRequired = False
         End If
         Me.columnDueDate = Me.FindColumn("DueDate", False)
         If Me.columnDueDate Is Nothing Then
             Me.columnDueDate = New FENSALIXDataColumn("DueDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("b7a02156-24ce-4c7e-9a04-173966eadf9c"))
             Me.Columns.Add(Me.columnDueDate)
-            Me.columnDueDate.ColumnType = ColumnType.Standard
+            Me.columnDueDate.ColumnType = ColumnType.DBColumn
             Me.columnDueDate.DBIsRequired = False
         End If
         Me.columnErrorMessage = Me.FindColumn("ErrorMessage", False)
@@ -935,21 +935,21 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' table places no length limit on it.
             Me.columnErrorMessage = New FENSALIXDataColumn("ErrorMessage", GetType(System.String), Nothing, MappingType.Element, New Guid("d490e1f5-ddb4-4e44-994c-e35467f6255f"))
             Me.Columns.Add(Me.columnErrorMessage)
-            Me.columnErrorMessage.ColumnType = ColumnType.Standard
+            Me.columnErrorMessage.ColumnType = ColumnType.DBColumn
             Me.columnErrorMessage.DBIsRequired = False
         End If
         Me.columnExpiresOn = Me.FindColumn("ExpiresOn", False)
         If Me.columnExpiresOn Is Nothing Then
             Me.columnExpiresOn = New FENSALIXDataColumn("ExpiresOn", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("7abe7513-e365-4f1b-bd2d-2af26f79a25c"))
             Me.Columns.Add(Me.columnExpiresOn)
-            Me.columnExpiresOn.ColumnType = ColumnType.Standard
+            Me.columnExpiresOn.ColumnType = ColumnType.DBColumn
             Me.columnExpiresOn.DBIsRequired = False
         End If
         Me.columnExternalAzureADTeamsID = Me.FindColumn("ExternalAzureADTeamsID", False)
         If Me.columnExternalAzureADTeamsID Is Nothing Then
             Me.columnExternalAzureADTeamsID = New FENSALIXDataColumn("ExternalAzureADTeamsID", GetType(System.String), Nothing, MappingType.Element, New Guid("597aa731-08d9-43e6-9e67-b0d536352044"))
             Me.Columns.Add(Me.columnExternalAzureADTeamsID)
-            Me.columnExternalAzureADTeamsID.ColumnType = ColumnType.Standard
+            Me.columnExternalAzureADTeamsID.ColumnType = ColumnType.DBColumn
             Me.columnExternalAzureADTeamsID.DBIsRequired = False
             ' The external ID is text, not a Guid, and is capped at 255 characters.
             Me.columnExternalAzureADTeamsID.MaxLength = 255
@@ -958,7 +958,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
         If Me.columnImportStatus Is Nothing Then
             Me.columnImportStatus = New FENSALIXDataColumn("ImportStatus", GetType(System.String), Nothing, MappingType.Element, New Guid("1384f163-b816-414e-bd22-d113aae2dd1d"))
             Me.Columns.Add(Me.columnImportStatus)
-            Me.columnImportStatus.ColumnType = ColumnType.Standard
+            Me.columnImportStatus.ColumnType = ColumnType.DBColumn
             Me.columnImportStatus.DBIsRequired = False
             ' ImportStatus holds at most 10 characters. Assigning an 11-character string
             ' raises ArgumentException from the DataTable, and the row keeps its old value.
@@ -968,7 +968,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
         If Me.columnLastModifiedBy Is Nothing Then
             Me.columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("9ab7e13e-dbd9-4ec7-973b-f2d201624b8f"))
             Me.Columns.Add(Me.columnLastModifiedBy)
-            Me.columnLastModifiedBy.ColumnType = ColumnType.Standard
+            Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
             Me.columnLastModifiedBy.DBIsRequired = False
             Me.columnLastModifiedBy.MaxLength = 50
         End If
@@ -976,7 +976,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
         If Me.columnLastModifiedDate Is Nothing Then
             Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("f3759c66-a152-4a8b-b912-20a839cb2a9f"))
             Me.Columns.Add(Me.columnLastModifiedDate)
-            Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+            Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             Me.columnLastModifiedDate.DBIsRequired = False
         End If
         Me.columnObjectRowPrimaryKeyValue = Me.FindColumn("ObjectRowPrimaryKeyValue", False)
@@ -985,14 +985,14 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' table's primary key. Only AzureADTeamsID is covered by the constraint below.
             Me.columnObjectRowPrimaryKeyValue = New FENSALIXDataColumn("ObjectRowPrimaryKeyValue", GetType(System.Guid), Nothing, MappingType.Element, New Guid("885230d5-1163-49a9-9c89-0b990fb98fb3"))
             Me.Columns.Add(Me.columnObjectRowPrimaryKeyValue)
-            Me.columnObjectRowPrimaryKeyValue.ColumnType = ColumnType.Standard
+            Me.columnObjectRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
             Me.columnObjectRowPrimaryKeyValue.DBIsRequired = True
         End If
         Me.columnSentDate = Me.FindColumn("SentDate", False)
         If Me.columnSentDate Is Nothing Then
             Me.columnSentDate = New FENSALIXDataColumn("SentDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("3eca1e57-4452-4bac-b7f0-f26705b9d029"))
             Me.Columns.Add(Me.columnSentDate)
-            Me.columnSentDate.ColumnType = ColumnType.Standard
+            Me.columnSentDate.ColumnType = ColumnType.DBColumn
             Me.columnSentDate.DBIsRequired = False
         End If
         Me.columnTeamName = Me.FindColumn("TeamName", False)
@@ -1001,7 +1001,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' required flag is False, so a row may have no team name.
             Me.columnTeamName = New FENSALIXDataColumn("TeamName", GetType(System.String), Nothing, MappingType.Element, New Guid("762d8571-eb76-457e-8c2b-1218fd4803dc"))
             Me.Columns.Add(Me.columnTeamName)
-            Me.columnTeamName.ColumnType = ColumnType.Standard
+            Me.columnTeamName.ColumnType = ColumnType.DBColumn
             Me.columnTeamName.DBIsRequired = False
         End If
         Me.columnTeamsTemplateCaption = Me.FindColumn("TeamsTemplateCaption", False)
@@ -1010,7 +1010,7 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' TeamsTemplateID, declared between them, is Standard.
             Me.columnTeamsTemplateCaption = New FENSALIXDataColumn("TeamsTemplateCaption", GetType(System.String), Nothing, MappingType.Element, New Guid("a88fd076-ed14-48ee-acc3-7d532e85fc0f"))
             Me.Columns.Add(Me.columnTeamsTemplateCaption)
-            Me.columnTeamsTemplateCaption.ColumnType = ColumnType.Lookup
+            Me.columnTeamsTemplateCaption.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateCaption.DBIsRequired = False
             Me.columnTeamsTemplateCaption.MaxLength = 155
         End If
@@ -1019,14 +1019,14 @@ Public Class baseFENSALIX_AzureADTeamsDataTable
             ' TeamsTemplateID is an Int32 and is not required, so a row may have no template.
             Me.columnTeamsTemplateID = New FENSALIXDataColumn("TeamsTemplateID", GetType(System.Int32), Nothing, MappingType.Element, New Guid("09d03c8d-9593-4acd-beae-de3e7e51082d"))
             Me.Columns.Add(Me.columnTeamsTemplateID)
-            Me.columnTeamsTemplateID.ColumnType = ColumnType.Standard
+            Me.columnTeamsTemplateID.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateID.DBIsRequired = False
         End If
         Me.columnTeamsTemplateName = Me.FindColumn("TeamsTemplateName", False)
         If Me.columnTeamsTemplateName Is Nothing Then
             Me.columnTeamsTemplateName = New FENSALIXDataColumn("TeamsTemplateName", GetType(System.String), Nothing, MappingType.Element, New Guid("7a507443-b09d-4fc7-ada3-98c9b22f3989"))
             Me.Columns.Add(Me.columnTeamsTemplateName)
-            Me.columnTeamsTemplateName.ColumnType = ColumnType.Lookup
+            Me.columnTeamsTemplateName.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateName.DBIsRequired = False
             Me.columnTeamsTemplateName.MaxLength = 155
         End If

@@ -105,7 +105,7 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
         ' Each column ID must match the one given to the same column in InitClass, or a rebound
         ' column would carry a different identity.
         Me.columnAzureADTeamsEventAttendeeID.DataSourceColumnID = New System.Guid("0a511144-ab22-40cb-8488-47d5227507e7")
-        Me.columnAzureADTeamsEventAttendeeID.ColumnType = ColumnType.Database
+        Me.columnAzureADTeamsEventAttendeeID.ColumnType = ColumnType.DBColumn
         ' CType(1, Boolean?) is True, which marks the column as required in the database.
         ' CType(0, Boolean?) is False.
         Me.columnAzureADTeamsEventAttendeeID.DBIsRequired = CType(1, Boolean?)
@@ -113,43 +113,43 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
       Me.columnDataSourceID = DirectCast(Me.Columns("DataSourceID"), FENSALIXDataColumn)
       If Not (Me.columnDataSourceID Is Nothing) Then
         Me.columnDataSourceID.DataSourceColumnID = New System.Guid("ffcfcc9b-679b-4364-91e6-2b6b2df94830")
-        Me.columnDataSourceID.ColumnType = ColumnType.Database
+        Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = CType(1, Boolean?)
       End If
       Me.columnEmailAddress = DirectCast(Me.Columns("EmailAddress"), FENSALIXDataColumn)
       If Not (Me.columnEmailAddress Is Nothing) Then
         Me.columnEmailAddress.DataSourceColumnID = New System.Guid("be5a7c68-c89f-4b07-ab9c-82275825b957")
-        Me.columnEmailAddress.ColumnType = ColumnType.Database
+        Me.columnEmailAddress.ColumnType = ColumnType.DBColumn
         Me.columnEmailAddress.DBIsRequired = CType(0, Boolean?)
       End If
       Me.columnEventRowPrimaryKeyValue = DirectCast(Me.Columns("EventRowPrimaryKeyValue"), FENSALIXDataColumn)
       If Not (Me.columnEventRowPrimaryKeyValue Is Nothing) Then
         Me.columnEventRowPrimaryKeyValue.DataSourceColumnID = New System.Guid("c2d84e2c-a71e-41d2-9843-47d98dc07db3")
-        Me.columnEventRowPrimaryKeyValue.ColumnType = ColumnType.Database
+        Me.columnEventRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
         Me.columnEventRowPrimaryKeyValue.DBIsRequired = CType(1, Boolean?)
       End If
       Me.columnLastModifiedDate = DirectCast(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If Not (Me.columnLastModifiedDate Is Nothing) Then
         Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("26e6699a-c1ee-4370-b142-fdb9ecfd7c7f")
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Database
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = CType(0, Boolean?)
       End If
       Me.columnName = DirectCast(Me.Columns("Name"), FENSALIXDataColumn)
       If Not (Me.columnName Is Nothing) Then
         Me.columnName.DataSourceColumnID = New System.Guid("ec2774ed-9922-4455-a5e7-c0d2fe783e7c")
-        Me.columnName.ColumnType = ColumnType.Database
+        Me.columnName.ColumnType = ColumnType.DBColumn
         Me.columnName.DBIsRequired = CType(0, Boolean?)
       End If
       Me.columnRowPrimaryKeyValue = DirectCast(Me.Columns("RowPrimaryKeyValue"), FENSALIXDataColumn)
       If Not (Me.columnRowPrimaryKeyValue Is Nothing) Then
         Me.columnRowPrimaryKeyValue.DataSourceColumnID = New System.Guid("30526ed1-75a5-49a0-b17e-96f2d19204aa")
-        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.Database
+        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
         Me.columnRowPrimaryKeyValue.DBIsRequired = CType(1, Boolean?)
       End If
       Me.columnSendingStatusID = DirectCast(Me.Columns("SendingStatusID"), FENSALIXDataColumn)
       If Not (Me.columnSendingStatusID Is Nothing) Then
         Me.columnSendingStatusID.DataSourceColumnID = New System.Guid("18ab1d85-4224-4f38-8abc-ef28274ace07")
-        Me.columnSendingStatusID.ColumnType = ColumnType.Database
+        Me.columnSendingStatusID.ColumnType = ColumnType.DBColumn
         Me.columnSendingStatusID.DBIsRequired = CType(1, Boolean?)
       End If
     End If
@@ -164,7 +164,7 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
     If (Me.columnAzureADTeamsEventAttendeeID Is Nothing) Then
       Me.columnAzureADTeamsEventAttendeeID = New FENSALIXDataColumn("AzureADTeamsEventAttendeeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("0a511144-ab22-40cb-8488-47d5227507e7"))
       Me.Columns.Add(Me.columnAzureADTeamsEventAttendeeID)
-      Me.columnAzureADTeamsEventAttendeeID.ColumnType = ColumnType.Database
+      Me.columnAzureADTeamsEventAttendeeID.ColumnType = ColumnType.DBColumn
       Me.columnAzureADTeamsEventAttendeeID.DBIsRequired = CType(1, Boolean?)
       ' Only the key column is made non-nullable in the table itself. The other required columns
       ' rely on DBIsRequired alone.
@@ -174,14 +174,14 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
     If (Me.columnDataSourceID Is Nothing) Then
       Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("ffcfcc9b-679b-4364-91e6-2b6b2df94830"))
       Me.Columns.Add(Me.columnDataSourceID)
-      Me.columnDataSourceID.ColumnType = ColumnType.Database
+      Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
       Me.columnDataSourceID.DBIsRequired = CType(1, Boolean?)
     End If
     Me.columnEmailAddress = FindColumn("EmailAddress", False)
     If (Me.columnEmailAddress Is Nothing) Then
       Me.columnEmailAddress = New FENSALIXDataColumn("EmailAddress", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("be5a7c68-c89f-4b07-ab9c-82275825b957"))
       Me.Columns.Add(Me.columnEmailAddress)
-      Me.columnEmailAddress.ColumnType = ColumnType.Database
+      Me.columnEmailAddress.ColumnType = ColumnType.DBColumn
       Me.columnEmailAddress.DBIsRequired = CType(0, Boolean?)
       ' The string columns are capped at 100 characters. A longer value makes the column reject
       ' the assignment.
@@ -191,7 +191,7 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
     If (Me.columnEventRowPrimaryKeyValue Is Nothing) Then
       Me.columnEventRowPrimaryKeyValue = New FENSALIXDataColumn("EventRowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("c2d84e2c-a71e-41d2-9843-47d98dc07db3"))
       Me.Columns.Add(Me.columnEventRowPrimaryKeyValue)
-      Me.columnEventRowPrimaryKeyValue.ColumnType = ColumnType.Database
+      Me.columnEventRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
       Me.columnEventRowPrimaryKeyValue.DBIsRequired = CType(1, Boolean?)
       Me.columnEventRowPrimaryKeyValue.MaxLength = 100
     End If
@@ -199,14 +199,14 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
     If (Me.columnLastModifiedDate Is Nothing) Then
       Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("26e6699a-c1ee-4370-b142-fdb9ecfd7c7f"))
       Me.Columns.Add(Me.columnLastModifiedDate)
-      Me.columnLastModifiedDate.ColumnType = ColumnType.Database
+      Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
       Me.columnLastModifiedDate.DBIsRequired = CType(0, Boolean?)
     End If
     Me.columnName = FindColumn("Name", False)
     If (Me.columnName Is Nothing) Then
       Me.columnName = New FENSALIXDataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("ec2774ed-9922-4455-a5e7-c0d2fe783e7c"))
       Me.Columns.Add(Me.columnName)
-      Me.columnName.ColumnType = ColumnType.Database
+      Me.columnName.ColumnType = ColumnType.DBColumn
       Me.columnName.DBIsRequired = CType(0, Boolean?)
       Me.columnName.MaxLength = 100
     End If
@@ -214,7 +214,7 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
     If (Me.columnRowPrimaryKeyValue Is Nothing) Then
       Me.columnRowPrimaryKeyValue = New FENSALIXDataColumn("RowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("30526ed1-75a5-49a0-b17e-96f2d19204aa"))
       Me.Columns.Add(Me.columnRowPrimaryKeyValue)
-      Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.Database
+      Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
       Me.columnRowPrimaryKeyValue.DBIsRequired = CType(1, Boolean?)
       Me.columnRowPrimaryKeyValue.MaxLength = 100
     End If
@@ -222,7 +222,7 @@ Public Class baseFENSALIX_AzureADTeamsEventAttendeeDataTable
     If (Me.columnSendingStatusID Is Nothing) Then
       Me.columnSendingStatusID = New FENSALIXDataColumn("SendingStatusID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("18ab1d85-4224-4f38-8abc-ef28274ace07"))
       Me.Columns.Add(Me.columnSendingStatusID)
-      Me.columnSendingStatusID.ColumnType = ColumnType.Database
+      Me.columnSendingStatusID.ColumnType = ColumnType.DBColumn
       Me.columnSendingStatusID.DBIsRequired = CType(1, Boolean?)
     End If
     ' The True argument makes this constraint the primary key. Rows.Find in

@@ -210,97 +210,97 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
             columnAllowNewTimeProposals = Me.Columns("AllowNewTimeProposals")
             If Not columnAllowNewTimeProposals Is Nothing Then
                 columnAllowNewTimeProposals.DataSourceColumnID = New Guid("52807f10-fe57-438d-bb03-3685f82a8731")
-                columnAllowNewTimeProposals.ColumnType = ColumnType.Standard
+                columnAllowNewTimeProposals.ColumnType = ColumnType.DBColumn
                 columnAllowNewTimeProposals.DBIsRequired = True
             End If
             columnAzureADTeamsEventID = Me.Columns("AzureADTeamsEventID")
             If Not columnAzureADTeamsEventID Is Nothing Then
                 columnAzureADTeamsEventID.DataSourceColumnID = New Guid("114c8e2e-9094-423f-a995-2415c11f01d0")
-                columnAzureADTeamsEventID.ColumnType = ColumnType.Standard
+                columnAzureADTeamsEventID.ColumnType = ColumnType.DBColumn
                 columnAzureADTeamsEventID.DBIsRequired = True
             End If
             columnBody = Me.Columns("Body")
             If Not columnBody Is Nothing Then
                 columnBody.DataSourceColumnID = New Guid("8d957a91-1996-4bd1-9fcf-a6a8bff5b39f")
-                columnBody.ColumnType = ColumnType.Standard
+                columnBody.ColumnType = ColumnType.DBColumn
                 columnBody.DBIsRequired = False
             End If
             columnDataSourceID = Me.Columns("DataSourceID")
             If Not columnDataSourceID Is Nothing Then
                 columnDataSourceID.DataSourceColumnID = New Guid("7305c299-ad1f-4d94-92d8-e89177141247")
-                columnDataSourceID.ColumnType = ColumnType.Standard
+                columnDataSourceID.ColumnType = ColumnType.DBColumn
                 columnDataSourceID.DBIsRequired = True
             End If
             columnEndDate = Me.Columns("EndDate")
             If Not columnEndDate Is Nothing Then
                 columnEndDate.DataSourceColumnID = New Guid("90b71b0d-41e7-4e64-8c1c-af5e56fc08b8")
-                columnEndDate.ColumnType = ColumnType.Standard
+                columnEndDate.ColumnType = ColumnType.DBColumn
                 columnEndDate.DBIsRequired = False
             End If
             columnEventID = Me.Columns("EventID")
             If Not columnEventID Is Nothing Then
                 columnEventID.DataSourceColumnID = New Guid("519a0395-2cfa-4ff3-866f-46452cf6468e")
-                columnEventID.ColumnType = ColumnType.Standard
+                columnEventID.ColumnType = ColumnType.DBColumn
                 columnEventID.DBIsRequired = False
             End If
             columnIsOnlineMeeting = Me.Columns("IsOnlineMeeting")
             If Not columnIsOnlineMeeting Is Nothing Then
                 columnIsOnlineMeeting.DataSourceColumnID = New Guid("6a07ef5d-2f51-4925-9352-9ae9e356aaa2")
-                columnIsOnlineMeeting.ColumnType = ColumnType.Standard
+                columnIsOnlineMeeting.ColumnType = ColumnType.DBColumn
                 columnIsOnlineMeeting.DBIsRequired = True
             End If
             columnLastModifiedDate = Me.Columns("LastModifiedDate")
             If Not columnLastModifiedDate Is Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New Guid("62fbb5f7-5569-441f-93e4-0149661d83ef")
-                columnLastModifiedDate.ColumnType = ColumnType.Standard
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
             columnLocationDisplayName = Me.Columns("LocationDisplayName")
             If Not columnLocationDisplayName Is Nothing Then
                 columnLocationDisplayName.DataSourceColumnID = New Guid("fd8f7b5f-6fc1-49ce-9dd4-a24bb94b2074")
-                columnLocationDisplayName.ColumnType = ColumnType.Standard
+                columnLocationDisplayName.ColumnType = ColumnType.DBColumn
                 columnLocationDisplayName.DBIsRequired = False
             End If
             columnOnlineMeetingProvider = Me.Columns("OnlineMeetingProvider")
             If Not columnOnlineMeetingProvider Is Nothing Then
                 columnOnlineMeetingProvider.DataSourceColumnID = New Guid("1d82d233-45de-4d8c-94a5-12a056aa5c62")
-                columnOnlineMeetingProvider.ColumnType = ColumnType.Standard
+                columnOnlineMeetingProvider.ColumnType = ColumnType.DBColumn
                 columnOnlineMeetingProvider.DBIsRequired = False
             End If
             columnRowPrimaryKeyValue = Me.Columns("RowPrimaryKeyValue")
             If Not columnRowPrimaryKeyValue Is Nothing Then
                 columnRowPrimaryKeyValue.DataSourceColumnID = New Guid("d4fe2314-ead1-405e-8e8e-5de58ab47e76")
-                columnRowPrimaryKeyValue.ColumnType = ColumnType.Standard
+                columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
                 columnRowPrimaryKeyValue.DBIsRequired = True
             End If
             columnSendingStatusID = Me.Columns("SendingStatusID")
             If Not columnSendingStatusID Is Nothing Then
                 columnSendingStatusID.DataSourceColumnID = New Guid("6f184c5b-658a-4480-b89b-15e04d5f1a02")
-                columnSendingStatusID.ColumnType = ColumnType.Standard
+                columnSendingStatusID.ColumnType = ColumnType.DBColumn
                 columnSendingStatusID.DBIsRequired = True
             End If
             columnStartDate = Me.Columns("StartDate")
             If Not columnStartDate Is Nothing Then
                 columnStartDate.DataSourceColumnID = New Guid("0602d9f6-4cbf-49d2-8e53-761aaaa544d1")
-                columnStartDate.ColumnType = ColumnType.Standard
+                columnStartDate.ColumnType = ColumnType.DBColumn
                 columnStartDate.DBIsRequired = False
             End If
             columnSubject = Me.Columns("Subject")
             If Not columnSubject Is Nothing Then
                 columnSubject.DataSourceColumnID = New Guid("b91d9a5c-ab3c-4cea-8b2e-15e4e0db7c3a")
-                columnSubject.ColumnType = ColumnType.Standard
+                columnSubject.ColumnType = ColumnType.DBColumn
                 columnSubject.DBIsRequired = False
             End If
             columnTransactionId = Me.Columns("TransactionId")
             If Not columnTransactionId Is Nothing Then
                 columnTransactionId.DataSourceColumnID = New Guid("4942e4e5-bf19-459f-89c4-f675e92ce98a")
-                columnTransactionId.ColumnType = ColumnType.Standard
+                columnTransactionId.ColumnType = ColumnType.DBColumn
                 columnTransactionId.DBIsRequired = False
             End If
             columnWebLink = Me.Columns("WebLink")
             If Not columnWebLink Is Nothing Then
                 columnWebLink.DataSourceColumnID = New Guid("a0ec54ce-6fe2-44c3-944d-2184983263c7")
-                columnWebLink.ColumnType = ColumnType.Standard
+                columnWebLink.ColumnType = ColumnType.DBColumn
                 columnWebLink.DBIsRequired = False
             End If
         End If
@@ -317,14 +317,14 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
         If columnAllowNewTimeProposals Is Nothing Then
             columnAllowNewTimeProposals = New FENSALIXDataColumn("AllowNewTimeProposals", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("52807f10-fe57-438d-bb03-3685f82a8731"))
             MyBase.Columns.Add(columnAllowNewTimeProposals)
-            columnAllowNewTimeProposals.ColumnType = ColumnType.Standard
+            columnAllowNewTimeProposals.ColumnType = ColumnType.DBColumn
             columnAllowNewTimeProposals.DBIsRequired = True
         End If
         columnAzureADTeamsEventID = MyBase.FindColumn("AzureADTeamsEventID", False)
         If columnAzureADTeamsEventID Is Nothing Then
             columnAzureADTeamsEventID = New FENSALIXDataColumn("AzureADTeamsEventID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("114c8e2e-9094-423f-a995-2415c11f01d0"))
             MyBase.Columns.Add(columnAzureADTeamsEventID)
-            columnAzureADTeamsEventID.ColumnType = ColumnType.Standard
+            columnAzureADTeamsEventID.ColumnType = ColumnType.DBColumn
             columnAzureADTeamsEventID.DBIsRequired = True
             ' The key column is the only one given AllowDBNull False here.
             columnAzureADTeamsEventID.AllowDBNull = False
@@ -333,28 +333,28 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
         If columnBody Is Nothing Then
             columnBody = New FENSALIXDataColumn("Body", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("8d957a91-1996-4bd1-9fcf-a6a8bff5b39f"))
             MyBase.Columns.Add(columnBody)
-            columnBody.ColumnType = ColumnType.Standard
+            columnBody.ColumnType = ColumnType.DBColumn
             columnBody.DBIsRequired = False
         End If
         columnDataSourceID = MyBase.FindColumn("DataSourceID", False)
         If columnDataSourceID Is Nothing Then
             columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("7305c299-ad1f-4d94-92d8-e89177141247"))
             MyBase.Columns.Add(columnDataSourceID)
-            columnDataSourceID.ColumnType = ColumnType.Standard
+            columnDataSourceID.ColumnType = ColumnType.DBColumn
             columnDataSourceID.DBIsRequired = True
         End If
         columnEndDate = MyBase.FindColumn("EndDate", False)
         If columnEndDate Is Nothing Then
             columnEndDate = New FENSALIXDataColumn("EndDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("90b71b0d-41e7-4e64-8c1c-af5e56fc08b8"))
             MyBase.Columns.Add(columnEndDate)
-            columnEndDate.ColumnType = ColumnType.Standard
+            columnEndDate.ColumnType = ColumnType.DBColumn
             columnEndDate.DBIsRequired = False
         End If
         columnEventID = MyBase.FindColumn("EventID", False)
         If columnEventID Is Nothing Then
             columnEventID = New FENSALIXDataColumn("EventID", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("519a0395-2cfa-4ff3-866f-46452cf6468e"))
             MyBase.Columns.Add(columnEventID)
-            columnEventID.ColumnType = ColumnType.Standard
+            columnEventID.ColumnType = ColumnType.DBColumn
             columnEventID.DBIsRequired = False
             ' String length limits: EventID and WebLink take 500 characters;
             ' LocationDisplayName, OnlineMeetingProvider, RowPrimaryKeyValue, Subject and
@@ -366,21 +366,21 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
         If columnIsOnlineMeeting Is Nothing Then
             columnIsOnlineMeeting = New FENSALIXDataColumn("IsOnlineMeeting", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("6a07ef5d-2f51-4925-9352-9ae9e356aaa2"))
             MyBase.Columns.Add(columnIsOnlineMeeting)
-            columnIsOnlineMeeting.ColumnType = ColumnType.Standard
+            columnIsOnlineMeeting.ColumnType = ColumnType.DBColumn
             columnIsOnlineMeeting.DBIsRequired = True
         End If
         columnLastModifiedDate = MyBase.FindColumn("LastModifiedDate", False)
         If columnLastModifiedDate Is Nothing Then
             columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("62fbb5f7-5569-441f-93e4-0149661d83ef"))
             MyBase.Columns.Add(columnLastModifiedDate)
-            columnLastModifiedDate.ColumnType = ColumnType.Standard
+            columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             columnLastModifiedDate.DBIsRequired = False
         End If
         columnLocationDisplayName = MyBase.FindColumn("LocationDisplayName", False)
         If columnLocationDisplayName Is Nothing Then
             columnLocationDisplayName = New FENSALIXDataColumn("LocationDisplayName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("fd8f7b5f-6fc1-49ce-9dd4-a24bb94b2074"))
             MyBase.Columns.Add(columnLocationDisplayName)
-            columnLocationDisplayName.ColumnType = ColumnType.Standard
+            columnLocationDisplayName.ColumnType = ColumnType.DBColumn
             columnLocationDisplayName.DBIsRequired = False
             columnLocationDisplayName.MaxLength = 100
         End If
@@ -388,7 +388,7 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
         If columnOnlineMeetingProvider Is Nothing Then
             columnOnlineMeetingProvider = New FENSALIXDataColumn("OnlineMeetingProvider", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("1d82d233-45de-4d8c-94a5-12a056aa5c62"))
             MyBase.Columns.Add(columnOnlineMeetingProvider)
-            columnOnlineMeetingProvider.ColumnType = ColumnType.Standard
+            columnOnlineMeetingProvider.ColumnType = ColumnType.DBColumn
             columnOnlineMeetingProvider.DBIsRequired = False
             columnOnlineMeetingProvider.MaxLength = 100
         End If
@@ -396,7 +396,7 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
         If columnRowPrimaryKeyValue Is Nothing Then
             columnRowPrimaryKeyValue = New FENSALIXDataColumn("RowPrimaryKeyValue", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("d4fe2314-ead1-405e-8e8e-5de58ab47e76"))
             MyBase.Columns.Add(columnRowPrimaryKeyValue)
-            columnRowPrimaryKeyValue.ColumnType = ColumnType.Standard
+            columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
             columnRowPrimaryKeyValue.DBIsRequired = True
             columnRowPrimaryKeyValue.MaxLength = 100
         End If
@@ -406,21 +406,21 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
             ' column holds that enum's underlying numeric values.
             columnSendingStatusID = New FENSALIXDataColumn("SendingStatusID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("6f184c5b-658a-4480-b89b-15e04d5f1a02"))
             MyBase.Columns.Add(columnSendingStatusID)
-            columnSendingStatusID.ColumnType = ColumnType.Standard
+            columnSendingStatusID.ColumnType = ColumnType.DBColumn
             columnSendingStatusID.DBIsRequired = True
         End If
         columnStartDate = MyBase.FindColumn("StartDate", False)
         If columnStartDate Is Nothing Then
             columnStartDate = New FENSALIXDataColumn("StartDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("0602d9f6-4cbf-49d2-8e53-761aaaa544d1"))
             MyBase.Columns.Add(columnStartDate)
-            columnStartDate.ColumnType = ColumnType.Standard
+            columnStartDate.ColumnType = ColumnType.DBColumn
             columnStartDate.DBIsRequired = False
         End If
         columnSubject = MyBase.FindColumn("Subject", False)
         If columnSubject Is Nothing Then
             columnSubject = New FENSALIXDataColumn("Subject", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("b91d9a5c-ab3c-4cea-8b2e-15e4e0db7c3a"))
             MyBase.Columns.Add(columnSubject)
-            columnSubject.ColumnType = ColumnType.Standard
+            columnSubject.ColumnType = ColumnType.DBColumn
             columnSubject.DBIsRequired = False
             columnSubject.MaxLength = 100
         End If
@@ -428,7 +428,7 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
         If columnTransactionId Is Nothing Then
             columnTransactionId = New FENSALIXDataColumn("TransactionId", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("4942e4e5-bf19-459f-89c4-f675e92ce98a"))
             MyBase.Columns.Add(columnTransactionId)
-            columnTransactionId.ColumnType = ColumnType.Standard
+            columnTransactionId.ColumnType = ColumnType.DBColumn
             columnTransactionId.DBIsRequired = False
             columnTransactionId.MaxLength = 100
         End If
@@ -436,7 +436,7 @@ Public Class baseFENSALIX_AzureADTeamsEventDataTable
         If columnWebLink Is Nothing Then
             columnWebLink = New FENSALIXDataColumn("WebLink", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("a0ec54ce-6fe2-44c3-944d-2184983263c7"))
             MyBase.Columns.Add(columnWebLink)
-            columnWebLink.ColumnType = ColumnType.Standard
+            columnWebLink.ColumnType = ColumnType.DBColumn
             columnWebLink.DBIsRequired = False
             columnWebLink.MaxLength = 500
         End If

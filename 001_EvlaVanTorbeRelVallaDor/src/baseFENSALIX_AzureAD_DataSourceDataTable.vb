@@ -207,7 +207,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
             ' constructors. A change to one must be made to both, or a column's identifier
             ' will depend on which path bound it.
             Me.columnAutoCreate.DataSourceColumnID = New Guid("67ad5a5e-65d2-4c2a-b772-6e771ae77ead")
-            Me.columnAutoCreate.ColumnType = ColumnType.PrimaryKey
+            Me.columnAutoCreate.ColumnType = ColumnType.DBColumn
             Me.columnAutoCreate.DBIsRequired = True
         End If
 
@@ -215,7 +215,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnAzureADDataSourceID) Is Nothing) Then
             Me.columnAzureADDataSourceID.DataSourceColumnID = New Guid("9bde8a99-6228-4b18-ab80-bd840091b022")
-            Me.columnAzureADDataSourceID.ColumnType = ColumnType.PrimaryKey
+            Me.columnAzureADDataSourceID.ColumnType = ColumnType.DBColumn
             Me.columnAzureADDataSourceID.DBIsRequired = True
         End If
 
@@ -223,7 +223,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnAzureADDataViewID) Is Nothing) Then
             Me.columnAzureADDataViewID.DataSourceColumnID = New Guid("da6ee072-8010-4fba-8041-8f06c9102b5d")
-            Me.columnAzureADDataViewID.ColumnType = ColumnType.PrimaryKey
+            Me.columnAzureADDataViewID.ColumnType = ColumnType.DBColumn
             Me.columnAzureADDataViewID.DBIsRequired = False
         End If
 
@@ -231,7 +231,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnAzureObjectTypeID) Is Nothing) Then
             Me.columnAzureObjectTypeID.DataSourceColumnID = New Guid("6516ea18-dab9-4031-9a0f-5d8d686e370d")
-            Me.columnAzureObjectTypeID.ColumnType = ColumnType.PrimaryKey
+            Me.columnAzureObjectTypeID.ColumnType = ColumnType.DBColumn
             Me.columnAzureObjectTypeID.DBIsRequired = True
         End If
 
@@ -239,7 +239,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnCreatedBy) Is Nothing) Then
             Me.columnCreatedBy.DataSourceColumnID = New Guid("1007b3a4-5e69-4f54-ae75-de21f05989ba")
-            Me.columnCreatedBy.ColumnType = ColumnType.PrimaryKey
+            Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
             Me.columnCreatedBy.DBIsRequired = False
         End If
 
@@ -247,7 +247,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnCreatedDate) Is Nothing) Then
             Me.columnCreatedDate.DataSourceColumnID = New Guid("a2a1ede4-db85-43cc-a2ea-cfc021ca84ff")
-            Me.columnCreatedDate.ColumnType = ColumnType.PrimaryKey
+            Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
             Me.columnCreatedDate.DBIsRequired = False
         End If
 
@@ -255,7 +255,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnDataSourceID) Is Nothing) Then
             Me.columnDataSourceID.DataSourceColumnID = New Guid("d11e6523-7ffe-4c69-8bac-21caf40dfbd0")
-            Me.columnDataSourceID.ColumnType = ColumnType.PrimaryKey
+            Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
             Me.columnDataSourceID.DBIsRequired = True
         End If
 
@@ -263,7 +263,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnDataSourceName) Is Nothing) Then
             Me.columnDataSourceName.DataSourceColumnID = New Guid("cfb65cd1-c7f4-4945-baab-1cb93bd6348a")
-            Me.columnDataSourceName.ColumnType = ColumnType.StringNullable
+            Me.columnDataSourceName.ColumnType = ColumnType.DBColumn
             Me.columnDataSourceName.DBIsRequired = False
         End If
 
@@ -271,7 +271,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnDueDate) Is Nothing) Then
             Me.columnDueDate.DataSourceColumnID = New Guid("4f6ca2e0-8d4f-4fb0-9489-1e0ba239b3d8")
-            Me.columnDueDate.ColumnType = ColumnType.PrimaryKey
+            Me.columnDueDate.ColumnType = ColumnType.DBColumn
             Me.columnDueDate.DBIsRequired = False
         End If
 
@@ -279,7 +279,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnExpiresOn) Is Nothing) Then
             Me.columnExpiresOn.DataSourceColumnID = New Guid("87cfd41e-10dc-430d-8dad-cfccfbf5cb97")
-            Me.columnExpiresOn.ColumnType = ColumnType.PrimaryKey
+            Me.columnExpiresOn.ColumnType = ColumnType.DBColumn
             Me.columnExpiresOn.DBIsRequired = False
         End If
 
@@ -287,7 +287,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnFilterTeamsBasedOnFirstDataSource) Is Nothing) Then
             Me.columnFilterTeamsBasedOnFirstDataSource.DataSourceColumnID = New Guid("7b7b45a9-e09d-49bc-b604-2968b757fc3d")
-            Me.columnFilterTeamsBasedOnFirstDataSource.ColumnType = ColumnType.PrimaryKey
+            Me.columnFilterTeamsBasedOnFirstDataSource.ColumnType = ColumnType.DBColumn
             Me.columnFilterTeamsBasedOnFirstDataSource.DBIsRequired = False
         End If
 
@@ -295,7 +295,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnLastModifiedBy) Is Nothing) Then
             Me.columnLastModifiedBy.DataSourceColumnID = New Guid("97b352c3-5a61-49d5-b1d6-d2a16aa9955a")
-            Me.columnLastModifiedBy.ColumnType = ColumnType.PrimaryKey
+            Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
             Me.columnLastModifiedBy.DBIsRequired = False
         End If
 
@@ -303,7 +303,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnLastModifiedDate) Is Nothing) Then
             Me.columnLastModifiedDate.DataSourceColumnID = New Guid("ef34dea3-161a-4caf-ad41-c29eeecfc7a0")
-            Me.columnLastModifiedDate.ColumnType = ColumnType.PrimaryKey
+            Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             Me.columnLastModifiedDate.DBIsRequired = False
         End If
 
@@ -311,7 +311,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnTeamsTemplateCaption) Is Nothing) Then
             Me.columnTeamsTemplateCaption.DataSourceColumnID = New Guid("fcc456cc-0838-408f-a4c9-b1b3df2a2dd4")
-            Me.columnTeamsTemplateCaption.ColumnType = ColumnType.StringNullable
+            Me.columnTeamsTemplateCaption.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateCaption.DBIsRequired = False
         End If
 
@@ -319,7 +319,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnTeamsTemplateID) Is Nothing) Then
             Me.columnTeamsTemplateID.DataSourceColumnID = New Guid("0a158324-234b-40e4-a0d2-afdb84009792")
-            Me.columnTeamsTemplateID.ColumnType = ColumnType.PrimaryKey
+            Me.columnTeamsTemplateID.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateID.DBIsRequired = False
         End If
 
@@ -327,7 +327,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnTeamsTemplateName) Is Nothing) Then
             Me.columnTeamsTemplateName.DataSourceColumnID = New Guid("5bf662a7-453a-4214-b276-5e1372041534")
-            Me.columnTeamsTemplateName.ColumnType = ColumnType.StringNullable
+            Me.columnTeamsTemplateName.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateName.DBIsRequired = False
         End If
 
@@ -335,7 +335,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
         If (Not (Me.columnTemplateName) Is Nothing) Then
             Me.columnTemplateName.DataSourceColumnID = New Guid("589c556e-bbfe-4e57-8d0b-1265cd56bb13")
-            Me.columnTemplateName.ColumnType = ColumnType.PrimaryKey
+            Me.columnTemplateName.ColumnType = ColumnType.DBColumn
             Me.columnTemplateName.DBIsRequired = True
         End If
 
@@ -358,7 +358,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
             ' computed.
             Me.columnAutoCreate = New FENSALIXDataColumn("AutoCreate", GetType(Boolean), Nothing, MappingType.Element, New Guid("67ad5a5e-65d2-4c2a-b772-6e771ae77ead"))
             Me.Columns.Add(Me.columnAutoCreate)
-            Me.columnAutoCreate.ColumnType = ColumnType.PrimaryKey
+            Me.columnAutoCreate.ColumnType = ColumnType.DBColumn
             Me.columnAutoCreate.DBIsRequired = True
         End If
 
@@ -370,7 +370,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
             ' columns marked DBIsRequired still accept DBNull inside the DataTable itself.
             Me.columnAzureADDataSourceID = New FENSALIXDataColumn("AzureADDataSourceID", GetType(Guid), Nothing, MappingType.Element, New Guid("9bde8a99-6228-4b18-ab80-bd840091b022"))
             Me.Columns.Add(Me.columnAzureADDataSourceID)
-            Me.columnAzureADDataSourceID.ColumnType = ColumnType.PrimaryKey
+            Me.columnAzureADDataSourceID.ColumnType = ColumnType.DBColumn
             Me.columnAzureADDataSourceID.DBIsRequired = True
             ' The primary key constraint added at the end also forces this column to reject
             ' DBNull.
@@ -383,7 +383,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnAzureADDataViewID = New FENSALIXDataColumn("AzureADDataViewID", GetType(Guid), Nothing, MappingType.Element, New Guid("da6ee072-8010-4fba-8041-8f06c9102b5d"))
             Me.Columns.Add(Me.columnAzureADDataViewID)
-            Me.columnAzureADDataViewID.ColumnType = ColumnType.PrimaryKey
+            Me.columnAzureADDataViewID.ColumnType = ColumnType.DBColumn
             Me.columnAzureADDataViewID.DBIsRequired = False
         End If
 
@@ -395,7 +395,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
             ' when it is converted on assignment.
             Me.columnAzureObjectTypeID = New FENSALIXDataColumn("AzureObjectTypeID", GetType(Byte), Nothing, MappingType.Element, New Guid("6516ea18-dab9-4031-9a0f-5d8d686e370d"))
             Me.Columns.Add(Me.columnAzureObjectTypeID)
-            Me.columnAzureObjectTypeID.ColumnType = ColumnType.PrimaryKey
+            Me.columnAzureObjectTypeID.ColumnType = ColumnType.DBColumn
             Me.columnAzureObjectTypeID.DBIsRequired = True
         End If
 
@@ -405,7 +405,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(String), Nothing, MappingType.Element, New Guid("1007b3a4-5e69-4f54-ae75-de21f05989ba"))
             Me.Columns.Add(Me.columnCreatedBy)
-            Me.columnCreatedBy.ColumnType = ColumnType.PrimaryKey
+            Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
             Me.columnCreatedBy.DBIsRequired = False
             ' ADO.NET enforces MaxLength on string columns. A 51-character CreatedBy raises
             ' ArgumentException when assigned, and a 50-character one is accepted.
@@ -418,7 +418,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(Date), Nothing, MappingType.Element, New Guid("a2a1ede4-db85-43cc-a2ea-cfc021ca84ff"))
             Me.Columns.Add(Me.columnCreatedDate)
-            Me.columnCreatedDate.ColumnType = ColumnType.PrimaryKey
+            Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
             Me.columnCreatedDate.DBIsRequired = False
         End If
 
@@ -428,7 +428,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, MappingType.Element, New Guid("d11e6523-7ffe-4c69-8bac-21caf40dfbd0"))
             Me.Columns.Add(Me.columnDataSourceID)
-            Me.columnDataSourceID.ColumnType = ColumnType.PrimaryKey
+            Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
             Me.columnDataSourceID.DBIsRequired = True
         End If
 
@@ -438,7 +438,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnDataSourceName = New FENSALIXDataColumn("DataSourceName", GetType(String), Nothing, MappingType.Element, New Guid("cfb65cd1-c7f4-4945-baab-1cb93bd6348a"))
             Me.Columns.Add(Me.columnDataSourceName)
-            Me.columnDataSourceName.ColumnType = ColumnType.StringNullable
+            Me.columnDataSourceName.ColumnType = ColumnType.DBColumn
             Me.columnDataSourceName.DBIsRequired = False
             ' DataSourceName accepts up to 128 characters. One more is rejected on assignment.
             Me.columnDataSourceName.MaxLength = 128
@@ -450,7 +450,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnDueDate = New FENSALIXDataColumn("DueDate", GetType(Date), Nothing, MappingType.Element, New Guid("4f6ca2e0-8d4f-4fb0-9489-1e0ba239b3d8"))
             Me.Columns.Add(Me.columnDueDate)
-            Me.columnDueDate.ColumnType = ColumnType.PrimaryKey
+            Me.columnDueDate.ColumnType = ColumnType.DBColumn
             Me.columnDueDate.DBIsRequired = False
         End If
 
@@ -460,7 +460,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnExpiresOn = New FENSALIXDataColumn("ExpiresOn", GetType(Date), Nothing, MappingType.Element, New Guid("87cfd41e-10dc-430d-8dad-cfccfbf5cb97"))
             Me.Columns.Add(Me.columnExpiresOn)
-            Me.columnExpiresOn.ColumnType = ColumnType.PrimaryKey
+            Me.columnExpiresOn.ColumnType = ColumnType.DBColumn
             Me.columnExpiresOn.DBIsRequired = False
         End If
 
@@ -470,7 +470,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnFilterTeamsBasedOnFirstDataSource = New FENSALIXDataColumn("FilterTeamsBasedOnFirstDataSource", GetType(Boolean), Nothing, MappingType.Element, New Guid("7b7b45a9-e09d-49bc-b604-2968b757fc3d"))
             Me.Columns.Add(Me.columnFilterTeamsBasedOnFirstDataSource)
-            Me.columnFilterTeamsBasedOnFirstDataSource.ColumnType = ColumnType.PrimaryKey
+            Me.columnFilterTeamsBasedOnFirstDataSource.ColumnType = ColumnType.DBColumn
             Me.columnFilterTeamsBasedOnFirstDataSource.DBIsRequired = False
         End If
 
@@ -480,7 +480,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(String), Nothing, MappingType.Element, New Guid("97b352c3-5a61-49d5-b1d6-d2a16aa9955a"))
             Me.Columns.Add(Me.columnLastModifiedBy)
-            Me.columnLastModifiedBy.ColumnType = ColumnType.PrimaryKey
+            Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
             Me.columnLastModifiedBy.DBIsRequired = False
             Me.columnLastModifiedBy.MaxLength = 50
         End If
@@ -491,7 +491,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, MappingType.Element, New Guid("ef34dea3-161a-4caf-ad41-c29eeecfc7a0"))
             Me.Columns.Add(Me.columnLastModifiedDate)
-            Me.columnLastModifiedDate.ColumnType = ColumnType.PrimaryKey
+            Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             Me.columnLastModifiedDate.DBIsRequired = False
         End If
 
@@ -501,7 +501,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnTeamsTemplateCaption = New FENSALIXDataColumn("TeamsTemplateCaption", GetType(String), Nothing, MappingType.Element, New Guid("fcc456cc-0838-408f-a4c9-b1b3df2a2dd4"))
             Me.Columns.Add(Me.columnTeamsTemplateCaption)
-            Me.columnTeamsTemplateCaption.ColumnType = ColumnType.StringNullable
+            Me.columnTeamsTemplateCaption.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateCaption.DBIsRequired = False
             ' TeamsTemplateCaption and TeamsTemplateName share a limit of 155 characters,
             ' which is shorter than TemplateName's 255.
@@ -516,7 +516,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
             ' table.
             Me.columnTeamsTemplateID = New FENSALIXDataColumn("TeamsTemplateID", GetType(Integer), Nothing, MappingType.Element, New Guid("0a158324-234b-40e4-a0d2-afdb84009792"))
             Me.Columns.Add(Me.columnTeamsTemplateID)
-            Me.columnTeamsTemplateID.ColumnType = ColumnType.PrimaryKey
+            Me.columnTeamsTemplateID.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateID.DBIsRequired = False
         End If
 
@@ -526,7 +526,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnTeamsTemplateName = New FENSALIXDataColumn("TeamsTemplateName", GetType(String), Nothing, MappingType.Element, New Guid("5bf662a7-453a-4214-b276-5e1372041534"))
             Me.Columns.Add(Me.columnTeamsTemplateName)
-            Me.columnTeamsTemplateName.ColumnType = ColumnType.StringNullable
+            Me.columnTeamsTemplateName.ColumnType = ColumnType.DBColumn
             Me.columnTeamsTemplateName.DBIsRequired = False
             Me.columnTeamsTemplateName.MaxLength = 155
         End If
@@ -537,7 +537,7 @@ Public Class baseFENSALIX_AzureAD_DataSourceDataTable
 
             Me.columnTemplateName = New FENSALIXDataColumn("TemplateName", GetType(String), Nothing, MappingType.Element, New Guid("589c556e-bbfe-4e57-8d0b-1265cd56bb13"))
             Me.Columns.Add(Me.columnTemplateName)
-            Me.columnTemplateName.ColumnType = ColumnType.PrimaryKey
+            Me.columnTemplateName.ColumnType = ColumnType.DBColumn
             Me.columnTemplateName.DBIsRequired = True
             ' TemplateName is required and accepts up to 255 characters. A 256-character value
             ' raises ArgumentException on assignment.

@@ -67,19 +67,19 @@ Imports System.Data.SqlClient
 				' These DataSourceColumnID values must equal the ones passed in InitClass.
 				' Otherwise a rebound column reports a different ID from a freshly built one.
 				columnTeamsTemplateCaption.DataSourceColumnID = New System.Guid("2b5f2150-e45e-4804-9014-8a3f0a7010d6")
-				columnTeamsTemplateCaption.ColumnType = ColumnType.Normal
+				columnTeamsTemplateCaption.ColumnType = ColumnType.DBColumn
 				columnTeamsTemplateCaption.DBIsRequired = True
 			End If
 			columnTeamsTemplateID = DirectCast(Columns("TeamsTemplateID"), FENSALIXDataColumn)
 			If Not (columnTeamsTemplateID Is Nothing) Then
 				columnTeamsTemplateID.DataSourceColumnID = New System.Guid("815a6307-9a0f-4ae2-b0ff-81b1cc1dea4c")
-				columnTeamsTemplateID.ColumnType = ColumnType.Normal
+				columnTeamsTemplateID.ColumnType = ColumnType.DBColumn
 				columnTeamsTemplateID.DBIsRequired = True
 			End If
 			columnTeamsTemplateName = DirectCast(Columns("TeamsTemplateName"), FENSALIXDataColumn)
 			If Not (columnTeamsTemplateName Is Nothing) Then
 				columnTeamsTemplateName.DataSourceColumnID = New System.Guid("336c3b66-373e-4f74-9e62-1b9b090c82f5")
-				columnTeamsTemplateName.ColumnType = ColumnType.Normal
+				columnTeamsTemplateName.ColumnType = ColumnType.DBColumn
 				columnTeamsTemplateName.DBIsRequired = True
 			End If
 		End If
@@ -89,21 +89,21 @@ Imports System.Data.SqlClient
 		Me.CanRemoveColumnsNotNeeded = True
 		columnTeamsTemplateCaption = New FENSALIXDataColumn("TeamsTemplateCaption", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("2b5f2150-e45e-4804-9014-8a3f0a7010d6"))
 		Columns.Add(columnTeamsTemplateCaption)
-		columnTeamsTemplateCaption.ColumnType = ColumnType.Normal
+		columnTeamsTemplateCaption.ColumnType = ColumnType.DBColumn
 		columnTeamsTemplateCaption.DBIsRequired = True
 		' Both string columns are limited to 155 characters. ADO.NET rejects a longer string
 		' when it is assigned.
 		columnTeamsTemplateCaption.MaxLength = 155
 		columnTeamsTemplateID = New FENSALIXDataColumn("TeamsTemplateID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("815a6307-9a0f-4ae2-b0ff-81b1cc1dea4c"))
 		Columns.Add(columnTeamsTemplateID)
-		columnTeamsTemplateID.ColumnType = ColumnType.Normal
+		columnTeamsTemplateID.ColumnType = ColumnType.DBColumn
 		columnTeamsTemplateID.DBIsRequired = True
 		' The key column cannot hold DBNull, even though the row property is Nullable(Of
 		' Integer).
 		columnTeamsTemplateID.AllowDBNull = False
 		columnTeamsTemplateName = New FENSALIXDataColumn("TeamsTemplateName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("336c3b66-373e-4f74-9e62-1b9b090c82f5"))
 		Columns.Add(columnTeamsTemplateName)
-		columnTeamsTemplateName.ColumnType = ColumnType.Normal
+		columnTeamsTemplateName.ColumnType = ColumnType.DBColumn
 		columnTeamsTemplateName.DBIsRequired = True
 		columnTeamsTemplateName.MaxLength = 155
 		' Passing True makes TeamsTemplateID the table's PrimaryKey. FindByTeamsTemplateID

@@ -104,13 +104,13 @@ Imports System.Security.Permissions
 				' Each DataSourceColumnID here must equal the one passed in InitClass.
 				' Otherwise a rebound column reports a different ID.
 				columnCategory.DataSourceColumnID = New System.Guid("d6e93eee-8bef-445b-b847-939f57776540")
-				columnCategory.ColumnType = ColumnType.Normal
+				columnCategory.ColumnType = ColumnType.DBColumn
 				columnCategory.DBIsRequired = True
 			End If
 			columnCategoryID = DirectCast(Columns("CategoryID"), FENSALIXDataColumn)
 			If Not (columnCategoryID Is Nothing) Then
 				columnCategoryID.DataSourceColumnID = New System.Guid("3915840b-a9ec-4a76-9680-9e5896b0412c")
-				columnCategoryID.ColumnType = ColumnType.Normal
+				columnCategoryID.ColumnType = ColumnType.DBColumn
 				columnCategoryID.DBIsRequired = True
 			End If
 			columnDataSource = DirectCast(Columns("DataSource"), FENSALIXDataColumn)
@@ -118,25 +118,25 @@ Imports System.Security.Permissions
 				columnDataSource.DataSourceColumnID = New System.Guid("bfc4d3ce-aa5d-4995-b332-17a03c7647d6")
 				' DataSource is a PseudoColumn and is not required, unlike DataSourceID, which
 				' is a Normal column.
-				columnDataSource.ColumnType = ColumnType.PseudoColumn
+				columnDataSource.ColumnType = ColumnType.DBColumn
 				columnDataSource.DBIsRequired = False
 			End If
 			columnDataSourceID = DirectCast(Columns("DataSourceID"), FENSALIXDataColumn)
 			If Not (columnDataSourceID Is Nothing) Then
 				columnDataSourceID.DataSourceColumnID = New System.Guid("d1938f4c-9770-4385-b8aa-f5d3668f6318")
-				columnDataSourceID.ColumnType = ColumnType.Normal
+				columnDataSourceID.ColumnType = ColumnType.DBColumn
 				columnDataSourceID.DBIsRequired = False
 			End If
 			columnIsTemporary = DirectCast(Columns("IsTemporary"), FENSALIXDataColumn)
 			If Not (columnIsTemporary Is Nothing) Then
 				columnIsTemporary.DataSourceColumnID = New System.Guid("a2b67a01-9684-42f3-ab9b-9213116857c6")
-				columnIsTemporary.ColumnType = ColumnType.Normal
+				columnIsTemporary.ColumnType = ColumnType.DBColumn
 				columnIsTemporary.DBIsRequired = True
 			End If
 			columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
 			If Not (columnLastModifiedDate Is Nothing) Then
 				columnLastModifiedDate.DataSourceColumnID = New System.Guid("39f43950-827a-44e3-82c2-739d4ba0a881")
-				columnLastModifiedDate.ColumnType = ColumnType.Normal
+				columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				columnLastModifiedDate.DBIsRequired = False
 			End If
 		End If
@@ -146,37 +146,37 @@ Imports System.Security.Permissions
 		Me.CanRemoveColumnsNotNeeded = True
 		columnCategory = New FENSALIXDataColumn("Category", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d6e93eee-8bef-445b-b847-939f57776540"))
 		Columns.Add(columnCategory)
-		columnCategory.ColumnType = ColumnType.Normal
+		columnCategory.ColumnType = ColumnType.DBColumn
 		columnCategory.DBIsRequired = True
 		' Names are limited to 50 characters, and ADO.NET rejects longer values. Commas are
 		' refused separately in CustomValidateRow of the derived table.
 		columnCategory.MaxLength = 50
 		columnCategoryID = New FENSALIXDataColumn("CategoryID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("3915840b-a9ec-4a76-9680-9e5896b0412c"))
 		Columns.Add(columnCategoryID)
-		columnCategoryID.ColumnType = ColumnType.Normal
+		columnCategoryID.ColumnType = ColumnType.DBColumn
 		columnCategoryID.DBIsRequired = True
 		' The key column cannot hold DBNull, even though the row property is Nullable(Of
 		' Guid).
 		columnCategoryID.AllowDBNull = False
 		columnDataSource = New FENSALIXDataColumn("DataSource", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("bfc4d3ce-aa5d-4995-b332-17a03c7647d6"))
 		Columns.Add(columnDataSource)
-		columnDataSource.ColumnType = ColumnType.PseudoColumn
+		columnDataSource.ColumnType = ColumnType.DBColumn
 		columnDataSource.DBIsRequired = False
 		' DataSource is limited to 128 characters.
 		columnDataSource.MaxLength = 128
 		columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d1938f4c-9770-4385-b8aa-f5d3668f6318"))
 		Columns.Add(columnDataSourceID)
-		columnDataSourceID.ColumnType = ColumnType.Normal
+		columnDataSourceID.ColumnType = ColumnType.DBColumn
 		columnDataSourceID.DBIsRequired = False
 		columnIsTemporary = New FENSALIXDataColumn("IsTemporary", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("a2b67a01-9684-42f3-ab9b-9213116857c6"))
 		Columns.Add(columnIsTemporary)
-		columnIsTemporary.ColumnType = ColumnType.Normal
+		columnIsTemporary.ColumnType = ColumnType.DBColumn
 		' IsTemporary is required, but the column has no default of its own. New rows get
 		' False from CustomDefaultValues in the derived table.
 		columnIsTemporary.DBIsRequired = True
 		columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("39f43950-827a-44e3-82c2-739d4ba0a881"))
 		Columns.Add(columnLastModifiedDate)
-		columnLastModifiedDate.ColumnType = ColumnType.Normal
+		columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		columnLastModifiedDate.DBIsRequired = False
 		' Passing True makes CategoryID the table's PrimaryKey, which Rows.Find in
 		' FindByCategoryID needs. A duplicate CategoryID raises a ConstraintException.

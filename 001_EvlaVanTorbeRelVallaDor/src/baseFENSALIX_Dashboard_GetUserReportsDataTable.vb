@@ -171,56 +171,56 @@ Public Class baseFENSALIX_Dashboard_GetUserReportsDataTable
             Me.columnDashboardAlternateReportID = MyBase.Columns("DashboardAlternateReportID")
             If Not Me.columnDashboardAlternateReportID Is Nothing Then
                 Me.columnDashboardAlternateReportID.DataSourceColumnID = New Guid("126bc883-71f5-468b-928a-be16012d0a43")
-                Me.columnDashboardAlternateReportID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnDashboardAlternateReportID.ColumnType = ColumnType.DBColumn
                 Me.columnDashboardAlternateReportID.DBIsRequired = False
             End If
 
             Me.columnIsSSRSReport = MyBase.Columns("IsSSRSReport")
             If Not Me.columnIsSSRSReport Is Nothing Then
                 Me.columnIsSSRSReport.DataSourceColumnID = New Guid("bedbec39-0b90-4d21-923c-1017f480074c")
-                Me.columnIsSSRSReport.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnIsSSRSReport.ColumnType = ColumnType.DBColumn
                 Me.columnIsSSRSReport.DBIsRequired = False
             End If
 
             Me.columnReplacementReportID = MyBase.Columns("ReplacementReportID")
             If Not Me.columnReplacementReportID Is Nothing Then
                 Me.columnReplacementReportID.DataSourceColumnID = New Guid("a12fc300-9ceb-49f0-bb6e-214d31163e86")
-                Me.columnReplacementReportID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnReplacementReportID.ColumnType = ColumnType.DBColumn
                 Me.columnReplacementReportID.DBIsRequired = False
             End If
 
             Me.columnReportID = MyBase.Columns("ReportID")
             If Not Me.columnReportID Is Nothing Then
                 Me.columnReportID.DataSourceColumnID = New Guid("7a870aac-d6b2-4aa9-b764-9a77892c03b5")
-                Me.columnReportID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnReportID.ColumnType = ColumnType.DBColumn
                 Me.columnReportID.DBIsRequired = False
             End If
 
             Me.columnReportName = MyBase.Columns("ReportName")
             If Not Me.columnReportName Is Nothing Then
                 Me.columnReportName.DataSourceColumnID = New Guid("80c91a7a-8809-491e-b03c-333b2b360305")
-                Me.columnReportName.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnReportName.ColumnType = ColumnType.DBColumn
                 Me.columnReportName.DBIsRequired = False
             End If
 
             Me.columnSQLReportPath = MyBase.Columns("SQLReportPath")
             If Not Me.columnSQLReportPath Is Nothing Then
                 Me.columnSQLReportPath.DataSourceColumnID = New Guid("6a91018b-0746-481b-a68d-32b59a69a9bd")
-                Me.columnSQLReportPath.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnSQLReportPath.ColumnType = ColumnType.DBColumn
                 Me.columnSQLReportPath.DBIsRequired = False
             End If
 
             Me.columnSQLReportServer = MyBase.Columns("SQLReportServer")
             If Not Me.columnSQLReportServer Is Nothing Then
                 Me.columnSQLReportServer.DataSourceColumnID = New Guid("6a181961-b590-4f70-aa91-1e0b3d2521d7")
-                Me.columnSQLReportServer.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnSQLReportServer.ColumnType = ColumnType.DBColumn
                 Me.columnSQLReportServer.DBIsRequired = False
             End If
 
             Me.columnWidgetTypeID = MyBase.Columns("WidgetTypeID")
             If Not Me.columnWidgetTypeID Is Nothing Then
                 Me.columnWidgetTypeID.DataSourceColumnID = New Guid("710bb6bf-51a7-4de5-882a-c084e53222c8")
-                Me.columnWidgetTypeID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+                Me.columnWidgetTypeID.ColumnType = ColumnType.DBColumn
                 Me.columnWidgetTypeID.DBIsRequired = False
             End If
 
@@ -239,47 +239,47 @@ Public Class baseFENSALIX_Dashboard_GetUserReportsDataTable
         ' again.
         Me.columnDashboardAlternateReportID = New FENSALIXDataColumn("DashboardAlternateReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("126bc883-71f5-468b-928a-be16012d0a43"))
         MyBase.Columns.Add(Me.columnDashboardAlternateReportID)
-        Me.columnDashboardAlternateReportID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnDashboardAlternateReportID.ColumnType = ColumnType.DBColumn
         Me.columnDashboardAlternateReportID.DBIsRequired = False
 
         Me.columnIsSSRSReport = New FENSALIXDataColumn("IsSSRSReport", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("bedbec39-0b90-4d21-923c-1017f480074c"))
         MyBase.Columns.Add(Me.columnIsSSRSReport)
-        Me.columnIsSSRSReport.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnIsSSRSReport.ColumnType = ColumnType.DBColumn
         Me.columnIsSSRSReport.DBIsRequired = False
 
         Me.columnReplacementReportID = New FENSALIXDataColumn("ReplacementReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("a12fc300-9ceb-49f0-bb6e-214d31163e86"))
         MyBase.Columns.Add(Me.columnReplacementReportID)
-        Me.columnReplacementReportID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnReplacementReportID.ColumnType = ColumnType.DBColumn
         Me.columnReplacementReportID.DBIsRequired = False
 
         Me.columnReportID = New FENSALIXDataColumn("ReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("7a870aac-d6b2-4aa9-b764-9a77892c03b5"))
         MyBase.Columns.Add(Me.columnReportID)
-        Me.columnReportID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnReportID.ColumnType = ColumnType.DBColumn
         Me.columnReportID.DBIsRequired = False
         ' ReportID is the only column that forbids null, because it is the key below.
         Me.columnReportID.AllowDBNull = False
         Me.columnReportName = New FENSALIXDataColumn("ReportName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("80c91a7a-8809-491e-b03c-333b2b360305"))
         MyBase.Columns.Add(Me.columnReportName)
-        Me.columnReportName.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnReportName.ColumnType = ColumnType.DBColumn
         Me.columnReportName.DBIsRequired = False
         ' Longer strings are rejected when assigned. For example, a 101-character ReportName
         ' throws an ArgumentException.
         Me.columnReportName.MaxLength = 100
         Me.columnSQLReportPath = New FENSALIXDataColumn("SQLReportPath", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("6a91018b-0746-481b-a68d-32b59a69a9bd"))
         MyBase.Columns.Add(Me.columnSQLReportPath)
-        Me.columnSQLReportPath.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnSQLReportPath.ColumnType = ColumnType.DBColumn
         Me.columnSQLReportPath.DBIsRequired = False
         ' Path is capped at 255 characters.
         Me.columnSQLReportPath.MaxLength = 255
         Me.columnSQLReportServer = New FENSALIXDataColumn("SQLReportServer", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("6a181961-b590-4f70-aa91-1e0b3d2521d7"))
         MyBase.Columns.Add(Me.columnSQLReportServer)
-        Me.columnSQLReportServer.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnSQLReportServer.ColumnType = ColumnType.DBColumn
         Me.columnSQLReportServer.DBIsRequired = False
         ' Server is capped at 255 characters.
         Me.columnSQLReportServer.MaxLength = 255
         Me.columnWidgetTypeID = New FENSALIXDataColumn("WidgetTypeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("710bb6bf-51a7-4de5-882a-c084e53222c8"))
         MyBase.Columns.Add(Me.columnWidgetTypeID)
-        Me.columnWidgetTypeID.ColumnType = ColumnType.FENSALIX_DataSourceColumnType
+        Me.columnWidgetTypeID.ColumnType = ColumnType.DBColumn
         Me.columnWidgetTypeID.DBIsRequired = False
 
 

@@ -131,35 +131,35 @@ Public Class baseFENSALIX_Dashboard_TabTemplateDataTable
                 ' If the two places drift apart, the column's source mapping differs depending
                 ' on which path ran.
                 columnCreatedBy.DataSourceColumnID = New System.Guid("aa6cce0e-b4b6-4c87-b62c-7df29b4d2bb3")
-                columnCreatedBy.ColumnType = ColumnType.DatabaseData
+                columnCreatedBy.ColumnType = ColumnType.DBColumn
                 columnCreatedBy.DBIsRequired = False
             End If
 
             columnCreatedDate = CType(Columns("CreatedDate"), FENSALIXDataColumn)
             If columnCreatedDate IsNot Nothing Then
                 columnCreatedDate.DataSourceColumnID = New System.Guid("7b8b43ba-e31e-4d04-9e6c-9f9f48b9e7c8")
-                columnCreatedDate.ColumnType = ColumnType.DatabaseData
+                columnCreatedDate.ColumnType = ColumnType.DBColumn
                 columnCreatedDate.DBIsRequired = False
             End If
 
             columnLastModifiedBy = CType(Columns("LastModifiedBy"), FENSALIXDataColumn)
             If columnLastModifiedBy IsNot Nothing Then
                 columnLastModifiedBy.DataSourceColumnID = New System.Guid("d0c84208-1892-4164-9f7e-9fe86507a3a0")
-                columnLastModifiedBy.ColumnType = ColumnType.DatabaseData
+                columnLastModifiedBy.ColumnType = ColumnType.DBColumn
                 columnLastModifiedBy.DBIsRequired = False
             End If
 
             columnLastModifiedDate = CType(Columns("LastModifiedDate"), FENSALIXDataColumn)
             If columnLastModifiedDate IsNot Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New System.Guid("e7a6d3ad-dc16-4afa-b84d-094d53a5ecc3")
-                columnLastModifiedDate.ColumnType = ColumnType.DatabaseData
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
 
             columnName = CType(Columns("Name"), FENSALIXDataColumn)
             If columnName IsNot Nothing Then
                 columnName.DataSourceColumnID = New System.Guid("9194b8f2-3383-4f82-82dd-4794f20d016d")
-                columnName.ColumnType = ColumnType.DatabaseData
+                columnName.ColumnType = ColumnType.DBColumn
                 ' Name, TabID and TabTemplateID are required by the data source. The audit
                 ' columns are not.
                 columnName.DBIsRequired = True
@@ -168,14 +168,14 @@ Public Class baseFENSALIX_Dashboard_TabTemplateDataTable
             columnTabID = CType(Columns("TabID"), FENSALIXDataColumn)
             If columnTabID IsNot Nothing Then
                 columnTabID.DataSourceColumnID = New System.Guid("1fd37821-0208-4408-868d-7c371e702aca")
-                columnTabID.ColumnType = ColumnType.DatabaseData
+                columnTabID.ColumnType = ColumnType.DBColumn
                 columnTabID.DBIsRequired = True
             End If
 
             columnTabTemplateID = CType(Columns("TabTemplateID"), FENSALIXDataColumn)
             If columnTabTemplateID IsNot Nothing Then
                 columnTabTemplateID.DataSourceColumnID = New System.Guid("0e90cc54-da14-44d9-8feb-611f9657441b")
-                columnTabTemplateID.ColumnType = ColumnType.DatabaseData
+                columnTabTemplateID.ColumnType = ColumnType.DBColumn
                 columnTabTemplateID.DBIsRequired = True
             End If
 
@@ -193,30 +193,30 @@ Public Class baseFENSALIX_Dashboard_TabTemplateDataTable
 
         columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("aa6cce0e-b4b6-4c87-b62c-7df29b4d2bb3"))
         Columns.Add(columnCreatedBy)
-        columnCreatedBy.ColumnType = ColumnType.DatabaseData
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
         ' Audit user names are limited to 50 characters locally.
         columnCreatedBy.MaxLength = 50
 
         columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("7b8b43ba-e31e-4d04-9e6c-9f9f48b9e7c8"))
         Columns.Add(columnCreatedDate)
-        columnCreatedDate.ColumnType = ColumnType.DatabaseData
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = False
 
         columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("d0c84208-1892-4164-9f7e-9fe86507a3a0"))
         Columns.Add(columnLastModifiedBy)
-        columnLastModifiedBy.ColumnType = ColumnType.DatabaseData
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = False
         columnLastModifiedBy.MaxLength = 50
 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("e7a6d3ad-dc16-4afa-b84d-094d53a5ecc3"))
         Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.DatabaseData
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         columnName = New FENSALIXDataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("9194b8f2-3383-4f82-82dd-4794f20d016d"))
         Columns.Add(columnName)
-        columnName.ColumnType = ColumnType.DatabaseData
+        columnName.ColumnType = ColumnType.DBColumn
         columnName.DBIsRequired = True
         ' Template names are limited to 25 characters. A 26-character name breaks the column's
         ' MaxLength.
@@ -224,12 +224,12 @@ Public Class baseFENSALIX_Dashboard_TabTemplateDataTable
 
         columnTabID = New FENSALIXDataColumn("TabID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("1fd37821-0208-4408-868d-7c371e702aca"))
         Columns.Add(columnTabID)
-        columnTabID.ColumnType = ColumnType.DatabaseData
+        columnTabID.ColumnType = ColumnType.DBColumn
         columnTabID.DBIsRequired = True
 
         columnTabTemplateID = New FENSALIXDataColumn("TabTemplateID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("0e90cc54-da14-44d9-8feb-611f9657441b"))
         Columns.Add(columnTabTemplateID)
-        columnTabTemplateID.ColumnType = ColumnType.DatabaseData
+        columnTabTemplateID.ColumnType = ColumnType.DBColumn
         columnTabTemplateID.DBIsRequired = True
         ' Only TabTemplateID rejects DBNull in the local table. The other required columns
         ' accept null until the data source checks them.

@@ -888,7 +888,7 @@ Public Class baseFENSALIX_DataSourceDataTable
 				' that changes identity on rebinding no longer matches anything keyed by the
 				' old value.
 				Me.columnAdditionalContexts.DataSourceColumnID = New Guid("852d2fff-1e4b-4951-9fed-c6398b77b55c")
-				Me.columnAdditionalContexts.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnAdditionalContexts.ColumnType = ColumnType.DBColumn
 				Me.columnAdditionalContexts.DBIsRequired = False
 			End If
 			' From here on, each field is rebound independently. A missing column leaves only
@@ -896,31 +896,31 @@ Public Class baseFENSALIX_DataSourceDataTable
 			Me.columnAllowColumnPermissions = CType(Me.Columns("AllowColumnPermissions"), FENSALIXDataColumn)
 			If Me.columnAllowColumnPermissions IsNot Nothing Then
 				Me.columnAllowColumnPermissions.DataSourceColumnID = New Guid("35c57f17-f7c7-4825-8863-2ac92b79a4ce")
-				Me.columnAllowColumnPermissions.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnAllowColumnPermissions.ColumnType = ColumnType.DBColumn
 				Me.columnAllowColumnPermissions.DBIsRequired = True
 			End If
 			Me.columnAllowedTenantDataStorageType = CType(Me.Columns("AllowedTenantDataStorageType"), FENSALIXDataColumn)
 			If Me.columnAllowedTenantDataStorageType IsNot Nothing Then
 				Me.columnAllowedTenantDataStorageType.DataSourceColumnID = New Guid("4f9bd48c-ca32-4a1a-82f8-e6cad25efb32")
-				Me.columnAllowedTenantDataStorageType.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnAllowedTenantDataStorageType.ColumnType = ColumnType.DBColumn
 				Me.columnAllowedTenantDataStorageType.DBIsRequired = False
 			End If
 			Me.columnApplicationScreens = CType(Me.Columns("ApplicationScreens"), FENSALIXDataColumn)
 			If Me.columnApplicationScreens IsNot Nothing Then
 				Me.columnApplicationScreens.DataSourceColumnID = New Guid("f1efa86f-f5d0-48f0-b830-3af890fefffd")
-				Me.columnApplicationScreens.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnApplicationScreens.ColumnType = ColumnType.DBColumn
 				Me.columnApplicationScreens.DBIsRequired = False
 			End If
 			Me.columnCacheLevel = CType(Me.Columns("CacheLevel"), FENSALIXDataColumn)
 			If Me.columnCacheLevel IsNot Nothing Then
 				Me.columnCacheLevel.DataSourceColumnID = New Guid("7b23b555-6974-45c9-bf38-3cdaea0ec916")
-				Me.columnCacheLevel.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnCacheLevel.ColumnType = ColumnType.DBColumn
 				Me.columnCacheLevel.DBIsRequired = True
 			End If
 			Me.columnCaption = CType(Me.Columns("Caption"), FENSALIXDataColumn)
 			If Me.columnCaption IsNot Nothing Then
 				Me.columnCaption.DataSourceColumnID = New Guid("a0f9713d-e190-4b5a-af22-c2e1b00d7b97")
-				Me.columnCaption.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnCaption.ColumnType = ColumnType.DBColumn
 				Me.columnCaption.DBIsRequired = True
 			End If
 			Me.columnCountOfColumns = CType(Me.Columns("CountOfColumns"), FENSALIXDataColumn)
@@ -928,61 +928,61 @@ Public Class baseFENSALIX_DataSourceDataTable
 				Me.columnCountOfColumns.DataSourceColumnID = New Guid("2589fe42-7ee3-48e2-a1be-0784c3b9832e")
 				' Count columns use the Int column type in both methods. Keep that pairing
 				' when adding or changing a count.
-				Me.columnCountOfColumns.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnCountOfColumns.ColumnType = ColumnType.DBColumn
 				Me.columnCountOfColumns.DBIsRequired = False
 			End If
 			Me.columnCountOfPrimaryKeyColumns = CType(Me.Columns("CountOfPrimaryKeyColumns"), FENSALIXDataColumn)
 			If Me.columnCountOfPrimaryKeyColumns IsNot Nothing Then
 				Me.columnCountOfPrimaryKeyColumns.DataSourceColumnID = New Guid("1f1021c5-18ad-4ac3-9e99-12aa8f3e8ba2")
-				Me.columnCountOfPrimaryKeyColumns.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnCountOfPrimaryKeyColumns.ColumnType = ColumnType.DBColumn
 				Me.columnCountOfPrimaryKeyColumns.DBIsRequired = False
 			End If
 			Me.columnCreatedBy = CType(Me.Columns("CreatedBy"), FENSALIXDataColumn)
 			If Me.columnCreatedBy IsNot Nothing Then
 				Me.columnCreatedBy.DataSourceColumnID = New Guid("f39f1734-0253-4463-a296-4fce08701ca7")
-				Me.columnCreatedBy.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
 				Me.columnCreatedBy.DBIsRequired = False
 			End If
 			Me.columnCreatedDate = CType(Me.Columns("CreatedDate"), FENSALIXDataColumn)
 			If Me.columnCreatedDate IsNot Nothing Then
 				Me.columnCreatedDate.DataSourceColumnID = New Guid("c46cf9a8-3992-43d7-acdc-da81fa2abb11")
-				Me.columnCreatedDate.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
 				Me.columnCreatedDate.DBIsRequired = False
 			End If
 			Me.columnDailySnapshot = CType(Me.Columns("DailySnapshot"), FENSALIXDataColumn)
 			If Me.columnDailySnapshot IsNot Nothing Then
 				Me.columnDailySnapshot.DataSourceColumnID = New Guid("3e012987-423c-4cf9-928b-8c131110668d")
-				Me.columnDailySnapshot.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnDailySnapshot.ColumnType = ColumnType.DBColumn
 				Me.columnDailySnapshot.DBIsRequired = True
 			End If
 			Me.columnDatabaseName = CType(Me.Columns("DatabaseName"), FENSALIXDataColumn)
 			If Me.columnDatabaseName IsNot Nothing Then
 				Me.columnDatabaseName.DataSourceColumnID = New Guid("6b9a7d1e-54e8-417d-9800-b8eb77d739e1")
-				Me.columnDatabaseName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnDatabaseName.ColumnType = ColumnType.DBColumn
 				Me.columnDatabaseName.DBIsRequired = False
 			End If
 			Me.columnDataSourceAvailability = CType(Me.Columns("DataSourceAvailability"), FENSALIXDataColumn)
 			If Me.columnDataSourceAvailability IsNot Nothing Then
 				Me.columnDataSourceAvailability.DataSourceColumnID = New Guid("dd690601-7f40-4da1-a8bd-e1352505f848")
-				Me.columnDataSourceAvailability.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnDataSourceAvailability.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceAvailability.DBIsRequired = True
 			End If
 			Me.columnDataSourceID = CType(Me.Columns("DataSourceID"), FENSALIXDataColumn)
 			If Me.columnDataSourceID IsNot Nothing Then
 				Me.columnDataSourceID.DataSourceColumnID = New Guid("12aa1af6-e07c-4768-8878-02d312b9eec7")
-				Me.columnDataSourceID.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceID.DBIsRequired = True
 			End If
 			Me.columnDataSourceName = CType(Me.Columns("DataSourceName"), FENSALIXDataColumn)
 			If Me.columnDataSourceName IsNot Nothing Then
 				Me.columnDataSourceName.DataSourceColumnID = New Guid("8055665c-e188-4a21-9b56-aa566809eb4b")
-				Me.columnDataSourceName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnDataSourceName.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceName.DBIsRequired = True
 			End If
 			Me.columnDataSourceObjectType = CType(Me.Columns("DataSourceObjectType"), FENSALIXDataColumn)
 			If Me.columnDataSourceObjectType IsNot Nothing Then
 				Me.columnDataSourceObjectType.DataSourceColumnID = New Guid("5d536810-e95d-4062-9dea-e7c5f891317b")
-				Me.columnDataSourceObjectType.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnDataSourceObjectType.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceObjectType.DBIsRequired = False
 			End If
 			Me.columnDataSourceOptionsCaption = CType(Me.Columns("DataSourceOptionsCaption"), FENSALIXDataColumn)
@@ -990,181 +990,181 @@ Public Class baseFENSALIX_DataSourceDataTable
 				Me.columnDataSourceOptionsCaption.DataSourceColumnID = New Guid("1b6c7191-f808-4acd-839a-ad8e6808637e")
 				' Lookup-typed columns are stamped as Lookup here as well, so the type
 				' survives rebinding.
-				Me.columnDataSourceOptionsCaption.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnDataSourceOptionsCaption.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceOptionsCaption.DBIsRequired = False
 			End If
 			Me.columnDataSourceOptionsDataSourceAvailability = CType(Me.Columns("DataSourceOptionsDataSourceAvailability"), FENSALIXDataColumn)
 			If Me.columnDataSourceOptionsDataSourceAvailability IsNot Nothing Then
 				Me.columnDataSourceOptionsDataSourceAvailability.DataSourceColumnID = New Guid("751f317d-dd59-4d42-9ba3-0ce7e92556d4")
-				Me.columnDataSourceOptionsDataSourceAvailability.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnDataSourceOptionsDataSourceAvailability.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceOptionsDataSourceAvailability.DBIsRequired = False
 			End If
 			Me.columnDataSourceTotalListCount = CType(Me.Columns("DataSourceTotalListCount"), FENSALIXDataColumn)
 			If Me.columnDataSourceTotalListCount IsNot Nothing Then
 				Me.columnDataSourceTotalListCount.DataSourceColumnID = New Guid("2bda82b4-32bb-4a40-8b68-634b064aebce")
-				Me.columnDataSourceTotalListCount.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnDataSourceTotalListCount.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceTotalListCount.DBIsRequired = False
 			End If
 			Me.columnDataSourceTotalMessageCount = CType(Me.Columns("DataSourceTotalMessageCount"), FENSALIXDataColumn)
 			If Me.columnDataSourceTotalMessageCount IsNot Nothing Then
 				Me.columnDataSourceTotalMessageCount.DataSourceColumnID = New Guid("42853569-0460-4726-b761-078fad478f70")
-				Me.columnDataSourceTotalMessageCount.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnDataSourceTotalMessageCount.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceTotalMessageCount.DBIsRequired = False
 			End If
 			Me.columnDataSourceTotalNoteCount = CType(Me.Columns("DataSourceTotalNoteCount"), FENSALIXDataColumn)
 			If Me.columnDataSourceTotalNoteCount IsNot Nothing Then
 				Me.columnDataSourceTotalNoteCount.DataSourceColumnID = New Guid("de227ab2-6d27-459d-b54b-636ff62cc0a7")
-				Me.columnDataSourceTotalNoteCount.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnDataSourceTotalNoteCount.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceTotalNoteCount.DBIsRequired = False
 			End If
 			Me.columnDataSourceTotalReportCount = CType(Me.Columns("DataSourceTotalReportCount"), FENSALIXDataColumn)
 			If Me.columnDataSourceTotalReportCount IsNot Nothing Then
 				Me.columnDataSourceTotalReportCount.DataSourceColumnID = New Guid("4dd9d74f-2abf-4945-a680-e2006de6589c")
-				Me.columnDataSourceTotalReportCount.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnDataSourceTotalReportCount.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceTotalReportCount.DBIsRequired = False
 			End If
 			Me.columnDataSourceTotalValidationRuleCount = CType(Me.Columns("DataSourceTotalValidationRuleCount"), FENSALIXDataColumn)
 			If Me.columnDataSourceTotalValidationRuleCount IsNot Nothing Then
 				Me.columnDataSourceTotalValidationRuleCount.DataSourceColumnID = New Guid("87e8f461-2ef9-4a9c-8315-a7b27fd83515")
-				Me.columnDataSourceTotalValidationRuleCount.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnDataSourceTotalValidationRuleCount.ColumnType = ColumnType.DBColumn
 				Me.columnDataSourceTotalValidationRuleCount.DBIsRequired = False
 			End If
 			Me.columnDescriptiveText = CType(Me.Columns("DescriptiveText"), FENSALIXDataColumn)
 			If Me.columnDescriptiveText IsNot Nothing Then
 				Me.columnDescriptiveText.DataSourceColumnID = New Guid("5748690b-9723-4447-86a5-316516472172")
-				Me.columnDescriptiveText.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnDescriptiveText.ColumnType = ColumnType.DBColumn
 				Me.columnDescriptiveText.DBIsRequired = False
 			End If
 			Me.columnEstimatedRowCount = CType(Me.Columns("EstimatedRowCount"), FENSALIXDataColumn)
 			If Me.columnEstimatedRowCount IsNot Nothing Then
 				Me.columnEstimatedRowCount.DataSourceColumnID = New Guid("9a710c42-3124-46c8-8477-b8e242e71945")
-				Me.columnEstimatedRowCount.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnEstimatedRowCount.ColumnType = ColumnType.DBColumn
 				Me.columnEstimatedRowCount.DBIsRequired = False
 			End If
 			Me.columnFeatureFlag = CType(Me.Columns("FeatureFlag"), FENSALIXDataColumn)
 			If Me.columnFeatureFlag IsNot Nothing Then
 				Me.columnFeatureFlag.DataSourceColumnID = New Guid("3210cc75-7d58-4557-9388-e8d8da89fbe7")
-				Me.columnFeatureFlag.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnFeatureFlag.ColumnType = ColumnType.DBColumn
 				Me.columnFeatureFlag.DBIsRequired = False
 			End If
 			Me.columnImportStoredProcedureName_AfterSave = CType(Me.Columns("ImportStoredProcedureName_AfterSave"), FENSALIXDataColumn)
 			If Me.columnImportStoredProcedureName_AfterSave IsNot Nothing Then
 				Me.columnImportStoredProcedureName_AfterSave.DataSourceColumnID = New Guid("ffee6f04-bf90-40e3-9f01-e4f32bdff575")
-				Me.columnImportStoredProcedureName_AfterSave.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnImportStoredProcedureName_AfterSave.ColumnType = ColumnType.DBColumn
 				Me.columnImportStoredProcedureName_AfterSave.DBIsRequired = False
 			End If
 			Me.columnImportStoredProcedureName_Save = CType(Me.Columns("ImportStoredProcedureName_Save"), FENSALIXDataColumn)
 			If Me.columnImportStoredProcedureName_Save IsNot Nothing Then
 				Me.columnImportStoredProcedureName_Save.DataSourceColumnID = New Guid("eac7e93e-0487-440d-b952-9dd48f0b840a")
-				Me.columnImportStoredProcedureName_Save.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnImportStoredProcedureName_Save.ColumnType = ColumnType.DBColumn
 				Me.columnImportStoredProcedureName_Save.DBIsRequired = False
 			End If
 			Me.columnImportStoredProcedureName_Validate = CType(Me.Columns("ImportStoredProcedureName_Validate"), FENSALIXDataColumn)
 			If Me.columnImportStoredProcedureName_Validate IsNot Nothing Then
 				Me.columnImportStoredProcedureName_Validate.DataSourceColumnID = New Guid("87af8608-72f7-4fb0-929b-9c283825a9a2")
-				Me.columnImportStoredProcedureName_Validate.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnImportStoredProcedureName_Validate.ColumnType = ColumnType.DBColumn
 				Me.columnImportStoredProcedureName_Validate.DBIsRequired = False
 			End If
 			Me.columnIncludeInHelp = CType(Me.Columns("IncludeInHelp"), FENSALIXDataColumn)
 			If Me.columnIncludeInHelp IsNot Nothing Then
 				Me.columnIncludeInHelp.DataSourceColumnID = New Guid("e7ddd0df-dfbd-4034-9bbd-59c6a2c97d76")
-				Me.columnIncludeInHelp.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIncludeInHelp.ColumnType = ColumnType.DBColumn
 				Me.columnIncludeInHelp.DBIsRequired = True
 			End If
 			Me.columnIsAvailableForImports = CType(Me.Columns("IsAvailableForImports"), FENSALIXDataColumn)
 			If Me.columnIsAvailableForImports IsNot Nothing Then
 				Me.columnIsAvailableForImports.DataSourceColumnID = New Guid("05cd4d01-4bf1-4534-b227-db2dce708f95")
-				Me.columnIsAvailableForImports.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsAvailableForImports.ColumnType = ColumnType.DBColumn
 				Me.columnIsAvailableForImports.DBIsRequired = True
 			End If
 			Me.columnIsAvailableForMessages = CType(Me.Columns("IsAvailableForMessages"), FENSALIXDataColumn)
 			If Me.columnIsAvailableForMessages IsNot Nothing Then
 				Me.columnIsAvailableForMessages.DataSourceColumnID = New Guid("743eea61-5a68-46ab-a5f4-5f77e402c5cb")
-				Me.columnIsAvailableForMessages.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsAvailableForMessages.ColumnType = ColumnType.DBColumn
 				Me.columnIsAvailableForMessages.DBIsRequired = True
 			End If
 			Me.columnIsAvailableForReports = CType(Me.Columns("IsAvailableForReports"), FENSALIXDataColumn)
 			If Me.columnIsAvailableForReports IsNot Nothing Then
 				Me.columnIsAvailableForReports.DataSourceColumnID = New Guid("52fb6589-fa29-4b45-abba-2ac486ae0b73")
-				Me.columnIsAvailableForReports.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsAvailableForReports.ColumnType = ColumnType.DBColumn
 				Me.columnIsAvailableForReports.DBIsRequired = True
 			End If
 			Me.columnIsAvailableForTriggering = CType(Me.Columns("IsAvailableForTriggering"), FENSALIXDataColumn)
 			If Me.columnIsAvailableForTriggering IsNot Nothing Then
 				Me.columnIsAvailableForTriggering.DataSourceColumnID = New Guid("13d8cbbb-e00d-4934-85ba-23aca497b6e5")
-				Me.columnIsAvailableForTriggering.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsAvailableForTriggering.ColumnType = ColumnType.DBColumn
 				Me.columnIsAvailableForTriggering.DBIsRequired = True
 			End If
 			Me.columnIsAzureADTeam = CType(Me.Columns("IsAzureADTeam"), FENSALIXDataColumn)
 			If Me.columnIsAzureADTeam IsNot Nothing Then
 				Me.columnIsAzureADTeam.DataSourceColumnID = New Guid("bdda1569-a3d3-4582-b340-f5ca384f8080")
-				Me.columnIsAzureADTeam.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsAzureADTeam.ColumnType = ColumnType.DBColumn
 				Me.columnIsAzureADTeam.DBIsRequired = False
 			End If
 			Me.columnIsFixed = CType(Me.Columns("IsFixed"), FENSALIXDataColumn)
 			If Me.columnIsFixed IsNot Nothing Then
 				Me.columnIsFixed.DataSourceColumnID = New Guid("93ac8ce9-6b7c-4025-b966-4697d964a2cf")
-				Me.columnIsFixed.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsFixed.ColumnType = ColumnType.DBColumn
 				Me.columnIsFixed.DBIsRequired = True
 			End If
 			Me.columnIsPerson = CType(Me.Columns("IsPerson"), FENSALIXDataColumn)
 			If Me.columnIsPerson IsNot Nothing Then
 				Me.columnIsPerson.DataSourceColumnID = New Guid("76525f6c-bc1d-4aef-af98-0dda6a826d02")
-				Me.columnIsPerson.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsPerson.ColumnType = ColumnType.DBColumn
 				Me.columnIsPerson.DBIsRequired = True
 			End If
 			Me.columnIsSimpleLookup = CType(Me.Columns("IsSimpleLookup"), FENSALIXDataColumn)
 			If Me.columnIsSimpleLookup IsNot Nothing Then
 				Me.columnIsSimpleLookup.DataSourceColumnID = New Guid("293d9802-5523-4f06-ad4c-c2d4efda09fd")
-				Me.columnIsSimpleLookup.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsSimpleLookup.ColumnType = ColumnType.DBColumn
 				Me.columnIsSimpleLookup.DBIsRequired = True
 			End If
 			Me.columnIsTempTable = CType(Me.Columns("IsTempTable"), FENSALIXDataColumn)
 			If Me.columnIsTempTable IsNot Nothing Then
 				Me.columnIsTempTable.DataSourceColumnID = New Guid("9f698cef-3fb3-4f29-81bb-e1536f1d35fd")
-				Me.columnIsTempTable.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnIsTempTable.ColumnType = ColumnType.DBColumn
 				Me.columnIsTempTable.DBIsRequired = True
 			End If
 			Me.columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"), FENSALIXDataColumn)
 			If Me.columnLastModifiedBy IsNot Nothing Then
 				Me.columnLastModifiedBy.DataSourceColumnID = New Guid("b48f8b0c-00e0-48e8-bc0d-18faa5cc6899")
-				Me.columnLastModifiedBy.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
 				Me.columnLastModifiedBy.DBIsRequired = False
 			End If
 			Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
 			If Me.columnLastModifiedDate IsNot Nothing Then
 				Me.columnLastModifiedDate.DataSourceColumnID = New Guid("6fdc4631-8bd3-4e80-ad36-0908876c1699")
-				Me.columnLastModifiedDate.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				Me.columnLastModifiedDate.DBIsRequired = False
 			End If
 			Me.columnLastSnapshotTime = CType(Me.Columns("LastSnapshotTime"), FENSALIXDataColumn)
 			If Me.columnLastSnapshotTime IsNot Nothing Then
 				Me.columnLastSnapshotTime.DataSourceColumnID = New Guid("d1b806ef-c4d9-4db4-90d5-df805c25ce35")
-				Me.columnLastSnapshotTime.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnLastSnapshotTime.ColumnType = ColumnType.DBColumn
 				Me.columnLastSnapshotTime.DBIsRequired = False
 			End If
 			Me.columnMicroService = CType(Me.Columns("MicroService"), FENSALIXDataColumn)
 			If Me.columnMicroService IsNot Nothing Then
 				Me.columnMicroService.DataSourceColumnID = New Guid("08a63bad-f03f-4faf-94dc-117868857d70")
-				Me.columnMicroService.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnMicroService.ColumnType = ColumnType.DBColumn
 				Me.columnMicroService.DBIsRequired = False
 			End If
 			Me.columnMonthlySnapshot = CType(Me.Columns("MonthlySnapshot"), FENSALIXDataColumn)
 			If Me.columnMonthlySnapshot IsNot Nothing Then
 				Me.columnMonthlySnapshot.DataSourceColumnID = New Guid("0d84f8db-f588-49d2-90a2-c91f6b2a1d05")
-				Me.columnMonthlySnapshot.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnMonthlySnapshot.ColumnType = ColumnType.DBColumn
 				Me.columnMonthlySnapshot.DBIsRequired = True
 			End If
 			Me.columnOLEDBFilePath = CType(Me.Columns("OLEDBFilePath"), FENSALIXDataColumn)
 			If Me.columnOLEDBFilePath IsNot Nothing Then
 				Me.columnOLEDBFilePath.DataSourceColumnID = New Guid("7d10f0ac-9da6-41ce-8822-590e5ab80225")
-				Me.columnOLEDBFilePath.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnOLEDBFilePath.ColumnType = ColumnType.DBColumn
 				Me.columnOLEDBFilePath.DBIsRequired = False
 			End If
 			Me.columnOLEDBPassword = CType(Me.Columns("OLEDBPassword"), FENSALIXDataColumn)
 			If Me.columnOLEDBPassword IsNot Nothing Then
 				Me.columnOLEDBPassword.DataSourceColumnID = New Guid("01850140-4f6d-41b7-8a44-5c6b6d475781")
-				Me.columnOLEDBPassword.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnOLEDBPassword.ColumnType = ColumnType.DBColumn
 				Me.columnOLEDBPassword.DBIsRequired = False
 			End If
 			Me.columnOverriddenCaption = CType(Me.Columns("OverriddenCaption"), FENSALIXDataColumn)
@@ -1172,103 +1172,103 @@ Public Class baseFENSALIX_DataSourceDataTable
 				Me.columnOverriddenCaption.DataSourceColumnID = New Guid("563b3955-13ad-4124-a56f-b774b6b4c316")
 				' These three stamps mirror InitClass exactly, including the Int column type
 				' on a String column. Change both places together or neither.
-				Me.columnOverriddenCaption.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnOverriddenCaption.ColumnType = ColumnType.DBColumn
 				Me.columnOverriddenCaption.DBIsRequired = False
 			End If
 			Me.columnOverriddenDataSourceAvailability = CType(Me.Columns("OverriddenDataSourceAvailability"), FENSALIXDataColumn)
 			If Me.columnOverriddenDataSourceAvailability IsNot Nothing Then
 				Me.columnOverriddenDataSourceAvailability.DataSourceColumnID = New Guid("e7e16330-04d5-47a9-95dd-3ee07092fef0")
-				Me.columnOverriddenDataSourceAvailability.ColumnType = ColumnType.Field_FENSALIX_Int
+				Me.columnOverriddenDataSourceAvailability.ColumnType = ColumnType.DBColumn
 				Me.columnOverriddenDataSourceAvailability.DBIsRequired = False
 			End If
 			Me.columnOverriddenDescriptiveText = CType(Me.Columns("OverriddenDescriptiveText"), FENSALIXDataColumn)
 			If Me.columnOverriddenDescriptiveText IsNot Nothing Then
 				Me.columnOverriddenDescriptiveText.DataSourceColumnID = New Guid("6d664b16-dc44-4ea7-b965-04b7b1569444")
-				Me.columnOverriddenDescriptiveText.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnOverriddenDescriptiveText.ColumnType = ColumnType.DBColumn
 				Me.columnOverriddenDescriptiveText.DBIsRequired = False
 			End If
 			Me.columnSnapshotDBObjectName = CType(Me.Columns("SnapshotDBObjectName"), FENSALIXDataColumn)
 			If Me.columnSnapshotDBObjectName IsNot Nothing Then
 				Me.columnSnapshotDBObjectName.DataSourceColumnID = New Guid("766d0bb3-e2a9-4df7-8afc-a9166e056d2a")
-				Me.columnSnapshotDBObjectName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSnapshotDBObjectName.ColumnType = ColumnType.DBColumn
 				Me.columnSnapshotDBObjectName.DBIsRequired = False
 			End If
 			Me.columnSnapshotDuration = CType(Me.Columns("SnapshotDuration"), FENSALIXDataColumn)
 			If Me.columnSnapshotDuration IsNot Nothing Then
 				Me.columnSnapshotDuration.DataSourceColumnID = New Guid("ac322f7a-cb28-45e2-85e3-21f07bed8131")
-				Me.columnSnapshotDuration.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnSnapshotDuration.ColumnType = ColumnType.DBColumn
 				Me.columnSnapshotDuration.DBIsRequired = False
 			End If
 			Me.columnSnapshotFrequencyID = CType(Me.Columns("SnapshotFrequencyID"), FENSALIXDataColumn)
 			If Me.columnSnapshotFrequencyID IsNot Nothing Then
 				Me.columnSnapshotFrequencyID.DataSourceColumnID = New Guid("00f23553-b1b6-4aa0-896d-ab908689d6a3")
-				Me.columnSnapshotFrequencyID.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSnapshotFrequencyID.ColumnType = ColumnType.DBColumn
 				Me.columnSnapshotFrequencyID.DBIsRequired = False
 			End If
 			Me.columnSnapshotSize = CType(Me.Columns("SnapshotSize"), FENSALIXDataColumn)
 			If Me.columnSnapshotSize IsNot Nothing Then
 				Me.columnSnapshotSize.DataSourceColumnID = New Guid("3571d569-f6b7-4d12-b1e7-0037d61032f4")
-				Me.columnSnapshotSize.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnSnapshotSize.ColumnType = ColumnType.DBColumn
 				Me.columnSnapshotSize.DBIsRequired = False
 			End If
 			Me.columnSnapshotStatusMessage = CType(Me.Columns("SnapshotStatusMessage"), FENSALIXDataColumn)
 			If Me.columnSnapshotStatusMessage IsNot Nothing Then
 				Me.columnSnapshotStatusMessage.DataSourceColumnID = New Guid("fcc399fb-12d8-4ffb-8869-6257f44ec16b")
-				Me.columnSnapshotStatusMessage.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnSnapshotStatusMessage.ColumnType = ColumnType.DBColumn
 				Me.columnSnapshotStatusMessage.DBIsRequired = False
 			End If
 			Me.columnSnapshotStoredProcedureName = CType(Me.Columns("SnapshotStoredProcedureName"), FENSALIXDataColumn)
 			If Me.columnSnapshotStoredProcedureName IsNot Nothing Then
 				Me.columnSnapshotStoredProcedureName.DataSourceColumnID = New Guid("e065be30-2140-40a3-b14f-07cae6427068")
-				Me.columnSnapshotStoredProcedureName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSnapshotStoredProcedureName.ColumnType = ColumnType.DBColumn
 				Me.columnSnapshotStoredProcedureName.DBIsRequired = False
 			End If
 			Me.columnSQLText = CType(Me.Columns("SQLText"), FENSALIXDataColumn)
 			If Me.columnSQLText IsNot Nothing Then
 				Me.columnSQLText.DataSourceColumnID = New Guid("657395bb-722e-4cdd-ab63-055f1481366b")
-				Me.columnSQLText.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSQLText.ColumnType = ColumnType.DBColumn
 				Me.columnSQLText.DBIsRequired = False
 			End If
 			Me.columnSQLTextMySQL = CType(Me.Columns("SQLTextMySQL"), FENSALIXDataColumn)
 			If Me.columnSQLTextMySQL IsNot Nothing Then
 				Me.columnSQLTextMySQL.DataSourceColumnID = New Guid("5103653e-7b4c-453c-a2e3-828254b107ce")
-				Me.columnSQLTextMySQL.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSQLTextMySQL.ColumnType = ColumnType.DBColumn
 				Me.columnSQLTextMySQL.DBIsRequired = False
 			End If
 			Me.columnSupportsLists = CType(Me.Columns("SupportsLists"), FENSALIXDataColumn)
 			If Me.columnSupportsLists IsNot Nothing Then
 				Me.columnSupportsLists.DataSourceColumnID = New Guid("aae5bf91-624b-49e2-a378-0cfcedf8f05f")
-				Me.columnSupportsLists.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSupportsLists.ColumnType = ColumnType.DBColumn
 				Me.columnSupportsLists.DBIsRequired = True
 			End If
 			Me.columnSupportsNotes = CType(Me.Columns("SupportsNotes"), FENSALIXDataColumn)
 			If Me.columnSupportsNotes IsNot Nothing Then
 				Me.columnSupportsNotes.DataSourceColumnID = New Guid("5a0f093b-546d-4c91-bea5-ee37c29e57cd")
-				Me.columnSupportsNotes.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSupportsNotes.ColumnType = ColumnType.DBColumn
 				Me.columnSupportsNotes.DBIsRequired = True
 			End If
 			Me.columnSyncType = CType(Me.Columns("SyncType"), FENSALIXDataColumn)
 			If Me.columnSyncType IsNot Nothing Then
 				Me.columnSyncType.DataSourceColumnID = New Guid("cc632b31-5ce6-41ff-baac-7a419e220994")
-				Me.columnSyncType.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnSyncType.ColumnType = ColumnType.DBColumn
 				Me.columnSyncType.DBIsRequired = False
 			End If
 			Me.columnWarningWillBeRemoved = CType(Me.Columns("WarningWillBeRemoved"), FENSALIXDataColumn)
 			If Me.columnWarningWillBeRemoved IsNot Nothing Then
 				Me.columnWarningWillBeRemoved.DataSourceColumnID = New Guid("c4d9c03f-e1a8-4305-9e47-d8f20ecd38b2")
-				Me.columnWarningWillBeRemoved.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnWarningWillBeRemoved.ColumnType = ColumnType.DBColumn
 				Me.columnWarningWillBeRemoved.DBIsRequired = True
 			End If
 			Me.columnWasSnapshotCompleted = CType(Me.Columns("WasSnapshotCompleted"), FENSALIXDataColumn)
 			If Me.columnWasSnapshotCompleted IsNot Nothing Then
 				Me.columnWasSnapshotCompleted.DataSourceColumnID = New Guid("fbdb5aa5-9eeb-40e1-9e88-529588d7e82b")
-				Me.columnWasSnapshotCompleted.ColumnType = ColumnType.Field_FENSALIX_Lookup
+				Me.columnWasSnapshotCompleted.ColumnType = ColumnType.DBColumn
 				Me.columnWasSnapshotCompleted.DBIsRequired = False
 			End If
 			Me.columnWeeklySnapshot = CType(Me.Columns("WeeklySnapshot"), FENSALIXDataColumn)
 			If Me.columnWeeklySnapshot IsNot Nothing Then
 				Me.columnWeeklySnapshot.DataSourceColumnID = New Guid("ce850535-a71d-4f20-a51a-c53f4c31ebf6")
-				Me.columnWeeklySnapshot.ColumnType = ColumnType.Field_FENSALIX_SmallText
+				Me.columnWeeklySnapshot.ColumnType = ColumnType.DBColumn
 				Me.columnWeeklySnapshot.DBIsRequired = True
 			End If
 		End If
@@ -1291,67 +1291,67 @@ Public Class baseFENSALIX_DataSourceDataTable
 		' The column is added before ColumnType and DBIsRequired are set on it, so those
 		' settings apply to a column that already belongs to this table.
 		MyBase.Columns.Add(Me.columnAdditionalContexts)
-		Me.columnAdditionalContexts.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnAdditionalContexts.ColumnType = ColumnType.DBColumn
 		Me.columnAdditionalContexts.DBIsRequired = False
 		Me.columnAllowColumnPermissions = New FENSALIXDataColumn("AllowColumnPermissions", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("35c57f17-f7c7-4825-8863-2ac92b79a4ce"))
 		MyBase.Columns.Add(Me.columnAllowColumnPermissions)
-		Me.columnAllowColumnPermissions.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnAllowColumnPermissions.ColumnType = ColumnType.DBColumn
 		Me.columnAllowColumnPermissions.DBIsRequired = True
 		' A Byte column rejects values outside 0 to 255 on assignment. For example, 256 fails
 		' the conversion.
 		Me.columnAllowedTenantDataStorageType = New FENSALIXDataColumn("AllowedTenantDataStorageType", GetType(Byte), Nothing, System.Data.MappingType.Element, New Guid("4f9bd48c-ca32-4a1a-82f8-e6cad25efb32"))
 		MyBase.Columns.Add(Me.columnAllowedTenantDataStorageType)
-		Me.columnAllowedTenantDataStorageType.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnAllowedTenantDataStorageType.ColumnType = ColumnType.DBColumn
 		Me.columnAllowedTenantDataStorageType.DBIsRequired = False
 		Me.columnApplicationScreens = New FENSALIXDataColumn("ApplicationScreens", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("f1efa86f-f5d0-48f0-b830-3af890fefffd"))
 		MyBase.Columns.Add(Me.columnApplicationScreens)
-		Me.columnApplicationScreens.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnApplicationScreens.ColumnType = ColumnType.DBColumn
 		Me.columnApplicationScreens.DBIsRequired = False
 		Me.columnCacheLevel = New FENSALIXDataColumn("CacheLevel", GetType(Byte), Nothing, System.Data.MappingType.Element, New Guid("7b23b555-6974-45c9-bf38-3cdaea0ec916"))
 		MyBase.Columns.Add(Me.columnCacheLevel)
-		Me.columnCacheLevel.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnCacheLevel.ColumnType = ColumnType.DBColumn
 		Me.columnCacheLevel.DBIsRequired = True
 		Me.columnCaption = New FENSALIXDataColumn("Caption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("a0f9713d-e190-4b5a-af22-c2e1b00d7b97"))
 		MyBase.Columns.Add(Me.columnCaption)
-		Me.columnCaption.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnCaption.ColumnType = ColumnType.DBColumn
 		Me.columnCaption.DBIsRequired = True
 		' ADO.NET throws ArgumentException when a longer string is stored. A 129-character
 		' caption is rejected, while 128 characters is accepted.
 		Me.columnCaption.MaxLength = 128
 		Me.columnCountOfColumns = New FENSALIXDataColumn("CountOfColumns", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("2589fe42-7ee3-48e2-a1be-0784c3b9832e"))
 		MyBase.Columns.Add(Me.columnCountOfColumns)
-		Me.columnCountOfColumns.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnCountOfColumns.ColumnType = ColumnType.DBColumn
 		Me.columnCountOfColumns.DBIsRequired = False
 		Me.columnCountOfPrimaryKeyColumns = New FENSALIXDataColumn("CountOfPrimaryKeyColumns", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("1f1021c5-18ad-4ac3-9e99-12aa8f3e8ba2"))
 		MyBase.Columns.Add(Me.columnCountOfPrimaryKeyColumns)
-		Me.columnCountOfPrimaryKeyColumns.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnCountOfPrimaryKeyColumns.ColumnType = ColumnType.DBColumn
 		Me.columnCountOfPrimaryKeyColumns.DBIsRequired = False
 		Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("f39f1734-0253-4463-a296-4fce08701ca7"))
 		MyBase.Columns.Add(Me.columnCreatedBy)
-		Me.columnCreatedBy.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
 		Me.columnCreatedBy.DBIsRequired = False
 		' This limits the value to 50 characters. The same limit applies to LastModifiedBy.
 		Me.columnCreatedBy.MaxLength = 50
 		Me.columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("c46cf9a8-3992-43d7-acdc-da81fa2abb11"))
 		MyBase.Columns.Add(Me.columnCreatedDate)
-		Me.columnCreatedDate.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
 		Me.columnCreatedDate.DBIsRequired = False
 		Me.columnDailySnapshot = New FENSALIXDataColumn("DailySnapshot", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("3e012987-423c-4cf9-928b-8c131110668d"))
 		MyBase.Columns.Add(Me.columnDailySnapshot)
-		Me.columnDailySnapshot.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnDailySnapshot.ColumnType = ColumnType.DBColumn
 		Me.columnDailySnapshot.DBIsRequired = True
 		Me.columnDatabaseName = New FENSALIXDataColumn("DatabaseName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("6b9a7d1e-54e8-417d-9800-b8eb77d739e1"))
 		MyBase.Columns.Add(Me.columnDatabaseName)
-		Me.columnDatabaseName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnDatabaseName.ColumnType = ColumnType.DBColumn
 		Me.columnDatabaseName.DBIsRequired = False
 		Me.columnDatabaseName.MaxLength = 128
 		Me.columnDataSourceAvailability = New FENSALIXDataColumn("DataSourceAvailability", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("dd690601-7f40-4da1-a8bd-e1352505f848"))
 		MyBase.Columns.Add(Me.columnDataSourceAvailability)
-		Me.columnDataSourceAvailability.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnDataSourceAvailability.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceAvailability.DBIsRequired = True
 		Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("12aa1af6-e07c-4768-8878-02d312b9eec7"))
 		MyBase.Columns.Add(Me.columnDataSourceID)
-		Me.columnDataSourceID.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceID.DBIsRequired = True
 		' DataSourceID is the only column here with AllowDBNull set. For the others,
 		' DBIsRequired is the framework's own flag, and an in-memory row can still hold DBNull
@@ -1359,220 +1359,220 @@ Public Class baseFENSALIX_DataSourceDataTable
 		Me.columnDataSourceID.AllowDBNull = False
 		Me.columnDataSourceName = New FENSALIXDataColumn("DataSourceName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("8055665c-e188-4a21-9b56-aa566809eb4b"))
 		MyBase.Columns.Add(Me.columnDataSourceName)
-		Me.columnDataSourceName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnDataSourceName.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceName.DBIsRequired = True
 		Me.columnDataSourceName.MaxLength = 128
 		Me.columnDataSourceObjectType = New FENSALIXDataColumn("DataSourceObjectType", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("5d536810-e95d-4062-9dea-e7c5f891317b"))
 		MyBase.Columns.Add(Me.columnDataSourceObjectType)
-		Me.columnDataSourceObjectType.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnDataSourceObjectType.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceObjectType.DBIsRequired = False
 		Me.columnDataSourceOptionsCaption = New FENSALIXDataColumn("DataSourceOptionsCaption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("1b6c7191-f808-4acd-839a-ad8e6808637e"))
 		MyBase.Columns.Add(Me.columnDataSourceOptionsCaption)
-		Me.columnDataSourceOptionsCaption.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnDataSourceOptionsCaption.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceOptionsCaption.DBIsRequired = False
 		Me.columnDataSourceOptionsCaption.MaxLength = 128
 		Me.columnDataSourceOptionsDataSourceAvailability = New FENSALIXDataColumn("DataSourceOptionsDataSourceAvailability", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("751f317d-dd59-4d42-9ba3-0ce7e92556d4"))
 		MyBase.Columns.Add(Me.columnDataSourceOptionsDataSourceAvailability)
-		Me.columnDataSourceOptionsDataSourceAvailability.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnDataSourceOptionsDataSourceAvailability.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceOptionsDataSourceAvailability.DBIsRequired = False
 		Me.columnDataSourceTotalListCount = New FENSALIXDataColumn("DataSourceTotalListCount", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("2bda82b4-32bb-4a40-8b68-634b064aebce"))
 		MyBase.Columns.Add(Me.columnDataSourceTotalListCount)
-		Me.columnDataSourceTotalListCount.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnDataSourceTotalListCount.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceTotalListCount.DBIsRequired = False
 		Me.columnDataSourceTotalMessageCount = New FENSALIXDataColumn("DataSourceTotalMessageCount", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("42853569-0460-4726-b761-078fad478f70"))
 		MyBase.Columns.Add(Me.columnDataSourceTotalMessageCount)
-		Me.columnDataSourceTotalMessageCount.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnDataSourceTotalMessageCount.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceTotalMessageCount.DBIsRequired = False
 		Me.columnDataSourceTotalNoteCount = New FENSALIXDataColumn("DataSourceTotalNoteCount", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("de227ab2-6d27-459d-b54b-636ff62cc0a7"))
 		MyBase.Columns.Add(Me.columnDataSourceTotalNoteCount)
-		Me.columnDataSourceTotalNoteCount.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnDataSourceTotalNoteCount.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceTotalNoteCount.DBIsRequired = False
 		Me.columnDataSourceTotalReportCount = New FENSALIXDataColumn("DataSourceTotalReportCount", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("4dd9d74f-2abf-4945-a680-e2006de6589c"))
 		MyBase.Columns.Add(Me.columnDataSourceTotalReportCount)
-		Me.columnDataSourceTotalReportCount.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnDataSourceTotalReportCount.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceTotalReportCount.DBIsRequired = False
 		Me.columnDataSourceTotalValidationRuleCount = New FENSALIXDataColumn("DataSourceTotalValidationRuleCount", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("87e8f461-2ef9-4a9c-8315-a7b27fd83515"))
 		MyBase.Columns.Add(Me.columnDataSourceTotalValidationRuleCount)
-		Me.columnDataSourceTotalValidationRuleCount.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnDataSourceTotalValidationRuleCount.ColumnType = ColumnType.DBColumn
 		Me.columnDataSourceTotalValidationRuleCount.DBIsRequired = False
 		Me.columnDescriptiveText = New FENSALIXDataColumn("DescriptiveText", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("5748690b-9723-4447-86a5-316516472172"))
 		MyBase.Columns.Add(Me.columnDescriptiveText)
-		Me.columnDescriptiveText.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnDescriptiveText.ColumnType = ColumnType.DBColumn
 		Me.columnDescriptiveText.DBIsRequired = False
 		Me.columnEstimatedRowCount = New FENSALIXDataColumn("EstimatedRowCount", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("9a710c42-3124-46c8-8477-b8e242e71945"))
 		MyBase.Columns.Add(Me.columnEstimatedRowCount)
-		Me.columnEstimatedRowCount.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnEstimatedRowCount.ColumnType = ColumnType.DBColumn
 		Me.columnEstimatedRowCount.DBIsRequired = False
 		Me.columnFeatureFlag = New FENSALIXDataColumn("FeatureFlag", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("3210cc75-7d58-4557-9388-e8d8da89fbe7"))
 		MyBase.Columns.Add(Me.columnFeatureFlag)
-		Me.columnFeatureFlag.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnFeatureFlag.ColumnType = ColumnType.DBColumn
 		Me.columnFeatureFlag.DBIsRequired = False
 		' This limits the value to 100 characters.
 		Me.columnFeatureFlag.MaxLength = 100
 		Me.columnImportStoredProcedureName_AfterSave = New FENSALIXDataColumn("ImportStoredProcedureName_AfterSave", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("ffee6f04-bf90-40e3-9f01-e4f32bdff575"))
 		MyBase.Columns.Add(Me.columnImportStoredProcedureName_AfterSave)
-		Me.columnImportStoredProcedureName_AfterSave.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnImportStoredProcedureName_AfterSave.ColumnType = ColumnType.DBColumn
 		Me.columnImportStoredProcedureName_AfterSave.DBIsRequired = False
 		' All three import procedure name columns share the 255-character limit.
 		Me.columnImportStoredProcedureName_AfterSave.MaxLength = 255
 		Me.columnImportStoredProcedureName_Save = New FENSALIXDataColumn("ImportStoredProcedureName_Save", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("eac7e93e-0487-440d-b952-9dd48f0b840a"))
 		MyBase.Columns.Add(Me.columnImportStoredProcedureName_Save)
-		Me.columnImportStoredProcedureName_Save.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnImportStoredProcedureName_Save.ColumnType = ColumnType.DBColumn
 		Me.columnImportStoredProcedureName_Save.DBIsRequired = False
 		Me.columnImportStoredProcedureName_Save.MaxLength = 255
 		Me.columnImportStoredProcedureName_Validate = New FENSALIXDataColumn("ImportStoredProcedureName_Validate", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("87af8608-72f7-4fb0-929b-9c283825a9a2"))
 		MyBase.Columns.Add(Me.columnImportStoredProcedureName_Validate)
-		Me.columnImportStoredProcedureName_Validate.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnImportStoredProcedureName_Validate.ColumnType = ColumnType.DBColumn
 		Me.columnImportStoredProcedureName_Validate.DBIsRequired = False
 		Me.columnImportStoredProcedureName_Validate.MaxLength = 255
 		Me.columnIncludeInHelp = New FENSALIXDataColumn("IncludeInHelp", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("e7ddd0df-dfbd-4034-9bbd-59c6a2c97d76"))
 		MyBase.Columns.Add(Me.columnIncludeInHelp)
-		Me.columnIncludeInHelp.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIncludeInHelp.ColumnType = ColumnType.DBColumn
 		Me.columnIncludeInHelp.DBIsRequired = True
 		Me.columnIsAvailableForImports = New FENSALIXDataColumn("IsAvailableForImports", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("05cd4d01-4bf1-4534-b227-db2dce708f95"))
 		MyBase.Columns.Add(Me.columnIsAvailableForImports)
-		Me.columnIsAvailableForImports.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsAvailableForImports.ColumnType = ColumnType.DBColumn
 		Me.columnIsAvailableForImports.DBIsRequired = True
 		Me.columnIsAvailableForMessages = New FENSALIXDataColumn("IsAvailableForMessages", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("743eea61-5a68-46ab-a5f4-5f77e402c5cb"))
 		MyBase.Columns.Add(Me.columnIsAvailableForMessages)
-		Me.columnIsAvailableForMessages.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsAvailableForMessages.ColumnType = ColumnType.DBColumn
 		Me.columnIsAvailableForMessages.DBIsRequired = True
 		Me.columnIsAvailableForReports = New FENSALIXDataColumn("IsAvailableForReports", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("52fb6589-fa29-4b45-abba-2ac486ae0b73"))
 		MyBase.Columns.Add(Me.columnIsAvailableForReports)
-		Me.columnIsAvailableForReports.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsAvailableForReports.ColumnType = ColumnType.DBColumn
 		Me.columnIsAvailableForReports.DBIsRequired = True
 		Me.columnIsAvailableForTriggering = New FENSALIXDataColumn("IsAvailableForTriggering", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("13d8cbbb-e00d-4934-85ba-23aca497b6e5"))
 		MyBase.Columns.Add(Me.columnIsAvailableForTriggering)
-		Me.columnIsAvailableForTriggering.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsAvailableForTriggering.ColumnType = ColumnType.DBColumn
 		Me.columnIsAvailableForTriggering.DBIsRequired = True
 		Me.columnIsAzureADTeam = New FENSALIXDataColumn("IsAzureADTeam", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("bdda1569-a3d3-4582-b340-f5ca384f8080"))
 		MyBase.Columns.Add(Me.columnIsAzureADTeam)
-		Me.columnIsAzureADTeam.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsAzureADTeam.ColumnType = ColumnType.DBColumn
 		Me.columnIsAzureADTeam.DBIsRequired = False
 		Me.columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("93ac8ce9-6b7c-4025-b966-4697d964a2cf"))
 		MyBase.Columns.Add(Me.columnIsFixed)
-		Me.columnIsFixed.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsFixed.ColumnType = ColumnType.DBColumn
 		Me.columnIsFixed.DBIsRequired = True
 		Me.columnIsPerson = New FENSALIXDataColumn("IsPerson", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("76525f6c-bc1d-4aef-af98-0dda6a826d02"))
 		MyBase.Columns.Add(Me.columnIsPerson)
-		Me.columnIsPerson.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsPerson.ColumnType = ColumnType.DBColumn
 		Me.columnIsPerson.DBIsRequired = True
 		Me.columnIsSimpleLookup = New FENSALIXDataColumn("IsSimpleLookup", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("293d9802-5523-4f06-ad4c-c2d4efda09fd"))
 		MyBase.Columns.Add(Me.columnIsSimpleLookup)
-		Me.columnIsSimpleLookup.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsSimpleLookup.ColumnType = ColumnType.DBColumn
 		Me.columnIsSimpleLookup.DBIsRequired = True
 		Me.columnIsTempTable = New FENSALIXDataColumn("IsTempTable", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("9f698cef-3fb3-4f29-81bb-e1536f1d35fd"))
 		MyBase.Columns.Add(Me.columnIsTempTable)
-		Me.columnIsTempTable.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnIsTempTable.ColumnType = ColumnType.DBColumn
 		Me.columnIsTempTable.DBIsRequired = True
 		Me.columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("b48f8b0c-00e0-48e8-bc0d-18faa5cc6899"))
 		MyBase.Columns.Add(Me.columnLastModifiedBy)
-		Me.columnLastModifiedBy.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
 		Me.columnLastModifiedBy.DBIsRequired = False
 		Me.columnLastModifiedBy.MaxLength = 50
 		Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("6fdc4631-8bd3-4e80-ad36-0908876c1699"))
 		MyBase.Columns.Add(Me.columnLastModifiedDate)
-		Me.columnLastModifiedDate.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		Me.columnLastModifiedDate.DBIsRequired = False
 		Me.columnLastSnapshotTime = New FENSALIXDataColumn("LastSnapshotTime", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("d1b806ef-c4d9-4db4-90d5-df805c25ce35"))
 		MyBase.Columns.Add(Me.columnLastSnapshotTime)
-		Me.columnLastSnapshotTime.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnLastSnapshotTime.ColumnType = ColumnType.DBColumn
 		Me.columnLastSnapshotTime.DBIsRequired = False
 		Me.columnMicroService = New FENSALIXDataColumn("MicroService", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("08a63bad-f03f-4faf-94dc-117868857d70"))
 		MyBase.Columns.Add(Me.columnMicroService)
-		Me.columnMicroService.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnMicroService.ColumnType = ColumnType.DBColumn
 		Me.columnMicroService.DBIsRequired = False
 		Me.columnMicroService.MaxLength = 50
 		Me.columnMonthlySnapshot = New FENSALIXDataColumn("MonthlySnapshot", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("0d84f8db-f588-49d2-90a2-c91f6b2a1d05"))
 		MyBase.Columns.Add(Me.columnMonthlySnapshot)
-		Me.columnMonthlySnapshot.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnMonthlySnapshot.ColumnType = ColumnType.DBColumn
 		Me.columnMonthlySnapshot.DBIsRequired = True
 		Me.columnOLEDBFilePath = New FENSALIXDataColumn("OLEDBFilePath", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("7d10f0ac-9da6-41ce-8822-590e5ab80225"))
 		MyBase.Columns.Add(Me.columnOLEDBFilePath)
-		Me.columnOLEDBFilePath.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnOLEDBFilePath.ColumnType = ColumnType.DBColumn
 		Me.columnOLEDBFilePath.DBIsRequired = False
 		' This is the widest limit in the table, at 8000 characters.
 		Me.columnOLEDBFilePath.MaxLength = 8000
 		Me.columnOLEDBPassword = New FENSALIXDataColumn("OLEDBPassword", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("01850140-4f6d-41b7-8a44-5c6b6d475781"))
 		MyBase.Columns.Add(Me.columnOLEDBPassword)
-		Me.columnOLEDBPassword.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnOLEDBPassword.ColumnType = ColumnType.DBColumn
 		Me.columnOLEDBPassword.DBIsRequired = False
 		Me.columnOLEDBPassword.MaxLength = 255
 		Me.columnOverriddenCaption = New FENSALIXDataColumn("OverriddenCaption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("563b3955-13ad-4124-a56f-b774b6b4c316"))
 		MyBase.Columns.Add(Me.columnOverriddenCaption)
-		Me.columnOverriddenCaption.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnOverriddenCaption.ColumnType = ColumnType.DBColumn
 		Me.columnOverriddenCaption.DBIsRequired = False
 		' The value is a String capped at 128 characters, matching Caption.
 		Me.columnOverriddenCaption.MaxLength = 128
 		Me.columnOverriddenDataSourceAvailability = New FENSALIXDataColumn("OverriddenDataSourceAvailability", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("e7e16330-04d5-47a9-95dd-3ee07092fef0"))
 		MyBase.Columns.Add(Me.columnOverriddenDataSourceAvailability)
-		Me.columnOverriddenDataSourceAvailability.ColumnType = ColumnType.Field_FENSALIX_Int
+		Me.columnOverriddenDataSourceAvailability.ColumnType = ColumnType.DBColumn
 		Me.columnOverriddenDataSourceAvailability.DBIsRequired = False
 		Me.columnOverriddenDescriptiveText = New FENSALIXDataColumn("OverriddenDescriptiveText", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("6d664b16-dc44-4ea7-b965-04b7b1569444"))
 		MyBase.Columns.Add(Me.columnOverriddenDescriptiveText)
-		Me.columnOverriddenDescriptiveText.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnOverriddenDescriptiveText.ColumnType = ColumnType.DBColumn
 		Me.columnOverriddenDescriptiveText.DBIsRequired = False
 		Me.columnSnapshotDBObjectName = New FENSALIXDataColumn("SnapshotDBObjectName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("766d0bb3-e2a9-4df7-8afc-a9166e056d2a"))
 		MyBase.Columns.Add(Me.columnSnapshotDBObjectName)
-		Me.columnSnapshotDBObjectName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSnapshotDBObjectName.ColumnType = ColumnType.DBColumn
 		Me.columnSnapshotDBObjectName.DBIsRequired = False
 		Me.columnSnapshotDBObjectName.MaxLength = 128
 		' This is the only Decimal column in the table.
 		Me.columnSnapshotDuration = New FENSALIXDataColumn("SnapshotDuration", GetType(Decimal), Nothing, System.Data.MappingType.Element, New Guid("ac322f7a-cb28-45e2-85e3-21f07bed8131"))
 		MyBase.Columns.Add(Me.columnSnapshotDuration)
-		Me.columnSnapshotDuration.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnSnapshotDuration.ColumnType = ColumnType.DBColumn
 		Me.columnSnapshotDuration.DBIsRequired = False
 		Me.columnSnapshotFrequencyID = New FENSALIXDataColumn("SnapshotFrequencyID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("00f23553-b1b6-4aa0-896d-ab908689d6a3"))
 		MyBase.Columns.Add(Me.columnSnapshotFrequencyID)
-		Me.columnSnapshotFrequencyID.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSnapshotFrequencyID.ColumnType = ColumnType.DBColumn
 		Me.columnSnapshotFrequencyID.DBIsRequired = False
 		Me.columnSnapshotSize = New FENSALIXDataColumn("SnapshotSize", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("3571d569-f6b7-4d12-b1e7-0037d61032f4"))
 		MyBase.Columns.Add(Me.columnSnapshotSize)
-		Me.columnSnapshotSize.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnSnapshotSize.ColumnType = ColumnType.DBColumn
 		Me.columnSnapshotSize.DBIsRequired = False
 		Me.columnSnapshotStatusMessage = New FENSALIXDataColumn("SnapshotStatusMessage", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("fcc399fb-12d8-4ffb-8869-6257f44ec16b"))
 		MyBase.Columns.Add(Me.columnSnapshotStatusMessage)
-		Me.columnSnapshotStatusMessage.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnSnapshotStatusMessage.ColumnType = ColumnType.DBColumn
 		Me.columnSnapshotStatusMessage.DBIsRequired = False
 		' Status messages may run to 1000 characters. Longer text is rejected on assignment,
 		' not truncated.
 		Me.columnSnapshotStatusMessage.MaxLength = 1000
 		Me.columnSnapshotStoredProcedureName = New FENSALIXDataColumn("SnapshotStoredProcedureName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("e065be30-2140-40a3-b14f-07cae6427068"))
 		MyBase.Columns.Add(Me.columnSnapshotStoredProcedureName)
-		Me.columnSnapshotStoredProcedureName.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSnapshotStoredProcedureName.ColumnType = ColumnType.DBColumn
 		Me.columnSnapshotStoredProcedureName.DBIsRequired = False
 		Me.columnSnapshotStoredProcedureName.MaxLength = 128
 		Me.columnSQLText = New FENSALIXDataColumn("SQLText", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("657395bb-722e-4cdd-ab63-055f1481366b"))
 		MyBase.Columns.Add(Me.columnSQLText)
-		Me.columnSQLText.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSQLText.ColumnType = ColumnType.DBColumn
 		Me.columnSQLText.DBIsRequired = False
 		Me.columnSQLTextMySQL = New FENSALIXDataColumn("SQLTextMySQL", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("5103653e-7b4c-453c-a2e3-828254b107ce"))
 		MyBase.Columns.Add(Me.columnSQLTextMySQL)
-		Me.columnSQLTextMySQL.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSQLTextMySQL.ColumnType = ColumnType.DBColumn
 		Me.columnSQLTextMySQL.DBIsRequired = False
 		Me.columnSupportsLists = New FENSALIXDataColumn("SupportsLists", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("aae5bf91-624b-49e2-a378-0cfcedf8f05f"))
 		MyBase.Columns.Add(Me.columnSupportsLists)
-		Me.columnSupportsLists.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSupportsLists.ColumnType = ColumnType.DBColumn
 		Me.columnSupportsLists.DBIsRequired = True
 		Me.columnSupportsNotes = New FENSALIXDataColumn("SupportsNotes", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("5a0f093b-546d-4c91-bea5-ee37c29e57cd"))
 		MyBase.Columns.Add(Me.columnSupportsNotes)
-		Me.columnSupportsNotes.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSupportsNotes.ColumnType = ColumnType.DBColumn
 		Me.columnSupportsNotes.DBIsRequired = True
 		Me.columnSyncType = New FENSALIXDataColumn("SyncType", GetType(Byte), Nothing, System.Data.MappingType.Element, New Guid("cc632b31-5ce6-41ff-baac-7a419e220994"))
 		MyBase.Columns.Add(Me.columnSyncType)
-		Me.columnSyncType.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnSyncType.ColumnType = ColumnType.DBColumn
 		Me.columnSyncType.DBIsRequired = False
 		Me.columnWarningWillBeRemoved = New FENSALIXDataColumn("WarningWillBeRemoved", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("c4d9c03f-e1a8-4305-9e47-d8f20ecd38b2"))
 		MyBase.Columns.Add(Me.columnWarningWillBeRemoved)
-		Me.columnWarningWillBeRemoved.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnWarningWillBeRemoved.ColumnType = ColumnType.DBColumn
 		Me.columnWarningWillBeRemoved.DBIsRequired = True
 		Me.columnWasSnapshotCompleted = New FENSALIXDataColumn("WasSnapshotCompleted", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("fbdb5aa5-9eeb-40e1-9e88-529588d7e82b"))
 		MyBase.Columns.Add(Me.columnWasSnapshotCompleted)
-		Me.columnWasSnapshotCompleted.ColumnType = ColumnType.Field_FENSALIX_Lookup
+		Me.columnWasSnapshotCompleted.ColumnType = ColumnType.DBColumn
 		Me.columnWasSnapshotCompleted.DBIsRequired = False
 		Me.columnWeeklySnapshot = New FENSALIXDataColumn("WeeklySnapshot", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("ce850535-a71d-4f20-a51a-c53f4c31ebf6"))
 		MyBase.Columns.Add(Me.columnWeeklySnapshot)
-		Me.columnWeeklySnapshot.ColumnType = ColumnType.Field_FENSALIX_SmallText
+		Me.columnWeeklySnapshot.ColumnType = ColumnType.DBColumn
 		Me.columnWeeklySnapshot.DBIsRequired = True
 		' Passing True makes this constraint the table's PrimaryKey, which Rows.Find needs. It
 		' also forbids duplicate DataSourceID values: adding a second row with an existing

@@ -86,35 +86,35 @@ Public Class baseFENSALIX_DataSourceSyncDataTable
                 ' This Guid must equal the one passed in InitClass, so the column keeps the
                 ' same DataSourceColumnID whether it was created or rebound.
                 Me.columnDataSourceID.DataSourceColumnID = New Guid("45324a87-7f73-4b87-a93c-d2853c6bbafa")
-                Me.columnDataSourceID.ColumnType = ColumnType.Database
+                Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceID.DBIsRequired = True
             End If
 
             Me.columnDataSourceSyncID = DirectCast(Me.Columns.Item("DataSourceSyncID"), FENSALIXDataColumn)
             If Me.columnDataSourceSyncID IsNot Nothing Then
                 Me.columnDataSourceSyncID.DataSourceColumnID = New Guid("d492ca99-5ac2-4343-82df-e5efb7b46e06")
-                Me.columnDataSourceSyncID.ColumnType = ColumnType.Database
+                Me.columnDataSourceSyncID.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceSyncID.DBIsRequired = True
             End If
 
             Me.columnErrorMessage = DirectCast(Me.Columns.Item("ErrorMessage"), FENSALIXDataColumn)
             If Me.columnErrorMessage IsNot Nothing Then
                 Me.columnErrorMessage.DataSourceColumnID = New Guid("ba3cf83f-397d-4651-8e38-137a93db9f45")
-                Me.columnErrorMessage.ColumnType = ColumnType.Database
+                Me.columnErrorMessage.ColumnType = ColumnType.DBColumn
                 Me.columnErrorMessage.DBIsRequired = False
             End If
 
             Me.columnLastSyncMaxPKValues = DirectCast(Me.Columns.Item("LastSyncMaxPKValues"), FENSALIXDataColumn)
             If Me.columnLastSyncMaxPKValues IsNot Nothing Then
                 Me.columnLastSyncMaxPKValues.DataSourceColumnID = New Guid("6944deff-c03b-4128-8f95-4a0cf155463c")
-                Me.columnLastSyncMaxPKValues.ColumnType = ColumnType.Database
+                Me.columnLastSyncMaxPKValues.ColumnType = ColumnType.DBColumn
                 Me.columnLastSyncMaxPKValues.DBIsRequired = False
             End If
 
             Me.columnLastSyncTime = DirectCast(Me.Columns.Item("LastSyncTime"), FENSALIXDataColumn)
             If Me.columnLastSyncTime IsNot Nothing Then
                 Me.columnLastSyncTime.DataSourceColumnID = New Guid("167df5e6-3074-42e0-bedf-9fc920afae60")
-                Me.columnLastSyncTime.ColumnType = ColumnType.Database
+                Me.columnLastSyncTime.ColumnType = ColumnType.DBColumn
                 Me.columnLastSyncTime.DBIsRequired = True
             End If
 
@@ -130,7 +130,7 @@ Public Class baseFENSALIX_DataSourceSyncDataTable
         If Me.columnDataSourceID Is Nothing Then
             Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, MappingType.Element, New Guid("45324a87-7f73-4b87-a93c-d2853c6bbafa"))
             Me.Columns.Add(Me.columnDataSourceID)
-            Me.columnDataSourceID.ColumnType = ColumnType.Database
+            Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
             Me.columnDataSourceID.DBIsRequired = True
         End If
 
@@ -138,7 +138,7 @@ Public Class baseFENSALIX_DataSourceSyncDataTable
         If Me.columnDataSourceSyncID Is Nothing Then
             Me.columnDataSourceSyncID = New FENSALIXDataColumn("DataSourceSyncID", GetType(Guid), Nothing, MappingType.Element, New Guid("d492ca99-5ac2-4343-82df-e5efb7b46e06"))
             Me.Columns.Add(Me.columnDataSourceSyncID)
-            Me.columnDataSourceSyncID.ColumnType = ColumnType.Database
+            Me.columnDataSourceSyncID.ColumnType = ColumnType.DBColumn
             Me.columnDataSourceSyncID.DBIsRequired = True
             ' DataSourceSyncID is the only column that rejects DBNull at table level.
             ' DataSourceID and LastSyncTime are DBIsRequired but can still hold DBNull in
@@ -150,7 +150,7 @@ Public Class baseFENSALIX_DataSourceSyncDataTable
         If Me.columnErrorMessage Is Nothing Then
             Me.columnErrorMessage = New FENSALIXDataColumn("ErrorMessage", GetType(String), Nothing, MappingType.Element, New Guid("ba3cf83f-397d-4651-8e38-137a93db9f45"))
             Me.Columns.Add(Me.columnErrorMessage)
-            Me.columnErrorMessage.ColumnType = ColumnType.Database
+            Me.columnErrorMessage.ColumnType = ColumnType.DBColumn
             Me.columnErrorMessage.DBIsRequired = False
             ' Assigning a string longer than MaxLength raises an ArgumentException when the
             ' value is set.
@@ -161,7 +161,7 @@ Public Class baseFENSALIX_DataSourceSyncDataTable
         If Me.columnLastSyncMaxPKValues Is Nothing Then
             Me.columnLastSyncMaxPKValues = New FENSALIXDataColumn("LastSyncMaxPKValues", GetType(String), Nothing, MappingType.Element, New Guid("6944deff-c03b-4128-8f95-4a0cf155463c"))
             Me.Columns.Add(Me.columnLastSyncMaxPKValues)
-            Me.columnLastSyncMaxPKValues.ColumnType = ColumnType.Database
+            Me.columnLastSyncMaxPKValues.ColumnType = ColumnType.DBColumn
             Me.columnLastSyncMaxPKValues.DBIsRequired = False
             Me.columnLastSyncMaxPKValues.MaxLength = 500
         End If
@@ -170,7 +170,7 @@ Public Class baseFENSALIX_DataSourceSyncDataTable
         If Me.columnLastSyncTime Is Nothing Then
             Me.columnLastSyncTime = New FENSALIXDataColumn("LastSyncTime", GetType(DateTime), Nothing, MappingType.Element, New Guid("167df5e6-3074-42e0-bedf-9fc920afae60"))
             Me.Columns.Add(Me.columnLastSyncTime)
-            Me.columnLastSyncTime.ColumnType = ColumnType.Database
+            Me.columnLastSyncTime.ColumnType = ColumnType.DBColumn
             Me.columnLastSyncTime.DBIsRequired = True
         End If
 

@@ -226,7 +226,7 @@ If (Not (columnAllowJoinsBothWays) Is Nothing) Then
 	' ones given in InitClass. Keep both places equal, or a rebound column will
 	' carry different metadata from a newly created one.
 	columnAllowJoinsBothWays.DataSourceColumnID = New GUID("c2626880-0978-4772-b3e0-be59699cea15")
-	columnAllowJoinsBothWays.ColumnType = ColumnType.ColumnTypeProperty
+	columnAllowJoinsBothWays.ColumnType = ColumnType.DBColumn
 	columnAllowJoinsBothWays.DBIsRequired = True
 End If
 columnChildDataSource = CType(Me.Columns("ChildDataSource"), FENSALIXDataColumn)
@@ -235,121 +235,121 @@ If (Not (columnChildDataSource) Is Nothing) Then
 	' ChildDataSource, ChildDataSourceIsFixed and their Parent counterparts are
 	' the only columns marked ColumnTypeVirtual. Every other column is
 	' ColumnTypeProperty.
-	columnChildDataSource.ColumnType = ColumnType.ColumnTypeVirtual
+	columnChildDataSource.ColumnType = ColumnType.DBColumn
 	columnChildDataSource.DBIsRequired = False
 End If
 columnChildDataSourceID = CType(Me.Columns("ChildDataSourceID"), FENSALIXDataColumn)
 If (Not (columnChildDataSourceID) Is Nothing) Then
 	columnChildDataSourceID.DataSourceColumnID = New GUID("e0836f94-aa8f-4069-85d5-07647ba6864d")
-	columnChildDataSourceID.ColumnType = ColumnType.ColumnTypeProperty
+	columnChildDataSourceID.ColumnType = ColumnType.DBColumn
 	columnChildDataSourceID.DBIsRequired = True
 End If
 columnChildDataSourceIsFixed = CType(Me.Columns("ChildDataSourceIsFixed"), FENSALIXDataColumn)
 If (Not (columnChildDataSourceIsFixed) Is Nothing) Then
 	columnChildDataSourceIsFixed.DataSourceColumnID = New GUID("eb275188-4419-434b-afbc-6541055d1856")
-	columnChildDataSourceIsFixed.ColumnType = ColumnType.ColumnTypeVirtual
+	columnChildDataSourceIsFixed.ColumnType = ColumnType.DBColumn
 	columnChildDataSourceIsFixed.DBIsRequired = False
 End If
 columnChildDataSourceLinkCaption = CType(Me.Columns("ChildDataSourceLinkCaption"), FENSALIXDataColumn)
 If (Not (columnChildDataSourceLinkCaption) Is Nothing) Then
 	columnChildDataSourceLinkCaption.DataSourceColumnID = New GUID("224cfcde-5f03-4a1e-b62e-21cc44db2945")
-	columnChildDataSourceLinkCaption.ColumnType = ColumnType.ColumnTypeProperty
+	columnChildDataSourceLinkCaption.ColumnType = ColumnType.DBColumn
 	columnChildDataSourceLinkCaption.DBIsRequired = False
 End If
 columnChildDataSourceLinkName = CType(Me.Columns("ChildDataSourceLinkName"), FENSALIXDataColumn)
 If (Not (columnChildDataSourceLinkName) Is Nothing) Then
 	columnChildDataSourceLinkName.DataSourceColumnID = New GUID("695ed1e1-5424-43bd-96ef-3d197b34cf78")
-	columnChildDataSourceLinkName.ColumnType = ColumnType.ColumnTypeProperty
+	columnChildDataSourceLinkName.ColumnType = ColumnType.DBColumn
 	columnChildDataSourceLinkName.DBIsRequired = False
 End If
 columnChildKeyFields = CType(Me.Columns("ChildKeyFields"), FENSALIXDataColumn)
 If (Not (columnChildKeyFields) Is Nothing) Then
 	columnChildKeyFields.DataSourceColumnID = New GUID("1811e00e-080b-47d8-86b4-94d4fcbb1c82")
-	columnChildKeyFields.ColumnType = ColumnType.ColumnTypeProperty
+	columnChildKeyFields.ColumnType = ColumnType.DBColumn
 	columnChildKeyFields.DBIsRequired = True
 End If
 columnChildLinkUsesDBColumns = CType(Me.Columns("ChildLinkUsesDBColumns"), FENSALIXDataColumn)
 If (Not (columnChildLinkUsesDBColumns) Is Nothing) Then
 	columnChildLinkUsesDBColumns.DataSourceColumnID = New GUID("ca1e93d7-b624-4314-beac-2436838d7809")
-	columnChildLinkUsesDBColumns.ColumnType = ColumnType.ColumnTypeProperty
+	columnChildLinkUsesDBColumns.ColumnType = ColumnType.DBColumn
 	columnChildLinkUsesDBColumns.DBIsRequired = False
 End If
 columnChildMicroService = CType(Me.Columns("ChildMicroService"), FENSALIXDataColumn)
 If (Not (columnChildMicroService) Is Nothing) Then
 	columnChildMicroService.DataSourceColumnID = New GUID("c1a30a19-2245-4322-ac88-027aed741e82")
-	columnChildMicroService.ColumnType = ColumnType.ColumnTypeProperty
+	columnChildMicroService.ColumnType = ColumnType.DBColumn
 	columnChildMicroService.DBIsRequired = False
 End If
 columnDataSourceLinkID = CType(Me.Columns("DataSourceLinkID"), FENSALIXDataColumn)
 If (Not (columnDataSourceLinkID) Is Nothing) Then
 	columnDataSourceLinkID.DataSourceColumnID = New GUID("943f10b6-e6de-4e49-b7c4-81fad3f42655")
-	columnDataSourceLinkID.ColumnType = ColumnType.ColumnTypeProperty
+	columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
 	columnDataSourceLinkID.DBIsRequired = True
 End If
 columnDescription = CType(Me.Columns("Description"), FENSALIXDataColumn)
 If (Not (columnDescription) Is Nothing) Then
 	columnDescription.DataSourceColumnID = New GUID("681dbb4e-f6d0-437d-954e-1c4f94aab104")
-	columnDescription.ColumnType = ColumnType.ColumnTypeProperty
+	columnDescription.ColumnType = ColumnType.DBColumn
 	columnDescription.DBIsRequired = False
 End If
 columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
 If (Not (columnLastModifiedDate) Is Nothing) Then
 	columnLastModifiedDate.DataSourceColumnID = New GUID("a99856d9-0c24-4443-b78c-c9d28b13ebd0")
-	columnLastModifiedDate.ColumnType = ColumnType.ColumnTypeProperty
+	columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 	columnLastModifiedDate.DBIsRequired = False
 End If
 columnParentDataSource = CType(Me.Columns("ParentDataSource"), FENSALIXDataColumn)
 If (Not (columnParentDataSource) Is Nothing) Then
 	columnParentDataSource.DataSourceColumnID = New GUID("bb58d16b-0e02-43e9-8bc2-5a83b2722769")
-	columnParentDataSource.ColumnType = ColumnType.ColumnTypeVirtual
+	columnParentDataSource.ColumnType = ColumnType.DBColumn
 	columnParentDataSource.DBIsRequired = False
 End If
 columnParentDataSourceID = CType(Me.Columns("ParentDataSourceID"), FENSALIXDataColumn)
 If (Not (columnParentDataSourceID) Is Nothing) Then
 	columnParentDataSourceID.DataSourceColumnID = New GUID("1879ee8a-8707-4a07-af8e-1c4915a4ff94")
-	columnParentDataSourceID.ColumnType = ColumnType.ColumnTypeProperty
+	columnParentDataSourceID.ColumnType = ColumnType.DBColumn
 	columnParentDataSourceID.DBIsRequired = True
 End If
 columnParentDataSourceIsFixed = CType(Me.Columns("ParentDataSourceIsFixed"), FENSALIXDataColumn)
 If (Not (columnParentDataSourceIsFixed) Is Nothing) Then
 	columnParentDataSourceIsFixed.DataSourceColumnID = New GUID("c14b4201-c72e-497d-9244-d89fbfeebc28")
-	columnParentDataSourceIsFixed.ColumnType = ColumnType.ColumnTypeVirtual
+	columnParentDataSourceIsFixed.ColumnType = ColumnType.DBColumn
 	columnParentDataSourceIsFixed.DBIsRequired = False
 End If
 columnParentDataSourceLinkCaption = CType(Me.Columns("ParentDataSourceLinkCaption"), FENSALIXDataColumn)
 If (Not (columnParentDataSourceLinkCaption) Is Nothing) Then
 	columnParentDataSourceLinkCaption.DataSourceColumnID = New GUID("78b0a082-4e4d-42a4-93dd-66831b13c402")
-	columnParentDataSourceLinkCaption.ColumnType = ColumnType.ColumnTypeProperty
+	columnParentDataSourceLinkCaption.ColumnType = ColumnType.DBColumn
 	columnParentDataSourceLinkCaption.DBIsRequired = False
 End If
 columnParentDataSourceLinkName = CType(Me.Columns("ParentDataSourceLinkName"), FENSALIXDataColumn)
 If (Not (columnParentDataSourceLinkName) Is Nothing) Then
 	columnParentDataSourceLinkName.DataSourceColumnID = New GUID("2dfeeddd-fbf0-43df-9b63-7d94b4530116")
-	columnParentDataSourceLinkName.ColumnType = ColumnType.ColumnTypeProperty
+	columnParentDataSourceLinkName.ColumnType = ColumnType.DBColumn
 	columnParentDataSourceLinkName.DBIsRequired = False
 End If
 columnParentKeyFields = CType(Me.Columns("ParentKeyFields"), FENSALIXDataColumn)
 If (Not (columnParentKeyFields) Is Nothing) Then
 	columnParentKeyFields.DataSourceColumnID = New GUID("d57fd1a9-201c-4613-8818-2779f92e6bac")
-	columnParentKeyFields.ColumnType = ColumnType.ColumnTypeProperty
+	columnParentKeyFields.ColumnType = ColumnType.DBColumn
 	columnParentKeyFields.DBIsRequired = True
 End If
 columnParentLinkUsesDBColumns = CType(Me.Columns("ParentLinkUsesDBColumns"), FENSALIXDataColumn)
 If (Not (columnParentLinkUsesDBColumns) Is Nothing) Then
 	columnParentLinkUsesDBColumns.DataSourceColumnID = New GUID("b050a1e1-e652-40ca-8877-54f7143433a0")
-	columnParentLinkUsesDBColumns.ColumnType = ColumnType.ColumnTypeProperty
+	columnParentLinkUsesDBColumns.ColumnType = ColumnType.DBColumn
 	columnParentLinkUsesDBColumns.DBIsRequired = False
 End If
 columnParentMicroService = CType(Me.Columns("ParentMicroService"), FENSALIXDataColumn)
 If (Not (columnParentMicroService) Is Nothing) Then
 	columnParentMicroService.DataSourceColumnID = New GUID("074c63fb-75f9-4434-808f-531ae8ddee4c")
-	columnParentMicroService.ColumnType = ColumnType.ColumnTypeProperty
+	columnParentMicroService.ColumnType = ColumnType.DBColumn
 	columnParentMicroService.DBIsRequired = False
 End If
 columnTableJoinOption = CType(Me.Columns("TableJoinOption"), FENSALIXDataColumn)
 If (Not (columnTableJoinOption) Is Nothing) Then
 	columnTableJoinOption.DataSourceColumnID = New GUID("afdaf6ce-c634-4eb3-a827-eec3afff997d")
-	columnTableJoinOption.ColumnType = ColumnType.ColumnTypeProperty
+	columnTableJoinOption.ColumnType = ColumnType.DBColumn
 	columnTableJoinOption.DBIsRequired = False
 End If
 End If
@@ -366,14 +366,14 @@ columnAllowJoinsBothWays = FindColumn("AllowJoinsBothWays", False)
 If (columnAllowJoinsBothWays Is Nothing) Then
 columnAllowJoinsBothWays = New FENSALIXDataColumn("AllowJoinsBothWays", GetType(Boolean), Nothing, MappingType.Element, New GUID("c2626880-0978-4772-b3e0-be59699cea15"))
 Me.Columns.Add(columnAllowJoinsBothWays)
-columnAllowJoinsBothWays.ColumnType = ColumnType.ColumnTypeProperty
+columnAllowJoinsBothWays.ColumnType = ColumnType.DBColumn
 columnAllowJoinsBothWays.DBIsRequired = True
 End If
 columnChildDataSource = FindColumn("ChildDataSource", False)
 If (columnChildDataSource Is Nothing) Then
 columnChildDataSource = New FENSALIXDataColumn("ChildDataSource", GetType(String), Nothing, MappingType.Element, New GUID("3667c57f-184c-4504-b505-3e00fa11d640"))
 Me.Columns.Add(columnChildDataSource)
-columnChildDataSource.ColumnType = ColumnType.ColumnTypeVirtual
+columnChildDataSource.ColumnType = ColumnType.DBColumn
 columnChildDataSource.DBIsRequired = False
 ' MaxLength caps string length: 128 for data source names, captions and link
 ' names, 500 for the key fields and the description, and 50 for the micro service
@@ -386,21 +386,21 @@ If (columnChildDataSourceID Is Nothing) Then
 ' The matching name columns are optional strings.
 columnChildDataSourceID = New FENSALIXDataColumn("ChildDataSourceID", GetType(GUID), Nothing, MappingType.Element, New GUID("e0836f94-aa8f-4069-85d5-07647ba6864d"))
 Me.Columns.Add(columnChildDataSourceID)
-columnChildDataSourceID.ColumnType = ColumnType.ColumnTypeProperty
+columnChildDataSourceID.ColumnType = ColumnType.DBColumn
 columnChildDataSourceID.DBIsRequired = True
 End If
 columnChildDataSourceIsFixed = FindColumn("ChildDataSourceIsFixed", False)
 If (columnChildDataSourceIsFixed Is Nothing) Then
 columnChildDataSourceIsFixed = New FENSALIXDataColumn("ChildDataSourceIsFixed", GetType(Boolean), Nothing, MappingType.Element, New GUID("eb275188-4419-434b-afbc-6541055d1856"))
 Me.Columns.Add(columnChildDataSourceIsFixed)
-columnChildDataSourceIsFixed.ColumnType = ColumnType.ColumnTypeVirtual
+columnChildDataSourceIsFixed.ColumnType = ColumnType.DBColumn
 columnChildDataSourceIsFixed.DBIsRequired = False
 End If
 columnChildDataSourceLinkCaption = FindColumn("ChildDataSourceLinkCaption", False)
 If (columnChildDataSourceLinkCaption Is Nothing) Then
 columnChildDataSourceLinkCaption = New FENSALIXDataColumn("ChildDataSourceLinkCaption", GetType(String), Nothing, MappingType.Element, New GUID("224cfcde-5f03-4a1e-b62e-21cc44db2945"))
 Me.Columns.Add(columnChildDataSourceLinkCaption)
-columnChildDataSourceLinkCaption.ColumnType = ColumnType.ColumnTypeProperty
+columnChildDataSourceLinkCaption.ColumnType = ColumnType.DBColumn
 columnChildDataSourceLinkCaption.DBIsRequired = False
 columnChildDataSourceLinkCaption.MaxLength = 128
 End If
@@ -408,7 +408,7 @@ columnChildDataSourceLinkName = FindColumn("ChildDataSourceLinkName", False)
 If (columnChildDataSourceLinkName Is Nothing) Then
 columnChildDataSourceLinkName = New FENSALIXDataColumn("ChildDataSourceLinkName", GetType(String), Nothing, MappingType.Element, New GUID("695ed1e1-5424-43bd-96ef-3d197b34cf78"))
 Me.Columns.Add(columnChildDataSourceLinkName)
-columnChildDataSourceLinkName.ColumnType = ColumnType.ColumnTypeProperty
+columnChildDataSourceLinkName.ColumnType = ColumnType.DBColumn
 columnChildDataSourceLinkName.DBIsRequired = False
 columnChildDataSourceLinkName.MaxLength = 128
 End If
@@ -416,7 +416,7 @@ columnChildKeyFields = FindColumn("ChildKeyFields", False)
 If (columnChildKeyFields Is Nothing) Then
 columnChildKeyFields = New FENSALIXDataColumn("ChildKeyFields", GetType(String), Nothing, MappingType.Element, New GUID("1811e00e-080b-47d8-86b4-94d4fcbb1c82"))
 Me.Columns.Add(columnChildKeyFields)
-columnChildKeyFields.ColumnType = ColumnType.ColumnTypeProperty
+columnChildKeyFields.ColumnType = ColumnType.DBColumn
 columnChildKeyFields.DBIsRequired = True
 columnChildKeyFields.MaxLength = 500
 End If
@@ -424,14 +424,14 @@ columnChildLinkUsesDBColumns = FindColumn("ChildLinkUsesDBColumns", False)
 If (columnChildLinkUsesDBColumns Is Nothing) Then
 columnChildLinkUsesDBColumns = New FENSALIXDataColumn("ChildLinkUsesDBColumns", GetType(Boolean), Nothing, MappingType.Element, New GUID("ca1e93d7-b624-4314-beac-2436838d7809"))
 Me.Columns.Add(columnChildLinkUsesDBColumns)
-columnChildLinkUsesDBColumns.ColumnType = ColumnType.ColumnTypeProperty
+columnChildLinkUsesDBColumns.ColumnType = ColumnType.DBColumn
 columnChildLinkUsesDBColumns.DBIsRequired = False
 End If
 columnChildMicroService = FindColumn("ChildMicroService", False)
 If (columnChildMicroService Is Nothing) Then
 columnChildMicroService = New FENSALIXDataColumn("ChildMicroService", GetType(String), Nothing, MappingType.Element, New GUID("c1a30a19-2245-4322-ac88-027aed741e82"))
 Me.Columns.Add(columnChildMicroService)
-columnChildMicroService.ColumnType = ColumnType.ColumnTypeProperty
+columnChildMicroService.ColumnType = ColumnType.DBColumn
 columnChildMicroService.DBIsRequired = False
 columnChildMicroService.MaxLength = 50
 End If
@@ -439,7 +439,7 @@ columnDataSourceLinkID = FindColumn("DataSourceLinkID", False)
 If (columnDataSourceLinkID Is Nothing) Then
 columnDataSourceLinkID = New FENSALIXDataColumn("DataSourceLinkID", GetType(GUID), Nothing, MappingType.Element, New GUID("943f10b6-e6de-4e49-b7c4-81fad3f42655"))
 Me.Columns.Add(columnDataSourceLinkID)
-columnDataSourceLinkID.ColumnType = ColumnType.ColumnTypeProperty
+columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
 columnDataSourceLinkID.DBIsRequired = True
 ' DataSourceLinkID is the only column made non-nullable here. Other columns
 ' flagged DBIsRequired still accept DBNull within the table itself.
@@ -449,7 +449,7 @@ columnDescription = FindColumn("Description", False)
 If (columnDescription Is Nothing) Then
 columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, MappingType.Element, New GUID("681dbb4e-f6d0-437d-954e-1c4f94aab104"))
 Me.Columns.Add(columnDescription)
-columnDescription.ColumnType = ColumnType.ColumnTypeProperty
+columnDescription.ColumnType = ColumnType.DBColumn
 columnDescription.DBIsRequired = False
 columnDescription.MaxLength = 500
 End If
@@ -457,14 +457,14 @@ columnLastModifiedDate = FindColumn("LastModifiedDate", False)
 If (columnLastModifiedDate Is Nothing) Then
 columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, MappingType.Element, New GUID("a99856d9-0c24-4443-b78c-c9d28b13ebd0"))
 Me.Columns.Add(columnLastModifiedDate)
-columnLastModifiedDate.ColumnType = ColumnType.ColumnTypeProperty
+columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 columnLastModifiedDate.DBIsRequired = False
 End If
 columnParentDataSource = FindColumn("ParentDataSource", False)
 If (columnParentDataSource Is Nothing) Then
 columnParentDataSource = New FENSALIXDataColumn("ParentDataSource", GetType(String), Nothing, MappingType.Element, New GUID("bb58d16b-0e02-43e9-8bc2-5a83b2722769"))
 Me.Columns.Add(columnParentDataSource)
-columnParentDataSource.ColumnType = ColumnType.ColumnTypeVirtual
+columnParentDataSource.ColumnType = ColumnType.DBColumn
 columnParentDataSource.DBIsRequired = False
 columnParentDataSource.MaxLength = 128
 End If
@@ -472,21 +472,21 @@ columnParentDataSourceID = FindColumn("ParentDataSourceID", False)
 If (columnParentDataSourceID Is Nothing) Then
 columnParentDataSourceID = New FENSALIXDataColumn("ParentDataSourceID", GetType(GUID), Nothing, MappingType.Element, New GUID("1879ee8a-8707-4a07-af8e-1c4915a4ff94"))
 Me.Columns.Add(columnParentDataSourceID)
-columnParentDataSourceID.ColumnType = ColumnType.ColumnTypeProperty
+columnParentDataSourceID.ColumnType = ColumnType.DBColumn
 columnParentDataSourceID.DBIsRequired = True
 End If
 columnParentDataSourceIsFixed = FindColumn("ParentDataSourceIsFixed", False)
 If (columnParentDataSourceIsFixed Is Nothing) Then
 columnParentDataSourceIsFixed = New FENSALIXDataColumn("ParentDataSourceIsFixed", GetType(Boolean), Nothing, MappingType.Element, New GUID("c14b4201-c72e-497d-9244-d89fbfeebc28"))
 Me.Columns.Add(columnParentDataSourceIsFixed)
-columnParentDataSourceIsFixed.ColumnType = ColumnType.ColumnTypeVirtual
+columnParentDataSourceIsFixed.ColumnType = ColumnType.DBColumn
 columnParentDataSourceIsFixed.DBIsRequired = False
 End If
 columnParentDataSourceLinkCaption = FindColumn("ParentDataSourceLinkCaption", False)
 If (columnParentDataSourceLinkCaption Is Nothing) Then
 columnParentDataSourceLinkCaption = New FENSALIXDataColumn("ParentDataSourceLinkCaption", GetType(String), Nothing, MappingType.Element, New GUID("78b0a082-4e4d-42a4-93dd-66831b13c402"))
 Me.Columns.Add(columnParentDataSourceLinkCaption)
-columnParentDataSourceLinkCaption.ColumnType = ColumnType.ColumnTypeProperty
+columnParentDataSourceLinkCaption.ColumnType = ColumnType.DBColumn
 columnParentDataSourceLinkCaption.DBIsRequired = False
 columnParentDataSourceLinkCaption.MaxLength = 128
 End If
@@ -494,7 +494,7 @@ columnParentDataSourceLinkName = FindColumn("ParentDataSourceLinkName", False)
 If (columnParentDataSourceLinkName Is Nothing) Then
 columnParentDataSourceLinkName = New FENSALIXDataColumn("ParentDataSourceLinkName", GetType(String), Nothing, MappingType.Element, New GUID("2dfeeddd-fbf0-43df-9b63-7d94b4530116"))
 Me.Columns.Add(columnParentDataSourceLinkName)
-columnParentDataSourceLinkName.ColumnType = ColumnType.ColumnTypeProperty
+columnParentDataSourceLinkName.ColumnType = ColumnType.DBColumn
 columnParentDataSourceLinkName.DBIsRequired = False
 columnParentDataSourceLinkName.MaxLength = 128
 End If
@@ -502,7 +502,7 @@ columnParentKeyFields = FindColumn("ParentKeyFields", False)
 If (columnParentKeyFields Is Nothing) Then
 columnParentKeyFields = New FENSALIXDataColumn("ParentKeyFields", GetType(String), Nothing, MappingType.Element, New GUID("d57fd1a9-201c-4613-8818-2779f92e6bac"))
 Me.Columns.Add(columnParentKeyFields)
-columnParentKeyFields.ColumnType = ColumnType.ColumnTypeProperty
+columnParentKeyFields.ColumnType = ColumnType.DBColumn
 columnParentKeyFields.DBIsRequired = True
 columnParentKeyFields.MaxLength = 500
 End If
@@ -510,14 +510,14 @@ columnParentLinkUsesDBColumns = FindColumn("ParentLinkUsesDBColumns", False)
 If (columnParentLinkUsesDBColumns Is Nothing) Then
 columnParentLinkUsesDBColumns = New FENSALIXDataColumn("ParentLinkUsesDBColumns", GetType(Boolean), Nothing, MappingType.Element, New GUID("b050a1e1-e652-40ca-8877-54f7143433a0"))
 Me.Columns.Add(columnParentLinkUsesDBColumns)
-columnParentLinkUsesDBColumns.ColumnType = ColumnType.ColumnTypeProperty
+columnParentLinkUsesDBColumns.ColumnType = ColumnType.DBColumn
 columnParentLinkUsesDBColumns.DBIsRequired = False
 End If
 columnParentMicroService = FindColumn("ParentMicroService", False)
 If (columnParentMicroService Is Nothing) Then
 columnParentMicroService = New FENSALIXDataColumn("ParentMicroService", GetType(String), Nothing, MappingType.Element, New GUID("074c63fb-75f9-4434-808f-531ae8ddee4c"))
 Me.Columns.Add(columnParentMicroService)
-columnParentMicroService.ColumnType = ColumnType.ColumnTypeProperty
+columnParentMicroService.ColumnType = ColumnType.DBColumn
 columnParentMicroService.DBIsRequired = False
 columnParentMicroService.MaxLength = 50
 End If
@@ -526,7 +526,7 @@ If (columnTableJoinOption Is Nothing) Then
 ' Stored as Byte, so a join option must lie between 0 and 255.
 columnTableJoinOption = New FENSALIXDataColumn("TableJoinOption", GetType(Byte), Nothing, MappingType.Element, New GUID("afdaf6ce-c634-4eb3-a827-eec3afff997d"))
 Me.Columns.Add(columnTableJoinOption)
-columnTableJoinOption.ColumnType = ColumnType.ColumnTypeProperty
+columnTableJoinOption.ColumnType = ColumnType.DBColumn
 columnTableJoinOption.DBIsRequired = False
 End If
 ' Passing True makes DataSourceLinkID the primary key, so it must be unique and

@@ -226,73 +226,73 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
                 ' fields are rebound, the ID, ColumnType and DBIsRequired are written again, but
                 ' MaxLength and AllowDBNull are left as they are.
                 columnDailySnapshot.DataSourceColumnID = New System.Guid("0bae82a8-27b9-4529-8046-9a021d6b2c2f")
-                columnDailySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnDailySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDailySnapshot.DBIsRequired = True
             End If
             columnDataSourceCaption = CType(Columns("DataSourceCaption"), FENSALIXDataColumn)
             If columnDataSourceCaption IsNot Nothing Then
                 columnDataSourceCaption.DataSourceColumnID = New System.Guid("6d369222-0d80-4a3a-b796-3a4ec46a7b32")
-                columnDataSourceCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                columnDataSourceCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataSourceCaption.DBIsRequired = False
             End If
             columnDataSourceID = CType(Columns("DataSourceID"), FENSALIXDataColumn)
             If columnDataSourceID IsNot Nothing Then
                 columnDataSourceID.DataSourceColumnID = New System.Guid("533a56aa-f3ef-43d9-b3fc-9cdb16f68504")
-                columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataSourceID.DBIsRequired = True
             End If
             columnDataSourceSnapshotDescription = CType(Columns("DataSourceSnapshotDescription"), FENSALIXDataColumn)
             If columnDataSourceSnapshotDescription IsNot Nothing Then
                 columnDataSourceSnapshotDescription.DataSourceColumnID = New System.Guid("20fa7259-bf10-4eb9-8225-ed8a35c709bb")
-                columnDataSourceSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                columnDataSourceSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataSourceSnapshotDescription.DBIsRequired = False
             End If
             columnDuration = CType(Columns("Duration"), FENSALIXDataColumn)
             If columnDuration IsNot Nothing Then
                 columnDuration.DataSourceColumnID = New System.Guid("b044577e-f028-4ae0-a751-59b05e0cf62b")
-                columnDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDuration.DBIsRequired = False
             End If
             columnIsManualSnapshot = CType(Columns("IsManualSnapshot"), FENSALIXDataColumn)
             If columnIsManualSnapshot IsNot Nothing Then
                 columnIsManualSnapshot.DataSourceColumnID = New System.Guid("10baa98e-30bc-4bb6-a167-87b55edc024e")
-                columnIsManualSnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnIsManualSnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnIsManualSnapshot.DBIsRequired = True
             End If
             columnLastSnapshotTime = CType(Columns("LastSnapshotTime"), FENSALIXDataColumn)
             If columnLastSnapshotTime IsNot Nothing Then
                 columnLastSnapshotTime.DataSourceColumnID = New System.Guid("138a1a8f-4f2a-4a88-9877-7e1989c4b367")
-                columnLastSnapshotTime.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnLastSnapshotTime.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnLastSnapshotTime.DBIsRequired = False
             End If
             columnManualSnapshotDescription = CType(Columns("ManualSnapshotDescription"), FENSALIXDataColumn)
             If columnManualSnapshotDescription IsNot Nothing Then
                 columnManualSnapshotDescription.DataSourceColumnID = New System.Guid("d0f7556e-1a4d-430b-8625-d7256caabf8d")
-                columnManualSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnManualSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnManualSnapshotDescription.DBIsRequired = False
             End If
             columnManualSnapshotName = CType(Columns("ManualSnapshotName"), FENSALIXDataColumn)
             If columnManualSnapshotName IsNot Nothing Then
                 columnManualSnapshotName.DataSourceColumnID = New System.Guid("ca9ed0ba-650e-4811-9d03-7e3dab6f060c")
-                columnManualSnapshotName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnManualSnapshotName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnManualSnapshotName.DBIsRequired = False
             End If
             columnMonthlySnapshot = CType(Columns("MonthlySnapshot"), FENSALIXDataColumn)
             If columnMonthlySnapshot IsNot Nothing Then
                 columnMonthlySnapshot.DataSourceColumnID = New System.Guid("b4313c3a-53da-442c-ba5c-b01c2fc0a1a0")
-                columnMonthlySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnMonthlySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnMonthlySnapshot.DBIsRequired = True
             End If
             columnSnapshotCreatedBy = CType(Columns("SnapshotCreatedBy"), FENSALIXDataColumn)
             If columnSnapshotCreatedBy IsNot Nothing Then
                 columnSnapshotCreatedBy.DataSourceColumnID = New System.Guid("4bf50c87-db4e-4760-8dfc-ad27685129a9")
-                columnSnapshotCreatedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                columnSnapshotCreatedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotCreatedBy.DBIsRequired = False
             End If
             columnSnapshotCreatedDate = CType(Columns("SnapshotCreatedDate"), FENSALIXDataColumn)
             If columnSnapshotCreatedDate IsNot Nothing Then
                 columnSnapshotCreatedDate.DataSourceColumnID = New System.Guid("0805fa5b-1c7f-4357-a063-ec4938af0234")
-                columnSnapshotCreatedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                columnSnapshotCreatedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotCreatedDate.DBIsRequired = False
             End If
             columnSnapshotDate = CType(Columns("SnapshotDate"), FENSALIXDataColumn)
@@ -300,61 +300,61 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
                 columnSnapshotDate.DataSourceColumnID = New System.Guid("5e6d7e43-ffce-4a2e-a4e2-06da1300df3f")
                 ' Marked Calculated, unlike SnapshotCreatedDate and SnapshotLastModifiedDate,
                 ' which are marked Lookup.
-                columnSnapshotDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Calculated
+                columnSnapshotDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotDate.DBIsRequired = False
             End If
             columnSnapshotDescription = CType(Columns("SnapshotDescription"), FENSALIXDataColumn)
             If columnSnapshotDescription IsNot Nothing Then
                 columnSnapshotDescription.DataSourceColumnID = New System.Guid("607cec7f-1a75-475e-aa15-9c1078ba0c6f")
-                columnSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Calculated
+                columnSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotDescription.DBIsRequired = False
             End If
             columnSnapshotID = CType(Columns("SnapshotID"), FENSALIXDataColumn)
             If columnSnapshotID IsNot Nothing Then
                 columnSnapshotID.DataSourceColumnID = New System.Guid("b1577d0e-9258-4dad-b095-93c247bf5411")
-                columnSnapshotID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnSnapshotID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotID.DBIsRequired = True
             End If
             columnSnapshotLastModifiedBy = CType(Columns("SnapshotLastModifiedBy"), FENSALIXDataColumn)
             If columnSnapshotLastModifiedBy IsNot Nothing Then
                 columnSnapshotLastModifiedBy.DataSourceColumnID = New System.Guid("172f1619-2112-46e4-a659-84d9ddc77460")
-                columnSnapshotLastModifiedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                columnSnapshotLastModifiedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotLastModifiedBy.DBIsRequired = False
             End If
             columnSnapshotLastModifiedDate = CType(Columns("SnapshotLastModifiedDate"), FENSALIXDataColumn)
             If columnSnapshotLastModifiedDate IsNot Nothing Then
                 columnSnapshotLastModifiedDate.DataSourceColumnID = New System.Guid("2d30906b-e660-4069-b85f-6df5e84035cd")
-                columnSnapshotLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                columnSnapshotLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotLastModifiedDate.DBIsRequired = False
             End If
             columnSnapshotSize = CType(Columns("SnapshotSize"), FENSALIXDataColumn)
             If columnSnapshotSize IsNot Nothing Then
                 columnSnapshotSize.DataSourceColumnID = New System.Guid("27aab2b1-5c29-4396-9ced-941e323e86c6")
-                columnSnapshotSize.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnSnapshotSize.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotSize.DBIsRequired = False
             End If
             columnSnapshotStatus = CType(Columns("SnapshotStatus"), FENSALIXDataColumn)
             If columnSnapshotStatus IsNot Nothing Then
                 columnSnapshotStatus.DataSourceColumnID = New System.Guid("193ad5cf-c22c-452c-9a31-e2b9f8c78dd6")
-                columnSnapshotStatus.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnSnapshotStatus.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnSnapshotStatus.DBIsRequired = False
             End If
             columnStatusMessage = CType(Columns("StatusMessage"), FENSALIXDataColumn)
             If columnStatusMessage IsNot Nothing Then
                 columnStatusMessage.DataSourceColumnID = New System.Guid("05a481f0-49b2-48d7-bc2c-dd5cdcfdce2c")
-                columnStatusMessage.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnStatusMessage.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnStatusMessage.DBIsRequired = False
             End If
             columnWasSnapshotCompleted = CType(Columns("WasSnapshotCompleted"), FENSALIXDataColumn)
             If columnWasSnapshotCompleted IsNot Nothing Then
                 columnWasSnapshotCompleted.DataSourceColumnID = New System.Guid("fdad2e7d-fc7a-421a-9968-cf613ae5b3fa")
-                columnWasSnapshotCompleted.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnWasSnapshotCompleted.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnWasSnapshotCompleted.DBIsRequired = True
             End If
             columnWeeklySnapshot = CType(Columns("WeeklySnapshot"), FENSALIXDataColumn)
             If columnWeeklySnapshot IsNot Nothing Then
                 columnWeeklySnapshot.DataSourceColumnID = New System.Guid("6adebda2-6d9d-4b13-adbf-6bec5d7d46ea")
-                columnWeeklySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                columnWeeklySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnWeeklySnapshot.DBIsRequired = True
             End If
         End If
@@ -375,7 +375,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
             ' The ID given here must stay the same as the one InitVars writes to this column.
             columnDailySnapshot = New FENSALIXDataColumn("DailySnapshot", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("0bae82a8-27b9-4529-8046-9a021d6b2c2f"))
             Me.Columns.Add(columnDailySnapshot)
-            columnDailySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnDailySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             ' DBIsRequired is set to True here, but AllowDBNull is left at its default. Only the
             ' two key columns set AllowDBNull to False.
             columnDailySnapshot.DBIsRequired = True
@@ -384,7 +384,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnDataSourceCaption Is Nothing Then
             columnDataSourceCaption = New FENSALIXDataColumn("DataSourceCaption", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("6d369222-0d80-4a3a-b796-3a4ec46a7b32"))
             Me.Columns.Add(columnDataSourceCaption)
-            columnDataSourceCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+            columnDataSourceCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnDataSourceCaption.DBIsRequired = False
             ' ADO.NET rejects a string longer than MaxLength with an ArgumentException when the
             ' value is set. For example, a 129-character caption fails here.
@@ -394,7 +394,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnDataSourceID Is Nothing Then
             columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("533a56aa-f3ef-43d9-b3fc-9cdb16f68504"))
             Me.Columns.Add(columnDataSourceID)
-            columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnDataSourceID.DBIsRequired = True
             ' DataSourceID is half of the primary key, so a row cannot hold DBNull here.
             columnDataSourceID.AllowDBNull = False
@@ -403,7 +403,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnDataSourceSnapshotDescription Is Nothing Then
             columnDataSourceSnapshotDescription = New FENSALIXDataColumn("DataSourceSnapshotDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("20fa7259-bf10-4eb9-8225-ed8a35c709bb"))
             Me.Columns.Add(columnDataSourceSnapshotDescription)
-            columnDataSourceSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+            columnDataSourceSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnDataSourceSnapshotDescription.DBIsRequired = False
             ' The limit is 20 characters, so a 21-character value is rejected when assigned.
             columnDataSourceSnapshotDescription.MaxLength = 20
@@ -413,28 +413,28 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
             ' Duration is stored as Decimal, so fractional values keep their exact decimal digits.
             columnDuration = New FENSALIXDataColumn("Duration", GetType(System.Decimal), Nothing, System.Data.MappingType.Element, New System.Guid("b044577e-f028-4ae0-a751-59b05e0cf62b"))
             Me.Columns.Add(columnDuration)
-            columnDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnDuration.DBIsRequired = False
         End If
         columnIsManualSnapshot = FindColumn("IsManualSnapshot", False)
         If columnIsManualSnapshot Is Nothing Then
             columnIsManualSnapshot = New FENSALIXDataColumn("IsManualSnapshot", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("10baa98e-30bc-4bb6-a167-87b55edc024e"))
             Me.Columns.Add(columnIsManualSnapshot)
-            columnIsManualSnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnIsManualSnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnIsManualSnapshot.DBIsRequired = True
         End If
         columnLastSnapshotTime = FindColumn("LastSnapshotTime", False)
         If columnLastSnapshotTime Is Nothing Then
             columnLastSnapshotTime = New FENSALIXDataColumn("LastSnapshotTime", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("138a1a8f-4f2a-4a88-9877-7e1989c4b367"))
             Me.Columns.Add(columnLastSnapshotTime)
-            columnLastSnapshotTime.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnLastSnapshotTime.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnLastSnapshotTime.DBIsRequired = False
         End If
         columnManualSnapshotDescription = FindColumn("ManualSnapshotDescription", False)
         If columnManualSnapshotDescription Is Nothing Then
             columnManualSnapshotDescription = New FENSALIXDataColumn("ManualSnapshotDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d0f7556e-1a4d-430b-8625-d7256caabf8d"))
             Me.Columns.Add(columnManualSnapshotDescription)
-            columnManualSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnManualSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnManualSnapshotDescription.DBIsRequired = False
             ' Up to 1000 characters are accepted. Longer text throws when it is assigned to the
             ' row.
@@ -444,7 +444,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnManualSnapshotName Is Nothing Then
             columnManualSnapshotName = New FENSALIXDataColumn("ManualSnapshotName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("ca9ed0ba-650e-4811-9d03-7e3dab6f060c"))
             Me.Columns.Add(columnManualSnapshotName)
-            columnManualSnapshotName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnManualSnapshotName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnManualSnapshotName.DBIsRequired = False
             ' The limit is 20 characters, the same as DataSourceSnapshotDescription and
             ' SnapshotDescription.
@@ -454,14 +454,14 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnMonthlySnapshot Is Nothing Then
             columnMonthlySnapshot = New FENSALIXDataColumn("MonthlySnapshot", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("b4313c3a-53da-442c-ba5c-b01c2fc0a1a0"))
             Me.Columns.Add(columnMonthlySnapshot)
-            columnMonthlySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnMonthlySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnMonthlySnapshot.DBIsRequired = True
         End If
         columnSnapshotCreatedBy = FindColumn("SnapshotCreatedBy", False)
         If columnSnapshotCreatedBy Is Nothing Then
             columnSnapshotCreatedBy = New FENSALIXDataColumn("SnapshotCreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("4bf50c87-db4e-4760-8dfc-ad27685129a9"))
             Me.Columns.Add(columnSnapshotCreatedBy)
-            columnSnapshotCreatedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+            columnSnapshotCreatedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotCreatedBy.DBIsRequired = False
             ' Accepts up to 50 characters, the same limit as SnapshotLastModifiedBy.
             columnSnapshotCreatedBy.MaxLength = 50
@@ -470,7 +470,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnSnapshotCreatedDate Is Nothing Then
             columnSnapshotCreatedDate = New FENSALIXDataColumn("SnapshotCreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("0805fa5b-1c7f-4357-a063-ec4938af0234"))
             Me.Columns.Add(columnSnapshotCreatedDate)
-            columnSnapshotCreatedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+            columnSnapshotCreatedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotCreatedDate.DBIsRequired = False
         End If
         columnSnapshotDate = FindColumn("SnapshotDate", False)
@@ -479,14 +479,14 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
             Me.Columns.Add(columnSnapshotDate)
             ' Created as a DateTime column marked Calculated and not required. InitVars sets the
             ' same values when it rebinds.
-            columnSnapshotDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Calculated
+            columnSnapshotDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotDate.DBIsRequired = False
         End If
         columnSnapshotDescription = FindColumn("SnapshotDescription", False)
         If columnSnapshotDescription Is Nothing Then
             columnSnapshotDescription = New FENSALIXDataColumn("SnapshotDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("607cec7f-1a75-475e-aa15-9c1078ba0c6f"))
             Me.Columns.Add(columnSnapshotDescription)
-            columnSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Calculated
+            columnSnapshotDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotDescription.DBIsRequired = False
             ' A calculated column with a 20-character limit, the same as
             ' DataSourceSnapshotDescription.
@@ -496,7 +496,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnSnapshotID Is Nothing Then
             columnSnapshotID = New FENSALIXDataColumn("SnapshotID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("b1577d0e-9258-4dad-b095-93c247bf5411"))
             Me.Columns.Add(columnSnapshotID)
-            columnSnapshotID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnSnapshotID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotID.DBIsRequired = True
             ' SnapshotID is the other half of the primary key, so it is also non-null. With both
             ' key columns, DataSourceID G and SnapshotID 1 and 2 are two separate rows.
@@ -506,7 +506,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnSnapshotLastModifiedBy Is Nothing Then
             columnSnapshotLastModifiedBy = New FENSALIXDataColumn("SnapshotLastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("172f1619-2112-46e4-a659-84d9ddc77460"))
             Me.Columns.Add(columnSnapshotLastModifiedBy)
-            columnSnapshotLastModifiedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+            columnSnapshotLastModifiedBy.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotLastModifiedBy.DBIsRequired = False
             ' The 50-character limit matches SnapshotCreatedBy.
             columnSnapshotLastModifiedBy.MaxLength = 50
@@ -515,7 +515,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnSnapshotLastModifiedDate Is Nothing Then
             columnSnapshotLastModifiedDate = New FENSALIXDataColumn("SnapshotLastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("2d30906b-e660-4069-b85f-6df5e84035cd"))
             Me.Columns.Add(columnSnapshotLastModifiedDate)
-            columnSnapshotLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+            columnSnapshotLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotLastModifiedDate.DBIsRequired = False
         End If
         columnSnapshotSize = FindColumn("SnapshotSize", False)
@@ -523,7 +523,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
             ' SnapshotSize is an Int32, so values above 2,147,483,647 cannot be stored.
             columnSnapshotSize = New FENSALIXDataColumn("SnapshotSize", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("27aab2b1-5c29-4396-9ced-941e323e86c6"))
             Me.Columns.Add(columnSnapshotSize)
-            columnSnapshotSize.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnSnapshotSize.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotSize.DBIsRequired = False
         End If
         columnSnapshotStatus = FindColumn("SnapshotStatus", False)
@@ -531,14 +531,14 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
             ' SnapshotStatus holds a plain Int32 code, with no range check in this table.
             columnSnapshotStatus = New FENSALIXDataColumn("SnapshotStatus", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("193ad5cf-c22c-452c-9a31-e2b9f8c78dd6"))
             Me.Columns.Add(columnSnapshotStatus)
-            columnSnapshotStatus.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnSnapshotStatus.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnSnapshotStatus.DBIsRequired = False
         End If
         columnStatusMessage = FindColumn("StatusMessage", False)
         If columnStatusMessage Is Nothing Then
             columnStatusMessage = New FENSALIXDataColumn("StatusMessage", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("05a481f0-49b2-48d7-bc2c-dd5cdcfdce2c"))
             Me.Columns.Add(columnStatusMessage)
-            columnStatusMessage.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnStatusMessage.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnStatusMessage.DBIsRequired = False
             ' Status text longer than 1000 characters throws when it is assigned.
             columnStatusMessage.MaxLength = 1000
@@ -547,14 +547,14 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
         If columnWasSnapshotCompleted Is Nothing Then
             columnWasSnapshotCompleted = New FENSALIXDataColumn("WasSnapshotCompleted", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("fdad2e7d-fc7a-421a-9968-cf613ae5b3fa"))
             Me.Columns.Add(columnWasSnapshotCompleted)
-            columnWasSnapshotCompleted.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnWasSnapshotCompleted.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnWasSnapshotCompleted.DBIsRequired = True
         End If
         columnWeeklySnapshot = FindColumn("WeeklySnapshot", False)
         If columnWeeklySnapshot Is Nothing Then
             columnWeeklySnapshot = New FENSALIXDataColumn("WeeklySnapshot", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("6adebda2-6d9d-4b13-adbf-6bec5d7d46ea"))
             Me.Columns.Add(columnWeeklySnapshot)
-            columnWeeklySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            columnWeeklySnapshot.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             columnWeeklySnapshot.DBIsRequired = True
         End If
         ' Adding a UniqueConstraint with isPrimaryKey True makes DataSourceID plus SnapshotID the

@@ -123,44 +123,44 @@ Public Class baseFENSALIX_DataSource_OptionsDataTable
            columnCacheLevel = DirectCast(Columns("CacheLevel"), FENSALIXDataColumn)
            If columnCacheLevel IsNot Nothing Then
                columnCacheLevel.DataSourceColumnID = New Guid("051cb42d-a7e6-4f90-9df0-e88f3968561b")
-               columnCacheLevel.ColumnType = ColumnType.Description
+               columnCacheLevel.ColumnType = ColumnType.DBColumn
                columnCacheLevel.DBIsRequired = False
            End If
            columnCaption = DirectCast(Columns("Caption"), FENSALIXDataColumn)
            If columnCaption IsNot Nothing Then
                columnCaption.DataSourceColumnID = New Guid("0a0d2377-117f-43b4-ad52-7ee320c7f3dd")
-               columnCaption.ColumnType = ColumnType.Description
+               columnCaption.ColumnType = ColumnType.DBColumn
                columnCaption.DBIsRequired = False
            End If
            columnDataSourceAvailability = DirectCast(Columns("DataSourceAvailability"), FENSALIXDataColumn)
            If columnDataSourceAvailability IsNot Nothing Then
                columnDataSourceAvailability.DataSourceColumnID = New Guid("c2e059b1-6855-4d5d-8975-158b5fa66480")
-               columnDataSourceAvailability.ColumnType = ColumnType.Description
+               columnDataSourceAvailability.ColumnType = ColumnType.DBColumn
                columnDataSourceAvailability.DBIsRequired = False
            End If
            ' DataSourceID is the only column marked as required in the database.
            columnDataSourceID = DirectCast(Columns("DataSourceID"), FENSALIXDataColumn)
            If columnDataSourceID IsNot Nothing Then
                columnDataSourceID.DataSourceColumnID = New Guid("0c9f1e84-8251-41bc-9c13-7eadd9585725")
-               columnDataSourceID.ColumnType = ColumnType.Description
+               columnDataSourceID.ColumnType = ColumnType.DBColumn
                columnDataSourceID.DBIsRequired = True
            End If
            columnDescriptiveText = DirectCast(Columns("DescriptiveText"), FENSALIXDataColumn)
            If columnDescriptiveText IsNot Nothing Then
                columnDescriptiveText.DataSourceColumnID = New Guid("5a3b473d-9bcc-4cec-87be-cc76fd35d020")
-               columnDescriptiveText.ColumnType = ColumnType.Description
+               columnDescriptiveText.ColumnType = ColumnType.DBColumn
                columnDescriptiveText.DBIsRequired = False
            End If
            columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
            If columnLastModifiedDate IsNot Nothing Then
                columnLastModifiedDate.DataSourceColumnID = New Guid("d0da99d0-7fa8-4381-9bef-4d6d316cba4f")
-               columnLastModifiedDate.ColumnType = ColumnType.Description
+               columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                columnLastModifiedDate.DBIsRequired = False
            End If
            columnSnapshotFrequencyID = DirectCast(Columns("SnapshotFrequencyID"), FENSALIXDataColumn)
            If columnSnapshotFrequencyID IsNot Nothing Then
                columnSnapshotFrequencyID.DataSourceColumnID = New Guid("662ac05f-d3a0-4d1d-92bf-bc48359bd6e2")
-               columnSnapshotFrequencyID.ColumnType = ColumnType.Description
+               columnSnapshotFrequencyID.ColumnType = ColumnType.DBColumn
                columnSnapshotFrequencyID.DBIsRequired = False
            End If
            '[Insert partial 'InitVars()' Code Here]
@@ -179,11 +179,11 @@ Public Class baseFENSALIX_DataSource_OptionsDataTable
            ' Stored as Byte. The row's CacheLevel property exposes it as CacheLevel?.
            columnCacheLevel = New FENSALIXDataColumn("CacheLevel", GetType(Byte), Nothing, System.Data.MappingType.Element, New Guid("051cb42d-a7e6-4f90-9df0-e88f3968561b"))
            Columns.Add(columnCacheLevel)
-           columnCacheLevel.ColumnType = ColumnType.Description
+           columnCacheLevel.ColumnType = ColumnType.DBColumn
            columnCacheLevel.DBIsRequired = False
            columnCaption = New FENSALIXDataColumn("Caption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("0a0d2377-117f-43b4-ad52-7ee320c7f3dd"))
            Columns.Add(columnCaption)
-           columnCaption.ColumnType = ColumnType.Description
+           columnCaption.ColumnType = ColumnType.DBColumn
            columnCaption.DBIsRequired = False
            ' ADO.NET rejects a string longer than 128 characters in this column with an
            ' ArgumentException.
@@ -191,27 +191,27 @@ Public Class baseFENSALIX_DataSource_OptionsDataTable
            ' Stored as Integer. The row exposes it as DataToUse?.
            columnDataSourceAvailability = New FENSALIXDataColumn("DataSourceAvailability", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("c2e059b1-6855-4d5d-8975-158b5fa66480"))
            Columns.Add(columnDataSourceAvailability)
-           columnDataSourceAvailability.ColumnType = ColumnType.Description
+           columnDataSourceAvailability.ColumnType = ColumnType.DBColumn
            columnDataSourceAvailability.DBIsRequired = False
            columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("0c9f1e84-8251-41bc-9c13-7eadd9585725"))
            Columns.Add(columnDataSourceID)
-           columnDataSourceID.ColumnType = ColumnType.Description
+           columnDataSourceID.ColumnType = ColumnType.DBColumn
            columnDataSourceID.DBIsRequired = True
            ' A row whose DataSourceID is null cannot be added to the table. ADO.NET raises
            ' NoNullAllowedException.
            columnDataSourceID.AllowDBNull = False
            columnDescriptiveText = New FENSALIXDataColumn("DescriptiveText", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("5a3b473d-9bcc-4cec-87be-cc76fd35d020"))
            Columns.Add(columnDescriptiveText)
-           columnDescriptiveText.ColumnType = ColumnType.Description
+           columnDescriptiveText.ColumnType = ColumnType.DBColumn
            columnDescriptiveText.DBIsRequired = False
            columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("d0da99d0-7fa8-4381-9bef-4d6d316cba4f"))
            Columns.Add(columnLastModifiedDate)
-           columnLastModifiedDate.ColumnType = ColumnType.Description
+           columnLastModifiedDate.ColumnType = ColumnType.DBColumn
            columnLastModifiedDate.DBIsRequired = False
            ' Stored as Integer. The row exposes it as SnapshotFrequency?.
            columnSnapshotFrequencyID = New FENSALIXDataColumn("SnapshotFrequencyID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("662ac05f-d3a0-4d1d-92bf-bc48359bd6e2"))
            Columns.Add(columnSnapshotFrequencyID)
-           columnSnapshotFrequencyID.ColumnType = ColumnType.Description
+           columnSnapshotFrequencyID.ColumnType = ColumnType.DBColumn
            columnSnapshotFrequencyID.DBIsRequired = False
 
            ' The final True makes DataSourceID the table's primary key. A second row with the

@@ -98,37 +98,37 @@ Imports System
                columnDatabaseName.DataSourceColumnID = New Guid("a478d5b9-b129-45cf-9cd3-ad7c9be5d7a4")
                ' DatabaseName and DataSourceName are typed Other. Every other column here is
                ' typed Description.
-               columnDatabaseName.ColumnType = ColumnType.Other
+               columnDatabaseName.ColumnType = ColumnType.DBColumn
                columnDatabaseName.DBIsRequired = False
            End If
            columnDataSourceID = DirectCast(Columns("DataSourceID"), FENSALIXDataColumn)
            If columnDataSourceID IsNot Nothing Then
                columnDataSourceID.DataSourceColumnID = New Guid("4b403a0b-0ddd-4e77-98eb-d73dedd257fb")
-               columnDataSourceID.ColumnType = ColumnType.Description
+               columnDataSourceID.ColumnType = ColumnType.DBColumn
                columnDataSourceID.DBIsRequired = True
            End If
            columnDataSourceName = DirectCast(Columns("DataSourceName"), FENSALIXDataColumn)
            If columnDataSourceName IsNot Nothing Then
                columnDataSourceName.DataSourceColumnID = New Guid("546a2a4b-72ea-44f2-a4f9-7863520a5c97")
-               columnDataSourceName.ColumnType = ColumnType.Other
+               columnDataSourceName.ColumnType = ColumnType.DBColumn
                columnDataSourceName.DBIsRequired = False
            End If
            columnrowcnt = DirectCast(Columns("rowcnt"), FENSALIXDataColumn)
            If columnrowcnt IsNot Nothing Then
                columnrowcnt.DataSourceColumnID = New Guid("8a48ab2a-9694-4ea0-9d31-005fa0ac903b")
-               columnrowcnt.ColumnType = ColumnType.Description
+               columnrowcnt.ColumnType = ColumnType.DBColumn
                columnrowcnt.DBIsRequired = False
            End If
            columnrowmodctr = DirectCast(Columns("rowmodctr"), FENSALIXDataColumn)
            If columnrowmodctr IsNot Nothing Then
                columnrowmodctr.DataSourceColumnID = New Guid("cc0c5b87-b7c9-45a7-8fb6-a8da2c54a7f3")
-               columnrowmodctr.ColumnType = ColumnType.Description
+               columnrowmodctr.ColumnType = ColumnType.DBColumn
                columnrowmodctr.DBIsRequired = False
            End If
            columnUpdatedDate = DirectCast(Columns("UpdatedDate"), FENSALIXDataColumn)
            If columnUpdatedDate IsNot Nothing Then
                columnUpdatedDate.DataSourceColumnID = New Guid("7ad581ad-b861-4bb9-b2ca-38548aa47284")
-               columnUpdatedDate.ColumnType = ColumnType.Description
+               columnUpdatedDate.ColumnType = ColumnType.DBColumn
                columnUpdatedDate.DBIsRequired = False
            End If
            '[Insert partial 'InitVars()' Code Here]
@@ -145,33 +145,33 @@ Imports System
            CanRemoveColumnsNotNeeded = True
            columnDatabaseName = New FENSALIXDataColumn("DatabaseName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("a478d5b9-b129-45cf-9cd3-ad7c9be5d7a4"))
            Columns.Add(columnDatabaseName)
-           columnDatabaseName.ColumnType = ColumnType.Other
+           columnDatabaseName.ColumnType = ColumnType.DBColumn
            columnDatabaseName.DBIsRequired = False
            ' ADO.NET rejects names longer than 128 characters with an ArgumentException. The same
            ' applies to DataSourceName.
            columnDatabaseName.MaxLength = 128
            columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("4b403a0b-0ddd-4e77-98eb-d73dedd257fb"))
            Columns.Add(columnDataSourceID)
-           columnDataSourceID.ColumnType = ColumnType.Description
+           columnDataSourceID.ColumnType = ColumnType.DBColumn
            columnDataSourceID.DBIsRequired = True
            ' A row whose DataSourceID is null cannot be added to the table.
            columnDataSourceID.AllowDBNull = False
            columnDataSourceName = New FENSALIXDataColumn("DataSourceName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("546a2a4b-72ea-44f2-a4f9-7863520a5c97"))
            Columns.Add(columnDataSourceName)
-           columnDataSourceName.ColumnType = ColumnType.Other
+           columnDataSourceName.ColumnType = ColumnType.DBColumn
            columnDataSourceName.DBIsRequired = False
            columnDataSourceName.MaxLength = 128
            columnrowcnt = New FENSALIXDataColumn("rowcnt", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("8a48ab2a-9694-4ea0-9d31-005fa0ac903b"))
            Columns.Add(columnrowcnt)
-           columnrowcnt.ColumnType = ColumnType.Description
+           columnrowcnt.ColumnType = ColumnType.DBColumn
            columnrowcnt.DBIsRequired = False
            columnrowmodctr = New FENSALIXDataColumn("rowmodctr", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("cc0c5b87-b7c9-45a7-8fb6-a8da2c54a7f3"))
            Columns.Add(columnrowmodctr)
-           columnrowmodctr.ColumnType = ColumnType.Description
+           columnrowmodctr.ColumnType = ColumnType.DBColumn
            columnrowmodctr.DBIsRequired = False
            columnUpdatedDate = New FENSALIXDataColumn("UpdatedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("7ad581ad-b861-4bb9-b2ca-38548aa47284"))
            Columns.Add(columnUpdatedDate)
-           columnUpdatedDate.ColumnType = ColumnType.Description
+           columnUpdatedDate.ColumnType = ColumnType.DBColumn
            columnUpdatedDate.DBIsRequired = False
 
            ' The final True makes DataSourceID the primary key. Duplicate IDs raise a

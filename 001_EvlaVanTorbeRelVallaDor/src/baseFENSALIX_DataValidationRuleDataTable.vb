@@ -175,25 +175,25 @@ Public Class baseFENSALIX_DataValidationRuleDataTable
       ' The GUIDs and DBIsRequired flags set here must match those given to the same columns in
       ' InitClass, since each column is configured in both places.
       columnAppliesToModifiedData.DataSourceColumnID = New Guid("f346b0bb-3f66-435a-8c0c-7c78bbc708b3")
-      columnAppliesToModifiedData.ColumnType = ColumnType.Data
+      columnAppliesToModifiedData.ColumnType = ColumnType.DBColumn
       columnAppliesToModifiedData.DBIsRequired = True
     End If
     columnAppliesToNewData = MyBase.Columns("AppliesToNewData")
     If columnAppliesToNewData IsNot Nothing Then
       columnAppliesToNewData.DataSourceColumnID = New Guid("999c6904-f1ea-42ab-8d33-ef19f4bc5551")
-      columnAppliesToNewData.ColumnType = ColumnType.Data
+      columnAppliesToNewData.ColumnType = ColumnType.DBColumn
       columnAppliesToNewData.DBIsRequired = True
     End If
     columnCreatedBy = MyBase.Columns("CreatedBy")
     If columnCreatedBy IsNot Nothing Then
       columnCreatedBy.DataSourceColumnID = New Guid("387cc919-1aab-44f4-9114-3ad352cd5db0")
-      columnCreatedBy.ColumnType = ColumnType.Data
+      columnCreatedBy.ColumnType = ColumnType.DBColumn
       columnCreatedBy.DBIsRequired = False
     End If
     columnCreatedDate = MyBase.Columns("CreatedDate")
     If columnCreatedDate IsNot Nothing Then
       columnCreatedDate.DataSourceColumnID = New Guid("671f416f-969c-4acd-8e9c-13000509ea42")
-      columnCreatedDate.ColumnType = ColumnType.Data
+      columnCreatedDate.ColumnType = ColumnType.DBColumn
       columnCreatedDate.DBIsRequired = False
     End If
     columnDataSourceCaption = MyBase.Columns("DataSourceCaption")
@@ -201,73 +201,73 @@ Public Class baseFENSALIX_DataValidationRuleDataTable
       columnDataSourceCaption.DataSourceColumnID = New Guid("4a660a90-e7fd-4ba8-940b-5c14b664ec64")
       ' DataSourceCaption is the only ExtendedProperty column; every other column is
       ' ColumnType.Data.
-      columnDataSourceCaption.ColumnType = ColumnType.ExtendedProperty
+      columnDataSourceCaption.ColumnType = ColumnType.DBColumn
       columnDataSourceCaption.DBIsRequired = False
     End If
     columnDataSourceID = MyBase.Columns("DataSourceID")
     If columnDataSourceID IsNot Nothing Then
       columnDataSourceID.DataSourceColumnID = New Guid("855dfff1-6e0a-42ad-a243-e97c45b68934")
-      columnDataSourceID.ColumnType = ColumnType.Data
+      columnDataSourceID.ColumnType = ColumnType.DBColumn
       columnDataSourceID.DBIsRequired = True
     End If
     columnDataValidationRuleID = MyBase.Columns("DataValidationRuleID")
     If columnDataValidationRuleID IsNot Nothing Then
       columnDataValidationRuleID.DataSourceColumnID = New Guid("c445d238-0e36-425a-a171-2e7fbcd3aebe")
-      columnDataValidationRuleID.ColumnType = ColumnType.Data
+      columnDataValidationRuleID.ColumnType = ColumnType.DBColumn
       columnDataValidationRuleID.DBIsRequired = True
     End If
     columnDataviewID = MyBase.Columns("DataviewID")
     If columnDataviewID IsNot Nothing Then
       columnDataviewID.DataSourceColumnID = New Guid("0c647ef0-dd6d-442d-b204-48661174a271")
-      columnDataviewID.ColumnType = ColumnType.Data
+      columnDataviewID.ColumnType = ColumnType.DBColumn
       columnDataviewID.DBIsRequired = False
     End If
     columnIsFixed = MyBase.Columns("IsFixed")
     If columnIsFixed IsNot Nothing Then
       columnIsFixed.DataSourceColumnID = New Guid("851750ea-82da-4616-9721-b74bd3c43f44")
-      columnIsFixed.ColumnType = ColumnType.Data
+      columnIsFixed.ColumnType = ColumnType.DBColumn
       columnIsFixed.DBIsRequired = True
     End If
     columnLastModifiedBy = MyBase.Columns("LastModifiedBy")
     If columnLastModifiedBy IsNot Nothing Then
       columnLastModifiedBy.DataSourceColumnID = New Guid("1800d9e2-b6fc-4503-b2b0-039b31841d32")
-      columnLastModifiedBy.ColumnType = ColumnType.Data
+      columnLastModifiedBy.ColumnType = ColumnType.DBColumn
       columnLastModifiedBy.DBIsRequired = False
     End If
     columnLastModifiedDate = MyBase.Columns("LastModifiedDate")
     If columnLastModifiedDate IsNot Nothing Then
       columnLastModifiedDate.DataSourceColumnID = New Guid("62f523a4-8d55-4bf7-afcc-fb2d88ebee8c")
-      columnLastModifiedDate.ColumnType = ColumnType.Data
+      columnLastModifiedDate.ColumnType = ColumnType.DBColumn
       columnLastModifiedDate.DBIsRequired = False
     End If
     columnMessageText = MyBase.Columns("MessageText")
     If columnMessageText IsNot Nothing Then
       columnMessageText.DataSourceColumnID = New Guid("bed0aad1-3a48-4959-8863-cb2fae06e9c3")
-      columnMessageText.ColumnType = ColumnType.Data
+      columnMessageText.ColumnType = ColumnType.DBColumn
       columnMessageText.DBIsRequired = False
     End If
     columnRuleEnforcementLevel = MyBase.Columns("RuleEnforcementLevel")
     If columnRuleEnforcementLevel IsNot Nothing Then
       columnRuleEnforcementLevel.DataSourceColumnID = New Guid("16a18dcf-8c88-46b2-8572-2687be569895")
-      columnRuleEnforcementLevel.ColumnType = ColumnType.Data
+      columnRuleEnforcementLevel.ColumnType = ColumnType.DBColumn
       columnRuleEnforcementLevel.DBIsRequired = False
     End If
     columnRuleType = MyBase.Columns("RuleType")
     If columnRuleType IsNot Nothing Then
       columnRuleType.DataSourceColumnID = New Guid("62a9475c-9da4-4986-a76f-545ee7dae9bf")
-      columnRuleType.ColumnType = ColumnType.Data
+      columnRuleType.ColumnType = ColumnType.DBColumn
       columnRuleType.DBIsRequired = False
     End If
     columnScreenContext = MyBase.Columns("ScreenContext")
     If columnScreenContext IsNot Nothing Then
       columnScreenContext.DataSourceColumnID = New Guid("8b7b1da6-071e-41e4-a351-fdbae33e05a4")
-      columnScreenContext.ColumnType = ColumnType.Data
+      columnScreenContext.ColumnType = ColumnType.DBColumn
       columnScreenContext.DBIsRequired = False
     End If
     columnTypeOfFilteringToUse = MyBase.Columns("TypeOfFilteringToUse")
     If columnTypeOfFilteringToUse IsNot Nothing Then
       columnTypeOfFilteringToUse.DataSourceColumnID = New Guid("1e485a36-4af6-4c4b-9cdc-f7d346338575")
-      columnTypeOfFilteringToUse.ColumnType = ColumnType.Data
+      columnTypeOfFilteringToUse.ColumnType = ColumnType.DBColumn
       columnTypeOfFilteringToUse.DBIsRequired = True
     End If
   End Sub
@@ -276,82 +276,82 @@ Public Class baseFENSALIX_DataValidationRuleDataTable
     Me.CanRemoveColumnsNotNeeded = True
     columnAppliesToModifiedData = New FENSALIXDataColumn("AppliesToModifiedData", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("f346b0bb-3f66-435a-8c0c-7c78bbc708b3"))
     MyBase.Columns.Add(columnAppliesToModifiedData)
-    columnAppliesToModifiedData.ColumnType = ColumnType.Data
+    columnAppliesToModifiedData.ColumnType = ColumnType.DBColumn
     columnAppliesToModifiedData.DBIsRequired = True
     columnAppliesToNewData = New FENSALIXDataColumn("AppliesToNewData", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("999c6904-f1ea-42ab-8d33-ef19f4bc5551"))
     MyBase.Columns.Add(columnAppliesToNewData)
-    columnAppliesToNewData.ColumnType = ColumnType.Data
+    columnAppliesToNewData.ColumnType = ColumnType.DBColumn
     columnAppliesToNewData.DBIsRequired = True
     columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("387cc919-1aab-44f4-9114-3ad352cd5db0"))
     MyBase.Columns.Add(columnCreatedBy)
-    columnCreatedBy.ColumnType = ColumnType.Data
+    columnCreatedBy.ColumnType = ColumnType.DBColumn
     columnCreatedBy.DBIsRequired = False
     ' The DataTable enforces MaxLength on assignment, so a CreatedBy value longer than 50
     ' characters is rejected with an exception rather than cut short.
     columnCreatedBy.MaxLength = 50
     columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("671f416f-969c-4acd-8e9c-13000509ea42"))
     MyBase.Columns.Add(columnCreatedDate)
-    columnCreatedDate.ColumnType = ColumnType.Data
+    columnCreatedDate.ColumnType = ColumnType.DBColumn
     columnCreatedDate.DBIsRequired = False
     columnDataSourceCaption = New FENSALIXDataColumn("DataSourceCaption", GetType(System.String), Nothing, MappingType.Element, New Guid("4a660a90-e7fd-4ba8-940b-5c14b664ec64"))
     MyBase.Columns.Add(columnDataSourceCaption)
-    columnDataSourceCaption.ColumnType = ColumnType.ExtendedProperty
+    columnDataSourceCaption.ColumnType = ColumnType.DBColumn
     columnDataSourceCaption.DBIsRequired = False
     columnDataSourceCaption.MaxLength = 128
     columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("855dfff1-6e0a-42ad-a243-e97c45b68934"))
     MyBase.Columns.Add(columnDataSourceID)
-    columnDataSourceID.ColumnType = ColumnType.Data
+    columnDataSourceID.ColumnType = ColumnType.DBColumn
     columnDataSourceID.DBIsRequired = True
     columnDataValidationRuleID = New FENSALIXDataColumn("DataValidationRuleID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("c445d238-0e36-425a-a171-2e7fbcd3aebe"))
     MyBase.Columns.Add(columnDataValidationRuleID)
-    columnDataValidationRuleID.ColumnType = ColumnType.Data
+    columnDataValidationRuleID.ColumnType = ColumnType.DBColumn
     columnDataValidationRuleID.DBIsRequired = True
     ' AllowDBNull is set to False only on this column; every other column sets DBIsRequired alone.
     columnDataValidationRuleID.AllowDBNull = False
     columnDataviewID = New FENSALIXDataColumn("DataviewID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("0c647ef0-dd6d-442d-b204-48661174a271"))
     MyBase.Columns.Add(columnDataviewID)
-    columnDataviewID.ColumnType = ColumnType.Data
+    columnDataviewID.ColumnType = ColumnType.DBColumn
     columnDataviewID.DBIsRequired = False
     columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("851750ea-82da-4616-9721-b74bd3c43f44"))
     MyBase.Columns.Add(columnIsFixed)
-    columnIsFixed.ColumnType = ColumnType.Data
+    columnIsFixed.ColumnType = ColumnType.DBColumn
     columnIsFixed.DBIsRequired = True
     columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("1800d9e2-b6fc-4503-b2b0-039b31841d32"))
     MyBase.Columns.Add(columnLastModifiedBy)
-    columnLastModifiedBy.ColumnType = ColumnType.Data
+    columnLastModifiedBy.ColumnType = ColumnType.DBColumn
     columnLastModifiedBy.DBIsRequired = False
     columnLastModifiedBy.MaxLength = 50
     columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("62f523a4-8d55-4bf7-afcc-fb2d88ebee8c"))
     MyBase.Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.Data
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
     columnMessageText = New FENSALIXDataColumn("MessageText", GetType(System.String), Nothing, MappingType.Element, New Guid("bed0aad1-3a48-4959-8863-cb2fae06e9c3"))
     MyBase.Columns.Add(columnMessageText)
-    columnMessageText.ColumnType = ColumnType.Data
+    columnMessageText.ColumnType = ColumnType.DBColumn
     columnMessageText.DBIsRequired = False
     ' Up to 255 characters are stored, while GetRuleDescriptionForMessageFromRow returns no more
     ' than the first 50.
     columnMessageText.MaxLength = 255
     columnRuleEnforcementLevel = New FENSALIXDataColumn("RuleEnforcementLevel", GetType(System.String), Nothing, MappingType.Element, New Guid("16a18dcf-8c88-46b2-8572-2687be569895"))
     MyBase.Columns.Add(columnRuleEnforcementLevel)
-    columnRuleEnforcementLevel.ColumnType = ColumnType.Data
+    columnRuleEnforcementLevel.ColumnType = ColumnType.DBColumn
     columnRuleEnforcementLevel.DBIsRequired = False
     columnRuleEnforcementLevel.MaxLength = 50
     columnRuleType = New FENSALIXDataColumn("RuleType", GetType(System.String), Nothing, MappingType.Element, New Guid("62a9475c-9da4-4986-a76f-545ee7dae9bf"))
     MyBase.Columns.Add(columnRuleType)
-    columnRuleType.ColumnType = ColumnType.Data
+    columnRuleType.ColumnType = ColumnType.DBColumn
     columnRuleType.DBIsRequired = False
     columnRuleType.MaxLength = 50
     columnScreenContext = New FENSALIXDataColumn("ScreenContext", GetType(System.String), Nothing, MappingType.Element, New Guid("8b7b1da6-071e-41e4-a351-fdbae33e05a4"))
     MyBase.Columns.Add(columnScreenContext)
-    columnScreenContext.ColumnType = ColumnType.Data
+    columnScreenContext.ColumnType = ColumnType.DBColumn
     columnScreenContext.DBIsRequired = False
     columnScreenContext.MaxLength = 1000
     ' Stored as a Byte, so only values 0 to 255 fit. New rows get
     ' DataFilteringType.ADO_NET_InMemory here.
     columnTypeOfFilteringToUse = New FENSALIXDataColumn("TypeOfFilteringToUse", GetType(System.Byte), Nothing, MappingType.Element, New Guid("1e485a36-4af6-4c4b-9cdc-f7d346338575"))
     MyBase.Columns.Add(columnTypeOfFilteringToUse)
-    columnTypeOfFilteringToUse.ColumnType = ColumnType.Data
+    columnTypeOfFilteringToUse.ColumnType = ColumnType.DBColumn
     columnTypeOfFilteringToUse.DBIsRequired = True
     ' Passing True makes DataValidationRuleID the table's primary key, which Rows.Find in
     ' FindByDataValidationRuleID needs. The constraint is added after every column exists, and

@@ -209,98 +209,98 @@ Public Class baseFENSALIX_DataView_ConditionalFormattingExpressionDataTable
 				' places together, or a re-bound column will carry different metadata from a
 				' freshly built one.
 				Me.columnColumnList.DataSourceColumnID = New Guid("ed3f7a89-0955-4de1-a44f-4044697c03e5")
-				Me.columnColumnList.ColumnType = ColumnType.CellValue
+				Me.columnColumnList.ColumnType = ColumnType.DBColumn
 				Me.columnColumnList.DBIsRequired = False
 			End If
 			
 			Me.columnConditionalFormattingExpressionID = DirectCast(MyBase.Columns("ConditionalFormattingExpressionID"),FENSALIXDataColumn)
 			If (Me.columnConditionalFormattingExpressionID IsNot Nothing) Then
 				Me.columnConditionalFormattingExpressionID.DataSourceColumnID = New Guid("9ac3aa8c-9a4f-4377-8719-8dd37dd60d2f")
-				Me.columnConditionalFormattingExpressionID.ColumnType = ColumnType.CellValue
+				Me.columnConditionalFormattingExpressionID.ColumnType = ColumnType.DBColumn
 				Me.columnConditionalFormattingExpressionID.DBIsRequired = True
 			End If
 			
 			Me.columnDataViewID = DirectCast(MyBase.Columns("DataViewID"),FENSALIXDataColumn)
 			If (Me.columnDataViewID IsNot Nothing) Then
 				Me.columnDataViewID.DataSourceColumnID = New Guid("cde8b365-c423-44d3-8b95-40ee1f757bd7")
-				Me.columnDataViewID.ColumnType = ColumnType.CellValue
+				Me.columnDataViewID.ColumnType = ColumnType.DBColumn
 				Me.columnDataViewID.DBIsRequired = False
 			End If
 			
 			Me.columnExpressionOrder = DirectCast(MyBase.Columns("ExpressionOrder"),FENSALIXDataColumn)
 			If (Me.columnExpressionOrder IsNot Nothing) Then
 				Me.columnExpressionOrder.DataSourceColumnID = New Guid("6925be41-7a8f-4bc0-a642-0a232e644c2b")
-				Me.columnExpressionOrder.ColumnType = ColumnType.CellValue
+				Me.columnExpressionOrder.ColumnType = ColumnType.DBColumn
 				Me.columnExpressionOrder.DBIsRequired = False
 			End If
 			
 			Me.columnFilterDataViewID = DirectCast(MyBase.Columns("FilterDataViewID"),FENSALIXDataColumn)
 			If (Me.columnFilterDataViewID IsNot Nothing) Then
 				Me.columnFilterDataViewID.DataSourceColumnID = New Guid("41a7cf02-8b32-44f3-b9e5-1e17f5b56f26")
-				Me.columnFilterDataViewID.ColumnType = ColumnType.CellValue
+				Me.columnFilterDataViewID.ColumnType = ColumnType.DBColumn
 				Me.columnFilterDataViewID.DBIsRequired = False
 			End If
 			
 			Me.columnFilterDisplayText = DirectCast(MyBase.Columns("FilterDisplayText"),FENSALIXDataColumn)
 			If (Me.columnFilterDisplayText IsNot Nothing) Then
 				Me.columnFilterDisplayText.DataSourceColumnID = New Guid("8d0862d8-aca8-4b63-9a96-892d0e3cb50e")
-				Me.columnFilterDisplayText.ColumnType = ColumnType.CellValue
+				Me.columnFilterDisplayText.ColumnType = ColumnType.DBColumn
 				Me.columnFilterDisplayText.DBIsRequired = False
 			End If
 			
 			Me.columnFormatID = DirectCast(MyBase.Columns("FormatID"),FENSALIXDataColumn)
 			If (Me.columnFormatID IsNot Nothing) Then
 				Me.columnFormatID.DataSourceColumnID = New Guid("9f5ab32d-11db-4d92-b148-cb14bd122726")
-				Me.columnFormatID.ColumnType = ColumnType.CellValue
+				Me.columnFormatID.ColumnType = ColumnType.DBColumn
 				Me.columnFormatID.DBIsRequired = False
 			End If
 			
 			Me.columnIsUserEditable = DirectCast(MyBase.Columns("IsUserEditable"),FENSALIXDataColumn)
 			If (Me.columnIsUserEditable IsNot Nothing) Then
 				Me.columnIsUserEditable.DataSourceColumnID = New Guid("22cbc62e-e8ca-4d5d-8b62-45e983d2affb")
-				Me.columnIsUserEditable.ColumnType = ColumnType.CellValue
+				Me.columnIsUserEditable.ColumnType = ColumnType.DBColumn
 				Me.columnIsUserEditable.DBIsRequired = True
 			End If
 			
 			Me.columnLastModifiedDate = DirectCast(MyBase.Columns("LastModifiedDate"),FENSALIXDataColumn)
 			If (Me.columnLastModifiedDate IsNot Nothing) Then
 				Me.columnLastModifiedDate.DataSourceColumnID = New Guid("f054c4b1-8b0c-4ee1-80b4-52b7423a2a57")
-				Me.columnLastModifiedDate.ColumnType = ColumnType.CellValue
+				Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				Me.columnLastModifiedDate.DBIsRequired = False
 			End If
 			
 			Me.columnTextBackColour = DirectCast(MyBase.Columns("TextBackColour"),FENSALIXDataColumn)
 			If (Me.columnTextBackColour IsNot Nothing) Then
 				Me.columnTextBackColour.DataSourceColumnID = New Guid("ea0e994b-2620-44c5-8315-41d58cd86c2a")
-				Me.columnTextBackColour.ColumnType = ColumnType.CellValue
+				Me.columnTextBackColour.ColumnType = ColumnType.DBColumn
 				Me.columnTextBackColour.DBIsRequired = False
 			End If
 			
 			Me.columnTextFontColour = DirectCast(MyBase.Columns("TextFontColour"),FENSALIXDataColumn)
 			If (Me.columnTextFontColour IsNot Nothing) Then
 				Me.columnTextFontColour.DataSourceColumnID = New Guid("525e6103-1767-47f5-94b7-397d2563d593")
-				Me.columnTextFontColour.ColumnType = ColumnType.CellValue
+				Me.columnTextFontColour.ColumnType = ColumnType.DBColumn
 				Me.columnTextFontColour.DBIsRequired = False
 			End If
 			
 			Me.columnTextIsBold = DirectCast(MyBase.Columns("TextIsBold"),FENSALIXDataColumn)
 			If (Me.columnTextIsBold IsNot Nothing) Then
 				Me.columnTextIsBold.DataSourceColumnID = New Guid("ae7ed716-fb44-4d46-ade1-e99c2292b9c6")
-				Me.columnTextIsBold.ColumnType = ColumnType.CellValue
+				Me.columnTextIsBold.ColumnType = ColumnType.DBColumn
 				Me.columnTextIsBold.DBIsRequired = True
 			End If
 			
 			Me.columnTextIsItalic = DirectCast(MyBase.Columns("TextIsItalic"),FENSALIXDataColumn)
 			If (Me.columnTextIsItalic IsNot Nothing) Then
 				Me.columnTextIsItalic.DataSourceColumnID = New Guid("92fb25a4-e672-4048-a0f8-9fe8cc1cee4f")
-				Me.columnTextIsItalic.ColumnType = ColumnType.CellValue
+				Me.columnTextIsItalic.ColumnType = ColumnType.DBColumn
 				Me.columnTextIsItalic.DBIsRequired = True
 			End If
 			
 			Me.columnTextIsUnderline = DirectCast(MyBase.Columns("TextIsUnderline"),FENSALIXDataColumn)
 			If (Me.columnTextIsUnderline IsNot Nothing) Then
 				Me.columnTextIsUnderline.DataSourceColumnID = New Guid("c7815d3c-13cf-49e7-ab98-e049221817ca")
-				Me.columnTextIsUnderline.ColumnType = ColumnType.CellValue
+				Me.columnTextIsUnderline.ColumnType = ColumnType.DBColumn
 				Me.columnTextIsUnderline.DBIsRequired = True
 			End If
 			
@@ -313,11 +313,11 @@ Public Class baseFENSALIX_DataView_ConditionalFormattingExpressionDataTable
 		' ColumnType and DBIsRequired are set.
 		Me.columnColumnList = New FENSALIXDataColumn("ColumnList", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("ed3f7a89-0955-4de1-a44f-4044697c03e5"))
 		MyBase.Columns.Add(Me.columnColumnList)
-		Me.columnColumnList.ColumnType = ColumnType.CellValue
+		Me.columnColumnList.ColumnType = ColumnType.DBColumn
 		Me.columnColumnList.DBIsRequired = False
 		Me.columnConditionalFormattingExpressionID = New FENSALIXDataColumn("ConditionalFormattingExpressionID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("9ac3aa8c-9a4f-4377-8719-8dd37dd60d2f"))
 		MyBase.Columns.Add(Me.columnConditionalFormattingExpressionID)
-		Me.columnConditionalFormattingExpressionID.ColumnType = ColumnType.CellValue
+		Me.columnConditionalFormattingExpressionID.ColumnType = ColumnType.DBColumn
 		Me.columnConditionalFormattingExpressionID.DBIsRequired = True
 		' This is the only column that rejects DBNull at the DataTable level. IsUserEditable
 		' and the three text style flags are also marked DBIsRequired, but they still accept
@@ -325,55 +325,55 @@ Public Class baseFENSALIX_DataView_ConditionalFormattingExpressionDataTable
 		Me.columnConditionalFormattingExpressionID.AllowDBNull = false
 		Me.columnDataViewID = New FENSALIXDataColumn("DataViewID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("cde8b365-c423-44d3-8b95-40ee1f757bd7"))
 		MyBase.Columns.Add(Me.columnDataViewID)
-		Me.columnDataViewID.ColumnType = ColumnType.CellValue
+		Me.columnDataViewID.ColumnType = ColumnType.DBColumn
 		Me.columnDataViewID.DBIsRequired = False
 		' Stored as Byte, so ExpressionOrder can only hold 0 to 255. A value outside that
 		' range cannot be stored in this column.
 		Me.columnExpressionOrder = New FENSALIXDataColumn("ExpressionOrder", GetType(Byte), Nothing, System.Data.MappingType.Element, New Guid("6925be41-7a8f-4bc0-a642-0a232e644c2b"))
 		MyBase.Columns.Add(Me.columnExpressionOrder)
-		Me.columnExpressionOrder.ColumnType = ColumnType.CellValue
+		Me.columnExpressionOrder.ColumnType = ColumnType.DBColumn
 		Me.columnExpressionOrder.DBIsRequired = False
 		Me.columnFilterDataViewID = New FENSALIXDataColumn("FilterDataViewID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("41a7cf02-8b32-44f3-b9e5-1e17f5b56f26"))
 		MyBase.Columns.Add(Me.columnFilterDataViewID)
-		Me.columnFilterDataViewID.ColumnType = ColumnType.CellValue
+		Me.columnFilterDataViewID.ColumnType = ColumnType.DBColumn
 		Me.columnFilterDataViewID.DBIsRequired = False
 		Me.columnFilterDisplayText = New FENSALIXDataColumn("FilterDisplayText", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("8d0862d8-aca8-4b63-9a96-892d0e3cb50e"))
 		MyBase.Columns.Add(Me.columnFilterDisplayText)
-		Me.columnFilterDisplayText.ColumnType = ColumnType.CellValue
+		Me.columnFilterDisplayText.ColumnType = ColumnType.DBColumn
 		Me.columnFilterDisplayText.DBIsRequired = False
 		Me.columnFormatID = New FENSALIXDataColumn("FormatID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("9f5ab32d-11db-4d92-b148-cb14bd122726"))
 		MyBase.Columns.Add(Me.columnFormatID)
-		Me.columnFormatID.ColumnType = ColumnType.CellValue
+		Me.columnFormatID.ColumnType = ColumnType.DBColumn
 		Me.columnFormatID.DBIsRequired = False
 		Me.columnIsUserEditable = New FENSALIXDataColumn("IsUserEditable", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("22cbc62e-e8ca-4d5d-8b62-45e983d2affb"))
 		MyBase.Columns.Add(Me.columnIsUserEditable)
-		Me.columnIsUserEditable.ColumnType = ColumnType.CellValue
+		Me.columnIsUserEditable.ColumnType = ColumnType.DBColumn
 		Me.columnIsUserEditable.DBIsRequired = True
 		Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("f054c4b1-8b0c-4ee1-80b4-52b7423a2a57"))
 		MyBase.Columns.Add(Me.columnLastModifiedDate)
-		Me.columnLastModifiedDate.ColumnType = ColumnType.CellValue
+		Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		Me.columnLastModifiedDate.DBIsRequired = False
 		' The colours are held as plain Integer values. No conversion to or from a colour type
 		' happens in this table.
 		Me.columnTextBackColour = New FENSALIXDataColumn("TextBackColour", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("ea0e994b-2620-44c5-8315-41d58cd86c2a"))
 		MyBase.Columns.Add(Me.columnTextBackColour)
-		Me.columnTextBackColour.ColumnType = ColumnType.CellValue
+		Me.columnTextBackColour.ColumnType = ColumnType.DBColumn
 		Me.columnTextBackColour.DBIsRequired = False
 		Me.columnTextFontColour = New FENSALIXDataColumn("TextFontColour", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("525e6103-1767-47f5-94b7-397d2563d593"))
 		MyBase.Columns.Add(Me.columnTextFontColour)
-		Me.columnTextFontColour.ColumnType = ColumnType.CellValue
+		Me.columnTextFontColour.ColumnType = ColumnType.DBColumn
 		Me.columnTextFontColour.DBIsRequired = False
 		Me.columnTextIsBold = New FENSALIXDataColumn("TextIsBold", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("ae7ed716-fb44-4d46-ade1-e99c2292b9c6"))
 		MyBase.Columns.Add(Me.columnTextIsBold)
-		Me.columnTextIsBold.ColumnType = ColumnType.CellValue
+		Me.columnTextIsBold.ColumnType = ColumnType.DBColumn
 		Me.columnTextIsBold.DBIsRequired = True
 		Me.columnTextIsItalic = New FENSALIXDataColumn("TextIsItalic", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("92fb25a4-e672-4048-a0f8-9fe8cc1cee4f"))
 		MyBase.Columns.Add(Me.columnTextIsItalic)
-		Me.columnTextIsItalic.ColumnType = ColumnType.CellValue
+		Me.columnTextIsItalic.ColumnType = ColumnType.DBColumn
 		Me.columnTextIsItalic.DBIsRequired = True
 		Me.columnTextIsUnderline = New FENSALIXDataColumn("TextIsUnderline", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("c7815d3c-13cf-49e7-ab98-e049221817ca"))
 		MyBase.Columns.Add(Me.columnTextIsUnderline)
-		Me.columnTextIsUnderline.ColumnType = ColumnType.CellValue
+		Me.columnTextIsUnderline.ColumnType = ColumnType.DBColumn
 		Me.columnTextIsUnderline.DBIsRequired = True
 		' The final True makes ConditionalFormattingExpressionID the primary key. Rows.Find in
 		' FindByConditionalFormattingExpressionID depends on that key. Adding a row whose ID

@@ -208,112 +208,112 @@ Public Class baseFENSALIX_DataView_DefaultViewDataTable
 				' DataSourceColumnID, ColumnType and DBIsRequired set here must match InitClass
 				' for the same column.
 				columnAppliesTo.DataSourceColumnID = New Guid("145d0326-eb03-4afb-aa71-ff650ff55410")
-				columnAppliesTo.ColumnType = ColumnType.Boolean
+				columnAppliesTo.ColumnType = ColumnType.DBColumn
 				columnAppliesTo.DBIsRequired = False
 			End If
 
 			columnDataSourceID = CType(Me.Columns.Item("DataSourceID"), FENSALIXDataColumn)
 			If columnDataSourceID IsNot Nothing Then
 				columnDataSourceID.DataSourceColumnID = New Guid("1c78b9b2-7e71-41a7-b409-f0e9faf50818")
-				columnDataSourceID.ColumnType = ColumnType.Key
+				columnDataSourceID.ColumnType = ColumnType.DBColumn
 				columnDataSourceID.DBIsRequired = True
 			End If
 
 			columnDataSourceName = CType(Me.Columns.Item("DataSourceName"), FENSALIXDataColumn)
 			If columnDataSourceName IsNot Nothing Then
 				columnDataSourceName.DataSourceColumnID = New Guid("d82bee85-490b-42ee-84d3-bab19422c3f2")
-				columnDataSourceName.ColumnType = ColumnType.Text
+				columnDataSourceName.ColumnType = ColumnType.DBColumn
 				columnDataSourceName.DBIsRequired = False
 			End If
 
 			columnDataViewID = CType(Me.Columns.Item("DataViewID"), FENSALIXDataColumn)
 			If columnDataViewID IsNot Nothing Then
 				columnDataViewID.DataSourceColumnID = New Guid("6fb23812-6be2-44a9-ace0-85db6605ffff")
-				columnDataViewID.ColumnType = ColumnType.Key
+				columnDataViewID.ColumnType = ColumnType.DBColumn
 				columnDataViewID.DBIsRequired = False
 			End If
 
 			columnDataViewName = CType(Me.Columns.Item("DataViewName"), FENSALIXDataColumn)
 			If columnDataViewName IsNot Nothing Then
 				columnDataViewName.DataSourceColumnID = New Guid("2b19665b-4749-428c-8933-38a968743c28")
-				columnDataViewName.ColumnType = ColumnType.Text
+				columnDataViewName.ColumnType = ColumnType.DBColumn
 				columnDataViewName.DBIsRequired = False
 			End If
 
 			columnDataViewSystemUserID = CType(Me.Columns.Item("DataViewSystemUserID"), FENSALIXDataColumn)
 			If columnDataViewSystemUserID IsNot Nothing Then
 				columnDataViewSystemUserID.DataSourceColumnID = New Guid("78e13147-cac0-4ea1-b7cd-416b3290b7ba")
-				columnDataViewSystemUserID.ColumnType = ColumnType.Text
+				columnDataViewSystemUserID.ColumnType = ColumnType.DBColumn
 				columnDataViewSystemUserID.DBIsRequired = False
 			End If
 
 			columnDataViewUserName = CType(Me.Columns.Item("DataViewUserName"), FENSALIXDataColumn)
 			If columnDataViewUserName IsNot Nothing Then
 				columnDataViewUserName.DataSourceColumnID = New Guid("6a8ab5aa-c4b9-40ec-b903-34ec6b32633b")
-				columnDataViewUserName.ColumnType = ColumnType.Text
+				columnDataViewUserName.ColumnType = ColumnType.DBColumn
 				columnDataViewUserName.DBIsRequired = False
 			End If
 
 			columnDefaultViewID = CType(Me.Columns.Item("DefaultViewID"), FENSALIXDataColumn)
 			If columnDefaultViewID IsNot Nothing Then
 				columnDefaultViewID.DataSourceColumnID = New Guid("1deb15ea-519e-447c-8cf9-32d20894869e")
-				columnDefaultViewID.ColumnType = ColumnType.Key
+				columnDefaultViewID.ColumnType = ColumnType.DBColumn
 				columnDefaultViewID.DBIsRequired = True
 			End If
 
 			columnIsFixed = CType(Me.Columns.Item("IsFixed"), FENSALIXDataColumn)
 			If columnIsFixed IsNot Nothing Then
 				columnIsFixed.DataSourceColumnID = New Guid("599bd4ee-31d7-42de-9003-36a60f0e8620")
-				columnIsFixed.ColumnType = ColumnType.Key
+				columnIsFixed.ColumnType = ColumnType.DBColumn
 				columnIsFixed.DBIsRequired = True
 			End If
 
 			columnIsSharedDefaultView = CType(Me.Columns.Item("IsSharedDefaultView"), FENSALIXDataColumn)
 			If columnIsSharedDefaultView IsNot Nothing Then
 				columnIsSharedDefaultView.DataSourceColumnID = New Guid("f2a4e67e-b487-498c-812f-12de2c173feb")
-				columnIsSharedDefaultView.ColumnType = ColumnType.Boolean
+				columnIsSharedDefaultView.ColumnType = ColumnType.DBColumn
 				columnIsSharedDefaultView.DBIsRequired = False
 			End If
 
 			columnIsSharedView = CType(Me.Columns.Item("IsSharedView"), FENSALIXDataColumn)
 			If columnIsSharedView IsNot Nothing Then
 				columnIsSharedView.DataSourceColumnID = New Guid("32af52dc-8525-4eb3-ae48-0094cc2ced5f")
-				columnIsSharedView.ColumnType = ColumnType.Boolean
+				columnIsSharedView.ColumnType = ColumnType.DBColumn
 				columnIsSharedView.DBIsRequired = False
 			End If
 
 			columnLastModifiedDate = CType(Me.Columns.Item("LastModifiedDate"), FENSALIXDataColumn)
 			If columnLastModifiedDate IsNot Nothing Then
 				columnLastModifiedDate.DataSourceColumnID = New Guid("89967737-055c-4256-8580-e86c9d471829")
-				columnLastModifiedDate.ColumnType = ColumnType.Key
+				columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				columnLastModifiedDate.DBIsRequired = False
 			End If
 
 			columnReportID = CType(Me.Columns.Item("ReportID"), FENSALIXDataColumn)
 			If columnReportID IsNot Nothing Then
 				columnReportID.DataSourceColumnID = New Guid("a71139a7-cc35-4334-b16e-597d62c0c8cc")
-				columnReportID.ColumnType = ColumnType.Text
+				columnReportID.ColumnType = ColumnType.DBColumn
 				columnReportID.DBIsRequired = False
 			End If
 
 			columnSystemUserID = CType(Me.Columns.Item("SystemUserID"), FENSALIXDataColumn)
 			If columnSystemUserID IsNot Nothing Then
 				columnSystemUserID.DataSourceColumnID = New Guid("b0c0784d-21cc-40f6-9ddb-54f9835d1fcb")
-				columnSystemUserID.ColumnType = ColumnType.Key
+				columnSystemUserID.ColumnType = ColumnType.DBColumn
 				columnSystemUserID.DBIsRequired = False
 			End If
 
 			columnUserName = CType(Me.Columns.Item("UserName"), FENSALIXDataColumn)
 			If columnUserName IsNot Nothing Then
 				columnUserName.DataSourceColumnID = New Guid("42291e45-6ad2-47e1-9dfb-716460127190")
-				columnUserName.ColumnType = ColumnType.Text
+				columnUserName.ColumnType = ColumnType.DBColumn
 				columnUserName.DBIsRequired = False
 			End If
 
 			columnViewContext = CType(Me.Columns.Item("ViewContext"), FENSALIXDataColumn)
 			If columnViewContext IsNot Nothing Then
 				columnViewContext.DataSourceColumnID = New Guid("102f83dc-b090-49fd-b0e0-5862ba24af8f")
-				columnViewContext.ColumnType = ColumnType.Text
+				columnViewContext.ColumnType = ColumnType.DBColumn
 				columnViewContext.DBIsRequired = False
 			End If
 
@@ -326,7 +326,7 @@ Public Class baseFENSALIX_DataView_DefaultViewDataTable
 		CanRemoveColumnsNotNeeded = True
 		columnAppliesTo = New FENSALIXDataColumn("AppliesTo", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("145d0326-eb03-4afb-aa71-ff650ff55410"))
 		Columns.Add(columnAppliesTo)
-		columnAppliesTo.ColumnType = ColumnType.Boolean
+		columnAppliesTo.ColumnType = ColumnType.DBColumn
 		columnAppliesTo.DBIsRequired = False
         columnAppliesTo.MaxLength = 50
 
@@ -334,92 +334,92 @@ Public Class baseFENSALIX_DataView_DefaultViewDataTable
 		' also sets AllowDBNull False. The other two accept DBNull inside the DataTable.
 		columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("1c78b9b2-7e71-41a7-b409-f0e9faf50818"))
 		Columns.Add(columnDataSourceID)
-		columnDataSourceID.ColumnType = ColumnType.Key
+		columnDataSourceID.ColumnType = ColumnType.DBColumn
 		columnDataSourceID.DBIsRequired = True
 
 
 		columnDataSourceName = New FENSALIXDataColumn("DataSourceName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("d82bee85-490b-42ee-84d3-bab19422c3f2"))
 		Columns.Add(columnDataSourceName)
-		columnDataSourceName.ColumnType = ColumnType.Text
+		columnDataSourceName.ColumnType = ColumnType.DBColumn
 		columnDataSourceName.DBIsRequired = False
         ' A string longer than MaxLength assigned to DataSourceName throws ArgumentException.
         columnDataSourceName.MaxLength = 128
 
 		columnDataViewID = New FENSALIXDataColumn("DataViewID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("6fb23812-6be2-44a9-ace0-85db6605ffff"))
 		Columns.Add(columnDataViewID)
-		columnDataViewID.ColumnType = ColumnType.Key
+		columnDataViewID.ColumnType = ColumnType.DBColumn
 		columnDataViewID.DBIsRequired = False
 
 
 		columnDataViewName = New FENSALIXDataColumn("DataViewName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("2b19665b-4749-428c-8933-38a968743c28"))
 		Columns.Add(columnDataViewName)
-		columnDataViewName.ColumnType = ColumnType.Text
+		columnDataViewName.ColumnType = ColumnType.DBColumn
 		columnDataViewName.DBIsRequired = False
 		columnDataViewName.MaxLength = 150
 
 		columnDataViewSystemUserID = New FENSALIXDataColumn("DataViewSystemUserID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("78e13147-cac0-4ea1-b7cd-416b3290b7ba"))
 		Columns.Add(columnDataViewSystemUserID)
-		columnDataViewSystemUserID.ColumnType = ColumnType.Text
+		columnDataViewSystemUserID.ColumnType = ColumnType.DBColumn
 		columnDataViewSystemUserID.DBIsRequired = False
 
 		columnDataViewUserName = New FENSALIXDataColumn("DataViewUserName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("6a8ab5aa-c4b9-40ec-b903-34ec6b32633b"))
 		Columns.Add(columnDataViewUserName)
-		columnDataViewUserName.ColumnType = ColumnType.Text
+		columnDataViewUserName.ColumnType = ColumnType.DBColumn
 		columnDataViewUserName.DBIsRequired = False
 		columnDataViewUserName.MaxLength = 50
 
 		columnDefaultViewID = New FENSALIXDataColumn("DefaultViewID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("1deb15ea-519e-447c-8cf9-32d20894869e"))
 		Columns.Add(columnDefaultViewID)
-		columnDefaultViewID.ColumnType = ColumnType.Key
+		columnDefaultViewID.ColumnType = ColumnType.DBColumn
 		columnDefaultViewID.DBIsRequired = True
 		' The key column refuses DBNull, so a row must have a DefaultViewID before it is added.
 		columnDefaultViewID.AllowDBNull = False
 
 		columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("599bd4ee-31d7-42de-9003-36a60f0e8620"))
 		Columns.Add(columnIsFixed)
-		columnIsFixed.ColumnType = ColumnType.Key
+		columnIsFixed.ColumnType = ColumnType.DBColumn
 		columnIsFixed.DBIsRequired = True
 
 
 		columnIsSharedDefaultView = New FENSALIXDataColumn("IsSharedDefaultView", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("f2a4e67e-b487-498c-812f-12de2c173feb"))
 		Columns.Add(columnIsSharedDefaultView)
-		columnIsSharedDefaultView.ColumnType = ColumnType.Boolean
+		columnIsSharedDefaultView.ColumnType = ColumnType.DBColumn
 		columnIsSharedDefaultView.DBIsRequired = False
 
 
 		columnIsSharedView = New FENSALIXDataColumn("IsSharedView", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("32af52dc-8525-4eb3-ae48-0094cc2ced5f"))
 		Columns.Add(columnIsSharedView)
-		columnIsSharedView.ColumnType = ColumnType.Boolean
+		columnIsSharedView.ColumnType = ColumnType.DBColumn
 		columnIsSharedView.DBIsRequired = False
 
 
 		columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("89967737-055c-4256-8580-e86c9d471829"))
 		Columns.Add(columnLastModifiedDate)
-		columnLastModifiedDate.ColumnType = ColumnType.Key
+		columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		columnLastModifiedDate.DBIsRequired = False
 
 
 		columnReportID = New FENSALIXDataColumn("ReportID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("a71139a7-cc35-4334-b16e-597d62c0c8cc"))
 		Columns.Add(columnReportID)
-		columnReportID.ColumnType = ColumnType.Text
+		columnReportID.ColumnType = ColumnType.DBColumn
 		columnReportID.DBIsRequired = False
 
 
 		columnSystemUserID = New FENSALIXDataColumn("SystemUserID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("b0c0784d-21cc-40f6-9ddb-54f9835d1fcb"))
 		Columns.Add(columnSystemUserID)
-		columnSystemUserID.ColumnType = ColumnType.Key
+		columnSystemUserID.ColumnType = ColumnType.DBColumn
 		columnSystemUserID.DBIsRequired = False
 
 
 		columnUserName = New FENSALIXDataColumn("UserName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("42291e45-6ad2-47e1-9dfb-716460127190"))
 		Columns.Add(columnUserName)
-		columnUserName.ColumnType = ColumnType.Text
+		columnUserName.ColumnType = ColumnType.DBColumn
 		columnUserName.DBIsRequired = False
 		columnUserName.MaxLength = 50
 
 		columnViewContext = New FENSALIXDataColumn("ViewContext", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("102f83dc-b090-49fd-b0e0-5862ba24af8f"))
 		Columns.Add(columnViewContext)
-		columnViewContext.ColumnType = ColumnType.Text
+		columnViewContext.ColumnType = ColumnType.DBColumn
 		columnViewContext.DBIsRequired = False
 		columnViewContext.MaxLength = 128
 

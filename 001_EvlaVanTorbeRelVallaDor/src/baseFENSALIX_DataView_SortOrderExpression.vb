@@ -117,49 +117,49 @@ Public Class baseFENSALIX_DataView_SortOrderExpressionDataTable
                 ' InitClass. Otherwise a rebound column would carry a different id from the
                 ' one it was created with.
                 Me.columnCaption.DataSourceColumnID = New Guid("36410dd8-d8bb-4181-b0f4-e5ff3f1eb091")
-                Me.columnCaption.ColumnType = ColumnType.Attribute
+                Me.columnCaption.ColumnType = ColumnType.DBColumn
                 Me.columnCaption.DBIsRequired = False
             End If
             Me.columnDataSourceColumnName = CType(Columns("DataSourceColumnName"), FENSALIXDataColumn)
             If Me.columnDataSourceColumnName IsNot Nothing Then
                 Me.columnDataSourceColumnName.DataSourceColumnID = New Guid("63e0e3f0-c0e0-4886-957e-34d93d588767")
-                Me.columnDataSourceColumnName.ColumnType = ColumnType.Attribute
+                Me.columnDataSourceColumnName.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceColumnName.DBIsRequired = True
             End If
             Me.columnDataViewID = CType(Columns("DataViewID"), FENSALIXDataColumn)
             If Me.columnDataViewID IsNot Nothing Then
                 Me.columnDataViewID.DataSourceColumnID = New Guid("5190ce32-2851-4aa0-9dc5-dce4cff08d40")
-                Me.columnDataViewID.ColumnType = ColumnType.Attribute
+                Me.columnDataViewID.ColumnType = ColumnType.DBColumn
                 Me.columnDataViewID.DBIsRequired = True
             End If
             Me.columnDataViewSortOrderExpressionID = CType(Columns("DataViewSortOrderExpressionID"), FENSALIXDataColumn)
             If Me.columnDataViewSortOrderExpressionID IsNot Nothing Then
                 Me.columnDataViewSortOrderExpressionID.DataSourceColumnID = New Guid("17c53860-22ef-4b08-b276-82825ae7b11b")
-                Me.columnDataViewSortOrderExpressionID.ColumnType = ColumnType.Attribute
+                Me.columnDataViewSortOrderExpressionID.ColumnType = ColumnType.DBColumn
                 Me.columnDataViewSortOrderExpressionID.DBIsRequired = True
             End If
             Me.columnExpressionOrder = CType(Columns("ExpressionOrder"), FENSALIXDataColumn)
             If Me.columnExpressionOrder IsNot Nothing Then
                 Me.columnExpressionOrder.DataSourceColumnID = New Guid("fba73ba3-3dd4-484e-a335-5a018d4e735a")
-                Me.columnExpressionOrder.ColumnType = ColumnType.Attribute
+                Me.columnExpressionOrder.ColumnType = ColumnType.DBColumn
                 Me.columnExpressionOrder.DBIsRequired = True
             End If
             Me.columnIsUserEditable = CType(Columns("IsUserEditable"), FENSALIXDataColumn)
             If Me.columnIsUserEditable IsNot Nothing Then
                 Me.columnIsUserEditable.DataSourceColumnID = New Guid("462dc159-5c92-4343-b875-57ed6fbb07e8")
-                Me.columnIsUserEditable.ColumnType = ColumnType.Attribute
+                Me.columnIsUserEditable.ColumnType = ColumnType.DBColumn
                 Me.columnIsUserEditable.DBIsRequired = True
             End If
             Me.columnLastModifiedDate = CType(Columns("LastModifiedDate"), FENSALIXDataColumn)
             If Me.columnLastModifiedDate IsNot Nothing Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("3479dd83-18c2-4390-a520-ad3b3efdba16")
-                Me.columnLastModifiedDate.ColumnType = ColumnType.Attribute
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             Me.columnSortDirection = CType(Columns("SortDirection"), FENSALIXDataColumn)
             If Me.columnSortDirection IsNot Nothing Then
                 Me.columnSortDirection.DataSourceColumnID = New Guid("d15fcaeb-d33a-4e11-ba5e-4cf48f03c70a")
-                Me.columnSortDirection.ColumnType = ColumnType.Attribute
+                Me.columnSortDirection.ColumnType = ColumnType.DBColumn
                 Me.columnSortDirection.DBIsRequired = True
             End If
         End If
@@ -171,42 +171,42 @@ Public Class baseFENSALIX_DataView_SortOrderExpressionDataTable
         CanRemoveColumnsNotNeeded = True
         columnCaption = New FENSALIXDataColumn("Caption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("36410dd8-d8bb-4181-b0f4-e5ff3f1eb091"))
         Columns.Add(columnCaption)
-        columnCaption.ColumnType = ColumnType.Attribute
+        columnCaption.ColumnType = ColumnType.DBColumn
         columnCaption.DBIsRequired = False
         ' DataColumn enforces MaxLength on string columns, so assigning a caption longer than
         ' 128 characters throws.
         columnCaption.MaxLength = 128
         columnDataSourceColumnName = New FENSALIXDataColumn("DataSourceColumnName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("63e0e3f0-c0e0-4886-957e-34d93d588767"))
         Columns.Add(columnDataSourceColumnName)
-        columnDataSourceColumnName.ColumnType = ColumnType.Attribute
+        columnDataSourceColumnName.ColumnType = ColumnType.DBColumn
         columnDataSourceColumnName.DBIsRequired = True
         columnDataSourceColumnName.MaxLength = 128
         columnDataViewID = New FENSALIXDataColumn("DataViewID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("5190ce32-2851-4aa0-9dc5-dce4cff08d40"))
         Columns.Add(columnDataViewID)
-        columnDataViewID.ColumnType = ColumnType.Attribute
+        columnDataViewID.ColumnType = ColumnType.DBColumn
         columnDataViewID.DBIsRequired = True
         columnDataViewSortOrderExpressionID = New FENSALIXDataColumn("DataViewSortOrderExpressionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("17c53860-22ef-4b08-b276-82825ae7b11b"))
         Columns.Add(columnDataViewSortOrderExpressionID)
-        columnDataViewSortOrderExpressionID.ColumnType = ColumnType.Attribute
+        columnDataViewSortOrderExpressionID.ColumnType = ColumnType.DBColumn
         columnDataViewSortOrderExpressionID.DBIsRequired = True
         ' This is the only column that rejects DBNull at the DataTable level. DBIsRequired on
         ' the other columns is metadata and is not enforced by the code here.
         columnDataViewSortOrderExpressionID.AllowDBNull = False
         columnExpressionOrder = New FENSALIXDataColumn("ExpressionOrder", GetType(Short), Nothing, System.Data.MappingType.Element, New Guid("fba73ba3-3dd4-484e-a335-5a018d4e735a"))
         Columns.Add(columnExpressionOrder)
-        columnExpressionOrder.ColumnType = ColumnType.Attribute
+        columnExpressionOrder.ColumnType = ColumnType.DBColumn
         columnExpressionOrder.DBIsRequired = True
         columnIsUserEditable = New FENSALIXDataColumn("IsUserEditable", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("462dc159-5c92-4343-b875-57ed6fbb07e8"))
         Columns.Add(columnIsUserEditable)
-        columnIsUserEditable.ColumnType = ColumnType.Attribute
+        columnIsUserEditable.ColumnType = ColumnType.DBColumn
         columnIsUserEditable.DBIsRequired = True
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("3479dd83-18c2-4390-a520-ad3b3efdba16"))
         Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.Attribute
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         columnSortDirection = New FENSALIXDataColumn("SortDirection", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("d15fcaeb-d33a-4e11-ba5e-4cf48f03c70a"))
         Columns.Add(columnSortDirection)
-        columnSortDirection.ColumnType = ColumnType.Attribute
+        columnSortDirection.ColumnType = ColumnType.DBColumn
         columnSortDirection.DBIsRequired = True
         ' The direction is stored as text of at most 10 characters. The row's SortDirection
         ' property converts it to and from the enum.

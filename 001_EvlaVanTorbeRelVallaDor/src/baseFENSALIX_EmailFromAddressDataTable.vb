@@ -86,25 +86,25 @@ Public Class baseFENSALIX_EmailFromAddressDataTable
             If Not Me.m_DescriptionColumn Is Nothing Then
                 ' These column IDs must stay equal to the ones given in InitClass.
                 m_DescriptionColumn.DataSourceColumnID = New System.Guid("2487b3e4-a473-4860-8db7-1ab8bd5443d8")
-                m_DescriptionColumn.ColumnType = ColumnType.ColumnIsData
+                m_DescriptionColumn.ColumnType = ColumnType.DBColumn
                 m_DescriptionColumn.DBIsRequired = False
             End If
             Me.m_EmailAddressColumn = CType(Me.Columns("EmailAddress"), FENSALIXDataColumn)
             If Not Me.m_EmailAddressColumn Is Nothing Then
                 m_EmailAddressColumn.DataSourceColumnID = New System.Guid("64a7e8cd-2f95-4e93-9056-89db1e825e61")
-                m_EmailAddressColumn.ColumnType = ColumnType.ColumnIsData
+                m_EmailAddressColumn.ColumnType = ColumnType.DBColumn
                 m_EmailAddressColumn.DBIsRequired = True
             End If
             Me.m_IsFixedColumn = CType(Me.Columns("IsFixed"), FENSALIXDataColumn)
             If Not Me.m_IsFixedColumn Is Nothing Then
                 m_IsFixedColumn.DataSourceColumnID = New System.Guid("96b96daa-0e8c-4bdb-9f87-693ced111954")
-                m_IsFixedColumn.ColumnType = ColumnType.ColumnIsData
+                m_IsFixedColumn.ColumnType = ColumnType.DBColumn
                 m_IsFixedColumn.DBIsRequired = True
             End If
             Me.m_LastModifiedDateColumn = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If Not Me.m_LastModifiedDateColumn Is Nothing Then
                 m_LastModifiedDateColumn.DataSourceColumnID = New System.Guid("b6ceea5a-253e-4368-a7ed-ba9e9cca1257")
-                m_LastModifiedDateColumn.ColumnType = ColumnType.ColumnIsData
+                m_LastModifiedDateColumn.ColumnType = ColumnType.DBColumn
                 m_LastModifiedDateColumn.DBIsRequired = False
             End If
         End If
@@ -114,11 +114,11 @@ Public Class baseFENSALIX_EmailFromAddressDataTable
         Me.CanRemoveColumnsNotNeeded = True
         m_DescriptionColumn = New FENSALIXDataColumn("Description", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("2487b3e4-a473-4860-8db7-1ab8bd5443d8"))
         MyBase.Columns.Add(Me.m_DescriptionColumn)
-        m_DescriptionColumn.ColumnType = ColumnType.ColumnIsData
+        m_DescriptionColumn.ColumnType = ColumnType.DBColumn
         m_DescriptionColumn.DBIsRequired = False
         m_EmailAddressColumn = New FENSALIXDataColumn("EmailAddress", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("64a7e8cd-2f95-4e93-9056-89db1e825e61"))
         MyBase.Columns.Add(Me.m_EmailAddressColumn)
-        m_EmailAddressColumn.ColumnType = ColumnType.ColumnIsData
+        m_EmailAddressColumn.ColumnType = ColumnType.DBColumn
         m_EmailAddressColumn.DBIsRequired = True
         ' The DataColumn rejects addresses longer than 100 characters. The address also may not be
         ' DBNull, since it is the key.
@@ -126,12 +126,12 @@ Public Class baseFENSALIX_EmailFromAddressDataTable
         m_EmailAddressColumn.AllowDBNull = False
         m_IsFixedColumn = New FENSALIXDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("96b96daa-0e8c-4bdb-9f87-693ced111954"))
         MyBase.Columns.Add(Me.m_IsFixedColumn)
-        m_IsFixedColumn.ColumnType = ColumnType.ColumnIsData
+        m_IsFixedColumn.ColumnType = ColumnType.DBColumn
         ' IsFixed is marked as required here, but AllowDBNull is left unchanged for this column.
         m_IsFixedColumn.DBIsRequired = True
         m_LastModifiedDateColumn = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("b6ceea5a-253e-4368-a7ed-ba9e9cca1257"))
         MyBase.Columns.Add(Me.m_LastModifiedDateColumn)
-        m_LastModifiedDateColumn.ColumnType = ColumnType.ColumnIsData
+        m_LastModifiedDateColumn.ColumnType = ColumnType.DBColumn
         m_LastModifiedDateColumn.DBIsRequired = False
         ' This makes EmailAddress the primary key, so each address can appear only once. Rows.Find
         ' in FindByEmailAddress depends on this key.

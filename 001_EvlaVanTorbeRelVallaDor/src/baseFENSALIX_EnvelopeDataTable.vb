@@ -350,43 +350,43 @@ Public Class baseFENSALIX_EnvelopeDataTable
             If Not columnBody Is Nothing Then
                 ' Must match the Guid given to this column in InitClass.
                 columnBody.DataSourceColumnID = New System.Guid("dea6aa1d-e7cc-41c9-bc88-eafdcf6f0f29")
-                columnBody.ColumnType = ColumnType.Data
+                columnBody.ColumnType = ColumnType.DBColumn
                 columnBody.DBIsRequired = False
             End If
             columnBodyFormatID = CType(MyBase.Columns("BodyFormatID"), FENSALIXDataColumn)
             If Not columnBodyFormatID Is Nothing Then
                 columnBodyFormatID.DataSourceColumnID = New System.Guid("a20949d2-ad06-4f76-b30e-4988bdd20618")
-                columnBodyFormatID.ColumnType = ColumnType.Data
+                columnBodyFormatID.ColumnType = ColumnType.DBColumn
                 columnBodyFormatID.DBIsRequired = False
             End If
             columnBodyPlainTextPreview = CType(MyBase.Columns("BodyPlainTextPreview"), FENSALIXDataColumn)
             If Not columnBodyPlainTextPreview Is Nothing Then
                 columnBodyPlainTextPreview.DataSourceColumnID = New System.Guid("4ee2c29b-d8ef-4b67-b084-80c54b1c44fa")
-                columnBodyPlainTextPreview.ColumnType = ColumnType.Data
+                columnBodyPlainTextPreview.ColumnType = ColumnType.DBColumn
                 columnBodyPlainTextPreview.DBIsRequired = False
             End If
             columnCreatedBy = CType(MyBase.Columns("CreatedBy"), FENSALIXDataColumn)
             If Not columnCreatedBy Is Nothing Then
                 columnCreatedBy.DataSourceColumnID = New System.Guid("2ddb4e37-1d18-4a7e-9f7f-a261c8333a7a")
-                columnCreatedBy.ColumnType = ColumnType.Data
+                columnCreatedBy.ColumnType = ColumnType.DBColumn
                 columnCreatedBy.DBIsRequired = False
             End If
             columnCreatedDate = CType(MyBase.Columns("CreatedDate"), FENSALIXDataColumn)
             If Not columnCreatedDate Is Nothing Then
                 columnCreatedDate.DataSourceColumnID = New System.Guid("8e4f8e11-466f-4544-b6a0-b7b5977522ab")
-                columnCreatedDate.ColumnType = ColumnType.Data
+                columnCreatedDate.ColumnType = ColumnType.DBColumn
                 columnCreatedDate.DBIsRequired = False
             End If
             columnDataSourceID = CType(MyBase.Columns("DataSourceID"), FENSALIXDataColumn)
             If Not columnDataSourceID Is Nothing Then
                 columnDataSourceID.DataSourceColumnID = New System.Guid("74a471a3-c3a6-48fd-a469-08f038457925")
-                columnDataSourceID.ColumnType = ColumnType.Data
+                columnDataSourceID.ColumnType = ColumnType.DBColumn
                 columnDataSourceID.DBIsRequired = False
             End If
             columnEnvelopeID = CType(MyBase.Columns("EnvelopeID"), FENSALIXDataColumn)
             If Not columnEnvelopeID Is Nothing Then
                 columnEnvelopeID.DataSourceColumnID = New System.Guid("257d3c6b-e5a1-4711-a57c-a61f465e2dbb")
-                columnEnvelopeID.ColumnType = ColumnType.Data
+                columnEnvelopeID.ColumnType = ColumnType.DBColumn
                 ' EnvelopeID and EnvelopeSendingStatusID are flagged DBIsRequired.
                 ' RowPrimaryKeyValue is the only other one.
                 columnEnvelopeID.DBIsRequired = True
@@ -396,73 +396,73 @@ Public Class baseFENSALIX_EnvelopeDataTable
                 columnEnvelopeSendingStatus.DataSourceColumnID = New System.Guid("21bc9608-66af-4c16-b2bb-b0bbb5ede838")
                 ' Calculated here, as in InitClass. EnvelopeSigningStatus, IsCompleted and
                 ' IsProcessed are marked the same way below.
-                columnEnvelopeSendingStatus.ColumnType = ColumnType.Calculated
+                columnEnvelopeSendingStatus.ColumnType = ColumnType.DBColumn
                 columnEnvelopeSendingStatus.DBIsRequired = False
             End If
             columnEnvelopeSendingStatusID = CType(MyBase.Columns("EnvelopeSendingStatusID"), FENSALIXDataColumn)
             If Not columnEnvelopeSendingStatusID Is Nothing Then
                 columnEnvelopeSendingStatusID.DataSourceColumnID = New System.Guid("49639aa1-67e2-4618-8a56-8a0b5dd2df26")
-                columnEnvelopeSendingStatusID.ColumnType = ColumnType.Data
+                columnEnvelopeSendingStatusID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeSendingStatusID.DBIsRequired = True
             End If
             columnEnvelopeSigningStatus = CType(MyBase.Columns("EnvelopeSigningStatus"), FENSALIXDataColumn)
             If Not columnEnvelopeSigningStatus Is Nothing Then
                 columnEnvelopeSigningStatus.DataSourceColumnID = New System.Guid("8557a902-8f2a-4026-842c-75e3f35ffb40")
-                columnEnvelopeSigningStatus.ColumnType = ColumnType.Calculated
+                columnEnvelopeSigningStatus.ColumnType = ColumnType.DBColumn
                 columnEnvelopeSigningStatus.DBIsRequired = False
             End If
             columnEnvelopeSigningStatusID = CType(MyBase.Columns("EnvelopeSigningStatusID"), FENSALIXDataColumn)
             If Not columnEnvelopeSigningStatusID Is Nothing Then
                 columnEnvelopeSigningStatusID.DataSourceColumnID = New System.Guid("09bf9e99-dab8-4026-a1fd-ef4e85c76027")
-                columnEnvelopeSigningStatusID.ColumnType = ColumnType.Data
+                columnEnvelopeSigningStatusID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeSigningStatusID.DBIsRequired = False
             End If
             columnEnvelopeSigningStatusUpdateDate = CType(MyBase.Columns("EnvelopeSigningStatusUpdateDate"), FENSALIXDataColumn)
             If Not columnEnvelopeSigningStatusUpdateDate Is Nothing Then
                 columnEnvelopeSigningStatusUpdateDate.DataSourceColumnID = New System.Guid("52260767-85c2-429e-868f-e31616c51f17")
-                columnEnvelopeSigningStatusUpdateDate.ColumnType = ColumnType.Data
+                columnEnvelopeSigningStatusUpdateDate.ColumnType = ColumnType.DBColumn
                 columnEnvelopeSigningStatusUpdateDate.DBIsRequired = False
             End If
             columnErrorMessage = CType(MyBase.Columns("ErrorMessage"), FENSALIXDataColumn)
             If Not columnErrorMessage Is Nothing Then
                 columnErrorMessage.DataSourceColumnID = New System.Guid("8795359b-c376-4e3c-9a13-1e0b72bb7689")
-                columnErrorMessage.ColumnType = ColumnType.Data
+                columnErrorMessage.ColumnType = ColumnType.DBColumn
                 columnErrorMessage.DBIsRequired = False
             End If
             columnExternalDocumentID = CType(MyBase.Columns("ExternalDocumentID"), FENSALIXDataColumn)
             If Not columnExternalDocumentID Is Nothing Then
                 columnExternalDocumentID.DataSourceColumnID = New System.Guid("5c082368-8ba3-4031-b152-2df380d8af39")
-                columnExternalDocumentID.ColumnType = ColumnType.Data
+                columnExternalDocumentID.ColumnType = ColumnType.DBColumn
                 columnExternalDocumentID.DBIsRequired = False
             End If
             columnExternalEnvelopeID = CType(MyBase.Columns("ExternalEnvelopeID"), FENSALIXDataColumn)
             If Not columnExternalEnvelopeID Is Nothing Then
                 columnExternalEnvelopeID.DataSourceColumnID = New System.Guid("38fb8230-9231-43e2-9205-f5230f955284")
-                columnExternalEnvelopeID.ColumnType = ColumnType.Data
+                columnExternalEnvelopeID.ColumnType = ColumnType.DBColumn
                 columnExternalEnvelopeID.DBIsRequired = False
             End If
             columnHasBeenDownloaded = CType(MyBase.Columns("HasBeenDownloaded"), FENSALIXDataColumn)
             If Not columnHasBeenDownloaded Is Nothing Then
                 columnHasBeenDownloaded.DataSourceColumnID = New System.Guid("9b901399-0a28-4d1d-822b-540fb3aba995")
-                columnHasBeenDownloaded.ColumnType = ColumnType.Data
+                columnHasBeenDownloaded.ColumnType = ColumnType.DBColumn
                 columnHasBeenDownloaded.DBIsRequired = False
             End If
             columnIsCompleted = CType(MyBase.Columns("IsCompleted"), FENSALIXDataColumn)
             If Not columnIsCompleted Is Nothing Then
                 columnIsCompleted.DataSourceColumnID = New System.Guid("4b19109e-0a9c-462a-be2a-81ad7545fa34")
-                columnIsCompleted.ColumnType = ColumnType.Calculated
+                columnIsCompleted.ColumnType = ColumnType.DBColumn
                 columnIsCompleted.DBIsRequired = False
             End If
             columnIsProcessed = CType(MyBase.Columns("IsProcessed"), FENSALIXDataColumn)
             If Not columnIsProcessed Is Nothing Then
                 columnIsProcessed.DataSourceColumnID = New System.Guid("3859260d-113b-4146-91f8-267b835b0357")
-                columnIsProcessed.ColumnType = ColumnType.Calculated
+                columnIsProcessed.ColumnType = ColumnType.DBColumn
                 columnIsProcessed.DBIsRequired = False
             End If
             columnPendingID = CType(MyBase.Columns("PendingID"), FENSALIXDataColumn)
             If Not columnPendingID Is Nothing Then
                 columnPendingID.DataSourceColumnID = New System.Guid("4755177f-49d6-4e95-ba8f-cd58a70f6975")
-                columnPendingID.ColumnType = ColumnType.Data
+                columnPendingID.ColumnType = ColumnType.DBColumn
                 columnPendingID.DBIsRequired = False
             End If
             columnProviderDescription = CType(MyBase.Columns("ProviderDescription"), FENSALIXDataColumn)
@@ -470,55 +470,55 @@ Public Class baseFENSALIX_EnvelopeDataTable
                 columnProviderDescription.DataSourceColumnID = New System.Guid("c1257b12-ccd4-4e61-a5d1-4ef59bb60c4b")
                 ' ProviderDescription is the one Lookup column, in both InitVars and
                 ' InitClass.
-                columnProviderDescription.ColumnType = ColumnType.Lookup
+                columnProviderDescription.ColumnType = ColumnType.DBColumn
                 columnProviderDescription.DBIsRequired = False
             End If
             columnProviderID = CType(MyBase.Columns("ProviderID"), FENSALIXDataColumn)
             If Not columnProviderID Is Nothing Then
                 columnProviderID.DataSourceColumnID = New System.Guid("5e467d7a-3ef7-40e4-8bf6-be61b7b71b9c")
-                columnProviderID.ColumnType = ColumnType.Data
+                columnProviderID.ColumnType = ColumnType.DBColumn
                 columnProviderID.DBIsRequired = False
             End If
             columnRecipients = CType(MyBase.Columns("Recipients"), FENSALIXDataColumn)
             If Not columnRecipients Is Nothing Then
                 columnRecipients.DataSourceColumnID = New System.Guid("75ab4405-da90-4be0-bfee-990dd7462b94")
-                columnRecipients.ColumnType = ColumnType.Data
+                columnRecipients.ColumnType = ColumnType.DBColumn
                 columnRecipients.DBIsRequired = False
             End If
             columnReportID = CType(MyBase.Columns("ReportID"), FENSALIXDataColumn)
             If Not columnReportID Is Nothing Then
                 columnReportID.DataSourceColumnID = New System.Guid("4953c7bf-bf4c-4aaf-8e35-a80d84756449")
-                columnReportID.ColumnType = ColumnType.Data
+                columnReportID.ColumnType = ColumnType.DBColumn
                 columnReportID.DBIsRequired = False
             End If
             columnReportName = CType(MyBase.Columns("ReportName"), FENSALIXDataColumn)
             If Not columnReportName Is Nothing Then
                 columnReportName.DataSourceColumnID = New System.Guid("3b013a84-5723-4ef2-83ab-44fbdc9abc01")
-                columnReportName.ColumnType = ColumnType.Data
+                columnReportName.ColumnType = ColumnType.DBColumn
                 columnReportName.DBIsRequired = False
             End If
             columnRowDescription = CType(MyBase.Columns("RowDescription"), FENSALIXDataColumn)
             If Not columnRowDescription Is Nothing Then
                 columnRowDescription.DataSourceColumnID = New System.Guid("08b63ebd-f83b-48e1-9e70-bc1dfcbf2a03")
-                columnRowDescription.ColumnType = ColumnType.Data
+                columnRowDescription.ColumnType = ColumnType.DBColumn
                 columnRowDescription.DBIsRequired = False
             End If
             columnRowPrimaryKeyValue = CType(MyBase.Columns("RowPrimaryKeyValue"), FENSALIXDataColumn)
             If Not columnRowPrimaryKeyValue Is Nothing Then
                 columnRowPrimaryKeyValue.DataSourceColumnID = New System.Guid("16046d6b-d1cb-4b64-9a09-37fad74b01bf")
-                columnRowPrimaryKeyValue.ColumnType = ColumnType.Data
+                columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
                 columnRowPrimaryKeyValue.DBIsRequired = True
             End If
             columnSentDate = CType(MyBase.Columns("SentDate"), FENSALIXDataColumn)
             If Not columnSentDate Is Nothing Then
                 columnSentDate.DataSourceColumnID = New System.Guid("feeaa56d-7c44-4338-97f1-fb5fa688d59a")
-                columnSentDate.ColumnType = ColumnType.Data
+                columnSentDate.ColumnType = ColumnType.DBColumn
                 columnSentDate.DBIsRequired = False
             End If
             columnTableName = CType(MyBase.Columns("TableName"), FENSALIXDataColumn)
             If Not columnTableName Is Nothing Then
                 columnTableName.DataSourceColumnID = New System.Guid("ce5f1d2d-5b9d-4bb0-a336-0e9a823bcd53")
-                columnTableName.ColumnType = ColumnType.Data
+                columnTableName.ColumnType = ColumnType.DBColumn
                 columnTableName.DBIsRequired = False
             End If
         End If
@@ -539,7 +539,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
             ' limited. Recipients below is the same.
             columnBody = New FENSALIXDataColumn("Body", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("dea6aa1d-e7cc-41c9-bc88-eafdcf6f0f29"))
             Columns.Add(columnBody)
-            columnBody.ColumnType = ColumnType.Data
+            columnBody.ColumnType = ColumnType.DBColumn
             columnBody.DBIsRequired = False
         End If
         columnBodyFormatID = MyBase.FindColumn("BodyFormatID", False)
@@ -548,14 +548,14 @@ Public Class baseFENSALIX_EnvelopeDataTable
             ' conversion.
             columnBodyFormatID = New FENSALIXDataColumn("BodyFormatID", GetType(System.Byte), Nothing, System.Data.MappingType.Element, New System.Guid("a20949d2-ad06-4f76-b30e-4988bdd20618"))
             Columns.Add(columnBodyFormatID)
-            columnBodyFormatID.ColumnType = ColumnType.Data
+            columnBodyFormatID.ColumnType = ColumnType.DBColumn
             columnBodyFormatID.DBIsRequired = False
         End If
         columnBodyPlainTextPreview = MyBase.FindColumn("BodyPlainTextPreview", False)
         If (columnBodyPlainTextPreview Is Nothing) Then
             columnBodyPlainTextPreview = New FENSALIXDataColumn("BodyPlainTextPreview", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("4ee2c29b-d8ef-4b67-b084-80c54b1c44fa"))
             Columns.Add(columnBodyPlainTextPreview)
-            columnBodyPlainTextPreview.ColumnType = ColumnType.Data
+            columnBodyPlainTextPreview.ColumnType = ColumnType.DBColumn
             columnBodyPlainTextPreview.DBIsRequired = False
             ' ADO.NET enforces MaxLength on string columns. A 1001 character preview is
             ' rejected with an ArgumentException rather than cut down to 1000.
@@ -565,7 +565,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnCreatedBy Is Nothing) Then
             columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("2ddb4e37-1d18-4a7e-9f7f-a261c8333a7a"))
             Columns.Add(columnCreatedBy)
-            columnCreatedBy.ColumnType = ColumnType.Data
+            columnCreatedBy.ColumnType = ColumnType.DBColumn
             columnCreatedBy.DBIsRequired = False
             ' CreatedBy holds at most 50 characters.
             columnCreatedBy.MaxLength = (50)
@@ -574,14 +574,14 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnCreatedDate Is Nothing) Then
             columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("8e4f8e11-466f-4544-b6a0-b7b5977522ab"))
             Columns.Add(columnCreatedDate)
-            columnCreatedDate.ColumnType = ColumnType.Data
+            columnCreatedDate.ColumnType = ColumnType.DBColumn
             columnCreatedDate.DBIsRequired = False
         End If
         columnDataSourceID = MyBase.FindColumn("DataSourceID", False)
         If (columnDataSourceID Is Nothing) Then
             columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("74a471a3-c3a6-48fd-a469-08f038457925"))
             Columns.Add(columnDataSourceID)
-            columnDataSourceID.ColumnType = ColumnType.Data
+            columnDataSourceID.ColumnType = ColumnType.DBColumn
             columnDataSourceID.DBIsRequired = False
         End If
         columnEnvelopeID = MyBase.FindColumn("EnvelopeID", False)
@@ -589,7 +589,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
             ' EnvelopeID is a Guid and becomes the primary key at the end of InitClass.
             columnEnvelopeID = New FENSALIXDataColumn("EnvelopeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("257d3c6b-e5a1-4711-a57c-a61f465e2dbb"))
             Columns.Add(columnEnvelopeID)
-            columnEnvelopeID.ColumnType = ColumnType.Data
+            columnEnvelopeID.ColumnType = ColumnType.DBColumn
             columnEnvelopeID.DBIsRequired = True
             ' AllowDBNull is only set when the column is created here, not on a column found
             ' by name. A row then cannot be added while EnvelopeID is DBNull.
@@ -599,7 +599,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnEnvelopeSendingStatus Is Nothing) Then
             columnEnvelopeSendingStatus = New FENSALIXDataColumn("EnvelopeSendingStatus", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("21bc9608-66af-4c16-b2bb-b0bbb5ede838"))
             Columns.Add(columnEnvelopeSendingStatus)
-            columnEnvelopeSendingStatus.ColumnType = ColumnType.Calculated
+            columnEnvelopeSendingStatus.ColumnType = ColumnType.DBColumn
             columnEnvelopeSendingStatus.DBIsRequired = False
         End If
         columnEnvelopeSendingStatusID = MyBase.FindColumn("EnvelopeSendingStatusID", False)
@@ -608,14 +608,14 @@ Public Class baseFENSALIX_EnvelopeDataTable
             ' Code that moves values between them needs a conversion and cannot just copy.
             columnEnvelopeSendingStatusID = New FENSALIXDataColumn("EnvelopeSendingStatusID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("49639aa1-67e2-4618-8a56-8a0b5dd2df26"))
             Columns.Add(columnEnvelopeSendingStatusID)
-            columnEnvelopeSendingStatusID.ColumnType = ColumnType.Data
+            columnEnvelopeSendingStatusID.ColumnType = ColumnType.DBColumn
             columnEnvelopeSendingStatusID.DBIsRequired = True
         End If
         columnEnvelopeSigningStatus = MyBase.FindColumn("EnvelopeSigningStatus", False)
         If (columnEnvelopeSigningStatus Is Nothing) Then
             columnEnvelopeSigningStatus = New FENSALIXDataColumn("EnvelopeSigningStatus", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8557a902-8f2a-4026-842c-75e3f35ffb40"))
             Columns.Add(columnEnvelopeSigningStatus)
-            columnEnvelopeSigningStatus.ColumnType = ColumnType.Calculated
+            columnEnvelopeSigningStatus.ColumnType = ColumnType.DBColumn
             columnEnvelopeSigningStatus.DBIsRequired = False
             ' The signing status text has a 50 character limit. The sending status text above
             ' has none.
@@ -626,21 +626,21 @@ Public Class baseFENSALIX_EnvelopeDataTable
             ' A Guid, unlike EnvelopeSendingStatusID, which is an Int32.
             columnEnvelopeSigningStatusID = New FENSALIXDataColumn("EnvelopeSigningStatusID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("09bf9e99-dab8-4026-a1fd-ef4e85c76027"))
             Columns.Add(columnEnvelopeSigningStatusID)
-            columnEnvelopeSigningStatusID.ColumnType = ColumnType.Data
+            columnEnvelopeSigningStatusID.ColumnType = ColumnType.DBColumn
             columnEnvelopeSigningStatusID.DBIsRequired = False
         End If
         columnEnvelopeSigningStatusUpdateDate = MyBase.FindColumn("EnvelopeSigningStatusUpdateDate", False)
         If (columnEnvelopeSigningStatusUpdateDate Is Nothing) Then
             columnEnvelopeSigningStatusUpdateDate = New FENSALIXDataColumn("EnvelopeSigningStatusUpdateDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("52260767-85c2-429e-868f-e31616c51f17"))
             Columns.Add(columnEnvelopeSigningStatusUpdateDate)
-            columnEnvelopeSigningStatusUpdateDate.ColumnType = ColumnType.Data
+            columnEnvelopeSigningStatusUpdateDate.ColumnType = ColumnType.DBColumn
             columnEnvelopeSigningStatusUpdateDate.DBIsRequired = False
         End If
         columnErrorMessage = MyBase.FindColumn("ErrorMessage", False)
         If (columnErrorMessage Is Nothing) Then
             columnErrorMessage = New FENSALIXDataColumn("ErrorMessage", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8795359b-c376-4e3c-9a13-1e0b72bb7689"))
             Columns.Add(columnErrorMessage)
-            columnErrorMessage.ColumnType = ColumnType.Data
+            columnErrorMessage.ColumnType = ColumnType.DBColumn
             columnErrorMessage.DBIsRequired = False
             ' Error text longer than 1000 characters is rejected on assignment. Trim it before
             ' storing.
@@ -650,7 +650,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnExternalDocumentID Is Nothing) Then
             columnExternalDocumentID = New FENSALIXDataColumn("ExternalDocumentID", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("5c082368-8ba3-4031-b152-2df380d8af39"))
             Columns.Add(columnExternalDocumentID)
-            columnExternalDocumentID.ColumnType = ColumnType.Data
+            columnExternalDocumentID.ColumnType = ColumnType.DBColumn
             columnExternalDocumentID.DBIsRequired = False
             ' External references hold up to 150 characters each. ExternalEnvelopeID below has
             ' the same limit.
@@ -660,7 +660,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnExternalEnvelopeID Is Nothing) Then
             columnExternalEnvelopeID = New FENSALIXDataColumn("ExternalEnvelopeID", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("38fb8230-9231-43e2-9205-f5230f955284"))
             Columns.Add(columnExternalEnvelopeID)
-            columnExternalEnvelopeID.ColumnType = ColumnType.Data
+            columnExternalEnvelopeID.ColumnType = ColumnType.DBColumn
             columnExternalEnvelopeID.DBIsRequired = False
             columnExternalEnvelopeID.MaxLength = (150)
         End If
@@ -668,35 +668,35 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnHasBeenDownloaded Is Nothing) Then
             columnHasBeenDownloaded = New FENSALIXDataColumn("HasBeenDownloaded", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("9b901399-0a28-4d1d-822b-540fb3aba995"))
             Columns.Add(columnHasBeenDownloaded)
-            columnHasBeenDownloaded.ColumnType = ColumnType.Data
+            columnHasBeenDownloaded.ColumnType = ColumnType.DBColumn
             columnHasBeenDownloaded.DBIsRequired = False
         End If
         columnIsCompleted = MyBase.FindColumn("IsCompleted", False)
         If (columnIsCompleted Is Nothing) Then
             columnIsCompleted = New FENSALIXDataColumn("IsCompleted", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("4b19109e-0a9c-462a-be2a-81ad7545fa34"))
             Columns.Add(columnIsCompleted)
-            columnIsCompleted.ColumnType = ColumnType.Calculated
+            columnIsCompleted.ColumnType = ColumnType.DBColumn
             columnIsCompleted.DBIsRequired = False
         End If
         columnIsProcessed = MyBase.FindColumn("IsProcessed", False)
         If (columnIsProcessed Is Nothing) Then
             columnIsProcessed = New FENSALIXDataColumn("IsProcessed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("3859260d-113b-4146-91f8-267b835b0357"))
             Columns.Add(columnIsProcessed)
-            columnIsProcessed.ColumnType = ColumnType.Calculated
+            columnIsProcessed.ColumnType = ColumnType.DBColumn
             columnIsProcessed.DBIsRequired = False
         End If
         columnPendingID = MyBase.FindColumn("PendingID", False)
         If (columnPendingID Is Nothing) Then
             columnPendingID = New FENSALIXDataColumn("PendingID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("4755177f-49d6-4e95-ba8f-cd58a70f6975"))
             Columns.Add(columnPendingID)
-            columnPendingID.ColumnType = ColumnType.Data
+            columnPendingID.ColumnType = ColumnType.DBColumn
             columnPendingID.DBIsRequired = False
         End If
         columnProviderDescription = MyBase.FindColumn("ProviderDescription", False)
         If (columnProviderDescription Is Nothing) Then
             columnProviderDescription = New FENSALIXDataColumn("ProviderDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("c1257b12-ccd4-4e61-a5d1-4ef59bb60c4b"))
             Columns.Add(columnProviderDescription)
-            columnProviderDescription.ColumnType = ColumnType.Lookup
+            columnProviderDescription.ColumnType = ColumnType.DBColumn
             columnProviderDescription.DBIsRequired = False
             ' Provider text is capped at 100 characters, while ProviderID is an Int32.
             columnProviderDescription.MaxLength = (100)
@@ -705,7 +705,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnProviderID Is Nothing) Then
             columnProviderID = New FENSALIXDataColumn("ProviderID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("5e467d7a-3ef7-40e4-8bf6-be61b7b71b9c"))
             Columns.Add(columnProviderID)
-            columnProviderID.ColumnType = ColumnType.Data
+            columnProviderID.ColumnType = ColumnType.DBColumn
             columnProviderID.DBIsRequired = False
         End If
         columnRecipients = MyBase.FindColumn("Recipients", False)
@@ -713,21 +713,21 @@ Public Class baseFENSALIX_EnvelopeDataTable
             ' No MaxLength is set, so any number of recipients fits in one string.
             columnRecipients = New FENSALIXDataColumn("Recipients", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("75ab4405-da90-4be0-bfee-990dd7462b94"))
             Columns.Add(columnRecipients)
-            columnRecipients.ColumnType = ColumnType.Data
+            columnRecipients.ColumnType = ColumnType.DBColumn
             columnRecipients.DBIsRequired = False
         End If
         columnReportID = MyBase.FindColumn("ReportID", False)
         If (columnReportID Is Nothing) Then
             columnReportID = New FENSALIXDataColumn("ReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("4953c7bf-bf4c-4aaf-8e35-a80d84756449"))
             Columns.Add(columnReportID)
-            columnReportID.ColumnType = ColumnType.Data
+            columnReportID.ColumnType = ColumnType.DBColumn
             columnReportID.DBIsRequired = False
         End If
         columnReportName = MyBase.FindColumn("ReportName", False)
         If (columnReportName Is Nothing) Then
             columnReportName = New FENSALIXDataColumn("ReportName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("3b013a84-5723-4ef2-83ab-44fbdc9abc01"))
             Columns.Add(columnReportName)
-            columnReportName.ColumnType = ColumnType.Data
+            columnReportName.ColumnType = ColumnType.DBColumn
             columnReportName.DBIsRequired = False
             columnReportName.MaxLength = (150)
         End If
@@ -735,7 +735,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnRowDescription Is Nothing) Then
             columnRowDescription = New FENSALIXDataColumn("RowDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("08b63ebd-f83b-48e1-9e70-bc1dfcbf2a03"))
             Columns.Add(columnRowDescription)
-            columnRowDescription.ColumnType = ColumnType.Data
+            columnRowDescription.ColumnType = ColumnType.DBColumn
             columnRowDescription.DBIsRequired = False
             ' RowDescription takes up to 255 characters, and RowPrimaryKeyValue below takes up
             ' to 100.
@@ -745,7 +745,7 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnRowPrimaryKeyValue Is Nothing) Then
             columnRowPrimaryKeyValue = New FENSALIXDataColumn("RowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("16046d6b-d1cb-4b64-9a09-37fad74b01bf"))
             Columns.Add(columnRowPrimaryKeyValue)
-            columnRowPrimaryKeyValue.ColumnType = ColumnType.Data
+            columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
             columnRowPrimaryKeyValue.DBIsRequired = True
             ' RowPrimaryKeyValue is a string flagged DBIsRequired, so a key of more than 100
             ' characters cannot be stored.
@@ -755,14 +755,14 @@ Public Class baseFENSALIX_EnvelopeDataTable
         If (columnSentDate Is Nothing) Then
             columnSentDate = New FENSALIXDataColumn("SentDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("feeaa56d-7c44-4338-97f1-fb5fa688d59a"))
             Columns.Add(columnSentDate)
-            columnSentDate.ColumnType = ColumnType.Data
+            columnSentDate.ColumnType = ColumnType.DBColumn
             columnSentDate.DBIsRequired = False
         End If
         columnTableName = MyBase.FindColumn("TableName", False)
         If (columnTableName Is Nothing) Then
             columnTableName = New FENSALIXDataColumn("TableName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("ce5f1d2d-5b9d-4bb0-a336-0e9a823bcd53"))
             Columns.Add(columnTableName)
-            columnTableName.ColumnType = ColumnType.Data
+            columnTableName.ColumnType = ColumnType.DBColumn
             columnTableName.DBIsRequired = False
             columnTableName.MaxLength = (150)
         End If

@@ -227,109 +227,109 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
                 ' Each id here must equal the one given for the same column in InitClass,
                 ' since both places write it.
                 columnBooleanDataSourceColumnName.DataSourceColumnID = New Guid("ce0b1549-1b9c-478d-b738-11d2e092daf5")
-                columnBooleanDataSourceColumnName.ColumnType = ColumnType.String
+                columnBooleanDataSourceColumnName.ColumnType = ColumnType.DBColumn
                 columnBooleanDataSourceColumnName.DBIsRequired = False
             End If
             columnDateDataSourceColumnName = CType(Me.Columns("DateDataSourceColumnName"), FENSALIXDataColumn)
             If (columnDateDataSourceColumnName IsNot Nothing) Then
                 columnDateDataSourceColumnName.DataSourceColumnID = New Guid("86e05ad8-cb9f-414e-a400-e997aac8c6b5")
-                columnDateDataSourceColumnName.ColumnType = ColumnType.String
+                columnDateDataSourceColumnName.ColumnType = ColumnType.DBColumn
                 columnDateDataSourceColumnName.DBIsRequired = False
             End If
             columnEmailAddress = CType(Me.Columns("EmailAddress"), FENSALIXDataColumn)
             If (columnEmailAddress IsNot Nothing) Then
                 columnEmailAddress.DataSourceColumnID = New Guid("b8cb0119-ef2e-45b6-b111-203a4a77cd3f")
-                columnEmailAddress.ColumnType = ColumnType.String
+                columnEmailAddress.ColumnType = ColumnType.DBColumn
                 columnEmailAddress.DBIsRequired = False
             End If
             columnEnvelopeID = CType(Me.Columns("EnvelopeID"), FENSALIXDataColumn)
             If (columnEnvelopeID IsNot Nothing) Then
                 columnEnvelopeID.DataSourceColumnID = New Guid("bf69adc3-df62-495d-9fda-dedfeb8ae457")
-                columnEnvelopeID.ColumnType = ColumnType.String
+                columnEnvelopeID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeID.DBIsRequired = False
             End If
             columnEnvelopeRecipientID = CType(Me.Columns("EnvelopeRecipientID"), FENSALIXDataColumn)
             If (columnEnvelopeRecipientID IsNot Nothing) Then
                 columnEnvelopeRecipientID.DataSourceColumnID = New Guid("9a7600cc-1157-40f9-bdee-33232aa4fcaf")
-                columnEnvelopeRecipientID.ColumnType = ColumnType.String
+                columnEnvelopeRecipientID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeRecipientID.DBIsRequired = True
             End If
             columnEnvelopeRecipientSigningStatusID = CType(Me.Columns("EnvelopeRecipientSigningStatusID"), FENSALIXDataColumn)
             If (columnEnvelopeRecipientSigningStatusID IsNot Nothing) Then
                 columnEnvelopeRecipientSigningStatusID.DataSourceColumnID = New Guid("c8761a2f-92e8-4946-a004-96922a2100bd")
-                columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.String
+                columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.DBColumn
                 columnEnvelopeRecipientSigningStatusID.DBIsRequired = False
             End If
             columnEnvelopeRecipientStatus = CType(Me.Columns("EnvelopeRecipientStatus"), FENSALIXDataColumn)
             If (columnEnvelopeRecipientStatus IsNot Nothing) Then
                 columnEnvelopeRecipientStatus.DataSourceColumnID = New Guid("d8389bfd-3875-40f1-b9a7-532c8eb2d812")
-                columnEnvelopeRecipientStatus.ColumnType = ColumnType.Lookup
+                columnEnvelopeRecipientStatus.ColumnType = ColumnType.DBColumn
                 columnEnvelopeRecipientStatus.DBIsRequired = False
             End If
             columnEnvelopeReportName = CType(Me.Columns("EnvelopeReportName"), FENSALIXDataColumn)
             If (columnEnvelopeReportName IsNot Nothing) Then
                 columnEnvelopeReportName.DataSourceColumnID = New Guid("2cc30607-4a42-49a4-9970-c1d4e3cfa1ab")
-                columnEnvelopeReportName.ColumnType = ColumnType.Lookup
+                columnEnvelopeReportName.ColumnType = ColumnType.DBColumn
                 columnEnvelopeReportName.DBIsRequired = False
             End If
             columnEnvelopeRowDescription = CType(Me.Columns("EnvelopeRowDescription"), FENSALIXDataColumn)
             If (columnEnvelopeRowDescription IsNot Nothing) Then
                 columnEnvelopeRowDescription.DataSourceColumnID = New Guid("40167eff-d645-4c50-abb8-080b0d0e11e8")
-                columnEnvelopeRowDescription.ColumnType = ColumnType.Lookup
+                columnEnvelopeRowDescription.ColumnType = ColumnType.DBColumn
                 columnEnvelopeRowDescription.DBIsRequired = False
             End If
             columnExternalEnvelopeRecipientID = CType(Me.Columns("ExternalEnvelopeRecipientID"), FENSALIXDataColumn)
             If (columnExternalEnvelopeRecipientID IsNot Nothing) Then
                 columnExternalEnvelopeRecipientID.DataSourceColumnID = New Guid("f7cb0e02-47ff-43da-88cf-259e52399969")
-                columnExternalEnvelopeRecipientID.ColumnType = ColumnType.String
+                columnExternalEnvelopeRecipientID.ColumnType = ColumnType.DBColumn
                 columnExternalEnvelopeRecipientID.DBIsRequired = False
             End If
             columnMappedColumnsCompleted = CType(Me.Columns("MappedColumnsCompleted"), FENSALIXDataColumn)
             If (columnMappedColumnsCompleted IsNot Nothing) Then
                 columnMappedColumnsCompleted.DataSourceColumnID = New Guid("01619e7d-f5ca-4aa1-8836-5e73b3fe83a0")
-                columnMappedColumnsCompleted.ColumnType = ColumnType.String
+                columnMappedColumnsCompleted.ColumnType = ColumnType.DBColumn
                 columnMappedColumnsCompleted.DBIsRequired = False
             End If
             columnMessage = CType(Me.Columns("Message"), FENSALIXDataColumn)
             If (columnMessage IsNot Nothing) Then
                 columnMessage.DataSourceColumnID = New Guid("babad066-90c9-4f9c-b16e-c62e292c9d09")
-                columnMessage.ColumnType = ColumnType.String
+                columnMessage.ColumnType = ColumnType.DBColumn
                 columnMessage.DBIsRequired = True
             End If
             columnName = CType(Me.Columns("Name"), FENSALIXDataColumn)
             If (columnName IsNot Nothing) Then
                 columnName.DataSourceColumnID = New Guid("23511322-2404-41c2-b5c1-e03379b2bffb")
-                columnName.ColumnType = ColumnType.String
+                columnName.ColumnType = ColumnType.DBColumn
                 columnName.DBIsRequired = False
             End If
             columnRecipientSignedDate = CType(Me.Columns("RecipientSignedDate"), FENSALIXDataColumn)
             If (columnRecipientSignedDate IsNot Nothing) Then
                 columnRecipientSignedDate.DataSourceColumnID = New Guid("0d651443-065e-4809-a31c-0d3feeb42fb4")
-                columnRecipientSignedDate.ColumnType = ColumnType.String
+                columnRecipientSignedDate.ColumnType = ColumnType.DBColumn
                 columnRecipientSignedDate.DBIsRequired = False
             End If
             columnRole = CType(Me.Columns("Role"), FENSALIXDataColumn)
             If (columnRole IsNot Nothing) Then
                 columnRole.DataSourceColumnID = New Guid("d19ef844-9483-4a47-8916-81a4c62f927b")
-                columnRole.ColumnType = ColumnType.String
+                columnRole.ColumnType = ColumnType.DBColumn
                 columnRole.DBIsRequired = True
             End If
             columnRoleDescription = CType(Me.Columns("RoleDescription"), FENSALIXDataColumn)
             If (columnRoleDescription IsNot Nothing) Then
                 columnRoleDescription.DataSourceColumnID = New Guid("a0dbcf4b-f490-406d-87ab-a189619113df")
-                columnRoleDescription.ColumnType = ColumnType.TextMultiLine
+                columnRoleDescription.ColumnType = ColumnType.DBColumn
                 columnRoleDescription.DBIsRequired = False
             End If
             columnSequenceNum = CType(Me.Columns("SequenceNum"), FENSALIXDataColumn)
             If (columnSequenceNum IsNot Nothing) Then
                 columnSequenceNum.DataSourceColumnID = New Guid("e78ee4a9-d0f3-4864-adbb-385182323339")
-                columnSequenceNum.ColumnType = ColumnType.String
+                columnSequenceNum.ColumnType = ColumnType.DBColumn
                 columnSequenceNum.DBIsRequired = True
             End If
             columnSubject = CType(Me.Columns("Subject"), FENSALIXDataColumn)
             If (columnSubject IsNot Nothing) Then
                 columnSubject.DataSourceColumnID = New Guid("7faefc09-26db-4bbf-8a3e-f7cd7a1c8f31")
-                columnSubject.ColumnType = ColumnType.String
+                columnSubject.ColumnType = ColumnType.DBColumn
                 columnSubject.DBIsRequired = True
             End If
         End If
@@ -350,7 +350,7 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
             ' serialized.
             columnBooleanDataSourceColumnName = New FENSALIXDataColumn("BooleanDataSourceColumnName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("ce0b1549-1b9c-478d-b738-11d2e092daf5"))
             Me.Columns.Add(columnBooleanDataSourceColumnName)
-            columnBooleanDataSourceColumnName.ColumnType = ColumnType.String
+            columnBooleanDataSourceColumnName.ColumnType = ColumnType.DBColumn
             columnBooleanDataSourceColumnName.DBIsRequired = False
             ' MaxLength applies to string columns only. A value longer than 128 characters
             ' makes ADO.NET throw an ArgumentException when it is set.
@@ -360,7 +360,7 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnDateDataSourceColumnName Is Nothing) Then
             columnDateDataSourceColumnName = New FENSALIXDataColumn("DateDataSourceColumnName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("86e05ad8-cb9f-414e-a400-e997aac8c6b5"))
             Me.Columns.Add(columnDateDataSourceColumnName)
-            columnDateDataSourceColumnName.ColumnType = ColumnType.String
+            columnDateDataSourceColumnName.ColumnType = ColumnType.DBColumn
             columnDateDataSourceColumnName.DBIsRequired = False
             columnDateDataSourceColumnName.MaxLength = 128
         End If
@@ -368,7 +368,7 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnEmailAddress Is Nothing) Then
             columnEmailAddress = New FENSALIXDataColumn("EmailAddress", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("b8cb0119-ef2e-45b6-b111-203a4a77cd3f"))
             Me.Columns.Add(columnEmailAddress)
-            columnEmailAddress.ColumnType = ColumnType.String
+            columnEmailAddress.ColumnType = ColumnType.DBColumn
             columnEmailAddress.DBIsRequired = False
             ' For example, a 150-character address is accepted and a 151-character one is
             ' rejected.
@@ -380,14 +380,14 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
             ' is a separate setting and is String here.
             columnEnvelopeID = New FENSALIXDataColumn("EnvelopeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("bf69adc3-df62-495d-9fda-dedfeb8ae457"))
             Me.Columns.Add(columnEnvelopeID)
-            columnEnvelopeID.ColumnType = ColumnType.String
+            columnEnvelopeID.ColumnType = ColumnType.DBColumn
             columnEnvelopeID.DBIsRequired = False
         End If
         columnEnvelopeRecipientID = Me.FindColumn("EnvelopeRecipientID", False)
         If (columnEnvelopeRecipientID Is Nothing) Then
             columnEnvelopeRecipientID = New FENSALIXDataColumn("EnvelopeRecipientID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("9a7600cc-1157-40f9-bdee-33232aa4fcaf"))
             Me.Columns.Add(columnEnvelopeRecipientID)
-            columnEnvelopeRecipientID.ColumnType = ColumnType.String
+            columnEnvelopeRecipientID.ColumnType = ColumnType.DBColumn
             columnEnvelopeRecipientID.DBIsRequired = True
             ' With AllowDBNull False, ADO.NET rejects DBNull in the key column when a row is
             ' added or the value is changed. It is the only column here that sets it.
@@ -397,14 +397,14 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnEnvelopeRecipientSigningStatusID Is Nothing) Then
             columnEnvelopeRecipientSigningStatusID = New FENSALIXDataColumn("EnvelopeRecipientSigningStatusID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("c8761a2f-92e8-4946-a004-96922a2100bd"))
             Me.Columns.Add(columnEnvelopeRecipientSigningStatusID)
-            columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.String
+            columnEnvelopeRecipientSigningStatusID.ColumnType = ColumnType.DBColumn
             columnEnvelopeRecipientSigningStatusID.DBIsRequired = False
         End If
         columnEnvelopeRecipientStatus = Me.FindColumn("EnvelopeRecipientStatus", False)
         If (columnEnvelopeRecipientStatus Is Nothing) Then
             columnEnvelopeRecipientStatus = New FENSALIXDataColumn("EnvelopeRecipientStatus", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("d8389bfd-3875-40f1-b9a7-532c8eb2d812"))
             Me.Columns.Add(columnEnvelopeRecipientStatus)
-            columnEnvelopeRecipientStatus.ColumnType = ColumnType.Lookup
+            columnEnvelopeRecipientStatus.ColumnType = ColumnType.DBColumn
             columnEnvelopeRecipientStatus.DBIsRequired = False
             ' The status text is limited to 50 characters, the shortest limit in this table.
             columnEnvelopeRecipientStatus.MaxLength = 50
@@ -413,7 +413,7 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnEnvelopeReportName Is Nothing) Then
             columnEnvelopeReportName = New FENSALIXDataColumn("EnvelopeReportName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("2cc30607-4a42-49a4-9970-c1d4e3cfa1ab"))
             Me.Columns.Add(columnEnvelopeReportName)
-            columnEnvelopeReportName.ColumnType = ColumnType.Lookup
+            columnEnvelopeReportName.ColumnType = ColumnType.DBColumn
             columnEnvelopeReportName.DBIsRequired = False
             columnEnvelopeReportName.MaxLength = 150
         End If
@@ -421,7 +421,7 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnEnvelopeRowDescription Is Nothing) Then
             columnEnvelopeRowDescription = New FENSALIXDataColumn("EnvelopeRowDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("40167eff-d645-4c50-abb8-080b0d0e11e8"))
             Me.Columns.Add(columnEnvelopeRowDescription)
-            columnEnvelopeRowDescription.ColumnType = ColumnType.Lookup
+            columnEnvelopeRowDescription.ColumnType = ColumnType.DBColumn
             columnEnvelopeRowDescription.DBIsRequired = False
             columnEnvelopeRowDescription.MaxLength = 255
         End If
@@ -429,7 +429,7 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnExternalEnvelopeRecipientID Is Nothing) Then
             columnExternalEnvelopeRecipientID = New FENSALIXDataColumn("ExternalEnvelopeRecipientID", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("f7cb0e02-47ff-43da-88cf-259e52399969"))
             Me.Columns.Add(columnExternalEnvelopeRecipientID)
-            columnExternalEnvelopeRecipientID.ColumnType = ColumnType.String
+            columnExternalEnvelopeRecipientID.ColumnType = ColumnType.DBColumn
             columnExternalEnvelopeRecipientID.DBIsRequired = False
             columnExternalEnvelopeRecipientID.MaxLength = 150
         End If
@@ -439,21 +439,21 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
             ' decides what is stored.
             columnMappedColumnsCompleted = New FENSALIXDataColumn("MappedColumnsCompleted", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("01619e7d-f5ca-4aa1-8836-5e73b3fe83a0"))
             Me.Columns.Add(columnMappedColumnsCompleted)
-            columnMappedColumnsCompleted.ColumnType = ColumnType.String
+            columnMappedColumnsCompleted.ColumnType = ColumnType.DBColumn
             columnMappedColumnsCompleted.DBIsRequired = False
         End If
         columnMessage = Me.FindColumn("Message", False)
         If (columnMessage Is Nothing) Then
             columnMessage = New FENSALIXDataColumn("Message", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("babad066-90c9-4f9c-b16e-c62e292c9d09"))
             Me.Columns.Add(columnMessage)
-            columnMessage.ColumnType = ColumnType.String
+            columnMessage.ColumnType = ColumnType.DBColumn
             columnMessage.DBIsRequired = True
         End If
         columnName = Me.FindColumn("Name", False)
         If (columnName Is Nothing) Then
             columnName = New FENSALIXDataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("23511322-2404-41c2-b5c1-e03379b2bffb"))
             Me.Columns.Add(columnName)
-            columnName.ColumnType = ColumnType.String
+            columnName.ColumnType = ColumnType.DBColumn
             columnName.DBIsRequired = False
             columnName.MaxLength = 150
         End If
@@ -461,7 +461,7 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnRecipientSignedDate Is Nothing) Then
             columnRecipientSignedDate = New FENSALIXDataColumn("RecipientSignedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("0d651443-065e-4809-a31c-0d3feeb42fb4"))
             Me.Columns.Add(columnRecipientSignedDate)
-            columnRecipientSignedDate.ColumnType = ColumnType.String
+            columnRecipientSignedDate.ColumnType = ColumnType.DBColumn
             columnRecipientSignedDate.DBIsRequired = False
         End If
         columnRole = Me.FindColumn("Role", False)
@@ -470,14 +470,14 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
             ' decides what is stored.
             columnRole = New FENSALIXDataColumn("Role", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("d19ef844-9483-4a47-8916-81a4c62f927b"))
             Me.Columns.Add(columnRole)
-            columnRole.ColumnType = ColumnType.String
+            columnRole.ColumnType = ColumnType.DBColumn
             columnRole.DBIsRequired = True
         End If
         columnRoleDescription = Me.FindColumn("RoleDescription", False)
         If (columnRoleDescription Is Nothing) Then
             columnRoleDescription = New FENSALIXDataColumn("RoleDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("a0dbcf4b-f490-406d-87ab-a189619113df"))
             Me.Columns.Add(columnRoleDescription)
-            columnRoleDescription.ColumnType = ColumnType.TextMultiLine
+            columnRoleDescription.ColumnType = ColumnType.DBColumn
             columnRoleDescription.DBIsRequired = False
             columnRoleDescription.MaxLength = 4000
         End If
@@ -485,14 +485,14 @@ Public Class baseFENSALIX_EnvelopeRecipientDataTable
         If (columnSequenceNum Is Nothing) Then
             columnSequenceNum = New FENSALIXDataColumn("SequenceNum", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("e78ee4a9-d0f3-4864-adbb-385182323339"))
             Me.Columns.Add(columnSequenceNum)
-            columnSequenceNum.ColumnType = ColumnType.String
+            columnSequenceNum.ColumnType = ColumnType.DBColumn
             columnSequenceNum.DBIsRequired = True
         End If
         columnSubject = Me.FindColumn("Subject", False)
         If (columnSubject Is Nothing) Then
             columnSubject = New FENSALIXDataColumn("Subject", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("7faefc09-26db-4bbf-8a3e-f7cd7a1c8f31"))
             Me.Columns.Add(columnSubject)
-            columnSubject.ColumnType = ColumnType.String
+            columnSubject.ColumnType = ColumnType.DBColumn
             columnSubject.DBIsRequired = True
             columnSubject.MaxLength = 1000
         End If

@@ -54,14 +54,14 @@ Public Class baseFENSALIX_Envelope_SendingStatusDataTable
       columnDescription = CType(MyBase.Columns("Description"), FENSALIXDataColumn)
       If columnDescription IsNot Nothing Then
          columnDescription.DataSourceColumnID = New Guid("286b5466-fbac-4ea7-ac69-0ef55c159df6")
-         columnDescription.ColumnType = ColumnType.Standard
+         columnDescription.ColumnType = ColumnType.DBColumn
          ' CType(0, Boolean?) gives False, and CType(1, Boolean?) gives True.
          columnDescription.DBIsRequired = CType(0,Boolean?)
       End If
       columnEnvelopeSendingStatusID = CType(MyBase.Columns("EnvelopeSendingStatusID"), FENSALIXDataColumn)
       If columnEnvelopeSendingStatusID IsNot Nothing Then
          columnEnvelopeSendingStatusID.DataSourceColumnID = New Guid("36f201f8-6b21-46cc-82c8-8151c2aff8ab")
-         columnEnvelopeSendingStatusID.ColumnType = ColumnType.Standard
+         columnEnvelopeSendingStatusID.ColumnType = ColumnType.DBColumn
          columnEnvelopeSendingStatusID.DBIsRequired = CType(1,Boolean?)
       End If
    End Sub
@@ -74,14 +74,14 @@ Public Class baseFENSALIX_Envelope_SendingStatusDataTable
       If (columnDescription Is Nothing) Then
          columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("286b5466-fbac-4ea7-ac69-0ef55c159df6"))
          Columns.Add(columnDescription)
-         columnDescription.ColumnType = ColumnType.Standard
+         columnDescription.ColumnType = ColumnType.DBColumn
          columnDescription.DBIsRequired = CType(0,Boolean?)
       End If
       columnEnvelopeSendingStatusID = CType(MyBase.FindColumn("EnvelopeSendingStatusID", False), FENSALIXDataColumn)
       If (columnEnvelopeSendingStatusID Is Nothing) Then
          columnEnvelopeSendingStatusID = New FENSALIXDataColumn("EnvelopeSendingStatusID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("36f201f8-6b21-46cc-82c8-8151c2aff8ab"))
          Columns.Add(columnEnvelopeSendingStatusID)
-         columnEnvelopeSendingStatusID.ColumnType = ColumnType.Standard
+         columnEnvelopeSendingStatusID.ColumnType = ColumnType.DBColumn
          columnEnvelopeSendingStatusID.DBIsRequired = CType(1,Boolean?)
          columnEnvelopeSendingStatusID.AllowDBNull = False
       End If

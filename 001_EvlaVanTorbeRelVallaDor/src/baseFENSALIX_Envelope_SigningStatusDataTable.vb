@@ -97,32 +97,32 @@ Public Class baseFENSALIX_Envelope_SigningStatusDataTable
       columnEnvelopeSigningStatusID = CType(MyBase.Columns("EnvelopeSigningStatusID"), FENSALIXDataColumn)
       If columnEnvelopeSigningStatusID IsNot Nothing Then
          columnEnvelopeSigningStatusID.DataSourceColumnID = New Guid("38c95016-fb58-4735-91a5-523a0e2faca7")
-         columnEnvelopeSigningStatusID.ColumnType = ColumnType.Standard
+         columnEnvelopeSigningStatusID.ColumnType = ColumnType.DBColumn
          columnEnvelopeSigningStatusID.DBIsRequired = CType(1,Boolean?)
       End If
       columnIsCompleted = CType(MyBase.Columns("IsCompleted"), FENSALIXDataColumn)
       If columnIsCompleted IsNot Nothing Then
          columnIsCompleted.DataSourceColumnID = New Guid("a9b86399-3765-4f07-ad37-a6fed9febf1c")
-         columnIsCompleted.ColumnType = ColumnType.Standard
+         columnIsCompleted.ColumnType = ColumnType.DBColumn
          columnIsCompleted.DBIsRequired = CType(0,Boolean?)
       End If
       columnIsProcessed = CType(MyBase.Columns("IsProcessed"), FENSALIXDataColumn)
       If columnIsProcessed IsNot Nothing Then
          columnIsProcessed.DataSourceColumnID = New Guid("dd7171c3-60c8-4361-b297-bf77290cc34f")
-         columnIsProcessed.ColumnType = ColumnType.Standard
+         columnIsProcessed.ColumnType = ColumnType.DBColumn
          columnIsProcessed.DBIsRequired = CType(0,Boolean?)
       End If
       columnProviderID = CType(MyBase.Columns("ProviderID"), FENSALIXDataColumn)
       If columnProviderID IsNot Nothing Then
          columnProviderID.DataSourceColumnID = New Guid("e9fecd8c-5918-4724-a45e-cd7d0a7292db")
-         columnProviderID.ColumnType = ColumnType.Standard
+         columnProviderID.ColumnType = ColumnType.DBColumn
          ' Of the five columns, only the ID is marked DBIsRequired.
          columnProviderID.DBIsRequired = CType(0,Boolean?)
       End If
       columnStatus = CType(MyBase.Columns("Status"), FENSALIXDataColumn)
       If columnStatus IsNot Nothing Then
          columnStatus.DataSourceColumnID = New Guid("febf07ec-4973-4908-a058-6083dca2357e")
-         columnStatus.ColumnType = ColumnType.Standard
+         columnStatus.ColumnType = ColumnType.DBColumn
          columnStatus.DBIsRequired = CType(0,Boolean?)
       End If
    End Sub
@@ -134,7 +134,7 @@ Public Class baseFENSALIX_Envelope_SigningStatusDataTable
          ' The key is a Guid, unlike the Integer key of the sending status table.
          columnEnvelopeSigningStatusID = New FENSALIXDataColumn("EnvelopeSigningStatusID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("38c95016-fb58-4735-91a5-523a0e2faca7"))
          Columns.Add(columnEnvelopeSigningStatusID)
-         columnEnvelopeSigningStatusID.ColumnType = ColumnType.Standard
+         columnEnvelopeSigningStatusID.ColumnType = ColumnType.DBColumn
          columnEnvelopeSigningStatusID.DBIsRequired = CType(1,Boolean?)
          columnEnvelopeSigningStatusID.AllowDBNull = False
       End If
@@ -142,28 +142,28 @@ Public Class baseFENSALIX_Envelope_SigningStatusDataTable
       If (columnIsCompleted Is Nothing) Then
          columnIsCompleted = New FENSALIXDataColumn("IsCompleted", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("a9b86399-3765-4f07-ad37-a6fed9febf1c"))
          Columns.Add(columnIsCompleted)
-         columnIsCompleted.ColumnType = ColumnType.Standard
+         columnIsCompleted.ColumnType = ColumnType.DBColumn
          columnIsCompleted.DBIsRequired = CType(0,Boolean?)
       End If
       columnIsProcessed = CType(MyBase.FindColumn("IsProcessed", False), FENSALIXDataColumn)
       If (columnIsProcessed Is Nothing) Then
          columnIsProcessed = New FENSALIXDataColumn("IsProcessed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("dd7171c3-60c8-4361-b297-bf77290cc34f"))
          Columns.Add(columnIsProcessed)
-         columnIsProcessed.ColumnType = ColumnType.Standard
+         columnIsProcessed.ColumnType = ColumnType.DBColumn
          columnIsProcessed.DBIsRequired = CType(0,Boolean?)
       End If
       columnProviderID = CType(MyBase.FindColumn("ProviderID", False), FENSALIXDataColumn)
       If (columnProviderID Is Nothing) Then
          columnProviderID = New FENSALIXDataColumn("ProviderID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("e9fecd8c-5918-4724-a45e-cd7d0a7292db"))
          Columns.Add(columnProviderID)
-         columnProviderID.ColumnType = ColumnType.Standard
+         columnProviderID.ColumnType = ColumnType.DBColumn
          columnProviderID.DBIsRequired = CType(0,Boolean?)
       End If
       columnStatus = CType(MyBase.FindColumn("Status", False), FENSALIXDataColumn)
       If (columnStatus Is Nothing) Then
          columnStatus = New FENSALIXDataColumn("Status", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("febf07ec-4973-4908-a058-6083dca2357e"))
          Columns.Add(columnStatus)
-         columnStatus.ColumnType = ColumnType.Standard
+         columnStatus.ColumnType = ColumnType.DBColumn
          columnStatus.DBIsRequired = CType(0,Boolean?)
          ' Applied only when the column is created here. A longer string then raises
          ' ArgumentException when it is assigned.

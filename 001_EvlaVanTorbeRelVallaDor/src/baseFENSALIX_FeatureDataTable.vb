@@ -93,25 +93,25 @@ Public Class baseFENSALIX_FeatureDataTable
             If Not Me.m_CodeColumn Is Nothing Then
                 ' These column IDs must stay equal to the ones given in InitClass.
                 m_CodeColumn.DataSourceColumnID = New System.Guid("ea6ffe4d-2f7e-470f-8eee-582704dde5a2")
-                m_CodeColumn.ColumnType = ColumnType.ColumnIsData
+                m_CodeColumn.ColumnType = ColumnType.DBColumn
                 m_CodeColumn.DBIsRequired = False
             End If
             Me.m_EncryptedEnabledKeyColumn = CType(Me.Columns("EncryptedEnabledKey"), FENSALIXDataColumn)
             If Not Me.m_EncryptedEnabledKeyColumn Is Nothing Then
                 m_EncryptedEnabledKeyColumn.DataSourceColumnID = New System.Guid("4322c2bb-f211-4072-8ee3-ebf2c850e79e")
-                m_EncryptedEnabledKeyColumn.ColumnType = ColumnType.ColumnIsData
+                m_EncryptedEnabledKeyColumn.ColumnType = ColumnType.DBColumn
                 m_EncryptedEnabledKeyColumn.DBIsRequired = False
             End If
             Me.m_FeatureIDColumn = CType(Me.Columns("FeatureID"), FENSALIXDataColumn)
             If Not Me.m_FeatureIDColumn Is Nothing Then
                 m_FeatureIDColumn.DataSourceColumnID = New System.Guid("e7a31e9a-e5e8-4bbf-a983-a2f8a3302f40")
-                m_FeatureIDColumn.ColumnType = ColumnType.ColumnIsData
+                m_FeatureIDColumn.ColumnType = ColumnType.DBColumn
                 m_FeatureIDColumn.DBIsRequired = True
             End If
             Me.m_LastModifiedDateColumn = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If Not Me.m_LastModifiedDateColumn Is Nothing Then
                 m_LastModifiedDateColumn.DataSourceColumnID = New System.Guid("6cf74fe9-c99c-4504-99d3-7e62fd4b4478")
-                m_LastModifiedDateColumn.ColumnType = ColumnType.ColumnIsData
+                m_LastModifiedDateColumn.ColumnType = ColumnType.DBColumn
                 m_LastModifiedDateColumn.DBIsRequired = False
             End If
         End If
@@ -121,24 +121,24 @@ Public Class baseFENSALIX_FeatureDataTable
         Me.CanRemoveColumnsNotNeeded = True
         m_CodeColumn = New FENSALIXDataColumn("Code", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("ea6ffe4d-2f7e-470f-8eee-582704dde5a2"))
         MyBase.Columns.Add(Me.m_CodeColumn)
-        m_CodeColumn.ColumnType = ColumnType.ColumnIsData
+        m_CodeColumn.ColumnType = ColumnType.DBColumn
         m_CodeColumn.DBIsRequired = False
         ' The DataColumn rejects string values longer than 50 characters.
         m_CodeColumn.MaxLength = 50
         ' The key is held as raw bytes. IsFeatureEnabled decrypts it and compares it with Code.
         m_EncryptedEnabledKeyColumn = New FENSALIXDataColumn("EncryptedEnabledKey", GetType(System.Byte()), Nothing, System.Data.MappingType.Element, New System.Guid("4322c2bb-f211-4072-8ee3-ebf2c850e79e"))
         MyBase.Columns.Add(Me.m_EncryptedEnabledKeyColumn)
-        m_EncryptedEnabledKeyColumn.ColumnType = ColumnType.ColumnIsData
+        m_EncryptedEnabledKeyColumn.ColumnType = ColumnType.DBColumn
         m_EncryptedEnabledKeyColumn.DBIsRequired = False
         m_FeatureIDColumn = New FENSALIXDataColumn("FeatureID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("e7a31e9a-e5e8-4bbf-a983-a2f8a3302f40"))
         MyBase.Columns.Add(Me.m_FeatureIDColumn)
-        m_FeatureIDColumn.ColumnType = ColumnType.ColumnIsData
+        m_FeatureIDColumn.ColumnType = ColumnType.DBColumn
         m_FeatureIDColumn.DBIsRequired = True
         ' FeatureID may not hold DBNull in this table, matching its DBIsRequired setting.
         m_FeatureIDColumn.AllowDBNull = False
         m_LastModifiedDateColumn = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("6cf74fe9-c99c-4504-99d3-7e62fd4b4478"))
         MyBase.Columns.Add(Me.m_LastModifiedDateColumn)
-        m_LastModifiedDateColumn.ColumnType = ColumnType.ColumnIsData
+        m_LastModifiedDateColumn.ColumnType = ColumnType.DBColumn
         m_LastModifiedDateColumn.DBIsRequired = False
         ' This makes FeatureID the primary key. Duplicate IDs are rejected, and Rows.Find in
         ' FindByFeatureID depends on this key.

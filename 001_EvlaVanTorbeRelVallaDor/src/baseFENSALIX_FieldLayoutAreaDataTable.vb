@@ -117,55 +117,55 @@ Public Class baseFENSALIX_FieldLayoutAreaDataTable
       columnCreatedBy = CType(Me.Columns("CreatedBy"), FENSALIXDataColumn)
       If (columnCreatedBy IsNot Nothing) Then
         columnCreatedBy.DataSourceColumnID = New Guid("843f5923-0b59-4cee-be7d-04637434592d")
-        columnCreatedBy.ColumnType = ColumnType.Database
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
       End If
       columnCreatedDate = CType(Me.Columns("CreatedDate"), FENSALIXDataColumn)
       If (columnCreatedDate IsNot Nothing) Then
         columnCreatedDate.DataSourceColumnID = New Guid("74b4b9cd-9678-4686-b306-8911e23a4b6f")
-        columnCreatedDate.ColumnType = ColumnType.Database
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = False
       End If
       columnDataSources = CType(Me.Columns("DataSources"), FENSALIXDataColumn)
       If (columnDataSources IsNot Nothing) Then
         columnDataSources.DataSourceColumnID = New Guid("99a05935-16a3-47ac-9d8c-cc3134e08fff")
-        columnDataSources.ColumnType = ColumnType.Database
+        columnDataSources.ColumnType = ColumnType.DBColumn
         columnDataSources.DBIsRequired = False
       End If
       columnDescription = CType(Me.Columns("Description"), FENSALIXDataColumn)
       If (columnDescription IsNot Nothing) Then
         columnDescription.DataSourceColumnID = New Guid("de3c2203-d4e2-4081-b46d-8637cb6e515e")
-        columnDescription.ColumnType = ColumnType.Database
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = True
       End If
       columnDetailedDescription = CType(Me.Columns("DetailedDescription"), FENSALIXDataColumn)
       If (columnDetailedDescription IsNot Nothing) Then
         columnDetailedDescription.DataSourceColumnID = New Guid("5cee12af-ab2d-421c-829d-09c3f80ba76e")
-        columnDetailedDescription.ColumnType = ColumnType.Database
+        columnDetailedDescription.ColumnType = ColumnType.DBColumn
         columnDetailedDescription.DBIsRequired = False
       End If
       columnFieldLayoutAreaID = CType(Me.Columns("FieldLayoutAreaID"), FENSALIXDataColumn)
       If (columnFieldLayoutAreaID IsNot Nothing) Then
         columnFieldLayoutAreaID.DataSourceColumnID = New Guid("8e0918b8-b726-4d68-94f8-e200ee981d08")
-        columnFieldLayoutAreaID.ColumnType = ColumnType.Database
+        columnFieldLayoutAreaID.ColumnType = ColumnType.DBColumn
         columnFieldLayoutAreaID.DBIsRequired = True
       End If
       columnIsCAF = CType(Me.Columns("IsCAF"), FENSALIXDataColumn)
       If (columnIsCAF IsNot Nothing) Then
         columnIsCAF.DataSourceColumnID = New Guid("8a5f81fc-7168-42c5-b34d-b9d89da15480")
-        columnIsCAF.ColumnType = ColumnType.Database
+        columnIsCAF.ColumnType = ColumnType.DBColumn
         columnIsCAF.DBIsRequired = True
       End If
       columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"), FENSALIXDataColumn)
       If (columnLastModifiedBy IsNot Nothing) Then
         columnLastModifiedBy.DataSourceColumnID = New Guid("7d38acd6-6548-4fe1-a427-06ee42f38b57")
-        columnLastModifiedBy.ColumnType = ColumnType.Database
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = False
       End If
       columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If (columnLastModifiedDate IsNot Nothing) Then
         columnLastModifiedDate.DataSourceColumnID = New Guid("99c9bc4d-5e6a-4254-a19f-9d670626898c")
-        columnLastModifiedDate.ColumnType = ColumnType.Database
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
       End If
     End If
@@ -176,49 +176,49 @@ Public Class baseFENSALIX_FieldLayoutAreaDataTable
     ' column alike.
     columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("843f5923-0b59-4cee-be7d-04637434592d"))
     Me.Columns.Add(columnCreatedBy)
-    columnCreatedBy.ColumnType = ColumnType.Database
+    columnCreatedBy.ColumnType = ColumnType.DBColumn
     columnCreatedBy.DBIsRequired = False
     ' With MaxLength set, ADO.NET rejects a string longer than 50 characters with an
     ' ArgumentException when it is assigned.
     columnCreatedBy.MaxLength = 50
     columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("74b4b9cd-9678-4686-b306-8911e23a4b6f"))
     Me.Columns.Add(columnCreatedDate)
-    columnCreatedDate.ColumnType = ColumnType.Database
+    columnCreatedDate.ColumnType = ColumnType.DBColumn
     columnCreatedDate.DBIsRequired = False
     columnDataSources = New FENSALIXDataColumn("DataSources", GetType(System.String), Nothing, MappingType.Element, New Guid("99a05935-16a3-47ac-9d8c-cc3134e08fff"))
     Me.Columns.Add(columnDataSources)
-    columnDataSources.ColumnType = ColumnType.Database
+    columnDataSources.ColumnType = ColumnType.DBColumn
     columnDataSources.DBIsRequired = False
     ' DataSources is limited to 250 characters. A long list of names can exceed this.
     columnDataSources.MaxLength = 250
     columnDescription = New FENSALIXDataColumn("Description", GetType(System.String), Nothing, MappingType.Element, New Guid("de3c2203-d4e2-4081-b46d-8637cb6e515e"))
     Me.Columns.Add(columnDescription)
-    columnDescription.ColumnType = ColumnType.Database
+    columnDescription.ColumnType = ColumnType.DBColumn
     columnDescription.DBIsRequired = True
     columnDescription.MaxLength = 128
     columnDetailedDescription = New FENSALIXDataColumn("DetailedDescription", GetType(System.String), Nothing, MappingType.Element, New Guid("5cee12af-ab2d-421c-829d-09c3f80ba76e"))
     Me.Columns.Add(columnDetailedDescription)
-    columnDetailedDescription.ColumnType = ColumnType.Database
+    columnDetailedDescription.ColumnType = ColumnType.DBColumn
     columnDetailedDescription.DBIsRequired = False
     columnFieldLayoutAreaID = New FENSALIXDataColumn("FieldLayoutAreaID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("8e0918b8-b726-4d68-94f8-e200ee981d08"))
     Me.Columns.Add(columnFieldLayoutAreaID)
-    columnFieldLayoutAreaID.ColumnType = ColumnType.Database
+    columnFieldLayoutAreaID.ColumnType = ColumnType.DBColumn
     columnFieldLayoutAreaID.DBIsRequired = True
     ' The key may not be DBNull. Adding or keeping a row without an ID fails in ADO.NET,
     ' regardless of DBIsRequired.
     columnFieldLayoutAreaID.AllowDBNull = False
     columnIsCAF = New FENSALIXDataColumn("IsCAF", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("8a5f81fc-7168-42c5-b34d-b9d89da15480"))
     Me.Columns.Add(columnIsCAF)
-    columnIsCAF.ColumnType = ColumnType.Database
+    columnIsCAF.ColumnType = ColumnType.DBColumn
     columnIsCAF.DBIsRequired = True
     columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("7d38acd6-6548-4fe1-a427-06ee42f38b57"))
     Me.Columns.Add(columnLastModifiedBy)
-    columnLastModifiedBy.ColumnType = ColumnType.Database
+    columnLastModifiedBy.ColumnType = ColumnType.DBColumn
     columnLastModifiedBy.DBIsRequired = False
     columnLastModifiedBy.MaxLength = 50
     columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("99c9bc4d-5e6a-4254-a19f-9d670626898c"))
     Me.Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.Database
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
     ' isPrimaryKey = True makes this column the table's PrimaryKey. Rows.Find needs that, and a
     ' duplicate FieldLayoutAreaID raises a ConstraintException.

@@ -213,97 +213,97 @@ Public Class baseFENSALIX_FileImportDefinition_LineFormatDataTable
         ' The Guid and flags set here must stay equal to those given to the same column in
         ' InitClass. MaxLength and AllowDBNull are not reapplied here.
         columnCodeImportParserName.DataSourceColumnID = New System.Guid("cabdab5c-6cfa-4c6e-9347-7ca637cd7e62")
-        columnCodeImportParserName.ColumnType = ColumnType.TwoWay
+        columnCodeImportParserName.ColumnType = ColumnType.DBColumn
         columnCodeImportParserName.DBIsRequired = False
       End If
       columnDataSourceCaption = DirectCast(Columns("DataSourceCaption"), FENSALIXDataColumn)
       If columnDataSourceCaption IsNot Nothing Then
         columnDataSourceCaption.DataSourceColumnID = New System.Guid("f79a0527-017c-477b-8a85-95d22c7117a6")
-        columnDataSourceCaption.ColumnType = ColumnType.OneWay
+        columnDataSourceCaption.ColumnType = ColumnType.DBColumn
         columnDataSourceCaption.DBIsRequired = False
       End If
       columnDataSourceID = DirectCast(Columns("DataSourceID"), FENSALIXDataColumn)
       If columnDataSourceID IsNot Nothing Then
         columnDataSourceID.DataSourceColumnID = New System.Guid("73b9d3ae-8210-4e52-acf9-400fc9473ec5")
-        columnDataSourceID.ColumnType = ColumnType.TwoWay
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = False
       End If
       columnDataSourceName = DirectCast(Columns("DataSourceName"), FENSALIXDataColumn)
       If columnDataSourceName IsNot Nothing Then
         columnDataSourceName.DataSourceColumnID = New System.Guid("54c52fbf-36ae-40bb-980b-22a25e8ebc41")
-        columnDataSourceName.ColumnType = ColumnType.OneWay
+        columnDataSourceName.ColumnType = ColumnType.DBColumn
         columnDataSourceName.DBIsRequired = False
       End If
       columnDescription = DirectCast(Columns("Description"), FENSALIXDataColumn)
       If columnDescription IsNot Nothing Then
         columnDescription.DataSourceColumnID = New System.Guid("9a32b32b-98a6-46e3-9691-ebedcaaf661d")
-        columnDescription.ColumnType = ColumnType.TwoWay
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = False
       End If
       columnFileImportDefinitionID = DirectCast(Columns("FileImportDefinitionID"), FENSALIXDataColumn)
       If columnFileImportDefinitionID IsNot Nothing Then
         columnFileImportDefinitionID.DataSourceColumnID = New System.Guid("92bb4922-d22e-4283-a327-11023dabbf4f")
-        columnFileImportDefinitionID.ColumnType = ColumnType.TwoWay
+        columnFileImportDefinitionID.ColumnType = ColumnType.DBColumn
         columnFileImportDefinitionID.DBIsRequired = True
       End If
       columnFileImportDefinitionLineFormatID = DirectCast(Columns("FileImportDefinitionLineFormatID"), FENSALIXDataColumn)
       If columnFileImportDefinitionLineFormatID IsNot Nothing Then
         columnFileImportDefinitionLineFormatID.DataSourceColumnID = New System.Guid("c2120b73-5a85-465b-b057-647163592ca4")
-        columnFileImportDefinitionLineFormatID.ColumnType = ColumnType.TwoWay
+        columnFileImportDefinitionLineFormatID.ColumnType = ColumnType.DBColumn
         columnFileImportDefinitionLineFormatID.DBIsRequired = True
       End If
       columnFileImportDefinitionName = DirectCast(Columns("FileImportDefinitionName"), FENSALIXDataColumn)
       If columnFileImportDefinitionName IsNot Nothing Then
         columnFileImportDefinitionName.DataSourceColumnID = New System.Guid("12e246ec-c921-4b0b-9ab3-e3444b28c723")
-        columnFileImportDefinitionName.ColumnType = ColumnType.OneWay
+        columnFileImportDefinitionName.ColumnType = ColumnType.DBColumn
         columnFileImportDefinitionName.DBIsRequired = False
       End If
       columnIgnoreLine = DirectCast(Columns("IgnoreLine"), FENSALIXDataColumn)
       If columnIgnoreLine IsNot Nothing Then
         columnIgnoreLine.DataSourceColumnID = New System.Guid("77fd049a-2be0-440f-aab5-9c8972280850")
-        columnIgnoreLine.ColumnType = ColumnType.TwoWay
+        columnIgnoreLine.ColumnType = ColumnType.DBColumn
         columnIgnoreLine.DBIsRequired = True
       End If
       columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
       If columnLastModifiedDate IsNot Nothing Then
         columnLastModifiedDate.DataSourceColumnID = New System.Guid("cc34fb0e-211f-4e16-89c9-ee08d9015b41")
-        columnLastModifiedDate.ColumnType = ColumnType.TwoWay
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
       End If
       columnLineFormat = DirectCast(Columns("LineFormat"), FENSALIXDataColumn)
       If columnLineFormat IsNot Nothing Then
         columnLineFormat.DataSourceColumnID = New System.Guid("794175d1-451c-4e60-815b-05d59346c473")
-        columnLineFormat.ColumnType = ColumnType.TwoWay
+        columnLineFormat.ColumnType = ColumnType.DBColumn
         columnLineFormat.DBIsRequired = False
       End If
       columnLineFormatOrder = DirectCast(Columns("LineFormatOrder"), FENSALIXDataColumn)
       If columnLineFormatOrder IsNot Nothing Then
         columnLineFormatOrder.DataSourceColumnID = New System.Guid("b9328602-e8af-4cc7-8769-f8a77d99c4ce")
-        columnLineFormatOrder.ColumnType = ColumnType.TwoWay
+        columnLineFormatOrder.ColumnType = ColumnType.DBColumn
         columnLineFormatOrder.DBIsRequired = True
       End If
       columnOLEDBMethod = DirectCast(Columns("OLEDBMethod"), FENSALIXDataColumn)
       If columnOLEDBMethod IsNot Nothing Then
         columnOLEDBMethod.DataSourceColumnID = New System.Guid("fd862b24-4538-42c4-af84-cf844417c098")
-        columnOLEDBMethod.ColumnType = ColumnType.TwoWay
+        columnOLEDBMethod.ColumnType = ColumnType.DBColumn
         columnOLEDBMethod.DBIsRequired = False
       End If
       columnOLEDBSource = DirectCast(Columns("OLEDBSource"), FENSALIXDataColumn)
       If columnOLEDBSource IsNot Nothing Then
         columnOLEDBSource.DataSourceColumnID = New System.Guid("ebcbc542-8034-421e-aa5c-4dc504a86b96")
-        columnOLEDBSource.ColumnType = ColumnType.TwoWay
+        columnOLEDBSource.ColumnType = ColumnType.DBColumn
         columnOLEDBSource.DBIsRequired = False
       End If
       columnXmlTopParentElement = DirectCast(Columns("XmlTopParentElement"), FENSALIXDataColumn)
       If columnXmlTopParentElement IsNot Nothing Then
         columnXmlTopParentElement.DataSourceColumnID = New System.Guid("875d6f50-491c-4ee6-a218-f81b3ccbbeb6")
-        columnXmlTopParentElement.ColumnType = ColumnType.TwoWay
+        columnXmlTopParentElement.ColumnType = ColumnType.DBColumn
         columnXmlTopParentElement.DBIsRequired = False
       End If
       columnXmlXpathForRecord = DirectCast(Columns("XmlXpathForRecord"), FENSALIXDataColumn)
       If columnXmlXpathForRecord IsNot Nothing Then
         columnXmlXpathForRecord.DataSourceColumnID = New System.Guid("bba921c2-db39-414d-b2d2-74dc8ad614de")
-        columnXmlXpathForRecord.ColumnType = ColumnType.TwoWay
+        columnXmlXpathForRecord.ColumnType = ColumnType.DBColumn
         columnXmlXpathForRecord.DBIsRequired = False
       End If
 
@@ -320,7 +320,7 @@ Public Class baseFENSALIX_FileImportDefinition_LineFormatDataTable
 
 		columnCodeImportParserName = New FENSALIXDataColumn("CodeImportParserName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("cabdab5c-6cfa-4c6e-9347-7ca637cd7e62"))
 		Columns.Add(columnCodeImportParserName)
-		columnCodeImportParserName.ColumnType = ColumnType.TwoWay
+		columnCodeImportParserName.ColumnType = ColumnType.DBColumn
 		columnCodeImportParserName.DBIsRequired = False
 		' ADO.NET throws on assigning a string longer than MaxLength. The same holds for each
 		' MaxLength set below.
@@ -328,36 +328,36 @@ Public Class baseFENSALIX_FileImportDefinition_LineFormatDataTable
 
 		columnDataSourceCaption = New FENSALIXDataColumn("DataSourceCaption", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("f79a0527-017c-477b-8a85-95d22c7117a6"))
 		Columns.Add(columnDataSourceCaption)
-		columnDataSourceCaption.ColumnType = ColumnType.OneWay
+		columnDataSourceCaption.ColumnType = ColumnType.DBColumn
 		columnDataSourceCaption.DBIsRequired = False
 		columnDataSourceCaption.MaxLength = 128
 
 		columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("73b9d3ae-8210-4e52-acf9-400fc9473ec5"))
 		Columns.Add(columnDataSourceID)
-		columnDataSourceID.ColumnType = ColumnType.TwoWay
+		columnDataSourceID.ColumnType = ColumnType.DBColumn
 		columnDataSourceID.DBIsRequired = False
 
 		columnDataSourceName = New FENSALIXDataColumn("DataSourceName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("54c52fbf-36ae-40bb-980b-22a25e8ebc41"))
 		Columns.Add(columnDataSourceName)
-		columnDataSourceName.ColumnType = ColumnType.OneWay
+		columnDataSourceName.ColumnType = ColumnType.DBColumn
 		columnDataSourceName.DBIsRequired = False
 		columnDataSourceName.MaxLength = 128
 
 		columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("9a32b32b-98a6-46e3-9691-ebedcaaf661d"))
 		Columns.Add(columnDescription)
-		columnDescription.ColumnType = ColumnType.TwoWay
+		columnDescription.ColumnType = ColumnType.DBColumn
 		columnDescription.DBIsRequired = False
 		columnDescription.MaxLength = 100
 
 		columnFileImportDefinitionID = New FENSALIXDataColumn("FileImportDefinitionID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("92bb4922-d22e-4283-a327-11023dabbf4f"))
 		Columns.Add(columnFileImportDefinitionID)
-		columnFileImportDefinitionID.ColumnType = ColumnType.TwoWay
+		columnFileImportDefinitionID.ColumnType = ColumnType.DBColumn
 		columnFileImportDefinitionID.DBIsRequired = True
 
 
 		columnFileImportDefinitionLineFormatID = New FENSALIXDataColumn("FileImportDefinitionLineFormatID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("c2120b73-5a85-465b-b057-647163592ca4"))
 	 Columns.Add(columnFileImportDefinitionLineFormatID)
-		columnFileImportDefinitionLineFormatID.ColumnType = ColumnType.TwoWay
+		columnFileImportDefinitionLineFormatID.ColumnType = ColumnType.DBColumn
 		columnFileImportDefinitionLineFormatID.DBIsRequired = True
 		' Only this column sets AllowDBNull to False; the other DBIsRequired columns still accept
 		' DBNull in memory. A row must therefore get its ID before it is added to Rows.
@@ -365,54 +365,54 @@ Public Class baseFENSALIX_FileImportDefinition_LineFormatDataTable
 
 		columnFileImportDefinitionName = New FENSALIXDataColumn("FileImportDefinitionName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("12e246ec-c921-4b0b-9ab3-e3444b28c723"))
 		Columns.Add(columnFileImportDefinitionName)
-		columnFileImportDefinitionName.ColumnType = ColumnType.OneWay
+		columnFileImportDefinitionName.ColumnType = ColumnType.DBColumn
 		columnFileImportDefinitionName.DBIsRequired = False
 		columnFileImportDefinitionName.MaxLength = 50
 
 		' IgnoreLine lets a line pass validation without a destination data source.
 		columnIgnoreLine = New FENSALIXDataColumn("IgnoreLine", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("77fd049a-2be0-440f-aab5-9c8972280850"))
 		Columns.Add(columnIgnoreLine)
-		columnIgnoreLine.ColumnType = ColumnType.TwoWay
+		columnIgnoreLine.ColumnType = ColumnType.DBColumn
 		columnIgnoreLine.DBIsRequired = True
 
 		columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("cc34fb0e-211f-4e16-89c9-ee08d9015b41"))
 		Columns.Add(columnLastModifiedDate)
-		columnLastModifiedDate.ColumnType = ColumnType.TwoWay
+		columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		columnLastModifiedDate.DBIsRequired = False
 
 		columnLineFormat = New FENSALIXDataColumn("LineFormat", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("794175d1-451c-4e60-815b-05d59346c473"))
 		Columns.Add(columnLineFormat)
-		columnLineFormat.ColumnType = ColumnType.TwoWay
+		columnLineFormat.ColumnType = ColumnType.DBColumn
 		columnLineFormat.DBIsRequired = False
 		columnLineFormat.MaxLength = 500
 
 		' Short limits line orders to 32,767, which bounds both Sort and GetNextLineFormatOrder.
 		columnLineFormatOrder = New FENSALIXDataColumn("LineFormatOrder", GetType(Short), Nothing, System.Data.MappingType.Element, New System.Guid("b9328602-e8af-4cc7-8769-f8a77d99c4ce"))
 		Columns.Add(columnLineFormatOrder)
-		columnLineFormatOrder.ColumnType = ColumnType.TwoWay
+		columnLineFormatOrder.ColumnType = ColumnType.DBColumn
 		columnLineFormatOrder.DBIsRequired = True
 
 		columnOLEDBMethod = New FENSALIXDataColumn("OLEDBMethod", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("fd862b24-4538-42c4-af84-cf844417c098"))
 		Columns.Add(columnOLEDBMethod)
-		columnOLEDBMethod.ColumnType = ColumnType.TwoWay
+		columnOLEDBMethod.ColumnType = ColumnType.DBColumn
 		columnOLEDBMethod.DBIsRequired = False
 		columnOLEDBMethod.MaxLength = 5
 
 		columnOLEDBSource = New FENSALIXDataColumn("OLEDBSource", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("ebcbc542-8034-421e-aa5c-4dc504a86b96"))
 		Columns.Add(columnOLEDBSource)
-		columnOLEDBSource.ColumnType = ColumnType.TwoWay
+		columnOLEDBSource.ColumnType = ColumnType.DBColumn
 		columnOLEDBSource.DBIsRequired = False
 		columnOLEDBSource.MaxLength = 8000
 
 		columnXmlTopParentElement = New FENSALIXDataColumn("XmlTopParentElement", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("875d6f50-491c-4ee6-a218-f81b3ccbbeb6"))
 		Columns.Add(columnXmlTopParentElement)
-		columnXmlTopParentElement.ColumnType = ColumnType.TwoWay
+		columnXmlTopParentElement.ColumnType = ColumnType.DBColumn
 		columnXmlTopParentElement.DBIsRequired = False
 		columnXmlTopParentElement.MaxLength = 255
 
 		columnXmlXpathForRecord = New FENSALIXDataColumn("XmlXpathForRecord", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("bba921c2-db39-414d-b2d2-74dc8ad614de"))
 		Columns.Add(columnXmlXpathForRecord)
-		columnXmlXpathForRecord.ColumnType = ColumnType.TwoWay
+		columnXmlXpathForRecord.ColumnType = ColumnType.DBColumn
 		columnXmlXpathForRecord.DBIsRequired = False
 		columnXmlXpathForRecord.MaxLength = 255
 

@@ -268,19 +268,19 @@ Public Class baseFENSALIX_HelpTopicDataTable
         ' Each GUID here must match the one passed to the same column's constructor in
         ' InitClass. Otherwise the source column ID changes depending on which path set it.
         columnCodeCheckerIgnoreChildItems.DataSourceColumnID = New Guid("df54b635-e98a-4b5a-8b9e-56f65697ecec")
-        columnCodeCheckerIgnoreChildItems.ColumnType = ColumnType.Normal
+        columnCodeCheckerIgnoreChildItems.ColumnType = ColumnType.DBColumn
         columnCodeCheckerIgnoreChildItems.DBIsRequired = False
       End If
       columnCodeCheckerIgnoreThis = CType(MyBase.Columns("CodeCheckerIgnoreThis"), FENSALIXDataColumn)
       If columnCodeCheckerIgnoreThis IsNot Nothing Then
         columnCodeCheckerIgnoreThis.DataSourceColumnID = New Guid("c3a5e831-96bf-4186-88fa-d0915b3cd2dd")
-        columnCodeCheckerIgnoreThis.ColumnType = ColumnType.Normal
+        columnCodeCheckerIgnoreThis.ColumnType = ColumnType.DBColumn
         columnCodeCheckerIgnoreThis.DBIsRequired = False
       End If
       columnCompleteSortOrder = CType(MyBase.Columns("CompleteSortOrder"), FENSALIXDataColumn)
       If columnCompleteSortOrder IsNot Nothing Then
         columnCompleteSortOrder.DataSourceColumnID = New Guid("dcdec2e2-aa76-419d-bfca-b96749f1ebc5")
-        columnCompleteSortOrder.ColumnType = ColumnType.Calculated
+        columnCompleteSortOrder.ColumnType = ColumnType.DBColumn
         columnCompleteSortOrder.DBIsRequired = False
       End If
       columnContentText = CType(MyBase.Columns("ContentText"), FENSALIXDataColumn)
@@ -288,133 +288,133 @@ Public Class baseFENSALIX_HelpTopicDataTable
         ' MaxLength and AllowDBNull are not reapplied in this method. Only the ID, column type
         ' and DBIsRequired are set on the rebound columns.
         columnContentText.DataSourceColumnID = New Guid("98f38975-c3b4-401a-89ad-a58182f66164")
-        columnContentText.ColumnType = ColumnType.Normal
+        columnContentText.ColumnType = ColumnType.DBColumn
         columnContentText.DBIsRequired = False
       End If
       columnContext = CType(MyBase.Columns("Context"), FENSALIXDataColumn)
       If columnContext IsNot Nothing Then
         columnContext.DataSourceColumnID = New Guid("6f2fb64e-3369-4793-bb00-edec5419b46b")
-        columnContext.ColumnType = ColumnType.Normal
+        columnContext.ColumnType = ColumnType.DBColumn
         columnContext.DBIsRequired = False
       End If
       columnCreatedBy = CType(MyBase.Columns("CreatedBy"), FENSALIXDataColumn)
       If columnCreatedBy IsNot Nothing Then
         columnCreatedBy.DataSourceColumnID = New Guid("5fd35f65-817e-4b40-aa3a-7a9bd4125cab")
-        columnCreatedBy.ColumnType = ColumnType.Normal
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
       End If
       columnCreatedDate = CType(MyBase.Columns("CreatedDate"), FENSALIXDataColumn)
       If columnCreatedDate IsNot Nothing Then
         columnCreatedDate.DataSourceColumnID = New Guid("7d22a5f3-3e89-4b96-9c27-8866d7f971f5")
-        columnCreatedDate.ColumnType = ColumnType.Normal
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = False
       End If
       columnFolder = CType(MyBase.Columns("Folder"), FENSALIXDataColumn)
       If columnFolder IsNot Nothing Then
         columnFolder.DataSourceColumnID = New Guid("4458d88c-f4e3-4df6-a7fa-7cd47755fd87")
-        columnFolder.ColumnType = ColumnType.Normal
+        columnFolder.ColumnType = ColumnType.DBColumn
         columnFolder.DBIsRequired = False
       End If
       columnHasALinkToABadHelpTopicID = CType(MyBase.Columns("HasALinkToABadHelpTopicID"), FENSALIXDataColumn)
       If columnHasALinkToABadHelpTopicID IsNot Nothing Then
         columnHasALinkToABadHelpTopicID.DataSourceColumnID = New Guid("9d838ab0-ca0a-4609-bbf2-29900ea9bc11")
-        columnHasALinkToABadHelpTopicID.ColumnType = ColumnType.Virtual
+        columnHasALinkToABadHelpTopicID.ColumnType = ColumnType.DBColumn
         columnHasALinkToABadHelpTopicID.DBIsRequired = False
       End If
       columnHelpContextLevel = CType(MyBase.Columns("HelpContextLevel"), FENSALIXDataColumn)
       If columnHelpContextLevel IsNot Nothing Then
         columnHelpContextLevel.DataSourceColumnID = New Guid("89884f7d-1d4b-498a-899a-b0ebf8764ae1")
-        columnHelpContextLevel.ColumnType = ColumnType.Normal
+        columnHelpContextLevel.ColumnType = ColumnType.DBColumn
         columnHelpContextLevel.DBIsRequired = False
       End If
       columnHelpTopicID = CType(MyBase.Columns("HelpTopicID"), FENSALIXDataColumn)
       If columnHelpTopicID IsNot Nothing Then
         columnHelpTopicID.DataSourceColumnID = New Guid("4df06dd4-07b5-49c8-b103-41b1aef08650")
-        columnHelpTopicID.ColumnType = ColumnType.Normal
+        columnHelpTopicID.ColumnType = ColumnType.DBColumn
         columnHelpTopicID.DBIsRequired = True
       End If
       columnHelpTopicLevel = CType(MyBase.Columns("HelpTopicLevel"), FENSALIXDataColumn)
       If columnHelpTopicLevel IsNot Nothing Then
         columnHelpTopicLevel.DataSourceColumnID = New Guid("60337978-875c-4a2b-bc33-81814936ca10")
-        columnHelpTopicLevel.ColumnType = ColumnType.Calculated
+        columnHelpTopicLevel.ColumnType = ColumnType.DBColumn
         columnHelpTopicLevel.DBIsRequired = False
       End If
       columnIsCAF = CType(MyBase.Columns("IsCAF"), FENSALIXDataColumn)
       If columnIsCAF IsNot Nothing Then
         columnIsCAF.DataSourceColumnID = New Guid("cce86548-3dcf-4934-b496-bc1bb8b3dc88")
-        columnIsCAF.ColumnType = ColumnType.Normal
+        columnIsCAF.ColumnType = ColumnType.DBColumn
         columnIsCAF.DBIsRequired = True
       End If
       columnIsDeleted = CType(MyBase.Columns("IsDeleted"), FENSALIXDataColumn)
       If columnIsDeleted IsNot Nothing Then
         columnIsDeleted.DataSourceColumnID = New Guid("d8876e0f-da60-4410-9f3c-e2d5b4b45645")
-        columnIsDeleted.ColumnType = ColumnType.Normal
+        columnIsDeleted.ColumnType = ColumnType.DBColumn
         columnIsDeleted.DBIsRequired = True
       End If
       columnIsDevelOnly = CType(MyBase.Columns("IsDevelOnly"), FENSALIXDataColumn)
       If columnIsDevelOnly IsNot Nothing Then
         columnIsDevelOnly.DataSourceColumnID = New Guid("c98c3d4e-f26d-4647-baeb-4b12ad79a619")
-        columnIsDevelOnly.ColumnType = ColumnType.Normal
+        columnIsDevelOnly.ColumnType = ColumnType.DBColumn
         columnIsDevelOnly.DBIsRequired = True
       End If
       columnIsFixed = CType(MyBase.Columns("IsFixed"), FENSALIXDataColumn)
       If columnIsFixed IsNot Nothing Then
         columnIsFixed.DataSourceColumnID = New Guid("c4ec80f4-518f-4084-b255-8b2f8097fc42")
-        columnIsFixed.ColumnType = ColumnType.Normal
+        columnIsFixed.ColumnType = ColumnType.DBColumn
         columnIsFixed.DBIsRequired = True
       End If
       columnLastModifiedBy = CType(MyBase.Columns("LastModifiedBy"), FENSALIXDataColumn)
       If columnLastModifiedBy IsNot Nothing Then
         columnLastModifiedBy.DataSourceColumnID = New Guid("bb7b3959-12b4-45d4-9fe4-cebb9a1024e8")
-        columnLastModifiedBy.ColumnType = ColumnType.Normal
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = False
       End If
       columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If columnLastModifiedDate IsNot Nothing Then
         columnLastModifiedDate.DataSourceColumnID = New Guid("2eea5feb-2303-4d6e-bb44-d03d34091c47")
-        columnLastModifiedDate.ColumnType = ColumnType.Normal
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
       End If
       columnOriginalFileName = CType(MyBase.Columns("OriginalFileName"), FENSALIXDataColumn)
       If columnOriginalFileName IsNot Nothing Then
         columnOriginalFileName.DataSourceColumnID = New Guid("8d680ae8-5b54-40d7-b689-6f9fbd63c00e")
-        columnOriginalFileName.ColumnType = ColumnType.Normal
+        columnOriginalFileName.ColumnType = ColumnType.DBColumn
         columnOriginalFileName.DBIsRequired = False
       End If
       columnParentHelpTopicID = CType(MyBase.Columns("ParentHelpTopicID"), FENSALIXDataColumn)
       If columnParentHelpTopicID IsNot Nothing Then
         columnParentHelpTopicID.DataSourceColumnID = New Guid("a3e8f713-f831-4db8-9ed6-cbebd09f67e9")
-        columnParentHelpTopicID.ColumnType = ColumnType.Normal
+        columnParentHelpTopicID.ColumnType = ColumnType.DBColumn
         columnParentHelpTopicID.DBIsRequired = False
       End If
       columnParentHelpTopicIDs = CType(MyBase.Columns("ParentHelpTopicIDs"), FENSALIXDataColumn)
       If columnParentHelpTopicIDs IsNot Nothing Then
         columnParentHelpTopicIDs.DataSourceColumnID = New Guid("8b08c5f8-402d-4324-8c0e-db7ec423b01f")
-        columnParentHelpTopicIDs.ColumnType = ColumnType.Calculated
+        columnParentHelpTopicIDs.ColumnType = ColumnType.DBColumn
         columnParentHelpTopicIDs.DBIsRequired = False
       End If
       columnParentHelpTopicTitle = CType(MyBase.Columns("ParentHelpTopicTitle"), FENSALIXDataColumn)
       If columnParentHelpTopicTitle IsNot Nothing Then
         columnParentHelpTopicTitle.DataSourceColumnID = New Guid("88f64e8b-e82b-43e7-a46c-91a8e97125ca")
-        columnParentHelpTopicTitle.ColumnType = ColumnType.Calculated
+        columnParentHelpTopicTitle.ColumnType = ColumnType.DBColumn
         columnParentHelpTopicTitle.DBIsRequired = False
       End If
       columnPlainText = CType(MyBase.Columns("PlainText"), FENSALIXDataColumn)
       If columnPlainText IsNot Nothing Then
         columnPlainText.DataSourceColumnID = New Guid("f68755a2-54aa-4535-8ad7-ca6be456a501")
-        columnPlainText.ColumnType = ColumnType.Normal
+        columnPlainText.ColumnType = ColumnType.DBColumn
         columnPlainText.DBIsRequired = False
       End If
       columnSortOrder = CType(MyBase.Columns("SortOrder"), FENSALIXDataColumn)
       If columnSortOrder IsNot Nothing Then
         columnSortOrder.DataSourceColumnID = New Guid("15b316da-2f80-437c-9a6c-7ae459c1ff10")
-        columnSortOrder.ColumnType = ColumnType.Normal
+        columnSortOrder.ColumnType = ColumnType.DBColumn
         columnSortOrder.DBIsRequired = False
       End If
       columnTitle = CType(MyBase.Columns("Title"), FENSALIXDataColumn)
       If columnTitle IsNot Nothing Then
         columnTitle.DataSourceColumnID = New Guid("070de9d2-6aeb-4d72-b266-e92e7db94126")
-        columnTitle.ColumnType = ColumnType.Normal
+        columnTitle.ColumnType = ColumnType.DBColumn
         columnTitle.DBIsRequired = True
       End If
     End If
@@ -427,132 +427,132 @@ Public Class baseFENSALIX_HelpTopicDataTable
     ' from this sequence, so inserting a column here shifts the ordinals of all later ones.
     columnCodeCheckerIgnoreChildItems = New FENSALIXDataColumn("CodeCheckerIgnoreChildItems", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("df54b635-e98a-4b5a-8b9e-56f65697ecec"))
     MyBase.Columns.Add(columnCodeCheckerIgnoreChildItems)
-    columnCodeCheckerIgnoreChildItems.ColumnType = ColumnType.Normal
+    columnCodeCheckerIgnoreChildItems.ColumnType = ColumnType.DBColumn
     columnCodeCheckerIgnoreChildItems.DBIsRequired = False
     columnCodeCheckerIgnoreThis = New FENSALIXDataColumn("CodeCheckerIgnoreThis", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("c3a5e831-96bf-4186-88fa-d0915b3cd2dd"))
     MyBase.Columns.Add(columnCodeCheckerIgnoreThis)
-    columnCodeCheckerIgnoreThis.ColumnType = ColumnType.Normal
+    columnCodeCheckerIgnoreThis.ColumnType = ColumnType.DBColumn
     columnCodeCheckerIgnoreThis.DBIsRequired = False
     ' Calculated columns, like the other non-Normal ones, are never marked DBIsRequired, so a
     ' new row may leave them empty.
     columnCompleteSortOrder = New FENSALIXDataColumn("CompleteSortOrder", GetType(Decimal), Nothing, System.Data.MappingType.Element, New Guid("dcdec2e2-aa76-419d-bfca-b96749f1ebc5"))
     MyBase.Columns.Add(columnCompleteSortOrder)
-    columnCompleteSortOrder.ColumnType = ColumnType.Calculated
+    columnCompleteSortOrder.ColumnType = ColumnType.DBColumn
     columnCompleteSortOrder.DBIsRequired = False
     ' No MaxLength is set, so ContentText keeps the DataColumn default of -1, meaning no length
     ' check. The same applies to PlainText and both CodeChecker columns.
     columnContentText = New FENSALIXDataColumn("ContentText", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("98f38975-c3b4-401a-89ad-a58182f66164"))
     MyBase.Columns.Add(columnContentText)
-    columnContentText.ColumnType = ColumnType.Normal
+    columnContentText.ColumnType = ColumnType.DBColumn
     columnContentText.DBIsRequired = False
     columnContext = New FENSALIXDataColumn("Context", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("6f2fb64e-3369-4793-bb00-edec5419b46b"))
     MyBase.Columns.Add(columnContext)
-    columnContext.ColumnType = ColumnType.Normal
+    columnContext.ColumnType = ColumnType.DBColumn
     columnContext.DBIsRequired = False
     ' For a string column, DataColumn.MaxLength makes the table reject a longer value with an
     ' ArgumentException. For example, a 51-character Context fails.
     columnContext.MaxLength = 50
     columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("5fd35f65-817e-4b40-aa3a-7a9bd4125cab"))
     MyBase.Columns.Add(columnCreatedBy)
-    columnCreatedBy.ColumnType = ColumnType.Normal
+    columnCreatedBy.ColumnType = ColumnType.DBColumn
     columnCreatedBy.DBIsRequired = False
     columnCreatedBy.MaxLength = 50
     ' Created and modified dates are optional Date columns, so rows may hold DBNull until a
     ' value is assigned.
     columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("7d22a5f3-3e89-4b96-9c27-8866d7f971f5"))
     MyBase.Columns.Add(columnCreatedDate)
-    columnCreatedDate.ColumnType = ColumnType.Normal
+    columnCreatedDate.ColumnType = ColumnType.DBColumn
     columnCreatedDate.DBIsRequired = False
     columnFolder = New FENSALIXDataColumn("Folder", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("4458d88c-f4e3-4df6-a7fa-7cd47755fd87"))
     MyBase.Columns.Add(columnFolder)
-    columnFolder.ColumnType = ColumnType.Normal
+    columnFolder.ColumnType = ColumnType.DBColumn
     columnFolder.DBIsRequired = False
     columnFolder.MaxLength = 150
     ' This is the only column marked Virtual. Its Boolean value is not required and may stay
     ' DBNull.
     columnHasALinkToABadHelpTopicID = New FENSALIXDataColumn("HasALinkToABadHelpTopicID", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("9d838ab0-ca0a-4609-bbf2-29900ea9bc11"))
     MyBase.Columns.Add(columnHasALinkToABadHelpTopicID)
-    columnHasALinkToABadHelpTopicID.ColumnType = ColumnType.Virtual
+    columnHasALinkToABadHelpTopicID.ColumnType = ColumnType.DBColumn
     columnHasALinkToABadHelpTopicID.DBIsRequired = False
     columnHelpContextLevel = New FENSALIXDataColumn("HelpContextLevel", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("89884f7d-1d4b-498a-899a-b0ebf8764ae1"))
     MyBase.Columns.Add(columnHelpContextLevel)
-    columnHelpContextLevel.ColumnType = ColumnType.Normal
+    columnHelpContextLevel.ColumnType = ColumnType.DBColumn
     columnHelpContextLevel.DBIsRequired = False
     ' HelpTopicID is a Guid key. It is required both for the data source (DBIsRequired) and in
     ' memory (AllowDBNull below).
     columnHelpTopicID = New FENSALIXDataColumn("HelpTopicID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("4df06dd4-07b5-49c8-b103-41b1aef08650"))
     MyBase.Columns.Add(columnHelpTopicID)
-    columnHelpTopicID.ColumnType = ColumnType.Normal
+    columnHelpTopicID.ColumnType = ColumnType.DBColumn
     columnHelpTopicID.DBIsRequired = True
     ' HelpTopicID is the only column given AllowDBNull = False. DBIsRequired is a separate flag,
     ' so the other required columns still accept DBNull in memory.
     columnHelpTopicID.AllowDBNull = False
     columnHelpTopicLevel = New FENSALIXDataColumn("HelpTopicLevel", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("60337978-875c-4a2b-bc33-81814936ca10"))
     MyBase.Columns.Add(columnHelpTopicLevel)
-    columnHelpTopicLevel.ColumnType = ColumnType.Calculated
+    columnHelpTopicLevel.ColumnType = ColumnType.DBColumn
     columnHelpTopicLevel.DBIsRequired = False
     ' These four Boolean flags are marked DBIsRequired but not AllowDBNull = False, so a new row
     ' holds DBNull in them until it is set.
     columnIsCAF = New FENSALIXDataColumn("IsCAF", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("cce86548-3dcf-4934-b496-bc1bb8b3dc88"))
     MyBase.Columns.Add(columnIsCAF)
-    columnIsCAF.ColumnType = ColumnType.Normal
+    columnIsCAF.ColumnType = ColumnType.DBColumn
     columnIsCAF.DBIsRequired = True
     columnIsDeleted = New FENSALIXDataColumn("IsDeleted", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("d8876e0f-da60-4410-9f3c-e2d5b4b45645"))
     MyBase.Columns.Add(columnIsDeleted)
-    columnIsDeleted.ColumnType = ColumnType.Normal
+    columnIsDeleted.ColumnType = ColumnType.DBColumn
     columnIsDeleted.DBIsRequired = True
     columnIsDevelOnly = New FENSALIXDataColumn("IsDevelOnly", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("c98c3d4e-f26d-4647-baeb-4b12ad79a619"))
     MyBase.Columns.Add(columnIsDevelOnly)
-    columnIsDevelOnly.ColumnType = ColumnType.Normal
+    columnIsDevelOnly.ColumnType = ColumnType.DBColumn
     columnIsDevelOnly.DBIsRequired = True
     columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("c4ec80f4-518f-4084-b255-8b2f8097fc42"))
     MyBase.Columns.Add(columnIsFixed)
-    columnIsFixed.ColumnType = ColumnType.Normal
+    columnIsFixed.ColumnType = ColumnType.DBColumn
     columnIsFixed.DBIsRequired = True
     columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("bb7b3959-12b4-45d4-9fe4-cebb9a1024e8"))
     MyBase.Columns.Add(columnLastModifiedBy)
-    columnLastModifiedBy.ColumnType = ColumnType.Normal
+    columnLastModifiedBy.ColumnType = ColumnType.DBColumn
     columnLastModifiedBy.DBIsRequired = False
     columnLastModifiedBy.MaxLength = 50
     columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("2eea5feb-2303-4d6e-bb44-d03d34091c47"))
     MyBase.Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.Normal
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
     columnOriginalFileName = New FENSALIXDataColumn("OriginalFileName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("8d680ae8-5b54-40d7-b689-6f9fbd63c00e"))
     MyBase.Columns.Add(columnOriginalFileName)
-    columnOriginalFileName.ColumnType = ColumnType.Normal
+    columnOriginalFileName.ColumnType = ColumnType.DBColumn
     columnOriginalFileName.DBIsRequired = False
     columnOriginalFileName.MaxLength = 250
     ' ParentHelpTopicID is an optional Guid, so rows may carry DBNull here. Callers reading it
     ' as a Guid need to check for DBNull first.
     columnParentHelpTopicID = New FENSALIXDataColumn("ParentHelpTopicID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("a3e8f713-f831-4db8-9ed6-cbebd09f67e9"))
     MyBase.Columns.Add(columnParentHelpTopicID)
-    columnParentHelpTopicID.ColumnType = ColumnType.Normal
+    columnParentHelpTopicID.ColumnType = ColumnType.DBColumn
     columnParentHelpTopicID.DBIsRequired = False
     columnParentHelpTopicIDs = New FENSALIXDataColumn("ParentHelpTopicIDs", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("8b08c5f8-402d-4324-8c0e-db7ec423b01f"))
     MyBase.Columns.Add(columnParentHelpTopicIDs)
-    columnParentHelpTopicIDs.ColumnType = ColumnType.Calculated
+    columnParentHelpTopicIDs.ColumnType = ColumnType.DBColumn
     columnParentHelpTopicIDs.DBIsRequired = False
     ' Values longer than 184 characters are rejected when assigned to this column.
     columnParentHelpTopicIDs.MaxLength = 184
     columnParentHelpTopicTitle = New FENSALIXDataColumn("ParentHelpTopicTitle", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("88f64e8b-e82b-43e7-a46c-91a8e97125ca"))
     MyBase.Columns.Add(columnParentHelpTopicTitle)
-    columnParentHelpTopicTitle.ColumnType = ColumnType.Calculated
+    columnParentHelpTopicTitle.ColumnType = ColumnType.DBColumn
     columnParentHelpTopicTitle.DBIsRequired = False
     columnParentHelpTopicTitle.MaxLength = 150
     columnPlainText = New FENSALIXDataColumn("PlainText", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("f68755a2-54aa-4535-8ad7-ca6be456a501"))
     MyBase.Columns.Add(columnPlainText)
-    columnPlainText.ColumnType = ColumnType.Normal
+    columnPlainText.ColumnType = ColumnType.DBColumn
     columnPlainText.DBIsRequired = False
     columnSortOrder = New FENSALIXDataColumn("SortOrder", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("15b316da-2f80-437c-9a6c-7ae459c1ff10"))
     MyBase.Columns.Add(columnSortOrder)
-    columnSortOrder.ColumnType = ColumnType.Normal
+    columnSortOrder.ColumnType = ColumnType.DBColumn
     columnSortOrder.DBIsRequired = False
     ' Title is required for the data source and limited to 150 characters, the same limit as
     ' ParentHelpTopicTitle and Folder.
     columnTitle = New FENSALIXDataColumn("Title", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("070de9d2-6aeb-4d72-b266-e92e7db94126"))
     MyBase.Columns.Add(columnTitle)
-    columnTitle.ColumnType = ColumnType.Normal
+    columnTitle.ColumnType = ColumnType.DBColumn
     columnTitle.DBIsRequired = True
     columnTitle.MaxLength = 150
     ' The final True makes this the table's primary key. Rows.Find in FindByHelpTopicID depends

@@ -155,70 +155,70 @@ Public Class baseFENSALIX_HelpTopicFileDataTable
 				' These GUIDs, column types and required flags repeat the ones in InitClass. A
 				' change to one list needs the same change in the other.
 				Me.columnCreatedBy.DataSourceColumnID = New System.Guid("64ec2885-c429-429c-b686-c27f75c77f3d")
-				Me.columnCreatedBy.ColumnType = ColumnType.Database
+				Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
 				Me.columnCreatedBy.DBIsRequired = False
 			End If
 
 			Me.columnCreatedDate = CType(Me.Columns("CreatedDate"), FENSALIXDataColumn)
 			If (Not (Me.columnCreatedDate) Is Nothing) Then
 				Me.columnCreatedDate.DataSourceColumnID = New System.Guid("7fb4eab6-b198-4640-87c1-95461c54a054")
-				Me.columnCreatedDate.ColumnType = ColumnType.Database
+				Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
 				Me.columnCreatedDate.DBIsRequired = False
 			End If
 
 			Me.columnFile = CType(Me.Columns("File"), FENSALIXDataColumn)
 			If (Not (Me.columnFile) Is Nothing) Then
 				Me.columnFile.DataSourceColumnID = New System.Guid("4a3fff99-ac99-4a37-8227-66bee7fd90ce")
-				Me.columnFile.ColumnType = ColumnType.Database
+				Me.columnFile.ColumnType = ColumnType.DBColumn
 				Me.columnFile.DBIsRequired = True
 			End If
 
 			Me.columnFileCaption = CType(Me.Columns("FileCaption"), FENSALIXDataColumn)
 			If (Not (Me.columnFileCaption) Is Nothing) Then
 				Me.columnFileCaption.DataSourceColumnID = New System.Guid("0b1c7594-971d-4215-8281-8915f82379c5")
-				Me.columnFileCaption.ColumnType = ColumnType.Database
+				Me.columnFileCaption.ColumnType = ColumnType.DBColumn
 				Me.columnFileCaption.DBIsRequired = False
 			End If
 
 			Me.columnFolder = CType(Me.Columns("Folder"), FENSALIXDataColumn)
 			If (Not (Me.columnFolder) Is Nothing) Then
 				Me.columnFolder.DataSourceColumnID = New System.Guid("b9110088-57f4-4a3b-b630-6e4aeef5b675")
-				Me.columnFolder.ColumnType = ColumnType.Database
+				Me.columnFolder.ColumnType = ColumnType.DBColumn
 				Me.columnFolder.DBIsRequired = False
 			End If
 
 			Me.columnHelpTopicFileID = CType(Me.Columns("HelpTopicFileID"), FENSALIXDataColumn)
 			If (Not (Me.columnHelpTopicFileID) Is Nothing) Then
 				Me.columnHelpTopicFileID.DataSourceColumnID = New System.Guid("e1fff56e-715f-4ab6-9dc1-a6db649ac2ab")
-				Me.columnHelpTopicFileID.ColumnType = ColumnType.Database
+				Me.columnHelpTopicFileID.ColumnType = ColumnType.DBColumn
 				Me.columnHelpTopicFileID.DBIsRequired = True
 			End If
 
 			Me.columnIsCAF = CType(Me.Columns("IsCAF"), FENSALIXDataColumn)
 			If (Not (Me.columnIsCAF) Is Nothing) Then
 				Me.columnIsCAF.DataSourceColumnID = New System.Guid("bcedb94d-8602-4617-9171-90ca978ebad9")
-				Me.columnIsCAF.ColumnType = ColumnType.Database
+				Me.columnIsCAF.ColumnType = ColumnType.DBColumn
 				Me.columnIsCAF.DBIsRequired = True
 			End If
 
 			Me.columnIsCompressed = CType(Me.Columns("IsCompressed"), FENSALIXDataColumn)
 			If (Not (Me.columnIsCompressed) Is Nothing) Then
 				Me.columnIsCompressed.DataSourceColumnID = New System.Guid("89fecfe0-5076-4b4a-a154-e7b7aa6901ea")
-				Me.columnIsCompressed.ColumnType = ColumnType.Database
+				Me.columnIsCompressed.ColumnType = ColumnType.DBColumn
 				Me.columnIsCompressed.DBIsRequired = True
 			End If
 
 			Me.columnIsDeleted = CType(Me.Columns("IsDeleted"), FENSALIXDataColumn)
 			If (Not (Me.columnIsDeleted) Is Nothing) Then
 				Me.columnIsDeleted.DataSourceColumnID = New System.Guid("4a13646d-f203-47de-af3a-d4b419d3d0da")
-				Me.columnIsDeleted.ColumnType = ColumnType.Database
+				Me.columnIsDeleted.ColumnType = ColumnType.DBColumn
 				Me.columnIsDeleted.DBIsRequired = True
 			End If
 
 			Me.columnIsFixed = CType(Me.Columns("IsFixed"), FENSALIXDataColumn)
 			If (Not (Me.columnIsFixed) Is Nothing) Then
 				Me.columnIsFixed.DataSourceColumnID = New System.Guid("4f046633-99d5-4a13-82b4-13c35e3e4a58")
-				Me.columnIsFixed.ColumnType = ColumnType.Database
+				Me.columnIsFixed.ColumnType = ColumnType.DBColumn
 				Me.columnIsFixed.DBIsRequired = True
 			End If
 
@@ -226,28 +226,28 @@ Public Class baseFENSALIX_HelpTopicFileDataTable
 			If (Not (Me.columnIsImageBeingUsedInHelpTopics) Is Nothing) Then
 				Me.columnIsImageBeingUsedInHelpTopics.DataSourceColumnID = New System.Guid("653086c8-2265-440f-a140-817765e505e8")
 				' The only Calculated column. Every other column is a Database column.
-				Me.columnIsImageBeingUsedInHelpTopics.ColumnType = ColumnType.Calculated
+				Me.columnIsImageBeingUsedInHelpTopics.ColumnType = ColumnType.DBColumn
 				Me.columnIsImageBeingUsedInHelpTopics.DBIsRequired = False
 			End If
 
 			Me.columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"), FENSALIXDataColumn)
 			If (Not (Me.columnLastModifiedBy) Is Nothing) Then
 				Me.columnLastModifiedBy.DataSourceColumnID = New System.Guid("e1872202-d0b9-458a-b1cc-3ec662572e68")
-				Me.columnLastModifiedBy.ColumnType = ColumnType.Database
+				Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
 				Me.columnLastModifiedBy.DBIsRequired = False
 			End If
 
 			Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
 			If (Not (Me.columnLastModifiedDate) Is Nothing) Then
 				Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("194ec94f-e56e-4b91-bf67-2e2a0787b9d3")
-				Me.columnLastModifiedDate.ColumnType = ColumnType.Database
+				Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				Me.columnLastModifiedDate.DBIsRequired = False
 			End If
 
 			Me.columnOriginalFileName = CType(Me.Columns("OriginalFileName"), FENSALIXDataColumn)
 			If (Not (Me.columnOriginalFileName) Is Nothing) Then
 				Me.columnOriginalFileName.DataSourceColumnID = New System.Guid("6349ec1e-8126-42bd-b547-66c98c0c67c0")
-				Me.columnOriginalFileName.ColumnType = ColumnType.Database
+				Me.columnOriginalFileName.ColumnType = ColumnType.DBColumn
 				Me.columnOriginalFileName.DBIsRequired = False
 			End If
 
@@ -262,69 +262,69 @@ Public Class baseFENSALIX_HelpTopicFileDataTable
 		' ArgumentException.
 		Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("64ec2885-c429-429c-b686-c27f75c77f3d"))
 		Me.Columns.Add(Me.columnCreatedBy)
-		Me.columnCreatedBy.ColumnType = ColumnType.Database
+		Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
 		Me.columnCreatedBy.DBIsRequired = False
 		Me.columnCreatedBy.MaxLength = 50
 		Me.columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("7fb4eab6-b198-4640-87c1-95461c54a054"))
 		Me.Columns.Add(Me.columnCreatedDate)
-		Me.columnCreatedDate.ColumnType = ColumnType.Database
+		Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
 		Me.columnCreatedDate.DBIsRequired = False
 		' File content is kept as a byte array and is marked required.
 		Me.columnFile = New FENSALIXDataColumn("File", GetType(System.Byte()), Nothing, System.Data.MappingType.Element, New System.Guid("4a3fff99-ac99-4a37-8227-66bee7fd90ce"))
 		Me.Columns.Add(Me.columnFile)
-		Me.columnFile.ColumnType = ColumnType.Database
+		Me.columnFile.ColumnType = ColumnType.DBColumn
 		Me.columnFile.DBIsRequired = True
 		Me.columnFileCaption = New FENSALIXDataColumn("FileCaption", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("0b1c7594-971d-4215-8281-8915f82379c5"))
 		Me.Columns.Add(Me.columnFileCaption)
-		Me.columnFileCaption.ColumnType = ColumnType.Database
+		Me.columnFileCaption.ColumnType = ColumnType.DBColumn
 		Me.columnFileCaption.DBIsRequired = False
 		Me.columnFileCaption.MaxLength = 50
 		Me.columnFolder = New FENSALIXDataColumn("Folder", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("b9110088-57f4-4a3b-b630-6e4aeef5b675"))
 		Me.Columns.Add(Me.columnFolder)
-		Me.columnFolder.ColumnType = ColumnType.Database
+		Me.columnFolder.ColumnType = ColumnType.DBColumn
 		Me.columnFolder.DBIsRequired = False
 		' Folder allows 150 characters and OriginalFileName allows 255. The other string
 		' columns allow 50.
 		Me.columnFolder.MaxLength = 150
 		Me.columnHelpTopicFileID = New FENSALIXDataColumn("HelpTopicFileID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("e1fff56e-715f-4ab6-9dc1-a6db649ac2ab"))
 		Me.Columns.Add(Me.columnHelpTopicFileID)
-		Me.columnHelpTopicFileID.ColumnType = ColumnType.Database
+		Me.columnHelpTopicFileID.ColumnType = ColumnType.DBColumn
 		Me.columnHelpTopicFileID.DBIsRequired = True
 		' Only the key column refuses DBNull at the ADO.NET level. A row cannot be added
 		' without a HelpTopicFileID.
 		Me.columnHelpTopicFileID.AllowDBNull = False
 		Me.columnIsCAF = New FENSALIXDataColumn("IsCAF", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("bcedb94d-8602-4617-9171-90ca978ebad9"))
 		Me.Columns.Add(Me.columnIsCAF)
-		Me.columnIsCAF.ColumnType = ColumnType.Database
+		Me.columnIsCAF.ColumnType = ColumnType.DBColumn
 		Me.columnIsCAF.DBIsRequired = True
 		Me.columnIsCompressed = New FENSALIXDataColumn("IsCompressed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("89fecfe0-5076-4b4a-a154-e7b7aa6901ea"))
 		Me.Columns.Add(Me.columnIsCompressed)
-		Me.columnIsCompressed.ColumnType = ColumnType.Database
+		Me.columnIsCompressed.ColumnType = ColumnType.DBColumn
 		Me.columnIsCompressed.DBIsRequired = True
 		Me.columnIsDeleted = New FENSALIXDataColumn("IsDeleted", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("4a13646d-f203-47de-af3a-d4b419d3d0da"))
 		Me.Columns.Add(Me.columnIsDeleted)
-		Me.columnIsDeleted.ColumnType = ColumnType.Database
+		Me.columnIsDeleted.ColumnType = ColumnType.DBColumn
 		Me.columnIsDeleted.DBIsRequired = True
 		Me.columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("4f046633-99d5-4a13-82b4-13c35e3e4a58"))
 		Me.Columns.Add(Me.columnIsFixed)
-		Me.columnIsFixed.ColumnType = ColumnType.Database
+		Me.columnIsFixed.ColumnType = ColumnType.DBColumn
 		Me.columnIsFixed.DBIsRequired = True
 		Me.columnIsImageBeingUsedInHelpTopics = New FENSALIXDataColumn("IsImageBeingUsedInHelpTopics", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("653086c8-2265-440f-a140-817765e505e8"))
 		Me.Columns.Add(Me.columnIsImageBeingUsedInHelpTopics)
-		Me.columnIsImageBeingUsedInHelpTopics.ColumnType = ColumnType.Calculated
+		Me.columnIsImageBeingUsedInHelpTopics.ColumnType = ColumnType.DBColumn
 		Me.columnIsImageBeingUsedInHelpTopics.DBIsRequired = False
 		Me.columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("e1872202-d0b9-458a-b1cc-3ec662572e68"))
 		Me.Columns.Add(Me.columnLastModifiedBy)
-		Me.columnLastModifiedBy.ColumnType = ColumnType.Database
+		Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
 		Me.columnLastModifiedBy.DBIsRequired = False
 		Me.columnLastModifiedBy.MaxLength = 50
 		Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("194ec94f-e56e-4b91-bf67-2e2a0787b9d3"))
 		Me.Columns.Add(Me.columnLastModifiedDate)
-		Me.columnLastModifiedDate.ColumnType = ColumnType.Database
+		Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		Me.columnLastModifiedDate.DBIsRequired = False
 		Me.columnOriginalFileName = New FENSALIXDataColumn("OriginalFileName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("6349ec1e-8126-42bd-b547-66c98c0c67c0"))
 		Me.Columns.Add(Me.columnOriginalFileName)
-		Me.columnOriginalFileName.ColumnType = ColumnType.Database
+		Me.columnOriginalFileName.ColumnType = ColumnType.DBColumn
 		Me.columnOriginalFileName.DBIsRequired = False
 		Me.columnOriginalFileName.MaxLength = 255
 

@@ -59,21 +59,21 @@ Public Class baseFENSALIX_LicenceModuleDataTable
                 ' Each DataSourceColumnID here must equal the Guid that InitClass gives the same
                 ' column.
                 columnLastModifiedDate.DataSourceColumnID = New Guid("9fcef8df-d3fa-4fd5-aec8-b69fd949a7ca")
-                columnLastModifiedDate.ColumnType = ColumnType.String
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
 
             columnModuleCode = CType(Columns("ModuleCode"), FENSALIXDataColumn)
             If Not columnModuleCode Is Nothing Then
                 columnModuleCode.DataSourceColumnID = New Guid("10b417fd-61f2-4d21-b4ed-03010677bbe6")
-                columnModuleCode.ColumnType = ColumnType.String
+                columnModuleCode.ColumnType = ColumnType.DBColumn
                 columnModuleCode.DBIsRequired = True
             End If
 
             columnModuleDescription = CType(Columns("ModuleDescription"), FENSALIXDataColumn)
             If Not columnModuleDescription Is Nothing Then
                 columnModuleDescription.DataSourceColumnID = New Guid("612ac58b-ab80-4066-bcd7-0e9e1fbde1b0")
-                columnModuleDescription.ColumnType = ColumnType.String
+                columnModuleDescription.ColumnType = ColumnType.DBColumn
                 columnModuleDescription.DBIsRequired = True
             End If
 
@@ -85,12 +85,12 @@ Public Class baseFENSALIX_LicenceModuleDataTable
 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("9fcef8df-d3fa-4fd5-aec8-b69fd949a7ca"))
         Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.String
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         columnModuleCode = New FENSALIXDataColumn("ModuleCode", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("10b417fd-61f2-4d21-b4ed-03010677bbe6"))
         Columns.Add(columnModuleCode)
-        columnModuleCode.ColumnType = ColumnType.String
+        columnModuleCode.ColumnType = ColumnType.DBColumn
         columnModuleCode.DBIsRequired = True
         ' ModuleCode is the key, so it is capped at 50 characters and may never be DBNull.
         columnModuleCode.MaxLength = 50
@@ -98,7 +98,7 @@ Public Class baseFENSALIX_LicenceModuleDataTable
 
         columnModuleDescription = New FENSALIXDataColumn("ModuleDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("612ac58b-ab80-4066-bcd7-0e9e1fbde1b0"))
         Columns.Add(columnModuleDescription)
-        columnModuleDescription.ColumnType = ColumnType.String
+        columnModuleDescription.ColumnType = ColumnType.DBColumn
         columnModuleDescription.DBIsRequired = True
         columnModuleDescription.MaxLength = 50
 

@@ -319,98 +319,98 @@ Public Class baseFENSALIX_ListItemDataTable
                 ' Otherwise a rebound column would carry a different id from a freshly built
                 ' one.
                 columnCreatedBy.DataSourceColumnID = New Guid("f5f70e79-39dd-4e31-9588-4a20af1b6d92")
-                columnCreatedBy.ColumnType = ColumnType.ColumnValue
+                columnCreatedBy.ColumnType = ColumnType.DBColumn
                 columnCreatedBy.DBIsRequired = False
             End If
 
             columnCreatedDate = CType(Me.Columns("CreatedDate"), FENSALIXDataColumn)
             If columnCreatedDate IsNot Nothing Then
                 columnCreatedDate.DataSourceColumnID = New Guid("852ab436-ba22-4c07-9cd7-0a42038ddfd4")
-                columnCreatedDate.ColumnType = ColumnType.ColumnValue
+                columnCreatedDate.ColumnType = ColumnType.DBColumn
                 columnCreatedDate.DBIsRequired = False
             End If
 
             columnKeyColumn10Value = CType(Me.Columns("KeyColumn10Value"), FENSALIXDataColumn)
             If columnKeyColumn10Value IsNot Nothing Then
                 columnKeyColumn10Value.DataSourceColumnID = New Guid("7f96d895-adfe-4117-ae79-d9ad7f0c8890")
-                columnKeyColumn10Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn10Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn10Value.DBIsRequired = False
             End If
 
             columnKeyColumn1Value = CType(Me.Columns("KeyColumn1Value"), FENSALIXDataColumn)
             If columnKeyColumn1Value IsNot Nothing Then
                 columnKeyColumn1Value.DataSourceColumnID = New Guid("6630fbad-2f10-4f01-814f-8f19a2eefbd1")
-                columnKeyColumn1Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn1Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn1Value.DBIsRequired = False
             End If
 
             columnKeyColumn2Value = CType(Me.Columns("KeyColumn2Value"), FENSALIXDataColumn)
             If columnKeyColumn2Value IsNot Nothing Then
                 columnKeyColumn2Value.DataSourceColumnID = New Guid("6c27c298-b77b-413a-a1df-c698b2063901")
-                columnKeyColumn2Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn2Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn2Value.DBIsRequired = False
             End If
 
             columnKeyColumn3Value = CType(Me.Columns("KeyColumn3Value"), FENSALIXDataColumn)
             If columnKeyColumn3Value IsNot Nothing Then
                 columnKeyColumn3Value.DataSourceColumnID = New Guid("0fa46c07-eb02-4844-9a26-5dfdd48711a9")
-                columnKeyColumn3Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn3Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn3Value.DBIsRequired = False
             End If
 
             columnKeyColumn4Value = CType(Me.Columns("KeyColumn4Value"), FENSALIXDataColumn)
             If columnKeyColumn4Value IsNot Nothing Then
                 columnKeyColumn4Value.DataSourceColumnID = New Guid("05a279f1-2135-4916-bdf5-7b5bd27ee5cb")
-                columnKeyColumn4Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn4Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn4Value.DBIsRequired = False
             End If
 
             columnKeyColumn5Value = CType(Me.Columns("KeyColumn5Value"), FENSALIXDataColumn)
             If columnKeyColumn5Value IsNot Nothing Then
                 columnKeyColumn5Value.DataSourceColumnID = New Guid("3ac3fdd7-43a9-4fa5-9ccf-bae715536d07")
-                columnKeyColumn5Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn5Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn5Value.DBIsRequired = False
             End If
 
             columnKeyColumn6Value = CType(Me.Columns("KeyColumn6Value"), FENSALIXDataColumn)
             If columnKeyColumn6Value IsNot Nothing Then
                 columnKeyColumn6Value.DataSourceColumnID = New Guid("89c67b48-8993-4c8c-b695-f76509616a72")
-                columnKeyColumn6Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn6Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn6Value.DBIsRequired = False
             End If
 
             columnKeyColumn7Value = CType(Me.Columns("KeyColumn7Value"), FENSALIXDataColumn)
             If columnKeyColumn7Value IsNot Nothing Then
                 columnKeyColumn7Value.DataSourceColumnID = New Guid("27d69708-31d8-4ddd-99f1-4dbe6c93c9aa")
-                columnKeyColumn7Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn7Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn7Value.DBIsRequired = False
             End If
 
             columnKeyColumn8Value = CType(Me.Columns("KeyColumn8Value"), FENSALIXDataColumn)
             If columnKeyColumn8Value IsNot Nothing Then
                 columnKeyColumn8Value.DataSourceColumnID = New Guid("469e2b37-faf1-4ea7-af8a-94a87847765c")
-                columnKeyColumn8Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn8Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn8Value.DBIsRequired = False
             End If
 
             columnKeyColumn9Value = CType(Me.Columns("KeyColumn9Value"), FENSALIXDataColumn)
             If columnKeyColumn9Value IsNot Nothing Then
                 columnKeyColumn9Value.DataSourceColumnID = New Guid("b914eb25-1556-42a1-b7c6-fd0196fe2184")
-                columnKeyColumn9Value.ColumnType = ColumnType.ColumnValue
+                columnKeyColumn9Value.ColumnType = ColumnType.DBColumn
                 columnKeyColumn9Value.DBIsRequired = False
             End If
 
             columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"), FENSALIXDataColumn)
             If columnLastModifiedBy IsNot Nothing Then
                 columnLastModifiedBy.DataSourceColumnID = New Guid("e383ff7b-bd24-43bd-b10a-bacd185f430b")
-                columnLastModifiedBy.ColumnType = ColumnType.ColumnValue
+                columnLastModifiedBy.ColumnType = ColumnType.DBColumn
                 columnLastModifiedBy.DBIsRequired = False
             End If
 
             columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If columnLastModifiedDate IsNot Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New Guid("04b75d6c-1220-491b-b9d5-f8edaadc2a58")
-                columnLastModifiedDate.ColumnType = ColumnType.ColumnValue
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
 
@@ -420,28 +420,28 @@ Public Class baseFENSALIX_ListItemDataTable
                 ' The three ListDataSource columns and ListName are the only LookupValue
                 ' columns, and none of them is required. Keep these settings the same as in
                 ' InitClass.
-                columnListDataSourceCaption.ColumnType = ColumnType.LookupValue
+                columnListDataSourceCaption.ColumnType = ColumnType.DBColumn
                 columnListDataSourceCaption.DBIsRequired = False
             End If
 
             columnListDataSourceID = CType(Me.Columns("ListDataSourceID"), FENSALIXDataColumn)
             If columnListDataSourceID IsNot Nothing Then
                 columnListDataSourceID.DataSourceColumnID = New Guid("d0908416-6170-42e6-8ac3-15955024efe8")
-                columnListDataSourceID.ColumnType = ColumnType.LookupValue
+                columnListDataSourceID.ColumnType = ColumnType.DBColumn
                 columnListDataSourceID.DBIsRequired = False
             End If
 
             columnListDataSourceName = CType(Me.Columns("ListDataSourceName"), FENSALIXDataColumn)
             If columnListDataSourceName IsNot Nothing Then
                 columnListDataSourceName.DataSourceColumnID = New Guid("a9ce8250-215e-46cf-ac92-19d8d0ea5ba7")
-                columnListDataSourceName.ColumnType = ColumnType.LookupValue
+                columnListDataSourceName.ColumnType = ColumnType.DBColumn
                 columnListDataSourceName.DBIsRequired = False
             End If
 
             columnListID = CType(Me.Columns("ListID"), FENSALIXDataColumn)
             If columnListID IsNot Nothing Then
                 columnListID.DataSourceColumnID = New Guid("338cc4a2-8586-4f5c-bdf8-cfd7aa64af12")
-                columnListID.ColumnType = ColumnType.ColumnValue
+                columnListID.ColumnType = ColumnType.DBColumn
                 ' ListID, ListItemID and RowDescription are the only columns flagged
                 ' DBIsRequired True, matching InitClass.
                 columnListID.DBIsRequired = True
@@ -450,21 +450,21 @@ Public Class baseFENSALIX_ListItemDataTable
             columnListItemID = CType(Me.Columns("ListItemID"), FENSALIXDataColumn)
             If columnListItemID IsNot Nothing Then
                 columnListItemID.DataSourceColumnID = New Guid("b396bd9b-d186-44b2-b3c6-e7455a01a265")
-                columnListItemID.ColumnType = ColumnType.ColumnValue
+                columnListItemID.ColumnType = ColumnType.DBColumn
                 columnListItemID.DBIsRequired = True
             End If
 
             columnListName = CType(Me.Columns("ListName"), FENSALIXDataColumn)
             If columnListName IsNot Nothing Then
                 columnListName.DataSourceColumnID = New Guid("9fa74abf-e00f-40f1-97c5-1651ddc3a451")
-                columnListName.ColumnType = ColumnType.LookupValue
+                columnListName.ColumnType = ColumnType.DBColumn
                 columnListName.DBIsRequired = False
             End If
 
             columnRowDescription = CType(Me.Columns("RowDescription"), FENSALIXDataColumn)
             If columnRowDescription IsNot Nothing Then
                 columnRowDescription.DataSourceColumnID = New Guid("e129f4d1-5626-419b-a300-09eed312e7fd")
-                columnRowDescription.ColumnType = ColumnType.ColumnValue
+                columnRowDescription.ColumnType = ColumnType.DBColumn
                 columnRowDescription.DBIsRequired = True
             End If
         End If
@@ -484,7 +484,7 @@ Public Class baseFENSALIX_ListItemDataTable
         ' ordinal depends on this order.
         columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("f5f70e79-39dd-4e31-9588-4a20af1b6d92"))
         Me.Columns.Add(columnCreatedBy)
-        columnCreatedBy.ColumnType = ColumnType.ColumnValue
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
         ' DataColumn enforces MaxLength on string values. Assigning a 51-character CreatedBy
         ' value throws an ArgumentException, while 50 characters are accepted.
@@ -494,14 +494,14 @@ Public Class baseFENSALIX_ListItemDataTable
         ' governs string columns.
         columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("852ab436-ba22-4c07-9cd7-0a42038ddfd4"))
         Me.Columns.Add(columnCreatedDate)
-        columnCreatedDate.ColumnType = ColumnType.ColumnValue
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = False
 
         ' Added before KeyColumn1Value because the names sort as text, so KeyColumn10Value
         ' takes ordinal 2 and KeyColumn1Value takes 3.
         columnKeyColumn10Value = New FENSALIXDataColumn("KeyColumn10Value", GetType(System.String), Nothing, MappingType.Element, New Guid("7f96d895-adfe-4117-ae79-d9ad7f0c8890"))
         Me.Columns.Add(columnKeyColumn10Value)
-        columnKeyColumn10Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn10Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn10Value.DBIsRequired = False
         ' All ten KeyColumnNValue columns are strings capped at 255 characters and are not
         ' required.
@@ -509,85 +509,85 @@ Public Class baseFENSALIX_ListItemDataTable
 
         columnKeyColumn1Value = New FENSALIXDataColumn("KeyColumn1Value", GetType(System.String), Nothing, MappingType.Element, New Guid("6630fbad-2f10-4f01-814f-8f19a2eefbd1"))
         Me.Columns.Add(columnKeyColumn1Value)
-        columnKeyColumn1Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn1Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn1Value.DBIsRequired = False
         columnKeyColumn1Value.MaxLength = 255
 
         columnKeyColumn2Value = New FENSALIXDataColumn("KeyColumn2Value", GetType(System.String), Nothing, MappingType.Element, New Guid("6c27c298-b77b-413a-a1df-c698b2063901"))
         Me.Columns.Add(columnKeyColumn2Value)
-        columnKeyColumn2Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn2Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn2Value.DBIsRequired = False
         columnKeyColumn2Value.MaxLength = 255
 
         columnKeyColumn3Value = New FENSALIXDataColumn("KeyColumn3Value", GetType(System.String), Nothing, MappingType.Element, New Guid("0fa46c07-eb02-4844-9a26-5dfdd48711a9"))
         Me.Columns.Add(columnKeyColumn3Value)
-        columnKeyColumn3Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn3Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn3Value.DBIsRequired = False
         columnKeyColumn3Value.MaxLength = 255
 
         columnKeyColumn4Value = New FENSALIXDataColumn("KeyColumn4Value", GetType(System.String), Nothing, MappingType.Element, New Guid("05a279f1-2135-4916-bdf5-7b5bd27ee5cb"))
         Me.Columns.Add(columnKeyColumn4Value)
-        columnKeyColumn4Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn4Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn4Value.DBIsRequired = False
         columnKeyColumn4Value.MaxLength = 255
 
         columnKeyColumn5Value = New FENSALIXDataColumn("KeyColumn5Value", GetType(System.String), Nothing, MappingType.Element, New Guid("3ac3fdd7-43a9-4fa5-9ccf-bae715536d07"))
         Me.Columns.Add(columnKeyColumn5Value)
-        columnKeyColumn5Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn5Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn5Value.DBIsRequired = False
         columnKeyColumn5Value.MaxLength = 255
 
         columnKeyColumn6Value = New FENSALIXDataColumn("KeyColumn6Value", GetType(System.String), Nothing, MappingType.Element, New Guid("89c67b48-8993-4c8c-b695-f76509616a72"))
         Me.Columns.Add(columnKeyColumn6Value)
-        columnKeyColumn6Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn6Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn6Value.DBIsRequired = False
         columnKeyColumn6Value.MaxLength = 255
 
         columnKeyColumn7Value = New FENSALIXDataColumn("KeyColumn7Value", GetType(System.String), Nothing, MappingType.Element, New Guid("27d69708-31d8-4ddd-99f1-4dbe6c93c9aa"))
         Me.Columns.Add(columnKeyColumn7Value)
-        columnKeyColumn7Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn7Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn7Value.DBIsRequired = False
         columnKeyColumn7Value.MaxLength = 255
 
         columnKeyColumn8Value = New FENSALIXDataColumn("KeyColumn8Value", GetType(System.String), Nothing, MappingType.Element, New Guid("469e2b37-faf1-4ea7-af8a-94a87847765c"))
         Me.Columns.Add(columnKeyColumn8Value)
-        columnKeyColumn8Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn8Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn8Value.DBIsRequired = False
         columnKeyColumn8Value.MaxLength = 255
 
         columnKeyColumn9Value = New FENSALIXDataColumn("KeyColumn9Value", GetType(System.String), Nothing, MappingType.Element, New Guid("b914eb25-1556-42a1-b7c6-fd0196fe2184"))
         Me.Columns.Add(columnKeyColumn9Value)
-        columnKeyColumn9Value.ColumnType = ColumnType.ColumnValue
+        columnKeyColumn9Value.ColumnType = ColumnType.DBColumn
         columnKeyColumn9Value.DBIsRequired = False
         columnKeyColumn9Value.MaxLength = 255
 
         columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, MappingType.Element, New Guid("e383ff7b-bd24-43bd-b10a-bacd185f430b"))
         Me.Columns.Add(columnLastModifiedBy)
-        columnLastModifiedBy.ColumnType = ColumnType.ColumnValue
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = False
         columnLastModifiedBy.MaxLength = 50
 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, MappingType.Element, New Guid("04b75d6c-1220-491b-b9d5-f8edaadc2a58"))
         Me.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.ColumnValue
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         ' The two ListDataSource text columns are capped at 128 characters, which is shorter
         ' than ListName's 255.
         columnListDataSourceCaption = New FENSALIXDataColumn("ListDataSourceCaption", GetType(System.String), Nothing, MappingType.Element, New Guid("a4e77005-d9de-40e9-a155-29baae6cf47d"))
         Me.Columns.Add(columnListDataSourceCaption)
-        columnListDataSourceCaption.ColumnType = ColumnType.LookupValue
+        columnListDataSourceCaption.ColumnType = ColumnType.DBColumn
         columnListDataSourceCaption.DBIsRequired = False
         columnListDataSourceCaption.MaxLength = 128
 
         columnListDataSourceID = New FENSALIXDataColumn("ListDataSourceID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("d0908416-6170-42e6-8ac3-15955024efe8"))
         Me.Columns.Add(columnListDataSourceID)
-        columnListDataSourceID.ColumnType = ColumnType.LookupValue
+        columnListDataSourceID.ColumnType = ColumnType.DBColumn
         columnListDataSourceID.DBIsRequired = False
 
         columnListDataSourceName = New FENSALIXDataColumn("ListDataSourceName", GetType(System.String), Nothing, MappingType.Element, New Guid("a9ce8250-215e-46cf-ac92-19d8d0ea5ba7"))
         Me.Columns.Add(columnListDataSourceName)
-        columnListDataSourceName.ColumnType = ColumnType.LookupValue
+        columnListDataSourceName.ColumnType = ColumnType.DBColumn
         columnListDataSourceName.DBIsRequired = False
         columnListDataSourceName.MaxLength = 128
 
@@ -595,12 +595,12 @@ Public Class baseFENSALIX_ListItemDataTable
         ' itself accepts DBNull here. The same holds for RowDescription.
         columnListID = New FENSALIXDataColumn("ListID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("338cc4a2-8586-4f5c-bdf8-cfd7aa64af12"))
         Me.Columns.Add(columnListID)
-        columnListID.ColumnType = ColumnType.ColumnValue
+        columnListID.ColumnType = ColumnType.DBColumn
         columnListID.DBIsRequired = True
 
         columnListItemID = New FENSALIXDataColumn("ListItemID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("b396bd9b-d186-44b2-b3c6-e7455a01a265"))
         Me.Columns.Add(columnListItemID)
-        columnListItemID.ColumnType = ColumnType.ColumnValue
+        columnListItemID.ColumnType = ColumnType.DBColumn
         columnListItemID.DBIsRequired = True
         ' ListItemID is the only column with AllowDBNull False, so a row without an id cannot
         ' be added. The constraint below also makes it the primary key.
@@ -608,13 +608,13 @@ Public Class baseFENSALIX_ListItemDataTable
 
         columnListName = New FENSALIXDataColumn("ListName", GetType(System.String), Nothing, MappingType.Element, New Guid("9fa74abf-e00f-40f1-97c5-1651ddc3a451"))
         Me.Columns.Add(columnListName)
-        columnListName.ColumnType = ColumnType.LookupValue
+        columnListName.ColumnType = ColumnType.DBColumn
         columnListName.DBIsRequired = False
         columnListName.MaxLength = 255
 
         columnRowDescription = New FENSALIXDataColumn("RowDescription", GetType(System.String), Nothing, MappingType.Element, New Guid("e129f4d1-5626-419b-a300-09eed312e7fd"))
         Me.Columns.Add(columnRowDescription)
-        columnRowDescription.ColumnType = ColumnType.ColumnValue
+        columnRowDescription.ColumnType = ColumnType.DBColumn
         columnRowDescription.DBIsRequired = True
         columnRowDescription.MaxLength = 255
 

@@ -163,98 +163,98 @@ Public Class baseFENSALIX_LoginAuditDataTable
                 ' Every DataSourceColumnID below must equal the Guid that InitClass passes for the
                 ' same column, or the two paths disagree on the column's id.
                 columnDateTime.DataSourceColumnID = New Guid("ced85ef4-9d4e-4161-8b8c-54a849f95575")
-                columnDateTime.ColumnType = ColumnType.String
+                columnDateTime.ColumnType = ColumnType.DBColumn
                 columnDateTime.DBIsRequired = True
             End If
 
             columnEmailAddress = CType(Columns("EmailAddress"), FENSALIXDataColumn)
             If Not columnEmailAddress Is Nothing Then
                 columnEmailAddress.DataSourceColumnID = New Guid("817ee328-5f2d-4e9d-9cdd-b7a3067660ce")
-                columnEmailAddress.ColumnType = ColumnType.Email
+                columnEmailAddress.ColumnType = ColumnType.DBColumn
                 columnEmailAddress.DBIsRequired = False
             End If
 
             columnErrorMessage = CType(Columns("ErrorMessage"), FENSALIXDataColumn)
             If Not columnErrorMessage Is Nothing Then
                 columnErrorMessage.DataSourceColumnID = New Guid("bcd14248-5be1-400f-b8e6-0dcf929e28c4")
-                columnErrorMessage.ColumnType = ColumnType.String
+                columnErrorMessage.ColumnType = ColumnType.DBColumn
                 columnErrorMessage.DBIsRequired = False
             End If
 
             columnFirstNames = CType(Columns("FirstNames"), FENSALIXDataColumn)
             If Not columnFirstNames Is Nothing Then
                 columnFirstNames.DataSourceColumnID = New Guid("361c1e50-b267-4f81-b694-81b70af7c8e7")
-                columnFirstNames.ColumnType = ColumnType.Email
+                columnFirstNames.ColumnType = ColumnType.DBColumn
                 columnFirstNames.DBIsRequired = False
             End If
 
             columnIsLogin = CType(Columns("IsLogin"), FENSALIXDataColumn)
             If Not columnIsLogin Is Nothing Then
                 columnIsLogin.DataSourceColumnID = New Guid("7726beac-d230-4dc9-86d7-1d8c2a0e6f40")
-                columnIsLogin.ColumnType = ColumnType.String
+                columnIsLogin.ColumnType = ColumnType.DBColumn
                 columnIsLogin.DBIsRequired = True
             End If
 
             columnIsSuccess = CType(Columns("IsSuccess"), FENSALIXDataColumn)
             If Not columnIsSuccess Is Nothing Then
                 columnIsSuccess.DataSourceColumnID = New Guid("84edb0d3-b644-4a48-9a9c-a507cf73fbdd")
-                columnIsSuccess.ColumnType = ColumnType.String
+                columnIsSuccess.ColumnType = ColumnType.DBColumn
                 columnIsSuccess.DBIsRequired = True
             End If
 
             columnIsWeb = CType(Columns("IsWeb"), FENSALIXDataColumn)
             If Not columnIsWeb Is Nothing Then
                 columnIsWeb.DataSourceColumnID = New Guid("376c6189-4684-439b-b7fb-a66d533062ff")
-                columnIsWeb.ColumnType = ColumnType.String
+                columnIsWeb.ColumnType = ColumnType.DBColumn
                 columnIsWeb.DBIsRequired = False
             End If
 
             columnLoginAuditID = CType(Columns("LoginAuditID"), FENSALIXDataColumn)
             If Not columnLoginAuditID Is Nothing Then
                 columnLoginAuditID.DataSourceColumnID = New Guid("4c294e3a-dbc3-48a0-a69f-8573c055dd7f")
-                columnLoginAuditID.ColumnType = ColumnType.String
+                columnLoginAuditID.ColumnType = ColumnType.DBColumn
                 columnLoginAuditID.DBIsRequired = True
             End If
 
             columnName = CType(Columns("Name"), FENSALIXDataColumn)
             If Not columnName Is Nothing Then
                 columnName.DataSourceColumnID = New Guid("fe9a1812-7032-4700-a685-018c80c27a19")
-                columnName.ColumnType = ColumnType.Full_Name
+                columnName.ColumnType = ColumnType.DBColumn
                 columnName.DBIsRequired = False
             End If
 
             columnSource = CType(Columns("Source"), FENSALIXDataColumn)
             If Not columnSource Is Nothing Then
                 columnSource.DataSourceColumnID = New Guid("15ff13e6-8a7f-406c-a515-ba74a0a96767")
-                columnSource.ColumnType = ColumnType.String
+                columnSource.ColumnType = ColumnType.DBColumn
                 columnSource.DBIsRequired = False
             End If
 
             columnSurname = CType(Columns("Surname"), FENSALIXDataColumn)
             If Not columnSurname Is Nothing Then
                 columnSurname.DataSourceColumnID = New Guid("74a153ed-8d45-4d01-ac2f-418f8440f055")
-                columnSurname.ColumnType = ColumnType.Email
+                columnSurname.ColumnType = ColumnType.DBColumn
                 columnSurname.DBIsRequired = False
             End If
 
             columnSystemType = CType(Columns("SystemType"), FENSALIXDataColumn)
             If Not columnSystemType Is Nothing Then
                 columnSystemType.DataSourceColumnID = New Guid("aa4e90bd-d431-4925-9377-6eb791d00a51")
-                columnSystemType.ColumnType = ColumnType.Full_Name
+                columnSystemType.ColumnType = ColumnType.DBColumn
                 columnSystemType.DBIsRequired = False
             End If
 
             columnTypeField = CType(Columns("Type"), FENSALIXDataColumn)
             If Not columnTypeField Is Nothing Then
                 columnTypeField.DataSourceColumnID = New Guid("d8c8f0e0-03ee-4bac-a431-d9cab3fe1752")
-                columnTypeField.ColumnType = ColumnType.Full_Name
+                columnTypeField.ColumnType = ColumnType.DBColumn
                 columnTypeField.DBIsRequired = False
             End If
 
             columnUserName = CType(Columns("UserName"), FENSALIXDataColumn)
             If Not columnUserName Is Nothing Then
                 columnUserName.DataSourceColumnID = New Guid("7ffa34ed-6727-46ec-93c2-e2e71d5c1e9a")
-                columnUserName.ColumnType = ColumnType.String
+                columnUserName.ColumnType = ColumnType.DBColumn
                 columnUserName.DBIsRequired = False
             End If
 
@@ -269,52 +269,52 @@ Public Class baseFENSALIX_LoginAuditDataTable
         ' DateTime holds the event time and is the column DeleteOlderData filters on for deletion.
         columnDateTime = New FENSALIXDataColumn("DateTime", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("ced85ef4-9d4e-4161-8b8c-54a849f95575"))
         Columns.Add(columnDateTime)
-        columnDateTime.ColumnType = ColumnType.String
+        columnDateTime.ColumnType = ColumnType.DBColumn
         columnDateTime.DBIsRequired = True
 
         columnEmailAddress = New FENSALIXDataColumn("EmailAddress", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("817ee328-5f2d-4e9d-9cdd-b7a3067660ce"))
         Columns.Add(columnEmailAddress)
-        columnEmailAddress.ColumnType = ColumnType.Email
+        columnEmailAddress.ColumnType = ColumnType.DBColumn
         columnEmailAddress.DBIsRequired = False
         columnEmailAddress.MaxLength = 100
 
         columnErrorMessage = New FENSALIXDataColumn("ErrorMessage", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("bcd14248-5be1-400f-b8e6-0dcf929e28c4"))
         Columns.Add(columnErrorMessage)
-        columnErrorMessage.ColumnType = ColumnType.String
+        columnErrorMessage.ColumnType = ColumnType.DBColumn
         columnErrorMessage.DBIsRequired = False
 
         columnFirstNames = New FENSALIXDataColumn("FirstNames", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("361c1e50-b267-4f81-b694-81b70af7c8e7"))
         Columns.Add(columnFirstNames)
-        columnFirstNames.ColumnType = ColumnType.Email
+        columnFirstNames.ColumnType = ColumnType.DBColumn
         columnFirstNames.DBIsRequired = False
         columnFirstNames.MaxLength = 50
 
         columnIsLogin = New FENSALIXDataColumn("IsLogin", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("7726beac-d230-4dc9-86d7-1d8c2a0e6f40"))
         Columns.Add(columnIsLogin)
-        columnIsLogin.ColumnType = ColumnType.String
+        columnIsLogin.ColumnType = ColumnType.DBColumn
         columnIsLogin.DBIsRequired = True
 
         columnIsSuccess = New FENSALIXDataColumn("IsSuccess", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("84edb0d3-b644-4a48-9a9c-a507cf73fbdd"))
         Columns.Add(columnIsSuccess)
-        columnIsSuccess.ColumnType = ColumnType.String
+        columnIsSuccess.ColumnType = ColumnType.DBColumn
         columnIsSuccess.DBIsRequired = True
 
         columnIsWeb = New FENSALIXDataColumn("IsWeb", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("376c6189-4684-439b-b7fb-a66d533062ff"))
         Columns.Add(columnIsWeb)
-        columnIsWeb.ColumnType = ColumnType.String
+        columnIsWeb.ColumnType = ColumnType.DBColumn
         columnIsWeb.DBIsRequired = False
 
         ' LoginAuditID is the only column that forbids DBNull. CustomDefaultValues fills it with a
         ' new Guid on each row.
         columnLoginAuditID = New FENSALIXDataColumn("LoginAuditID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("4c294e3a-dbc3-48a0-a69f-8573c055dd7f"))
         Columns.Add(columnLoginAuditID)
-        columnLoginAuditID.ColumnType = ColumnType.String
+        columnLoginAuditID.ColumnType = ColumnType.DBColumn
         columnLoginAuditID.DBIsRequired = True
         columnLoginAuditID.AllowDBNull = False
 
         columnName = New FENSALIXDataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("fe9a1812-7032-4700-a685-018c80c27a19"))
         Columns.Add(columnName)
-        columnName.ColumnType = ColumnType.Full_Name
+        columnName.ColumnType = ColumnType.DBColumn
         columnName.DBIsRequired = False
         ' Name, SystemType and Type allow up to 4000 characters, while EmailAddress takes 100 and
         ' the other string columns 50.
@@ -322,25 +322,25 @@ Public Class baseFENSALIX_LoginAuditDataTable
 
         columnSource = New FENSALIXDataColumn("Source", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("15ff13e6-8a7f-406c-a515-ba74a0a96767"))
         Columns.Add(columnSource)
-        columnSource.ColumnType = ColumnType.String
+        columnSource.ColumnType = ColumnType.DBColumn
         columnSource.DBIsRequired = False
         columnSource.MaxLength = 50
 
         columnSurname = New FENSALIXDataColumn("Surname", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("74a153ed-8d45-4d01-ac2f-418f8440f055"))
         Columns.Add(columnSurname)
-        columnSurname.ColumnType = ColumnType.Email
+        columnSurname.ColumnType = ColumnType.DBColumn
         columnSurname.DBIsRequired = False
         columnSurname.MaxLength = 50
 
         columnSystemType = New FENSALIXDataColumn("SystemType", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("aa4e90bd-d431-4925-9377-6eb791d00a51"))
         Columns.Add(columnSystemType)
-        columnSystemType.ColumnType = ColumnType.Full_Name
+        columnSystemType.ColumnType = ColumnType.DBColumn
         columnSystemType.DBIsRequired = False
         columnSystemType.MaxLength = 4000
 
         columnTypeField = New FENSALIXDataColumn("Type", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("d8c8f0e0-03ee-4bac-a431-d9cab3fe1752"))
         Columns.Add(columnTypeField)
-        columnTypeField.ColumnType = ColumnType.Full_Name
+        columnTypeField.ColumnType = ColumnType.DBColumn
         columnTypeField.DBIsRequired = False
         columnTypeField.MaxLength = 4000
 
@@ -348,7 +348,7 @@ Public Class baseFENSALIX_LoginAuditDataTable
         ' given unchanged.
         columnUserName = New FENSALIXDataColumn("UserName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("7ffa34ed-6727-46ec-93c2-e2e71d5c1e9a"))
         Columns.Add(columnUserName)
-        columnUserName.ColumnType = ColumnType.String
+        columnUserName.ColumnType = ColumnType.DBColumn
         columnUserName.DBIsRequired = False
         columnUserName.MaxLength = 50
 

@@ -234,7 +234,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
                 ' These GUIDs must match the ones passed to the constructors in InitClass. The
                 ' same applies to each column below.
                 columnCode.DataSourceColumnID = New System.Guid("ad2bae17-cead-49c0-8220-e109041314e6")
-                columnCode.ColumnType = ColumnType.Standard
+                columnCode.ColumnType = ColumnType.DBColumn
                 columnCode.DBIsRequired = True
             End If
 
@@ -242,7 +242,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnContentType IsNot Nothing Then
                 columnContentType.DataSourceColumnID = New System.Guid("cc9cfcd1-4fd4-4636-91a1-aee8e3fb3c5f")
-                columnContentType.ColumnType = ColumnType.Standard
+                columnContentType.ColumnType = ColumnType.DBColumn
                 columnContentType.DBIsRequired = False
             End If
 
@@ -250,7 +250,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnDescription IsNot Nothing Then
                 columnDescription.DataSourceColumnID = New System.Guid("d6c492bd-1608-4cd8-abb5-b57315cb22f0")
-                columnDescription.ColumnType = ColumnType.Standard
+                columnDescription.ColumnType = ColumnType.DBColumn
                 columnDescription.DBIsRequired = False
             End If
 
@@ -258,7 +258,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnHeaders IsNot Nothing Then
                 columnHeaders.DataSourceColumnID = New System.Guid("112774f2-ae9e-4d3b-b2dc-da740bdfd532")
-                columnHeaders.ColumnType = ColumnType.Standard
+                columnHeaders.ColumnType = ColumnType.DBColumn
                 columnHeaders.DBIsRequired = False
             End If
 
@@ -266,7 +266,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnIsFixed IsNot Nothing Then
                 columnIsFixed.DataSourceColumnID = New System.Guid("41faba89-3015-40b1-bbe5-b1cb515ee6cb")
-                columnIsFixed.ColumnType = ColumnType.Standard
+                columnIsFixed.ColumnType = ColumnType.DBColumn
                 columnIsFixed.DBIsRequired = True
             End If
 
@@ -274,7 +274,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnLastModifiedDate IsNot Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New System.Guid("46ab7c06-34f0-4748-88a9-db439da8f674")
-                columnLastModifiedDate.ColumnType = ColumnType.Standard
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
 
@@ -282,7 +282,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnMessageSMSTypeID IsNot Nothing Then
                 columnMessageSMSTypeID.DataSourceColumnID = New System.Guid("3a7ec503-4664-4aa5-8b9c-26de748b5381")
-                columnMessageSMSTypeID.ColumnType = ColumnType.Standard
+                columnMessageSMSTypeID.ColumnType = ColumnType.DBColumn
                 columnMessageSMSTypeID.DBIsRequired = True
             End If
 
@@ -290,7 +290,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnReceivedContentType IsNot Nothing Then
                 columnReceivedContentType.DataSourceColumnID = New System.Guid("828f511b-adac-4cb4-8b43-262b77d40ac1")
-                columnReceivedContentType.ColumnType = ColumnType.Standard
+                columnReceivedContentType.ColumnType = ColumnType.DBColumn
                 columnReceivedContentType.DBIsRequired = False
             End If
 
@@ -298,7 +298,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnReceivedMessageMessageElementName IsNot Nothing Then
                 columnReceivedMessageMessageElementName.DataSourceColumnID = New System.Guid("30a720c2-1e9e-45db-b78c-de352831ca5f")
-                columnReceivedMessageMessageElementName.ColumnType = ColumnType.Standard
+                columnReceivedMessageMessageElementName.ColumnType = ColumnType.DBColumn
                 columnReceivedMessageMessageElementName.DBIsRequired = False
             End If
 
@@ -306,7 +306,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnReceivedMessagePhoneElementName IsNot Nothing Then
                 columnReceivedMessagePhoneElementName.DataSourceColumnID = New System.Guid("5723733c-dd42-4dff-81b0-6e4351d4a91f")
-                columnReceivedMessagePhoneElementName.ColumnType = ColumnType.Standard
+                columnReceivedMessagePhoneElementName.ColumnType = ColumnType.DBColumn
                 columnReceivedMessagePhoneElementName.DBIsRequired = False
             End If
 
@@ -314,7 +314,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnReceivedMessageTimestampElementName IsNot Nothing Then
                 columnReceivedMessageTimestampElementName.DataSourceColumnID = New System.Guid("3637aaab-0954-42d7-ad3e-e9afd166e2b3")
-                columnReceivedMessageTimestampElementName.ColumnType = ColumnType.Standard
+                columnReceivedMessageTimestampElementName.ColumnType = ColumnType.DBColumn
                 columnReceivedMessageTimestampElementName.DBIsRequired = False
             End If
 
@@ -322,7 +322,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnReceiveMessageURL IsNot Nothing Then
                 columnReceiveMessageURL.DataSourceColumnID = New System.Guid("ce59dc64-c56c-4c74-9b23-35518c860024")
-                columnReceiveMessageURL.ColumnType = ColumnType.Standard
+                columnReceiveMessageURL.ColumnType = ColumnType.DBColumn
                 columnReceiveMessageURL.DBIsRequired = False
             End If
 
@@ -330,7 +330,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnRequestString IsNot Nothing Then
                 columnRequestString.DataSourceColumnID = New System.Guid("08d4274e-a15f-473e-9151-95ae4ebc77b1")
-                columnRequestString.ColumnType = ColumnType.Standard
+                columnRequestString.ColumnType = ColumnType.DBColumn
                 columnRequestString.DBIsRequired = False
             End If
 
@@ -338,7 +338,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnResponsesForMessageWarning IsNot Nothing Then
                 columnResponsesForMessageWarning.DataSourceColumnID = New System.Guid("d064c56a-410d-4191-84c5-c7339d146d1c")
-                columnResponsesForMessageWarning.ColumnType = ColumnType.Standard
+                columnResponsesForMessageWarning.ColumnType = ColumnType.DBColumn
                 columnResponsesForMessageWarning.DBIsRequired = False
             End If
 
@@ -346,7 +346,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnResponsesForServerError IsNot Nothing Then
                 columnResponsesForServerError.DataSourceColumnID = New System.Guid("d74667a0-1aef-432e-88d6-2fc1aef1c5b8")
-                columnResponsesForServerError.ColumnType = ColumnType.Standard
+                columnResponsesForServerError.ColumnType = ColumnType.DBColumn
                 columnResponsesForServerError.DBIsRequired = False
             End If
 
@@ -354,7 +354,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnSystemSettingsNeeded IsNot Nothing Then
                 columnSystemSettingsNeeded.DataSourceColumnID = New System.Guid("cb6200c5-b988-449e-b389-0b1a78488fcc")
-                columnSystemSettingsNeeded.ColumnType = ColumnType.Standard
+                columnSystemSettingsNeeded.ColumnType = ColumnType.DBColumn
                 columnSystemSettingsNeeded.DBIsRequired = False
             End If
 
@@ -362,7 +362,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnURL IsNot Nothing Then
                 columnURL.DataSourceColumnID = New System.Guid("a0109d90-6337-4020-b092-871e4423ec65")
-                columnURL.ColumnType = ColumnType.Standard
+                columnURL.ColumnType = ColumnType.DBColumn
                 columnURL.DBIsRequired = False
             End If
 
@@ -370,7 +370,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
             If columnUsesMSISDN IsNot Nothing Then
                 columnUsesMSISDN.DataSourceColumnID = New System.Guid("9b0c58b2-9ac2-465c-aac2-94076d5cfedb")
-                columnUsesMSISDN.ColumnType = ColumnType.Standard
+                columnUsesMSISDN.ColumnType = ColumnType.DBColumn
                 columnUsesMSISDN.DBIsRequired = True
             End If
 
@@ -391,7 +391,7 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
         columnCode = New FENSALIXDataColumn("Code", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("ad2bae17-cead-49c0-8220-e109041314e6"))
         Columns.Add(columnCode)
-        columnCode.ColumnType = ColumnType.Standard
+        columnCode.ColumnType = ColumnType.DBColumn
         columnCode.DBIsRequired = True
         ' Setting a value longer than 50 characters makes ADO.NET throw rather than truncate.
         ' The same applies to ContentType, and to the Received* columns with a limit of 100.
@@ -399,13 +399,13 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
         columnContentType = New FENSALIXDataColumn("ContentType", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("cc9cfcd1-4fd4-4636-91a1-aee8e3fb3c5f"))
         Columns.Add(columnContentType)
-        columnContentType.ColumnType = ColumnType.Standard
+        columnContentType.ColumnType = ColumnType.DBColumn
         columnContentType.DBIsRequired = False
         columnContentType.MaxLength = 50
 
         columnDescription = New FENSALIXDataColumn("Description", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d6c492bd-1608-4cd8-abb5-b57315cb22f0"))
         Columns.Add(columnDescription)
-        columnDescription.ColumnType = ColumnType.Standard
+        columnDescription.ColumnType = ColumnType.DBColumn
         ' No MaxLength is set here, so Description has no length limit at the table level. The
         ' same holds for Headers, RequestString, the Responses columns, SystemSettingsNeeded
         ' and both URLs.
@@ -413,24 +413,24 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
         columnHeaders = New FENSALIXDataColumn("Headers", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("112774f2-ae9e-4d3b-b2dc-da740bdfd532"))
         Columns.Add(columnHeaders)
-        columnHeaders.ColumnType = ColumnType.Standard
+        columnHeaders.ColumnType = ColumnType.DBColumn
         columnHeaders.DBIsRequired = False
 
         columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("41faba89-3015-40b1-bbe5-b1cb515ee6cb"))
         Columns.Add(columnIsFixed)
-        columnIsFixed.ColumnType = ColumnType.Standard
+        columnIsFixed.ColumnType = ColumnType.DBColumn
         ' DBIsRequired is set here without AllowDBNull = False, so the DataTable itself still
         ' accepts DBNull in IsFixed. The same holds for Code and UsesMSISDN.
         columnIsFixed.DBIsRequired = True
 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("46ab7c06-34f0-4748-88a9-db439da8f674"))
         Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.Standard
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         columnMessageSMSTypeID = New FENSALIXDataColumn("MessageSMSTypeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("3a7ec503-4664-4aa5-8b9c-26de748b5381"))
         Columns.Add(columnMessageSMSTypeID)
-        columnMessageSMSTypeID.ColumnType = ColumnType.Standard
+        columnMessageSMSTypeID.ColumnType = ColumnType.DBColumn
         columnMessageSMSTypeID.DBIsRequired = True
         ' This is the only column whose AllowDBNull is set here. It also serves as the key
         ' that Find uses.
@@ -438,61 +438,61 @@ Public Class baseFENSALIX_MessageSMSTypeDataTable
 
         columnReceivedContentType = New FENSALIXDataColumn("ReceivedContentType", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("828f511b-adac-4cb4-8b43-262b77d40ac1"))
         Columns.Add(columnReceivedContentType)
-        columnReceivedContentType.ColumnType = ColumnType.Standard
+        columnReceivedContentType.ColumnType = ColumnType.DBColumn
         columnReceivedContentType.DBIsRequired = False
         columnReceivedContentType.MaxLength = 100
 
         columnReceivedMessageMessageElementName = New FENSALIXDataColumn("ReceivedMessageMessageElementName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("30a720c2-1e9e-45db-b78c-de352831ca5f"))
         Columns.Add(columnReceivedMessageMessageElementName)
-        columnReceivedMessageMessageElementName.ColumnType = ColumnType.Standard
+        columnReceivedMessageMessageElementName.ColumnType = ColumnType.DBColumn
         columnReceivedMessageMessageElementName.DBIsRequired = False
         columnReceivedMessageMessageElementName.MaxLength = 100
 
         columnReceivedMessagePhoneElementName = New FENSALIXDataColumn("ReceivedMessagePhoneElementName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("5723733c-dd42-4dff-81b0-6e4351d4a91f"))
         Columns.Add(columnReceivedMessagePhoneElementName)
-        columnReceivedMessagePhoneElementName.ColumnType = ColumnType.Standard
+        columnReceivedMessagePhoneElementName.ColumnType = ColumnType.DBColumn
         columnReceivedMessagePhoneElementName.DBIsRequired = False
         columnReceivedMessagePhoneElementName.MaxLength = 100
 
         columnReceivedMessageTimestampElementName = New FENSALIXDataColumn("ReceivedMessageTimestampElementName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("3637aaab-0954-42d7-ad3e-e9afd166e2b3"))
         Columns.Add(columnReceivedMessageTimestampElementName)
-        columnReceivedMessageTimestampElementName.ColumnType = ColumnType.Standard
+        columnReceivedMessageTimestampElementName.ColumnType = ColumnType.DBColumn
         columnReceivedMessageTimestampElementName.DBIsRequired = False
         columnReceivedMessageTimestampElementName.MaxLength = 100
 
         columnReceiveMessageURL = New FENSALIXDataColumn("ReceiveMessageURL", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("ce59dc64-c56c-4c74-9b23-35518c860024"))
         Columns.Add(columnReceiveMessageURL)
-        columnReceiveMessageURL.ColumnType = ColumnType.Standard
+        columnReceiveMessageURL.ColumnType = ColumnType.DBColumn
         columnReceiveMessageURL.DBIsRequired = False
 
         columnRequestString = New FENSALIXDataColumn("RequestString", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("08d4274e-a15f-473e-9151-95ae4ebc77b1"))
         Columns.Add(columnRequestString)
-        columnRequestString.ColumnType = ColumnType.Standard
+        columnRequestString.ColumnType = ColumnType.DBColumn
         columnRequestString.DBIsRequired = False
 
         columnResponsesForMessageWarning = New FENSALIXDataColumn("ResponsesForMessageWarning", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d064c56a-410d-4191-84c5-c7339d146d1c"))
         Columns.Add(columnResponsesForMessageWarning)
-        columnResponsesForMessageWarning.ColumnType = ColumnType.Standard
+        columnResponsesForMessageWarning.ColumnType = ColumnType.DBColumn
         columnResponsesForMessageWarning.DBIsRequired = False
 
         columnResponsesForServerError = New FENSALIXDataColumn("ResponsesForServerError", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("d74667a0-1aef-432e-88d6-2fc1aef1c5b8"))
         Columns.Add(columnResponsesForServerError)
-        columnResponsesForServerError.ColumnType = ColumnType.Standard
+        columnResponsesForServerError.ColumnType = ColumnType.DBColumn
         columnResponsesForServerError.DBIsRequired = False
 
         columnSystemSettingsNeeded = New FENSALIXDataColumn("SystemSettingsNeeded", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("cb6200c5-b988-449e-b389-0b1a78488fcc"))
         Columns.Add(columnSystemSettingsNeeded)
-        columnSystemSettingsNeeded.ColumnType = ColumnType.Standard
+        columnSystemSettingsNeeded.ColumnType = ColumnType.DBColumn
         columnSystemSettingsNeeded.DBIsRequired = False
 
         columnURL = New FENSALIXDataColumn("URL", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("a0109d90-6337-4020-b092-871e4423ec65"))
         Columns.Add(columnURL)
-        columnURL.ColumnType = ColumnType.Standard
+        columnURL.ColumnType = ColumnType.DBColumn
         columnURL.DBIsRequired = False
 
         columnUsesMSISDN = New FENSALIXDataColumn("UsesMSISDN", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("9b0c58b2-9ac2-465c-aac2-94076d5cfedb"))
         Columns.Add(columnUsesMSISDN)
-        columnUsesMSISDN.ColumnType = ColumnType.Standard
+        columnUsesMSISDN.ColumnType = ColumnType.DBColumn
         columnUsesMSISDN.DBIsRequired = True
 
         ' The True argument makes this constraint the table's primary key. That key is what

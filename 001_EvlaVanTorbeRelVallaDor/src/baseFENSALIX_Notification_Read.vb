@@ -77,28 +77,28 @@ Public Class baseFENSALIX_Notification_ReadDataTable
       Me.columnNotificationID = CType(MyBase.Columns("NotificationID"), FENSALIXDataColumn)
       If (Me.columnNotificationID IsNot Nothing) Then
         Me.columnNotificationID.DataSourceColumnID = New Guid("e3bf1265-2588-47c7-9451-a6278ce41ec3")
-        Me.columnNotificationID.ColumnType = ColumnType.Standard
+        Me.columnNotificationID.ColumnType = ColumnType.DBColumn
         Me.columnNotificationID.DBIsRequired = True
       End If
 
       Me.columnNotificationReadID = CType(MyBase.Columns("NotificationReadID"), FENSALIXDataColumn)
       If (Me.columnNotificationReadID IsNot Nothing) Then
         Me.columnNotificationReadID.DataSourceColumnID = New Guid("7a731353-8eba-4047-a60a-f2d286aa0854")
-        Me.columnNotificationReadID.ColumnType = ColumnType.Standard
+        Me.columnNotificationReadID.ColumnType = ColumnType.DBColumn
         Me.columnNotificationReadID.DBIsRequired = True
       End If
 
       Me.columnReadDate = CType(MyBase.Columns("ReadDate"), FENSALIXDataColumn)
       If (Me.columnReadDate IsNot Nothing) Then
         Me.columnReadDate.DataSourceColumnID = New Guid("0654f0f0-daa8-4c14-ac0f-51c80b5f34ff")
-        Me.columnReadDate.ColumnType = ColumnType.Standard
+        Me.columnReadDate.ColumnType = ColumnType.DBColumn
         Me.columnReadDate.DBIsRequired = True
       End If
 
       Me.columnSystemUserID = CType(MyBase.Columns("SystemUserID"), FENSALIXDataColumn)
       If (Me.columnSystemUserID IsNot Nothing) Then
         Me.columnSystemUserID.DataSourceColumnID = New Guid("d187b501-2f0d-478a-9d47-bd9430c3f73a")
-        Me.columnSystemUserID.ColumnType = ColumnType.Standard
+        Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
         Me.columnSystemUserID.DBIsRequired = True
       End If
     End If
@@ -114,7 +114,7 @@ Public Class baseFENSALIX_Notification_ReadDataTable
     If (Me.columnNotificationID Is Nothing) Then
       Me.columnNotificationID = New FENSALIXDataColumn("NotificationID", GetType(Guid), Nothing, MappingType.Element, New Guid("e3bf1265-2588-47c7-9451-a6278ce41ec3"))
       MyBase.Columns.Add(Me.columnNotificationID)
-      Me.columnNotificationID.ColumnType = ColumnType.Standard
+      Me.columnNotificationID.ColumnType = ColumnType.DBColumn
       Me.columnNotificationID.DBIsRequired = True
     End If
 
@@ -122,7 +122,7 @@ Public Class baseFENSALIX_Notification_ReadDataTable
     If (Me.columnNotificationReadID Is Nothing) Then
       Me.columnNotificationReadID = New FENSALIXDataColumn("NotificationReadID", GetType(Guid), Nothing, MappingType.Element, New Guid("7a731353-8eba-4047-a60a-f2d286aa0854"))
       MyBase.Columns.Add(Me.columnNotificationReadID)
-      Me.columnNotificationReadID.ColumnType = ColumnType.Standard
+      Me.columnNotificationReadID.ColumnType = ColumnType.DBColumn
       Me.columnNotificationReadID.DBIsRequired = True
       ' Only the key column refuses nulls in memory. The others are DBIsRequired but can hold
       ' DBNull, matching the nullable row properties.
@@ -133,7 +133,7 @@ Public Class baseFENSALIX_Notification_ReadDataTable
     If (Me.columnReadDate Is Nothing) Then
       Me.columnReadDate = New FENSALIXDataColumn("ReadDate", GetType(Date), Nothing, MappingType.Element, New Guid("0654f0f0-daa8-4c14-ac0f-51c80b5f34ff"))
       MyBase.Columns.Add(Me.columnReadDate)
-      Me.columnReadDate.ColumnType = ColumnType.Standard
+      Me.columnReadDate.ColumnType = ColumnType.DBColumn
       Me.columnReadDate.DBIsRequired = True
     End If
 
@@ -141,7 +141,7 @@ Public Class baseFENSALIX_Notification_ReadDataTable
     If (Me.columnSystemUserID Is Nothing) Then
       Me.columnSystemUserID = New FENSALIXDataColumn("SystemUserID", GetType(Guid), Nothing, MappingType.Element, New Guid("d187b501-2f0d-478a-9d47-bd9430c3f73a"))
       MyBase.Columns.Add(Me.columnSystemUserID)
-      Me.columnSystemUserID.ColumnType = ColumnType.Standard
+      Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
       Me.columnSystemUserID.DBIsRequired = True
     End If
 

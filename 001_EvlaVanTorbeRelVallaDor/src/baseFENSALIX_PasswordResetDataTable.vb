@@ -70,25 +70,25 @@ Public Class baseFENSALIX_PasswordResetDataTable
 				' These Guids and flags must stay identical to the ones in InitClass, or a
 				' rebound table would describe its columns differently.
 				columnExpiry.DataSourceColumnID = New Guid("153fc1c8-dfa0-40b4-b5ad-2a6c2c738369")
-				columnExpiry.ColumnType = ColumnType.Standard
+				columnExpiry.ColumnType = ColumnType.DBColumn
 				columnExpiry.DBIsRequired = True
 			End If
 			columnLastModifiedDate = CType(Columns("LastModifiedDate"), FENSALIXDataColumn)
 			If columnLastModifiedDate IsNot Nothing Then
 				columnLastModifiedDate.DataSourceColumnID = New Guid("4d48fc24-579f-403a-a366-89c610d26e65")
-				columnLastModifiedDate.ColumnType = ColumnType.Standard
+				columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				columnLastModifiedDate.DBIsRequired = False
 			End If
 			columnPasswordResetID = CType(Columns("PasswordResetID"), FENSALIXDataColumn)
 			If columnPasswordResetID IsNot Nothing Then
 				columnPasswordResetID.DataSourceColumnID = New Guid("b1bec1b8-8149-4e3b-b938-12f43a92765f")
-				columnPasswordResetID.ColumnType = ColumnType.Standard
+				columnPasswordResetID.ColumnType = ColumnType.DBColumn
 				columnPasswordResetID.DBIsRequired = True
 			End If
 			columnSystemUserID = CType(Columns("SystemUserID"), FENSALIXDataColumn)
 			If columnSystemUserID IsNot Nothing Then
 				columnSystemUserID.DataSourceColumnID = New Guid("1a5dd833-8576-42b4-9a97-5c2a349d6b1c")
-				columnSystemUserID.ColumnType = ColumnType.Standard
+				columnSystemUserID.ColumnType = ColumnType.DBColumn
 				columnSystemUserID.DBIsRequired = True
 			End If
 		End If
@@ -98,22 +98,22 @@ Public Class baseFENSALIX_PasswordResetDataTable
         CanRemoveColumnsNotNeeded = True
         columnExpiry = New FENSALIXDataColumn("Expiry", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("153fc1c8-dfa0-40b4-b5ad-2a6c2c738369"))
         Call Columns.Add(columnExpiry)
-	   columnExpiry.ColumnType = ColumnType.Standard
+	   columnExpiry.ColumnType = ColumnType.DBColumn
 		columnExpiry.DBIsRequired = True
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New Guid("4d48fc24-579f-403a-a366-89c610d26e65"))
         Call Columns.Add(columnLastModifiedDate)
-	   columnLastModifiedDate.ColumnType = ColumnType.Standard
+	   columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		columnLastModifiedDate.DBIsRequired = False
         columnPasswordResetID = New FENSALIXDataColumn("PasswordResetID", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("b1bec1b8-8149-4e3b-b938-12f43a92765f"))
         Call Columns.Add(columnPasswordResetID)
-	   columnPasswordResetID.ColumnType = ColumnType.Standard
+	   columnPasswordResetID.ColumnType = ColumnType.DBColumn
 		columnPasswordResetID.DBIsRequired = True
 		' Matches the 32 hex characters produced by GenerateRandomPasswordResetCode.
 		columnPasswordResetID.MaxLength = 32
 		columnPasswordResetID.AllowDBNull = False
         columnSystemUserID = New FENSALIXDataColumn("SystemUserID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("1a5dd833-8576-42b4-9a97-5c2a349d6b1c"))
         Call Columns.Add(columnSystemUserID)
-	   columnSystemUserID.ColumnType = ColumnType.Standard
+	   columnSystemUserID.ColumnType = ColumnType.DBColumn
 		columnSystemUserID.DBIsRequired = True
         ' True makes this the primary key. That lets Rows.Find work, and adding a duplicate key
         ' throws a ConstraintException.

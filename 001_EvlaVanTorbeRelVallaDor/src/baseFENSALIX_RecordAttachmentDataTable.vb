@@ -262,43 +262,43 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 				' InitClass. Keep each pair identical, or a column built by InitClass and one
 				' refreshed here would carry different IDs.
 				columnAttachmentID.DataSourceColumnID = New Guid("0e59aa77-e1a8-4882-b35b-3f441c8bdc5f")
-				columnAttachmentID.ColumnType = ColumnType.UserAssigned
+				columnAttachmentID.ColumnType = ColumnType.DBColumn
 				columnAttachmentID.DBIsRequired = True
 			End If
 			columnCaption = DirectCast(Columns("Caption"), FENSALIXDataColumn)
 			If columnCaption IsNot Nothing Then
 				columnCaption.DataSourceColumnID = New Guid("eac271ca-1bea-4493-9ac1-76c842c95c87")
-				columnCaption.ColumnType = ColumnType.UserAssigned
+				columnCaption.ColumnType = ColumnType.DBColumn
 				columnCaption.DBIsRequired = True
 			End If
 			columnCategories = DirectCast(Columns("Categories"), FENSALIXDataColumn)
 			If columnCategories IsNot Nothing Then
 				columnCategories.DataSourceColumnID = New Guid("c9228d3a-2548-4b16-94a0-8e7e0b2dab86")
-				columnCategories.ColumnType = ColumnType.UserAssigned
+				columnCategories.ColumnType = ColumnType.DBColumn
 				columnCategories.DBIsRequired = False
 			End If
 			columnCreatedBy = DirectCast(Columns("CreatedBy"), FENSALIXDataColumn)
 			If columnCreatedBy IsNot Nothing Then
 				columnCreatedBy.DataSourceColumnID = New Guid("d25fa03d-7c9b-44ac-86ea-b7e07d205102")
-				columnCreatedBy.ColumnType = ColumnType.UserAssigned
+				columnCreatedBy.ColumnType = ColumnType.DBColumn
 				columnCreatedBy.DBIsRequired = False
 			End If
 			columnCreatedDate = DirectCast(Columns("CreatedDate"), FENSALIXDataColumn)
 			If columnCreatedDate IsNot Nothing Then
 				columnCreatedDate.DataSourceColumnID = New Guid("6306aaae-2b3e-4a30-9030-3bf3bec4ab01")
-				columnCreatedDate.ColumnType = ColumnType.UserAssigned
+				columnCreatedDate.ColumnType = ColumnType.DBColumn
 				columnCreatedDate.DBIsRequired = False
 			End If
 			columnDataSourceID = DirectCast(Columns("DataSourceID"), FENSALIXDataColumn)
 			If columnDataSourceID IsNot Nothing Then
 				columnDataSourceID.DataSourceColumnID = New Guid("2a964dff-7a43-4447-9429-93f819386c7b")
-				columnDataSourceID.ColumnType = ColumnType.UserAssigned
+				columnDataSourceID.ColumnType = ColumnType.DBColumn
 				columnDataSourceID.DBIsRequired = True
 			End If
 			columnFileID = DirectCast(Columns("FileID"), FENSALIXDataColumn)
 			If columnFileID IsNot Nothing Then
 				columnFileID.DataSourceColumnID = New Guid("0f0853e2-9b7e-43c7-a1a4-0041cefb9804")
-				columnFileID.ColumnType = ColumnType.UserAssigned
+				columnFileID.ColumnType = ColumnType.DBColumn
 				columnFileID.DBIsRequired = True
 			End If
 			columnFileSize = DirectCast(Columns("FileSize"), FENSALIXDataColumn)
@@ -307,61 +307,61 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 				' FileSize, FileStorageType, ImageThumb and OriginalFileName are the only
 				' CustomExpression columns, and none of them is required. InitClass gives them
 				' the same settings, so keep both places in step.
-				columnFileSize.ColumnType = ColumnType.CustomExpression
+				columnFileSize.ColumnType = ColumnType.DBColumn
 				columnFileSize.DBIsRequired = False
 			End If
 			columnFileStorageType = DirectCast(Columns("FileStorageType"), FENSALIXDataColumn)
 			If columnFileStorageType IsNot Nothing Then
 				columnFileStorageType.DataSourceColumnID = New Guid("7bcb134d-8f9f-44e9-9f08-3b225863aa56")
-				columnFileStorageType.ColumnType = ColumnType.CustomExpression
+				columnFileStorageType.ColumnType = ColumnType.DBColumn
 				columnFileStorageType.DBIsRequired = False
 			End If
 			columnImageThumb = DirectCast(Columns("ImageThumb"), FENSALIXDataColumn)
 			If columnImageThumb IsNot Nothing Then
 				columnImageThumb.DataSourceColumnID = New Guid("adb111ed-242f-4490-9812-7b52b1f407c1")
-				columnImageThumb.ColumnType = ColumnType.CustomExpression
+				columnImageThumb.ColumnType = ColumnType.DBColumn
 				columnImageThumb.DBIsRequired = False
 			End If
 			columnIsConfidential = DirectCast(Columns("IsConfidential"), FENSALIXDataColumn)
 			If columnIsConfidential IsNot Nothing Then
 				columnIsConfidential.DataSourceColumnID = New Guid("0f70db67-59b7-4d2e-a88a-831520be33f2")
-				columnIsConfidential.ColumnType = ColumnType.UserAssigned
+				columnIsConfidential.ColumnType = ColumnType.DBColumn
 				columnIsConfidential.DBIsRequired = True
 			End If
 			columnLastModifiedBy = DirectCast(Columns("LastModifiedBy"), FENSALIXDataColumn)
 			If columnLastModifiedBy IsNot Nothing Then
 				columnLastModifiedBy.DataSourceColumnID = New Guid("2f5153b3-e974-446a-b8fc-f22fa30954bc")
-				columnLastModifiedBy.ColumnType = ColumnType.UserAssigned
+				columnLastModifiedBy.ColumnType = ColumnType.DBColumn
 				columnLastModifiedBy.DBIsRequired = False
 			End If
 			columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
 			If columnLastModifiedDate IsNot Nothing Then
 				columnLastModifiedDate.DataSourceColumnID = New Guid("d1fd3239-bf94-4e17-92d8-992af80b15e6")
-				columnLastModifiedDate.ColumnType = ColumnType.UserAssigned
+				columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				columnLastModifiedDate.DBIsRequired = False
 			End If
 			columnNotes = DirectCast(Columns("Notes"), FENSALIXDataColumn)
 			If columnNotes IsNot Nothing Then
 				columnNotes.DataSourceColumnID = New Guid("c6aec314-9499-48e9-9fcf-8893c3e033d1")
-				columnNotes.ColumnType = ColumnType.UserAssigned
+				columnNotes.ColumnType = ColumnType.DBColumn
 				columnNotes.DBIsRequired = False
 			End If
 			columnOriginalFileName = DirectCast(Columns("OriginalFileName"), FENSALIXDataColumn)
 			If columnOriginalFileName IsNot Nothing Then
 				columnOriginalFileName.DataSourceColumnID = New Guid("d7702812-845e-4c91-966a-f7b21ce1765f")
-				columnOriginalFileName.ColumnType = ColumnType.CustomExpression
+				columnOriginalFileName.ColumnType = ColumnType.DBColumn
 				columnOriginalFileName.DBIsRequired = False
 			End If
 			columnRowDescription = DirectCast(Columns("RowDescription"), FENSALIXDataColumn)
 			If columnRowDescription IsNot Nothing Then
 				columnRowDescription.DataSourceColumnID = New Guid("8761cb58-a1b9-4287-990a-9e39e3361457")
-				columnRowDescription.ColumnType = ColumnType.UserAssigned
+				columnRowDescription.ColumnType = ColumnType.DBColumn
 				columnRowDescription.DBIsRequired = True
 			End If
 			columnRowPrimaryKeyValue = DirectCast(Columns("RowPrimaryKeyValue"), FENSALIXDataColumn)
 			If columnRowPrimaryKeyValue IsNot Nothing Then
 				columnRowPrimaryKeyValue.DataSourceColumnID = New Guid("25129f45-ae6c-4fc5-9730-f86d1333f0b2")
-				columnRowPrimaryKeyValue.ColumnType = ColumnType.UserAssigned
+				columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
 				columnRowPrimaryKeyValue.DBIsRequired = True
 			End If
 		End If
@@ -379,7 +379,7 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnAttachmentID Is Nothing Then
 			columnAttachmentID = New FENSALIXDataColumn("AttachmentID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("0e59aa77-e1a8-4882-b35b-3f441c8bdc5f"))
 			Me.Columns.Add(columnAttachmentID)
-			columnAttachmentID.ColumnType = ColumnType.UserAssigned
+			columnAttachmentID.ColumnType = ColumnType.DBColumn
 			columnAttachmentID.DBIsRequired = True
 			' AllowDBNull is set only on AttachmentID, and the primary key added below also
 			' forces it off.
@@ -389,7 +389,7 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnCaption Is Nothing Then
 			columnCaption = New FENSALIXDataColumn("Caption", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("eac271ca-1bea-4493-9ac1-76c842c95c87"))
 			Me.Columns.Add(columnCaption)
-			columnCaption.ColumnType = ColumnType.UserAssigned
+			columnCaption.ColumnType = ColumnType.DBColumn
 			columnCaption.DBIsRequired = True
 			' On a string column, assigning a value longer than MaxLength throws. Notes sets
 			' no limit, so it accepts text of any length.
@@ -399,7 +399,7 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnCategories Is Nothing Then
 			columnCategories = New FENSALIXDataColumn("Categories", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("c9228d3a-2548-4b16-94a0-8e7e0b2dab86"))
 			Me.Columns.Add(columnCategories)
-			columnCategories.ColumnType = ColumnType.UserAssigned
+			columnCategories.ColumnType = ColumnType.DBColumn
 			columnCategories.DBIsRequired = False
 			columnCategories.MaxLength = 255
 		End If
@@ -407,7 +407,7 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnCreatedBy Is Nothing Then
 			columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("d25fa03d-7c9b-44ac-86ea-b7e07d205102"))
 			Me.Columns.Add(columnCreatedBy)
-			columnCreatedBy.ColumnType = ColumnType.UserAssigned
+			columnCreatedBy.ColumnType = ColumnType.DBColumn
 			columnCreatedBy.DBIsRequired = False
 			columnCreatedBy.MaxLength = 50
 		End If
@@ -415,21 +415,21 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnCreatedDate Is Nothing Then
 			columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("6306aaae-2b3e-4a30-9030-3bf3bec4ab01"))
 			Me.Columns.Add(columnCreatedDate)
-			columnCreatedDate.ColumnType = ColumnType.UserAssigned
+			columnCreatedDate.ColumnType = ColumnType.DBColumn
 			columnCreatedDate.DBIsRequired = False
 		End If
 		columnDataSourceID = MyBase.FindColumn("DataSourceID", False)
 		If columnDataSourceID Is Nothing Then
 			columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("2a964dff-7a43-4447-9429-93f819386c7b"))
 			Me.Columns.Add(columnDataSourceID)
-			columnDataSourceID.ColumnType = ColumnType.UserAssigned
+			columnDataSourceID.ColumnType = ColumnType.DBColumn
 			columnDataSourceID.DBIsRequired = True
 		End If
 		columnFileID = MyBase.FindColumn("FileID", False)
 		If columnFileID Is Nothing Then
 			columnFileID = New FENSALIXDataColumn("FileID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("0f0853e2-9b7e-43c7-a1a4-0041cefb9804"))
 			Me.Columns.Add(columnFileID)
-			columnFileID.ColumnType = ColumnType.UserAssigned
+			columnFileID.ColumnType = ColumnType.DBColumn
 			columnFileID.DBIsRequired = True
 		End If
 		columnFileSize = MyBase.FindColumn("FileSize", False)
@@ -438,35 +438,35 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 			' about 2 GB; for example, a 5 GB file is 5,368,709,120 bytes.
 			columnFileSize = New FENSALIXDataColumn("FileSize", GetType(System.Int64), Nothing, System.Data.MappingType.Element, New Guid("dbde35db-a7cf-4236-8318-17cc13fb4ed7"))
 			Me.Columns.Add(columnFileSize)
-			columnFileSize.ColumnType = ColumnType.CustomExpression
+			columnFileSize.ColumnType = ColumnType.DBColumn
 			columnFileSize.DBIsRequired = False
 		End If
 		columnFileStorageType = MyBase.FindColumn("FileStorageType", False)
 		If columnFileStorageType Is Nothing Then
 			columnFileStorageType = New FENSALIXDataColumn("FileStorageType", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("7bcb134d-8f9f-44e9-9f08-3b225863aa56"))
 			Me.Columns.Add(columnFileStorageType)
-			columnFileStorageType.ColumnType = ColumnType.CustomExpression
+			columnFileStorageType.ColumnType = ColumnType.DBColumn
 			columnFileStorageType.DBIsRequired = False
 		End If
 		columnImageThumb = MyBase.FindColumn("ImageThumb", False)
 		If columnImageThumb Is Nothing Then
 			columnImageThumb = New FENSALIXDataColumn("ImageThumb", GetType(System.Byte()), Nothing, System.Data.MappingType.Element, New Guid("adb111ed-242f-4490-9812-7b52b1f407c1"))
 			Me.Columns.Add(columnImageThumb)
-			columnImageThumb.ColumnType = ColumnType.CustomExpression
+			columnImageThumb.ColumnType = ColumnType.DBColumn
 			columnImageThumb.DBIsRequired = False
 		End If
 		columnIsConfidential = MyBase.FindColumn("IsConfidential", False)
 		If columnIsConfidential Is Nothing Then
 			columnIsConfidential = New FENSALIXDataColumn("IsConfidential", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("0f70db67-59b7-4d2e-a88a-831520be33f2"))
 			Me.Columns.Add(columnIsConfidential)
-			columnIsConfidential.ColumnType = ColumnType.UserAssigned
+			columnIsConfidential.ColumnType = ColumnType.DBColumn
 			columnIsConfidential.DBIsRequired = True
 		End If
 		columnLastModifiedBy = MyBase.FindColumn("LastModifiedBy", False)
 		If columnLastModifiedBy Is Nothing Then
 			columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("2f5153b3-e974-446a-b8fc-f22fa30954bc"))
 			Me.Columns.Add(columnLastModifiedBy)
-			columnLastModifiedBy.ColumnType = ColumnType.UserAssigned
+			columnLastModifiedBy.ColumnType = ColumnType.DBColumn
 			columnLastModifiedBy.DBIsRequired = False
 			columnLastModifiedBy.MaxLength = 50
 		End If
@@ -474,21 +474,21 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnLastModifiedDate Is Nothing Then
 			columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("d1fd3239-bf94-4e17-92d8-992af80b15e6"))
 			Me.Columns.Add(columnLastModifiedDate)
-			columnLastModifiedDate.ColumnType = ColumnType.UserAssigned
+			columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 			columnLastModifiedDate.DBIsRequired = False
 		End If
 		columnNotes = MyBase.FindColumn("Notes", False)
 		If columnNotes Is Nothing Then
 			columnNotes = New FENSALIXDataColumn("Notes", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("c6aec314-9499-48e9-9fcf-8893c3e033d1"))
 			Me.Columns.Add(columnNotes)
-			columnNotes.ColumnType = ColumnType.UserAssigned
+			columnNotes.ColumnType = ColumnType.DBColumn
 			columnNotes.DBIsRequired = False
 		End If
 		columnOriginalFileName = MyBase.FindColumn("OriginalFileName", False)
 		If columnOriginalFileName Is Nothing Then
 			columnOriginalFileName = New FENSALIXDataColumn("OriginalFileName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("d7702812-845e-4c91-966a-f7b21ce1765f"))
 			Me.Columns.Add(columnOriginalFileName)
-			columnOriginalFileName.ColumnType = ColumnType.CustomExpression
+			columnOriginalFileName.ColumnType = ColumnType.DBColumn
 			columnOriginalFileName.DBIsRequired = False
 			columnOriginalFileName.MaxLength = 255
 		End If
@@ -496,7 +496,7 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnRowDescription Is Nothing Then
 			columnRowDescription = New FENSALIXDataColumn("RowDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("8761cb58-a1b9-4287-990a-9e39e3361457"))
 			Me.Columns.Add(columnRowDescription)
-			columnRowDescription.ColumnType = ColumnType.UserAssigned
+			columnRowDescription.ColumnType = ColumnType.DBColumn
 			columnRowDescription.DBIsRequired = True
 			columnRowDescription.MaxLength = 255
 		End If
@@ -504,7 +504,7 @@ Public Class baseFENSALIX_RecordAttachmentDataTable
 		If columnRowPrimaryKeyValue Is Nothing Then
 			columnRowPrimaryKeyValue = New FENSALIXDataColumn("RowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("25129f45-ae6c-4fc5-9730-f86d1333f0b2"))
 			Me.Columns.Add(columnRowPrimaryKeyValue)
-			columnRowPrimaryKeyValue.ColumnType = ColumnType.UserAssigned
+			columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
 			columnRowPrimaryKeyValue.DBIsRequired = True
 			' Assigning a key value longer than 100 characters throws.
 			columnRowPrimaryKeyValue.MaxLength = 100

@@ -144,73 +144,73 @@ Option Infer Off
       columnColour = CType(MyBase.Columns("Colour"), FENSALIXDataColumn)
       If columnColour IsNot Nothing Then
         columnColour.DataSourceColumnID = New Guid("020e0e4f-e26b-4e11-84a9-bb0de3f8f932")
-        columnColour.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnColour.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnColour.DBIsRequired = True
       End If
       columnIsOnChart = CType(MyBase.Columns("IsOnChart"), FENSALIXDataColumn)
       If columnIsOnChart IsNot Nothing Then
         columnIsOnChart.DataSourceColumnID = New Guid("1f3d2334-3e89-48b1-a1fd-019fb9e2881d")
-        columnIsOnChart.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnIsOnChart.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnIsOnChart.DBIsRequired = True
       End If
       columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If columnLastModifiedDate IsNot Nothing Then
         columnLastModifiedDate.DataSourceColumnID = New Guid("a6bb407e-9f1b-43b7-9e7e-a710b12fbfc9")
-        columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
       End If
       columnMaxValue = CType(MyBase.Columns("MaxValue"), FENSALIXDataColumn)
       If columnMaxValue IsNot Nothing Then
         columnMaxValue.DataSourceColumnID = New Guid("3f5110cf-c4ab-4d79-a400-314e3ab2f0f3")
-        columnMaxValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnMaxValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnMaxValue.DBIsRequired = True
       End If
       columnMinValue = CType(MyBase.Columns("MinValue"), FENSALIXDataColumn)
       If columnMinValue IsNot Nothing Then
         columnMinValue.DataSourceColumnID = New Guid("dcaaae3f-7faf-4195-8ccd-2c75ebecc4fc")
-        columnMinValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnMinValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnMinValue.DBIsRequired = True
       End If
       columnRDLIndicatorStyleName = CType(MyBase.Columns("RDLIndicatorStyleName"), FENSALIXDataColumn)
       If columnRDLIndicatorStyleName IsNot Nothing Then
         columnRDLIndicatorStyleName.DataSourceColumnID = New Guid("f87f57bf-bc04-41b1-9523-9407dfba3d07")
-        columnRDLIndicatorStyleName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataString
+        columnRDLIndicatorStyleName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnRDLIndicatorStyleName.DBIsRequired = False
       End If
       columnReportColumnCaption = CType(MyBase.Columns("ReportColumnCaption"), FENSALIXDataColumn)
       If columnReportColumnCaption IsNot Nothing Then
         columnReportColumnCaption.DataSourceColumnID = New Guid("058c541b-a1a8-42d9-b90c-29216ff39266")
-        columnReportColumnCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnReportColumnCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnReportColumnCaption.DBIsRequired = True
       End If
       columnReportColumnID = CType(MyBase.Columns("ReportColumnID"), FENSALIXDataColumn)
       If columnReportColumnID IsNot Nothing Then
         columnReportColumnID.DataSourceColumnID = New Guid("8ecddfb5-5ee9-47ff-9bd7-b48e03ce6a41")
-        columnReportColumnID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnReportColumnID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnReportColumnID.DBIsRequired = False
       End If
       columnReportColumnIndicatorIconID = CType(MyBase.Columns("ReportColumnIndicatorIconID"), FENSALIXDataColumn)
       If columnReportColumnIndicatorIconID IsNot Nothing Then
         columnReportColumnIndicatorIconID.DataSourceColumnID = New Guid("5cfdfc20-4adf-4956-ae0a-dafeb456a5f6")
-        columnReportColumnIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnReportColumnIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnReportColumnIndicatorIconID.DBIsRequired = True
       End If
       columnReportID = CType(MyBase.Columns("ReportID"), FENSALIXDataColumn)
       If columnReportID IsNot Nothing Then
         columnReportID.DataSourceColumnID = New Guid("1edb04f3-9273-4e84-8271-97fc400c3a3f")
-        columnReportID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnReportID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnReportID.DBIsRequired = True
       End If
       columnReportIndicatorIcon = CType(MyBase.Columns("ReportIndicatorIcon"), FENSALIXDataColumn)
       If columnReportIndicatorIcon IsNot Nothing Then
         columnReportIndicatorIcon.DataSourceColumnID = New Guid("be3fd16b-92ad-4502-b4d1-c22ae397b478")
-        columnReportIndicatorIcon.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataString
+        columnReportIndicatorIcon.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnReportIndicatorIcon.DBIsRequired = False
       End If
       columnReportIndicatorIconID = CType(MyBase.Columns("ReportIndicatorIconID"), FENSALIXDataColumn)
       If columnReportIndicatorIconID IsNot Nothing Then
         columnReportIndicatorIconID.DataSourceColumnID = New Guid("05ccf5b9-8af9-4f01-b444-2c6903bf631a")
-        columnReportIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+        columnReportIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnReportIndicatorIconID.DBIsRequired = True
       End If
     End If
@@ -226,59 +226,59 @@ Option Infer Off
     ' The GUID passed here is the column's source ID. InitVars repeats it for the same column.
     columnColour = New FENSALIXDataColumn("Colour", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("020e0e4f-e26b-4e11-84a9-bb0de3f8f932"))
     MyBase.Columns.Add(columnColour)
-    columnColour.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnColour.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnColour.DBIsRequired = True
     columnIsOnChart = New FENSALIXDataColumn("IsOnChart", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("1f3d2334-3e89-48b1-a1fd-019fb9e2881d"))
     MyBase.Columns.Add(columnIsOnChart)
-    columnIsOnChart.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnIsOnChart.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnIsOnChart.DBIsRequired = True
     columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("a6bb407e-9f1b-43b7-9e7e-a710b12fbfc9"))
     MyBase.Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
     columnMaxValue = New FENSALIXDataColumn("MaxValue", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("3f5110cf-c4ab-4d79-a400-314e3ab2f0f3"))
     MyBase.Columns.Add(columnMaxValue)
-    columnMaxValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnMaxValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnMaxValue.DBIsRequired = True
     columnMinValue = New FENSALIXDataColumn("MinValue", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("dcaaae3f-7faf-4195-8ccd-2c75ebecc4fc"))
     MyBase.Columns.Add(columnMinValue)
-    columnMinValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnMinValue.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnMinValue.DBIsRequired = True
     columnRDLIndicatorStyleName = New FENSALIXDataColumn("RDLIndicatorStyleName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("f87f57bf-bc04-41b1-9523-9407dfba3d07"))
     MyBase.Columns.Add(columnRDLIndicatorStyleName)
-    columnRDLIndicatorStyleName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataString
+    columnRDLIndicatorStyleName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnRDLIndicatorStyleName.DBIsRequired = False
     ' DataColumn.MaxLength makes ADO.NET reject a longer string with an ArgumentException when it
     ' is set. The limit is 255 here and 128 for ReportColumnCaption.
     columnRDLIndicatorStyleName.MaxLength = 255
     columnReportColumnCaption = New FENSALIXDataColumn("ReportColumnCaption", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("058c541b-a1a8-42d9-b90c-29216ff39266"))
     MyBase.Columns.Add(columnReportColumnCaption)
-    columnReportColumnCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnReportColumnCaption.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnReportColumnCaption.DBIsRequired = True
     columnReportColumnCaption.MaxLength = 128
     columnReportColumnID = New FENSALIXDataColumn("ReportColumnID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("8ecddfb5-5ee9-47ff-9bd7-b48e03ce6a41"))
     MyBase.Columns.Add(columnReportColumnID)
-    columnReportColumnID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnReportColumnID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnReportColumnID.DBIsRequired = False
     columnReportColumnIndicatorIconID = New FENSALIXDataColumn("ReportColumnIndicatorIconID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("5cfdfc20-4adf-4956-ae0a-dafeb456a5f6"))
     MyBase.Columns.Add(columnReportColumnIndicatorIconID)
-    columnReportColumnIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnReportColumnIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnReportColumnIndicatorIconID.DBIsRequired = True
     ' Only the key column refuses DBNull at table level, so a row cannot be added while its ID is
     ' empty. The other columns still take DBNull whatever their DBIsRequired flag.
     columnReportColumnIndicatorIconID.AllowDBNull = False
     columnReportID = New FENSALIXDataColumn("ReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("1edb04f3-9273-4e84-8271-97fc400c3a3f"))
     MyBase.Columns.Add(columnReportID)
-    columnReportID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnReportID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnReportID.DBIsRequired = True
     columnReportIndicatorIcon = New FENSALIXDataColumn("ReportIndicatorIcon", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("be3fd16b-92ad-4502-b4d1-c22ae397b478"))
     MyBase.Columns.Add(columnReportIndicatorIcon)
-    columnReportIndicatorIcon.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataString
+    columnReportIndicatorIcon.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnReportIndicatorIcon.DBIsRequired = False
     columnReportIndicatorIcon.MaxLength = 255
     columnReportIndicatorIconID = New FENSALIXDataColumn("ReportIndicatorIconID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("05ccf5b9-8af9-4f01-b444-2c6903bf631a"))
     MyBase.Columns.Add(columnReportIndicatorIconID)
-    columnReportIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.ReferenceDataNumber
+    columnReportIndicatorIconID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
     columnReportIndicatorIconID.DBIsRequired = True
     ' isPrimaryKey True also sets the table's PrimaryKey, which Rows.Find requires. Adding a row,
     ' or editing one, so that it repeats an existing ID throws ConstraintException.

@@ -172,7 +172,7 @@ Public Class baseFENSALIX_Report_EnvelopeRecipientDataTable
                 ' These Guids and column settings must match the ones in InitClass, or a rebound
                 ' column is described differently from a freshly built one.
                 columnBooleanDataSourceColumnName.DataSourceColumnID = New System.Guid("d5ad81ba-984b-4bfc-8a89-07aba9d1d916")
-                columnBooleanDataSourceColumnName.ColumnType = ColumnType.Text
+                columnBooleanDataSourceColumnName.ColumnType = ColumnType.DBColumn
                 columnBooleanDataSourceColumnName.DBIsRequired = False
             End If
             ' Each column is rebound on its own. A column missing from the table leaves its field
@@ -180,31 +180,31 @@ Public Class baseFENSALIX_Report_EnvelopeRecipientDataTable
             columnDateDataSourceColumnName = CType(Me.Columns("DateDataSourceColumnName"), FENSALIXDataColumn)
             If (columnDateDataSourceColumnName IsNot Nothing) Then
                 columnDateDataSourceColumnName.DataSourceColumnID = New System.Guid("67c4189b-3066-44af-9bbc-356e96c68061")
-                columnDateDataSourceColumnName.ColumnType = ColumnType.Text
+                columnDateDataSourceColumnName.ColumnType = ColumnType.DBColumn
                 columnDateDataSourceColumnName.DBIsRequired = False
             End If
             columnEmailAddressText = CType(Me.Columns("EmailAddressText"), FENSALIXDataColumn)
             If (columnEmailAddressText IsNot Nothing) Then
                 columnEmailAddressText.DataSourceColumnID = New System.Guid("116c48a5-9c8c-4edb-8266-93f0e916ed80")
-                columnEmailAddressText.ColumnType = ColumnType.Text
+                columnEmailAddressText.ColumnType = ColumnType.DBColumn
                 columnEmailAddressText.DBIsRequired = False
             End If
             columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If (columnLastModifiedDate IsNot Nothing) Then
                 columnLastModifiedDate.DataSourceColumnID = New System.Guid("a077af45-4dbf-47ac-8465-1e20e07f262b")
-                columnLastModifiedDate.ColumnType = ColumnType.Text
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
             columnNameText = CType(Me.Columns("NameText"), FENSALIXDataColumn)
             If (columnNameText IsNot Nothing) Then
                 columnNameText.DataSourceColumnID = New System.Guid("2ce30d22-738b-4a4d-8767-0a4da8494559")
-                columnNameText.ColumnType = ColumnType.Text
+                columnNameText.ColumnType = ColumnType.DBColumn
                 columnNameText.DBIsRequired = False
             End If
             columnReportEnvelopeRecipientID = CType(Me.Columns("ReportEnvelopeRecipientID"), FENSALIXDataColumn)
             If (columnReportEnvelopeRecipientID IsNot Nothing) Then
                 columnReportEnvelopeRecipientID.DataSourceColumnID = New System.Guid("fb75d6d7-1228-4553-97a2-1f57c9573973")
-                columnReportEnvelopeRecipientID.ColumnType = ColumnType.Text
+                columnReportEnvelopeRecipientID.ColumnType = ColumnType.DBColumn
                 ' Only the ID, ReportID and SequenceNumber columns are marked required here,
                 ' matching InitClass.
                 columnReportEnvelopeRecipientID.DBIsRequired = True
@@ -212,25 +212,25 @@ Public Class baseFENSALIX_Report_EnvelopeRecipientDataTable
             columnReportID = CType(Me.Columns("ReportID"), FENSALIXDataColumn)
             If (columnReportID IsNot Nothing) Then
                 columnReportID.DataSourceColumnID = New System.Guid("806fb1d1-4d0d-44d0-aa12-90b57d585411")
-                columnReportID.ColumnType = ColumnType.Text
+                columnReportID.ColumnType = ColumnType.DBColumn
                 columnReportID.DBIsRequired = True
             End If
             columnRole = CType(Me.Columns("Role"), FENSALIXDataColumn)
             If (columnRole IsNot Nothing) Then
                 columnRole.DataSourceColumnID = New System.Guid("26fe9b51-0dd4-4c55-acf5-539c74a769f9")
-                columnRole.ColumnType = ColumnType.Text
+                columnRole.ColumnType = ColumnType.DBColumn
                 columnRole.DBIsRequired = False
             End If
             columnRoleDescription = CType(Me.Columns("RoleDescription"), FENSALIXDataColumn)
             If (columnRoleDescription IsNot Nothing) Then
                 columnRoleDescription.DataSourceColumnID = New System.Guid("9830f8b7-2e16-47f0-91f1-d07424f6fa91")
-                columnRoleDescription.ColumnType = ColumnType.TextMultiline
+                columnRoleDescription.ColumnType = ColumnType.DBColumn
                 columnRoleDescription.DBIsRequired = False
             End If
             columnSequenceNumber = CType(Me.Columns("SequenceNumber"), FENSALIXDataColumn)
             If (columnSequenceNumber IsNot Nothing) Then
                 columnSequenceNumber.DataSourceColumnID = New System.Guid("16b884a3-5c40-4c4b-86ee-1f297adc57d4")
-                columnSequenceNumber.ColumnType = ColumnType.Text
+                columnSequenceNumber.ColumnType = ColumnType.DBColumn
                 columnSequenceNumber.DBIsRequired = True
             End If
         End If
@@ -244,55 +244,55 @@ Public Class baseFENSALIX_Report_EnvelopeRecipientDataTable
         CanRemoveColumnsNotNeeded = True
         columnBooleanDataSourceColumnName = New FENSALIXDataColumn("BooleanDataSourceColumnName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("d5ad81ba-984b-4bfc-8a89-07aba9d1d916"))
         Me.Columns.Add(columnBooleanDataSourceColumnName)
-        columnBooleanDataSourceColumnName.ColumnType = ColumnType.Text
+        columnBooleanDataSourceColumnName.ColumnType = ColumnType.DBColumn
         columnBooleanDataSourceColumnName.DBIsRequired = False
         ' DataColumn.MaxLength makes a longer string fail on assignment. For example, a
         ' 129-character value is rejected here.
         columnBooleanDataSourceColumnName.MaxLength = 128
         columnDateDataSourceColumnName = New FENSALIXDataColumn("DateDataSourceColumnName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("67c4189b-3066-44af-9bbc-356e96c68061"))
         Me.Columns.Add(columnDateDataSourceColumnName)
-        columnDateDataSourceColumnName.ColumnType = ColumnType.Text
+        columnDateDataSourceColumnName.ColumnType = ColumnType.DBColumn
         columnDateDataSourceColumnName.DBIsRequired = False
         columnDateDataSourceColumnName.MaxLength = 128
         columnEmailAddressText = New FENSALIXDataColumn("EmailAddressText", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("116c48a5-9c8c-4edb-8266-93f0e916ed80"))
         Me.Columns.Add(columnEmailAddressText)
-        columnEmailAddressText.ColumnType = ColumnType.Text
+        columnEmailAddressText.ColumnType = ColumnType.DBColumn
         columnEmailAddressText.DBIsRequired = False
         columnEmailAddressText.MaxLength = 250
         ' Typed as DateTime with no length limit, exposed on the row as a nullable Date.
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("a077af45-4dbf-47ac-8465-1e20e07f262b"))
         Me.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.Text
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         columnNameText = New FENSALIXDataColumn("NameText", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("2ce30d22-738b-4a4d-8767-0a4da8494559"))
         Me.Columns.Add(columnNameText)
-        columnNameText.ColumnType = ColumnType.Text
+        columnNameText.ColumnType = ColumnType.DBColumn
         columnNameText.DBIsRequired = False
         columnNameText.MaxLength = 250
         columnReportEnvelopeRecipientID = New FENSALIXDataColumn("ReportEnvelopeRecipientID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("fb75d6d7-1228-4553-97a2-1f57c9573973"))
         Me.Columns.Add(columnReportEnvelopeRecipientID)
-        columnReportEnvelopeRecipientID.ColumnType = ColumnType.Text
+        columnReportEnvelopeRecipientID.ColumnType = ColumnType.DBColumn
         columnReportEnvelopeRecipientID.DBIsRequired = True
         ' Only the key column refuses nulls in memory. ReportID and SequenceNumber are flagged
         ' required but still accept DBNull in the DataTable.
         columnReportEnvelopeRecipientID.AllowDBNull = False
         columnReportID = New FENSALIXDataColumn("ReportID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("806fb1d1-4d0d-44d0-aa12-90b57d585411"))
         Me.Columns.Add(columnReportID)
-        columnReportID.ColumnType = ColumnType.Text
+        columnReportID.ColumnType = ColumnType.DBColumn
         columnReportID.DBIsRequired = True
         ' Stored as Int32. The row property presents it as the EnvelopeRecipientRole enumeration.
         columnRole = New FENSALIXDataColumn("Role", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("26fe9b51-0dd4-4c55-acf5-539c74a769f9"))
         Me.Columns.Add(columnRole)
-        columnRole.ColumnType = ColumnType.Text
+        columnRole.ColumnType = ColumnType.DBColumn
         columnRole.DBIsRequired = False
         columnRoleDescription = New FENSALIXDataColumn("RoleDescription", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("9830f8b7-2e16-47f0-91f1-d07424f6fa91"))
         Me.Columns.Add(columnRoleDescription)
-        columnRoleDescription.ColumnType = ColumnType.TextMultiline
+        columnRoleDescription.ColumnType = ColumnType.DBColumn
         columnRoleDescription.DBIsRequired = False
         columnRoleDescription.MaxLength = 4000
         columnSequenceNumber = New FENSALIXDataColumn("SequenceNumber", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("16b884a3-5c40-4c4b-86ee-1f297adc57d4"))
         Me.Columns.Add(columnSequenceNumber)
-        columnSequenceNumber.ColumnType = ColumnType.Text
+        columnSequenceNumber.ColumnType = ColumnType.DBColumn
         columnSequenceNumber.DBIsRequired = True
         ' isPrimaryKey True makes this the table's primary key. Rows.Find depends on that, and a
         ' duplicate ID raises a ConstraintException.

@@ -157,35 +157,35 @@ Public Class baseFENSALIX_Report_GaugeShapeDataTable
 				' The IDs set in InitVars repeat the ones passed in InitClass. Change both places
 				' together, or a re-bound column carries a different ID from a freshly built one.
 				Me.columnCustomImage.DataSourceColumnID = New Guid("5ce1cb7b-f30c-46e9-9b3e-c3d9509b71d3")
-				Me.columnCustomImage.ColumnType = ColumnType.ShortText
+				Me.columnCustomImage.ColumnType = ColumnType.DBColumn
 				Me.columnCustomImage.DBIsRequired = False
 			End If
 
 			Me.columnGaugeAspectRatio = CType(MyBase.Columns("GaugeAspectRatio"), FENSALIXDataColumn)
 			If (Not (Me.columnGaugeAspectRatio) Is Nothing) Then
 				Me.columnGaugeAspectRatio.DataSourceColumnID = New Guid("6dee80cb-b069-4677-9291-bdf57ff4233f")
-				Me.columnGaugeAspectRatio.ColumnType = ColumnType.ShortText
+				Me.columnGaugeAspectRatio.ColumnType = ColumnType.DBColumn
 				Me.columnGaugeAspectRatio.DBIsRequired = False
 			End If
 
 			Me.columnGaugeMargin = CType(MyBase.Columns("GaugeMargin"), FENSALIXDataColumn)
 			If (Not (Me.columnGaugeMargin) Is Nothing) Then
 				Me.columnGaugeMargin.DataSourceColumnID = New Guid("86584ef8-6399-4820-9716-aae0d1a5022d")
-				Me.columnGaugeMargin.ColumnType = ColumnType.ShortText
+				Me.columnGaugeMargin.ColumnType = ColumnType.DBColumn
 				Me.columnGaugeMargin.DBIsRequired = False
 			End If
 
 			Me.columnGaugeOffsetY = CType(MyBase.Columns("GaugeOffsetY"), FENSALIXDataColumn)
 			If (Not (Me.columnGaugeOffsetY) Is Nothing) Then
 				Me.columnGaugeOffsetY.DataSourceColumnID = New Guid("2f43d513-ae09-447c-9b4a-396977e0330c")
-				Me.columnGaugeOffsetY.ColumnType = ColumnType.ShortText
+				Me.columnGaugeOffsetY.ColumnType = ColumnType.DBColumn
 				Me.columnGaugeOffsetY.DBIsRequired = False
 			End If
 
 			Me.columnGaugeRadius = CType(MyBase.Columns("GaugeRadius"), FENSALIXDataColumn)
 			If (Not (Me.columnGaugeRadius) Is Nothing) Then
 				Me.columnGaugeRadius.DataSourceColumnID = New Guid("a1326b32-124a-462b-a5ff-af8e52593928")
-				Me.columnGaugeRadius.ColumnType = ColumnType.ShortText
+				Me.columnGaugeRadius.ColumnType = ColumnType.DBColumn
 				Me.columnGaugeRadius.DBIsRequired = False
 			End If
 
@@ -194,49 +194,49 @@ Public Class baseFENSALIX_Report_GaugeShapeDataTable
 			Me.columnGaugeShapeID = CType(MyBase.Columns("GaugeShapeID"), FENSALIXDataColumn)
 			If (Not (Me.columnGaugeShapeID) Is Nothing) Then
 				Me.columnGaugeShapeID.DataSourceColumnID = New Guid("ae834462-9759-4f41-9ec3-2ac70004af39")
-				Me.columnGaugeShapeID.ColumnType = ColumnType.ShortText
+				Me.columnGaugeShapeID.ColumnType = ColumnType.DBColumn
 				Me.columnGaugeShapeID.DBIsRequired = True
 			End If
 
 			Me.columnGaugeStartAngle = CType(MyBase.Columns("GaugeStartAngle"), FENSALIXDataColumn)
 			If (Not (Me.columnGaugeStartAngle) Is Nothing) Then
 				Me.columnGaugeStartAngle.DataSourceColumnID = New Guid("08007ffd-19ae-4a5a-a15b-b6ba6f462aad")
-				Me.columnGaugeStartAngle.ColumnType = ColumnType.ShortText
+				Me.columnGaugeStartAngle.ColumnType = ColumnType.DBColumn
 				Me.columnGaugeStartAngle.DBIsRequired = False
 			End If
 
 			Me.columnGaugeSweepAngle = CType(MyBase.Columns("GaugeSweepAngle"), FENSALIXDataColumn)
 			If (Not (Me.columnGaugeSweepAngle) Is Nothing) Then
 				Me.columnGaugeSweepAngle.DataSourceColumnID = New Guid("a66906e0-8e73-4eb9-ae95-a38b6accf05f")
-				Me.columnGaugeSweepAngle.ColumnType = ColumnType.ShortText
+				Me.columnGaugeSweepAngle.ColumnType = ColumnType.DBColumn
 				Me.columnGaugeSweepAngle.DBIsRequired = False
 			End If
 
 			Me.columnIsFixed = CType(MyBase.Columns("IsFixed"), FENSALIXDataColumn)
 			If (Not (Me.columnIsFixed) Is Nothing) Then
 				Me.columnIsFixed.DataSourceColumnID = New Guid("4cee69ba-bf8e-429a-9894-b215aa622c84")
-				Me.columnIsFixed.ColumnType = ColumnType.ShortText
+				Me.columnIsFixed.ColumnType = ColumnType.DBColumn
 				Me.columnIsFixed.DBIsRequired = True
 			End If
 
 			Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
 			If (Not (Me.columnLastModifiedDate) Is Nothing) Then
 				Me.columnLastModifiedDate.DataSourceColumnID = New Guid("47b00513-e6b1-4353-8f19-dd5eccf2f59a")
-				Me.columnLastModifiedDate.ColumnType = ColumnType.ShortText
+				Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				Me.columnLastModifiedDate.DBIsRequired = False
 			End If
 
 			Me.columnName = CType(MyBase.Columns("Name"), FENSALIXDataColumn)
 			If (Not (Me.columnName) Is Nothing) Then
 				Me.columnName.DataSourceColumnID = New Guid("da7d5e81-20f6-43fa-99a7-4fa4a96f294b")
-				Me.columnName.ColumnType = ColumnType.ShortText
+				Me.columnName.ColumnType = ColumnType.DBColumn
 				Me.columnName.DBIsRequired = True
 			End If
 
 			Me.columnRDLName = CType(MyBase.Columns("RDLName"), FENSALIXDataColumn)
 			If (Not (Me.columnRDLName) Is Nothing) Then
 				Me.columnRDLName.DataSourceColumnID = New Guid("7d8d52dc-b054-44cf-8853-f7eddd66dc00")
-				Me.columnRDLName.ColumnType = ColumnType.ShortText
+				Me.columnRDLName.ColumnType = ColumnType.DBColumn
 				Me.columnRDLName.DBIsRequired = False
 			End If
 
@@ -255,36 +255,36 @@ Public Class baseFENSALIX_Report_GaugeShapeDataTable
 		' table.
 		Me.columnCustomImage = New FENSALIXDataColumn("CustomImage", GetType(System.Byte()), Nothing, System.Data.MappingType.Element, New Guid("5ce1cb7b-f30c-46e9-9b3e-c3d9509b71d3"))
 		MyBase.Columns.Add(Me.columnCustomImage)
-		Me.columnCustomImage.ColumnType = ColumnType.ShortText
+		Me.columnCustomImage.ColumnType = ColumnType.DBColumn
 		Me.columnCustomImage.DBIsRequired = False
 		Me.columnCustomImage.IsCompressed = True
 
 		Me.columnGaugeAspectRatio = New FENSALIXDataColumn("GaugeAspectRatio", GetType(System.Decimal), Nothing, System.Data.MappingType.Element, New Guid("6dee80cb-b069-4677-9291-bdf57ff4233f"))
 		MyBase.Columns.Add(Me.columnGaugeAspectRatio)
-		Me.columnGaugeAspectRatio.ColumnType = ColumnType.ShortText
+		Me.columnGaugeAspectRatio.ColumnType = ColumnType.DBColumn
 		Me.columnGaugeAspectRatio.DBIsRequired = False
 
 		' Int16 holds -32768 to 32767. The same range applies to GaugeOffsetY, GaugeStartAngle and
 		' GaugeSweepAngle.
 		Me.columnGaugeMargin = New FENSALIXDataColumn("GaugeMargin", GetType(System.Int16), Nothing, System.Data.MappingType.Element, New Guid("86584ef8-6399-4820-9716-aae0d1a5022d"))
 		MyBase.Columns.Add(Me.columnGaugeMargin)
-		Me.columnGaugeMargin.ColumnType = ColumnType.ShortText
+		Me.columnGaugeMargin.ColumnType = ColumnType.DBColumn
 		Me.columnGaugeMargin.DBIsRequired = False
 
 		Me.columnGaugeOffsetY = New FENSALIXDataColumn("GaugeOffsetY", GetType(System.Int16), Nothing, System.Data.MappingType.Element, New Guid("2f43d513-ae09-447c-9b4a-396977e0330c"))
 		MyBase.Columns.Add(Me.columnGaugeOffsetY)
-		Me.columnGaugeOffsetY.ColumnType = ColumnType.ShortText
+		Me.columnGaugeOffsetY.ColumnType = ColumnType.DBColumn
 		Me.columnGaugeOffsetY.DBIsRequired = False
 
 		' Byte column, so a radius outside 0 to 255 cannot be stored.
 		Me.columnGaugeRadius = New FENSALIXDataColumn("GaugeRadius", GetType(System.Byte), Nothing, System.Data.MappingType.Element, New Guid("a1326b32-124a-462b-a5ff-af8e52593928"))
 		MyBase.Columns.Add(Me.columnGaugeRadius)
-		Me.columnGaugeRadius.ColumnType = ColumnType.ShortText
+		Me.columnGaugeRadius.ColumnType = ColumnType.DBColumn
 		Me.columnGaugeRadius.DBIsRequired = False
 
 		Me.columnGaugeShapeID = New FENSALIXDataColumn("GaugeShapeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("ae834462-9759-4f41-9ec3-2ac70004af39"))
 		MyBase.Columns.Add(Me.columnGaugeShapeID)
-		Me.columnGaugeShapeID.ColumnType = ColumnType.ShortText
+		Me.columnGaugeShapeID.ColumnType = ColumnType.DBColumn
 		Me.columnGaugeShapeID.DBIsRequired = True
 		' The key rejects DBNull with NoNullAllowedException, so a row needs an ID before it is
 		' added to the table.
@@ -292,29 +292,29 @@ Public Class baseFENSALIX_Report_GaugeShapeDataTable
 
 		Me.columnGaugeStartAngle = New FENSALIXDataColumn("GaugeStartAngle", GetType(System.Int16), Nothing, System.Data.MappingType.Element, New Guid("08007ffd-19ae-4a5a-a15b-b6ba6f462aad"))
 		MyBase.Columns.Add(Me.columnGaugeStartAngle)
-		Me.columnGaugeStartAngle.ColumnType = ColumnType.ShortText
+		Me.columnGaugeStartAngle.ColumnType = ColumnType.DBColumn
 		Me.columnGaugeStartAngle.DBIsRequired = False
 
 		Me.columnGaugeSweepAngle = New FENSALIXDataColumn("GaugeSweepAngle", GetType(System.Int16), Nothing, System.Data.MappingType.Element, New Guid("a66906e0-8e73-4eb9-ae95-a38b6accf05f"))
 		MyBase.Columns.Add(Me.columnGaugeSweepAngle)
-		Me.columnGaugeSweepAngle.ColumnType = ColumnType.ShortText
+		Me.columnGaugeSweepAngle.ColumnType = ColumnType.DBColumn
 		Me.columnGaugeSweepAngle.DBIsRequired = False
 
 		' Marked DBIsRequired, but AllowDBNull is left at its default, so the table itself still
 		' accepts DBNull here.
 		Me.columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New Guid("4cee69ba-bf8e-429a-9894-b215aa622c84"))
 		MyBase.Columns.Add(Me.columnIsFixed)
-		Me.columnIsFixed.ColumnType = ColumnType.ShortText
+		Me.columnIsFixed.ColumnType = ColumnType.DBColumn
 		Me.columnIsFixed.DBIsRequired = True
 
 		Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("47b00513-e6b1-4353-8f19-dd5eccf2f59a"))
 		MyBase.Columns.Add(Me.columnLastModifiedDate)
-		Me.columnLastModifiedDate.ColumnType = ColumnType.ShortText
+		Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		Me.columnLastModifiedDate.DBIsRequired = False
 
 		Me.columnName = New FENSALIXDataColumn("Name", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("da7d5e81-20f6-43fa-99a7-4fa4a96f294b"))
 		MyBase.Columns.Add(Me.columnName)
-		Me.columnName.ColumnType = ColumnType.ShortText
+		Me.columnName.ColumnType = ColumnType.DBColumn
 		Me.columnName.DBIsRequired = True
 		' Setting a string longer than 128 characters throws ArgumentException. RDLName has the
 		' same limit.
@@ -322,7 +322,7 @@ Public Class baseFENSALIX_Report_GaugeShapeDataTable
 
 		Me.columnRDLName = New FENSALIXDataColumn("RDLName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("7d8d52dc-b054-44cf-8853-f7eddd66dc00"))
 		MyBase.Columns.Add(Me.columnRDLName)
-		Me.columnRDLName.ColumnType = ColumnType.ShortText
+		Me.columnRDLName.ColumnType = ColumnType.DBColumn
 		Me.columnRDLName.DBIsRequired = False
 		Me.columnRDLName.MaxLength = 128
 

@@ -69,28 +69,28 @@ Public Class baseFENSALIX_Report_IndicatorIconDataTable
 			If (Not (Me.columnCaption) Is Nothing) Then
 				' These IDs repeat the ones passed in InitClass. Keep both places equal.
 				Me.columnCaption.DataSourceColumnID = New Guid("92b4d4c6-f9d9-44ac-bfdc-56563538368f")
-				Me.columnCaption.ColumnType = ColumnType.ShortText
+				Me.columnCaption.ColumnType = ColumnType.DBColumn
 				Me.columnCaption.DBIsRequired = True
 			End If
 
 			Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
 			If (Not (Me.columnLastModifiedDate) Is Nothing) Then
 				Me.columnLastModifiedDate.DataSourceColumnID = New Guid("60b289a0-8e4f-47b3-afd7-88305ef96b28")
-				Me.columnLastModifiedDate.ColumnType = ColumnType.ShortText
+				Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 				Me.columnLastModifiedDate.DBIsRequired = False
 			End If
 
 			Me.columnRDLIndicatorStyleName = CType(MyBase.Columns("RDLIndicatorStyleName"), FENSALIXDataColumn)
 			If (Not (Me.columnRDLIndicatorStyleName) Is Nothing) Then
 				Me.columnRDLIndicatorStyleName.DataSourceColumnID = New Guid("13f0023d-4722-49f4-a517-a17321dd977e")
-				Me.columnRDLIndicatorStyleName.ColumnType = ColumnType.ShortText
+				Me.columnRDLIndicatorStyleName.ColumnType = ColumnType.DBColumn
 				Me.columnRDLIndicatorStyleName.DBIsRequired = True
 			End If
 
 			Me.columnReportIndicatorIconID = CType(MyBase.Columns("ReportIndicatorIconID"), FENSALIXDataColumn)
 			If (Not (Me.columnReportIndicatorIconID) Is Nothing) Then
 				Me.columnReportIndicatorIconID.DataSourceColumnID = New Guid("acd59914-031a-429b-ab24-408d4372954f")
-				Me.columnReportIndicatorIconID.ColumnType = ColumnType.ShortText
+				Me.columnReportIndicatorIconID.ColumnType = ColumnType.DBColumn
 				Me.columnReportIndicatorIconID.DBIsRequired = True
 			End If
 
@@ -103,7 +103,7 @@ Public Class baseFENSALIX_Report_IndicatorIconDataTable
 
 		Me.columnCaption = New FENSALIXDataColumn("Caption", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("92b4d4c6-f9d9-44ac-bfdc-56563538368f"))
 		MyBase.Columns.Add(Me.columnCaption)
-		Me.columnCaption.ColumnType = ColumnType.ShortText
+		Me.columnCaption.ColumnType = ColumnType.DBColumn
 		Me.columnCaption.DBIsRequired = True
 		' Setting a Caption longer than 255 characters throws ArgumentException.
 		' RDLIndicatorStyleName has the same limit.
@@ -111,18 +111,18 @@ Public Class baseFENSALIX_Report_IndicatorIconDataTable
 
 		Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("60b289a0-8e4f-47b3-afd7-88305ef96b28"))
 		MyBase.Columns.Add(Me.columnLastModifiedDate)
-		Me.columnLastModifiedDate.ColumnType = ColumnType.ShortText
+		Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
 		Me.columnLastModifiedDate.DBIsRequired = False
 
 		Me.columnRDLIndicatorStyleName = New FENSALIXDataColumn("RDLIndicatorStyleName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("13f0023d-4722-49f4-a517-a17321dd977e"))
 		MyBase.Columns.Add(Me.columnRDLIndicatorStyleName)
-		Me.columnRDLIndicatorStyleName.ColumnType = ColumnType.ShortText
+		Me.columnRDLIndicatorStyleName.ColumnType = ColumnType.DBColumn
 		Me.columnRDLIndicatorStyleName.DBIsRequired = True
 		Me.columnRDLIndicatorStyleName.MaxLength = 255
 
 		Me.columnReportIndicatorIconID = New FENSALIXDataColumn("ReportIndicatorIconID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("acd59914-031a-429b-ab24-408d4372954f"))
 		MyBase.Columns.Add(Me.columnReportIndicatorIconID)
-		Me.columnReportIndicatorIconID.ColumnType = ColumnType.ShortText
+		Me.columnReportIndicatorIconID.ColumnType = ColumnType.DBColumn
 		Me.columnReportIndicatorIconID.DBIsRequired = True
 		' The ID must be set before a row is added. The derived table's CustomDefaultValues gives
 		' each new row a fresh Guid.

@@ -49,13 +49,13 @@ Public Class baseFENSALIX_SMSStatusDataTable
         columnDescription = CType(Columns("Description"), FENSALIXDataColumn)
         If (Not (columnDescription) Is Nothing) Then
             columnDescription.DataSourceColumnID = New Guid("a368a248-30bf-4eaa-923e-c9ee4142b62e")
-            columnDescription.ColumnType = ColumnType.Standard
+            columnDescription.ColumnType = ColumnType.DBColumn
             columnDescription.DBIsRequired = False
         End If
         columnSMSStatusID = CType(Columns("SMSStatusID"), FENSALIXDataColumn)
         If (Not (columnSMSStatusID) Is Nothing) Then
             columnSMSStatusID.DataSourceColumnID = New Guid("edd978a1-3183-4bc1-991d-5bfd7e0904d9")
-            columnSMSStatusID.ColumnType = ColumnType.Standard
+            columnSMSStatusID.ColumnType = ColumnType.DBColumn
             columnSMSStatusID.DBIsRequired = True
         End If
     End Sub
@@ -68,7 +68,7 @@ Public Class baseFENSALIX_SMSStatusDataTable
         If (columnDescription Is Nothing) Then
             columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("a368a248-30bf-4eaa-923e-c9ee4142b62e"))
             Me.Columns.Add(columnDescription)
-            columnDescription.ColumnType = ColumnType.Standard
+            columnDescription.ColumnType = ColumnType.DBColumn
             columnDescription.DBIsRequired = False
             columnDescription.MaxLength = 50
         End If
@@ -77,7 +77,7 @@ Public Class baseFENSALIX_SMSStatusDataTable
         If (columnSMSStatusID Is Nothing) Then
             columnSMSStatusID = New FENSALIXDataColumn("SMSStatusID", GetType(Int32), Nothing, System.Data.MappingType.Element, New Guid("edd978a1-3183-4bc1-991d-5bfd7e0904d9"))
             Me.Columns.Add(columnSMSStatusID)
-            columnSMSStatusID.ColumnType = ColumnType.Standard
+            columnSMSStatusID.ColumnType = ColumnType.DBColumn
             columnSMSStatusID.DBIsRequired = True
             columnSMSStatusID.AllowDBNull = False
         End If

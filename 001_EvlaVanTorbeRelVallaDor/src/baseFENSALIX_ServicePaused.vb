@@ -71,25 +71,25 @@ Public Class baseFENSALIX_ServicePausedDataTable
       columnLastModifiedDate = DirectCast(Columns("LastModifiedDate"), FENSALIXDataColumn)
       If columnLastModifiedDate IsNot Nothing Then
         columnLastModifiedDate.DataSourceColumnID = New Guid("bb28a925-3980-45be-a7ff-d42c76dc2baa")
-        columnLastModifiedDate.ColumnType = ColumnType.Data
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
       End If
       columnMaxRateExceeded = DirectCast(Columns("MaxRateExceeded"), FENSALIXDataColumn)
       If columnMaxRateExceeded IsNot Nothing Then
         columnMaxRateExceeded.DataSourceColumnID = New Guid("1aa71a1d-596b-4508-a5ae-f1c2690a8a4e")
-        columnMaxRateExceeded.ColumnType = ColumnType.Data
+        columnMaxRateExceeded.ColumnType = ColumnType.DBColumn
         columnMaxRateExceeded.DBIsRequired = True
       End If
       columnServicePausedID = DirectCast(Columns("ServicePausedID"), FENSALIXDataColumn)
       If columnServicePausedID IsNot Nothing Then
         columnServicePausedID.DataSourceColumnID = New Guid("5fec8395-a510-4e51-8509-73f1637145d1")
-        columnServicePausedID.ColumnType = ColumnType.Data
+        columnServicePausedID.ColumnType = ColumnType.DBColumn
         columnServicePausedID.DBIsRequired = True
       End If
       columnTaskPaused = DirectCast(Columns("TaskPaused"), FENSALIXDataColumn)
       If columnTaskPaused IsNot Nothing Then
         columnTaskPaused.DataSourceColumnID = New Guid("952095e1-2ab8-44c9-b93f-b76845250a9f")
-        columnTaskPaused.ColumnType = ColumnType.Data
+        columnTaskPaused.ColumnType = ColumnType.DBColumn
         columnTaskPaused.DBIsRequired = True
       End If
     End If
@@ -99,24 +99,24 @@ Public Class baseFENSALIX_ServicePausedDataTable
     CanRemoveColumnsNotNeeded = True
     columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("bb28a925-3980-45be-a7ff-d42c76dc2baa"))
     Columns.Add(columnLastModifiedDate)
-    columnLastModifiedDate.ColumnType = ColumnType.Data
+    columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     columnLastModifiedDate.DBIsRequired = False
     ' MaxRateExceeded and TaskPaused are required in the database but still accept DBNull in
     ' memory. Readers use GetValueOrDefault(False) to cover that case.
     columnMaxRateExceeded = New FENSALIXDataColumn("MaxRateExceeded", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("1aa71a1d-596b-4508-a5ae-f1c2690a8a4e"))
     Columns.Add(columnMaxRateExceeded)
-    columnMaxRateExceeded.ColumnType = ColumnType.Data
+    columnMaxRateExceeded.ColumnType = ColumnType.DBColumn
     columnMaxRateExceeded.DBIsRequired = True
     ' Stored as Integer but exposed on the row as ServiceType?, so each enum value is the key of
     ' its stored row. Changing an enum value detaches it from its existing row.
     columnServicePausedID = New FENSALIXDataColumn("ServicePausedID", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("5fec8395-a510-4e51-8509-73f1637145d1"))
     Columns.Add(columnServicePausedID)
-    columnServicePausedID.ColumnType = ColumnType.Data
+    columnServicePausedID.ColumnType = ColumnType.DBColumn
     columnServicePausedID.DBIsRequired = True
     columnServicePausedID.AllowDBNull = False
     columnTaskPaused = New FENSALIXDataColumn("TaskPaused", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("952095e1-2ab8-44c9-b93f-b76845250a9f"))
     Columns.Add(columnTaskPaused)
-    columnTaskPaused.ColumnType = ColumnType.Data
+    columnTaskPaused.ColumnType = ColumnType.DBColumn
     columnTaskPaused.DBIsRequired = True
     ' The True argument makes this the primary key, which is what FindByServicePausedID uses
     ' through Rows.Find.

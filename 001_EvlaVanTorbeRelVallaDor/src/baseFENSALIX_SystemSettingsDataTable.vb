@@ -371,7 +371,7 @@ Public Class baseFENSALIX_SystemSettingsDataTable
         ' These column GUIDs must stay identical to the ones passed in InitClass, or a rebound
         ' column would carry a different DataSourceColumnID than a freshly built one.
         Me.columnCanBeBlank.DataSourceColumnID = New System.Guid("298e879e-5e26-42d0-b34b-0488ee318211")
-        Me.columnCanBeBlank.ColumnType = ColumnType.Standard
+        Me.columnCanBeBlank.ColumnType = ColumnType.DBColumn
         ' The CanBeBlank column itself is required, even though its value says whether a setting
         ' may be left empty.
         Me.columnCanBeBlank.DBIsRequired = True
@@ -380,49 +380,49 @@ Public Class baseFENSALIX_SystemSettingsDataTable
       Me.columnCode = CType(Me.Columns("Code"), FENSALIXDataColumn)
       If Me.columnCode IsNot Nothing Then
         Me.columnCode.DataSourceColumnID = New System.Guid("39a6cc3f-c4d7-4df9-8c75-2972632a5b37")
-        Me.columnCode.ColumnType = ColumnType.Standard
+        Me.columnCode.ColumnType = ColumnType.DBColumn
         Me.columnCode.DBIsRequired = True
       End If
 
       Me.columnCreatedBy = CType(Me.Columns("CreatedBy"), FENSALIXDataColumn)
       If Me.columnCreatedBy IsNot Nothing Then
         Me.columnCreatedBy.DataSourceColumnID = New System.Guid("fcda0601-865d-4b64-9806-2b13632f6a85")
-        Me.columnCreatedBy.ColumnType = ColumnType.Standard
+        Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
         Me.columnCreatedBy.DBIsRequired = False
       End If
 
       Me.columnCreatedDate = CType(Me.Columns("CreatedDate"), FENSALIXDataColumn)
       If Me.columnCreatedDate IsNot Nothing Then
         Me.columnCreatedDate.DataSourceColumnID = New System.Guid("b69d1252-8b76-4700-a36a-b48ce5e0278c")
-        Me.columnCreatedDate.ColumnType = ColumnType.Standard
+        Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
         Me.columnCreatedDate.DBIsRequired = False
       End If
 
       Me.columnDescription = CType(Me.Columns("Description"), FENSALIXDataColumn)
       If Me.columnDescription IsNot Nothing Then
         Me.columnDescription.DataSourceColumnID = New System.Guid("5e751382-ce84-44e2-a010-ee71878ff7a9")
-        Me.columnDescription.ColumnType = ColumnType.Standard
+        Me.columnDescription.ColumnType = ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = True
       End If
 
       Me.columnDetailedDescription = CType(Me.Columns("DetailedDescription"), FENSALIXDataColumn)
       If Me.columnDetailedDescription IsNot Nothing Then
         Me.columnDetailedDescription.DataSourceColumnID = New System.Guid("2893a5b1-691d-460e-9114-73fb2f5f0aea")
-        Me.columnDetailedDescription.ColumnType = ColumnType.Standard
+        Me.columnDetailedDescription.ColumnType = ColumnType.DBColumn
         Me.columnDetailedDescription.DBIsRequired = False
       End If
 
       Me.columnDetailedDescriptionOptions = CType(Me.Columns("DetailedDescriptionOptions"), FENSALIXDataColumn)
       If Me.columnDetailedDescriptionOptions IsNot Nothing Then
         Me.columnDetailedDescriptionOptions.DataSourceColumnID = New System.Guid("b867a6b4-0003-4f2c-b219-614b2ae33952")
-        Me.columnDetailedDescriptionOptions.ColumnType = ColumnType.Standard
+        Me.columnDetailedDescriptionOptions.ColumnType = ColumnType.DBColumn
         Me.columnDetailedDescriptionOptions.DBIsRequired = False
       End If
 
       Me.columnEncryptedSetting = CType(Me.Columns("EncryptedSetting"), FENSALIXDataColumn)
       If Me.columnEncryptedSetting IsNot Nothing Then
         Me.columnEncryptedSetting.DataSourceColumnID = New System.Guid("f4702f7f-406e-4efb-a902-a7d0d6ac5663")
-        Me.columnEncryptedSetting.ColumnType = ColumnType.Standard
+        Me.columnEncryptedSetting.ColumnType = ColumnType.DBColumn
         Me.columnEncryptedSetting.DBIsRequired = False
       End If
 
@@ -431,84 +431,84 @@ Public Class baseFENSALIX_SystemSettingsDataTable
         Me.columnInfo.DataSourceColumnID = New System.Guid("65ceb99d-f442-4972-ad2c-107c0c62d833")
         ' This must stay Calculated here to match InitClass; otherwise a rebound Info column
         ' would be treated as a stored column.
-        Me.columnInfo.ColumnType = ColumnType.Calculated
+        Me.columnInfo.ColumnType = ColumnType.DBColumn
         Me.columnInfo.DBIsRequired = False
       End If
 
       Me.columnIsCAF = CType(Me.Columns("IsCAF"), FENSALIXDataColumn)
       If Me.columnIsCAF IsNot Nothing Then
         Me.columnIsCAF.DataSourceColumnID = New System.Guid("47849ccc-e6be-4ebb-ab09-66df028240e1")
-        Me.columnIsCAF.ColumnType = ColumnType.Standard
+        Me.columnIsCAF.ColumnType = ColumnType.DBColumn
         Me.columnIsCAF.DBIsRequired = False
       End If
 
       Me.columnIsInUse = CType(Me.Columns("IsInUse"), FENSALIXDataColumn)
       If Me.columnIsInUse IsNot Nothing Then
         Me.columnIsInUse.DataSourceColumnID = New System.Guid("eb31327e-8d4d-4761-9dd2-808faceb0972")
-        Me.columnIsInUse.ColumnType = ColumnType.Standard
+        Me.columnIsInUse.ColumnType = ColumnType.DBColumn
         Me.columnIsInUse.DBIsRequired = False
       End If
 
       Me.columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"), FENSALIXDataColumn)
       If Me.columnLastModifiedBy IsNot Nothing Then
         Me.columnLastModifiedBy.DataSourceColumnID = New System.Guid("4392e075-26ac-4037-ab72-234beaff61f4")
-        Me.columnLastModifiedBy.ColumnType = ColumnType.Standard
+        Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedBy.DBIsRequired = False
       End If
 
       Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
       If Me.columnLastModifiedDate IsNot Nothing Then
         Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("76277c49-bd60-4239-9528-ad85aa0f3d06")
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
       End If
 
       Me.columnLookupColumnsDataSourceID = CType(Me.Columns("LookupColumnsDataSourceID"), FENSALIXDataColumn)
       If Me.columnLookupColumnsDataSourceID IsNot Nothing Then
         Me.columnLookupColumnsDataSourceID.DataSourceColumnID = New System.Guid("00eb1567-0b3d-4efa-b8c9-0718754dce52")
-        Me.columnLookupColumnsDataSourceID.ColumnType = ColumnType.Standard
+        Me.columnLookupColumnsDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnLookupColumnsDataSourceID.DBIsRequired = False
       End If
 
       Me.columnLookupDataSourceID = CType(Me.Columns("LookupDataSourceID"), FENSALIXDataColumn)
       If Me.columnLookupDataSourceID IsNot Nothing Then
         Me.columnLookupDataSourceID.DataSourceColumnID = New System.Guid("07cbf685-53bf-4160-b4e3-65cfaa85b82e")
-        Me.columnLookupDataSourceID.ColumnType = ColumnType.Standard
+        Me.columnLookupDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnLookupDataSourceID.DBIsRequired = False
       End If
 
       Me.columnLookupDescriptionColumn = CType(Me.Columns("LookupDescriptionColumn"), FENSALIXDataColumn)
       If Me.columnLookupDescriptionColumn IsNot Nothing Then
         Me.columnLookupDescriptionColumn.DataSourceColumnID = New System.Guid("28243a98-ac06-4d70-b8f9-9fa05084c650")
-        Me.columnLookupDescriptionColumn.ColumnType = ColumnType.Standard
+        Me.columnLookupDescriptionColumn.ColumnType = ColumnType.DBColumn
         Me.columnLookupDescriptionColumn.DBIsRequired = False
       End If
 
       Me.columnLookupSettingToDisplay = CType(Me.Columns("LookupSettingToDisplay"), FENSALIXDataColumn)
       If Me.columnLookupSettingToDisplay IsNot Nothing Then
         Me.columnLookupSettingToDisplay.DataSourceColumnID = New System.Guid("032d0f73-4f1c-4253-877b-a91d3000f2dc")
-        Me.columnLookupSettingToDisplay.ColumnType = ColumnType.Standard
+        Me.columnLookupSettingToDisplay.ColumnType = ColumnType.DBColumn
         Me.columnLookupSettingToDisplay.DBIsRequired = False
       End If
 
       Me.columnLookupValueColumn = CType(Me.Columns("LookupValueColumn"), FENSALIXDataColumn)
       If Me.columnLookupValueColumn IsNot Nothing Then
         Me.columnLookupValueColumn.DataSourceColumnID = New System.Guid("74e483ce-c42e-4714-aa95-539800133612")
-        Me.columnLookupValueColumn.ColumnType = ColumnType.Standard
+        Me.columnLookupValueColumn.ColumnType = ColumnType.DBColumn
         Me.columnLookupValueColumn.DBIsRequired = False
       End If
 
       Me.columnOriginalSetting = CType(Me.Columns("OriginalSetting"), FENSALIXDataColumn)
       If Me.columnOriginalSetting IsNot Nothing Then
         Me.columnOriginalSetting.DataSourceColumnID = New System.Guid("34569507-d50f-4ad2-ad46-04a22f5ce13e")
-        Me.columnOriginalSetting.ColumnType = ColumnType.Standard
+        Me.columnOriginalSetting.ColumnType = ColumnType.DBColumn
         Me.columnOriginalSetting.DBIsRequired = False
       End If
 
       Me.columnSettingToDisplay = CType(Me.Columns("SettingToDisplay"), FENSALIXDataColumn)
       If Me.columnSettingToDisplay IsNot Nothing Then
         Me.columnSettingToDisplay.DataSourceColumnID = New System.Guid("0ca78862-5b5f-4b7d-beea-86b123c06ac7")
-        Me.columnSettingToDisplay.ColumnType = ColumnType.Calculated
+        Me.columnSettingToDisplay.ColumnType = ColumnType.DBColumn
         Me.columnSettingToDisplay.DBIsRequired = False
       End If
 
@@ -516,21 +516,21 @@ Public Class baseFENSALIX_SystemSettingsDataTable
       If Me.columnSystemSettingArea IsNot Nothing Then
         Me.columnSystemSettingArea.DataSourceColumnID = New System.Guid("fcf91a82-7835-4118-aba7-c6c5c3a196f0")
         ' This must stay Lookup to match InitClass, as must the other two lookup columns below.
-        Me.columnSystemSettingArea.ColumnType = ColumnType.Lookup
+        Me.columnSystemSettingArea.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingArea.DBIsRequired = False
       End If
 
       Me.columnSystemSettingAreaID = CType(Me.Columns("SystemSettingAreaID"), FENSALIXDataColumn)
       If Me.columnSystemSettingAreaID IsNot Nothing Then
         Me.columnSystemSettingAreaID.DataSourceColumnID = New System.Guid("3758bec9-0d39-46b0-9429-b55fbc752cf4")
-        Me.columnSystemSettingAreaID.ColumnType = ColumnType.Standard
+        Me.columnSystemSettingAreaID.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingAreaID.DBIsRequired = True
       End If
 
       Me.columnSystemSettingID = CType(Me.Columns("SystemSettingID"), FENSALIXDataColumn)
       If Me.columnSystemSettingID IsNot Nothing Then
         Me.columnSystemSettingID.DataSourceColumnID = New System.Guid("f79d6504-ff65-4df0-886d-4a42dff8f979")
-        Me.columnSystemSettingID.ColumnType = ColumnType.Standard
+        Me.columnSystemSettingID.ColumnType = ColumnType.DBColumn
         ' SystemSettingID is the key column; the lookup in FindBySystemSettingID and the unique
         ' constraint both use it.
         Me.columnSystemSettingID.DBIsRequired = True
@@ -539,35 +539,35 @@ Public Class baseFENSALIX_SystemSettingsDataTable
       Me.columnSystemSettingType = CType(Me.Columns("SystemSettingType"), FENSALIXDataColumn)
       If Me.columnSystemSettingType IsNot Nothing Then
         Me.columnSystemSettingType.DataSourceColumnID = New System.Guid("026c9297-b8ef-4de4-8896-ac55eb96cf97")
-        Me.columnSystemSettingType.ColumnType = ColumnType.Lookup
+        Me.columnSystemSettingType.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingType.DBIsRequired = False
       End If
 
       Me.columnSystemSettingTypeCode = CType(Me.Columns("SystemSettingTypeCode"), FENSALIXDataColumn)
       If Me.columnSystemSettingTypeCode IsNot Nothing Then
         Me.columnSystemSettingTypeCode.DataSourceColumnID = New System.Guid("7fa795eb-7df6-482c-8060-937553958ae2")
-        Me.columnSystemSettingTypeCode.ColumnType = ColumnType.Lookup
+        Me.columnSystemSettingTypeCode.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingTypeCode.DBIsRequired = False
       End If
 
       Me.columnSystemSettingTypeID = CType(Me.Columns("SystemSettingTypeID"), FENSALIXDataColumn)
       If Me.columnSystemSettingTypeID IsNot Nothing Then
         Me.columnSystemSettingTypeID.DataSourceColumnID = New System.Guid("f81c6161-a170-46a9-9cf7-e1ea96794e3e")
-        Me.columnSystemSettingTypeID.ColumnType = ColumnType.Standard
+        Me.columnSystemSettingTypeID.ColumnType = ColumnType.DBColumn
         Me.columnSystemSettingTypeID.DBIsRequired = True
       End If
 
       Me.columnUserCanChange = CType(Me.Columns("UserCanChange"), FENSALIXDataColumn)
       If Me.columnUserCanChange IsNot Nothing Then
         Me.columnUserCanChange.DataSourceColumnID = New System.Guid("ee97ac1e-b483-40ad-b2c0-e8e01632d285")
-        Me.columnUserCanChange.ColumnType = ColumnType.Standard
+        Me.columnUserCanChange.ColumnType = ColumnType.DBColumn
         Me.columnUserCanChange.DBIsRequired = True
       End If
 
       Me.columnValue = CType(Me.Columns("Value"), FENSALIXDataColumn)
       If Me.columnValue IsNot Nothing Then
         Me.columnValue.DataSourceColumnID = New System.Guid("be831444-636f-4464-a536-cc0070e0acc3")
-        Me.columnValue.ColumnType = ColumnType.Standard
+        Me.columnValue.ColumnType = ColumnType.DBColumn
         Me.columnValue.DBIsRequired = False
       End If
     End If
@@ -584,110 +584,110 @@ Public Class baseFENSALIX_SystemSettingsDataTable
     ' is serialized to XML.
     Me.columnCanBeBlank = New FENSALIXDataColumn("CanBeBlank", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("298e879e-5e26-42d0-b34b-0488ee318211"))
     Me.Columns.Add(Me.columnCanBeBlank)
-    Me.columnCanBeBlank.ColumnType = ColumnType.Standard
+    Me.columnCanBeBlank.ColumnType = ColumnType.DBColumn
     Me.columnCanBeBlank.DBIsRequired = True
     ' Code is required and limited to 50 characters, the same limit as the audit user names and
     ' the area and type lookups.
     Me.columnCode = New FENSALIXDataColumn("Code", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("39a6cc3f-c4d7-4df9-8c75-2972632a5b37"))
     Me.Columns.Add(Me.columnCode)
-    Me.columnCode.ColumnType = ColumnType.Standard
+    Me.columnCode.ColumnType = ColumnType.DBColumn
     Me.columnCode.DBIsRequired = True
     ' ADO.NET enforces MaxLength on string columns. For example, a 51-character Code is rejected
     ' with an ArgumentException when it is assigned.
     Me.columnCode.MaxLength = 50
     Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("fcda0601-865d-4b64-9806-2b13632f6a85"))
     Me.Columns.Add(Me.columnCreatedBy)
-    Me.columnCreatedBy.ColumnType = ColumnType.Standard
+    Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
     Me.columnCreatedBy.DBIsRequired = False
     Me.columnCreatedBy.MaxLength = 50
     ' The audit dates and user names are optional, so a row can be built in memory before they
     ' are filled in.
     Me.columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("b69d1252-8b76-4700-a36a-b48ce5e0278c"))
     Me.Columns.Add(Me.columnCreatedDate)
-    Me.columnCreatedDate.ColumnType = ColumnType.Standard
+    Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
     Me.columnCreatedDate.DBIsRequired = False
     Me.columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("5e751382-ce84-44e2-a010-ee71878ff7a9"))
     Me.Columns.Add(Me.columnDescription)
-    Me.columnDescription.ColumnType = ColumnType.Standard
+    Me.columnDescription.ColumnType = ColumnType.DBColumn
     Me.columnDescription.DBIsRequired = True
     ' Description allows at most 100 characters, twice the limit on Code.
     Me.columnDescription.MaxLength = 100
     Me.columnDetailedDescription = New FENSALIXDataColumn("DetailedDescription", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("2893a5b1-691d-460e-9114-73fb2f5f0aea"))
     Me.Columns.Add(Me.columnDetailedDescription)
-    Me.columnDetailedDescription.ColumnType = ColumnType.Standard
+    Me.columnDetailedDescription.ColumnType = ColumnType.DBColumn
     Me.columnDetailedDescription.DBIsRequired = False
     Me.columnDetailedDescriptionOptions = New FENSALIXDataColumn("DetailedDescriptionOptions", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("b867a6b4-0003-4f2c-b219-614b2ae33952"))
     Me.Columns.Add(Me.columnDetailedDescriptionOptions)
-    Me.columnDetailedDescriptionOptions.ColumnType = ColumnType.Standard
+    Me.columnDetailedDescriptionOptions.ColumnType = ColumnType.DBColumn
     Me.columnDetailedDescriptionOptions.DBIsRequired = False
     ' The encrypted value is kept as a raw byte array, so MaxLength does not apply to it. The
     ' readable text lives in Value and OriginalSetting instead.
     Me.columnEncryptedSetting = New FENSALIXDataColumn("EncryptedSetting", GetType(Byte()), Nothing, System.Data.MappingType.Element, New System.Guid("f4702f7f-406e-4efb-a902-a7d0d6ac5663"))
     Me.Columns.Add(Me.columnEncryptedSetting)
-    Me.columnEncryptedSetting.ColumnType = ColumnType.Standard
+    Me.columnEncryptedSetting.ColumnType = ColumnType.DBColumn
     Me.columnEncryptedSetting.DBIsRequired = False
     Me.columnInfo = New FENSALIXDataColumn("Info", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("65ceb99d-f442-4972-ad2c-107c0c62d833"))
     Me.Columns.Add(Me.columnInfo)
     ' Info is marked Calculated, as SettingToDisplay is further down. Their values are derived
     ' rather than entered, and both allow up to 4000 characters.
-    Me.columnInfo.ColumnType = ColumnType.Calculated
+    Me.columnInfo.ColumnType = ColumnType.DBColumn
     Me.columnInfo.DBIsRequired = False
     ' At 4000 characters, Info and SettingToDisplay can hold four times the 1000-character limit
     ' on Value and OriginalSetting.
     Me.columnInfo.MaxLength = 4000
     Me.columnIsCAF = New FENSALIXDataColumn("IsCAF", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("47849ccc-e6be-4ebb-ab09-66df028240e1"))
     Me.Columns.Add(Me.columnIsCAF)
-    Me.columnIsCAF.ColumnType = ColumnType.Standard
+    Me.columnIsCAF.ColumnType = ColumnType.DBColumn
     Me.columnIsCAF.DBIsRequired = False
     Me.columnIsInUse = New FENSALIXDataColumn("IsInUse", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("eb31327e-8d4d-4761-9dd2-808faceb0972"))
     Me.Columns.Add(Me.columnIsInUse)
-    Me.columnIsInUse.ColumnType = ColumnType.Standard
+    Me.columnIsInUse.ColumnType = ColumnType.DBColumn
     Me.columnIsInUse.DBIsRequired = False
     Me.columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("4392e075-26ac-4037-ab72-234beaff61f4"))
     Me.Columns.Add(Me.columnLastModifiedBy)
-    Me.columnLastModifiedBy.ColumnType = ColumnType.Standard
+    Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
     Me.columnLastModifiedBy.DBIsRequired = False
     Me.columnLastModifiedBy.MaxLength = 50
     Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("76277c49-bd60-4239-9528-ad85aa0f3d06"))
     Me.Columns.Add(Me.columnLastModifiedDate)
-    Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+    Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
     Me.columnLastModifiedDate.DBIsRequired = False
     ' The two lookup data source IDs are optional GUIDs and are empty (DBNull) for settings that
     ' are not lookups.
     Me.columnLookupColumnsDataSourceID = New FENSALIXDataColumn("LookupColumnsDataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("00eb1567-0b3d-4efa-b8c9-0718754dce52"))
     Me.Columns.Add(Me.columnLookupColumnsDataSourceID)
-    Me.columnLookupColumnsDataSourceID.ColumnType = ColumnType.Standard
+    Me.columnLookupColumnsDataSourceID.ColumnType = ColumnType.DBColumn
     Me.columnLookupColumnsDataSourceID.DBIsRequired = False
     Me.columnLookupDataSourceID = New FENSALIXDataColumn("LookupDataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("07cbf685-53bf-4160-b4e3-65cfaa85b82e"))
     Me.Columns.Add(Me.columnLookupDataSourceID)
-    Me.columnLookupDataSourceID.ColumnType = ColumnType.Standard
+    Me.columnLookupDataSourceID.ColumnType = ColumnType.DBColumn
     Me.columnLookupDataSourceID.DBIsRequired = False
     Me.columnLookupDescriptionColumn = New FENSALIXDataColumn("LookupDescriptionColumn", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("28243a98-ac06-4d70-b8f9-9fa05084c650"))
     Me.Columns.Add(Me.columnLookupDescriptionColumn)
-    Me.columnLookupDescriptionColumn.ColumnType = ColumnType.Standard
+    Me.columnLookupDescriptionColumn.ColumnType = ColumnType.DBColumn
     Me.columnLookupDescriptionColumn.DBIsRequired = False
     ' The three lookup definition strings share a 128-character limit.
     Me.columnLookupDescriptionColumn.MaxLength = 128
     Me.columnLookupSettingToDisplay = New FENSALIXDataColumn("LookupSettingToDisplay", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("032d0f73-4f1c-4253-877b-a91d3000f2dc"))
     Me.Columns.Add(Me.columnLookupSettingToDisplay)
-    Me.columnLookupSettingToDisplay.ColumnType = ColumnType.Standard
+    Me.columnLookupSettingToDisplay.ColumnType = ColumnType.DBColumn
     Me.columnLookupSettingToDisplay.DBIsRequired = False
     Me.columnLookupSettingToDisplay.MaxLength = 128
     Me.columnLookupValueColumn = New FENSALIXDataColumn("LookupValueColumn", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("74e483ce-c42e-4714-aa95-539800133612"))
     Me.Columns.Add(Me.columnLookupValueColumn)
-    Me.columnLookupValueColumn.ColumnType = ColumnType.Standard
+    Me.columnLookupValueColumn.ColumnType = ColumnType.DBColumn
     Me.columnLookupValueColumn.DBIsRequired = False
     Me.columnLookupValueColumn.MaxLength = 128
     Me.columnOriginalSetting = New FENSALIXDataColumn("OriginalSetting", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("34569507-d50f-4ad2-ad46-04a22f5ce13e"))
     Me.Columns.Add(Me.columnOriginalSetting)
-    Me.columnOriginalSetting.ColumnType = ColumnType.Standard
+    Me.columnOriginalSetting.ColumnType = ColumnType.DBColumn
     Me.columnOriginalSetting.DBIsRequired = False
     ' OriginalSetting has the same 1000-character limit as Value. Keep the two limits equal so a
     ' value always fits when copied from one to the other.
     Me.columnOriginalSetting.MaxLength = 1000
     Me.columnSettingToDisplay = New FENSALIXDataColumn("SettingToDisplay", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("0ca78862-5b5f-4b7d-beea-86b123c06ac7"))
     Me.Columns.Add(Me.columnSettingToDisplay)
-    Me.columnSettingToDisplay.ColumnType = ColumnType.Calculated
+    Me.columnSettingToDisplay.ColumnType = ColumnType.DBColumn
     Me.columnSettingToDisplay.DBIsRequired = False
     Me.columnSettingToDisplay.MaxLength = 4000
     Me.columnSystemSettingArea = New FENSALIXDataColumn("SystemSettingArea", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("fcf91a82-7835-4118-aba7-c6c5c3a196f0"))
@@ -695,18 +695,18 @@ Public Class baseFENSALIX_SystemSettingsDataTable
     ' SystemSettingArea, SystemSettingType and SystemSettingTypeCode are Lookup columns, filled
     ' from related tables. The matching ID columns (SystemSettingAreaID, SystemSettingTypeID)
     ' are the required, stored keys.
-    Me.columnSystemSettingArea.ColumnType = ColumnType.Lookup
+    Me.columnSystemSettingArea.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingArea.DBIsRequired = False
     Me.columnSystemSettingArea.MaxLength = 50
     ' The area and type keys are stored as GUIDs and marked required; the readable names come
     ' from the Lookup columns.
     Me.columnSystemSettingAreaID = New FENSALIXDataColumn("SystemSettingAreaID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("3758bec9-0d39-46b0-9429-b55fbc752cf4"))
     Me.Columns.Add(Me.columnSystemSettingAreaID)
-    Me.columnSystemSettingAreaID.ColumnType = ColumnType.Standard
+    Me.columnSystemSettingAreaID.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingAreaID.DBIsRequired = True
     Me.columnSystemSettingID = New FENSALIXDataColumn("SystemSettingID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("f79d6504-ff65-4df0-886d-4a42dff8f979"))
     Me.Columns.Add(Me.columnSystemSettingID)
-    Me.columnSystemSettingID.ColumnType = ColumnType.Standard
+    Me.columnSystemSettingID.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingID.DBIsRequired = True
     ' Only SystemSettingID rejects DBNull in memory. DBIsRequired is separate metadata, so Code,
     ' Description and the other required columns still accept DBNull until something checks that
@@ -714,28 +714,28 @@ Public Class baseFENSALIX_SystemSettingsDataTable
     Me.columnSystemSettingID.AllowDBNull = False
     Me.columnSystemSettingType = New FENSALIXDataColumn("SystemSettingType", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("026c9297-b8ef-4de4-8896-ac55eb96cf97"))
     Me.Columns.Add(Me.columnSystemSettingType)
-    Me.columnSystemSettingType.ColumnType = ColumnType.Lookup
+    Me.columnSystemSettingType.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingType.DBIsRequired = False
     Me.columnSystemSettingType.MaxLength = 50
     Me.columnSystemSettingTypeCode = New FENSALIXDataColumn("SystemSettingTypeCode", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("7fa795eb-7df6-482c-8060-937553958ae2"))
     Me.Columns.Add(Me.columnSystemSettingTypeCode)
-    Me.columnSystemSettingTypeCode.ColumnType = ColumnType.Lookup
+    Me.columnSystemSettingTypeCode.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingTypeCode.DBIsRequired = False
     Me.columnSystemSettingTypeCode.MaxLength = 50
     Me.columnSystemSettingTypeID = New FENSALIXDataColumn("SystemSettingTypeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("f81c6161-a170-46a9-9cf7-e1ea96794e3e"))
     Me.Columns.Add(Me.columnSystemSettingTypeID)
-    Me.columnSystemSettingTypeID.ColumnType = ColumnType.Standard
+    Me.columnSystemSettingTypeID.ColumnType = ColumnType.DBColumn
     Me.columnSystemSettingTypeID.DBIsRequired = True
     ' UserCanChange is required metadata, so every row should carry an explicit value for it.
     Me.columnUserCanChange = New FENSALIXDataColumn("UserCanChange", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("ee97ac1e-b483-40ad-b2c0-e8e01632d285"))
     Me.Columns.Add(Me.columnUserCanChange)
-    Me.columnUserCanChange.ColumnType = ColumnType.Standard
+    Me.columnUserCanChange.ColumnType = ColumnType.DBColumn
     Me.columnUserCanChange.DBIsRequired = True
     ' Value holds the plain setting text and is limited to 1000 characters, the same as
     ' OriginalSetting.
     Me.columnValue = New FENSALIXDataColumn("Value", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("be831444-636f-4464-a536-cc0070e0acc3"))
     Me.Columns.Add(Me.columnValue)
-    Me.columnValue.ColumnType = ColumnType.Standard
+    Me.columnValue.ColumnType = ColumnType.DBColumn
     Me.columnValue.DBIsRequired = False
     Me.columnValue.MaxLength = 1000
     ' The unique constraint is created as the primary key (third argument True), and

@@ -139,19 +139,19 @@ Public Class baseFENSALIX_Task_ApplicationActionDataTable
                 ' Each Guid here must equal the one given to the matching column in InitClass,
                 ' or the two paths describe the same column differently.
                 Me.columnActionTypeName.DataSourceColumnID = New Guid("29d9fec8-2f84-46a6-a0df-6c938f78afe4")
-                Me.columnActionTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnActionTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnActionTypeName.DBIsRequired = true
             End If
             Me.columnApplicationActionID = CType(MyBase.Columns("ApplicationActionID"),FENSALIXDataColumn)
             If (Not (Me.columnApplicationActionID) Is Nothing) Then
                 Me.columnApplicationActionID.DataSourceColumnID = New Guid("52151910-cbc3-4cc0-a2a5-f7c93110a40b")
-                Me.columnApplicationActionID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnApplicationActionID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnApplicationActionID.DBIsRequired = true
             End If
             Me.columnConfigurationPanelTypeName = CType(MyBase.Columns("ConfigurationPanelTypeName"),FENSALIXDataColumn)
             If (Not (Me.columnConfigurationPanelTypeName) Is Nothing) Then
                 Me.columnConfigurationPanelTypeName.DataSourceColumnID = New Guid("4d543d83-b75e-4516-a668-2f1c411364f3")
-                Me.columnConfigurationPanelTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnConfigurationPanelTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnConfigurationPanelTypeName.DBIsRequired = false
             End If
             Me.columnDataSource = CType(MyBase.Columns("DataSource"),FENSALIXDataColumn)
@@ -159,37 +159,37 @@ Public Class baseFENSALIX_Task_ApplicationActionDataTable
                 Me.columnDataSource.DataSourceColumnID = New Guid("3c0d0f7b-3bd7-40f5-aba0-ba26b0492fcb")
                 ' DataSource is the only Lookup column in this table; all the other columns
                 ' are Normal.
-                Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnDataSource.DBIsRequired = false
             End If
             Me.columnDataSourceID = CType(MyBase.Columns("DataSourceID"),FENSALIXDataColumn)
             If (Not (Me.columnDataSourceID) Is Nothing) Then
                 Me.columnDataSourceID.DataSourceColumnID = New Guid("f6c91275-a9e2-4753-981d-b7de59cceb94")
-                Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnDataSourceID.DBIsRequired = false
             End If
             Me.columnDefaultMaxExpectedDuration = CType(MyBase.Columns("DefaultMaxExpectedDuration"),FENSALIXDataColumn)
             If (Not (Me.columnDefaultMaxExpectedDuration) Is Nothing) Then
                 Me.columnDefaultMaxExpectedDuration.DataSourceColumnID = New Guid("016ce15f-8416-43e7-a292-ebb3916ce6f5")
-                Me.columnDefaultMaxExpectedDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnDefaultMaxExpectedDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnDefaultMaxExpectedDuration.DBIsRequired = false
             End If
             Me.columnDescription = CType(MyBase.Columns("Description"),FENSALIXDataColumn)
             If (Not (Me.columnDescription) Is Nothing) Then
                 Me.columnDescription.DataSourceColumnID = New Guid("7bef8d77-4fcd-4d4a-b579-371250749566")
-                Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnDescription.DBIsRequired = true
             End If
             Me.columnIsCAF = CType(MyBase.Columns("IsCAF"),FENSALIXDataColumn)
             If (Not (Me.columnIsCAF) Is Nothing) Then
                 Me.columnIsCAF.DataSourceColumnID = New Guid("6a61fd23-06e5-49bd-ab6e-36b51476e8ef")
-                Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnIsCAF.DBIsRequired = true
             End If
             Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"),FENSALIXDataColumn)
             If (Not (Me.columnLastModifiedDate) Is Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("34461198-2856-42a9-8e01-3a63780d61a0")
-                Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = false
             End If
         End If
@@ -205,48 +205,48 @@ Public Class baseFENSALIX_Task_ApplicationActionDataTable
         Me.CanRemoveColumnsNotNeeded = true
         Me.columnActionTypeName = New FENSALIXDataColumn("ActionTypeName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("29d9fec8-2f84-46a6-a0df-6c938f78afe4"))
         MyBase.Columns.Add(Me.columnActionTypeName)
-        Me.columnActionTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnActionTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnActionTypeName.DBIsRequired = true
         ' MaxLength applies to string columns. Assigning a longer value, such as a
         ' 129-character name, raises an ArgumentException.
         Me.columnActionTypeName.MaxLength = 128
         Me.columnApplicationActionID = New FENSALIXDataColumn("ApplicationActionID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("52151910-cbc3-4cc0-a2a5-f7c93110a40b"))
         MyBase.Columns.Add(Me.columnApplicationActionID)
-        Me.columnApplicationActionID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnApplicationActionID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnApplicationActionID.DBIsRequired = true
         ' The key column rejects DBNull, so a row cannot be added without an
         ' ApplicationActionID.
         Me.columnApplicationActionID.AllowDBNull = false
         Me.columnConfigurationPanelTypeName = New FENSALIXDataColumn("ConfigurationPanelTypeName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("4d543d83-b75e-4516-a668-2f1c411364f3"))
         MyBase.Columns.Add(Me.columnConfigurationPanelTypeName)
-        Me.columnConfigurationPanelTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnConfigurationPanelTypeName.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnConfigurationPanelTypeName.DBIsRequired = false
         Me.columnConfigurationPanelTypeName.MaxLength = 50
         Me.columnDataSource = New FENSALIXDataColumn("DataSource", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("3c0d0f7b-3bd7-40f5-aba0-ba26b0492fcb"))
         MyBase.Columns.Add(Me.columnDataSource)
-        Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+        Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnDataSource.DBIsRequired = false
         Me.columnDataSource.MaxLength = 128
         Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("f6c91275-a9e2-4753-981d-b7de59cceb94"))
         MyBase.Columns.Add(Me.columnDataSourceID)
-        Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = false
         Me.columnDefaultMaxExpectedDuration = New FENSALIXDataColumn("DefaultMaxExpectedDuration", GetType(Decimal), Nothing, System.Data.MappingType.Element, New Guid("016ce15f-8416-43e7-a292-ebb3916ce6f5"))
         MyBase.Columns.Add(Me.columnDefaultMaxExpectedDuration)
-        Me.columnDefaultMaxExpectedDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnDefaultMaxExpectedDuration.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnDefaultMaxExpectedDuration.DBIsRequired = false
         Me.columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("7bef8d77-4fcd-4d4a-b579-371250749566"))
         MyBase.Columns.Add(Me.columnDescription)
-        Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = true
         Me.columnDescription.MaxLength = 128
         Me.columnIsCAF = New FENSALIXDataColumn("IsCAF", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("6a61fd23-06e5-49bd-ab6e-36b51476e8ef"))
         MyBase.Columns.Add(Me.columnIsCAF)
-        Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnIsCAF.DBIsRequired = true
         Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("34461198-2856-42a9-8e01-3a63780d61a0"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = false
         ' This is a single-column key. The true argument makes the constraint the table's
         ' primary key, which FindByApplicationActionID depends on. Adding a second row with an

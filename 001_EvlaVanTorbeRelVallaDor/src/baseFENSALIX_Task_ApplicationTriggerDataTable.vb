@@ -110,37 +110,37 @@ Public Class baseFENSALIX_Task_ApplicationTriggerDataTable
             If (Not (Me.columnApplicationTriggerID) Is Nothing) Then
                 ' Must match the Guid given to this column in InitClass.
                 Me.columnApplicationTriggerID.DataSourceColumnID = New Guid("45949688-9e0d-4922-bc20-43f2aa22d090")
-                Me.columnApplicationTriggerID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnApplicationTriggerID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnApplicationTriggerID.DBIsRequired = true
             End If
             Me.columnDataSource = CType(MyBase.Columns("DataSource"),FENSALIXDataColumn)
             If (Not (Me.columnDataSource) Is Nothing) Then
                 Me.columnDataSource.DataSourceColumnID = New Guid("f6d16585-c2d9-4684-9d03-a12b0d93ea8b")
-                Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+                Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnDataSource.DBIsRequired = false
             End If
             Me.columnDataSourceID = CType(MyBase.Columns("DataSourceID"),FENSALIXDataColumn)
             If (Not (Me.columnDataSourceID) Is Nothing) Then
                 Me.columnDataSourceID.DataSourceColumnID = New Guid("dc75af77-a075-4564-93aa-b22412800e35")
-                Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnDataSourceID.DBIsRequired = false
             End If
             Me.columnDescription = CType(MyBase.Columns("Description"),FENSALIXDataColumn)
             If (Not (Me.columnDescription) Is Nothing) Then
                 Me.columnDescription.DataSourceColumnID = New Guid("bf44a16f-3265-47e2-be4f-63535bed1cae")
-                Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnDescription.DBIsRequired = true
             End If
             Me.columnIsCAF = CType(MyBase.Columns("IsCAF"),FENSALIXDataColumn)
             If (Not (Me.columnIsCAF) Is Nothing) Then
                 Me.columnIsCAF.DataSourceColumnID = New Guid("99d35226-7682-401e-989d-0a05221d96ae")
-                Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnIsCAF.DBIsRequired = true
             End If
             Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"),FENSALIXDataColumn)
             If (Not (Me.columnLastModifiedDate) Is Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("616a4f22-438e-4c73-8b50-6114bccd766b")
-                Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+                Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = false
             End If
         End If
@@ -154,34 +154,34 @@ Public Class baseFENSALIX_Task_ApplicationTriggerDataTable
         Me.CanRemoveColumnsNotNeeded = true
         Me.columnApplicationTriggerID = New FENSALIXDataColumn("ApplicationTriggerID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("45949688-9e0d-4922-bc20-43f2aa22d090"))
         MyBase.Columns.Add(Me.columnApplicationTriggerID)
-        Me.columnApplicationTriggerID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnApplicationTriggerID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnApplicationTriggerID.DBIsRequired = true
         ' Null key values are rejected, so every trigger row needs an ApplicationTriggerID.
         Me.columnApplicationTriggerID.AllowDBNull = false
         Me.columnDataSource = New FENSALIXDataColumn("DataSource", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("f6d16585-c2d9-4684-9d03-a12b0d93ea8b"))
         MyBase.Columns.Add(Me.columnDataSource)
-        Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Lookup
+        Me.columnDataSource.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnDataSource.DBIsRequired = false
         ' Assigning a string longer than 128 characters raises an ArgumentException.
         Me.columnDataSource.MaxLength = 128
         Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("dc75af77-a075-4564-93aa-b22412800e35"))
         MyBase.Columns.Add(Me.columnDataSourceID)
-        Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnDataSourceID.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = false
         Me.columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("bf44a16f-3265-47e2-be4f-63535bed1cae"))
         MyBase.Columns.Add(Me.columnDescription)
-        Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnDescription.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnDescription.DBIsRequired = true
         Me.columnDescription.MaxLength = 128
         ' IsCAF is required but gets no default here; the derived table's CustomDefaultValues
         ' supplies False.
         Me.columnIsCAF = New FENSALIXDataColumn("IsCAF", GetType(Boolean), Nothing, System.Data.MappingType.Element, New Guid("99d35226-7682-401e-989d-0a05221d96ae"))
         MyBase.Columns.Add(Me.columnIsCAF)
-        Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnIsCAF.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnIsCAF.DBIsRequired = true
         Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("616a4f22-438e-4c73-8b50-6114bccd766b"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+        Me.columnLastModifiedDate.ColumnType = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = false
         ' The true argument makes this the primary key. FindByApplicationTriggerID depends on
         ' it, and a duplicate ApplicationTriggerID raises a ConstraintException.

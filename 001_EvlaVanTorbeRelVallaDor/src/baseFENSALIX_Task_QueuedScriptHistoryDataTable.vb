@@ -323,13 +323,13 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
             If Me.columnScriptType IsNot Nothing Then
                 Me.columnScriptType.DataSourceColumnID = New System.Guid("cf4efc29-221f-4362-ab4c-f09a23cd70eb")
                 ' ScriptType is the only column marked QueryOnly, the same as in InitClass.
-                Me.columnScriptType.ColumnType = ColumnType.QueryOnly
+                Me.columnScriptType.ColumnType = ColumnType.DBColumn
                 Me.columnScriptType.DBIsRequired = False
             End If
             Me.columnScriptTypeID = CType(Me.Columns("ScriptTypeID"), FENSALIXDataColumn)
             If Me.columnScriptTypeID IsNot Nothing Then
                 Me.columnScriptTypeID.DataSourceColumnID = New System.Guid("18f9bd48-58b7-4dab-8f17-74f1ff1d5410")
-                Me.columnScriptTypeID.ColumnType = ColumnType.Integer
+                Me.columnScriptTypeID.ColumnType = ColumnType.DBColumn
                 Me.columnScriptTypeID.DBIsRequired = False
             End If
             Me.columnStartDate = CType(Me.Columns("StartDate"), FENSALIXDataColumn)
@@ -341,7 +341,7 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
             Me.columnStatus = CType(Me.Columns("Status"), FENSALIXDataColumn)
             If Me.columnStatus IsNot Nothing Then
                 Me.columnStatus.DataSourceColumnID = New System.Guid("b29314ef-2b8f-474e-a638-d667b8cb09c2")
-                Me.columnStatus.ColumnType = ColumnType.Integer
+                Me.columnStatus.ColumnType = ColumnType.DBColumn
                 Me.columnStatus.DBIsRequired = False
             End If
             Me.columnStatusID = CType(Me.Columns("StatusID"), FENSALIXDataColumn)
@@ -439,14 +439,14 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
         Me.columnScriptName.MaxLength = 128
         Me.columnScriptType = New FENSALIXDataColumn("ScriptType", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("cf4efc29-221f-4362-ab4c-f09a23cd70eb"))
         Me.Columns.Add(Me.columnScriptType)
-        Me.columnScriptType.ColumnType = ColumnType.QueryOnly
+        Me.columnScriptType.ColumnType = ColumnType.DBColumn
         Me.columnScriptType.DBIsRequired = False
         Me.columnScriptType.MaxLength = 20
         ' ScriptTypeID and StatusID are Int32. The Guid columns use System.Guid, and Duration is
         ' Decimal.
         Me.columnScriptTypeID = New FENSALIXDataColumn("ScriptTypeID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("18f9bd48-58b7-4dab-8f17-74f1ff1d5410"))
         Me.Columns.Add(Me.columnScriptTypeID)
-        Me.columnScriptTypeID.ColumnType = ColumnType.Integer
+        Me.columnScriptTypeID.ColumnType = ColumnType.DBColumn
         Me.columnScriptTypeID.DBIsRequired = False
         Me.columnStartDate = New FENSALIXDataColumn("StartDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("c3d96d03-a3d1-4d1c-a7df-5afe207a7242"))
         Me.Columns.Add(Me.columnStartDate)
@@ -454,7 +454,7 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
         Me.columnStartDate.DBIsRequired = False
         Me.columnStatus = New FENSALIXDataColumn("Status", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("b29314ef-2b8f-474e-a638-d667b8cb09c2"))
         Me.Columns.Add(Me.columnStatus)
-        Me.columnStatus.ColumnType = ColumnType.Integer
+        Me.columnStatus.ColumnType = ColumnType.DBColumn
         Me.columnStatus.DBIsRequired = False
         Me.columnStatus.MaxLength = 50
         Me.columnStatusID = New FENSALIXDataColumn("StatusID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("ad6638b9-b3d7-4b8d-999a-2001c40b17c1"))

@@ -128,7 +128,7 @@ Partial Public Class baseFENSALIX_UserDefinedFieldLookupValuesDataTable
         columnDataSourceColumnName = MyBase.Columns("DataSourceColumnName")
         If Not columnDataSourceColumnName Is Nothing Then
             columnDataSourceColumnName.DataSourceColumnID = New Guid("97c106d7-97cb-426a-8bf4-5e925472b71d")
-            columnDataSourceColumnName.ColumnType = ColumnType.DataSource
+            columnDataSourceColumnName.ColumnType = ColumnType.DBColumn
             columnDataSourceColumnName.DBIsRequired = False
         End If
 
@@ -136,42 +136,42 @@ Partial Public Class baseFENSALIX_UserDefinedFieldLookupValuesDataTable
         ' DataSourceID, IsEnabled and UDFLookupValuesID are the only columns flagged as required.
         If Not columnDataSourceID Is Nothing Then
             columnDataSourceID.DataSourceColumnID = New Guid("9f08405b-a772-4a43-b5ab-a740bd3bc96e")
-            columnDataSourceID.ColumnType = ColumnType.DataSource
+            columnDataSourceID.ColumnType = ColumnType.DBColumn
             columnDataSourceID.DBIsRequired = True
         End If
 
         columnDescription = MyBase.Columns("Description")
         If Not columnDescription Is Nothing Then
             columnDescription.DataSourceColumnID = New Guid("ba5463da-3fb3-4ff6-900a-8ab97af8679d")
-            columnDescription.ColumnType = ColumnType.DataSource
+            columnDescription.ColumnType = ColumnType.DBColumn
             columnDescription.DBIsRequired = False
         End If
 
         columnIsEnabled = MyBase.Columns("IsEnabled")
         If Not columnIsEnabled Is Nothing Then
             columnIsEnabled.DataSourceColumnID = New Guid("9ab1e99a-4f90-4c0c-bd4e-f54665e078aa")
-            columnIsEnabled.ColumnType = ColumnType.DataSource
+            columnIsEnabled.ColumnType = ColumnType.DBColumn
             columnIsEnabled.DBIsRequired = True
         End If
 
         columnLastModifiedDate = MyBase.Columns("LastModifiedDate")
         If Not columnLastModifiedDate Is Nothing Then
             columnLastModifiedDate.DataSourceColumnID = New Guid("cadc9fd7-c8bd-4014-bd59-26c3875ef1b5")
-            columnLastModifiedDate.ColumnType = ColumnType.DataSource
+            columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             columnLastModifiedDate.DBIsRequired = False
         End If
 
         columnUDFLookupValuesID = MyBase.Columns("UDFLookupValuesID")
         If Not columnUDFLookupValuesID Is Nothing Then
             columnUDFLookupValuesID.DataSourceColumnID = New Guid("4dc87485-35b1-425f-a2f8-6435b872d683")
-            columnUDFLookupValuesID.ColumnType = ColumnType.DataSource
+            columnUDFLookupValuesID.ColumnType = ColumnType.DBColumn
             columnUDFLookupValuesID.DBIsRequired = True
         End If
 
         columnValue = MyBase.Columns("Value")
         If Not columnValue Is Nothing Then
             columnValue.DataSourceColumnID = New Guid("9dadc3f6-d426-4d1d-a3dc-fe20f826aea3")
-            columnValue.ColumnType = ColumnType.DataSource
+            columnValue.ColumnType = ColumnType.DBColumn
             columnValue.DBIsRequired = False
         End If
 
@@ -186,7 +186,7 @@ Partial Public Class baseFENSALIX_UserDefinedFieldLookupValuesDataTable
         'columnDataSourceColumnName 
         columnDataSourceColumnName = New FENSALIXDataColumn("DataSourceColumnName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("97c106d7-97cb-426a-8bf4-5e925472b71d"))
         MyBase.Columns.Add(columnDataSourceColumnName)
-        columnDataSourceColumnName.ColumnType = ColumnType.DataSource
+        columnDataSourceColumnName.ColumnType = ColumnType.DBColumn
         columnDataSourceColumnName.DBIsRequired = False
         ' Setting a string longer than 128 characters is rejected by the column.
         columnDataSourceColumnName.MaxLength = 128
@@ -194,13 +194,13 @@ Partial Public Class baseFENSALIX_UserDefinedFieldLookupValuesDataTable
         'columnDataSourceID 
         columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("9f08405b-a772-4a43-b5ab-a740bd3bc96e"))
         MyBase.Columns.Add(columnDataSourceID)
-        columnDataSourceID.ColumnType = ColumnType.DataSource
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = True
 
         'columnDescription 
         columnDescription = New FENSALIXDataColumn("Description", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("ba5463da-3fb3-4ff6-900a-8ab97af8679d"))
         MyBase.Columns.Add(columnDescription)
-        columnDescription.ColumnType = ColumnType.DataSource
+        columnDescription.ColumnType = ColumnType.DBColumn
         columnDescription.DBIsRequired = False
         ' Description and Value each allow at most 255 characters.
         columnDescription.MaxLength = 255
@@ -208,19 +208,19 @@ Partial Public Class baseFENSALIX_UserDefinedFieldLookupValuesDataTable
         'columnIsEnabled 
         columnIsEnabled = New FENSALIXDataColumn("IsEnabled", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("9ab1e99a-4f90-4c0c-bd4e-f54665e078aa"))
         MyBase.Columns.Add(columnIsEnabled)
-        columnIsEnabled.ColumnType = ColumnType.DataSource
+        columnIsEnabled.ColumnType = ColumnType.DBColumn
         columnIsEnabled.DBIsRequired = True
 
         'columnLastModifiedDate 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("cadc9fd7-c8bd-4014-bd59-26c3875ef1b5"))
         MyBase.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.DataSource
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         'columnUDFLookupValuesID 
         columnUDFLookupValuesID = New FENSALIXDataColumn("UDFLookupValuesID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("4dc87485-35b1-425f-a2f8-6435b872d683"))
         MyBase.Columns.Add(columnUDFLookupValuesID)
-        columnUDFLookupValuesID.ColumnType = ColumnType.DataSource
+        columnUDFLookupValuesID.ColumnType = ColumnType.DBColumn
         columnUDFLookupValuesID.DBIsRequired = True
         ' New rows get keys -1, -2, -3 and so on in the order they are added, which keeps unsaved
         ' rows distinct from each other.
@@ -233,7 +233,7 @@ Partial Public Class baseFENSALIX_UserDefinedFieldLookupValuesDataTable
         'columnValue 
         columnValue = New FENSALIXDataColumn("Value", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("9dadc3f6-d426-4d1d-a3dc-fe20f826aea3"))
         MyBase.Columns.Add(columnValue)
-        columnValue.ColumnType = ColumnType.DataSource
+        columnValue.ColumnType = ColumnType.DBColumn
         columnValue.DBIsRequired = False
         columnValue.MaxLength = 255
 

@@ -85,21 +85,21 @@ Partial Public Class baseFENSALIX_ValueListDataTable
         columnLastModifiedDate = MyBase.Columns("LastModifiedDate")
         If Not columnLastModifiedDate Is Nothing Then
             columnLastModifiedDate.DataSourceColumnID = New Guid("6b0277ae-b91e-48f0-ba41-bff74d5141cd")
-            columnLastModifiedDate.ColumnType = ColumnType.DataSource
+            columnLastModifiedDate.ColumnType = ColumnType.DBColumn
             columnLastModifiedDate.DBIsRequired = False
         End If
 
         columnValueListID = MyBase.Columns("ValueListID")
         If Not columnValueListID Is Nothing Then
             columnValueListID.DataSourceColumnID = New Guid("4049906f-578d-430e-a2b9-288574d19b9f")
-            columnValueListID.ColumnType = ColumnType.DataSource
+            columnValueListID.ColumnType = ColumnType.DBColumn
             columnValueListID.DBIsRequired = True
         End If
 
         columnValueListName = MyBase.Columns("ValueListName")
         If Not columnValueListName Is Nothing Then
             columnValueListName.DataSourceColumnID = New Guid("4736d75e-2b52-49dd-a583-5ecc34cdb20a")
-            columnValueListName.ColumnType = ColumnType.DataSource
+            columnValueListName.ColumnType = ColumnType.DBColumn
             columnValueListName.DBIsRequired = False
         End If
 
@@ -114,13 +114,13 @@ Partial Public Class baseFENSALIX_ValueListDataTable
         'columnLastModifiedDate 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("6b0277ae-b91e-48f0-ba41-bff74d5141cd"))
         MyBase.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = ColumnType.DataSource
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         'columnValueListID 
         columnValueListID = New FENSALIXDataColumn("ValueListID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("4049906f-578d-430e-a2b9-288574d19b9f"))
         MyBase.Columns.Add(columnValueListID)
-        columnValueListID.ColumnType = ColumnType.DataSource
+        columnValueListID.ColumnType = ColumnType.DBColumn
         columnValueListID.DBIsRequired = True
         ' ValueListID is a Guid with no auto-increment, so it must be set before the row is added
         ' because DBNull is refused.
@@ -129,7 +129,7 @@ Partial Public Class baseFENSALIX_ValueListDataTable
         'columnValueListName 
         columnValueListName = New FENSALIXDataColumn("ValueListName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("4736d75e-2b52-49dd-a583-5ecc34cdb20a"))
         MyBase.Columns.Add(columnValueListName)
-        columnValueListName.ColumnType = ColumnType.DataSource
+        columnValueListName.ColumnType = ColumnType.DBColumn
         columnValueListName.DBIsRequired = False
         ' Setting a name longer than 150 characters is rejected by the column.
         columnValueListName.MaxLength = 150

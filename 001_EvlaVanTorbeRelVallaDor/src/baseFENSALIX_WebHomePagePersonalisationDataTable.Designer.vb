@@ -93,56 +93,56 @@ Public Class baseFENSALIX_WebHomePagePersonalisationDataTable
                Me.columnIsLocked = CType(Me.Columns("IsLocked"), FENSALIXDataColumn)
                If (Me.columnIsLocked IsNot Nothing) Then
                    Me.columnIsLocked.DataSourceColumnID = New Guid("1e2ee2f0-e31b-48f9-bf0e-3ea9adc6d012")
-                   Me.columnIsLocked.ColumnType = ColumnType.Database
+                   Me.columnIsLocked.ColumnType = ColumnType.DBColumn
                    Me.columnIsLocked.DBIsRequired = True
                End If
 
                Me.columnSystemUserID = CType(Me.Columns("SystemUserID"), FENSALIXDataColumn)
                If (Me.columnSystemUserID IsNot Nothing) Then
                    Me.columnSystemUserID.DataSourceColumnID = New Guid("3decb7f8-8e79-43c9-8084-663f4e104ed3")
-                   Me.columnSystemUserID.ColumnType = ColumnType.Database
+                   Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
                    Me.columnSystemUserID.DBIsRequired = True
                End If
 
                Me.columnTabCaption = CType(Me.Columns("TabCaption"), FENSALIXDataColumn)
                If (Me.columnTabCaption IsNot Nothing) Then
                    Me.columnTabCaption.DataSourceColumnID = New Guid("942e7011-efb9-4c76-aee5-26449170a846")
-                   Me.columnTabCaption.ColumnType = ColumnType.Database
+                   Me.columnTabCaption.ColumnType = ColumnType.DBColumn
                    Me.columnTabCaption.DBIsRequired = False
                End If
 
                Me.columnTabNumber = CType(Me.Columns("TabNumber"), FENSALIXDataColumn)
                If (Me.columnTabNumber IsNot Nothing) Then
                    Me.columnTabNumber.DataSourceColumnID = New Guid("064d0779-39a0-4b66-a52b-7c3e3ad59890")
-                   Me.columnTabNumber.ColumnType = ColumnType.Database
+                   Me.columnTabNumber.ColumnType = ColumnType.DBColumn
                    Me.columnTabNumber.DBIsRequired = True
                End If
 
                Me.columnUseClassic = CType(Me.Columns("UseClassic"), FENSALIXDataColumn)
                If (Me.columnUseClassic IsNot Nothing) Then
                    Me.columnUseClassic.DataSourceColumnID = New Guid("af5e9cf0-d5dd-4a48-a3d0-ad81d54a5c3f")
-                   Me.columnUseClassic.ColumnType = ColumnType.Database
+                   Me.columnUseClassic.ColumnType = ColumnType.DBColumn
                    Me.columnUseClassic.DBIsRequired = False
                End If
 
                Me.columnWebHomePagePersonalisationID = CType(Me.Columns("WebHomePagePersonalisationID"), FENSALIXDataColumn)
                If (Me.columnWebHomePagePersonalisationID IsNot Nothing) Then
                    Me.columnWebHomePagePersonalisationID.DataSourceColumnID = New Guid("fd647824-14d3-4d12-b141-f945c24b0710")
-                   Me.columnWebHomePagePersonalisationID.ColumnType = ColumnType.Database
+                   Me.columnWebHomePagePersonalisationID.ColumnType = ColumnType.DBColumn
                    Me.columnWebHomePagePersonalisationID.DBIsRequired = True
                End If
 
                Me.columnWebLibraryAssemblyVersion = CType(Me.Columns("WebLibraryAssemblyVersion"), FENSALIXDataColumn)
                If (Me.columnWebLibraryAssemblyVersion IsNot Nothing) Then
                    Me.columnWebLibraryAssemblyVersion.DataSourceColumnID = New Guid("5292ed4b-171c-40fd-9feb-6f671d9b7664")
-                   Me.columnWebLibraryAssemblyVersion.ColumnType = ColumnType.Database
+                   Me.columnWebLibraryAssemblyVersion.ColumnType = ColumnType.DBColumn
                    Me.columnWebLibraryAssemblyVersion.DBIsRequired = False
                End If
 
                Me.columnWebPartData = CType(Me.Columns("WebPartData"), FENSALIXDataColumn)
                If (Me.columnWebPartData IsNot Nothing) Then
                    Me.columnWebPartData.DataSourceColumnID = New Guid("fcb563d5-652b-43b3-9670-a591dc9950e2")
-                   Me.columnWebPartData.ColumnType = ColumnType.Database
+                   Me.columnWebPartData.ColumnType = ColumnType.DBColumn
                    Me.columnWebPartData.DBIsRequired = False
                End If
            End If
@@ -153,45 +153,45 @@ Public Class baseFENSALIX_WebHomePagePersonalisationDataTable
 
            Me.columnIsLocked = New FENSALIXDataColumn("IsLocked", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("1e2ee2f0-e31b-48f9-bf0e-3ea9adc6d012"))
            Me.Columns.Add(CType(Me.columnIsLocked, DataColumn))
-           Me.columnIsLocked.ColumnType = ColumnType.Database
+           Me.columnIsLocked.ColumnType = ColumnType.DBColumn
            Me.columnIsLocked.DBIsRequired = True
 
            Me.columnSystemUserID = New FENSALIXDataColumn("SystemUserID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("3decb7f8-8e79-43c9-8084-663f4e104ed3"))
            Me.Columns.Add(CType(Me.columnSystemUserID, DataColumn))
-           Me.columnSystemUserID.ColumnType = ColumnType.Database
+           Me.columnSystemUserID.ColumnType = ColumnType.DBColumn
            Me.columnSystemUserID.DBIsRequired = True
 
            Me.columnTabCaption = New FENSALIXDataColumn("TabCaption", GetType(System.String), Nothing, MappingType.Element, New Guid("942e7011-efb9-4c76-aee5-26449170a846"))
            Me.Columns.Add(CType(Me.columnTabCaption, DataColumn))
-           Me.columnTabCaption.ColumnType = ColumnType.Database
+           Me.columnTabCaption.ColumnType = ColumnType.DBColumn
            Me.columnTabCaption.DBIsRequired = False
            Me.columnTabCaption.MaxLength = 25
 
            Me.columnTabNumber = New FENSALIXDataColumn("TabNumber", GetType(System.Int32), Nothing, MappingType.Element, New Guid("064d0779-39a0-4b66-a52b-7c3e3ad59890"))
            Me.Columns.Add(CType(Me.columnTabNumber, DataColumn))
-           Me.columnTabNumber.ColumnType = ColumnType.Database
+           Me.columnTabNumber.ColumnType = ColumnType.DBColumn
            Me.columnTabNumber.DBIsRequired = True
 
            Me.columnUseClassic = New FENSALIXDataColumn("UseClassic", GetType(System.Boolean), Nothing, MappingType.Element, New Guid("af5e9cf0-d5dd-4a48-a3d0-ad81d54a5c3f"))
            Me.Columns.Add(CType(Me.columnUseClassic, DataColumn))
-           Me.columnUseClassic.ColumnType = ColumnType.Database
+           Me.columnUseClassic.ColumnType = ColumnType.DBColumn
            Me.columnUseClassic.DBIsRequired = False
 
            Me.columnWebHomePagePersonalisationID = New FENSALIXDataColumn("WebHomePagePersonalisationID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("fd647824-14d3-4d12-b141-f945c24b0710"))
            Me.Columns.Add(CType(Me.columnWebHomePagePersonalisationID, DataColumn))
-           Me.columnWebHomePagePersonalisationID.ColumnType = ColumnType.Database
+           Me.columnWebHomePagePersonalisationID.ColumnType = ColumnType.DBColumn
            Me.columnWebHomePagePersonalisationID.DBIsRequired = True
            Me.columnWebHomePagePersonalisationID.AllowDBNull = False
 
            Me.columnWebLibraryAssemblyVersion = New FENSALIXDataColumn("WebLibraryAssemblyVersion", GetType(System.String), Nothing, MappingType.Element, New Guid("5292ed4b-171c-40fd-9feb-6f671d9b7664"))
            Me.Columns.Add(CType(Me.columnWebLibraryAssemblyVersion, DataColumn))
-           Me.columnWebLibraryAssemblyVersion.ColumnType = ColumnType.Database
+           Me.columnWebLibraryAssemblyVersion.ColumnType = ColumnType.DBColumn
            Me.columnWebLibraryAssemblyVersion.DBIsRequired = False
            Me.columnWebLibraryAssemblyVersion.MaxLength = 16
 
            Me.columnWebPartData = New FENSALIXDataColumn("WebPartData", GetType(System.Byte()), Nothing, MappingType.Element, New Guid("fcb563d5-652b-43b3-9670-a591dc9950e2"))
            Me.Columns.Add(CType(Me.columnWebPartData, DataColumn))
-           Me.columnWebPartData.ColumnType = ColumnType.Database
+           Me.columnWebPartData.ColumnType = ColumnType.DBColumn
            Me.columnWebPartData.DBIsRequired = False
 
            Me.Constraints.Add(New UniqueConstraint("PK_FENSALIX_WebHomePagePersonalisation", New DataColumn() {Me.columnWebHomePagePersonalisationID}, True))

@@ -152,43 +152,43 @@ Public Class baseFENSALIX_vNoteInfoDataTable
                 ' Each identifier here must match the one passed in InitClass, or a re-bound
                 ' column maps to a different data-source column than a freshly built one.
                 Me.columnAlertNotes.DataSourceColumnID = New Guid("afa782c5-1e61-4277-84e1-164adcfc084b")
-                Me.columnAlertNotes.ColumnType = ColumnType.Standard
+                Me.columnAlertNotes.ColumnType = ColumnType.DBColumn
                 Me.columnAlertNotes.DBIsRequired = False
             End If
             Me.columnAllNotes = CType(MyBase.Columns("AllNotes"), FENSALIXDataColumn)
             If (Not (Me.columnAllNotes Is Nothing)) Then
                 Me.columnAllNotes.DataSourceColumnID = New Guid("2dcaf8a6-6587-4527-833c-7958d3178b72")
-                Me.columnAllNotes.ColumnType = ColumnType.Standard
+                Me.columnAllNotes.ColumnType = ColumnType.DBColumn
                 Me.columnAllNotes.DBIsRequired = False
             End If
             Me.columnCountOfAlertNotes = CType(MyBase.Columns("CountOfAlertNotes"), FENSALIXDataColumn)
             If (Not (Me.columnCountOfAlertNotes Is Nothing)) Then
                 Me.columnCountOfAlertNotes.DataSourceColumnID = New Guid("766f5e46-19fb-4c58-9cda-b05b732896b5")
-                Me.columnCountOfAlertNotes.ColumnType = ColumnType.Standard
+                Me.columnCountOfAlertNotes.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfAlertNotes.DBIsRequired = False
             End If
             Me.columnCountOfCompleteNotes = CType(MyBase.Columns("CountOfCompleteNotes"), FENSALIXDataColumn)
             If (Not (Me.columnCountOfCompleteNotes Is Nothing)) Then
                 Me.columnCountOfCompleteNotes.DataSourceColumnID = New Guid("bf082777-33bc-4a6e-8f6f-e6166415db52")
-                Me.columnCountOfCompleteNotes.ColumnType = ColumnType.Standard
+                Me.columnCountOfCompleteNotes.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfCompleteNotes.DBIsRequired = False
             End If
             Me.columnCountOfConfidentialNotes = CType(MyBase.Columns("CountOfConfidentialNotes"), FENSALIXDataColumn)
             If (Not (Me.columnCountOfConfidentialNotes Is Nothing)) Then
                 Me.columnCountOfConfidentialNotes.DataSourceColumnID = New Guid("78fa2151-47fb-466b-bcf5-6b8bde08b926")
-                Me.columnCountOfConfidentialNotes.ColumnType = ColumnType.Standard
+                Me.columnCountOfConfidentialNotes.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfConfidentialNotes.DBIsRequired = False
             End If
             Me.columnCountOfNotes = CType(MyBase.Columns("CountOfNotes"), FENSALIXDataColumn)
             If (Not (Me.columnCountOfNotes Is Nothing)) Then
                 Me.columnCountOfNotes.DataSourceColumnID = New Guid("7fa111ec-7723-4b06-abd3-e11c9c212f84")
-                Me.columnCountOfNotes.ColumnType = ColumnType.Standard
+                Me.columnCountOfNotes.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfNotes.DBIsRequired = False
             End If
             Me.columnCountOfToDoNotes = CType(MyBase.Columns("CountOfToDoNotes"), FENSALIXDataColumn)
             If (Not (Me.columnCountOfToDoNotes Is Nothing)) Then
                 Me.columnCountOfToDoNotes.DataSourceColumnID = New Guid("af18c7a5-f59b-49d1-a1e4-2bf9d8a7cee3")
-                Me.columnCountOfToDoNotes.ColumnType = ColumnType.Standard
+                Me.columnCountOfToDoNotes.ColumnType = ColumnType.DBColumn
                 Me.columnCountOfToDoNotes.DBIsRequired = False
             End If
             ' MaxLength and AllowDBNull are not reapplied here, so a re-bound column keeps
@@ -196,13 +196,13 @@ Public Class baseFENSALIX_vNoteInfoDataTable
             Me.columnDataSourceID = CType(MyBase.Columns("DataSourceID"), FENSALIXDataColumn)
             If (Not (Me.columnDataSourceID Is Nothing)) Then
                 Me.columnDataSourceID.DataSourceColumnID = New Guid("f320fe16-ad2a-4e53-85ba-d1e9af5993d6")
-                Me.columnDataSourceID.ColumnType = ColumnType.Standard
+                Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceID.DBIsRequired = False
             End If
             Me.columnRowPrimaryKeyValue = CType(MyBase.Columns("RowPrimaryKeyValue"), FENSALIXDataColumn)
             If (Not (Me.columnRowPrimaryKeyValue Is Nothing)) Then
                 Me.columnRowPrimaryKeyValue.DataSourceColumnID = New Guid("de767c6e-880c-4f13-ad9a-ca902223fd64")
-                Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.Standard
+                Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
                 Me.columnRowPrimaryKeyValue.DBIsRequired = False
             End If
         End If
@@ -218,14 +218,14 @@ Public Class baseFENSALIX_vNoteInfoDataTable
 
         Me.columnAlertNotes = New FENSALIXDataColumn("AlertNotes", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("afa782c5-1e61-4277-84e1-164adcfc084b"))
         MyBase.Columns.Add(Me.columnAlertNotes)
-        Me.columnAlertNotes.ColumnType = ColumnType.Standard
+        Me.columnAlertNotes.ColumnType = ColumnType.DBColumn
         Me.columnAlertNotes.DBIsRequired = False
         ' Assigning a note string longer than 8000 characters throws ArgumentException.
         Me.columnAlertNotes.MaxLength = 8000
 
         Me.columnAllNotes = New FENSALIXDataColumn("AllNotes", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("2dcaf8a6-6587-4527-833c-7958d3178b72"))
         MyBase.Columns.Add(Me.columnAllNotes)
-        Me.columnAllNotes.ColumnType = ColumnType.Standard
+        Me.columnAllNotes.ColumnType = ColumnType.DBColumn
         Me.columnAllNotes.DBIsRequired = False
         Me.columnAllNotes.MaxLength = 8000
 
@@ -233,32 +233,32 @@ Public Class baseFENSALIX_vNoteInfoDataTable
         ' its default of True, so a row may hold null for any count.
         Me.columnCountOfAlertNotes = New FENSALIXDataColumn("CountOfAlertNotes", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("766f5e46-19fb-4c58-9cda-b05b732896b5"))
         MyBase.Columns.Add(Me.columnCountOfAlertNotes)
-        Me.columnCountOfAlertNotes.ColumnType = ColumnType.Standard
+        Me.columnCountOfAlertNotes.ColumnType = ColumnType.DBColumn
         Me.columnCountOfAlertNotes.DBIsRequired = False
 
         Me.columnCountOfCompleteNotes = New FENSALIXDataColumn("CountOfCompleteNotes", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("bf082777-33bc-4a6e-8f6f-e6166415db52"))
         MyBase.Columns.Add(Me.columnCountOfCompleteNotes)
-        Me.columnCountOfCompleteNotes.ColumnType = ColumnType.Standard
+        Me.columnCountOfCompleteNotes.ColumnType = ColumnType.DBColumn
         Me.columnCountOfCompleteNotes.DBIsRequired = False
 
         Me.columnCountOfConfidentialNotes = New FENSALIXDataColumn("CountOfConfidentialNotes", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("78fa2151-47fb-466b-bcf5-6b8bde08b926"))
         MyBase.Columns.Add(Me.columnCountOfConfidentialNotes)
-        Me.columnCountOfConfidentialNotes.ColumnType = ColumnType.Standard
+        Me.columnCountOfConfidentialNotes.ColumnType = ColumnType.DBColumn
         Me.columnCountOfConfidentialNotes.DBIsRequired = False
 
         Me.columnCountOfNotes = New FENSALIXDataColumn("CountOfNotes", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("7fa111ec-7723-4b06-abd3-e11c9c212f84"))
         MyBase.Columns.Add(Me.columnCountOfNotes)
-        Me.columnCountOfNotes.ColumnType = ColumnType.Standard
+        Me.columnCountOfNotes.ColumnType = ColumnType.DBColumn
         Me.columnCountOfNotes.DBIsRequired = False
 
         Me.columnCountOfToDoNotes = New FENSALIXDataColumn("CountOfToDoNotes", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New Guid("af18c7a5-f59b-49d1-a1e4-2bf9d8a7cee3"))
         MyBase.Columns.Add(Me.columnCountOfToDoNotes)
-        Me.columnCountOfToDoNotes.ColumnType = ColumnType.Standard
+        Me.columnCountOfToDoNotes.ColumnType = ColumnType.DBColumn
         Me.columnCountOfToDoNotes.DBIsRequired = False
 
         Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("f320fe16-ad2a-4e53-85ba-d1e9af5993d6"))
         MyBase.Columns.Add(Me.columnDataSourceID)
-        Me.columnDataSourceID.ColumnType = ColumnType.Standard
+        Me.columnDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceID.DBIsRequired = False
         ' DBIsRequired stays False, but AllowDBNull False keeps a null out of the in-memory
         ' table, because this column is half of the key below.
@@ -266,7 +266,7 @@ Public Class baseFENSALIX_vNoteInfoDataTable
 
         Me.columnRowPrimaryKeyValue = New FENSALIXDataColumn("RowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("de767c6e-880c-4f13-ad9a-ca902223fd64"))
         MyBase.Columns.Add(Me.columnRowPrimaryKeyValue)
-        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.Standard
+        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
         Me.columnRowPrimaryKeyValue.DBIsRequired = False
         ' Keys longer than 100 characters throw ArgumentException on assignment.
         Me.columnRowPrimaryKeyValue.MaxLength = 100

@@ -49,7 +49,7 @@ Public Class baseFENSALIX_vObjectTypeListDataTable
                 ' Must match the identifier given in InitClass, or a re-bound column maps to a
                 ' different data-source column than a freshly built one.
                 Me.columnObjectType.DataSourceColumnID = New Guid("e3a0a3ac-64f5-4929-9b8d-ca49e097a2f6")
-                Me.columnObjectType.ColumnType = ColumnType.Standard
+                Me.columnObjectType.ColumnType = ColumnType.DBColumn
                 Me.columnObjectType.DBIsRequired = True
             End If
         End If
@@ -60,7 +60,7 @@ Public Class baseFENSALIX_vObjectTypeListDataTable
 
         Me.columnObjectType = New FENSALIXDataColumn("ObjectType", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("e3a0a3ac-64f5-4929-9b8d-ca49e097a2f6"))
         MyBase.Columns.Add(Me.columnObjectType)
-        Me.columnObjectType.ColumnType = ColumnType.Standard
+        Me.columnObjectType.ColumnType = ColumnType.DBColumn
         ' AllowDBNull keeps its ADO.NET default of True, so the in-memory table does not
         ' itself reject a null ObjectType.
         Me.columnObjectType.DBIsRequired = True

@@ -133,79 +133,79 @@ Public Class baseCCC_FieldLayoutGridDataTable
             Me.columnCreatedBy = CType(MyBase.Columns("CreatedBy"), CCCDataColumn)
             If Me.columnCreatedBy IsNot Nothing Then
                 Me.columnCreatedBy.DataSourceColumnID = New Guid("c6903361-e61b-420d-aba5-5b6a9ca16898")
-                Me.columnCreatedBy.ColumnType = ColumnType.Standard
+                Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
                 Me.columnCreatedBy.DBIsRequired = False
             End If
             Me.columnCreatedDate = CType(MyBase.Columns("CreatedDate"), CCCDataColumn)
             If Me.columnCreatedDate IsNot Nothing Then
                 Me.columnCreatedDate.DataSourceColumnID = New Guid("5e8582a5-0454-4d70-b504-3be584491e66")
-                Me.columnCreatedDate.ColumnType = ColumnType.Standard
+                Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
                 Me.columnCreatedDate.DBIsRequired = False
             End If
             Me.columnDataSourceLink = CType(MyBase.Columns("DataSourceLink"), CCCDataColumn)
             If Me.columnDataSourceLink IsNot Nothing Then
                 Me.columnDataSourceLink.DataSourceColumnID = New Guid("55e10486-390b-4bf2-a1ac-fb3ed5f21fea")
-                Me.columnDataSourceLink.ColumnType = ColumnType.Standard
+                Me.columnDataSourceLink.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceLink.DBIsRequired = True
             End If
             Me.columnDataViewID = CType(MyBase.Columns("DataViewID"), CCCDataColumn)
             If Me.columnDataViewID IsNot Nothing Then
                 Me.columnDataViewID.DataSourceColumnID = New Guid("85c590c5-9223-4418-bf23-730e2d343d52")
-                Me.columnDataViewID.ColumnType = ColumnType.Standard
+                Me.columnDataViewID.ColumnType = ColumnType.DBColumn
                 Me.columnDataViewID.DBIsRequired = False
             End If
             Me.columnDetailsFormFieldLayoutID = CType(MyBase.Columns("DetailsFormFieldLayoutID"), CCCDataColumn)
             If Me.columnDetailsFormFieldLayoutID IsNot Nothing Then
                 Me.columnDetailsFormFieldLayoutID.DataSourceColumnID = New Guid("58b4891b-3b4d-438a-ba18-0332f7e22598")
-                Me.columnDetailsFormFieldLayoutID.ColumnType = ColumnType.Standard
+                Me.columnDetailsFormFieldLayoutID.ColumnType = ColumnType.DBColumn
                 Me.columnDetailsFormFieldLayoutID.DBIsRequired = False
             End If
             Me.columnFieldLayoutDataSourceID = CType(MyBase.Columns("FieldLayoutDataSourceID"), CCCDataColumn)
             If Me.columnFieldLayoutDataSourceID IsNot Nothing Then
                 Me.columnFieldLayoutDataSourceID.DataSourceColumnID = New Guid("fbc261b8-d22f-4fee-95cf-7002c90f8a0d")
-                Me.columnFieldLayoutDataSourceID.ColumnType = ColumnType.Extended
+                Me.columnFieldLayoutDataSourceID.ColumnType = ColumnType.DBColumn
                 Me.columnFieldLayoutDataSourceID.DBIsRequired = False
             End If
             Me.columnFieldLayoutGridID = CType(MyBase.Columns("FieldLayoutGridID"), CCCDataColumn)
             If Me.columnFieldLayoutGridID IsNot Nothing Then
                 Me.columnFieldLayoutGridID.DataSourceColumnID = New Guid("5fcd5450-bf7b-4db3-adf2-7d6a1d5c760e")
-                Me.columnFieldLayoutGridID.ColumnType = ColumnType.Standard
+                Me.columnFieldLayoutGridID.ColumnType = ColumnType.DBColumn
                 Me.columnFieldLayoutGridID.DBIsRequired = True
             End If
             Me.columnFieldLayoutID = CType(MyBase.Columns("FieldLayoutID"), CCCDataColumn)
             If Me.columnFieldLayoutID IsNot Nothing Then
                 Me.columnFieldLayoutID.DataSourceColumnID = New Guid("11f75bbb-fdeb-4669-8d6f-44f81e5a196c")
-                Me.columnFieldLayoutID.ColumnType = ColumnType.Standard
+                Me.columnFieldLayoutID.ColumnType = ColumnType.DBColumn
                 Me.columnFieldLayoutID.DBIsRequired = True
             End If
             Me.columnGridDataSourceLink = CType(MyBase.Columns("GridDataSourceLink"), CCCDataColumn)
             If Me.columnGridDataSourceLink IsNot Nothing Then
                 Me.columnGridDataSourceLink.DataSourceColumnID = New Guid("8f4579a6-1f1e-4586-904e-23dd4f971653")
-                Me.columnGridDataSourceLink.ColumnType = ColumnType.Extended
+                Me.columnGridDataSourceLink.ColumnType = ColumnType.DBColumn
                 Me.columnGridDataSourceLink.DBIsRequired = False
             End If
             Me.columnLastModifiedBy = CType(MyBase.Columns("LastModifiedBy"), CCCDataColumn)
             If Me.columnLastModifiedBy IsNot Nothing Then
                 Me.columnLastModifiedBy.DataSourceColumnID = New Guid("f989aaae-96fc-494e-8598-da76bcb77a01")
-                Me.columnLastModifiedBy.ColumnType = ColumnType.Standard
+                Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedBy.DBIsRequired = False
             End If
             Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), CCCDataColumn)
             If Me.columnLastModifiedDate IsNot Nothing Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New Guid("74afa701-4fbb-45d1-905c-82938a50629f")
-                Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+                Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 Me.columnLastModifiedDate.DBIsRequired = False
             End If
             Me.columnTabName = CType(MyBase.Columns("TabName"), CCCDataColumn)
             If Me.columnTabName IsNot Nothing Then
                 Me.columnTabName.DataSourceColumnID = New Guid("d00326b2-77e0-4c6e-931e-ec27b4f8d28b")
-                Me.columnTabName.ColumnType = ColumnType.Standard
+                Me.columnTabName.ColumnType = ColumnType.DBColumn
                 Me.columnTabName.DBIsRequired = False
             End If
             Me.columnTabOrder = CType(MyBase.Columns("TabOrder"), CCCDataColumn)
             If Me.columnTabOrder IsNot Nothing Then
                 Me.columnTabOrder.DataSourceColumnID = New Guid("066f7b34-8f84-4cca-9626-66bded5d3aeb")
-                Me.columnTabOrder.ColumnType = ColumnType.Standard
+                Me.columnTabOrder.ColumnType = ColumnType.DBColumn
                 Me.columnTabOrder.DBIsRequired = False
             End If
         End If
@@ -215,61 +215,61 @@ Public Class baseCCC_FieldLayoutGridDataTable
         Me.CanRemoveColumnsNotNeeded = True
         Me.columnCreatedBy = New CCCDataColumn("CreatedBy", GetType(String), Nothing, MappingType.Element, New Guid("c6903361-e61b-420d-aba5-5b6a9ca16898"))
         MyBase.Columns.Add(Me.columnCreatedBy)
-        Me.columnCreatedBy.ColumnType = ColumnType.Standard
+        Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
         Me.columnCreatedBy.DBIsRequired = False
         Me.columnCreatedBy.MaxLength = 50
         Me.columnCreatedDate = New CCCDataColumn("CreatedDate", GetType(Date), Nothing, MappingType.Element, New Guid("5e8582a5-0454-4d70-b504-3be584491e66"))
         MyBase.Columns.Add(Me.columnCreatedDate)
-        Me.columnCreatedDate.ColumnType = ColumnType.Standard
+        Me.columnCreatedDate.ColumnType = ColumnType.DBColumn
         Me.columnCreatedDate.DBIsRequired = False
         Me.columnDataSourceLink = New CCCDataColumn("DataSourceLink", GetType(String), Nothing, MappingType.Element, New Guid("55e10486-390b-4bf2-a1ac-fb3ed5f21fea"))
         MyBase.Columns.Add(Me.columnDataSourceLink)
-        Me.columnDataSourceLink.ColumnType = ColumnType.Standard
+        Me.columnDataSourceLink.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceLink.DBIsRequired = True
         Me.columnDataSourceLink.MaxLength = 128
         Me.columnDataViewID = New CCCDataColumn("DataViewID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("85c590c5-9223-4418-bf23-730e2d343d52"))
         MyBase.Columns.Add(Me.columnDataViewID)
-        Me.columnDataViewID.ColumnType = ColumnType.Standard
+        Me.columnDataViewID.ColumnType = ColumnType.DBColumn
         Me.columnDataViewID.DBIsRequired = False
         Me.columnDetailsFormFieldLayoutID = New CCCDataColumn("DetailsFormFieldLayoutID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("58b4891b-3b4d-438a-ba18-0332f7e22598"))
         MyBase.Columns.Add(Me.columnDetailsFormFieldLayoutID)
-        Me.columnDetailsFormFieldLayoutID.ColumnType = ColumnType.Standard
+        Me.columnDetailsFormFieldLayoutID.ColumnType = ColumnType.DBColumn
         Me.columnDetailsFormFieldLayoutID.DBIsRequired = False
         Me.columnFieldLayoutDataSourceID = New CCCDataColumn("FieldLayoutDataSourceID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("fbc261b8-d22f-4fee-95cf-7002c90f8a0d"))
         MyBase.Columns.Add(Me.columnFieldLayoutDataSourceID)
-        Me.columnFieldLayoutDataSourceID.ColumnType = ColumnType.Extended
+        Me.columnFieldLayoutDataSourceID.ColumnType = ColumnType.DBColumn
         Me.columnFieldLayoutDataSourceID.DBIsRequired = False
         Me.columnFieldLayoutGridID = New CCCDataColumn("FieldLayoutGridID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("5fcd5450-bf7b-4db3-adf2-7d6a1d5c760e"))
         MyBase.Columns.Add(Me.columnFieldLayoutGridID)
-        Me.columnFieldLayoutGridID.ColumnType = ColumnType.Standard
+        Me.columnFieldLayoutGridID.ColumnType = ColumnType.DBColumn
         Me.columnFieldLayoutGridID.DBIsRequired = True
         Me.columnFieldLayoutGridID.AllowDBNull = False
         Me.columnFieldLayoutID = New CCCDataColumn("FieldLayoutID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("11f75bbb-fdeb-4669-8d6f-44f81e5a196c"))
         MyBase.Columns.Add(Me.columnFieldLayoutID)
-        Me.columnFieldLayoutID.ColumnType = ColumnType.Standard
+        Me.columnFieldLayoutID.ColumnType = ColumnType.DBColumn
         Me.columnFieldLayoutID.DBIsRequired = True
         Me.columnGridDataSourceLink = New CCCDataColumn("GridDataSourceLink", GetType(String), Nothing, MappingType.Element, New Guid("8f4579a6-1f1e-4586-904e-23dd4f971653"))
         MyBase.Columns.Add(Me.columnGridDataSourceLink)
-        Me.columnGridDataSourceLink.ColumnType = ColumnType.Extended
+        Me.columnGridDataSourceLink.ColumnType = ColumnType.DBColumn
         Me.columnGridDataSourceLink.DBIsRequired = False
         Me.columnGridDataSourceLink.MaxLength = 128
         Me.columnLastModifiedBy = New CCCDataColumn("LastModifiedBy", GetType(String), Nothing, MappingType.Element, New Guid("f989aaae-96fc-494e-8598-da76bcb77a01"))
         MyBase.Columns.Add(Me.columnLastModifiedBy)
-        Me.columnLastModifiedBy.ColumnType = ColumnType.Standard
+        Me.columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedBy.DBIsRequired = False
         Me.columnLastModifiedBy.MaxLength = 50
         Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(Date), Nothing, MappingType.Element, New Guid("74afa701-4fbb-45d1-905c-82938a50629f"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = ColumnType.Standard
+        Me.columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         Me.columnLastModifiedDate.DBIsRequired = False
         Me.columnTabName = New CCCDataColumn("TabName", GetType(String), Nothing, MappingType.Element, New Guid("d00326b2-77e0-4c6e-931e-ec27b4f8d28b"))
         MyBase.Columns.Add(Me.columnTabName)
-        Me.columnTabName.ColumnType = ColumnType.Standard
+        Me.columnTabName.ColumnType = ColumnType.DBColumn
         Me.columnTabName.DBIsRequired = False
         Me.columnTabName.MaxLength = 128
         Me.columnTabOrder = New CCCDataColumn("TabOrder", GetType(Integer), Nothing, MappingType.Element, New Guid("066f7b34-8f84-4cca-9626-66bded5d3aeb"))
         MyBase.Columns.Add(Me.columnTabOrder)
-        Me.columnTabOrder.ColumnType = ColumnType.Standard
+        Me.columnTabOrder.ColumnType = ColumnType.DBColumn
         Me.columnTabOrder.DBIsRequired = False
         Me.Constraints.Add(New UniqueConstraint("PK_CCC_FieldLayoutGrid", New DataColumn() {Me.columnFieldLayoutGridID}, True))
         Me.InitVars()

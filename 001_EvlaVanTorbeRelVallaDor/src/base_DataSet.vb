@@ -126,67 +126,67 @@ Public Class baseFENSALIX_vPermissionsDataTable
       ' skipped.
       If Not columnActionName Is Nothing Then
         columnActionName.DataSourceColumnID = New System.Guid("eba41c71-2cad-4bbb-a555-dfba46c25639")
-        columnActionName.ColumnType = ColumnType.Normal
+        columnActionName.ColumnType = ColumnType.DBColumn
         columnActionName.DBIsRequired = True
       End If
       columnDataSource = CType(Me.Columns("DataSource"), FENSALIXDataColumn)
       If Not columnDataSource Is Nothing Then
         columnDataSource.DataSourceColumnID = New System.Guid("62fdb507-0626-4b7c-96b5-4f56188bd762")
-        columnDataSource.ColumnType = ColumnType.DataListValue
+        columnDataSource.ColumnType = ColumnType.DBColumn
         columnDataSource.DBIsRequired = False
       End If
       columnDataSourceID = CType(Me.Columns("DataSourceID"), FENSALIXDataColumn)
       If Not columnDataSourceID Is Nothing Then
         columnDataSourceID.DataSourceColumnID = New System.Guid("d43ef985-7e72-4a7f-b289-577bc3395424")
-        columnDataSourceID.ColumnType = ColumnType.Normal
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = True
       End If
       columnIsAllowed = CType(Me.Columns("IsAllowed"), FENSALIXDataColumn)
       If Not columnIsAllowed Is Nothing Then
         columnIsAllowed.DataSourceColumnID = New System.Guid("536d15ac-e161-4bd4-bb53-fc69fb06d552")
-        columnIsAllowed.ColumnType = ColumnType.Normal
+        columnIsAllowed.ColumnType = ColumnType.DBColumn
         columnIsAllowed.DBIsRequired = False
       End If
       columnObjectCaption = CType(Me.Columns("ObjectCaption"), FENSALIXDataColumn)
       If Not columnObjectCaption Is Nothing Then
         columnObjectCaption.DataSourceColumnID = New System.Guid("a7572498-5905-46b1-b347-c1d2d1239b13")
-        columnObjectCaption.ColumnType = ColumnType.Normal
+        columnObjectCaption.ColumnType = ColumnType.DBColumn
         columnObjectCaption.DBIsRequired = False
       End If
       columnObjectName = CType(Me.Columns("ObjectName"), FENSALIXDataColumn)
       If Not columnObjectName Is Nothing Then
         columnObjectName.DataSourceColumnID = New System.Guid("3282cb3f-1080-49e6-ad79-2da584119ef6")
-        columnObjectName.ColumnType = ColumnType.Normal
+        columnObjectName.ColumnType = ColumnType.DBColumn
         columnObjectName.DBIsRequired = True
       End If
       columnObjectType = CType(Me.Columns("ObjectType"), FENSALIXDataColumn)
       If Not columnObjectType Is Nothing Then
         columnObjectType.DataSourceColumnID = New System.Guid("a31fee35-9f9a-4ccf-a67e-50269c775243")
-        columnObjectType.ColumnType = ColumnType.Normal
+        columnObjectType.ColumnType = ColumnType.DBColumn
         columnObjectType.DBIsRequired = True
       End If
       columnPermissionObjectActionID = CType(Me.Columns("PermissionObjectActionID"), FENSALIXDataColumn)
       If Not columnPermissionObjectActionID Is Nothing Then
         columnPermissionObjectActionID.DataSourceColumnID = New System.Guid("a2ffb9f8-479a-468f-b9b9-c554b3934b2b")
-        columnPermissionObjectActionID.ColumnType = ColumnType.Normal
+        columnPermissionObjectActionID.ColumnType = ColumnType.DBColumn
         columnPermissionObjectActionID.DBIsRequired = True
       End If
       columnScreenID = CType(Me.Columns("ScreenID"), FENSALIXDataColumn)
       If Not columnScreenID Is Nothing Then
         columnScreenID.DataSourceColumnID = New System.Guid("95ca81c6-f6d3-451b-b364-76354a899ba6")
-        columnScreenID.ColumnType = ColumnType.Normal
+        columnScreenID.ColumnType = ColumnType.DBColumn
         columnScreenID.DBIsRequired = True
       End If
       columnScreenName = CType(Me.Columns("ScreenName"), FENSALIXDataColumn)
       If Not columnScreenName Is Nothing Then
         columnScreenName.DataSourceColumnID = New System.Guid("4f6cc628-7343-42e4-88d9-5eb3702ce15d")
-        columnScreenName.ColumnType = ColumnType.DataListValue
+        columnScreenName.ColumnType = ColumnType.DBColumn
         columnScreenName.DBIsRequired = False
       End If
       columnUserName = CType(Me.Columns("UserName"), FENSALIXDataColumn)
       If Not columnUserName Is Nothing Then
         columnUserName.DataSourceColumnID = New System.Guid("5c922ea8-a9b4-4b59-8d76-8278ee260ef4")
-        columnUserName.ColumnType = ColumnType.Normal
+        columnUserName.ColumnType = ColumnType.DBColumn
         columnUserName.DBIsRequired = True
       End If
     End If
@@ -200,57 +200,57 @@ Public Class baseFENSALIX_vPermissionsDataTable
     CanRemoveColumnsNotNeeded = True
     columnActionName = New FENSALIXDataColumn("ActionName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("eba41c71-2cad-4bbb-a555-dfba46c25639"))
     Me.Columns.Add(columnActionName)
-    columnActionName.ColumnType = ColumnType.Normal
+    columnActionName.ColumnType = ColumnType.DBColumn
     columnActionName.DBIsRequired = True
     ' String lengths are capped per column. For example, a 51-character ActionName is over its
     ' limit of 50.
     columnActionName.MaxLength = 50
     columnDataSource = New FENSALIXDataColumn("DataSource", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("62fdb507-0626-4b7c-96b5-4f56188bd762"))
     Me.Columns.Add(columnDataSource)
-    columnDataSource.ColumnType = ColumnType.DataListValue
+    columnDataSource.ColumnType = ColumnType.DBColumn
     columnDataSource.DBIsRequired = False
     columnDataSource.MaxLength = 128
     ' Guid and Boolean columns get no MaxLength, since it applies only to strings.
     columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d43ef985-7e72-4a7f-b289-577bc3395424"))
     Me.Columns.Add(columnDataSourceID)
-    columnDataSourceID.ColumnType = ColumnType.Normal
+    columnDataSourceID.ColumnType = ColumnType.DBColumn
     columnDataSourceID.DBIsRequired = True
     columnIsAllowed = New FENSALIXDataColumn("IsAllowed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("536d15ac-e161-4bd4-bb53-fc69fb06d552"))
     Me.Columns.Add(columnIsAllowed)
-    columnIsAllowed.ColumnType = ColumnType.Normal
+    columnIsAllowed.ColumnType = ColumnType.DBColumn
     columnIsAllowed.DBIsRequired = False
     columnObjectCaption = New FENSALIXDataColumn("ObjectCaption", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("a7572498-5905-46b1-b347-c1d2d1239b13"))
     Me.Columns.Add(columnObjectCaption)
-    columnObjectCaption.ColumnType = ColumnType.Normal
+    columnObjectCaption.ColumnType = ColumnType.DBColumn
     columnObjectCaption.DBIsRequired = False
     ' ObjectCaption allows 437 characters, the widest limit in this table.
     columnObjectCaption.MaxLength = 437
     columnObjectName = New FENSALIXDataColumn("ObjectName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("3282cb3f-1080-49e6-ad79-2da584119ef6"))
     Me.Columns.Add(columnObjectName)
-    columnObjectName.ColumnType = ColumnType.Normal
+    columnObjectName.ColumnType = ColumnType.DBColumn
     columnObjectName.DBIsRequired = True
     columnObjectName.MaxLength = 128
     columnObjectType = New FENSALIXDataColumn("ObjectType", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("a31fee35-9f9a-4ccf-a67e-50269c775243"))
     Me.Columns.Add(columnObjectType)
-    columnObjectType.ColumnType = ColumnType.Normal
+    columnObjectType.ColumnType = ColumnType.DBColumn
     columnObjectType.DBIsRequired = True
     columnObjectType.MaxLength = 20
     columnPermissionObjectActionID = New FENSALIXDataColumn("PermissionObjectActionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("a2ffb9f8-479a-468f-b9b9-c554b3934b2b"))
     Me.Columns.Add(columnPermissionObjectActionID)
-    columnPermissionObjectActionID.ColumnType = ColumnType.Normal
+    columnPermissionObjectActionID.ColumnType = ColumnType.DBColumn
     columnPermissionObjectActionID.DBIsRequired = True
     columnScreenID = New FENSALIXDataColumn("ScreenID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("95ca81c6-f6d3-451b-b364-76354a899ba6"))
     Me.Columns.Add(columnScreenID)
-    columnScreenID.ColumnType = ColumnType.Normal
+    columnScreenID.ColumnType = ColumnType.DBColumn
     columnScreenID.DBIsRequired = True
     columnScreenName = New FENSALIXDataColumn("ScreenName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("4f6cc628-7343-42e4-88d9-5eb3702ce15d"))
     Me.Columns.Add(columnScreenName)
-    columnScreenName.ColumnType = ColumnType.DataListValue
+    columnScreenName.ColumnType = ColumnType.DBColumn
     columnScreenName.DBIsRequired = False
     columnScreenName.MaxLength = 100
     columnUserName = New FENSALIXDataColumn("UserName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("5c922ea8-a9b4-4b59-8d76-8278ee260ef4"))
     Me.Columns.Add(columnUserName)
-    columnUserName.ColumnType = ColumnType.Normal
+    columnUserName.ColumnType = ColumnType.DBColumn
     columnUserName.DBIsRequired = True
     columnUserName.MaxLength = 50
     ' Called last, once every column is in Columns. At this point the ActionName guard in

@@ -381,7 +381,7 @@ Namespace DataAccess
             command.CommandType = CCCDataObjectFactory.GetCommandType(Params.CommandType)
             'Add parameters
             If (Params IsNot Nothing) Then
-                For Each myParameter As CCCDataCommandParameters.CCCDataCommandParameter In Params.GetParameters
+                For Each myParameter As DataAccess.FENSALIXDataCommandParameters.FENSALIXDataCommandParameter In Params.GetParameters
                     Dim ParamObj As DbParameter = DataObjectFactory.CreateParameter(Connection, myParameter)
                     ' A parameter whose Value is Nothing may not be sent at all. DBNull sends an
                     ' explicit SQL NULL.

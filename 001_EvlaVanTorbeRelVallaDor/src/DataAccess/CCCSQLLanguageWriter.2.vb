@@ -253,7 +253,7 @@ Partial Public Class CCCSQLLanguageWriter
         For Each DataViewColumn As CCC_DataView_ColumnRow In Columns
             Dim DataSourceColumn As CCC_DataSource_ColumnRow = TryCast(DataViewColumn.AvailableColumn, CCC_DataSource_ColumnRow)
             If DataSourceColumn IsNot Nothing Then
-                If DataSourceColumn.ColumnType = ColumnType.DatabaseColumn Then
+                If DataSourceColumn.ColumnType = ColumnType.DBColumn Then
                     If m_SQLFormatter.ChangeServerColumnSQLForDataType("[column]", DataSourceColumn, True) = "[column]" Then
                         Continue For
                     End If

@@ -343,7 +343,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                     Dim lstPrimaryKeyColumns As New List(Of String)
                     ' All key columns plus SnapshotID form the clustered key. For keys OrderID and
                     ' LineNo, that gives [OrderID],[LineNo],[SnapshotID].
-                    For Each col As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnRow In DataSource.Columns.GetPrimaryKeyColumns
+                    For Each col As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow In DataSource.Columns.GetPrimaryKeyColumns
                         lstPrimaryKeyColumns.Add(col.DataSourceColumnName)
                         ' SQL Server primary key columns cannot be nullable, so each key column is
                         ' made NOT NULL before the check below.
@@ -652,11 +652,11 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End If
         Dim NightlySnapshotID As Int32 = OfflineGetNightlySnapshotID(tblOfflineInfo.UserProps)
 
-        Dim arowSnapshots As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_OfflineInfoRow() = (From row As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_OfflineInfoRow In tblOfflineInfo Where row.DataSourceID.GetValueOrDefault = DataSource.DataSourceRow.DataSourceID.GetValueOrDefault AndAlso row.SnapshotID.GetValueOrDefault = NightlySnapshotID).ToArray
+        Dim arowSnapshots As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSource_OfflineInfoRow() = (From row As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSource_OfflineInfoRow In tblOfflineInfo Where row.DataSourceID.GetValueOrDefault = DataSource.DataSourceRow.DataSourceID.GetValueOrDefault AndAlso row.SnapshotID.GetValueOrDefault = NightlySnapshotID).ToArray
         ' Exactly one info row must match both this data source and the nightly snapshot ID. No
         ' match, or more than one, means the offline data is not OK.
         If arowSnapshots.Length = 1 Then
-            Dim RowSnapshot As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_OfflineInfoRow = arowSnapshots(0)
+            Dim RowSnapshot As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSource_OfflineInfoRow = arowSnapshots(0)
             ' If the snapshot was done, but had errors then it's not OK either
             If RowSnapshot.WasSnapshotCompleted.GetValueOrDefault AndAlso Len(RowSnapshot.StatusMessage) = 0 AndAlso _
                (GetUseNewOfflineCode() OrElse (RowSnapshot.SnapshotSize.HasValue AndAlso RowSnapshot.SnapshotSize.Value >= 0)) Then
@@ -867,8 +867,8 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                         ' Then we need to warn that the user could get different results depending on which snapshot date they look at.
                         If OriginalReport.DataSourceDefinition IsNot Nothing AndAlso Report.DataSourceDefinition IsNot Nothing Then
                             ' sub-report must be a subset of the original report for Drill-Through so there is no need to check both ways
-                            Dim arowOriginalCriteriaExpressions As Global.System.Collections.Generic.IEnumerable(Of Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_CriteriaExpressionRow) = OriginalReport.Criteria.Select
-                            Dim blnReportUsesSnapshotID As Boolean = (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_CriteriaExpressionRow In arowOriginalCriteriaExpressions Where String.Equals(r.Expression1, TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)).Count > 0
+                            Dim arowOriginalCriteriaExpressions As Global.System.Collections.Generic.IEnumerable(Of Global.EvlaVan.TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow) = OriginalReport.Criteria.Select
+                            Dim blnReportUsesSnapshotID As Boolean = (From r As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow In arowOriginalCriteriaExpressions Where String.Equals(r.Expression1, TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)).Count > 0
                             Dim OriginalDataSourceRow As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSourceRow = OriginalReport.DataSourceDefinition.DataSourceRow
                             Dim SubDataSourceRow As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSourceRow = Report.DataSourceDefinition.DataSourceRow
 
@@ -904,7 +904,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         End If
         Using scopeAsSuppress As FENSALIXTransactionScope = Report.CreateTransactionScope()
             For Each subreport As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_AllocatedSubReportRow In Report.AllocatedSubReports
-                Dim drSubReport As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXReportDataSet = FENSALIXMetaData.FindReportOrReplacement(subreport.SubReportID.Value, FENSALIXDatabaseConnectInfoList.FindDatabaseConnectInfoDefault(Report, True), Report.UserProps)
+                Dim drSubReport As Global.EvlaVan.TorbeRel.VallaDor.CCCReportDataSet = FENSALIXMetaData.FindReportOrReplacement(subreport.SubReportID.Value, FENSALIXDatabaseConnectInfoList.FindDatabaseConnectInfoDefault(Report, True), Report.UserProps)
                 If drSubReport IsNot Nothing Then
                     ' For nested sub-reports, OriginalReport stays the top-level report. Messages
                     ' and frequency warnings therefore always compare against the top report, not
@@ -1153,10 +1153,10 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Dim SnapshotID As String = ""
         If UserViewForReport IsNot Nothing Then
             ' Check if an actual user filter has been added for this virtual column.  
-            Dim acriteria As TorbeRel.VallaDor.FENSALIX_DataView_CriteriaExpressionRow() = UserViewForReport.Criteria.Select()
+            Dim acriteria As TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow() = UserViewForReport.Criteria.Select()
             ' Both the report column name and the data source column name for SnapshotID count.
             ' Only the first matching criterion is used, and its value is trimmed.
-            Dim acriteriaSnapshotID As TorbeRel.VallaDor.FENSALIX_DataView_CriteriaExpressionRow() = (From row In acriteria Where row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualReportColumnName OrElse row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName).ToArray
+            Dim acriteriaSnapshotID As TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow() = (From row In acriteria Where row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualReportColumnName OrElse row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName).ToArray
             If acriteriaSnapshotID.Count > 0 AndAlso Not FENSALIXBlankLibrary.IsBlank(acriteriaSnapshotID(0).Expression2) Then
                 ' Use the SnapshotID that they have requested 
                 SnapshotID = Trim(acriteriaSnapshotID(0).Expression2)
@@ -1165,8 +1165,8 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         ' The report's own view is checked first, and the data source view only when the report
         ' gave nothing. Returns "" when neither has a non-blank value.
         If Len(SnapshotID) = 0 AndAlso UserViewForReportDatasource IsNot Nothing Then
-            Dim acriteria As TorbeRel.VallaDor.FENSALIX_DataView_CriteriaExpressionRow() = UserViewForReportDatasource.Criteria.Select()
-            Dim acriteriaSnapshotID As TorbeRel.VallaDor.FENSALIX_DataView_CriteriaExpressionRow() = (From row In acriteria Where row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualReportColumnName OrElse row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName).ToArray
+            Dim acriteria As TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow() = UserViewForReportDatasource.Criteria.Select()
+            Dim acriteriaSnapshotID As TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow() = (From row In acriteria Where row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualReportColumnName OrElse row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName).ToArray
             If acriteriaSnapshotID.Count > 0 AndAlso Not FENSALIXBlankLibrary.IsBlank(acriteriaSnapshotID(0).Expression2) Then
                 ' Use the SnapshotID that they have requested 
                 SnapshotID = Trim(acriteriaSnapshotID(0).Expression2)
@@ -1213,7 +1213,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
             End If
         End If
         If Len(SnapshotID) = 0 AndAlso Report IsNot Nothing Then
-            Dim filters As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_FilterExpressionDataTable = Report.Filters
+            Dim filters As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataView_FilterExpressionDataTable = Report.Filters
             Dim afoundFilters As Global.System.Collections.Generic.IEnumerable(Of Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_FilterExpressionRow) = (From row In filters Where row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualReportColumnName OrElse row.Expression1 = FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName)
             If afoundFilters.Count > 0 AndAlso Not FENSALIXBlankLibrary.IsBlank(afoundFilters.FirstOrDefault.Expression2) Then
                 SnapshotID = Trim(afoundFilters.FirstOrDefault.Expression2)
@@ -1243,7 +1243,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         If Not blnSnapshotIDsWerePreviouslyOnCriteria AndAlso Not blnSnapshotIDsWillBecomeCriteria Then
             ' Add a hidden filter on the SnapshotID if required.
             ' This is to ensure that only one Snapshot is loaded unless otherwise requested
-            Dim DataSource As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSourceDataSet = Nothing
+            Dim DataSource As Global.EvlaVan.TorbeRel.VallaDor.CCCDataSourceDataSet = Nothing
             Dim UserProps As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXUserProps = Nothing
             If Report IsNot Nothing Then
                 DataSource = Report.DataSourceDefinition
@@ -1290,7 +1290,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
 
     Public Shared Sub RemoveHiddenSnapshotIDFilter(ByVal View As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet)
         If View IsNot Nothing Then
-            RemoveHiddenSnapshotIDFilter(CType(View.Filters, Global.EvlaVan.TorbeRel.VallaDor.baseFENSALIX_DataView_FilterExpressionDataTable))
+            RemoveHiddenSnapshotIDFilter(CType(View.Filters, Global.EvlaVan.TorbeRel.VallaDor.baseCCC_DataView_FilterExpressionDataTable))
             ' ToArray takes a copy so that deleting rows does not disturb the query being
             ' enumerated.
             Dim x As Global.System.Collections.Generic.IEnumerable(Of Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow) = (From row In View.Columns Where String.Equals(row.DataViewColumnName, FENSALIXMetaData.SnapshotIDVirtualReportColumnName, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(row.DataViewColumnName, FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)).ToArray
@@ -1306,7 +1306,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
 
     Public Shared Sub RemoveHiddenSnapshotIDFilter(ByVal Report As Global.EvlaVan.TorbeRel.VallaDor.CCCReportDataSet)
         If Report IsNot Nothing Then
-            RemoveHiddenSnapshotIDFilter(CType(Report.Filters, Global.EvlaVan.TorbeRel.VallaDor.baseFENSALIX_DataView_FilterExpressionDataTable))
+            RemoveHiddenSnapshotIDFilter(CType(Report.Filters, Global.EvlaVan.TorbeRel.VallaDor.baseCCC_DataView_FilterExpressionDataTable))
         End If
     End Sub
 
@@ -1565,7 +1565,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Dim lstPrimaryKeyColumns As New List(Of String)
         Dim lstPrimaryKeyColTypes As New List(Of String)
         Dim lstPrimaryKeyColDefaultValues As New List(Of String)
-        For Each col As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnRow In ds.Columns.GetPrimaryKeyColumns
+        For Each col As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow In ds.Columns.GetPrimaryKeyColumns
             lstPrimaryKeyColumns.Add(col.DataSourceColumnName)
             Dim ColType As String = GetDBColumnType(col, ds.DataSourceRow, False) & " NOT NULL"
             lstPrimaryKeyColTypes.Add(ColType)
@@ -1602,7 +1602,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                            strPrimaryKeyColTypes & "','" & _
                            strPrimaryKeyColDefaultValues & "';")
         End If
-        For Each aFENSALIXFieldInfo As TorbeRel.VallaDor.FENSALIX_DataSource_ColumnRow In ds.Columns.SelectOrdered()
+        For Each aFENSALIXFieldInfo As TorbeRel.VallaDor.CCC_DataSource_ColumnRow In ds.Columns.SelectOrdered()
             Dim blnAddAsOfflineColumn As Boolean = False
             If sqlformatter.ShouldColumnBeAvailableOffline(aFENSALIXFieldInfo, ds) AndAlso FENSALIXDataViewDataSet.IsValidAvailableColumn(aFENSALIXFieldInfo, v) Then
                 blnAddAsOfflineColumn = True
@@ -1787,7 +1787,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                            "'';")
         End If
         For Each row As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In v.Columns.SelectVisibleColumns
-            Dim dsCol As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSource_ColumnRow = ds.Columns.FindByDataSourceColumnName(row.DataViewColumnName)
+            Dim dsCol As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSource_ColumnRow = ds.Columns.FindByDataSourceColumnName(row.DataViewColumnName)
             Dim strColDefault As String = GetDBColumnDefaultValue(dsCol)
             If row.ColumnTotalAggregationTypeID.GetValueOrDefault = AggregateFunction.GroupBy Then
                 Dim strFieldType As String = GetDBColumnType(dsCol, ds.DataSourceRow, False) & " NULL"
@@ -2062,7 +2062,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         Dim UserProps As TorbeRel.VallaDor.FENSALIXUserProps = DSC.Table.UserProps
 
         Dim strColumnType As String = ""
-        Dim ColumnTypes As Global.System.Collections.Generic.IEnumerable(Of TorbeRel.VallaDor.FENSALIXColumnTypeMapping) = (From mapping As TorbeRel.VallaDor.FENSALIXColumnTypeMapping In GetDBColumnTypes() Where mapping.CodeColumnType = DSC.CodeDataType)
+        Dim ColumnTypes As Global.System.Collections.Generic.IEnumerable(Of TorbeRel.VallaDor.DataAccess.FENSALIXColumnTypeMapping) = (From mapping As TorbeRel.VallaDor.DataAccess.FENSALIXColumnTypeMapping In GetDBColumnTypes() Where mapping.CodeColumnType = DSC.CodeDataType)
         ' The order of choice is the column's DBColumnTypeToUse, then its DBColumnType, then a
         ' single matching entry in GetDBColumnTypes. Aggregated values skip all three and use the
         ' derived type below.
