@@ -44,8 +44,9 @@ Namespace Windows.EditControls
     End Enum
 
     Public Enum TextAlignment
-        [Far]
         [Near]
+        [Center]
+        [Far]
     End Enum
 
 End Namespace

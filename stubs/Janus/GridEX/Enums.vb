@@ -14,6 +14,7 @@ Namespace Windows.GridEX
     Public Enum AlphaMode
         [Opaque]
         [UseAlpha]
+        [UseAlphaLevel]
     End Enum
 
     Public Enum Appearance
@@ -56,6 +57,7 @@ Namespace Windows.GridEX
         [ThreeStateButton]
         [ButtonCell]
         [Ellipsis]
+        [ComboButton]
     End Enum
 
     Public Enum CellSelectionMode
@@ -63,8 +65,13 @@ Namespace Windows.GridEX
     End Enum
 
     Public Enum CellToolTip
+        [None]
         [DataValue]
         [UseToolTipText]
+        [Off]
+        [All]
+        [ShowEllipsesOnly]
+        [UseCellToolTipText]
     End Enum
 
     Public Enum ColumnBoundMode
@@ -118,6 +125,7 @@ Namespace Windows.GridEX
         [ComposedColumns]
         [Condition]
         [ConditionalGroupRows]
+        [Composite]
     End Enum
 
     Public Enum EditMode
@@ -131,11 +139,14 @@ Namespace Windows.GridEX
         [Combo]
         [Custom]
         [DropDownList]
+        [CalendarCombo]
+        [CheckBox]
     End Enum
 
     Public Enum EnterKeyBehavior
         [MoveToNewCellOrBeginEdit]
         [TabToNextCell]
+        [TabToNextControl]
     End Enum
 
     Public Enum FocusCellDisplayMode
@@ -150,6 +161,7 @@ Namespace Windows.GridEX
 
     Public Enum FormatMode
         [UseStringFormat]
+        [NoFormat]
     End Enum
 
     Public Enum GridArea
@@ -160,6 +172,7 @@ Namespace Windows.GridEX
         [Nowhere]
         [Ungrid]
         [RowHeader]
+        [FilterRow]
     End Enum
 
     Public Enum GridLineStyle
@@ -167,9 +180,10 @@ Namespace Windows.GridEX
     End Enum
 
     Public Enum HideSelection
+        [None]
         [Highlight]
         [HighlightInactive]
-        [None]
+        [True]
     End Enum
 
     Public Enum HoverMode
@@ -177,6 +191,7 @@ Namespace Windows.GridEX
     End Enum
 
     Public Enum ImageHorizontalAlignment
+        [Near]
         [Center]
         [Far]
     End Enum
@@ -197,14 +212,21 @@ Namespace Windows.GridEX
     End Enum
 
     Public Enum NumericEditNullBehavior
+        [SetZeroIfNothing]
         [AllowDBNull]
         [SetToMinimumValue]
         [SetValueToMinValue]
-        [SetZeroIfNothing]
+        [ZeroOnEscAndNullStrings]
     End Enum
 
     Public Enum NumericEditValueType
+        [Decimal]
         [Int32]
+        [Byte]
+        [Double]
+        [Int16]
+        [Single]
+        [UInt16]
     End Enum
 
     Public Enum RowType
@@ -214,15 +236,23 @@ Namespace Windows.GridEX
         [NewRecord]
         [GroupHeader]
         [GroupFooter]
+        [AggregateRow]
+        [GroupAggregateRow]
     End Enum
 
     Public Enum ScrollBars
+        [None]
+        [Horizontal]
         [Vertical]
+        [Both]
+        [Automatic]
     End Enum
 
     Public Enum SelectionMode
         [MultipleSelection]
         [SingleSelection]
+        [MultipleSelectionSameTable]
+        [None]
     End Enum
 
     Public Enum SortOrder
@@ -261,6 +291,8 @@ Namespace Windows.GridEX
 
     Public Enum UpdateMode
         [CellUpdate]
+        [CurrentCellValidation]
+        [RowUpdate]
     End Enum
 
     Public Enum VisualStyle
@@ -276,6 +308,37 @@ Namespace Windows.GridEX
         [Month]
         [Year]
         [Alphabetical]
+    End Enum
+
+    Public Enum RowCheckState
+        [Unchecked]
+        [Checked]
+        [Indeterminate]
+    End Enum
+
+    Public Enum CellLayoutMode
+        [List]
+        [UseColumnSets]
+    End Enum
+
+    Public Enum HierarchicalMode
+        [None]
+        [SelfReferencing]
+    End Enum
+
+    Public Enum SelfReferencingAggregationMode
+        [ParentRowOnly]
+        [AllRows]
+    End Enum
+
+    Public Enum HierarchicalGroupMode
+        [Hide]
+        [Show]
+    End Enum
+
+    Public Enum ParentRootMode
+        [Hide]
+        [Show]
     End Enum
 
 End Namespace

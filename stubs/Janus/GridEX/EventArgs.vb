@@ -185,6 +185,20 @@ Namespace Windows.GridEX
         Public ReadOnly Property Column As GridEXColumn
         Public ReadOnly Property BackBrush As Brush
         Public Property Handled As Boolean
+        Public Property BackColor As Color
+        Public Property ForeColor As Color
+        Public Property Font As Font
+
+        Public ReadOnly Property Table As GridEXTable
+            Get
+                Return If(Me.Row Is Nothing, Nothing, Me.Row.Table)
+            End Get
+        End Property
+
+        ''' <summary>Fills the area with its background brush.</summary>
+        Public Sub PaintBackground()
+            Me.Graphics.FillRectangle(Me.BackBrush, Me.Bounds)
+        End Sub
     End Class
 
 End Namespace

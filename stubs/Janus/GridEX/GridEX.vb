@@ -408,6 +408,103 @@ Namespace Windows.GridEX
         End Property
 
         Public Property AutomaticSort As Boolean = True
+        Public Property CellToolTip As CellToolTip
+        Public Property EnterKeyBehavior As EnterKeyBehavior
+        Public Property ErrorImageIndex As Integer = -1
+        Public Property FlatBorderColor As Color
+        Public Property GridLineColor As Color
+        Public Property GridLineStyle As GridLineStyle
+        Public Property GroupRowFormatStyle As New GridEXFormatStyle()
+        Public Property GroupTotals As AggregateFunction
+        Public Property HasEditorsControlStyle As Boolean
+        Public Property ImageList As ImageList
+        Public Property VisualStyleAreas As Object
+        Public ReadOnly Property DropDowns As New List(Of GridEXDropDown)
+
+        Public Event ColumnMoved As ColumnActionEventHandler
+        Public Event SortKeysChanged As EventHandler
+
+        Public ReadOnly Property CurrentTable As GridEXTable
+            Get
+                Return Me.RootTable
+            End Get
+        End Property
+
+        Public ReadOnly Property Tables As List(Of GridEXTable)
+            Get
+                Return New List(Of GridEXTable) From {Me.RootTable}
+            End Get
+        End Property
+
+        ''' <summary>The text box of the cell being edited (Nothing when no text cell is in edit).</summary>
+        Public ReadOnly Property EditTextBox As TextBox
+            Get
+                Return TryCast(Me.EditingControl, TextBox)
+            End Get
+        End Property
+
+        Public Sub AutoSizeColumns()
+            Me.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells)
+        End Sub
+
+        ''' <summary>Deletes the selected rows (the current one where none is selected).</summary>
+        Public Sub Delete()
+            Dim rows = Me.SelectedItems.Cast(Of GridEXSelectedItem)().Select(Function(i) Me.GetRow(i.Position)).ToList()
+            For Each r In rows
+                r.Delete()
+            Next
+        End Sub
+
+        ''' <summary>Sets a cell of the current row.</summary>
+        Public Sub SetValue(column As GridEXColumn, value As Object)
+            Dim r = Me.CurrentRow
+            If r IsNot Nothing Then r.Cells(column).Value = value
+        End Sub
+
+        Public Sub SetValue(columnKey As String, value As Object)
+            Me.SetValue(Me.RootTable.Columns(columnKey), value)
+        End Sub
+
+        Public Function GetValue(column As GridEXColumn) As Object
+            Dim r = Me.CurrentRow
+            Return If(r Is Nothing, Nothing, r.Cells(column).Value)
+        End Function
+
+        Public Function GetValue(columnKey As String) As Object
+            Return Me.GetValue(Me.RootTable.Columns(columnKey))
+        End Function
+
+        ''' <summary>The selected rows as tab-separated text, one line each, the visible columns in order.</summary>
+        Public Function GetClipString() As String
+            Dim cols = MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+            Dim sb As New System.Text.StringBuilder()
+            For Each item As GridEXSelectedItem In Me.SelectedItems
+                Dim dr = MyBase.Rows(item.Position)
+                sb.AppendLine(String.Join(vbTab, cols.Select(Function(c) Convert.ToString(dr.Cells(c.Index).FormattedValue)).ToArray()))
+            Next
+            Return sb.ToString()
+        End Function
+
+        Public Sub SuspendBinding()
+            Me.SuspendLayout()
+        End Sub
+
+        Public Sub ResumeBinding()
+            Me.ResumeLayout()
+            Me.Refetch()
+        End Sub
+
+        Protected Overrides Sub OnColumnDisplayIndexChanged(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnDisplayIndexChanged(e)
+            Dim c = ColumnOf(e.Column)
+            If c Is Nothing Then Return
+            c.SetPositionSilently(e.Column.DisplayIndex)
+            RaiseEvent ColumnMoved(Me, New ColumnActionEventArgs(c))
+        End Sub
+
+        Friend Sub RaiseSortKeysChanged()
+            RaiseEvent SortKeysChanged(Me, EventArgs.Empty)
+        End Sub
         Public Property AlternatingColors As Boolean
         Public Property GroupByBoxVisible As Boolean
         Public Property ExpandableGroups As InheritableBoolean
@@ -640,6 +737,30 @@ Namespace Windows.GridEX
             Return False
         End Function
 
+        ''' <summary>Moves to the next row (from startRow on, in the direction given) that meets the condition.</summary>
+        Public Function Find(condition As GridEXFilterCondition, startRow As Integer, direction As Integer) As Boolean
+            If condition Is Nothing Then Return False
+            Dim stepBy = If(direction < 0, -1, 1)
+            Dim i = If(startRow < 0, If(stepBy > 0, 0, Me.RowCount - 1), startRow)
+            While i >= 0 AndAlso i < Me.RowCount
+                If condition.Evaluate(Me.GetRow(i)) Then Return Me.MoveTo(i)
+                i += stepBy
+            End While
+            Return False
+        End Function
+
+        ''' <summary>The grid row showing a bound item (a DataRowView, or the DataRow behind one).</summary>
+        Public Function GetRow(dataItem As Object) As GridEXRow
+            If dataItem Is Nothing Then Return Nothing
+            For i = 0 To MyBase.Rows.Count - 1
+                Dim item = MyBase.Rows(i).DataBoundItem
+                If item Is dataItem Then Return Me.GetRow(i)
+                Dim drv = TryCast(item, DataRowView)
+                If drv IsNot Nothing AndAlso drv.Row Is dataItem Then Return Me.GetRow(i)
+            Next
+            Return Nothing
+        End Function
+
         Public Sub ExpandRecords()
         End Sub
 
@@ -707,6 +828,7 @@ Namespace Windows.GridEX
             If MyBase.SortedColumn IsNot Nothing AndAlso ColumnOf(MyBase.SortedColumn) IsNot Nothing Then
                 Me.RootTable.SortKeys.ClearSilently()
                 Me.RootTable.SortKeys.AddSilently(New GridEXSortKey(ColumnOf(MyBase.SortedColumn), If(MyBase.SortOrder = System.Windows.Forms.SortOrder.Descending, SortOrder.Descending, SortOrder.Ascending)))
+                Me.RaiseSortKeysChanged()
             End If
             MyBase.OnSorted(e)
         End Sub
@@ -734,6 +856,10 @@ Namespace Windows.GridEX
             If c IsNot Nothing Then
                 Dim cell = r.Cells(c)
                 If cell.FormatStyle IsNot Nothing Then cell.FormatStyle.ApplyTo(e.CellStyle)
+                If cell.TextOverride IsNot Nothing Then
+                    e.Value = cell.TextOverride
+                    e.FormattingApplied = True
+                End If
                 If cell.ToolTipText IsNot Nothing Then MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = cell.ToolTipText
             End If
         End Sub

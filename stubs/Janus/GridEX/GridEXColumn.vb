@@ -56,6 +56,21 @@ Namespace Windows.GridEX
         Public Property TextAlignment As TextAlignment = TextAlignment.Near
         Public Property HeaderAlignment As TextAlignment = TextAlignment.Near
         Public Property FormatMode As FormatMode
+        Public Property ActAsSelector As Boolean
+        Public Property AllowDrag As Boolean = True
+        Public Property AllowRemove As InheritableBoolean
+        Public Property TopMargin As Integer
+        Public Property BottomMargin As Integer
+        Public Property ButtonDisplayMode As Object
+        Public Property CellToolTipText As String
+        Public Property DataTypeCode As TypeCode
+        Public Property HeaderToolTip As String
+        Public Property InputMask As String
+        Public Property LineAlignment As TextAlignment
+        Public Property MaxLines As Integer
+        Public Property MinLines As Integer
+        Public Property OwnerDrawnMode As Object
+        Public Property TotalFormatMode As FormatMode
 
         Public Property Caption As String
             Get

@@ -179,6 +179,18 @@ Namespace Windows.GridEX
         Public Property Enabled As Boolean = True
         Public Property TargetColumn As GridEXColumn
         Public Property FormatStyle As New GridEXFormatStyle()
+
+        ''' <summary>A condition made of others: it applies where that filter holds.</summary>
+        Public Property FilterCondition As GridEXFilterCondition
+
+        Public Function EvaluateRow(row As GridEXRow) As Boolean
+            If Me.FilterCondition IsNot Nothing AndAlso Not Me.FilterCondition.Evaluate(row) Then Return False
+            Return Me.Evaluate(row)
+        End Function
+
+        Public Function Clone() As GridEXFormatCondition
+            Return DirectCast(Me.MemberwiseClone(), GridEXFormatCondition)
+        End Function
     End Class
 
     Public Class GridEXSortKey
@@ -222,6 +234,19 @@ Namespace Windows.GridEX
         Public Property GroupPrefix As String
         Public Property GroupInterval As GroupInterval
         Public Property HeaderCaption As String
+        Public Property AllowRemove As InheritableBoolean
+        Public Property GroupFormatMode As FormatMode
+
+        Public ReadOnly Property Index As Integer
+            Get
+                If Me.Column Is Nothing OrElse Me.Column.Table Is Nothing Then Return -1
+                Return Me.Column.Table.Groups.IndexOf(Me)
+            End Get
+        End Property
+
+        Public Function Clone() As GridEXGroup
+            Return DirectCast(Me.MemberwiseClone(), GridEXGroup)
+        End Function
     End Class
 
     Public Class GridEXCustomGroup
@@ -232,6 +257,7 @@ Namespace Windows.GridEX
         Public Property CustomGroupType As CustomGroupType
         Public Property GroupRows As New System.Collections.ObjectModel.Collection(Of GridEXCustomGroupRow)
         Public Property Columns As New List(Of GridEXColumn)
+        Public Property CompositeColumns As GridEXColumn()
     End Class
 
     Public Class GridEXCustomGroupRow
@@ -255,6 +281,9 @@ Namespace Windows.GridEX
         Public Property Column As GridEXColumn
         Public Property AggregateFunction As AggregateFunction
         Public Property TotalFormatString As String
+        Public Property TotalFormatMode As FormatMode
+        Public Property ColumnAlign As Object
+        Public Property FormatStyle As New GridEXFormatStyle()
     End Class
 
     Public Class GridEXSelectedItem
@@ -266,6 +295,12 @@ Namespace Windows.GridEX
         End Sub
 
         Public ReadOnly Property Position As Integer
+
+        Public ReadOnly Property Table As GridEXTable
+            Get
+                Return m_Grid.RootTable
+            End Get
+        End Property
 
         Public ReadOnly Property RowType As RowType
             Get

@@ -11,6 +11,18 @@ Namespace Windows.GridEX
             End Get
         End Property
 
+        Public ReadOnly Property Groups As GridEXGroupCollection
+            Get
+                Return Me.RootTable.Groups
+            End Get
+        End Property
+
+        Public ReadOnly Property SortKeys As GridEXSortKeyCollection
+            Get
+                Return Me.RootTable.SortKeys
+            End Get
+        End Property
+
         Public Property RowHeight As Integer
             Get
                 Return Me.RowTemplate.Height

@@ -34,6 +34,10 @@ Namespace Windows.GridEX
         Public Property TextAlignment As TextAlignment
         Public Property LineAlignment As TextAlignment
         Public Property Image As Image
+        Public Property Alpha As Integer
+        Public Property Blend As Single
+        Public Property FontName As String
+        Public Property ImageHorizontalAlignment As ImageHorizontalAlignment
 
         ''' <summary>Puts the colours and font this style sets onto a cell style.</summary>
         Friend Sub ApplyTo(style As DataGridViewCellStyle)
@@ -61,6 +65,12 @@ Namespace Windows.GridEX
     Public Class ControlStyle
         Public Property ButtonAppearance As ButtonAppearance
         Public Property HoverBaseColor As Color
+        Public Property HoverBlendColor As Color
+        Public Property ControlColor As Color
+        Public Property ControlTextColor As Color
+        Public Property ScrollBarColor As Color
+        Public Property WindowColor As Color
+        Public Property WindowTextColor As Color
         Public Property ControlThemedAreas As ControlThemedAreas
     End Class
 

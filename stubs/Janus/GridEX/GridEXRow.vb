@@ -79,6 +79,34 @@ Namespace Windows.GridEX
 
         Public Property RowStyle As GridEXFormatStyle
 
+        ''' <summary>Group rows are not built: a record row has no group, caption or value.</summary>
+        Public ReadOnly Property Group As GridEXGroup
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Public ReadOnly Property GroupCaption As String
+            Get
+                Return ""
+            End Get
+        End Property
+
+        Public ReadOnly Property GroupValue As Object
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Public Property CheckState As RowCheckState
+            Get
+                Return If(Me.IsChecked, RowCheckState.Checked, RowCheckState.Unchecked)
+            End Get
+            Set(value As RowCheckState)
+                Me.IsChecked = (value = RowCheckState.Checked)
+            End Set
+        End Property
+
         Public Property Selected As Boolean
             Get
                 Return Me.DgvRow.Selected
@@ -156,11 +184,22 @@ Namespace Windows.GridEX
             End Get
         End Property
 
+        ''' <summary>Formats the row again (format conditions and FormattingRow) and redraws it.</summary>
+        Public Sub Format()
+            m_Formatted = False
+            Me.RowStyle = Nothing
+            For Each c As GridEXCell In m_Cells
+                c.FormatStyle = Nothing
+            Next
+            Me.EnsureFormatted()
+            m_Grid.InvalidateRow(m_Position)
+        End Sub
+
         Friend Sub EnsureFormatted()
             If m_Formatted Then Return
             m_Formatted = True
             For Each fc As GridEXFormatCondition In m_Grid.RootTable.FormatConditions
-                If fc.Enabled AndAlso fc.Evaluate(Me) Then
+                If fc.Enabled AndAlso fc.EvaluateRow(Me) Then
                     If fc.TargetColumn Is Nothing Then
                         Me.RowStyle = fc.FormatStyle
                     Else
@@ -244,6 +283,8 @@ Namespace Windows.GridEX
         Public Property FormatStyle As GridEXFormatStyle
         Public Property ToolTipText As String
         Public Property Image As Image
+        Public Property ImageIndex As Integer = -1
+        Public Property ImageKey As String
 
         Private ReadOnly Property DgvCell As DataGridViewCell
             Get
@@ -273,11 +314,24 @@ Namespace Windows.GridEX
             End Set
         End Property
 
-        Public ReadOnly Property Text As String
+        ''' <summary>The text shown; setting it (as FormattingRow handlers do) shows that text in place of the value.</summary>
+        Public Property Text As String
             Get
+                If m_Text IsNot Nothing Then Return m_Text
                 Dim c = Me.DgvCell
                 If c IsNot Nothing Then Return Convert.ToString(c.FormattedValue)
                 Return Convert.ToString(Me.Value)
+            End Get
+            Set(value As String)
+                m_Text = value
+            End Set
+        End Property
+
+        Private m_Text As String
+
+        Friend ReadOnly Property TextOverride As String
+            Get
+                Return m_Text
             End Get
         End Property
 

@@ -99,9 +99,13 @@ Namespace Windows.GridEX
         Public Property PreviewRow As Boolean
         Public Property PreviewRowMember As String
         Public Property PreviewRowLines As Integer
-        Public Property HierarchicalMode As Object
-        Public Property CellLayoutMode As Object
-        Public Property SelfReferencingSettings As Object
+        Public Property HierarchicalMode As HierarchicalMode
+        Public Property CellLayoutMode As CellLayoutMode
+        Public Property SelfReferencingSettings As New SelfReferencingSettings()
+        Public Property CellToolTip As CellToolTip
+        Public Property ColumnSetRowCount As Integer
+        Public Property RowHeaderWidth As Integer
+        Public ReadOnly Property ColumnSets As New GridEXColumnSetCollection()
 
         Friend Sub Changed()
             If m_Grid IsNot Nothing Then m_Grid.ApplyViewSettings()
@@ -231,7 +235,12 @@ Namespace Windows.GridEX
 
         Protected Overrides Sub Notify()
             If Me.Table IsNot Nothing Then Me.Table.Changed()
+            If Me.Table IsNot Nothing AndAlso Me.Table.GridEX IsNot Nothing Then Me.Table.GridEX.RaiseSortKeysChanged()
         End Sub
+
+        Public Overloads Function Add(column As GridEXColumn) As GridEXSortKey
+            Return Me.Add(column, SortOrder.Ascending)
+        End Function
 
         Public Overloads Function Add(column As GridEXColumn, sortOrder As SortOrder) As GridEXSortKey
             Dim k As New GridEXSortKey(column, sortOrder)
@@ -277,6 +286,39 @@ Namespace Windows.GridEX
                 Me.Table.GridEX.Invalidate()
             End If
         End Sub
+    End Class
+
+    ''' <summary>Parent/child link of a self-referencing table. The tree itself is not drawn: rows show as a list.</summary>
+    Public Class SelfReferencingSettings
+        Public Property ChildDataMember As String = ""
+        Public Property ParentDataMember As String = ""
+        Public Property AggregationMode As SelfReferencingAggregationMode
+        Public Property TreatOrphanRowsAsRoot As Boolean
+        Public Property HierarchicalGroupMode As HierarchicalGroupMode
+        Public Property ParentRootMode As ParentRootMode
+        Public Property ExpandColumn As GridEXColumn
+    End Class
+
+    Public Class GridEXColumnSet
+        Public Property Key As String
+        Public Property Caption As String
+        Public Property ColumnCount As Integer
+        Public Property Width As Integer
+        Public Property Position As Integer
+        Public ReadOnly Property ColumnWidths As New Dictionary(Of Integer, Integer)
+
+        Public Sub SetColumnWidth(index As Integer, width As Integer)
+            Me.ColumnWidths(index) = width
+        End Sub
+        Public ReadOnly Property Columns As New List(Of GridEXColumn)
+
+        Public Sub Add(column As GridEXColumn, row As Integer, col As Integer)
+            Me.Columns.Add(column)
+        End Sub
+    End Class
+
+    Public Class GridEXColumnSetCollection
+        Inherits System.Collections.ObjectModel.Collection(Of GridEXColumnSet)
     End Class
 
     Public Class GridEXCustomGroupCollection

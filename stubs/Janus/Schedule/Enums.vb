@@ -34,6 +34,17 @@ Namespace Windows.Schedule
         [Every4Minutes]
         [Every60Minutes]
         [Every6Minutes]
+        [OneMin]
+        [TwoMin]
+        [ThreeMin]
+        [FourMin]
+        [FiveMin]
+        [SixMin]
+        [TenMin]
+        [FifteenMin]
+        [TwentyMin]
+        [ThirtyMin]
+        [SixtyMin]
     End Enum
 
     Public Enum ScheduleDayOfWeek
@@ -50,6 +61,7 @@ Namespace Windows.Schedule
         [DayView]
         [MonthView]
         [WorkWeek]
+        [WeekView]
     End Enum
 
     Public Enum ThemedArea
@@ -65,6 +77,14 @@ Namespace Windows.Schedule
         [Empty]
         [True]
         [False]
+    End Enum
+
+    Public Enum AppointmentChange
+        [All]
+        [StartTime]
+        [EndTime]
+        [Text]
+        [Description]
     End Enum
 
 End Namespace

@@ -35,11 +35,13 @@ Namespace Windows.GridEX.EditControls
             AddHandler m_TextBox.DoubleClick, Sub(s, e) Me.OnDoubleClick(e)
             AddHandler m_TextBox.MouseDown, Sub(s, e) Me.OnMouseDown(e)
             AddHandler m_TextBox.MouseUp, Sub(s, e) Me.OnMouseUp(e)
-            AddHandler m_Button.Click, Sub(s, e) Me.OnButtonClick(e)
+            AddHandler m_Button.Click, Sub(s, e) Me.OnButtonClick(m_EditButton)
         End Sub
 
-        Protected Overridable Sub OnButtonClick(e As EventArgs)
-            RaiseEvent ButtonClick(Me, e)
+        Private ReadOnly m_EditButton As New EditButton()
+
+        Protected Overridable Sub OnButtonClick(editButton As EditButton)
+            RaiseEvent ButtonClick(Me, EventArgs.Empty)
         End Sub
 
         <Browsable(True), DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)>
@@ -63,8 +65,10 @@ Namespace Windows.GridEX.EditControls
                 Return m_TextBox.ReadOnly
             End Get
             Set(value As Boolean)
+                If value = m_TextBox.ReadOnly Then Return
                 m_TextBox.ReadOnly = value
                 m_Button.Enabled = Not value
+                Me.OnReadOnlyChanged(EventArgs.Empty)
             End Set
         End Property
 
@@ -167,6 +171,10 @@ Namespace Windows.GridEX.EditControls
             End Set
         End Property
 
+        Public Overloads Sub [Select](start As Integer, length As Integer)
+            m_TextBox.Select(start, length)
+        End Sub
+
         Public Sub SelectAll()
             m_TextBox.SelectAll()
         End Sub
@@ -250,6 +258,43 @@ Namespace Windows.GridEX.EditControls
 
         Public Property VisualStyle As VisualStyle
         Public Property FlatBorderColor As Color
+        Public Property DisabledBackColor As Color
+        Public Property DisabledForeColor As Color
+        Public Property ControlThemedAreas As ControlThemedAreas
+        Public Property ButtonFont As Font
+
+        Public Property ButtonEnabled As Boolean
+            Get
+                Return m_Button.Enabled
+            End Get
+            Set(value As Boolean)
+                m_Button.Enabled = value
+            End Set
+        End Property
+
+        Public ReadOnly Property TextLength As Integer
+            Get
+                Return m_TextBox.TextLength
+            End Get
+        End Property
+
+        Public Sub Clear()
+            m_TextBox.Clear()
+        End Sub
+
+        Public Sub AppendText(text As String)
+            m_TextBox.AppendText(text)
+        End Sub
+
+        Public Sub Undo()
+            m_TextBox.Undo()
+        End Sub
+
+        Public Event ReadOnlyChanged As EventHandler
+
+        Protected Overridable Sub OnReadOnlyChanged(e As EventArgs)
+            RaiseEvent ReadOnlyChanged(Me, e)
+        End Sub
         Public Property ControlStyle As New ControlStyle()
         Public Property ThemedAreas As ThemedArea
         Public Property UseThemes As Boolean
@@ -273,6 +318,13 @@ Namespace Windows.GridEX.EditControls
 
     Public Class EditBox
         Inherits EditBase
+    End Class
+
+    ''' <summary>The button of an edit control, handed to OnButtonClick.</summary>
+    Public Class EditButton
+        Public Property Key As String
+        Public Property Text As String
+        Public Property Image As Image
     End Class
 
 End Namespace

@@ -15,11 +15,12 @@ Namespace Windows.GridEX.EditControls
         Public Event SelectedValueChanged As EventHandler
         Public Event DropDown As EventHandler
         Public Event Closed As EventHandler
-        Public Event NotInList As CancelEventHandler
 
         Public Sub New()
             Me.ButtonStyle = EditButtonStyle.DropDown
             m_List.Dock = DockStyle.Fill
+            ' The list lives in a drop-down that is not shown yet: its own binding context lets it hold rows already.
+            m_List.BindingContext = New BindingContext()
             m_List.ReadOnly = True
             m_List.ColumnAutoResize = True
             Dim host As New ToolStripControlHost(m_List) With {.AutoSize = False, .Margin = Padding.Empty, .Padding = Padding.Empty}
@@ -111,12 +112,16 @@ Namespace Windows.GridEX.EditControls
         End Property
 
         ''' <summary>The bound item of the chosen record (a DataRowView for a DataTable).</summary>
-        Public ReadOnly Property SelectedItem As Object
+        Public Property SelectedItem As Object
             Get
                 Dim i = Me.SelectedIndex
                 If i < 0 Then Return Nothing
                 Return m_List.GetRow(i).DataRow
             End Get
+            Set(value As Object)
+                Dim r = If(value Is Nothing, Nothing, m_List.GetRow(value))
+                Me.SetValue(If(r Is Nothing, Nothing, Me.ValueOfRow(r.Position)))
+            End Set
         End Property
 
         Public Property DroppedDown As Boolean
@@ -164,10 +169,7 @@ Namespace Windows.GridEX.EditControls
             Dim changed = Not Object.Equals(v, m_Value)
             m_Value = v
             Me.ShowValue()
-            If changed Then
-                RaiseEvent ValueChanged(Me, EventArgs.Empty)
-                RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
-            End If
+            If changed Then Me.OnValueChanged(EventArgs.Empty)
         End Sub
 
         Private Sub ShowValue()
@@ -199,13 +201,22 @@ Namespace Windows.GridEX.EditControls
             End If
         End Sub
 
-        Protected Overrides Sub OnButtonClick(e As EventArgs)
-            MyBase.OnButtonClick(e)
+        Protected Overrides Sub OnButtonClick(editButton As EditButton)
+            MyBase.OnButtonClick(editButton)
             If Not Me.ReadOnly Then Me.OpenList()
         End Sub
 
+        Protected Overridable Sub OnValueChanged(e As EventArgs)
+            RaiseEvent ValueChanged(Me, e)
+            RaiseEvent SelectedValueChanged(Me, e)
+        End Sub
+
+        Protected Overridable Sub OnDropDown(e As EventArgs)
+            RaiseEvent DropDown(Me, e)
+        End Sub
+
         Private Sub OpenList()
-            RaiseEvent DropDown(Me, EventArgs.Empty)
+            Me.OnDropDown(EventArgs.Empty)
             Dim w = If(Me.DropDownWidth > 0, Me.DropDownWidth, Me.Width)
             Dim h = Math.Min(Math.Max(m_List.RowCount, 1), 10) * m_List.RowTemplate.Height + If(m_List.ColumnHeadersVisible, m_List.ColumnHeadersHeight, 0) + 4
             m_DropDown.Items(0).Size = New Size(w, h)
@@ -223,22 +234,19 @@ Namespace Windows.GridEX.EditControls
                     Dim v = Me.ValueOfRow(i)
                     If Not Object.Equals(v, m_Value) Then
                         m_Value = v
-                        RaiseEvent ValueChanged(Me, EventArgs.Empty)
-                        RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
+                        Me.OnValueChanged(EventArgs.Empty)
                     End If
                     Return
                 End If
             Next
         End Sub
 
-        Protected Overrides Sub OnValidating(e As CancelEventArgs)
-            MyBase.OnValidating(e)
-            If m_ComboStyle <> ComboStyle.DropDownList AndAlso Me.TextBox.Text <> "" AndAlso Me.IndexOfValue(m_Value) < 0 Then
-                Dim args As New CancelEventArgs()
-                RaiseEvent NotInList(Me, args)
-                e.Cancel = args.Cancel
-            End If
-        End Sub
+        ''' <summary>True where text is typed that matches no record.</summary>
+        Public ReadOnly Property NotInList As Boolean
+            Get
+                Return Me.TextBox.Text <> "" AndAlso Me.IndexOfValue(m_Value) < 0
+            End Get
+        End Property
 
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)

@@ -72,6 +72,14 @@ Namespace Windows.GridEX.EditControls
             m_Setting = False
         End Sub
 
+        Public Sub UpButton()
+            Me.StepBy(Me.Increment)
+        End Sub
+
+        Public Sub DownButton()
+            Me.StepBy(-Me.Increment)
+        End Sub
+
         Private Sub StepBy(delta As Integer)
             If Me.ReadOnly Then Return
             Me.SetValue(CInt(Math.Max(Integer.MinValue, Math.Min(Integer.MaxValue, CLng(m_Value) + delta))), False)

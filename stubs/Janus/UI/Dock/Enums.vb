@@ -26,16 +26,18 @@ Namespace Windows.UI.Dock
     End Enum
 
     Public Enum PanelDockStyle
-        [Bottom]
-        [Fill]
         [Left]
         [Right]
         [Top]
+        [Bottom]
+        [Fill]
     End Enum
 
     Public Enum PanelGroupStyle
         [HorizontalTiles]
+        [VerticalTiles]
         [Tab]
+        [OutlookNavigator]
     End Enum
 
     Public Enum PanelInnerAreaStyle
@@ -46,6 +48,12 @@ Namespace Windows.UI.Dock
         [Office2003]
         [Office2007]
         [VSNet]
+    End Enum
+
+    Public Enum TabScrollButtons
+        [None]
+        [Always]
+        [Auto]
     End Enum
 
 End Namespace

@@ -1,0 +1,184 @@
+' Stands in for the Janus WinForms controls (not served): UIButton, UICheckBox, UIRadioButton and UIColorButton on the plain WinForms buttons.
+Imports Janus.Windows.UI
+
+Namespace Windows.EditControls
+
+    Public Class UIButton
+        Inherits System.Windows.Forms.Button
+
+        Private m_ToolTip As ToolTip
+        Private m_ToolTipText As String
+        Private m_ImageAlign As ImageHorizontalAlignment = ImageHorizontalAlignment.Center
+        Private m_TextAlign As TextAlignment = TextAlignment.Center
+
+        Public Property ButtonStyle As ButtonStyle = ButtonStyle.Button
+        Public Property DropDownContextMenu As CommandBars.UIContextMenu
+        Public Property Appearance As Janus.Windows.UI.Appearance
+        Public Property StateStyles As New UIStateStyles()
+        Public Property ActiveFormatStyle As New UIFormatStyle()
+        Public Property ShowFocusRectangle As Boolean = True
+        Public Property UseThemes As Boolean
+        Public Property FlatBorderColor As Color
+        Public Property VisualStyle As VisualStyle
+        Public Property ImageSize As Size
+
+        Public Property ImageHorizontalAlignment As ImageHorizontalAlignment
+            Get
+                Return m_ImageAlign
+            End Get
+            Set(value As ImageHorizontalAlignment)
+                m_ImageAlign = value
+                Me.ImageAlign = If(value = ImageHorizontalAlignment.Near, ContentAlignment.MiddleLeft, If(value = ImageHorizontalAlignment.Far, ContentAlignment.MiddleRight, ContentAlignment.MiddleCenter))
+            End Set
+        End Property
+
+        Public Property TextHorizontalAlignment As TextAlignment
+            Get
+                Return m_TextAlign
+            End Get
+            Set(value As TextAlignment)
+                m_TextAlign = value
+                Me.TextAlign = If(value = TextAlignment.Near, ContentAlignment.MiddleLeft, If(value = TextAlignment.Far, ContentAlignment.MiddleRight, ContentAlignment.MiddleCenter))
+            End Set
+        End Property
+
+        Public Property ToolTipText As String
+            Get
+                Return m_ToolTipText
+            End Get
+            Set(value As String)
+                m_ToolTipText = value
+                If m_ToolTip Is Nothing Then m_ToolTip = New ToolTip()
+                m_ToolTip.SetToolTip(Me, value)
+            End Set
+        End Property
+
+        ''' <summary>A drop-down button shows its context menu under itself when clicked.</summary>
+        Protected Overrides Sub OnClick(e As EventArgs)
+            If Me.DropDownContextMenu IsNot Nothing AndAlso Me.ButtonStyle <> ButtonStyle.Button Then
+                Me.DropDownContextMenu.Show(Me, New Point(0, Me.Height))
+                If Me.ButtonStyle = ButtonStyle.DropDownButton OrElse Me.ButtonStyle = ButtonStyle.DropDown Then Return
+            End If
+            MyBase.OnClick(e)
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso m_ToolTip IsNot Nothing Then m_ToolTip.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+
+    End Class
+
+    ''' <summary>The base of the check box and radio button.</summary>
+    Public MustInherit Class UICheckBase
+        Inherits System.Windows.Forms.CheckBox
+
+        Private m_ToolTip As ToolTip
+        Private m_ToolTipText As String
+
+        Public Property StateStyles As New UIStateStyles()
+        Public Property ShowFocusRectangle As Boolean = True
+        Public Property UseThemes As Boolean
+        Public Property VisualStyle As VisualStyle
+        Public Property ImageSize As Size
+        Public Property ImageAlignment As ImageHorizontalAlignment
+        Public Property TextVerticalAlignment As ImageVerticalAlignment
+        Public Property WordWrap As Boolean
+
+        Public Property ToolTipText As String
+            Get
+                Return m_ToolTipText
+            End Get
+            Set(value As String)
+                m_ToolTipText = value
+                If m_ToolTip Is Nothing Then m_ToolTip = New ToolTip()
+                m_ToolTip.SetToolTip(Me, value)
+            End Set
+        End Property
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso m_ToolTip IsNot Nothing Then m_ToolTip.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+
+    End Class
+
+    Public Class UICheckBox
+        Inherits UICheckBase
+    End Class
+
+    ''' <summary>A check box drawn and behaving as a radio button: checking it unchecks the others of its container.</summary>
+    Public Class UIRadioButton
+        Inherits UICheckBase
+
+        Public Property ToolTip As ToolTip
+
+        Public Sub New()
+            Me.AutoCheck = False
+        End Sub
+
+        Protected Overrides Sub OnClick(e As EventArgs)
+            If Not Me.Checked Then Me.Checked = True
+            MyBase.OnClick(e)
+        End Sub
+
+        Protected Overrides Sub OnCheckedChanged(e As EventArgs)
+            If Me.Checked AndAlso Me.Parent IsNot Nothing Then
+                For Each c As Control In Me.Parent.Controls
+                    Dim r = TryCast(c, UIRadioButton)
+                    If r IsNot Nothing AndAlso r IsNot Me Then r.Checked = False
+                Next
+            End If
+            MyBase.OnCheckedChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            e.Graphics.Clear(If(Me.BackColor.A = 255, Me.BackColor, If(Me.Parent IsNot Nothing, Me.Parent.BackColor, SystemColors.Control)))
+            Dim glyph = RadioButtonRenderer.GetGlyphSize(e.Graphics, System.Windows.Forms.VisualStyles.RadioButtonState.CheckedNormal)
+            Dim y = (Me.Height - glyph.Height) \ 2
+            RadioButtonRenderer.DrawRadioButton(e.Graphics, New Point(0, y), If(Me.Checked, System.Windows.Forms.VisualStyles.RadioButtonState.CheckedNormal, System.Windows.Forms.VisualStyles.RadioButtonState.UncheckedNormal))
+            TextRenderer.DrawText(e.Graphics, Me.Text, Me.Font, New Rectangle(glyph.Width + 3, 0, Me.Width - glyph.Width - 3, Me.Height), If(Me.Enabled, Me.ForeColor, SystemColors.GrayText), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left Or If(Me.WordWrap, TextFormatFlags.WordBreak, TextFormatFlags.SingleLine))
+        End Sub
+
+    End Class
+
+    ''' <summary>A button that picks a colour from the colour dialog and shows it.</summary>
+    Public Class UIColorButton
+        Inherits UIButton
+
+        Private m_Color As Color = Color.Empty
+
+        Public Event SelectedColorChanged As EventHandler
+
+        Public Property ColorPicker As Object
+
+        Public Property SelectedColor As Color
+            Get
+                Return m_Color
+            End Get
+            Set(value As Color)
+                If value = m_Color Then Return
+                m_Color = value
+                Me.Invalidate()
+                RaiseEvent SelectedColorChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
+
+        Protected Overrides Sub OnClick(e As EventArgs)
+            MyBase.OnClick(e)
+            Using dlg As New ColorDialog() With {.Color = m_Color}
+                If dlg.ShowDialog(Me.FindForm()) = DialogResult.OK Then Me.SelectedColor = dlg.Color
+            End Using
+        End Sub
+
+        Protected Overrides Sub OnPaint(pevent As PaintEventArgs)
+            MyBase.OnPaint(pevent)
+            If m_Color.IsEmpty Then Return
+            Using b As New SolidBrush(m_Color)
+                pevent.Graphics.FillRectangle(b, 4, Me.Height - 8, Me.Width - 8, 4)
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace

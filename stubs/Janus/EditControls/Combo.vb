@@ -1,0 +1,248 @@
+' Stands in for the Janus WinForms controls (not served): UIComboBox and its items, UIGroupBox and UIProgressBar.
+Imports Janus.Windows.UI
+
+Namespace Windows.EditControls
+
+    Public Class UIComboBoxItem
+        Public Sub New()
+        End Sub
+
+        Public Sub New(text As String)
+            Me.Text = text
+            Me.Value = text
+        End Sub
+
+        Public Sub New(text As String, value As Object)
+            Me.Text = text
+            Me.Value = value
+        End Sub
+
+        Public Sub New(value As Object, text As String, image As Image)
+            Me.Text = text
+            Me.Value = value
+            Me.Image = image
+        End Sub
+
+        Public Property Text As String
+        Public Property Value As Object
+        Public Property Image As Image
+        Public Property Tag As Object
+        Public Property IsSeparator As Boolean
+        Public Property FormatStyle As New UIFormatStyle()
+
+        Public Overrides Function ToString() As String
+            Return Me.Text
+        End Function
+    End Class
+
+    ''' <summary>The base of the combo boxes.</summary>
+    Public MustInherit Class UIComboBase
+        Inherits System.Windows.Forms.ComboBox
+
+        Private m_ComboStyle As ComboStyle = ComboStyle.Combo
+        Private m_BorderStyle As Janus.Windows.UI.BorderStyle
+
+        Public Property StateStyles As New UIStateStyles()
+        Public Property ControlAppearance As New UIControlAppearance()
+        Public Property UseThemes As Boolean
+        Public Property VisualStyle As VisualStyle
+        Public Property HoverMode As HoverMode
+        Public Property FlatBorderColor As Color
+        Public Property AutoScaleMode As AutoScaleMode
+        Public Property [ReadOnly] As Boolean
+
+        Public Property ComboStyle As ComboStyle
+            Get
+                Return m_ComboStyle
+            End Get
+            Set(value As ComboStyle)
+                m_ComboStyle = value
+                Me.DropDownStyle = If(value = ComboStyle.DropDownList, ComboBoxStyle.DropDownList, ComboBoxStyle.DropDown)
+            End Set
+        End Property
+
+        Public Shadows Property BorderStyle As Janus.Windows.UI.BorderStyle
+            Get
+                Return m_BorderStyle
+            End Get
+            Set(value As Janus.Windows.UI.BorderStyle)
+                m_BorderStyle = value
+                Me.FlatStyle = If(value = Janus.Windows.UI.BorderStyle.Flat, FlatStyle.Flat, FlatStyle.Standard)
+            End Set
+        End Property
+
+        Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
+            If Me.ReadOnly Then e.Handled = True
+            MyBase.OnKeyPress(e)
+        End Sub
+
+        Protected Overrides Sub OnDropDown(e As EventArgs)
+            MyBase.OnDropDown(e)
+            If Me.ReadOnly Then Me.BeginInvoke(New MethodInvoker(Sub() Me.DroppedDown = False))
+        End Sub
+    End Class
+
+    ''' <summary>A combo box of UIComboBoxItems: SelectedValue is the chosen item's Value, or the bound ValueMember.</summary>
+    Public Class UIComboBox
+        Inherits UIComboBase
+
+        Public Sub New()
+            Me.DisplayMember = ""
+        End Sub
+
+        Public Shadows ReadOnly Property Items As New UIComboBoxItemCollection(Me)
+
+        Public Shadows Property SelectedItem As UIComboBoxItem
+            Get
+                If Me.DataSource IsNot Nothing Then Return Nothing
+                Return TryCast(MyBase.SelectedItem, UIComboBoxItem)
+            End Get
+            Set(value As UIComboBoxItem)
+                MyBase.SelectedItem = value
+            End Set
+        End Property
+
+        <Bindable(True)>
+        Public Shadows Property SelectedValue As Object
+            Get
+                If Me.DataSource IsNot Nothing Then Return MyBase.SelectedValue
+                Dim it = Me.SelectedItem
+                Return If(it Is Nothing, Nothing, it.Value)
+            End Get
+            Set(value As Object)
+                If Me.DataSource IsNot Nothing Then
+                    MyBase.SelectedValue = value
+                    Return
+                End If
+                For i = 0 To MyBase.Items.Count - 1
+                    Dim it = TryCast(MyBase.Items(i), UIComboBoxItem)
+                    If it IsNot Nothing AndAlso (Object.Equals(it.Value, value) OrElse (value IsNot Nothing AndAlso it.Value IsNot Nothing AndAlso Convert.ToString(it.Value) = Convert.ToString(value) AndAlso it.Value.GetType() IsNot value.GetType())) Then
+                        Me.SelectedIndex = i
+                        Return
+                    End If
+                Next
+                Me.SelectedIndex = -1
+            End Set
+        End Property
+
+        Public Property Value As Object
+            Get
+                Return Me.SelectedValue
+            End Get
+            Set(value As Object)
+                Me.SelectedValue = value
+            End Set
+        End Property
+
+        Friend ReadOnly Property BaseItems As ComboBox.ObjectCollection
+            Get
+                Return MyBase.Items
+            End Get
+        End Property
+
+        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            MyBase.OnSelectedIndexChanged(e)
+            If Me.DataSource Is Nothing Then Me.OnSelectedValueChanged(e)
+        End Sub
+
+    End Class
+
+    Public Class UIComboBoxItemCollection
+        Implements IEnumerable
+
+        Private ReadOnly m_Combo As UIComboBox
+
+        Friend Sub New(combo As UIComboBox)
+            m_Combo = combo
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Combo.BaseItems.Count
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(index As Integer) As UIComboBoxItem
+            Get
+                Return TryCast(m_Combo.BaseItems(index), UIComboBoxItem)
+            End Get
+        End Property
+
+        Public Function Add(item As UIComboBoxItem) As Integer
+            Return m_Combo.BaseItems.Add(item)
+        End Function
+
+        Public Function Add(text As String) As UIComboBoxItem
+            Dim it As New UIComboBoxItem(text)
+            m_Combo.BaseItems.Add(it)
+            Return it
+        End Function
+
+        ''' <summary>Adds any object: shown by its ToString, the object itself as the value.</summary>
+        Public Function Add(value As Object) As UIComboBoxItem
+            Dim it = TryCast(value, UIComboBoxItem)
+            If it Is Nothing Then it = New UIComboBoxItem(Convert.ToString(value), value)
+            m_Combo.BaseItems.Add(it)
+            Return it
+        End Function
+
+        Public Function Add(value As Object, text As String) As UIComboBoxItem
+            Dim it As New UIComboBoxItem(text, value)
+            m_Combo.BaseItems.Add(it)
+            Return it
+        End Function
+
+        Public Sub AddRange(items As UIComboBoxItem())
+            m_Combo.BaseItems.AddRange(items)
+        End Sub
+
+        Public Sub Insert(index As Integer, item As UIComboBoxItem)
+            m_Combo.BaseItems.Insert(index, item)
+        End Sub
+
+        Public Sub Remove(item As UIComboBoxItem)
+            m_Combo.BaseItems.Remove(item)
+        End Sub
+
+        Public Sub RemoveAt(index As Integer)
+            m_Combo.BaseItems.RemoveAt(index)
+        End Sub
+
+        Public Sub Clear()
+            m_Combo.BaseItems.Clear()
+        End Sub
+
+        Public Function Contains(item As UIComboBoxItem) As Boolean
+            Return m_Combo.BaseItems.Contains(item)
+        End Function
+
+        Public Function IndexOf(item As UIComboBoxItem) As Integer
+            Return m_Combo.BaseItems.IndexOf(item)
+        End Function
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return m_Combo.BaseItems.GetEnumerator()
+        End Function
+    End Class
+
+    Public Class UIGroupBox
+        Inherits System.Windows.Forms.GroupBox
+
+        Public Property BorderColor As Color
+        Public Property UseThemes As Boolean
+        Public Property VisualStyle As VisualStyle
+        Public Property FrameStyle As Object
+        Public Property FormatStyle As New UIFormatStyle()
+        Public Property Image As Image
+    End Class
+
+    Public Class UIProgressBar
+        Inherits System.Windows.Forms.ProgressBar
+
+        Public Property ProgressFormatStyle As New UIFormatStyle()
+        Public Property UseThemes As Boolean
+        Public Property VisualStyle As VisualStyle
+        Public Property ShowPercentage As Boolean
+    End Class
+
+End Namespace

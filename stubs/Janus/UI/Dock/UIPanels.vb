@@ -1,0 +1,261 @@
+' Stands in for the Janus WinForms controls (not served): the docking panels UIPanelBase, UIPanel, UIPanelGroup
+' and UIPanelInnerContainer, on WinForms panels. Dragging, floating and auto-hide are not rebuilt.
+Namespace Windows.UI.Dock
+
+    Public Delegate Sub PanelActionEventHandler(sender As Object, e As PanelActionEventArgs)
+
+    Public Class PanelActionEventArgs
+        Inherits EventArgs
+
+        Public Sub New(panel As UIPanelBase)
+            Me.Panel = panel
+        End Sub
+
+        Public ReadOnly Property Panel As UIPanelBase
+    End Class
+
+    Public Class GroupSelectedPanelChangedEventArgs
+        Inherits PanelActionEventArgs
+
+        Public Sub New(group As UIPanelGroup, panel As UIPanelBase)
+            MyBase.New(panel)
+            Me.Group = group
+        End Sub
+
+        Public ReadOnly Property Group As UIPanelGroup
+    End Class
+
+    Public Class UIPanelBase
+        Inherits Panel
+
+        Private m_CaptionVisible As InheritableBoolean = InheritableBoolean.Default
+        Protected ReadOnly CaptionLabel As New Label() With {.Dock = DockStyle.Top, .Height = 20, .TextAlign = ContentAlignment.MiddleLeft, .Visible = False}
+
+        Public Sub New()
+            Me.Controls.Add(Me.CaptionLabel)
+        End Sub
+
+        Public Property Id As Guid
+        Public Property Image As Image
+        Public Property Manager As UIPanelManager
+        Public Property ActiveCaptionMode As ActiveCaptionMode
+        Public Property AllowPanelDrag As InheritableBoolean
+        Public Property AllowPanelDrop As InheritableBoolean
+        Public Property AllowResize As InheritableBoolean
+        Public Property AutoHide As Boolean
+        Public Property AutoHideButtonVisible As InheritableBoolean
+        Public Property BorderPanel As InheritableBoolean
+        Public Property CloseButtonVisible As InheritableBoolean
+        Public Property InnerAreaStyle As PanelInnerAreaStyle
+        Public Property CaptionStyle As PanelCaptionStyle
+        Public Property CaptionFormatStyle As New UIFormatStyle()
+        Public Property ActiveCaptionFormatStyle As New UIFormatStyle()
+        Public Property InfoTextFormatStyle As New UIFormatStyle()
+        Public Property TabStateStyles As New UIStateStyles()
+        Public Property FloatingLocation As Point
+        Public Property DockSize As Integer
+
+        Public Property CaptionVisible As InheritableBoolean
+            Get
+                Return m_CaptionVisible
+            End Get
+            Set(value As InheritableBoolean)
+                m_CaptionVisible = value
+                Me.UpdateCaption()
+            End Set
+        End Property
+
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+                Me.CaptionLabel.Text = value
+                Me.UpdateCaption()
+            End Set
+        End Property
+
+        Protected Sub UpdateCaption()
+            Me.CaptionLabel.Visible = m_CaptionVisible = InheritableBoolean.True AndAlso Not String.IsNullOrEmpty(Me.Text)
+        End Sub
+
+        ''' <summary>Closes the panel: hides it.</summary>
+        Public Sub Close()
+            Me.Visible = False
+        End Sub
+
+    End Class
+
+    Public Class UIPanelInnerContainer
+        Inherits Panel
+    End Class
+
+    Public Class UIPanel
+        Inherits UIPanelBase
+
+        Private m_Inner As UIPanelInnerContainer
+
+        Public Event Closed As EventHandler
+
+        Public Property InnerContainerFormatStyle As New UIFormatStyle()
+        Public Property LargeImage As Image
+
+        Public ReadOnly Property ParentGroup As UIPanelGroup
+            Get
+                Dim p = Me.Parent
+                While p IsNot Nothing AndAlso Not TypeOf p Is UIPanelGroup
+                    p = p.Parent
+                End While
+                Return DirectCast(p, UIPanelGroup)
+            End Get
+        End Property
+
+        ''' <summary>Shows the panel and, in a tab group, selects its tab.</summary>
+        Public Sub Activate()
+            Me.Visible = True
+            If Me.ParentGroup IsNot Nothing Then Me.ParentGroup.SelectedPanel = Me
+            Me.Focus()
+        End Sub
+
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            If Not Me.Visible AndAlso Me.Parent IsNot Nothing AndAlso Me.Parent.Visible Then RaiseEvent Closed(Me, EventArgs.Empty)
+        End Sub
+
+        Public Property InnerContainer As UIPanelInnerContainer
+            Get
+                Return m_Inner
+            End Get
+            Set(value As UIPanelInnerContainer)
+                m_Inner = value
+                If value IsNot Nothing Then
+                    value.Dock = DockStyle.Fill
+                    If value.Parent IsNot Me Then Me.Controls.Add(value)
+                    value.BringToFront()
+                End If
+            End Set
+        End Property
+
+    End Class
+
+    ''' <summary>A group of panels: shown as tabs (GroupStyle Tab) or stacked top to bottom.</summary>
+    Public Class UIPanelGroup
+        Inherits UIPanelBase
+
+        Private ReadOnly m_Tabs As New TabControl() With {.Dock = DockStyle.Fill, .Visible = False}
+        Private m_GroupStyle As PanelGroupStyle = PanelGroupStyle.Tab
+        Private m_Selected As UIPanelBase
+
+        Public Event SelectedPanelChanged As PanelActionEventHandler
+
+        Public Sub New()
+            Me.Panels = New UIPanelCollection(Me)
+            Me.Controls.Add(m_Tabs)
+            AddHandler m_Tabs.SelectedIndexChanged, Sub(s, e)
+                                                        If m_Tabs.SelectedTab IsNot Nothing AndAlso m_Tabs.SelectedTab.Controls.Count > 0 Then Me.SelectedPanel = TryCast(m_Tabs.SelectedTab.Controls(0), UIPanelBase)
+                                                    End Sub
+        End Sub
+
+        Public ReadOnly Property Panels As UIPanelCollection
+        Public Property StaticGroup As Boolean
+        Public Property AutoHideActive As Boolean
+        Public Property DockStyle As PanelDockStyle
+        Public Property SplitterSize As Integer
+        Public Property ShowOutlookNavigatorConfigureMenu As Boolean
+
+        Public Property GroupStyle As PanelGroupStyle
+            Get
+                Return m_GroupStyle
+            End Get
+            Set(value As PanelGroupStyle)
+                m_GroupStyle = value
+                Me.LayoutPanels()
+            End Set
+        End Property
+
+        Public Property SelectedPanel As UIPanelBase
+            Get
+                Return m_Selected
+            End Get
+            Set(value As UIPanelBase)
+                If value Is m_Selected Then Return
+                m_Selected = value
+                If m_GroupStyle = PanelGroupStyle.Tab AndAlso value IsNot Nothing AndAlso TypeOf value.Parent Is TabPage Then m_Tabs.SelectedTab = DirectCast(value.Parent, TabPage)
+                RaiseEvent SelectedPanelChanged(Me, New PanelActionEventArgs(value))
+                If Me.Manager IsNot Nothing Then Me.Manager.RaiseGroupSelectedPanelChanged(Me, value)
+            End Set
+        End Property
+
+        ''' <summary>Places the member panels: one tab each, or stacked with the last filling the rest.</summary>
+        Friend Sub LayoutPanels()
+            Me.SuspendLayout()
+            m_Tabs.TabPages.Clear()
+            Dim list = Me.Panels.Cast(Of UIPanelBase)().ToList()
+            If m_GroupStyle = PanelGroupStyle.Tab AndAlso list.Count > 1 Then
+                m_Tabs.Visible = True
+                For Each p In list
+                    Dim page As New TabPage(p.Text)
+                    p.Dock = DockStyle.Fill
+                    page.Controls.Add(p)
+                    m_Tabs.TabPages.Add(page)
+                Next
+                m_Tabs.BringToFront()
+            Else
+                m_Tabs.Visible = False
+                For i = list.Count - 1 To 0 Step -1
+                    Dim p = list(i)
+                    If p.Parent IsNot Me Then Me.Controls.Add(p)
+                    If i = list.Count - 1 Then
+                        p.Dock = DockStyle.Fill
+                    ElseIf m_GroupStyle = PanelGroupStyle.VerticalTiles Then
+                        p.Dock = DockStyle.Left
+                        If p.DockSize > 0 Then p.Width = p.DockSize
+                    Else
+                        p.Dock = DockStyle.Top
+                        If p.DockSize > 0 Then p.Height = p.DockSize
+                    End If
+                    p.BringToFront()
+                Next
+            End If
+            Me.CaptionLabel.SendToBack()
+            Me.ResumeLayout()
+            If m_Selected Is Nothing AndAlso list.Count > 0 Then m_Selected = list(0)
+        End Sub
+
+    End Class
+
+    Public Class UIPanelCollection
+        Inherits System.Collections.ObjectModel.Collection(Of UIPanelBase)
+
+        Private ReadOnly m_Owner As Object
+
+        Friend Sub New(owner As Object)
+            m_Owner = owner
+        End Sub
+
+        Default Public Overloads ReadOnly Property Item(key As String) As UIPanelBase
+            Get
+                Return Me.FirstOrDefault(Function(p) String.Equals(p.Name, key, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(p.Text, key, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+
+        Protected Overrides Sub InsertItem(index As Integer, item As UIPanelBase)
+            MyBase.InsertItem(index, item)
+            Dim g = TryCast(m_Owner, UIPanelGroup)
+            If g IsNot Nothing Then
+                item.Manager = g.Manager
+                g.LayoutPanels()
+            End If
+            Dim m = TryCast(m_Owner, UIPanelManager)
+            If m IsNot Nothing Then m.PanelAdded(item)
+        End Sub
+
+        Public Sub AddRange(panels As UIPanelBase())
+            For Each p In panels
+                Me.Add(p)
+            Next
+        End Sub
+    End Class
+
+End Namespace
