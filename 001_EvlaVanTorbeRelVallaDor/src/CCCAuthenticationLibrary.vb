@@ -613,7 +613,7 @@ Public Class CCCAuthenticationLibrary
                         ' Raised only while brokenRules.IsAllValid, so a lockout message takes
                         ' precedence over the forced change. Neither this nor the expiry check
                         ' runs for IgnorePassword or directory logins.
-                        brokenRules.Add("An administrator has required you change you password on login, you must enter a new password.", EnforcementLevel.Highest)
+                        brokenRules.Add("An administrator has required you change you password on login, you must enter a new password.", EnforcementLevel.StrictEnforcement)
                     ElseIf brokenRules.IsAllValid Then
                         '如果密码没过期，检测密码是否过期
                         If LifetimeOfPasswords.GetValueOrDefault() > 0 Then
@@ -627,7 +627,7 @@ Public Class CCCAuthenticationLibrary
 
                             If intDeltaDays > LifetimeOfPasswords Then
                                 ' 网络登陆不在检查密码过期时间，如果已经过期，判定涉及密码需要更新
-                                brokenRules.Add("The password has expired, you must enter a new password.", EnforcementLevel.Highest)
+                                brokenRules.Add("The password has expired, you must enter a new password.", EnforcementLevel.StrictEnforcement)
                             End If
                         End If
                     End If
@@ -751,7 +751,7 @@ Public Class CCCAuthenticationLibrary
                     UserTable.DisableDataValidation = True
                     UserView.Columns.AddPKColumns()
                     UserView.Columns.EnsureColumnIsSelected(False, False, UserTable.PasswordColumn)
-                    UserView.Filters.SetColumnFilter(UserTable.SystemUserIDColumn, UserRow.SystemUserID.Value, FilterOperator.EqualsValue)
+                    UserView.Filters.SetColumnFilter(UserTable.SystemUserIDColumn, UserRow.SystemUserID.Value, FilterOperator.OperatorEquals)
                     UserTable.TableAdapter.Load(UserTable, UserView)
                     ' The new hash is written only when exactly one row was found.
                     If UserTable.Count = 1 Then
@@ -821,7 +821,7 @@ Public Class CCCAuthenticationLibrary
             End Try
 
             If bSameAsOldPassword Then
-                BrokenRules.Add("The new password is the same as the old one", EnforcementLevel.Medium)
+                BrokenRules.Add("The new password is the same as the old one", EnforcementLevel.WarningEnforcement)
             End If
         End If
 

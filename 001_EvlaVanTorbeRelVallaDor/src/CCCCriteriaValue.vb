@@ -28,7 +28,7 @@ Public Class CCCCriteriaValue
                 .Expression2 = CriteriaValues(lngLoopv1).Value
                 .Expression2DisplayValues = CriteriaValues(lngLoopv1).ValueDisplay
                 ._Operator = CriteriaValues(lngLoopv1).[Operator]
-                .Expression2Type = ColumnType.DisplaySingleValueColumn
+                .Expression2Type = ColumnType.HardCodedValue
                 .IsUserEditable = CriteriaValues(lngLoopv1).IsUserEditable
                 .AdditionalExpression1 = CriteriaValues(lngLoopv1).AdditionExpression1
                 .AdditionalExpression2 = CriteriaValues(lngLoopv1).AdditionExpression2
@@ -70,7 +70,7 @@ Public Class CCCCriteriaValue
         ' Len treats Nothing and an empty string alike, so both fail here; a value made of spaces
         ' passes.
         If Len(lngCriteria.Value) = 0 Then
-          lngResult.Add("Criteria '" & lngCriteria.CriteriaName & "' cannot be left blank", EnforcementLevel.Impeding)
+          lngResult.Add("Criteria '" & lngCriteria.CriteriaName & "' cannot be left blank", EnforcementLevel.StrictEnforcement)
         End If
       End If
     Next

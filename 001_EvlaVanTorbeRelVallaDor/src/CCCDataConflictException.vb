@@ -85,7 +85,7 @@ Public Class CCCDataConflictException
                     ModifiedOn = ModifiedOn.Value.AddSeconds(1)
                 End If
 
-                AuditView.Filters.SetColumnFilter(Audit.ModifiedOnColumn, ModifiedOn.Value, FilterOperator.MoreThanEqual)
+                AuditView.Filters.SetColumnFilter(Audit.ModifiedOnColumn, ModifiedOn.Value, FilterOperator.OperatorGreaterThanOrEquals)
 
 
                 If Audit.Count > 0 Then

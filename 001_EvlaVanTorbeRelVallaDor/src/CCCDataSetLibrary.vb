@@ -30,7 +30,7 @@ Public Class CCCDataSetLibrary
         For Each row As DataRow In data.Select
             'Check it has exceptions
             If Len(row.RowError) > 0 Then
-                problems.Add(row.RowError, EnforcementLevel.SelfReferencingUpdateNeeded)
+                problems.Add(row.RowError, EnforcementLevel.OverridableEnforcement)
             End If
         Next
         Return problems

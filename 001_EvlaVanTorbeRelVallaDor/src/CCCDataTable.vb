@@ -1282,7 +1282,7 @@ Public Class CCCDataTable
         For Each vCol As CCC_DataView_ColumnRow In View.Columns.SelectDescriptiveColumns(False)
             Dim aCol As ICCCAvailableColumn = vCol.AvailableColumn
             If (aCol IsNot Nothing) Then
-                View.SortOrders.SetColumnSortOrder(SortDirection.ASC, aCol.ColumnName, True)
+                View.SortOrders.SetColumnSortOrder(SortDirection.Ascending, aCol.ColumnName, True)
             End If
         Next vCol
     End Sub
@@ -2538,7 +2538,7 @@ Public Class CCCDataTable
                     If (Not dictionaryList Is Nothing) AndAlso (dictionaryList.Count > 0) Then
                         For Each kvp As KeyValuePair(Of String, String) In dictionaryList
                             ' NOTE: This filter will not work if the value is a date 
-                            view.Filters.AddRow(LogicAndOr.None, kvp.Key, FilterOperator.Equals, kvp.Value, False)
+                            view.Filters.AddRow(LogicAndOr.[And], kvp.Key, FilterOperator.Equals, kvp.Value, False)
                         Next
                     End If
 
@@ -3288,7 +3288,7 @@ Public Class CCCDataTable
                     rProcParam.Expression1 = strParameterName
                     rProcParam.CriteriaName = CCCFieldLibrary.ChangeDBColumnNameToCaption(strParameterName)
                     rProcParam.NeedToSelectJustASingleValue = True
-                    rProcParam.Expression2Type = ColumnType.None    'We have no data source, therefore this value cannot be chosen
+                    rProcParam.Expression2Type = ColumnType.Unspecified    'We have no data source, therefore this value cannot be chosen
                     rProcParam.CriteriaFilterTarget = CriteriaFilterTarget.Custom
                     rProcParam.CriteriaTypeID = CriteriaTypeOverride.UseDefault
                     ' Types not listed fall back to Text. Only "datetime" maps to DateTime, so a
@@ -3331,7 +3331,7 @@ Public Class CCCDataTable
         Dim dtCol As CCCDataColumn = Me.GetDateTimeColumnUseToSyncTeamsEvent()
         ' The last-sync filter is only added when both a sync column and a last sync time exist.
         If dtCol IsNot Nothing AndAlso LastSyncTime.HasValue Then
-            v.Filters.SetColumnFilter(dtCol, LastSyncTime, FilterOperator.GreaterThanOrEquals)
+            v.Filters.SetColumnFilter(dtCol, LastSyncTime, FilterOperator.OperatorGreaterThanOrEquals)
         End If
 
         Dim colName As String = Me.GetTeamsEventStartDateColumnName
@@ -3339,7 +3339,7 @@ Public Class CCCDataTable
             ' A missing day count means 0, so only events starting today or later pass. A count of
             ' 7 gives today minus seven days.
             Dim dtValue As Date = Date.Today.AddDays(-NumberOfDaysBackToSyncFrom.GetValueOrDefault)
-            v.Filters.SetColumnFilter(colName, Nothing, dtValue, FilterOperator.GreaterThanOrEquals)
+            v.Filters.SetColumnFilter(colName, Nothing, dtValue, FilterOperator.OperatorGreaterThanOrEquals)
         End If
 
     End Sub

@@ -356,7 +356,7 @@ Public Class CCCDataTableGenerator
             Dim dt As System.Type = Nothing
             Dim dt2 As String
             Try
-                dt = CCCFieldLibrary.CCCConvertDataTypeFromString(DataType)
+                dt = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(DataType)
             Catch ex As Exception
                 '#Intentional 
             End Try
@@ -1488,7 +1488,7 @@ Public Class CCCDataTableGenerator
         If LastModifiedTime Is Nothing = False Then
             ' Only rows whose modified-date audit column is later than the newest file stamp
             ' are scripted. With no earlier file every row is scripted.
-            dvds.Filters.SetColumnFilter(Col, LastModifiedTime.Value, FilterOperator.Greaterthan)
+            dvds.Filters.SetColumnFilter(Col, LastModifiedTime.Value, FilterOperator.OperatorGreaterThan)
         End If
         If Col IsNot Nothing Then
             Dim nextfilenumber As Integer = 1
@@ -1523,11 +1523,11 @@ Public Class CCCDataTableGenerator
         'Filter the Data on the Columns IsFixed = 1 and IsCAF = 1
         Dim isFixed As CCC_DataSource_ColumnRow = ds.Columns.FindByDataSourceColumnName("IsFixed")
         If isFixed IsNot Nothing Then
-            v.Filters.AddRow(LogicAndOr.None, isFixed.DataSourceColumnName, FilterOperator.Equals, True, False)
+            v.Filters.AddRow(LogicAndOr.[And], isFixed.DataSourceColumnName, FilterOperator.Equals, True, False)
         End If
         Dim isCAF As CCC_DataSource_ColumnRow = ds.Columns.FindByDataSourceColumnName("IsCAF")
         If isCAF IsNot Nothing Then
-            v.Filters.AddRow(LogicAndOr.None, isCAF.DataSourceColumnName, FilterOperator.Equals, True, False)
+            v.Filters.AddRow(LogicAndOr.[And], isCAF.DataSourceColumnName, FilterOperator.Equals, True, False)
         End If
         'Pick out the Columns to Write to Script in SQL
         t.TableAdapter.UpdateViewForScriptingData(t, v)

@@ -193,7 +193,7 @@ Public Class CCCDataUpdateAction
               For Each sel As CCCDataRow In SelectedRows
                 PKList.Add(sel.RowPrimaryKey)
               Next
-              v.Filters.SetColumnFilter(pk, PKList, FilterOperator.OperatorIn)
+              v.Filters.SetColumnFilter(pk, PKList, FilterOperator.OperatorInList)
             End If
 
             t.TableAdapter.Load(t, v)

@@ -476,17 +476,17 @@ Public Class CCCMetaData
 		'== the code below is used to only get the link parents or child or only links are available
 		If IncludeParentDataSources AndAlso Not IncludeChildDataSources = False Then
 			'== this will bring both parents and child links since it does not matter which one is which
-			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ParentDataSourceIDColumn, FilterOperator.EqualTo, DataSourceID, False)
-			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.Or, tblDataSourceLink.ChildDataSourceIDColumn, FilterOperator.EqualTo, DataSourceID, False)
+			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ParentDataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
+			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.Or, tblDataSourceLink.ChildDataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
 		ElseIf IncludeParentDataSources Then
 			'== this will bring only links for parents
-			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ChildDataSourceIDColumn, FilterOperator.EqualTo, DataSourceID, False)
+			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ChildDataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
 		ElseIf IncludeChildDataSources Then
 			'== this will bring only links for children
-			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ParentDataSourceIDColumn, FilterOperator.EqualTo, DataSourceID, False)
+			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ParentDataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
 		Else
 			'== IF NEITHER CHILD NOR PARENT LINKS WERE TRUE, THEN PRODUCE NO DATA BECAUSE YOU ARE INVOKING THIS METHOD IN ERROR STATE
-			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ParentDataSourceIDColumn, FilterOperator.BlankOrIsNull, Nothing, False)
+			tblDataSourceLinkView.Filters.AddRow(LogicAndOr.And, tblDataSourceLink.ParentDataSourceIDColumn, FilterOperator.OperatorIsBlank, Nothing, False)
 		End If
 
 
@@ -1327,9 +1327,9 @@ Public Class CCCMetaData
 
 			Dim dataSourceColumnView As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dataSourceColumnTable)
 			dataSourceColumnView.Columns.AddPKColumns()
-			dataSourceColumnView.Filters.SetColumnFilter(dataSourceColumnTable.CaptionColumn, strColumnCaptions, FilterOperator.IsOneOfListOfValues)
-			dataSourceColumnView.Filters.AddRow(LogicAndOr.And, dataSourceColumnTable.DataSourceIDColumn, FilterOperator.EqualTo, reportDataSet.ReportRow.DataSourceID, False)
-			dataSourceColumnView.Filters.AddRow(LogicAndOr.And, dataSourceColumnTable.IsDescriptionColumnColumn, FilterOperator.EqualTo, True, False)
+			dataSourceColumnView.Filters.SetColumnFilter(dataSourceColumnTable.CaptionColumn, strColumnCaptions, FilterOperator.OperatorInList)
+			dataSourceColumnView.Filters.AddRow(LogicAndOr.And, dataSourceColumnTable.DataSourceIDColumn, FilterOperator.OperatorEquals, reportDataSet.ReportRow.DataSourceID, False)
+			dataSourceColumnView.Filters.AddRow(LogicAndOr.And, dataSourceColumnTable.IsDescriptionColumnColumn, FilterOperator.OperatorEquals, True, False)
 			dataSourceColumnView.Columns.EnsureColumnsAreSelected(False, False, dataSourceColumnTable.CaptionColumn, dataSourceColumnTable.IsDescriptionColumnColumn)
 			dataSourceColumnTable.TableAdapter.Load(dataSourceColumnTable, dataSourceColumnView)
 
@@ -1480,11 +1480,11 @@ Public Class CCCMetaData
 
 		' Only sync Data Sources that are relating to the correct sync type
 
-		dv.Filters.SetColumnFilter(ds.SyncTypeColumn, Nothing, FilterOperator.IsNotBlank)
+		dv.Filters.SetColumnFilter(ds.SyncTypeColumn, Nothing, FilterOperator.OperatorNotIsBlank)
 		If AdditionalSyncTypeFilter.HasValue Then
 			dv.Filters.SetColumnFilter(ds.SyncTypeColumn, AdditionalSyncTypeFilter.Value)
 		End If
-		dv.Filters.SetColumnFilter(ds.MicroServiceColumn, Nothing, FilterOperator.IsNotBlank)
+		dv.Filters.SetColumnFilter(ds.MicroServiceColumn, Nothing, FilterOperator.OperatorNotIsBlank)
 
 		ds.Load(dv)
 
@@ -1500,7 +1500,7 @@ Public Class CCCMetaData
 		If lst.Count > 0 Then
 			' Links are filtered on the child side only. A link whose parent is outside the
 			' loaded list keeps its child out of the ordered part of the result.
-			dvDSL.Filters.SetColumnFilter(tblDSL.ChildDataSourceIDColumn, lst, FilterOperator.IsOneOfListOfValues)
+			dvDSL.Filters.SetColumnFilter(tblDSL.ChildDataSourceIDColumn, lst, FilterOperator.OperatorInList)
 		End If
 		tblDSL.Load(dvDSL)
 
@@ -2411,7 +2411,7 @@ Public Class CCCMetaData
 						WhereClause &= " AND "
 					End If
 
-					Dim ColumnType As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(PKColumn.CodeDataType)
+					Dim ColumnType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(PKColumn.CodeDataType)
 					Dim ColumnValue As String = "[" & PKColumn.DataSourceColumnName & "]"
 					Dim Quote As String = ""
 					' Only String and Guid keys are quoted in the generated clause. The

@@ -473,25 +473,25 @@ Public MustInherit Class CCCOLEDBBaseConnectionType
 
     If Len(ConnectionString) = 0 Then
       If blnTreatParameterErrorsAsWarnings Then
-        rules.Add("No connection string specified", EnforcementLevel.Warning)
+        rules.Add("No connection string specified", EnforcementLevel.WarningEnforcement)
       Else
-        rules.Add("No connection string specified", EnforcementLevel.Invalid)
+        rules.Add("No connection string specified", EnforcementLevel.StrictEnforcement)
       End If
     End If
 
     If IsDatabaseNameRequired AndAlso Len(DatabaseName) = 0 Then
       If blnTreatParameterErrorsAsWarnings Then
-        rules.Add("No database name specified", EnforcementLevel.Warning)
+        rules.Add("No database name specified", EnforcementLevel.WarningEnforcement)
       Else
-        rules.Add("No database name specified", EnforcementLevel.Invalid)
+        rules.Add("No database name specified", EnforcementLevel.StrictEnforcement)
       End If
     End If
 
     If IsDataSourceRequired AndAlso Len(DataSource) = 0 Then
       If blnTreatParameterErrorsAsWarnings Then
-        rules.Add("No " & Me.DataSourceCaption & " specified", EnforcementLevel.Warning)
+        rules.Add("No " & Me.DataSourceCaption & " specified", EnforcementLevel.WarningEnforcement)
       Else
-        rules.Add("No " & Me.DataSourceCaption & " specified", EnforcementLevel.Invalid)
+        rules.Add("No " & Me.DataSourceCaption & " specified", EnforcementLevel.StrictEnforcement)
       End If
     End If
 
@@ -505,9 +505,9 @@ Public MustInherit Class CCCOLEDBBaseConnectionType
       ' A summary entry is added first, followed by the individual exception messages.
       If connectionstringrules IsNot Nothing AndAlso connectionstringrules.IsAllValid = False Then
         If blnTreatConnectionErrorsAsWarnings Then
-          rules.Add("The connection was invalid", EnforcementLevel.Warning)
+          rules.Add("The connection was invalid", EnforcementLevel.WarningEnforcement)
         Else
-          rules.Add("The connection was invalid", EnforcementLevel.Invalid)
+          rules.Add("The connection was invalid", EnforcementLevel.StrictEnforcement)
         End If
 
         rules.AddRange(connectionstringrules)
@@ -523,9 +523,9 @@ Public MustInherit Class CCCOLEDBBaseConnectionType
     ' Walks the InnerException chain and adds one rule per level, outermost first.
     Do While Not (ex2 Is Nothing)
       If blnTreatErrorsAsWarnings Then
-        rules.Add(ex2.Message, EnforcementLevel.Warning)
+        rules.Add(ex2.Message, EnforcementLevel.WarningEnforcement)
       Else
-        rules.Add(ex2.Message, EnforcementLevel.Invalid)
+        rules.Add(ex2.Message, EnforcementLevel.StrictEnforcement)
       End If
 
       ex2 = ex2.InnerException()

@@ -152,7 +152,7 @@ Public Class CCCOLEDBImportController
         Catch ex As Exception
             ' intRowNumber is the row within the current parser's source. Apart from
             ' cancellation, errors are recorded here and not rethrown.
-            ImportErrorsSummary.Add(String.Format("Error occurred during import of row {0} of Database Source Data: {1}", intRowNumber, ex.Message), EnforcementLevel.Critical)
+            ImportErrorsSummary.Add(String.Format("Error occurred during import of row {0} of Database Source Data: {1}", intRowNumber, ex.Message), EnforcementLevel.StrictEnforcement)
             CCCTrace.TraceMessage("Error occurred during import of Database Source Data: {0}", ex)
 
             CCCOperationCanceller.ReThrowIfExceptionIsOperationCancelledException(ex)

@@ -612,7 +612,7 @@ Public Class CCCPermissionsLibrary
                 dvGroupGroup.Columns.AddPKColumns()
                 dvGroupGroup.Columns.EnsureColumnIsSelected(False, False, dtGroupGroup.ParentPermissionGroupIDColumn)
                 ' The IDs are joined with commas for the IN filter.
-                dvGroupGroup.Filters.SetColumnFilter(dtGroupGroup.ChildPermissionGroupIDColumn, strGroupIDs.ToString, FilterOperator.EqualIsInOperator)
+                dvGroupGroup.Filters.SetColumnFilter(dtGroupGroup.ChildPermissionGroupIDColumn, strGroupIDs.ToString, FilterOperator.OperatorEquals)
                 dtGroupGroup.TableAdapter.Load(dtGroupGroup, dvGroupGroup)
                 For Each drGroupGroup In dtGroupGroup
                     ' Only IDs not seen yet are queued. This keeps the result free of duplicates
@@ -645,10 +645,10 @@ Public Class CCCPermissionsLibrary
         ' With no linked groups, the two conditions below contradict each other, so the group-user
         ' filter matches no row and the user list loads empty instead of unfiltered.
         If strGroupIDs.Length > 0 Then
-            dvGroupUser.Filters.SetColumnFilter(dtGroupUser.PermissionGroupIDColumn, strGroupIDs.ToString, FilterOperator.EqualIsInOperator)
+            dvGroupUser.Filters.SetColumnFilter(dtGroupUser.PermissionGroupIDColumn, strGroupIDs.ToString, FilterOperator.OperatorEquals)
         Else
-            dvGroupUser.Filters.AddRow(LogicAndOr.And, dtGroupUser.UserNameColumn, FilterOperator.EqualTo, "nouser", False)
-            dvGroupUser.Filters.AddRow(LogicAndOr.And, dtGroupUser.UserNameColumn, FilterOperator.NotEqualTo, "nouser", False)
+            dvGroupUser.Filters.AddRow(LogicAndOr.And, dtGroupUser.UserNameColumn, FilterOperator.OperatorEquals, "nouser", False)
+            dvGroupUser.Filters.AddRow(LogicAndOr.And, dtGroupUser.UserNameColumn, FilterOperator.OperatorNotEquals, "nouser", False)
         End If
         dvGroupUser.Columns.AddPKColumns()
         dvGroupUser.Columns.EnsureColumnIsSelected(False, False, dtGroupUser.SystemUserIDColumn)

@@ -199,7 +199,7 @@ Partial Public Class CCCRDLCTablix
         Get
             If m_MatrixColumnTable_StatsColumnsDataview Is Nothing Then
                 m_MatrixColumnTable_StatsColumnsDataview = FENSALIXDataViewDataSet.CreateDataView(MatrixColumnTable)
-                m_MatrixColumnTable_StatsColumnsDataview.Filters.SetColumnFilter(MatrixColumnTable.MatrixAggregationTypeIDColumn, CByte(MatrixAggregationType.NotSet).ToString & "," & CByte(MatrixAggregationType.Pivot).ToString, FilterOperator.NotEqualTo)
+                m_MatrixColumnTable_StatsColumnsDataview.Filters.SetColumnFilter(MatrixColumnTable.MatrixAggregationTypeIDColumn, CByte(MatrixAggregationType.NotSet).ToString & "," & CByte(MatrixAggregationType.Pivot).ToString, FilterOperator.OperatorNotEquals)
                 m_MatrixColumnTable_StatsColumnsDataview.SortOrders.SetColumnSortOrder(SortDirection.Ascending, MatrixColumnTable.ReportColumnOrderColumn)
             End If
 
@@ -211,7 +211,7 @@ Partial Public Class CCCRDLCTablix
         Get
             If m_MatrixColumnTable_GroupByColumnsDataview Is Nothing Then
                 m_MatrixColumnTable_GroupByColumnsDataview = FENSALIXDataViewDataSet.CreateDataView(MatrixColumnTable)
-                m_MatrixColumnTable_GroupByColumnsDataview.Filters.SetColumnFilter(MatrixColumnTable.MatrixAggregationTypeIDColumn, CByte(MatrixAggregationType.NotSet).ToString, FilterOperator.EqualTo)
+                m_MatrixColumnTable_GroupByColumnsDataview.Filters.SetColumnFilter(MatrixColumnTable.MatrixAggregationTypeIDColumn, CByte(MatrixAggregationType.NotSet).ToString, FilterOperator.OperatorEquals)
                 m_MatrixColumnTable_GroupByColumnsDataview.SortOrders.SetColumnSortOrder(SortDirection.Ascending, MatrixColumnTable.ReportColumnOrderColumn)
             End If
 
@@ -223,7 +223,7 @@ Partial Public Class CCCRDLCTablix
         Get
             If m_MatrixColumnTable_PivotColumnsDataview Is Nothing Then
                 m_MatrixColumnTable_PivotColumnsDataview = FENSALIXDataViewDataSet.CreateDataView(MatrixColumnTable)
-                m_MatrixColumnTable_PivotColumnsDataview.Filters.SetColumnFilter(MatrixColumnTable.MatrixAggregationTypeIDColumn, CByte(MatrixAggregationType.Pivot).ToString, FilterOperator.EqualTo)
+                m_MatrixColumnTable_PivotColumnsDataview.Filters.SetColumnFilter(MatrixColumnTable.MatrixAggregationTypeIDColumn, CByte(MatrixAggregationType.Pivot).ToString, FilterOperator.OperatorEquals)
                 m_MatrixColumnTable_PivotColumnsDataview.SortOrders.SetColumnSortOrder(SortDirection.Ascending, MatrixColumnTable.ReportColumnOrderColumn)
             End If
 
@@ -2715,7 +2715,7 @@ Partial Public Class CCCRDLCTablix
                 Dim LabelOrientation As TextOrientation? = ReportColumn.LabelOrientationID
                 ' A Default orientation on the column gives way to the copy-from column's
                 ' orientation.
-                If LabelOrientation.GetValueOrDefault = TextOrientation.Default AndAlso ReportColumnToCopyFrom IsNot Nothing Then
+                If LabelOrientation.GetValueOrDefault = TextOrientation.Horizontal AndAlso ReportColumnToCopyFrom IsNot Nothing Then
                     If ReportColumnToCopyFrom.LabelOrientationID.HasValue Then
                         LabelOrientation = ReportColumnToCopyFrom.LabelOrientationID
                     End If
@@ -2724,9 +2724,9 @@ Partial Public Class CCCRDLCTablix
                     Len(LabelOrientation) > 0 Then
                     Dim TextDirection As String = "Horizontal"
                     ' Both rotations map to vertical writing mode, aligned to the bottom.
-                    If LabelOrientation = TextOrientation.Rotated_90 Then
+                    If LabelOrientation = TextOrientation.VerticalTopToBottom Then
                         TextDirection = "Vertical"
-                    ElseIf LabelOrientation = TextOrientation.Rotated_270 Then
+                    ElseIf LabelOrientation = TextOrientation.VerticalBottomToTop Then
                         TextDirection = "Vertical"
                     End If
                     .WriteElementString("WritingMode", TextDirection)

@@ -611,7 +611,7 @@ Public Class CCCRDLChart
 			If Len(strFormat) > 0 _
 			AndAlso rowReportColumnForDataViewColumn.IsReportColumnExpressionTextSet = False _
 			AndAlso (Len(rowReportColumnForDataViewColumn.CodeDataType) = 0 OrElse rowReportColumnForDataViewColumn.CodeDataType.ToLower <> GetType(Boolean).ToString.ToLower) Then
-				Dim TypeToConvertTo As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(rowReportColumnForDataViewColumn.CodeDataType)
+				Dim TypeToConvertTo As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(rowReportColumnForDataViewColumn.CodeDataType)
 				strExpression = CCCRDLLibrary.ConvertExpressionToDataType(strExpression, TypeToConvertTo)
 				strExpression = "Format(" & strExpression & ",""" & strFormat & """)"
 			ElseIf rowReportColumnForDataViewColumn IsNot Nothing _
@@ -753,7 +753,7 @@ Public Class CCCRDLChart
 		If Len(strFormat) > 0 _
 		AndAlso rowReportColumnForDataViewColumn.IsReportColumnExpressionTextSet = False Then
 			If Len(rowReportColumnForDataViewColumn.CodeDataType) = 0 OrElse rowReportColumnForDataViewColumn.CodeDataType.ToLower <> GetType(Boolean).ToString.ToLower Then
-				Dim TypeToConvertTo As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(rowReportColumnForDataViewColumn.CodeDataType)
+				Dim TypeToConvertTo As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(rowReportColumnForDataViewColumn.CodeDataType)
 				strExpression = CCCRDLLibrary.ConvertExpressionToDataType(strExpression, TypeToConvertTo)
 				strExpression = "Format(" & strExpression & ",""" & strFormat & """)"
 			End If
@@ -1988,7 +1988,7 @@ Public Class CCCRDLChart
 
 		Else
 			If BrokenRules IsNot Nothing Then
-				BrokenRules.Add("There is at least one grouping column on the chart that cannot be linked on (e.g. it is an expression column) therefore the drill through will not work.", EnforcementLevel.Information)
+				BrokenRules.Add("There is at least one grouping column on the chart that cannot be linked on (e.g. it is an expression column) therefore the drill through will not work.", EnforcementLevel.WarningEnforcement)
 			End If
 		End If
 

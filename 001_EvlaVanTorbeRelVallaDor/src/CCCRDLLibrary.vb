@@ -371,10 +371,10 @@ Public Class CCCRDLLibrary
             Case TorbeRel.VallaDor.ChartType.ColumnStacked
                 strChartTypes(0) = "Column"
                 strChartTypes(1) = "Stacked"
-            Case TorbeRel.VallaDor.ChartType.Doughnut
+            Case TorbeRel.VallaDor.ChartType.DoughnutPlain
                 strChartTypes(0) = "Shape"
                 strChartTypes(1) = "ExplodedDoughnut"
-            Case TorbeRel.VallaDor.ChartType.Doughnut2
+            Case TorbeRel.VallaDor.ChartType.DoughnutExploded
                 strChartTypes(0) = "Shape"
                 strChartTypes(1) = "Doughnut"
             Case TorbeRel.VallaDor.ChartType.Line
@@ -383,10 +383,10 @@ Public Class CCCRDLLibrary
             Case TorbeRel.VallaDor.ChartType.LineSpline
                 strChartTypes(0) = "Line"
                 strChartTypes(1) = "Smooth"
-            Case TorbeRel.VallaDor.ChartType.Pie
+            Case TorbeRel.VallaDor.ChartType.PiePlain
                 strChartTypes(0) = "Shape"
                 strChartTypes(1) = "ExplodedPie"
-            Case TorbeRel.VallaDor.ChartType.Pie2
+            Case TorbeRel.VallaDor.ChartType.PieExploded
                 strChartTypes(0) = "Shape"
                 strChartTypes(1) = "Pie"
             Case TorbeRel.VallaDor.ChartType.Scatter
@@ -477,7 +477,7 @@ Public Class CCCRDLLibrary
     Public Shared Function HasScale(ByVal ChType As ChartType?) As Boolean
         If ChType.HasValue Then
             Select Case ChType.Value
-                Case ChartType.Doughnut, ChartType.Doughnut2, ChartType.Pie, ChartType.Pie2
+                Case ChartType.DoughnutPlain, ChartType.DoughnutExploded, ChartType.PiePlain, ChartType.PieExploded
                     Return False
                 Case Else
                     ' Only pie and doughnut types have no scale. Every other set type, Number

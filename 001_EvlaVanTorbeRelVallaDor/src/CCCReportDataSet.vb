@@ -658,7 +658,7 @@ Public Class CCCReportDataSet
                     If Me.ReportRow.ReportDataToUse = ReportDataToUse.Online Then
                         Dim msg As String = "The Criteria '" & r.CriteriaName & "' is using the Snapshot ID but the Report is not set to use Snapshotted data." & vbNewLine &
                             "NOTE: Snapshot ID is a special column used to manage offline/snapshotted data."
-                        result.Add(msg, EnforcementLevel.Warning)
+                        result.Add(msg, EnforcementLevel.WarningEnforcement)
                     ElseIf Me.ReportRow.ReportDataToUse <> ReportDataToUse.Online Then
                         'this is just a warning
                         'Raise warning only if the snapshot can return more than 1 snapshot
@@ -688,7 +688,7 @@ Public Class CCCReportDataSet
                                 Dim msg As String = "The Criteria '" & r.CriteriaName & "' for Snapshot ID allows the user to pick more than one snapshot but the Snapshot ID column is not shown in the Report." & vbNewLine &
                                     "This could allow the user to make the Report show multiple copies of the data and not be able to distinguish between them." & vbNewLine &
                                     "NOTE: The Data Source '" & DataSourceName & "' allows " & SnapshotText & " snapshots."
-                                result.Add(msg, EnforcementLevel.Warning)
+                                result.Add(msg, EnforcementLevel.WarningEnforcement)
 
                             End If
 
@@ -813,7 +813,7 @@ Public Class CCCReportDataSet
                     ' SanitiseSQLValueString before it is placed inside the quoted
                     ' DataTable.Select filter.
                     If Me.Columns.Select("[Caption]='" & SanitizeObject.SanitiseSQLValueString(sortRowToValidate.DataSourceColumnName, True) & "'").Length <> 1 Then
-                        result.Add(String.Format("Column '{0}' specified in the sort-order is not recognised as a valid column", sortRowToValidate.DataSourceColumnName), EnforcementLevel.Critical)
+                        result.Add(String.Format("Column '{0}' specified in the sort-order is not recognised as a valid column", sortRowToValidate.DataSourceColumnName), EnforcementLevel.StrictEnforcement)
                     End If
                 Next
 
@@ -981,7 +981,7 @@ Public Class CCCReportDataSet
         If iStartingColumnIndex = 0 Then
             ' The first one has to be a separate gauge
             If ReportColumn.GaugeArrangement.Value <> GaugeArrangement.SeparateGauge Then
-                rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as it is the first gauge", ReportColumn.Caption), EnforcementLevel.Critical)
+                rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as it is the first gauge", ReportColumn.Caption), EnforcementLevel.StrictEnforcement)
             End If
         ElseIf AllGaugeColumns(iStartingColumnIndex).ChartColumnGaugeTypeID.Value = ChartColumnGaugeType.Indicator Then
             ' This one is an indicator based gauge
@@ -1011,16 +1011,16 @@ Public Class CCCReportDataSet
                         ' The flag is set to True here only to stop the second message below, so
                         ' one broken chain gives one rule.
                         bPreviousFutureGaugeBeforeRadialIsASubGauge = True
-                        rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as one of the previous indicator gauges between this gauge and the previous radial/linear gauge is not set as a sub gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.Critical)
+                        rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as one of the previous indicator gauges between this gauge and the previous radial/linear gauge is not set as a sub gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.StrictEnforcement)
                         Exit For
                     End If
                 Next
 
                 If Not bPreviousFutureGaugeBeforeRadialIsASubGauge Then
-                    rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as there is no previous gauge that is not an indicator gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.Critical)
+                    rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as there is no previous gauge that is not an indicator gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.StrictEnforcement)
                 End If
             ElseIf AllGaugeColumns(iStartingColumnIndex).GaugeArrangement.Value = GaugeArrangement.AdditionalGaugeScale Then
-                rules.Add(String.Format("Report Column '{0}' cannot be added to the previous gauge as an additional scale as it is an Indicator gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.Critical)
+                rules.Add(String.Format("Report Column '{0}' cannot be added to the previous gauge as an additional scale as it is an Indicator gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.StrictEnforcement)
             End If
         ElseIf AllGaugeColumns(iStartingColumnIndex).GaugeArrangement.Value <> GaugeArrangement.SeparateGauge Then
             ' A gauge whose type must be different from the previous one
@@ -1028,7 +1028,7 @@ Public Class CCCReportDataSet
                 ' A radial or linear gauge may only join the previous gauge when both have the
                 ' same type, and a previous indicator counts as a different type. Example:
                 ' [Radial, Indicator, Radial(Sub)] is rejected for the third column.
-                rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as the previous gauge is of a different type and this gauge is not an indicator gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.Critical)
+                rules.Add(String.Format("Report Column '{0}' can only be a separate gauge as the previous gauge is of a different type and this gauge is not an indicator gauge", AllGaugeColumns(iStartingColumnIndex).Caption), EnforcementLevel.StrictEnforcement)
             End If
         End If
     End Sub
@@ -1057,7 +1057,7 @@ Public Class CCCReportDataSet
             ' A missing gauge type is written back as Radial, so running this validation can
             ' change rows.
             If Not rColumn.ChartColumnGaugeTypeID.HasValue Then rColumn.ChartColumnGaugeTypeID = ChartColumnGaugeType.Radial
-            If Not rColumn.GaugeArrangement.HasValue Then rules.Add(String.Format("GaugeArrangement cannot be blank, Report Column: {0}", rColumn.Caption), EnforcementLevel.Critical)
+            If Not rColumn.GaugeArrangement.HasValue Then rules.Add(String.Format("GaugeArrangement cannot be blank, Report Column: {0}", rColumn.Caption), EnforcementLevel.StrictEnforcement)
         Next
 
         ' Has to be in strict order [separate [sub]*] [additional scale]*
@@ -1087,7 +1087,7 @@ Public Class CCCReportDataSet
         For Each ReportColumn As CCC_Report_ColumnRow In dstReport.Columns.ToArray()
             If ReportColumn.ChartAggregationTypeID.HasValue Then
                 If CType(ReportColumn.ChartAggregationTypeID.Value, AggregateFunction) = AggregateFunction.AsDimension Then
-                    rules.Add(String.Format("Column cannot be GroupBy or as X-axis for NumberType Report, Report Column: {0}", ReportColumn.Caption), EnforcementLevel.Critical)
+                    rules.Add(String.Format("Column cannot be GroupBy or as X-axis for NumberType Report, Report Column: {0}", ReportColumn.Caption), EnforcementLevel.StrictEnforcement)
                 End If
             End If
         Next
@@ -3079,7 +3079,7 @@ Public Class CCCReportDataSet
 
         Dim rules As New CCCBrokenRulesList
 
-        Dim CanBeBlank As Boolean? = rowCriteria._Operator = FilterOperator.IsNull
+        Dim CanBeBlank As Boolean? = rowCriteria._Operator = FilterOperator.OperatorIsBlank
 
         ' Counts are checked when MaxValues is set, or when the operator is IsNull and MinValues
         ' is set. With any other operator, MinValues on its own is not checked.
@@ -4192,7 +4192,7 @@ Public Class CCCReportDataSet
 
                 'get the datatype associated with the column 
                 If datasourceColumn IsNot Nothing Then
-                    tCriteriaValue = CCCFieldLibrary.CCCConvertDataTypeFromString(datasourceColumn.CodeDataType)
+                    tCriteriaValue = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(datasourceColumn.CodeDataType)
                 ElseIf rowCriteria.CustomCriteriaType IsNot Nothing Then
                     Select Case rowCriteria.CustomCriteriaType
                         Case CustomCriteriaDataType.Boolean

@@ -38,14 +38,14 @@ Public Class CCCReportUserViews
             Dim brl As New CCCBrokenRulesList
 
             For Each crit As CCC_DataView_CriteriaExpressionRow In lstCriteria
-                If (crit.Expression2Type = ColumnType.PrimaryKey) Then
+                If (crit.Expression2Type = ColumnType.Unspecified) Then
                     'Get the primary key value
                     Dim colAvailable As ICCCAvailableColumn = Me.GetAvailableColumn(crit)
                     Dim strValue As String = GetCriteriaValueFromExpression(crit, colAvailable, brl)
 
                     'Replace the primary key columns with the primary key, in Criteria Expression
                     crit.Expression2 = strValue
-                    crit.Expression2Type = ColumnType.FreeForm
+                    crit.Expression2Type = ColumnType.HardCodedValue
 
                     'Make sure the Operator is set
                     If Not crit._Operator.HasValue Then
@@ -90,7 +90,7 @@ Public Class CCCReportUserViews
 
         If Not colAvailable Is Nothing _
         AndAlso Len(colAvailable.CodeDataType) Then
-            t = CCCFieldLibrary.CCCConvertDataTypeFromString(colAvailable.CodeDataType)
+            t = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(colAvailable.CodeDataType)
         Else
             t = GetType(String)
         End If
@@ -100,7 +100,7 @@ Public Class CCCReportUserViews
         'format adds them on again. Possibly some confusion
         'somewhere as to whether empty lists omit the brackets or not
         'when being generated from Lookup dialogs
-        expr = wrtr.FormatColumnExpression(CriteriaRow.Expression2, ColumnType.FreeForm, t, ft)
+        expr = wrtr.FormatColumnExpression(CriteriaRow.Expression2, ColumnType.HardCodedValue, t, ft)
         If (ft = FilterOperator.OperatorInList) _
         AndAlso (Len(expr) > 0) Then
             If (CriteriaRow.Expression2 Is Nothing) _
@@ -302,18 +302,18 @@ Public Class CCCReportUserViews
             Case FilterOperator.OperatorEquals, _
                 FilterOperator.OperatorInList, _
                 FilterOperator.OperatorNotInList, _
-                FilterOperator.OperatorIsPrimaryKey
+                FilterOperator.OperatorEquals
 
                 'Work out the Lookup for the Criteria
                 Dim lu As CCCLookup = Me.GetCriteriaLookup(row, True)
                 If Not lu Is Nothing AndAlso Not CCCBlankLibrary.IsBlankIgnoreSpaces(row.Expression2) Then
-                    lu.DataView.Filters.SetColumnFilter(lu.LookupValueMember, Nothing, row.Expression2, FilterOperator.OperatorIsPrimaryKey)
+                    lu.DataView.Filters.SetColumnFilter(lu.LookupValueMember, Nothing, row.Expression2, FilterOperator.OperatorEquals)
 
                     'Try to work out the display text from the Lookup (there will *usually*
                     'only be 1 row satisfying the Primary Key Filter condition)
                     Dim rws As IEnumerable(Of CCCDataRow)
                     If lu.DataTable.AllowReloadData Then
-                        lu.DataView.Filters.SetColumnFilter(lu.LookupValueMember, Nothing, row.Expression2, FilterOperator.OperatorIsPrimaryKey)
+                        lu.DataView.Filters.SetColumnFilter(lu.LookupValueMember, Nothing, row.Expression2, FilterOperator.OperatorEquals)
                         lu.DataTable.TableAdapter.Load(lu.DataTable, lu.DataView)
                         rws = lu.DataTable.Select
                     Else
@@ -525,14 +525,14 @@ Public Class CCCReportUserViews
     Public Function GetCriteriaType(ByVal row As CCC_DataView_CriteriaExpressionRow, _
                             ByVal ForceCreateNewLookup As Boolean) As CriteriaType
         'First work out (& not create) the CalculatedCriteriaLookup
-        If row.CriteriaTypeID = CriteriaTypeOverride.Lookup Then
+        If row.CriteriaTypeID = CriteriaTypeOverride.DataSourceLookup Then
             Dim dtb As CCC_DataSource_OfflineInfoDataTable = CCCObjectFactory.CreateObject(Of CCC_DataSource_OfflineInfoDataTable)(Me)
             If row.LookupDataSourceID.GetValueOrDefault() = dtb.DataSourceID Then
                 Return CriteriaType.SnapshotID
             Else
                 Return CriteriaType.Lookup
             End If
-        ElseIf row.CriteriaTypeID = CriteriaTypeOverride.ValueList Then
+        ElseIf row.CriteriaTypeID = CriteriaTypeOverride.ValueListLookup Then
             Return CriteriaType.Lookup
         Else
             'Hack 23 nov 2006
@@ -630,7 +630,7 @@ Public Class CCCReportUserViews
         If Not ForceCreateNewLookup Then lu = row.CalculatedCriteriaLookup
         If lu Is Nothing Then
 
-            If row.CriteriaTypeID = CriteriaTypeOverride.Lookup Then
+            If row.CriteriaTypeID = CriteriaTypeOverride.DataSourceLookup Then
                 'Return a Lookup based on the Logical Name and ID
                 lu = Me.GetCriteriaDefaultLookup(row)
 
@@ -656,7 +656,7 @@ Public Class CCCReportUserViews
                     ApplyLookupViewCriteriaFiltersToCriteriaLookup(lu, row)
                 End If
 
-            ElseIf row.CriteriaTypeID = CriteriaTypeOverride.ValueList Then
+            ElseIf row.CriteriaTypeID = CriteriaTypeOverride.ValueListLookup Then
                 'Return a Value List i.e. a list of predefined values
                 Dim dt As CCC_ValueListValueDataTable = CCCObjectFactory.CreateObject(Of CCC_ValueListValueDataTable)()
                 Dim dtv As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataViewDefault(dt, True)
@@ -914,7 +914,7 @@ Public Class CCCReportUserViews
                 End If
                 If Not critCollections Is Nothing Then
                     For Each c As CCC_DataView_CriteriaExpressionRow In critCollections
-                        If c.Expression2Type = ColumnType.PrimaryKey _
+                        If c.Expression2Type = ColumnType.Unspecified _
                         OrElse Len(c.Expression2DisplayValues) > 0 Then
                             m_blnHasDefaultCriteria = True
                         End If

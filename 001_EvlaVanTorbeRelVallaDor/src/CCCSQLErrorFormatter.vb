@@ -98,19 +98,19 @@ Public Class CCCSQLErrorFormatter
                     Case 547
                         Dim message As String
                         message = ReformatCheckConstraintMessage(.Message, table.DataSourceDefinition)
-                        BrokenRules.Add(message, EnforcementLevel.Error)
+                        BrokenRules.Add(message, EnforcementLevel.StrictEnforcement)
                     Case 2627
                         Dim message As String
                         message = ReformatDuplicateKeyMessage(.Message, table.DataSourceDefinition)
-                        BrokenRules.Add(message, EnforcementLevel.Error)
+                        BrokenRules.Add(message, EnforcementLevel.StrictEnforcement)
                     Case 2601
                         Dim message As String
                         message = ReformatUniqueIndexMessage(.Message, table.DataSourceDefinition)
-                        BrokenRules.Add(message, EnforcementLevel.Error)
+                        BrokenRules.Add(message, EnforcementLevel.StrictEnforcement)
                     Case 515
                         Dim message As String
                         message = ReformatNullColumnMessage(.Message, table.DataSourceDefinition)
-                        BrokenRules.Add(message, EnforcementLevel.Error)
+                        BrokenRules.Add(message, EnforcementLevel.StrictEnforcement)
                 End Select
             End With
         End If

@@ -37,9 +37,9 @@ Public Class CCCSQLSecurityChecker
 
             Catch ex As Exception
             If HasPermissionToIgnore Then
-                BrokenRules.Add(ex.Message & ". If you are sure this is safe then you may ignore this message and continue", EnforcementLevel.Warning)
+                BrokenRules.Add(ex.Message & ". If you are sure this is safe then you may ignore this message and continue", EnforcementLevel.WarningEnforcement)
             Else
-                BrokenRules.Add(ex.Message & ". You do not have permission to ignore this alert. Please contact your administrator if you require assistance", EnforcementLevel.Critical)
+                BrokenRules.Add(ex.Message & ". You do not have permission to ignore this alert. Please contact your administrator if you require assistance", EnforcementLevel.StrictEnforcement)
             End If
         End Try
 

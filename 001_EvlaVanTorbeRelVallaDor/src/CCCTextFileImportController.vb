@@ -166,7 +166,7 @@ Public Class CCCTextFileImportController
             CheckCancelCurrentImportForSession()
         Catch ex As Exception
             'Rev 1.0.40 - Give Importer the error details
-            ImportErrorsSummary.Add(String.Format("Error occurred during import of line {0} of file: {1}", intCurrentLine, ex.Message), EnforcementLevel.Error)
+            ImportErrorsSummary.Add(String.Format("Error occurred during import of line {0} of file: {1}", intCurrentLine, ex.Message), EnforcementLevel.StrictEnforcement)
             'Rev 1.0.107 - Add full error detail to trace
             CCCTrace.TraceMessage("Error occurred during import of file: {0}", ex)
 
@@ -258,7 +258,7 @@ Public Class CCCTextFileImportController
             Dim brlTemp As New CCCBrokenRulesList(GetUserProps)
             ' An unmatched line yields an Info rule rather than Nothing, so it can still be
             ' reported for that line.
-            brlTemp.Add("Line not imported (Ignored due to not matching a specified line format)", EnforcementLevel.Info)
+            brlTemp.Add("Line not imported (Ignored due to not matching a specified line format)", EnforcementLevel.WarningEnforcement)
             Return brlTemp
         Else
             If parser.LineFormatDefinition.IgnoreLine Then

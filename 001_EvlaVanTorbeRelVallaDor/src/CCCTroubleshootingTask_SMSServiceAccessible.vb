@@ -21,10 +21,10 @@ Public Class CCCTroubleshootingTask_SMSServiceAccessible
       If (Row.StatusType.Value = ModemStatusType.GSMModem) OrElse (Row.TextToolsNetworkStatus = "Network Active") Then
         'OK
       Else
-        Issues.BrokenRules.Add("There appears to be no valid connection to the SMS Provider's Web Service", EnforcementLevel.Error)
+        Issues.BrokenRules.Add("There appears to be no valid connection to the SMS Provider's Web Service", EnforcementLevel.StrictEnforcement)
       End If
     Else
-      Issues.BrokenRules.Add("Could not determine whether the SMS service is available. This is likely because the information is not being updated. Please check that the worker service is running", EnforcementLevel.Error)
+      Issues.BrokenRules.Add("Could not determine whether the SMS service is available. This is likely because the information is not being updated. Please check that the worker service is running", EnforcementLevel.StrictEnforcement)
     End If
 
   End Sub

@@ -29,7 +29,7 @@ Public Class CCCTroubleshootingTask_TaskServiceMathsNumList
 
     ' An empty table is reported as its own error.
     If (NumberListData.Count = Nothing) Then
-      Issues.BrokenRules.Add("The table _CCC_Maths_NumberList is empty scheduled tasks will not execute as expected", EnforcementLevel.Error)
+      Issues.BrokenRules.Add("The table _CCC_Maths_NumberList is empty scheduled tasks will not execute as expected", EnforcementLevel.StrictEnforcement)
     Else
       ' Any count other than 65536 is flagged without scanning the rows.
       If (NumberListData.Count <> 256 * 256) Then
@@ -52,7 +52,7 @@ Public Class CCCTroubleshootingTask_TaskServiceMathsNumList
         Next
 
         If (ContainsUnexpectedData = True) Then
-          Issues.BrokenRules.Add("The table _CCC_Maths_NumberList does not have the correct data so scheduled tasks may not execute as expected", EnforcementLevel.Error)
+          Issues.BrokenRules.Add("The table _CCC_Maths_NumberList does not have the correct data so scheduled tasks may not execute as expected", EnforcementLevel.StrictEnforcement)
         End If
       End If
     End If

@@ -168,7 +168,7 @@ Public Class CCCXMLImportController
       ' Every exception except cancellation stops here, including the error limit and a non-XML
       ' parser. It is recorded in the summary and trace but not rethrown, so ImportErrorsSummary
       ' is the only sign of failure to the caller.
-      ImportErrorsSummary.Add(String.Format("Error occurred during import of file: {0}", ex.Message), EnforcementLevel.Always)
+      ImportErrorsSummary.Add(String.Format("Error occurred during import of file: {0}", ex.Message), EnforcementLevel.StrictEnforcement)
       FENSALIXTrace.TraceMessage("Error occurred during import of file: {0}", ex.ToString)
       'Rethrow if this is caused by the import being cancelled (to ensure that this isn't swallowed by any error handling...)
       FENSALIXOperationCanceller.ReThrowIfExceptionIsOperationCancelledException(ex)

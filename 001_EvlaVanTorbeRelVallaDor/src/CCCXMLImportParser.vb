@@ -88,13 +88,13 @@ Public Class CCCXMLImportParser
         XmlXpathForValueElement = "."
       ElseIf Len(Trim(XmlXpathForValueElement)) = 0 Then
         'No element from the source, and no attribute
-        rules.Add("No XML source element or attribute specified in the field list", EnforcementLevel.Always)
+        rules.Add("No XML source element or attribute specified in the field list", EnforcementLevel.StrictEnforcement)
       End If
 
       'Check that there is a destination column specified!
       If Len(Trim(DataSourceColumnName)) = 0 Then
         ' The lookup still runs for this field, but this rule stops the row being stored.
-        rules.Add("No destination column specified in the field list", EnforcementLevel.Always)
+        rules.Add("No destination column specified in the field list", EnforcementLevel.StrictEnforcement)
       End If
 
 
@@ -116,14 +116,14 @@ Public Class CCCXMLImportParser
         If IsRequiredField AndAlso FENSALIXBlankLibrary.IsBlank(value) Then
           ' The message names the attribute only when one was configured.
           If Len(XmlValueAttribute) = 0 Then
-            rules.Add(String.Format("The value for element '{0}' does not exist", XmlXpathForValueElement), EnforcementLevel.Always)
+            rules.Add(String.Format("The value for element '{0}' does not exist", XmlXpathForValueElement), EnforcementLevel.StrictEnforcement)
           Else
-            rules.Add(String.Format("The value for attribute '{1}' of element '{0}' does not exist", XmlXpathForValueElement, XmlValueAttribute), EnforcementLevel.Always)
+            rules.Add(String.Format("The value for attribute '{1}' of element '{0}' does not exist", XmlXpathForValueElement, XmlValueAttribute), EnforcementLevel.StrictEnforcement)
           End If
         End If
 
       Catch ex As Exception
-        rules.Add(String.Format("The Database Source Column '{0}' does not exist", XmlXpathForValueElement), EnforcementLevel.Always)
+        rules.Add(String.Format("The Database Source Column '{0}' does not exist", XmlXpathForValueElement), EnforcementLevel.StrictEnforcement)
         'Rethrow if this is caused by the import being cancelled (to ensure that this isn't swallowed by any error handling...)
         FENSALIXOperationCanceller.ReThrowIfExceptionIsOperationCancelledException(ex)
       End Try

@@ -103,7 +103,7 @@ Public Class CCC_ActionDataUpdateColumnDataTable
 		If CCCBrokenRulesList.GetRulesAreAllValid(BrokenRules) Then
 
 			If CCCBlankLibrary.IsBlank(dr.DBColumnName) Then
-				BrokenRules.Add("ColumnName", EnforcementLevel.Mandatory)
+				BrokenRules.Add("ColumnName", EnforcementLevel.StrictEnforcement)
 			End If
 		Else
 			Exit Sub
@@ -115,7 +115,7 @@ Public Class CCC_ActionDataUpdateColumnDataTable
 
 		' A blank expression is allowed only when the row writes null.
 		If CCCBlankLibrary.IsBlank(dr.ValueExpression) AndAlso dr.ValueIsNull.Value = False Then
-			BrokenRules.Add("The expression may not be blank", EnforcementLevel.Mandatory)
+			BrokenRules.Add("The expression may not be blank", EnforcementLevel.StrictEnforcement)
 		End If
 
 		If BrokenRules.IsAllValid = False Then
@@ -123,11 +123,11 @@ Public Class CCC_ActionDataUpdateColumnDataTable
 		End If
 
 		If cmds.Columns.ContainsColumn(dr.DBColumnName) = False Then
-			BrokenRules.Add("The column '" & dr.DBColumnName & "' does not exist in the datasource.", EnforcementLevel.Mandatory)
+			BrokenRules.Add("The column '" & dr.DBColumnName & "' does not exist in the datasource.", EnforcementLevel.StrictEnforcement)
 		End If
 
 		If dr.IsNull(ValueExpressionTypeColumn.ColumnName) = True Then
-			BrokenRules.Add("Expression Type cannot be blank for " & dr.DBColumnName, EnforcementLevel.Mandatory)
+			BrokenRules.Add("Expression Type cannot be blank for " & dr.DBColumnName, EnforcementLevel.StrictEnforcement)
 			Exit Sub
 		End If
 
@@ -137,7 +137,7 @@ Public Class CCC_ActionDataUpdateColumnDataTable
 		End If
 
 		If Len(dr.ValueExpression) = 0 Then
-			BrokenRules.Add("Value Expression cannot be blank for " & dr.DBColumnName, EnforcementLevel.Mandatory)
+			BrokenRules.Add("Value Expression cannot be blank for " & dr.DBColumnName, EnforcementLevel.StrictEnforcement)
 			Exit Sub
 		End If
 
@@ -154,7 +154,7 @@ Public Class CCC_ActionDataUpdateColumnDataTable
 				Dim DS As CCCDataSourceDataSet = CCCDataSourceDataSet.GetSelectedDataSource(cmds, Nothing, Expression)
 
 				If DS Is Nothing OrElse DS.Columns.ContainsColumn(Expression) = False Then
-					BrokenRules.Add("Value Expression is not valid for expression type 'Column'. The column '" & Expression & "' does not exist in the data source for " & dr.DBColumnName, EnforcementLevel.Mandatory)
+					BrokenRules.Add("Value Expression is not valid for expression type 'Column'. The column '" & Expression & "' does not exist in the data source for " & dr.DBColumnName, EnforcementLevel.StrictEnforcement)
 					Exit Sub
 				End If
 
@@ -171,7 +171,7 @@ Public Class CCC_ActionDataUpdateColumnDataTable
 					sExpression = SQLWriter.ReplaceSystemValueTags(sExpression, FilterOperator.OperatorEquals, False, Nothing)
 					dtExpressionColumns.Columns.Add("temp___column", t, sExpression)
 				Catch ex As Exception
-					BrokenRules.Add(dr.DBColumnName & " is not valid: " & ex.Message, EnforcementLevel.Mandatory)
+					BrokenRules.Add(dr.DBColumnName & " is not valid: " & ex.Message, EnforcementLevel.StrictEnforcement)
 
 				End Try
 

@@ -35,7 +35,7 @@ Public Class CCC_ActionLogDataTable
 		Dim v As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dtActionLog)
 		With v
 			.Columns.AddAllColumns(False, False)
-			.Filters.SetColumnFilter(dtActionLog.ActionedDateColumn, CCCDateTimeLibrary.Now.AddMonths(0 - LengthOfTimeInMonth), FilterOperator.LessThan)
+			.Filters.SetColumnFilter(dtActionLog.ActionedDateColumn, CCCDateTimeLibrary.Now.AddMonths(0 - LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
 		End With
 
 		'temporarily increase the CommandTimeoutFactor to handle large deletes.

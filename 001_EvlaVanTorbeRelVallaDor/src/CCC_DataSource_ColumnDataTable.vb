@@ -80,7 +80,7 @@ Public Class CCC_DataSource_ColumnDataTable
         Row.IsCompressed = False
 
         Row.IsLinkLinkedTableInnerJoin = False
-        Row.ColumnBulkUpdateAvailability = EvlaVan.TorbeRel.VallaDor.ColumnBulkUpdateAvailability.DoNotOverride
+        Row.ColumnBulkUpdateAvailability = EvlaVan.TorbeRel.VallaDor.ColumnBulkUpdateAvailability.Automatic
         Row.PermissionsRequired = False
         Row.IsUnicodeString = False
         Row.ExcludeInMySQL = False
@@ -171,7 +171,7 @@ Public Class CCC_DataSource_ColumnDataTable
                 ' Names from the expression that match no row in cols give Nothing from
                 ' FirstOrDefault and are skipped. A column referenced by several expressions is
                 ' added only once.
-                For Each colname In VallaDor.CCCFieldLibrary.GetDefiniteColumnNamesFromExpression(c.ColumnExpressionText, availableCols)
+                For Each colname In VallaDor.FENSALIXFieldLibrary.GetDefiniteColumnNamesFromExpression(c.ColumnExpressionText, availableCols)
                     Dim col = (From r In cols
                                Where r.DataSourceColumnName = colname).FirstOrDefault
                     If Not col Is Nothing AndAlso result.Contains(col) = False Then
@@ -221,7 +221,7 @@ Public Class CCC_DataSource_ColumnDataTable
         Row.IsCompressed = False
         Row.IsLinkLinkedTableInnerJoin = False
         Row.IsUnicodeString = False
-        Row.ColumnBulkUpdateAvailability = ColumnBulkUpdateAvailability.DoNotOverride
+        Row.ColumnBulkUpdateAvailability = ColumnBulkUpdateAvailability.Automatic
         Row.ExcludeInMySQL = False
         Row.HasLocalCopyOfValue = False
 
@@ -234,12 +234,12 @@ Public Class CCC_DataSource_ColumnDataTable
         ' data default is used.
         If Not dsDS Is Nothing AndAlso Not dsDS.DataSourceRow Is Nothing Then
             If dsDS.DataSourceRow.AllowColumnPermissions Then
-                Row.AllowPermissions = CCC.CCCBase.CCCbaseSharedReplaceableLibrary(Of TorbeRel.VallaDor.CCCMetaData).GetInstance().GetDefaultValueForFieldLevelPermissionsOnColumns()
+                Row.AllowPermissions = CCCBase.CCCbaseSharedReplaceableLibrary(Of TorbeRel.VallaDor.CCCMetaData).GetInstance().GetDefaultValueForFieldLevelPermissionsOnColumns()
             Else
                 Row.AllowPermissions = EvlaVan.TorbeRel.VallaDor.AllowPermissions.None
             End If
         Else
-            Row.AllowPermissions = CCC.CCCBase.CCCbaseSharedReplaceableLibrary(Of TorbeRel.VallaDor.CCCMetaData).GetInstance().GetDefaultValueForFieldLevelPermissionsOnColumns()
+            Row.AllowPermissions = CCCBase.CCCbaseSharedReplaceableLibrary(Of TorbeRel.VallaDor.CCCMetaData).GetInstance().GetDefaultValueForFieldLevelPermissionsOnColumns()
         End If
     End Sub
 
@@ -255,7 +255,7 @@ Public Class CCC_DataSource_ColumnDataTable
             If Not Row.ColumnBulkUpdateAvailability Is Nothing AndAlso
                Row.ColumnBulkUpdateAvailability = ColumnBulkUpdateAvailability.Always AndAlso
                Not CCC_DataSource_ColumnDataTable.ShouldGenerateCode(Row) Then
-                Row.BrokenRules.Add("Bulk Updating is forced to be available but code will not be generated due to the Generate Code option, therefore this column will not be available for bulk updating", TorbeRel.VallaDor.EnforcementLevel.Warning)
+                Row.BrokenRules.Add("Bulk Updating is forced to be available but code will not be generated due to the Generate Code option, therefore this column will not be available for bulk updating", TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement)
             End If
 
             Select Case Row.ColumnType
@@ -303,7 +303,7 @@ Public Class CCC_DataSource_ColumnDataTable
             'make sure value can be converted to DefaultValue
             hasDefault = True
             Dim dataType As System.Type = Nothing
-            dataType = CCCFieldLibrary.CCCConvertDataTypeFromString(Row.CodeDataType)
+            dataType = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(Row.CodeDataType)
             ' If CodeDataType does not resolve to a type, the default value is not checked at all.
             If Not dataType Is Nothing Then
                 Try
@@ -320,28 +320,28 @@ Public Class CCC_DataSource_ColumnDataTable
            CBool(Row.IsHiddenField) Then
             If Not Row.DBIsRequired Is Nothing AndAlso CBool(Row.DBIsRequired) AndAlso
                hasDefault = False Then
-                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' cannot be both Required and Hidden. The user will not be able to provide the required value.", TorbeRel.VallaDor.EnforcementLevel.Error)
+                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' cannot be both Required and Hidden. The user will not be able to provide the required value.", TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement)
             End If
         End If
         If Not Row.IsHiddenField Is Nothing AndAlso
            CBool(Row.IsHiddenField) Then
             If Not Row.DBIsRequired Is Nothing AndAlso CBool(Row.DBIsRequired) AndAlso
                hasDefault = True Then
-                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' is both Required and Hidden. Since it also has a default value, this is valid, but the user will not be able to change the default value.", TorbeRel.VallaDor.EnforcementLevel.Warning)
+                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' is both Required and Hidden. Since it also has a default value, this is valid, but the user will not be able to change the default value.", TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement)
             End If
         End If
         If Not Row.IsReadOnly Is Nothing AndAlso
            CBool(Row.IsReadOnly) Then
             If Not Row.DBIsRequired Is Nothing AndAlso CBool(Row.DBIsRequired) AndAlso
                hasDefault = False Then
-                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' cannot be both Required and ReadOnly. The user will not be able to provide the required value.", TorbeRel.VallaDor.EnforcementLevel.Error)
+                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' cannot be both Required and ReadOnly. The user will not be able to provide the required value.", TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement)
             End If
         End If
         If Not Row.IsReadOnly Is Nothing AndAlso
            CBool(Row.IsReadOnly) Then
             If Not Row.DBIsRequired Is Nothing AndAlso CBool(Row.DBIsRequired) AndAlso
                hasDefault = True Then
-                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' is both Required and ReadOnly. Since it also has a default value, this is valid, but the user will not be able to change the default value.", TorbeRel.VallaDor.EnforcementLevel.Warning)
+                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' is both Required and ReadOnly. Since it also has a default value, this is valid, but the user will not be able to change the default value.", TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement)
             End If
         End If
     End Sub

@@ -1003,7 +1003,7 @@ Public Class CCC_DataSource_ColumnRow
         Get
             ' Only a CodeDataType that resolves to String gives True; every other type gives
             ' False. This getter never returns Nothing, even though its type is Nullable.
-            If CCCFieldLibrary.CCCConvertDataTypeFromString(Me.CodeDataType) Is GetType(String) Then
+            If CCCFieldLibrary.FENSALIXConvertDataTypeFromString(Me.CodeDataType) Is GetType(String) Then
                 Return True
             Else
                 Return False

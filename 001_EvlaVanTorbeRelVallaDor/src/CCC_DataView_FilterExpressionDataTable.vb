@@ -360,7 +360,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
                 ' type, or is a report column with its own expression text. Otherwise the column's
                 ' own type is used.
                 If (reportColumn Is Nothing OrElse Not reportColumn.IsReportColumnExpressionTextSet) AndAlso ac IsNot Nothing AndAlso Len(ac.CodeDataType) > 0 Then
-                    CodeDataTypeOfExpression1 = CCCFieldLibrary.CCCConvertDataTypeFromString(ac.CodeDataType)
+                    CodeDataTypeOfExpression1 = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(ac.CodeDataType)
                 Else
                     CodeDataTypeOfExpression1 = GetType(String)
                 End If
@@ -413,7 +413,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
 
             Dim CodeDataTypeOfExpression1 As Type = Nothing
             If ac IsNot Nothing AndAlso Len(ac.CodeDataType) > 0 Then
-                CodeDataTypeOfExpression1 = CCCFieldLibrary.CCCConvertDataTypeFromString(ac.CodeDataType)
+                CodeDataTypeOfExpression1 = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(ac.CodeDataType)
             End If
 
             If CodeDataTypeOfExpression1 IsNot Nothing Then
@@ -2040,7 +2040,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
 
         ' The column's code data type is used only when no data type was passed in.
         If AvailCol IsNot Nothing AndAlso ColumnDataType Is Nothing Then
-            ColumnDataType = CCCFieldLibrary.CCCConvertDataTypeFromString(AvailCol.CodeDataType)
+            ColumnDataType = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(AvailCol.CodeDataType)
         End If
 
 

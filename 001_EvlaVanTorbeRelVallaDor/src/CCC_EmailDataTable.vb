@@ -249,11 +249,11 @@ Public Class CCC_EmailDataTable
 
         With filter
             .Columns.AddAllColumns(False, False)
-            .Filters.SetColumnFilter(Email.EmailMessageStatusIDColumn, EmailMessageStatus.Pending, FilterOperator.NotEqualTo)
+            .Filters.SetColumnFilter(Email.EmailMessageStatusIDColumn, EmailMessageStatus.Pending, FilterOperator.OperatorNotEquals)
             ' AddMonths clamps to the month's last day. One month before the 31st of a month
             ' lands on the last day of the previous month. A value of 0 removes every
             ' non-pending row sent before now.
-            .Filters.SetColumnFilter(Email.SentDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThan)
+            .Filters.SetColumnFilter(Email.SentDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
         End With
 
         Email.TableAdapter.Delete(Email, filter)
@@ -274,7 +274,7 @@ Public Class CCC_EmailDataTable
         ' Max over DueDate gives a single row holding the latest due date that is not after
         ' now.
         filter.Columns.EnsureColumnIsSelected(False, False, Email.DueDateColumn, AggregateFunction.Max)
-        filter.Filters.SetColumnFilter(Email.DueDateColumn, CCCDateTimeLibrary.Now, FilterOperator.LessThanOrEqualTo)
+        filter.Filters.SetColumnFilter(Email.DueDateColumn, CCCDateTimeLibrary.Now, FilterOperator.OperatorLessThanOrEquals)
         filter.Filters.SetColumnFilter(Email.EmailStatusColumn, EmailMessageStatus.Pending)
 
         result = Email.TableAdapter.LoadGrandTotals(Email, filter, Nothing, Nothing)
@@ -302,7 +302,7 @@ Public Class CCC_EmailDataTable
 
         Dim filter As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(Me)
         filter.Columns.AddAllColumns(False, False)
-        filter.Filters.SetColumnFilter(DueDateColumn, CCCDateTimeLibrary.Now, FilterOperator.LessThanOrEqualTo)
+        filter.Filters.SetColumnFilter(DueDateColumn, CCCDateTimeLibrary.Now, FilterOperator.OperatorLessThanOrEquals)
         AddQueueFilterAndSort(filter)
 
         Return filter
@@ -325,21 +325,21 @@ Public Class CCC_EmailDataTable
             ' Without an incoming filter the history covers five days back from midnight
             ' today. If today is the 10th, the cutoff is the 5th at 00:00. Sent messages are
             ' matched on SentDate, and Failed or Expired ones on CreatedDate.
-            filter.Filters.AddRow(LogicAndOr.[And], SentDateColumn, FilterOperator.GreaterThanOrEqualTo, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
+            filter.Filters.AddRow(LogicAndOr.[And], SentDateColumn, FilterOperator.OperatorGreaterThanOrEquals, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
             filter.Filters.StartBracketBlock()
             filter.Filters.StartBracketBlock()
-            filter.Filters.AddRow(LogicAndOr.[Or], EmailStatusColumn, FilterOperator.EqualTo, EmailMessageStatus.Failed, True)
-            filter.Filters.AddRow(LogicAndOr.[Or], EmailStatusColumn, FilterOperator.EqualTo, EmailMessageStatus.Expired, True)
+            filter.Filters.AddRow(LogicAndOr.[Or], EmailStatusColumn, FilterOperator.OperatorEquals, EmailMessageStatus.Failed, True)
+            filter.Filters.AddRow(LogicAndOr.[Or], EmailStatusColumn, FilterOperator.OperatorEquals, EmailMessageStatus.Expired, True)
             filter.Filters.EndBracketBlock()
-            filter.Filters.AddRow(LogicAndOr.[And], CreatedDateColumn, FilterOperator.GreaterThanOrEqualTo, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
+            filter.Filters.AddRow(LogicAndOr.[And], CreatedDateColumn, FilterOperator.OperatorGreaterThanOrEquals, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
             filter.Filters.EndBracketBlock()
             filter.Filters.EndBracketBlock()
         End If
 
         ' These two filters are added after either branch, so the history view always applies
         ' them, including to an imported user filter.
-        filter.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.IsBlank)
-        filter.Filters.SetColumnFilter(EmailMessageStatusIDColumn, EmailMessageStatus.Pending, FilterOperator.NotEqualTo)
+        filter.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorIsBlank)
+        filter.Filters.SetColumnFilter(EmailMessageStatusIDColumn, EmailMessageStatus.Pending, FilterOperator.OperatorNotEquals)
         filter.SortOrders.SetColumnSortOrder(SortDirection.Descending, SentDateColumn)
 
         Return filter
@@ -369,7 +369,7 @@ Public Class CCC_EmailDataTable
     ''' RecipientAddress.
     ''' </summary>
     Protected Overridable Sub AddQueueFilterAndSort(view As CCCDataViewDataSet)
-        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.IsBlank)
+        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorIsBlank)
         view.Filters.SetColumnFilter(EmailMessageStatusIDColumn, EmailMessageStatus.Pending)
         view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, DueDateColumn)
         view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, CreatedDateColumn)
@@ -384,10 +384,10 @@ Public Class CCC_EmailDataTable
 
         ' Only key columns are loaded because just the row count is needed.
         filter.Columns.AddPKColumns()
-        filter.Filters.AddRow(LogicAndOr.[And], Email.SentDateColumn, FilterOperator.IsNotBlank, Nothing, False)
-        filter.Filters.AddRow(LogicAndOr.[And], Email.SentDateColumn, FilterOperator.GreaterThanOrEqualTo, StartDateTime, False)
-        filter.Filters.AddRow(LogicAndOr.[And], Email.EmailMessageStatusIDColumn, FilterOperator.NotEqualTo, 0, False)
-        filter.Filters.AddRow(LogicAndOr.[And], Email.PendingIDColumn, FilterOperator.IsBlank, Nothing, False)
+        filter.Filters.AddRow(LogicAndOr.[And], Email.SentDateColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
+        filter.Filters.AddRow(LogicAndOr.[And], Email.SentDateColumn, FilterOperator.OperatorGreaterThanOrEquals, StartDateTime, False)
+        filter.Filters.AddRow(LogicAndOr.[And], Email.EmailMessageStatusIDColumn, FilterOperator.OperatorNotEquals, 0, False)
+        filter.Filters.AddRow(LogicAndOr.[And], Email.PendingIDColumn, FilterOperator.OperatorIsBlank, Nothing, False)
 
         Email.TableAdapter.Load(Email, filter)
 
@@ -399,8 +399,8 @@ Public Class CCC_EmailDataTable
     Public Overridable Function RemoveErrorMessageRow(EMailTable As CCC_EmailDataTable, PendingID As Guid) As Integer
         Dim Filter As CCCDataViewDataSet
         Filter = CCCDataViewDataSet.CreateDataView(EMailTable)
-        Filter.Filters.AddRow(0, EMailTable.PendingIDColumn, FilterOperator.EqualTo, PendingID, False)
-        Filter.Filters.AddRow(0, EMailTable.ErrorMessageColumn, FilterOperator.IsNotBlank, "", False)
+        Filter.Filters.AddRow(0, EMailTable.PendingIDColumn, FilterOperator.OperatorEquals, PendingID, False)
+        Filter.Filters.AddRow(0, EMailTable.ErrorMessageColumn, FilterOperator.OperatorNotIsBlank, "", False)
         ' The database rows are deleted first and then the same rows are removed from the
         ' in-memory table, so the returned count reflects only the rows left in EMailTable.
         EMailTable.TableAdapter.Delete(EMailTable, Filter, True)

@@ -44,18 +44,18 @@ Public Class CCC_EnvelopeDataTable
             view.Filters.StartBracketBlock()
             ' Both date rows sit in one bracket so the OR stays inside it. With today on day 10,
             ' rows sent or created on or after day 5 qualify.
-            view.Filters.AddRow(Nothing, SentDateColumn, FilterOperator.DateRangeGreaterOrEqual, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
-            view.Filters.AddRow(LogicAndOr.OR_, CreatedDateColumn, FilterOperator.DateRangeGreaterOrEqual, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
+            view.Filters.AddRow(Nothing, SentDateColumn, FilterOperator.OperatorGreaterThanOrEquals, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
+            view.Filters.AddRow(LogicAndOr.[Or], CreatedDateColumn, FilterOperator.OperatorGreaterThanOrEquals, CCCDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
             view.Filters.EndBracketBlock()
         End If
         ' Rows with a PendingID are kept out of both the history and the queue views.
-        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.IsNull)
+        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorIsBlank)
 
         ' History takes every sending status except Pending and the queue takes only Pending, so
         ' the two views never share a row.
-        view.Filters.SetColumnFilter(EnvelopeSendingStatusColumn, EnvelopeMessageSendingStatus.Pending, FilterOperator.NotEqualTo)
+        view.Filters.SetColumnFilter(EnvelopeSendingStatusColumn, EnvelopeMessageSendingStatus.Pending, FilterOperator.OperatorNotEquals)
 
-        view.SortOrders.SetColumnSortOrder(SortDirection.DESC, SentDateColumn)
+        view.SortOrders.SetColumnSortOrder(SortDirection.Descending, SentDateColumn)
         Return view
     End Function
 
@@ -70,12 +70,12 @@ Public Class CCC_EnvelopeDataTable
         If (EnvelopeFilter IsNot Nothing) Then
             view.Filters.ImportFilterRows(EnvelopeFilter.Filters.SelectOrdered(EnvelopeFilter.GetMainDataViewRow), True, True)
         End If
-        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.IsNull)
+        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorIsBlank)
 
-        view.Filters.SetColumnFilter(EnvelopeSendingStatusColumn, EnvelopeMessageSendingStatus.Pending, FilterOperator.EqualTo)
+        view.Filters.SetColumnFilter(EnvelopeSendingStatusColumn, EnvelopeMessageSendingStatus.Pending, FilterOperator.OperatorEquals)
 
-        view.SortOrders.SetColumnSortOrder(SortDirection.ASC, CreatedDateColumn)
-        view.SortOrders.SetColumnSortOrder(SortDirection.ASC, ReportNameColumn)
+        view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, CreatedDateColumn)
+        view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, ReportNameColumn)
 
         Return view
 
@@ -89,10 +89,10 @@ Public Class CCC_EnvelopeDataTable
         Dim EnvelopeTable As CCC_EnvelopeDataTable = CCCObjectFactory.CreateObject(Of CCC_EnvelopeDataTable)()
         Dim view As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(EnvelopeTable)
         view.Columns.AddPKColumns()
-        view.Filters.AddRow(Nothing, EnvelopeTable.SentDateColumn, FilterOperator.IsNotNull, Nothing, False)
-        view.Filters.AddRow(Nothing, EnvelopeTable.SentDateColumn, FilterOperator.DateRangeGreaterOrEqual, StartDateTime, False)
-        view.Filters.AddRow(Nothing, EnvelopeTable.EnvelopeSendingStatusIDColumn, FilterOperator.NotEqualTo, 0, False)
-        view.Filters.AddRow(Nothing, EnvelopeTable.PendingIDColumn, FilterOperator.IsNull, Nothing, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.SentDateColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.SentDateColumn, FilterOperator.OperatorGreaterThanOrEquals, StartDateTime, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.EnvelopeSendingStatusIDColumn, FilterOperator.OperatorNotEquals, 0, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.PendingIDColumn, FilterOperator.OperatorIsBlank, Nothing, False)
         EnvelopeTable.TableAdapter.Load(EnvelopeTable, view)
         Return EnvelopeTable.Count
     End Function
@@ -109,11 +109,11 @@ Public Class CCC_EnvelopeDataTable
     ''' status column.
     ''' </summary>
     Protected Overridable Sub AddQueueFilterAndSort(ByVal view As CCCDataViewDataSet)
-        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.IsNull)
+        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorIsBlank)
         view.Filters.SetColumnFilter(EnvelopeSendingStatusIDColumn, EnvelopeMessageSendingStatus.Pending)
 
-        view.SortOrders.SetColumnSortOrder(SortDirection.ASC, CreatedDateColumn)
-        view.SortOrders.SetColumnSortOrder(SortDirection.ASC, ReportNameColumn)
+        view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, CreatedDateColumn)
+        view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, ReportNameColumn)
 
     End Sub
 
@@ -129,16 +129,16 @@ Public Class CCC_EnvelopeDataTable
         ' pass whatever its status or IsProcessed value.
         view.Filters.StartBracketBlock()
 
-        view.Filters.AddRow(Nothing, EnvelopeTable.EnvelopeSendingStatusIDColumn, FilterOperator.EqualTo, 1, False)
-        view.Filters.AddRow(LogicAndOr.AND_, EnvelopeTable.IsProcessedColumn, FilterOperator.EqualTo, False, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.EnvelopeSendingStatusIDColumn, FilterOperator.OperatorEquals, 1, False)
+        view.Filters.AddRow(LogicAndOr.[And], EnvelopeTable.IsProcessedColumn, FilterOperator.OperatorEquals, False, False)
         view.Filters.StartBracketBlock()
-        view.Filters.AddRow(Nothing, EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn, FilterOperator.DateRangeLessOrEqual, UpdateDateTime, False)
-        view.Filters.AddRow(LogicAndOr.OR_, EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn, FilterOperator.IsNull, Nothing, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn, FilterOperator.OperatorLessThanOrEquals, UpdateDateTime, False)
+        view.Filters.AddRow(LogicAndOr.[Or], EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn, FilterOperator.OperatorIsBlank, Nothing, False)
         view.Filters.EndBracketBlock()
         view.Filters.EndBracketBlock()
 
         ' When RowLoadLimit caps the load, this order decides which rows are taken.
-        view.SortOrders.SetColumnSortOrder(SortDirection.DESC, EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn)
+        view.SortOrders.SetColumnSortOrder(SortDirection.Descending, EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn)
         ' With no value, no limit is set here and the table keeps its current RowLoadLimit.
         If (intMaximumToSendNow.HasValue) Then
             EnvelopeTable.RowLoadLimit = intMaximumToSendNow.Value
@@ -163,12 +163,12 @@ Public Class CCC_EnvelopeDataTable
 
         view.Filters.StartBracketBlock()
 
-        view.Filters.AddRow(Nothing, EnvelopeTable.IsCompletedColumn, FilterOperator.EqualTo, True, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.IsCompletedColumn, FilterOperator.OperatorEquals, True, False)
         view.Filters.StartBracketBlock()
         ' A null HasBeenDownloaded counts as not downloaded. The bracket keeps the OR from
         ' admitting incomplete envelopes.
-        view.Filters.AddRow(Nothing, EnvelopeTable.HasBeenDownloadedColumn, FilterOperator.EqualTo, False, False)
-        view.Filters.AddRow(LogicAndOr.OR_, EnvelopeTable.HasBeenDownloadedColumn, FilterOperator.IsNull, Nothing, False)
+        view.Filters.AddRow(Nothing, EnvelopeTable.HasBeenDownloadedColumn, FilterOperator.OperatorEquals, False, False)
+        view.Filters.AddRow(LogicAndOr.[Or], EnvelopeTable.HasBeenDownloadedColumn, FilterOperator.OperatorIsBlank, Nothing, False)
         view.Filters.EndBracketBlock()
         view.Filters.EndBracketBlock()
 
@@ -191,7 +191,7 @@ Public Class CCC_EnvelopeDataTable
     Public Overridable Function RemoveErrorMessageRow(ByVal EnvelopeTable As CCC_EnvelopeDataTable, ByVal PendingID As Guid) As Integer
 
         Dim DeleteRowView As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(EnvelopeTable)
-        DeleteRowView.Filters.SetColumnFilter(EnvelopeTable.ErrorMessageColumn, "", FilterOperator.IsNotNull)
+        DeleteRowView.Filters.SetColumnFilter(EnvelopeTable.ErrorMessageColumn, "", FilterOperator.OperatorNotIsBlank)
         DeleteRowView.Filters.SetColumnFilter(EnvelopeTable.PendingIDColumn, PendingID)
 
         ' Rows are deleted in the database first and then removed from the in-memory table, so the

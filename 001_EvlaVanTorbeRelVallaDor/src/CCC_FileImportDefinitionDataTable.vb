@@ -437,8 +437,8 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
       Dim deleteImportTypeView = CCCDataViewDataSet.CreateDataView(deletedSystemImportTypes)
       ' Types with an empty back-link are not linked to any definition, so they are excluded
       ' even if they match the list.
-      deleteImportTypeView.Filters.AddRow(LogicAndOr.And, deletedSystemImportTypes.SystemTypeForImportDefinitionIDColumn, FilterOperator.AnyNotEqualTo, Guid.Empty)
-      deleteImportTypeView.Filters.AddRow(LogicAndOr.And, deletedSystemImportTypes.SystemTypeForImportDefinitionIDColumn, FilterOperator.ListMemberOf, sb.ToString)
+      deleteImportTypeView.Filters.AddRow(LogicAndOr.And, deletedSystemImportTypes.SystemTypeForImportDefinitionIDColumn, FilterOperator.OperatorNotEquals, Guid.Empty)
+      deleteImportTypeView.Filters.AddRow(LogicAndOr.And, deletedSystemImportTypes.SystemTypeForImportDefinitionIDColumn, FilterOperator.OperatorInList, sb.ToString)
       deletedSystemImportTypes.TableAdapter.Delete(deletedSystemImportTypes, deleteImportTypeView)
     End If
   End Sub
@@ -461,9 +461,9 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
           ' TypeID <> typeA) Or (SystemTypeFor = B And TypeID <> typeB).
           ImportTypesView.Filters.StartBracketBlock()
           ImportTypesView.Filters.AddRow(LogicAndOr.Or, ImportTypesData.SystemTypeForImportDefinitionIDColumn, _
-                                              FilterOperator.EqualTo, row.FileImportDefinitionID)
+                                              FilterOperator.OperatorEquals, row.FileImportDefinitionID)
           ImportTypesView.Filters.AddRow(LogicAndOr.And, ImportTypesData.FileImportTypeIDColumn, _
-                                              FilterOperator.AnyNotEqualTo, row.FileImportTypeID)
+                                              FilterOperator.OperatorNotEquals, row.FileImportTypeID)
           ImportTypesView.Filters.EndBracketBlock()
         End If
       End If

@@ -52,7 +52,7 @@ Public Class CCC_FileImportLogDataTable
       DataView = CCCDataViewDataSet.CreateDataView(FileImportLog)
       ' Only the key columns are loaded, because the answer depends on the row count alone.
       DataView.Columns.AddPKColumns()
-      DataView.Filters.SetColumnFilter(FileImportLog.FileImportDefinitionIDColumn, FIDIDFilters.ToString, FilterOperator.ExactMatch)
+      DataView.Filters.SetColumnFilter(FileImportLog.FileImportDefinitionIDColumn, FIDIDFilters.ToString, FilterOperator.OperatorEquals)
       FileImportLog.TableAdapter.Load(FileImportLog, DataView)
 
       Return (FileImportLog.Count > 0)
@@ -74,7 +74,7 @@ Public Class CCC_FileImportLogDataTable
       .Columns.AddAllColumns()
       ' AddMonths clamps the day to the target month's last day, and it throws
       ' ArgumentOutOfRangeException beyond ±120000 months.
-      .Filters.SetColumnFilter(FileImportLog.ImportedDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThan)
+      .Filters.SetColumnFilter(FileImportLog.ImportedDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
     End With
     FileImportLog.TableAdapter.Delete(FileImportLog, LogDataView)
   End Sub

@@ -77,7 +77,7 @@ Public Class CCC_FileImportTypeDataTable
     TempTable = CCCObjectFactory.CreateObject(Of CCC_FileImportTypeDataTable)()
     View = CCCDataViewDataSet.CreateDataView(TempTable)
     View.Columns.EnsureColumnIsSelected(False, False, TempTable.SystemTypeForImportDefinitionIDColumn)
-    View.Filters.SetColumnFilter(TempTable.FileImportTypeIDColumn, ImportTypeID, FilterOperator.EqualTo)
+    View.Filters.SetColumnFilter(TempTable.FileImportTypeIDColumn, ImportTypeID, FilterOperator.OperatorEquals)
     TempTable.TableAdapter.Load(TempTable, View)
     If TempTable.Count = 1 Then
       Return (TempTable.Item(0).SystemTypeForImportDefinitionID.GetValueOrDefault <> Guid.Empty)
@@ -144,7 +144,7 @@ Public Class CCC_FileImportTypeDataTable
       With FileImportDefView
         .Columns.AddAllColumns(False, False)
 
-        .Filters.SetColumnFilter(ImportDefinitionTable.FileImportDefinitionIDColumn, ImportTypeIDs, FilterOperator.InList)
+        .Filters.SetColumnFilter(ImportDefinitionTable.FileImportDefinitionIDColumn, ImportTypeIDs, FilterOperator.OperatorInList)
       End With
       ImportDefinitionTable.TableAdapter.Load(ImportDefinitionTable, FileImportDefView)
 
@@ -178,21 +178,21 @@ Public Class CCC_FileImportTypeDataTable
     With ImportTypeLookup.DataView
       .Filters.StartBracketBlock()
       .Filters.StartBracketBlock()
-      .Filters.AddRow(LogicAndOr.FirstCondition, ImportTypeTable.ImportSourceTypeColumn, FilterOperator.IsNotNull, Nothing, False)
+      .Filters.AddRow(LogicAndOr.[And], ImportTypeTable.ImportSourceTypeColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
       If Not (ImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.Import OrElse ImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.ISPImport) Then
-        .Filters.AddRow(LogicAndOr.Or, ImportTypeTable.ImportSourceTypeColumn, FilterOperator.EqualTo, CInt(ImportDefinition.ImportDefinition(0).ImportSourceType.Value), False)
+        .Filters.AddRow(LogicAndOr.Or, ImportTypeTable.ImportSourceTypeColumn, FilterOperator.OperatorEquals, CInt(ImportDefinition.ImportDefinition(0).ImportSourceType.Value), False)
       End If
       .Filters.EndBracketBlock()
       ' On step initialise, the definition's current type is offered as an alternative so it stays
       ' selectable. Otherwise the original type is offered only when no other definition uses it.
       If IsOnStepInitialise = True Then
         If CCCBlankLibrary.IsBlank(ImportDefinition.ImportDefinition(0).FileImportTypeID) = False Then
-          .Filters.AddRow(LogicAndOr.Or, ImportTypeTable.FileImportTypeIDColumn, FilterOperator.EqualTo, ImportDefinition.ImportDefinition(0).FileImportTypeID, False)
+          .Filters.AddRow(LogicAndOr.Or, ImportTypeTable.FileImportTypeIDColumn, FilterOperator.OperatorEquals, ImportDefinition.ImportDefinition(0).FileImportTypeID, False)
         End If
       Else
         If CCCBlankLibrary.IsBlank(OriginalImportTypeID) = False Then
           If ShouldAddMissingImportType(ImportDefinition, OriginalImportTypeID.Value) Then
-            .Filters.AddRow(LogicAndOr.Or, ImportTypeTable.FileImportTypeIDColumn, FilterOperator.EqualTo, OriginalImportTypeID.Value, False)
+            .Filters.AddRow(LogicAndOr.Or, ImportTypeTable.FileImportTypeIDColumn, FilterOperator.OperatorEquals, OriginalImportTypeID.Value, False)
           End If
         End If
       End If
@@ -200,7 +200,7 @@ Public Class CCC_FileImportTypeDataTable
 
       ' Restricts to types whose SystemTypeForImportDefinitionID is Guid.Empty, the value
       ' CustomDefaultValues gives new rows.
-      .Filters.AddRow(LogicAndOr.FirstCondition, ImportTypeTable.SystemTypeForImportDefinitionIDColumn, FilterOperator.EqualTo, Guid.Empty, False)
+      .Filters.AddRow(LogicAndOr.[And], ImportTypeTable.SystemTypeForImportDefinitionIDColumn, FilterOperator.OperatorEquals, Guid.Empty, False)
 
     End With
 
@@ -222,7 +222,7 @@ Public Class CCC_FileImportTypeDataTable
     End If
 
     View = CCCDataViewDataSet.CreateDataView(ImportDefTable)
-    View.Filters.SetColumnFilter(ImportDefTable.FileImportDefinitionIDColumn, ImportDefinition.ImportDefinition(0).FileImportDefinitionID.GetValueOrDefault, FilterOperator.NotEqualTo)
+    View.Filters.SetColumnFilter(ImportDefTable.FileImportDefinitionIDColumn, ImportDefinition.ImportDefinition(0).FileImportDefinitionID.GetValueOrDefault, FilterOperator.OperatorNotEquals)
     If ImportDefTable.Select(View).Length > 0 Then
       Return False
     End If
@@ -259,7 +259,7 @@ Public Class CCC_FileImportTypeDataTable
     LoadedView = View
 
     If FilteredFileImportTypeID IsNot Nothing AndAlso FilteredFileImportTypeID.Count > 0 Then
-      LoadedView.Filters.AddRow(LogicAndOr.FirstCondition, FileImportTypeIDColumn, FilterOperator.InList, ConvertListItemsToString(FilteredFileImportTypeID), False)
+      LoadedView.Filters.AddRow(LogicAndOr.[And], FileImportTypeIDColumn, FilterOperator.OperatorInList, ConvertListItemsToString(FilteredFileImportTypeID), False)
     End If
     If FilteredFileImportCategoryName IsNot Nothing AndAlso FilteredFileImportCategoryName.Count > 0 Then
       If FilteredFileImportTypeID IsNot Nothing AndAlso FilteredFileImportTypeID.Count > 0 Then
@@ -267,7 +267,7 @@ Public Class CCC_FileImportTypeDataTable
           LoadedView.Filters.StartBracketBlock()
           Dim FilredFileImportOperatorToUse As LogicAndOr = FilteredFileImportOperator
           For Each ImportCategoryName In FilteredFileImportCategoryName
-            LoadedView.Filters.AddRow(FilredFileImportOperatorToUse, CategoriesColumn, FilterOperator.EqualTo, ImportCategoryName, False)
+            LoadedView.Filters.AddRow(FilredFileImportOperatorToUse, CategoriesColumn, FilterOperator.OperatorEquals, ImportCategoryName, False)
             FilredFileImportOperatorToUse = LogicAndOr.Or
           Next
           LoadedView.Filters.EndBracketBlock()
@@ -276,7 +276,7 @@ Public Class CCC_FileImportTypeDataTable
         LoadedView.Filters.StartBracketBlock()
         Dim FilredFileImportOperatorToUse As LogicAndOr = LogicAndOr.And
         For Each ImportCategoryName In FilteredFileImportCategoryName
-          LoadedView.Filters.AddRow(FilredFileImportOperatorToUse, CategoriesColumn, FilterOperator.EqualTo, ImportCategoryName, False)
+          LoadedView.Filters.AddRow(FilredFileImportOperatorToUse, CategoriesColumn, FilterOperator.OperatorEquals, ImportCategoryName, False)
           FilredFileImportOperatorToUse = LogicAndOr.Or
         Next
         LoadedView.Filters.EndBracketBlock()

@@ -31,8 +31,8 @@ Public Class CCC_LicenceDataTableAdapter
 			productView.Filters.StartBracketBlock()
 			' Blocks are joined with OrElse so a row matching any pair is loaded, while AndAlso
 			' inside a block requires both codes.
-			productView.Filters.AddRow(LogicAndOr.OrElse, dtActiveModule.CodeColumn, FilterOperator.EqualTo, enCodedModuleCode, False)
-			productView.Filters.AddRow(LogicAndOr.AndAlso, dtActiveModule.ObjectItemColumn, FilterOperator.EqualTo, encodedOrganisationCode, False)
+			productView.Filters.AddRow(LogicAndOr.[Or], dtActiveModule.CodeColumn, FilterOperator.OperatorEquals, enCodedModuleCode, False)
+			productView.Filters.AddRow(LogicAndOr.[And], dtActiveModule.ObjectItemColumn, FilterOperator.OperatorEquals, encodedOrganisationCode, False)
 			productView.Filters.EndBracketBlock()
 		Next
 		dtActiveModule.TableAdapter.Load(dtActiveModule, productView)

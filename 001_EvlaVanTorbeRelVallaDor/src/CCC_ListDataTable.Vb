@@ -107,8 +107,8 @@ Public Class CCC_ListDataTable
       .Filters.RemoveAllNonUserExpressions()
       .Filters.SetColumnFilter(Me.DataSourceIDColumn, ContextDataSourceID)
       .Filters.StartBracketBlock()
-      .Filters.AddRow(LogicAndOr.And, Me.IsSharedColumn, FilterOperator.EqualTo, True, False)
-      .Filters.AddRow(LogicAndOr.Or, Me.OwnerSystemUserIDColumn, FilterOperator.EqualTo, CCC_SystemUserDataTable.CurrentSystemUserID, False)
+      .Filters.AddRow(LogicAndOr.And, Me.IsSharedColumn, FilterOperator.OperatorEquals, True, False)
+      .Filters.AddRow(LogicAndOr.Or, Me.OwnerSystemUserIDColumn, FilterOperator.OperatorEquals, CCC_SystemUserDataTable.CurrentSystemUserID, False)
       .Filters.EndBracketBlock()
     End With
   End Sub

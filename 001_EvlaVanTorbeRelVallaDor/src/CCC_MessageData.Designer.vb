@@ -330,7 +330,7 @@ Public Class CCC_MessageDataDataTableAdapter
 
     CCC_MessageDataTable = CCCObjectFactory.CreateObject(Of CCC_MessageDataDataTable)(Me)
     ViewDataSource = CCCDataViewDataSet.CreateDataView(CCC_MessageDataTable)
-    ViewDataSource.Filters.AddRow(LogicAndOr.And, CCC_MessageDataTable.PendingIDColumn, FilterOperator.Equal, PendingID, False)
+    ViewDataSource.Filters.AddRow(LogicAndOr.And, CCC_MessageDataTable.PendingIDColumn, FilterOperator.OperatorEquals, PendingID, False)
 
     MyBase.Delete(CCC_MessageDataTable, ViewDataSource)
   End Sub

@@ -39,12 +39,12 @@ Public Class CCC_NotificationDataTable
     End If
 
     If Row.BrokenRules.IsAllValid Then
-      CCCValidationLibrary.ValidateNotBlank(Row.Message, "Message Text", EnforcementLevel.Error, Row.BrokenRules)
+      CCCValidationLibrary.ValidateNotBlank(Row.Message, "Message Text", EnforcementLevel.StrictEnforcement, Row.BrokenRules)
       If Len(Row.Title) > 0 Then
-        Row.BrokenRules.AppendRules(CCCMessageLibrary.ValidateTextForInvalidTags(Row.Title, EnforcementLevel.Error, "Title"))
+        Row.BrokenRules.AppendRules(CCCMessageLibrary.ValidateTextForInvalidTags(Row.Title, EnforcementLevel.StrictEnforcement, "Title"))
       End If
       If Len(Row.Message) > 0 Then
-        Row.BrokenRules.AppendRules(CCCMessageLibrary.ValidateTextForInvalidTags(Row.Message, EnforcementLevel.Error, "Report/Message"))
+        Row.BrokenRules.AppendRules(CCCMessageLibrary.ValidateTextForInvalidTags(Row.Message, EnforcementLevel.StrictEnforcement, "Report/Message"))
       End If
 
     End If
@@ -119,13 +119,13 @@ Public Class CCC_NotificationDataTable
 
     ViewDataSource.Filters.StartBracketBlock()
     'Get Notifications for this user
-    ViewDataSource.Filters.AddRow(LogicAndOr.And, CCC_NotificationTable.SystemUserIDColumn, FilterOperator.Equal, AllUserID, False)
+    ViewDataSource.Filters.AddRow(LogicAndOr.And, CCC_NotificationTable.SystemUserIDColumn, FilterOperator.OperatorEquals, AllUserID, False)
     'Get All User Notifications
-    ViewDataSource.Filters.AddRow(LogicAndOr.Or, CCC_NotificationTable.SystemUserIDColumn, FilterOperator.Is, Nothing, False)
+    ViewDataSource.Filters.AddRow(LogicAndOr.Or, CCC_NotificationTable.SystemUserIDColumn, FilterOperator.OperatorEquals, Nothing, False)
     ViewDataSource.Filters.EndBracketBlock()
 
     'Only select Unread Notifications
-    ViewDataSource.Filters.AddRow(LogicAndOr.And, CCC_NotificationTable.HasBeenReadColumn, FilterOperator.Equal, False, False)
+    ViewDataSource.Filters.AddRow(LogicAndOr.And, CCC_NotificationTable.HasBeenReadColumn, FilterOperator.OperatorEquals, False, False)
 
     Return CCC_NotificationTable.TableAdapter.LoadCount(CCC_NotificationTable, ViewDataSource)
   End Function
@@ -139,7 +139,7 @@ Public Class CCC_NotificationDataTable
     ViewDataSource = CCCDataViewDataSet.CreateDataView(CCC_NotificationTable)
     With ViewDataSource
       .Columns.EnsureColumnsAreSelected(False, False, CCC_NotificationTable.CreatedDateColumn, CCC_NotificationTable.NotificationIDColumn)
-      .Filters.SetColumnFilter(CCC_NotificationTable.CreatedDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThanOrEqual)
+      .Filters.SetColumnFilter(CCC_NotificationTable.CreatedDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThanOrEquals)
     End With
 
     Dim CCC_Notification_ReadTable = CCCObjectFactory.CreateObject(Of CCC_Notification_ReadDataTable)()
@@ -150,7 +150,7 @@ Public Class CCC_NotificationDataTable
       .Columns.EnsureColumnsAreSelected(False, False, CCC_Notification_ReadTable.NotificationIDColumn)
     End With
     ViewDataSource_ReadTable.Filters.RemoveAllNonUserExpressions()
-    ViewDataSource_ReadTable.Filters.AddLinkedFilter(ViewDataSource)._Operator = FilterOperator.Exists
+    ViewDataSource_ReadTable.Filters.AddLinkedFilter(ViewDataSource)._Operator = FilterOperator.OperatorExists
 
     'Delete old children first so that the users do not get DB referential integrity errors when deleting parents.
     CCC_Notification_ReadTable.TableAdapter.Delete(CCC_Notification_ReadTable, ViewDataSource_ReadTable)

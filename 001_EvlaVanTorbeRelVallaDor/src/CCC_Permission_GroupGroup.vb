@@ -128,49 +128,49 @@ Public Class baseCCC_Permission_GroupGroupDataTable
                 ' The two group name columns are VirtualColumn with DBIsRequired False. The ID
                 ' columns are NotNullableColumn with DBIsRequired True. LastModifiedDate is
                 ' NotNullableColumn with DBIsRequired False.
-                Me.columnChildGroupName.ColumnType = CType(ColumnType.VirtualColumn, ColumnType)
+                Me.columnChildGroupName.ColumnType = CType(ColumnType.LinkedColumn, ColumnType)
                 Me.columnChildGroupName.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
 
             Me.columnChildPermissionGroupID = CType(Columns("ChildPermissionGroupID"), CCCDataColumn)
             If (Me.columnChildPermissionGroupID IsNot Nothing) Then
                 Me.columnChildPermissionGroupID.DataSourceColumnID = New System.Guid("b3125b01-f98b-40d6-b05a-d472bdda904f")
-                Me.columnChildPermissionGroupID.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+                Me.columnChildPermissionGroupID.ColumnType = CType(ColumnType.DBColumn, ColumnType)
                 Me.columnChildPermissionGroupID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
 
             Me.columnIsFixed = CType(Columns("IsFixed"), CCCDataColumn)
             If (Me.columnIsFixed IsNot Nothing) Then
                 Me.columnIsFixed.DataSourceColumnID = New System.Guid("615a18a6-fd9e-4cdd-94f9-90b700596826")
-                Me.columnIsFixed.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+                Me.columnIsFixed.ColumnType = CType(ColumnType.DBColumn, ColumnType)
                 Me.columnIsFixed.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
 
             Me.columnLastModifiedDate = CType(Columns("LastModifiedDate"), CCCDataColumn)
             If (Me.columnLastModifiedDate IsNot Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("2f621478-e804-41b7-ae5c-6b849440bff0")
-                Me.columnLastModifiedDate.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+                Me.columnLastModifiedDate.ColumnType = CType(ColumnType.DBColumn, ColumnType)
                 Me.columnLastModifiedDate.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
 
             Me.columnParentGroupName = CType(Columns("ParentGroupName"), CCCDataColumn)
             If (Me.columnParentGroupName IsNot Nothing) Then
                 Me.columnParentGroupName.DataSourceColumnID = New System.Guid("118c5be2-5afd-49f1-b596-7000e247b1b8")
-                Me.columnParentGroupName.ColumnType = CType(ColumnType.VirtualColumn, ColumnType)
+                Me.columnParentGroupName.ColumnType = CType(ColumnType.LinkedColumn, ColumnType)
                 Me.columnParentGroupName.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
 
             Me.columnParentPermissionGroupID = CType(Columns("ParentPermissionGroupID"), CCCDataColumn)
             If (Me.columnParentPermissionGroupID IsNot Nothing) Then
                 Me.columnParentPermissionGroupID.DataSourceColumnID = New System.Guid("46017545-fe9e-47e4-b04c-479b98eb85ee")
-                Me.columnParentPermissionGroupID.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+                Me.columnParentPermissionGroupID.ColumnType = CType(ColumnType.DBColumn, ColumnType)
                 Me.columnParentPermissionGroupID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
 
             Me.columnPermissionGroupGroupID = CType(Columns("PermissionGroupGroupID"), CCCDataColumn)
             If (Me.columnPermissionGroupGroupID IsNot Nothing) Then
                 Me.columnPermissionGroupGroupID.DataSourceColumnID = New System.Guid("d03124b9-ccc1-4c68-a2b8-919d2c5483ff")
-                Me.columnPermissionGroupGroupID.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+                Me.columnPermissionGroupGroupID.ColumnType = CType(ColumnType.DBColumn, ColumnType)
                 Me.columnPermissionGroupGroupID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
 
@@ -186,35 +186,35 @@ Public Class baseCCC_Permission_GroupGroupDataTable
         Me.CanRemoveColumnsNotNeeded = True
         Me.columnChildGroupName = New CCCDataColumn("ChildGroupName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("e9230ca2-6d7b-47a9-a887-364e21c29228"))
         MyBase.Columns.Add(Me.columnChildGroupName)
-        Me.columnChildGroupName.ColumnType = CType(ColumnType.VirtualColumn, ColumnType)
+        Me.columnChildGroupName.ColumnType = CType(ColumnType.LinkedColumn, ColumnType)
         Me.columnChildGroupName.DBIsRequired = New Nullable(Of Boolean)(False)
         ' ADO.NET enforces MaxLength on string columns. Storing a group name longer than 50
         ' characters throws.
         Me.columnChildGroupName.MaxLength = 50
         Me.columnChildPermissionGroupID = New CCCDataColumn("ChildPermissionGroupID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("b3125b01-f98b-40d6-b05a-d472bdda904f"))
         MyBase.Columns.Add(Me.columnChildPermissionGroupID)
-        Me.columnChildPermissionGroupID.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+        Me.columnChildPermissionGroupID.ColumnType = CType(ColumnType.DBColumn, ColumnType)
         Me.columnChildPermissionGroupID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnIsFixed = New CCCDataColumn("IsFixed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("615a18a6-fd9e-4cdd-94f9-90b700596826"))
         MyBase.Columns.Add(Me.columnIsFixed)
-        Me.columnIsFixed.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+        Me.columnIsFixed.ColumnType = CType(ColumnType.DBColumn, ColumnType)
         Me.columnIsFixed.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("2f621478-e804-41b7-ae5c-6b849440bff0"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+        Me.columnLastModifiedDate.ColumnType = CType(ColumnType.DBColumn, ColumnType)
         Me.columnLastModifiedDate.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnParentGroupName = New CCCDataColumn("ParentGroupName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("118c5be2-5afd-49f1-b596-7000e247b1b8"))
         MyBase.Columns.Add(Me.columnParentGroupName)
-        Me.columnParentGroupName.ColumnType = CType(ColumnType.VirtualColumn, ColumnType)
+        Me.columnParentGroupName.ColumnType = CType(ColumnType.LinkedColumn, ColumnType)
         Me.columnParentGroupName.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnParentGroupName.MaxLength = 50
         Me.columnParentPermissionGroupID = New CCCDataColumn("ParentPermissionGroupID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("46017545-fe9e-47e4-b04c-479b98eb85ee"))
         MyBase.Columns.Add(Me.columnParentPermissionGroupID)
-        Me.columnParentPermissionGroupID.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+        Me.columnParentPermissionGroupID.ColumnType = CType(ColumnType.DBColumn, ColumnType)
         Me.columnParentPermissionGroupID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnPermissionGroupGroupID = New CCCDataColumn("PermissionGroupGroupID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d03124b9-ccc1-4c68-a2b8-919d2c5483ff"))
         MyBase.Columns.Add(Me.columnPermissionGroupGroupID)
-        Me.columnPermissionGroupGroupID.ColumnType = CType(ColumnType.NotNullableColumn, ColumnType)
+        Me.columnPermissionGroupGroupID.ColumnType = CType(ColumnType.DBColumn, ColumnType)
         Me.columnPermissionGroupGroupID.DBIsRequired = New Nullable(Of Boolean)(True)
         ' Only the key column gets AllowDBNull False at the ADO.NET level. The other required
         ' columns carry the requirement only through ColumnType and DBIsRequired.

@@ -162,11 +162,11 @@ Public Class CCC_RecentRecordDataTableAdapter
             Dim DateOfOldRecordsAllowed As Date? = CCCRecentRecordLibrary.FindDateOfOldestRecordsAllowed()
 
             ' load records for current user only
-            dataView.Filters.AddRow(LogicAndOr.And, recentRecords.SystemUserIDColumn, FilterOperator.EqualTo, data(True), False)
+            dataView.Filters.AddRow(LogicAndOr.And, recentRecords.SystemUserIDColumn, FilterOperator.OperatorEquals, data(True), False)
 
             If DateOfOldRecordsAllowed IsNot Nothing Then
                 ' load records less than or equal to the oldest date allowed 
-                dataView.Filters.AddRow(LogicAndOr.And, recentRecords.LastAccessedColumn, FilterOperator.LessThanorEqualTo, DateOfOldRecordsAllowed.Value, False)
+                dataView.Filters.AddRow(LogicAndOr.And, recentRecords.LastAccessedColumn, FilterOperator.OperatorLessThanOrEquals, DateOfOldRecordsAllowed.Value, False)
             End If
 
             dataView.Filters.EndBracketBlock()

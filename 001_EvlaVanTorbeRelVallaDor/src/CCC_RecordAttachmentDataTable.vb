@@ -97,17 +97,17 @@ Public Class CCC_RecordAttachmentDataTable
             End If
         Else
             v.Filters.StartBracketBlock()
-            v.Filters.AddRow(LogicAndOr.And, DataSourceIDColumn, FilterOperator.EqualTo, MainDataRow.Table.DataSourceID, False)
+            v.Filters.AddRow(LogicAndOr.And, DataSourceIDColumn, FilterOperator.OperatorEquals, MainDataRow.Table.DataSourceID, False)
             If MainDataRow IsNot Nothing Then
-                v.Filters.AddRow(LogicAndOr.And, RowPrimaryKeyValueColumn, FilterOperator.EqualTo, MainDataRow.Item(MainDataRow.Table.PrimaryKey(0)), False)
+                v.Filters.AddRow(LogicAndOr.And, RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, MainDataRow.Item(MainDataRow.Table.PrimaryKey(0)), False)
             End If
             v.Filters.EndBracketBlock()
 
             For Each row In RelatedRows
                 If row IsNot Nothing Then
                     v.Filters.StartBracketBlock()
-                    v.Filters.AddRow(LogicAndOr.Or, DataSourceIDColumn, FilterOperator.EqualTo, row.Table.DataSourceDefinitionRow.DataSourceID.GetValueOrDefault(), False)
-                    v.Filters.AddRow(LogicAndOr.And, RowPrimaryKeyValueColumn, FilterOperator.EqualTo, row.Item(row.Table.PrimaryKey(0)), False)
+                    v.Filters.AddRow(LogicAndOr.Or, DataSourceIDColumn, FilterOperator.OperatorEquals, row.Table.DataSourceDefinitionRow.DataSourceID.GetValueOrDefault(), False)
+                    v.Filters.AddRow(LogicAndOr.And, RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, row.Item(row.Table.PrimaryKey(0)), False)
                     v.Filters.EndBracketBlock()
                 End If
             Next
@@ -177,7 +177,7 @@ Public Class CCC_RecordAttachmentDataTable
 
         Dim tblAttachment = CCCObjectFactory.CreateObject(Of CCC_RecordAttachmentDataTable)()
         Dim v = CCCDataViewDataSet.CreateDataView(tblAttachment)
-        v.Filters.SetColumnFilter(tblAttachment.AttachmentIDColumn, uidAttachmentID, FilterOperator.EqualTo)
+        v.Filters.SetColumnFilter(tblAttachment.AttachmentIDColumn, uidAttachmentID, FilterOperator.OperatorEquals)
         tblAttachment.TableAdapter.Load(tblAttachment, v)
         ' Zero or several matching rows are both reported as not found.
         If tblAttachment.Count <> 1 Then

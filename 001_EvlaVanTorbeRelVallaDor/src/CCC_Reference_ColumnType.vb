@@ -34,9 +34,9 @@ Public Class CCC_Reference_ColumnTypeDataTable
                 dv.Filters.AddRow(LogicAndOr.And, dt.ForExistsClauseColumn, FilterOperator.OperatorEquals, 0, False)
             End If
             If GridAllowReloadData = True Then
-                dv.Filters.SetColumnFilter(dt.DataViewFilterExpressionTypeIDColumn, 3, FilterOperator.OperatorNotIn)
+                dv.Filters.SetColumnFilter(dt.DataViewFilterExpressionTypeIDColumn, 3, FilterOperator.OperatorNotInList)
             Else
-                dv.Filters.SetColumnFilter(dt.DataViewFilterExpressionTypeIDColumn, 5, FilterOperator.OperatorNotIn)
+                dv.Filters.SetColumnFilter(dt.DataViewFilterExpressionTypeIDColumn, 5, FilterOperator.OperatorNotInList)
             End If
         End If
         ' Ascending by Caption, so the lookup comes back in caption order.

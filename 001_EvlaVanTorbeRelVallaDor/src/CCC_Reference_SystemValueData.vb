@@ -29,7 +29,7 @@ Public Class CCC_Reference_SystemValueDataTable
 
     ' CodeDataType is converted to a Type so the expression is checked against the declared value
     ' type.
-    Dim systemValueType As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(Row.CodeDataType)
+    Dim systemValueType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(Row.CodeDataType)
     Dim inListOperator As FilterOperator = FilterOperator.OperatorInList
 
     ' Checks SystemValue as list SQL for the in-list operator. Problems are added to BrokenRules

@@ -370,10 +370,10 @@ Public Class CCC_Report_ColumnDataTable
 			DSColumn = FindDataSourceColumnDefinition(ReportColumn)
 		End If
 		If Not DSColumn Is Nothing Then
-			ColumnDataType = CCCFieldLibrary.CCCConvertDataTypeFromString(DSColumn.CodeDataType)
+			ColumnDataType = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(DSColumn.CodeDataType)
 		End If
 		If ColumnDataType Is Nothing AndAlso ReportColumn IsNot Nothing AndAlso Len(ReportColumn.CodeDataType) <> 0 Then
-			ColumnDataType = CCCFieldLibrary.CCCConvertDataTypeFromString(ReportColumn.CodeDataType)
+			ColumnDataType = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(ReportColumn.CodeDataType)
 		End If
 		If ColumnDataType Is Nothing Then
 			ColumnDataType = GetType(String)
@@ -698,13 +698,13 @@ Public Class CCC_Report_ColumnDataTable
 			.TextIsBold = False
 			.TextIsItalic = False
 			.TextIsUnderline = False
-			.TextCaseID = TextCase.Same
-			.TextAlignID = TextAlign.Default
+			.TextCaseID = TextCase.NoCaseEnforced
+			.TextAlignID = TextAlign.Left
 			.LabelSameAsText = True
 			.LabelIsBold = False
 			.LabelIsItalic = False
 			.LabelIsUnderline = False
-			.LabelAlignID = TextAlign.Default
+			.LabelAlignID = TextAlign.Left
 			.LabelOrientationID = TextOrientation.Horizontal
 
 			.LabelWidth = Nothing
@@ -1107,29 +1107,29 @@ Public Class CCC_Report_ColumnDataTable
 			If Len(Row.Caption) > 0 Then Identifier = Row.Caption Else If Row.ReportColumnOrder.HasValue Then Identifier = CInt(Row.ReportColumnOrder.Value) Else Identifier = ""
 
 			If CCCBlankLibrary.IsBlank(Row.Caption) Then
-				Row.BrokenRules.Add($"No Caption has been selected for report column {Identifier}", EnforcementLevel.Immediate)
+				Row.BrokenRules.Add($"No Caption has been selected for report column {Identifier}", EnforcementLevel.StrictEnforcement)
 			End If
 
 			If Len(Row.ColumnExpressionText) = 0 Then
-				Row.BrokenRules.Add($"No Data Source Column or Expression has been selected for report column '{Identifier}'", EnforcementLevel.Immediate)
+				Row.BrokenRules.Add($"No Data Source Column or Expression has been selected for report column '{Identifier}'", EnforcementLevel.StrictEnforcement)
 			End If
 
 			If Row.IsNull("ColumnExpressionType") Then
-				Row.BrokenRules.Add($"Column Expression Type has not been specified for report column '{Identifier}'", EnforcementLevel.Immediate)
+				Row.BrokenRules.Add($"Column Expression Type has not been specified for report column '{Identifier}'", EnforcementLevel.StrictEnforcement)
 			ElseIf Len(Row.ColumnExpressionText) > 0 Then
 
 				Dim DS = TryCast(Me.DataSet, CCCReportDataSet)
 				If DS IsNot Nothing Then
 					''-- Ensure that the Row.ColumnExpressionText is valid
 					''-- And that its data type is the same as Row.CodeDataType
-					Dim WantedDataType As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(Row.CodeDataType)
+					Dim WantedDataType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(Row.CodeDataType)
 					Dim DefinitionSource As ICCCAvailableColumnList = DS.GetDataSourceDefinition()
 
 					If Row.ColumnExpressionType = ColumnType.ExpressionColumn OrElse
 					   Row.ColumnExpressionType = ColumnType.SQLOnlyExpressionColumn Then
 						If Row.ColumnExpressionType.Value = ColumnType.ExpressionColumn Then
 							' ADO.NET expressions are checked only at Info level.
-							Row.BrokenRules.AppendRules(CCCExpressionValidation.ValidateExpressionADO(Row.ColumnExpressionText, Row.Caption, DefinitionSource, WantedDataType, EnforcementLevel.Info))
+							Row.BrokenRules.AppendRules(CCCExpressionValidation.ValidateExpressionADO(Row.ColumnExpressionText, Row.Caption, DefinitionSource, WantedDataType, EnforcementLevel.WarningEnforcement))
 						ElseIf Row.ColumnExpressionType.Value = ColumnType.SQLOnlyExpressionColumn Then
 							Dim DBObjectName As String = "DataSourceName"
 							Dim ReportDS As CCCReportDataSet = TryCast(Row.Table.DataSet, CCCReportDataSet)
@@ -1154,7 +1154,7 @@ Public Class CCC_Report_ColumnDataTable
 								' Hidden columns skip SQL validation, but the scope is still
 								' completed.
 								If Not Row.IsHidden.GetValueOrDefault() Then
-									Row.BrokenRules.AppendRules(CCCExpressionValidation.ValidateExpressionSQL(Row.ColumnExpressionText, Row.Caption, DefinitionSource, WantedDataType, DBObjectName, GroupByExprText, Nothing, EnforcementLevel.Info, False, ReportDS))
+									Row.BrokenRules.AppendRules(CCCExpressionValidation.ValidateExpressionSQL(Row.ColumnExpressionText, Row.Caption, DefinitionSource, WantedDataType, DBObjectName, GroupByExprText, Nothing, EnforcementLevel.WarningEnforcement, False, ReportDS))
 								End If
 								scope.Complete()
 							End Using
@@ -1205,10 +1205,10 @@ Public Class CCC_Report_ColumnDataTable
 		Result.AppendRules(row.BrokenRules)
 
 		If Result.IsAllValid Then
-			CCCValidationLibrary.ValidateNotBlank(row.Caption, "Report Column Caption", EnforcementLevel.Immediate, Result)
+			CCCValidationLibrary.ValidateNotBlank(row.Caption, "Report Column Caption", EnforcementLevel.StrictEnforcement, Result)
 			' Only visible columns must start with a letter; hidden columns are exempt.
 			If Len(row.Caption) > 0 AndAlso Not row.IsHidden.GetValueOrDefault() AndAlso Not CCCGeneralRegExLibrary.StartsWithLetterRegEx.IsMatch(row.Caption) Then
-				Result.Add("Invalid column caption. Column captions must start with a letter", EnforcementLevel.Immediate)
+				Result.Add("Invalid column caption. Column captions must start with a letter", EnforcementLevel.StrictEnforcement)
 			End If
 
 			Dim reportDs = TryCast(Me.DataSet, CCCReportDataSet)
@@ -1216,7 +1216,7 @@ Public Class CCC_Report_ColumnDataTable
 			' row.
 			If (Len(row.Caption) > 0 AndAlso (reportDs IsNot Nothing AndAlso reportDs.Report.Count > 0 AndAlso (reportDs.ReportRow.IsMessage.GetValueOrDefault() OrElse reportDs.ReportRow.IsDocument.GetValueOrDefault()))) Then
 				If row.Caption.Contains(",") Then
-					Result.Add("Invalid column caption. For Messages/Reports that have a document layout you cannot have captions containing the comma ( , ) character.", EnforcementLevel.Immediate)
+					Result.Add("Invalid column caption. For Messages/Reports that have a document layout you cannot have captions containing the comma ( , ) character.", EnforcementLevel.StrictEnforcement)
 				End If
 			End If
 
@@ -1237,7 +1237,7 @@ Public Class CCC_Report_ColumnDataTable
 					Dim DSColumn As CCC_DataSource_ColumnRow = FindDataSourceColumnDefinition(row)
 					If DSColumn Is Nothing Then
 						Dim BrokenRuleMessage As String = "The report column '" + row.Caption + "' does not have a valid data source column selected. ('" + row.ColumnExpressionText + "' is not a column defined in the data source)"
-						Result.Add(BrokenRuleMessage, EnforcementLevel.Immediate)
+						Result.Add(BrokenRuleMessage, EnforcementLevel.StrictEnforcement)
 						row.SetColumnError("ColumnExpressionText", BrokenRuleMessage)
 						' With no data source column, the type sync and snapshot checks are
 						' skipped.
@@ -1249,7 +1249,7 @@ Public Class CCC_Report_ColumnDataTable
 							If Not (reportDs Is Nothing) AndAlso Not reportDs.ReportRow.UseOfflineData Then
 								If String.Equals(DSColumn.DataSourceColumnName, CCCMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase) Then
 									Dim message As String = "The Report Column '" + row.Caption + "' is set to use SnapshotID but the Report is not set to use Snapshotted Data." + vbCrLf + "NOTE: Snapshot ID is a special column used to manage offline/snapshotted data."
-									Result.Add(message, EnforcementLevel.Info)
+									Result.Add(message, EnforcementLevel.WarningEnforcement)
 								End If
 							End If
 							Dim UseOfflineData As Boolean? = (Not reportDs Is Nothing) AndAlso reportDs.ReportRow.UseOfflineData
@@ -1281,7 +1281,7 @@ Public Class CCC_Report_ColumnDataTable
 								''-- Check to see if we have SnapshotID selected as a criteria
 								If reportDs.Criteria.Select().Count(Function(r) String.Equals(r.Expression1, CCCMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)) > 0 AndAlso SnapshotsSllowedOrNot.Count > 0 Then
 									Dim supportedSnapshotTypes = CCCStringLibrary.GetListAsUserFreindlyText(SnapshotsSllowedOrNot)
-									Result.Add("The Report Column '" + row.Caption + "' has a Data Source ('" + DSDef.Caption + "') that doesn't store " + supportedSnapshotTypes + " Snapshots like this Report's Data Source ('" + ReportDSDef.Caption + "') does." + vbCrLf + "NOTE: This means that when the user changes the snapshot's being looked at the Report will not have the Linked Column Data in some cases.", EnforcementLevel.Info)
+									Result.Add("The Report Column '" + row.Caption + "' has a Data Source ('" + DSDef.Caption + "') that doesn't store " + supportedSnapshotTypes + " Snapshots like this Report's Data Source ('" + ReportDSDef.Caption + "') does." + vbCrLf + "NOTE: This means that when the user changes the snapshot's being looked at the Report will not have the Linked Column Data in some cases.", EnforcementLevel.WarningEnforcement)
 								End If
 							End If
 						End If
@@ -1296,10 +1296,10 @@ Public Class CCC_Report_ColumnDataTable
 							Dim ColumnAggregationType As String = EvlaVan.TorbeRel.VallaDor.DataAccess.CCCSQLLanguageWriter.GetAggregateFunction(row.ColumnTotalAggregationTypeID, DataFilteringType.SQLServer_Database)
 							If (ColumnAggregationType = "SUM" OrElse ColumnAggregationType = "AVG") Then
 								If row.TextFieldFormat Is Nothing Then
-									Result.Add("The selected aggregation type '" + ColumnAggregationType + "'() for column '" + row.Caption + "' is only valid for '1/0' textfieldformat.", EnforcementLevel.Immediate)
+									Result.Add("The selected aggregation type '" + ColumnAggregationType + "'() for column '" + row.Caption + "' is only valid for '1/0' textfieldformat.", EnforcementLevel.StrictEnforcement)
 								ElseIf row.TextFieldFormat = "1/0" Then
 								Else
-									Result.Add("The selected aggregation type '" + ColumnAggregationType + "'() for column '" + row.Caption + "' is not valid with '" + row.TextFieldFormat + "' textfieldformat.", EnforcementLevel.Immediate)
+									Result.Add("The selected aggregation type '" + ColumnAggregationType + "'() for column '" + row.Caption + "' is not valid with '" + row.TextFieldFormat + "' textfieldformat.", EnforcementLevel.StrictEnforcement)
 								End If
 							End If
 						End If
@@ -1309,7 +1309,7 @@ Public Class CCC_Report_ColumnDataTable
 					' Simple ADO.NET expressions are rejected unless that feature is switched
 					' on.
 					If Not CCCFeatures.ShowADONETExpressions Then
-						Result.Add("The Expression (Simple) type is not valid for the column '" + row.Caption + "'. Use the SQLOnlyExpression type instead.", EnforcementLevel.Immediate)
+						Result.Add("The Expression (Simple) type is not valid for the column '" + row.Caption + "'. Use the SQLOnlyExpression type instead.", EnforcementLevel.StrictEnforcement)
 					End If
 			End Select
 
@@ -1317,7 +1317,7 @@ Public Class CCC_Report_ColumnDataTable
 
 		' Raised at Info level: a heading column cannot also be a drill-through column.
 		If row.ReportHeadingLevel.HasValue AndAlso row.ReportAllocatedSubReportID.HasValue Then
-			Result.Add("This column '" + row.Caption + "' is a heading column (Has a Heading Level) and cannot be used as a Drill-through column.", EnforcementLevel.Info)
+			Result.Add("This column '" + row.Caption + "' is a heading column (Has a Heading Level) and cannot be used as a Drill-through column.", EnforcementLevel.WarningEnforcement)
 		End If
 
 		' Set unconditionally, unlike the totals and chart checks, which set RowError only
@@ -1371,7 +1371,7 @@ Public Class CCC_Report_ColumnDataTable
 						' total function.
 						If row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.Count AndAlso row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.CountDistinct Then
 							If Not CCCFieldLibrary.IsAggregateFunctionValidForDataType(row.ColumnTotalAggregationTypeID.GetValueOrDefault(), DSColumn.CodeDataType) Then
-								Result.Add("The total aggregate function (" + row.ColumnTotalAggregationTypeID.GetValueOrDefault().ToString + ") for the column '" + row.Caption + "' is not valid for the columns datatype.", EnforcementLevel.Immediate)
+								Result.Add("The total aggregate function (" + row.ColumnTotalAggregationTypeID.GetValueOrDefault().ToString + ") for the column '" + row.Caption + "' is not valid for the columns datatype.", EnforcementLevel.StrictEnforcement)
 							End If
 						End If
 					End If
@@ -1382,7 +1382,7 @@ Public Class CCC_Report_ColumnDataTable
 		' A Custom or CustomSQL total needs expression text; text made only of spaces counts
 		' as blank.
 		If row.ColumnTotalAggregationTypeID.HasValue AndAlso (row.ColumnTotalAggregationTypeID.Value = AggregateFunction.Custom OrElse row.ColumnTotalAggregationTypeID.Value = AggregateFunction.CustomSQL) AndAlso CCCBlankLibrary.IsBlankIgnoreSpaces(row.ColumnTotalAggregationCustomExpressionText) Then
-			Result.Add(String.Format("If a Column Total Aggregation type of Custom is selected then the Custom Expression text must be completed '{0}'", row.Caption), EnforcementLevel.Immediate)
+			Result.Add(String.Format("If a Column Total Aggregation type of Custom is selected then the Custom Expression text must be completed '{0}'", row.Caption), EnforcementLevel.StrictEnforcement)
 		End If
 
 		Dim ErrorMessage As String = Result.GetBrokenRulesText
@@ -1416,14 +1416,14 @@ Public Class CCC_Report_ColumnDataTable
 						If row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.Count AndAlso row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.CountDistinct Then
 
 							If Not CCCFieldLibrary.IsAggregateFunctionValidForDataType(row.ColumnTotalAggregationTypeID.GetValueOrDefault(), DSColumn.CodeDataType) Then
-								Result.Add("The total aggregate function (" & row.ColumnTotalAggregationTypeID.GetValueOrDefault().ToString & ") for the column '" & row.Caption & "' is not valid for the column's datatype.", EnforcementLevel.Immediate)
+								Result.Add("The total aggregate function (" & row.ColumnTotalAggregationTypeID.GetValueOrDefault().ToString & ") for the column '" & row.Caption & "' is not valid for the column's datatype.", EnforcementLevel.StrictEnforcement)
 							End If
 						End If
 					End If
 					If row.ChartAggregationTypeID.HasValue Then
 						If row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.Count AndAlso row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.CountDistinct Then
 							If Not CCCFieldLibrary.IsAggregateFunctionValidForDataType(row.ChartAggregationTypeID.GetValueOrDefault(), DSColumn.CodeDataType) Then
-								Result.Add("The aggregate function (" & row.ChartAggregationTypeID.GetValueOrDefault().ToString & ") for the chart statistical column '" & row.Caption & "' is not valid for the column's datatype.", EnforcementLevel.Immediate)
+								Result.Add("The aggregate function (" & row.ChartAggregationTypeID.GetValueOrDefault().ToString & ") for the chart statistical column '" & row.Caption & "' is not valid for the column's datatype.", EnforcementLevel.StrictEnforcement)
 							End If
 						End If
 					End If
@@ -1434,7 +1434,7 @@ Public Class CCC_Report_ColumnDataTable
 				If row.ChartAggregationTypeID.HasValue Then
 					If row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.Count AndAlso row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.CountDistinct Then
 						If Not CCCFieldLibrary.IsAggregateFunctionValidForDataType(row.ChartAggregationTypeID.GetValueOrDefault(), row.CodeDataType) Then
-							Result.Add("The aggregate function (" & row.ChartAggregationTypeID.GetValueOrDefault().ToString & ") for the chart statistical column '" & row.Caption & "' is not valid for the column's datatype.", EnforcementLevel.Immediate)
+							Result.Add("The aggregate function (" & row.ChartAggregationTypeID.GetValueOrDefault().ToString & ") for the chart statistical column '" & row.Caption & "' is not valid for the column's datatype.", EnforcementLevel.StrictEnforcement)
 						End If
 					End If
 				End If
@@ -1449,19 +1449,19 @@ Public Class CCC_Report_ColumnDataTable
 				'Value of MultiplyScaleLabelsByColumn cannot be zero
 				'Accomodates only when the column allows nulls
 				Dim MultiplyScaleLabelsByCol As String = row.Table.GaugeMultiplyScaleLabelsByColumn.DataSourceColumnInfo.Caption
-				Result.Add(String.Format("{0} cannot be zero", MultiplyScaleLabelsByCol), EnforcementLevel.Immediate)
+				Result.Add(String.Format("{0} cannot be zero", MultiplyScaleLabelsByCol), EnforcementLevel.StrictEnforcement)
 			Else
 				' A missing start or end falls back to the data minimum or maximum. With start
 				' unset, data minimum 10 and end 5, 10 > 5 is reported. Equal values pass.
 				' Range 1 is always checked; ranges 2 and 3 only when their start is set.
 				If (GetScaleRangeStartValue(row.ScaleRange1StartValue, row) > GetScaleRangeEndValue(row.ScaleRange1EndValue, row)) Then
-					Result.Add("Scale range 1 Start Value must be less than the End Value", EnforcementLevel.Immediate)
+					Result.Add("Scale range 1 Start Value must be less than the End Value", EnforcementLevel.StrictEnforcement)
 				End If
 				If (row.IsScaleRange2StartValueSet AndAlso GetScaleRangeStartValue(row.ScaleRange2StartValue, row) > GetScaleRangeEndValue(row.ScaleRange2EndValue, row)) Then
-					Result.Add("Scale range 2 Start Value must be less than the End Value", EnforcementLevel.Immediate)
+					Result.Add("Scale range 2 Start Value must be less than the End Value", EnforcementLevel.StrictEnforcement)
 				End If
 				If (row.IsScaleRange3StartValueSet AndAlso GetScaleRangeStartValue(row.ScaleRange3StartValue, row) > GetScaleRangeEndValue(row.ScaleRange3EndValue, row)) Then
-					Result.Add("Scale range 3 Start Value must be less than the End Value", EnforcementLevel.Immediate)
+					Result.Add("Scale range 3 Start Value must be less than the End Value", EnforcementLevel.StrictEnforcement)
 				End If
 			End If
 		End If
@@ -1536,7 +1536,7 @@ Public Class CCC_Report_ColumnDataTable
 						' matrix function.
 						If row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.Count AndAlso row.ColumnAggregationTypeID.GetValueOrDefault <> AggregateFunction.CountDistinct Then
 							If Not CCCFieldLibrary.IsAggregateFunctionValidForDataType(row.MatrixAggregationTypeID.GetValueOrDefault(), DSColumn.CodeDataType) Then
-								Result.Add("The aggregate function (" & row.MatrixAggregationTypeID.GetValueOrDefault().ToString & ") for the matrix statistical column '" & row.Caption & "' is not valid for the columns datatype.", EnforcementLevel.Immediate)
+								Result.Add("The aggregate function (" & row.MatrixAggregationTypeID.GetValueOrDefault().ToString & ") for the matrix statistical column '" & row.Caption & "' is not valid for the columns datatype.", EnforcementLevel.StrictEnforcement)
 							End If
 						End If
 					End If

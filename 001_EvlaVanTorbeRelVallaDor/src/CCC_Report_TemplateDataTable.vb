@@ -32,7 +32,7 @@ Public Class CCC_Report_TemplateDataTable
         Dim dtTemplate As CCC_Report_TemplateDataTable = CCCObjectFactory.CreateObject(Of CCC_Report_TemplateDataTable)
         Dim dv As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dtTemplate)
         dv.Columns.AddAllColumns()
-        dv.Filters.SetColumnFilter(dtTemplate.ReportTemplateIDColumn, TemplateID, FilterOperator.EqualTo)
+        dv.Filters.SetColumnFilter(dtTemplate.ReportTemplateIDColumn, TemplateID, FilterOperator.OperatorEquals)
         dtTemplate.TableAdapter.Load(dtTemplate, dv)
         ' Both zero matches and more than one match return Nothing.
         If dtTemplate.Count = 1 Then
@@ -151,7 +151,7 @@ Public Class CCC_Report_TemplateDataTable
         dt.UserProps = UserProps
         Dim dv As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dt)
         dv.Columns.AddAllColumns()
-        dv.Filters.AddRow(LogicAndOr.And, dt.TemplateNameColumn, FilterOperator.EqualTo, TemplateName)
+        dv.Filters.AddRow(LogicAndOr.And, dt.TemplateNameColumn, FilterOperator.OperatorEquals, TemplateName)
         dt.TableAdapter.Load(dt, dv)
         Return dt.Count <> 0
     End Function
@@ -173,7 +173,7 @@ Public Class CCC_Report_TemplateDataTable
             msg.AppendLine("The following template names are reserved and cannot be used:")
             msg.AppendLine("- Portrait A4 (System) Template")
             msg.AppendLine("- Landscape A4 (System) Template")
-            Row.BrokenRules.Add(msg.ToString, EnforcementLevel.Critical)
+            Row.BrokenRules.Add(msg.ToString, EnforcementLevel.StrictEnforcement)
         End If
     End Sub
 

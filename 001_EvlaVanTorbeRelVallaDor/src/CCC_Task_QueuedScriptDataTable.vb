@@ -34,7 +34,7 @@ Public Class CCC_Task_QueuedScriptDataTable
     Dim qsd As CCC_Task_QueuedScriptDataTable = CCCObjectFactory.CreateObject(Of CCC_Task_QueuedScriptDataTable)()
     Dim view As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(qsd)
     view.Columns.AddAllColumns(False, False)
-    view.Filters.SetColumnFilter(qsd.StatusIDColumn, TaskStatus.Completing, FilterOperator.NotEqualTo)
+    view.Filters.SetColumnFilter(qsd.StatusIDColumn, TaskStatus.Completing, FilterOperator.OperatorNotEquals)
     qsd.TableAdapter.Load(qsd, view)
     If Not qsd Is Nothing AndAlso qsd.Rows.Count > 0 Then
       Return CCCDataTableCalculationLibrary.ComputeCount(qsd, qsd.StatusIDColumn)
@@ -51,7 +51,7 @@ Public Class CCC_Task_QueuedScriptDataTable
 
     ' Overdue means created before now and still Pending. The Minimum aggregate makes the totals
     ' row hold the earliest such CreatedDate.
-    view.Filters.SetColumnFilter(qsd.CreatedDateColumn, CCCDateTimeLibrary.Now, FilterOperator.LessThan)
+    view.Filters.SetColumnFilter(qsd.CreatedDateColumn, CCCDateTimeLibrary.Now, FilterOperator.OperatorLessThan)
     view.Filters.SetColumnFilter(qsd.StatusIDColumn, TaskStatus.Pending)
     Dim dt As DataTable = qsd.TableAdapter.LoadGrandTotals(qsd, view, Nothing, Nothing)
     If Not dt Is Nothing AndAlso dt.Rows.Count > 0 Then

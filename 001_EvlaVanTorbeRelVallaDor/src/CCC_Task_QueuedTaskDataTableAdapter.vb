@@ -52,20 +52,20 @@ Public Class CCC_Task_QueuedTaskDataTableAdapter
 
     ' Gives the NOT IN list as the three status numbers joined by commas, e.g. "a,b,c". Tasks with
     ' those statuses are left as they are.
-    Dim strCanceled As String = String.Format("{0},{1},{2}", CInt(TaskStatus.Completed), CInt(TaskStatus.InProcess), CInt(TaskStatus.Errors))
+    Dim strCanceled As String = String.Format("{0},{1},{2}", CInt(TaskStatus.Complete), CInt(TaskStatus.Running), CInt(TaskStatus.Errors))
 
     For Each row As CCC_Task_QueuedTaskRow In rows
 
       DataViewDeleteQueuedTasks.Filters.StartBracketBlock()
       ' Each row adds its own bracket, opened with OpOr, so the filter reads (ID=x1 AND ...) OR
       ' (ID=x2 AND ...).
-      DataViewDeleteQueuedTasks.Filters.AddRow(LogicAndOr.OpOr, tblQueuedTask.QueuedTaskIDColumn, FilterOperator.OpEquals, CType(row, CCC_Task_QueuedTaskRow).QueuedTaskID.GetValueOrDefault(), False)
-      DataViewDeleteQueuedTasks.Filters.AddRow(LogicAndOr.OpAnd, tblQueuedTask.StatusIDColumn, FilterOperator.OpEquals, CInt(TaskStatus.NotStarted), False)
+      DataViewDeleteQueuedTasks.Filters.AddRow(LogicAndOr.[Or], tblQueuedTask.QueuedTaskIDColumn, FilterOperator.OperatorEquals, CType(row, CCC_Task_QueuedTaskRow).QueuedTaskID.GetValueOrDefault(), False)
+      DataViewDeleteQueuedTasks.Filters.AddRow(LogicAndOr.[And], tblQueuedTask.StatusIDColumn, FilterOperator.OperatorEquals, CInt(TaskStatus.Pending), False)
       DataViewDeleteQueuedTasks.Filters.EndBracketBlock()
 
       DataViewUpdateQueuedTasks.Filters.StartBracketBlock()
-      DataViewUpdateQueuedTasks.Filters.AddRow(LogicAndOr.OpOr, tblQueuedTask.QueuedTaskIDColumn, FilterOperator.OpEquals, row.QueuedTaskID.GetValueOrDefault(), False)
-      DataViewUpdateQueuedTasks.Filters.AddRow(LogicAndOr.OpAnd, tblQueuedTask.StatusIDColumn, FilterOperator.OpNotIn, strCanceled, False)
+      DataViewUpdateQueuedTasks.Filters.AddRow(LogicAndOr.[Or], tblQueuedTask.QueuedTaskIDColumn, FilterOperator.OperatorEquals, row.QueuedTaskID.GetValueOrDefault(), False)
+      DataViewUpdateQueuedTasks.Filters.AddRow(LogicAndOr.[And], tblQueuedTask.StatusIDColumn, FilterOperator.OperatorNotInList, strCanceled, False)
       DataViewUpdateQueuedTasks.Filters.EndBracketBlock()
     Next row
 
@@ -80,7 +80,7 @@ Public Class CCC_Task_QueuedTaskDataTableAdapter
     Dim strUpdate As String = String.Format("UPDATE {0} SET {1}={2} {3}", _
                                   SQLLanguageWriter.SQLLanguageFormatter.FormatDBObjectName(tblQueuedTask.DataSourceDefinition.DataSourceRow.DataSourceName), _
                                   SQLLanguageWriter.SQLLanguageFormatter.FormatDBObjectName(tblQueuedTask.StatusIDColumn.ColumnName), _
-                                  CInt(TaskStatus.Abandoned), _
+                                  CInt(TaskStatus.[Cancelling]), _
                                   strWhereNotCanceled)
 
     'return complete Block - delete not started and update the rest

@@ -97,7 +97,7 @@ Public Class CCC_Task_QueuedTaskHistoryDataTable
 
     With dv
       .Columns.AddAllColumns(False, False)
-      .Filters.SetColumnFilter(thisDT.EndedDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OpLessThan)
+      .Filters.SetColumnFilter(thisDT.EndedDateColumn, CCCDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
 
     End With
 

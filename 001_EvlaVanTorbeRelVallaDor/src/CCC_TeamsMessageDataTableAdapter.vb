@@ -23,11 +23,11 @@ Public Class CCC_TeamsMessageDataTableAdapter
 
 		Dim updateDataset As CCCActionDataUpdateDataSet = CCCObjectFactory.CreateObject(Of CCCActionDataUpdateDataSet)()
 		updateDataset.InitialiseDataAction(aTable.DataSourceDefinition)
-		updateDataset.UpdateColumn.AddColumnUpdateRow(aTable.TeamsMessageStatusIDColumn, ColumnType.ValueFromVariable, "0")
-		updateDataset.UpdateColumn.AddColumnUpdateRow(aTable.PendingIDColumn,  ColumnType.ValueFromVariable, "NULL", True)
+		updateDataset.UpdateColumn.AddColumnUpdateRow(aTable.TeamsMessageStatusIDColumn, ColumnType.HardCodedValue, "0")
+		updateDataset.UpdateColumn.AddColumnUpdateRow(aTable.PendingIDColumn,  ColumnType.HardCodedValue, "NULL", True)
 		' DueDate goes in as text from ToString, which follows the current culture's date
 		' format.
-		updateDataset.UpdateColumn.AddColumnUpdateRow(aTable.DueDateColumn,  ColumnType.ValueFromVariable, DueDate.ToString)
+		updateDataset.UpdateColumn.AddColumnUpdateRow(aTable.DueDateColumn,  ColumnType.HardCodedValue, DueDate.ToString)
 	    aTable.TableAdapter.BulkUpdateValues(aTable, aDataset, updateDataset, TableJoinOption.InnerJoin)
 
 	End Sub

@@ -277,7 +277,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property AllXml() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.AllXmlColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.AllXmlColumn))
 
         End Get
         Set(ByVal value As String)
@@ -287,7 +287,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property Application() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ApplicationColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ApplicationColumn))
 
         End Get
         Set(ByVal value As String)
@@ -297,7 +297,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property ErrorId() As System.Nullable(Of System.Guid)
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of System.Nullable(Of System.Guid))(Me.GetItemData(Me.Table.ErrorIdColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of System.Guid))(Me.GetItemData(Me.Table.ErrorIdColumn))
 
         End Get
         Set(ByVal value As System.Nullable(Of System.Guid))
@@ -307,7 +307,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property Host() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.HostColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.HostColumn))
 
         End Get
         Set(ByVal value As String)
@@ -317,7 +317,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property Message() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.MessageColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.MessageColumn))
 
         End Get
         Set(ByVal value As String)
@@ -327,7 +327,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property Sequence() As System.Nullable(Of Integer)
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.SequenceColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.SequenceColumn))
 
         End Get
         Set(ByVal value As System.Nullable(Of Integer))
@@ -337,7 +337,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property Source() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.SourceColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.SourceColumn))
 
         End Get
         Set(ByVal value As String)
@@ -347,7 +347,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property StatusCode() As System.Nullable(Of Integer)
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.StatusCodeColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.StatusCodeColumn))
 
         End Get
         Set(ByVal value As System.Nullable(Of Integer))
@@ -357,7 +357,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property TimeUtc() As System.Nullable(Of Date)
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of System.Nullable(Of Date))(Me.GetItemData(Me.Table.TimeUtcColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Date))(Me.GetItemData(Me.Table.TimeUtcColumn))
 
         End Get
         Set(ByVal value As System.Nullable(Of Date))
@@ -367,7 +367,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property Type() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.TypeColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.TypeColumn))
 
         End Get
         Set(ByVal value As String)
@@ -377,7 +377,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property Url() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.UrlColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.UrlColumn))
 
         End Get
         Set(ByVal value As String)
@@ -387,7 +387,7 @@ Public Class CCC_Web_ErrorRow
 
     Public Property User() As String
         Get
-            Return EvlaVan.TorbeRel.VallaDor.CCCDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.UserColumn))
+            Return EvlaVan.TorbeRel.VallaDor.FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.UserColumn))
 
         End Get
         Set(ByVal value As String)

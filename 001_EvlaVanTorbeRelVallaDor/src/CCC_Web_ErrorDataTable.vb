@@ -25,7 +25,7 @@ Public Class CCC_Web_ErrorDataTable
         Dim dv As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(oCccWebError)
         With dv
             .Columns.AddAllColumns(False, False)
-            .Filters.SetColumnFilter(oCccWebError.TimeUtcColumn, CCCDateTimeLibrary.UtcNow.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThan)
+            .Filters.SetColumnFilter(oCccWebError.TimeUtcColumn, CCCDateTimeLibrary.UtcNow.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
         End With
 
         ' Makes the timeout factor at least 10 for this bulk delete and keeps any larger one. For

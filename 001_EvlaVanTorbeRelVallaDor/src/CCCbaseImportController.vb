@@ -470,7 +470,7 @@ Public MustInherit Class CCCbaseImportController
          'There will be more sub-types eventually.
          If FENSALIXImportSession.CheckIsImportSourceFile(ImportSourceType) Then
             Return "File"
-         ElseIf ImportSourceType = EvlaVan.TorbeRel.VallaDor.ImportSourceType.OLEDB Then
+         ElseIf ImportSourceType = EvlaVan.TorbeRel.VallaDor.ImportSourceType.Custom Then
             Return "Database"
          Else
             Return "import Source"
@@ -720,7 +720,7 @@ Public MustInherit Class CCCbaseImportController
       Catch ex As Exception
          ' Any failure becomes a Critical summary item and is swallowed. Only cancellation reaches
          ' the caller, and only after the Finally block has run.
-         m_ImportErrorsSummary.Add(String.Format("Error occurred during import of file: {0}", ex.Message), EnforcementLevel.Critical)
+         m_ImportErrorsSummary.Add(String.Format("Error occurred during import of file: {0}", ex.Message), EnforcementLevel.StrictEnforcement)
          FENSALIXOperationCanceller.ReThrowIfExceptionIsOperationCancelledException(ex)
       Finally
          ' This runs whether or not the import succeeded. False is passed for blnClearTempData, so
@@ -751,7 +751,7 @@ Public MustInherit Class CCCbaseImportController
             ' and no line has a problem. This path uses IsAllValid, so warnings block the save
             ' here; the batch path uses IsAllValidAllowWarnings instead.
             blnCanDisplayPreview = blnCanDisplayPreview AndAlso m_ImportErrorsIndividualLines.IsAllValid
-            If HasAtLeastOneRowBeenImported = False Then m_ImportErrorsSummary.Add("No rows have been imported", EnforcementLevel.Information)
+            If HasAtLeastOneRowBeenImported = False Then m_ImportErrorsSummary.Add("No rows have been imported", EnforcementLevel.WarningEnforcement)
 
             If ImportStage <> ImportStage.ReadyToValidateData Then m_progress.UpdateProgress(50)
          End If
@@ -801,7 +801,7 @@ Public MustInherit Class CCCbaseImportController
             ' Note: If Errors were generated in Parsing and we are not allowing User to see theses errors . . .
             blnCanDisplayPreview = (ImportDefinitionRow.AllowUserToPreviewData Is Nothing OrElse ImportDefinitionRow.AllowUserToPreviewData = False)
             blnCanDisplayPreview = blnCanDisplayPreview AndAlso m_ImportErrorsIndividualLines.IsAllValidAllowWarnings
-            If HasAtLeastOneRowBeenImported = False Then m_ImportErrorsSummary.Add("No rows have been imported", EnforcementLevel.Information)
+            If HasAtLeastOneRowBeenImported = False Then m_ImportErrorsSummary.Add("No rows have been imported", EnforcementLevel.WarningEnforcement)
          End If
       End If
       ' Without temp tables this block always runs, so the import is logged and marked Completed
@@ -978,7 +978,7 @@ Public MustInherit Class CCCbaseImportController
       ' Information item. Its count covers every entry in the lines list, warning-only lines
       ' included.
       ImportErrorsSummary.Clear()
-      ImportErrorsSummary.Add("WARNING: " & m_ImportErrorsIndividualLines.Count & " rows have not been imported due to the previously reported errors.", EnforcementLevel.Information)
+      ImportErrorsSummary.Add("WARNING: " & m_ImportErrorsIndividualLines.Count & " rows have not been imported due to the previously reported errors.", EnforcementLevel.WarningEnforcement)
       For Each rErr As FENSALIXImportRowErrorsList.FENSALIXImportRowError In m_ImportErrorsIndividualLines.Values
          ' Every line whose rules are not all valid has them replaced by a single
          ' Information-level message that carries the original text.
@@ -986,7 +986,7 @@ Public MustInherit Class CCCbaseImportController
 
          Dim ErrMsg As String = rErr.LineBrokenRulesText
          rErr.LineBrokenRules.Clear()
-         rErr.LineBrokenRules.Add("WARNING: Row not imported due to the following errors: " & ErrMsg, EnforcementLevel.Information)
+         rErr.LineBrokenRules.Add("WARNING: Row not imported due to the following errors: " & ErrMsg, EnforcementLevel.WarningEnforcement)
       Next
    End Sub
 
@@ -1104,8 +1104,8 @@ Public MustInherit Class CCCbaseImportController
                Dim cl As FENSALIXDataColumn = FindUniqueFileIDColumn(tbl)
                If cl IsNot Nothing Then
                   Dim df As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tbl)
-                  df.Filters.AddRow(LogicAndOr.None, _
-                        cl, FilterOperator.Equal, Me.UniqueFileID, False)
+                  df.Filters.AddRow(LogicAndOr.[And], _
+                        cl, FilterOperator.OperatorEquals, Me.UniqueFileID, False)
                   tbl.TableAdapter.Delete(tbl, df)
                End If
             End If
@@ -1314,13 +1314,13 @@ Public MustInherit Class CCCbaseImportController
       ' does.
       If clLineWarnings IsNot Nothing AndAlso clLineErrors IsNot Nothing Then
          Filter.Filters.StartBracketBlock()
-         Filter.Filters.AddRow(LogicAndOr.None, clLineWarnings, FilterOperator.No_Filter, Nothing, False)
-         Filter.Filters.AddRow(LogicAndOr.Or_, clLineErrors, FilterOperator.No_Filter, Nothing, False)
+         Filter.Filters.AddRow(LogicAndOr.[And], clLineWarnings, FilterOperator.OperatorNone, Nothing, False)
+         Filter.Filters.AddRow(LogicAndOr.[Or], clLineErrors, FilterOperator.OperatorNone, Nothing, False)
          Filter.Filters.EndBracketBlock()
       ElseIf clLineWarnings IsNot Nothing AndAlso clLineErrors Is Nothing Then
-         Filter.Filters.SetColumnFilter(clLineWarnings, Nothing, FilterOperator.No_Filter)
+         Filter.Filters.SetColumnFilter(clLineWarnings, Nothing, FilterOperator.OperatorNone)
       ElseIf clLineWarnings Is Nothing AndAlso clLineErrors IsNot Nothing Then
-         Filter.Filters.SetColumnFilter(clLineErrors, Nothing, FilterOperator.No_Filter)
+         Filter.Filters.SetColumnFilter(clLineErrors, Nothing, FilterOperator.OperatorNone)
       End If
    End Sub
 #End Region
@@ -1346,7 +1346,7 @@ Public MustInherit Class CCCbaseImportController
             Else
                ' Unlike the validate and after-save steps, a temp table with no save procedure is
                ' a Critical error rather than skipped.
-               ImportErrorsSummary.Add("Could not attempt to save data in temporary table: No Save Stored Procedure specified for datasource: " & ds.DataSourceRow.DataSourceName, EnforcementLevel.Critical)
+               ImportErrorsSummary.Add("Could not attempt to save data in temporary table: No Save Stored Procedure specified for datasource: " & ds.DataSourceRow.DataSourceName, EnforcementLevel.StrictEnforcement)
             End If
          End If
       Next
@@ -1410,7 +1410,7 @@ Public MustInherit Class CCCbaseImportController
             dt.TableAdapter.Delete(dt, df)
             CheckCancelCurrentImportForSession()
          Catch ex As Exception
-            ImportDefinitionRow.BrokenRules.Add("Error encountered whilst deleting temporary data: " & ex.Message, EnforcementLevel.Information)
+            ImportDefinitionRow.BrokenRules.Add("Error encountered whilst deleting temporary data: " & ex.Message, EnforcementLevel.WarningEnforcement)
             FENSALIXOperationCanceller.ReThrowIfExceptionIsOperationCancelledException(ex)
          End Try
       Next
@@ -1431,7 +1431,7 @@ Public MustInherit Class CCCbaseImportController
          Catch ex As Exception
             ' Failures are Information-level, so they do not turn the status to Errors, and the
             ' remaining tables are still cleared.
-            ImportErrorsSummary.Add("Error encountered whilst deleting live data: " & ex.Message, EnforcementLevel.Information)
+            ImportErrorsSummary.Add("Error encountered whilst deleting live data: " & ex.Message, EnforcementLevel.WarningEnforcement)
             FENSALIXOperationCanceller.ReThrowIfExceptionIsOperationCancelledException(ex)
          End Try
       Next

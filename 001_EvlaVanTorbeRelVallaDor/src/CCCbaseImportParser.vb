@@ -340,7 +340,7 @@ Public MustInherit Class CCCbaseImportParser
             For Each uniqueCol As FENSALIXDataColumn In Me.m_ColsUnique
                 ' One equality test per unique column, joined with And. Each test compares against
                 ' a parameter, not a literal value.
-                filter.Filters.AddRow(LogicAndOr.[And], uniqueCol, FilterOperator.EqualTo, GetParameterName(uniqueCol), False).Expression2Type = ColumnType.Parameter
+                filter.Filters.AddRow(LogicAndOr.[And], uniqueCol, FilterOperator.OperatorEquals, GetParameterName(uniqueCol), False).Expression2Type = ColumnType.SQLOnlyExpressionColumn
             Next
             Dim params As FENSALIXDataCommandParameters = bufferTable.TableAdapter.BuildSelectCommand(bufferTable, bufferTable.DataSourceDefinition, filter, False, Nothing)
             For Each uniqueCol As FENSALIXDataColumn In Me.m_ColsUnique
@@ -475,9 +475,9 @@ Public MustInherit Class CCCbaseImportParser
                             ret = Nothing
                             Exit Function
                         End If
-                        m_filter.Filters.SetColumnFilter(uniqueCol, Nothing, FilterOperator.IsNull)
+                        m_filter.Filters.SetColumnFilter(uniqueCol, Nothing, FilterOperator.OperatorIsBlank)
                     Else
-                        m_filter.Filters.SetColumnFilter(uniqueCol, v, FilterOperator.EqualTo)
+                        m_filter.Filters.SetColumnFilter(uniqueCol, v, FilterOperator.OperatorEquals)
                     End If
                 Next
 

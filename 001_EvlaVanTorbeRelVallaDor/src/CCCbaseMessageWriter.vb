@@ -1038,7 +1038,7 @@ SkipMainBody:
         If Not fileIDsToDelete Is Nothing AndAlso fileIDsToDelete.Length > 0 Then
             Dim fileDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_FileDataTable)()
             Dim dataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(fileDataTable)
-            dataView.Filters.SetColumnFilter(fileDataTable.FileIDColumn, fileIDsToDelete.ToString(), FilterOperator.InList)
+            dataView.Filters.SetColumnFilter(fileDataTable.FileIDColumn, fileIDsToDelete.ToString(), FilterOperator.OperatorInList)
             ' The delete is limited to rows flagged as system files, in addition to the
             ' collected file IDs.
             dataView.Filters.SetColumnFilter(fileDataTable.IsSystemFileColumn, True)
@@ -1314,7 +1314,7 @@ SkipMainBody:
                     Dim t As String = GetMessageBodyText()
                     ' If there are no repeats in the main body, then warn the user of a potential problem
                     If MainMessageParser.GetLocationOfTagByStartText(t, "cmd.repeatstart", True) Is Nothing Then
-                        ValidationErrorsList.Add("There could be multiple rows of data for each person, but there are no repeat sections in the message body. This could result in the whole message being repeated. Please consider adding a repeat section to the appropriate part of the message body.", EnforcementLevel.Flag)
+                        ValidationErrorsList.Add("There could be multiple rows of data for each person, but there are no repeat sections in the message body. This could result in the whole message being repeated. Please consider adding a repeat section to the appropriate part of the message body.", EnforcementLevel.WarningEnforcement)
                     End If
                 End If
                 If ReportDataLoader IsNot Nothing Then
@@ -1342,10 +1342,10 @@ SkipMainBody:
         Dim CollectionOfDataTags As List(Of FENSALIXTagLocation) = m_MainMessageParser.GetLocationsOfTags(GetMessageBodyText(), "Data")
         Dim CollectionOfNextRecordTags As List(Of FENSALIXTagLocation) = m_MainMessageParser.GetLocationsOfTags(GetMessageBodyText(), "cmd.nextrecord")
         If CollectionOfDataTags.Count = 0 AndAlso CollectionOfNextRecordTags.Count > 0 Then
-            ValidationErrorsList.Add("No Data tag is placed after Nextrecord command tag." + vbNewLine + "NOTE:This is a warning to help ensure the next record command isn't hiding data rows in your message/report layout", EnforcementLevel.Flag)
+            ValidationErrorsList.Add("No Data tag is placed after Nextrecord command tag." + vbNewLine + "NOTE:This is a warning to help ensure the next record command isn't hiding data rows in your message/report layout", EnforcementLevel.WarningEnforcement)
         ElseIf CollectionOfDataTags.Count > 0 AndAlso CollectionOfNextRecordTags.Count > 0 AndAlso _
          CollectionOfDataTags(CollectionOfDataTags.Count - 1).EndPosition < CollectionOfNextRecordTags(CollectionOfNextRecordTags.Count - 1).EndPosition Then
-            ValidationErrorsList.Add("No Data tag is placed after Nextrecord command tag." + vbNewLine + "NOTE: This is a warning to help ensure the next record command isn't hiding data rows in your message/report layout", EnforcementLevel.Flag)
+            ValidationErrorsList.Add("No Data tag is placed after Nextrecord command tag." + vbNewLine + "NOTE: This is a warning to help ensure the next record command isn't hiding data rows in your message/report layout", EnforcementLevel.WarningEnforcement)
         End If
 
         Return ValidationErrorsList

@@ -891,7 +891,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
                                              " Invalid Columns: " & strColumnNames & vbCrLf & vbCrLf & _
                                              "NOTE: For aggregated data it doesn't have access to the primary key values so it just matches using Report Column Names or Data Source Column Names. It also checks the Data Types match."
 
-                Rules.Add(massage, EnforcementLevel.NonEnforced)
+                Rules.Add(massage, EnforcementLevel.NoEnforcement)
             End If
         End If
 
@@ -1268,7 +1268,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
 
         If ShouldInformUserAboutReportGeneratorErrorOrWarning(Code, ObjectName, ObjectType, Message, IsWarning) Then
             If IsWarning Then
-                rules.Add(Message, EnforcementLevel.NonEnforced)
+                rules.Add(Message, EnforcementLevel.NoEnforcement)
             Else
                 rules.Add(Message, EnforcementLevel.StrictEnforcement)
             End If

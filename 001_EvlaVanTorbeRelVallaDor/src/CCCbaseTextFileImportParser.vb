@@ -51,7 +51,7 @@ Public MustInherit Class CCCbaseTextFileImportParser
             ' do nothing, it's a header line
         ElseIf Len(LineText) = 0 Then
             ' don't allow empty lines
-            rules.Add("An extra blank line was in the file at line " + lineNumber.ToString() + " this line has not been imported", EnforcementLevel.Warning)
+            rules.Add("An extra blank line was in the file at line " + lineNumber.ToString() + " this line has not been imported", EnforcementLevel.WarningEnforcement)
         Else
 
             'Cut the line up into a string for each column

@@ -125,7 +125,7 @@ Public Class CCC_RecordAttachmentDataTableAdapter
         RowCount += 1
         'If rowcount = BatchSize, make a call to database
         If RowCount = BatchSize Then
-          FileDataView.Filters.SetColumnFilter(FileTable.FileIDColumn, FileIDString.ToString(), FilterOperator.InList)
+          FileDataView.Filters.SetColumnFilter(FileTable.FileIDColumn, FileIDString.ToString(), FilterOperator.OperatorInList)
           FileTable.HasLoadedData = False
 
           ' Each batch starts from an empty table, so rows from the previous batch are not
@@ -149,7 +149,7 @@ Public Class CCC_RecordAttachmentDataTableAdapter
       ' Handles the remainder that did not fill a whole batch. It is skipped when the count was
       ' an exact multiple of 250.
       If RowCount > 0 Then
-        FileDataView.Filters.SetColumnFilter(FileTable.FileIDColumn, FileIDString.ToString(), FilterOperator.InList)
+        FileDataView.Filters.SetColumnFilter(FileTable.FileIDColumn, FileIDString.ToString(), FilterOperator.OperatorInList)
         FileTable.HasLoadedData = False
 
         FileTable.Clear()
@@ -241,7 +241,7 @@ Public Class CCC_RecordAttachmentDataTableAdapter
       With GroupObjectActionDataView
         .Columns.AddAllColumns()
 
-        .Filters.SetColumnFilter(xGroupObjectAction.PermissionObjectActionIDColumn, ObjectActionIDs.ToString, FilterOperator.InList)
+        .Filters.SetColumnFilter(xGroupObjectAction.PermissionObjectActionIDColumn, ObjectActionIDs.ToString, FilterOperator.OperatorInList)
 
         xGroupObjectAction.TableAdapter.Load(xGroupObjectAction, GroupObjectActionDataView)
       End With

@@ -301,8 +301,8 @@ Public Class FENSALIX_ActionWithFilterDataTable
       View.Filters.StartBracketBlock()
       ' The bracket keeps the Or within owner-or-shared. Without it, a shared action would pass
       ' the data source and saved-action filters.
-      View.Filters.AddRow(LogicAndOr.AndLogic, Table.CreatedByColumn, FilterOperator.Equals, GetCurrentUserName, False)
-      View.Filters.AddRow(LogicAndOr.OrLogic, Table.IsSharedColumn, FilterOperator.Equals, True, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.CreatedByColumn, FilterOperator.Equals, GetCurrentUserName, False)
+      View.Filters.AddRow(LogicAndOr.[Or], Table.IsSharedColumn, FilterOperator.Equals, True, False)
       View.Filters.EndBracketBlock()
 
       ' Only show saved actions
@@ -330,16 +330,16 @@ Public Class FENSALIX_ActionWithFilterDataTable
       View.Filters.StartBracketBlock()
       Dim DataSourceID = FENSALIXDataSetLibrary.GetValueFromRowOrView(Of Guid?)(DataSourceIDColumn, Row, ViewFromGrid)
       If DataSourceID Is Nothing Then DataSourceID = Guid.Empty
-      View.Filters.AddRow(LogicAndOr.AndLogic, Table.DataSourceIDColumn, FilterOperator.Equals, DataSourceID, False)
-      View.Filters.AddRow(LogicAndOr.AndLogic, Table.IsSavedViewColumn, FilterOperator.Equals, True, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.DataSourceIDColumn, FilterOperator.Equals, DataSourceID, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.IsSavedViewColumn, FilterOperator.Equals, True, False)
       ' Only views that have a report can be linked.
-      View.Filters.AddRow(LogicAndOr.AndLogic, Table.ReportIDColumn, FilterOperator.IsNotNull, Nothing, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.ReportIDColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
       View.Filters.EndBracketBlock()
 
       ' Make sure its my view or someone else's shared view
       View.Filters.StartBracketBlock()
-      View.Filters.AddRow(LogicAndOr.AndLogic, Table.SystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.CurrentSystemUserID, False)
-      View.Filters.AddRow(LogicAndOr.OrLogic, Table.SystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.SystemUserID, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.SystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.CurrentSystemUserID, False)
+      View.Filters.AddRow(LogicAndOr.[Or], Table.SystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.SystemUserID, False)
       View.Filters.EndBracketBlock()
 
       ' Set the sort

@@ -33,7 +33,7 @@ Public Class FENSALIXDatabaseActionData
 
         'Check Basics
 
-        FENSALIXValidationLibrary.ValidateNotBlank(DatabaseName, "Database Name", EnforcementLevel.Mandatory, rules)
+        FENSALIXValidationLibrary.ValidateNotBlank(DatabaseName, "Database Name", EnforcementLevel.StrictEnforcement, rules)
 
 
 
@@ -304,18 +304,18 @@ Public Class FENSALIXImportActionData
             If Me.OLEDBConnection.ConnectionTypeKey <> ImportSourceType.SQLServer.ToString Then
                 If FENSALIXBlankLibrary.IsBlank(Me.OLEDBConnection.DataSource) = False Then
                     'Validate file systems.
-                    FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.OLEDBConnection.DataSource, rules, EnforcementLevel.Warning)
+                    FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.OLEDBConnection.DataSource, rules, EnforcementLevel.WarningEnforcement)
                 Else
                     If FENSALIXBlankLibrary.IsBlank(Me.ImportFilePath) = False Then
                         'Legacy - OLEDB Connector is text file.
-                        FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.ImportFilePath, rules, EnforcementLevel.Warning)
+                        FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.ImportFilePath, rules, EnforcementLevel.WarningEnforcement)
                     End If
                 End If
             End If
         Else
             If FENSALIXBlankLibrary.IsBlank(Me.ImportFilePath) = False Then
                 'Validate text file import location.
-                FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.ImportFilePath, rules, EnforcementLevel.Warning)
+                FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.ImportFilePath, rules, EnforcementLevel.WarningEnforcement)
             End If
         End If
 
@@ -375,7 +375,7 @@ Public Class FENSALIXMessageActionData
             Dim rptBrokenRules As FENSALIXBrokenRulesList = rptDataSet.Validate
             For Each brokenRule As FENSALIXBrokenRule In rptBrokenRules
                 'Validate the underlying report definition and update the rules if they are broken, but don't re-validate criteria.
-                rules.Add("Message validation: " & brokenRule.Description, EnforcementLevel.Warning)
+                rules.Add("Message validation: " & brokenRule.Description, EnforcementLevel.WarningEnforcement)
             Next
 
         End If

@@ -77,7 +77,7 @@ Public Class FENSALIXActionLogRollback
                 Dim pks As String = String.Join(",", table.PKList.ToArray)
                 ' Only the first primary key column is filtered, so each table loads just the
                 ' logged keys.
-                filter.Filters.SetColumnFilter(table.Table.PrimaryKey(0), pks, FilterOperator.In)
+                filter.Filters.SetColumnFilter(table.Table.PrimaryKey(0), pks, FilterOperator.OperatorInList)
                 table.Table.TableAdapter.Load(table.Table, filter)
             Next
 
@@ -91,7 +91,7 @@ Public Class FENSALIXActionLogRollback
                 Dim rows As DataRow() = table.Table.Select(sortCol & "='" & Replace(row.RowPrimaryKeyValue, "'", "''") & "'")
                 ' A missing row is reported as Fail, and none of its values are restored.
                 If rows.Length = 0 Then
-                    result.Add("A row may have been deleted by another user since the update", EnforcementLevel.Fail)
+                    result.Add("A row may have been deleted by another user since the update", EnforcementLevel.StrictEnforcement)
                 Else
                     Dim editRow As FENSALIXDataRow = rows(0)
                     For Each val As FENSALIX_ActionLogRowValueRow In m_al.GetChild_FENSALIX_ActionLogRowValueRows(row)
@@ -109,7 +109,7 @@ Public Class FENSALIXActionLogRollback
                         ' returned Fail rules before calling PerformRollback.
                         If Not Object.Equals(editRow(col), newSecurityValue) Then
                             editRow.RowError = "Value has been changed since by another user"
-                            result.Add(editRow.RowError, EnforcementLevel.Fail)
+                            result.Add(editRow.RowError, EnforcementLevel.StrictEnforcement)
                         End If
                         editRow.Item(val.DBColumnName) = oldSecurityValue
                     Next

@@ -106,7 +106,7 @@ Public Class FENSALIXAuditTrail
 				PrimaryKeyValue = row.Item(row.Table.PrimaryKey(0)).ToString
 			End If
 		End If
-		Dim WhereClause As String = Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataSetLibrary.GetRowSQLWhereClause(row)
+		Dim WhereClause As String = Global.EvlaVan.TorbeRel.VallaDor.CCCDataSetLibrary.GetRowSQLWhereClause(row)
 
 		Select Case ChangeType
 			Case AuditTrailChangeType.Insert, AuditTrailChangeType.Delete

@@ -629,15 +629,15 @@ Public Class FENSALIXAuditTrailWriter
                         valueDataColumn = DataTable.FindColumn(ColumnRow.LookupDataSourceColumnName, True)
                         ' A single InList filter loads every wanted key in one query instead
                         ' of one query per value.
-                        dv.Filters.SetColumnFilter(valueDataColumn, ValuesList, FilterOperator.InList)
+                        dv.Filters.SetColumnFilter(valueDataColumn, ValuesList, FilterOperator.OperatorInList)
 
                         ' This table holds values for many fields, so the results are narrowed
                         ' to this column's data source and column name.
                         If LookupDS.IsCAF = True AndAlso String.Equals(LookupDS.DataSourceRow.DataSourceName, "_FENSALIX_UserDefinedFieldLookupValues", StringComparison.OrdinalIgnoreCase) Then
                             'If we have _FENSALIX_UserDefinedFieldLookupValues array - Build the filters necessary to find the correct lookup values
                             Dim UserDefinedFieldLookupValues As FENSALIX_UserDefinedFieldLookupValuesDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_UserDefinedFieldLookupValuesDataTable)()
-                            dv.Filters.AddRow(LogicAndOr.And, UserDefinedFieldLookupValues.DataSourceIDColumn, FilterOperator.EqualTo, ColumnRow.DataSourceID.GetValueOrDefault(), False)
-                            dv.Filters.AddRow(LogicAndOr.And, UserDefinedFieldLookupValues.DataSourceColumnNameColumn, FilterOperator.EqualTo, ColumnName, False)
+                            dv.Filters.AddRow(LogicAndOr.And, UserDefinedFieldLookupValues.DataSourceIDColumn, FilterOperator.OperatorEquals, ColumnRow.DataSourceID.GetValueOrDefault(), False)
+                            dv.Filters.AddRow(LogicAndOr.And, UserDefinedFieldLookupValues.DataSourceColumnNameColumn, FilterOperator.OperatorEquals, ColumnName, False)
                         End If
 
                         DataTable.TableAdapter.Load(DataTable, dv)

@@ -166,7 +166,7 @@ Public Class FENSALIXAzureADWriter
 		Dim brokenRules As New FENSALIXBrokenRulesList()
 		Dim message As String = ""
 
-		ValidateNotBlank(Data, ValueCaption, EnforcementLevel.SoftEnforcement, brokenRules, True)
+		ValidateNotBlank(Data, ValueCaption, EnforcementLevel.WarningEnforcement, brokenRules, True)
 		If Not brokenRules.IsAllValid Then
 			message = "Invalid Data : " & brokenRules(0).Description
 			Return message

@@ -186,7 +186,7 @@ Public MustInherit Class FENSALIXBaseDocumentCombiner
         objFilter.Columns.EnsureColumnIsSelected(False, False, objTbl.BodyColumn)
         For idx As Integer = intStartIndex To Math.Min(rows.Length - 1, intStartIndex + (intMaxCount - 1))
             FENSALIXCheck.CheckCondition(rows(idx).DocumentID.HasValue, "No value for DocumentID, check that the document rows contain this data")
-            objFilter.Filters.AddRow(LogicAndOr.LogicAnd, objTbl.DocumentIDColumn, FilterOperator.OperatorEquals, rows(idx).DocumentID.Value, False)
+            objFilter.Filters.AddRow(LogicAndOr.[And], objTbl.DocumentIDColumn, FilterOperator.OperatorEquals, rows(idx).DocumentID.Value, False)
         Next
         FENSALIXCheck.CheckCondition(objFilter.Filters.Count > 0, "Expected at least 1 row to be returned")
         objTbl.TableAdapter.Load(objTbl, objFilter)
@@ -226,7 +226,7 @@ Public MustInherit Class FENSALIXBaseDocumentCombiner
         objFilter.Columns.EnsureColumnIsSelected(False, False, objTbl.BodyColumn)
         For idx As Integer = intStartIndex To Math.Min(rows.Length - 1, intStartIndex + (intMaxCount - 1))
             FENSALIXCheck.CheckCondition(rows(idx).EnvelopeID.HasValue, "No value for EnvelopeID, check that the document rows contain this data")
-            objFilter.Filters.AddRow(LogicAndOr.LogicAnd, objTbl.EnvelopeIDColumn, FilterOperator.OperatorEquals, rows(idx).EnvelopeID.Value, False)
+            objFilter.Filters.AddRow(LogicAndOr.[And], objTbl.EnvelopeIDColumn, FilterOperator.OperatorEquals, rows(idx).EnvelopeID.Value, False)
         Next
         FENSALIXCheck.CheckCondition(objFilter.Filters.Count > 0, "Expected at least 1 row to be returned")
         objTbl.TableAdapter.Load(objTbl, objFilter)

@@ -100,7 +100,7 @@ Public Class FENSALIXBrokenRulesList
 
 
     Public Overloads Sub Add(ByVal RuleDescription As String)
-        Me.Add(RuleDescription, EnforcementLevel.Strict)
+        Me.Add(RuleDescription, EnforcementLevel.StrictEnforcement)
     End Sub
 
     Public Overloads Sub Add(ByVal RuleDescription As String, ByVal RuleEnforcementLevel As EnforcementLevel)

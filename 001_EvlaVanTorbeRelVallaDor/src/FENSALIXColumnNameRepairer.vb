@@ -125,8 +125,8 @@ Public Class FENSALIXColumnNameRepairer
 			If newColName <> colName Then
 				' Only the bracketed form of a name is replaced in the expression, and the
 				' replacement is case-sensitive.
-				newColName = Common.FENSALIXStringLibrary.EnsureStringIsEnclosed(newColName, "[", "]")
-				colName = Common.FENSALIXStringLibrary.EnsureStringIsEnclosed(colName, "[", "]")
+				newColName = CCCStringLibrary.EnsureStringIsEnclosed(newColName, "[", "]")
+				colName = CCCStringLibrary.EnsureStringIsEnclosed(colName, "[", "]")
 				Expression = Expression.Replace(colName, newColName)
 			End If
 		Next
@@ -162,12 +162,12 @@ Public Class FENSALIXColumnNameRepairer
 				' Brackets are removed for the lookup and put back afterwards, so each item
 				' keeps its original enclosure.
 				If B Then
-					ColName = Common.FENSALIXStringLibrary.EnsureStringIsNotEnclosed(ColName, "[", "]")
+					ColName = CCCStringLibrary.EnsureStringIsNotEnclosed(ColName, "[", "]")
 				End If
 				NewColName = Me.RepairColumnNameCore(ColName, Nothing)
 				If Not String.Equals(ColName, NewColName, StringComparison.OrdinalIgnoreCase) Then WasChanged = True
 				If B Then
-					NewColName = Common.FENSALIXStringLibrary.EnsureStringIsEnclosed(NewColName, "[", "]")
+					NewColName = CCCStringLibrary.EnsureStringIsEnclosed(NewColName, "[", "]")
 				End If
 				Cols(I) = NewColName
 			Next
@@ -299,7 +299,7 @@ Public Class FENSALIXColumnNameRepairer
 	End Function
 
 	Protected Overridable Function RemoveAllNonStdChars(ByVal ColumnName As String) As String
-		Return Common.FENSALIXGeneralRegExLibrary.NonStandardCharsRegEx.Replace(ColumnName, "")
+		Return FENSALIXGeneralRegExLibrary.NonStandardCharsRegEx.Replace(ColumnName, "")
 	End Function
 
 	Protected Overridable Function GetSuffixes() As String()

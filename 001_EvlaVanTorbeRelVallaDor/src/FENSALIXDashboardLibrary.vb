@@ -39,7 +39,7 @@ Public Class FENSALIXDashboardLibrary
             Dim objDasboardTabDataTable As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
             Dim objDasboardTabDataView = FENSALIXDataViewDataSet.CreateDataView(objDasboardTabDataTable)
             objDasboardTabDataView.Columns.EnsureColumnsAreSelected(False, False, objDasboardTabDataTable.SystemUserIDColumn, objDasboardTabDataTable.TabIDColumn)
-            objDasboardTabDataView.Filters.SetColumnFilter(objDasboardTabDataTable.SystemUserIDColumn, strUserFilter, FilterOperator.In)
+            objDasboardTabDataView.Filters.SetColumnFilter(objDasboardTabDataTable.SystemUserIDColumn, strUserFilter, FilterOperator.OperatorInList)
             objDasboardTabDataTable.TableAdapter.Load(objDasboardTabDataTable, objDasboardTabDataView)
             If objDasboardTabDataTable.Rows.Count <> 0 Then
                 ' Tab IDs of all the loaded tabs, used as the In filter for both deletes
@@ -51,13 +51,13 @@ Public Class FENSALIXDashboardLibrary
                 Dim objDasboardTabWidgetDataTable As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
                 Dim objDasboardTabWidgetDataView = FENSALIXDataViewDataSet.CreateDataView(objDasboardTabWidgetDataTable)
                 objDasboardTabWidgetDataView.Columns.EnsureColumnsAreSelected(False, False, objDasboardTabWidgetDataTable.TabIDColumn)
-                objDasboardTabWidgetDataView.Filters.SetColumnFilter(objDasboardTabWidgetDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.In)
+                objDasboardTabWidgetDataView.Filters.SetColumnFilter(objDasboardTabWidgetDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.OperatorInList)
                 objDasboardTabWidgetDataTable.TableAdapter.Delete(objDasboardTabWidgetDataTable, objDasboardTabWidgetDataView)
 
                 Dim objDasboardTabDataTable2 As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
                 Dim objDasboardTabDataView2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(objDasboardTabDataTable2)
                 objDasboardTabDataView2.Columns.EnsureColumnsAreSelected(False, False, objDasboardTabDataTable.TabIDColumn)
-                objDasboardTabDataView2.Filters.SetColumnFilter(objDasboardTabDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.In)
+                objDasboardTabDataView2.Filters.SetColumnFilter(objDasboardTabDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.OperatorInList)
                 objDasboardTabDataTable2.TableAdapter.Delete(objDasboardTabDataTable2, objDasboardTabDataView2)
             End If
         End If
@@ -141,9 +141,9 @@ Public Class FENSALIXDashboardLibrary
         Dim objTabTable As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
         Dim objTabTableView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(objTabTable)
         objTabTableView.Columns.EnsureColumnsAreSelected(False, False, objTabTable.SystemUserIDColumn, objTabTable.OriginalTabTemplateIDColumn, objTabTable.TabIDColumn, objTabTable.TabOrderColumn)
-        objTabTableView.Filters.SetColumnFilter(objTabTable.SystemUserIDColumn, strUsers, FilterOperator.In)
+        objTabTableView.Filters.SetColumnFilter(objTabTable.SystemUserIDColumn, strUsers, FilterOperator.OperatorInList)
         If TabTemplateID.HasValue Then
-            objTabTableView.Filters.SetColumnFilter(objTabTable.OriginalTabTemplateIDColumn, TabTemplateID, FilterOperator.EqualTo)
+            objTabTableView.Filters.SetColumnFilter(objTabTable.OriginalTabTemplateIDColumn, TabTemplateID, FilterOperator.OperatorEquals)
         End If
         objTabTable.TableAdapter.Load(objTabTable, objTabTableView)
         If objTabTable.Rows.Count > 0 Then
@@ -153,7 +153,7 @@ Public Class FENSALIXDashboardLibrary
             Dim objTabTable2 As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
             Dim objTabTableView2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(objTabTable2)
             objTabTableView2.Columns.EnsureColumnsAreSelected(False, False, objTabTable2.TabIDColumn)
-            objTabTableView2.Filters.SetColumnFilter(objTabTable2.TabIDColumn, strTabIDs, FilterOperator.In)
+            objTabTableView2.Filters.SetColumnFilter(objTabTable2.TabIDColumn, strTabIDs, FilterOperator.OperatorInList)
             objTabTable2.TableAdapter.Delete(objTabTable2, objTabTableView2)
         End If
     End Sub

@@ -407,7 +407,7 @@ Public Class FENSALIXDataSerializationLibraryJSON
                     Dim ParentColumn As DataColumn = Relation.ParentColumns(i)
                     Dim ChildColumn As DataColumn = Relation.ChildColumns(i)
 
-                    Dim sVal As String = cSQLWriter.SQLLanguageFormatter.FormatFilterValue(ChildColumn.DataType, FENSALIXDataSetLibrary.GetRowItemData(row, ParentColumn), FilterOperator.Equal, True)
+                    Dim sVal As String = cSQLWriter.SQLLanguageFormatter.FormatFilterValue(ChildColumn.DataType, FENSALIXDataSetLibrary.GetRowItemData(row, ParentColumn), FilterOperator.OperatorEquals, True)
                     If Len(sFilter) > 0 Then sFilter &= " AND "
                     sFilter &= "[" & ChildColumn.ColumnName & "] = " & sVal.ToString
                 Next

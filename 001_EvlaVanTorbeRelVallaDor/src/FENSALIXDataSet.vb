@@ -1093,10 +1093,10 @@ Partial Public Class FENSALIXDataSet
                             ' When there are no non-blank parent values, no delete is issued.
                             If ChildIDsTodelete.Count > 0 Then
                                 Dim DeleteDS As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(ChildFENSALIXDataTable)
-                                DeleteDS.Filters.SetColumnFilter(ChildFENSALIXDataColumn, ChildIDsTodelete, FilterOperator.InList)
+                                DeleteDS.Filters.SetColumnFilter(ChildFENSALIXDataColumn, ChildIDsTodelete, FilterOperator.OperatorInList)
                                 ' With no in-memory child keys the NotInList filter is left
                                 ' out, so every child row of those parents is deleted.
-                                If ExistingIDsInChildDB.Count > 0 Then DeleteDS.Filters.SetColumnFilter(PKColumns(0).DataSourceColumnName, Nothing, ExistingIDsInChildDB, FilterOperator.NotInList)
+                                If ExistingIDsInChildDB.Count > 0 Then DeleteDS.Filters.SetColumnFilter(PKColumns(0).DataSourceColumnName, Nothing, ExistingIDsInChildDB, FilterOperator.OperatorNotInList)
 
                                 ChildFENSALIXDataTable.TableAdapter.Delete(ChildFENSALIXDataTable, DeleteDS)
                             End If

@@ -151,8 +151,8 @@ Public Class FENSALIXDataSourceDataSetEditable
 			gID = DataSource(0).DataSourceID
 			' The two Or filters load the stored links where this source is either the parent or
 			' the child.
-			v.Filters.AddRow(LogicAndOr.[Or], tLinks.ParentDataSourceIDColumn, FilterOperator.EqualTo, gID, False)
-			v.Filters.AddRow(LogicAndOr.[Or], tLinks.ChildDataSourceIDColumn, FilterOperator.EqualTo, gID, False)
+			v.Filters.AddRow(LogicAndOr.[Or], tLinks.ParentDataSourceIDColumn, FilterOperator.OperatorEquals, gID, False)
+			v.Filters.AddRow(LogicAndOr.[Or], tLinks.ChildDataSourceIDColumn, FilterOperator.OperatorEquals, gID, False)
 			tLinks.Load(v)
 
 			' A link that is already stored is accepted so it is not inserted twice. A link whose
@@ -250,7 +250,7 @@ Public Class FENSALIXDataSourceDataSetEditable
 
 		For Each cRow In Columns.Select()
 			Select Case cRow.ColumnType
-				Case ColumnType.BaseColumn
+				Case ColumnType.DBColumn
 					cRow.LinkColumnToUseFromLinkedTable = Nothing
 					cRow.LinkDatabaseName = Nothing
 					cRow.LinkKeyColumnFromThisDataSource = Nothing

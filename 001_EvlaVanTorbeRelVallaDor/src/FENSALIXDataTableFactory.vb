@@ -154,7 +154,7 @@ Public Class FENSALIXDataTableFactory
 				' Create a column on the report table
 				Dim DataSourceColumnID As Nullable(Of Guid) = Nothing
 				Select Case ReportColumn.ColumnExpressionType
-					Case ColumnType.DataColumn, ColumnType.DataColumnFormat, ColumnType.ReadOnlyColumn
+					Case ColumnType.DBColumn, ColumnType.DBColumn, ColumnType.ReadOnlyColumn
 						Dim ColumnDef As FENSALIX_DataSource_ColumnRow = DataSourceDefinition.Columns.FindByDataSourceColumnName(ReportColumn.ColumnExpressionText)
 						If (ColumnDef IsNot Nothing) Then
 							DataSourceColumnID = ColumnDef.DataSourceColumnID.GetValueOrDefault()
@@ -173,7 +173,7 @@ Public Class FENSALIXDataTableFactory
 				' For all calculated columns, add the expression to the data table column
 				' Get all column names that are being used on the report and are "CalculatedExpression" typed
 				Select Case ReportColumn.ColumnExpressionType
-					Case ColumnType.CalculatedExpression
+					Case ColumnType.ExpressionColumn
 						' Every column the expression refers to must already exist in the
 						' table, because ADO.NET checks an expression against the table's
 						' columns when it is assigned. That is why missing referenced columns
@@ -288,7 +288,7 @@ Public Class FENSALIXDataTableFactory
 					' Value requires ColumnExpressionType to be set on every matched report
 					' column.
 					Select Case colReport.ColumnExpressionType.Value
-						Case ColumnType.DataColumn, ColumnType.DataColumnFormat, ColumnType.ReadOnlyColumn
+						Case ColumnType.DBColumn, ColumnType.DBColumn, ColumnType.ReadOnlyColumn
 							Dim ColumnDef As FENSALIX_DataSource_ColumnRow = DataSourceDefinition.Columns.FindByDataSourceColumnName(colReport.ColumnExpressionText)
 							If (ColumnDef IsNot Nothing) Then
 								rptColumn.DataSourceColumnID = ColumnDef.DataSourceColumnID.GetValueOrDefault()

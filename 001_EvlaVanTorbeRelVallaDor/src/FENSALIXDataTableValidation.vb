@@ -401,7 +401,7 @@ Public Class FENSALIXDataTableValidation
         If dstDataValidationRule IsNot Nothing Then
             For Each dvrRow In dstDataValidationRule.ValidationRule
                 'We should not perform this validation on fixed enforcement validation rule inside this class as these will be done either on base class or page
-                If dvrRow.RuleEnforcementLevel.Value = EnforcementLevel.FixedEnforcement Then Continue For
+                If dvrRow.RuleEnforcementLevel.Value = EnforcementLevel.StrictEnforcement Then Continue For
 
                 'If this data filtering is not appropritate for the screen type don't waste time building and execuiting the filters
                 If FENSALIXExecutionContext.ContainsAny(dvrRow.ScreenContext) = False Then Continue For
@@ -443,7 +443,7 @@ Public Class FENSALIXDataTableValidation
         If dstDataValidationRule IsNot Nothing Then
             For Each dvrRow In dstDataValidationRule.ValidationRule
                 'We should not perform this validation on fixed enforcement validation rule inside this class as these will be done either on base class or page
-                If dvrRow.RuleEnforcementLevel.Value = EnforcementLevel.FixedEnforcement Then Continue For
+                If dvrRow.RuleEnforcementLevel.Value = EnforcementLevel.StrictEnforcement Then Continue For
 
                 'If this data filtering is not appropritate for the screen type don't waste time building and execuiting the filters
                 If FENSALIXExecutionContext.ContainsAny(dvrRow.ScreenContext) = False Then Continue For

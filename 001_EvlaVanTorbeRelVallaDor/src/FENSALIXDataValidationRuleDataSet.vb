@@ -185,14 +185,14 @@ Public Class FENSALIXDataValidationRuleDataSet
                 ' A rule is valid only with a DataviewID and at least one filter row for that
                 ' view; both failures give the same message.
                 If Not Rule.DataviewID.HasValue Then
-                    Rules.Add(String.Format("The Validation Rule '{0}' must have a filter defined for it", FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(Rule)), EnforcementLevel.Error)
+                    Rules.Add(String.Format("The Validation Rule '{0}' must have a filter defined for it", FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(Rule)), EnforcementLevel.StrictEnforcement)
                     DataViewRowsAreValid = False
                 Else
                     DataViewRowsAreValid = True
                 End If
                 If DataViewRowsAreValid Then
                     If Me.Filters.SelectOrdered(Rule.DataviewID.Value).ToArray().Length <= 0 Then
-                        Rules.Add(String.Format("The Validation Rule '{0}' must have a filter defined for it", FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(Rule)), EnforcementLevel.Error)
+                        Rules.Add(String.Format("The Validation Rule '{0}' must have a filter defined for it", FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(Rule)), EnforcementLevel.StrictEnforcement)
                     End If
                 End If
             End If

@@ -109,7 +109,7 @@ Public Class FENSALIXDataViewValidationLibrary
                     If ThisColumnRow.ColumnTotalAggregationTypeID.HasValue Then
                         If ThisColumnRow.ColumnTotalAggregationTypeID.Value <> ColumnTotalAggregationTypes.None Then
                             Dim TotalText As String = FENSALIXStringLibrary.ChangeNameToFriendlyName(ThisColumnRow.ColumnTotalAggregationTypeID.Value.ToString)
-                            rules.Add("The Column ('" & PrevColumnsCaption & "') will not be able to be displayed on the Header because the first visible column after the Header in the View ('" & ThisColumnRow.Caption & "') has a Column Total specified ('" & TotalText & "').", EnforcementLevel.EnforceAsWarning)
+                            rules.Add("The Column ('" & PrevColumnsCaption & "') will not be able to be displayed on the Header because the first visible column after the Header in the View ('" & ThisColumnRow.Caption & "') has a Column Total specified ('" & TotalText & "').", EnforcementLevel.WarningEnforcement)
                         End If
                     End If
                 End If
@@ -254,7 +254,7 @@ Public Class FENSALIXDataViewValidationLibrary
                 sErrMessage &= vbNewLine & "SQL Filter Expression: "
                 sErrMessage &= SQLCriteriaValues & vbNewLine
             End If
-            Rules.Add(sErrMessage, EnforcementLevel.EnforceAsWarning)
+            Rules.Add(sErrMessage, EnforcementLevel.WarningEnforcement)
         End If
     End Sub
 
@@ -309,17 +309,17 @@ Public Class FENSALIXDataViewValidationLibrary
             If (Not Row.DataViewName.StartsWith("[")) OrElse (Not Row.DataViewName.EndsWith("]") _
                                                              AndAlso Not Row.DataViewName.EndsWith("]_")) _
             Then
-                Row.BrokenRules.Add("Brackets should be added around your view name. Fixed System Views should have their name enclosed with square brackets to they look like and are next to [System View]", EnforcementLevel.EnforceAsWarning)
+                Row.BrokenRules.Add("Brackets should be added around your view name. Fixed System Views should have their name enclosed with square brackets to they look like and are next to [System View]", EnforcementLevel.WarningEnforcement)
             End If
         End If
         ' Only names ending in "]" are caught here, so a non-fixed "[Sales]_" gets no warning but
         ' "[Sales]" does.
         If Not Row.IsFixed.GetValueOrDefault AndAlso Row.DataViewName.StartsWith("[") AndAlso Row.DataViewName.EndsWith("]") Then
-            Row.BrokenRules.Add("Brackets should not be added around your view name. Fixed System Views should have their name enclosed with square brackets to they look like and are next to [System View]", EnforcementLevel.EnforceAsWarning)
+            Row.BrokenRules.Add("Brackets should not be added around your view name. Fixed System Views should have their name enclosed with square brackets to they look like and are next to [System View]", EnforcementLevel.WarningEnforcement)
         End If
         ' Make sure at least one of the options are incldued.
         If Not Row.IncludesColumns AndAlso Not Row.IncludesFilter AndAlso Not Row.IncludesSortOrder AndAlso Not Row.IncludesConditionalFormatting Then
-            Row.BrokenRules.Add("The Saved View must include at least one of the Columns, Filters, Sort Order and Conditional Formatting options.", EnforcementLevel.EnforceAsError)
+            Row.BrokenRules.Add("The Saved View must include at least one of the Columns, Filters, Sort Order and Conditional Formatting options.", EnforcementLevel.StrictEnforcement)
         End If
         Return Row.BrokenRules
     End Function

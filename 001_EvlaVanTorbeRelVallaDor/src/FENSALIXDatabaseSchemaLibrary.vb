@@ -363,9 +363,9 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 			For Each drw As FENSALIX_DataView_ColumnRow In Columns.Select
 				Dim ColInfo = FENSALIXDataSourceDataSet.FindDataSourceColumn(drw.AvailableColumn)
 				Select Case ColInfo.ColumnType
-					Case ColumnType.InvalidColumn
+					Case ColumnType.Unspecified
 						'Column is invalid...
-					Case ColumnType.WarningColumn
+					Case ColumnType.ReadOnlyColumn
 						'Column is warning column - preserve it
 					Case Else
 						'nothing really to do here

@@ -84,7 +84,7 @@ Public Class FENSALIXDocumentMessageWriter
         If dRow.BodyFormatID = TextFormat.PlainTextFile Then
             ' The check runs on the body converted to plain text, so markup alone does not count
             ' as text. Any broken rule is recorded on the row.
-            FENSALIXValidationLibrary.ValidateNotBlank(FENSALIXDocumentLibrary.ConvertRichtextToPlainText(dRow.Body), "Document Text", EnforcementLevel.NoError, dRow.BrokenRules)
+            FENSALIXValidationLibrary.ValidateNotBlank(FENSALIXDocumentLibrary.ConvertRichtextToPlainText(dRow.Body), "Document Text", EnforcementLevel.NoEnforcement, dRow.BrokenRules)
             If dRow.BrokenRules.Any = True Then
                 ' Only the first broken rule's description becomes the error message.
                 dRow.ErrorMessage = dRow.BrokenRules.Item(0).Description

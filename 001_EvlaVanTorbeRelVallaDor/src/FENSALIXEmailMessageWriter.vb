@@ -348,9 +348,9 @@ Public Class FENSALIXEmailMessageWriter
             If sb.Length > 0 Then
                 sb.Append(",")
             End If
-            sb.Append(formatter.FormatFilterValue(GetType(Guid), ID, FilterOperator.Eq, False))
+            sb.Append(formatter.FormatFilterValue(GetType(Guid), ID, FilterOperator.OperatorEquals, False))
         Next
-        ds.Filters.SetColumnFilter(tbl.ReportIDColumn, sb.ToString, FilterOperator.In)
+        ds.Filters.SetColumnFilter(tbl.ReportIDColumn, sb.ToString, FilterOperator.OperatorInList)
 
         'only select attachments that are embedded image (they have been set to "inline")
         ds.Filters.SetColumnFilter(tbl.IsEmbeddedResourceColumn, True)
@@ -447,7 +447,7 @@ Public Class FENSALIXEmailMessageWriter
         Dim ds As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tbl)
         ' Only key columns are loaded because only EmailID is read from the rows.
         ds.Columns.AddPKColumns()
-        ds.Filters.SetColumnFilter(tbl.PendingIDColumn, PendingID, FilterOperator.Eq)
+        ds.Filters.SetColumnFilter(tbl.PendingIDColumn, PendingID, FilterOperator.OperatorEquals)
         tbl.TableAdapter.Load(tbl, ds)
         For Each drw As FENSALIX_EmailRow In tbl
             GetAllPendingEmailIDs.Add(drw.EmailID)
@@ -551,12 +551,12 @@ Public Class FENSALIXEmailMessageWriter
         Dim tbl As FENSALIX_OperationalStatisticDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_OperationalStatisticDataTable)()
         Dim ds As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tbl)
         If Len(WorkerServiceCode) > 0 Then
-            ds.Filters.SetColumnFilter(tbl.CodeColumn, WorkerServiceCode, FilterOperator.Eq)
+            ds.Filters.SetColumnFilter(tbl.CodeColumn, WorkerServiceCode, FilterOperator.OperatorEquals)
         Else
             ' Two Or rows are used, so a row matches if either its code or its description starts
             ' with the pattern.
-            ds.Filters.AddRow(LogicAndOr.Or, tbl.CodeColumn, FilterOperator.Sw, "*WorkerService*", False)
-            ds.Filters.AddRow(LogicAndOr.Or, tbl.DescriptionColumn, FilterOperator.Sw, "Status for Service*", False)
+            ds.Filters.AddRow(LogicAndOr.Or, tbl.CodeColumn, FilterOperator.OperatorLike, "*WorkerService*", False)
+            ds.Filters.AddRow(LogicAndOr.Or, tbl.DescriptionColumn, FilterOperator.OperatorLike, "Status for Service*", False)
         End If
 
         ds.Columns.AddAllColumns(False, False)

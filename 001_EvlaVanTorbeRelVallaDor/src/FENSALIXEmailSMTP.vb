@@ -414,8 +414,8 @@ Public Class FENSALIXEmailSMTP
             Dim dv As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dblAttachment)
             dv.Columns.AddPKColumns()
             dv.Columns.EnsureColumnsAreSelected(True, False, dblAttachment.FileIDColumn, dblAttachment.IsEmbeddedResourceColumn)
-            dv.Filters.SetColumnFilter(dblAttachment.EmailIDColumn, EmailID.Value, FilterOperator.EqualTo)
-            dv.Filters.SetColumnFilter(dblAttachment.IsEmbeddedResourceColumn, True, FilterOperator.EqualTo)
+            dv.Filters.SetColumnFilter(dblAttachment.EmailIDColumn, EmailID.Value, FilterOperator.OperatorEquals)
+            dv.Filters.SetColumnFilter(dblAttachment.IsEmbeddedResourceColumn, True, FilterOperator.OperatorEquals)
             dblAttachment.TableAdapter.Load(dblAttachment, dv)
 
             If dblAttachment.Count > 0 Then
@@ -505,7 +505,7 @@ Public Class FENSALIXEmailSMTP
         Dim dtFile As FENSALIX_FileDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_FileDataTable)(Me)
         Dim dv As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtFile)
         dv.Columns.AddAllColumns(False, False)
-        dv.Filters.SetColumnFilter(dtFile.FileIDColumn, FileID, FilterOperator.EqualTo)
+        dv.Filters.SetColumnFilter(dtFile.FileIDColumn, FileID, FilterOperator.OperatorEquals)
         dtFile.TableAdapter.Load(dtFile, dv)
         If dtFile.Rows.Count = 1 Then
             Dim ms As New MemoryStream()
@@ -595,7 +595,7 @@ Public Class FENSALIXEmailSMTP
             Dim dv As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtFile)
             dv.Columns.AddPKColumns()
             dv.Columns.EnsureColumnsAreSelected(True, False, dtFile.OriginalFileNameColumn, dtFile.FileColumn)
-            dv.Filters.SetColumnFilter(dtFile.FileIDColumn, FileID, FilterOperator.EqualTo)
+            dv.Filters.SetColumnFilter(dtFile.FileIDColumn, FileID, FilterOperator.OperatorEquals)
             dtFile.TableAdapter.Load(dtFile, dv)
             If dtFile.Count = 1 Then
                 Dim ms As New MemoryStream(dtFile(0).File, 0, dtFile(0).File.Length)

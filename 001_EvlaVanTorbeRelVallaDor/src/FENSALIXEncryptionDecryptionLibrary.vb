@@ -608,20 +608,20 @@ Public Class FENSALIXPasswordQualityLibrary
 
             If PasswordPolicy.MinimumPasswordLength.Value > 0 Then
                 If pwdc.PasswordLength < PasswordPolicy.MinimumPasswordLength.Value Then
-                    brl.Add(PasswordPolicy.ToString, EnforcementLevel.HighImportance)
+                    brl.Add(PasswordPolicy.ToString, EnforcementLevel.StrictEnforcement)
                     Return brl
                 End If
             End If
 
         End If
         If PasswordPolicy.RequireUpperCaseLetters = True AndAlso pwdc.PasswordContainsUpperCaseLetters = False Then
-            brl.Add(PasswordPolicy.ToString, EnforcementLevel.HighImportance)
+            brl.Add(PasswordPolicy.ToString, EnforcementLevel.StrictEnforcement)
         ElseIf PasswordPolicy.RequireLowerCaseLetters = True AndAlso pwdc.PasswordContainsLowerCaseLetters = False Then
-            brl.Add(PasswordPolicy.ToString, EnforcementLevel.HighImportance)
+            brl.Add(PasswordPolicy.ToString, EnforcementLevel.StrictEnforcement)
         ElseIf PasswordPolicy.RequireNumbers = True AndAlso pwdc.PasswordContainsNumbers = False Then
-            brl.Add(PasswordPolicy.ToString, EnforcementLevel.HighImportance)
+            brl.Add(PasswordPolicy.ToString, EnforcementLevel.StrictEnforcement)
         ElseIf PasswordPolicy.RequireSymbols = True AndAlso pwdc.PasswordContainsSymbols = False Then
-            brl.Add(PasswordPolicy.ToString, EnforcementLevel.HighImportance)
+            brl.Add(PasswordPolicy.ToString, EnforcementLevel.StrictEnforcement)
         End If
         Return brl
     End Function

@@ -232,9 +232,9 @@ Public Class FENSALIXEnvelopeMessageWriter
             ' syntax.
             For Each id As Guid In MessagesToAttachFilesTo
                 If strValue.Length > 0 Then strValue.Append(",")
-                strValue.Append(FormatHelper.FormatFilterValue(GetType(Guid), id, FilterOperator.Is, False))
+                strValue.Append(FormatHelper.FormatFilterValue(GetType(Guid), id, FilterOperator.OperatorEquals, False))
             Next
-            MessageAttachmentsView.Filters.SetColumnFilter(tblMessageAttachments.ReportIDColumn, strValue.ToString, FilterOperator.IsOneOf)
+            MessageAttachmentsView.Filters.SetColumnFilter(tblMessageAttachments.ReportIDColumn, strValue.ToString, FilterOperator.OperatorInList)
             ' Only embedded-resource attachments of sub-messages are loaded.
             MessageAttachmentsView.Filters.SetColumnFilter(tblMessageAttachments.IsEmbeddedResourceColumn, True)
             MessageAttachmentsView.Columns.AddAllColumns(False, False)
@@ -322,7 +322,7 @@ Public Class FENSALIXEnvelopeMessageWriter
 
         Dim tblView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblEmail)
         tblView.Columns.AddPKColumns()
-        tblView.Filters.SetColumnFilter(tblEmail.PendingIDColumn, PendingID, FilterOperator.Is)
+        tblView.Filters.SetColumnFilter(tblEmail.PendingIDColumn, PendingID, FilterOperator.OperatorEquals)
 
         tblEmail.TableAdapter.Load(tblEmail, tblView)
         For Each row As FENSALIX_EmailRow In tblEmail
@@ -458,7 +458,7 @@ Public Class FENSALIXEnvelopeMessageWriter
                     view.Columns.AddPKColumns()
                     ' Only the key, name and size columns of the source files are requested.
                     view.Columns.EnsureColumnsAreSelected(True, False, AddedFiles.OriginalFileNameColumn, AddedFiles.SizeColumn)
-                    view.Filters.AddRow(LogicAndOr.And, AddedFiles.FileIDColumn, FilterOperator.IsOneOf, strFileIDs, False)
+                    view.Filters.AddRow(LogicAndOr.And, AddedFiles.FileIDColumn, FilterOperator.OperatorInList, strFileIDs, False)
                     AddedFiles.TableAdapter.Load(AddedFiles, view)
 
                     'basically creating the copy of the files to use as attachments to CC_Envelope_Attachment

@@ -30,7 +30,7 @@ Public Class FENSALIXExecuteTaskActionData
         ' only if their trigger has a data source.
         If TaskRow.TriggerTypeID = TaskTriggerType.DataSource Then
           svBrokenRules.Add("The task '" & TaskRow.Description & "' is triggered tasks by a data source, data source triggered tasks cannot be triggered from outside of the Application")
-        ElseIf TaskRow.TriggerTypeID = TaskTriggerType.Application Then
+        ElseIf TaskRow.TriggerTypeID = TaskTriggerType.ApplicationSpecificTrigger Then
           Dim tnTriggerTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Task_ApplicationTriggerDataTable)(Me)
           Dim tnTriggerDataView = FENSALIXDataViewDataSet.CreateDataView(tnTriggerTable)
           tnTriggerDataView.Columns.AddDBColumns(False, False)

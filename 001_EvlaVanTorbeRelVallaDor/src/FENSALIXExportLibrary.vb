@@ -658,7 +658,7 @@ Public Class FENSALIXExportLibrary
 
             ' A missing file name format is recorded as a Mandatory broken rule, and no files
             ' are created.
-            BrokenRules.Add("Could not create an example file for the import '" & Import.ImportDefinition(0).FileImportDefinitionName & "' as it has no File Name Format specified", EnforcementLevel.Mandatory)
+            BrokenRules.Add("Could not create an example file for the import '" & Import.ImportDefinition(0).FileImportDefinitionName & "' as it has no File Name Format specified", EnforcementLevel.StrictEnforcement)
 
           End If
       End Select
@@ -667,7 +667,7 @@ Public Class FENSALIXExportLibrary
     Catch ex As Exception
       ' Any error becomes a Report-level broken rule, and the files created before the error are
       ' still returned.
-      BrokenRules.Add("Could not create an example file for the import '" & Import.ImportDefinition(0).FileImportDefinitionName & "' due to an error - " & ex.Message, EnforcementLevel.Report)
+      BrokenRules.Add("Could not create an example file for the import '" & Import.ImportDefinition(0).FileImportDefinitionName & "' due to an error - " & ex.Message, EnforcementLevel.WarningEnforcement)
     End Try
 
     Return result

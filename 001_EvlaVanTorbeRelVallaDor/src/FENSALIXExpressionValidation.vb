@@ -8,7 +8,7 @@ Public Class FENSALIXExpressionValidation
                                             ByVal AvailableColumns As ICCCAvailableColumnList, _
                                             ByVal ExpressionDataType As Type) As FENSALIXBrokenRulesList
 
-        Return FENSALIXExpressionValidation.ValidateExpressionADO(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, EnforcementLevel.BusinessError)
+        Return FENSALIXExpressionValidation.ValidateExpressionADO(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, EnforcementLevel.StrictEnforcement)
 
     End Function
 
@@ -28,7 +28,7 @@ Public Class FENSALIXExpressionValidation
         FENSALIXExpressionValidation.AddColumnsToTable(dt, AvailableColumns)
 
         Try
-            Expression = CCCSQLLanguageWriter.CreateSQLWriterForADONET.FormatColumnExpression(Expression, ColumnType.COMPUTED, ExpressionDataType, FilterOperator.OperatorNone)
+            Expression = CCCSQLLanguageWriter.CreateSQLWriterForADONET.FormatColumnExpression(Expression, ColumnType.ExpressionColumn, ExpressionDataType, FilterOperator.OperatorNone)
 
             dt.Columns.Add(ColumnCaption, ExpressionDataType, Expression)
 
@@ -60,7 +60,7 @@ Public Class FENSALIXExpressionValidation
         FENSALIXExpressionValidation.AddColumnsToTable(dt, AvailableColumns)
 
         Try
-            Expression = CCCSQLLanguageWriter.CreateSQLWriterForADONET.FormatColumnExpression(Expression, ColumnType.COMPUTED, ExpressionDataType, FilterOperator.OperatorNone)
+            Expression = CCCSQLLanguageWriter.CreateSQLWriterForADONET.FormatColumnExpression(Expression, ColumnType.ExpressionColumn, ExpressionDataType, FilterOperator.OperatorNone)
 
             dt.Columns.Add(ColumnCaption, ExpressionDataType, Expression)
 
@@ -138,7 +138,7 @@ Public Class FENSALIXExpressionValidation
                                                  ByVal GroupByExpressions As String, _
                                                  ByVal FltOperator As FilterOperator) As FENSALIXBrokenRulesList
 
-        Return ValidateExpressionSQL(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, DataSourceName, GroupByExpressions, FltOperator, EnforcementLevel.BusinessError, False, Nothing)
+        Return ValidateExpressionSQL(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, DataSourceName, GroupByExpressions, FltOperator, EnforcementLevel.StrictEnforcement, False, Nothing)
 
     End Function
     Public Shared Function ValidateExpressionSQL(ByVal Expression As String, _
@@ -150,7 +150,7 @@ Public Class FENSALIXExpressionValidation
                                                  ByVal FltOperator As FilterOperator, _
                                                  ByVal ValidateSQLIsSafe As Boolean) As FENSALIXBrokenRulesList
 
-        Return ValidateExpressionSQL(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, DataSourceName, GroupByExpressions, FltOperator, EnforcementLevel.BusinessError, ValidateSQLIsSafe, Nothing)
+        Return ValidateExpressionSQL(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, DataSourceName, GroupByExpressions, FltOperator, EnforcementLevel.StrictEnforcement, ValidateSQLIsSafe, Nothing)
 
     End Function
     Public Shared Function ValidateExpressionSQL(ByVal Expression As String, _
@@ -187,13 +187,13 @@ Public Class FENSALIXExpressionValidation
             Try
                 Expression_WithTestNonBlankValue = Report.ReplaceCriteriaValueTags(Expression, Nothing, Nothing, FENSALIXReportDataSet.ValuesToUse.SingleTestValue)
             Catch ex As Exception
-                rules.Add("Error validating this expression for a pretend user-entered value for Column '" & ColumnCaption & "'. " & vbCrLf & "Expression: " & Expression & vbCrLf & ex.Message, EnforcementLevel.InvalidData)
+                rules.Add("Error validating this expression for a pretend user-entered value for Column '" & ColumnCaption & "'. " & vbCrLf & "Expression: " & Expression & vbCrLf & ex.Message, EnforcementLevel.StrictEnforcement)
             End Try
             If rules.IsAllValid Then
                 Try
                     Expression_WithTestBlankValue = Report.ReplaceCriteriaValueTags(Expression, Nothing, Nothing, FENSALIXReportDataSet.ValuesToUse.BlankValueIfPossible)
                 Catch ex As Exception
-                    rules.Add("Error validating this expression for a pretend blank value for Column '" & ColumnCaption & "'. " & vbCrLf & "Expression: " & Expression & vbCrLf & ex.Message, EnforcementLevel.InvalidData)
+                    rules.Add("Error validating this expression for a pretend blank value for Column '" & ColumnCaption & "'. " & vbCrLf & "Expression: " & Expression & vbCrLf & ex.Message, EnforcementLevel.StrictEnforcement)
                 End Try
             End If
         End If
@@ -250,7 +250,7 @@ Public Class FENSALIXExpressionValidation
                 str = sqlLang.ReplaceSystemValueTags(str, FltOperator, False, ExpressionDataType)
 
                 ' need to ensure the expression is formatted correctly for datatype
-                str = sqlLang.FormatColumnExpression(str, ColumnType.SUMMARYTOTAL, ExpressionDataType, FltOperator)
+                str = sqlLang.FormatColumnExpression(str, ColumnType.ExpressionColumn, ExpressionDataType, FltOperator)
 
             Catch ex As Exception
                 Dim exMsg As String = "Error validating expression: " & ex.Message & vbCrLf & _
@@ -383,7 +383,7 @@ Public Class FENSALIXExpressionValidation
                                                     ByVal ExpressionDataType As Type, _
                                                     ByVal FltOperator As FilterOperator, _
                                                     ByVal rules As FENSALIXBrokenRulesList)
-        ValidateExpressionSQLForLists(Expression, ExpressionDataType, FltOperator, rules, EnforcementLevel.BusinessError)
+        ValidateExpressionSQLForLists(Expression, ExpressionDataType, FltOperator, rules, EnforcementLevel.StrictEnforcement)
     End Sub
     Public Shared Sub ValidateExpressionSQLForLists(ByVal Expression As String, _
                                                     ByVal ExpressionDataType As Type, _
@@ -558,7 +558,7 @@ Public Class FENSALIXExpressionValidation
         Dim rt As FENSALIXReportDataTable = FENSALIXDataTableFactory.CreateDataTable(Report, False, False)
         Dim DBInfo As FENSALIXDatabaseConnectInfo = FENSALIXDatabaseConnectInfoList.FindDatabaseConnectInfo(rt, Report)
         Using SQLTS As New FENSALIXTransactionScope(DBInfo)
-            rules.AppendRules(FENSALIXExpressionValidation.ValidateExpressionSQL(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, DataSourceName, Report.GetGroupByExpressions(), FieldOperator, EnforcementLevel.BusinessError, True, Report))
+            rules.AppendRules(FENSALIXExpressionValidation.ValidateExpressionSQL(Expression, ColumnCaption, AvailableColumns, ExpressionDataType, DataSourceName, Report.GetGroupByExpressions(), FieldOperator, EnforcementLevel.StrictEnforcement, True, Report))
 
             SQLTS.Complete()
         End Using
@@ -566,7 +566,7 @@ Public Class FENSALIXExpressionValidation
         If rules.IsAllValid Then
             Dim sqlLibrary As CCCSQLLanguageWriter = FENSALIXObjectFactory.CreateObject(Of CCCSQLLanguageWriter)
             'Validate the Expression Using a SQL Command with a Report Builder's Select Statement:
-            Expression = sqlLibrary.FormatColumnExpression(Expression, ColumnType.SUMMARYTOTAL, ExpressionDataType, FieldOperator)
+            Expression = sqlLibrary.FormatColumnExpression(Expression, ColumnType.ExpressionColumn, ExpressionDataType, FieldOperator)
 
             If Expression.ToLower.Contains("<systemvalue") Then
                 rules.Add("Invalid system value name contained in Expression: '" & Expression & "'")
@@ -627,7 +627,7 @@ Public Class FENSALIXExpressionValidation
 
         Dim rules As New FENSALIXBrokenRulesList
         Dim sqlLibrary As CCCSQLLanguageWriter = FENSALIXObjectFactory.CreateObject(Of CCCSQLLanguageWriter)
-        Expression = sqlLibrary.FormatColumnExpression(Expression, ColumnType.SUMMARYTOTAL, GetType(String), FilterOperator.OperatorNone, Nothing, False)
+        Expression = sqlLibrary.FormatColumnExpression(Expression, ColumnType.ExpressionColumn, GetType(String), FilterOperator.OperatorNone, Nothing, False)
 
         'This is to get rid of any of the quotes that may have been added in order to  have strings in clauses such as select Blah from Blah where Blah= 'aString' 
         Expression = sqlLibrary.SQLLanguageFormatter.SanitiseSQLString(Expression)

@@ -118,14 +118,14 @@ Public Class FENSALIXFeatureUsageLibrary
 
         .Filters.SetColumnFilter(FeatureUsageDataTable._DateColumn, CurrentDate)
         .Filters.StartBracketBlock()
-        .Filters.AddRow(LogicAndOr.AndCondition, FeatureUsageDataTable.UserNameColumn, FilterOperator.Equal, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), False)
-        .Filters.AddRow(LogicAndOr.AndCondition, FeatureUsageDataTable.FeatureTypeColumn, FilterOperator.Equal, strType, False)
-        .Filters.AddRow(LogicAndOr.AndCondition, FeatureUsageDataTable.FeatureNameColumn, FilterOperator.Equal, strFeatureName, False)
+        .Filters.AddRow(LogicAndOr.[And], FeatureUsageDataTable.UserNameColumn, FilterOperator.OperatorEquals, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), False)
+        .Filters.AddRow(LogicAndOr.[And], FeatureUsageDataTable.FeatureTypeColumn, FilterOperator.OperatorEquals, strType, False)
+        .Filters.AddRow(LogicAndOr.[And], FeatureUsageDataTable.FeatureNameColumn, FilterOperator.OperatorEquals, strFeatureName, False)
         ' This inner bracket limits the OR to the source test. Without it, any row with a null
         ' source would match whatever the date, user, type or name.
         .Filters.StartBracketBlock()
-        .Filters.AddRow(LogicAndOr.AndCondition, FeatureUsageDataTable.FeatureSourceColumn, FilterOperator.Equal, FENSALIXEnvironmentLibrary.ApplicationInfo_ProductName, False)
-        .Filters.AddRow(LogicAndOr.OrCondition, FeatureUsageDataTable.FeatureSourceColumn, FilterOperator.IsNull, Nothing, False)
+        .Filters.AddRow(LogicAndOr.[And], FeatureUsageDataTable.FeatureSourceColumn, FilterOperator.OperatorEquals, FENSALIXEnvironmentLibrary.ApplicationInfo_ProductName, False)
+        .Filters.AddRow(LogicAndOr.[Or], FeatureUsageDataTable.FeatureSourceColumn, FilterOperator.OperatorIsBlank, Nothing, False)
         .Filters.EndBracketBlock()
         .Filters.EndBracketBlock()
       End With

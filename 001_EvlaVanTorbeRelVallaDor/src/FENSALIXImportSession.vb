@@ -289,7 +289,7 @@ Public Class FENSALIXImportSession
             If rules IsNot Nothing AndAlso IsPickImportTypeFirstSelected Then
                 'do not need to set rule when user is not fixed as there may be lots of failed rules later on. 
                 If Not FENSALIXBlankLibrary.IsBlank(ImportDefinition.ImportDefinition(0).FileNameFormat) Then
-                    rules.Add(String.Format("The selected file {0} does not match the file name format {1} specified in the import {2}.", System.IO.Path.GetFileName(FileFullPath), ImportDefinition.ImportDefinition(0).FileNameFormat, ImportDefinition.ImportDefinition(0).FileImportDefinitionName), EnforcementLevel.Information)
+                    rules.Add(String.Format("The selected file {0} does not match the file name format {1} specified in the import {2}.", System.IO.Path.GetFileName(FileFullPath), ImportDefinition.ImportDefinition(0).FileNameFormat, ImportDefinition.ImportDefinition(0).FileImportDefinitionName), EnforcementLevel.WarningEnforcement)
                 End If
             End If
             Return False
@@ -520,14 +520,14 @@ Public Class FENSALIXImportSession
         Me.FileImportControllers.Clear()
         For Each ImportListItem As FENSALIXImportListItem In ImportList
             If ImportListItem.ImportDefinition Is Nothing Then
-                rules.Add(String.Format("Import source '{0}' has no Import definition specified", ImportListItem.Source), EnforcementLevel.Error)
+                rules.Add(String.Format("Import source '{0}' has no Import definition specified", ImportListItem.Source), EnforcementLevel.StrictEnforcement)
             Else
                 ' A failing item becomes an error rule, so the remaining items are still
                 ' added. A cancellation is recorded and then rethrown.
                 Try
                     Me.AddImportController(ImportListItem.Source, ImportListItem.ImportDefinition, ImportListItem.ConnectionType, ImportListItem.OLEDBSourceOverride, ImportListItem.OLEDBSourceIsQueryOverride)
                 Catch ex As Exception
-                    rules.Add(ex.Message, EnforcementLevel.Error)
+                    rules.Add(ex.Message, EnforcementLevel.StrictEnforcement)
                     FENSALIXOperationCanceller.ReThrowIfExceptionIsOperationCancelledException(ex)
                 End Try
             End If
@@ -604,7 +604,7 @@ Public Class FENSALIXImportSession
             ' XML gets the XML controller. Every other value, including an unset type, gets
             ' the OLEDB controller.
             Select Case iRow.ImportSourceType.GetValueOrDefault
-                Case ImportSourceType.CSVFile, ImportSourceType.FixedLengthFile
+                Case ImportSourceType.Delimited, ImportSourceType.FixedWidth
                     Return FENSALIXObjectFactory.CreateObject(Of FENSALIXTextFileImportController)(Me)
                 Case ImportSourceType.XML
                     Return FENSALIXObjectFactory.CreateObject(Of CCCXMLImportController)(Me)
@@ -636,7 +636,7 @@ Public Class FENSALIXImportSession
     ''' </summary>
     Public Shared Function GetIsCustomImportControllerTypeValid(ByVal ImportController As CCCbaseImportController, ByVal ImportSourceType As ImportSourceType) As Boolean
         Select Case ImportSourceType
-            Case Global.EvlaVan.TorbeRel.VallaDor.ImportSourceType.CSVFile, Global.EvlaVan.TorbeRel.VallaDor.ImportSourceType.FixedLengthFile
+            Case Global.EvlaVan.TorbeRel.VallaDor.ImportSourceType.Delimited, Global.EvlaVan.TorbeRel.VallaDor.ImportSourceType.FixedWidth
                 If Not FENSALIXTypeLibrary.IsSameOrInheritedFrom(ImportController, GetType(FENSALIXTextFileImportController)) Then
                     Return False
                 End If
@@ -790,7 +790,7 @@ Public Class FENSALIXImportSession
 
     Public Shared Function CheckIsImportSourceTypeOLEDBType(ByVal Type As ImportSourceType) As Boolean
         Select Case Type
-            Case ImportSourceType.OLEDB, ImportSourceType.Excel, ImportSourceType.Access, ImportSourceType.Custom
+            Case ImportSourceType.Custom, ImportSourceType.Excel, ImportSourceType.Access, ImportSourceType.Custom
                 Return True
             Case Else
                 Return False
@@ -808,7 +808,7 @@ Public Class FENSALIXImportSession
 
     Public Shared Function CheckIsImportSourceTypeTextType(ByVal Type As ImportSourceType) As Boolean
         Select Case Type
-            Case ImportSourceType.CSVFile, ImportSourceType.FixedLengthFile
+            Case ImportSourceType.Delimited, ImportSourceType.FixedWidth
                 Return True
             Case Else
                 Return False
@@ -821,7 +821,7 @@ Public Class FENSALIXImportSession
     ''' </summary>
     Public Shared Function CheckIsImportSourceFile(ByVal Type As ImportSourceType) As Boolean
         Select Case Type
-            Case ImportSourceType.Excel, ImportSourceType.Access, ImportSourceType.CSVFile, ImportSourceType.FixedLengthFile, ImportSourceType.XML
+            Case ImportSourceType.Excel, ImportSourceType.Access, ImportSourceType.Delimited, ImportSourceType.FixedWidth, ImportSourceType.XML
                 Return True
             Case Else
                 Return False

@@ -44,7 +44,7 @@ Public Class FENSALIXLicence
 					dv.Columns.AddAllColumns(False, False)
 					dv.Filters.SetColumnFilter(tblModules.ModuleCodeColumn,
 											  m_strCoreModuleCode,
-											  FilterOperator.Equal)
+											  FilterOperator.OperatorEquals)
 					tblModules.TableAdapter.Load(tblModules, dv)
 
 					' Only an exact single match is cached. With zero or several rows the name

@@ -37,7 +37,7 @@ Public Class FENSALIXListLibrary
     df.Clear()
     df.Merge(view)
     df.Filters.RemoveAllUserExpressions(False)
-    df.Filters.AddRow(ListID, FilterOperator.InList).IsUserEditable = True
+    df.Filters.AddRow(ListID, FilterOperator.OperatorInList).IsUserEditable = True
     Return df
   End Function
 

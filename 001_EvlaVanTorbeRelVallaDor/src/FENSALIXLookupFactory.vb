@@ -107,7 +107,7 @@ Public Class FENSALIXLookupFactory
         Dim LookupType As LookupType? = ColumnInfo.LookupType
         ' Only Datasource and UseEnum lookups are built. An unset or any other lookup type returns
         ' Nothing.
-        If LookupType.HasValue = True AndAlso LookupType.Value = DataAccess.LookupType.Datasource Then
+        If LookupType.HasValue = True AndAlso LookupType.Value = LookupType.Datasource Then
             'get the lookup data source and display the lookup from that datasource
 
             Dim s As String = ColumnInfo.LookupDataSourceName
@@ -150,7 +150,7 @@ Public Class FENSALIXLookupFactory
             End If
 
             lookup = New FENSALIXLookup(t, view, LookupKeyField)
-        ElseIf LookupType.HasValue = True AndAlso LookupType.Value = DataAccess.LookupType.UseEnum Then
+        ElseIf LookupType.HasValue = True AndAlso LookupType.Value = LookupType.UseEnum Then
             Dim enumType As Type = Nothing
             If Len(m_columnInfo.EnumName) > 0 Then
                 ' The search is limited to enum types. No match leaves enumType Nothing, and the
@@ -211,7 +211,7 @@ Public Class FENSALIXLookupFactory
                 Dim snapshotIDs As String = FENSALIX_DataSource_OfflineInfoDataTable.FindSnapshotIDList(m_columnInfo.DataSourceID.GetValueOrDefault())
                 ' A blank ID list adds no snapshot restriction and leaves only an empty bracket
                 ' pair.
-                If Not FENSALIXBlankLibrary.IsBlank(snapshotIDs) Then view.Filters.AddRow(LogicAndOr.And, snapshotTable.SnapshotIDColumn, FilterOperator.Includes, snapshotIDs, False)
+                If Not FENSALIXBlankLibrary.IsBlank(snapshotIDs) Then view.Filters.AddRow(LogicAndOr.And, snapshotTable.SnapshotIDColumn, FilterOperator.OperatorInList, snapshotIDs, False)
                 view.Filters.EndBracketBlock()
             End If
             view.SortOrders.Rows.Clear()
@@ -249,9 +249,9 @@ Public Class FENSALIXLookupFactory
             ' example, if "Red" is disabled but stored on the row, the list holds Red plus every
             ' enabled value.
             view.Filters.StartBracketBlock()
-            view.Filters.AddRow(LogicAndOr.And, lookupUDFs.IsEnabledColumn, FilterOperator.Equal, True, False)
+            view.Filters.AddRow(LogicAndOr.And, lookupUDFs.IsEnabledColumn, FilterOperator.OperatorEquals, True, False)
             If Len(currentValue) > 0 Then
-                view.Filters.AddRow(LogicAndOr.Or, lookupUDFs.ValueColumn, FilterOperator.Equal, currentValue, False)
+                view.Filters.AddRow(LogicAndOr.Or, lookupUDFs.ValueColumn, FilterOperator.OperatorEquals, currentValue, False)
             End If
             view.Filters.EndBracketBlock()
         End If

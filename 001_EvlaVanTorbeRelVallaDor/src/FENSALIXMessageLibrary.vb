@@ -135,19 +135,19 @@ Public Class FENSALIXMessageLibrary
       If (.IsEnvelope = True) Then
         If (.MessageBuilderWizardArrivedStep IsNot Nothing) Then
           Select Case .MessageBuilderWizardArrivedStep
-            Case MessageWizardArrivedStep.ADSNameSearch : Return MessageDefinition.ReportRow.DocumentTypeID.GetValueOrDefault    '2
-            Case MessageWizardArrivedStep.EmailNotification : Return MessageDefinition.ReportRow.EmailFormatID.GetValueOrDefault    '1
-            Case MessageWizardArrivedStep.ReviewAndPreviewEnvelope : Return MessageDefinition.ReportRow.DocumentTypeID.GetValueOrDefault    '6
+            Case MessageWizardArrivedStep.Recipients : Return MessageDefinition.ReportRow.DocumentTypeID.GetValueOrDefault    '2
+            Case MessageWizardArrivedStep.EmailLayout : Return MessageDefinition.ReportRow.EmailFormatID.GetValueOrDefault    '1
+            Case MessageWizardArrivedStep.PreviewEnvelope : Return MessageDefinition.ReportRow.DocumentTypeID.GetValueOrDefault    '6
             Case Else
               If (ReturnPlainTextByDefault = True) Then
-                Return TextFormat.PlainText
+                Return TextFormat.PlainTextFile
               Else
                 Return Nothing
               End If
           End Select
         Else
           If (ReturnPlainTextByDefault = True) Then
-            Return TextFormat.PlainText
+            Return TextFormat.PlainTextFile
           Else
             Return Nothing
           End If
@@ -160,13 +160,13 @@ Public Class FENSALIXMessageLibrary
         Return MessageDefinition.ReportRow.EmailFormatID.GetValueOrDefault
 
       ElseIf (.IsSMS = True) Then    '' NOTE: Plain text until anything else with a choice of formatting is introduced
-        Return TextFormat.PlainText
+        Return TextFormat.PlainTextFile
 
       ElseIf (.IsNotification = True) Then
-        Return TextFormat.PlainText
+        Return TextFormat.PlainTextFile
 
       ElseIf (ReturnPlainTextByDefault = True) Then
-        Return TextFormat.PlainText
+        Return TextFormat.PlainTextFile
       End If
     End With
 
@@ -198,10 +198,10 @@ Public Class FENSALIXMessageLibrary
           If (.MessageBuilderWizardArrivedStep IsNot Nothing) Then
             Select Case .MessageBuilderWizardArrivedStep
 
-              Case MessageWizardArrivedStep.ADSNameSearch
+              Case MessageWizardArrivedStep.Recipients
                 Return FENSALIXObjectFactory.CreateObject(Of FENSALIXDocumentMessageWriter)()
 
-              Case MessageWizardArrivedStep.EmailNotification
+              Case MessageWizardArrivedStep.EmailLayout
                 Return FENSALIXObjectFactory.CreateObject(Of FENSALIXEmailMessageWriter)()
 
               Case Else '' MessageWizardArrivedStep.ReviewAndPreviewEnvelope as well
@@ -254,12 +254,12 @@ Public Class FENSALIXMessageLibrary
             Select Case .MessageBuilderWizardArrivedStep
 
               ' DocumentText is read only after EnsureDocumentTextIsLoaded has run for the row.
-              Case MessageWizardArrivedStep.ADSNameSearch ' MessageWizardArrivedStep.DocumentMessage
+              Case MessageWizardArrivedStep.Recipients ' MessageWizardArrivedStep.DocumentMessage
                 '' NOTE: The document text of the report is the definition of the main message body 
                 MessageDefinition.Report.EnsureDocumentTextIsLoaded(MessageDefinition.Report(0))
                 Return MessageDefinition.ReportRow.DocumentText
 
-              Case MessageWizardArrivedStep.EmailNotification
+              Case MessageWizardArrivedStep.EmailLayout
                 Dim strText As String = GetEmailBodyTextTemplate(.EmailBodyText, Parser, MessageDefinition, UseUserSignature, UseGlobalSignature, ViewForReport, UserViewForReport, UserViewForReportDataSource)
 
                 ' FixHTMLEmailTemplate runs after signatures are inserted, so signature HTML also
@@ -270,7 +270,7 @@ Public Class FENSALIXMessageLibrary
 
                 Return strText
 
-              Case MessageWizardArrivedStep.ReviewAndPreviewEnvelope, MessageWizardArrivedStep.EnvelopeRecipients
+              Case MessageWizardArrivedStep.PreviewEnvelope, MessageWizardArrivedStep.EnvelopeRecipients
 
                 Return String.Empty
 
@@ -496,7 +496,7 @@ Public Class FENSALIXMessageLibrary
   ''' </summary>
   Public Shared Function ValidateTextForInvalidTags(ByVal DocumentText As String, ByVal EnforcementLevel As EnforcementLevel, ByVal ReportMessageString As String) As FENSALIXBrokenRulesList
     ' Defaults to TextFormat.PlainText for the parser.
-    Return ValidateTextForInvalidTags(DocumentText, EnforcementLevel, ReportMessageString, TextFormat.PlainText)
+    Return ValidateTextForInvalidTags(DocumentText, EnforcementLevel, ReportMessageString, TextFormat.PlainTextFile)
   End Function
 
   Public Shared Function ValidateTextForInvalidTags(ByVal DocumentText As String, ByVal EnforcementLevel As EnforcementLevel, ByVal ReportMessageString As String, ByVal TextFormat As TextFormat) As FENSALIXBrokenRulesList
@@ -816,7 +816,7 @@ Public Class FENSALIXMessageLibrary
       With objDataView.Filters.AddRow(LogicAndOr.And, ReportKeyValueColumnName, FilterOperator.Equals, MessageKeyValueExpression, False)
         ' The filter value is an SQL expression, not a literal, so the subquery is correlated to
         ' the outer row's key.
-        .Expression2Type = ColumnType.SQLExpression
+        .Expression2Type = ColumnType.SQLOnlyExpressionColumn
       End With
 
       '' Wrap the expression in an aggregate function to make sure *only* one value

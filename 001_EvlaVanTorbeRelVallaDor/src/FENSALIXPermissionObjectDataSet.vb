@@ -55,7 +55,7 @@ Public Class FENSALIXPermissionObjectDataSet
       objectView.Filters.SetColumnFilter(.ObjectNameColumn, strOriginalName)
       objectView.Filters.SetColumnFilter(.ObjectTypeColumn, strObjectType)
       ' The value is a quoted, comma separated list for the In operator.
-      objectView.Filters.SetColumnFilter(.ActionNameColumn, "'Open','Edit'", FilterOperator.In)
+      objectView.Filters.SetColumnFilter(.ActionNameColumn, "'Open','Edit'", FilterOperator.OperatorInList)
       .TableAdapter.Load(ObjectAction, objectView)
 
       ' Open is always ensured. Edit is added only for reports that are not fixed, and IsFixed
@@ -79,7 +79,7 @@ Public Class FENSALIXPermissionObjectDataSet
       ' Includes rows added just above, which have no group rows yet.
       Dim strPermissionActionIDs As String = FENSALIXDataSetLibrary.GetListFromColumn(ObjectAction.PermissionObjectActionIDColumn)
 
-      groupView.Filters.SetColumnFilter(.PermissionObjectActionIDColumn, strPermissionActionIDs, FilterOperator.In)
+      groupView.Filters.SetColumnFilter(.PermissionObjectActionIDColumn, strPermissionActionIDs, FilterOperator.OperatorInList)
       .TableAdapter.Load(GroupObjectAction, groupView)
 
     End With
@@ -131,7 +131,7 @@ Public Class FENSALIXPermissionObjectDataSet
       groupView.Columns.AddAllColumns()
 
       ' Uses the first row, which assumes a view has exactly one permission object action.
-      groupView.Filters.AddRow(LogicAndOr.And, .PermissionObjectActionIDColumn, FilterOperator.EqualTo, ObjectAction(0).PermissionObjectActionID, False)
+      groupView.Filters.AddRow(LogicAndOr.And, .PermissionObjectActionIDColumn, FilterOperator.OperatorEquals, ObjectAction(0).PermissionObjectActionID, False)
 
       .TableAdapter.Load(GroupObjectAction, groupView)
 

@@ -35,8 +35,8 @@ Public Class FENSALIXRecentRecordLibrary
         ' Each qualifying row adds its own bracketed group pairing its data source ID with its key
         ' text.
         DVDS.Filters.StartBracketBlock()
-        DVDS.Filters.AddRow(LogicAndOr.And_, Recents.DataSourceIDColumn,, row.Table.DataSourceID)
-        DVDS.Filters.AddRow(LogicAndOr.Or_, Recents.PKKeyValueColumn,, row(row.Table.PrimaryKey(0)).ToString)
+        DVDS.Filters.AddRow(LogicAndOr.[And], Recents.DataSourceIDColumn,, row.Table.DataSourceID)
+        DVDS.Filters.AddRow(LogicAndOr.[Or], Recents.PKKeyValueColumn,, row(row.Table.PrimaryKey(0)).ToString)
         DVDS.Filters.EndBracketBlock()
       End If
     Next

@@ -66,7 +66,7 @@ Public Class FENSALIXReportActionData
             ' The report's own broken rules are recorded only as warnings on this step.
             Dim BrokenRules As FENSALIXBrokenRulesList = reportDataSet.Validate
             For Each br As FENSALIXBrokenRule In BrokenRules
-                returnValue.Add("Report validation: " & br.Description, EnforcementLevel.Warning)
+                returnValue.Add("Report validation: " & br.Description, EnforcementLevel.WarningEnforcement)
             Next
 
         End If
@@ -109,7 +109,7 @@ Public Class FENSALIXReportActionData
 
                     ' Runs only if IsAllValid holds after every earlier rule, including the base,
                     ' criteria and report checks; path problems are added as warnings.
-                    If returnValue.IsAllValid Then FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.FilePath, returnValue, EnforcementLevel.Warning)
+                    If returnValue.IsAllValid Then FENSALIXValidationLibrary.ValidatePathForWorkerService(Me.FilePath, returnValue, EnforcementLevel.WarningEnforcement)
                 End If
             Case ReportOutputMode.Email
                 ' Both checks run, so a blank address and a blank subject give two entries. CC,

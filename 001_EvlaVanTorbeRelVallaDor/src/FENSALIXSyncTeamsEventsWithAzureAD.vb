@@ -218,7 +218,7 @@ Public Class FENSALIXSyncTeamsEventsWithAzureAD
 
         vEvent.IgnoreSortOrder = True
         ' Source rows with a blank start date are never inserted.
-        vEvent.Filters.SetColumnFilter(tblEvent.GetTeamsEventStartDateColumnName, GetType(DateTime), "", FilterOperator.IsNotBlank)
+        vEvent.Filters.SetColumnFilter(tblEvent.GetTeamsEventStartDateColumnName, GetType(DateTime), "", FilterOperator.OperatorNotIsBlank)
 
         Dim tmWhereNotExistsPart As String
         ' This must come after all the BuildColumnFormat calls above, because each of them adds

@@ -291,11 +291,11 @@ Public Class FENSALIXTaskLibrary
 
         Dim View = FENSALIXDataViewDataSet.CreateDataView(AllTasksForDataSource)
         View.Columns.AddDBColumns()
-        View.Filters.AddRow(LogicAndOr.Ignore, AllTasksForDataSource.TriggerDataSourceIDColumn, FilterOperator.EqualTo, DataSourceID)
+        View.Filters.AddRow(LogicAndOr.[And], AllTasksForDataSource.TriggerDataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID)
         ' Tasks bound to an application trigger are excluded, so ordinary saves on the same data
         ' source do not fire them.
-        View.Filters.AddRow(LogicAndOr.Ignore, AllTasksForDataSource.ApplicationTriggerIDColumn, FilterOperator.IsNull)
-        View.Filters.AddRow(LogicAndOr.Ignore, AllTasksForDataSource.TriggerTypeIDColumn, FilterOperator.EqualTo, 2)
+        View.Filters.AddRow(LogicAndOr.[And], AllTasksForDataSource.ApplicationTriggerIDColumn, FilterOperator.OperatorIsBlank)
+        View.Filters.AddRow(LogicAndOr.[And], AllTasksForDataSource.TriggerTypeIDColumn, FilterOperator.OperatorEquals, 2)
 
         ' Exclude disabled tasks (note SQL indexes should be disabled)
         AddFilterToExcludeDisabledTasks(AllTasksForDataSource, View)
@@ -305,12 +305,12 @@ Public Class FENSALIXTaskLibrary
     End Function
     Private Shared Sub AddFilterToExcludeDisabledTasks(tblTasks As FENSALIX_Task_ConfiguredTaskDataTable, v As FENSALIXDataViewDataSet)
         ' Only enabled tasks whose expiry is empty or not yet passed are loaded.
-        v.Filters.AddRow(LogicAndOr.Ignore, tblTasks.IsEnabledColumn, FilterOperator.EqualTo, True)
+        v.Filters.AddRow(LogicAndOr.[And], tblTasks.IsEnabledColumn, FilterOperator.OperatorEquals, True)
         v.Filters.StartBracketBlock()
-        v.Filters.AddRow(LogicAndOr.Ignore, tblTasks.TaskExpiresColumn, FilterOperator.IsNull)
+        v.Filters.AddRow(LogicAndOr.[And], tblTasks.TaskExpiresColumn, FilterOperator.OperatorIsBlank)
         ' The filter compares dates only, so a task expiring later today is still loaded.
         ' GetMatchingTasks then removes it when the row's trigger time is after the expiry time.
-        v.Filters.AddRow(LogicAndOr.Or, tblTasks.TaskExpiresColumn, FilterOperator.GreaterThanOrEqualTo, FENSALIXDateTimeLibrary.Now.Date)
+        v.Filters.AddRow(LogicAndOr.Or, tblTasks.TaskExpiresColumn, FilterOperator.OperatorGreaterThanOrEquals, FENSALIXDateTimeLibrary.Now.Date)
         v.Filters.EndBracketBlock()
     End Sub
 

@@ -35,7 +35,7 @@ Public Class FENSALIXValidationLibrary
                                        ByVal blnIgnoreSpaces As Boolean)
 
         ' EnforcementLevel.None turns the check off entirely, so no rule is added.
-        If EnforceLevel <> EnforcementLevel.None Then
+        If EnforceLevel <> EnforcementLevel.NoEnforcement Then
             If (blnIgnoreSpaces AndAlso FENSALIXBlankLibrary.IsBlankIgnoreSpaces(Value)) OrElse _
                (Not blnIgnoreSpaces AndAlso FENSALIXBlankLibrary.IsBlank(Value)) Then
                 Dim strRuleText As String = String.Format("'{0}' cannot be blank.", ValueCaption)
@@ -57,7 +57,7 @@ Public Class FENSALIXValidationLibrary
                                                  ByVal EnforceLevel As EnforcementLevel, _
                                                  ByVal Rules As FENSALIXBrokenRulesList)
 
-        If EnforceLevel <> EnforcementLevel.None AndAlso ActualValue.HasValue Then
+        If EnforceLevel <> EnforcementLevel.NoEnforcement AndAlso ActualValue.HasValue Then
             ' A value equal to a single bound passes, even though the messages say "less than" or
             ' "greater than".
             If (MaxValue.HasValue AndAlso MinValue.HasValue) Then
@@ -146,7 +146,7 @@ Public Class FENSALIXValidationLibrary
         'Only validate if allowed to be blank or if there is something to test.
         If (Not FENSALIXBlankLibrary.IsBlankIgnoreSpaces(Addresses)) OrElse (Not AllowBlank) Then
 
-            If EnforceLevel <> EnforcementLevel.None Then
+            If EnforceLevel <> EnforcementLevel.NoEnforcement Then
                 If FENSALIXBlankLibrary.IsBlankIgnoreSpaces(Addresses) Then
                     Rules.Add(String.Format("'{0}' cannot be blank.", ValidationCaption), EnforceLevel)
                     Exit Sub
@@ -160,7 +160,7 @@ Public Class FENSALIXValidationLibrary
             Dim SingleEmails() As String = Addresses.Split(";")
             For Each MultiEmail As String In SingleEmails
                 'Handle a single email address.
-                If EnforceLevel <> EnforcementLevel.None Then
+                If EnforceLevel <> EnforcementLevel.NoEnforcement Then
                     If IsValidEmailAddress(MultiEmail.Trim()) = False Then
                         Rules.Add(String.Format("The '{0}' is not a valid format. Ensure that multiple email addresses are separated by a semi-colon character (';') and each email is of the format 'person@domain.com' or similar.", ValidationCaption), EnforceLevel)
                     End If
@@ -207,7 +207,7 @@ Public Class FENSALIXValidationLibrary
         If (AllowBlank AndAlso Len(strPhone) = 0) = False Then
 
             'Validate in Error or Warning mode only.
-            If EnforceLevel <> EnforcementLevel.None Then
+            If EnforceLevel <> EnforcementLevel.NoEnforcement Then
 
                 If strPhone.Trim.Length = 0 Then
                     strRuleText = String.Format("'{0}' cannot be blank.", ValueCaption)
@@ -344,7 +344,7 @@ Public Class FENSALIXValidationLibrary
         If (AllowBlank AndAlso strURL.Trim.Length = 0) = False Then
 
             'Validate in Error or Warning mode only.
-            If EnforceLevel <> EnforcementLevel.None Then
+            If EnforceLevel <> EnforcementLevel.NoEnforcement Then
 
                 If (strURL.Trim.Length = 0) OrElse (Not URLIsValid(strURL)) Then
                     strRuleText = String.Format("'{0}' is not in the correct format for an url.", ValueCaption)
@@ -377,7 +377,7 @@ Public Class FENSALIXValidationLibrary
                                        ByVal Rules As FENSALIXBrokenRulesList)
         Dim strRuleText As String
 
-        If EnforceLevel <> EnforcementLevel.None Then
+        If EnforceLevel <> EnforcementLevel.NoEnforcement Then
 
             If (AllowPath) Then
                 For Each strCharacter As String In New String() {"*", "?", """", "<", ">", "|"}
@@ -411,7 +411,7 @@ Public Class FENSALIXValidationLibrary
     Public Shared Function IsFileNameValid(ByVal AllowPath As Boolean, ByVal Filename As String) As Boolean
         Dim Rules As New FENSALIXBrokenRulesList
         Rules.Clear()
-        FENSALIXValidationLibrary.ValidateFileName(AllowPath, Filename, EnforcementLevel.Mandatory, Rules)
+        FENSALIXValidationLibrary.ValidateFileName(AllowPath, Filename, EnforcementLevel.StrictEnforcement, Rules)
 
         'Return whether the validator returned any errors.
         Return Rules.IsAllValid
@@ -419,7 +419,7 @@ Public Class FENSALIXValidationLibrary
 
     Public Shared Sub ValidatePathForWorkerService(ByVal Path As String, _
                                            ByVal Rules As FENSALIXBrokenRulesList)
-        ValidatePathForWorkerService(Path, Rules, EnforcementLevel.Mandatory)
+        ValidatePathForWorkerService(Path, Rules, EnforcementLevel.StrictEnforcement)
     End Sub
 
     ''' <summary>
@@ -431,7 +431,7 @@ Public Class FENSALIXValidationLibrary
                                            ByVal Rules As FENSALIXBrokenRulesList, _
                                            ByVal EnforceLevel As EnforcementLevel)
         If FENSALIXBlankLibrary.IsBlank(Path) = False Then
-            If (EnforceLevel <> EnforcementLevel.None) Then
+            If (EnforceLevel <> EnforcementLevel.NoEnforcement) Then
 
                 Dim blnUNCPathUsed As Boolean = False
                 Dim blnNetworkPathUsed As Boolean = False

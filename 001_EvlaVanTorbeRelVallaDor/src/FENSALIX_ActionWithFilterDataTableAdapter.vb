@@ -87,7 +87,7 @@ Public Class FENSALIX_ActionWithFilterDataTableAdapter : Inherits FENSALIXDataTa
 			dtDeleteTable.AllowSQLParameters = False
 
 			Dim viewDeleteFilter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtDeleteTable)
-			viewDeleteFilter.Filters.SetColumnFilter(dtDeleteTable.ActionDataUpdateIDColumn, lActionDataUpdateIDs, FilterOperator.InList) 
+			viewDeleteFilter.Filters.SetColumnFilter(dtDeleteTable.ActionDataUpdateIDColumn, lActionDataUpdateIDs, FilterOperator.OperatorInList) 
 			' Only unsaved definitions are deleted; rows with IsSavedAction True stay.
 			viewDeleteFilter.Filters.SetColumnFilter(dtDeleteTable.IsSavedActionColumn, False) 
 			' Build the Delete SQL Statement .
@@ -99,7 +99,7 @@ Public Class FENSALIX_ActionWithFilterDataTableAdapter : Inherits FENSALIXDataTa
 			dtDeleteTable2.AllowSQLParameters = False
 
 			Dim viewDeleteFilter2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtDeleteTable2)
-			viewDeleteFilter2.Filters.SetColumnFilter(dtDeleteTable2.ActionDataUpdateIDColumn, lActionDataUpdateIDs, FilterOperator.InList) 
+			viewDeleteFilter2.Filters.SetColumnFilter(dtDeleteTable2.ActionDataUpdateIDColumn, lActionDataUpdateIDs, FilterOperator.OperatorInList) 
 			viewDeleteFilter2.Filters.SetColumnFilter(dtDeleteTable2.IsSavedActionColumn, False) 
 			' Build the Delete SQL Statement .
 			aDeleteSQLs.Add(dtDeleteTable2.TableAdapter.SQLLanguageWriter.BuildDeleteSQLForFilter(dtDeleteTable2, viewDeleteFilter2))
@@ -115,7 +115,7 @@ Public Class FENSALIX_ActionWithFilterDataTableAdapter : Inherits FENSALIXDataTa
 			dtDeleteTable.AllowSQLParameters = False
 
 			Dim viewDeleteFilter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtDeleteTable)
-			viewDeleteFilter.Filters.SetColumnFilter(dtDeleteTable.DataViewIDColumn, lDataViewIDs, FilterOperator.InList) 
+			viewDeleteFilter.Filters.SetColumnFilter(dtDeleteTable.DataViewIDColumn, lDataViewIDs, FilterOperator.OperatorInList) 
 			viewDeleteFilter.Filters.SetColumnFilter(dtDeleteTable.DataViewIsSavedViewColumn, False) 
 			' Build the Delete SQL Statement .
 			aDeleteSQLs.Add(dtDeleteTable.TableAdapter.SQLLanguageWriter.BuildDeleteSQLForFilter(dtDeleteTable, viewDeleteFilter))
@@ -124,7 +124,7 @@ Public Class FENSALIX_ActionWithFilterDataTableAdapter : Inherits FENSALIXDataTa
 			dtDeleteTable2.AllowSQLParameters = False
 
 			Dim viewDeleteFilter2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtDeleteTable2)
-			viewDeleteFilter2.Filters.SetColumnFilter(dtDeleteTable2.DataViewIDColumn, lDataViewIDs, FilterOperator.InList) 
+			viewDeleteFilter2.Filters.SetColumnFilter(dtDeleteTable2.DataViewIDColumn, lDataViewIDs, FilterOperator.OperatorInList) 
 			viewDeleteFilter2.Filters.SetColumnFilter(dtDeleteTable2.IsSavedViewColumn, False) 
 			' Build the Delete SQL Statement .
 			aDeleteSQLs.Add(dtDeleteTable2.TableAdapter.SQLLanguageWriter.BuildDeleteSQLForFilter(dtDeleteTable2, viewDeleteFilter2))
@@ -159,8 +159,8 @@ Public Class FENSALIX_ActionWithFilterDataTableAdapter : Inherits FENSALIXDataTa
 
 		Dim result As String = ""
 		Dim ccaUpdates As New FENSALIXActionDataUpdateDataSet(data.DataSourceDefinition)
-		ccaUpdates.UpdateColumn.AddColumnUpdateRow(data.DataViewIDColumn, ColumnType.Value, "", True)
-		ccaUpdates.UpdateColumn.AddColumnUpdateRow(data.ActionDataUpdateIDColumn, ColumnType.Value, "", True)
+		ccaUpdates.UpdateColumn.AddColumnUpdateRow(data.DataViewIDColumn, ColumnType.HardCodedValue, "", True)
+		ccaUpdates.UpdateColumn.AddColumnUpdateRow(data.ActionDataUpdateIDColumn, ColumnType.HardCodedValue, "", True)
 
 		' The left join keeps filtered rows that have no match in the joined tables, so their keys
 		' are cleared too.

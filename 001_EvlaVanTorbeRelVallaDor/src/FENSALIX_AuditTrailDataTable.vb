@@ -49,7 +49,7 @@ Public Class FENSALIX_AuditTrailDataTable
            Dim DeleteDataView = FENSALIXDataViewDataSet.CreateDataView(DeleteAudit)
            With DeleteDataView
                .Columns.AddAllColumns(False, False)
-			.Filters.SetColumnFilter(DeleteAudit.ModifiedOnColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThan)
+			.Filters.SetColumnFilter(DeleteAudit.ModifiedOnColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
            End With
 
 		Dim CommandTimeoutFactor as single  = DeleteAudit.TableAdapter.CommandTimeoutFactor
@@ -90,7 +90,7 @@ Public Class FENSALIX_AuditTrailDataTable
 		With MissingView.Filters
 			.StartBracketBlock()
 			.AddRow(LogicAndOr.And, t.WasUpdatedColumn, FilterOperator.Equals, True, False)
-			.AddRow(LogicAndOr.And, t.ChangeTypeColumn, FilterOperator.NotEquals, AuditTrailChangeType.Deleted, False)
+			.AddRow(LogicAndOr.And, t.ChangeTypeColumn, FilterOperator.OperatorNotEquals, AuditTrailChangeType.Deleted, False)
 			.EndBracketBlock()
 			.AddRow(LogicAndOr.Or, t.MissingRecordsColumn, FilterOperator.Equals, True, False)
 		End With

@@ -88,7 +88,7 @@ Public Class FENSALIX_AzureADChannel_ObjectDataTable
 
 
         dsDataView.Filters.SetColumnFilter(Me.AzureADSendingStatusIDColumn, AzureADSendingStatus.Pending)
-        dsDataView.Filters.SetColumnFilter(Me.AzureADProcessingStatusIDColumn, AzureADProcessingStatus.NoChange, FilterOperator.NotEqualTo)
+        dsDataView.Filters.SetColumnFilter(Me.AzureADProcessingStatusIDColumn, AzureADProcessingStatus.NoChange, FilterOperator.OperatorNotEquals)
 
         Return dsDataView
 
@@ -127,8 +127,8 @@ Public Class FENSALIX_AzureADChannel_ObjectDataTable
 
         dsDataView.Filters.SetColumnFilter(dataSet.ExternalAzureADTeamsIDColumn, externalAzureADTeamsID)
         dsDataView.Filters.SetColumnFilter(dataSet.ChannelObjectNameColumn, upn)
-        dsDataView.Filters.SetColumnFilter(dataSet.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.NotEqualTo)
-        dsDataView.Filters.SetColumnFilter(dataSet.ExternalAzureADChannelObjectIDColumn, Nothing, FilterOperator.IsNot_NULL)
+        dsDataView.Filters.SetColumnFilter(dataSet.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.OperatorNotEquals)
+        dsDataView.Filters.SetColumnFilter(dataSet.ExternalAzureADChannelObjectIDColumn, Nothing, FilterOperator.OperatorNotIsBlank)
 
         dataSet.TableAdapter.Load(dataSet, dsDataView)
         If (dataSet.Rows.Count > 0) Then
@@ -154,7 +154,7 @@ Public Class FENSALIX_AzureADChannel_ObjectDataTable
             dsDataView.Filters.SetColumnFilter(dataSet.AzureADObjectTypeIDColumn, azureADObjectType)
         End If
 
-        dsDataView.Filters.SetColumnFilter(dataSet.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.NotEqualTo)
+        dsDataView.Filters.SetColumnFilter(dataSet.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.OperatorNotEquals)
         dataSet.TableAdapter.Load(dataSet, dsDataView)
         If (dataSet Is Nothing) Then
             Return 0

@@ -66,7 +66,7 @@ Public Class FENSALIX_AzureADTeamsDataTable
         CurrentDataView.Filters.SetColumnFilter(Me.AzureADSendingStatusIDColumn, AzureADSendingStatus.Pending)
         ' A row is pending only when it is waiting to be sent and also has a processing change
         ' to carry.
-        CurrentDataView.Filters.SetColumnFilter(Me.AzureADProcessingStatusIDColumn, AzureADProcessingStatus.NoChange, FilterOperator.NotEqual)
+        CurrentDataView.Filters.SetColumnFilter(Me.AzureADProcessingStatusIDColumn, AzureADProcessingStatus.NoChange, FilterOperator.OperatorNotEquals)
         Return CurrentDataView
     End Function
 
@@ -75,10 +75,10 @@ Public Class FENSALIX_AzureADTeamsDataTable
         Dim CurrentDataView = FENSALIXDataViewDataSet.CreateDataView(Me)
         CurrentDataView.Columns.AddDBColumns(False, False)
 
-        CurrentDataView.Filters.SetColumnFilter(Me.ExpiresOnColumn, Nothing, FilterOperator.IsNotNull)
-        CurrentDataView.Filters.SetColumnFilter(Me.ExpiresOnColumn, Now, FilterOperator.Equal)
+        CurrentDataView.Filters.SetColumnFilter(Me.ExpiresOnColumn, Nothing, FilterOperator.OperatorNotIsBlank)
+        CurrentDataView.Filters.SetColumnFilter(Me.ExpiresOnColumn, Now, FilterOperator.OperatorEquals)
         ' Rows already marked by UpdateRowStatus_Expire drop out of this view.
-        CurrentDataView.Filters.SetColumnFilter(Me.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.NotEqual)
+        CurrentDataView.Filters.SetColumnFilter(Me.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.OperatorNotEquals)
 
         Return CurrentDataView
     End Function

@@ -64,7 +64,7 @@ Public Class FENSALIX_AzureADTeams_ObjectDataTable
     GetPendingTeamsObjectDataView.Columns.AddDBColumns(False, False)
     GetPendingTeamsObjectDataView.Columns.EnsureColumnIsSelected(False, False, Me.ExternalAzureADTeamsIDColumn)
     GetPendingTeamsObjectDataView.Filters.SetColumnFilter(Me.AzureADSendingStatusIDColumn, AzureADSendingStatus.Pending)
-    GetPendingTeamsObjectDataView.Filters.SetColumnFilter(Me.AzureADProcessingStatusIDColumn, AzureADProcessingStatus.NoChange, FilterOperator.NotEqual)
+    GetPendingTeamsObjectDataView.Filters.SetColumnFilter(Me.AzureADProcessingStatusIDColumn, AzureADProcessingStatus.NoChange, FilterOperator.OperatorNotEquals)
   End Function
 
   Public Shared Function GetTeamObjectsByTeamId(TeamID As Guid?, Optional azureADObjectType As AzureADObjectType? = Nothing) As FENSALIX_AzureADTeams_ObjectDataTable
@@ -88,7 +88,7 @@ Public Class FENSALIX_AzureADTeams_ObjectDataTable
     dv.Columns.AddPKColumns()
     dv.Filters.SetColumnFilter(dt.AzureADTeamsIDColumn, TeamID)
     If azureADObjectType IsNot Nothing Then dv.Filters.SetColumnFilter(dt.AzureADObjectTypeIDColumn, azureADObjectType)
-    dv.Filters.SetColumnFilter(dt.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.NotEqual)
+    dv.Filters.SetColumnFilter(dt.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.OperatorNotEquals)
     dt.TableAdapter.Load(dt, dv)
 
     If dt Is Nothing Then

@@ -163,7 +163,7 @@ Public Class baseFENSALIX_AzureAD_DataSource_ObjectDataTable
                 ' Each GUID and flag here must match the value given to the same column in
                 ' InitClass, or a rebound table will disagree with a freshly built one.
                 Me.columnAzureADChannelObjectID.DataSourceColumnID = New System.Guid("a9cfed1f-d517-4b4d-8a60-4c28bba73168")
-                Me.columnAzureADChannelObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnAzureADChannelObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnAzureADChannelObjectID.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnAzureADDataSourceID = CType(MyBase.Columns("AzureADDataSourceID"), FENSALIXDataColumn)
@@ -171,74 +171,74 @@ Public Class baseFENSALIX_AzureAD_DataSource_ObjectDataTable
             ' skipped instead of failing.
             If (Me.columnAzureADDataSourceID IsNot Nothing) Then
                 Me.columnAzureADDataSourceID.DataSourceColumnID = New System.Guid("972c406c-11eb-4e91-a03c-6cf3df83fce8")
-                Me.columnAzureADDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnAzureADDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnAzureADDataSourceID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnAzureADDataSourceObjectID = CType(MyBase.Columns("AzureADDataSourceObjectID"), FENSALIXDataColumn)
             If (Me.columnAzureADDataSourceObjectID IsNot Nothing) Then
                 Me.columnAzureADDataSourceObjectID.DataSourceColumnID = New System.Guid("4ccfcf7e-6d6c-41ee-b334-b426cea95c9a")
-                Me.columnAzureADDataSourceObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnAzureADDataSourceObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnAzureADDataSourceObjectID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnAzureADDataViewID = CType(MyBase.Columns("AzureADDataViewID"), FENSALIXDataColumn)
             If (Me.columnAzureADDataViewID IsNot Nothing) Then
                 Me.columnAzureADDataViewID.DataSourceColumnID = New System.Guid("711f67de-2cd6-4525-a5ad-e6184c331d9c")
-                Me.columnAzureADDataViewID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnAzureADDataViewID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnAzureADDataViewID.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnAzureADObjectNameText = CType(MyBase.Columns("AzureADObjectNameText"), FENSALIXDataColumn)
             If (Me.columnAzureADObjectNameText IsNot Nothing) Then
                 Me.columnAzureADObjectNameText.DataSourceColumnID = New System.Guid("63718207-cdc1-417d-a015-34165b70f0e4")
-                Me.columnAzureADObjectNameText.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnAzureADObjectNameText.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnAzureADObjectNameText.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnAzureADObjectTypeID = CType(MyBase.Columns("AzureADObjectTypeID"), FENSALIXDataColumn)
             If (Me.columnAzureADObjectTypeID IsNot Nothing) Then
                 Me.columnAzureADObjectTypeID.DataSourceColumnID = New System.Guid("217eb9b5-f13e-4564-a75b-c42019b75961")
-                Me.columnAzureADObjectTypeID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnAzureADObjectTypeID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnAzureADObjectTypeID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnCreatedBy = CType(MyBase.Columns("CreatedBy"), FENSALIXDataColumn)
             If (Me.columnCreatedBy IsNot Nothing) Then
                 Me.columnCreatedBy.DataSourceColumnID = New System.Guid("abd37410-8f52-4104-9f85-e40eadeafdf2")
-                Me.columnCreatedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnCreatedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnCreatedBy.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnCreatedDate = CType(MyBase.Columns("CreatedDate"), FENSALIXDataColumn)
             If (Me.columnCreatedDate IsNot Nothing) Then
                 Me.columnCreatedDate.DataSourceColumnID = New System.Guid("01ddd579-2915-4365-834f-89d4d9bf4e89")
-                Me.columnCreatedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnCreatedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnCreatedDate.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnDataSourceID = CType(MyBase.Columns("DataSourceID"), FENSALIXDataColumn)
             If (Me.columnDataSourceID IsNot Nothing) Then
                 Me.columnDataSourceID.DataSourceColumnID = New System.Guid("d439c2d2-9cfa-4106-abbc-0642359d6301")
-                Me.columnDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnDataSourceID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnDataSourceLinkID = CType(MyBase.Columns("DataSourceLinkID"), FENSALIXDataColumn)
             If (Me.columnDataSourceLinkID IsNot Nothing) Then
                 Me.columnDataSourceLinkID.DataSourceColumnID = New System.Guid("95e88a7f-1c08-45eb-a4a1-240ecb13a6e6")
-                Me.columnDataSourceLinkID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnDataSourceLinkID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnDataSourceLinkID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnDataSourceName = CType(MyBase.Columns("DataSourceName"), FENSALIXDataColumn)
             If (Me.columnDataSourceName IsNot Nothing) Then
                 Me.columnDataSourceName.DataSourceColumnID = New System.Guid("a228cd09-b8da-4c2a-931e-fb6e1e7d62d8")
                 ' DataSourceName is the only Lookup column; every other column is Standard.
-                Me.columnDataSourceName.ColumnType = New Nullable(Of ColumnType)(ColumnType.Lookup)
+                Me.columnDataSourceName.ColumnType = New Nullable(Of ColumnType)(ColumnType.LinkedColumn)
                 Me.columnDataSourceName.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnLastModifiedBy = CType(MyBase.Columns("LastModifiedBy"), FENSALIXDataColumn)
             If (Me.columnLastModifiedBy IsNot Nothing) Then
                 Me.columnLastModifiedBy.DataSourceColumnID = New System.Guid("5304abc5-eda3-426b-9fea-0251c2e74d6a")
-                Me.columnLastModifiedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnLastModifiedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnLastModifiedBy.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnLastModifiedDate = CType(MyBase.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If (Me.columnLastModifiedDate IsNot Nothing) Then
                 Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("9c6e1ca0-fdc1-460e-be76-8fc77bcd9f82")
-                Me.columnLastModifiedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+                Me.columnLastModifiedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnLastModifiedDate.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
         End If
@@ -255,26 +255,26 @@ Public Class baseFENSALIX_AzureAD_DataSource_ObjectDataTable
         ' again.
         Me.columnAzureADChannelObjectID = New FENSALIXDataColumn("AzureADChannelObjectID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("a9cfed1f-d517-4b4d-8a60-4c28bba73168"))
         MyBase.Columns.Add(Me.columnAzureADChannelObjectID)
-        Me.columnAzureADChannelObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnAzureADChannelObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnAzureADChannelObjectID.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnAzureADDataSourceID = New FENSALIXDataColumn("AzureADDataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("972c406c-11eb-4e91-a03c-6cf3df83fce8"))
         MyBase.Columns.Add(Me.columnAzureADDataSourceID)
-        Me.columnAzureADDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnAzureADDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnAzureADDataSourceID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnAzureADDataSourceObjectID = New FENSALIXDataColumn("AzureADDataSourceObjectID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("4ccfcf7e-6d6c-41ee-b334-b426cea95c9a"))
         MyBase.Columns.Add(Me.columnAzureADDataSourceObjectID)
-        Me.columnAzureADDataSourceObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnAzureADDataSourceObjectID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnAzureADDataSourceObjectID.DBIsRequired = New Nullable(Of Boolean)(True)
         ' Only the key column rejects DBNull inside the DataTable. The other DBIsRequired
         ' columns still accept DBNull here, because DBIsRequired is separate metadata.
         Me.columnAzureADDataSourceObjectID.AllowDBNull = False
         Me.columnAzureADDataViewID = New FENSALIXDataColumn("AzureADDataViewID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("711f67de-2cd6-4525-a5ad-e6184c331d9c"))
         MyBase.Columns.Add(Me.columnAzureADDataViewID)
-        Me.columnAzureADDataViewID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnAzureADDataViewID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnAzureADDataViewID.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnAzureADObjectNameText = New FENSALIXDataColumn("AzureADObjectNameText", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("63718207-cdc1-417d-a015-34165b70f0e4"))
         MyBase.Columns.Add(Me.columnAzureADObjectNameText)
-        Me.columnAzureADObjectNameText.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnAzureADObjectNameText.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnAzureADObjectNameText.DBIsRequired = New Nullable(Of Boolean)(True)
         ' DataTable enforces MaxLength on string columns: assigning a 501-character name
         ' throws instead of truncating. The same applies to 50 for CreatedBy and
@@ -283,38 +283,38 @@ Public Class baseFENSALIX_AzureAD_DataSource_ObjectDataTable
         ' Stored as Byte, so valid values range from 0 to 255.
         Me.columnAzureADObjectTypeID = New FENSALIXDataColumn("AzureADObjectTypeID", GetType(System.Byte), Nothing, System.Data.MappingType.Element, New System.Guid("217eb9b5-f13e-4564-a75b-c42019b75961"))
         MyBase.Columns.Add(Me.columnAzureADObjectTypeID)
-        Me.columnAzureADObjectTypeID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnAzureADObjectTypeID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnAzureADObjectTypeID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("abd37410-8f52-4104-9f85-e40eadeafdf2"))
         MyBase.Columns.Add(Me.columnCreatedBy)
-        Me.columnCreatedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnCreatedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnCreatedBy.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnCreatedBy.MaxLength = 50
         Me.columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("01ddd579-2915-4365-834f-89d4d9bf4e89"))
         MyBase.Columns.Add(Me.columnCreatedDate)
-        Me.columnCreatedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnCreatedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnCreatedDate.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d439c2d2-9cfa-4106-abbc-0642359d6301"))
         MyBase.Columns.Add(Me.columnDataSourceID)
-        Me.columnDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnDataSourceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnDataSourceID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnDataSourceLinkID = New FENSALIXDataColumn("DataSourceLinkID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("95e88a7f-1c08-45eb-a4a1-240ecb13a6e6"))
         MyBase.Columns.Add(Me.columnDataSourceLinkID)
-        Me.columnDataSourceLinkID.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnDataSourceLinkID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnDataSourceLinkID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnDataSourceName = New FENSALIXDataColumn("DataSourceName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("a228cd09-b8da-4c2a-931e-fb6e1e7d62d8"))
         MyBase.Columns.Add(Me.columnDataSourceName)
-        Me.columnDataSourceName.ColumnType = New Nullable(Of ColumnType)(ColumnType.Lookup)
+        Me.columnDataSourceName.ColumnType = New Nullable(Of ColumnType)(ColumnType.LinkedColumn)
         Me.columnDataSourceName.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnDataSourceName.MaxLength = 128
         Me.columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("5304abc5-eda3-426b-9fea-0251c2e74d6a"))
         MyBase.Columns.Add(Me.columnLastModifiedBy)
-        Me.columnLastModifiedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnLastModifiedBy.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnLastModifiedBy.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnLastModifiedBy.MaxLength = 50
         Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("9c6e1ca0-fdc1-460e-be76-8fc77bcd9f82"))
         MyBase.Columns.Add(Me.columnLastModifiedDate)
-        Me.columnLastModifiedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.Standard)
+        Me.columnLastModifiedDate.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnLastModifiedDate.DBIsRequired = New Nullable(Of Boolean)(False)
         ' The last argument makes this constraint the table's primary key.
         ' FindByAzureADDataSourceObjectID depends on that key, and adding a second row with

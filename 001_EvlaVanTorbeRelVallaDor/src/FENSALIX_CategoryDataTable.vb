@@ -61,7 +61,7 @@ Public Class FENSALIX_CategoryDataTable
 
 		If Row.Category.Contains(",") Then
 			'It cannot contain commas, because if it did, the CSV methods of passing category lists around would break.
-			Row.BrokenRules.Add("Category names cannot contain comma characters", EnforcementLevel.Error)
+			Row.BrokenRules.Add("Category names cannot contain comma characters", EnforcementLevel.StrictEnforcement)
 		End If
 	End Sub
 
@@ -78,7 +78,7 @@ Public Class FENSALIX_CategoryDataTable
 		CategoryDataTable.UserProps = TableThatHasTheCategoryColumn.UserProps
 		Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(CategoryDataTable)
 		View.Columns.AddAllColumns(False, False)
-		View.Filters.SetColumnFilter(CategoryDataTable.DataSourceIDColumn, DataSourceID, FilterOperator.EqualTo)
+		View.Filters.SetColumnFilter(CategoryDataTable.DataSourceIDColumn, DataSourceID, FilterOperator.OperatorEquals)
 		View.SortOrders.SetColumnSortOrder(SortDirection.Ascending, CategoryDataTable.CategoryColumn)
 		CategoryDataTable.RowLoadLimit = MaxCount
 		CategoryDataTable.TableAdapter.Load(CategoryDataTable, View)

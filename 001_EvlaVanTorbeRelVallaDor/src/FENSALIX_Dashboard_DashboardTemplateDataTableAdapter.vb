@@ -59,7 +59,7 @@ Public Class FENSALIX_Dashboard_DashboardTemplateDataTableAdapter
         ' One Equals filter on DashboardTemplateID is added per saved row, and the filters are
         ' joined with AND.
         For Each row As FENSALIX_Dashboard_DashboardTemplateRow In rows
-            dsFilter.Filters.AddRow(LogicAndOr.andand,
+            dsFilter.Filters.AddRow(LogicAndOr.[And],
                                     tblAllOfType.DashboardTemplateIDColumn,
                                     FilterOperator.Equals,
                                     row.DashboardTemplateID, False)

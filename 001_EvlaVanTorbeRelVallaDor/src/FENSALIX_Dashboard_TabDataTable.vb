@@ -207,7 +207,7 @@ Public Class FENSALIX_Dashboard_TabDataTable
         Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(tblTab)
         View.Columns.AddAllColumns(False, False)
         ' Loads every tab whose ID is in the list, in one query.
-        View.Filters.AddRow(LogicAndOr.And, tblTab.TabIDColumn, FilterOperator.IsOneOf, TabIDList, False)
+        View.Filters.AddRow(LogicAndOr.And, tblTab.TabIDColumn, FilterOperator.OperatorInList, TabIDList, False)
         tblTab.TableAdapter.Load(tblTab, View)
 
         Return tblTab
@@ -237,7 +237,7 @@ Public Class FENSALIX_Dashboard_TabDataTable
         Dim tblTab As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
         Dim tabView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblTab)
         tabView.Columns.EnsureColumnsAreSelected(False, False, tblTab.TabIDColumn, tblTab.SystemUserIDColumn)
-        tabView.Filters.AddRow(LogicAndOr.And, tblTab.SystemUserIDColumn, FilterOperator.IsEqualTo, SystemUserID, False)
+        tabView.Filters.AddRow(LogicAndOr.And, tblTab.SystemUserIDColumn, FilterOperator.OperatorEquals, SystemUserID, False)
         tblTab.TableAdapter.Load(tblTab, tabView)
         ' Counts the user's rows rather than reading the highest TabOrder. A user with three
         ' tabs gets 4. If the stored orders have gaps, such as 1, 2 and 5, the result is still
@@ -257,10 +257,10 @@ Public Class FENSALIX_Dashboard_TabDataTable
         ' With no template ID, no template filter is added and every tab of the listed users
         ' is returned. The result is a whole table, not a single ID.
         If TabTemplateID.HasValue Then
-            View.Filters.SetColumnFilter(tblTab.OriginalTabTemplateIDColumn, TabTemplateID, FilterOperator.IsEqualTo)
+            View.Filters.SetColumnFilter(tblTab.OriginalTabTemplateIDColumn, TabTemplateID, FilterOperator.OperatorEquals)
         End If
         ' The user IDs are passed as one joined string for the IsOneOf filter.
-        View.Filters.SetColumnFilter(tblTab.SystemUserIDColumn, StrSystemUserID, FilterOperator.IsOneOf)
+        View.Filters.SetColumnFilter(tblTab.SystemUserIDColumn, StrSystemUserID, FilterOperator.OperatorInList)
         tblTab.TableAdapter.Load(tblTab, View)
 
         Return tblTab
@@ -275,7 +275,7 @@ Public Class FENSALIX_Dashboard_TabDataTable
     Public Shared Sub CorrectUsersDashboardTabOrder(ByVal tblTab As FENSALIX_Dashboard_TabDataTable, ByVal SystemUserID As Guid)
         Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblTab)
         View.Columns.AddDBColumns(True, True)
-        View.Filters.SetColumnFilter(tblTab.SystemUserIDColumn, SystemUserID, FilterOperator.IsEqualTo)
+        View.Filters.SetColumnFilter(tblTab.SystemUserIDColumn, SystemUserID, FilterOperator.OperatorEquals)
         View.SortOrders.Clear()
         View.SortOrders.SetColumnSortOrder(SortDirection.Ascending, tblTab.TabOrderColumn)
         Dim TabOrder As Integer = 1
@@ -304,7 +304,7 @@ Public Class FENSALIX_Dashboard_TabDataTable
         Dim tblTab As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
         Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblTab)
         View.Columns.AddDBColumns(True, True)
-        View.Filters.SetColumnFilter(tblTab.SystemUserIDColumn, StrSystemUserID, FilterOperator.IsOneOf)
+        View.Filters.SetColumnFilter(tblTab.SystemUserIDColumn, StrSystemUserID, FilterOperator.OperatorInList)
         tblTab.TableAdapter.Load(tblTab, View)
 
         For Each SystemUserID As Guid In LstSystemUserID
@@ -321,7 +321,7 @@ Public Class FENSALIX_Dashboard_TabDataTable
         Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(tblTabTemplate)
         View.Columns.EnsureColumnsAreSelected(False, True, tblTabTemplate.TabTemplateIDColumn, tblTabTemplate.TabIDColumn)
         ' TabIDs is a single string used as the IsOneOf list.
-        View.Filters.SetColumnFilter(tblTabTemplate.TabIDColumn, TabIDs, FilterOperator.IsOneOf)
+        View.Filters.SetColumnFilter(tblTabTemplate.TabIDColumn, TabIDs, FilterOperator.OperatorInList)
         tblTabTemplate.Load(View)
         Dim TabTemplateIDs As String = ""
         ' GetListFromColumn is called only when rows exist. With no rows the empty string

@@ -57,7 +57,7 @@ Public Class FENSALIX_Dashboard_TabDataTableAdapter
         Using DashboardTabTemplateTable As FENSALIX_Dashboard_DashboardTabTemplateDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_DashboardTabTemplateDataTable)()
             If Not FENSALIXBlankLibrary.IsBlank(MyTabTemplateIDs) Then
                 Dim deleteDashboardTabTemplateFilter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DashboardTabTemplateTable)
-                deleteDashboardTabTemplateFilter.Filters.SetColumnFilter(DashboardTabTemplateTable.TabTemplateIDColumn, MyTabTemplateIDscsv, FilterOperator.In)
+                deleteDashboardTabTemplateFilter.Filters.SetColumnFilter(DashboardTabTemplateTable.TabTemplateIDColumn, MyTabTemplateIDscsv, FilterOperator.OperatorInList)
 
                 deleteDashboardTabTemplateSQLCommandText = String.Format(deleteDashboardTabTemplateSQL,
                                                                  DashboardTabTemplateTable.DataSourceDefinitionRow.DataSourceName,

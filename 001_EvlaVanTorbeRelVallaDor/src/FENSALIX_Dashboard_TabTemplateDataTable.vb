@@ -101,7 +101,7 @@ Public Class FENSALIX_Dashboard_TabTemplateDataTable
 
         'Filters:
         Filter.Filters.AddRow(LogicAndOr.And, myTable.TabTemplateIDColumn, _
-                              FilterOperator.Equal, TabTemplateID, False)
+                              FilterOperator.OperatorEquals, TabTemplateID, False)
         myTable.TableAdapter.Load(myTable, Filter)
         ' TabTemplateID is the primary key, so at most one row can match and only the first is
         ' read.
@@ -131,7 +131,7 @@ Public Class FENSALIX_Dashboard_TabTemplateDataTable
 
         'Filters:
         Filter.Filters.AddRow(LogicAndOr.And, myTable.TabTemplateIDColumn, _
-                              FilterOperator.Equal, TabTemplateID, False)
+                              FilterOperator.OperatorEquals, TabTemplateID, False)
         myTable.TableAdapter.Load(myTable, Filter)
         If myTable.Rows.Count > 0 Then
             Return CType(myTable.Rows(0), FENSALIX_Dashboard_TabTemplateRow)
@@ -156,7 +156,7 @@ Public Class FENSALIX_Dashboard_TabTemplateDataTable
 
         'Filters:
         Filter.Filters.AddRow(LogicAndOr.And, myTable.NameColumn, _
-                              FilterOperator.Equal, Name, False)
+                              FilterOperator.OperatorEquals, Name, False)
 
         'Load the data into the table
         myTable.TableAdapter.Load(myTable, Filter)

@@ -182,7 +182,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 			DataView.Columns.EnsureColumnsAreSelected(False, True, .xColumn, .yColumn, .GridHeightColumn, .GridWidthColumn, .CaptionColumn, .IsLockedColumn, .WidgetTypeIDColumn, .ReportIDColumn, .MinScaleColumn, .MaxScaleColumn, .CriteriaColumn, .WidgetOptionsColumn)
 			' One query loads widgets for every listed tab, by matching TabID against the comma
 			' list.
-			DataView.Filters.AddRow(LogicAndOr.And, .TabIDColumn, FilterOperator.Contains, GetConcatenatedFromGuidList(lstTabID), False)
+			DataView.Filters.AddRow(LogicAndOr.And, .TabIDColumn, FilterOperator.OperatorLike, GetConcatenatedFromGuidList(lstTabID), False)
 		End With
 		Table.TableAdapter.Load(Table, DataView)
 		Return Table
@@ -448,7 +448,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 		Using Table As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
 			Using DataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Table)
 				DataView.Columns.EnsureColumnsAreSelected(False, False, Table.SystemUserIDColumn, Table.TabIDColumn)
-				DataView.Filters.SetColumnFilter(Table.TabIDColumn, strTabID, FilterOperator.Contains)
+				DataView.Filters.SetColumnFilter(Table.TabIDColumn, strTabID, FilterOperator.OperatorLike)
 				' This deletes straight in the database through the adapter, using a Contains
 				' match on TabID, with nothing loaded into memory first.
 				Table.TableAdapter.Delete(Table, DataView)
@@ -478,7 +478,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 							ReportDataView.Columns.EnsureColumnsAreSelected(False, False, .ReportIDColumn, .ReportIDToReplaceColumn, .DashboardAlternateReportIDColumn)
 							' Loads reports whose ReportIDToReplace matches any of the fixed
 							' report IDs in the list.
-							ReportDataView.Filters.SetColumnFilter(.ReportIDToReplaceColumn, strReports, FilterOperator.Contains)
+							ReportDataView.Filters.SetColumnFilter(.ReportIDToReplaceColumn, strReports, FilterOperator.OperatorLike)
 						End With
 						ReportTable.TableAdapter.Load(ReportTable, ReportDataView)
 						Return ReportTable

@@ -139,49 +139,49 @@ Public Class baseFENSALIX_Dashboard_WidgetTypeDataTable
             Me.columnGridHeight = MyBase.Columns("GridHeight")
             If (Not columnGridHeight Is Nothing) Then
                 columnGridHeight.DataSourceColumnID = New System.Guid("84e6f2e9-8451-42fc-8f5c-e345e65673bf")
-                columnGridHeight.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnGridHeight.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnGridHeight.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnGridWidth = MyBase.Columns("GridWidth")
             If (Not columnGridWidth Is Nothing) Then
                 columnGridWidth.DataSourceColumnID = New System.Guid("d1296138-5350-41a4-96b8-62f9d4905bd7")
-                columnGridWidth.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnGridWidth.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnGridWidth.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnName = MyBase.Columns("Name")
             If (Not columnName Is Nothing) Then
                 columnName.DataSourceColumnID = New System.Guid("75adb051-2944-457f-9187-2e0b44c575ea")
-                columnName.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnName.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnName.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnOldPath = MyBase.Columns("OldPath")
             If (Not columnOldPath Is Nothing) Then
                 columnOldPath.DataSourceColumnID = New System.Guid("f0212e06-670e-45ba-8dfd-3d787e76f2ff")
-                columnOldPath.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnOldPath.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnOldPath.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnPath = MyBase.Columns("Path")
             If (Not columnPath Is Nothing) Then
                 columnPath.DataSourceColumnID = New System.Guid("73cadb76-ea4a-4145-a6ec-872db77a96ce")
-                columnPath.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnPath.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnPath.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnSettingPath = MyBase.Columns("SettingPath")
             If (Not columnSettingPath Is Nothing) Then
                 columnSettingPath.DataSourceColumnID = New System.Guid("eac529cb-61bc-41fc-afc7-e7f22a158037")
-                columnSettingPath.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnSettingPath.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnSettingPath.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnTitle = MyBase.Columns("Title")
             If (Not columnTitle Is Nothing) Then
                 columnTitle.DataSourceColumnID = New System.Guid("2d04fc8d-d11e-4eb3-8ccf-64c41b793e91")
-                columnTitle.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnTitle.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnTitle.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
             Me.columnWidgetTypeID = MyBase.Columns("WidgetTypeID")
             If (Not columnWidgetTypeID Is Nothing) Then
                 columnWidgetTypeID.DataSourceColumnID = New System.Guid("c1d3077f-6b65-4269-8c0f-8342eb14e988")
-                columnWidgetTypeID.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+                columnWidgetTypeID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 columnWidgetTypeID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
         End If
@@ -190,40 +190,40 @@ Public Class baseFENSALIX_Dashboard_WidgetTypeDataTable
         Me.CanRemoveColumnsNotNeeded = True
         Me.columnGridHeight = New FENSALIXDataColumn("GridHeight", GetType(Integer), Nothing, System.Data.MappingType.Element, New System.Guid("84e6f2e9-8451-42fc-8f5c-e345e65673bf"))
         MyBase.Columns.Add(Me.columnGridHeight)
-        Me.columnGridHeight.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnGridHeight.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnGridHeight.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnGridWidth = New FENSALIXDataColumn("GridWidth", GetType(Integer), Nothing, System.Data.MappingType.Element, New System.Guid("d1296138-5350-41a4-96b8-62f9d4905bd7"))
         MyBase.Columns.Add(Me.columnGridWidth)
-        Me.columnGridWidth.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnGridWidth.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnGridWidth.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnName = New FENSALIXDataColumn("Name", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("75adb051-2944-457f-9187-2e0b44c575ea"))
         MyBase.Columns.Add(Me.columnName)
-        Me.columnName.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnName.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnName.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnName.MaxLength = 64
         Me.columnOldPath = New FENSALIXDataColumn("OldPath", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("f0212e06-670e-45ba-8dfd-3d787e76f2ff"))
         MyBase.Columns.Add(Me.columnOldPath)
-        Me.columnOldPath.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnOldPath.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnOldPath.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnOldPath.MaxLength = 255
         Me.columnPath = New FENSALIXDataColumn("Path", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("73cadb76-ea4a-4145-a6ec-872db77a96ce"))
         MyBase.Columns.Add(Me.columnPath)
-        Me.columnPath.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnPath.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnPath.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnPath.MaxLength = 255
         Me.columnSettingPath = New FENSALIXDataColumn("SettingPath", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("eac529cb-61bc-41fc-afc7-e7f22a158037"))
         MyBase.Columns.Add(Me.columnSettingPath)
-        Me.columnSettingPath.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnSettingPath.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnSettingPath.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnSettingPath.MaxLength = 255
         Me.columnTitle = New FENSALIXDataColumn("Title", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("2d04fc8d-d11e-4eb3-8ccf-64c41b793e91"))
         MyBase.Columns.Add(Me.columnTitle)
-        Me.columnTitle.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnTitle.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnTitle.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnTitle.MaxLength = 64
         Me.columnWidgetTypeID = New FENSALIXDataColumn("WidgetTypeID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("c1d3077f-6b65-4269-8c0f-8342eb14e988"))
         MyBase.Columns.Add(Me.columnWidgetTypeID)
-        Me.columnWidgetTypeID.ColumnType = New Nullable(Of ColumnType)(DataSets.ColumnType.Column)
+        Me.columnWidgetTypeID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
         Me.columnWidgetTypeID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnWidgetTypeID.AllowDBNull = False
         MyBase.Constraints.Add(New UniqueConstraint("PK_FENSALIX_Dashboard_WidgetType", New DataColumn() {Me.columnWidgetTypeID}, True))

@@ -101,34 +101,34 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
             If Row.IsHiddenField = True AndAlso Row.IsRequiredField = True Then
                 If Not HasDefaultValue Then
                     Row.BrokenRules.Add(
-                        "The column '" & Row.DataSourceColumnName & "' cannot be both Required and Hidden. The user will not be able to provide the required value.", EnforcementLevel.Warning)
+                        "The column '" & Row.DataSourceColumnName & "' cannot be both Required and Hidden. The user will not be able to provide the required value.", EnforcementLevel.WarningEnforcement)
                 End If
             End If
 
             If Row.IsHiddenField = True AndAlso Row.IsRequiredField = True Then
                 If HasDefaultValue Then
                     Row.BrokenRules.Add(
-                        "The column '" & Row.DataSourceColumnName & "' is both Required and Hidden. Since it also has a default value, this is valid, but the user will not be able to change the default value.", EnforcementLevel.Warning)
+                        "The column '" & Row.DataSourceColumnName & "' is both Required and Hidden. Since it also has a default value, this is valid, but the user will not be able to change the default value.", EnforcementLevel.WarningEnforcement)
                 End If
             End If
 
             If Row.IsReadOnly = True AndAlso Row.IsRequiredField = True Then
                 If Not HasDefaultValue Then
                     Row.BrokenRules.Add(
-                        "The column '" & Row.DataSourceColumnName & "' cannot be both Required and ReadOnly. The user will not be able to provide the required value.", EnforcementLevel.Warning)
+                        "The column '" & Row.DataSourceColumnName & "' cannot be both Required and ReadOnly. The user will not be able to provide the required value.", EnforcementLevel.WarningEnforcement)
                 End If
             End If
 
             If Row.IsReadOnly = True AndAlso Row.IsRequiredField = True Then
                 If HasDefaultValue Then
                     Row.BrokenRules.Add(
-                        "The column '" & Row.DataSourceColumnName & "' is both Required and ReadOnly. Since it also has a default value, this is valid, but the user will not be able to change the default value.", EnforcementLevel.Warning)
+                        "The column '" & Row.DataSourceColumnName & "' is both Required and ReadOnly. Since it also has a default value, this is valid, but the user will not be able to change the default value.", EnforcementLevel.WarningEnforcement)
                 End If
             End If
 
             ' A null width reads as 0 and passes. The valid range is 0 to 1000 inclusive.
             If Row.FieldWidth.GetValueOrDefault < 0 OrElse Row.FieldWidth.GetValueOrDefault > 1000 Then
-                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' should have a Field Width from 0-1000.", EnforcementLevel.Warning)
+                Row.BrokenRules.Add("The column '" & Row.DataSourceColumnName & "' should have a Field Width from 0-1000.", EnforcementLevel.WarningEnforcement)
             End If
         End If
 
@@ -139,7 +139,7 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
                 ' A null MaxTextLength is not checked. Only values larger than the source
                 ' length, such as 60 against 50, are Critical.
                 If Row.MaxTextLength.HasValue AndAlso Row.MaxTextLength > SourceColumn.OriginalMaxTextLength.Value Then
-                    Row.BrokenRules.Add("Max Text Length cannot be greater than the length specified in the underlying datasource. The maximum value is '" & SourceColumn.OriginalMaxTextLength.Value & "'. The value entered was '" & Row.MaxTextLength.Value & "'", EnforcementLevel.Critical)
+                    Row.BrokenRules.Add("Max Text Length cannot be greater than the length specified in the underlying datasource. The maximum value is '" & SourceColumn.OriginalMaxTextLength.Value & "'. The value entered was '" & Row.MaxTextLength.Value & "'", EnforcementLevel.StrictEnforcement)
                 End If
             End If
         End If
@@ -245,7 +245,7 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
                     Else
                         ' With no lookup data source chosen, only columns whose DataSourceID
                         ' is blank are listed.
-                        Lookup.DataView.Filters.SetColumnFilter(LookupColumnDataTable.DataSourceIDColumn, Nothing, FilterOperator.Blank)
+                        Lookup.DataView.Filters.SetColumnFilter(LookupColumnDataTable.DataSourceIDColumn, Nothing, FilterOperator.OperatorIsBlank)
                     End If
                 End If
 
@@ -379,12 +379,12 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
             ' set the a default for required column type for Primary Keys and Audit Columns
             Select Case DataSourceColumn.ColumnType
 
-                Case EvlaVan.TorbeRel.VallaDor.ColumnType.PrimaryKey
+                Case EvlaVan.TorbeRel.VallaDor.ColumnType.Unspecified
                     ' primary keys are always required
                     If DataSourceColumn.IsPrimaryKey = True Then
                         .IsRequiredField = True
                     End If
-                Case EvlaVan.TorbeRel.VallaDor.ColumnType.AuditColumn, EvlaVan.TorbeRel.VallaDor.ColumnType.ConcurrencyColumn
+                Case EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn, EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                     ' Audit columns are disabled and hidden
                     .IsReadOnly = True
                     .IsRequiredField = False

@@ -1,5 +1,5 @@
 Imports System.Data
-Imports FENSALIXStringLibrary = EvlaVan.TorbeRel.FENSALIXLibraries.FENSALIXStringLibrary
+Imports FENSALIXStringLibrary = EvlaVan.TorbeRel.VallaDor.CCCStringLibrary
 
 Partial Public Class FENSALIX_DataSource_LinkDataTable
 	Inherits baseFENSALIX_DataSource_LinkDataTable
@@ -300,7 +300,7 @@ Partial Public Class FENSALIX_DataSource_LinkDataTable
 		If FENSALIXEnvironmentLibrary.IsDesignTime() Then
 			MyBase.AddColumnsForLoadingRowToEdit(View)
 		Else
-			Common.FENSALIXMetaDataLibrary.AddColumnsForDataSourceLinkTable(View.Columns, Common.FENSALIXDatabaseConnectInfo.DefaultDatabaseDBInfo)
+			CCCMetaDataLibrary.AddColumnsForDataSourceLinkTable(View.Columns, FENSALIXDatabaseConnectInfo.DefaultDatabaseDBInfo)
 		End If
 	End Sub
 

@@ -104,7 +104,7 @@ Public Class FENSALIX_DataSource_OfflineInfoDataTable
         .Columns.AddAllColumns(False, False)
         .Filters.SetColumnFilter(OfflineInfo.DataSourceIDColumn, DataSource.DataSourceRow.DataSourceID)
         ' Excludes SnapshotID 0, the current offline record, so tidying never touches it.
-        .Filters.SetColumnFilter(OfflineInfo.SnapshotIDColumn, 0, FilterOperator.Not_Equals)
+        .Filters.SetColumnFilter(OfflineInfo.SnapshotIDColumn, 0, FilterOperator.OperatorNotEquals)
       End With
       OfflineInfo.TableAdapter.Load(OfflineInfo, View)
 

@@ -73,8 +73,8 @@ Public Class FENSALIX_DataSource_SnapshotIndexDataTable
         View.Filters.SetColumnFilter(data.ColumnTypeColumn, ColumnType.DBColumn)
         View.SortOrders.Clear()
         ' Descending on IsPrimaryKey puts True before False.
-        View.SortOrders.SetColumnSortOrder(SortDirection.Desc, data.IsPrimaryKeyColumn)
-        View.SortOrders.SetColumnSortOrder(SortDirection.Asc, data.DataSourceColumnNameColumn) 'Sort by this column to create some consistency across multiple records
+        View.SortOrders.SetColumnSortOrder(SortDirection.Descending, data.IsPrimaryKeyColumn)
+        View.SortOrders.SetColumnSortOrder(SortDirection.Ascending, data.DataSourceColumnNameColumn) 'Sort by this column to create some consistency across multiple records
     End Sub
 
     ''' <summary>

@@ -23,9 +23,9 @@ Public Class FENSALIX_DataValidationRuleDataTable
   End Sub
 
   Public Overrides Sub CustomDefaultValues(ByVal Row As FENSALIX_DataValidationRuleRow)
-    Row.RuleType = ValidationRuleType.General
+    Row.RuleType = ValidationRuleType.FindInvalidData
 
-    Row.RuleEnforcementLevel = EnforcementLevel.Warning
+    Row.RuleEnforcementLevel = EnforcementLevel.WarningEnforcement
 
     Row.CreatedBy = FENSALIXDataTable.GetCurrentUserName
     Row.CreatedDate = FENSALIXDateTimeLibrary.Now
@@ -53,7 +53,7 @@ Public Class FENSALIX_DataValidationRuleDataTable
     ' New rows start with both set to True.
     If Row.AppliesToModifiedData IsNot Nothing AndAlso Row.AppliesToModifiedData = False AndAlso
        Row.AppliesToNewData IsNot Nothing AndAlso Row.AppliesToNewData = False Then
-      BrokenRules.Add("A Validation rule should be set to apply to at least one of the Modified and New data options", EnforcementLevel.Error)
+      BrokenRules.Add("A Validation rule should be set to apply to at least one of the Modified and New data options", EnforcementLevel.StrictEnforcement)
     End If
   End Sub
 

@@ -438,7 +438,7 @@ Public Class FENSALIX_DataViewDataTable
             v.Filters.SetColumnFilter(.DataSourceIDColumn, DataSourceID.Value)
             v.Filters.SetColumnFilter(.IsSavedViewColumn, True)
             v.Filters.SetColumnFilter(.IsVisibleColumn, True)
-            v.Filters.SetColumnFilter(.DataViewNameColumn, Nothing, FilterOperator.Greater)
+            v.Filters.SetColumnFilter(.DataViewNameColumn, Nothing, FilterOperator.OperatorGreaterThan)
 
             'Only get Views with IsAvailableInViewPicker = True, if specified
             If FilterOnIsAvailableInViewPicker Then
@@ -449,8 +449,8 @@ Public Class FENSALIX_DataViewDataTable
             ' An empty or Nothing list adds no context filter.
             If Len(ViewContextNamesCSV) > 0 Then
                 v.Filters.StartBracketBlock()
-                v.Filters.AddRow(LogicAndOr.And, .ViewContextColumn, FilterOperator.EqualsOneOf, ViewContextNamesCSV, False)
-                v.Filters.AddRow(LogicAndOr.Or, .ViewContextColumn, FilterOperator.IsNull, Nothing, False)
+                v.Filters.AddRow(LogicAndOr.And, .ViewContextColumn, FilterOperator.OperatorInList, ViewContextNamesCSV, False)
+                v.Filters.AddRow(LogicAndOr.Or, .ViewContextColumn, FilterOperator.OperatorIsBlank, Nothing, False)
                 v.Filters.EndBracketBlock()
             End If
 
@@ -483,7 +483,7 @@ Public Class FENSALIX_DataViewDataTable
                         "AND v.ObjectName = [_FENSALIX_DataView].[ViewPermissionName] " & vbCrLf &
                         "AND v.UserName = '" & lUserName & "' )"
                     v.Filters.AddSQLExpression(lExistsSQL)
-                    v.Filters.SetColumnFilter(.ViewPermissionNameColumn, Nothing, FilterOperator.Greater) 'Prevents grabbing blank ViewPermissionNames, begins with '_'
+                    v.Filters.SetColumnFilter(.ViewPermissionNameColumn, Nothing, FilterOperator.OperatorGreaterThan) 'Prevents grabbing blank ViewPermissionNames, begins with '_'
                 End If
                 v.Filters.EndBracketBlock()
                 v.Filters.EndBracketBlock()
@@ -509,7 +509,7 @@ Public Class FENSALIX_DataViewDataTable
                 If ReportID.HasValue Then
                     v.Filters.SetColumnFilter(.ReportIDColumn, ReportID.Value)
                 Else
-                    v.Filters.SetColumnFilter(.ReportIDColumn, Nothing, FilterOperator.IsNull)
+                    v.Filters.SetColumnFilter(.ReportIDColumn, Nothing, FilterOperator.OperatorIsBlank)
                 End If
             End If
 
@@ -761,13 +761,13 @@ Public Class FENSALIX_DataViewDataTable
         If ReportID.HasValue Then
             lViewDataSet.Filters.SetColumnFilter(lDataView.ReportIDColumn, ReportID.Value)
         Else
-            lViewDataSet.Filters.SetColumnFilter(lDataView.ReportIDColumn, Nothing, FilterOperator.IsNull)
+            lViewDataSet.Filters.SetColumnFilter(lDataView.ReportIDColumn, Nothing, FilterOperator.OperatorIsBlank)
         End If
         lViewDataSet.Filters.SetColumnFilter(lDataView.DataViewNameColumn, DataViewName)
         If SystemUserID.HasValue Then
             lViewDataSet.Filters.SetColumnFilter(lDataView.SystemUserIDColumn, SystemUserID.Value)
         Else
-            lViewDataSet.Filters.SetColumnFilter(lDataView.SystemUserIDColumn, Nothing, FilterOperator.IsNull)
+            lViewDataSet.Filters.SetColumnFilter(lDataView.SystemUserIDColumn, Nothing, FilterOperator.OperatorIsBlank)
         End If
 
         lDataView.TableAdapter.Load(lDataView, lViewDataSet)

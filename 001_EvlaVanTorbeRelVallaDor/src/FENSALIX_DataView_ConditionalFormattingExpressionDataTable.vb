@@ -249,7 +249,7 @@ Public Class FENSALIX_DataView_ConditionalFormattingExpressionDataTable
     'Create a filtered dataview object
     Dim FilterDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DirectCast(Column.Table, FENSALIXDataTable))
     ' Matches rows whose column value is one of the comma-separated values.
-    FilterDataView.Filters.SetColumnFilter(Column, CSVValueList, FilterOperator.InList)
+    FilterDataView.Filters.SetColumnFilter(Column, CSVValueList, FilterOperator.OperatorInList)
 
     'Chaining
     Return AddRow(TextBackColour, TextFontColour, TextIsBold, TextIsItalic, TextIsUnderline, FilterDataView, ColumnList)

@@ -377,7 +377,7 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
         If FENSALIXExecutionContext.ContainsScreen("FENSALIXReportBuilder_CriteriaDetails") Then
             If Not Row.IsUserEditable.GetValueOrDefault Then
                 If Row.IsRequired.GetValueOrDefault Then
-                    Row.BrokenRules.Add("It is not advisable to specify the criteria as being required if the criteria cannot be edited by the end-user", EnforcementLevel.Warning)
+                    Row.BrokenRules.Add("It is not advisable to specify the criteria as being required if the criteria cannot be edited by the end-user", EnforcementLevel.WarningEnforcement)
                 End If
             End If
         End If
@@ -388,10 +388,10 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
             ' extra.
             Select Case Row.CriteriaTypeID.Value
                 Case CriteriaTypeOverride.DataSourceLookup
-                    FENSALIXValidationLibrary.ValidateNotBlank(Row.LookupDataSourceID, FENSALIXDataSetLibrary.GetAlternativeCaptionForColumn(Row.Table.LookupDataSourceIDColumn), EnforcementLevel.Error, Row.BrokenRules)
-                    FENSALIXValidationLibrary.ValidateNotBlank(Row.LookupDataSourceColumnName, FENSALIXDataSetLibrary.GetAlternativeCaptionForColumn(Row.Table.LookupDataSourceColumnNameColumn), EnforcementLevel.Error, Row.BrokenRules)
+                    FENSALIXValidationLibrary.ValidateNotBlank(Row.LookupDataSourceID, FENSALIXDataSetLibrary.GetAlternativeCaptionForColumn(Row.Table.LookupDataSourceIDColumn), EnforcementLevel.StrictEnforcement, Row.BrokenRules)
+                    FENSALIXValidationLibrary.ValidateNotBlank(Row.LookupDataSourceColumnName, FENSALIXDataSetLibrary.GetAlternativeCaptionForColumn(Row.Table.LookupDataSourceColumnNameColumn), EnforcementLevel.StrictEnforcement, Row.BrokenRules)
                 Case CriteriaTypeOverride.ValueListLookup
-                    FENSALIXValidationLibrary.ValidateNotBlank(Row.ValueListID, FENSALIXDataSetLibrary.GetAlternativeCaptionForColumn(Row.Table.ValueListIDColumn), EnforcementLevel.Error, Row.BrokenRules)
+                    FENSALIXValidationLibrary.ValidateNotBlank(Row.ValueListID, FENSALIXDataSetLibrary.GetAlternativeCaptionForColumn(Row.Table.ValueListIDColumn), EnforcementLevel.StrictEnforcement, Row.BrokenRules)
             End Select
         End If
 
@@ -1134,7 +1134,7 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
 
                     ' Rows with no column name produce no filter.
                     If Strings.Len(Row.Expression1) <> 0 Then
-                        Dim FilterRow As FENSALIX_DataView_FilterExpressionRow = FilterDataTable.NewRow(LogicAndOr.AlwaysAnd, Row.Expression1, Row._Operator.GetValueOrDefault, Row.Expression2, Row.Expression2Type.Value, Row.IsUserEditable.Value)
+                        Dim FilterRow As FENSALIX_DataView_FilterExpressionRow = FilterDataTable.NewRow(LogicAndOr.[And], Row.Expression1, Row._Operator.GetValueOrDefault, Row.Expression2, Row.Expression2Type.Value, Row.IsUserEditable.Value)
                         FilterDataTable.AddRow(FilterRow)
                         Dim InBracket As Boolean = False
 
@@ -1143,7 +1143,7 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
                         ' (col >= 10 AND col <= 20).
                         If Not FENSALIXBlankLibrary.IsBlank(Row.AdditionalExpression1) Then
                             FilterDataTable.StartBracketBlock()
-                            Dim FilterRow1 As FENSALIX_DataView_FilterExpressionRow = FilterDataTable.NewRow(LogicAndOr.AlwaysAnd, Row.Expression1, FilterOperator.OperatorGreaterThanOrEquals, Row.AdditionalExpression1, Row.Expression2Type.Value, Row.IsUserEditable.Value)
+                            Dim FilterRow1 As FENSALIX_DataView_FilterExpressionRow = FilterDataTable.NewRow(LogicAndOr.[And], Row.Expression1, FilterOperator.OperatorGreaterThanOrEquals, Row.AdditionalExpression1, Row.Expression2Type.Value, Row.IsUserEditable.Value)
                             FilterDataTable.AddRow(FilterRow1)
                             InBracket = True
                         End If
@@ -1152,7 +1152,7 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
                                 FilterDataTable.StartBracketBlock()
                                 InBracket = True
                             End If
-                            Dim FilterRow2 As FENSALIX_DataView_FilterExpressionRow = FilterDataTable.NewRow(LogicAndOr.AlwaysAnd, Row.Expression1, FilterOperator.OperatorLessThanOrEquals, Row.AdditionalExpression2, Row.Expression2Type.Value, Row.IsUserEditable.Value)
+                            Dim FilterRow2 As FENSALIX_DataView_FilterExpressionRow = FilterDataTable.NewRow(LogicAndOr.[And], Row.Expression1, FilterOperator.OperatorLessThanOrEquals, Row.AdditionalExpression2, Row.Expression2Type.Value, Row.IsUserEditable.Value)
                             FilterDataTable.AddRow(FilterRow2)
                         End If
 

@@ -209,9 +209,9 @@ Public Class FENSALIX_DataView_DefaultViewDataTableAdapter
       ' so only rows for this view in this data source load.
       .Filters.SetColumnFilter(lDV_DefaultView.DataViewIDColumn, DataViewID)
       .Filters.StartBracketBlock()
-      .Filters.AddRow(LogicAndOr.Null,
+      .Filters.AddRow(LogicAndOr.[And],
                       lDV_DefaultView.DataSourceIDColumn,
-                      FilterOperator.Equal,
+                      FilterOperator.OperatorEquals,
                       DataSourceID,
                       False)
       .Filters.EndBracketBlock()

@@ -36,10 +36,10 @@ Public Class FENSALIX_DocumentDataTable
 	Public Overrides Sub CustomValidateRow(ByVal Row As FENSALIX_DocumentRow)
 		If ((Row.BrokenRules.IsAllValid) AndAlso (Not (FENSALIXExecutionContext.ContainsScreen("FENSALIXStatColumnWizard")))) Then
 			If (FENSALIXBlankLibrary.IsBlank(Row.ErrorMessage)) Then
-				FENSALIXValidationLibrary.ValidateNotBlank(Row.Body, "Document Text", EnforcementLevel.Error, Row.BrokenRules)
+				FENSALIXValidationLibrary.ValidateNotBlank(Row.Body, "Document Text", EnforcementLevel.StrictEnforcement, Row.BrokenRules)
 			End If
 			If (Row.BrokenRules.IsAllValid) Then
-				Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.Body, EnforcementLevel.Error, "Report/Message", Row.BodyFormatID.GetValueOrDefault))
+				Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.Body, EnforcementLevel.StrictEnforcement, "Report/Message", Row.BodyFormatID.GetValueOrDefault))
 			End If
 		End If
 	End Sub
@@ -126,8 +126,8 @@ Public Class FENSALIX_DocumentDataTable
 		With documentView
 
 			.Columns.AddAllColumns(False, False)
-			.Filters.SetColumnFilter(DocumentTable.DocumentStatusIDColumn, DocumentStatus.Pending, FilterOperator.NotEquals)
-			.Filters.SetColumnFilter(DocumentTable.PrintedDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThanOrEquals)
+			.Filters.SetColumnFilter(DocumentTable.DocumentStatusIDColumn, DocumentStatus.Pending, FilterOperator.OperatorNotEquals)
+			.Filters.SetColumnFilter(DocumentTable.PrintedDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThanOrEquals)
 
 		End With
 		DocumentTable.TableAdapter.Delete(DocumentTable, documentView)
@@ -154,12 +154,12 @@ Public Class FENSALIX_DocumentDataTable
 			Else
 				' With no filter given, only documents printed on or after today minus 5 days
 				' are shown.
-				.Filters.AddRow(LogicAndOr.None, PrintedDateColumn, FilterOperator.GreaterThanOrEquals, FENSALIXDateTimeLibrary.Today.Subtract(New System.TimeSpan(5, 0, 0, 0)), True)
+				.Filters.AddRow(LogicAndOr.[And], PrintedDateColumn, FilterOperator.OperatorGreaterThanOrEquals, FENSALIXDateTimeLibrary.Today.Subtract(New System.TimeSpan(5, 0, 0, 0)), True)
 			End If
 			' These two filters are set after any imported filter, so unsent (pending) rows
 			' and rows with a PendingID are always excluded.
-			.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.Is)
-			.Filters.SetColumnFilter(DocumentStatusIDColumn, DocumentStatus.Pending, FilterOperator.NotEquals)
+			.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorEquals)
+			.Filters.SetColumnFilter(DocumentStatusIDColumn, DocumentStatus.Pending, FilterOperator.OperatorNotEquals)
 			.SortOrders.SetColumnSortOrder(SortDirection.Descending, PrintedDateColumn)
 		End With
 		Return MessageExplorerHistoryDataView
@@ -187,7 +187,7 @@ Public Class FENSALIX_DocumentDataTable
 	''' date, created date, report name, row description.
 	''' </summary>
 	Protected Overridable Sub AddQueueFilterAndSort(ByVal view As FENSALIXDataViewDataSet)
-		view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.Is)
+		view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorEquals)
 		view.Filters.SetColumnFilter(DocumentStatusIDColumn, DocumentStatus.Pending)
 		view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, DueDateColumn)
 		view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, CreatedDateColumn)
@@ -201,8 +201,8 @@ Public Class FENSALIX_DocumentDataTable
 	''' </summary>
 	Public Overridable Function RemoveErrorMessageRow(ByVal DocumentTable As FENSALIX_DocumentDataTable, ByVal PendingID As Guid) As Integer
 		Dim documents As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DocumentTable)
-		documents.Filters.AddRow(LogicAndOr.None, DocumentTable.PendingIDColumn, FilterOperator.Equals, PendingID, False)
-		documents.Filters.AddRow(LogicAndOr.None, DocumentTable.ErrorMessageColumn, FilterOperator.NotBlank, "", False)
+		documents.Filters.AddRow(LogicAndOr.[And], DocumentTable.PendingIDColumn, FilterOperator.Equals, PendingID, False)
+		documents.Filters.AddRow(LogicAndOr.[And], DocumentTable.ErrorMessageColumn, FilterOperator.OperatorNotIsBlank, "", False)
 		DocumentTable.TableAdapter.Delete(DocumentTable, documents, True)
 		DocumentTable.RemoveRows(documents)
 

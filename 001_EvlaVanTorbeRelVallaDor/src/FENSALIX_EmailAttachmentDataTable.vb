@@ -67,7 +67,7 @@ Public Class FENSALIX_EmailAttachmentDataTable
   Public Shared Function FindAttachmentByEmailAttachmentID(ByVal EmailAttachmentID As Guid) As FENSALIX_EmailAttachmentRow
 
     Dim dt As FENSALIX_EmailAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailAttachmentDataTable)()
-    Dim vw As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(dt)
+    Dim vw As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dt)
 
     vw.Columns.AddAllColumns(False, False)
     vw.Filters.SetColumnFilter(dt.EmailAttachmentIDColumn, EmailAttachmentID)
@@ -89,12 +89,12 @@ Public Class FENSALIX_EmailAttachmentDataTable
   Public Shared Function GetAttachmentByEmailId(EmailID As Guid) As FENSALIX_EmailAttachmentDataTable
     Dim dt As FENSALIX_EmailAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailAttachmentDataTable)()
 
-    Dim VIW As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(dt)
+    Dim VIW As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dt)
 
     VIW.Columns.AddAllColumns(False, False)
-    VIW.Filters.SetColumnFilter(dt.EmailIDColumn, EmailID, FilterOperator.Equal)
+    VIW.Filters.SetColumnFilter(dt.EmailIDColumn, EmailID, FilterOperator.OperatorEquals)
     ' Embedded resources are left out. With no match, the returned table is empty.
-    VIW.Filters.SetColumnFilter(dt.IsEmbeddedResourceColumn, False, FilterOperator.Equal)
+    VIW.Filters.SetColumnFilter(dt.IsEmbeddedResourceColumn, False, FilterOperator.OperatorEquals)
 
     dt.TableAdapter.Load(dt, VIW)
 

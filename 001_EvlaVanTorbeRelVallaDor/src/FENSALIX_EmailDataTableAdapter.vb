@@ -12,9 +12,9 @@ Public Class FENSALIX_EmailDataTableAdapter
     Dim VIW As FENSALIXDataViewDataSet
     Dim DT As FENSALIX_EmailDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailDataTable)(Me)
 
-    VIW = DataAccess.FENSALIXDataViewDataSet.CreateDataView(DT)
+    VIW = FENSALIXDataViewDataSet.CreateDataView(DT)
 
-    VIW.Filters.AddRow(LogicAndOr.And, DT.PendingIDColumn, FilterOperator.Equal, PendingID, False)
+    VIW.Filters.AddRow(LogicAndOr.And, DT.PendingIDColumn, FilterOperator.OperatorEquals, PendingID, False)
 
     Delete(DT, VIW)
 
@@ -45,7 +45,7 @@ Public Class FENSALIX_EmailDataTableAdapter
     ' filters reach the emails through links to the view that filter selects.
     Dim DT As FENSALIX_EmailAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailAttachmentDataTable)(Me)
     DT.UserProps = data.UserProps
-    Dim VIW As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(DT)
+    Dim VIW As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DT)
 
     Dim Link As FENSALIX_DataSource_LinkRow = DT.DataSourceDefinition.Links.FindByLinkName("_FENSALIX_Email")
     VIW.Filters.AddRow(Link.DataSourceLinkID.GetValueOrDefault, filter.GetMainDataViewRow.DataViewID.Value, filter)
@@ -77,7 +77,7 @@ Public Class FENSALIX_EmailDataTableAdapter
     'Delete the related message
     Dim MessageDT As FENSALIX_MessageDataDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_MessageDataDataTable)(Me)
     MessageDT.UserProps = data.UserProps
-    Dim MessageVIW As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(MessageDT)
+    Dim MessageVIW As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(MessageDT)
 
     Dim MessageLink As FENSALIX_DataSource_LinkRow = MessageDT.DataSourceDefinition.Links.FindByLinkName("_FENSALIX_Email_MessageID")
     MessageVIW.Filters.AddRow(MessageLink.DataSourceLinkID.GetValueOrDefault, filter.GetMainDataViewRow.DataViewID.Value, filter)
@@ -94,7 +94,7 @@ Public Class FENSALIX_EmailDataTableAdapter
 
       Dim DT2 As FENSALIX_FileDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_FileDataTable)()
       DT2.UserProps = data.UserProps
-      Dim vwFiles As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(DT2)
+      Dim vwFiles As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DT2)
 
       vwFiles.Columns.AddPKColumns()
       vwFiles.Columns.EnsureColumnsAreSelected(False, False, DT2.FileStorageTypeColumn)
@@ -112,7 +112,7 @@ Public Class FENSALIX_EmailDataTableAdapter
         n += 1
 
         If n = ChunkSize Then
-          vwFiles.Filters.SetColumnFilter(DT2.FileIDColumn, sb.ToString, FilterOperator.InList)
+          vwFiles.Filters.SetColumnFilter(DT2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
 
           ' Clearing before each load keeps rows from the previous batch out of this one.
           DT2.HasLoadedData = False
@@ -132,7 +132,7 @@ Public Class FENSALIX_EmailDataTableAdapter
       Next
 
       If n > 0 Then
-        vwFiles.Filters.SetColumnFilter(DT2.FileIDColumn, sb.ToString, FilterOperator.InList)
+        vwFiles.Filters.SetColumnFilter(DT2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
         DT2.HasLoadedData = False
         DT2.Clear()
         DT2.TableAdapter.Load(DT2, vwFiles)
@@ -140,9 +140,9 @@ Public Class FENSALIX_EmailDataTableAdapter
         ' now check each file would not be used by this data source - for example by an email recipient
         If DT2.Rows.Count > 0 Then
           Dim R2 As FENSALIX_Report_MessageAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_MessageAttachmentDataTable)()
-          Dim VIW2 As FENSALIXDataViewDataSet = DataAccess.FENSALIXDataViewDataSet.CreateDataView(R2)
+          Dim VIW2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(R2)
 
-          VIW2.Filters.SetColumnFilter(R2.FileIDColumn, sb.ToString, FilterOperator.InList)
+          VIW2.Filters.SetColumnFilter(R2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
           VIW2.Columns.AddPKColumns()
           VIW2.Columns.AddDescriptionColumns()
           VIW2.Columns.EnsureColumnIsSelected(False, False, R2.FileIDColumn)

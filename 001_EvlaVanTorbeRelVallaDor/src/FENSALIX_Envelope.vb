@@ -29,7 +29,7 @@ Public Class FENSALIX_EnvelopeDataTableAdapter
         Dim ENV As FENSALIX_EnvelopeDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EnvelopeDataTable)(Me)
         Dim ENVFilter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(ENV)
         ENVFilter.Columns.EnsureColumnsAreSelected(True, False, ENV.EnvelopeIDColumn, ENV.PendingIDColumn)
-        ENVFilter.Filters.AddRow(LogicAndOr.None, ENV.PendingIDColumn, FilterOperator.None, PendingID, False)
+        ENVFilter.Filters.AddRow(LogicAndOr.[And], ENV.PendingIDColumn, FilterOperator.OperatorNone, PendingID, False)
         ' Passing False leaves attachments, files and recipients to this class's Delete override,
         ' which removes them explicitly.
         Me.Delete(ENV, ENVFilter, False)

@@ -81,7 +81,7 @@ Public Class FENSALIX_FeatureUsageDataTable
             ' deleted. For example, 6 on 15 August puts the cutoff at 15 February at the current
             ' time of day. A zero or negative count puts the cutoff at or after now, so every past
             ' row matches.
-            .Filters.SetColumnFilter(ds._DateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThan)
+            .Filters.SetColumnFilter(ds._DateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
         End With
         Dim tempCTF As Single = ds.TableAdapter.CommandTimeoutFactor
         ' Bulk deletes can run long, so the timeout factor is raised to at least 10. A larger

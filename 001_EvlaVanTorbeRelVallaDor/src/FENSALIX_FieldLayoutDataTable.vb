@@ -45,7 +45,7 @@ Public Class FENSALIX_FieldLayoutDataTable
 
         ' A blank Data Source is a mandatory broken rule only for custom data source layouts.
         If Row.IsCustomDataSourceFieldLayout Then
-            FENSALIXDataTableValidation.ValidateNotBlank(Row, Row.Table.DataSourceIDColumn, "Data Source (Needed for Data Source Editor Forms)", EnforcementLevel.Mandatory, Row.BrokenRules, False)
+            FENSALIXDataTableValidation.ValidateNotBlank(Row, Row.Table.DataSourceIDColumn, "Data Source (Needed for Data Source Editor Forms)", EnforcementLevel.StrictEnforcement, Row.BrokenRules, False)
         End If
     End Sub
 

@@ -91,7 +91,7 @@ Public Class FENSALIX_FieldLayoutFieldDataTable
       ' With an empty list no filter is set, so the lookup shows every data source. Otherwise it
       ' is limited to names in the list and to IsFixed = True.
       If Len(dataSourcesList) > 0 Then
-        LookupDataView.Filters.SetColumnFilter(DT_FENSALIX_DataSource.DataSourceNameColumn, dataSourcesList, FilterOperator.In)
+        LookupDataView.Filters.SetColumnFilter(DT_FENSALIX_DataSource.DataSourceNameColumn, dataSourcesList, FilterOperator.OperatorInList)
         LookupDataView.Filters.SetColumnFilter(DT_FENSALIX_DataSource.IsFixedColumn, True)
       End If
     ElseIf Column Is DataSourceColumnNameColumn Then
@@ -116,7 +116,7 @@ Public Class FENSALIX_FieldLayoutFieldDataTable
     ' Required=True with ReadOnly=Nothing or ReadOnly=False passes.
     If Not OverrideIsReadOnlyField.HasValue OrElse OverrideIsReadOnlyField.GetValueOrDefault Then
       If Row.OverrideIsRequiredField.GetValueOrDefault AndAlso OverrideIsReadOnlyField.HasValue Then
-        Row.BrokenRules.Add("Both 'Override Is Required' and 'Override Is Read Only' fields are not allowed to be true at the same time!", EnforcementLevel.Error)
+        Row.BrokenRules.Add("Both 'Override Is Required' and 'Override Is Read Only' fields are not allowed to be true at the same time!", EnforcementLevel.StrictEnforcement)
       End If
     End If
     ' In VB, a Nothing TabName also equals "", so both end up stored as Nothing. A

@@ -95,7 +95,7 @@ Public Class FENSALIX_FieldLayoutGridDataTable
       End If
       Dim DataSource As FENSALIXDataSourceDataSet = Nothing
       If FieldLayoutDataSourceID.HasValue Then
-        DataSource = EvlaVan.TorbeRel.VallaDor.FENSALIXMetaData.FindDataSource(FieldLayoutDataSourceID.Value, Me.UserProps, Nothing)
+        DataSource = EvlaVan.TorbeRel.VallaDor.CCCMetaData.FindDataSource(FieldLayoutDataSourceID.Value, Me.UserProps, Nothing)
       End If
       Dim Table As FENSALIX_DataSource_LinkDataTable
       If DataSource IsNot Nothing Then

@@ -23,7 +23,7 @@ Public Class FENSALIX_FileDataTableAdapter
 
       DVDS.Filters.SetColumnFilter(DT.IsLibraryFileColumn, False)
       DVDS.Filters.SetColumnFilter(DT.IsReferencedColumn, False)
-      DVDS.Filters.SetColumnFilter(DT.CreatedDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessOrEqual)
+      DVDS.Filters.SetColumnFilter(DT.CreatedDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThanOrEquals)
 
       DT.TableAdapter.Load(DT, DVDS)
 
@@ -213,7 +213,7 @@ Public Class FENSALIX_FileDataTableAdapter
       ' in effect.
       For Each Row As FENSALIX_FileRow In data.Rows
          If Row.RowState = DataRowState.Added Then
-            If Row.FileStorageType = FileStorageType.AWS Then
+            If Row.FileStorageType = FileStorageType.AWSBucket Then
                ' Task.Run keeps the awaits in UploadFileToAWS off the caller's synchronization
                ' context. GetResult then blocks until the call finishes and rethrows any
                ' failure.
@@ -229,7 +229,7 @@ Public Class FENSALIX_FileDataTableAdapter
          End If
          If Row.RowState = DataRowState.Deleted Then
             ' If we deleted normally (ie from the admin page) this might not be performed. It is performed when the entry is deleted from the audit code - but we want it whenever a row is deleted.
-            If Row.FileStorageType = FileStorageType.AWS Then
+            If Row.FileStorageType = FileStorageType.AWSBucket Then
                Dim Response = Task.Run(Function() DeleteFileFromAWS(Row)) _
                               .ConfigureAwait(True) _
                               .GetAwaiter _
@@ -253,7 +253,7 @@ Public Class FENSALIX_FileDataTableAdapter
          Dim SearchResult = GetRowsFromFilter(data, filter)
          For i As Integer = 0 To SearchResult.Length - 1
             Dim Row As FENSALIX_FileRow = CType(SearchResult(i), FENSALIX_FileRow)
-            If Row.FileStorageType = FileStorageType.AWS Then
+            If Row.FileStorageType = FileStorageType.AWSBucket Then
                Try
                   Dim Response = Task.Run(Function() DeleteFileFromAWS(Row)) _
                                  .ConfigureAwait(True) _
@@ -295,7 +295,7 @@ Public Class FENSALIX_FileDataTableAdapter
       If row.RowState = DataRowState.Added OrElse row.RowState = DataRowState.Modified Then
          row.IsCompressed = False
          row.CompressionRatio = Nothing
-         row.FileStorageType = FileStorageType.AWS
+         row.FileStorageType = FileStorageType.AWSBucket
          Dim X = Path.GetExtension(row.FilePathUploadedFrom) ' If we want to restrict to a particular set of extensions we use 
          Response = Await CCCAWSFileLibrary.GetInstance.UploadObjectAsync(row.FilePathUploadedFrom, row)
       Else

@@ -137,7 +137,7 @@ Public Class FENSALIX_FileImportDefinitionDataTable
          .Columns.AddAllColumns(False, False)
          ' Selects only definitions whose FileImportTypeID is null, meaning they have no import
          ' type.
-         .Filters.SetColumnFilter(CDT.FileImportTypeIDColumn, Nothing, FilterOperator.IsNothing)
+         .Filters.SetColumnFilter(CDT.FileImportTypeIDColumn, Nothing, FilterOperator.OperatorIsBlank)
          .SortOrders.SetColumnSortOrder(SortDirection.Ascending, CDT.FileImportDefinitionNameColumn)
       End With
       CDT.TableAdapter.Load(CDT, DVDS)

@@ -65,7 +65,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
     Public Function SelectOrderedForLineFormat(ByVal LineFormatID As Guid) As FENSALIX_FileImportDefinition_FieldRow()
         Dim Formatter As New CCCSQLLanguageFormatterADONET
         Dim Filter As String = Me.FileImportDefinitionLineFormatIDColumn.ColumnName & "=" & _
-            Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.Equal, True)
+            Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.OperatorEquals, True)
         Return Me.Select(Filter, Me.FieldOrderColumn.ColumnName)
     End Function
 
@@ -114,7 +114,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
             Return 1
         End If
         Dim Formatter As New CCCSQLLanguageFormatterADONET
-        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.Equal, True)
+        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.OperatorEquals, True)
         Filter = Me.FileImportDefinitionLineFormatIDColumn.ColumnName & "=" & Filter
         ' The previous field is found by FieldOrder minus 1. This relies on orders being
         ' contiguous, as SortByLineFormatID leaves them.
@@ -137,7 +137,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
     Public Sub SortFieldStartPositions(ByVal LineFormatID As Guid)
         Dim LastFieldRow As FENSALIX_FileImportDefinition_FieldRow = Nothing
         Dim Formatter As New CCCSQLLanguageFormatterADONET
-        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.Equal, True)
+        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.OperatorEquals, True)
         Filter = Me.FileImportDefinitionLineFormatIDColumn.ColumnName & "=" & Filter
 
         For Each CurrentRow As FENSALIX_FileImportDefinition_FieldRow In SelectOrdered(Filter)
@@ -172,7 +172,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
     Public Function GetNextColumnOrderForLineFormat(ByVal LineFormatID As Guid) As Integer
         'Compute Filter for the given LineFormat
         Dim Formatter As New CCCSQLLanguageFormatterADONET
-        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.Equal, True)
+        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.OperatorEquals, True)
         Filter = Me.FileImportDefinitionLineFormatIDColumn.ColumnName & "=" & Filter
         'Get The Max Column Order
         Dim ColMax As Object = Me.Compute("MAX(" & Me.FieldOrderColumn.ColumnName & ")", Filter)
@@ -188,7 +188,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
     ''' </summary>
     Public Sub SortByLineFormatID(ByVal LineFormatID As Guid)
         Dim Formatter As New CCCSQLLanguageFormatterADONET
-        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.Equal, True)
+        Dim Filter As String = Formatter.FormatFilterValue(GetType(Guid), LineFormatID, FilterOperator.OperatorEquals, True)
         Filter = Me.FileImportDefinitionLineFormatIDColumn.ColumnName & "=" & Filter
         Dim NextRowOrder As Integer = 1
         For Each Row As FENSALIX_FileImportDefinition_FieldRow In Me.SelectOrdered(Filter)
@@ -224,23 +224,23 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
             If ImportSourceType = ImportSourceType.FixedWidth Then
                 If Not Row.FieldStartPosition.HasValue Then
                     Row.BrokenRules.Add(String.Format("No Field Start Position is specified for the Data Source Column '{0}' - Order '{1}'.", _
-                                                      strDataSourceColumn, strFieldOrder), EnforcementLevel.Rejecting)
+                                                      strDataSourceColumn, strFieldOrder), EnforcementLevel.StrictEnforcement)
                 End If
                 ' Only the field ordered first is checked for a positive start. Later starts are
                 ' taken from the chain of lengths.
                 If Row.FieldOrder.Value = 1 AndAlso Not Row.FieldStartPosition.Value > 0 Then
-                    Row.BrokenRules.Add("The first ordered field must have a Field Start Position greater than 0.", EnforcementLevel.Rejecting)
+                    Row.BrokenRules.Add("The first ordered field must have a Field Start Position greater than 0.", EnforcementLevel.StrictEnforcement)
                 End If
                 If Not Row.FieldLength.HasValue Then
                     Row.BrokenRules.Add(String.Format("No Field Length is specified for the Data Source Column '{0}' - Order '{1}'.", _
-                                                      strDataSourceColumn, strFieldOrder), EnforcementLevel.Rejecting)
+                                                      strDataSourceColumn, strFieldOrder), EnforcementLevel.StrictEnforcement)
                 End If
             ElseIf FENSALIXImportSession.CheckIsImportSourceTypeOLEDBType(ImportSourceType) Then
                 ' Unique but not required is reported at Information level only, so it does not
                 ' reject the row.
                 If Row.IsOneOfUniqueFields.HasValue AndAlso Row.IsRequiredField.HasValue AndAlso Row.IsOneOfUniqueFields AndAlso Not Row.IsRequiredField Then
                     Row.BrokenRules.Add(String.Format("The field '{0}' has been specified as one of the Unique fields and yet is not a required field, please ensure this has been specified correctly.", _
-                                                      strDataSourceColumn), EnforcementLevel.Information)
+                                                      strDataSourceColumn), EnforcementLevel.WarningEnforcement)
                 End If
             ElseIf ImportSourceType = ImportSourceType.XML Then
                 ' An XML field needs at least one way to locate its value: an attribute or an
@@ -249,7 +249,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
                     Row.BrokenRules.Add(String.Format("The field '{0}' must have '{1}' or '{2}' filled in.", _
                                                       strDataSourceColumn, _
                                                       FENSALIXDataSetLibrary.GetCaptionForColumn(XmlValueAttributeColumn), _
-                                                      FENSALIXDataSetLibrary.GetCaptionForColumn(XmlXpathForValueElementColumn)), EnforcementLevel.Rejecting)
+                                                      FENSALIXDataSetLibrary.GetCaptionForColumn(XmlXpathForValueElementColumn)), EnforcementLevel.StrictEnforcement)
                 End If
             End If
 

@@ -123,11 +123,11 @@ Public Class FENSALIX_FileImportDefinition_LineFormatDataTable
         ' Outside the development environment the list holds only importable sources. When the row
         ' already has a source, that source is also required with And, so only that same source is
         ' offered.
-        lu.DataView.Filters.AddRow(LogicAndOr.None, dsDataSource.IsAvailableForImportsColumn, FilterOperator.Equal, True, False)
+        lu.DataView.Filters.AddRow(LogicAndOr.[And], dsDataSource.IsAvailableForImportsColumn, FilterOperator.OperatorEquals, True, False)
         'Add Filter based on System ID
         Dim sysId = FENSALIXDataSetLibrary.GetValueFromRowOrView(Of Guid?)(DataSourceIDColumn, Row, ViewFromGrid)
         If sysId.HasValue Then
-          lu.DataView.Filters.AddRow(LogicAndOr.And, dsDataSource.DataSourceIDColumn, FilterOperator.Equal, sysId, False)
+          lu.DataView.Filters.AddRow(LogicAndOr.And, dsDataSource.DataSourceIDColumn, FilterOperator.OperatorEquals, sysId, False)
         End If
 
       End If
@@ -152,9 +152,9 @@ Public Class FENSALIX_FileImportDefinition_LineFormatDataTable
         If fields.Length = 0 Then
 
           If Row.Description.Length > 0 Then
-            Row.BrokenRules.Add(String.Format("At least one Field must be specified for the import (Import Destination '{0}').", Row.Description), EnforcementLevel.Disallow)
+            Row.BrokenRules.Add(String.Format("At least one Field must be specified for the import (Import Destination '{0}').", Row.Description), EnforcementLevel.StrictEnforcement)
           Else
-            Row.BrokenRules.Add("At least one Field must be specified for the import.", EnforcementLevel.Disallow)
+            Row.BrokenRules.Add("At least one Field must be specified for the import.", EnforcementLevel.StrictEnforcement)
           End If
         Else
           Row.BrokenRules.AddRange(DataSet.Fields.Validate())
@@ -166,16 +166,16 @@ Public Class FENSALIX_FileImportDefinition_LineFormatDataTable
             ' than reported.
             If Len(field.DataSourceColumnName) > 0 AndAlso
                ds.Columns.FindByDataSourceColumnName(field.DataSourceColumnName) Is Nothing Then
-              Row.BrokenRules.Add(String.Format("The Data Source Column '{0}' specified for Import Destination '{1}' was not found in the data source '{2}'.", field.DataSourceColumnName, Row.Description, dataSourceName), EnforcementLevel.Disallow)
+              Row.BrokenRules.Add(String.Format("The Data Source Column '{0}' specified for Import Destination '{1}' was not found in the data source '{2}'.", field.DataSourceColumnName, Row.Description, dataSourceName), EnforcementLevel.StrictEnforcement)
             End If
           Next
         End If
       ElseIf Not Row.IgnoreLine Then
 
         If Row.Description.Length > 0 Then
-          Row.BrokenRules.Add(String.Format("No 'Destination' data source is specified for the import (Import Destination '{0}').", Row.Description), EnforcementLevel.Disallow)
+          Row.BrokenRules.Add(String.Format("No 'Destination' data source is specified for the import (Import Destination '{0}').", Row.Description), EnforcementLevel.StrictEnforcement)
         Else
-          Row.BrokenRules.Add("No 'Destination' data source is specified.", EnforcementLevel.Disallow)
+          Row.BrokenRules.Add("No 'Destination' data source is specified.", EnforcementLevel.StrictEnforcement)
         End If
       End If
     Else

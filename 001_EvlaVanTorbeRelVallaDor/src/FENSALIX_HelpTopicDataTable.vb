@@ -118,7 +118,7 @@ Public Class FENSALIX_HelpTopicDataTable
         If Column Is HelpContextLevelColumn Then
             lk.DataView.SortOrders.Clear()
             ' The context level lookup is ordered by ID instead of by the default sort.
-            lk.DataView.SortOrders.SetColumnSortOrder(SortDirection.FENSALIXAscending, "ID")
+            lk.DataView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, "ID")
         ElseIf Column Is ParentHelpTopicIDColumn Then
             Dim HelpTopic As FENSALIX_HelpTopicDataTable = TryCast(lk.DataTable, FENSALIX_HelpTopicDataTable)
             If HelpTopic IsNot Nothing Then
@@ -164,7 +164,7 @@ Public Class FENSALIX_HelpTopicDataTable
                 If Not Row.IsCAF.GetValueOrDefault() Then
                     If FENSALIXEnvironmentLibrary.IsCAF AndAlso FENSALIXEnvironmentLibrary.IsDevelopmentEnvironment Then
                         ' This is a Hint, not an error, so the save can go ahead.
-                        Row.BrokenRules.Add("You're adding a new Fixed Help Topic from within CAF that is not flagged as being part of CAF, are you sure?", EnforcementLevel.Hint)
+                        Row.BrokenRules.Add("You're adding a new Fixed Help Topic from within CAF that is not flagged as being part of CAF, are you sure?", EnforcementLevel.WarningEnforcement)
                     End If
                 End If
             End If
@@ -515,7 +515,7 @@ Public Class FENSALIX_HelpTopicDataTable
                 ' The default view excludes deleted topics. It also excludes devel-only topics
                 ' when system help is not editable.
                 t.SetupDefaultHelpTopicDataView(t, v)
-                v.Filters.SetColumnFilter(t.HelpTopicIDColumn, lnkHelpTopicsIDsWithAnchors, FilterOperator.OperatorIsIn)
+                v.Filters.SetColumnFilter(t.HelpTopicIDColumn, lnkHelpTopicsIDsWithAnchors, FilterOperator.OperatorInList)
                 t.TableAdapter.Load(t, v)
 
                 For Each r In t.Select
@@ -627,11 +627,11 @@ Public Class FENSALIX_HelpTopicDataTable
             For Each HelpTopic In helpTopicFileIDs
                 Dim HelpTopicFileRow As FENSALIX_HelpTopicFileRow = t.FindByHelpTopicFileID(HelpTopic.Key)
                 If HelpTopicFileRow Is Nothing Then
-                    rules.Add("In topic '" & row.Title & "', help image '" & HelpTopic.Value & "' is invalid, there is no help image with the HelpTopicImageID that is in that html page.", EnforcementLevel.Error)
+                    rules.Add("In topic '" & row.Title & "', help image '" & HelpTopic.Value & "' is invalid, there is no help image with the HelpTopicImageID that is in that html page.", EnforcementLevel.StrictEnforcement)
                 Else
                     If Not HelpTopicFileRow.IsFixed.GetValueOrDefault() Then
                         If row.IsFixed.GetValueOrDefault() Then
-                            rules.Add("In topic '" & row.Title & "', the help image '" & HelpTopic.Value & "' (" + HelpTopicFileRow.FileCaption + ") looks invalid, in a Fixed help topic, there appear to be images that are not fixed.", EnforcementLevel.Error)
+                            rules.Add("In topic '" & row.Title & "', the help image '" & HelpTopic.Value & "' (" + HelpTopicFileRow.FileCaption + ") looks invalid, in a Fixed help topic, there appear to be images that are not fixed.", EnforcementLevel.StrictEnforcement)
                             ' A non-fixed image in a fixed topic is reported once, and the
                             ' extension check is skipped for it.
                             Continue For
@@ -643,7 +643,7 @@ Public Class FENSALIX_HelpTopicDataTable
                     ' "pic.PNG" needs ".png" in the tag. A file with no extension gives "", which
                     ' always passes.
                     If HelpTopic.Value.ToLower.Contains(FileExt) = False Then
-                        rules.Add("In topic '" & row.Title & "', the help image '" & HelpTopic.Value & "' looks invalid, the file types don't seem to match: " & FileName & ".", EnforcementLevel.Error)
+                        rules.Add("In topic '" & row.Title & "', the help image '" & HelpTopic.Value & "' looks invalid, the file types don't seem to match: " & FileName & ".", EnforcementLevel.StrictEnforcement)
                     End If
                 End If
 
@@ -674,7 +674,7 @@ Public Class FENSALIX_HelpTopicDataTable
             For Each HelpTopic In helpTopicIDs
                 Dim HelpTopicRow As FENSALIX_HelpTopicRow = t.FindByHelpTopicID(HelpTopic.Key)
                 If HelpTopicRow Is Nothing Then
-                    rules.Add("In topic '" & row.Title & "', the link to the help topic '" & HelpTopic.Value & "' looks invalid, there is no help topic with the HelpTopicID that is in that link.", EnforcementLevel.Error)
+                    rules.Add("In topic '" & row.Title & "', the link to the help topic '" & HelpTopic.Value & "' looks invalid, there is no help topic with the HelpTopicID that is in that link.", EnforcementLevel.StrictEnforcement)
                 End If
             Next
         End If
@@ -718,7 +718,7 @@ Public Class FENSALIX_HelpTopicDataTable
             ' The first load reads only the ID, file name and dates to find stale images. Full
             ' rows are loaded later only for those.
             v.Columns.EnsureColumnsAreSelected(False, False, t.HelpTopicFileIDColumn, t.OriginalFileNameColumn, t.LastModifiedByColumn, t.LastModifiedDateColumn)
-            v.Filters.SetColumnFilter(t.HelpTopicFileIDColumn, HelpTopicFileIDs2, FilterOperator.OperatorIsIn)
+            v.Filters.SetColumnFilter(t.HelpTopicFileIDColumn, HelpTopicFileIDs2, FilterOperator.OperatorInList)
             t.TableAdapter.Load(t, v)
         End If
 
@@ -745,7 +745,7 @@ Public Class FENSALIX_HelpTopicDataTable
             t.Clear()
             v = FENSALIXDataViewDataSet.CreateDataView(t)
             v.Columns.AddDBColumns()
-            v.Filters.SetColumnFilter(t.HelpTopicFileIDColumn, HelpTopicFileIDsToBeUpdated, FilterOperator.OperatorIsIn)
+            v.Filters.SetColumnFilter(t.HelpTopicFileIDColumn, HelpTopicFileIDsToBeUpdated, FilterOperator.OperatorInList)
             t.TableAdapter.Load(t, v)
 
             For Each Row As FENSALIX_HelpTopicFileRow In t.Select

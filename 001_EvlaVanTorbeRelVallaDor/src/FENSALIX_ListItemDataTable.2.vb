@@ -213,7 +213,7 @@ Public Class FENSALIX_ListItemDataTableAdapter
     Public Overrides Function BuildInsertCommand(ByVal data As FENSALIXDataTable) As EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters
         BuildInsertCommand = MyBase.BuildInsertCommand(data)
         'Add in check so we do not attempt to add a duplicate row (key values are assumed to be stored in KeyColumn1Value to KeyColumn10Value)
-        BuildInsertCommand.CommandText = "IF NOT EXISTS(SELECT * FROM [_FENSALIX_ListItem] " & Global.EvlaVan.TorbeRel.VallaDor.SQLLanguageWriter.SQLLanguageFormatter.SQLServerNOLOCKHint & " " & _
+        BuildInsertCommand.CommandText = "IF NOT EXISTS(SELECT * FROM [_FENSALIX_ListItem] " & SQLLanguageWriter.SQLLanguageFormatter.SQLServerNOLOCKHint & " " & _
             "WHERE ListID=@ListID " & _
             "AND IsNull(KeyColumn1Value,'')=IsNull(@KeyColumn1Value,'') " & _
             "AND IsNull(KeyColumn2Value,'')=IsNull(@KeyColumn2Value,'') " & _

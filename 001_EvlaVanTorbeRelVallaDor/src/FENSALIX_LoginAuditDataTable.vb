@@ -142,7 +142,7 @@ Public Class FENSALIX_LoginAuditDataTable
         Dim dvwFENSALIX_LoginAudit As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblFENSALIX_LoginAudit)
         With dvwFENSALIX_LoginAudit
             .Columns.AddAllColumns()
-            .Filters.SetColumnFilter(tblFENSALIX_LoginAudit.DateTimeColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThanOrEqual)
+            .Filters.SetColumnFilter(tblFENSALIX_LoginAudit.DateTimeColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThanOrEquals)
             'do delete
             Dim fltLoadTimeout As Single = tblFENSALIX_LoginAudit.TableAdapter.CommandTimeoutFactor
             ' The timeout factor is raised to at least 10 for this bulk delete; a higher

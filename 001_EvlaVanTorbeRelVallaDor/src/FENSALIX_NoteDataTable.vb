@@ -126,15 +126,15 @@ Public Class FENSALIX_NoteDataTable
             v.Filters.StartBracketBlock()
             If row IsNot Nothing Then
                 v.Filters.StartBracketBlock()
-                v.Filters.AddRow(LogicAndOr.Or_Logic, DataSourceIDColumn, FilterOperator.Equals, row.Table.DataSourceID, False)
-                v.Filters.AddRow(LogicAndOr.AND_Logic, RowPrimaryKeyValueColumn, FilterOperator.Equals, row.RowPrimaryKey, False)
+                v.Filters.AddRow(LogicAndOr.[Or], DataSourceIDColumn, FilterOperator.Equals, row.Table.DataSourceID, False)
+                v.Filters.AddRow(LogicAndOr.[And], RowPrimaryKeyValueColumn, FilterOperator.Equals, row.RowPrimaryKey, False)
                 v.Filters.EndBracketBlock()
             End If
 
             For Each vRow As FENSALIXDataRow In DataRows
                 v.Filters.StartBracketBlock()
-                v.Filters.AddRow(LogicAndOr.Or_Logic, DataSourceIDColumn, FilterOperator.Equals, vRow.Table.DataSourceID, False)
-                v.Filters.AddRow(LogicAndOr.AND_Logic, RowPrimaryKeyValueColumn, FilterOperator.Equals, vRow.RowPrimaryKey, False)
+                v.Filters.AddRow(LogicAndOr.[Or], DataSourceIDColumn, FilterOperator.Equals, vRow.Table.DataSourceID, False)
+                v.Filters.AddRow(LogicAndOr.[And], RowPrimaryKeyValueColumn, FilterOperator.Equals, vRow.RowPrimaryKey, False)
                 v.Filters.EndBracketBlock()
             Next
             v.Filters.EndBracketBlock()

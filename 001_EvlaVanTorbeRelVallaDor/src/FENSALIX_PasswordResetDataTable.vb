@@ -120,13 +120,13 @@ Public Class FENSALIX_PasswordResetDataTable
 		Try
 			EmailAddress = Trim(EmailAddress)
 			If Len(Username) = 0 Then
-				Call bklReturn.Add("No username specified", EnforcementLevel.Error)
+				Call bklReturn.Add("No username specified", EnforcementLevel.StrictEnforcement)
 			End If
 			If Len(EmailAddress) = 0 OrElse Not FENSALIXValidationLibrary.IsValidEmailAddress(EmailAddress) Then
-				Call bklReturn.Add("No email address specified or the email address is invalid", EnforcementLevel.Error)
+				Call bklReturn.Add("No email address specified or the email address is invalid", EnforcementLevel.StrictEnforcement)
 			End If
 			If Not FENSALIXFeatures.IsMessagingEnabled OrElse Not FENSALIXFeatures.IsMessageEmailEnabled Then
-				Call bklReturn.Add("The system is not enabled to send emails so you cannot reset your password as the reset email cannot be sent. Please contact your administrator to reset your password", EnforcementLevel.Error)
+				Call bklReturn.Add("The system is not enabled to send emails so you cannot reset your password as the reset email cannot be sent. Please contact your administrator to reset your password", EnforcementLevel.StrictEnforcement)
 			End If
 			If bklReturn.IsAllValid Then
 				Dim SystemUser As FENSALIX_SystemUserRow = FENSALIX_SystemUserDataTable.FindUserRow(Username, True, Nothing)
@@ -154,7 +154,7 @@ Public Class FENSALIX_PasswordResetDataTable
 				End If
 			End If
 		Catch ex As Exception
-			Call bklReturn.Add(ex.Message, EnforcementLevel.Error)
+			Call bklReturn.Add(ex.Message, EnforcementLevel.StrictEnforcement)
 		End Try
 		Return bklReturn
 	End Function
@@ -201,7 +201,7 @@ Public Class FENSALIX_PasswordResetDataTable
 		Try
 			Dim PasswordReset As FENSALIX_PasswordResetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_PasswordResetDataTable)
 			Dim dvTable As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(PasswordReset)
-			Call dvTable.Filters.AddRow(LogicAndOr.None, PasswordReset.ExpiryColumn, FilterOperator.LessThanOrEqual, FENSALIXDateTimeLibrary.UtcNow, False)
+			Call dvTable.Filters.AddRow(LogicAndOr.[And], PasswordReset.ExpiryColumn, FilterOperator.OperatorLessThanOrEquals, FENSALIXDateTimeLibrary.UtcNow, False)
 			If Len(AlsoDeleteKey) > 0 Then
 				' Joined with Or, so the given key is removed even when it has not expired.
 				Call dvTable.Filters.AddRow(LogicAndOr.Or, PasswordReset.PasswordResetIDColumn, FilterOperator.Equals, AlsoDeleteKey, False)
@@ -223,10 +223,10 @@ Public Class FENSALIX_PasswordResetDataTable
 			If rowUser IsNot Nothing Then
 				Call bklReturn.AddRange(FENSALIX_SystemUserDataTable.SaveUserPassword(rowUser.UserName, NewPassword, False))
 			Else
-				Call bklReturn.Add("The password reset link is not valid or has expired", EnforcementLevel.Error)
+				Call bklReturn.Add("The password reset link is not valid or has expired", EnforcementLevel.StrictEnforcement)
 			End If
 		Catch ex As Exception
-			Call bklReturn.Add(ex.Message, EnforcementLevel.Error)
+			Call bklReturn.Add(ex.Message, EnforcementLevel.StrictEnforcement)
 		End Try
 		If bklReturn.IsAllValid Then
 			Call DeleteAllExpiredKeys(Key)

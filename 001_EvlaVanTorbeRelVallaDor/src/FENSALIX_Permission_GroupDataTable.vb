@@ -56,10 +56,10 @@ Partial Public Class FENSALIX_Permission_GroupDataTable
         view = FENSALIXDataViewDataSet.CreateDataView(GroupTable)
         view.Columns.AddPKColumns()
         view.Columns.AddDBColumns()
-        view.Filters.SetColumnFilter(GroupTable.GroupNameColumn, "All Users", FilterOperator.Equal)
+        view.Filters.SetColumnFilter(GroupTable.GroupNameColumn, "All Users", FilterOperator.OperatorEquals)
         ' Both filters must match. Groups added by AddNewGroup have IsFixed False, so a user group
         ' named "All Users" is never returned here.
-        view.Filters.SetColumnFilter(GroupTable.IsFixedColumn, True, FilterOperator.Equal)
+        view.Filters.SetColumnFilter(GroupTable.IsFixedColumn, True, FilterOperator.OperatorEquals)
 
         GroupTable.TableAdapter.Load(GroupTable, view)
         ' Exactly one match is required. Zero or several matches both give Nothing.

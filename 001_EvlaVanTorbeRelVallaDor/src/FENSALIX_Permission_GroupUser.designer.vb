@@ -369,7 +369,7 @@ Public Class FENSALIX_Permission_GroupUserDataTableAdapter
     Public Overrides Function BuildDeleteCommandForFilter(ByVal data As FENSALIXDataTable, ByVal filter As FENSALIXDataViewDataSet, ByVal IncludeChildData As Boolean) As FENSALIXDataCommandParameters
         Dim DT As FENSALIX_Permission_GroupUserDataTable = CType(data, FENSALIX_Permission_GroupUserDataTable)
         If Me.StopDeleteCommandDeletingFixedRecords = True Then
-            filter.Filters.AddRow(LogicAndOr.And_, DT.IsFixedColumn, FilterOperator.Equal, False, False)
+            filter.Filters.AddRow(LogicAndOr.[And], DT.IsFixedColumn, FilterOperator.OperatorEquals, False, False)
         End If
         Return MyBase.BuildDeleteCommandForFilter(data, filter, IncludeChildData)
     End Function

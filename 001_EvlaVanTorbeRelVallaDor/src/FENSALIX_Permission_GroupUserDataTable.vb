@@ -37,7 +37,7 @@ Public Class FENSALIX_Permission_GroupUserDataTable
 				If GroupIDsAsString.Length > 0 Then GroupIDsAsString.Append(",")
 				GroupIDsAsString.Append(GroupID.ToString)
 			Next
-			Perm_GroupUserDV.Filters.SetColumnFilter(Perm_GroupUserDT.PermissionGroupIDColumn, GroupIDsAsString.ToString, FilterOperator.InClause)
+			Perm_GroupUserDV.Filters.SetColumnFilter(Perm_GroupUserDT.PermissionGroupIDColumn, GroupIDsAsString.ToString, FilterOperator.OperatorInList)
 			Perm_GroupUserDT.TableAdapter.Load(Perm_GroupUserDT, Perm_GroupUserDV)
 			For Each GroupUserRow As FENSALIX_Permission_GroupUserRow In Perm_GroupUserDT
 				' A user in several of the given groups is loaded once per group, so duplicates
@@ -62,7 +62,7 @@ Public Class FENSALIX_Permission_GroupUserDataTable
 		Dim Perm_GroupDT As FENSALIX_Permission_GroupDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Permission_GroupDataTable)(Me)
 		Dim Perm_GroupDV As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Perm_GroupDT)
 		Perm_GroupDV.Columns.AddAllColumns(True, False)
-		Perm_GroupDV.Filters.AddRow(LogicAndOr.And, Perm_GroupDT.PermissionGroupIDColumn, FilterOperator.EqualTo, GroupID, False)
+		Perm_GroupDV.Filters.AddRow(LogicAndOr.And, Perm_GroupDT.PermissionGroupIDColumn, FilterOperator.OperatorEquals, GroupID, False)
 		Perm_GroupDT.TableAdapter.Load(Perm_GroupDT, Perm_GroupDV)
 		' When no row or more than one row matches, the Guid text is returned, so the caller
 		' always gets a non-empty string.

@@ -44,12 +44,12 @@ Public Class FENSALIX_ProductDataTable
     Try
       objActivationCode.Initialise(strReactivationCode)
     Catch ex As Exception
-      objBrokenRulesList.Add("The reactivation code was not valid", EnforcementLevel.StopNow)
+      objBrokenRulesList.Add("The reactivation code was not valid", EnforcementLevel.StrictEnforcement)
       Return objBrokenRulesList
     End Try
     ' * Only allow reactivation codes, not deactivation codes.
     If objActivationCode.IsActivationCode = False Then
-      objBrokenRulesList.Add("The reactivation code was not valid", EnforcementLevel.StopNow)
+      objBrokenRulesList.Add("The reactivation code was not valid", EnforcementLevel.StrictEnforcement)
       Return objBrokenRulesList
     End If
     ' * Only allow the code to succeeed if the major version is equal to or less than 
@@ -57,7 +57,7 @@ Public Class FENSALIX_ProductDataTable
     Dim bytCurrentMajorVersion As Integer = FENSALIXAssemblyLibrary.ApplicationFileVersion.MajorVersion
     If objActivationCode.MaxAppVersion > 0 Then
       If bytCurrentMajorVersion > objActivationCode.MaxAppVersion Then
-        objBrokenRulesList.Add("The reactivation code was not valid", EnforcementLevel.StopNow)
+        objBrokenRulesList.Add("The reactivation code was not valid", EnforcementLevel.StrictEnforcement)
         Return objBrokenRulesList
       End If
     End If
@@ -75,7 +75,7 @@ Public Class FENSALIX_ProductDataTable
       objProductsTable.TableAdapter.Save(objProductsTable)
       Return objBrokenRulesList
     Else
-      objBrokenRulesList.Add("The reactivation code was not valid - The module this code relates to may already be active or not valid", EnforcementLevel.StopNow)
+      objBrokenRulesList.Add("The reactivation code was not valid - The module this code relates to may already be active or not valid", EnforcementLevel.StrictEnforcement)
       Return objBrokenRulesList
     End If
 

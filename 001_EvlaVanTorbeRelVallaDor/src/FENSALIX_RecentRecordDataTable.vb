@@ -54,7 +54,7 @@ Public Class FENSALIX_RecentRecordDataTable
     Public Overrides Sub CustomValidateRow(Row As FENSALIX_RecentRecordRow)
         MyBase.CustomValidateRow(Row)
         If Row.IsNull(Row.Table.PKKeyValueColumn) Then
-            Row.BrokenRules.Add("The value for 'PKKeyValue' cannot be NULL", EnforcementLevel.Error)
+            Row.BrokenRules.Add("The value for 'PKKeyValue' cannot be NULL", EnforcementLevel.StrictEnforcement)
         End If
     End Sub
 

@@ -106,8 +106,8 @@ Partial Public Class FENSALIX_ReportDataTable
         ' before optimising text.
         Row.DocumentEditExternally = FENSALIXDocumentLibrary.ShouldOptimiseForMSWord
         Row.EmailFromAddress = Nothing
-        Row.EmailFormatID = TextFormat.Word_Html
-        Row.DocumentTypeID = TextFormat.Word_Html
+        Row.EmailFormatID = TextFormat.HTML
+        Row.DocumentTypeID = TextFormat.HTML
         Row.CcMessageToUser = False
         Row.DefaultDataSourceTypeToUse = 2
         ' Only the standard branch sets ReportTypeID. A linked report keeps whatever
@@ -436,7 +436,7 @@ Partial Public Class FENSALIX_ReportDataTable
         krCol.ColumnWidth = 30
 
         dstView.Columns.EnsureColumnIsSelected(True, False, CategoriesColumn).ColumnWidth = 90
-        dstView.SortOrders.SetColumnSortOrder(SortDirection.Asc, ReportNameColumn)
+        dstView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, ReportNameColumn)
         If IsMessageView Then
             dstView.Filters.SetColumnFilter(IsMessageColumn, True)
             ' The Teams filter exists only in the message view. With the feature enabled,
@@ -472,7 +472,7 @@ Partial Public Class FENSALIX_ReportDataTable
         'the selection screens
         dstView.Filters.SetColumnFilter(IsAvailableFromCentralReportsColumn, True)
         ' Rows that replace another report are kept off the selection screen.
-        dstView.Filters.SetColumnFilter(ReportIDToReplaceColumn, Nothing, FilterOperator.IsIDNull)
+        dstView.Filters.SetColumnFilter(ReportIDToReplaceColumn, Nothing, FilterOperator.OperatorIsBlank)
 
         If IsMessageView Then
             dstView.Filters.SetColumnFilter(IsMessageColumn, True)
@@ -481,22 +481,22 @@ Partial Public Class FENSALIX_ReportDataTable
         Else
             dstView.Filters.SetColumnFilter(IsMessageColumn, False)
         End If
-        dstView.SortOrders.SetColumnSortOrder(SortDirection.Asc, ReportNameColumn)
+        dstView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, ReportNameColumn)
     End Sub
 
     Public Function CreateDataViewForPickSubreportWizardStep() As FENSALIXDataViewDataSet
         Dim dstView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Me)
         dstView.Columns.AddPKColumns()
         dstView.Columns.EnsureColumnsAreSelected(True, False, {ReportNameColumn, CategoriesColumn, TooltipColumn})
-        dstView.SortOrders.SetColumnSortOrder(SortDirection.Asc, ReportNameColumn)
+        dstView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, ReportNameColumn)
 
         dstView.Filters.SetColumnFilter(IsMessageColumn, False)
         ' Picks non-message Standard reports that are paper or chart. The bracket keeps the Or
         ' between IsPaper and IsChart only.
         dstView.Filters.SetColumnFilter(ReportSourceIDColumn, ReportSource.Standard)
         dstView.Filters.StartBracketBlock()
-        dstView.Filters.AddRow(LogicAndOr.Where, IsPaperColumn, FilterOperator.Equal, True, False)
-        dstView.Filters.AddRow(LogicAndOr.Or, IsChartColumn, FilterOperator.Equal, True, False)
+        dstView.Filters.AddRow(LogicAndOr.[And], IsPaperColumn, FilterOperator.OperatorEquals, True, False)
+        dstView.Filters.AddRow(LogicAndOr.Or, IsChartColumn, FilterOperator.OperatorEquals, True, False)
         dstView.Filters.EndBracketBlock()
 
         Return dstView
@@ -622,18 +622,18 @@ Partial Public Class FENSALIX_ReportDataTable
         Dim RptView = FENSALIXDataViewDataSet.CreateDataView(rpts)
         'filter only on reports for this groupname which can be used in offline processing
         RptView.Columns.AddPKColumns()
-        RptView.Filters.AddRow(LogicAndOr.Where, rpts.DataSourceIDColumn, FilterOperator.Equal, DataSourceID, False)
-        RptView.Filters.AddRow(LogicAndOr.Where, rpts.UseOnlineDataColumn, FilterOperator.Equal, False, False)
-        RptView.Filters.AddRow(LogicAndOr.Where, rpts.UseOfflineDataColumn, FilterOperator.Equal, True, False)
+        RptView.Filters.AddRow(LogicAndOr.[And], rpts.DataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
+        RptView.Filters.AddRow(LogicAndOr.[And], rpts.UseOnlineDataColumn, FilterOperator.OperatorEquals, False, False)
+        RptView.Filters.AddRow(LogicAndOr.[And], rpts.UseOfflineDataColumn, FilterOperator.OperatorEquals, True, False)
         ' Brackets give (IsReport and source 1) or IsMessage, ANDed with the data source and
         ' offline conditions above.
         RptView.Filters.StartBracketBlock()
         RptView.Filters.StartBracketBlock()
-        RptView.Filters.AddRow(LogicAndOr.Where, rpts.IsReportColumn, FilterOperator.Equal, True, False)
-        RptView.Filters.AddRow(LogicAndOr.Where, rpts.ReportSourceIDColumn, FilterOperator.Equal, 1, False)
+        RptView.Filters.AddRow(LogicAndOr.[And], rpts.IsReportColumn, FilterOperator.OperatorEquals, True, False)
+        RptView.Filters.AddRow(LogicAndOr.[And], rpts.ReportSourceIDColumn, FilterOperator.OperatorEquals, 1, False)
         RptView.Filters.EndBracketBlock()
         RptView.Filters.StartBracketBlock()
-        RptView.Filters.AddRow(LogicAndOr.Or, rpts.IsMessageColumn, FilterOperator.Equal, True, False)
+        RptView.Filters.AddRow(LogicAndOr.Or, rpts.IsMessageColumn, FilterOperator.OperatorEquals, True, False)
         RptView.Filters.EndBracketBlock()
         RptView.Filters.EndBracketBlock()
         'only load one
@@ -666,21 +666,21 @@ Partial Public Class FENSALIX_ReportDataTable
         rViewRep.Filters.StartBracketBlock() 'nested2
 
         'standard reports and grids are never 'matrix'
-        rViewRep.Filters.AddRow(LogicAndOr.Where, rptTbl.ReportSourceIDColumn, FilterOperator.Equal, 1, False)
-        rViewRep.Filters.AddRow(LogicAndOr.Or, rptTbl.ReportSourceIDColumn, FilterOperator.Equal, 5, False)
+        rViewRep.Filters.AddRow(LogicAndOr.[And], rptTbl.ReportSourceIDColumn, FilterOperator.OperatorEquals, 1, False)
+        rViewRep.Filters.AddRow(LogicAndOr.Or, rptTbl.ReportSourceIDColumn, FilterOperator.OperatorEquals, 5, False)
         rViewRep.Filters.EndBracketBlock()
-        rViewRep.Filters.AddRow(LogicAndOr.Where, rptTbl.IsChartColumn, FilterOperator.Equal, True, False)
+        rViewRep.Filters.AddRow(LogicAndOr.[And], rptTbl.IsChartColumn, FilterOperator.OperatorEquals, True, False)
         rViewRep.Filters.EndBracketBlock()
 
-        rViewRep.Filters.AddRow(LogicAndOr.Or, rptTbl.ReportSourceIDColumn, FilterOperator.Equal, 3, False)
+        rViewRep.Filters.AddRow(LogicAndOr.Or, rptTbl.ReportSourceIDColumn, FilterOperator.OperatorEquals, 3, False)
 
         rViewRep.Filters.EndBracketBlock()
-        rViewRep.Filters.AddRow(LogicAndOr.Where, rptTbl.IsAvailableFromDashBoardsColumn, FilterOperator.Equal, True, False)
-        rViewRep.Filters.AddRow(LogicAndOr.Where, rptTbl.IsReportColumn, FilterOperator.Equal, True, False)
+        rViewRep.Filters.AddRow(LogicAndOr.[And], rptTbl.IsAvailableFromDashBoardsColumn, FilterOperator.OperatorEquals, True, False)
+        rViewRep.Filters.AddRow(LogicAndOr.[And], rptTbl.IsReportColumn, FilterOperator.OperatorEquals, True, False)
         ' Category Nothing adds no category filter. An empty string still filters for an exact
         ' match on CategoriesColumn.
         If Category IsNot Nothing Then
-            rViewRep.Filters.AddRow(LogicAndOr.Where, rptTbl.CategoriesColumn, FilterOperator.Equal, Category, False)
+            rViewRep.Filters.AddRow(LogicAndOr.[And], rptTbl.CategoriesColumn, FilterOperator.OperatorEquals, Category, False)
         End If
 
         ' Unlike the FindReport overloads, this load honours report permissions and

@@ -27,7 +27,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.AutoAdjustFieldWidthColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.AutoAdjustFieldWidthColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.AutoAdjustFieldWidthColumn, value)
         End Set
     End Property
 
@@ -36,7 +36,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.CanAdjustFieldWidthColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.CanAdjustFieldWidthColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.CanAdjustFieldWidthColumn, value)
         End Set
     End Property
 
@@ -45,7 +45,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.CaptionColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.CaptionColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.CaptionColumn, value)
         End Set
     End Property
 
@@ -54,7 +54,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ChartAggregationCustomExpressionTextColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartAggregationCustomExpressionTextColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartAggregationCustomExpressionTextColumn, value)
         End Set
     End Property
 
@@ -63,7 +63,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.AggregateFunction))(Me.GetItemData(Me.Table.ChartAggregationTypeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartAggregationTypeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartAggregationTypeIDColumn, value)
         End Set
     End Property
 
@@ -72,7 +72,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ChartCaptionColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartCaptionColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartCaptionColumn, value)
         End Set
     End Property
 
@@ -81,7 +81,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.ChartColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartColourColumn, value)
         End Set
     End Property
 
@@ -90,7 +90,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.ChartColumnGaugeType))(Me.GetItemData(Me.Table.ChartColumnGaugeTypeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartColumnGaugeTypeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartColumnGaugeTypeIDColumn, value)
         End Set
     End Property
 
@@ -99,7 +99,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.ChartDataMarkerType))(Me.GetItemData(Me.Table.ChartDataMarkerTypeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartDataMarkerTypeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartDataMarkerTypeIDColumn, value)
         End Set
     End Property
 
@@ -108,7 +108,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.ChartDisplayAsSeriesGroupColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartDisplayAsSeriesGroupColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartDisplayAsSeriesGroupColumn, value)
         End Set
     End Property
 
@@ -117,7 +117,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.ChartShowDataAsLineColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartShowDataAsLineColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartShowDataAsLineColumn, value)
         End Set
     End Property
 
@@ -126,7 +126,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.ChartShowPieLabelAsPercentageColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChartShowPieLabelAsPercentageColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ChartShowPieLabelAsPercentageColumn, value)
         End Set
     End Property
 
@@ -135,7 +135,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.CodeDataTypeColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.CodeDataTypeColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.CodeDataTypeColumn, value)
         End Set
     End Property
 
@@ -144,7 +144,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.AggregateFunction))(Me.GetItemData(Me.Table.ColumnAggregationTypeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnAggregationTypeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnAggregationTypeIDColumn, value)
         End Set
     End Property
 
@@ -153,7 +153,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ColumnExpressionTextColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnExpressionTextColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnExpressionTextColumn, value)
         End Set
     End Property
 
@@ -162,7 +162,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.ColumnType))(Me.GetItemData(Me.Table.ColumnExpressionTypeColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnExpressionTypeColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnExpressionTypeColumn, value)
         End Set
     End Property
 
@@ -171,7 +171,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ColumnTotalAggregationCustomExpressionTextColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnTotalAggregationCustomExpressionTextColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnTotalAggregationCustomExpressionTextColumn, value)
         End Set
     End Property
 
@@ -180,7 +180,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.AggregateFunction))(Me.GetItemData(Me.Table.ColumnTotalAggregationTypeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnTotalAggregationTypeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnTotalAggregationTypeIDColumn, value)
         End Set
     End Property
 
@@ -189,7 +189,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.ColumnTotalSameAsTextFieldFormatColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnTotalSameAsTextFieldFormatColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ColumnTotalSameAsTextFieldFormatColumn, value)
         End Set
     End Property
 
@@ -198,7 +198,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.CopyFormatToNextColumnsColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.CopyFormatToNextColumnsColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.CopyFormatToNextColumnsColumn, value)
         End Set
     End Property
 
@@ -207,7 +207,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.AggregateFunction))(Me.GetItemData(Me.Table.DenominatorColumnAggregationTypeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.DenominatorColumnAggregationTypeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.DenominatorColumnAggregationTypeIDColumn, value)
         End Set
     End Property
 
@@ -216,7 +216,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.DenominatorColumnExpressionTextColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.DenominatorColumnExpressionTextColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.DenominatorColumnExpressionTextColumn, value)
         End Set
     End Property
 
@@ -225,7 +225,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.FieldWidthColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.FieldWidthColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.FieldWidthColumn, value)
         End Set
     End Property
 
@@ -234,7 +234,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.GaugeArrangement))(Me.GetItemData(Me.Table.GaugeArrangementColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeArrangementColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeArrangementColumn, value)
         End Set
     End Property
 
@@ -243,7 +243,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.GaugeAspectRatioColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeAspectRatioColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeAspectRatioColumn, value)
         End Set
     End Property
 
@@ -252,7 +252,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of System.Guid))(Me.GetItemData(Me.Table.GaugeFrameShapeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeFrameShapeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeFrameShapeIDColumn, value)
         End Set
     End Property
 
@@ -261,7 +261,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.GaugeMarginColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeMarginColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeMarginColumn, value)
         End Set
     End Property
 
@@ -270,7 +270,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.GaugeMultiplyScaleLabelsByColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeMultiplyScaleLabelsByColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeMultiplyScaleLabelsByColumn, value)
         End Set
     End Property
 
@@ -279,7 +279,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.GaugeOffsetYColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeOffsetYColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeOffsetYColumn, value)
         End Set
     End Property
 
@@ -288,7 +288,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.GaugePointerType))(Me.GetItemData(Me.Table.GaugePointerTypeColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugePointerTypeColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugePointerTypeColumn, value)
         End Set
     End Property
 
@@ -297,7 +297,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Byte))(Me.GetItemData(Me.Table.GaugeRadiusColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeRadiusColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeRadiusColumn, value)
         End Set
     End Property
 
@@ -306,7 +306,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.GaugeStartAngleColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeStartAngleColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeStartAngleColumn, value)
         End Set
     End Property
 
@@ -315,7 +315,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.GaugeSweepAngleColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeSweepAngleColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.GaugeSweepAngleColumn, value)
         End Set
     End Property
 
@@ -324,7 +324,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.ImageDisplay))(Me.GetItemData(Me.Table.ImageDisplayColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ImageDisplayColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ImageDisplayColumn, value)
         End Set
     End Property
 
@@ -333,7 +333,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.ImageHeightColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ImageHeightColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ImageHeightColumn, value)
         End Set
     End Property
 
@@ -342,7 +342,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.ImageMIMEType))(Me.GetItemData(Me.Table.ImageMIMETypeColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ImageMIMETypeColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ImageMIMETypeColumn, value)
         End Set
     End Property
 
@@ -351,7 +351,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.IncludeInChartByDefaultColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IncludeInChartByDefaultColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.IncludeInChartByDefaultColumn, value)
         End Set
     End Property
 
@@ -360,7 +360,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsFixedColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsFixedColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.IsFixedColumn, value)
         End Set
     End Property
 
@@ -369,7 +369,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsHiddenColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsHiddenColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.IsHiddenColumn, value)
         End Set
     End Property
 
@@ -378,7 +378,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.TextAlign))(Me.GetItemData(Me.Table.LabelAlignIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelAlignIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelAlignIDColumn, value)
         End Set
     End Property
 
@@ -387,7 +387,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.LabelBackColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelBackColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelBackColourColumn, value)
         End Set
     End Property
 
@@ -396,7 +396,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.LabelFontColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelFontColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelFontColourColumn, value)
         End Set
     End Property
 
@@ -405,7 +405,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.LabelFontNameColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelFontNameColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelFontNameColumn, value)
         End Set
     End Property
 
@@ -414,7 +414,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.LabelFontSizeColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelFontSizeColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelFontSizeColumn, value)
         End Set
     End Property
 
@@ -423,7 +423,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.LabelIsBoldColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelIsBoldColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelIsBoldColumn, value)
         End Set
     End Property
 
@@ -432,7 +432,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.LabelIsItalicColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelIsItalicColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelIsItalicColumn, value)
         End Set
     End Property
 
@@ -441,7 +441,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.LabelIsUnderlineColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelIsUnderlineColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelIsUnderlineColumn, value)
         End Set
     End Property
 
@@ -450,7 +450,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.TextOrientation))(Me.GetItemData(Me.Table.LabelOrientationIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelOrientationIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelOrientationIDColumn, value)
         End Set
     End Property
 
@@ -459,7 +459,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.LabelSameAsTextColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelSameAsTextColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelSameAsTextColumn, value)
         End Set
     End Property
 
@@ -468,7 +468,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.LabelWidthColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LabelWidthColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LabelWidthColumn, value)
         End Set
     End Property
 
@@ -477,7 +477,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Date))(Me.GetItemData(Me.Table.LastModifiedDateColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LastModifiedDateColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LastModifiedDateColumn, value)
         End Set
     End Property
 
@@ -486,7 +486,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.LinkExpressionColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LinkExpressionColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.LinkExpressionColumn, value)
         End Set
     End Property
 
@@ -495,7 +495,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.AggregateFunction))(Me.GetItemData(Me.Table.MatrixAggregationTypeIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.MatrixAggregationTypeIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.MatrixAggregationTypeIDColumn, value)
         End Set
     End Property
 
@@ -504,7 +504,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.MatrixColumnTypeOrderColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.MatrixColumnTypeOrderColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.MatrixColumnTypeOrderColumn, value)
         End Set
     End Property
 
@@ -513,7 +513,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of System.Guid))(Me.GetItemData(Me.Table.ReportAllocatedSubReportIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportAllocatedSubReportIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportAllocatedSubReportIDColumn, value)
         End Set
     End Property
 
@@ -522,7 +522,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ReportColumnExpressionTextColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnExpressionTextColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnExpressionTextColumn, value)
         End Set
     End Property
 
@@ -531,7 +531,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ReportColumnExpressionTextChartColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnExpressionTextChartColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnExpressionTextChartColumn, value)
         End Set
     End Property
 
@@ -540,7 +540,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of System.Guid))(Me.GetItemData(Me.Table.ReportColumnIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnIDColumn, value)
         End Set
     End Property
 
@@ -549,7 +549,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.ReportColumnOrderColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnOrderColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportColumnOrderColumn, value)
         End Set
     End Property
 
@@ -558,7 +558,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Byte))(Me.GetItemData(Me.Table.ReportHeadingLevelColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportHeadingLevelColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportHeadingLevelColumn, value)
         End Set
     End Property
 
@@ -567,7 +567,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of System.Guid))(Me.GetItemData(Me.Table.ReportIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportIDColumn, value)
         End Set
     End Property
 
@@ -576,7 +576,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of System.Guid))(Me.GetItemData(Me.Table.ReportNavigationIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportNavigationIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ReportNavigationIDColumn, value)
         End Set
     End Property
 
@@ -585,7 +585,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.ScaleRange1ColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange1ColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange1ColourColumn, value)
         End Set
     End Property
 
@@ -594,7 +594,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRange1EndValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange1EndValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange1EndValueColumn, value)
         End Set
     End Property
 
@@ -603,7 +603,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRange1StartValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange1StartValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange1StartValueColumn, value)
         End Set
     End Property
 
@@ -612,7 +612,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.ScaleRange2ColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange2ColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange2ColourColumn, value)
         End Set
     End Property
 
@@ -621,7 +621,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRange2EndValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange2EndValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange2EndValueColumn, value)
         End Set
     End Property
 
@@ -630,7 +630,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRange2StartValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange2StartValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange2StartValueColumn, value)
         End Set
     End Property
 
@@ -639,7 +639,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.ScaleRange3ColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange3ColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange3ColourColumn, value)
         End Set
     End Property
 
@@ -648,7 +648,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRange3EndValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange3EndValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange3EndValueColumn, value)
         End Set
     End Property
 
@@ -657,7 +657,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRange3StartValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange3StartValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRange3StartValueColumn, value)
         End Set
     End Property
 
@@ -666,7 +666,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRangeMaximumValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRangeMaximumValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRangeMaximumValueColumn, value)
         End Set
     End Property
 
@@ -675,7 +675,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(Me.GetItemData(Me.Table.ScaleRangeMinimumValueColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRangeMinimumValueColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ScaleRangeMinimumValueColumn, value)
         End Set
     End Property
 
@@ -684,7 +684,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ShortCaptionColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ShortCaptionColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ShortCaptionColumn, value)
         End Set
     End Property
 
@@ -693,7 +693,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.ShowByDefaultColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ShowByDefaultColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ShowByDefaultColumn, value)
         End Set
     End Property
 
@@ -702,7 +702,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.TextAlign))(Me.GetItemData(Me.Table.TextAlignIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextAlignIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextAlignIDColumn, value)
         End Set
     End Property
 
@@ -711,7 +711,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.TextBackColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextBackColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextBackColourColumn, value)
         End Set
     End Property
 
@@ -720,7 +720,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.TextCase))(Me.GetItemData(Me.Table.TextCaseIDColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextCaseIDColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextCaseIDColumn, value)
         End Set
     End Property
 
@@ -729,7 +729,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.TextFieldColumnTotalsFormatColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextFieldColumnTotalsFormatColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextFieldColumnTotalsFormatColumn, value)
         End Set
     End Property
 
@@ -738,7 +738,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.TextFieldFormatColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextFieldFormatColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextFieldFormatColumn, value)
         End Set
     End Property
 
@@ -747,7 +747,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Integer))(Me.GetItemData(Me.Table.TextFontColourColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextFontColourColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextFontColourColumn, value)
         End Set
     End Property
 
@@ -756,7 +756,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.TextFontNameColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextFontNameColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextFontNameColumn, value)
         End Set
     End Property
 
@@ -765,7 +765,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Short))(Me.GetItemData(Me.Table.TextFontSizeColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextFontSizeColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextFontSizeColumn, value)
         End Set
     End Property
 
@@ -774,7 +774,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.TextIsBoldColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextIsBoldColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextIsBoldColumn, value)
         End Set
     End Property
 
@@ -783,7 +783,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.TextIsItalicColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextIsItalicColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextIsItalicColumn, value)
         End Set
     End Property
 
@@ -792,7 +792,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.TextIsUnderlineColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TextIsUnderlineColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TextIsUnderlineColumn, value)
         End Set
     End Property
 
@@ -801,7 +801,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Boolean))(Me.GetItemData(Me.Table.TreatDivideByZeroAs0Column))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TreatDivideByZeroAs0Column, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.TreatDivideByZeroAs0Column, value)
         End Set
     End Property
 
@@ -810,7 +810,7 @@ Public Class FENSALIX_Report_ColumnRow
             Return FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of VallaDor.ReportColumnShowAs))(Me.GetItemData(Me.Table.ValueShowAsColumn))
         End Get
         Set
-            VallaDor.FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ValueShowAsColumn, value)
+            VallaDor.CCCDataSetLibrary.SetRowItemData(Me, Me.Table.ValueShowAsColumn, value)
         End Set
     End Property
 
@@ -835,7 +835,7 @@ Public Class FENSALIX_Report_ColumnRow
 
     Public Function FindLookupDataSourceMainDataSource() As FENSALIXDataSourceDataSet
         Dim RowSource As FENSALIXReportDataSet = CType(Me.Table.DataSet, FENSALIXReportDataSet)
-        Return VallaDor.FENSALIXMetaData.FindDataSource(RowSource.ReportRow.DataSourceID.GetValueOrDefault(), Me.Table.UserProps)
+        Return VallaDor.CCCMetaData.FindDataSource(RowSource.ReportRow.DataSourceID.GetValueOrDefault(), Me.Table.UserProps)
     End Function
 
     Public Function FindLookupDataSource(ByVal ForceLoadDataSource As Boolean) As FENSALIXDataSourceDataSet
@@ -851,7 +851,7 @@ Public Class FENSALIX_Report_ColumnRow
                             AndAlso (Len(ColumnRow.LookupDataSourceColumnName) > 0)) _
                             AndAlso (Len(ColumnRow.LookupDataSourceName) > 0)) Then
 
-                            m_dstLookupDataSource = VallaDor.FENSALIXMetaData.FindLookupDataSource(ColumnRow)
+                            m_dstLookupDataSource = VallaDor.CCCMetaData.FindLookupDataSource(ColumnRow)
 
                         Else
 
@@ -1450,8 +1450,8 @@ Public Class FENSALIX_Report_ColumnRow
 
     Private ReadOnly Property ICCCAvailableColumn_TextCaseID As TextCase? Implements VallaDor.ICCCAvailableColumn.TextCaseID
         Get
-            If (((FENSALIXBlankLibrary.NoBlank(Of TextCase?)(Me.TextCaseID, VallaDor.TextCase.Normal) = VallaDor.TextCase.Normal) AndAlso (Me.ColumntoCopyFrom IsNot Nothing)) _
-                        AndAlso Not (FENSALIXBlankLibrary.NoBlank(Of TextCase?)(Me.ColumntoCopyFrom.TextCaseID, VallaDor.TextCase.Normal) = VallaDor.TextCase.Normal)) Then
+            If (((FENSALIXBlankLibrary.NoBlank(Of TextCase?)(Me.TextCaseID, VallaDor.TextCase.NoCaseEnforced) = VallaDor.TextCase.NoCaseEnforced) AndAlso (Me.ColumntoCopyFrom IsNot Nothing)) _
+                        AndAlso Not (FENSALIXBlankLibrary.NoBlank(Of TextCase?)(Me.ColumntoCopyFrom.TextCaseID, VallaDor.TextCase.NoCaseEnforced) = VallaDor.TextCase.NoCaseEnforced)) Then
 
                 Return Me.ColumntoCopyFrom.TextCaseID
             Else

@@ -49,7 +49,7 @@ Public Class FENSALIX_Report_IndicatorSetDefaultIconDataTable
         dv.Columns.AddAllColumns(False, False)
         ' Only rows of the requested set are loaded.
         dv.Filters.SetColumnFilter(dt.ReportIndicatorSetIDColumn, ReportIndicatorSetID)
-        dv.SortOrders.SetColumnSortOrder(Types.SortDirection.Ascending, dt.OrderColumn)
+        dv.SortOrders.SetColumnSortOrder(SortDirection.Ascending, dt.OrderColumn)
         dt.TableAdapter.Load(dt, dv)
         Return dt
     End Function

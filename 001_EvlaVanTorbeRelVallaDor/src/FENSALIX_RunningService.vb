@@ -107,7 +107,7 @@ Public Class FENSALIX_RunningServiceDataTable
             Dim RunningServiceTable As FENSALIX_RunningServiceDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RunningServiceDataTable)
             Dim vw As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(RunningServiceTable)
             vw.Columns.AddAllColumns()
-            vw.Filters.SetColumnFilter(RunningServiceTable.ExpiresColumn, FENSALIXDateTimeLibrary.UtcNow, FilterOperator.LessThan)
+            vw.Filters.SetColumnFilter(RunningServiceTable.ExpiresColumn, FENSALIXDateTimeLibrary.UtcNow, FilterOperator.OperatorLessThan)
 
             RunningServiceTable.TableAdapter.Delete(RunningServiceTable, vw)
         Catch ex As Exception
@@ -125,7 +125,7 @@ Public Class FENSALIX_RunningServiceDataTable
             Dim RunningServiceTable As FENSALIX_RunningServiceDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RunningServiceDataTable)
             Dim vw As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(RunningServiceTable)
             vw.Columns.AddAllColumns()
-            vw.Filters.SetColumnFilter(RunningServiceTable.ExpiresColumn, FENSALIXDateTimeLibrary.UtcNow, FilterOperator.GreaterThanEq)
+            vw.Filters.SetColumnFilter(RunningServiceTable.ExpiresColumn, FENSALIXDateTimeLibrary.UtcNow, FilterOperator.OperatorGreaterThanOrEquals)
 
             RunningServiceTable.TableAdapter.Load(RunningServiceTable, vw)
             Return (RunningServiceTable.Count >= 2)
@@ -144,7 +144,7 @@ Public Class FENSALIX_RunningServiceDataTable
             Dim RunningServiceTable As FENSALIX_RunningServiceDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RunningServiceDataTable)
             Dim vw As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(RunningServiceTable)
             vw.Columns.AddAllColumns()
-            vw.Filters.SetColumnFilter(RunningServiceTable.ExpiresColumn, FENSALIXDateTimeLibrary.UtcNow, FilterOperator.GreaterThanEq)
+            vw.Filters.SetColumnFilter(RunningServiceTable.ExpiresColumn, FENSALIXDateTimeLibrary.UtcNow, FilterOperator.OperatorGreaterThanOrEquals)
 
             RunningServiceTable.TableAdapter.Load(RunningServiceTable, vw)
 
@@ -225,19 +225,19 @@ Public Class baseFENSALIX_RunningServiceDataTable
             If Me.columnExpires IsNot Nothing Then
                 ' These column IDs must stay identical to the ones passed in InitClass.
                 Me.columnExpires.DataSourceColumnID = New System.Guid("373f2b55-3cb6-44dc-9273-44fb64aee656")
-                Me.columnExpires.ColumnType = New Nullable(Of ColumnType)(ColumnType.AppData)
+                Me.columnExpires.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnExpires.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnRunningServiceID = CType(Me.Columns("RunningServiceID"), FENSALIXDataColumn)
             If Me.columnRunningServiceID IsNot Nothing Then
                 Me.columnRunningServiceID.DataSourceColumnID = New System.Guid("62d89d2f-6d24-4591-8a6b-5350166b8a12")
-                Me.columnRunningServiceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.AppData)
+                Me.columnRunningServiceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnRunningServiceID.DBIsRequired = New Nullable(Of Boolean)(True)
             End If
             Me.columnServerName = CType(Me.Columns("ServerName"), FENSALIXDataColumn)
             If Me.columnServerName IsNot Nothing Then
                 Me.columnServerName.DataSourceColumnID = New System.Guid("f8408af4-e2d1-42b0-8714-60240573ffe9")
-                Me.columnServerName.ColumnType = New Nullable(Of ColumnType)(ColumnType.AppData)
+                Me.columnServerName.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
                 Me.columnServerName.DBIsRequired = New Nullable(Of Boolean)(False)
             End If
         End If
@@ -247,18 +247,18 @@ Public Class baseFENSALIX_RunningServiceDataTable
         Me.CanRemoveColumnsNotNeeded = True
         Me.columnExpires = New FENSALIXDataColumn("Expires", GetType(Date), Nothing, Data.MappingType.Element, New Guid("373f2b55-3cb6-44dc-9273-44fb64aee656"))
         Me.Columns.Add(Me.columnExpires)
-        Me.columnExpires.ColumnType = New Nullable(Of ColumnType)(ColumnType.AppData)
+        Me.columnExpires.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
 
         Me.columnExpires.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnRunningServiceID = New FENSALIXDataColumn("RunningServiceID", GetType(Guid), Nothing, Data.MappingType.Element, New Guid("62d89d2f-6d24-4591-8a6b-5350166b8a12"))
         Me.Columns.Add(Me.columnRunningServiceID)
-        Me.columnRunningServiceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.AppData)
+        Me.columnRunningServiceID.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
 
         Me.columnRunningServiceID.DBIsRequired = New Nullable(Of Boolean)(True)
         Me.columnRunningServiceID.AllowDBNull = False
         Me.columnServerName = New FENSALIXDataColumn("ServerName", GetType(String), Nothing, Data.MappingType.Element, New Guid("f8408af4-e2d1-42b0-8714-60240573ffe9"))
         Me.Columns.Add(Me.columnServerName)
-        Me.columnServerName.ColumnType = New Nullable(Of ColumnType)(ColumnType.AppData)
+        Me.columnServerName.ColumnType = New Nullable(Of ColumnType)(ColumnType.DBColumn)
 
         Me.columnServerName.DBIsRequired = New Nullable(Of Boolean)(False)
         Me.columnServerName.MaxLength = 8000

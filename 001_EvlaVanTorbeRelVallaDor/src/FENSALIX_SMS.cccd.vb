@@ -280,9 +280,9 @@ Public Class FENSALIX_SMSDataTableAdapter
     Public Sub DeletePendingSMSMessages(PendingID As System.Guid)
         Dim SMSTable As FENSALIX_SMSDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SMSDataTable)(Me)
         Dim dv As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(SMSTable)
-        dv.Filters.AddRow(LogicAndOr.None,
+        dv.Filters.AddRow(LogicAndOr.[And],
             SMSTable.PendingIDColumn,
-            FilterOperator.None,
+            FilterOperator.OperatorNone,
             PendingID,
             False
             )

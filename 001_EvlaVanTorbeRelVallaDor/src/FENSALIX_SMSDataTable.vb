@@ -166,8 +166,8 @@ Public Class FENSALIX_SMSDataTable
         Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(sms)
         With view
             .Columns.AddAllColumns(False, False)
-            .Filters.SetColumnFilter(sms.SMSStatusIDColumn, SMSMessageStatus.Pending, FilterOperator.DoesNotEqualTo)
-            .Filters.SetColumnFilter(sms.SentDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThan)
+            .Filters.SetColumnFilter(sms.SMSStatusIDColumn, SMSMessageStatus.Pending, FilterOperator.OperatorNotEquals)
+            .Filters.SetColumnFilter(sms.SentDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
         End With
         sms.TableAdapter.Delete(sms, view)
     End Sub
@@ -181,7 +181,7 @@ Public Class FENSALIX_SMSDataTable
         Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(sms)
         view.Columns.AddAllColumns(False, False)
         view.Columns.EnsureColumnIsSelected(False, False, sms.DueDateColumn, AggregateFunction.Min)
-        view.Filters.SetColumnFilter(sms.DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.LessThanOrEqualTo)
+        view.Filters.SetColumnFilter(sms.DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.OperatorLessThanOrEquals)
         view.Filters.SetColumnFilter(sms.SMSStatusIDColumn, SMSMessageStatus.Pending)
         Dim result As DataTable = sms.TableAdapter.LoadGrandTotals(sms, view)
         If result IsNot Nothing AndAlso result.Rows.Count > 0 Then
@@ -195,7 +195,7 @@ Public Class FENSALIX_SMSDataTable
         view.Columns.AddAllColumns(False, False)
         ' The service only receives messages due by now. The shared queue filter and sort are
         ' added on top of this.
-        view.Filters.SetColumnFilter(Me.DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.LessThanOrEqualTo)
+        view.Filters.SetColumnFilter(Me.DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.OperatorLessThanOrEquals)
         Me.AddQueueFilterAndSort(view)
         Return view
     End Function
@@ -218,21 +218,21 @@ Public Class FENSALIX_SMSDataTable
                 ' Default history covers messages sent since Today minus five days. It also
                 ' includes failed or expired messages created in that window, since those may
                 ' have no sent date.
-                .Filters.AddRow(LogicAndOr.AndOperator, Me.SentDateColumn, FilterOperator.GreaterThanOrEqualTo, FENSALIXDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
+                .Filters.AddRow(LogicAndOr.[And], Me.SentDateColumn, FilterOperator.OperatorGreaterThanOrEquals, FENSALIXDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
                 .Filters.StartBracketBlock()
                 .Filters.StartBracketBlock()
-                .Filters.AddRow(LogicAndOr.OrOperator, Me.SMSStatusColumn, FilterOperator.EqualTo, SMSMessageStatus.Failed, True)
-                .Filters.AddRow(LogicAndOr.OrOperator, Me.SMSStatusColumn, FilterOperator.EqualTo, SMSMessageStatus.Expired, True)
+                .Filters.AddRow(LogicAndOr.[Or], Me.SMSStatusColumn, FilterOperator.OperatorEquals, SMSMessageStatus.Failed, True)
+                .Filters.AddRow(LogicAndOr.[Or], Me.SMSStatusColumn, FilterOperator.OperatorEquals, SMSMessageStatus.Expired, True)
                 .Filters.EndBracketBlock()
-                .Filters.AddRow(LogicAndOr.AndOperator, Me.CreatedDateColumn, FilterOperator.GreaterThanOrEqualTo, FENSALIXDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
+                .Filters.AddRow(LogicAndOr.[And], Me.CreatedDateColumn, FilterOperator.OperatorGreaterThanOrEquals, FENSALIXDateTimeLibrary.Today.Subtract(New TimeSpan(5, 0, 0, 0)), True)
                 .Filters.EndBracketBlock()
                 .Filters.EndBracketBlock()
             End If
 
             ' These filters apply on both branches, including when filters are imported. Rows
             ' with a PendingID or a Pending status are therefore always excluded from history.
-            .Filters.SetColumnFilter(Me.PendingIDColumn, Nothing, FilterOperator.IsNULL)
-            .Filters.SetColumnFilter(Me.SMSStatusIDColumn, SMSMessageStatus.Pending, FilterOperator.DoesNotEqualTo)
+            .Filters.SetColumnFilter(Me.PendingIDColumn, Nothing, FilterOperator.OperatorIsBlank)
+            .Filters.SetColumnFilter(Me.SMSStatusIDColumn, SMSMessageStatus.Pending, FilterOperator.OperatorNotEquals)
 
             .SortOrders.SetColumnSortOrder(SortDirection.Descending, Me.SentDateColumn)
         End With
@@ -264,7 +264,7 @@ Public Class FENSALIX_SMSDataTable
     ''' oldest due is sent first.
     ''' </summary>
     Protected Overridable Sub AddQueueFilterAndSort(ByVal view As FENSALIXDataViewDataSet)
-        view.Filters.SetColumnFilter(Me.PendingIDColumn, Nothing, FilterOperator.IsNULL)
+        view.Filters.SetColumnFilter(Me.PendingIDColumn, Nothing, FilterOperator.OperatorIsBlank)
         view.Filters.SetColumnFilter(Me.SMSStatusIDColumn, SMSMessageStatus.Pending)
 
         view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, Me.DueDateColumn)
@@ -278,11 +278,11 @@ Public Class FENSALIX_SMSDataTable
         Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(sms)
         ' Only key columns are loaded, because only the row count is returned.
         view.Columns.AddPKColumns()
-        view.Filters.AddRow(LogicAndOr.AndOperator, sms.SentDateColumn, FilterOperator.IsNotNULL)
-        view.Filters.AddRow(LogicAndOr.AndOperator, sms.SentDateColumn, FilterOperator.GreaterThanOrEqualTo, StartDateTime)
-        view.Filters.AddRow(LogicAndOr.AndOperator, sms.SMSStatusIDColumn, FilterOperator.DoesNotEqualTo, 0)
+        view.Filters.AddRow(LogicAndOr.[And], sms.SentDateColumn, FilterOperator.OperatorNotIsBlank)
+        view.Filters.AddRow(LogicAndOr.[And], sms.SentDateColumn, FilterOperator.OperatorGreaterThanOrEquals, StartDateTime)
+        view.Filters.AddRow(LogicAndOr.[And], sms.SMSStatusIDColumn, FilterOperator.OperatorNotEquals, 0)
         ' Rows that have a PendingID are left out of the count.
-        view.Filters.AddRow(LogicAndOr.AndOperator, sms.PendingIDColumn, FilterOperator.IsNULL)
+        view.Filters.AddRow(LogicAndOr.[And], sms.PendingIDColumn, FilterOperator.OperatorIsBlank)
         sms.TableAdapter.Load(sms, view)
         Return sms.Count
     End Function
@@ -293,8 +293,8 @@ Public Class FENSALIX_SMSDataTable
     ''' </summary>
     Public Overridable Function RemoveErrorMessageRow(ByVal SMSTable As FENSALIX_SMSDataTable, ByVal PendingID As Guid) As Integer
         Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(SMSTable)
-        view.Filters.AddRow(LogicAndOr.AndOperator, SMSTable.PendingIDColumn, FilterOperator.EqualTo, PendingID)
-        view.Filters.AddRow(LogicAndOr.AndOperator, SMSTable.ErrorMessageColumn, FilterOperator.IsNotNULL, "")
+        view.Filters.AddRow(LogicAndOr.[And], SMSTable.PendingIDColumn, FilterOperator.OperatorEquals, PendingID)
+        view.Filters.AddRow(LogicAndOr.[And], SMSTable.ErrorMessageColumn, FilterOperator.OperatorNotIsBlank, "")
         SMSTable.TableAdapter.Delete(SMSTable, view, True)
         SMSTable.RemoveRows(view)
         Return SMSTable.Rows.Count

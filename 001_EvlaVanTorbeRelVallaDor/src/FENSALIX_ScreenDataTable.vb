@@ -69,7 +69,7 @@ Public Class FENSALIX_ScreenDataTable
                 End If
                 GuidsBuilder.Append("{").Append(DataSourceID.ToString).Append("}")
             Next
-            vw.Filters.SetColumnFilter(ScreenTable.MainDataSourceIDColumn, GuidsBuilder.ToString(), FilterOperator.In)
+            vw.Filters.SetColumnFilter(ScreenTable.MainDataSourceIDColumn, GuidsBuilder.ToString(), FilterOperator.OperatorInList)
         End If
 
         ScreenTable.TableAdapter.Load(ScreenTable, vw)
@@ -96,7 +96,7 @@ Public Class FENSALIX_ScreenDataTable
                 End If
                 GuidsBuilder.Append("{").Append(DataSourceID.ToString).Append("}")
             Next
-            vw.Filters.SetColumnFilter(ScreenDSTable.DataSourceIDColumn, GuidsBuilder.ToString(), FilterOperator.In)
+            vw.Filters.SetColumnFilter(ScreenDSTable.DataSourceIDColumn, GuidsBuilder.ToString(), FilterOperator.OperatorInList)
         End If
 
         ScreenDSTable.TableAdapter.Load(ScreenDSTable, vw)

@@ -533,7 +533,7 @@ Public Class FENSALIX_SettingDataTable
     Next
     ' This is the first filter row, so it takes LogicAndOr.None. Every later row or bracket
     ' block is joined on after it.
-    dv.Filters.AddRow(LogicAndOr.None, rtnDT.ContextKeyColumn, FilterOperator.InList, theContexts.ToString, False)
+    dv.Filters.AddRow(LogicAndOr.[And], rtnDT.ContextKeyColumn, FilterOperator.OperatorInList, theContexts.ToString, False)
 
     'Load all the User settings followed by the global settings
     If Len(Username) > 0 Then
@@ -541,7 +541,7 @@ Public Class FENSALIX_SettingDataTable
       ' filter as a single unit. Inside the bracket the first row takes None because it opens
       ' the group.
       dv.Filters.StartBracketBlock()
-      dv.Filters.AddRow(LogicAndOr.None, rtnDT.SettingUserNameColumn, FilterOperator.Equals, "", False)
+      dv.Filters.AddRow(LogicAndOr.[And], rtnDT.SettingUserNameColumn, FilterOperator.Equals, "", False)
       dv.Filters.AddRow(LogicAndOr.And, rtnDT.SettingUserNameColumn, FilterOperator.Equals, Username, False)
       dv.Filters.EndBracketBlock()
     Else

@@ -194,7 +194,7 @@ Public Class FENSALIX_SystemUserDataTable
     ' The reserved-name check trims the name and ignores case, so " [systemuser] " is rejected
     ' too.
     If String.Compare(Trim(Row.UserName), SystemUserName, StringComparison.OrdinalIgnoreCase) = 0 Then
-      Row.BrokenRules.Add(String.Format("The username '{0}' is reserved and cannot be used as a username", SystemUserName), EnforcementLevel.MustEnforce)
+      Row.BrokenRules.Add(String.Format("The username '{0}' is reserved and cannot be used as a username", SystemUserName), EnforcementLevel.StrictEnforcement)
     End If
 
   End Sub

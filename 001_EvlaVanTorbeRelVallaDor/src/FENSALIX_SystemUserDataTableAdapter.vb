@@ -20,7 +20,7 @@ Public Class FENSALIX_SystemUserDataTableAdapter
 
     Dim dtSystemUsers As FENSALIX_SystemUserDataTable = CType(data, FENSALIX_SystemUserDataTable)
     ' 31/1/22 - also add a filter for the user being deleted not to be fixed
-    filter.Filters.AddRow(LogicAndOr.[And], dtSystemUsers.IsFixedColumn, FilterOperator.EqualTo, False, False)
+    filter.Filters.AddRow(LogicAndOr.[And], dtSystemUsers.IsFixedColumn, FilterOperator.OperatorEquals, False, False)
 
     ' The caller's filter object now also holds IsFixed = False, so it leaves this method
     ' changed.
@@ -45,7 +45,7 @@ Public Class FENSALIX_SystemUserDataTableAdapter
     Dim TabIDList As String = FENSALIXDataSetLibrary.GetListFromColumn(dtTabs.TabIDColumn, False, False)
     Dim dtWidgets As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)(Me)
     Dim dstWidgets As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtWidgets)
-    dstWidgets.Filters.SetColumnFilter(dtWidgets.TabIDColumn, TabIDList, FilterOperator.ContainedInList)
+    dstWidgets.Filters.SetColumnFilter(dtWidgets.TabIDColumn, TabIDList, FilterOperator.OperatorInList)
 
     Dim cmdPermissions As FENSALIXDataCommandParameters = MyBase.BuildDeleteCommandForFilter(dtPermissionGroupUsers, dstViewPermissionGroupUsers, IncludeChildData)
 

@@ -97,7 +97,7 @@ Public Class FENSALIX_Task_ConfiguredTaskDataTable
       End If
       For Each ColumnRow As FENSALIX_DataSource_ColumnRow In LookupDataTable
         ' Only Bit columns survive, so the pick list offers just the source's yes/no fields.
-        If ColumnRow.ColumnType <> ColumnType.Bit Then
+        If ColumnRow.ColumnType <> ColumnType.DBColumn Then
           ColumnRow.Delete()
         End If
       Next

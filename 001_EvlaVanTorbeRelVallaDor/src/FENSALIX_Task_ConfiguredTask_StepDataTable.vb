@@ -114,16 +114,16 @@ Public Class FENSALIX_Task_ConfiguredTask_StepDataTable
                     ReportDataView.Filters.SetColumnFilter(ReportTable.ReportSourceIDColumn, ReportSource.Standard)
                 Else
                     'Exclude DataSet Criteria reports and Personal reports (something to think about later? or maybe not). Some personal reports may also rely on DSC/GSC values and not be suitable.
-                    ReportDataView.Filters.SetColumnFilter(ReportTable.ReportSourceIDColumn, "1,4", FilterOperator.In)
+                    ReportDataView.Filters.SetColumnFilter(ReportTable.ReportSourceIDColumn, "1,4", FilterOperator.OperatorInList)
                 End If
                 ' The four flags are bracketed so the Or conditions apply among themselves only
                 ' and do not widen the filters set above. A report passes if any one of them is
                 ' set.
                 ReportDataView.Filters.StartBracketBlock()
-                ReportDataView.Filters.AddRow(LogicAndOr.NotSet, ReportTable.IsPaperColumn, FilterOperator.NotSet, True, False)
-                ReportDataView.Filters.AddRow(LogicAndOr.Or, ReportTable.IsDocumentColumn, FilterOperator.NotSet, True, False)
-                ReportDataView.Filters.AddRow(LogicAndOr.Or, ReportTable.IsExportColumn, FilterOperator.NotSet, True, False)
-                ReportDataView.Filters.AddRow(LogicAndOr.Or, ReportTable.IsChartColumn, FilterOperator.NotSet, True, False)
+                ReportDataView.Filters.AddRow(LogicAndOr.[And], ReportTable.IsPaperColumn, FilterOperator.OperatorNone, True, False)
+                ReportDataView.Filters.AddRow(LogicAndOr.Or, ReportTable.IsDocumentColumn, FilterOperator.OperatorNone, True, False)
+                ReportDataView.Filters.AddRow(LogicAndOr.Or, ReportTable.IsExportColumn, FilterOperator.OperatorNone, True, False)
+                ReportDataView.Filters.AddRow(LogicAndOr.Or, ReportTable.IsChartColumn, FilterOperator.OperatorNone, True, False)
                 ReportDataView.Filters.EndBracketBlock()
                 Return New FENSALIXLookup(ReportTable, ReportDataView)
             Case TaskActionType.Message

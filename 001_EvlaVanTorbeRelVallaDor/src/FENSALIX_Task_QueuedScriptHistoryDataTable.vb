@@ -70,7 +70,7 @@ Public Class FENSALIX_Task_QueuedScriptHistoryDataTable
 		Dim dvHistory As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblHistory)
 		With dvHistory
 			.Columns.AddAllColumns(False, False)
-			.Filters.SetColumnFilter(tblHistory.EndDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.LessThan)
+			.Filters.SetColumnFilter(tblHistory.EndDateColumn, FENSALIXDateTimeLibrary.Now.AddMonths(-LengthOfTimeInMonth), FilterOperator.OperatorLessThan)
 		End With
 		tblHistory.TableAdapter.Delete(tblHistory, dvHistory)
 	End Sub

@@ -119,7 +119,7 @@ Public Class FENSALIX_Task_QueuedTaskDataTable
         ' This takes the earliest DueDate among pending tasks already due. It returns Nothing
         ' when no pending task is due yet.
         dv.Columns.EnsureColumnIsSelected(False, False, Table.DueDateColumn, AggregateFunction.Min)
-        dv.Filters.SetColumnFilter(Table.DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.LessThanEqualTo)
+        dv.Filters.SetColumnFilter(Table.DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.OperatorLessThanOrEquals)
         dv.Filters.SetColumnFilter(Table.StatusIDColumn, TaskStatus.Pending)
         Dim dt As DataTable = Table.TableAdapter.LoadGrandTotals(Table, dv, Nothing, Nothing)
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
@@ -138,7 +138,7 @@ Public Class FENSALIX_Task_QueuedTaskDataTable
         Dim dv As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Table)
         dv.Columns.EnsureColumnIsSelected(False, False, Table.PriorityIDColumn, AggregateFunction.Count)
         dv.Filters.SetColumnFilter(Table.StatusIDColumn, TaskStatus.Running)
-        dv.Filters.SetColumnFilter(Table.ConfiguredTaskIDColumn, TaskID, FilterOperator.NotEqualTo)
+        dv.Filters.SetColumnFilter(Table.ConfiguredTaskIDColumn, TaskID, FilterOperator.OperatorNotEquals)
         Dim dt As DataTable = Table.TableAdapter.LoadGrandTotals(Table, dv, Nothing, Nothing)
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
             ' The count is the first column of the single aggregate row. An empty or missing

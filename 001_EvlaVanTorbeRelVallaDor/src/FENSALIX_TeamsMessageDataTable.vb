@@ -67,13 +67,13 @@ Public Class FENSALIX_TeamsMessageDataTable
         If Row.BrokenRules.IsAllValid AndAlso Not FENSALIXExecutionContext.ContainsScreen("FENSALIXStatColumnWizard") AndAlso FENSALIXBlankLibrary.IsBlank(Row.ErrorMessage) Then
             ' The blank check looks only at the first 1000 characters of the plain-text form of
             ' the body, not the raw HTML.
-            FENSALIXValidationLibrary.ValidateNotBlank(Left(FENSALIXDocumentLibrary.ConvertHTMLToPlainText(Row.Body), 1000), "Message Body", EnforcementLevel.Never, Row.BrokenRules)
+            FENSALIXValidationLibrary.ValidateNotBlank(Left(FENSALIXDocumentLibrary.ConvertHTMLToPlainText(Row.Body), 1000), "Message Body", EnforcementLevel.NoEnforcement, Row.BrokenRules)
             ' The tag check on the recipient is skipped when it is Nothing; the body is always
             ' checked, with merge terms allowed.
             If Row.RecipientAddress IsNot Nothing Then
-                Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.RecipientAddress, EnforcementLevel.Never, "To Address"))
+                Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.RecipientAddress, EnforcementLevel.NoEnforcement, "To Address"))
             End If
-            Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.Body, EnforcementLevel.Never, "Report/Message", TextFormat.MergeTerms_AndUserSearch))
+            Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.Body, EnforcementLevel.NoEnforcement, "Report/Message", TextFormat.MergeTerms_AndUserSearch))
         End If
     End Sub
 
@@ -95,7 +95,7 @@ Public Class FENSALIX_TeamsMessageDataTable
 
         ' Added after the caller's imported filters, so Pending rows are left out whatever those
         ' filters hold.
-        MessageDataView.Filters.SetColumnFilter(TeamsMessageStatusIDColumn, AzureADSendingStatus.Pending, FilterOperator.NotEquals)
+        MessageDataView.Filters.SetColumnFilter(TeamsMessageStatusIDColumn, AzureADSendingStatus.Pending, FilterOperator.OperatorNotEquals)
 
         MessageDataView.SortOrders.SetColumnSortOrder(SortDirection.Descending, CreatedDateColumn)
 
@@ -135,7 +135,7 @@ Public Class FENSALIX_TeamsMessageDataTable
         TeamsMessageDataView.Columns.AddAllColumns(False, False)
 
         'Only send teams that are due
-        TeamsMessageDataView.Filters.SetColumnFilter(DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.LessThanOrEquals)
+        TeamsMessageDataView.Filters.SetColumnFilter(DueDateColumn, FENSALIXDateTimeLibrary.Now, FilterOperator.OperatorLessThanOrEquals)
         AddQueueFilterAndSort(TeamsMessageDataView)
 
         Return TeamsMessageDataView
@@ -144,7 +144,7 @@ Public Class FENSALIX_TeamsMessageDataTable
     Protected Overridable Sub AddQueueFilterAndSort(view As FENSALIXDataViewDataSet)
         ' Rows without a PendingID are never queued; GetCountOfSentTeams also requires a
         ' PendingID.
-        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.IsNotNull)
+        view.Filters.SetColumnFilter(PendingIDColumn, Nothing, FilterOperator.OperatorNotIsBlank)
         view.Filters.SetColumnFilter(TeamsMessageStatusIDColumn, AzureADSendingStatus.Pending)
 
         view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, CreatedDateColumn)
@@ -163,8 +163,8 @@ Public Class FENSALIX_TeamsMessageDataTable
 
         TeamsMessageView.Columns.AddPKColumns()
 
-        TeamsMessageView.Filters.AddRow(LogicAndOr.And, TeamsMessageTable.TeamsMessageStatusIDColumn, FilterOperator.NotEquals, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.Pending), False)
-        TeamsMessageView.Filters.AddRow(LogicAndOr.And, TeamsMessageTable.PendingIDColumn, FilterOperator.IsNotNull, Nothing, False)
+        TeamsMessageView.Filters.AddRow(LogicAndOr.And, TeamsMessageTable.TeamsMessageStatusIDColumn, FilterOperator.OperatorNotEquals, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.Pending), False)
+        TeamsMessageView.Filters.AddRow(LogicAndOr.And, TeamsMessageTable.PendingIDColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
         TeamsMessageTable.TableAdapter.Load(TeamsMessageTable, TeamsMessageView)
 
         Return TeamsMessageTable.Count
@@ -179,7 +179,7 @@ Public Class FENSALIX_TeamsMessageDataTable
 
         Dim TeamsMessageView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(TeamsMessageTable)
 
-        TeamsMessageView.Filters.SetColumnFilter(TeamsMessageTable.ErrorMessageColumn, "", FilterOperator.IsNotBlank)
+        TeamsMessageView.Filters.SetColumnFilter(TeamsMessageTable.ErrorMessageColumn, "", FilterOperator.OperatorNotIsBlank)
         TeamsMessageView.Filters.SetColumnFilter(TeamsMessageTable.PendingIDColumn, PendingID)
         ' The database delete runs first, so if it throws, the rows are still in memory.
         TeamsMessageTable.TableAdapter.Delete(TeamsMessageTable, TeamsMessageView, True)

@@ -54,7 +54,7 @@ Partial Public Class FENSALIX_UserDefinedFieldLookupValuesDataTable
         Dim criteriaDVDS As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Me)
         ' Matches rows whose IsEnabled is False. Only those rows get the Gray colour in the format
         ' below.
-        criteriaDVDS.Filters.AddRow(LogicAndOr.And, Me.IsEnabledColumn, FilterOperator.Equal, False, False)
+        criteriaDVDS.Filters.AddRow(LogicAndOr.And, Me.IsEnabledColumn, FilterOperator.OperatorEquals, False, False)
         defaultDVDS.Formats.AddRow(System.Drawing.Color.Empty, System.Drawing.Color.Gray, False, False, False, criteriaDVDS, String.Empty)
 
         ' Return the DataView.
@@ -74,7 +74,7 @@ Partial Public Class FENSALIX_UserDefinedFieldLookupValuesDataTable
         If Not FENSALIXBlankLibrary.IsBlank(Row.Value) Then
             ' Blank values skip this check, so an empty Value passes.
             If Row.Value.Contains(",") Then
-                Row.BrokenRules.Add("'Value' cannot contain any comma characters ','.", EnforcementLevel.Error)
+                Row.BrokenRules.Add("'Value' cannot contain any comma characters ','.", EnforcementLevel.StrictEnforcement)
             End If
         End If
 

@@ -49,11 +49,11 @@ Public Class FENSALIX_vDataSourceLinkDataTable
 
       view.Columns.AddAllColumns(True)
       If (GetSelectedLinks) Then
-         view.Filters.AddRow(LogicAndOr.And, dtTemp.DataSourceLinkIDColumn, FilterOperator.SqlIN, DataSourceLinkIDs)
+         view.Filters.AddRow(LogicAndOr.And, dtTemp.DataSourceLinkIDColumn, FilterOperator.OperatorInList, DataSourceLinkIDs)
       Else
          ' With no IDs to exclude, no filter is added and every link is loaded.
          If (Len(DataSourceLinkIDs) > 0) Then
-            view.Filters.AddRow(LogicAndOr.And, dtTemp.DataSourceLinkIDColumn, FilterOperator.NotIn, DataSourceLinkIDs)
+            view.Filters.AddRow(LogicAndOr.And, dtTemp.DataSourceLinkIDColumn, FilterOperator.OperatorNotInList, DataSourceLinkIDs)
          End If
       End If
 

@@ -120,7 +120,7 @@ Public Overridable Sub UpdateDataViewForContextPanel(dstView As FENSALIXDataView
   ' than stack them. Filters entered by the user are kept.
   flt.RemoveAllNonUserExpressions()
   flt.SetColumnFilter(ReportSourceIDColumn, ReportSource.Standard)
-  flt.SetColumnFilter(ReportIDToReplaceColumn, Nothing, FilterOperator.isNotNothing)
+  flt.SetColumnFilter(ReportIDToReplaceColumn, Nothing, FilterOperator.OperatorNotIsBlank)
 
   ' First block: reports whose child or parent data source is the context but whose own data
   ' source is not. Second block, joined by Or: reports on the context data source that are
@@ -128,27 +128,27 @@ Public Overridable Sub UpdateDataViewForContextPanel(dstView As FENSALIXDataView
   flt.StartBracketBlock()
 
   flt.StartBracketBlock()
-  flt.AddRow(LogicAndOr.And, ChildDataSourceIDColumn, FilterOperator.EqualTo, ContextDataSourceID, False)
-  flt.AddRow(LogicAndOr.Or, ParentDataSourceIDColumn, FilterOperator.EqualTo, ContextDataSourceID, False)
+  flt.AddRow(LogicAndOr.And, ChildDataSourceIDColumn, FilterOperator.OperatorEquals, ContextDataSourceID, False)
+  flt.AddRow(LogicAndOr.Or, ParentDataSourceIDColumn, FilterOperator.OperatorEquals, ContextDataSourceID, False)
   flt.EndBracketBlock()
 
-  flt.AddRow(LogicAndOr.And, DataSourceIDColumn, FilterOperator.NotEqualTo, ContextDataSourceID, False)
+  flt.AddRow(LogicAndOr.And, DataSourceIDColumn, FilterOperator.OperatorNotEquals, ContextDataSourceID, False)
 
   If IsMessageView = True Then
-      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.EqualTo, True, False)
+      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.OperatorEquals, True, False)
     Else
-      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.EqualTo, False, False)
+      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.OperatorEquals, False, False)
     End If
     flt.EndBracketBlock()
 
     flt.StartBracketBlock()
-    flt.AddRow(LogicAndOr.Or, DataSourceIDColumn, FilterOperator.EqualTo, ContextDataSourceID, False)
-    flt.AddRow(LogicAndOr.And, IsLinkedToDataSourceScreensColumn, FilterOperator.EqualTo, True, False)
+    flt.AddRow(LogicAndOr.Or, DataSourceIDColumn, FilterOperator.OperatorEquals, ContextDataSourceID, False)
+    flt.AddRow(LogicAndOr.And, IsLinkedToDataSourceScreensColumn, FilterOperator.OperatorEquals, True, False)
 
     If IsMessageView = True Then
-      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.EqualTo, True, False)
+      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.OperatorEquals, True, False)
     Else
-      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.EqualTo, False, False)
+      flt.AddRow(LogicAndOr.And, IsMessageColumn, FilterOperator.OperatorEquals, False, False)
     End If
     flt.EndBracketBlock()
 
@@ -177,8 +177,8 @@ Public Overridable Sub UpdateDataViewForContextPanel(dstView As FENSALIXDataView
     ' Appended with And after the context filters and any hook filters, so the wizard lists only
     ' paper or chart reports.
     flt.StartBracketBlock()
-    flt.AddRow(LogicAndOr.And, IsPaperColumn, FilterOperator.EqualTo, True, False)
-    flt.AddRow(LogicAndOr.Or, IsChartColumn, FilterOperator.EqualTo, True, False)
+    flt.AddRow(LogicAndOr.And, IsPaperColumn, FilterOperator.OperatorEquals, True, False)
+    flt.AddRow(LogicAndOr.Or, IsChartColumn, FilterOperator.OperatorEquals, True, False)
     flt.EndBracketBlock()
 
     Return dstView

@@ -82,7 +82,7 @@ Public Class CCC_LicenceDataTable
                              Where String.Equals(r.ModuleCode, rowLicence.ModuleCode, StringComparison.OrdinalIgnoreCase)
                             ).FirstOrDefault()
         If rowAlreadyExisting IsNot Nothing Then
-            BrokenRules.Add($"There is already a licence for the product '{rowLicence.ModuleDescription}'", EnforcementLevel.DBEnforcement)
+            BrokenRules.Add($"There is already a licence for the product '{rowLicence.ModuleDescription}'", EnforcementLevel.StrictEnforcement)
         End If
         Return BrokenRules
     End Function
@@ -232,73 +232,73 @@ Public Class baseCCC_LicenceDataTable
 		Me.columnExpires = CType(Me.Columns("Expires"), CCCDataColumn)
 		If Not (Me.columnExpires Is Nothing) Then
             Me.columnExpires.DataSourceColumnID = New System.Guid("0c518fa5-a419-46da-80bb-bfb0ef271acc")
-			Me.columnExpires.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+			Me.columnExpires.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 			Me.columnExpires.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnFormattedLicenceKey = CType(Me.Columns("FormattedLicenceKey"), CCCDataColumn)
 		If Not (Me.columnFormattedLicenceKey Is Nothing) Then
             Me.columnFormattedLicenceKey.DataSourceColumnID = New System.Guid("c5f9b6fb-33d1-4ba9-86c5-6a0ee1879586")
-			Me.columnFormattedLicenceKey.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+			Me.columnFormattedLicenceKey.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 			Me.columnFormattedLicenceKey.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnIsModuleActive = CType(Me.Columns("IsModuleActive"), CCCDataColumn)
 		If Not (Me.columnIsModuleActive Is Nothing) Then
             Me.columnIsModuleActive.DataSourceColumnID = New System.Guid("d9378dd1-0b29-4bbd-a5d2-5708710faa24")
-			Me.columnIsModuleActive.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+			Me.columnIsModuleActive.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 			Me.columnIsModuleActive.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnIsValid = CType(Me.Columns("IsValid"), CCCDataColumn)
 		If Not (Me.columnIsValid Is Nothing) Then
             Me.columnIsValid.DataSourceColumnID = New System.Guid("c678198a-8b20-44c4-a16b-c30c3d8191d2")
-			Me.columnIsValid.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+			Me.columnIsValid.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 			Me.columnIsValid.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), CCCDataColumn)
 		If Not (Me.columnLastModifiedDate Is Nothing) Then
             Me.columnLastModifiedDate.DataSourceColumnID = New System.Guid("cef2e9c9-74fa-4280-a9e5-e71a64ee7b12")
-			Me.columnLastModifiedDate.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+			Me.columnLastModifiedDate.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 			Me.columnLastModifiedDate.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnLicenceID = CType(Me.Columns("LicenceID"), CCCDataColumn)
 		If Not (Me.columnLicenceID Is Nothing) Then
             Me.columnLicenceID.DataSourceColumnID = New System.Guid("15c5bbc4-9be3-473a-a033-1e0f4c025115")
-			Me.columnLicenceID.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+			Me.columnLicenceID.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 			Me.columnLicenceID.DBIsRequired = CType(True, Nullable(Of Boolean))
 		End If
 		Me.columnLicenceKey = CType(Me.Columns("LicenceKey"), CCCDataColumn)
 		If Not (Me.columnLicenceKey Is Nothing) Then
             Me.columnLicenceKey.DataSourceColumnID = New System.Guid("2c0ab502-eed8-46cf-ab24-646a9f3861f6")
-			Me.columnLicenceKey.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+			Me.columnLicenceKey.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 			Me.columnLicenceKey.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnModuleCode = CType(Me.Columns("ModuleCode"), CCCDataColumn)
 		If Not (Me.columnModuleCode Is Nothing) Then
             Me.columnModuleCode.DataSourceColumnID = New System.Guid("d2dbcb00-6b6f-4fc9-8455-6140ecc1b8a7")
-			Me.columnModuleCode.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+			Me.columnModuleCode.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 			Me.columnModuleCode.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnModuleDescription = CType(Me.Columns("ModuleDescription"), CCCDataColumn)
 		If Not (Me.columnModuleDescription Is Nothing) Then
             Me.columnModuleDescription.DataSourceColumnID = New System.Guid("2d94b755-75c0-4135-96e3-f67bcc56637b")
-			Me.columnModuleDescription.ColumnType = CType((ColumnType.AppInfo_Data), Nullable(Of ColumnType))
+			Me.columnModuleDescription.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 			Me.columnModuleDescription.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnOrganisationCode = CType(Me.Columns("OrganisationCode"), CCCDataColumn)
 		If Not (Me.columnOrganisationCode Is Nothing) Then
             Me.columnOrganisationCode.DataSourceColumnID = New System.Guid("c3b182a8-74e5-4edc-b486-b1306dbfe671")
-			Me.columnOrganisationCode.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+			Me.columnOrganisationCode.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 			Me.columnOrganisationCode.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnOrganisationDescription = CType(Me.Columns("OrganisationDescription"), CCCDataColumn)
 		If Not (Me.columnOrganisationDescription Is Nothing) Then
             Me.columnOrganisationDescription.DataSourceColumnID = New System.Guid("89e99844-78d7-4efd-9251-35b6d956fd25")
-			Me.columnOrganisationDescription.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+			Me.columnOrganisationDescription.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 			Me.columnOrganisationDescription.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 		Me.columnStatus = CType(Me.Columns("Status"), CCCDataColumn)
 		If Not (Me.columnStatus Is Nothing) Then
             Me.columnStatus.DataSourceColumnID = New System.Guid("8f0ed3fe-f061-4467-9c61-a85174815335")
-			Me.columnStatus.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+			Me.columnStatus.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 			Me.columnStatus.DBIsRequired = CType(False, Nullable(Of Boolean))
 		End If
 	End Sub
@@ -307,59 +307,59 @@ Public Class baseCCC_LicenceDataTable
 		Me.CanRemoveColumnsNotNeeded = True
 		Me.columnExpires = New CCCDataColumn("Expires", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("0c518fa5-a419-46da-80bb-bfb0ef271acc"))
 		Me.Columns.Add(Me.columnExpires)
-		Me.columnExpires.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+		Me.columnExpires.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 		Me.columnExpires.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnExpires.MaxLength = 4000
 		Me.columnFormattedLicenceKey = New CCCDataColumn("FormattedLicenceKey", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("c5f9b6fb-33d1-4ba9-86c5-6a0ee1879586"))
 		Me.Columns.Add(Me.columnFormattedLicenceKey)
-		Me.columnFormattedLicenceKey.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+		Me.columnFormattedLicenceKey.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 		Me.columnFormattedLicenceKey.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnFormattedLicenceKey.MaxLength = 4000
 		Me.columnIsModuleActive = New CCCDataColumn("IsModuleActive", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("d9378dd1-0b29-4bbd-a5d2-5708710faa24"))
 		Me.Columns.Add(Me.columnIsModuleActive)
-		Me.columnIsModuleActive.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+		Me.columnIsModuleActive.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 		Me.columnIsModuleActive.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnIsValid = New CCCDataColumn("IsValid", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("c678198a-8b20-44c4-a16b-c30c3d8191d2"))
 		Me.Columns.Add(Me.columnIsValid)
-		Me.columnIsValid.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+		Me.columnIsValid.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 		Me.columnIsValid.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnLastModifiedDate = New CCCDataColumn("LastModifiedDate", GetType(Date), Nothing, System.Data.MappingType.Element, New System.Guid("cef2e9c9-74fa-4280-a9e5-e71a64ee7b12"))
 		Me.Columns.Add(Me.columnLastModifiedDate)
-		Me.columnLastModifiedDate.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+		Me.columnLastModifiedDate.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 		Me.columnLastModifiedDate.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnLicenceID = New CCCDataColumn("LicenceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New System.Guid("15c5bbc4-9be3-473a-a033-1e0f4c025115"))
 		Me.Columns.Add(Me.columnLicenceID)
-		Me.columnLicenceID.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+		Me.columnLicenceID.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 		Me.columnLicenceID.DBIsRequired = CType(True, Nullable(Of Boolean))
 		Me.columnLicenceID.AllowDBNull = False
 		Me.columnLicenceKey = New CCCDataColumn("LicenceKey", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("2c0ab502-eed8-46cf-ab24-646a9f3861f6"))
 		Me.Columns.Add(Me.columnLicenceKey)
-		Me.columnLicenceKey.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+		Me.columnLicenceKey.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 		Me.columnLicenceKey.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnLicenceKey.MaxLength = 24
 		Me.columnModuleCode = New CCCDataColumn("ModuleCode", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("d2dbcb00-6b6f-4fc9-8455-6140ecc1b8a7"))
 		Me.Columns.Add(Me.columnModuleCode)
-		Me.columnModuleCode.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+		Me.columnModuleCode.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 		Me.columnModuleCode.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnModuleCode.MaxLength = 50
 		Me.columnModuleDescription = New CCCDataColumn("ModuleDescription", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("2d94b755-75c0-4135-96e3-f67bcc56637b"))
 		Me.Columns.Add(Me.columnModuleDescription)
-		Me.columnModuleDescription.ColumnType = CType((ColumnType.AppInfo_Data), Nullable(Of ColumnType))
+		Me.columnModuleDescription.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 		Me.columnModuleDescription.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnModuleDescription.MaxLength = 50
 		Me.columnOrganisationCode = New CCCDataColumn("OrganisationCode", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("c3b182a8-74e5-4edc-b486-b1306dbfe671"))
 		Me.Columns.Add(Me.columnOrganisationCode)
-		Me.columnOrganisationCode.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+		Me.columnOrganisationCode.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 		Me.columnOrganisationCode.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnOrganisationCode.MaxLength = 50
 		Me.columnOrganisationDescription = New CCCDataColumn("OrganisationDescription", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("89e99844-78d7-4efd-9251-35b6d956fd25"))
 		Me.Columns.Add(Me.columnOrganisationDescription)
-		Me.columnOrganisationDescription.ColumnType = CType((ColumnType.Login_Data), Nullable(Of ColumnType))
+		Me.columnOrganisationDescription.ColumnType = CType((ColumnType.DBColumn), Nullable(Of ColumnType))
 		Me.columnOrganisationDescription.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnOrganisationDescription.MaxLength = 255
 		Me.columnStatus = New CCCDataColumn("Status", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("8f0ed3fe-f061-4467-9c61-a85174815335"))
 		Me.Columns.Add(Me.columnStatus)
-		Me.columnStatus.ColumnType = CType((ColumnType.LabelOnlyNotSaved), Nullable(Of ColumnType))
+		Me.columnStatus.ColumnType = CType((ColumnType.ReadOnlyColumn), Nullable(Of ColumnType))
 		Me.columnStatus.DBIsRequired = CType(False, Nullable(Of Boolean))
 		Me.columnStatus.MaxLength = 4000
 		Me.Constraints.Add(New Global.System.Data.UniqueConstraint("PK_CCC_Licence", New Global.System.Data.DataColumn() {Me.columnLicenceID}, True))

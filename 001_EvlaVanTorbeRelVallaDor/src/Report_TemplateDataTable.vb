@@ -101,7 +101,7 @@ Public Class CCC_Report_TemplateDataTableAdapter
         Dim RTD_DV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(RTD)
         ' The Equal filter on ReportTemplateID is the only condition handed to the delete.
         ' Dropping or widening it changes which templates are removed.
-        RTD_DV.Filters.SetColumnFilter(RTD.ReportTemplateIDColumn, ReportTemplateID, FilterOperator.Equal)
+        RTD_DV.Filters.SetColumnFilter(RTD.ReportTemplateIDColumn, ReportTemplateID, FilterOperator.OperatorEquals)
 
         RTD.TableAdapter.Delete(RTD, RTD_DV)
     End Sub

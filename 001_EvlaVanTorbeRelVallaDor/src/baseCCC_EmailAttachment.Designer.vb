@@ -65,37 +65,37 @@ Public Class baseCCC_EmailAttachmentDataTable
         Me.columnEmailAttachmentID = CType(Me.Columns("EmailAttachmentID"), CCCDataColumn)
         If (Me.columnEmailAttachmentID IsNot Nothing) Then
             Me.columnEmailAttachmentID.DataSourceColumnID = New System.Guid("83a2fdb1-fddd-4097-a578-b783841bce1f")
-            Me.columnEmailAttachmentID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnEmailAttachmentID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnEmailAttachmentID.DBIsRequired = True
         End If
         Me.columnEmailID = CType(Me.Columns("EmailID"), CCCDataColumn)
         If (Me.columnEmailID IsNot Nothing) Then
             Me.columnEmailID.DataSourceColumnID = New System.Guid("dd71a609-9e15-4258-841e-ae400eab89ba")
-            Me.columnEmailID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnEmailID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnEmailID.DBIsRequired = True
         End If
         Me.columnEmailSubject = CType(Me.Columns("EmailSubject"), CCCDataColumn)
         If (Me.columnEmailSubject IsNot Nothing) Then
             Me.columnEmailSubject.DataSourceColumnID = New System.Guid("5428c72f-6706-4546-b6fb-8114588c95d7")
-            Me.columnEmailSubject.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Linked
+            Me.columnEmailSubject.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.LinkedColumn
             Me.columnEmailSubject.DBIsRequired = False
         End If
         Me.columnFileID = CType(Me.Columns("FileID"), CCCDataColumn)
         If (Me.columnFileID IsNot Nothing) Then
             Me.columnFileID.DataSourceColumnID = New System.Guid("b073d260-9ca7-4ed8-bb35-d9f62bbc6a7e")
-            Me.columnFileID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnFileID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnFileID.DBIsRequired = True
         End If
         Me.columnIsEmbeddedResource = CType(Me.Columns("IsEmbeddedResource"), CCCDataColumn)
         If (Me.columnIsEmbeddedResource IsNot Nothing) Then
             Me.columnIsEmbeddedResource.DataSourceColumnID = New System.Guid("358543b3-f90a-4abd-9250-e2665ee7e977")
-            Me.columnIsEmbeddedResource.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnIsEmbeddedResource.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnIsEmbeddedResource.DBIsRequired = True
         End If
         Me.columnOriginalFileName = CType(Me.Columns("OriginalFileName"), CCCDataColumn)
         If (Me.columnOriginalFileName IsNot Nothing) Then
             Me.columnOriginalFileName.DataSourceColumnID = New System.Guid("5806ae5d-0792-464e-8d14-9ae17166ff60")
-            Me.columnOriginalFileName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Linked
+            Me.columnOriginalFileName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.LinkedColumn
             Me.columnOriginalFileName.DBIsRequired = False
         End If
     End Sub
@@ -106,7 +106,7 @@ Public Class baseCCC_EmailAttachmentDataTable
         If (Me.columnEmailAttachmentID Is Nothing) Then
             Me.columnEmailAttachmentID = New CCCDataColumn("EmailAttachmentID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("83a2fdb1-fddd-4097-a578-b783841bce1f"))
             Me.Columns.Add(Me.columnEmailAttachmentID)
-            Me.columnEmailAttachmentID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnEmailAttachmentID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnEmailAttachmentID.DBIsRequired = True
             Me.columnEmailAttachmentID.AllowDBNull = False
         End If
@@ -114,14 +114,14 @@ Public Class baseCCC_EmailAttachmentDataTable
         If (Me.columnEmailID Is Nothing) Then
             Me.columnEmailID = New CCCDataColumn("EmailID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("dd71a609-9e15-4258-841e-ae400eab89ba"))
             Me.Columns.Add(Me.columnEmailID)
-            Me.columnEmailID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnEmailID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnEmailID.DBIsRequired = True
         End If
         Me.columnEmailSubject = Me.FindColumn("EmailSubject", False)
         If (Me.columnEmailSubject Is Nothing) Then
             Me.columnEmailSubject = New CCCDataColumn("EmailSubject", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("5428c72f-6706-4546-b6fb-8114588c95d7"))
             Me.Columns.Add(Me.columnEmailSubject)
-            Me.columnEmailSubject.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Linked
+            Me.columnEmailSubject.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.LinkedColumn
             Me.columnEmailSubject.DBIsRequired = False
             Me.columnEmailSubject.MaxLength = 256
         End If
@@ -129,21 +129,21 @@ Public Class baseCCC_EmailAttachmentDataTable
         If (Me.columnFileID Is Nothing) Then
             Me.columnFileID = New CCCDataColumn("FileID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("b073d260-9ca7-4ed8-bb35-d9f62bbc6a7e"))
             Me.Columns.Add(Me.columnFileID)
-            Me.columnFileID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnFileID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnFileID.DBIsRequired = True
         End If
         Me.columnIsEmbeddedResource = Me.FindColumn("IsEmbeddedResource", False)
         If (Me.columnIsEmbeddedResource Is Nothing) Then
             Me.columnIsEmbeddedResource = New CCCDataColumn("IsEmbeddedResource", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("358543b3-f90a-4abd-9250-e2665ee7e977"))
             Me.Columns.Add(Me.columnIsEmbeddedResource)
-            Me.columnIsEmbeddedResource.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnIsEmbeddedResource.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnIsEmbeddedResource.DBIsRequired = True
         End If
         Me.columnOriginalFileName = Me.FindColumn("OriginalFileName", False)
         If (Me.columnOriginalFileName Is Nothing) Then
             Me.columnOriginalFileName = New CCCDataColumn("OriginalFileName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("5806ae5d-0792-464e-8d14-9ae17166ff60"))
             Me.Columns.Add(Me.columnOriginalFileName)
-            Me.columnOriginalFileName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Linked
+            Me.columnOriginalFileName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.LinkedColumn
             Me.columnOriginalFileName.DBIsRequired = False
             Me.columnOriginalFileName.MaxLength = 255
         End If

@@ -37,13 +37,13 @@ Public Class baseCCC_EmailMessageStatusDataTable
         Me.columnDescription = CType(Me.Columns("Description"), CCCDataColumn)
         If (Me.columnDescription IsNot Nothing) Then
             Me.columnDescription.DataSourceColumnID = New System.Guid("db47684d-c17b-470a-9c1e-2b3651ed9f94")
-            Me.columnDescription.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnDescription.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnDescription.DBIsRequired = False
         End If
         Me.columnEmailMessageStatusID = CType(Me.Columns("EmailMessageStatusID"), CCCDataColumn)
         If (Me.columnEmailMessageStatusID IsNot Nothing) Then
             Me.columnEmailMessageStatusID.DataSourceColumnID = New System.Guid("2ce14521-b04c-4a5d-9320-33965376e956")
-            Me.columnEmailMessageStatusID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnEmailMessageStatusID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnEmailMessageStatusID.DBIsRequired = True
         End If
     End Sub
@@ -54,7 +54,7 @@ Public Class baseCCC_EmailMessageStatusDataTable
         If (Me.columnDescription Is Nothing) Then
             Me.columnDescription = New CCCDataColumn("Description", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("db47684d-c17b-470a-9c1e-2b3651ed9f94"))
             Me.Columns.Add(Me.columnDescription)
-            Me.columnDescription.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnDescription.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnDescription.DBIsRequired = False
             Me.columnDescription.MaxLength = 50
         End If
@@ -62,7 +62,7 @@ Public Class baseCCC_EmailMessageStatusDataTable
         If (Me.columnEmailMessageStatusID Is Nothing) Then
             Me.columnEmailMessageStatusID = New CCCDataColumn("EmailMessageStatusID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("2ce14521-b04c-4a5d-9320-33965376e956"))
             Me.Columns.Add(Me.columnEmailMessageStatusID)
-            Me.columnEmailMessageStatusID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.Normal
+            Me.columnEmailMessageStatusID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
             Me.columnEmailMessageStatusID.DBIsRequired = True
             Me.columnEmailMessageStatusID.AllowDBNull = False
         End If

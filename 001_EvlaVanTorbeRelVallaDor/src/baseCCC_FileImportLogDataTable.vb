@@ -103,37 +103,37 @@
         If columnFileImportDefinitionID IsNot Nothing Then
           ' These column GUIDs repeat the ones in InitClass. Change both places together.
           columnFileImportDefinitionID.DataSourceColumnID = New Guid("4bab5300-3efd-4822-8089-98851db7aea2")
-          columnFileImportDefinitionID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+          columnFileImportDefinitionID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
           columnFileImportDefinitionID.DBIsRequired = New System.Nullable(Of Boolean)(False)
         End If
         columnFileImportDefinitionName = CType(Columns("FileImportDefinitionName"),CCCDataColumn)
         If columnFileImportDefinitionName IsNot Nothing Then
           columnFileImportDefinitionName.DataSourceColumnID = New Guid("fc0a8f65-6624-4a32-aa97-34e1f91788ed")
-          columnFileImportDefinitionName.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+          columnFileImportDefinitionName.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
           columnFileImportDefinitionName.DBIsRequired = New System.Nullable(Of Boolean)(False)
         End If
         columnFileImportLogID = CType(Columns("FileImportLogID"),CCCDataColumn)
         If columnFileImportLogID IsNot Nothing Then
           columnFileImportLogID.DataSourceColumnID = New Guid("b757d32d-99a7-46ca-80f1-772a520c02c4")
-          columnFileImportLogID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+          columnFileImportLogID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
           columnFileImportLogID.DBIsRequired = New System.Nullable(Of Boolean)(True)
         End If
         columnImportedBy = CType(Columns("ImportedBy"),CCCDataColumn)
         If columnImportedBy IsNot Nothing Then
           columnImportedBy.DataSourceColumnID = New Guid("6c543dba-579c-4162-bb76-16f6b97dd8b8")
-          columnImportedBy.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+          columnImportedBy.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
           columnImportedBy.DBIsRequired = New System.Nullable(Of Boolean)(True)
         End If
         columnImportedDate = CType(Columns("ImportedDate"),CCCDataColumn)
         If columnImportedDate IsNot Nothing Then
           columnImportedDate.DataSourceColumnID = New Guid("8e625824-dcc8-47c2-b460-6ca303b3127d")
-          columnImportedDate.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+          columnImportedDate.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
           columnImportedDate.DBIsRequired = New System.Nullable(Of Boolean)(True)
         End If
         columnOriginalSource = CType(Columns("OriginalSource"),CCCDataColumn)
         If columnOriginalSource IsNot Nothing Then
           columnOriginalSource.DataSourceColumnID = New Guid("296a8fcf-6516-4ac5-b516-3e46d5fa122d")
-          columnOriginalSource.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+          columnOriginalSource.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
           columnOriginalSource.DBIsRequired = New System.Nullable(Of Boolean)(False)
         End If
       End If
@@ -147,33 +147,33 @@
       CanRemoveColumnsNotNeeded = True
       columnFileImportDefinitionID = New CCCDataColumn("FileImportDefinitionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("4bab5300-3efd-4822-8089-98851db7aea2"))
       Columns.Add(columnFileImportDefinitionID)
-      columnFileImportDefinitionID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+      columnFileImportDefinitionID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
       columnFileImportDefinitionID.DBIsRequired = New System.Nullable(Of Boolean)(False)
       columnFileImportDefinitionName = New CCCDataColumn("FileImportDefinitionName", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("fc0a8f65-6624-4a32-aa97-34e1f91788ed"))
       Columns.Add(columnFileImportDefinitionName)
-      columnFileImportDefinitionName.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+      columnFileImportDefinitionName.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
       columnFileImportDefinitionName.DBIsRequired = New System.Nullable(Of Boolean)(False)
       ' DataColumn rejects strings longer than 50 characters with an ArgumentException.
       columnFileImportDefinitionName.MaxLength = 50
       columnFileImportLogID = New CCCDataColumn("FileImportLogID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("b757d32d-99a7-46ca-80f1-772a520c02c4"))
       Columns.Add(columnFileImportLogID)
-      columnFileImportLogID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+      columnFileImportLogID.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
       columnFileImportLogID.DBIsRequired = New System.Nullable(Of Boolean)(True)
       ' Only the log ID refuses DBNull locally. DBIsRequired on ImportedBy and ImportedDate does
       ' not set AllowDBNull.
       columnFileImportLogID.AllowDBNull = False
       columnImportedBy = New CCCDataColumn("ImportedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("6c543dba-579c-4162-bb76-16f6b97dd8b8"))
       Columns.Add(columnImportedBy)
-      columnImportedBy.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+      columnImportedBy.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
       columnImportedBy.DBIsRequired = New System.Nullable(Of Boolean)(True)
       columnImportedBy.MaxLength = 50
       columnImportedDate = New CCCDataColumn("ImportedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("8e625824-dcc8-47c2-b460-6ca303b3127d"))
       Columns.Add(columnImportedDate)
-      columnImportedDate.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+      columnImportedDate.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
       columnImportedDate.DBIsRequired = New System.Nullable(Of Boolean)(True)
       columnOriginalSource = New CCCDataColumn("OriginalSource", GetType(System.String), Nothing, System.Data.MappingType.Element, New Guid("296a8fcf-6516-4ac5-b516-3e46d5fa122d"))
       Columns.Add(columnOriginalSource)
-      columnOriginalSource.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.Normal)
+      columnOriginalSource.ColumnType = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.ColumnType)(EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn)
       columnOriginalSource.DBIsRequired = New System.Nullable(Of Boolean)(False)
       ' OriginalSource accepts up to 8000 characters.
       columnOriginalSource.MaxLength = 8000

@@ -173,79 +173,79 @@ If columnActionDataUpdateID.Table IsNot Me Then
 		' Each GUID, column type and required flag here must equal what InitClass sets for
 		' the same column. MaxLength and AllowDBNull are not reapplied by this method.
 		columnActionDataUpdateID.DataSourceColumnID = New System.Guid("d6e647fc-819d-4751-94d0-2c98a08b45d7")
-		columnActionDataUpdateID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnActionDataUpdateID.ColumnType = ColumnType.DBColumn
 		columnActionDataUpdateID.DBIsRequired = False
 	End If
 	columnActionDataUpdateName = CType(Me.Columns("ActionDataUpdateName"), FENSALIXDataColumn)
 	If columnActionDataUpdateName IsNot Nothing Then
 		columnActionDataUpdateName.DataSourceColumnID = New System.Guid("67d2518a-cafc-4bd4-a82d-d7ae65a49803")
-		columnActionDataUpdateName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+		columnActionDataUpdateName.ColumnType = ColumnType.LinkedColumn
 		columnActionDataUpdateName.DBIsRequired = False
 	End If
 	columnActionWithFilterID = CType(Me.Columns("ActionWithFilterID"), FENSALIXDataColumn)
 	If columnActionWithFilterID IsNot Nothing Then
 		columnActionWithFilterID.DataSourceColumnID = New System.Guid("611579c9-d116-4ee3-bc7e-0387154a8bf0")
-		columnActionWithFilterID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnActionWithFilterID.ColumnType = ColumnType.DBColumn
 		columnActionWithFilterID.DBIsRequired = True
 	End If
 	columnActionWithFilterName = CType(Me.Columns("ActionWithFilterName"), FENSALIXDataColumn)
 	If columnActionWithFilterName IsNot Nothing Then
 		columnActionWithFilterName.DataSourceColumnID = New System.Guid("397e10a0-ae7b-42f7-a89a-c8436979584b")
-		columnActionWithFilterName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnActionWithFilterName.ColumnType = ColumnType.DBColumn
 		columnActionWithFilterName.DBIsRequired = True
 	End If
 	columnContainsFilters = CType(Me.Columns("ContainsFilters"), FENSALIXDataColumn)
 	If columnContainsFilters IsNot Nothing Then
 		columnContainsFilters.DataSourceColumnID = New System.Guid("6f211a6e-cec2-4541-83bd-4a529233eaf6")
-		columnContainsFilters.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnContainsFilters.ColumnType = ColumnType.DBColumn
 		columnContainsFilters.DBIsRequired = True
 	End If
 	columnContainsUpdates = CType(Me.Columns("ContainsUpdates"), FENSALIXDataColumn)
 	If columnContainsUpdates IsNot Nothing Then
 		columnContainsUpdates.DataSourceColumnID = New System.Guid("bb863728-68c0-4bdb-9687-897146072e00")
-		columnContainsUpdates.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnContainsUpdates.ColumnType = ColumnType.DBColumn
 		columnContainsUpdates.DBIsRequired = True
 	End If
 	columnCreatedBy = CType(Me.Columns("CreatedBy"), FENSALIXDataColumn)
 	If columnCreatedBy IsNot Nothing Then
 		columnCreatedBy.DataSourceColumnID = New System.Guid("3363f843-69a8-4e76-b145-ab99fd4125ba")
-		columnCreatedBy.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnCreatedBy.ColumnType = ColumnType.DBColumn
 		columnCreatedBy.DBIsRequired = False
 	End If
 	columnCreatedDate = CType(Me.Columns("CreatedDate"), FENSALIXDataColumn)
 	If columnCreatedDate IsNot Nothing Then
 		columnCreatedDate.DataSourceColumnID = New System.Guid("f20e37e8-05c7-4f6e-9279-da0686fbd340")
-		columnCreatedDate.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnCreatedDate.ColumnType = ColumnType.DBColumn
 		columnCreatedDate.DBIsRequired = False
 	End If
 	columnDataSourceCaption = CType(Me.Columns("DataSourceCaption"), FENSALIXDataColumn)
 	If columnDataSourceCaption IsNot Nothing Then
 		columnDataSourceCaption.DataSourceColumnID = New System.Guid("8789d7eb-0b5a-4382-90e3-75900ac6cbb5")
-		columnDataSourceCaption.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+		columnDataSourceCaption.ColumnType = ColumnType.LinkedColumn
 		columnDataSourceCaption.DBIsRequired = False
 	End If
 	columnDataSourceID = CType(Me.Columns("DataSourceID"), FENSALIXDataColumn)
 	If columnDataSourceID IsNot Nothing Then
 		columnDataSourceID.DataSourceColumnID = New System.Guid("5ed83534-5a1a-408f-b1e1-4d9ed03983df")
-		columnDataSourceID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnDataSourceID.ColumnType = ColumnType.DBColumn
 		columnDataSourceID.DBIsRequired = True
 	End If
 	columnDataSourceName = CType(Me.Columns("DataSourceName"), FENSALIXDataColumn)
 	If columnDataSourceName IsNot Nothing Then
 		columnDataSourceName.DataSourceColumnID = New System.Guid("88e29e19-195b-410e-874a-aa5a1c17d872")
-		columnDataSourceName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+		columnDataSourceName.ColumnType = ColumnType.LinkedColumn
 		columnDataSourceName.DBIsRequired = False
 	End If
 	columnDataViewID = CType(Me.Columns("DataViewID"), FENSALIXDataColumn)
 	If columnDataViewID IsNot Nothing Then
 		columnDataViewID.DataSourceColumnID = New System.Guid("65734742-2f93-4412-9157-7ff5e403617b")
-		columnDataViewID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+		columnDataViewID.ColumnType = ColumnType.DBColumn
 		columnDataViewID.DBIsRequired = False
 	End If
 	columnDataViewName = CType(Me.Columns("DataViewName"), FENSALIXDataColumn)
 	If columnDataViewName IsNot Nothing Then
 		columnDataViewName.DataSourceColumnID = New System.Guid("10f2a4d1-ff8f-442e-a278-1eaa60fe1e71")
-		columnDataViewName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+		columnDataViewName.ColumnType = ColumnType.LinkedColumn
 		columnDataViewName.DBIsRequired = False
 	End If
 End If
@@ -258,11 +258,11 @@ End Sub
 ' table before its metadata is set.
 columnActionDataUpdateID = New FENSALIXDataColumn("ActionDataUpdateID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d6e647fc-819d-4751-94d0-2c98a08b45d7"))
 Me.Columns.Add(columnActionDataUpdateID)
-columnActionDataUpdateID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnActionDataUpdateID.ColumnType = ColumnType.DBColumn
 columnActionDataUpdateID.DBIsRequired = False
 columnActionDataUpdateName = New FENSALIXDataColumn("ActionDataUpdateName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("67d2518a-cafc-4bd4-a82d-d7ae65a49803"))
 Me.Columns.Add(columnActionDataUpdateName)
-columnActionDataUpdateName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+columnActionDataUpdateName.ColumnType = ColumnType.LinkedColumn
 columnActionDataUpdateName.DBIsRequired = False
 ' Strings longer than MaxLength are rejected on assignment: a 51-character
 ' ActionDataUpdateName throws, while 50 characters fit. The limit is 50 here and for
@@ -271,53 +271,53 @@ columnActionDataUpdateName.DBIsRequired = False
 columnActionDataUpdateName.MaxLength = 50
 columnActionWithFilterID = New FENSALIXDataColumn("ActionWithFilterID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("611579c9-d116-4ee3-bc7e-0387154a8bf0"))
 Me.Columns.Add(columnActionWithFilterID)
-columnActionWithFilterID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnActionWithFilterID.ColumnType = ColumnType.DBColumn
 columnActionWithFilterID.DBIsRequired = True
 ' Only this column has AllowDBNull set to False in this method.
 columnActionWithFilterID.AllowDBNull = False
 columnActionWithFilterName = New FENSALIXDataColumn("ActionWithFilterName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("397e10a0-ae7b-42f7-a89a-c8436979584b"))
 Me.Columns.Add(columnActionWithFilterName)
-columnActionWithFilterName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnActionWithFilterName.ColumnType = ColumnType.DBColumn
 columnActionWithFilterName.DBIsRequired = True
 columnActionWithFilterName.MaxLength = 50
 columnContainsFilters = New FENSALIXDataColumn("ContainsFilters", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("6f211a6e-cec2-4541-83bd-4a529233eaf6"))
 Me.Columns.Add(columnContainsFilters)
-columnContainsFilters.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnContainsFilters.ColumnType = ColumnType.DBColumn
 columnContainsFilters.DBIsRequired = True
 columnContainsUpdates = New FENSALIXDataColumn("ContainsUpdates", GetType(System.Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("bb863728-68c0-4bdb-9687-897146072e00"))
 Me.Columns.Add(columnContainsUpdates)
-columnContainsUpdates.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnContainsUpdates.ColumnType = ColumnType.DBColumn
 columnContainsUpdates.DBIsRequired = True
 columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("3363f843-69a8-4e76-b145-ab99fd4125ba"))
 Me.Columns.Add(columnCreatedBy)
-columnCreatedBy.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnCreatedBy.ColumnType = ColumnType.DBColumn
 columnCreatedBy.DBIsRequired = False
 columnCreatedBy.MaxLength = 50
 columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("f20e37e8-05c7-4f6e-9279-da0686fbd340"))
 Me.Columns.Add(columnCreatedDate)
-columnCreatedDate.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnCreatedDate.ColumnType = ColumnType.DBColumn
 columnCreatedDate.DBIsRequired = False
 columnDataSourceCaption = New FENSALIXDataColumn("DataSourceCaption", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8789d7eb-0b5a-4382-90e3-75900ac6cbb5"))
 Me.Columns.Add(columnDataSourceCaption)
-columnDataSourceCaption.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+columnDataSourceCaption.ColumnType = ColumnType.LinkedColumn
 columnDataSourceCaption.DBIsRequired = False
 columnDataSourceCaption.MaxLength = 128
 columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("5ed83534-5a1a-408f-b1e1-4d9ed03983df"))
 Me.Columns.Add(columnDataSourceID)
-columnDataSourceID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnDataSourceID.ColumnType = ColumnType.DBColumn
 columnDataSourceID.DBIsRequired = True
 columnDataSourceName = New FENSALIXDataColumn("DataSourceName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("88e29e19-195b-410e-874a-aa5a1c17d872"))
 Me.Columns.Add(columnDataSourceName)
-columnDataSourceName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+columnDataSourceName.ColumnType = ColumnType.LinkedColumn
 columnDataSourceName.DBIsRequired = False
 columnDataSourceName.MaxLength = 128
 columnDataViewID = New FENSALIXDataColumn("DataViewID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("65734742-2f93-4412-9157-7ff5e403617b"))
 Me.Columns.Add(columnDataViewID)
-columnDataViewID.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Standard
+columnDataViewID.ColumnType = ColumnType.DBColumn
 columnDataViewID.DBIsRequired = False
 columnDataViewName = New FENSALIXDataColumn("DataViewName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("10f2a4d1-ff8f-442e-a278-1eaa60fe1e71"))
 Me.Columns.Add(columnDataViewName)
-columnDataViewName.ColumnType = FENSALIXDataEntityCodeGen.ColumnType.Linked
+columnDataViewName.ColumnType = ColumnType.LinkedColumn
 columnDataViewName.DBIsRequired = False
 columnDataViewName.MaxLength = 150
 

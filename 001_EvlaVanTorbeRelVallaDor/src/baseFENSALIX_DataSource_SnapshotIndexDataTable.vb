@@ -68,31 +68,31 @@ Public Class baseFENSALIX_DataSource_SnapshotIndexDataTable
                 ' Each GUID here must match the one passed to the constructor in InitClass, or a
                 ' rebound column carries different metadata than a freshly built one.
                 columnDataSourceID.DataSourceColumnID = New Guid("7deaa85a-eadc-4469-a2fd-9efec7c68a47")
-                columnDataSourceID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnDataSourceID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataSourceID.DBIsRequired = True
             End If
             columnDataSourceSnapshotIndexID = DirectCast(Me.Columns("DataSourceSnapshotIndexID"), FENSALIXDataColumn)
             If (Not (columnDataSourceSnapshotIndexID) Is Nothing) Then
                 columnDataSourceSnapshotIndexID.DataSourceColumnID = New Guid("03742807-48de-40d3-846d-945dd732e444")
-                columnDataSourceSnapshotIndexID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnDataSourceSnapshotIndexID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataSourceSnapshotIndexID.DBIsRequired = True
             End If
             columnIndexColumnNames = DirectCast(Me.Columns("IndexColumnNames"), FENSALIXDataColumn)
             If (Not (columnIndexColumnNames) Is Nothing) Then
                 columnIndexColumnNames.DataSourceColumnID = New Guid("d24a0c72-2e78-499d-b2b4-d04cd00c4a5c")
-                columnIndexColumnNames.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnIndexColumnNames.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnIndexColumnNames.DBIsRequired = True
             End If
             columnIndexName = DirectCast(Me.Columns("IndexName"), FENSALIXDataColumn)
             If (Not (columnIndexName) Is Nothing) Then
                 columnIndexName.DataSourceColumnID = New Guid("540860b4-cf40-4d7d-9003-07a8dfdb75c0")
-                columnIndexName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnIndexName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnIndexName.DBIsRequired = True
             End If
             columnLastModifiedDate = DirectCast(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If (Not (columnLastModifiedDate) Is Nothing) Then
                 columnLastModifiedDate.DataSourceColumnID = New Guid("48d469c1-35f3-4aac-afed-ac6c5f8da065")
-                columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
         End If
@@ -101,30 +101,30 @@ Public Class baseFENSALIX_DataSource_SnapshotIndexDataTable
         Me.CanRemoveColumnsNotNeeded = True
         columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("7deaa85a-eadc-4469-a2fd-9efec7c68a47"))
         MyBase.Columns.Add(columnDataSourceID)
-        columnDataSourceID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnDataSourceID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = True
         columnDataSourceSnapshotIndexID = New FENSALIXDataColumn("DataSourceSnapshotIndexID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("03742807-48de-40d3-846d-945dd732e444"))
         MyBase.Columns.Add(columnDataSourceSnapshotIndexID)
-        columnDataSourceSnapshotIndexID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnDataSourceSnapshotIndexID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnDataSourceSnapshotIndexID.DBIsRequired = True
         ' Only the key column rejects DBNull in memory. The others are marked DBIsRequired but
         ' still accept DBNull here.
         columnDataSourceSnapshotIndexID.AllowDBNull = False
         columnIndexColumnNames = New FENSALIXDataColumn("IndexColumnNames", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("d24a0c72-2e78-499d-b2b4-d04cd00c4a5c"))
         MyBase.Columns.Add(columnIndexColumnNames)
-        columnIndexColumnNames.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnIndexColumnNames.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnIndexColumnNames.DBIsRequired = True
         ' A string longer than MaxLength, here 500 characters, throws an ArgumentException when
         ' assigned to the row.
         columnIndexColumnNames.MaxLength = 500
         columnIndexName = New FENSALIXDataColumn("IndexName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("540860b4-cf40-4d7d-9003-07a8dfdb75c0"))
         MyBase.Columns.Add(columnIndexName)
-        columnIndexName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnIndexName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnIndexName.DBIsRequired = True
         columnIndexName.MaxLength = 255
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("48d469c1-35f3-4aac-afed-ac6c5f8da065"))
         MyBase.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         ' The True flag makes DataSourceSnapshotIndexID the primary key, which
         ' FindByDataSourceSnapshotIndexID relies on. Two rows with the same ID throw a

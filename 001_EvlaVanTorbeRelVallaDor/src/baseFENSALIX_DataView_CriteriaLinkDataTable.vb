@@ -76,13 +76,13 @@ Public Class baseFENSALIX_DataView_CriteriaLinkDataTable
                 ' These GUIDs must stay identical to those passed in InitClass, or rebound columns
                 ' are tagged differently from newly built ones.
                 columnDataViewCriteriaExpressionID.DataSourceColumnID = New Guid("c701f5a5-dade-4709-a616-61c96112611a")
-                columnDataViewCriteriaExpressionID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnDataViewCriteriaExpressionID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataViewCriteriaExpressionID.DBIsRequired = True
             End If
             columnDataViewCriteriaLinkID = DirectCast(Me.Columns("DataViewCriteriaLinkID"), FENSALIXDataColumn)
             If (Not (columnDataViewCriteriaLinkID) Is Nothing) Then
                 columnDataViewCriteriaLinkID.DataSourceColumnID = New Guid("f122da39-6862-4218-8955-3e7bbfc956c6")
-                columnDataViewCriteriaLinkID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnDataViewCriteriaLinkID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataViewCriteriaLinkID.DBIsRequired = True
             End If
             columnDataViewID = DirectCast(Me.Columns("DataViewID"), FENSALIXDataColumn)
@@ -90,25 +90,25 @@ Public Class baseFENSALIX_DataView_CriteriaLinkDataTable
                 columnDataViewID.DataSourceColumnID = New Guid("9da51292-03cb-42ce-b910-2252d3d45555")
                 ' DataViewID is the one IdentifyingAttribute column, and it is not DBIsRequired. A
                 ' link row may therefore have no data view.
-                columnDataViewID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.IdentifyingAttribute
+                columnDataViewID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnDataViewID.DBIsRequired = False
             End If
             columnLastModifiedDate = DirectCast(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If (Not (columnLastModifiedDate) Is Nothing) Then
                 columnLastModifiedDate.DataSourceColumnID = New Guid("c12efb59-eb90-404f-ac9e-f4eba95fed94")
-                columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
             columnLinkedDataSourceColumnName = DirectCast(Me.Columns("LinkedDataSourceColumnName"), FENSALIXDataColumn)
             If (Not (columnLinkedDataSourceColumnName) Is Nothing) Then
                 columnLinkedDataSourceColumnName.DataSourceColumnID = New Guid("b0483116-faa3-43a5-aaec-ae4f831c0cab")
-                columnLinkedDataSourceColumnName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnLinkedDataSourceColumnName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnLinkedDataSourceColumnName.DBIsRequired = True
             End If
             columnLinkedToDataViewCriteria = DirectCast(Me.Columns("LinkedToDataViewCriteria"), FENSALIXDataColumn)
             If (Not (columnLinkedToDataViewCriteria) Is Nothing) Then
                 columnLinkedToDataViewCriteria.DataSourceColumnID = New Guid("0b06496e-5d09-4b91-9d8c-d14ee2b5d323")
-                columnLinkedToDataViewCriteria.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+                columnLinkedToDataViewCriteria.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
                 columnLinkedToDataViewCriteria.DBIsRequired = True
             End If
         End If
@@ -117,33 +117,33 @@ Public Class baseFENSALIX_DataView_CriteriaLinkDataTable
         Me.CanRemoveColumnsNotNeeded = True
         columnDataViewCriteriaExpressionID = New FENSALIXDataColumn("DataViewCriteriaExpressionID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("c701f5a5-dade-4709-a616-61c96112611a"))
         MyBase.Columns.Add(columnDataViewCriteriaExpressionID)
-        columnDataViewCriteriaExpressionID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnDataViewCriteriaExpressionID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnDataViewCriteriaExpressionID.DBIsRequired = True
         columnDataViewCriteriaLinkID = New FENSALIXDataColumn("DataViewCriteriaLinkID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("f122da39-6862-4218-8955-3e7bbfc956c6"))
         MyBase.Columns.Add(columnDataViewCriteriaLinkID)
-        columnDataViewCriteriaLinkID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnDataViewCriteriaLinkID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnDataViewCriteriaLinkID.DBIsRequired = True
         ' Only the key column rejects DBNull in memory; the other required columns accept it until
         ' later checks.
         columnDataViewCriteriaLinkID.AllowDBNull = False
         columnDataViewID = New FENSALIXDataColumn("DataViewID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("9da51292-03cb-42ce-b910-2252d3d45555"))
         MyBase.Columns.Add(columnDataViewID)
-        columnDataViewID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.IdentifyingAttribute
+        columnDataViewID.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnDataViewID.DBIsRequired = False
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New Guid("c12efb59-eb90-404f-ac9e-f4eba95fed94"))
         MyBase.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnLastModifiedDate.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         columnLinkedDataSourceColumnName = New FENSALIXDataColumn("LinkedDataSourceColumnName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("b0483116-faa3-43a5-aaec-ae4f831c0cab"))
         MyBase.Columns.Add(columnLinkedDataSourceColumnName)
-        columnLinkedDataSourceColumnName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnLinkedDataSourceColumnName.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnLinkedDataSourceColumnName.DBIsRequired = True
         ' Both link name columns cap at 128 characters. A longer string throws an
         ' ArgumentException when assigned.
         columnLinkedDataSourceColumnName.MaxLength = 128
         columnLinkedToDataViewCriteria = New FENSALIXDataColumn("LinkedToDataViewCriteria", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("0b06496e-5d09-4b91-9d8c-d14ee2b5d323"))
         MyBase.Columns.Add(columnLinkedToDataViewCriteria)
-        columnLinkedToDataViewCriteria.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.UserEntered
+        columnLinkedToDataViewCriteria.ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn
         columnLinkedToDataViewCriteria.DBIsRequired = True
         columnLinkedToDataViewCriteria.MaxLength = 128
         ' The True flag makes DataViewCriteriaLinkID the primary key. Rows copied with their ID

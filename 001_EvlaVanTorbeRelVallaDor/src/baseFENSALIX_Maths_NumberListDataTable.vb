@@ -63,13 +63,13 @@ Public Class baseFENSALIX_Maths_NumberListDataTable
                 ' These GUIDs must stay equal to the ones given in InitClass, so a re-bound
                 ' column keeps the same DataSourceColumnID.
                 Me.columnDummy.DataSourceColumnID = New Global.System.Guid("88479810-dde1-4351-b2d9-dd6cf8ee7a7f")
-                Me.columnDummy.ColumnType = CType(ColumnType.Column, ColumnType)
+                Me.columnDummy.ColumnType = CType(ColumnType.DBColumn, ColumnType)
                 Me.columnDummy.DBIsRequired = True
             End If
             Me.columnNumber = CType(MyBase.Columns("Number"), FENSALIXDataColumn)
             If Not Me.columnNumber Is Nothing Then
                 Me.columnNumber.DataSourceColumnID = New Global.System.Guid("a185344b-5b36-45ed-a010-ba3f81727a09")
-                Me.columnNumber.ColumnType = CType(ColumnType.Column, ColumnType)
+                Me.columnNumber.ColumnType = CType(ColumnType.DBColumn, ColumnType)
                 Me.columnNumber.DBIsRequired = True
             End If
         End If
@@ -80,12 +80,12 @@ Public Class baseFENSALIX_Maths_NumberListDataTable
 
         Me.columnDummy = New FENSALIXDataColumn("Dummy", GetType(Boolean), Nothing, MappingType.Element, New Global.System.Guid("88479810-dde1-4351-b2d9-dd6cf8ee7a7f"))
         MyBase.Columns.Add(Me.columnDummy)
-        Me.columnDummy.ColumnType = CType(ColumnType.Column, ColumnType)
+        Me.columnDummy.ColumnType = CType(ColumnType.DBColumn, ColumnType)
         Me.columnDummy.DBIsRequired = True
 
         Me.columnNumber = New FENSALIXDataColumn("Number", GetType(Integer), Nothing, MappingType.Element, New Global.System.Guid("a185344b-5b36-45ed-a010-ba3f81727a09"))
         MyBase.Columns.Add(Me.columnNumber)
-        Me.columnNumber.ColumnType = CType(ColumnType.Column, ColumnType)
+        Me.columnNumber.ColumnType = CType(ColumnType.DBColumn, ColumnType)
         Me.columnNumber.DBIsRequired = True
         ' Local rows are numbered -1, -2, -3 and so on. Staying below zero keeps new keys
         ' apart from any non-negative Number already loaded.

@@ -236,7 +236,7 @@ Public Class baseFENSALIX_NoteDataTable
         ' Each DataSourceColumnID here must equal the Guid passed for the same column in
         ' InitClass. Otherwise a column's identity would depend on which path bound it.
         Me.columnAssignedSystemUserName.DataSourceColumnID = New Global.System.Guid("135f9d12-58d8-40c2-ab56-a511adfa37e1")
-        Me.columnAssignedSystemUserName.ColumnType = CType(ColumnType.Text,ColumnType)
+        Me.columnAssignedSystemUserName.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnAssignedSystemUserName.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       ' MaxLength and AllowDBNull are not set in InitVars. Only ColumnType, DBIsRequired and
@@ -244,61 +244,61 @@ Public Class baseFENSALIX_NoteDataTable
       Me.columnAssignedToSystemUserID = CType(Me.Columns("AssignedToSystemUserID"),FENSALIXDataColumn)
       If (Not(Me.columnAssignedToSystemUserID) Is Nothing) Then
         Me.columnAssignedToSystemUserID.DataSourceColumnID = New Global.System.Guid("a8bf5789-0a0a-49a9-8135-443caf745f51")
-        Me.columnAssignedToSystemUserID.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnAssignedToSystemUserID.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnAssignedToSystemUserID.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnCategories = CType(Me.Columns("Categories"),FENSALIXDataColumn)
       If (Not(Me.columnCategories) Is Nothing) Then
         Me.columnCategories.DataSourceColumnID = New Global.System.Guid("1dd50fcc-d1a4-460c-ad2b-9086792578b4")
-        Me.columnCategories.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnCategories.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnCategories.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnColour = CType(Me.Columns("Colour"),FENSALIXDataColumn)
       If (Not(Me.columnColour) Is Nothing) Then
         Me.columnColour.DataSourceColumnID = New Global.System.Guid("cf59bb70-18d7-45b3-bb5a-617a899b157e")
-        Me.columnColour.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnColour.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnColour.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnCompleteDate = CType(Me.Columns("CompleteDate"),FENSALIXDataColumn)
       If (Not(Me.columnCompleteDate) Is Nothing) Then
         Me.columnCompleteDate.DataSourceColumnID = New Global.System.Guid("6fb2ecdb-9afc-450a-9cb0-bfdedaba0eb7")
-        Me.columnCompleteDate.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnCompleteDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnCompleteDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnCreatedBy = CType(Me.Columns("CreatedBy"),FENSALIXDataColumn)
       If (Not(Me.columnCreatedBy) Is Nothing) Then
         Me.columnCreatedBy.DataSourceColumnID = New Global.System.Guid("5ad7c277-0435-40ee-9904-d542ec70f836")
-        Me.columnCreatedBy.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnCreatedBy.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnCreatedBy.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnCreatedDate = CType(Me.Columns("CreatedDate"),FENSALIXDataColumn)
       If (Not(Me.columnCreatedDate) Is Nothing) Then
         Me.columnCreatedDate.DataSourceColumnID = New Global.System.Guid("7d9e3ca5-1e05-4ae5-a1d8-c3cb3bacc910")
-        Me.columnCreatedDate.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnCreatedDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnCreatedDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnDataSource = CType(Me.Columns("DataSource"),FENSALIXDataColumn)
       If (Not(Me.columnDataSource) Is Nothing) Then
         Me.columnDataSource.DataSourceColumnID = New Global.System.Guid("1db5d645-58b5-422a-9251-950879430c7f")
-        Me.columnDataSource.ColumnType = CType(ColumnType.Text,ColumnType)
+        Me.columnDataSource.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnDataSource.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnDataSourceID = CType(Me.Columns("DataSourceID"),FENSALIXDataColumn)
       If (Not(Me.columnDataSourceID) Is Nothing) Then
         Me.columnDataSourceID.DataSourceColumnID = New Global.System.Guid("396fc65f-f3ab-401f-8cc8-4cf874cde76b")
-        Me.columnDataSourceID.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnDataSourceID.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnDataSourceID.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnDueDate = CType(Me.Columns("DueDate"),FENSALIXDataColumn)
       If (Not(Me.columnDueDate) Is Nothing) Then
         Me.columnDueDate.DataSourceColumnID = New Global.System.Guid("cfc12318-0bf7-4ba4-bf10-bf42fed53efa")
-        Me.columnDueDate.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnDueDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnDueDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnIsAlert = CType(Me.Columns("IsAlert"),FENSALIXDataColumn)
       If (Not(Me.columnIsAlert) Is Nothing) Then
         Me.columnIsAlert.DataSourceColumnID = New Global.System.Guid("99b818af-4e45-4e1b-90a0-7193a85615a9")
-        Me.columnIsAlert.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnIsAlert.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         ' IsAlert, IsComplete, IsConfidential and NoteID are the only columns with DBIsRequired
         ' set to true.
         Me.columnIsAlert.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
@@ -306,37 +306,37 @@ Public Class baseFENSALIX_NoteDataTable
       Me.columnIsComplete = CType(Me.Columns("IsComplete"),FENSALIXDataColumn)
       If (Not(Me.columnIsComplete) Is Nothing) Then
         Me.columnIsComplete.DataSourceColumnID = New Global.System.Guid("726c8c72-e559-4ed3-b2e9-c5f2ea385e7c")
-        Me.columnIsComplete.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnIsComplete.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnIsComplete.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
       End If
       Me.columnIsConfidential = CType(Me.Columns("IsConfidential"),FENSALIXDataColumn)
       If (Not(Me.columnIsConfidential) Is Nothing) Then
         Me.columnIsConfidential.DataSourceColumnID = New Global.System.Guid("50a5f562-15cf-467f-a390-681c768c0013")
-        Me.columnIsConfidential.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnIsConfidential.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnIsConfidential.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
       End If
       Me.columnLastModifiedBy = CType(Me.Columns("LastModifiedBy"),FENSALIXDataColumn)
       If (Not(Me.columnLastModifiedBy) Is Nothing) Then
         Me.columnLastModifiedBy.DataSourceColumnID = New Global.System.Guid("cd036bd3-4053-460f-9c64-6ec9f2cfa15f")
-        Me.columnLastModifiedBy.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnLastModifiedBy.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnLastModifiedBy.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"),FENSALIXDataColumn)
       If (Not(Me.columnLastModifiedDate) Is Nothing) Then
         Me.columnLastModifiedDate.DataSourceColumnID = New Global.System.Guid("5c66de0b-64fd-488f-8b3b-75e18add3641")
-        Me.columnLastModifiedDate.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnLastModifiedDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnLastModifiedDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnNote = CType(Me.Columns("Note"),FENSALIXDataColumn)
       If (Not(Me.columnNote) Is Nothing) Then
         Me.columnNote.DataSourceColumnID = New Global.System.Guid("404f14ff-39ce-4ac6-bdbb-5851f99217c1")
-        Me.columnNote.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnNote.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnNote.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnNoteID = CType(Me.Columns("NoteID"),FENSALIXDataColumn)
       If (Not(Me.columnNoteID) Is Nothing) Then
         Me.columnNoteID.DataSourceColumnID = New Global.System.Guid("34118b38-85cd-4352-971b-6fce417cad19")
-        Me.columnNoteID.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnNoteID.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnNoteID.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
       End If
       Me.columnNoteInfo = CType(Me.Columns("NoteInfo"),FENSALIXDataColumn)
@@ -344,19 +344,19 @@ Public Class baseFENSALIX_NoteDataTable
         Me.columnNoteInfo.DataSourceColumnID = New Global.System.Guid("9a0131b2-37a9-42b0-b3dd-4203631be1f2")
         ' NoteInfo is the only column typed HTML. All the others are Text or ID, whatever their
         ' .NET data type.
-        Me.columnNoteInfo.ColumnType = CType(ColumnType.HTML,ColumnType)
+        Me.columnNoteInfo.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnNoteInfo.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnRowDescription = CType(Me.Columns("RowDescription"),FENSALIXDataColumn)
       If (Not(Me.columnRowDescription) Is Nothing) Then
         Me.columnRowDescription.DataSourceColumnID = New Global.System.Guid("af02c457-8963-470e-8962-0ea20b9b146b")
-        Me.columnRowDescription.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnRowDescription.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnRowDescription.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
       Me.columnRowPrimaryKeyValue = CType(Me.Columns("RowPrimaryKeyValue"),FENSALIXDataColumn)
       If (Not(Me.columnRowPrimaryKeyValue) Is Nothing) Then
         Me.columnRowPrimaryKeyValue.DataSourceColumnID = New Global.System.Guid("28688417-05bf-4373-bb96-b17158eb1c8d")
-        Me.columnRowPrimaryKeyValue.ColumnType = CType(ColumnType.ID,ColumnType)
+        Me.columnRowPrimaryKeyValue.ColumnType = CType(ColumnType.DBColumn,ColumnType)
         Me.columnRowPrimaryKeyValue.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
       End If
     End If
@@ -373,83 +373,83 @@ Public Class baseFENSALIX_NoteDataTable
     ' column. MappingType.Element makes the column serialize as an XML element.
     Me.columnAssignedSystemUserName = New FENSALIXDataColumn("AssignedSystemUserName", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("135f9d12-58d8-40c2-ab56-a511adfa37e1"))
     MyBase.Columns.Add(Me.columnAssignedSystemUserName)
-    Me.columnAssignedSystemUserName.ColumnType = CType(ColumnType.Text,ColumnType)
+    Me.columnAssignedSystemUserName.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnAssignedSystemUserName.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     ' ADO.NET throws when a string longer than MaxLength is stored, so a 51-character user name
     ' is rejected in memory.
     Me.columnAssignedSystemUserName.MaxLength = 50
     Me.columnAssignedToSystemUserID = New FENSALIXDataColumn("AssignedToSystemUserID", GetType(Global.System.Guid), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("a8bf5789-0a0a-49a9-8135-443caf745f51"))
     MyBase.Columns.Add(Me.columnAssignedToSystemUserID)
-    Me.columnAssignedToSystemUserID.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnAssignedToSystemUserID.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnAssignedToSystemUserID.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnCategories = New FENSALIXDataColumn("Categories", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("1dd50fcc-d1a4-460c-ad2b-9086792578b4"))
     MyBase.Columns.Add(Me.columnCategories)
-    Me.columnCategories.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnCategories.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnCategories.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     ' Categories is a single string capped at 255 characters, however many categories it holds.
     Me.columnCategories.MaxLength = 255
     ' Colour is stored as an Integer, with no range check in this table.
     Me.columnColour = New FENSALIXDataColumn("Colour", GetType(Integer), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("cf59bb70-18d7-45b3-bb5a-617a899b157e"))
     MyBase.Columns.Add(Me.columnColour)
-    Me.columnColour.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnColour.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnColour.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnCompleteDate = New FENSALIXDataColumn("CompleteDate", GetType(Date), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("6fb2ecdb-9afc-450a-9cb0-bfdedaba0eb7"))
     MyBase.Columns.Add(Me.columnCompleteDate)
-    Me.columnCompleteDate.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnCompleteDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnCompleteDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("5ad7c277-0435-40ee-9904-d542ec70f836"))
     MyBase.Columns.Add(Me.columnCreatedBy)
-    Me.columnCreatedBy.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnCreatedBy.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnCreatedBy.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     ' CreatedBy and LastModifiedBy share the 50-character limit of AssignedSystemUserName.
     Me.columnCreatedBy.MaxLength = 50
     Me.columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(Date), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("7d9e3ca5-1e05-4ae5-a1d8-c3cb3bacc910"))
     MyBase.Columns.Add(Me.columnCreatedDate)
-    Me.columnCreatedDate.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnCreatedDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnCreatedDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnDataSource = New FENSALIXDataColumn("DataSource", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("1db5d645-58b5-422a-9251-950879430c7f"))
     MyBase.Columns.Add(Me.columnDataSource)
-    Me.columnDataSource.ColumnType = CType(ColumnType.Text,ColumnType)
+    Me.columnDataSource.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnDataSource.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     ' DataSource allows 128 characters, the widest limit here apart from NoteInfo.
     Me.columnDataSource.MaxLength = 128
     Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(Global.System.Guid), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("396fc65f-f3ab-401f-8cc8-4cf874cde76b"))
     MyBase.Columns.Add(Me.columnDataSourceID)
-    Me.columnDataSourceID.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnDataSourceID.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnDataSourceID.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnDueDate = New FENSALIXDataColumn("DueDate", GetType(Date), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("cfc12318-0bf7-4ba4-bf10-bf42fed53efa"))
     MyBase.Columns.Add(Me.columnDueDate)
-    Me.columnDueDate.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnDueDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnDueDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnIsAlert = New FENSALIXDataColumn("IsAlert", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("99b818af-4e45-4e1b-90a0-7193a85615a9"))
     MyBase.Columns.Add(Me.columnIsAlert)
-    Me.columnIsAlert.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnIsAlert.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnIsAlert.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
     Me.columnIsComplete = New FENSALIXDataColumn("IsComplete", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("726c8c72-e559-4ed3-b2e9-c5f2ea385e7c"))
     MyBase.Columns.Add(Me.columnIsComplete)
-    Me.columnIsComplete.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnIsComplete.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnIsComplete.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
     Me.columnIsConfidential = New FENSALIXDataColumn("IsConfidential", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("50a5f562-15cf-467f-a390-681c768c0013"))
     MyBase.Columns.Add(Me.columnIsConfidential)
-    Me.columnIsConfidential.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnIsConfidential.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnIsConfidential.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
     Me.columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("cd036bd3-4053-460f-9c64-6ec9f2cfa15f"))
     MyBase.Columns.Add(Me.columnLastModifiedBy)
-    Me.columnLastModifiedBy.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnLastModifiedBy.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnLastModifiedBy.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnLastModifiedBy.MaxLength = 50
     Me.columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(Date), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("5c66de0b-64fd-488f-8b3b-75e18add3641"))
     MyBase.Columns.Add(Me.columnLastModifiedDate)
-    Me.columnLastModifiedDate.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnLastModifiedDate.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnLastModifiedDate.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     ' Note has no MaxLength, so its length is not checked in memory.
     Me.columnNote = New FENSALIXDataColumn("Note", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("404f14ff-39ce-4ac6-bdbb-5851f99217c1"))
     MyBase.Columns.Add(Me.columnNote)
-    Me.columnNote.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnNote.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnNote.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnNoteID = New FENSALIXDataColumn("NoteID", GetType(Global.System.Guid), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("34118b38-85cd-4352-971b-6fce417cad19"))
     MyBase.Columns.Add(Me.columnNoteID)
-    Me.columnNoteID.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnNoteID.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnNoteID.DBIsRequired = CType(true,Global.System.Nullable(Of Boolean))
     ' NoteID is the only column that rejects DBNull in memory. The other columns with
     ' DBIsRequired set to true keep the default AllowDBNull of true, so a missing IsAlert,
@@ -457,18 +457,18 @@ Public Class baseFENSALIX_NoteDataTable
     Me.columnNoteID.AllowDBNull = false
     Me.columnNoteInfo = New FENSALIXDataColumn("NoteInfo", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("9a0131b2-37a9-42b0-b3dd-4203631be1f2"))
     MyBase.Columns.Add(Me.columnNoteInfo)
-    Me.columnNoteInfo.ColumnType = CType(ColumnType.HTML,ColumnType)
+    Me.columnNoteInfo.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnNoteInfo.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     ' The 500-character limit counts the HTML markup as well as the visible text.
     Me.columnNoteInfo.MaxLength = 500
     Me.columnRowDescription = New FENSALIXDataColumn("RowDescription", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("af02c457-8963-470e-8962-0ea20b9b146b"))
     MyBase.Columns.Add(Me.columnRowDescription)
-    Me.columnRowDescription.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnRowDescription.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnRowDescription.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     Me.columnRowDescription.MaxLength = 255
     Me.columnRowPrimaryKeyValue = New FENSALIXDataColumn("RowPrimaryKeyValue", GetType(String), Nothing, Global.System.Data.MappingType.Element, New Global.System.Guid("28688417-05bf-4373-bb96-b17158eb1c8d"))
     MyBase.Columns.Add(Me.columnRowPrimaryKeyValue)
-    Me.columnRowPrimaryKeyValue.ColumnType = CType(ColumnType.ID,ColumnType)
+    Me.columnRowPrimaryKeyValue.ColumnType = CType(ColumnType.DBColumn,ColumnType)
     Me.columnRowPrimaryKeyValue.DBIsRequired = CType(false,Global.System.Nullable(Of Boolean))
     ' RowPrimaryKeyValue holds the key of the source record as a string of up to 100 characters,
     ' so a key of any type must be converted to text to fit.

@@ -80,28 +80,28 @@ Public Class baseFENSALIX_Report_IndicatorSetDataTable
                 ' These GUIDs must match the ones in InitClass, or a reattached column reports a
                 ' different source column.
                 columnCaption.DataSourceColumnID = New Guid("e1e8a6aa-6bab-4f66-af66-f2b5d9ba8591")
-                columnCaption.ColumnType = Types.ColumnType.String
+                columnCaption.ColumnType = ColumnType.DBColumn
                 columnCaption.DBIsRequired = True
             End If
 
             columnLastModifiedDate = CType(Me.Columns("LastModifiedDate"), FENSALIXDataColumn)
             If Not columnLastModifiedDate Is Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New Guid("309e16a5-1936-41dd-8470-7ced6369db92")
-                columnLastModifiedDate.ColumnType = Types.ColumnType.Date
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
 
             columnRDLIconSetName = CType(Me.Columns("RDLIconSetName"), FENSALIXDataColumn)
             If Not columnRDLIconSetName Is Nothing Then
                 columnRDLIconSetName.DataSourceColumnID = New Guid("c068d550-a006-4e77-8919-2a7a24e52db2")
-                columnRDLIconSetName.ColumnType = Types.ColumnType.String
+                columnRDLIconSetName.ColumnType = ColumnType.DBColumn
                 columnRDLIconSetName.DBIsRequired = True
             End If
 
             columnReportIndicatorSetID = CType(Me.Columns("ReportIndicatorSetID"), FENSALIXDataColumn)
             If Not columnReportIndicatorSetID Is Nothing Then
                 columnReportIndicatorSetID.DataSourceColumnID = New Guid("4278db51-5fea-4234-b756-b74378f99c47")
-                columnReportIndicatorSetID.ColumnType = Types.ColumnType.Guid
+                columnReportIndicatorSetID.ColumnType = ColumnType.DBColumn
                 columnReportIndicatorSetID.DBIsRequired = True
             End If
 
@@ -118,26 +118,26 @@ Public Class baseFENSALIX_Report_IndicatorSetDataTable
         ' The column has to be in the table before the constraint below, because a
         ' UniqueConstraint rejects columns from outside this table.
         Me.Columns.Add(columnCaption)
-        columnCaption.ColumnType = Types.ColumnType.String
+        columnCaption.ColumnType = ColumnType.DBColumn
         columnCaption.DBIsRequired = True
         ' Assigning a Caption longer than 255 characters throws rather than truncating.
         columnCaption.MaxLength = 255
 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("309e16a5-1936-41dd-8470-7ced6369db92"))
         Me.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = Types.ColumnType.Date
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         columnRDLIconSetName = New FENSALIXDataColumn("RDLIconSetName", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("c068d550-a006-4e77-8919-2a7a24e52db2"))
         Me.Columns.Add(columnRDLIconSetName)
-        columnRDLIconSetName.ColumnType = Types.ColumnType.String
+        columnRDLIconSetName.ColumnType = ColumnType.DBColumn
         columnRDLIconSetName.DBIsRequired = True
         ' The same 255-character limit applies here, and an over-long value throws when assigned.
         columnRDLIconSetName.MaxLength = 255
 
         columnReportIndicatorSetID = New FENSALIXDataColumn("ReportIndicatorSetID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("4278db51-5fea-4234-b756-b74378f99c47"))
         Me.Columns.Add(columnReportIndicatorSetID)
-        columnReportIndicatorSetID.ColumnType = Types.ColumnType.Guid
+        columnReportIndicatorSetID.ColumnType = ColumnType.DBColumn
         columnReportIndicatorSetID.DBIsRequired = True
         ' The primary key below would force this anyway. Setting it here states the no-null rule
         ' directly.

@@ -94,14 +94,14 @@ Public Class baseFENSALIX_Report_IndicatorSetDefaultIconDataTable
             columnColour = CType(Me.Columns("Colour"), FENSALIXDataColumn)
             If Not columnColour Is Nothing Then
                 columnColour.DataSourceColumnID = New Guid("7dc57563-e3c5-4a45-bc9c-102b66ded61b")
-                columnColour.ColumnType = Types.ColumnType.Integer
+                columnColour.ColumnType = ColumnType.DBColumn
                 columnColour.DBIsRequired = True
             End If
 
             columnIndicatorSetDefaultIconID = CType(Me.Columns("IndicatorSetDefaultIconID"), FENSALIXDataColumn)
             If Not columnIndicatorSetDefaultIconID Is Nothing Then
                 columnIndicatorSetDefaultIconID.DataSourceColumnID = New Guid("64754fdc-a9f7-4012-87e1-7335e9518c30")
-                columnIndicatorSetDefaultIconID.ColumnType = Types.ColumnType.Guid
+                columnIndicatorSetDefaultIconID.ColumnType = ColumnType.DBColumn
                 columnIndicatorSetDefaultIconID.DBIsRequired = True
             End If
 
@@ -111,7 +111,7 @@ Public Class baseFENSALIX_Report_IndicatorSetDefaultIconDataTable
                 ' table keeps its own source-column IDs even for columns with the same name. It
                 ' must match the value in InitClass.
                 columnLastModifiedDate.DataSourceColumnID = New Guid("b705ce2e-531f-4f34-aad6-32f91cfb988b")
-                columnLastModifiedDate.ColumnType = Types.ColumnType.Date
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
 
@@ -119,21 +119,21 @@ Public Class baseFENSALIX_Report_IndicatorSetDefaultIconDataTable
             columnOrder = CType(Me.Columns("Order"), FENSALIXDataColumn)
             If Not columnOrder Is Nothing Then
                 columnOrder.DataSourceColumnID = New Guid("c210f365-012a-4efa-a287-8dc7cf08f276")
-                columnOrder.ColumnType = Types.ColumnType.Integer
+                columnOrder.ColumnType = ColumnType.DBColumn
                 columnOrder.DBIsRequired = True
             End If
 
             columnReportIndicatorIconID = CType(Me.Columns("ReportIndicatorIconID"), FENSALIXDataColumn)
             If Not columnReportIndicatorIconID Is Nothing Then
                 columnReportIndicatorIconID.DataSourceColumnID = New Guid("6df52ff9-4dd2-43b9-873a-4b0dfb603d16")
-                columnReportIndicatorIconID.ColumnType = Types.ColumnType.Guid
+                columnReportIndicatorIconID.ColumnType = ColumnType.DBColumn
                 columnReportIndicatorIconID.DBIsRequired = True
             End If
 
             columnReportIndicatorSetID = CType(Me.Columns("ReportIndicatorSetID"), FENSALIXDataColumn)
             If Not columnReportIndicatorSetID Is Nothing Then
                 columnReportIndicatorSetID.DataSourceColumnID = New Guid("402f71c7-8fe5-4c1f-aded-e97dc607a5c5")
-                columnReportIndicatorSetID.ColumnType = Types.ColumnType.Guid
+                columnReportIndicatorSetID.ColumnType = ColumnType.DBColumn
                 columnReportIndicatorSetID.DBIsRequired = True
             End If
 
@@ -148,38 +148,38 @@ Public Class baseFENSALIX_Report_IndicatorSetDefaultIconDataTable
         'Columns
         columnColour = New FENSALIXDataColumn("Colour", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("7dc57563-e3c5-4a45-bc9c-102b66ded61b"))
         Me.Columns.Add(columnColour)
-        columnColour.ColumnType = Types.ColumnType.Integer
+        columnColour.ColumnType = ColumnType.DBColumn
         columnColour.DBIsRequired = True
 
         columnIndicatorSetDefaultIconID = New FENSALIXDataColumn("IndicatorSetDefaultIconID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("64754fdc-a9f7-4012-87e1-7335e9518c30"))
         Me.Columns.Add(columnIndicatorSetDefaultIconID)
-        columnIndicatorSetDefaultIconID.ColumnType = Types.ColumnType.Guid
+        columnIndicatorSetDefaultIconID.ColumnType = ColumnType.DBColumn
         columnIndicatorSetDefaultIconID.DBIsRequired = True
         ' The primary-key constraint below would enforce this too.
         columnIndicatorSetDefaultIconID.AllowDBNull = False
 
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, MappingType.Element, New Guid("b705ce2e-531f-4f34-aad6-32f91cfb988b"))
         Me.Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = Types.ColumnType.Date
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
 
         ' Nothing makes Order unique within a set. Two icons can share a value, and the sort then
         ' leaves their relative order unfixed.
         columnOrder = New FENSALIXDataColumn("Order", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("c210f365-012a-4efa-a287-8dc7cf08f276"))
         Me.Columns.Add(columnOrder)
-        columnOrder.ColumnType = Types.ColumnType.Integer
+        columnOrder.ColumnType = ColumnType.DBColumn
         columnOrder.DBIsRequired = True
 
         columnReportIndicatorIconID = New FENSALIXDataColumn("ReportIndicatorIconID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("6df52ff9-4dd2-43b9-873a-4b0dfb603d16"))
         Me.Columns.Add(columnReportIndicatorIconID)
-        columnReportIndicatorIconID.ColumnType = Types.ColumnType.Guid
+        columnReportIndicatorIconID.ColumnType = ColumnType.DBColumn
         ' No constraint in this table links this to an icon row or makes set plus icon unique, so
         ' the same icon can appear twice in one set.
         columnReportIndicatorIconID.DBIsRequired = True
 
         columnReportIndicatorSetID = New FENSALIXDataColumn("ReportIndicatorSetID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("402f71c7-8fe5-4c1f-aded-e97dc607a5c5"))
         Me.Columns.Add(columnReportIndicatorSetID)
-        columnReportIndicatorSetID.ColumnType = Types.ColumnType.Guid
+        columnReportIndicatorSetID.ColumnType = ColumnType.DBColumn
         ' GetDefaultIcons filters on this column. No foreign-key constraint is declared for it
         ' here.
         columnReportIndicatorSetID.DBIsRequired = True

@@ -63,7 +63,7 @@ Public Class baseFENSALIX_Report_UsageDataTable
             columnReportID = CType(Me.Columns("ReportID"), FENSALIXDataColumn)
             If Not columnReportID Is Nothing Then
                 columnReportID.DataSourceColumnID = New Guid("f67fb609-d05b-46f4-b9d2-57f0ea8c5b67")
-                columnReportID.ColumnType = Types.ColumnType.Guid
+                columnReportID.ColumnType = ColumnType.DBColumn
                 ' Both usage columns are optional, so rows may lack a report or a description.
                 columnReportID.DBIsRequired = False
             End If
@@ -71,7 +71,7 @@ Public Class baseFENSALIX_Report_UsageDataTable
             columnUsageDescription = CType(Me.Columns("UsageDescription"), FENSALIXDataColumn)
             If Not columnUsageDescription Is Nothing Then
                 columnUsageDescription.DataSourceColumnID = New Guid("0e0b2ece-9784-47ff-b5ba-6341629d2e75")
-                columnUsageDescription.ColumnType = Types.ColumnType.String
+                columnUsageDescription.ColumnType = ColumnType.DBColumn
                 columnUsageDescription.DBIsRequired = False
             End If
 
@@ -86,12 +86,12 @@ Public Class baseFENSALIX_Report_UsageDataTable
         'Columns
         columnReportID = New FENSALIXDataColumn("ReportID", GetType(Guid), Nothing, System.Data.MappingType.Element, New Guid("f67fb609-d05b-46f4-b9d2-57f0ea8c5b67"))
         Me.Columns.Add(columnReportID)
-        columnReportID.ColumnType = Types.ColumnType.Guid
+        columnReportID.ColumnType = ColumnType.DBColumn
         columnReportID.DBIsRequired = False
 
         columnUsageDescription = New FENSALIXDataColumn("UsageDescription", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("0e0b2ece-9784-47ff-b5ba-6341629d2e75"))
         Me.Columns.Add(columnUsageDescription)
-        columnUsageDescription.ColumnType = Types.ColumnType.String
+        columnUsageDescription.ColumnType = ColumnType.DBColumn
         columnUsageDescription.DBIsRequired = False
         ' A description longer than 181 characters throws when assigned.
         columnUsageDescription.MaxLength = 181

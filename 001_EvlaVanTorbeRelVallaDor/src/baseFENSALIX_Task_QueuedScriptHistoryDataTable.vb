@@ -223,49 +223,49 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
                 ' Change both places together, or a rebound column will carry different metadata
                 ' from a freshly built one.
                 Me.columnConfiguredTaskID.DataSourceColumnID = New System.Guid("3cc7a0df-6b32-4b7a-bc6f-ace71c679cd1")
-                Me.columnConfiguredTaskID.ColumnType = ColumnType.[Long]
+                Me.columnConfiguredTaskID.ColumnType = ColumnType.DBColumn
                 Me.columnConfiguredTaskID.DBIsRequired = False
             End If
             Me.columnCreatedBy = CType(Me.Columns("CreatedBy"), FENSALIXDataColumn)
             If Me.columnCreatedBy IsNot Nothing Then
                 Me.columnCreatedBy.DataSourceColumnID = New System.Guid("edc63967-0697-4350-957b-2464f8521622")
-                Me.columnCreatedBy.ColumnType = ColumnType.[Long]
+                Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
                 Me.columnCreatedBy.DBIsRequired = False
             End If
             Me.columnDataSourceLinkID = CType(Me.Columns("DataSourceLinkID"), FENSALIXDataColumn)
             If Me.columnDataSourceLinkID IsNot Nothing Then
                 Me.columnDataSourceLinkID.DataSourceColumnID = New System.Guid("d49abd67-01b7-4625-8950-918f9e21eae2")
-                Me.columnDataSourceLinkID.ColumnType = ColumnType.[Long]
+                Me.columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
                 Me.columnDataSourceLinkID.DBIsRequired = False
             End If
             Me.columnDuration = CType(Me.Columns("Duration"), FENSALIXDataColumn)
             If Me.columnDuration IsNot Nothing Then
                 Me.columnDuration.DataSourceColumnID = New System.Guid("e2f66cd4-ff1a-4976-bbd4-c1b833e804e4")
-                Me.columnDuration.ColumnType = ColumnType.[Long]
+                Me.columnDuration.ColumnType = ColumnType.DBColumn
                 Me.columnDuration.DBIsRequired = False
             End If
             Me.columnEndDate = CType(Me.Columns("EndDate"), FENSALIXDataColumn)
             If Me.columnEndDate IsNot Nothing Then
                 Me.columnEndDate.DataSourceColumnID = New System.Guid("4ec35f38-2165-475b-8b5d-7a486865fc7a")
-                Me.columnEndDate.ColumnType = ColumnType.[Long]
+                Me.columnEndDate.ColumnType = ColumnType.DBColumn
                 Me.columnEndDate.DBIsRequired = False
             End If
             Me.columnErrorText = CType(Me.Columns("ErrorText"), FENSALIXDataColumn)
             If Me.columnErrorText IsNot Nothing Then
                 Me.columnErrorText.DataSourceColumnID = New System.Guid("18b287ae-3e31-45bc-a5d8-f2d631af5c4f")
-                Me.columnErrorText.ColumnType = ColumnType.[Long]
+                Me.columnErrorText.ColumnType = ColumnType.DBColumn
                 Me.columnErrorText.DBIsRequired = False
             End If
             Me.columnInfoText = CType(Me.Columns("InfoText"), FENSALIXDataColumn)
             If Me.columnInfoText IsNot Nothing Then
                 Me.columnInfoText.DataSourceColumnID = New System.Guid("51277097-b40f-48ba-9b0c-c524d1d95bd1")
-                Me.columnInfoText.ColumnType = ColumnType.[Long]
+                Me.columnInfoText.ColumnType = ColumnType.DBColumn
                 Me.columnInfoText.DBIsRequired = False
             End If
             Me.columnQueuedDate = CType(Me.Columns("QueuedDate"), FENSALIXDataColumn)
             If Me.columnQueuedDate IsNot Nothing Then
                 Me.columnQueuedDate.DataSourceColumnID = New System.Guid("66eaba47-a695-4a87-a736-c540a0e36c36")
-                Me.columnQueuedDate.ColumnType = ColumnType.[Long]
+                Me.columnQueuedDate.ColumnType = ColumnType.DBColumn
                 ' QueuedDate, QueuedScriptHistoryID, QueuedTaskHistoryID, Script,
                 ' ScriptDefinitionID and StatusID are the columns flagged DBIsRequired = True.
                 ' This list matches InitClass.
@@ -274,49 +274,49 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
             Me.columnQueuedScriptHistoryID = CType(Me.Columns("QueuedScriptHistoryID"), FENSALIXDataColumn)
             If Me.columnQueuedScriptHistoryID IsNot Nothing Then
                 Me.columnQueuedScriptHistoryID.DataSourceColumnID = New System.Guid("8677bae5-7ce0-40f1-a3ca-415ec416726c")
-                Me.columnQueuedScriptHistoryID.ColumnType = ColumnType.[Long]
+                Me.columnQueuedScriptHistoryID.ColumnType = ColumnType.DBColumn
                 Me.columnQueuedScriptHistoryID.DBIsRequired = True
             End If
             Me.columnQueuedTaskHistoryID = CType(Me.Columns("QueuedTaskHistoryID"), FENSALIXDataColumn)
             If Me.columnQueuedTaskHistoryID IsNot Nothing Then
                 Me.columnQueuedTaskHistoryID.DataSourceColumnID = New System.Guid("f6cebb0d-aa23-4333-8b44-21f76220f114")
-                Me.columnQueuedTaskHistoryID.ColumnType = ColumnType.[Long]
+                Me.columnQueuedTaskHistoryID.ColumnType = ColumnType.DBColumn
                 Me.columnQueuedTaskHistoryID.DBIsRequired = True
             End If
             Me.columnQueuedTaskID = CType(Me.Columns("QueuedTaskID"), FENSALIXDataColumn)
             If Me.columnQueuedTaskID IsNot Nothing Then
                 Me.columnQueuedTaskID.DataSourceColumnID = New System.Guid("21046f3b-0804-4e57-add4-0fbafd1be239")
-                Me.columnQueuedTaskID.ColumnType = ColumnType.[Long]
+                Me.columnQueuedTaskID.ColumnType = ColumnType.DBColumn
                 Me.columnQueuedTaskID.DBIsRequired = False
             End If
             Me.columnRowDescription = CType(Me.Columns("RowDescription"), FENSALIXDataColumn)
             If Me.columnRowDescription IsNot Nothing Then
                 Me.columnRowDescription.DataSourceColumnID = New System.Guid("17c1ac39-1044-4feb-9345-c0eea96e54df")
-                Me.columnRowDescription.ColumnType = ColumnType.[Long]
+                Me.columnRowDescription.ColumnType = ColumnType.DBColumn
                 Me.columnRowDescription.DBIsRequired = False
             End If
             Me.columnRowPrimaryKeyValue = CType(Me.Columns("RowPrimaryKeyValue"), FENSALIXDataColumn)
             If Me.columnRowPrimaryKeyValue IsNot Nothing Then
                 Me.columnRowPrimaryKeyValue.DataSourceColumnID = New System.Guid("31644235-ba6c-4ad7-a6f5-d29d9ef1f83a")
-                Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.[Long]
+                Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
                 Me.columnRowPrimaryKeyValue.DBIsRequired = False
             End If
             Me.columnScript = CType(Me.Columns("Script"), FENSALIXDataColumn)
             If Me.columnScript IsNot Nothing Then
                 Me.columnScript.DataSourceColumnID = New System.Guid("da2e0b71-a266-4982-be77-5aa16d707675")
-                Me.columnScript.ColumnType = ColumnType.[Long]
+                Me.columnScript.ColumnType = ColumnType.DBColumn
                 Me.columnScript.DBIsRequired = True
             End If
             Me.columnScriptDefinitionID = CType(Me.Columns("ScriptDefinitionID"), FENSALIXDataColumn)
             If Me.columnScriptDefinitionID IsNot Nothing Then
                 Me.columnScriptDefinitionID.DataSourceColumnID = New System.Guid("27a8a8b5-6c5a-4823-adfe-7eeb52d151c5")
-                Me.columnScriptDefinitionID.ColumnType = ColumnType.[Long]
+                Me.columnScriptDefinitionID.ColumnType = ColumnType.DBColumn
                 Me.columnScriptDefinitionID.DBIsRequired = True
             End If
             Me.columnScriptName = CType(Me.Columns("ScriptName"), FENSALIXDataColumn)
             If Me.columnScriptName IsNot Nothing Then
                 Me.columnScriptName.DataSourceColumnID = New System.Guid("8d4de7bc-0183-4422-85fb-3195c930da44")
-                Me.columnScriptName.ColumnType = ColumnType.[Long]
+                Me.columnScriptName.ColumnType = ColumnType.DBColumn
                 Me.columnScriptName.DBIsRequired = False
             End If
             Me.columnScriptType = CType(Me.Columns("ScriptType"), FENSALIXDataColumn)
@@ -335,7 +335,7 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
             Me.columnStartDate = CType(Me.Columns("StartDate"), FENSALIXDataColumn)
             If Me.columnStartDate IsNot Nothing Then
                 Me.columnStartDate.DataSourceColumnID = New System.Guid("c3d96d03-a3d1-4d1c-a7df-5afe207a7242")
-                Me.columnStartDate.ColumnType = ColumnType.[Long]
+                Me.columnStartDate.ColumnType = ColumnType.DBColumn
                 Me.columnStartDate.DBIsRequired = False
             End If
             Me.columnStatus = CType(Me.Columns("Status"), FENSALIXDataColumn)
@@ -347,7 +347,7 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
             Me.columnStatusID = CType(Me.Columns("StatusID"), FENSALIXDataColumn)
             If Me.columnStatusID IsNot Nothing Then
                 Me.columnStatusID.DataSourceColumnID = New System.Guid("ad6638b9-b3d7-4b8d-999a-2001c40b17c1")
-                Me.columnStatusID.ColumnType = ColumnType.[Long]
+                Me.columnStatusID.ColumnType = ColumnType.DBColumn
                 Me.columnStatusID.DBIsRequired = True
             End If
         End If
@@ -363,42 +363,42 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
         ' InitVars, so the two must agree.
         Me.columnConfiguredTaskID = New FENSALIXDataColumn("ConfiguredTaskID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("3cc7a0df-6b32-4b7a-bc6f-ace71c679cd1"))
         Me.Columns.Add(Me.columnConfiguredTaskID)
-        Me.columnConfiguredTaskID.ColumnType = ColumnType.[Long]
+        Me.columnConfiguredTaskID.ColumnType = ColumnType.DBColumn
         Me.columnConfiguredTaskID.DBIsRequired = False
         Me.columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("edc63967-0697-4350-957b-2464f8521622"))
         Me.Columns.Add(Me.columnCreatedBy)
-        Me.columnCreatedBy.ColumnType = ColumnType.[Long]
+        Me.columnCreatedBy.ColumnType = ColumnType.DBColumn
         Me.columnCreatedBy.DBIsRequired = False
         ' Once MaxLength is set, ADO.NET rejects a longer string when the value is assigned, not
         ' when it is saved. For example, a 51-character CreatedBy fails at once.
         Me.columnCreatedBy.MaxLength = 50
         Me.columnDataSourceLinkID = New FENSALIXDataColumn("DataSourceLinkID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d49abd67-01b7-4625-8950-918f9e21eae2"))
         Me.Columns.Add(Me.columnDataSourceLinkID)
-        Me.columnDataSourceLinkID.ColumnType = ColumnType.[Long]
+        Me.columnDataSourceLinkID.ColumnType = ColumnType.DBColumn
         Me.columnDataSourceLinkID.DBIsRequired = False
         Me.columnDuration = New FENSALIXDataColumn("Duration", GetType(System.Decimal), Nothing, System.Data.MappingType.Element, New System.Guid("e2f66cd4-ff1a-4976-bbd4-c1b833e804e4"))
         Me.Columns.Add(Me.columnDuration)
-        Me.columnDuration.ColumnType = ColumnType.[Long]
+        Me.columnDuration.ColumnType = ColumnType.DBColumn
         Me.columnDuration.DBIsRequired = False
         Me.columnEndDate = New FENSALIXDataColumn("EndDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("4ec35f38-2165-475b-8b5d-7a486865fc7a"))
         Me.Columns.Add(Me.columnEndDate)
-        Me.columnEndDate.ColumnType = ColumnType.[Long]
+        Me.columnEndDate.ColumnType = ColumnType.DBColumn
         Me.columnEndDate.DBIsRequired = False
         Me.columnErrorText = New FENSALIXDataColumn("ErrorText", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("18b287ae-3e31-45bc-a5d8-f2d631af5c4f"))
         Me.Columns.Add(Me.columnErrorText)
-        Me.columnErrorText.ColumnType = ColumnType.[Long]
+        Me.columnErrorText.ColumnType = ColumnType.DBColumn
         Me.columnErrorText.DBIsRequired = False
         Me.columnInfoText = New FENSALIXDataColumn("InfoText", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("51277097-b40f-48ba-9b0c-c524d1d95bd1"))
         Me.Columns.Add(Me.columnInfoText)
-        Me.columnInfoText.ColumnType = ColumnType.[Long]
+        Me.columnInfoText.ColumnType = ColumnType.DBColumn
         Me.columnInfoText.DBIsRequired = False
         Me.columnQueuedDate = New FENSALIXDataColumn("QueuedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("66eaba47-a695-4a87-a736-c540a0e36c36"))
         Me.Columns.Add(Me.columnQueuedDate)
-        Me.columnQueuedDate.ColumnType = ColumnType.[Long]
+        Me.columnQueuedDate.ColumnType = ColumnType.DBColumn
         Me.columnQueuedDate.DBIsRequired = True
         Me.columnQueuedScriptHistoryID = New FENSALIXDataColumn("QueuedScriptHistoryID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("8677bae5-7ce0-40f1-a3ca-415ec416726c"))
         Me.Columns.Add(Me.columnQueuedScriptHistoryID)
-        Me.columnQueuedScriptHistoryID.ColumnType = ColumnType.[Long]
+        Me.columnQueuedScriptHistoryID.ColumnType = ColumnType.DBColumn
         Me.columnQueuedScriptHistoryID.DBIsRequired = True
         ' QueuedScriptHistoryID is the only column whose AllowDBNull is set here. The other
         ' DBIsRequired columns still accept DBNull in memory, because DBIsRequired is a separate
@@ -406,35 +406,35 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
         Me.columnQueuedScriptHistoryID.AllowDBNull = False
         Me.columnQueuedTaskHistoryID = New FENSALIXDataColumn("QueuedTaskHistoryID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("f6cebb0d-aa23-4333-8b44-21f76220f114"))
         Me.Columns.Add(Me.columnQueuedTaskHistoryID)
-        Me.columnQueuedTaskHistoryID.ColumnType = ColumnType.[Long]
+        Me.columnQueuedTaskHistoryID.ColumnType = ColumnType.DBColumn
         Me.columnQueuedTaskHistoryID.DBIsRequired = True
         Me.columnQueuedTaskID = New FENSALIXDataColumn("QueuedTaskID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("21046f3b-0804-4e57-add4-0fbafd1be239"))
         Me.Columns.Add(Me.columnQueuedTaskID)
-        Me.columnQueuedTaskID.ColumnType = ColumnType.[Long]
+        Me.columnQueuedTaskID.ColumnType = ColumnType.DBColumn
         Me.columnQueuedTaskID.DBIsRequired = False
         Me.columnRowDescription = New FENSALIXDataColumn("RowDescription", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("17c1ac39-1044-4feb-9345-c0eea96e54df"))
         Me.Columns.Add(Me.columnRowDescription)
-        Me.columnRowDescription.ColumnType = ColumnType.[Long]
+        Me.columnRowDescription.ColumnType = ColumnType.DBColumn
         Me.columnRowDescription.DBIsRequired = False
         ' RowDescription holds at most 255 characters. RowPrimaryKeyValue and ScriptName hold 128,
         ' ScriptType 20, and Status 50.
         Me.columnRowDescription.MaxLength = 255
         Me.columnRowPrimaryKeyValue = New FENSALIXDataColumn("RowPrimaryKeyValue", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("31644235-ba6c-4ad7-a6f5-d29d9ef1f83a"))
         Me.Columns.Add(Me.columnRowPrimaryKeyValue)
-        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.[Long]
+        Me.columnRowPrimaryKeyValue.ColumnType = ColumnType.DBColumn
         Me.columnRowPrimaryKeyValue.DBIsRequired = False
         Me.columnRowPrimaryKeyValue.MaxLength = 128
         Me.columnScript = New FENSALIXDataColumn("Script", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("da2e0b71-a266-4982-be77-5aa16d707675"))
         Me.Columns.Add(Me.columnScript)
-        Me.columnScript.ColumnType = ColumnType.[Long]
+        Me.columnScript.ColumnType = ColumnType.DBColumn
         Me.columnScript.DBIsRequired = True
         Me.columnScriptDefinitionID = New FENSALIXDataColumn("ScriptDefinitionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("27a8a8b5-6c5a-4823-adfe-7eeb52d151c5"))
         Me.Columns.Add(Me.columnScriptDefinitionID)
-        Me.columnScriptDefinitionID.ColumnType = ColumnType.[Long]
+        Me.columnScriptDefinitionID.ColumnType = ColumnType.DBColumn
         Me.columnScriptDefinitionID.DBIsRequired = True
         Me.columnScriptName = New FENSALIXDataColumn("ScriptName", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("8d4de7bc-0183-4422-85fb-3195c930da44"))
         Me.Columns.Add(Me.columnScriptName)
-        Me.columnScriptName.ColumnType = ColumnType.[Long]
+        Me.columnScriptName.ColumnType = ColumnType.DBColumn
         Me.columnScriptName.DBIsRequired = False
         Me.columnScriptName.MaxLength = 128
         Me.columnScriptType = New FENSALIXDataColumn("ScriptType", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("cf4efc29-221f-4362-ab4c-f09a23cd70eb"))
@@ -450,7 +450,7 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
         Me.columnScriptTypeID.DBIsRequired = False
         Me.columnStartDate = New FENSALIXDataColumn("StartDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("c3d96d03-a3d1-4d1c-a7df-5afe207a7242"))
         Me.Columns.Add(Me.columnStartDate)
-        Me.columnStartDate.ColumnType = ColumnType.[Long]
+        Me.columnStartDate.ColumnType = ColumnType.DBColumn
         Me.columnStartDate.DBIsRequired = False
         Me.columnStatus = New FENSALIXDataColumn("Status", GetType(System.String), Nothing, System.Data.MappingType.Element, New System.Guid("b29314ef-2b8f-474e-a638-d667b8cb09c2"))
         Me.Columns.Add(Me.columnStatus)
@@ -459,7 +459,7 @@ Public Class baseFENSALIX_Task_QueuedScriptHistoryDataTable
         Me.columnStatus.MaxLength = 50
         Me.columnStatusID = New FENSALIXDataColumn("StatusID", GetType(System.Int32), Nothing, System.Data.MappingType.Element, New System.Guid("ad6638b9-b3d7-4b8d-999a-2001c40b17c1"))
         Me.Columns.Add(Me.columnStatusID)
-        Me.columnStatusID.ColumnType = ColumnType.[Long]
+        Me.columnStatusID.ColumnType = ColumnType.DBColumn
         Me.columnStatusID.DBIsRequired = True
         ' The True argument makes this the table's PrimaryKey. Adding a second row with the same
         ' QueuedScriptHistoryID throws a ConstraintException. FindByQueuedScriptHistoryID depends

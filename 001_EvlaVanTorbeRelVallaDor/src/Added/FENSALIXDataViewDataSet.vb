@@ -418,32 +418,400 @@ Public Class FENSALIXDataViewDataSet
 #Region " Descriptions "
 
     ''' <summary>
-    ''' The view's filters as text, e.g. "Surname Equals Smith And (Age Greater Than 18)"; the
-    ''' display text a filter row holds is used when set. Fixed filters only with IncludeFixedFilters.
+    ''' The view's filters as text, e.g. "Surname = Smith And (Age > 18)"; the display text a
+    ''' filter row holds is used when set. Fixed filters only with IncludeFixedFilters.
     ''' </summary>
-    Public Function GetFilterDescription(ByVal IncludeFixedFilters As Boolean) As String
-        Dim Rows As New List(Of FENSALIX_DataView_FilterExpressionRow)
-        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.Rows
-            If Filter.RowState = DataRowState.Deleted Then Continue For
-            If Filter.IsPartOfFixedFilter.GetValueOrDefault() AndAlso Not IncludeFixedFilters Then Continue For
-            Rows.Add(Filter)
-        Next
-        Rows.Sort(Function(a, b) a.ExpressionOrder.GetValueOrDefault().CompareTo(b.ExpressionOrder.GetValueOrDefault()))
+    Public Function GetFilterDescription(ByVal IncludeFixedFilters As Boolean, Optional ByVal Separator As String = " ") As String
+        Return BuildFilterDescriptionForRows(Filters.SelectOrdered(GetMainDataViewRow()), IncludeFixedFilters, Separator)
+    End Function
+
+    Public Function GetFilterDescription(ByVal Rows As IEnumerable(Of FENSALIX_DataView_FilterExpressionRow), ByVal IncludeFixedFilters As Boolean, ByVal Separator As String) As String
+        Return BuildFilterDescriptionForRows(Rows, IncludeFixedFilters, Separator)
+    End Function
+
+    ''' <summary>The given filter rows as text in their order, with Separator before each And/Or.</summary>
+    Public Function BuildFilterDescriptionForRows(ByVal Rows As IEnumerable(Of FENSALIX_DataView_FilterExpressionRow), ByVal IncludeFixedFilters As Boolean, ByVal Separator As String) As String
+        If Rows Is Nothing Then Return ""
         Dim Text As New System.Text.StringBuilder
         For Each Filter As FENSALIX_DataView_FilterExpressionRow In Rows
-            If Text.Length > 0 Then Text.Append(" ").Append(If(Filter.ExpressionAndOr.HasValue, Filter.ExpressionAndOr.Value.ToString(), "And")).Append(" ")
+            If Filter.RowState = DataRowState.Deleted OrElse Filter.RowState = DataRowState.Detached Then Continue For
+            If Filter.IsPartOfFixedFilter.GetValueOrDefault() AndAlso Not IncludeFixedFilters Then Continue For
+            If Text.Length > 0 Then Text.Append(Separator).Append(If(Filter.ExpressionAndOr.HasValue, Filter.ExpressionAndOr.Value.ToString(), "And")).Append(" ")
             Text.Append(Filter.StartBrackets)
             If FENSALIXBlankLibrary.IsNotBlank(Filter.ExpressionDisplayText) Then
                 Text.Append(Filter.ExpressionDisplayText)
+            ElseIf Filter.LinkedFilterDataViewID.HasValue Then
+                Text.Append(If(Filter._Operator.GetValueOrDefault() = FilterOperator.OperatorNotExists, "Not Exists", "Exists")).Append(" (")
+                Text.Append(BuildFilterDescriptionForRows(Filters.SelectOrdered(Filter.LinkedFilterDataViewID.Value), True, " ")).Append(")")
             Else
                 Text.Append(GetColumnCaption(Filter.Expression1))
-                If Filter._Operator.HasValue Then Text.Append(" ").Append(Filter._Operator.Value.ToString().Replace("Operator", ""))
+                If Filter._Operator.HasValue Then
+                    Dim OperatorText As String = FENSALIX_DataView_FilterExpressionDataTable.FilterOperatorGetDisplayExpression(Filter._Operator.Value)
+                    Text.Append(" ").Append(If(OperatorText.Length > 0, OperatorText, Filter._Operator.Value.ToString().Replace("Operator", "")))
+                End If
                 If FENSALIXBlankLibrary.IsNotBlank(Filter.Expression2) Then Text.Append(" ").Append(Filter.Expression2)
             End If
             Text.Append(Filter.EndBrackets)
         Next
         Return Text.ToString()
     End Function
+
+    ''' <summary>Criteria rows with values as "Name: values", joined by Separator; "" when none has a value.</summary>
+    Public Shared Function BuildCriteriaDescription(ByVal Rows As IEnumerable(Of FENSALIX_DataView_CriteriaExpressionRow), ByVal Separator As String) As String
+        If Rows Is Nothing Then Return ""
+        Dim Parts As New List(Of String)
+        For Each Row As FENSALIX_DataView_CriteriaExpressionRow In Rows
+            If Row.RowState = DataRowState.Deleted OrElse Row.RowState = DataRowState.Detached Then Continue For
+            If Not FENSALIX_DataView_CriteriaExpressionDataTable.GetHasCriteriaValues(Row) Then Continue For
+            Dim Values() As String = FENSALIX_DataView_CriteriaExpressionDataTable.GetCriteriaDisplayValues(Row, FENSALIX_DataView_CriteriaExpressionDataTable.GetCriteriaValues(Row))
+            Dim Name As String = FENSALIXBlankLibrary.NoBlank(Row.CriteriaName, Row.Expression1)
+            If Row._Operator.GetValueOrDefault() = FilterOperator.OperatorNotInList Then Name &= " (Not in list)"
+            Parts.Add(Name & ": " & String.Join(", ", Values))
+        Next
+        Return String.Join(Separator, Parts)
+    End Function
+
+    Public Function GetCriteriaDescription(Optional ByVal Separator As String = vbNewLine) As String
+        Return BuildCriteriaDescription(Criteria.SelectOrdered(GetMainDataViewRow()), Separator)
+    End Function
+
+    ''' <summary>The sort order as "Caption Ascending, Caption Descending".</summary>
+    Public Function GetSortOrderDescription() As String
+        Dim Parts As New List(Of String)
+        For Each Sort As FENSALIX_DataView_SortOrderExpressionRow In SortOrders.SelectOrdered(GetMainDataViewRow())
+            Parts.Add(FENSALIXBlankLibrary.NoBlank(Sort.Caption, GetColumnCaption(Sort.DataSourceColumnName)) & If(Sort.SortDirection.HasValue, " " & Sort.SortDirection.Value.ToString(), ""))
+        Next
+        Return String.Join(", ", Parts)
+    End Function
+
+    ''' <summary>The captions of the selected columns in order; hidden ones only with IncludeHiddenColumns.</summary>
+    Public Function GetColumnsDescription(ByVal IncludeHiddenColumns As Boolean) As String
+        Dim Parts As New List(Of String)
+        For Each Column As FENSALIX_DataView_ColumnRow In Columns.SelectOrdered()
+            If Not IncludeHiddenColumns AndAlso Not Column.IsVisible.GetValueOrDefault() Then Continue For
+            Parts.Add(FENSALIXBlankLibrary.NoBlank(Column.Caption, Column.DataViewColumnName))
+        Next
+        Return String.Join(", ", Parts)
+    End Function
+
+    ''' <summary>One entry per conditional format: its filter text and the columns it formats.</summary>
+    Public Function GetConditionalFormattingDescription(ByVal Separator As String) As String
+        Dim Parts As New List(Of String)
+        For Each Format As FENSALIX_DataView_ConditionalFormattingExpressionRow In Formats.SelectOrdered(GetMainDataViewRow())
+            Dim Text As String = FENSALIXBlankLibrary.NoBlank(Format.FilterDisplayText, "(All rows)")
+            If FENSALIXBlankLibrary.IsNotBlank(Format.ColumnList) Then Text &= " [" & Format.ColumnList & "]"
+            Parts.Add(Text)
+        Next
+        Return String.Join(Separator, Parts)
+    End Function
+
+    ''' <summary>Appends "Heading:" and the text on the next line; nothing when Text and TextWhenEmpty are both blank.</summary>
+    Public Shared Sub AppendViewDescriptionSection(ByVal Builder As System.Text.StringBuilder, ByVal Heading As String, ByVal Text As String, ByVal TextWhenEmpty As String)
+        If FENSALIXBlankLibrary.IsBlank(Text) Then Text = TextWhenEmpty
+        If FENSALIXBlankLibrary.IsBlank(Text) Then Exit Sub
+        Builder.AppendLine(Heading & ":")
+        Builder.AppendLine("  " & Text)
+    End Sub
+
+    ''' <summary>The filters of the linked data sources, one line each as "Data source: filter".</summary>
+    Public Function GetLinkedFilterText() As String
+        Dim Parts As New List(Of String)
+        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.SelectOrdered(GetMainDataViewRow())
+            If Not Filter.LinkedFilterDataViewID.HasValue Then Continue For
+            Dim LinkedView As FENSALIX_DataViewRow = View.FindByDataViewID(Filter.LinkedFilterDataViewID.Value)
+            If LinkedView Is Nothing Then Continue For
+            Dim Caption As String = LinkedView.DataSourceCaption
+            If FENSALIXBlankLibrary.IsBlank(Caption) AndAlso LinkedView.DataSourceID.HasValue Then
+                Caption = FENSALIXMetaData.GetDataSource(LinkedView.DataSourceID.Value, UserProps, Nothing).DataSourceRow.Caption
+            End If
+            Parts.Add(Caption & ": " & BuildFilterDescriptionForRows(Filters.SelectOrdered(LinkedView), True, " "))
+        Next
+        Return String.Join(vbNewLine, Parts)
+    End Function
+
+    ''' <summary>
+    ''' A text that changes whenever what the view loads changes (data source, columns, filters,
+    ''' sort order, criteria); views that load the same rows give the same text.
+    ''' </summary>
+    Public Function GetViewDescriptionForCache() As String
+        Dim Text As New System.Text.StringBuilder
+        Dim MainRow As FENSALIX_DataViewRow = GetMainDataViewRow()
+        Text.Append("DS:").Append(MainRow.DataSourceID).Append(";R:").Append(MainRow.ReportID).Append(";C:")
+        For Each Column As FENSALIX_DataView_ColumnRow In Columns.SelectOrdered()
+            Text.Append(Column.DataViewColumnName).Append(",")
+        Next
+        Text.Append(";F:")
+        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.Rows
+            If Filter.RowState = DataRowState.Deleted Then Continue For
+            Text.Append(Filter.DataViewID).Append("|").Append(Filter.ExpressionOrder).Append("|").Append(Filter.ExpressionAndOr).Append("|").Append(Filter.StartBrackets).Append("|").Append(Filter.Expression1).Append("|").Append(Filter._Operator).Append("|").Append(Filter.Expression2).Append("|").Append(Filter.EndBrackets).Append("|").Append(Filter.LinkID).Append("|").Append(Filter.LinkedFilterDataViewID).Append(",")
+        Next
+        Text.Append(";S:")
+        For Each Sort As FENSALIX_DataView_SortOrderExpressionRow In SortOrders.SelectOrdered(MainRow)
+            Text.Append(Sort.DataSourceColumnName).Append("|").Append(Sort.SortDirection).Append(",")
+        Next
+        Text.Append(";Q:")
+        For Each Row As FENSALIX_DataView_CriteriaExpressionRow In Criteria.SelectOrdered()
+            Text.Append(Row.Expression1).Append("|").Append(Row._Operator).Append("|").Append(Row.Expression2).Append(",")
+        Next
+        Return Text.ToString()
+    End Function
+
+#End Region
+
+#Region " Importing, copying and saving "
+
+    ''' <summary>
+    ''' Adds the chosen parts of the source's main view to this view's main view (filters after
+    ''' the existing ones, in brackets of their own; criteria, sort orders, columns and formats
+    ''' after the existing ones). ImportAsFixedFilter makes the imported filters fixed system
+    ''' filters the user cannot edit.
+    ''' </summary>
+    Public Sub ImportDataViewDefinition(ByVal Source As FENSALIXDataViewDataSet, ByVal IncludeFilter As Boolean, ByVal IncludeCriteria As Boolean, ByVal IncludeSortOrder As Boolean, ByVal IncludeColumns As Boolean, ByVal IncludeConditionalFormatting As Boolean, ByVal ImportAsFixedFilter As Boolean)
+        FENSALIXCheck.CheckNotNothing(Source, "Source")
+        Dim SourceRow As FENSALIX_DataViewRow = Source.GetMainDataViewRow()
+        Dim TargetID As Guid? = GetMainDataViewRow().DataViewID
+        If IncludeFilter Then
+            Filters.ImportFilterRows(Source.Filters.SelectOrdered(SourceRow).ToList(), True, True, ImportAsFixedFilter, TargetID)
+        End If
+        If IncludeCriteria Then
+            Criteria.ImportCriteriaRows(Source.Criteria.SelectOrdered(SourceRow).ToList(), True, False, TargetID)
+        End If
+        If IncludeSortOrder Then
+            SortOrders.ImportSortOrderRows(Source.SortOrders.SelectOrdered(SourceRow).ToList(), True, TargetID)
+        End If
+        If IncludeColumns Then
+            Columns.ImportColumnRows(Source.Columns.SelectOrdered().Where(Function(r) Not r.DataViewID.HasValue OrElse r.DataViewID = SourceRow.DataViewID).ToList(), True)
+        End If
+        If IncludeConditionalFormatting Then
+            Formats.ImportConditionalFormatRows(Source.Formats.SelectOrdered(SourceRow).ToList(), Source, True, TargetID)
+        End If
+        If IncludeFilter OrElse IncludeCriteria Then CopyLocalValues(Source)
+    End Sub
+
+    ''' <summary>
+    ''' Replaces the chosen parts of this view with those of the user's view: the user's own
+    ''' filters, criteria, sort orders, columns or formats are removed first, fixed filters stay.
+    ''' </summary>
+    Public Sub ImportUserView(ByVal UserView As FENSALIXDataViewDataSet, ByVal IncludeFilter As Boolean, ByVal IncludeCriteria As Boolean, ByVal IncludeSortOrder As Boolean, ByVal IncludeColumns As Boolean, ByVal IncludeConditionalFormatting As Boolean, ByVal ImportAsFixedFilter As Boolean)
+        FENSALIXCheck.CheckNotNothing(UserView, "UserView")
+        Dim MainRow As FENSALIX_DataViewRow = GetMainDataViewRow()
+        If IncludeFilter Then Filters.RemoveAllUserExpressions(False)
+        If IncludeCriteria Then Criteria.RemoveRows(Criteria.SelectOrdered(MainRow).ToList())
+        If IncludeSortOrder Then SortOrders.RemoveAllUserExpressions()
+        If IncludeColumns Then
+            For Each Column As FENSALIX_DataView_ColumnRow In Columns.SelectOrdered().ToList()
+                Columns.RemoveRow(Column)
+            Next
+        End If
+        If IncludeConditionalFormatting Then Formats.RemoveAllUserExpressions()
+        ImportDataViewDefinition(UserView, IncludeFilter, IncludeCriteria, IncludeSortOrder, IncludeColumns, IncludeConditionalFormatting, ImportAsFixedFilter)
+    End Sub
+
+    ''' <summary>A new view of the same data source (and report) named DataViewName, with the chosen parts of this view.</summary>
+    Public Shadows Function Copy(ByVal DataViewName As String, ByVal IncludeFilter As Boolean, ByVal IncludeCriteria As Boolean, ByVal IncludeSortOrder As Boolean, ByVal IncludeColumns As Boolean, ByVal IncludeConditionalFormatting As Boolean) As FENSALIXDataViewDataSet
+        Dim Result As FENSALIXDataViewDataSet = CreateDataView(GetDataSourceDefinition(), UserProps)
+        Result.m_ReportDefinition = m_ReportDefinition
+        Result.UseLocalCopiesOfValues = UseLocalCopiesOfValues
+        Result.FilterIsADONET = FilterIsADONET
+        With Result.GetMainDataViewRow()
+            .DataViewName = DataViewName
+            .ReportID = GetMainDataViewRow().ReportID
+            .IncludesFilter = IncludeFilter
+            .IncludesCriteria = IncludeCriteria
+            .IncludesSortOrder = IncludeSortOrder
+            .IncludesColumns = IncludeColumns
+            .IncludesConditionalFormatting = IncludeConditionalFormatting
+        End With
+        Result.ImportDataViewDefinition(Me, IncludeFilter, IncludeCriteria, IncludeSortOrder, IncludeColumns, IncludeConditionalFormatting, False)
+        Result.CopyLocalValues(Me)
+        Return Result
+    End Function
+
+    ''' <summary>
+    ''' The name the shared-view permissions of this view are stored under: the stored one, else
+    ''' "_" and the view's key; "" for a view without a key.
+    ''' </summary>
+    Public ReadOnly Property DataViewPermissionName As String
+        Get
+            Dim MainRow As FENSALIX_DataViewRow = GetMainDataViewRow()
+            If FENSALIXBlankLibrary.IsNotBlank(MainRow.ViewPermissionName) Then Return MainRow.ViewPermissionName
+            If Not MainRow.DataViewID.HasValue Then Return ""
+            Return "_" & MainRow.DataViewID.Value.ToString()
+        End Get
+    End Property
+
+    ''' <summary>Puts the selected columns in a plain 1, 2, 3 order and gives each a caption.</summary>
+    Public Sub CorrectColumnData()
+        Dim Order As Short = 1
+        For Each Column As FENSALIX_DataView_ColumnRow In Columns.SelectOrdered().ToList()
+            If Column.DataViewColumnOrder.GetValueOrDefault() <> Order Then Column.DataViewColumnOrder = Order
+            If FENSALIXBlankLibrary.IsBlank(Column.Caption) Then Column.Caption = GetColumnCaption(Column.DataViewColumnName)
+            Order = CShort(Order + 1)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Marks the view MainRow as a saved view. SaveAsNew gives every part of it new keys and
+    ''' marks all its rows as added, so saving inserts a second view.
+    ''' </summary>
+    Public Sub MakeReadyToSave(ByVal MainRow As FENSALIX_DataViewRow, ByVal SaveAsNew As Boolean)
+        FENSALIXCheck.CheckNotNothing(MainRow, "MainRow")
+        MainRow.IsSavedView = True
+        If MainRow.IsSharedView.GetValueOrDefault() AndAlso FENSALIXBlankLibrary.IsBlank(MainRow.ViewPermissionName) AndAlso MainRow.DataViewID.HasValue Then
+            MainRow.ViewPermissionName = "_" & MainRow.DataViewID.Value.ToString()
+        End If
+        If SaveAsNew Then
+            For Each Table As DataTable In Me.Tables
+                If Table IsNot View Then FENSALIXDataSetLibrary.ChangeRowsGUIDPrimaryKey(Table)
+            Next
+            For Each Table As DataTable In Me.Tables
+                FENSALIXDataSetLibrary.MarkRowsAsAdded(Table)
+            Next
+        End If
+    End Sub
+
+    ''' <summary>The stored view of that key with all its parts, or Nothing.</summary>
+    Public Shared Function FindDataView(ByVal DataViewID As Guid, ByVal UserProps As FENSALIXUserProps) As FENSALIXDataViewDataSet
+        Return LoadDataView(DataViewID, UserProps)
+    End Function
+
+    ''' <summary>The one stored view of that data source, report, name and owner, or Nothing.</summary>
+    Public Shared Function FindDataView(ByVal DataSourceID As Guid, ByVal ReportID As Guid?, ByVal DataViewName As String, ByVal SystemUserID As Guid?, ByVal UserProps As FENSALIXUserProps) As FENSALIXDataViewDataSet
+        Dim DataViewID As Guid? = FENSALIX_DataViewDataTable.FindDataViewID(DataSourceID, ReportID, DataViewName, SystemUserID)
+        If Not DataViewID.HasValue Then Return Nothing
+        Return LoadDataView(DataViewID.Value, UserProps)
+    End Function
+
+    ''' <summary>
+    ''' The view row of the default view for the data source (and report) that the user may use
+    ''' in one of the given contexts: the user's own default first, else the shared default;
+    ''' Nothing when there is none. UserName blank means the current user.
+    ''' </summary>
+    Public Shared Function GetDefaultDataView(ByVal DataSourceID As Guid, ByVal ReportID As Guid?, ByVal ViewContextNamesCSV As String, ByVal UserName As String, ByVal UserProps As FENSALIXUserProps) As FENSALIX_DataViewRow
+        If FENSALIXBlankLibrary.IsBlank(UserName) Then UserName = FENSALIXAuthenticationLibrary.GetCurrentUserName(UserProps)
+        Dim UserID As Guid? = FENSALIX_SystemUserDataTable.FindUserIDByUsername(UserName, True, UserProps)
+
+        Dim Defaults As FENSALIX_DataView_DefaultViewDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataView_DefaultViewDataTable)()
+        If UserProps IsNot Nothing Then Defaults.UserProps = UserProps
+        Dim DefaultsView As FENSALIXDataViewDataSet = CreateDataView(Defaults)
+        DefaultsView.Columns.AddAllColumns()
+        DefaultsView.Filters.SetColumnFilter(Defaults.DataSourceIDColumn, DataSourceID)
+        Defaults.TableAdapter.Load(Defaults, DefaultsView)
+
+        Dim Views As FENSALIX_DataViewDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataViewDataTable)()
+        If UserProps IsNot Nothing Then Views.UserProps = UserProps
+        Dim ViewList As FENSALIXDataViewDataSet = CreateDataView(Views)
+        ViewList.Columns.AddAllColumns()
+        Views.AddFiltersForUser(ViewList, DataSourceID, ReportID, ViewContextNamesCSV, True, True, UserName, False, False, UserID)
+        Views.TableAdapter.Load(Views, ViewList)
+
+        For Each OwnerID As Guid? In {UserID, New Guid?(FENSALIX_SystemUserDataTable.SystemUserID)}
+            If Not OwnerID.HasValue Then Continue For
+            For Each DefaultRow As FENSALIX_DataView_DefaultViewRow In Defaults.Rows
+                If DefaultRow.SystemUserID <> OwnerID OrElse Not DefaultRow.DataViewID.HasValue Then Continue For
+                If Not Nullable.Equals(DefaultRow.ReportID, ReportID) Then Continue For
+                Dim ViewRow As FENSALIX_DataViewRow = Views.FindByDataViewID(DefaultRow.DataViewID.Value)
+                If ViewRow Is Nothing Then Continue For
+                ViewRow.IsFixedDefaultView = DefaultRow.IsFixed.GetValueOrDefault()
+                Return ViewRow
+            Next
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The view to use for the report: the given view when default views are not to be loaded or
+    ''' it is a saved view the user chose; otherwise the report's default view (when there is one)
+    ''' laid over the given view, or over a new view of the report.
+    ''' </summary>
+    Public Shared Function PickupDefaultView(ByVal ReportID As Guid?, ByVal Report As FENSALIXReportDataSet, ByVal UserView As FENSALIXDataViewDataSet, ByVal PreventDefaultViewsLoading As Boolean) As FENSALIXDataViewDataSet
+        If PreventDefaultViewsLoading OrElse Report Is Nothing Then Return UserView
+        If UserView IsNot Nothing AndAlso UserView.GetMainDataViewRow().IsSavedView.GetValueOrDefault() Then Return UserView
+        If Not Report.ReportRow.DataSourceID.HasValue Then Return UserView
+
+        Dim DefaultRow As FENSALIX_DataViewRow = GetDefaultDataView(Report.ReportRow.DataSourceID.Value, ReportID, Nothing, "", Report.UserProps)
+        If DefaultRow Is Nothing Then Return UserView
+        Dim DefaultView As FENSALIXDataViewDataSet = LoadDataView(DefaultRow.DataViewID.Value, Report.UserProps)
+        If DefaultView Is Nothing Then Return UserView
+
+        If UserView Is Nothing Then UserView = Report.CreateDefaultUserViewForReport(False)
+        Dim dr As FENSALIX_DataViewRow = DefaultView.GetMainDataViewRow()
+        DefaultView.UpdateDataViewForReport(Report)
+        UserView.ImportUserView(DefaultView, dr.IncludesFilter.GetValueOrDefault(), dr.IncludesCriteria.GetValueOrDefault(), dr.IncludesSortOrder.GetValueOrDefault(), dr.IncludesColumns.GetValueOrDefault(), dr.IncludesConditionalFormatting.GetValueOrDefault(), DefaultRow.IsFixedDefaultView.GetValueOrDefault())
+        Return UserView
+    End Function
+
+#End Region
+
+#Region " Reports, charts and links "
+
+    ''' <summary>True when the column, or the report column of that name, has its own report expression text.</summary>
+    Public Function DoesAvailableColumnHaveIsReportColumnExpressionTextSet(ByVal Column As ICCCAvailableColumn) As Boolean
+        If Column Is Nothing Then Return False
+        If Column.IsReportColumnExpressionTextSet Then Return True
+        If m_ReportDefinition Is Nothing Then Return False
+        Dim ReportColumn As FENSALIX_Report_ColumnRow = m_ReportDefinition.Columns.FindByCaption(Column.ColumnName)
+        Return ReportColumn IsNot Nothing AndAlso ReportColumn.IsReportColumnExpressionTextSet
+    End Function
+
+    ''' <summary>The visible Y-axis columns the chart includes.</summary>
+    Public Function GetNumberOfChartStatColumnsToInclude() As Integer
+        Return Columns.SelectOrdered().Count(Function(c) String.Equals(c.ChartColumnType, "Y", StringComparison.OrdinalIgnoreCase) AndAlso c.IsVisible.GetValueOrDefault() AndAlso c.IncludeInChart.GetValueOrDefault())
+    End Function
+
+    ''' <summary>Columns whose report column is hidden are not shown.</summary>
+    Public Sub MarkAnyHiddenReportColumnsAsNotVisible(ByVal Report As FENSALIXReportDataSet)
+        FENSALIXCheck.CheckNotNothing(Report, "Report")
+        For Each Column As FENSALIX_DataView_ColumnRow In Columns.SelectOrdered()
+            Dim ReportColumn As FENSALIX_Report_ColumnRow = Report.Columns.FindByCaption(Column.DataViewColumnName)
+            If ReportColumn IsNot Nothing AndAlso ReportColumn.IsHidden.GetValueOrDefault() AndAlso Column.IsVisible.GetValueOrDefault() Then Column.IsVisible = False
+        Next
+    End Sub
+
+    ''' <summary>The main view's first filter on a linked data source, or Nothing.</summary>
+    Private Function FindMainDataSourceLinkFilter() As FENSALIX_DataView_FilterExpressionRow
+        Return Filters.SelectOrdered(GetMainDataViewRow()).FirstOrDefault(Function(f) f.LinkID.HasValue AndAlso f.LinkedFilterDataViewID.HasValue)
+    End Function
+
+    ''' <summary>The data source link the view is filtered through, or Guid.Empty.</summary>
+    Public Function GetMainDataSourceLinkID() As Guid
+        Dim Filter As FENSALIX_DataView_FilterExpressionRow = FindMainDataSourceLinkFilter()
+        If Filter Is Nothing Then Return Guid.Empty
+        Return Filter.LinkID.Value
+    End Function
+
+    ''' <summary>The view row of the linked data source the view is filtered through, or Nothing.</summary>
+    Public Function FindMainDataSourceLinkFilterViewRow() As FENSALIX_DataViewRow
+        Dim Filter As FENSALIX_DataView_FilterExpressionRow = FindMainDataSourceLinkFilter()
+        If Filter Is Nothing Then Return Nothing
+        Return View.FindByDataViewID(Filter.LinkedFilterDataViewID.Value)
+    End Function
+
+    ''' <summary>The columns the main view's filters name are selected (shown only with MakeVisible).</summary>
+    Public Sub AddColumnsForFilterRows(ByVal MakeVisible As Boolean)
+        For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.SelectOrdered(GetMainDataViewRow())
+            If FENSALIXBlankLibrary.IsBlank(Filter.Expression1) OrElse Filter.LinkedFilterDataViewID.HasValue Then Continue For
+            If Columns.FindByDataViewColumnName(Filter.Expression1) IsNot Nothing Then Continue For
+            If FindAvailableColumnInfo(Filter.Expression1) Is Nothing Then Continue For
+            Dim Column As FENSALIX_DataView_ColumnRow = Columns.EnsureColumnIsSelected(False, False, Filter.Expression1)
+            If Not MakeVisible Then Column.SetColumnAsHiddenButIncludeInSQLByDefault(False)
+        Next
+    End Sub
+
+    ''' <summary>The view's filter as an ADO.NET DataTable.Select expression.</summary>
+    Public Function GetADONETWhereClause() As String
+        Return DataAccess.CCCSQLLanguageWriter.CreateSQLWriterForADONET().BuildWhereClause(Me, False)
+    End Function
+
+    ''' <summary>The logical database a lookup's view loads from (set by the lookup factory).</summary>
+    Public Property DataViewLogicalDatabaseName As String
+
+    ''' <summary>True when a shown column belongs to a named column set.</summary>
+    Public ReadOnly Property UseColumnSets As Boolean
+        Get
+            Return Columns.SelectVisibleColumns().Any(Function(c) FENSALIXBlankLibrary.IsNotBlank(Convert.ToString(c.ColumnSets)))
+        End Get
+    End Property
 
 #End Region
 
@@ -459,6 +827,19 @@ Public Class FENSALIXDataViewDataSet
 
     Public Sub RemoveFilter(ByVal DataViewID As Guid) Implements ICCCDataViewDataSet.RemoveFilter
         FENSALIXDataValidationRuleDataSet.RemoveFilter(DataViewID, Me.View, Me.Filters)
+    End Sub
+
+    ' The shared forms, for other data sets that hold view and filter tables (e.g. a report).
+    Public Shared Function ExportFilter(ByVal DataViewID As Guid, ByVal ReportDefinition As FENSALIXReportDataSet, ByVal Views As FENSALIX_DataViewDataTable, ByVal ViewFilters As FENSALIX_DataView_FilterExpressionDataTable) As FENSALIXDataViewDataSet
+        Return FENSALIXDataValidationRuleDataSet.ExportFilter(DataViewID, ReportDefinition, Views, ViewFilters)
+    End Function
+
+    Public Shared Function ImportFilter(ByVal FilterDataView As FENSALIXDataViewDataSet, ByVal Views As FENSALIX_DataViewDataTable, ByVal ViewFilters As FENSALIX_DataView_FilterExpressionDataTable, ByVal IsUserEditable As Boolean) As FENSALIX_DataViewRow
+        Return FENSALIXDataValidationRuleDataSet.ImportFilter(FilterDataView, Views, ViewFilters, IsUserEditable)
+    End Function
+
+    Public Shared Sub RemoveFilter(ByVal DataViewID As Guid, ByVal Views As FENSALIX_DataViewDataTable, ByVal ViewFilters As FENSALIX_DataView_FilterExpressionDataTable)
+        FENSALIXDataValidationRuleDataSet.RemoveFilter(DataViewID, Views, ViewFilters)
     End Sub
 
 #End Region

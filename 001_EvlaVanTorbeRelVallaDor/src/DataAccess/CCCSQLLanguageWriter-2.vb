@@ -132,7 +132,7 @@ Namespace DataAccess
                 '  Pass the operator without the between or notbetween, because that
                 '   will add the "and" things... which we do not want here as our 
                 '   value is a single value.
-                strSystemValue = SQLLanguageFormatter.FormatFilterValue(typSystemValue, strSystemValue, FilterOperator.OperatorUnknown, bAddQuotes)
+                strSystemValue = SQLLanguageFormatter.FormatFilterValue(typSystemValue, strSystemValue, FilterOperator.OperatorNone, bAddQuotes)
               Else
 
                 ' We never add quotes to number fields, even if there was a quote modifier applied!!!!
@@ -163,7 +163,7 @@ Namespace DataAccess
         For Each strName As String In LocalValues.Keys
           Dim objLocalValue As Object = LocalValues(strName)
 
-          Dim strValueAsString As String = SQLLanguageFormatter.FormatFilterValue(objLocalValue.GetType, objLocalValue, FilterOperator.OperatorUnknown, True)
+          Dim strValueAsString As String = SQLLanguageFormatter.FormatFilterValue(objLocalValue.GetType, objLocalValue, FilterOperator.OperatorNone, True)
 
           Expression = FENSALIXDocumentLibrary.ReplaceTagValues(Expression, String.Format("localvalue:{0}", strName), strValueAsString)
         Next

@@ -85,14 +85,14 @@ Partial Public Class CCCSQLLanguageWriter
                             ' Indexing is in range because level counts were checked against the
                             ' number of grouping columns.
                             Dim GroupingColumn As CCC_DataView_ColumnRow = vGroupingColummns(intLevel)
-                            Dim ColumnDataType As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(DataSourceDefinition.FindByColumnName(GroupingColumn.DataViewColumnName).CodeDataType)
+                            Dim ColumnDataType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(DataSourceDefinition.FindByColumnName(GroupingColumn.DataViewColumnName).CodeDataType)
                             If intLevel > 0 Then
                                 strFilter &= " AND "
                             End If
                             Dim strValue As String = arrValues(intLevel)
                             ' Each value is formatted for the grouping column's data type, looked
                             ' up by name in the data source definition.
-                            Dim strFormattedValue As String = SQLLanguageFormatter.FormatFilterValue(ColumnDataType, strValue, FilterOperator.InList, True)
+                            Dim strFormattedValue As String = SQLLanguageFormatter.FormatFilterValue(ColumnDataType, strValue, FilterOperator.OperatorInList, True)
                             strFilter &= m_SQLFormatter.FormatDBObjectName(GroupingColumn.DataViewColumnName) & " IN " & strFormattedValue
                         Next
                         Dim strTypeOfDataRow As String
@@ -122,12 +122,12 @@ Partial Public Class CCCSQLLanguageWriter
                         Dim intLevels As Integer = arrValues.Length
                         For intLevel As Integer = 0 To intLevels - 1
                             Dim GroupingColumn As CCC_DataView_ColumnRow = vGroupingColummns(intLevel)
-                            Dim ColumnDataType As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(DataSourceDefinition.FindByColumnName(GroupingColumn.DataViewColumnName).CodeDataType)
+                            Dim ColumnDataType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(DataSourceDefinition.FindByColumnName(GroupingColumn.DataViewColumnName).CodeDataType)
                             If intLevel > 0 Then
                                 strFilter &= " AND "
                             End If
                             Dim strValue As String = arrValues(intLevel)
-                            Dim strFormattedValue As String = SQLLanguageFormatter.FormatFilterValue(ColumnDataType, strValue, FilterOperator.InList, True)
+                            Dim strFormattedValue As String = SQLLanguageFormatter.FormatFilterValue(ColumnDataType, strValue, FilterOperator.OperatorInList, True)
                             strFilter &= m_SQLFormatter.FormatDBObjectName(GroupingColumn.DataViewColumnName) & " IN " & strFormattedValue
                         Next
                         ' Relies on string ordering: 'DataRow' sorts after every

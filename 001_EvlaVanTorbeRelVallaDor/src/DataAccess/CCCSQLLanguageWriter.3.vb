@@ -145,7 +145,7 @@ Namespace DataAccess
     ''' </summary>
     Private Function HasSearchOperator(rows As IEnumerable(Of FENSALIX_DataView_FilterExpressionRow)) As Boolean
       For Each Row In rows
-        If Row._Operator = FilterOperator.OperatorSearch Then
+        If Row._Operator = FilterOperator.OperatorSearchFor Then
           Return True
         End If
       Next Row
@@ -188,7 +188,7 @@ Namespace DataAccess
         If col Is Nothing OrElse Not blnIncludeFiltersForOuterWhereClause.HasValue OrElse (blnIncludeFiltersForOuterWhereClause = False AndAlso Not DataView.DoesAvailableColumnHaveIsReportColumnExpressionTextSet(col)) OrElse (blnIncludeFiltersForOuterWhereClause = True AndAlso DataView.DoesAvailableColumnHaveIsReportColumnExpressionTextSet(col)) Then
           ' Search-operator rows are skipped entirely, including their brackets and And/Or, so
           ' they never reach the SQL built here.
-          If FilterExpression._Operator <> FilterOperator.OperatorSearch Then
+          If FilterExpression._Operator <> FilterOperator.OperatorSearchFor Then
             If Len(FilterExpression.StartBrackets) Then
               strBrackets1 = Trim(FilterExpression.StartBrackets)
             Else
@@ -314,7 +314,7 @@ Namespace DataAccess
 
       Select Case [Operator]
 
-        Case FilterOperator.OperatorIsBlank, FilterOperator.OperatorIsNotBlank
+        Case FilterOperator.OperatorIsBlank, FilterOperator.OperatorNotIsBlank
           strColumnName = GetColumnNameWithAlias(strColumnName, MainDBObjectAlias, False)
           strFilter = m_SQLFormatter.GetIsBlankExpressionFormat(strColumnName, col)
           ' The blank expression already contains the column, so the name is cleared to keep the
@@ -322,14 +322,14 @@ Namespace DataAccess
           strColumnName = ""
           GoTo ContinueFunction
 
-        Case FilterOperator.OperatorBeginsWith, FilterOperator.OperatorEndsWith
+        Case FilterOperator.OperatorLike, FilterOperator.OperatorLike
 
           strColumnName = GetColumnNameWithAlias(strColumnName, MainDBObjectAlias, False)
           strFilter = FormatColumnExpression(strFilterValue, FilterValueType, ColumnDataType, [Operator], col, False)
           ' Values that name a DB column are not wildcard-corrected; only literal, user and
           ' parameter values are.
           Select Case FilterValueType
-            Case ColumnType.UserInput, ColumnType.HardCodedValue, ColumnType.ParameterValue
+            Case ColumnType.HardCodedValue, ColumnType.HardCodedValue, ColumnType.HardCodedValue
               'Correct wildcard (*) characters in the filter value 
               strFilter = m_SQLFormatter.CorrectWildCardsFormat(strFilter)
           End Select
@@ -408,11 +408,11 @@ ContinueFunction:
             s = Activator.CreateInstance(ColumnDataType).ToString
           End If
 
-          Dim newStrFilterValue As String = String.Format("({0} {1} {2} {3}", strColumnName, m_SQLFormatter.FilterOperatorGetExpression(FilterOperator.OperatorEquals, col), FormatColumnExpression(s, ColumnType.UserInput, ColumnDataType, FilterOperator.OperatorEquals, col, True), strOrAndPart).TrimStart
+          Dim newStrFilterValue As String = String.Format("({0} {1} {2} {3}", strColumnName, m_SQLFormatter.FilterOperatorGetExpression(FilterOperator.OperatorEquals, col), FormatColumnExpression(s, ColumnType.HardCodedValue, ColumnDataType, FilterOperator.OperatorEquals, col, True), strOrAndPart).TrimStart
 
           strNotExpression = ""
           If FENSALIX_DataView_FilterExpressionDataTable.DoesFilterOperatorIncludeNegative(FilterOperator.OperatorNotEquals) Then strNotExpression = "NOT "
-          Return newStrFilterValue + String.Format("{0}{1} {2} {3})", strNotExpression, strColumnName, m_SQLFormatter.FilterOperatorGetExpression(FilterOperator.OperatorNotEquals, col), FormatColumnExpression(s, ColumnType.UserInput, ColumnDataType, FilterOperator.OperatorNotEquals, col, True)).Trim
+          Return newStrFilterValue + String.Format("{0}{1} {2} {3})", strNotExpression, strColumnName, m_SQLFormatter.FilterOperatorGetExpression(FilterOperator.OperatorNotEquals, col), FormatColumnExpression(s, ColumnType.HardCodedValue, ColumnDataType, FilterOperator.OperatorNotEquals, col, True)).Trim
         End If
 
       End If

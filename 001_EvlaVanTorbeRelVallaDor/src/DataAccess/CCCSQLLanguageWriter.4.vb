@@ -38,7 +38,7 @@ Partial Public Class CCCSQLLanguageWriter
     If (DataView.DoesAvailableColumnHaveIsReportColumnExpressionTextSet(columnInfo) = False) AndAlso (columnInfo IsNot Nothing) AndAlso (Len(columnInfo.CodeDataType) <> 0) AndAlso _
                             Not (TreatBooleansAsStrings AndAlso columnInfo.CodeDataType.ToLower() = "system.boolean") Then
       'We derivde the datatype base on the CodeType of SummaryColumn
-      DBType = CCCFieldLibrary.CCCConvertDataTypeFromString(columnInfo.CodeDataType)
+      DBType = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(columnInfo.CodeDataType)
     Else
       'DBtype will be string. if user selected a column for reporting. Later on, user may change the column to filter.
       'In this case, we cannot derive the datatype of the column used for reporting because user changed the column
@@ -473,7 +473,7 @@ Partial Public Class CCCSQLLanguageWriter
       End If
       ' String keys get the formatter's collate clause. This lets the comparison across databases
       ' use one collation.
-      If CCCFieldLibrary.CCCConvertDataTypeFromString(rowColumn.CodeDataType) Is GetType(String) Then
+      If CCCFieldLibrary.FENSALIXConvertDataTypeFromString(rowColumn.CodeDataType) Is GetType(String) Then
         strCollateClauseSQL = " " & m_SQLFormatter.StringJoinCollateStatement
       Else
         strCollateClauseSQL = ""

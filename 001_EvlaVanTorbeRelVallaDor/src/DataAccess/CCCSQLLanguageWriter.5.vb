@@ -19,7 +19,7 @@ Namespace DataAccess
             For Each dr In FilterRows
                 ' Only filter rows using the Is_Cleared_By_User operator with non-blank search
                 ' text take part in scoring.
-                If dr._Operator = FilterOperator.Is_Cleared_By_User AndAlso Len(Trim(dr.Expression2)) > 0 Then
+                If dr._Operator = FilterOperator.OperatorIsBlank AndAlso Len(Trim(dr.Expression2)) > 0 Then
 
 
                     Dim ColumnsToSearchOn = GetColumnsToSearchOn([View], DataSourceDefinition, dr, AvailableColumns)
@@ -255,7 +255,7 @@ Namespace DataAccess
                 ReturnValue &= "ELSE 0 END)" & RN
 
                 'To use in IF statements we prepare both the columnName and the value
-                Dim FormattedValue = FormatColumnExpression(NewTextValue, ColumnType.Value, GetType(String), FilterOperator.Is_Equal_To)
+                Dim FormattedValue = FormatColumnExpression(NewTextValue, ColumnType.HardCodedValue, GetType(String), FilterOperator.OperatorEquals)
 
                 'Apply any values
                 ReturnValue = String.Format(ReturnValue, ColumnName, FormattedValue)
@@ -389,7 +389,7 @@ Namespace DataAccess
                 Dim FormattedValues As New List(Of String)
                 For Each itm In Values
                     Try
-                        Dim formatedItem = FormatColumnExpression(itm, ColumnType.Value, DataType, FilterOperator.Is_Equal_To)
+                        Dim formatedItem = FormatColumnExpression(itm, ColumnType.HardCodedValue, DataType, FilterOperator.OperatorEquals)
                         FormattedValues.Add(formatedItem)
                     Catch ex As Exception
                         'Ignore this item

@@ -40,8 +40,8 @@ Namespace DataAccess
             ' Summary reports are not expected here. Debug.Fail only stops debug builds, and the
             ' SQL is still produced either way.
             Select Case RepDS.ReportRow.ReportTypeID
-                Case ReportType.Summary
-                    Dim IsSummaryReport As Boolean? = RepDS.ReportRow.ReportTypeID = ReportType.Summary
+                Case ReportType.Aggregated
+                    Dim IsSummaryReport As Boolean? = RepDS.ReportRow.ReportTypeID = ReportType.Aggregated
                     Debug.Fail("GetReportColumnPercentSQL - ReportType of Summary")
                 Case Else
                     'Nothing to do
@@ -99,8 +99,8 @@ Namespace DataAccess
             ' type lookup fails.
             Dim NumColDataType As Type = FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(RepDS.DataSourceDefinition.FindByColumnName(ColRow.ColumnExpressionText).CodeDataType)
             Select Case RepDS.ReportRow.ReportTypeID
-                Case ReportType.Summary
-                    Dim IsSummaryReport As Boolean? = RepDS.ReportRow.ReportTypeID = ReportType.Summary
+                Case ReportType.Aggregated
+                    Dim IsSummaryReport As Boolean? = RepDS.ReportRow.ReportTypeID = ReportType.Aggregated
                     Debug.Fail("GetReportColumnPercentSQL - ReportType of Summary")
                 Case Else
                     'Nothing to do

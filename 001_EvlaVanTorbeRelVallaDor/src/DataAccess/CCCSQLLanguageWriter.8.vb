@@ -87,7 +87,7 @@ Namespace DataAccess
                             If IsBlank(itemvalue) Then
                                 str = " NULL "
                             Else
-                                str = accessor.SQLLanguageFormatter.FormatFilterValue(fieldtype, itemvalue, FilterOperator.None, True, colInfo, True)
+                                str = accessor.SQLLanguageFormatter.FormatFilterValue(fieldtype, itemvalue, FilterOperator.OperatorNone, True, colInfo, True)
                             End If
                             str = accessor.SQLLanguageFormatter.AddCastExpression(str, fieldtype)
                             sbSelect.AppendFormat(" {0} ", str)

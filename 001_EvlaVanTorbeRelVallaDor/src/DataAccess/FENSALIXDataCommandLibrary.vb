@@ -121,7 +121,7 @@ Namespace DataAccess
                 ' The table identifies the source when one is given; otherwise the connection and
                 ' command do.
                 Select Case CacheLevel
-                    Case CacheLevel.CacheUntilSave, CacheLevel.CacheUntilTimeExpires
+                    Case CacheLevel.Always, CacheLevel.ShortDurationOnly
                         If Table IsNot Nothing Then
                             FENSALIXDataCache.InvalidateCacheForDataSource(Table, True)
                         Else
@@ -156,13 +156,13 @@ Namespace DataAccess
                 Dim CacheLevel As CacheLevel = FENSALIXDataCache.GetCacheLevel(Params, DBInfo)
                 Dim RetrievedFromCache As Boolean = False
                 CountOfLoadCommandsExecuted += 1
-                If CacheLevel <> CacheLevel.NoCaching Then
+                If CacheLevel <> CacheLevel.Never Then
                     RetrievedFromCache = FENSALIXDataCache.RetrieveDataValueIfExists(Of T)(DBInfo, Params, DataValue)
                 End If
                 If Not RetrievedFromCache Then
                     Params = PerformBasicFixesToSQL(Params)
                     DataValue = FENSALIXDataTypeConverter.Convert(Of T)(Provider.CommandExecuteScalar(Params, DBInfo))
-                    If CacheLevel <> CacheLevel.NoCaching Then
+                    If CacheLevel <> CacheLevel.Never Then
                         FENSALIXDataCache.StoreValue(DBInfo, Params, DataValue)
                     End If
                 End If
@@ -255,7 +255,7 @@ Namespace DataAccess
             If DBInfoQueryWillBeExecutedUsing IsNot Nothing OrElse FENSALIXDatabaseConnectInfoList.Count <> 0 Then
                 CacheLevel = FENSALIXDataCache.GetCacheLevel(Params, Table, False, DBInfoDataWillComeFrom)
                 CountOfLoadCommandsExecuted += 1
-                If FENSALIXTable IsNot Nothing AndAlso CacheLevel <> CacheLevel.NoCaching Then
+                If FENSALIXTable IsNot Nothing AndAlso CacheLevel <> CacheLevel.Never Then
                     ' Load mode is switched off again straight after the lookup, whether or not
                     ' the cache had the data.
                     FENSALIXTable.BeginLoadData()
@@ -273,7 +273,7 @@ Namespace DataAccess
                     ' Stores the result only if the table started empty, caching is on, the table
                     ' allows caching, and, under OnlyEmptyResults, no rows came back. For example,
                     ' OnlyEmptyResults with 3 loaded rows stores nothing.
-                    If PreviousCountBeforeLoad = 0 AndAlso FENSALIXTable IsNot Nothing AndAlso CacheLevel <> CacheLevel.NoCaching AndAlso (CacheLevel <> Caching.CacheLevel.OnlyEmptyResults OrElse FENSALIXTable.Rows.Count <= 0) AndAlso FENSALIXTable.GetCanCache Then
+                    If PreviousCountBeforeLoad = 0 AndAlso FENSALIXTable IsNot Nothing AndAlso CacheLevel <> CacheLevel.Never AndAlso (CacheLevel <> Caching.CacheLevel.OnlyEmptyResults OrElse FENSALIXTable.Rows.Count <= 0) AndAlso FENSALIXTable.GetCanCache Then
                         FENSALIXDataCache.StoreDataFromTable(FENSALIXTable, Params, DBInfoDataWillComeFrom)
                     End If
                 End If
@@ -310,7 +310,7 @@ Namespace DataAccess
                 Dim CacheLevel As CacheLevel = FENSALIXDataCache.GetCacheLevel(Params, DBInfo)
                 Dim RetrievedFromCache As Boolean = False
                 CountOfLoadCommandsExecuted += 1
-                If CacheLevel <> CacheLevel.NoCaching Then
+                If CacheLevel <> CacheLevel.Never Then
                     FENSALIXDataSet.BeginLoadData(DataSet)
                     RetrievedFromCache = FENSALIXDataCache.RetrieveDataIntoDataSetIfExists(DataSet, DBInfo, Params)
                     FENSALIXDataSet.EndLoadData(DataSet)
@@ -321,7 +321,7 @@ Namespace DataAccess
                     Provider.CommandExecuteFillDataSet(Params, DBInfo, DataSet, TableNames)
                     FENSALIXDataSet.EndLoadData(DataSet)
 
-                    If DataSet IsNot Nothing AndAlso CacheLevel <> CacheLevel.NoCaching Then
+                    If DataSet IsNot Nothing AndAlso CacheLevel <> CacheLevel.Never Then
                         FENSALIXDataCache.StoreDataFromDataSet(DataSet, DBInfo, Params)
                     End If
                 End If
@@ -402,7 +402,7 @@ Namespace DataAccess
                 ' Cache invalidation and the trace run only after a successful save. An exception
                 ' skips both.
                 Select Case CacheLevel
-                    Case CacheLevel.CacheUntilSave, CacheLevel.CacheUntilTimeExpires
+                    Case CacheLevel.Always, CacheLevel.ShortDurationOnly
                         FENSALIXDataCache.InvalidateCacheForDataSource(Table, True)
                 End Select
 

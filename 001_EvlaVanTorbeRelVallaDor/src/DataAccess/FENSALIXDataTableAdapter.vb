@@ -308,16 +308,26 @@ Namespace DataAccess
     ''' Builds the select for the view, binding its filter values as parameters.
     ''' </summary>
     Public Overridable Function BuildSelectCommand(ByVal data As FENSALIXDataTable, ByVal dataSourceDefinition As FENSALIXDataSourceDataSet, ByVal dataView As FENSALIXDataViewDataSet, ByVal UseOfflineData As Boolean, ByVal DBInfo As FENSALIXDatabaseConnectInfo, ByVal StartRowIndex As Integer?, ByVal MaximumNumberOfRows As Integer?) As FENSALIXDataCommandParameters
+      Dim DBInfoQuery As FENSALIXDatabaseConnectInfo = Nothing
+      If data IsNot Nothing Then DBInfoQuery = data.GetDBInfoQueryWillBeExecutedUsing()
+      Return BuildSelectCommandCore(data, dataSourceDefinition, dataView, UseOfflineData, DBInfo, DBInfoQuery, StartRowIndex, MaximumNumberOfRows)
+    End Function
+
+    ''' <summary>
+    ''' The select for a query run on another database than the table's own (e.g. the linked
+    ''' table of a join), which decides the SQL dialect and the database names written.
+    ''' </summary>
+    Public Function BuildSelectCommand(ByVal data As FENSALIXDataTable, ByVal dataSourceDefinition As FENSALIXDataSourceDataSet, ByVal dataView As FENSALIXDataViewDataSet, ByVal UseOfflineData As Boolean, ByVal DBInfo As FENSALIXDatabaseConnectInfo, ByVal DBInfoQueryWillBeExecutedUsing As FENSALIXDatabaseConnectInfo) As FENSALIXDataCommandParameters
+      Return BuildSelectCommandCore(data, dataSourceDefinition, dataView, UseOfflineData, DBInfo, DBInfoQueryWillBeExecutedUsing, Nothing, Nothing)
+    End Function
+
+    Private Function BuildSelectCommandCore(ByVal data As FENSALIXDataTable, ByVal dataSourceDefinition As FENSALIXDataSourceDataSet, ByVal dataView As FENSALIXDataViewDataSet, ByVal UseOfflineData As Boolean, ByVal DBInfo As FENSALIXDatabaseConnectInfo, ByVal DBInfoQuery As FENSALIXDatabaseConnectInfo, ByVal StartRowIndex As Integer?, ByVal MaximumNumberOfRows As Integer?) As FENSALIXDataCommandParameters
       FENSALIXCheck.CheckNotNothing(dataSourceDefinition, "dataSourceDefinition")
       If dataSourceDefinition.DataSourceRow.DataSourceAvailability = DataToUse.OnlineOnly Then
         UseOfflineData = False
       End If
       Dim RowLoadLimit As Integer = 0
-      Dim DBInfoQuery As FENSALIXDatabaseConnectInfo = Nothing
-      If data IsNot Nothing Then
-        RowLoadLimit = data.RowLoadLimit
-        DBInfoQuery = data.GetDBInfoQueryWillBeExecutedUsing()
-      End If
+      If data IsNot Nothing Then RowLoadLimit = data.RowLoadLimit
       Dim SQL As String = SQLLanguageWriter.BuildSelectQuerySQL(data, dataSourceDefinition, dataView, UseOfflineData, DBInfo, RowLoadLimit, DBInfoQuery, StartRowIndex, MaximumNumberOfRows)
       Dim cmd As FENSALIXDataCommandParameters = CreateFENSALIXDataCommandParameters(SQL, CommandType.Text, dataSourceDefinition.DataSourceRow.DataSourceName, UserProps)
       AddFilterParameters(cmd, data, dataView)

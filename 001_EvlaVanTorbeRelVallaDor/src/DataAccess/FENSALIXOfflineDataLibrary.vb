@@ -845,16 +845,16 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         ' walked for every report source.
         Dim meReportOrMessageSource As ReportSource = Report.ReportRow.ReportSourceID.GetValueOrDefault
         Dim blnShouldUseOfflineData As Boolean = False
-        If Report.ReportRow.ReportDataToUse = TorbeRel.VallaDor.ReportDataToUse.UseSnapshottedData Then blnShouldUseOfflineData = True
+        If Report.ReportRow.ReportDataToUse = TorbeRel.VallaDor.ReportDataToUse.Offline Then blnShouldUseOfflineData = True
         If meReportOrMessageSource = ReportSource.Standard Then
             ' This error is raised when the report asks for snapshotted data but
             ' ShouldUseOfflineData would load live data instead.
             If blnShouldUseOfflineData AndAlso Not ShouldUseOfflineData(Report) Then
                 Dim strValidationMessage As String = BuildValidationMessageForNoOfflineDataAvailable(OriginalReport, Report)
-                brokenRulesList.Add(strValidationMessage, EnforcementLevel.[Error])
+                brokenRulesList.Add(strValidationMessage, EnforcementLevel.StrictEnforcement)
             ElseIf Not blnShouldUseOfflineData AndAlso Report.DataSourceDefinition IsNot Nothing AndAlso Not IsOnlineDataOKToUse(Report.DataSourceDefinition) Then
                 Dim strValidationMessage As String = BuildValidationMessageForNoOnlineDataAvailable(OriginalReport, Report)
-                brokenRulesList.Add(strValidationMessage, EnforcementLevel.[Error])
+                brokenRulesList.Add(strValidationMessage, EnforcementLevel.StrictEnforcement)
             End If
             ' The frequency warning is only worked out inside the report builder screen, and only
             ' for sub-reports whose main report is Standard. It is added only when the main
@@ -868,7 +868,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                         If OriginalReport.DataSourceDefinition IsNot Nothing AndAlso Report.DataSourceDefinition IsNot Nothing Then
                             ' sub-report must be a subset of the original report for Drill-Through so there is no need to check both ways
                             Dim arowOriginalCriteriaExpressions As Global.System.Collections.Generic.IEnumerable(Of Global.EvlaVan.TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow) = OriginalReport.Criteria.Select
-                            Dim blnReportUsesSnapshotID As Boolean = (From r As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow In arowOriginalCriteriaExpressions Where String.Equals(r.Expression1, TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)).Count > 0
+                            Dim blnReportUsesSnapshotID As Boolean = (From r As Global.EvlaVan.TorbeRel.VallaDor.CCC_DataView_CriteriaExpressionRow In arowOriginalCriteriaExpressions Where String.Equals(r.Expression1, TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)).Count > 0
                             Dim OriginalDataSourceRow As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSourceRow = OriginalReport.DataSourceDefinition.DataSourceRow
                             Dim SubDataSourceRow As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSourceRow = Report.DataSourceDefinition.DataSourceRow
 
@@ -895,7 +895,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                                 ' Lists each frequency the main data source stores but the
                                 ' sub-report's data source does not.
                                 Dim strListForWarningMessage As String = FENSALIXStringLibrary.GetListAsUserFreindlyText(lstSnapshotFrequencyMessages)
-                                brokenRulesList.Add("The Sub Report '" & Report.ReportRow.ReportName & "' has a Data Source ('" & SubDataSourceRow.Caption & "') that doesn't store " & strListForWarningMessage & " Snapshots like this Report's Data Source ('" & OriginalDataSourceRow.Caption & "') does." & vbCrLf & "NOTE: This means that when the user changes the snapshot's being looked at the Report will not have the Child Data in some cases.", EnforcementLevel.Warning)
+                                brokenRulesList.Add("The Sub Report '" & Report.ReportRow.ReportName & "' has a Data Source ('" & SubDataSourceRow.Caption & "') that doesn't store " & strListForWarningMessage & " Snapshots like this Report's Data Source ('" & OriginalDataSourceRow.Caption & "') does." & vbCrLf & "NOTE: This means that when the user changes the snapshot's being looked at the Report will not have the Child Data in some cases.", EnforcementLevel.WarningEnforcement)
                             End If
                         End If
                     End If
@@ -916,7 +916,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                     End If
                 Else
                     ' A sub-report that cannot be found is an error rather than being skipped.
-                    brokenRulesList.Add(String.Format("Sub report '{0}' not found", subreport.SubReportID.Value.ToString), EnforcementLevel.[Error])
+                    brokenRulesList.Add(String.Format("Sub report '{0}' not found", subreport.SubReportID.Value.ToString), EnforcementLevel.StrictEnforcement)
                 End If
             Next
             scopeAsSuppress.Complete()
@@ -937,7 +937,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     Public Shared Function ShouldUseOfflineData(ByVal Report As TorbeRel.VallaDor.CCCReportDataSet) As Boolean
         Dim blnUseOfflineData As Boolean = False
         Dim drReport As FENSALIX_ReportRow = Report.ReportRow
-        If drReport.ReportDataToUse = TorbeRel.VallaDor.ReportDataToUse.UseSnapshottedData Then
+        If drReport.ReportDataToUse = TorbeRel.VallaDor.ReportDataToUse.Offline Then
             blnUseOfflineData = True
         ElseIf drReport.ReportDataToUse = TorbeRel.VallaDor.ReportDataToUse.OnlineOrOffline Then
             blnUseOfflineData = True
@@ -1087,9 +1087,9 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     End Sub
 
     Public Shared Sub AddOrRemoveFilterOnSnapshotIDAsAppropriate(ByVal UseOfflineData As Boolean, ByVal DataSource As TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DataView As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet)
-        If DataSource.FindByColumnName(TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName) IsNot Nothing Then
+        If DataSource.FindByColumnName(TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName) IsNot Nothing Then
             If UseOfflineData Then
-                Dim drCol As TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow = DataView.Columns.EnsureColumnIsSelected(False, False, TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName)
+                Dim drCol As TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow = DataView.Columns.EnsureColumnIsSelected(False, False, TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName)
                 drCol.IsEditable = False
                 drCol.IsFixed = True
                 drCol.ColumnWidth = 0
@@ -1097,8 +1097,8 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                 ' filter the user already set is left alone.
                 If (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_FilterExpressionRow In DataView.Filters Where r.Expression1 = FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName).Count = 0 Then
                     Dim NightlySnapshotID As Int32 = OfflineGetNightlySnapshotID(DataSource.UserProps)
-                    Dim drFilter As FENSALIX_DataView_FilterExpressionRow = DataView.Filters.AddRow(TorbeRel.VallaDor.LogicAndOr.BooleanAnd, _
-                            TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName, _
+                    Dim drFilter As FENSALIX_DataView_FilterExpressionRow = DataView.Filters.AddRow(TorbeRel.VallaDor.LogicAndOr.[And], _
+                            TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName, _
                             TorbeRel.VallaDor.FilterOperator.OperatorEquals, _
                             NightlySnapshotID, _
                             True)
@@ -1114,9 +1114,9 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
     End Sub
 
     Public Shared Sub AddOrRemoveFilterOnSnapshotIDAsAppropriate(ByVal UseOfflineData As Boolean, ByVal DataSource As TorbeRel.VallaDor.CCCDataSourceDataSet, ByVal DataView As Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal SnapshotID As Object)
-        If DataSource.FindByColumnName(TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName) IsNot Nothing Then
+        If DataSource.FindByColumnName(TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName) IsNot Nothing Then
             If UseOfflineData Then
-                Dim drCol As TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow = DataView.Columns.EnsureColumnIsSelected(False, False, TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName)
+                Dim drCol As TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow = DataView.Columns.EnsureColumnIsSelected(False, False, TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName)
                 drCol.IsEditable = False
                 drCol.IsFixed = True
                 drCol.ColumnWidth = 0
@@ -1132,8 +1132,8 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                     If Len(SnapshotID) > 0 AndAlso SnapshotID.ToString.IndexOf(",") > 0 Then
                         FilterOperator = TorbeRel.VallaDor.FilterOperator.OperatorInList
                     End If
-                    Dim drFilter As FENSALIX_DataView_FilterExpressionRow = DataView.Filters.AddRow(TorbeRel.VallaDor.LogicAndOr.BooleanAnd, _
-                            TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName, _
+                    Dim drFilter As FENSALIX_DataView_FilterExpressionRow = DataView.Filters.AddRow(TorbeRel.VallaDor.LogicAndOr.[And], _
+                            TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName, _
                             FilterOperator, _
                             SnapshotID, _
                             True)
@@ -1268,7 +1268,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
             If UserViewForReportDatasource IsNot Nothing AndAlso dbconnectinfo.DoesDatabaseUseSnapshotIDs Then
                 Dim NightlySnapshotID As Int32 = OfflineGetNightlySnapshotID(UserProps)
                 Dim drFilter As FENSALIX_DataView_FilterExpressionRow = UserViewForReportDatasource.Filters.SetColumnFilter( _
-                                           Global.EvlaVan.TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName, _
+                                           Global.EvlaVan.TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName, _
                                            GetType(Int32), NightlySnapshotID, _
                                            Global.EvlaVan.TorbeRel.VallaDor.FilterOperator.OperatorEquals)
                 drFilter.IsUserEditable = False
@@ -1297,7 +1297,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
             For Each drCol As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In x
                 ' Hidden SnapshotID columns are kept when the data source always adds a SnapshotID
                 ' column. Columns with IsVisible unset count as visible and are kept.
-                If Not drCol.IsVisible.GetValueOrDefault(True) AndAlso Not Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataSourceDataTable.ShouldAddSnapshotIDColumn(View.GetDataSourceDefinition) Then
+                If Not drCol.IsVisible.GetValueOrDefault(True) AndAlso Not Global.EvlaVan.TorbeRel.VallaDor.CCC_DataSourceDataTable.ShouldAddSnapshotIDColumn(View.GetDataSourceDefinition) Then
                     drCol.Delete()
                 End If
             Next
@@ -1487,7 +1487,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         ' WasSnapshotCompleted set otherwise. The daily, weekly and monthly flags are always
         ' written as False here.
         If FENSALIXBlankLibrary.IsNotBlank(ErrorMessage) Then
-            oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Stopped
+            oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Failed
         ElseIf IsInitialCall Then
             oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Queued
         Else
@@ -1573,7 +1573,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
             lstPrimaryKeyColDefaultValues.Add(ColDefaultValue)
         Next
         ' Add the SnapshotID to the primary key fields.
-        lstPrimaryKeyColumns.Add(Global.EvlaVan.TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName)
+        lstPrimaryKeyColumns.Add(Global.EvlaVan.TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName)
         ' SnapshotID joins the primary key so the same source key can appear once per snapshot.
         ' For a single key OrderID resolving to INT, the call gets 'OrderID,SnapshotID', 'INT NOT
         ' NULL,INT NOT NULL' and ','.
@@ -1857,7 +1857,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         If CCCSQLUpgradeLibrary.CanUseDataTableName(Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDatabaseConnectInfo.GetAPIDBInfoWithDBSuffix(Global.EvlaVan.TorbeRel.VallaDor.FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, t.UserProps), strSummaryTable, False) Then
             Dim sqlDelete As New Text.StringBuilder
             sqlDelete.Append("DELETE FROM " & formatter.FormatDBObjectName(strSummaryTable) & " WHERE ")
-            sqlDelete.Append(formatter.FormatDBObjectName(TorbeRel.VallaDor.FENSALIXMetaData.SnapshotIDVirtualDataSourceColumnName)).Append(" = ").Append(SnapshotID.ToString)
+            sqlDelete.Append(formatter.FormatDBObjectName(TorbeRel.VallaDor.CCCMetaData.SnapshotIDVirtualDataSourceColumnName)).Append(" = ").Append(SnapshotID.ToString)
             If FENSALIXFeatures.UseMultiTenantID Then
                 sqlDelete.Append(" AND ").Append(formatter.FormatDBObjectName("TenantID")).Append(" = ").Append(t.UserProps.TenantID)
             End If
@@ -2223,9 +2223,9 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
             ' never matches.
             If (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In OfflineSummaryView.Columns.Select Where r.DataViewColumnName = SimularColumnName AndAlso r.ColumnTotalAggregationTypeID.GetValueOrDefault = AggregateFunction.GroupBy).FirstOrDefault Is Nothing Then
                 lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimularColumnName, AggregateFunction.GroupBy, strViewName))
-            ElseIf rowFilter.Expression2Type = ColumnType.Value Then
+            ElseIf rowFilter.Expression2Type = ColumnType.HardCodedValue Then
                 ' A filter against a fixed value only needs the first column to be grouped by
-            ElseIf rowFilter.Expression2Type = ColumnType.ColumnName Then
+            ElseIf rowFilter.Expression2Type = ColumnType.DBColumn Then
                 SimularColumnName = rowFilter.Expression2
                 If (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In OfflineSummaryView.Columns.Select Where r.DataViewColumnName = SimularColumnName AndAlso r.ColumnTotalAggregationTypeID.GetValueOrDefault = AggregateFunction.GroupBy).FirstOrDefault Is Nothing Then
                     lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimularColumnName, AggregateFunction.GroupBy, strViewName))

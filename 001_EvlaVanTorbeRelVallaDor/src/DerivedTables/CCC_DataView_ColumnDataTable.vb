@@ -149,24 +149,8 @@ Public Class CCC_DataView_ColumnDataTable
         FENSALIXCheck.CheckNotBlank(ColumnName, "ColumnName")
         Dim Row As CCC_DataView_ColumnRow = FindByDataViewColumnName(ColumnName)
         If Row Is Nothing Then
-            Row = Me.NewRow()
             Dim Col As ICCCAvailableColumn = FindAvailableColumn(ColumnName)
-            Row.DataViewColumnID = Guid.NewGuid()
-            If Me.DataSet IsNot Nothing AndAlso Me.DataSet.GetMainDataViewRow() IsNot Nothing Then Row.DataViewID = Me.DataSet.GetMainDataViewRow().DataViewID
-            Row.DataViewColumnName = If(Col IsNot Nothing, Col.ColumnName, ColumnName)
-            Row.Caption = If(Col IsNot Nothing AndAlso Len(Col.Caption) > 0, Col.Caption, ColumnName)
-            Row.DataViewColumnOrder = NextColumnOrder()
-            Row.IsVisible = True
-            Row.IsFixed = False
-            Row.IsEditable = Col IsNot Nothing AndAlso Col.IsEditable
-            If Col IsNot Nothing Then
-                Row.ColumnWidth = Col.ColumnWidth
-                Row.ChartColumnType = Col.ChartColumnType
-                Row.UseIndicatorIcon = Col.UseIndicatorIcon
-                Row.IncludeInChart = Col.IncludeInChartByDefault
-                Row.ColumnTotalAggregationTypeID = Col.ColumnTotalAggregationTypeID
-            End If
-            Row.AvailableColumn = Col
+            Row = NewRow(Col, ColumnName)
             Me.AddRow(Row)
             ' A lookup column also brings the columns that describe the looked-up row.
             If includeLookupDescriptions AndAlso Col IsNot Nothing AndAlso Len(Col.LookupDataSourceName) > 0 Then
@@ -181,6 +165,55 @@ Public Class CCC_DataView_ColumnDataTable
     Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As DataColumn) As CCC_DataView_ColumnRow
         FENSALIXCheck.CheckNotNothing(Column, "Column")
         Return EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Column.ColumnName)
+    End Function
+
+    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As ICCCAvailableColumn) As CCC_DataView_ColumnRow
+        FENSALIXCheck.CheckNotNothing(Column, "Column")
+        Return EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Column.ColumnName)
+    End Function
+
+    ''' <summary>
+    ''' As EnsureColumnIsSelected, and the column totals (or groups) by the given aggregate.
+    ''' </summary>
+    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ColumnName As String, ByVal Aggregate As AggregateFunction) As CCC_DataView_ColumnRow
+        Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, ColumnName)
+        Row.ColumnTotalAggregationTypeID = Aggregate
+        Return Row
+    End Function
+
+    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As DataColumn, ByVal Aggregate As AggregateFunction) As CCC_DataView_ColumnRow
+        FENSALIXCheck.CheckNotNothing(Column, "Column")
+        Return EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Column.ColumnName, Aggregate)
+    End Function
+
+    ''' <summary>
+    ''' A new row (not yet added) for the available column: visible, after the others, with the
+    ''' caption, width and settings of the column.
+    ''' </summary>
+    Public Overloads Function NewRow(ByVal Col As ICCCAvailableColumn) As CCC_DataView_ColumnRow
+        FENSALIXCheck.CheckNotNothing(Col, "Col")
+        Return NewRow(Col, Col.ColumnName)
+    End Function
+
+    Private Overloads Function NewRow(ByVal Col As ICCCAvailableColumn, ByVal ColumnName As String) As CCC_DataView_ColumnRow
+        Dim Row As CCC_DataView_ColumnRow = Me.NewRow()
+        Row.DataViewColumnID = Guid.NewGuid()
+        If Me.DataSet IsNot Nothing AndAlso Me.DataSet.GetMainDataViewRow() IsNot Nothing Then Row.DataViewID = Me.DataSet.GetMainDataViewRow().DataViewID
+        Row.DataViewColumnName = If(Col IsNot Nothing, Col.ColumnName, ColumnName)
+        Row.Caption = If(Col IsNot Nothing AndAlso Len(Col.Caption) > 0, Col.Caption, ColumnName)
+        Row.DataViewColumnOrder = NextColumnOrder()
+        Row.IsVisible = True
+        Row.IsFixed = False
+        Row.IsEditable = Col IsNot Nothing AndAlso Col.IsEditable
+        If Col IsNot Nothing Then
+            Row.ColumnWidth = Col.ColumnWidth
+            Row.ChartColumnType = Col.ChartColumnType
+            Row.UseIndicatorIcon = Col.UseIndicatorIcon
+            Row.IncludeInChart = Col.IncludeInChartByDefault
+            Row.ColumnTotalAggregationTypeID = Col.ColumnTotalAggregationTypeID
+        End If
+        Row.AvailableColumn = Col
+        Return Row
     End Function
 
     Public Sub EnsureColumnsAreSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ParamArray Columns() As Object)
