@@ -42,7 +42,7 @@ Public Class CCCCommandList
   ''' Event raised when a command in this collection has been executed.
   ''' </summary>
   ''' <remarks></remarks>
-  Public Event CommandExecuted As CCCCommandEventHandler
+  Public Event CommandExecuted As FENSALIXCommandEventHandler
 
   ''' <summary>
   ''' Executed and Executing are always passed on immediately. SuspendEvents only holds back
@@ -60,7 +60,7 @@ Public Class CCCCommandList
   ''' Event raised when a command in this collection is about to be executed - it can be cancelled if necessary
   ''' </summary>
   ''' <remarks></remarks>
-  Public Event CommandExecuting As CCCCommandCancelEventHandler
+  Public Event CommandExecuting As FENSALIXCommandCancelEventHandler
 
 
   Public Overridable Sub OnCommandExecuting(ByVal e As CCCCommandCancelEventArgs)

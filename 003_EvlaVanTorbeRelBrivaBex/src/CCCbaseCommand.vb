@@ -46,6 +46,13 @@ Public MustInherit Class CCCbaseCommand
         RaiseEvent PropertiesChanged(Me, EventArgs.Empty)
     End Sub
 
+    ''' <summary>
+    ''' Tells the controls showing this command that its state changed.
+    ''' </summary>
+    Protected Sub OnPropertiesChanged()
+        SetProperties()
+    End Sub
+
     Friend Sub SetPropertiesIfInitialised()
         If m_blnIsInitialised Then SetProperties()
     End Sub
@@ -75,9 +82,25 @@ Public MustInherit Class CCCbaseCommand
         End Get
     End Property
 
-    Public Overridable ReadOnly Property IsSystemCommand() As Boolean Implements ICCCCommand.IsSystemCommand
+    Private m_blnIsSystemCommand As Boolean
+    Private m_blnIsVisible As Boolean = True
+    Private m_blnIsEnabled As Boolean = True
+
+    ''' <summary>
+    ''' Set by the owner for the commands it creates itself.
+    ''' </summary>
+    Public Property IsSystemCommand() As Boolean
         Get
-            Return False
+            Return m_blnIsSystemCommand
+        End Get
+        Set(ByVal Value As Boolean)
+            m_blnIsSystemCommand = Value
+        End Set
+    End Property
+
+    Private ReadOnly Property ICCCCommand_IsSystemCommand() As Boolean Implements ICCCCommand.IsSystemCommand
+        Get
+            Return m_blnIsSystemCommand
         End Get
     End Property
 
@@ -93,30 +116,48 @@ Public MustInherit Class CCCbaseCommand
         End Get
     End Property
 
-    Public ReadOnly Property CommandDescription() As String
+    Public Property CommandDescription() As String
         Get
             Return GetCommandDescription()
         End Get
+        Set(ByVal Value As String)
+            m_strCommandDescription = Value
+            SetPropertiesIfInitialised()
+        End Set
     End Property
 
-    Public ReadOnly Property IsEnabled() As Boolean
+    ''' <summary>
+    ''' The enabled flag set by the designer or the owner; GetIsEnabled adds the run-time rules.
+    ''' </summary>
+    Public Property IsEnabled() As Boolean
         Get
-            Return GetIsEnabled()
+            Return m_blnIsEnabled
         End Get
+        Set(ByVal Value As Boolean)
+            m_blnIsEnabled = Value
+            SetPropertiesIfInitialised()
+        End Set
     End Property
 
-    Public ReadOnly Property IsVisible() As Boolean
+    ''' <summary>
+    ''' The visible flag set by the designer or the owner; GetIsVisible adds the run-time rules.
+    ''' </summary>
+    Public Property IsVisible() As Boolean
         Get
-            Return GetIsVisible()
+            Return m_blnIsVisible
         End Get
+        Set(ByVal Value As Boolean)
+            m_blnIsVisible = Value
+            SetPropertiesIfInitialised()
+        End Set
     End Property
 
     Public Overridable Function GetIsEnabled() As Boolean Implements ICCCCommand.GetIsEnabled
-        Return Not m_blnIsDisposed
+        Return m_blnIsEnabled AndAlso Not m_blnIsDisposed
     End Function
 
     Public Overridable Function GetIsVisible() As Boolean Implements ICCCCommand.GetIsVisible
-        Return True
+        Return m_blnIsVisible
     End Function
 
     Protected Overridable Function GetCommandName() As String
@@ -124,6 +165,17 @@ Public MustInherit Class CCCbaseCommand
     End Function
 
     Protected Overridable Function GetCommandDescription() As String
+        Return m_strCommandDescription
+    End Function
+
+    ''' <summary>
+    ''' The name and description as SetProperties gave them, past any override in between.
+    ''' </summary>
+    Protected Function GetCommandNameAsSet() As String
+        Return m_strCommandName
+    End Function
+
+    Protected Function GetCommandDescriptionAsSet() As String
         Return m_strCommandDescription
     End Function
 
@@ -156,6 +208,53 @@ Public MustInherit Class CCCbaseCommand
     Public Overridable Function GetCoreCommandColour() As System.Drawing.Color
         Return BrivaBexStandardAppearanceLibrary.CoreCommandColourPrimary
     End Function
+
+    ''' <summary>
+    ''' The form the command's owner is on.
+    ''' </summary>
+    Protected Function FindForm() As CCCbaseForm
+        If m_Owner Is Nothing Then Return Nothing
+        Return m_Owner.FindForm()
+    End Function
+
+    ''' <summary>
+    ''' Opens a form as a child of the owner's form (modal when there is none).
+    ''' </summary>
+    Protected Sub OpenChildForm(ByVal frm As Form)
+        Dim frmOwner As CCCbaseForm = FindForm()
+        If frmOwner IsNot Nothing Then
+            frmOwner.OpenChildForm(frm)
+        Else
+            FENSALIXFormOpener.OpenFormModal(frm)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The current user's permissions on the command's table (none without a table).
+    ''' </summary>
+    Public ReadOnly Property DoesUserHaveEditPermission() As Boolean
+        Get
+            Return m_Table IsNot Nothing AndAlso m_Table.DoesUserHaveEditPermission
+        End Get
+    End Property
+
+    Public ReadOnly Property DoesUserHaveAddPermission() As Boolean
+        Get
+            Return m_Table IsNot Nothing AndAlso m_Table.DoesUserHaveAddPermission
+        End Get
+    End Property
+
+    Public ReadOnly Property DoesUserHaveDeletePermission() As Boolean
+        Get
+            Return m_Table IsNot Nothing AndAlso m_Table.DoesUserHaveDeletePermission
+        End Get
+    End Property
+
+    Public ReadOnly Property DoesUserHaveBulkUpdatePermission() As Boolean
+        Get
+            Return m_Table IsNot Nothing AndAlso m_Table.DoesUserHaveBulkUpdatePermission
+        End Get
+    End Property
 
     Public Sub Execute(ByVal ctl As System.Windows.Forms.Control) Implements ICCCCommand.Execute
         Execute(ctl, False)

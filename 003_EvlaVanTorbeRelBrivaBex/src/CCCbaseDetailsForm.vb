@@ -395,7 +395,7 @@ Partial Public Class CCCbaseDetailsForm
     Private m_Row As FENSALIXDataRow
 
     ''' <summary>Data row being edited</summary>
-    Public Overridable ReadOnly Property DataRow As FENSALIXDataRow
+    Public Overridable ReadOnly Property DataRow As FENSALIXDataRow Implements ICCCDataEntryForm.DataRow
         Get
             Return Me.m_Row
         End Get
@@ -539,7 +539,7 @@ Partial Public Class CCCbaseDetailsForm
         End Set
     End Property
 
-    Private ReadOnly Property CurrentRowNeedsReloading1 As Boolean
+    Private ReadOnly Property CurrentRowNeedsReloading1 As Boolean Implements ICCCDataEntryForm.CurrentRowNeedsReloading
         Get
             Return Me.CurrentRowNeedsReloading
         End Get
@@ -823,7 +823,7 @@ Partial Public Class CCCbaseDetailsForm
 
 #Region "CountOfChangedRows"
 
-    Public Overrides ReadOnly Property CountOfChangedRows As Integer
+    Public Overrides ReadOnly Property CountOfChangedRows As Integer Implements ICCCDataEntryForm.CountOfChangedRows
         Get
             If m_dstDataSet IsNot Nothing Then
                 Dim intCountOfChanged = m_dstDataSet.GetCountOfChangedRows(Me.DataRow)

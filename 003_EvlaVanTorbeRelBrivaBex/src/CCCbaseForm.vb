@@ -448,7 +448,7 @@ Public Class CCCbaseForm
 
 #Region " Child Form Handling "
 
-  Public Event ChildFormClosed As CCCFormClosedEventHandler
+  Public Event ChildFormClosed As FENSALIXFormClosedEventHandler
 
   Private m_intOldParent As IntPtr
 

@@ -21,9 +21,53 @@ Public MustInherit Class CCCbaseGridCommand
     End Property
 
     Public Overrides Function GetIsEnabled() As Boolean
+        Return GetIsEnabledForGrid()
+    End Function
+
+    ''' <summary>
+    ''' The enabled rule every grid command shares, for commands whose direct base adds its own.
+    ''' </summary>
+    Protected Function GetIsEnabledForGrid() As Boolean
         If Not MyBase.GetIsEnabled() Then Return False
         If Grid IsNot Nothing AndAlso Grid.IsSearchMode AndAlso GetShouldDisableCommandInSearchMode() Then Return False
         Return True
     End Function
+
+    ''' <summary>
+    ''' The navigator type a form opened by this command uses; by default a FENSALIXDataGridNavigator.
+    ''' </summary>
+    <System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
+    Public Property DataGridNavigatorTypeOverride As Type
+
+    ''' <summary>
+    ''' A navigator over the grid, through which a details form reads its row and moves.
+    ''' </summary>
+    Public Overridable Function CreateGridNavigator(ByVal Grid As ICCCDataGrid) As ICCCDataGridNavigator
+        Dim Navigator As ICCCDataGridNavigator
+        If DataGridNavigatorTypeOverride IsNot Nothing Then
+            Navigator = CType(Activator.CreateInstance(DataGridNavigatorTypeOverride), ICCCDataGridNavigator)
+        Else
+            Navigator = New FENSALIXDataGridNavigator
+        End If
+        Navigator.Initialise(Grid)
+        Return Navigator
+    End Function
+
+    ''' <summary>
+    ''' The row the form edits in the given mode.
+    ''' </summary>
+    Protected Overridable Function GetEditableRow(ByVal FormDataMode As FormDataMode, ByVal DataGridNavigator As ICCCDataGridNavigator, ByVal DataEntryForm As ICCCDataEntryForm) As FENSALIXDataRow
+        Return DataGridNavigator.GetEditableRow(FormDataMode, DataEntryForm)
+    End Function
+
+    ''' <summary>
+    ''' Hands the form its navigator and row.
+    ''' </summary>
+    Protected Overridable Sub InitialiseForm(ByVal FormDataMode As FormDataMode, ByVal DataGrid As ICCCDataGrid, ByVal DataEntryForm As ICCCDataEntryForm)
+        Dim DataGridNavigator As ICCCDataGridNavigator = CreateGridNavigator(DataGrid)
+        Dim Row As FENSALIXDataRow = GetEditableRow(FormDataMode, DataGridNavigator, DataEntryForm)
+        DataEntryForm.SetGridNavigator(FormDataMode, DataGridNavigator)
+        DataEntryForm.InitialiseFormForDataRow(Row, FormDataMode = FormDataMode.ReadOnlyRecord)
+    End Sub
 
 End Class

@@ -223,7 +223,7 @@ Public Class FENSALIXBaseDataEntryWizardForm
         End Get
     End Property
 
-    Public ReadOnly Property CurrentRowNeedsReloading() As Boolean
+    Public ReadOnly Property CurrentRowNeedsReloading() As Boolean Implements ICCCDataEntryForm.CurrentRowNeedsReloading
         Get
             Return HasChanges()
         End Get
@@ -277,7 +277,7 @@ Public Class FENSALIXBaseDataEntryWizardForm
         End Get
     End Property
 
-    Public Overridable ReadOnly Property DataRow() As FENSALIXDataRow
+    Public Overridable ReadOnly Property DataRow() As FENSALIXDataRow Implements ICCCDataEntryForm.DataRow
         Get
             Return m_Row
         End Get
@@ -592,7 +592,7 @@ Public Class FENSALIXBaseDataEntryWizardForm
         'Nothing to do
     End Sub
 
-    Public Overrides ReadOnly Property CountOfChangedRows() As Integer
+    Public Overrides ReadOnly Property CountOfChangedRows() As Integer Implements ICCCDataEntryForm.CountOfChangedRows
         Get
             If Not Me.DataSet Is Nothing Then
 

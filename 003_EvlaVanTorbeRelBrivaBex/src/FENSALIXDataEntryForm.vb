@@ -26,6 +26,9 @@ Public Interface ICCCDataEntryForm
     Function StoreChangesIfValid(ByVal IgnoreDataConflicts As Boolean) As Common.FENSALIXBrokenRulesList
     Function ValidateForm() As Common.FENSALIXBrokenRulesList
     ReadOnly Property HasChanges() As Boolean
+    ReadOnly Property DataRow() As Common.FENSALIXDataRow
+    ReadOnly Property CountOfChangedRows() As Integer
+    ReadOnly Property CurrentRowNeedsReloading() As Boolean
     Function GetDataCaption() As String
     ReadOnly Property SavesChangesToDatabase() As Boolean
     Function GetDisplayFullAuditDetailsSetting() As FullAuditDetails

@@ -95,6 +95,22 @@ Friend Class Worker
         Return "HTTP/1.0"
     End Function
 
+    Public Overrides Function GetUriPath() As String
+        Return _request.Path
+    End Function
+
+    Public Overrides Function GetFilePath() As String
+        Return _request.Path
+    End Function
+
+    Public Overrides Function GetPathInfo() As String
+        Return ""
+    End Function
+
+    Public Overrides Function GetFilePathTranslated() As String
+        Return MapPath(_request.Path)
+    End Function
+
     Public Overrides Function GetRawUrl() As String
         Return _request.Path & If(_request.Query = "", "", "?" & _request.Query)
     End Function

@@ -1,0 +1,58 @@
+' Stands in for cmd.exe /c with the two commands the installer hands it:
+'   msiexec /i "x.msi" ... NAME="value" ...   records the package as installed (products in services.xml's store)
+'   msiexec /x ...                            records the removal
+'   SC CREATE "name" start= auto binPath= "path" [obj= "account" password= "..."]   adds a stopped service
+'   SC DELETE "name"                          removes it
+' Everything asked is recorded in calls.log (ServiceStore.vb). Unknown commands exit 1.
+Imports System.Text.RegularExpressions
+
+Module Cmd
+
+    Function Main() As Integer
+        ' What follows "/c", as one line: the installer quotes the whole command and each value inside it, so
+        ' the quotes pair up differently when the line is split into arguments; they are dropped and the
+        ' pieces joined again.
+        Dim args As String() = Environment.GetCommandLineArgs()
+        Dim at As Integer = Array.FindIndex(args, Function(a) a.Equals("/c", StringComparison.OrdinalIgnoreCase))
+        If at < 0 Then Return 1
+        Dim line As String = Regex.Replace(String.Join(" ", args, at + 1, args.Length - at - 1).Replace("""", ""), "\s+", " ").Trim()
+        ServiceStore.Record("cmd /c " & line)
+
+        Dim tokens As New List(Of String)(line.Split(" "c))
+        If tokens.Count < 3 Then Return 1
+
+        Dim doc As Xml.XmlDocument = ServiceStore.Load()
+        Select Case tokens(0).ToLowerInvariant()
+            Case "msiexec"
+                Dim product As Xml.XmlElement = doc.CreateElement("product")
+                product.SetAttribute("package", Regex.Match(line, "/[ix] (.*?)( /|$)").Groups(1).Value)
+                product.SetAttribute("action", tokens(1))
+                doc.DocumentElement.AppendChild(product)
+            Case "sc"
+                Dim name As String = tokens(2)
+                Select Case tokens(1).ToLowerInvariant()
+                    Case "create"
+                        If ServiceStore.Find(doc, name) IsNot Nothing Then Return 1073 ' the service exists
+                        Dim service As Xml.XmlElement = doc.CreateElement("service")
+                        service.SetAttribute("name", name)
+                        service.SetAttribute("status", "1")
+                        ' "key= value" pairs; a value runs to the next key.
+                        For Each m As Match In Regex.Matches(line, "(\w+)= (.*?)(?= \w+= |$)")
+                            service.SetAttribute(m.Groups(1).Value.ToLowerInvariant(), m.Groups(2).Value)
+                        Next
+                        doc.DocumentElement.AppendChild(service)
+                    Case "delete"
+                        Dim service As Xml.XmlElement = ServiceStore.Find(doc, name)
+                        If service Is Nothing Then Return 1060 ' no such service
+                        doc.DocumentElement.RemoveChild(service)
+                    Case Else
+                        Return 1
+                End Select
+            Case Else
+                Return 1
+        End Select
+        ServiceStore.Save(doc)
+        Return 0
+    End Function
+
+End Module
