@@ -123,6 +123,14 @@ Public Class FENSALIXDataViewDataSet
         Return Result
     End Function
 
+    ''' <summary>A new view of the report's data source, tied to the report, with one main View row and nothing selected yet.</summary>
+    Public Shared Function CreateDataView(ByVal Report As FENSALIXReportDataSet) As FENSALIXDataViewDataSet
+        FENSALIXCheck.CheckNotNothing(Report, "Report")
+        Dim Result As FENSALIXDataViewDataSet = CreateDataView(Report.GetDataSourceDefinition(), Report.UserProps)
+        Result.UpdateDataViewForReport(Report)
+        Return Result
+    End Function
+
     ''' <summary>A view of the table that selects every column of its data source.</summary>
     Public Shared Function CreateDataViewDefault(ByVal Table As FENSALIXDataTable, Optional ByVal IncludeHiddenColumns As Boolean = False) As FENSALIXDataViewDataSet
         Dim Result As FENSALIXDataViewDataSet = CreateDataView(Table)
@@ -708,7 +716,7 @@ Public Class FENSALIXDataViewDataSet
         For Each OwnerID As Guid? In {UserID, New Guid?(FENSALIX_SystemUserDataTable.SystemUserID)}
             If Not OwnerID.HasValue Then Continue For
             For Each DefaultRow As FENSALIX_DataView_DefaultViewRow In Defaults.Rows
-                If DefaultRow.SystemUserID <> OwnerID OrElse Not DefaultRow.DataViewID.HasValue Then Continue For
+                If Not Nullable.Equals(DefaultRow.SystemUserID, OwnerID) OrElse Not DefaultRow.DataViewID.HasValue Then Continue For
                 If Not Nullable.Equals(DefaultRow.ReportID, ReportID) Then Continue For
                 Dim ViewRow As FENSALIX_DataViewRow = Views.FindByDataViewID(DefaultRow.DataViewID.Value)
                 If ViewRow Is Nothing Then Continue For
@@ -802,6 +810,23 @@ Public Class FENSALIXDataViewDataSet
     Public Function GetADONETWhereClause() As String
         Return DataAccess.CCCSQLLanguageWriter.CreateSQLWriterForADONET().BuildWhereClause(Me, False)
     End Function
+
+    ''' <summary>Set once the grid showing this view has looked for a default view.</summary>
+    Public Property HasDefaultViewBeenChecked As Boolean
+
+    ''' <summary>True when the user has filtered, searched or sorted the view.</summary>
+    Public ReadOnly Property HasUserFilter As Boolean
+        Get
+            Return Filters.HasUserFilter OrElse SortOrders.SelectOrderedUserEditable().Any()
+        End Get
+    End Property
+
+    ''' <summary>Removes the user's own filters, sort orders and conditional formats; fixed filters stay.</summary>
+    Public Sub RemoveAllUserExpressions()
+        Filters.RemoveAllUserExpressions(False)
+        SortOrders.RemoveAllUserExpressions()
+        Formats.RemoveAllUserExpressions()
+    End Sub
 
     ''' <summary>The logical database a lookup's view loads from (set by the lookup factory).</summary>
     Public Property DataViewLogicalDatabaseName As String

@@ -354,6 +354,20 @@ Namespace DataAccess
     End Function
 
     ''' <summary>
+    ''' The row of the table with the given single-column key: the one already held, else the one
+    ''' loaded from the database into the table; Nothing when there is none.
+    ''' </summary>
+    Public Function FindDataRowForSinglePrimaryKey(ByVal data As FENSALIXDataTable, ByVal PrimaryKeyValue As Object) As FENSALIXDataRow
+      FENSALIXCheck.CheckNotNothing(data, "data")
+      Dim Row As FENSALIXDataRow = data.FindDataRowForSinglePrimaryKey(PrimaryKeyValue)
+      If Row IsNot Nothing OrElse FENSALIXBlankLibrary.IsBlank(PrimaryKeyValue) Then Return Row
+      Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewForSinglePrimaryKey(data, PrimaryKeyValue)
+      data.AddColumnsForLoadingRowToEdit(View)
+      Load(data, View)
+      Return data.FindDataRowForSinglePrimaryKey(PrimaryKeyValue)
+    End Function
+
+    ''' <summary>
     ''' Reads the given columns of one row from the database, by its primary key. Columns whose
     ''' value is already set are read only when ForceReloadIfColumnValueHasNotChanged is set.
     ''' </summary>

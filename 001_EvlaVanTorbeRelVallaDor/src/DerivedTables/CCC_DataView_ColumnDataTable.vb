@@ -337,6 +337,11 @@ Public Class CCC_DataView_ColumnDataTable
         If Row IsNot Nothing Then Me.RemoveRow(Row)
     End Sub
 
+    Public Overloads Sub RemoveRow(ByVal Column As DataColumn)
+        FENSALIXCheck.CheckNotNothing(Column, "Column")
+        RemoveRow(Column.ColumnName)
+    End Sub
+
     Public Sub RemoveVisibleColumns()
         For Each Row As CCC_DataView_ColumnRow In SelectVisibleColumns().ToList()
             Me.RemoveRow(Row)
