@@ -11,7 +11,7 @@ Public Class CCCAutoGuessColumnList
     Public Sub Initialise(ByVal DataSourceID As System.Guid)
         Dim dtlstDataViewColumns As CCC_DataView_ColumnDataTable
 
-        dtlstDataViewColumns = CCCDataSourceDataSet.GetAvailableColumnsFromDataSource(CCCMetaData.GetDataSource(DataSourceID, Nothing, Nothing).Columns.SelectOrdered(), True, Nothing)
+        dtlstDataViewColumns = CCCDataSourceDataSet.GetAvailableColumnsFromDataSource(CCCMetaData.GetDataSource(DataSourceID).Columns.SelectOrdered(), True, Nothing)
 
         ' Cleared first, so calling Initialise again replaces the list.
         m_lstColumns.Clear()

@@ -723,7 +723,7 @@ Public Class CCCDataSourceDataSet
         Dim SQL As New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCSQLLanguageFormatterADONET
         ' Links where the main data source is the child point to its parents.
         Dim arlParentLinks() As Data.DataRow = MainDataSource.Links.Select(String.Format("ChildDataSourceID = {0}",
-                                                                                      SQL.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.Equals, True)))
+                                                                                      SQL.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.OperatorEquals, True)))
         If arlParentLinks.Count > 0 Then
             'Get all related data sources 
             Dim ds As CCC_DataSourceDataTable = CCCMetaData.GetDataSourceList(False, MainDataSource.UserProps)
@@ -754,7 +754,7 @@ Public Class CCCDataSourceDataSet
         Dim SQL As New EvlaVan.TorbeRel.VallaDor.DataAccess.CCCSQLLanguageFormatterADONET
         ' Links where the main data source is the parent point to its children.
         Dim arlChildLinks() As Data.DataRow = MainDataSource.Links.Select(String.Format("ParentDataSourceID = {0}",
-                                                                                      SQL.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.Equals, True)))
+                                                                                      SQL.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.OperatorEquals, True)))
         If arlChildLinks.Count > 0 Then
             Dim ds As CCC_DataSourceDataTable = CCCMetaData.GetDataSourceList(False, MainDataSource.UserProps)
             For Each linkrow As CCC_DataSource_LinkRow In arlChildLinks
@@ -854,7 +854,7 @@ Public Class CCCDataSourceDataSet
             ' Only links where the main data source is the child are listed, that is, links to its
             ' parents.
             Dim arlLinks() As Data.DataRow = MainDataSource.Links.Select(String.Format("ChildDataSourceID = {0}",
-                                                                                        SQLFormatter.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.Equals, True)))
+                                                                                        SQLFormatter.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.OperatorEquals, True)))
 
             If arlLinks.Count > 0 Then
                 'Get all related data sources 

@@ -2538,12 +2538,12 @@ Public Class CCCDataTable
                     If (Not dictionaryList Is Nothing) AndAlso (dictionaryList.Count > 0) Then
                         For Each kvp As KeyValuePair(Of String, String) In dictionaryList
                             ' NOTE: This filter will not work if the value is a date 
-                            view.Filters.AddRow(LogicAndOr.[And], kvp.Key, FilterOperator.Equals, kvp.Value, False)
+                            view.Filters.AddRow(LogicAndOr.[And], kvp.Key, FilterOperator.OperatorEquals, kvp.Value, False)
                         Next
                     End If
 
                 Else
-                    view.Filters.SetColumnFilter(LinkColumnToUseFromLinkedTable, System.Type.GetType(strTypeName, False), Value, FilterOperator.Equals)
+                    view.Filters.SetColumnFilter(LinkColumnToUseFromLinkedTable, System.Type.GetType(strTypeName, False), Value, FilterOperator.OperatorEquals)
                 End If
                 ' With no filter nothing is loaded and DBNull is returned, so the whole linked
                 ' table is never loaded.

@@ -859,7 +859,7 @@ Public Class CCCDataTableGenerator
                 sbColList.Append(",")
             End If
             ' Single quotes in column names are doubled for the SQL string literal.
-            sbColList.Append("'").Append(Replace(col.DataSourceColumnName, "'", "''")).Append("'")
+            sbColList.Append("'").Append(Strings.Replace(col.DataSourceColumnName, "'", "''")).Append("'")
             If sbColListIDs.Length > 0 Then
                 sbColListIDs.Append(",")
             End If
@@ -1109,13 +1109,13 @@ Public Class CCCDataTableGenerator
         If TagReplacement.EndsWith(vbCrLf) Then
             ' When the replacement already ends in a line break, the line break after the tag
             ' is consumed too, so no blank line is left behind.
-            CodeBody = Replace(CodeBody, Tag & vbCrLf, TagReplacement, 1, -1, CompareMethod.Text)
+            CodeBody = Strings.Replace(CodeBody, Tag & vbCrLf, TagReplacement, 1, -1, CompareMethod.Text)
         End If
 
         ' This is a single pass over non-overlapping matches. In the blank-line collapse the
         ' longer pattern goes first, so a run of five line breaks ends as two but a run of six
         ' ends as three.
-        CodeBody = Replace(CodeBody, Tag, TagReplacement, 1, -1, CompareMethod.Text)
+        CodeBody = Strings.Replace(CodeBody, Tag, TagReplacement, 1, -1, CompareMethod.Text)
         Return CodeBody
     End Function
 
@@ -1422,7 +1422,7 @@ Public Class CCCDataTableGenerator
             'Browsing Meta Data from CCCToolsAndBuildProcess
             DSDS = Me.GetCCCDataSourceDataSet(DS)
         Else
-            DSDS = CCCMetaData.GetDataSource(DataRow.DataSourceID.Value, Nothing, Nothing)
+            DSDS = CCCMetaData.GetDataSource(DataRow.DataSourceID.Value)
         End If
         Dim DSR As CCC_DataSourceRow = DSDS.DataSourceRow
         'Create The Data Table
@@ -1523,11 +1523,11 @@ Public Class CCCDataTableGenerator
         'Filter the Data on the Columns IsFixed = 1 and IsCAF = 1
         Dim isFixed As CCC_DataSource_ColumnRow = ds.Columns.FindByDataSourceColumnName("IsFixed")
         If isFixed IsNot Nothing Then
-            v.Filters.AddRow(LogicAndOr.[And], isFixed.DataSourceColumnName, FilterOperator.Equals, True, False)
+            v.Filters.AddRow(LogicAndOr.[And], isFixed.DataSourceColumnName, FilterOperator.OperatorEquals, True, False)
         End If
         Dim isCAF As CCC_DataSource_ColumnRow = ds.Columns.FindByDataSourceColumnName("IsCAF")
         If isCAF IsNot Nothing Then
-            v.Filters.AddRow(LogicAndOr.[And], isCAF.DataSourceColumnName, FilterOperator.Equals, True, False)
+            v.Filters.AddRow(LogicAndOr.[And], isCAF.DataSourceColumnName, FilterOperator.OperatorEquals, True, False)
         End If
         'Pick out the Columns to Write to Script in SQL
         t.TableAdapter.UpdateViewForScriptingData(t, v)

@@ -959,7 +959,7 @@ Public Class CCCMetaData
 
 #Region " GetFilterOperators "
 
-	Public Shared Function GetFilterOperators(ByVal IncludeAdvanced As Boolean) As CCC_Reference_FilterOperatorDataTable
+	Public Shared Function GetFilterOperators(Optional ByVal IncludeAdvanced As Boolean = True) As CCC_Reference_FilterOperatorDataTable
 
 		Dim tblFilterOperator As CCC_Reference_FilterOperatorDataTable = CCCObjectFactory.CreateObject(Of CCC_Reference_FilterOperatorDataTable)()
 

@@ -921,7 +921,7 @@ Public Class CCCMetaDataLibrary
 							Dim rowNewLink As CCC_DataSource_LinkRow = tblLinks.NewRow()
 							rowNewLink.DataSourceLinkID = Guid.NewGuid()
 							rowNewLink.ParentDataSourceID = ParentDataSourceID
-							Dim ParentDataSource As CCCDataSourceDataSet = CCCMetaData.FindDataSource(rowNewLink.ParentDataSourceID.GetValueOrDefault(), Nothing, Nothing)
+							Dim ParentDataSource As CCCDataSourceDataSet = CCCMetaData.FindDataSource(rowNewLink.ParentDataSourceID.GetValueOrDefault())
 							If ParentDataSource Is Nothing = False Then
 								rowNewLink.ParentDataSource = ParentDataSource.DataSourceRow.Caption
 								rowNewLink.ParentDataSourceLinkCaption = ParentDataSource.DataSourceRow.Caption
@@ -934,7 +934,7 @@ Public Class CCCMetaDataLibrary
 							' Add child link row.
 							' ------------------------------------------------------------------------------
 							rowNewLink.ChildDataSourceID = ChildDataSourceID
-							Dim ChildDataSource As CCCDataSourceDataSet = CCCMetaData.FindDataSource(rowNewLink.ChildDataSourceID.GetValueOrDefault(), Nothing, Nothing)
+							Dim ChildDataSource As CCCDataSourceDataSet = CCCMetaData.FindDataSource(rowNewLink.ChildDataSourceID.GetValueOrDefault())
 							If ChildDataSource Is Nothing = False Then
 								rowNewLink.ChildDataSource = ChildDataSource.DataSourceRow.Caption
 								rowNewLink.ChildDataSourceLinkCaption = ChildDataSource.DataSourceRow.Caption
@@ -1157,8 +1157,8 @@ Public Class CCCMetaDataLibrary
 				' The bracket keeps the OR inside one group, so links are loaded where this
 				' data source is either the parent or the child.
 				dvdsLinks.Filters.StartBracketBlock()
-				dvdsLinks.Filters.AddRow(LogicAndOr.And, DataSource.Links.ParentDataSourceIDColumn, FilterOperator.Equals, DataSourceID, False)
-				dvdsLinks.Filters.AddRow(LogicAndOr.Or, DataSource.Links.ChildDataSourceIDColumn, FilterOperator.Equals, DataSourceID, False)
+				dvdsLinks.Filters.AddRow(LogicAndOr.And, DataSource.Links.ParentDataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
+				dvdsLinks.Filters.AddRow(LogicAndOr.Or, DataSource.Links.ChildDataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
 				dvdsLinks.Filters.EndBracketBlock()
 				AddColumnsForDataSourceLinkTable(dvdsLinks.Columns, CCCDatabaseConnectInfo.DefaultDatabaseDBInfo)
 				DataSource.Columns.TableAdapter.Load(DataSource.Links, dvdsLinks)

@@ -54,8 +54,8 @@ Public Class CCCPermissionGroupDataSet
     ' rows where it is the child.
     dv = CCCDataViewDataSet.CreateDataView(Me.GroupGroup)
     dv.Columns.AddAllColumns()
-    dv.Filters.AddRow(LogicAndOr.[And], Me.GroupGroup.ParentPermissionGroupIDColumn, FilterOperator.Equals, PermissionGroupID, False)
-    dv.Filters.AddRow(LogicAndOr.[Or], Me.GroupGroup.ChildPermissionGroupIDColumn, FilterOperator.Equals, PermissionGroupID, False)
+    dv.Filters.AddRow(LogicAndOr.[And], Me.GroupGroup.ParentPermissionGroupIDColumn, FilterOperator.OperatorEquals, PermissionGroupID, False)
+    dv.Filters.AddRow(LogicAndOr.[Or], Me.GroupGroup.ChildPermissionGroupIDColumn, FilterOperator.OperatorEquals, PermissionGroupID, False)
     Me.GroupGroup.TableAdapter.Load(Me.GroupGroup, dv)
   End Sub
 

@@ -37,7 +37,7 @@ Public Class CCCRDLCMatrix
             Return 1
 
         Else
-            Me.CalculateTablixHierarchy_ColumnHierarchy = MatrixColumnTable_StatsRows.Length
+            CalculateTablixHierarchy_ColumnHierarchy = MatrixColumnTable_StatsRows.Length
         End If
     End Function
 

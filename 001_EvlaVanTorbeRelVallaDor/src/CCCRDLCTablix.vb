@@ -2830,7 +2830,7 @@ Partial Public Class CCCRDLCTablix
                 rowNew = tbl.NewRowWithoutDefaults
 
                 ' Only fields that also exist in the new table are copied.
-                For Each fensalixDataColumn In rowOld.Table.GetFENSALIXColumns(False)
+                For Each fensalixDataColumn As CCCDataColumn In rowOld.Table.GetCCCColumns(False)
                     Dim newColumn = tbl.FindColumn(fensalixDataColumn.ColumnName, True)
                     If newColumn IsNot Nothing Then
                         rowNew.Item(CType(newColumn, FENSALIXDataColumn)) = rowOld.Item(fensalixDataColumn)

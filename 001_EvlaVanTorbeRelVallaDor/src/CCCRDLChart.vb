@@ -217,7 +217,7 @@ Public Class CCCRDLChart
 			RDLWriter.WriteElementString("Palette", "Default")
 		Else
 			'Otherwise use a custom palette
-			RDLWriter.WriteElementString("Palette", Replace(ReportRow.ChartPaletteID.Value.ToString, "Palette", ""))
+			RDLWriter.WriteElementString("Palette", Strings.Replace(ReportRow.ChartPaletteID.Value.ToString, "Palette", ""))
 		End If
 
 		WriteChartBorderSkinSection(RDLWriter)
@@ -488,7 +488,7 @@ Public Class CCCRDLChart
 			.WriteEndElement()	'TextRun
 			.WriteEndElement()	'TextRuns
 			.WriteStartElement("Style")
-			.WriteElementString("TextAlign", CCCRDLLibrary.FormatTextAlignForRDL())
+			.WriteElementString("TextAlign", CCCRDLLibrary.FormatTextAlignForRDL(TextAlign.Left))
 			.WriteEndElement()	'Style
 
 			If LeftIndent > 0 Then .WriteElementString("LeftIndent", CCCRDLLibrary.FormatSizeToCMForRDL(LeftIndent))

@@ -638,7 +638,7 @@ Public Class CCCReportUserViews
                 If Len(ldb) = 0 Then ldb = Me.DataSource.DataSourceDefinitionDatabaseName
                 Dim ds As CCCDataSourceDataSet = CCCMetaData.FindDataSource(row.LookupDataSourceID.GetValueOrDefault(), ldb, Nothing, Nothing)
                 If ds Is Nothing Then
-                    ds = CCCMetaData.GetDataSource(row.LookupDataSourceID.GetValueOrDefault(), Nothing, Nothing)
+                    ds = CCCMetaData.GetDataSource(row.LookupDataSourceID.GetValueOrDefault())
                 End If
                 If ds Is Nothing Then Throw New CCCTechnicalException("Cannot find Data Source for ID: " & row.LookupDataSourceID.ToString)
 

@@ -81,7 +81,7 @@ Public Class CCCSMSMessageWriter
     MessageDefinition?.CheckCancelCurrentReportOrMessage()
 
     ' Create row
-    Dim NewRow As FENSALIX_SMSRow = SMSTable.NewFENSALIX_SMSRow(MessageDefinition, RecipientPhoneNo, MessageText, data(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
+    Dim NewRow As FENSALIX_SMSRow = SMSTable.NewFENSALIX_SMSRow(MessageDefinition, RecipientPhoneNo, MessageText, data.CurrentRow(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
     ' Check if the user cancelled and it threw an error
     MessageDefinition?.CheckCancelCurrentReportOrMessage()
     NewRow.CreatedBy = UserName

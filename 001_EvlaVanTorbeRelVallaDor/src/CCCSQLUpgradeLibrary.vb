@@ -297,7 +297,7 @@ END"
                 If Len(ParentScriptDatabaseUpgradeHistoryIDs) > 0 Then p_str_ParentScriptDatabaseUpgradeHistoryIDs = "'" & ParentScriptDatabaseUpgradeHistoryIDs & "'"
 
                 Dim p_str_ParentFolder As String = "NULL"
-                If Len(ParentFolder) > 0 Then p_str_ParentFolder = "'" & Replace(ParentFolder, "'", "''") & "'"
+                If Len(ParentFolder) > 0 Then p_str_ParentFolder = "'" & Strings.Replace(ParentFolder, "'", "''") & "'"
 
                 ' Plain SQL uses the provider's date format with milliseconds. The data-table
                 ' path sets the date value directly.
@@ -436,7 +436,7 @@ END"
         ' A blank LogicalName leaves the UPDATE without a WHERE, so every row in the version
         ' table gets these numbers.
         If Len(v.LogicalName) > 0 Then
-            sqlScope = "WHERE LogicalName = '" & Replace(v.LogicalName, "'", "''") & "'"
+            sqlScope = "WHERE LogicalName = '" & Strings.Replace(v.LogicalName, "'", "''") & "'"
         End If
         ' The insert-if-missing runs first in the same batch, so the UPDATE always has a row
         ' to change.
@@ -464,10 +464,10 @@ END"
                                                            LogicalName As String) As String
         Dim sqlScope As String = ""
         If Len(LogicalName) > 0 Then
-            sqlScope = "WHERE LogicalName = '" & Replace(LogicalName, "'", "''") & "'"
+            sqlScope = "WHERE LogicalName = '" & Strings.Replace(LogicalName, "'", "''") & "'"
         End If
         Return "INSERT INTO " & VersionTableName & " (LogicalName,MajorVersion,MinorVersion,Revision,Build) " & vbCrLf &
-            "SELECT '" & Replace(LogicalName, "'", "''") & "' AS LogicalName,0,0,0,0" & vbCrLf &
+            "SELECT '" & Strings.Replace(LogicalName, "'", "''") & "' AS LogicalName,0,0,0,0" & vbCrLf &
             "WHERE NOT EXISTS (SELECT * FROM " & VersionTableName & " " & sqlScope & ");" & vbCrLf
     End Function
 
@@ -528,7 +528,7 @@ END"
         Using tranScope As CCCTransactionScope = New CCCTransactionScope(DBInfo, DataAccess.TransactionScopeOption.Suppress)
             Dim sql As String = "SELECT * FROM " & VersionTableName
             If CCCBlankLibrary.IsNotBlank(DatabaseAreaLogicalName) Then
-                sql &= " WHERE LogicalName = '" & Replace(DatabaseAreaLogicalName, "'", "''") & "'"
+                sql &= " WHERE LogicalName = '" & Strings.Replace(DatabaseAreaLogicalName, "'", "''") & "'"
             End If
             Dim cmdPara As DataAccess.FENSALIXDataCommandParameters = New DataAccess.FENSALIXDataCommandParameters(sql, DataAccess.CommandType.Text, Nothing, Nothing)
             cmdlib.CommandExecuteFillDataTable(cmdPara, dt, DBInfo, DBInfo)
@@ -810,7 +810,7 @@ CREATE TABLE `" & VersionTableName & "` (
                         Dim DatabaseAreaLogicalName As String = Version.LogicalName
                         Dim p As CCCDataCommandParameters = New CCCDataCommandParameters("SELECT * FROM _CCC_DatabaseUpgrade_History WHERE " &
                                                                                                  "Version LIKE '" & TagName & "' AND " &
-                                                                                                 "DatabaseAreaLogicalName = '" & Replace(DatabaseAreaLogicalName, "'", "''") & "' AND " &
+                                                                                                 "DatabaseAreaLogicalName = '" & Strings.Replace(DatabaseAreaLogicalName, "'", "''") & "' AND " &
                                                                                                  "ParentScriptDatabaseUpgradeHistoryIDs IS NULL;",
                                                                                          DataAccess.CommandType.Text, "_CCC_DatabaseUpgradeHistory", UserProps)
                         Dim dt As DataTable = cmdLib.CommandExecuteDataTable(p)

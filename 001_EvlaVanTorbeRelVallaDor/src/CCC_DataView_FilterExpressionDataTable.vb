@@ -1102,7 +1102,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <returns>This function returns a new filter expression created with the given SQL</returns>
     ''' <remarks>This can be used to add filter based on system functions. e.g. Default this view to my emails</remarks>
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Function AddRow(ExpressionServerSQL As String) As CCC_DataView_FilterExpressionRow
+    Public Overloads Function AddRow(ExpressionServerSQL As String) As CCC_DataView_FilterExpressionRow
         Return AddSQLExpression(ExpressionServerSQL)
     End Function
 
@@ -1171,6 +1171,17 @@ Public Class CCC_DataView_FilterExpressionDataTable
     End Function
 
     ''' <summary>
+    ''' Adds a filter on a column; the operator defaults to equals, and whether the user may edit it
+    ''' follows the data set's IsUserEditableDefaultValue.
+    ''' </summary>
+    Public Overloads Function AddRow(LogicAndOr As LogicAndOr,
+                           Column1 As System.Data.DataColumn,
+                           Optional [Operator] As FilterOperator = FilterOperator.OperatorEquals,
+                           Optional Value As Object = Nothing) As CCC_DataView_FilterExpressionRow
+        Return AddRow(LogicAndOr, Column1, [Operator], Value, Me.DataSet IsNot Nothing AndAlso Me.DataSet.IsUserEditableDefaultValue)
+    End Function
+
+    ''' <summary>
     ''' Adds a new row given the given filter information.
     ''' </summary>
     ''' <param name="LogicAndOr">The value of LogicAndOr</param>
@@ -1180,7 +1191,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <param name="IsUserEditable">True if the expression is editable by user only (not system data for DataDictionary)</param>
     ''' <returns>This function returns the filter created with the given information</returns>
     ''' <remarks>Any filter values are converted to a string using formatter. Please use other overload with Object values if you do not want this behaviour</remarks>
-    Public Function AddRow(LogicAndOr As LogicAndOr,
+    Public Overloads Function AddRow(LogicAndOr As LogicAndOr,
                            Column1 As System.Data.DataColumn,
                            [Operator] As FilterOperator,
                            Value As Object,
@@ -1209,7 +1220,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <param name="IsUserEditable">True if the expression is editable by user only (not system data for DataDictionary)</param>
     ''' <returns>This function returns the filter created with the given information</returns>
     ''' <remarks>Any filter values are converted to a string using formatter. Please use other overload with Object values if you do not want this behaviour</remarks>
-    Public Function AddRow(LogicAndOr As LogicAndOr,
+    Public Overloads Function AddRow(LogicAndOr As LogicAndOr,
                            Column1 As String,
                            [Operator] As FilterOperator,
                            Value As Object,
@@ -1251,7 +1262,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <returns>This function returns the new filter expression row</returns>
     ''' <remarks>Assumes this filter is not user editable</remarks>
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Function AddRow(LinkID As Guid,
+    Public Overloads Function AddRow(LinkID As Guid,
                            LinkedFilterDataViewID As Guid,
                            LinkedFilter As CCCDataViewDataSet) As CCC_DataView_FilterExpressionRow
         Return AddRow(LinkID, LinkedFilterDataViewID, LinkedFilter, DataViewTable.GetMainDataViewRow().DataViewID.Value)
@@ -1266,7 +1277,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <param name="IsUserEditable">True if the expression is editable by user only (not system data for DataDictionary)</param>
     ''' <returns>This function returns the new filter expression row</returns>
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Function AddRow(LinkID As Guid,
+    Public Overloads Function AddRow(LinkID As Guid,
                            LinkedFilterDataViewID As Guid,
                            LinkedFilter As CCCDataViewDataSet,
                            IsUserEditable As Boolean) As CCC_DataView_FilterExpressionRow
@@ -1283,7 +1294,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <returns>This function returns the new filter expression row</returns>
     ''' <remarks>Assumes this filter is not user editable</remarks>
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Function AddRow(LinkID As Guid,
+    Public Overloads Function AddRow(LinkID As Guid,
                            LinkedFilterDataViewID As Guid,
                            LinkedFilter As CCCDataViewDataSet,
                            AddToThisDataViewID As Guid) As CCC_DataView_FilterExpressionRow
@@ -1300,7 +1311,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <param name="IsUserEditable">True if the expression is editable by user only (not system data for DataDictionary)</param>
     ''' <returns>This function returns the new filter expression row</returns>
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Function AddRow(LinkID As Guid,
+    Public Overloads Function AddRow(LinkID As Guid,
                            LinkedFilterDataViewID As Guid,
                            LinkedFilter As CCCDataViewDataSet,
                            AddToThisDataViewID As Guid,
@@ -1318,7 +1329,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <param name="IsUserEditable">True if the expression is editable by user only (not system data for DataDictionary)</param>
     ''' <returns>This function returns the new filter expression row</returns>
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
-    Public Function AddRow(LinkID As Guid,
+    Public Overloads Function AddRow(LinkID As Guid,
                            LinkedFilterDataViewID As Guid,
                            LinkedFilter As CCCDataViewDataSet,
                            AddToThisDataViewID As Guid,
@@ -1492,7 +1503,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <summary>
     ''' Only Exists and Not Exists are accepted. Expression2 holds the list ID in Guid string form.
     ''' </summary>
-    Public Function AddRow(ListID As Guid, FilterOperator As FilterOperator) As CCC_DataView_FilterExpressionRow
+    Public Overloads Function AddRow(ListID As Guid, FilterOperator As FilterOperator) As CCC_DataView_FilterExpressionRow
 
         Select Case FilterOperator
             Case FilterOperator.OperatorExists, FilterOperator.OperatorNotExists
@@ -1518,7 +1529,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' The report ID goes into Expression2 and ReportExistsType sets its value type. The row is
     ''' tied to the main data view when there is a dataset.
     ''' </summary>
-    Public Function AddRow(ReportID As Guid, FilterOperator As FilterOperator, ReportExistsType As ColumnType) As CCC_DataView_FilterExpressionRow
+    Public Overloads Function AddRow(ReportID As Guid, FilterOperator As FilterOperator, ReportExistsType As ColumnType) As CCC_DataView_FilterExpressionRow
         Select Case FilterOperator
             Case FilterOperator.OperatorExists, FilterOperator.OperatorNotExists
                 Dim NewlyAddedFilter As CCC_DataView_FilterExpressionRow
@@ -1863,7 +1874,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
                 Dim ary As String() = SplitOROperatorRegex.Split(.Expression2)
                 Dim UDMList As New List(Of String)
 
-                For Each Item In ary
+                For Each Item As String In ary
                     If Not String.Equals(Item, "OR", StringComparison.OrdinalIgnoreCase) Then UDMList.Add(Item)
                 Next
 
@@ -2565,7 +2576,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
                             currentOperator = FilterOperator.OperatorNotLike
                         End If
 
-                        For Each Item In ary
+                        For Each Item As String In ary
                             If Not String.Equals(Item, "OR", StringComparison.OrdinalIgnoreCase) Then
                                 Dim frRow As CCC_DataView_FilterExpressionRow = Me.NewRow(intNextExpressionLogic, strColumnName, currentOperator, Item, ColumnType.HardCodedValue, True)
 
@@ -2588,7 +2599,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
                         ' row.
                         Dim WorkingFilterExpression As CCC_DataView_FilterExpressionRow = Me.NewRow(LogicAndOr.And, strColumnName, FilterOperator.OperatorEquals, strFilterExpression, ColumnType.HardCodedValue, True)
 
-                        For Each Item In ary
+                        For Each Item As String In ary
                             If Not String.Equals(Item, "OR", StringComparison.OrdinalIgnoreCase) Then UDMList.Add(Item)
                         Next
 

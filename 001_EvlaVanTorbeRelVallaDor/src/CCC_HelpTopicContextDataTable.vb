@@ -68,7 +68,7 @@ Public Class CCC_HelpTopicContextDataTable
         ' Example: "~Orders" becomes "~Orders, Orders".
         If ContextName.StartsWith("~") Then ContextName = ContextName & ", " & ContextName.Substring(1)
 
-        dv.Filters.SetColumnFilter(ht.ContextNameColumn, ContextName, FilterOperator.Equals)
+        dv.Filters.SetColumnFilter(ht.ContextNameColumn, ContextName, FilterOperator.OperatorEquals)
 
         dv.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, ht.HelpContextLevelColumn, ht.HelpTopicTitleColumn)
 

@@ -118,7 +118,7 @@ Public Class CCC_Permission_GroupObjectActionDataTable
         dv.Columns.AddAllColumns(True, False)
 
 
-        dv.Filters.AddRow(LogicAndOr.And, ds.PermissionGroupIDColumn, FilterOperator.Equals, GroupID, False)
+        dv.Filters.AddRow(LogicAndOr.And, ds.PermissionGroupIDColumn, FilterOperator.OperatorEquals, GroupID, False)
         ds.TableAdapter.Load(ds, dv)
 
         ' When no row, or more than one, matches, the GUID's text is returned instead.

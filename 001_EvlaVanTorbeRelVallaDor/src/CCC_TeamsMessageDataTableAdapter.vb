@@ -8,7 +8,7 @@ Public Class CCC_TeamsMessageDataTableAdapter
 	Public Sub DeletePendingMessages(PendingID As Guid)
 		Dim aTable As CCC_TeamsMessageDataTable = CCCObjectFactory.CreateObject(Of CCC_TeamsMessageDataTable)(Me)
 		Dim aDataset As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(aTable)
-		aDataset.Filters.AddRow(LogicAndOr.And, aTable.PendingIDColumn, FilterOperator.Equals, PendingID, False)
+		aDataset.Filters.AddRow(LogicAndOr.And, aTable.PendingIDColumn, FilterOperator.OperatorEquals, PendingID, False)
 		Delete(aTable, aDataset)
 	End Sub
 

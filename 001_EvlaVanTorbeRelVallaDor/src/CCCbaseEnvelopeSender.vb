@@ -255,7 +255,7 @@ Public MustInherit Class CCCbaseEnvelopeSender
     Protected Sub UpdateEnvelopeMappedColumns(recipient As FENSALIX_EnvelopeRecipientRow, rowEnvelope As FENSALIX_EnvelopeRow)
         Try
             ' DataSourceID must have a value. A null ID raises here and is wrapped below.
-            Dim tblDataSource As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.GetDataSource(rowEnvelope.DataSourceID.Value, Nothing, Nothing), True)
+            Dim tblDataSource As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.GetDataSource(rowEnvelope.DataSourceID.Value), True)
 
             Dim dataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblDataSource)
             dataView.Columns.AddDBColumns()

@@ -920,7 +920,7 @@ Public MustInherit Class CCCbaseReportDataLoader
 				objColumnRow = ReportDef.Columns.FindByCaption(Column.Caption)
 			End If
 			Dim strColumnForFilter As String = SQLFormatter.FormatDBObjectName(objColumnRow.Caption)
-			Dim strFilterValue As String = SQLFormatter.FormatFilterValue(Column.DataType, strColumnName, FilterOperator.Equals, True)
+			Dim strFilterValue As String = SQLFormatter.FormatFilterValue(Column.DataType, strColumnName, FilterOperator.OperatorEquals, True)
 			If strFilterText.Length > 0 Then
 				strFilterText.Append(" AND ")
 			End If
@@ -1014,7 +1014,7 @@ Public MustInherit Class CCCbaseReportDataLoader
 						dataColumn = rowParent.Table.Columns(ParentReportColumn.ColumnExpressionText)
 					End If
 					Dim objColumnValue As Object = rowParent(dataColumn)
-					Dim strFilterValue As String = SQLFormatter.FormatFilterValue(dataColumn.DataType, objColumnValue, FilterOperator.Equals, True)
+					Dim strFilterValue As String = SQLFormatter.FormatFilterValue(dataColumn.DataType, objColumnValue, FilterOperator.OperatorEquals, True)
 					If strFilterForRow.Length > 0 Then
 						strFilterForRow.Append(" AND ")
 					End If

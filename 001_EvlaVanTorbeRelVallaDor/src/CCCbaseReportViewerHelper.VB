@@ -754,7 +754,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
 
                                         Dim ilkColumn As CCC_Report_ColumnRow = CCCbaseRDL.GetColumnForLinkToAggregatedData(ParentReportColumn, rdiReportDataItem.SubReportDefinition)
                                         If ilkColumn IsNot Nothing Then
-                                            dstViewForReport.Filters.SetColumnFilter(ilkColumn.Caption, Nothing, strColumnValue, FilterOperator.Equals)
+                                            dstViewForReport.Filters.SetColumnFilter(ilkColumn.Caption, Nothing, strColumnValue, FilterOperator.OperatorEquals)
                                         End If
 
                                     End If

@@ -249,7 +249,7 @@ Public Class FENSALIX_ActionWithFilterDataTable
 
     Dim Table = FENSALIXObjectFactory.CreateObject(Of FENSALIX_ActionWithFilterDataTable)()
     Dim View = FENSALIXDataViewDataSet.CreateDataView(Table)
-    View.Filters.SetColumnFilter(Table.DataViewIDColumn, DataViewID, FilterOperator.Equals)
+    View.Filters.SetColumnFilter(Table.DataViewIDColumn, DataViewID, FilterOperator.OperatorEquals)
 
     ' DLookup yields Nothing when no row matches, so any matching row means the ID exists. Each
     ' call builds a new table and runs its own query.
@@ -263,7 +263,7 @@ Public Class FENSALIX_ActionWithFilterDataTable
 
     Dim Table = FENSALIXObjectFactory.CreateObject(Of FENSALIX_ActionWithFilterDataTable)()
     Dim View = FENSALIXDataViewDataSet.CreateDataView(Table)
-    View.Filters.SetColumnFilter(Table.ActionDataUpdateIDColumn, ActionDataUpdateID, FilterOperator.Equals)
+    View.Filters.SetColumnFilter(Table.ActionDataUpdateIDColumn, ActionDataUpdateID, FilterOperator.OperatorEquals)
 
     Dim ExistingActionDataUpdateID = Table.TableAdapter.DLookup(Table.ActionDataUpdateIDColumn, View)
 
@@ -301,8 +301,8 @@ Public Class FENSALIX_ActionWithFilterDataTable
       View.Filters.StartBracketBlock()
       ' The bracket keeps the Or within owner-or-shared. Without it, a shared action would pass
       ' the data source and saved-action filters.
-      View.Filters.AddRow(LogicAndOr.[And], Table.CreatedByColumn, FilterOperator.Equals, GetCurrentUserName, False)
-      View.Filters.AddRow(LogicAndOr.[Or], Table.IsSharedColumn, FilterOperator.Equals, True, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.CreatedByColumn, FilterOperator.OperatorEquals, GetCurrentUserName, False)
+      View.Filters.AddRow(LogicAndOr.[Or], Table.IsSharedColumn, FilterOperator.OperatorEquals, True, False)
       View.Filters.EndBracketBlock()
 
       ' Only show saved actions
@@ -330,16 +330,16 @@ Public Class FENSALIX_ActionWithFilterDataTable
       View.Filters.StartBracketBlock()
       Dim DataSourceID = FENSALIXDataSetLibrary.GetValueFromRowOrView(Of Guid?)(DataSourceIDColumn, Row, ViewFromGrid)
       If DataSourceID Is Nothing Then DataSourceID = Guid.Empty
-      View.Filters.AddRow(LogicAndOr.[And], Table.DataSourceIDColumn, FilterOperator.Equals, DataSourceID, False)
-      View.Filters.AddRow(LogicAndOr.[And], Table.IsSavedViewColumn, FilterOperator.Equals, True, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.DataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.IsSavedViewColumn, FilterOperator.OperatorEquals, True, False)
       ' Only views that have a report can be linked.
       View.Filters.AddRow(LogicAndOr.[And], Table.ReportIDColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
       View.Filters.EndBracketBlock()
 
       ' Make sure its my view or someone else's shared view
       View.Filters.StartBracketBlock()
-      View.Filters.AddRow(LogicAndOr.[And], Table.SystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.CurrentSystemUserID, False)
-      View.Filters.AddRow(LogicAndOr.[Or], Table.SystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.SystemUserID, False)
+      View.Filters.AddRow(LogicAndOr.[And], Table.SystemUserIDColumn, FilterOperator.OperatorEquals, FENSALIX_SystemUserDataTable.CurrentSystemUserID, False)
+      View.Filters.AddRow(LogicAndOr.[Or], Table.SystemUserIDColumn, FilterOperator.OperatorEquals, FENSALIX_SystemUserDataTable.SystemUserID, False)
       View.Filters.EndBracketBlock()
 
       ' Set the sort

@@ -58,7 +58,7 @@ Public Class FENSALIXActionLogRollback
                 Dim tableDetails As ActionLogTableDetails = Nothing
                 If Not m_DistinctTableList.ContainsKey(row.DataSourceID) Then
                     tableDetails = New ActionLogTableDetails
-                    Dim ds As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(row.DataSourceID, Nothing, Nothing)
+                    Dim ds As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(row.DataSourceID)
                     tableDetails.Table = FENSALIXDataTableFactory.CreateDataTable(ds, True)
                     tableDetails.Table.AllowReloadData = False
                     tableDetails.DataSourceID = row.DataSourceID
@@ -88,7 +88,7 @@ Public Class FENSALIXActionLogRollback
                 Dim sortCol As String = table.Table.PrimaryKey(0).ColumnName
                 ' Quotes are doubled so a key with an apostrophe stays a valid literal: O'Neil
                 ' becomes 'O''Neil'.
-                Dim rows As DataRow() = table.Table.Select(sortCol & "='" & Replace(row.RowPrimaryKeyValue, "'", "''") & "'")
+                Dim rows As DataRow() = table.Table.Select(sortCol & "='" & Strings.Replace(row.RowPrimaryKeyValue, "'", "''") & "'")
                 ' A missing row is reported as Fail, and none of its values are restored.
                 If rows.Length = 0 Then
                     result.Add("A row may have been deleted by another user since the update", EnforcementLevel.StrictEnforcement)

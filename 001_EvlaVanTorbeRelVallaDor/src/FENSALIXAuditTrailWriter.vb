@@ -686,7 +686,7 @@ Public Class FENSALIXAuditTrailWriter
         'data source rather than trying to load the non-existing data source...
 
         'Look in the actual Core Data Sources that the design is supposed to use.
-        Dim DataSourcesThatExist As List(Of FENSALIXDataTable) = FENSALIXMetaData.GetFENSALIXCoreDataSourceTables()
+        Dim DataSourcesThatExist As List(Of FENSALIXDataTable) = FENSALIXMetaData.GetCCCCoreDataSourceTables()
         For Each ExistingTable As FENSALIXDataTable In DataSourcesThatExist
             ' A lookup on a core data source table returns Nothing, so no descriptions are
             ' added for such columns.

@@ -1178,7 +1178,7 @@ Public Class FENSALIXAzureADWriter
 		For Each drRow As FENSALIX_Reference_SystemValueRow In SystemValues
 			If ShouldAddQuotesToSystemValue(TagName, drRow).HasValue Then
 				Dim val = FENSALIXDocumentLibrary.GetDataValue(drRow.CodeDataType, drRow.SystemValue)
-				Dim valString = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(drRow.CodeDataType), val, FilterOperator.Equals, False)
+				Dim valString = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(drRow.CodeDataType), val, FilterOperator.OperatorEquals, False)
 				valString = TextParser.FixValueFormatting(valString)
 				Return valString
 			End If
@@ -1237,7 +1237,7 @@ Public Class FENSALIXAzureADWriter
 					' The formatted value goes through the SQL filter-value formatter for the
 					' column's data type and then FixValueFormatting, so the name gets the
 					' same rendering as a filter value.
-					strFieldData = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(colData.DataSourceColumnInfo.CodeDataType), strFieldData, FilterOperator.Equals, False)
+					strFieldData = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(colData.DataSourceColumnInfo.CodeDataType), strFieldData, FilterOperator.OperatorEquals, False)
 				Else
 					strFieldData = ""
 				End If
@@ -1282,7 +1282,7 @@ Public Class FENSALIXAzureADWriter
 		strImageTag = EnsureStringIsNotEnclosed(strImageTag, "<", ">")
 
 		' Remove the data:filename as it's not needed for this method
-		strImageTag = Replace(strImageTag, ("data:" & col.ColumnName), "", , , CompareMethod.Text)
+		strImageTag = Strings.Replace(strImageTag, ("data:" & col.ColumnName), "", , , CompareMethod.Text)
 
 		strFieldData = Nothing
 

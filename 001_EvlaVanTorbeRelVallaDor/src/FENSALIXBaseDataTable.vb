@@ -31,7 +31,7 @@ Public Class FENSALIXBaseDataTable
     End Sub
 
     Protected Friend Overridable Sub CloneInitVarsForColumns(ByVal ClonedTable As FENSALIXBaseDataTable)
-        Dim Cols As List(Of FENSALIXDataColumn) = FENSALIXDataTable.GetFENSALIXColumns(ClonedTable, False)
+        Dim Cols As List(Of FENSALIXDataColumn) = FENSALIXDataTable.GetCCCColumns(ClonedTable, False)
         For Each Col As FENSALIXDataColumn In Cols
             ClonedTable.FindColumn(Col.ColumnName, True)
         Next

@@ -113,7 +113,7 @@ Public Class FENSALIXDataSerializationLibraryJSON
         Next
 
         ' Second pass drops columns that have no entry in the data source definition.
-        For Each col As FENSALIXDataColumn In t.GetFENSALIXColumns(False)
+        For Each col As FENSALIXDataColumn In t.GetCCCColumns(False)
             If t.DataSourceDefinition.Columns.FindByDataSourceColumnName(col.ColumnName) Is Nothing Then
                 t.Columns.Remove(col.ColumnName)
             End If

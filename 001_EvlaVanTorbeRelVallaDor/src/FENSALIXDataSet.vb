@@ -1049,7 +1049,7 @@ Partial Public Class FENSALIXDataSet
     End Sub
 
     Protected Overridable Sub SaveTableDataUsingBulkInsert(Table As FENSALIXDataTable, RowVersionsToSave As DataRowState)
-        Dim RowsToSave As FENSALIXDataRow() = Table.SelectFENSALIXRows()
+        Dim RowsToSave As FENSALIXDataRow() = Table.SelectCCCRows()
 
         'First delete rows that need to be deleted.
 
@@ -1075,7 +1075,7 @@ Partial Public Class FENSALIXDataSet
                         If PKColumns.Count = 1 Then
 
                             Dim ExistingIDsInChildDB As New List(Of Object)
-                            For Each Row As FENSALIXDataRow In ChildFENSALIXDataTable.SelectFENSALIXRows
+                            For Each Row As FENSALIXDataRow In ChildFENSALIXDataTable.SelectCCCRows
                                 Dim ExistingIDInChildDB As Object = Row.GetItemData(PKColumns(0).DataSourceColumnName)
                                 If IsNotBlank(ExistingIDInChildDB) Then
                                     ExistingIDsInChildDB.Add(ExistingIDInChildDB)
@@ -1083,7 +1083,7 @@ Partial Public Class FENSALIXDataSet
                             Next
 
                             Dim ChildIDsTodelete As New List(Of Object)
-                            For Each Row As FENSALIXDataRow In ParentFENSALIXDataTable.SelectFENSALIXRows
+                            For Each Row As FENSALIXDataRow In ParentFENSALIXDataTable.SelectCCCRows
                                 Dim ChildID As Object = Row.GetItemData(ParentFENSALIXDataColumn)
                                 If IsNotBlank(ChildID) Then
                                     ChildIDsTodelete.Add(ChildID)
@@ -1413,7 +1413,7 @@ Partial Public Class FENSALIXDataSet
 
     Public Sub EnsureFENSALIXColumnsAreAdded()
         For Each Table As FENSALIXDataTable In GetTables()
-            Table.EnsureFENSALIXColumnsAreAdded()
+            Table.EnsureCCCColumnsAreAdded()
         Next
     End Sub
 

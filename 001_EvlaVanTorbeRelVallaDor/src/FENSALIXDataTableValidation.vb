@@ -350,7 +350,7 @@ Public Class FENSALIXDataTableValidation
                     If i > 0 Then strFilter.Append(" AND ")
                     strFilter.Append(col.ColumnName)
                     strFilter.Append("=")
-                    strFilter.Append(fmt.FormatFilterValue(col.DataType, Row.GetItemData(col), FilterOperator.Equals, True))
+                    strFilter.Append(fmt.FormatFilterValue(col.DataType, Row.GetItemData(col), FilterOperator.OperatorEquals, True))
                 Next
                 ' The row itself is excluded by its own primary key values. Example:
                 ' UniqueColumns Code and key Id give "(Code=<value>) AND NOT (Id=<this row's
@@ -363,7 +363,7 @@ Public Class FENSALIXDataTableValidation
                     If i > 0 Then strFilter.Append(" AND ")
                     strFilter.Append(col.ColumnName)
                     strFilter.Append("=")
-                    strFilter.Append(fmt.FormatFilterValue(col.DataType, Row.GetItemData(col), FilterOperator.Equals, True))
+                    strFilter.Append(fmt.FormatFilterValue(col.DataType, Row.GetItemData(col), FilterOperator.OperatorEquals, True))
 
                 Next
                 strFilter.Append(")")

@@ -73,7 +73,7 @@ Public Class FENSALIXDocumentMessageWriter
 
         ProcessedText = sb.ToString()
 
-        dRow = dRptTable.NewFENSALIX_DocumentRow(Me.MessageDefinition, ProcessedText, UserName, data(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
+        dRow = dRptTable.NewFENSALIX_DocumentRow(Me.MessageDefinition, ProcessedText, UserName, data.CurrentRow(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
         ' These fields are set after the row is built, so this method's values win over anything
         ' the constructor set.
         dRow.PendingOrderID = PendingOrderID

@@ -642,7 +642,7 @@ End If
                 ' The names are not trimmed, so "a, b" looks up " b".
                 Dim strColumns() As String = RepeatBlockGroupingColumnNames.Split(","c)
                 For Each strColName As String In strColumns
-                    Dim col As DataColumn = childData(True).Table.Columns(strColName)
+                    Dim col As DataColumn = childData.CurrentRow(True).Table.Columns(strColName)
                     If col Is Nothing Then
                         Dim objBrokenRule As FENSALIXBrokenRule = New FENSALIXBrokenRule("The data field '" & strColName & "' referred to in one or more repeat sections is not valid", EnforcementLevel.StrictEnforcement)
                         Dim objBRList As FENSALIXBrokenRulesList = New FENSALIXBrokenRulesList()
@@ -1336,7 +1336,7 @@ End If
         strSizes = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(strSizes, "<", ">")
 
         'if the text in locTag is just the field name.  Don't need to do this if just the field name is at locTag--otherwise the word 'tag' will be removed from the data tag.
-        strSizes = Replace(strSizes, "data:" + col.ColumnName, "", 1, -1, CompareMethod.Text)
+        strSizes = Strings.Replace(strSizes, "data:" + col.ColumnName, "", 1, -1, CompareMethod.Text)
 
 
         Dim strImage As String = Nothing

@@ -167,7 +167,7 @@ Public Class FENSALIXEmailMessageWriter
                        FromAddress,
                        strMainMessageText,
                        strSubject,
-                       data(True),
+                       data.CurrentRow(True),
                        PendingID,
                        KeyValue,
                        RowDescription,

@@ -530,7 +530,7 @@ Public Class FENSALIXExportLibrary
               For Each lf As FENSALIX_FileImportDefinition_LineFormatRow In Import.LineFormats.SelectOrdered
 
                 iLineFormatCount = iLineFormatCount + 1
-                Dim DataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(lf.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+                Dim DataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(lf.DataSourceID.GetValueOrDefault)
 
 
                 'Now Create the table

@@ -625,7 +625,7 @@ Public Class FENSALIXFeatures
             ' address. The permission lookup runs on every read, so a caller that reads both this
             ' and EmailSupportFormDisabled queries it twice.
             If Not FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing),
-                                                        "AllowEmailSupportDirectly", "Allow", PermissionObjectType.Action, True, Nothing) AndAlso
+                                                        "AllowEmailSupportDirectly", "Allow", PermissionObjectType.Action, True) AndAlso
                 Len(Trim(SendSupportEmailsToEmailAddress)) = 0 Then
                 Return "If you don't have the permission 'AllowEmailSupportDirectly' then you will only be able to send emails to someone locally." &
                 vbCrLf & "Please ensure you have specified the 'SendSupportEmailsToEmailAddress' system setting then it will enable the built in support email that contains important technical details. This system setting should usually be set to the email address of someone at the college who can then forward the email to the support desk."
@@ -648,7 +648,7 @@ Public Class FENSALIXFeatures
             If Not AllowSendingErrorMessagesToSupport Then Return True
             ' A user holding the permission gets the form even when no support address is set.
             If FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing),
-                                                "AllowEmailSupportDirectly", "Allow", PermissionObjectType.Action, True, Nothing) Then Return False
+                                                "AllowEmailSupportDirectly", "Allow", PermissionObjectType.Action, True) Then Return False
             ' Reached only for users without the permission; Nothing or whitespace counts as
             ' blank.
             If Len(Trim(SendSupportEmailsToEmailAddress)) = 0 Then Return True

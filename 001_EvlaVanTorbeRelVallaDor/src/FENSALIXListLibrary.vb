@@ -47,7 +47,7 @@ Public Class FENSALIXListLibrary
     Dim tblLists = FENSALIXObjectFactory.CreateObject(Of FENSALIX_ListDataTable)(Nothing)
     Dim ds = FENSALIXDataViewDataSet.CreateDataView(tblLists)
     ds.Columns.EnsureColumnsAreSelected(True, False, tblLists.ListIDColumn, tblLists.ListNameColumn)
-    ds.Filters.AddRow(LogicAndOr.And, tblLists.ListIDColumn, FilterOperator.Equals, ListID, False)
+    ds.Filters.AddRow(LogicAndOr.And, tblLists.ListIDColumn, FilterOperator.OperatorEquals, ListID, False)
     tblLists.TableAdapter.Load(tblLists, ds)
     ' No match or more than one match returns an empty string instead of throwing.
     If tblLists.Rows.Count <> 1 Then Return ""
@@ -120,13 +120,13 @@ Public Class FENSALIXListLibrary
     ' An empty DataSourceID adds no data source filter, so lists from every data source are
     ' returned.
     If DataSourceID <> Guid.Empty Then
-      df.Filters.AddRow(LogicAndOr.And, tblLists.DataSourceIDColumn, FilterOperator.Equals, DataSourceID, False)
+      df.Filters.AddRow(LogicAndOr.And, tblLists.DataSourceIDColumn, FilterOperator.OperatorEquals, DataSourceID, False)
     End If
     ' The bracket groups "shared OR owned by the current user" so the OR cannot bypass the
     ' DataSourceID filter added above.
     df.Filters.StartBracketBlock()
-    df.Filters.AddRow(LogicAndOr.And, tblLists.IsSharedColumn, FilterOperator.Equals, True, False)
-    df.Filters.AddRow(LogicAndOr.Or, tblLists.OwnerSystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.CurrentSystemUserID, False)
+    df.Filters.AddRow(LogicAndOr.And, tblLists.IsSharedColumn, FilterOperator.OperatorEquals, True, False)
+    df.Filters.AddRow(LogicAndOr.Or, tblLists.OwnerSystemUserIDColumn, FilterOperator.OperatorEquals, FENSALIX_SystemUserDataTable.CurrentSystemUserID, False)
     df.Filters.EndBracketBlock()
     tblLists.OnlyLoadRowsUserHasPermissionsFor = True
     tblLists.TableAdapter.Load(tblLists, df)
@@ -171,7 +171,7 @@ Public Class FENSALIXListLibrary
     ' matches on its first key value alone.
     df.Filters.StartBracketBlock()
     For Each PkValue In ItemPKValues
-      df.Filters.AddRow(LogicAndOr.Or, tblListItems.KeyColumn1ValueColumn, FilterOperator.Equals, PkValue, False)
+      df.Filters.AddRow(LogicAndOr.Or, tblListItems.KeyColumn1ValueColumn, FilterOperator.OperatorEquals, PkValue, False)
     Next
     df.Filters.EndBracketBlock()
 

@@ -198,7 +198,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
                                 End If
                                 ' Value is passed whole as an IN filter, so every comma-separated
                                 ' key is fetched in one load.
-                                dvDS.Filters.SetColumnFilter(LookupValueMember, Value, FilterOperator.In)
+                                dvDS.Filters.SetColumnFilter(LookupValueMember, Value, FilterOperator.OperatorInList)
                                 Dim DSC As FENSALIX_DataSource_ColumnRow = FENSALIXDataSourceDataSet.FindDataSourceColumn(col)
                                 Dim UDF2P0LookupTable As FENSALIX_UserDefinedFieldLookupValuesDataTable = TryCast(Table, FENSALIX_UserDefinedFieldLookupValuesDataTable)
                                 ' A user-defined field lookup table holds values for many fields,
@@ -222,7 +222,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
                                 Else
                                     dvDS = dvDS.Copy()
                                 End If
-                                dvDS.Filters.SetColumnFilter(LookupValueMember, Value, FilterOperator.In)
+                                dvDS.Filters.SetColumnFilter(LookupValueMember, Value, FilterOperator.OperatorInList)
                                 Dim DSC As FENSALIX_DataSource_ColumnRow = FENSALIXDataSourceDataSet.FindDataSourceColumn(col)
                                 Dim UDF2P0LookupTable As FENSALIX_UserDefinedFieldLookupValuesDataTable = TryCast(Table, FENSALIX_UserDefinedFieldLookupValuesDataTable)
                                 If UDF2P0LookupTable IsNot Nothing AndAlso DSC IsNot Nothing Then

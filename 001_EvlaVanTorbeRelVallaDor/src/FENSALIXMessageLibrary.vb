@@ -566,7 +566,7 @@ Public Class FENSALIXMessageLibrary
 
   Public Shared Function GetDataRowDescription(ByVal Data As FENSALIXDataTableNavigator) As String
     With Data
-      Dim CurrentRow As System.Data.DataRow = .GetDataRow()
+      Dim CurrentRow As System.Data.DataRow = .CurrentRow(True)
       Dim objColumn As System.Data.DataColumn = FENSALIXDataSetLibrary.FindColumn(CurrentRow.Table, RowDescriptionColumnName)
 
       If (objColumn IsNot Nothing) Then
@@ -582,7 +582,7 @@ Public Class FENSALIXMessageLibrary
   ''' </summary>
   Public Shared Function GetPersonKeyValue(ByVal Data As FENSALIXDataTableNavigator) As String
     With Data
-      Dim CurrentRow As System.Data.DataRow = .GetDataRow()
+      Dim CurrentRow As System.Data.DataRow = .CurrentRow(True)
       Dim objColumn As System.Data.DataColumn = FENSALIXDataSetLibrary.FindColumn(CurrentRow.Table, PersonKeyValueColumnName)
 
       If (objColumn IsNot Nothing) Then
@@ -597,7 +597,7 @@ Public Class FENSALIXMessageLibrary
 
     Public Shared Function GetDataKeyValue(ByVal Data As FENSALIXDataTableNavigator) As String
     With Data
-      Dim CurrentRow As System.Data.DataRow = .GetDataRow()
+      Dim CurrentRow As System.Data.DataRow = .CurrentRow(True)
       Dim objColumn As System.Data.DataColumn = FENSALIXDataSetLibrary.FindColumn(CurrentRow.Table, DataKeyValueColumnName)
 
       If (objColumn IsNot Nothing) Then
@@ -612,7 +612,7 @@ Public Class FENSALIXMessageLibrary
   ''' </summary>
   Public Shared Function GetSentFromKeyValue(ByVal Data As FENSALIXDataTableNavigator) As String
     With Data
-      Dim CurrentRow As System.Data.DataRow = .GetDataRow()
+      Dim CurrentRow As System.Data.DataRow = .CurrentRow(True)
       Dim objColumn As System.Data.DataColumn = FENSALIXDataSetLibrary.FindColumn(CurrentRow.Table, SentFromColumnName)
 
       If (objColumn IsNot Nothing) Then
@@ -813,7 +813,7 @@ Public Class FENSALIXMessageLibrary
       '' then make sure the key of the data is passed into the sql and aggregated
       objDataView.Columns.AddPKColumns()
       '' to make sure it only returns a single record
-      With objDataView.Filters.AddRow(LogicAndOr.And, ReportKeyValueColumnName, FilterOperator.Equals, MessageKeyValueExpression, False)
+      With objDataView.Filters.AddRow(LogicAndOr.And, ReportKeyValueColumnName, FilterOperator.OperatorEquals, MessageKeyValueExpression, False)
         ' The filter value is an SQL expression, not a literal, so the subquery is correlated to
         ' the outer row's key.
         .Expression2Type = ColumnType.SQLOnlyExpressionColumn

@@ -33,13 +33,13 @@ Public Class FENSALIXNotificationMessageWriter
 
         Dim ID_SystemUser As Guid? = FENSALIXDataTypeConverter.TryConvert(Of Guid?)(KeyValue)
 
-        Dim m_SystemUserRow As FENSALIX_SystemUserRow = TryCast(data(True), FENSALIX_SystemUserRow)
+        Dim m_SystemUserRow As FENSALIX_SystemUserRow = TryCast(data.CurrentRow(True), FENSALIX_SystemUserRow)
         If Not m_SystemUserRow Is Nothing Then
             ID_SystemUser = m_SystemUserRow.SystemUserID
         End If
         'Set default parameters for Push Notification
 
-        Dim m_Row = m_DataTable.NewFENSALIX_NotificationRow(MessageDefinition, strMessage, data(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
+        Dim m_Row = m_DataTable.NewFENSALIX_NotificationRow(MessageDefinition, strMessage, data.CurrentRow(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
 
         m_Row.Title = strTitle
         m_Row.Message = strMessage

@@ -165,7 +165,7 @@ Public Class FENSALIXPermissionObjectDataSet
   Public Function FindSinglePermissionObjectActionIDForActionName(ByVal strActionName As String) As Guid?
     ' Single quotes are doubled for the filter expression. Zero or several matches both return
     ' Nothing.
-    Dim rows() = Me.ObjectAction.Select(Me.ObjectAction.ActionNameColumn.ColumnName & "='" & Replace(strActionName, "'", "''") & "'")
+    Dim rows() = Me.ObjectAction.Select(Me.ObjectAction.ActionNameColumn.ColumnName & "='" & Strings.Replace(strActionName, "'", "''") & "'")
     If rows.Length = 1 Then
       Return CType(rows(0), FENSALIX_Permission_ObjectActionRow).PermissionObjectActionID
     Else

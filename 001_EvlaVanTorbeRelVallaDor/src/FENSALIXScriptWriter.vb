@@ -255,7 +255,7 @@ Public Class FENSALIXScriptWriter
         ' Without a data source, Data keeps its current value. If that is Nothing, GenerateScript
         ' makes a single script with no record.
         If Me.DataSourceID.HasValue Then
-            Dim dstDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(Me.DataSourceID.Value, Nothing, Nothing)
+            Dim dstDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(Me.DataSourceID.Value)
             Data = FENSALIXDataTableFactory.CreateDataTable(dstDataSource)
 
             Dim dstView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Data)
@@ -427,7 +427,7 @@ Public Class FENSALIXScriptWriter
 
                 ' The SQL formatter also formats values for non-SQL scripts, where quotes are
                 ' never requested.
-                Dim ValueText As String = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(SystemValue.CodeDataType), value, FilterOperator.Equals, AddQuotes)
+                Dim ValueText As String = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(SystemValue.CodeDataType), value, FilterOperator.OperatorEquals, AddQuotes)
 
                 'Call hook method to allow surrounding characters to be added in (e.g. '<' '>')
                 ValueText = TextParser.FixValueFormatting(ValueText)
@@ -460,7 +460,7 @@ Public Class FENSALIXScriptWriter
                 If FENSALIXCol IsNot Nothing AndAlso row IsNot Nothing Then
                     FieldDataString = FENSALIXFieldLibrary.FormatValue(row, FENSALIXCol, strValueFormat)
                     ' Quotes are requested only when the script type is SQL.
-                    FieldDataString = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(FENSALIXCol.DataSourceColumnInfo.CodeDataType), FieldDataString, FilterOperator.Equals, Me.ScriptDefinitionRow.ScriptTypeID.GetValueOrDefault = TaskScriptType.SQL)
+                    FieldDataString = SQLWriterADO.SQLLanguageFormatter.FormatFilterValue(FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(FENSALIXCol.DataSourceColumnInfo.CodeDataType), FieldDataString, FilterOperator.OperatorEquals, Me.ScriptDefinitionRow.ScriptTypeID.GetValueOrDefault = TaskScriptType.SQL)
                 Else
                     FieldDataString = ""
                 End If
@@ -500,7 +500,7 @@ Public Class FENSALIXScriptWriter
         TagText = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(TagText, "<", ">")
         ' For "data:Photo,100,50" this leaves ",100,50", which splits into three parts: "", "100"
         ' and "50".
-        TagText = Replace(TagText, "data:" & col.ColumnName, "", , , CompareMethod.Text)
+        TagText = Strings.Replace(TagText, "data:" & col.ColumnName, "", , , CompareMethod.Text)
 
         Dim strImageData As String
         strImageData = Nothing

@@ -61,7 +61,7 @@ Public Class FENSALIXTeamsMessageWriter
             MessageDefinition.CheckCancelCurrentReportOrMessage()
         End If
 
-        Dim m_TeamsMessageRow = m_DataTable.NewRow(MessageDefinition, strToAddress, str1, data(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
+        Dim m_TeamsMessageRow = m_DataTable.NewRow(MessageDefinition, strToAddress, str1, data.CurrentRow(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
         If Not MessageDefinition Is Nothing Then
             MessageDefinition.CheckCancelCurrentReportOrMessage()
         End If

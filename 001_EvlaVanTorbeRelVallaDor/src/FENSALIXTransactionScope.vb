@@ -419,7 +419,7 @@ Public Class FENSALIXTransactionScope
                             For Each Row As DataRow In theseRows
                                 NewTable.ImportRow(Row)
                             Next
-                            ds.Rows = NewTable.GetFENSALIXDataRows.ToArray
+                            ds.Rows = NewTable.GetCCCDataRows.ToArray
                             ds.DeletedRows = True
                             ds.UserProps = UserProps
                             m_lstDataRecordsSaved.Add(ds)
@@ -451,7 +451,7 @@ Public Class FENSALIXTransactionScope
                             For Each Row As DataRow In theseRows
                                 NewTable.ImportRow(Row)
                             Next
-                            ds.Rows = NewTable.GetFENSALIXDataRows.ToArray
+                            ds.Rows = NewTable.GetCCCDataRows.ToArray
                             ds.DeletedRows = True
                             ds.UserProps = UserProps
                             m_lstDataRecordsSaved.Add(ds)

@@ -89,10 +89,10 @@ Public Class FENSALIX_AuditTrailDataTable
 		Dim MissingView = FENSALIXDataViewDataSet.CreateDataView(t)
 		With MissingView.Filters
 			.StartBracketBlock()
-			.AddRow(LogicAndOr.And, t.WasUpdatedColumn, FilterOperator.Equals, True, False)
+			.AddRow(LogicAndOr.And, t.WasUpdatedColumn, FilterOperator.OperatorEquals, True, False)
 			.AddRow(LogicAndOr.And, t.ChangeTypeColumn, FilterOperator.OperatorNotEquals, AuditTrailChangeType.Deleted, False)
 			.EndBracketBlock()
-			.AddRow(LogicAndOr.Or, t.MissingRecordsColumn, FilterOperator.Equals, True, False)
+			.AddRow(LogicAndOr.Or, t.MissingRecordsColumn, FilterOperator.OperatorEquals, True, False)
 		End With
 		v.Formats.AddRow(Color.Transparent, Color.Red, False, False, False, MissingView, String.Empty)
 	End Sub

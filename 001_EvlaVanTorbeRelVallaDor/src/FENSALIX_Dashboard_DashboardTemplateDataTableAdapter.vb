@@ -61,7 +61,7 @@ Public Class FENSALIX_Dashboard_DashboardTemplateDataTableAdapter
         For Each row As FENSALIX_Dashboard_DashboardTemplateRow In rows
             dsFilter.Filters.AddRow(LogicAndOr.[And],
                                     tblAllOfType.DashboardTemplateIDColumn,
-                                    FilterOperator.Equals,
+                                    FilterOperator.OperatorEquals,
                                     row.DashboardTemplateID, False)
         Next
         dsFilter.Columns.AddAllColumns(False, True)

@@ -328,7 +328,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 	Public Sub UpdateWidgetOptions(ByVal WidgetID As Guid, ByVal WidgetOptions As String)
 		Using DataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Me)
 			DataView.Columns.EnsureColumnsAreSelected(False, False, WidgetIDColumn, WidgetOptionsColumn)
-			DataView.Filters.SetColumnFilter(WidgetIDColumn, WidgetID, FilterOperator.Equals)
+			DataView.Filters.SetColumnFilter(WidgetIDColumn, WidgetID, FilterOperator.OperatorEquals)
 			Dim Widgets As FENSALIX_Dashboard_WidgetRow() = Me.Select(DataView)
 			' Only the first matching widget is changed. No match leaves the flag unset.
 			If Widgets.Count > 0 Then

@@ -38,7 +38,7 @@ Public Class FENSALIX_DataSourceSyncDataTable
       dv.Filters.SetColumnFilter(
          dt.DataSourceIDColumn,
          DataSourceID,
-         FilterOperator.Equals)
+         FilterOperator.OperatorEquals)
 
       dt.TableAdapter.Load(dt, dv)
 
@@ -67,7 +67,7 @@ Public Class FENSALIX_DataSourceSyncDataTable
 
       Dim table As FENSALIX_DataSourceSyncDataTable = Row.Table
       ' Writes every row in the row's table, not just this one.
-      table.TableAdapter.BulkInsertOrReplace(table, table.GetFENSALIXDataRows().ToArray(), Nothing, Nothing)
+      table.TableAdapter.BulkInsertOrReplace(table, table.GetCCCDataRows().ToArray(), Nothing, Nothing)
 
 	End Sub
 #End Region

@@ -150,7 +150,7 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
         Dim SQL As New CCCSQLLanguageFormatterADONET
         ' The name is formatted as a filter literal so that it can be used inside the
         ' DataTable.Select expression.
-        Dim DataSourceColumnNameValue As String = SQL.FormatFilterValue(GetType(String), DataSourceColumnName, FilterOperator.Equals, True)
+        Dim DataSourceColumnNameValue As String = SQL.FormatFilterValue(GetType(String), DataSourceColumnName, FilterOperator.OperatorEquals, True)
         Dim rows As FENSALIX_DataSource_Column_OptionsRow() = Me.Select(DataSourceColumnNameColumn.ColumnName & "=" & DataSourceColumnNameValue)
 
         ' Returns Nothing both when no row matches and when the name matches more than one
@@ -290,9 +290,9 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
                 View.Filters.StartBracketBlock()
                 ' Enabled values, or the value currently used as the default, are shown. This
                 ' way a disabled value that is still the default stays valid.
-                View.Filters.AddRow(LogicAndOr.And, DSE.UserDefinedFieldLookupValues.IsEnabledColumn, FilterOperator.Equals, True, False)
+                View.Filters.AddRow(LogicAndOr.And, DSE.UserDefinedFieldLookupValues.IsEnabledColumn, FilterOperator.OperatorEquals, True, False)
                 If Len(row.DefaultValue) > 0 Then
-                    View.Filters.AddRow(LogicAndOr.Or, DSE.UserDefinedFieldLookupValues.ValueColumn, FilterOperator.Equals, row.DefaultValue, False)
+                    View.Filters.AddRow(LogicAndOr.Or, DSE.UserDefinedFieldLookupValues.ValueColumn, FilterOperator.OperatorEquals, row.DefaultValue, False)
                 End If
                 View.Filters.EndBracketBlock()
                 Dim WhereClause As String = CCCSQLLanguageWriter.CreateSQLWriterForADONET().BuildWhereClause(View, False, True, Nothing, False)
@@ -328,7 +328,7 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function AddRow(ByVal DataSourceColumn As FENSALIX_DataSource_ColumnRow) As FENSALIX_DataSource_Column_OptionsRow
+    Public Overloads Function AddRow(ByVal DataSourceColumn As FENSALIX_DataSource_ColumnRow) As FENSALIX_DataSource_Column_OptionsRow
 
         ' AddRow adds the row to Rows. NewRow below only creates and fills it.
         FENSALIXCheck.CheckNotNothing(DataSourceColumn, "DataSourceColumn")
@@ -353,7 +353,7 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function NewRow(ByVal DataSourceColumn As FENSALIX_DataSource_ColumnRow) As FENSALIX_DataSource_Column_OptionsRow
+    Public Overloads Function NewRow(ByVal DataSourceColumn As FENSALIX_DataSource_ColumnRow) As FENSALIX_DataSource_Column_OptionsRow
 
         FENSALIXCheck.CheckNotNothing(DataSourceColumn, "DataSourceColumn")
 

@@ -462,10 +462,10 @@ Public Class FENSALIX_DataViewDataTable
             ' bracket is left empty.
             If IncludeSharedViews Then
                 v.Filters.StartBracketBlock()
-                v.Filters.AddRow(LogicAndOr.And, .IsFixedColumn, FilterOperator.Equals, True, False)
+                v.Filters.AddRow(LogicAndOr.And, .IsFixedColumn, FilterOperator.OperatorEquals, True, False)
                 'Unless they specifically have these permissions:
                 v.Filters.StartBracketBlock()
-                v.Filters.AddRow(LogicAndOr.Or, .SystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.SystemUserID, False)  'Filters on the _FENSALIX_System user ID
+                v.Filters.AddRow(LogicAndOr.Or, .SystemUserIDColumn, FilterOperator.OperatorEquals, FENSALIX_SystemUserDataTable.SystemUserID, False)  'Filters on the _FENSALIX_System user ID
                 ' With AllowAccessToAllSharedDataViews, the inner block holds only the system user
                 ' test. Without it, the EXISTS test and the ViewPermissionName test are added to
                 ' the block as well.
@@ -494,9 +494,9 @@ Public Class FENSALIX_DataViewDataTable
                 ' This always reduces to IncludeSharedViews. An Or joins the user's own views to
                 ' the shared block; an And is used when there are only own views.
                 If IncludeSharedViews AndAlso IncludeUserViews Then
-                    v.Filters.AddRow(LogicAndOr.Or, .SystemUserIDColumn, FilterOperator.Equals, lUserID.Value, False)
+                    v.Filters.AddRow(LogicAndOr.Or, .SystemUserIDColumn, FilterOperator.OperatorEquals, lUserID.Value, False)
                 Else 'Users can only see Views that have their specific User entered
-                    v.Filters.AddRow(LogicAndOr.And, .SystemUserIDColumn, FilterOperator.Equals, lUserID.Value, False)
+                    v.Filters.AddRow(LogicAndOr.And, .SystemUserIDColumn, FilterOperator.OperatorEquals, lUserID.Value, False)
                 End If
             End If
 
@@ -709,7 +709,7 @@ Public Class FENSALIX_DataViewDataTable
         ' The general add permission is checked first. The shared check runs only when it passes;
         ' Edit and Delete follow the same rule.
         Return DoesUserHavePermissionForViewsAdd AndAlso
-            FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "SharedSavedViews", "Add", PermissionObjectType.DataSource, False, New Guid("01710e58-346e-4934-9135-e7001296f5ec"), Nothing)
+            FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "SharedSavedViews", "Add", PermissionObjectType.DataSource, False, New Guid("01710e58-346e-4934-9135-e7001296f5ec"))
     End Function
 
     ''' <summary>
@@ -719,7 +719,7 @@ Public Class FENSALIX_DataViewDataTable
     ''' <remarks></remarks>
     Public Shared Function DoesUserHavePermissionForSharedViewsEdit() As Boolean
         Return DoesUserHavePermissionForViewsEdit AndAlso
-            FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "SharedSavedViews", "Edit", PermissionObjectType.DataSource, False, New Guid("01710e58-346e-4934-9135-e7001296f5ec"), Nothing)
+            FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "SharedSavedViews", "Edit", PermissionObjectType.DataSource, False, New Guid("01710e58-346e-4934-9135-e7001296f5ec"))
     End Function
 
     ''' <summary>
@@ -729,7 +729,7 @@ Public Class FENSALIX_DataViewDataTable
     ''' <remarks></remarks>
     Public Shared Function DoesUserHavePermissionForSharedViewsDelete() As Boolean
         Return DoesUserHavePermissionForViewsDelete AndAlso
-            FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "SharedSavedViews", "Delete", PermissionObjectType.DataSource, False, New Guid("01710e58-346e-4934-9135-e7001296f5ec"), Nothing)
+            FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "SharedSavedViews", "Delete", PermissionObjectType.DataSource, False, New Guid("01710e58-346e-4934-9135-e7001296f5ec"))
     End Function
 
     ''' <summary>
@@ -738,13 +738,13 @@ Public Class FENSALIX_DataViewDataTable
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function DoesUserHavePermissionForViewsAdd() As Boolean
-        Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Add", PermissionObjectType.DataSource, False, Nothing)
+        Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Add", PermissionObjectType.DataSource, False)
     End Function
     Public Shared Function DoesUserHavePermissionForViewsEdit() As Boolean
-        Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Edit", PermissionObjectType.DataSource, False, Nothing)
+        Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Edit", PermissionObjectType.DataSource, False)
     End Function
     Public Shared Function DoesUserHavePermissionForViewsDelete() As Boolean
-        Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Delete", PermissionObjectType.DataSource, False, Nothing)
+        Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Delete", PermissionObjectType.DataSource, False)
     End Function
 
     ''' <summary>

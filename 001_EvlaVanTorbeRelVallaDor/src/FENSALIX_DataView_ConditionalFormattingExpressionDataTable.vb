@@ -167,7 +167,7 @@ Public Class FENSALIX_DataView_ConditionalFormattingExpressionDataTable
   End Sub
 
   <FENSALIXSpellCheckerIgnore(True)>
-  Public Function AddRow(ByVal TextBackColour As Color, ByVal TextFontColour As Color, ByVal TextIsBold As Boolean, ByVal TextIsItalic As Boolean, ByVal TextIsUnderline As Boolean, ByVal FilterDataView As FENSALIXDataViewDataSet, ByVal ColumnList As String) As FENSALIX_DataView_ConditionalFormattingExpressionRow
+  Public Overloads Function AddRow(ByVal TextBackColour As Color, ByVal TextFontColour As Color, ByVal TextIsBold As Boolean, ByVal TextIsItalic As Boolean, ByVal TextIsUnderline As Boolean, ByVal FilterDataView As FENSALIXDataViewDataSet, ByVal ColumnList As String) As FENSALIX_DataView_ConditionalFormattingExpressionRow
 
     Dim Row As FENSALIX_DataView_ConditionalFormattingExpressionRow = NewRow()
 
@@ -221,7 +221,7 @@ Public Class FENSALIX_DataView_ConditionalFormattingExpressionDataTable
   End Sub
 
   <FENSALIXSpellCheckerIgnore(True)>
-  Public Function AddRow(ByVal TextBackColour As Color, ByVal TextFontColour As Color, ByVal TextIsBold As Boolean, ByVal TextIsItalic As Boolean, ByVal TextIsUnderline As Boolean, ByVal FilterDataView As FENSALIXDataViewDataSet, ByVal ParamArray ColumnList() As DataColumn) As FENSALIX_DataView_ConditionalFormattingExpressionRow
+  Public Overloads Function AddRow(ByVal TextBackColour As Color, ByVal TextFontColour As Color, ByVal TextIsBold As Boolean, ByVal TextIsItalic As Boolean, ByVal TextIsUnderline As Boolean, ByVal FilterDataView As FENSALIXDataViewDataSet, ByVal ParamArray ColumnList() As DataColumn) As FENSALIX_DataView_ConditionalFormattingExpressionRow
     ' Builds a comma-separated list such as "Name,Amount". No columns gives an empty string.
     Dim ColumnListString As String = ""
     If ColumnList IsNot Nothing AndAlso ColumnList.Length > 0 Then
@@ -241,7 +241,7 @@ Public Class FENSALIX_DataView_ConditionalFormattingExpressionDataTable
   End Function
 
   <FENSALIXSpellCheckerIgnore(True)>
-  Public Function AddRow(ByVal TextBackColour As Color, ByVal TextFontColour As Color, ByVal TextIsBold As Boolean, ByVal TextIsItalic As Boolean, ByVal TextIsUnderline As Boolean, ByVal Column As Data.DataColumn, ByVal CSVValueList As String) As FENSALIX_DataView_ConditionalFormattingExpressionRow
+  Public Overloads Function AddRow(ByVal TextBackColour As Color, ByVal TextFontColour As Color, ByVal TextIsBold As Boolean, ByVal TextIsItalic As Boolean, ByVal TextIsUnderline As Boolean, ByVal Column As Data.DataColumn, ByVal CSVValueList As String) As FENSALIX_DataView_ConditionalFormattingExpressionRow
 
     'Determine the column list
     Dim ColumnList As String = Column.ColumnName
@@ -356,7 +356,7 @@ Public Class FENSALIX_DataView_ConditionalFormattingExpressionDataTable
   ''' <param name="GenerateNewPKValues">If true then the value assigned to column ConditionalFormattingExpressionID will be set to a new random Guid</param>
   ''' <returns>The newly created row</returns>
   ''' <remarks></remarks>
-  Public Function NewRow(ByVal rowToCopyFrom As FENSALIX_DataView_ConditionalFormattingExpressionRow, ByVal GenerateNewPKValues As Boolean) As FENSALIX_DataView_ConditionalFormattingExpressionRow
+  Public Overloads Function NewRow(ByVal rowToCopyFrom As FENSALIX_DataView_ConditionalFormattingExpressionRow, ByVal GenerateNewPKValues As Boolean) As FENSALIX_DataView_ConditionalFormattingExpressionRow
 
     FENSALIXCheck.CheckNotNothing(rowToCopyFrom, "rowToCopyFrom")
 
@@ -364,7 +364,7 @@ Public Class FENSALIX_DataView_ConditionalFormattingExpressionDataTable
     Dim CopiedRow As FENSALIX_DataView_ConditionalFormattingExpressionRow = Me.NewRowWithoutDefaults()
 
     'Copy all the values except for the ChildTableForeignKey
-    For Each OldColumn As FENSALIXDataColumn In rowToCopyFrom.Table.GetFENSALIXColumns(False)
+    For Each OldColumn As FENSALIXDataColumn In rowToCopyFrom.Table.GetCCCColumns(False)
       ' Source columns with no matching column in this table are skipped.
       Dim NewColumn As FENSALIXDataColumn = Me.FindColumn(OldColumn.ColumnName, True)
       If NewColumn IsNot Nothing Then

@@ -86,7 +86,7 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
 
         ' Only columns present by name in both tables are copied. Columns this table lacks are
         ' skipped, so rows can come from a table with a different column set.
-        For Each col As FENSALIXDataColumn In rowToCopyFrom.Table.GetFENSALIXColumns(False)
+        For Each col As FENSALIXDataColumn In rowToCopyFrom.Table.GetCCCColumns(False)
             Dim DestinationColumn As FENSALIXDataColumn = Me.FindColumn(col.ColumnName, True)
             If DestinationColumn IsNot Nothing Then
                 CopiedRow(DestinationColumn) = rowToCopyFrom(col)

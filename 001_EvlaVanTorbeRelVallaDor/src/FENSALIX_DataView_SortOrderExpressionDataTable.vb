@@ -98,7 +98,7 @@ Public Class FENSALIX_DataView_SortOrderExpressionDataTable
 		Dim returnValue As FENSALIX_DataView_SortOrderExpressionRow = Me.NewRowWithoutDefaults
 
 		Dim i As FENSALIXDataColumn
-		For Each i In rowToCopyFrom.Table.GetFENSALIXColumns(False)
+		For Each i In rowToCopyFrom.Table.GetCCCColumns(False)
 			Dim column As FENSALIXDataColumn = Me.FindColumn(i.ColumnName, True)
 			If column IsNot Nothing Then
 				returnValue(column) = rowToCopyFrom(i)

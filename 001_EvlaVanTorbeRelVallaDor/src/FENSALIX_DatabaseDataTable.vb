@@ -104,8 +104,8 @@ Public Class FENSALIX_DatabaseDataTable
     ' A row matches only if both its physical and its logical name equal the requested name. A row
     ' whose logical name differs from its physical name is never found here and falls through to
     ' the in-memory list.
-    ViewDS.Filters.AddRow(LogicAndOr.[And], DatabaseTable.DatabaseNameColumn, FilterOperator.Equals, LogicalDatabaseName, False)
-    ViewDS.Filters.AddRow(LogicAndOr.And, DatabaseTable.LogicalDatabaseNameColumn, FilterOperator.Equals, LogicalDatabaseName, False)
+    ViewDS.Filters.AddRow(LogicAndOr.[And], DatabaseTable.DatabaseNameColumn, FilterOperator.OperatorEquals, LogicalDatabaseName, False)
+    ViewDS.Filters.AddRow(LogicAndOr.And, DatabaseTable.LogicalDatabaseNameColumn, FilterOperator.OperatorEquals, LogicalDatabaseName, False)
     DatabaseTable.TableAdapter.Load(DatabaseTable, ViewDS)
     ' Zero rows, or more than one, go to the registered connection list. Only a single table row
     ' is checked for IsEnabled. A disabled database found in the list is returned even when

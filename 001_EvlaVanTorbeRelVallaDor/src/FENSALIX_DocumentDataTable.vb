@@ -201,7 +201,7 @@ Public Class FENSALIX_DocumentDataTable
 	''' </summary>
 	Public Overridable Function RemoveErrorMessageRow(ByVal DocumentTable As FENSALIX_DocumentDataTable, ByVal PendingID As Guid) As Integer
 		Dim documents As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DocumentTable)
-		documents.Filters.AddRow(LogicAndOr.[And], DocumentTable.PendingIDColumn, FilterOperator.Equals, PendingID, False)
+		documents.Filters.AddRow(LogicAndOr.[And], DocumentTable.PendingIDColumn, FilterOperator.OperatorEquals, PendingID, False)
 		documents.Filters.AddRow(LogicAndOr.[And], DocumentTable.ErrorMessageColumn, FilterOperator.OperatorNotIsBlank, "", False)
 		DocumentTable.TableAdapter.Delete(DocumentTable, documents, True)
 		DocumentTable.RemoveRows(documents)

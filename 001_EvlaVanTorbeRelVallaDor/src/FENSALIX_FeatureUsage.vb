@@ -434,7 +434,7 @@ Public Class FENSALIX_FeatureUsageDataTableAdapter
 
         'Cloud users don't want to merge historical Feature Usage with Legacy Feature Usage
         dataviewExistingFeatureUsage.Filters.StartBracketBlock()
-        dataviewExistingFeatureUsage.Filters.AddRow(LogicAndOr.And, tblFeatureUsage.FeatureSourceColumn, FilterOperator.Equals, rowExisting.FeatureSource, False)
+        dataviewExistingFeatureUsage.Filters.AddRow(LogicAndOr.And, tblFeatureUsage.FeatureSourceColumn, FilterOperator.OperatorEquals, rowExisting.FeatureSource, False)
         dataviewExistingFeatureUsage.Filters.AddRow(LogicAndOr.Or, tblFeatureUsage.FeatureSourceColumn, FilterOperator.OperatorIsBlank, Nothing, False)
         dataviewExistingFeatureUsage.Filters.EndBracketBlock()
 

@@ -22,7 +22,7 @@ Public Class FENSALIX_FeatureUsageDataTable
     ''' Builds a usage row stamped with today's date and the current user. It counts one access with
     ''' zero duration.
     ''' </summary>
-    Public Function NewRow(ByVal FeatureName As String, ByVal FeatureType As String) As FENSALIX_FeatureUsageRow
+    Public Overloads Function NewRow(ByVal FeatureName As String, ByVal FeatureType As String) As FENSALIX_FeatureUsageRow
         Dim row As FENSALIX_FeatureUsageRow = NewRow()
         row.FeatureName = FeatureName
         row.FeatureType = FeatureType

@@ -369,7 +369,7 @@ Public Class FENSALIX_HelpTopicDataTable
         For Each f In (From r In v.Filters.Select() Where r._Operator = FilterOperator.OperatorSearchFor)
             ' Terms are lower-cased, and commas count as spaces. Each distinct word is kept once,
             ' across all search filters.
-            For Each str In f.Expression2.ToLower.Replace(",", " ").Split(" "c)
+            For Each str As String In f.Expression2.ToLower.Replace(",", " ").Split(" "c)
                 If SearchStringList.Contains(str) = False Then
                     SearchStringList.Add(str)
                 End If
@@ -413,7 +413,7 @@ Public Class FENSALIX_HelpTopicDataTable
             ' Longer terms are tried first. Once a word gains a highlight span, the "<span " check
             ' skips every later term for that word, so the longest matching term decides the
             ' highlight.
-            For Each str In SearchText.OrderByDescending(Function(str) Len(str))
+            For Each str As String In SearchText.OrderByDescending(Function(s) Len(s))
                 ' Terms of 0 or 1 character are skipped, which drops the empty entries that
                 ' doubled spaces or commas produce.
                 If Len(str) > 1 Then

@@ -133,7 +133,7 @@ Public Class FENSALIX_ListItemDataTable
 		Dim rowNew As FENSALIX_ListItemRow = NewRow()
 
 		With rowNew
-			For Each col As FENSALIXDataColumn In rowToCopyFrom.Table.GetFENSALIXColumns(False)
+			For Each col As FENSALIXDataColumn In rowToCopyFrom.Table.GetCCCColumns(False)
 				Dim colB As FENSALIXDataColumn = Me.FindColumn(col.ColumnName, True)
 				' Source columns with no same-named column here are skipped.
 				If colB IsNot Nothing Then

@@ -126,15 +126,15 @@ Public Class FENSALIX_NoteDataTable
             v.Filters.StartBracketBlock()
             If row IsNot Nothing Then
                 v.Filters.StartBracketBlock()
-                v.Filters.AddRow(LogicAndOr.[Or], DataSourceIDColumn, FilterOperator.Equals, row.Table.DataSourceID, False)
-                v.Filters.AddRow(LogicAndOr.[And], RowPrimaryKeyValueColumn, FilterOperator.Equals, row.RowPrimaryKey, False)
+                v.Filters.AddRow(LogicAndOr.[Or], DataSourceIDColumn, FilterOperator.OperatorEquals, row.Table.DataSourceID, False)
+                v.Filters.AddRow(LogicAndOr.[And], RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, row.RowPrimaryKey, False)
                 v.Filters.EndBracketBlock()
             End If
 
             For Each vRow As FENSALIXDataRow In DataRows
                 v.Filters.StartBracketBlock()
-                v.Filters.AddRow(LogicAndOr.[Or], DataSourceIDColumn, FilterOperator.Equals, vRow.Table.DataSourceID, False)
-                v.Filters.AddRow(LogicAndOr.[And], RowPrimaryKeyValueColumn, FilterOperator.Equals, vRow.RowPrimaryKey, False)
+                v.Filters.AddRow(LogicAndOr.[Or], DataSourceIDColumn, FilterOperator.OperatorEquals, vRow.Table.DataSourceID, False)
+                v.Filters.AddRow(LogicAndOr.[And], RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, vRow.RowPrimaryKey, False)
                 v.Filters.EndBracketBlock()
             Next
             v.Filters.EndBracketBlock()

@@ -382,7 +382,7 @@ Public Class FENSALIX_OperationalStatisticDataTable
         ' Codes are combined with OR. With no codes, no Code filter is added to the view.
         If Codes IsNot Nothing AndAlso Codes.Length > 0 Then
             For Each strCode As String In Codes
-                dv.Filters.AddRow(LogicAndOr.OrOp, OPS.CodeColumn, FilterOperator.Equals, strCode, False)
+                dv.Filters.AddRow(LogicAndOr.[Or], OPS.CodeColumn, FilterOperator.OperatorEquals, strCode, False)
             Next
         End If
 

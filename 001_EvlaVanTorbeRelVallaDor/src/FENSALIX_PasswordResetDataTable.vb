@@ -204,7 +204,7 @@ Public Class FENSALIX_PasswordResetDataTable
 			Call dvTable.Filters.AddRow(LogicAndOr.[And], PasswordReset.ExpiryColumn, FilterOperator.OperatorLessThanOrEquals, FENSALIXDateTimeLibrary.UtcNow, False)
 			If Len(AlsoDeleteKey) > 0 Then
 				' Joined with Or, so the given key is removed even when it has not expired.
-				Call dvTable.Filters.AddRow(LogicAndOr.Or, PasswordReset.PasswordResetIDColumn, FilterOperator.Equals, AlsoDeleteKey, False)
+				Call dvTable.Filters.AddRow(LogicAndOr.Or, PasswordReset.PasswordResetIDColumn, FilterOperator.OperatorEquals, AlsoDeleteKey, False)
 			End If
 			Call PasswordReset.TableAdapter.Delete(PasswordReset, dvTable)
 		Catch ex As Exception

@@ -306,7 +306,7 @@ Public Class FENSALIX_RecentRecordDataTable
     Public Shared Sub DeleteRecentRecordsForCurrentUser()
         Dim RecentRecords As FENSALIX_RecentRecordDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RecentRecordDataTable)()
         Dim DV As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(RecentRecords)
-        DV.Filters.SetColumnFilter(RecentRecords.SystemUserIDColumn, FENSALIX_SystemUserDataTable.CurrentSystemUserID, FilterOperator.Equals)
+        DV.Filters.SetColumnFilter(RecentRecords.SystemUserIDColumn, FENSALIX_SystemUserDataTable.CurrentSystemUserID, FilterOperator.OperatorEquals)
         RecentRecords.TableAdapter.Delete(RecentRecords, DV)
     End Sub
 

@@ -92,7 +92,7 @@ Public Class FENSALIX_SMSDataTable
 
 #End Region
 
-    Public Function NewRow(ByVal SourceRow As FENSALIX_SMSRow) As FENSALIX_SMSRow
+    Public Overloads Function NewRow(ByVal SourceRow As FENSALIX_SMSRow) As FENSALIX_SMSRow
         Dim NewSMSRow As FENSALIX_SMSRow = Me.NewRow()
 
         ' Indexing a DataRow by a DataColumn requires the column to belong to the row's own

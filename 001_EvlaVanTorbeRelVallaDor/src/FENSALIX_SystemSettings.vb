@@ -541,13 +541,13 @@ Public Class FENSALIX_SettingDataTable
       ' filter as a single unit. Inside the bracket the first row takes None because it opens
       ' the group.
       dv.Filters.StartBracketBlock()
-      dv.Filters.AddRow(LogicAndOr.[And], rtnDT.SettingUserNameColumn, FilterOperator.Equals, "", False)
-      dv.Filters.AddRow(LogicAndOr.And, rtnDT.SettingUserNameColumn, FilterOperator.Equals, Username, False)
+      dv.Filters.AddRow(LogicAndOr.[And], rtnDT.SettingUserNameColumn, FilterOperator.OperatorEquals, "", False)
+      dv.Filters.AddRow(LogicAndOr.And, rtnDT.SettingUserNameColumn, FilterOperator.OperatorEquals, Username, False)
       dv.Filters.EndBracketBlock()
     Else
       ' With no user name given, a single user-name row is added straight after the context row
       ' and joined with And.
-      dv.Filters.AddRow(LogicAndOr.And, rtnDT.SettingUserNameColumn, FilterOperator.Equals, "", False)
+      dv.Filters.AddRow(LogicAndOr.And, rtnDT.SettingUserNameColumn, FilterOperator.OperatorEquals, "", False)
     End If
 
     ' All filters and selected columns must be in place before this call. The view is read when

@@ -61,7 +61,7 @@ Public Class FENSALIX_SystemUserDataTable
     End Select
     ' This passes Nothing to GetCurrentUserName, unlike GetSignatureOfType, which uses the
     ' table's own GetCurrentUserName after setting UserProps.
-    dv.Filters.SetColumnFilter(dtSystemUser.UserNameColumn, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), FilterOperator.Equals)
+    dv.Filters.SetColumnFilter(dtSystemUser.UserNameColumn, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), FilterOperator.OperatorEquals)
     dtSystemUser.TableAdapter.Load(dtSystemUser, dv)
 
     ' Zero matching rows or more than one both report that there is no signature.
@@ -91,7 +91,7 @@ Public Class FENSALIX_SystemUserDataTable
       Case TextFormat.RichTextFile
         dv.Columns.EnsureColumnIsSelected(False, False, dtSystemUser.RTFSignatureColumn)
     End Select
-    dv.Filters.SetColumnFilter(dtSystemUser.UserNameColumn, dtSystemUser.GetCurrentUserName, FilterOperator.Equals)
+    dv.Filters.SetColumnFilter(dtSystemUser.UserNameColumn, dtSystemUser.GetCurrentUserName, FilterOperator.OperatorEquals)
     dtSystemUser.TableAdapter.Load(dtSystemUser, dv)
 
     ' This fails through CheckCondition when there is not exactly one matching row or when the

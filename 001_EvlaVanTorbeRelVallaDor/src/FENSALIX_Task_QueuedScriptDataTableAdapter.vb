@@ -34,12 +34,12 @@ Public Class FENSALIX_Task_QueuedScriptDataTableAdapter
 		' FENSALIX_Task_QueuedScriptRow, or the loop throws InvalidCastException.
 		For Each drRow As FENSALIX_Task_QueuedScriptRow In rows
 			dv.Filters.StartBracketBlock()
-			dv.Filters.AddRow(LogicAndOr.Or, tblQueuedScript.QueuedScriptIDColumn, FilterOperator.Equals, drRow.QueuedScriptID.GetValueOrDefault, False)
-			dv.Filters.AddRow(LogicAndOr.And, tblQueuedScript.StatusIDColumn, FilterOperator.Equals, 1, False)
+			dv.Filters.AddRow(LogicAndOr.Or, tblQueuedScript.QueuedScriptIDColumn, FilterOperator.OperatorEquals, drRow.QueuedScriptID.GetValueOrDefault, False)
+			dv.Filters.AddRow(LogicAndOr.And, tblQueuedScript.StatusIDColumn, FilterOperator.OperatorEquals, 1, False)
 			dv.Filters.EndBracketBlock()
 			dvStillRunning.Filters.StartBracketBlock()
-			dvStillRunning.Filters.AddRow(LogicAndOr.Or, tblQueuedScript.QueuedScriptIDColumn, FilterOperator.Equals, drRow.QueuedScriptID.GetValueOrDefault, False)
-			dvStillRunning.Filters.AddRow(LogicAndOr.And, tblQueuedScript.StatusIDColumn, FilterOperator.Equals, 0, False)
+			dvStillRunning.Filters.AddRow(LogicAndOr.Or, tblQueuedScript.QueuedScriptIDColumn, FilterOperator.OperatorEquals, drRow.QueuedScriptID.GetValueOrDefault, False)
+			dvStillRunning.Filters.AddRow(LogicAndOr.And, tblQueuedScript.StatusIDColumn, FilterOperator.OperatorEquals, 0, False)
 			dvStillRunning.Filters.EndBracketBlock()
 		Next
 		SQLLanguageWriter.SetDBInfo(FENSALIXDatabaseConnectInfo.DefaultDatabaseDBInfo)

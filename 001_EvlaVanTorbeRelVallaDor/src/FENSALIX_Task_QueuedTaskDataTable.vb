@@ -72,7 +72,7 @@ Public Class FENSALIX_Task_QueuedTaskDataTable
         Table.TableAdapter.Save(Table)
     End Sub
 
-    Public Function NewRow(ByVal ConfiguredTask As FENSALIX_Task_ConfiguredTaskRow, ByVal DataRow As FENSALIXDataRow) As FENSALIX_Task_QueuedTaskRow
+    Public Overloads Function NewRow(ByVal ConfiguredTask As FENSALIX_Task_ConfiguredTaskRow, ByVal DataRow As FENSALIXDataRow) As FENSALIX_Task_QueuedTaskRow
         Dim row As FENSALIX_Task_QueuedTaskRow = NewRow(ConfiguredTask)
         If DataRow IsNot Nothing Then
             ' The key is stored as text, so keys of any type fit one column.
@@ -84,7 +84,7 @@ Public Class FENSALIX_Task_QueuedTaskDataTable
         Return row
     End Function
 
-    Public Function NewRow(ByVal ConfiguredTask As FENSALIX_Task_ConfiguredTaskRow) As FENSALIX_Task_QueuedTaskRow
+    Public Overloads Function NewRow(ByVal ConfiguredTask As FENSALIX_Task_ConfiguredTaskRow) As FENSALIX_Task_QueuedTaskRow
         'we have to ensure the table has our userProps so our database will know how to be loaded
         If UserProps Is Nothing Then
             UserProps = ConfiguredTask.Table.UserProps

@@ -117,7 +117,7 @@ Public Class FENSALIX_TeamsMessageDataTable
             MessageDataView.Filters.ImportFilterRows(TeamsMessageFilter.Filters.SelectOrdered(TeamsMessageFilter.GetMainDataViewRow()), True, True)
         End If
 
-        MessageDataView.Filters.SetColumnFilter(TeamsMessageStatusIDColumn, AzureADSendingStatus.Pending, FilterOperator.Equals)
+        MessageDataView.Filters.SetColumnFilter(TeamsMessageStatusIDColumn, AzureADSendingStatus.Pending, FilterOperator.OperatorEquals)
 
         MessageDataView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, CreatedDateColumn)
         MessageDataView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, ReportNameColumn)

@@ -283,7 +283,7 @@ Public Class FENSALIX_vDataSourceLinkDataTable
 
          Dim row As FENSALIX_vDataSourceLinkRow = Me.NewRow()
          ' Columns are matched by name. Source columns with no counterpart here are skipped.
-         For Each col As FENSALIXDataColumn In dt.GetFENSALIXColumns()
+         For Each col As FENSALIXDataColumn In dt.GetCCCColumns()
             Dim cTemp As FENSALIXDataColumn = Me.FindColumn(col.ColumnName, True)
             If (cTemp IsNot Nothing) Then
                row(cTemp) = rowExistingLink(col)

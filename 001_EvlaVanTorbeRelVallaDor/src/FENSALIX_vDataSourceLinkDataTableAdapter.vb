@@ -27,14 +27,14 @@ Public Class FENSALIX_vDataSourceLinkDataTableAdapter
         ' The two bracket blocks accept either direction. With DataSourceID A and
         ' DataSourceIDToMatch B, parent A with child B passes, and so does parent B with child
         ' A. Parent A with child C does not.
-        dataView.Filters.AddRow(LogicAndOr.And, .ParentDataSourceIDColumn, FilterOperator.Equals, Me.DataSourceID, False)
-        dataView.Filters.AddRow(LogicAndOr.And, .ChildDataSourceIDColumn, FilterOperator.Equals, Me.DataSourceIDToMatch, False)
+        dataView.Filters.AddRow(LogicAndOr.And, .ParentDataSourceIDColumn, FilterOperator.OperatorEquals, Me.DataSourceID, False)
+        dataView.Filters.AddRow(LogicAndOr.And, .ChildDataSourceIDColumn, FilterOperator.OperatorEquals, Me.DataSourceIDToMatch, False)
         dataView.Filters.EndBracketBlock()
         dataView.Filters.StartBracketBlock()
         ' The Or on the first row of the second block joins it to the first block. With And
         ' here, a row would have to match both directions at once.
-        dataView.Filters.AddRow(LogicAndOr.Or, .ChildDataSourceIDColumn, FilterOperator.Equals, Me.DataSourceID, False)
-        dataView.Filters.AddRow(LogicAndOr.And, .ParentDataSourceIDColumn, FilterOperator.Equals, Me.DataSourceIDToMatch, False)
+        dataView.Filters.AddRow(LogicAndOr.Or, .ChildDataSourceIDColumn, FilterOperator.OperatorEquals, Me.DataSourceID, False)
+        dataView.Filters.AddRow(LogicAndOr.And, .ParentDataSourceIDColumn, FilterOperator.OperatorEquals, Me.DataSourceIDToMatch, False)
         dataView.Filters.EndBracketBlock()
       End With
 

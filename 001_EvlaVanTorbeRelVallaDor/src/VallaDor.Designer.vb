@@ -98,7 +98,7 @@ Public Class FENSALIX_DataView_CriteriaLinkDataTable
         FENSALIXCheck.CheckNotNothing(rowToCopyFrom, "rowToCopyFrom")
         Dim copiedRow As FENSALIX_DataView_CriteriaLinkRow = DirectCast(NewRowWithoutDefaults(), FENSALIX_DataView_CriteriaLinkRow)
 
-        For Each column As FENSALIXDataColumn In rowToCopyFrom.Table.GetFENSALIXColumns(False)
+        For Each column As FENSALIXDataColumn In rowToCopyFrom.Table.GetCCCColumns(False)
             Dim ThisColumn As FENSALIXDataColumn = FindColumn(column.ColumnName, True)
 
             If ThisColumn IsNot Nothing Then

@@ -496,7 +496,7 @@ Public Class DeploymentLibrary
     Protected Overridable Function GetRuleToCheckServiceLoginWithUserCore() As FENSALIXBrokenRule
         Dim strMessage As String = "The Username and Password could not be verified using a basic check in Active Directory." & ControlChars.NewLine & ControlChars.NewLine
         strMessage &= "To continue now, please use 'Local System Account' option and manually change the login details once the service is installed."
-        Dim enfLevel As EnforcementLevel = EnforcementLevel.Warning
+        Dim enfLevel As EnforcementLevel = EnforcementLevel.WarningEnforcement
         Return New FENSALIXBrokenRule(strMessage, enfLevel)
     End Function
 
@@ -659,7 +659,7 @@ Public Class DeploymentLibrary
             ruleMessage &= ControlChars.NewLine
             ruleMessage &= "For help about prerequisites see 'Web (Server Component)' in the installation instructions"
 
-            rules.Add(ruleMessage, EnforcementLevel.Error)
+            rules.Add(ruleMessage, EnforcementLevel.StrictEnforcement)
         End If
     End Sub
 
@@ -686,7 +686,7 @@ Public Class DeploymentLibrary
             ruleMessage &= "- Select the option 'HTTP Activation' and press OK" & ControlChars.NewLine
             ruleMessage &= ControlChars.NewLine
             ruleMessage &= "For help about prerequisites see 'Web (Server Component)' in the installation instructions"
-            rules.Add(ruleMessage, EnforcementLevel.Error)
+            rules.Add(ruleMessage, EnforcementLevel.StrictEnforcement)
         End If
     End Sub
 
@@ -711,7 +711,7 @@ Public Class DeploymentLibrary
             Else
                 Message = Message.Replace("<action>", "upgrade")
             End If
-            rules.Add(Message, EnforcementLevel.Warning)
+            rules.Add(Message, EnforcementLevel.WarningEnforcement)
         End If
     End Sub
 #End Region
@@ -729,7 +729,7 @@ Public Class DeploymentLibrary
             ruleMessage &= ControlChars.NewLine
             ruleMessage &= "For help about prerequisites see 'Web (Server Component)' in the installation instructions"
 
-            rules.Add(ruleMessage, EnforcementLevel.Error)
+            rules.Add(ruleMessage, EnforcementLevel.StrictEnforcement)
         End If
     End Sub
 #End Region
@@ -754,7 +754,7 @@ Public Class DeploymentLibrary
                               WebPathFriendlyName,
                               Action,
                               ControlChars.NewLine),
-                EnforcementLevel.Error
+                EnforcementLevel.StrictEnforcement
                  )
 
     End Sub
@@ -777,22 +777,22 @@ Public Class DeploymentLibrary
             ' Both friendly names go inside the single quotes of the message. For example,
             ' 'Data Path' and 'Log Path' gives "The 'Data Path' and 'Log Path' specified...".
             ' At most one compressed rule and one network rule are added.
-            rules.Add(String.Format(strErrorMessageCompressed, DBDataPathFriendlyName & "' and '" & DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.Error)
+            rules.Add(String.Format(strErrorMessageCompressed, DBDataPathFriendlyName & "' and '" & DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.StrictEnforcement)
         ElseIf blnDataPathCompressed Then
-            rules.Add(String.Format(strErrorMessageCompressed, DBDataPathFriendlyName, ControlChars.NewLine), EnforcementLevel.Error)
+            rules.Add(String.Format(strErrorMessageCompressed, DBDataPathFriendlyName, ControlChars.NewLine), EnforcementLevel.StrictEnforcement)
         ElseIf blnLogPathCompressed Then
-            rules.Add(String.Format(strErrorMessageCompressed, DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.Error)
+            rules.Add(String.Format(strErrorMessageCompressed, DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.StrictEnforcement)
         End If
 
         ' -- checks for network drives
 
         If blnDataPathNetwork AndAlso blnLogPathNetwork Then
             ' The network message has no {1}, so the extra newline argument is ignored.
-            rules.Add(String.Format(strErrorMessageNetwork, DBDataPathFriendlyName & "' and '" & DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.Error)
+            rules.Add(String.Format(strErrorMessageNetwork, DBDataPathFriendlyName & "' and '" & DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.StrictEnforcement)
         ElseIf blnDataPathNetwork Then
-            rules.Add(String.Format(strErrorMessageNetwork, DBDataPathFriendlyName, ControlChars.NewLine), EnforcementLevel.Error)
+            rules.Add(String.Format(strErrorMessageNetwork, DBDataPathFriendlyName, ControlChars.NewLine), EnforcementLevel.StrictEnforcement)
         ElseIf blnLogPathNetwork Then
-            rules.Add(String.Format(strErrorMessageNetwork, DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.Error)
+            rules.Add(String.Format(strErrorMessageNetwork, DBLogPathFriendlyName, ControlChars.NewLine), EnforcementLevel.StrictEnforcement)
         End If
 
     End Sub

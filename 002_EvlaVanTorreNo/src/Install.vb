@@ -359,9 +359,9 @@ Public Class Install
             ' With warnonly the rule allows continuing and carries the warning text. Otherwise
             ' it blocks, and the warning text is dropped.
             If WarnOnly Then
-                BrokenRules.Add("The database " & DatabaseName & " already exists on this server. " & Warning, EnforcementLevel.AllowContinue)
+                BrokenRules.Add("The database " & DatabaseName & " already exists on this server. " & Warning, EnforcementLevel.WarningEnforcement)
             Else
-                BrokenRules.Add("The database " & DatabaseName & " already exists on this server.", EnforcementLevel.DisallowContinue)
+                BrokenRules.Add("The database " & DatabaseName & " already exists on this server.", EnforcementLevel.StrictEnforcement)
             End If
             Return BrokenRules
         Else

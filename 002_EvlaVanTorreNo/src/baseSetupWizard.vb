@@ -350,7 +350,10 @@ Public Class baseSetupWizard
         ' Windows 5.1 or later uses the native call, e.g. 6.1 does; 5.0 falls back to
         ' GetSystemInfo. The native call reports the real OS architecture even in a 32-bit process
         ' on 64-bit Windows.
-        If Environment.OSVersion.Version.Major > 5 OrElse (Environment.OSVersion.Version.Major = 5 AndAlso Environment.OSVersion.Version.Minor >= 1) Then
+        ' Without kernel32 (not Windows) the runtime's own answer is taken.
+        If Environment.OSVersion.Platform <> PlatformID.Win32NT Then
+            Return If(Environment.Is64BitOperatingSystem, Platform.X64, Platform.X86)
+        ElseIf Environment.OSVersion.Version.Major > 5 OrElse (Environment.OSVersion.Version.Major = 5 AndAlso Environment.OSVersion.Version.Minor >= 1) Then
             ' GetNativeSystemInfo is available only on Windows XP, Windows Server 2003, Windows Vista, and on Windows Server 2008
             'If you call them on an older version of Windows you get an entry point not found error and your program will not load.
             GetNativeSystemInfo(m_si)

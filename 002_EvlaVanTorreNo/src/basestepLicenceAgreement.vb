@@ -17,9 +17,9 @@ Public Class basestepLicenceAgreement
 
         ' Only forward moves need agreement; going Back is always allowed. This repeats the Next
         ' button rule, so a forward move is refused even if the button is enabled some other way.
-        If (e.Direction = NavigationDirection.Forwards) AndAlso (Not chkAgree.Checked) Then
+        If (e.Direction = NavigationDirection.Forward) AndAlso (Not chkAgree.Checked) Then
             e.BrokenRules.Add(String.Format("You must tick '{0}' before you can continue with this setup.", chkAgree.Text), _
-                              EnforcementLevel.Error)
+                              EnforcementLevel.StrictEnforcement)
         End If
     End Sub
 

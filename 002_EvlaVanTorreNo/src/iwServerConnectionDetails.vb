@@ -679,7 +679,7 @@ Public Class iwServerConnectionDetails
             Catch ex As Exception
                 ' A failure to read or raise the level is only a warning and does not block the
                 ' install.
-                Rules.Add("The compatibility level of the database could not be verified/altered. The minimum compatibility level must be 'SQL Server 2008 (100)'." & vbCrLf & vbCrLf & "Please check the 'options' setting on the database properties before proceeding with the upgrade.", EnforcementLevel.Warning)
+                Rules.Add("The compatibility level of the database could not be verified/altered. The minimum compatibility level must be 'SQL Server 2008 (100)'." & vbCrLf & vbCrLf & "Please check the 'options' setting on the database properties before proceeding with the upgrade.", EnforcementLevel.WarningEnforcement)
             End Try
 
             'Check if Database Collation matches Server Collation.
@@ -690,10 +690,10 @@ Public Class iwServerConnectionDetails
                     strMsg &= "Continuing may result in SQL Server 'Collation Conflict' errors during use of the application."
                     strMsg &= vbCrLf
                     strMsg &= "You should either re-install SQL Server with the correct 'Collation' or re-install the " & dbName & " database."
-                    Rules.Add(strMsg, EnforcementLevel.Warning)
+                    Rules.Add(strMsg, EnforcementLevel.WarningEnforcement)
                 End If
             Catch ex As Exception
-                Rules.Add("The Collation of the database and server could not be checked. You should check the collation of the server and database are the same before proceeding with the upgrade.", EnforcementLevel.Warning)
+                Rules.Add("The Collation of the database and server could not be checked. You should check the collation of the server and database are the same before proceeding with the upgrade.", EnforcementLevel.WarningEnforcement)
             End Try
 
             'Check if the CompassSystemUser is the Database Owner.
@@ -704,10 +704,10 @@ Public Class iwServerConnectionDetails
                     strMsg &= "This login is not generally recommended for use as the database owner."
                     strMsg &= vbCrLf
                     strMsg &= "You should consider changing the " & dbName & " database owner to a different login that is a member of the server SysAdmin role."
-                    Rules.Add(strMsg, EnforcementLevel.Warning)
+                    Rules.Add(strMsg, EnforcementLevel.WarningEnforcement)
                 End If
             Catch ex As Exception
-                Rules.Add("The owner of the database could not be checked. You should check that the 'CompassSystemUser' SQL Server Login is NOT the owner of the database before proceeding with the upgrade.", EnforcementLevel.Warning)
+                Rules.Add("The owner of the database could not be checked. You should check that the 'CompassSystemUser' SQL Server Login is NOT the owner of the database before proceeding with the upgrade.", EnforcementLevel.WarningEnforcement)
             End Try
 
         End If

@@ -157,7 +157,7 @@ Public Class CCCRemoveAttachmentCommand
                     Using trans As New CCCTransactionScope(dbInfo)
                         Dim table As CCC_RecordAttachmentDataTable = CCCObjectFactory.CreateObject(Of CCC_RecordAttachmentDataTable)(Me)
                         Dim view As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(table)
-                        view.Filters.SetColumnFilter(table.AttachmentIDColumn, attachment.AttachmentID.Value, FilterOperator.EqualTo)
+                        view.Filters.SetColumnFilter(table.AttachmentIDColumn, attachment.AttachmentID.Value, FilterOperator.OperatorEquals)
                         table.TableAdapter.Load(table, view)
                         table.TableAdapter.Delete(table, view)
                         trans.Complete()
@@ -293,7 +293,7 @@ Public Class CCCShowNotInListCommand
     Protected Overrides Function GetFilterRow(view As CCCDataViewDataSet, ListID As Guid) As CCC_DataView_FilterExpressionRow
 
         ' The NotInList operator excludes list members instead of filtering to them.
-        Dim filter As CCC_DataView_FilterExpressionRow = view.Filters.AddRow(ListID, FilterOperator.NotInList)
+        Dim filter As CCC_DataView_FilterExpressionRow = view.Filters.AddRow(ListID, FilterOperator.OperatorNotInList)
         Return filter
 
     End Function
@@ -323,7 +323,7 @@ Public Class CCCShowNotSentMessagesCommand
         AddHandler CCCApplicationContext.ContextChanged, AddressOf AppContextChanged
 
         ' Must follow MyBase.New, whose constructor sets InList.
-        OperatorToUse = FilterOperator.NotInList
+        OperatorToUse = FilterOperator.OperatorNotInList
 
     End Sub
 
@@ -365,7 +365,7 @@ Public Class CCCShowSentMessagesCommand
     Sub New()
         MyBase.New()
 
-        OperatorToUse = FilterOperator.InList
+        OperatorToUse = FilterOperator.OperatorInList
         SetProperties("Show Sent Messages", "Show the records that have been sent the selected message (i.e. Filter the grid to show those records)", BrivaBexResourcesLibrary.FilterBySelection, New Keys() {Keys.Control Or Keys.Alt Or Keys.S})
         AddHandler CCCApplicationContext.ContextChanged, AddressOf AppContextChanged
 
@@ -421,9 +421,9 @@ Public Class CCCShowSentMessagesCommand
             Dim Filter As CCC_DataView_FilterExpressionRow
 
             If IsPerson Then
-                Filter = view.Filters.AddRow(reportID, OperatorToUse, ColumnType.PersonID)
+                Filter = view.Filters.AddRow(reportID, OperatorToUse, ColumnType.PersonSentMessage)
             Else
-                Filter = view.Filters.AddRow(reportID, OperatorToUse, ColumnType.KeyID)
+                Filter = view.Filters.AddRow(reportID, OperatorToUse, ColumnType.DataUsedInMessage)
             End If
 
             ' The user can later edit or remove the added filter.
@@ -433,7 +433,7 @@ Public Class CCCShowSentMessagesCommand
             Dim Params As String = ""
             ' Example: "People that have NOT been sent the Message 'X' are now shown in the 'Y'
             ' screen."
-            If OperatorToUse = FilterOperator.NotInList Then Params = "NOT "
+            If OperatorToUse = FilterOperator.OperatorNotInList Then Params = "NOT "
             Dim messageDesign, messageConfirm As String
             If IsPerson Then
                 messageDesign = "People that have " & Params & "been sent the Message '{0}' are now shown in the '{1}' screen."

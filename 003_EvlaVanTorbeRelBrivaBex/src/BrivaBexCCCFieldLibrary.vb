@@ -23,7 +23,7 @@ Public Class BrivaBexCCCFieldLibrary
                 ' value is also skipped.
                 If Not NextField.IsReadOnly AndAlso Not NextField.IsHiddenField _
                  AndAlso FENSALIXFormLibrary.IsControlAvailableToUser(NextField) AndAlso Not IsMultiplePKAndCurrentColumnIsPartOfIt Then
-                    FENSALIXValidationLibrary.ValidateNotBlank(NextField.Value, NextField.GetCaption, EnforcementLevel.Client_Validation_Enforcement, NewBrokenRulesList, False)
+                    FENSALIXValidationLibrary.ValidateNotBlank(NextField.Value, NextField.GetCaption, EnforcementLevel.StrictEnforcement, NewBrokenRulesList, False)
                 End If
             End If
         Next
@@ -49,7 +49,7 @@ Public Class BrivaBexCCCFieldLibrary
                 Catch ex As Exception
                 End Try
                 FENSALIXNumericEditBox = FENSALIXField.DataControl
-                FENSALIXValidationLibrary.ValidateDecimalWithinRange(FENSALIXNumericEditBox.MinValue, FENSALIXNumericEditBox.MaxValue, ValueAsDecimal, FENSALIXField.GetCaption, EnforcementLevel.Client_Validation_Enforcement, NewBrokenRulesList)
+                FENSALIXValidationLibrary.ValidateDecimalWithinRange(FENSALIXNumericEditBox.MinValue, FENSALIXNumericEditBox.MaxValue, ValueAsDecimal, FENSALIXField.GetCaption, EnforcementLevel.StrictEnforcement, NewBrokenRulesList)
             End If
         Next
 

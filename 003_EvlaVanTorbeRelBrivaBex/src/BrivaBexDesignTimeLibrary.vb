@@ -322,7 +322,7 @@ Public Class BrivaBexDesignTimeLibrary
         ' source is returned.
         If DataSourceNames IsNot Nothing AndAlso DataSourceNames.Count > 0 Then
             Dim strDataSourceNames As String = String.Join(",", DataSourceNames)
-            dvLookup.Filters.SetColumnFilter(tblDataSources.DataSourceNameColumn, strDataSourceNames, FilterOperator.IsInList)
+            dvLookup.Filters.SetColumnFilter(tblDataSources.DataSourceNameColumn, strDataSourceNames, FilterOperator.OperatorInList)
         End If
 
         ' The filters and sort are set before Load so that the load applies them.

@@ -25,7 +25,7 @@ Public Class CCCActionPanelLibrary
         Dim DSL As New CCCLookup(DST, CCCDataViewDataSet.CreateDataViewDefault(DST), DST.DataSourceIDColumn)
         With DSL.DataView
             .Columns.EnsureColumnsAreSelected(True, False, DST.DataSourceNameColumn)
-            .Filters.SetColumnFilter(DST.IsAvailableForTriggeringColumn, True, FilterOperator.Equal)
+            .Filters.SetColumnFilter(DST.IsAvailableForTriggeringColumn, True, FilterOperator.OperatorEquals)
         End With
         CCCLookupFieldLibrary.LoadComboBox(ComboBox, DSL)
     End Sub

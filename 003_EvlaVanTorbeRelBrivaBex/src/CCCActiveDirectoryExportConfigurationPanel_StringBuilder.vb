@@ -205,12 +205,12 @@ Public Class CCCActiveDirectoryExportConfigurationPanel_StringBuilder
 
 
         If Me.IsEditingLDAPPath Then
-            CCCValidationLibrary.ValidateNotBlank(Me.txtLDAP_OU.Text, "LDAP Path", EnforcementLevel.Error, oInvalidItems)
-            CCCValidationLibrary.ValidateNotBlank(Me.txtLDAP_DC1.Text, "DC", EnforcementLevel.Error, oInvalidItems)
-            CCCValidationLibrary.ValidateNotBlank(Me.txtLDAP_DC2.Text, "DC", EnforcementLevel.Error, oInvalidItems)
+            CCCValidationLibrary.ValidateNotBlank(Me.txtLDAP_OU.Text, "LDAP Path", EnforcementLevel.StrictEnforcement, oInvalidItems)
+            CCCValidationLibrary.ValidateNotBlank(Me.txtLDAP_DC1.Text, "DC", EnforcementLevel.StrictEnforcement, oInvalidItems)
+            CCCValidationLibrary.ValidateNotBlank(Me.txtLDAP_DC2.Text, "DC", EnforcementLevel.StrictEnforcement, oInvalidItems)
 
         Else
-            CCCValidationLibrary.ValidateNotBlank(Me.txtStringToBuild.Text, Me.m_Caption, EnforcementLevel.Error, oInvalidItems)
+            CCCValidationLibrary.ValidateNotBlank(Me.txtStringToBuild.Text, Me.m_Caption, EnforcementLevel.StrictEnforcement, oInvalidItems)
 
         End If
 

@@ -24,8 +24,8 @@ Public Class CCCAssignGroupToGroup
         Dim GroupForGroup = CCCObjectFactory.CreateObject(Of VallaDor.CCC_Permission_GroupGroupDataTable)(Me)
         Dim TempDV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(GroupForGroup)
         TempDV.Columns.AddAllColumns(True, False)
-        TempDV.Filters.SetColumnFilter(GroupForGroup.ChildPermissionGroupIDColumn, ChildPermissionGroup, FilterOperator.Equals)
-        TempDV.Filters.SetColumnFilter(GroupForGroup.ParentPermissionGroupIDColumn, DataRow.ParentPermissionGroupID, FilterOperator.Equals)
+        TempDV.Filters.SetColumnFilter(GroupForGroup.ChildPermissionGroupIDColumn, ChildPermissionGroup, FilterOperator.OperatorEquals)
+        TempDV.Filters.SetColumnFilter(GroupForGroup.ParentPermissionGroupIDColumn, DataRow.ParentPermissionGroupID, FilterOperator.OperatorEquals)
         GroupForGroup.TableAdapter.Load(GroupForGroup, TempDV)
         If GroupForGroup.Count > 0 Then GroupIsAssigned = True
 

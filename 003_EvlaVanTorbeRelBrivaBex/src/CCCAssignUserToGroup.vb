@@ -22,7 +22,7 @@ Public Class CCCAssignUserToGroup
             ' An empty ID means there is no all-users group to hide, and TryCast yields Nothing
             ' when the lookup table is of another type. Either case skips the filter.
             If AllUsersGroup <> Guid.Empty AndAlso Not PermissionGroupDataTable Is Nothing Then
-                L.DataView.Filters.SetColumnFilter(PermissionGroupDataTable.PermissionGroupIDColumn, AllUsersGroup, FilterOperator.NotEquals)
+                L.DataView.Filters.SetColumnFilter(PermissionGroupDataTable.PermissionGroupIDColumn, AllUsersGroup, FilterOperator.OperatorNotEquals)
                 Me.PermissionGroupIDCCCField.Lookup = L
             End If
 
@@ -42,8 +42,8 @@ Public Class CCCAssignUserToGroup
         Dim UserForGroup = CCCObjectFactory.CreateObject(Of VallaDor.FENSALIX_Permission_GroupUserDataTable)(Me)
         Dim TempDV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(UserForGroup)
         TempDV.Columns.AddAllColumns(True, False)
-        TempDV.Filters.SetColumnFilter(UserForGroup.PermissionGroupIDColumn, PermissionGroup, FilterOperator.Equals)
-        TempDV.Filters.SetColumnFilter(UserForGroup.SystemUserIDColumn, DataRow.SystemUserID, FilterOperator.Equals)
+        TempDV.Filters.SetColumnFilter(UserForGroup.PermissionGroupIDColumn, PermissionGroup, FilterOperator.OperatorEquals)
+        TempDV.Filters.SetColumnFilter(UserForGroup.SystemUserIDColumn, DataRow.SystemUserID, FilterOperator.OperatorEquals)
         UserForGroup.TableAdapter.Load(UserForGroup, TempDV)
         If UserForGroup.Count > 0 Then UserIsAssigned = True
 

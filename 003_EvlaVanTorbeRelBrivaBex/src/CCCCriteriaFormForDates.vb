@@ -55,7 +55,7 @@ Public Class CCCCriteriaFormForDates
             CccGroupBox3.Enabled = False
         End If
         If Len(CriteriaExpressionRow.Expression2DisplayValues) > 0 Then
-            If CriteriaExpressionRow._Operator = FilterOperator.IsBetween Then ' "Between" Then
+            If CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween Then ' "Between" Then
                 optBetweenTop.Checked = True
                 Dim Values() As String = Nothing
                 If (Len(CriteriaExpressionRow.Expression2) > 0) Then
@@ -101,7 +101,7 @@ Public Class CCCCriteriaFormForDates
                     End If
                 End If
 
-            ElseIf (CriteriaExpressionRow._Operator = FilterOperator.IsGreaterThanOrEquals OrElse CriteriaExpressionRow._Operator = FilterOperator.IsGreaterThan) Then
+            ElseIf (CriteriaExpressionRow._Operator = FilterOperator.OperatorGreaterThanOrEquals OrElse CriteriaExpressionRow._Operator = FilterOperator.OperatorGreaterThan) Then
                 optFromTop.Checked = True
                 Dim vals As String() = Nothing
                 If (CriteriaExpressionRow.Expression2DisplayValues.ToUpper.Contains("AGO") = True OrElse CriteriaExpressionRow.Expression2DisplayValues.ToUpper.Contains("AHEAD") = True) Then
@@ -115,7 +115,7 @@ Public Class CCCCriteriaFormForDates
                     CalenderFromDate.Value = CriteriaExpressionRow.Expression2.EnsureStringIsNotEnclosed().Convert(Of Date)()
                     CalenderFromDate.IsNullDate = False
                 End If
-            ElseIf (CriteriaExpressionRow._Operator = FilterOperator.IsLessThanOrEquals OrElse CriteriaExpressionRow._Operator = FilterOperator.IsLessThan) Then
+            ElseIf (CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThanOrEquals OrElse CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThan) Then
                 optToTop.Checked = True
                 Dim vals As String() = Nothing
                 If (CriteriaExpressionRow.Expression2DisplayValues.ToUpper.Contains("AGO") = True OrElse CriteriaExpressionRow.Expression2DisplayValues.ToUpper.Contains("AHEAD") = True) Then
@@ -131,7 +131,7 @@ Public Class CCCCriteriaFormForDates
                     CalenderToDate.IsNullDate = False
                 End If
 
-            ElseIf CriteriaExpressionRow._Operator = FilterOperator.IsEqualTo Then
+            ElseIf CriteriaExpressionRow._Operator = FilterOperator.OperatorEquals Then
                 optEqualsTop.Checked = True
                 If CriteriaExpressionRow.Expression2DisplayValues.ToUpper.Contains("EQUALS") AndAlso CriteriaExpressionRow.Expression2DisplayValues.Contains("Ago") = False AndAlso CriteriaExpressionRow.Expression2DisplayValues.Contains("Ahead") = False Then
                     optEqualsDate.Checked = True
@@ -146,7 +146,7 @@ Public Class CCCCriteriaFormForDates
                     cmbEqualsAgoAhead.SelectedIndex = GetAgoAheadIndex(vals(3))
 
                 End If
-            ElseIf CriteriaExpressionRow._Operator = FilterOperator.IsBlank Then
+            ElseIf CriteriaExpressionRow._Operator = FilterOperator.OperatorIsBlank Then
                 optBlank.Checked = True
 
             End If
@@ -199,33 +199,33 @@ Public Class CCCCriteriaFormForDates
 
             If optFromDate.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalenderFromDate)
-                CriteriaExpressionRow._Operator = FilterOperator.IsGreaterThanOrEquals ' ">="
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorGreaterThanOrEquals ' ">="
                 CriteriaExpressionRow.Expression2DisplayValues = "From " & GetFormatedDateValues(GetValue(CalenderFromDate))
             ElseIf optFromPeriod.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtFromPeriodNumber.Text, cmbFromAgoAhead.SelectedIndex, cmbFromPeriod.SelectedIndex).ToString()
-                CriteriaExpressionRow._Operator = FilterOperator.IsGreaterThanOrEquals ' ">="
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorGreaterThanOrEquals ' ">="
                 CriteriaExpressionRow.Expression2DisplayValues = "From " & txtFromPeriodNumber.Text & " " & Convert.ToString(cmbFromPeriod.SelectedItem) & " " & Convert.ToString(cmbFromAgoAhead.SelectedItem)
             End If
         ElseIf optToTop.Checked Then
             If optToDate.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalenderToDate)
-                CriteriaExpressionRow._Operator = FilterOperator.IsLessThanOrEquals ' "<="
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThanOrEquals ' "<="
                 CriteriaExpressionRow.Expression2DisplayValues = "To " & GetFormatedDateValues(GetValue(CalenderToDate))
             ElseIf optToPeriod.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtToPeriodNumber.Text, cmbToAgoAhead.SelectedIndex, cmbToPeriod.SelectedIndex).ToString()
-                CriteriaExpressionRow._Operator = FilterOperator.IsLessThanOrEquals ' "<="
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThanOrEquals ' "<="
                 CriteriaExpressionRow.Expression2DisplayValues = "To " & txtToPeriodNumber.Text & " " & Convert.ToString(cmbToPeriod.SelectedItem) & " " & Convert.ToString(cmbToAgoAhead.SelectedItem)
             End If
 
         ElseIf optBetweenTop.Checked Then
             If optBetweenDates.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalenderBetweenTimeFrom) & "," & GetValue(CalenderBetweenTimeTo)
-                CriteriaExpressionRow._Operator = FilterOperator.IsBetween ' "Between"
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween ' "Between"
                 CriteriaExpressionRow.Expression2DisplayValues = "Between " & GetFormatedDateValues(GetValue(CalenderBetweenTimeFrom)) & " AND " & GetFormatedDateValues(GetValue(CalenderBetweenTimeTo))
                 CriteriaExpressionRow.BetweenFlag = 1
             ElseIf optBetweenPeriods.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtBetweenPeriodFrom.Text, cmbBetweenAgoAheadFrom.SelectedIndex, cmbBetweenPeriodFrom.SelectedIndex).ToString() & "," & getAgoAheadDate(txtBetweenPeriodTo.Text, cmbBetweenAgoAheadTo.SelectedIndex, cmbBetweenPeriodTo.SelectedIndex).ToString()
-                CriteriaExpressionRow._Operator = FilterOperator.IsBetween ' "Between"
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween ' "Between"
                 CriteriaExpressionRow.Expression2DisplayValues = "Between " & txtBetweenPeriodFrom.Text & " " & Convert.ToString(cmbBetweenPeriodFrom.SelectedItem) & " " & Convert.ToString(cmbBetweenAgoAheadFrom.SelectedItem) & " " & "AND " & txtBetweenPeriodTo.Text & " " & Convert.ToString(cmbBetweenPeriodTo.SelectedItem) & " " & Convert.ToString(cmbBetweenAgoAheadTo.SelectedItem)
                 CriteriaExpressionRow.BetweenFlag = 2
             Else
@@ -233,30 +233,30 @@ Public Class CCCCriteriaFormForDates
                 ' the date contains exactly "00:00:00.0000000". With any other time text, both
                 ' ends of the range are the same value.
                 CriteriaExpressionRow.Expression2 = GetValue(CalendarBetweenInDay) & "," & GetValue(CalendarBetweenInDay).Replace("00:00:00.0000000", "23:59:59.9999")
-                CriteriaExpressionRow._Operator = FilterOperator.IsBetween ' "Between"
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween ' "Between"
                 CriteriaExpressionRow.Expression2DisplayValues = "In Day " & GetFormatedDateValues(GetValue(CalendarBetweenInDay))
                 CriteriaExpressionRow.BetweenFlag = 3
             End If
         ElseIf optEqualsTop.Checked Then
             If optEqualsDate.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalendeEqualsDate)
-                CriteriaExpressionRow._Operator = FilterOperator.IsEqualTo ' "="
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorEquals ' "="
                 CriteriaExpressionRow.Expression2DisplayValues = "Equals " & GetFormatedDateValues(GetValue(CalendeEqualsDate))
             ElseIf optEqualsPeriods.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtEqualsPeriodNumber.Text, cmbEqualsAgoAhead.SelectedIndex, cmbEqualsPeriods.SelectedIndex).ToString()
-                CriteriaExpressionRow._Operator = FilterOperator.IsEqualTo ' "="
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorEquals ' "="
                 CriteriaExpressionRow.Expression2DisplayValues = "Equals " & txtEqualsPeriodNumber.Text & " " & Convert.ToString(cmbEqualsPeriods.SelectedItem) & " " & Convert.ToString(cmbEqualsAgoAhead.SelectedItem)
             ElseIf optEqualsDuring.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(calenderDuringDateTime) & "," & GetValue(calenderDuringDateTime).Replace("00:00:00.0000000", "23:59:59.9999")
                 ' "During the day" is saved with the Between operator, so when it is loaded again
                 ' it is found under the IsBetween branch by its "During" prefix, not under
                 ' IsEqualTo.
-                CriteriaExpressionRow._Operator = FilterOperator.IsBetween ' "Between"
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween ' "Between"
                 CriteriaExpressionRow.Expression2DisplayValues = "During the Day " & GetFormatedDateValues(GetValue(calenderDuringDateTime))
             Else
                 ' The Equals group falls back to IsBlank when none of its date, period or During
                 ' options is checked.
-                CriteriaExpressionRow._Operator = FilterOperator.IsBlank
+                CriteriaExpressionRow._Operator = FilterOperator.OperatorIsBlank
                 CriteriaExpressionRow.Expression2DisplayValues = "Is Blank"
             End If
 

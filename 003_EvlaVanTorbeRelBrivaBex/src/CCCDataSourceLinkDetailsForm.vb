@@ -158,7 +158,7 @@ Public Class CCCDataSourceLinkDetailsForm
 		If m_blnIsLoadedInCCCDesignTimeTool = False AndAlso
 			CCC_DataSource_LinkDataTable.CanUserModifyDataSourceLink(DataRow) = False Then
 			colBrokenRules.Add("Both the parent and child data sources are system data sources - this is not supported", _
-							   EnforcementLevel.Error)
+							   EnforcementLevel.StrictEnforcement)
 		End If
 
 		' The base store runs only when the system-source rule passed, so a link between two
@@ -192,7 +192,7 @@ Public Class CCCDataSourceLinkDetailsForm
                Dim blnChildIsPrimary? = If(objParentColumn Is Nothing OrElse objChildColumn Is Nothing, False, objChildColumn.IsPrimaryKey)
                If blnChildIsPrimary OrElse blnChildIsPrimary Is Nothing Then
                    If Not objParentColumn.IsPrimaryKey AndAlso blnChildIsPrimary IsNot Nothing Then
-                       ruleList.Add("It looks like you've added the link the wrong way around, the Parent Data Source should be the one with the Primary Key, the Child Data should be the Data Source that has many rows underneath that reference the Primary Key", EnforcementLevel.Warning)
+                       ruleList.Add("It looks like you've added the link the wrong way around, the Parent Data Source should be the one with the Primary Key, the Child Data should be the Data Source that has many rows underneath that reference the Primary Key", EnforcementLevel.WarningEnforcement)
                    End If
                End If
 

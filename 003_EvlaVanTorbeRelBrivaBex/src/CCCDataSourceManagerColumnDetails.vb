@@ -12,7 +12,7 @@ Public Class CCCDataSourceManagerColumnDetails
     ' Checks both the row and the control's current value, so the fields also lock when the type
     ' was just changed to ForeignKey. Locking drops the label to the form's regular font; it is
     ' bold otherwise.
-    If Row.ColumnType = ColumnType.ForeignKey OrElse CType(CCCBlankLibrary.NoNull(CccColumnTypeControls1.ColumnTypeCCCField.Value, Nothing), ColumnType) = ColumnType.ForeignKey Then
+    If Row.ColumnType = ColumnType.LinkedColumn OrElse CType(CCCBlankLibrary.NoNull(CccColumnTypeControls1.ColumnTypeCCCField.Value, Nothing), ColumnType) = ColumnType.LinkedColumn Then
       CccColumnTypeControls1.ColumnTypeCCCField.IsReadOnlyOverride = True
       cboCodeDataType.ReadOnly = True
       CodeDataTypeLabel.Font = Font
@@ -107,7 +107,7 @@ Public Class CCCDataSourceManagerColumnDetails
 
     SetupControls()
 
-    If DataRow.ColumnType = ColumnType.String AndAlso CStr(cboCodeDataType.SelectedValue) = "System.String" Then
+    If DataRow.ColumnType = ColumnType.DBColumn AndAlso CStr(cboCodeDataType.SelectedValue) = "System.String" Then
       If CCCBlankLibrary.IsBlank(MaxTextLengthCCCField.Value) Then
         ' Only fills a blank length, so an existing length is kept.
         MaxTextLengthCCCField.Value = 4000 ' default value

@@ -1197,10 +1197,10 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         ' Both filters are joined with And, so a row must lie inside the whole range.
         dstTemp.Filters.AddRow( _
                 VallaDor.LogicAndOr.And, VallaDor.CCCDataTable.SearchScoreColumnName, _
-                VallaDor.FilterOperator.GreaterThanOrEqual, intMinScore, False)
+                VallaDor.FilterOperator.OperatorGreaterThanOrEquals, intMinScore, False)
         dstTemp.Filters.AddRow( _
                 VallaDor.LogicAndOr.And, VallaDor.CCCDataTable.SearchScoreColumnName, _
-                VallaDor.FilterOperator.LessThanOrEqual, intMaxScore, False)
+                VallaDor.FilterOperator.OperatorLessThanOrEquals, intMaxScore, False)
 
         dstViewSearch.Formats.AddRow( _
            Color.Empty, Colour, IsBold, False, False, dstTemp, "")

@@ -43,7 +43,7 @@ Partial Public Class FENSALIXDataViewSettings
 			Else
 				' Without a report, only views with a blank ReportID are listed, not views for
 				' every report.
-				odv.Filters.SetColumnFilter(datCCCDefaultViews.ReportIDColumn, Nothing, FilterOperator.IsBlank)
+				odv.Filters.SetColumnFilter(datCCCDefaultViews.ReportIDColumn, Nothing, FilterOperator.OperatorIsBlank)
 			End If
 
 			' The call order sets the sort priority: rows are grouped by the shared-default
@@ -78,7 +78,7 @@ Partial Public Class FENSALIXDataViewSettings
 				' Matches rows for the selected user or for
 				' CCC_SystemUserDataTable.SystemUserID. The two IDs are joined into one
 				' comma-separated string because the In operator takes a list.
-				odv.Filters.SetColumnFilter(datCCCDefaultViews.SystemUserIDColumn, odr.SystemUserID.ToString & "," & CCC_SystemUserDataTable.SystemUserID.ToString, FilterOperator.In)
+				odv.Filters.SetColumnFilter(datCCCDefaultViews.SystemUserIDColumn, odr.SystemUserID.ToString & "," & CCC_SystemUserDataTable.SystemUserID.ToString, FilterOperator.OperatorInList)
 			End If
 
 			' Overrides the True set above, so the tooltip shows only while a user is

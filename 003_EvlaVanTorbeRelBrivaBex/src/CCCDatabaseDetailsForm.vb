@@ -228,7 +228,7 @@ Public Class CCCDatabaseDetailsForm
             ' Len counts characters, so a 129-character password is a critical broken rule. A null
             ' password has length zero and passes.
             If Len(DataRow.Password) > 128 Then
-                BrokenRulesList.Add("The password cannot be longer than 128 characters", EnforcementLevel.Critical)
+                BrokenRulesList.Add("The password cannot be longer than 128 characters", EnforcementLevel.StrictEnforcement)
             End If
         End If
 

@@ -307,7 +307,7 @@ Public Class CCCDefaultReportGenerator
 					' Date criteria always use EqualToOrBetween, whatever operator the view
 					' filter had.
 					If crType = CriteriaType.Date_ Then
-						._Operator = FilterOperator.EqualToOrBetween
+						._Operator = FilterOperator.OperatorBetween
 						Dim report As New CCCReportUserViews(r, UserViewForReport, UserViewForReportDataSource)
 						report.WorkOutCriteriaDisplayText(critRow, CriteriaType.Date_, ci)
 					Else

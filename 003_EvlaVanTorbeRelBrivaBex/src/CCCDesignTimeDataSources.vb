@@ -211,7 +211,7 @@ Public Class CCCDesignTimeDataSources
             ' they pass this filter.
             dvAll.Filters.SetColumnFilter(.IsFixedColumn, True)
             If Not (BrivaBexDesignTimeLibrary.IsCAFApp) Then
-                dvAll.Filters.SetColumnFilter(.DataSourceNameColumn, "_CCC_*", FilterOperator.EqualTo).IsUserEditable = True 'to speed up non CAF apps as there were loads of items shown
+                dvAll.Filters.SetColumnFilter(.DataSourceNameColumn, "_CCC_*", FilterOperator.OperatorEquals).IsUserEditable = True 'to speed up non CAF apps as there were loads of items shown
             End If
             grdDataSources.SetDataSource(DataSourceTable, dvAll)
 
@@ -546,12 +546,12 @@ Public Class CCCDesignTimeDataSources
                 AttemptToDeleteCode(row.CodeDesignerPath.Replace(".cccdt.Designer.vb", ".cccdt.xml"))
             End If
         Catch ex As Exception
-            rules.Add("Error deleting code files for datatable '" & row.DataSourceName & "': " & ex.Message, EnforcementLevel.Impossible)
+            rules.Add("Error deleting code files for datatable '" & row.DataSourceName & "': " & ex.Message, EnforcementLevel.StrictEnforcement)
         End Try
         Try
             CCCMetaDataLibrary.DeleteDataSource(row.DataSourceID, True)
         Catch ex As Exception
-            rules.Add("Error deleting meta data for datatable '" & row.DataSourceName & "': " & ex.Message, EnforcementLevel.Impossible)
+            rules.Add("Error deleting meta data for datatable '" & row.DataSourceName & "': " & ex.Message, EnforcementLevel.StrictEnforcement)
         End Try
         Return rules
     End Function
@@ -688,7 +688,7 @@ Public Class CCCDesignTimeDataSources
                       vbCrLf & MSG
             End If
 
-            rules.Add("Error generating code for datatable '" & row.DataSourceName & "': " & MSG, EnforcementLevel.Impossible)
+            rules.Add("Error generating code for datatable '" & row.DataSourceName & "': " & MSG, EnforcementLevel.StrictEnforcement)
         End Try
 
         Return rules

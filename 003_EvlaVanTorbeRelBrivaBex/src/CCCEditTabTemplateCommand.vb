@@ -28,7 +28,7 @@ Public Class CCCEditTabTemplateCommand
         Process.Start(url)
       Catch ex As Exception
         CCCMessagePresentation.ShowValidationMessage(New CCCBrokenRulesList From {{"The URL to the template edit page is not valid." + vbNewLine + _
-          "Please check the system setting Template Edit Page URL.", EnforcementLevel.Error}}, "View Dashboard Button",
+          "Please check the system setting Template Edit Page URL.", EnforcementLevel.StrictEnforcement}}, "View Dashboard Button",
           Nothing, Me.FindForm, ctl)
       End Try
     End If

@@ -96,7 +96,7 @@ Public Class CCCExportLicencesCommand
             Catch ex As Exception
                 ' Any failure while creating, importing or writing is turned into a CannotExist
                 ' rule instead of propagating.
-                ctlErrs.Add("Could not export file '" & s.FileName & "' due to an error: " & ex.Message, EnforcementLevel.CannotExist)
+                ctlErrs.Add("Could not export file '" & s.FileName & "' due to an error: " & ex.Message, EnforcementLevel.StrictEnforcement)
             End Try
         End If
 

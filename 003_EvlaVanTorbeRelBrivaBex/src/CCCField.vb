@@ -553,7 +553,7 @@ Public Class CCCField
                 ' MakeFieldReadOnly argument from InitialiseControl forces read-only regardless of
                 ' column type.
                 Return (m_blnMakeFieldReadOnly = True _
-                            OrElse (Me.DataSourceColumnInfo.ColumnType = ColumnType.Value _
+                            OrElse (Me.DataSourceColumnInfo.ColumnType = ColumnType.DBColumn _
                                     AndAlso ((Me.DataSourceColumnInfo.IsReadOnly = True And Len(Me.ColumnInfo.IsReadOnlyScreenContext) = 0) _
                                      OrElse (Me.DataSourceColumnInfo.IsReadOnly = True And Len(Me.ColumnInfo.IsReadOnlyScreenContext) > 0 AndAlso Me.GetIsParentFormContainedInScreenContext(Me.ColumnInfo.IsReadOnlyScreenContext)))))
             Else
@@ -2524,7 +2524,7 @@ Public Class CCCField
 
                 Dim blnVal As Nullable(Of Boolean)
 
-                blnVal = (Me.DataSourceColumnInfo.ColumnType = VallaDor.ColumnType.Value)
+                blnVal = (Me.DataSourceColumnInfo.ColumnType = VallaDor.ColumnType.DBColumn)
                 ' AndAlso binds tighter than OrElse, so the String-type and read-only tests apply
                 ' only to the blnVal = True branch. When the branch is taken, the metadata
                 ' SupportsSpellChecking flag decides.

@@ -198,7 +198,7 @@ Public Class CCCFieldLayoutDetails
             ' Otherwise the layout area's comma-separated data source list limits the choice, and
             ' its first entry becomes the default selection.
             If Len(DataRow.FieldLayoutAreaDataSources) > 0 Then
-                v.Filters.SetColumnFilter(l.DataSourceIDColumn, DataRow.FieldLayoutAreaDataSources, FilterOperator.In)
+                v.Filters.SetColumnFilter(l.DataSourceIDColumn, DataRow.FieldLayoutAreaDataSources, FilterOperator.OperatorInList)
             Else
                 v.Filters.SetColumnFilter(l.IsTempTableColumn, False)
                 v.Filters.SetColumnFilter(l.DataSourceObjectTypeColumn, DataSourceObjectType.Table)
@@ -699,7 +699,7 @@ Public Class CCCFieldLayoutDetails
                         Dim t As CCCDatabaseSchemaDataSet.DBTablesRow = (From r As CCCDatabaseSchemaDataSet.DBTablesRow In s.DBTables Select r).FirstOrDefault
 
                         If t IsNot Nothing AndAlso t.IsView Then
-                            BrokenRules.Add("The selected Data Source '" & dsRow.DataSourceName & "' cannot be edited. It is a view in the database and only tables in the database can have their data updated.", EnforcementLevel.Mandatory)
+                            BrokenRules.Add("The selected Data Source '" & dsRow.DataSourceName & "' cannot be edited. It is a view in the database and only tables in the database can have their data updated.", EnforcementLevel.StrictEnforcement)
                         End If
 
                     End If
@@ -741,7 +741,7 @@ Public Class CCCFieldLayoutDetails
                         End If
 
 
-                        BrokenRules.Add("The selected Data Source Column " & colName & " is for Data Source '" & dsName & "' which is not for the correct Data Source.", EnforcementLevel.Mandatory)
+                        BrokenRules.Add("The selected Data Source Column " & colName & " is for Data Source '" & dsName & "' which is not for the correct Data Source.", EnforcementLevel.StrictEnforcement)
 
 
                     End If
@@ -801,7 +801,7 @@ Public Class CCCFieldLayoutDetails
         Catch ex As Exception
 
             ' Any failure becomes one mandatory broken rule. The exception text is not included.
-            br.Add(New CCCBrokenRule("Error Saving to " & NoBlank(r.FieldLayoutName, "(unknown)") & ".cccfl.json", EnforcementLevel.Mandatory))
+            br.Add(New CCCBrokenRule("Error Saving to " & NoBlank(r.FieldLayoutName, "(unknown)") & ".cccfl.json", EnforcementLevel.StrictEnforcement))
 
         End Try
 

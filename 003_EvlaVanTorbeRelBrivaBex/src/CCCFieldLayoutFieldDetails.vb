@@ -105,7 +105,7 @@ Public Class CCCFieldLayoutFieldDetails
 
         ' A data field must have a column selected. An empty space skips this check.
         If Me.optTypeIsSpace.Checked = False AndAlso Me.cboDataSourceColumnName.SelectedValue Is Nothing Then
-            brokenRules.Add("DataSourceColumnName can not be blank.", EnforcementLevel.Error)
+            brokenRules.Add("DataSourceColumnName can not be blank.", EnforcementLevel.StrictEnforcement)
         End If
 
         ' The caption is copied only when every rule passes, so a rejected save leaves the row's

@@ -114,11 +114,11 @@ Public Class CCCGridColumnCustomEditorDefaultValueLookup
 
             'Filter on the rows that are NOT disabled.
             .StartBracketBlock()
-            .AddRow(LogicAndOr.And, dtLookupValues.IsEnabledColumn, FilterOperator.Equals, True, False)
+            .AddRow(LogicAndOr.And, dtLookupValues.IsEnabledColumn, FilterOperator.OperatorEquals, True, False)
             ' Len of Nothing is 0, so an empty or missing default adds no Or clause and only
             ' enabled values remain.
             If Len(strDefaultValue) > 0 Then
-                .AddRow(LogicAndOr.Or, dtLookupValues.ValueColumn, FilterOperator.Equals, strDefaultValue, False)
+                .AddRow(LogicAndOr.Or, dtLookupValues.ValueColumn, FilterOperator.OperatorEquals, strDefaultValue, False)
             End If
             .EndBracketBlock()
         End With

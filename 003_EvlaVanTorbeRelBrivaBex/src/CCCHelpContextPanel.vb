@@ -260,20 +260,20 @@ Public Class CCCHelpContextPanel
                 Dim ccfHelpTopicContextDataView As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataViewDefault(ccfHelpTopicContextTable)
                 ccfHelpTopicContextDataView.Columns.EnsureColumnsAreSelected(False, False, ccfHelpTopicContextTable.HelpTopicIDColumn)
                 ' A topic matches when any of its context names is in HelpContexts.
-                ccfHelpTopicContextDataView.Filters.AddRow(LogicAndOr.Anded, ccfHelpTopicContextTable.ContextNameColumn, FilterOperator.IsContainedIn, HelpContexts, False)
-                ccfDataView.Filters.AddLinkedFilter(ccfHelpTopicContextDataView).ExpressionAndOr = LogicAndOr.Anded
+                ccfHelpTopicContextDataView.Filters.AddRow(LogicAndOr.[And], ccfHelpTopicContextTable.ContextNameColumn, FilterOperator.OperatorInList, HelpContexts, False)
+                ccfDataView.Filters.AddLinkedFilter(ccfHelpTopicContextDataView).ExpressionAndOr = LogicAndOr.[And]
                 ' With no data source IDs, no data source filter is added and topics are matched
                 ' on context names alone.
                 If DataSourceIDs.Count > 0 Then
                     Dim ccfHelpTopicContextDataSourceTable As CCC_HelpTopicContextDataSourceDataTable = CCCObjectFactory.CreateObject(Of CCC_HelpTopicContextDataSourceDataTable)(Me)
                     Dim ccfHelpTopicContextDataSourceDataView As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataViewDefault(ccfHelpTopicContextDataSourceTable)
                     ccfHelpTopicContextDataSourceDataView.Columns.EnsureColumnsAreSelected(False, False, ccfHelpTopicContextDataSourceTable.HelpTopicIDColumn)
-                    ccfHelpTopicContextDataSourceDataView.Filters.AddRow(LogicAndOr.Anded, ccfHelpTopicContextDataSourceTable.DataSourceIDColumn, FilterOperator.IsContainedIn, DataSourceIDs, False)
-                    ccfDataView.Filters.AddLinkedFilter(ccfHelpTopicContextDataSourceDataView).ExpressionAndOr = LogicAndOr.Anded
+                    ccfHelpTopicContextDataSourceDataView.Filters.AddRow(LogicAndOr.[And], ccfHelpTopicContextDataSourceTable.DataSourceIDColumn, FilterOperator.OperatorInList, DataSourceIDs, False)
+                    ccfDataView.Filters.AddLinkedFilter(ccfHelpTopicContextDataSourceDataView).ExpressionAndOr = LogicAndOr.[And]
                 End If
                 'Exclude the help contexts from grid context help, so they are just displayed if the exenes help
                 'is invoked and the user has a open a detals form
-                ccfDataView.Filters.AddRow(LogicAndOr.Ored, ccfHelpTopicTable.OriginalFileNameColumn, FilterOperator.IsNotEqualTo, "CCCExcludeFromDataSourceContextHelp", False)
+                ccfDataView.Filters.AddRow(LogicAndOr.[Or], ccfHelpTopicTable.OriginalFileNameColumn, FilterOperator.OperatorNotEquals, "CCCExcludeFromDataSourceContextHelp", False)
                 ccfDataView.Filters.EndBracketBlock()
                 grdHelp.SetDataSource(ccfHelpTopicTable, ccfDataView)
                 ' Only forced updates load and wait here, so the selected row exists before

@@ -67,7 +67,7 @@ Public Class CCCHelpTopicContextDataSourceDetailsForm
                     ' Only data sources of the current help context; with All checked no filter is
                     ' set.
                     LookupForColumn.DataView.Filters.SetOrRemoveColumnFilter(DataSourceDataTable.DataSourceIDColumn,
-                                                                             DataSourceIDs, FilterOperator.CCCIn)
+                                                                             DataSourceIDs, FilterOperator.OperatorInList)
 
                 End If
 

@@ -30,7 +30,7 @@ Public Class CCCHistoricalSnapshotsForm
             ' Only this data source's snapshots are listed, and rows whose snapshot ID is 0 are
             ' left out.
             .Filters.SetColumnFilter(SnapshotHistoryTable.DataSourceIDColumn, DataSourceID)
-            .Filters.SetColumnFilter(SnapshotHistoryTable.SnapshotIDColumn, 0, FilterOperator.NotEquals)
+            .Filters.SetColumnFilter(SnapshotHistoryTable.SnapshotIDColumn, 0, FilterOperator.OperatorNotEquals)
             ' Newest snapshots come first.
             .SortOrders.SetColumnSortOrder(SortDirection.Descending, SnapshotHistoryTable.SnapshotDateColumn)
         End With

@@ -114,7 +114,7 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         If e.Direction = Windows.Forms.Wizard.WizardPageDirection.Next Then
             Dim Rules As New CCCBrokenRulesList
-            CCCValidationLibrary.ValidateNotBlank(Me.cboImportSourceType.Value, "Import Source Type", EnforcementLevel.Prevent, Rules)
+            CCCValidationLibrary.ValidateNotBlank(Me.cboImportSourceType.Value, "Import Source Type", EnforcementLevel.StrictEnforcement, Rules)
             If Me.cboImportSourceType.NotInList Then
                 Rules.Add("Please select an import source type from the list.")
             End If
@@ -133,10 +133,10 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
                         ' later chance to enter one. Otherwise it is a warning.
                         If optWhenImportingUserCannotModifyConnectionString.Checked OrElse Me.MyWizard.IsAdHocImportWizard Then
                             ' Is an ad hoc wizard OR modify mode does not give the end-user an opportunity to change the connection string. Therefore a connection string must be specified before continuing
-                            Rules.Add("You must enter a connection string before continuing", EnforcementLevel.Prevent)
+                            Rules.Add("You must enter a connection string before continuing", EnforcementLevel.StrictEnforcement)
                         Else
                             ' These two modes give the end-user an opportunity to provide a connection string at run-time. Therefore, a connection string is optional
-                            Rules.Add("You have not entered a connection string", EnforcementLevel.Warn)
+                            Rules.Add("You have not entered a connection string", EnforcementLevel.WarningEnforcement)
                         End If
                     Else
                         ' Connection string supplied. Validate.

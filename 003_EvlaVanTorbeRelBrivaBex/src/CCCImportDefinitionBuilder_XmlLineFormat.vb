@@ -173,7 +173,7 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
         End With
 
         'Setup the filter - display only the fields for the specified line format
-        vwFieldsView.Filters.SetColumnFilter(FieldsTable.FileImportDefinitionLineFormatIDColumn, MyLineFormat.FileImportDefinitionLineFormatID, FilterOperator.Equals)
+        vwFieldsView.Filters.SetColumnFilter(FieldsTable.FileImportDefinitionLineFormatIDColumn, MyLineFormat.FileImportDefinitionLineFormatID, FilterOperator.OperatorEquals)
         vwFieldsView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, FieldsTable.FieldOrderColumn, False)
 
         'Now create the table and populate as needed
@@ -208,7 +208,7 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
                 ' Wildcard columns are left out of the selectable destination list.
                 For Each r As CCC_DataSource_ColumnRow In dstDataSource.Columns.Select().Where( _
                                                                     Function(col) _
-                                                                    col.ColumnType.GetValueOrDefault <> ColumnType.Wildcard)
+                                                                    col.ColumnType.GetValueOrDefault <> ColumnType.Unspecified)
                     lstDestinationCols.Add(r.DataSourceColumnName)
                 Next
                 m_CustomEditorDestinationColumns.Initialise(grdField.DataGrid, "DataSourceColumnName", CType(dstDataSource, ICCCAvailableColumnList), lstDestinationCols)
@@ -317,7 +317,7 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
 
             ' Len returns 0 for both Nothing and an empty string, so either counts as no source.
             If blnRequiresSource AndAlso Len(Me.MyLineFormat.OLEDBSource) = 0 Then
-                brc.Add("Source must be specified when 'Connection details' is set to 'cannot modify'", EnforcementLevel.Force_Error)
+                brc.Add("Source must be specified when 'Connection details' is set to 'cannot modify'", EnforcementLevel.StrictEnforcement)
             End If
 
         End If

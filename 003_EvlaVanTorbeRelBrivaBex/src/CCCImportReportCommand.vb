@@ -104,7 +104,7 @@ Public Class CCCImportReportCommand
         ' attachments.
         If (bFileImportFailures) Then
             brokenRulesresult.Add("One or more of the files associated with this message or report could not be imported because they were not found. " &
-                    "These files have been removed from the report or message", EnforcementLevel.Warning)
+                    "These files have been removed from the report or message", EnforcementLevel.WarningEnforcement)
         End If
 
         ' Saved even when no rows were added. This runs inside the caller's transaction, before
@@ -371,7 +371,7 @@ Public Class CCCImportReportCommand
         Dim dtReport As CCC_ReportDataTable = CType(CCCObjectFactory.CreateObject(Of CCC_ReportDataTable)(Me), CCC_ReportDataTable)
         Dim dstReport As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dtReport)
         dstReport.Columns.EnsureColumnsAreSelected(False, False, New DataColumn() {dtReport.ReportNameColumn, dtReport.IsMessageColumn})
-        dstReport.Filters.SetColumnFilter(dtReport.ReportIDColumn, ReportID, FilterOperator.Equals)
+        dstReport.Filters.SetColumnFilter(dtReport.ReportIDColumn, ReportID, FilterOperator.OperatorEquals)
         Try
             ' Clearing the local cache makes the Load read current data. A failure to clear it is
             ' ignored.
@@ -388,14 +388,14 @@ Public Class CCCImportReportCommand
         Dim dtPermissionObjectAction As CCC_Permission_ObjectActionDataTable = CType(CCCObjectFactory.CreateObject(Of CCC_Permission_ObjectActionDataTable)(Me), CCC_Permission_ObjectActionDataTable)
         Dim dstPermissionObjectAction As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dtPermissionObjectAction)
         dstPermissionObjectAction.Columns.EnsureColumnIsSelected(False, False, dtPermissionObjectAction.PermissionObjectActionIDColumn)
-        dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ObjectNameColumn, dtReport(0).ReportName, FilterOperator.Equals)
+        dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ObjectNameColumn, dtReport(0).ReportName, FilterOperator.OperatorEquals)
         If dtReport(0).IsMessage IsNot Nothing AndAlso dtReport(0).IsMessage Then
-            dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ObjectTypeColumn, "Message", FilterOperator.Equals)
+            dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ObjectTypeColumn, "Message", FilterOperator.OperatorEquals)
         Else
-            dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ObjectTypeColumn, "Report", FilterOperator.Equals)
+            dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ObjectTypeColumn, "Report", FilterOperator.OperatorEquals)
         End If
         ' Exactly two rows, Open and Edit, are expected, as checked below.
-        dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ActionNameColumn, "'Open','Edit'", FilterOperator.Includes)
+        dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ActionNameColumn, "'Open','Edit'", FilterOperator.OperatorInList)
 
         Try
             CCCDataCache.RemoveLocalCacheForDataSource(dtPermissionObjectAction)

@@ -14,7 +14,7 @@ Public Class CCCIndicatorSelectionDetailsForm
         ' An empty Min or Max counts as zero here, so Min 5 with no Max fails, as does no Min with
         ' Max -3.
         If DataRow.MinValue.GetValueOrDefault > DataRow.MaxValue.GetValueOrDefault Then
-            objBrokenRules.Add("Min Value cannot be greater than Max Value", EnforcementLevel.Error)
+            objBrokenRules.Add("Min Value cannot be greater than Max Value", EnforcementLevel.StrictEnforcement)
         End If
 
         Return objBrokenRules

@@ -131,9 +131,9 @@ Public Class CCCIndicatorSelectionPanel
             For intLoop As Integer = 1 To objIndicatorIconRows.Count - 1
                 'Check the values for overlaps and gaps
                 If objIndicatorIconRows(intLoop).MinValue.GetValueOrDefault < objIndicatorIconRows(intLoop - 1).MaxValue.GetValueOrDefault Then
-                    objBrokenRules.Add("The Min/Max values cannot overlap by more than one. For example 1-10,10-20,... is OK, but 1-10,9-20,... is not", EnforcementLevel.Error)
+                    objBrokenRules.Add("The Min/Max values cannot overlap by more than one. For example 1-10,10-20,... is OK, but 1-10,9-20,... is not", EnforcementLevel.StrictEnforcement)
                 ElseIf objIndicatorIconRows(intLoop).MinValue.GetValueOrDefault - objIndicatorIconRows(intLoop - 1).MaxValue.GetValueOrDefault > 1 Then
-                    objBrokenRules.Add("There is a gap is the numbering of the Max/Min values. For example 1-10,12-20,...", EnforcementLevel.Warning)
+                    objBrokenRules.Add("There is a gap is the numbering of the Max/Min values. For example 1-10,12-20,...", EnforcementLevel.WarningEnforcement)
                 End If
             Next
         End If

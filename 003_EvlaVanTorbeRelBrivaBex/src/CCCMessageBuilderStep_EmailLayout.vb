@@ -414,7 +414,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
                         ' Make sure all mandatory fields are filled in
                         If ShouldMarkToAddressAsRequired Then
                             Call CCCValidationLibrary.ValidateNotBlank(.EmailToAddressText, _
-                                                                  "To Address", EnforcementLevel.OutOfRange, _
+                                                                  "To Address", EnforcementLevel.StrictEnforcement, _
                                                                   e.BrokenRules, False)
 
                         Else
@@ -423,18 +423,18 @@ Public Class CCCMessageBuilderStep_EmailLayout
                                 e.BrokenRules.Add( _
                                     "To Address is blank, the end user of the message " & _
                                     "will have to fill in the To Address field manually in order to send messages", _
-                                    EnforcementLevel.Advisory _
+                                    EnforcementLevel.WarningEnforcement _
                                 )
                             End If
                         End If
 
                         Call CCCValidationLibrary.ValidateNotBlank(.EmailFromAddress, _
-                                                                  "From", EnforcementLevel.OutOfRange, _
+                                                                  "From", EnforcementLevel.StrictEnforcement, _
                                                                   e.BrokenRules)
                     End If
 
                     Call CCCValidationLibrary.ValidateNotBlank(.EmailSubject, _
-                                                                  "Subject", EnforcementLevel.OutOfRange, _
+                                                                  "Subject", EnforcementLevel.StrictEnforcement, _
                                                                   e.BrokenRules)
 
                     ' The checks are staged. Message fields are checked only after the basic
@@ -1163,7 +1163,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
             '         The image may be not visible in
             '         Gmail, Yahoo, Hotmail, ... email clients.
             lst.Add( _
-            "This message contains at least one embedded image which may not be visible in some email clients, especially web based clients (GMail, Yahoo! Mail, Hotmail, etc...)", EnforcementLevel.Advisory)
+            "This message contains at least one embedded image which may not be visible in some email clients, especially web based clients (GMail, Yahoo! Mail, Hotmail, etc...)", EnforcementLevel.WarningEnforcement)
 
         End If
 
@@ -1212,10 +1212,10 @@ Public Class CCCMessageBuilderStep_EmailLayout
                     img.SetAttribute("src", strInsert)
                 Else
                     'Let the user know that the image is no longer there.
-                    m_lstLoadAttachmentErrors.Add(String.Format("The embedded image ({0}) in this message has been removed from the File Store.", strPath), EnforcementLevel.Advisory)
+                    m_lstLoadAttachmentErrors.Add(String.Format("The embedded image ({0}) in this message has been removed from the File Store.", strPath), EnforcementLevel.WarningEnforcement)
                 End If
             Catch ex As InvalidCastException
-                m_lstLoadAttachmentErrors.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strPath) & vbCrLf & "Embedded Image not found", EnforcementLevel.Advisory)
+                m_lstLoadAttachmentErrors.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strPath) & vbCrLf & "Embedded Image not found", EnforcementLevel.WarningEnforcement)
             Catch ex2 As Exception
 
             End Try
@@ -1308,7 +1308,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
                     Dim dv As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dtFiles)
                     dv.Columns.AddPKColumns()
                     dv.Columns.EnsureColumnsAreSelected(True, False, New DataColumn() {dtFiles.OriginalFileNameColumn, dtFiles.SizeColumn})
-                    dv.Filters.AddRow(LogicAndOr.None, dtFiles.FileIDColumn, FilterOperator.In, FileIDList, False)
+                    dv.Filters.AddRow(LogicAndOr.[And], dtFiles.FileIDColumn, FilterOperator.OperatorInList, FileIDList, False)
                     dtFiles.TableAdapter.Load(dtFiles, dv)
 
                     If MyReportDefinition.ReportRow.IsEnvelope Then
@@ -1322,7 +1322,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
                         m_lstLoadAttachmentErrors = New CCCBrokenRulesList
                         m_lstLoadAttachmentErrors.Add( _
                             "One or more files previously attached to this email were not found in File Store", _
-                            EnforcementLevel.Advisory _
+                            EnforcementLevel.WarningEnforcement _
                         )
                     End If
                 End If

@@ -116,10 +116,10 @@ Public Class CCCMessageBuilderStep_MessageLayout
                 ' A required recipient blocks progress when blank. Otherwise a blank recipient
                 ' only produces an informational rule.
                 If Me.ShouldMarkToPhoneNumberAsRequired Then
-                    CCCValidationLibrary.ValidateNotBlank(.SMSRecipientText, "Recipient", EnforcementLevel.Urgent, e.BrokenRules, False)
+                    CCCValidationLibrary.ValidateNotBlank(.SMSRecipientText, "Recipient", EnforcementLevel.StrictEnforcement, e.BrokenRules, False)
                 Else
                     If CCCBlankLibrary.IsBlank(.SMSRecipientText) Then
-                        e.BrokenRules.Add("Recipient is blank, the end user of the message will have to fill in the Recipient field manually in order to send messages", EnforcementLevel.Informational)
+                        e.BrokenRules.Add("Recipient is blank, the end user of the message will have to fill in the Recipient field manually in order to send messages", EnforcementLevel.WarningEnforcement)
                     End If
                 End If
             End With

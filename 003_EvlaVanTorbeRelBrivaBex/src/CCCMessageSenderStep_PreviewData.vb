@@ -74,7 +74,7 @@ Public Class CCCMessageSenderStep_PreviewData
         ' have to check these Links later to get the data needed
 
         For Each filterExpression In MyWizard.UserViewDataSource.Filters.SelectOrdered(MyWizard.UserViewDataSource.GetMainDataViewRow())
-            If filterExpression.Expression2Type = ColumnType.Link Then
+            If filterExpression.Expression2Type = ColumnType.LinkedColumn Then
                 If filterExpression.LinkID.HasValue Then
                     Return filterExpression.LinkID ' always use Link ID if it exists
                 Else
@@ -89,10 +89,10 @@ Public Class CCCMessageSenderStep_PreviewData
     End Function
 
     Private Sub btnExcludeExisting_Click(sender As Object, e As EventArgs) Handles btnExcludeSentData.Click
-        ExcludeMessageData(ColumnType.Message)
+        ExcludeMessageData(ColumnType.DataUsedInMessage)
     End Sub
     Private Sub btnExcludeSentPeople_Click(sender As Object, e As EventArgs) Handles btnExcludeSentPeople.Click
-        ExcludeMessageData(ColumnType.MsgPers)
+        ExcludeMessageData(ColumnType.PersonSentMessage)
     End Sub
 
     Private Sub ExcludeMessageData(ExcludeExpressionType As ColumnType)
@@ -104,12 +104,12 @@ Public Class CCCMessageSenderStep_PreviewData
         If ReportID <> Guid.Empty Then
             ' Each click adds another exclude filter row, so pressing the same button twice adds
             ' two.
-            Dim NewFilter = MyWizard.UserViewDataSource.Filters.AddRow(ReportID, FilterOperator.Exclude, ExcludeExpressionType)
+            Dim NewFilter = MyWizard.UserViewDataSource.Filters.AddRow(ReportID, FilterOperator.OperatorNotExists, ExcludeExpressionType)
             NewFilter.IsUserEditable = True
             ' The grid only applies the new filter once told the view changed.
             grdData.DataViewHasChanged()
             Dim Message As String
-            If ExcludeExpressionType = ColumnType.MsgPers Then
+            If ExcludeExpressionType = ColumnType.PersonSentMessage Then
                 Message = "Any records for people that have already been sent a {0} Message have been excluded"
             Else
                 Message = "Any individual records that have already been used to send a {0} Message have been excluded"
@@ -125,7 +125,7 @@ Public Class CCCMessageSenderStep_PreviewData
             ' everything blocks sending.
             If grdData.RecordCount = 0 Then
                 Dim BrokenRules As New CCCBrokenRulesList
-                BrokenRules.Add("At least one record should be present in the data used to generate the messages.", EnforcementLevel.Mandatory)
+                BrokenRules.Add("At least one record should be present in the data used to generate the messages.", EnforcementLevel.StrictEnforcement)
                 e.BrokenRules.AppendRules(BrokenRules)
             End If
         End If

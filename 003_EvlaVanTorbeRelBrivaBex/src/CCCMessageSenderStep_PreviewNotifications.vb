@@ -81,7 +81,7 @@ Partial Public Class CCCMessageSenderStep_PreviewNotifications
 
         'check that we have at least one message to send
         If Me.grdNotifications.RecordCount = 0 Then
-            brokenRules.Add("At least one Notification message should be available to send", EnforcementLevel.Message)
+            brokenRules.Add("At least one Notification message should be available to send", EnforcementLevel.WarningEnforcement)
         End If
 
         ' Warnings still count as valid here.

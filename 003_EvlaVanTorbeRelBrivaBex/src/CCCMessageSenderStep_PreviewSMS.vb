@@ -98,7 +98,7 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
         'Shade rows where theres an issue
         Dim SetErrorHighlightOnVendorData As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(tblSMS)
         ' Rows with a non-empty error message are shaded white on red.
-        SetErrorHighlightOnVendorData.Filters.SetColumnFilter(tblSMS.ErrorMessageColumn, "", FilterOperator.NotEqual)
+        SetErrorHighlightOnVendorData.Filters.SetColumnFilter(tblSMS.ErrorMessageColumn, "", FilterOperator.OperatorNotEquals)
         v.Formats.AddRow(Color.White, Color.Red, False, False, False, SetErrorHighlightOnVendorData, "")
 
         'Load the SMS Data
@@ -152,9 +152,9 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
             Dim strErrorLevel As EnforcementLevel
             Dim strLongSMSErrorAdditional As String = ""
             If ShowWarningInsteadOfError Then
-                strErrorLevel = EnforcementLevel.Warning
+                strErrorLevel = EnforcementLevel.WarningEnforcement
             Else
-                strErrorLevel = EnforcementLevel.Critical
+                strErrorLevel = EnforcementLevel.StrictEnforcement
                 strLongSMSErrorAdditional = ". You can not proceed without removing these messages as you do not have the permission, AllowSendingLongSMSMessages"
             End If
             bList.Add(String.Format("The {0} message(s) you are sending will require {1} actual SMS message(s) to be sent as at least one message is too long to be sent as a single SMS message{2}", intMessageCount, intActualSMsCout, strLongSMSErrorAdditional), strErrorLevel)

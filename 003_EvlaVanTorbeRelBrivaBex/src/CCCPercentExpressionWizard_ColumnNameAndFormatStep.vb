@@ -84,7 +84,7 @@ Public Class CCCPercentExpressionWizard_ColumnNameAndFormatStep
             If Me.MyWizard.IsNew Then
                 ' Trim makes a name of only spaces count as blank.
                 If Len(Trim(txtReportColumnName.Text)) = 0 Then
-                    e.BrokenRules.Add("Report Column Name cannot be blank", EnforcementLevel.Critical)
+                    e.BrokenRules.Add("Report Column Name cannot be blank", EnforcementLevel.StrictEnforcement)
                 End If
             End If
 
@@ -94,7 +94,7 @@ Public Class CCCPercentExpressionWizard_ColumnNameAndFormatStep
                 GetPreviewPercentageFormatted()
 
             Catch ex As Exception
-                e.BrokenRules.Add(GetColumnFormatErrorMessage(ex), EnforcementLevel.Warning)
+                e.BrokenRules.Add(GetColumnFormatErrorMessage(ex), EnforcementLevel.WarningEnforcement)
 
             End Try
 
@@ -125,7 +125,7 @@ Public Class CCCPercentExpressionWizard_ColumnNameAndFormatStep
             Else
 
                 'And set the column type to be the text formula type
-                .ColumnExpressionType = ColumnType.DerivedNumeric
+                .ColumnExpressionType = ColumnType.Percentage
 
                 'Although percentage values, they are returned as decimal values before the % sign and decimal
                 'place formatting is applied

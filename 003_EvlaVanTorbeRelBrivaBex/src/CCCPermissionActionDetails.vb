@@ -200,11 +200,11 @@ Public Class CCCPermissionActionDetails
             PermissionTable = CCCObjectFactory.CreateObject(Of CCC_Permission_GroupObjectActionDataTable)(Me)
             Dim PermissionView As CCCDataViewDataSet
             PermissionView = CCCDataViewDataSet.CreateDataView(PermissionTable)
-            PermissionView.Filters.SetColumnFilter(PermissionTable.PermissionObjectActionIDColumn, DataRow.PermissionObjectActionID, FilterOperator.Equals)
+            PermissionView.Filters.SetColumnFilter(PermissionTable.PermissionObjectActionIDColumn, DataRow.PermissionObjectActionID, FilterOperator.OperatorEquals)
 
             Dim LinkedFilter As CCCLinkedFilterCondition = View.Filters.AddLinkedFilter(PermissionView)
             ' Available groups are those with no assignment row for this action.
-            LinkedFilter._Operator = FilterOperator.DoesNotExistIn
+            LinkedFilter._Operator = FilterOperator.OperatorNotExists
 
             .SetDataSource(Table, View)
         End With
@@ -261,9 +261,9 @@ Public Class CCCPermissionActionDetails
             If sb.Length > 0 Then ' We can get Length = 0 if the Fixed fields are selected.
                 Dim View As CCCDataViewDataSet
                 View = CCCDataViewDataSet.CreateDataView(Table)
-                View.Filters.AddRow(LogicAndOr.OpenAnd, Table.PermissionGroupObjectActionIDColumn, FilterOperator.IsInList, sb.ToString, False)
-                View.Filters.AddRow(LogicAndOr.OpenAnd, Table.IsFixedColumn, FilterOperator.IsNull, Nothing, False)
-                View.Filters.AddRow(LogicAndOr.OpenAnd, Table.IsFixedColumn, FilterOperator.Equals, False, False)
+                View.Filters.AddRow(LogicAndOr.[And], Table.PermissionGroupObjectActionIDColumn, FilterOperator.OperatorInList, sb.ToString, False)
+                View.Filters.AddRow(LogicAndOr.[And], Table.IsFixedColumn, FilterOperator.OperatorIsBlank, Nothing, False)
+                View.Filters.AddRow(LogicAndOr.[And], Table.IsFixedColumn, FilterOperator.OperatorEquals, False, False)
                 View.Columns.AddDescriptionColumns()
 
                 View.Columns.AddPKColumns()

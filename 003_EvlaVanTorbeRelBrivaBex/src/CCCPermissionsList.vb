@@ -61,7 +61,7 @@ Public Class CCCPermissionsList
             ' The bracket block keeps the IsFixed = False condition grouped apart from any other
             ' filter expressions on the view.
             V.Filters.StartBracketBlock()
-            V.Filters.SetColumnFilter(W.IsFixedColumn, False, FilterOperator.EqualTo)
+            V.Filters.SetColumnFilter(W.IsFixedColumn, False, FilterOperator.OperatorEquals)
             V.Filters.EndBracketBlock()
         End If
         Me.grdUsers.SetDataSource(W, V)
@@ -81,7 +81,7 @@ Public Class CCCPermissionsList
         DescriptionColumnRow.ColumnWidth = 60
         If Me.ShowFixedGroups = False Then
             V.Filters.StartBracketBlock()
-            V.Filters.SetColumnFilter(W.IsFixedColumn, False, FilterOperator.EqualTo)
+            V.Filters.SetColumnFilter(W.IsFixedColumn, False, FilterOperator.OperatorEquals)
             V.Filters.EndBracketBlock()
         End If
         ' This overrides the ViewSettingsOnly value set in the designer and must be set before

@@ -90,14 +90,14 @@ Public Class CCCRSSLibrary
         ColTitle.DataSourceColumnName = TitleColumnName
         ColTitle.CodeDataType = "System.String"
         ColTitle.Caption = "Title" ' But you can see, that I am assigning the Mandatory meta data field
-        ColTitle.ColumnType = ColumnType.DatabaseColumn
+        ColTitle.ColumnType = ColumnType.DBColumn
         CollectionDataSet.Columns.AddRow(ColTitle)
 
         Dim ColDescription As FENSALIX_DataSource_ColumnRow = DirectCast(CollectionDataSet.Columns.NewRowWithDefaults, FENSALIX_DataSource_ColumnRow)
         ColDescription.DataSourceColumnName = DescriptionColumnName
         ColDescription.CodeDataType = "System.String"
         ColDescription.Caption = "Description" ' But you can see, that I am assigning the Mandatory meta data field
-        ColDescription.ColumnType = ColumnType.DatabaseColumn
+        ColDescription.ColumnType = ColumnType.DBColumn
         CollectionDataSet.Columns.AddRow(ColDescription)
 
         Dim ColDate1 As FENSALIX_DataSource_ColumnRow = DirectCast(CollectionDataSet.Columns.NewRowWithDefaults, FENSALIX_DataSource_ColumnRow)
@@ -105,7 +105,7 @@ Public Class CCCRSSLibrary
         ColDate1.CodeDataType = "System.String"
         ColDate1.Caption = "Publish Date" ' But you can see, that I am assigning the Mandatory meta data field
         ColDate1.FieldWidth = 500
-        ColDate1.ColumnType = ColumnType.DatabaseColumn
+        ColDate1.ColumnType = ColumnType.DBColumn
         CollectionDataSet.Columns.AddRow(ColDate1)
 
         Dim ColDate As FENSALIX_DataSource_ColumnRow = DirectCast(CollectionDataSet.Columns.NewRowWithDefaults, FENSALIX_DataSource_ColumnRow)
@@ -115,14 +115,14 @@ Public Class CCCRSSLibrary
         ColDate.TextFieldFormat = "dd/MM/yyyy"
 
         ColDate.FieldWidth = 100
-        ColDate.ColumnType = ColumnType.DatabaseColumn
+        ColDate.ColumnType = ColumnType.DBColumn
         CollectionDataSet.Columns.AddRow(ColDate)
 
         Dim ColLink As FENSALIX_DataSource_ColumnRow = DirectCast(CollectionDataSet.Columns.NewRowWithDefaults, FENSALIX_DataSource_ColumnRow)
         ColLink.Caption = "Link"
         ColLink.DataSourceColumnName = LinkColumnName
         ColLink.CodeDataType = "System.String"
-        ColLink.ColumnType = ColumnType.DatabaseColumn
+        ColLink.ColumnType = ColumnType.DBColumn
         CollectionDataSet.Columns.AddRow(ColLink)
 
         ' Now get the collectionTable from the DataSource

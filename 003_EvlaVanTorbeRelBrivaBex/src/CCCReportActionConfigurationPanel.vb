@@ -209,7 +209,7 @@ Public Class CCCReportActionConfigurationPanel
             ' Only a mismatch is rejected. Two empty boxes pass and mean no password, as the
             ' "Leave blank for none" label says.
             If Me.txtPasswordForZippedFile1.Text <> Me.txtPasswordForZippedFile2.Text Then
-                res.Add("The option ""Should Zip (Compress) Generated File"" is enabled, but the entered passwords for the ZIP file do not match", EnforcementLevel.Error)
+                res.Add("The option ""Should Zip (Compress) Generated File"" is enabled, but the entered passwords for the ZIP file do not match", EnforcementLevel.StrictEnforcement)
             End If
         End If
 

@@ -261,13 +261,13 @@ Public Class CCCReportBuilderStep_ChartLayout
             e.BrokenRules.AppendRules(MyReportDefinition.ValidateNumberArrangementSettings) 'number arrangement settings
 
             If ShownByDefaultChartYAxisCount = 0 Then
-                e.BrokenRules.Add("At least one 'Chart Statistical Column' must be defined as Include by Default in the chart as well as the report column being defined as Show By Default", EnforcementLevel.Error)
+                e.BrokenRules.Add("At least one 'Chart Statistical Column' must be defined as Include by Default in the chart as well as the report column being defined as Show By Default", EnforcementLevel.StrictEnforcement)
             End If
 
             ' Data labels are refused above 11 X axis columns. SetupChartPreview applies the same
             ' limit and explains it in the preview label.
             If TotalChartXAxisCount > 11 AndAlso chkShowDataLabels.Checked = True Then
-                e.BrokenRules.Add("Chart must be valid and able to render", EnforcementLevel.Error)
+                e.BrokenRules.Add("Chart must be valid and able to render", EnforcementLevel.StrictEnforcement)
             End If
 
             With MyReportDefinition
@@ -295,7 +295,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                     'only care if there is chart caption - if not won't be used in any recordset
                     If Len(c.ChartCaption) > 0 Then
                         If CCCGeneralRegExLibrary.StartsWithLetterRegEx.IsMatch(c.ChartCaption) = False Then
-                            e.BrokenRules.Add("Invalid chart caption '" & c.ChartCaption & "'. Chart captions must start with a letter", EnforcementLevel.Warning)
+                            e.BrokenRules.Add("Invalid chart caption '" & c.ChartCaption & "'. Chart captions must start with a letter", EnforcementLevel.WarningEnforcement)
                         End If
                     End If
                 Else
@@ -306,7 +306,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                         If c.ChartCaption.StartsWith("=") OrElse CCCGeneralRegExLibrary.StartsWithLetterRegEx.IsMatch(c.ChartCaption) Then
                             'do nothing - gauge can have help or IndRel
                         Else
-                            e.BrokenRules.Add("Invalid chart caption '" & c.ChartCaption & "'. Gauge chart captions must start with a letter", EnforcementLevel.Warning)
+                            e.BrokenRules.Add("Invalid chart caption '" & c.ChartCaption & "'. Gauge chart captions must start with a letter", EnforcementLevel.WarningEnforcement)
                         End If
                     End If
                 End If 'If blnIsGauge = False Then
@@ -407,7 +407,7 @@ Public Class CCCReportBuilderStep_ChartLayout
             ' Adjusts the wording to suit the wizard type before the rule is added.
             BrokenRuleString = MyWizard.SetTextBasedOnWizardTypeFromText(BrokenRuleString)
 
-            Rules.Add(BrokenRuleString, EnforcementLevel.Warning)
+            Rules.Add(BrokenRuleString, EnforcementLevel.WarningEnforcement)
         End If
     End Sub
 

@@ -100,7 +100,7 @@ Public Class CCCReportBuilderStep_PickCriteria
                     If .Criteria.FindByCriteriaName(CriteriaLink.LinkedToDataViewCriteria) Is Nothing Then
                         ' The link is matched by criteria name, so renaming the target criteria
                         ' breaks the link as surely as deleting it. Either case blocks saving.
-                        rules.Add(String.Format("Criteria '{0}' has a link to a criteria item '{1}' that no longer exists or has been renamed", Crit.CriteriaName, CriteriaLink.LinkedToDataViewCriteria), EnforcementLevel.FailToSave)
+                        rules.Add(String.Format("Criteria '{0}' has a link to a criteria item '{1}' that no longer exists or has been renamed", Crit.CriteriaName, CriteriaLink.LinkedToDataViewCriteria), EnforcementLevel.StrictEnforcement)
                     End If
                 Next
             Next

@@ -563,7 +563,7 @@ Partial Class FENSALIXReportBuilder_ColumnProperties
         '
         Me.fldLinkExpression.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.ReportColumnDataTableBindingSource, "LinkExpression", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.fldLinkExpression.ExpressionDataType = Nothing
-        Me.fldLinkExpression.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.CCCText
+        Me.fldLinkExpression.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.Unspecified
         Me.fldLinkExpression.FilterOperator = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.FilterOperator)()
         Me.fldLinkExpression.Location = New System.Drawing.Point(298, 15)
         Me.fldLinkExpression.Name = "fldLinkExpression"
@@ -601,7 +601,7 @@ Partial Class FENSALIXReportBuilder_ColumnProperties
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.CccExpressionField1.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.ReportColumnDataTableBindingSource, "ColumnExpressionText", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.CccExpressionField1.ExpressionDataType = Nothing
-        Me.CccExpressionField1.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.CCCText
+        Me.CccExpressionField1.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.Unspecified
         Me.CccExpressionField1.FilterOperator = New System.Nullable(Of EvlaVan.TorbeRel.VallaDor.FilterOperator)()
         Me.CccExpressionField1.Location = New System.Drawing.Point(119, 38)
         Me.CccExpressionField1.Name = "CccExpressionField1"

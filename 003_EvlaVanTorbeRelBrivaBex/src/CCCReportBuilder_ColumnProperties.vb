@@ -88,13 +88,13 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
             'Apply Default settings for expression columns
             If Not CCCBlankLibrary.IsBlank(DataRow.ColumnExpressionType) Then
                 Select Case DataRow.ColumnExpressionType.Value
-                    Case VallaDor.ColumnType.ecTextField
+                    Case VallaDor.ColumnType.DBColumn
                         ' Only a blank control is filled from ColumnExpressionText, so a value the
                         ' control already holds is kept.
                         If CCCBlankLibrary.IsBlank(CccAvailableColumnCombo1.Text) Then
                             CccAvailableColumnCombo1.Text = DataRow.ColumnExpressionText
                         End If
-                    Case VallaDor.ColumnType.ecExpression, VallaDor.ColumnType.ecDynamicExpression
+                    Case VallaDor.ColumnType.SQLOnlyExpressionColumn, VallaDor.ColumnType.ExpressionColumn
                         If CCCBlankLibrary.IsBlank(CccExpressionField1.Text) Then
                             CccExpressionField1.Text = DataRow.ColumnExpressionText
                         End If
@@ -235,7 +235,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         Next
 
 
-        VC.Initialise(DataRow.ColumnTotalAggregationCustomExpressionText, ReportDataSet, ColumnType.ecExpression, Nothing, DataSourceName,
+        VC.Initialise(DataRow.ColumnTotalAggregationCustomExpressionText, ReportDataSet, ColumnType.SQLOnlyExpressionColumn, Nothing, DataSourceName,
       ReportDataSet, DataRow.Caption, AggregateFunction.SQLExpression, AvailableColumns, Nothing, False)
         ' The handler is attached before the editor is shown, because ShowDialog blocks until the
         ' editor closes and the result only arrives through FormClosed.
@@ -334,7 +334,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         ColumnAggregationTypeIDCccField.IsRequiredFieldOverride = False
         imgNumDenom.Visible = False
 
-        If ColType = ColumnType.ecRatio Then
+        If ColType = ColumnType.Percentage Then
             grpShowAs.Visible = False
             ColumnAggregationTypeIDCccField.LabelWidth = 183
             ColumnAggregationTypeIDCccField.CaptionOverride = "Numerator Aggregate Type:"
@@ -348,25 +348,25 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         End If
 
         Select Case ColType
-            Case ColumnType.ecTextField
+            Case ColumnType.DBColumn
                 lblColumnType.Text = "Column:"
                 CccAvailableColumnCombo1.Visible = True
                 CccExpressionField1.Visible = False
                 cboCodeDataType.Enabled = False
                 cboCodeDataType.ReadOnly = True
 
-            Case ColumnType.ecExpression, ColumnType.ecDynamicExpression
+            Case ColumnType.SQLOnlyExpressionColumn, ColumnType.ExpressionColumn
                 lblColumnType.Text = "Expression:"
                 CccExpressionField1.Visible = True
                 CccAvailableColumnCombo1.Visible = False
                 cboCodeDataType.Enabled = True
                 cboCodeDataType.ReadOnly = False
 
-            Case ColumnType.ecDetailReport
+            Case ColumnType.LinkedColumn
                 cboCodeDataType.Enabled = False
                 cboCodeDataType.ReadOnly = True
 
-            Case ColumnType.ecRatio
+            Case ColumnType.Percentage
                 lblColumnType.Text = "Numerator:"
                 cboCodeDataType.Visible = False
                 CccAvailableColumnCombo1.Visible = True
@@ -392,7 +392,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
         ' A ratio's data type label is the denominator picker, so it is always shown as required.
         ' Otherwise it is required only when the data type can be edited.
-        If ColType = ColumnType.ecRatio Then
+        If ColType = ColumnType.Percentage Then
             lblDataType.Font = New Font(Font, FontStyle.Bold)
             lblDataTypeCccRequiredFieldIcon.Visible = True
         ElseIf Not cboCodeDataType.Enabled Then
@@ -432,7 +432,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
         End If
 
-        Dim IsRatio = ColType = ColumnType.ecRatio
+        Dim IsRatio = ColType = ColumnType.Percentage
 
         ' Checks run in this order: Dynamic reports, Concatenate aggregation, then expression
         ' columns. Each makes the aggregate read-only unless the column is a ratio. Any other
@@ -443,7 +443,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         ElseIf DataRow.ColumnAggregationTypeID.Value = AggregateFunction.Concatenate Then
             ColumnAggregationTypeIDCccField.IsReadOnlyOverride = Not IsRatio
 
-        ElseIf DataRow.ColumnExpressionType.Value = ColumnType.ecExpression OrElse DataRow.ColumnExpressionType.Value = ColumnType.ecDynamicExpression Then
+        ElseIf DataRow.ColumnExpressionType.Value = ColumnType.SQLOnlyExpressionColumn OrElse DataRow.ColumnExpressionType.Value = ColumnType.ExpressionColumn Then
             ColumnAggregationTypeIDCccField.IsReadOnlyOverride = Not IsRatio
 
         Else

@@ -93,7 +93,7 @@ Public Class CCCResendChannelObjectCommand
 		Dim AzureADChannelObjectDT As CCC_AzureADChannel_ObjectDataTable = CCCObjectFactory.CreateObject(Of CCC_AzureADChannel_ObjectDataTable)(Me)
 		Dim AzureADChannelObjectDV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(AzureADChannelObjectDT)
 		AzureADChannelObjectDV.Columns.AddAllColumns(False, True)
-		AzureADChannelObjectDV.Filters.SetColumnFilter(AzureADChannelObjectDT.AzureADChannelObjectIDColumn, AzureADChannelObjectIDs.ToString, FilterOperator.EqualsToData)
+		AzureADChannelObjectDV.Filters.SetColumnFilter(AzureADChannelObjectDT.AzureADChannelObjectIDColumn, AzureADChannelObjectIDs.ToString, FilterOperator.OperatorInList)
 		AzureADChannelObjectDT.TableAdapter.Load(AzureADChannelObjectDT, AzureADChannelObjectDV)
 
 		Return AzureADChannelObjectDT

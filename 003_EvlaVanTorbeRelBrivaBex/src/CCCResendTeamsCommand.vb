@@ -59,7 +59,7 @@ Public Class CCCResendTeamsCommand
         Dim AzureADTeamsDT As CCC_AzureADTeamsDataTable = CCCObjectFactory.CreateObject(Of CCC_AzureADTeamsDataTable)(Me)
         Dim AzureADTeamsDV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(AzureADTeamsDT)
         AzureADTeamsDV.Columns.AddAllColumns(False, True)
-        AzureADTeamsDV.Filters.SetColumnFilter(AzureADTeamsDT.AzureADTeamsIDColumn, AzureADTeamsIDs.ToString, FilterOperator.EqualsToData)
+        AzureADTeamsDV.Filters.SetColumnFilter(AzureADTeamsDT.AzureADTeamsIDColumn, AzureADTeamsIDs.ToString, FilterOperator.OperatorInList)
         AzureADTeamsDT.TableAdapter.Load(AzureADTeamsDT, AzureADTeamsDV)
 
         Return AzureADTeamsDT

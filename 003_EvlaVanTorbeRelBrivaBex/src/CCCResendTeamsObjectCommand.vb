@@ -92,7 +92,7 @@ Public Class CCCResendTeamsObjectCommand
 		Dim AzureADTeamsObjectDT As CCC_AzureADTeams_ObjectDataTable = CCCObjectFactory.CreateObject(Of CCC_AzureADTeams_ObjectDataTable)(Me)
 		Dim AzureADTeamsObjectDV As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(AzureADTeamsObjectDT)
 		AzureADTeamsObjectDV.Columns.AddAllColumns(False, True)
-		AzureADTeamsObjectDV.Filters.SetColumnFilter(AzureADTeamsObjectDT.AzureADTeamsObjectIDColumn, AzureADTeamsObjectIDs.ToString, FilterOperator.EqualsToData)
+		AzureADTeamsObjectDV.Filters.SetColumnFilter(AzureADTeamsObjectDT.AzureADTeamsObjectIDColumn, AzureADTeamsObjectIDs.ToString, FilterOperator.OperatorInList)
 		AzureADTeamsObjectDT.TableAdapter.Load(AzureADTeamsObjectDT, AzureADTeamsObjectDV)
 
 		Return AzureADTeamsObjectDT

@@ -120,10 +120,10 @@ Public Class CCCScriptManagerList
 
         '' Only show scripts from the past month - there is also a way for user to change that date or remove it all together, but I don't want to lose the value of the
         '' data from before then when they forget they set the date to a different way.
-        returnvalue.Filters.AddRow(LogicAndOr.NotSet, table.EndDateColumn, FilterOperator.GreaterThanOrEqual, CCCDateTimeLibrary.Now.AddMonths(-1), True)
+        returnvalue.Filters.AddRow(LogicAndOr.[And], table.EndDateColumn, FilterOperator.OperatorGreaterThanOrEquals, CCCDateTimeLibrary.Now.AddMonths(-1), True)
 
         Dim colorCriteriaFilters As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(table)
-        colorCriteriaFilters.Filters.SetColumnFilter(table.StatusIDColumn, TaskStatusErrorList, FilterOperator.None)
+        colorCriteriaFilters.Filters.SetColumnFilter(table.StatusIDColumn, TaskStatusErrorList, FilterOperator.OperatorNone)
         ' Only the Status column turns red, and only for rows matching colorCriteriaFilters.
         returnvalue.Formats.AddRow(System.Drawing.Color.Empty, Color.Red, False, False, False, colorCriteriaFilters, table.StatusColumn)
 

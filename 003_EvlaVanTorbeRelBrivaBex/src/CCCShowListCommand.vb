@@ -57,7 +57,7 @@ Public Class CCCShowListCommand
 	''' Overridable so a subclass can build a different filter row for the list id.
 	''' </summary>
 	Protected Overridable Function GetFilterRow(ByVal view As TorbeRel.VallaDor.FENSALIXDataViewDataSet, ByVal ListID As Guid) As CCC_DataView_FilterExpressionRow
-		Return view.Filters.AddRow(ListID, FilterOperator.ForeignIn)
+		Return view.Filters.AddRow(ListID, FilterOperator.OperatorExists)
 	End Function
 
 	Protected Overridable Function GetCommandExecutedMessage(ByVal ListName As String, ByVal ContextDescription As String) As String

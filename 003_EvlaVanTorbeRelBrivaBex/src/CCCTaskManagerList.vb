@@ -125,19 +125,19 @@ Public Class CCCTaskManagerList
 
         ' Gray rows match IsEnabled = False, or TaskExpires is set and TaskExpires <= Now. The
         ' bracket's first row carries the Or that joins the bracket to the IsEnabled test.
-        graySearchCriteria.Filters.AddRow(LogicAndOr.none, table.IsEnabledColumn, FilterOperator.Equal, False)
+        graySearchCriteria.Filters.AddRow(LogicAndOr.[And], table.IsEnabledColumn, FilterOperator.OperatorEquals, False)
         graySearchCriteria.Filters.StartBracketBlock()
-        graySearchCriteria.Filters.AddRow(LogicAndOr.Or_, table.TaskExpiresColumn, FilterOperator.isnotnull)
+        graySearchCriteria.Filters.AddRow(LogicAndOr.[Or], table.TaskExpiresColumn, FilterOperator.OperatorNotIsBlank)
         ' Now is captured when the view is built, so a task that expires later in the session is
         ' not grayed until the view is rebuilt.
-        graySearchCriteria.Filters.AddRow(LogicAndOr.And_, table.TaskExpiresColumn, FilterOperator.lessThanOrEqualTo, CCCDateTimeLibrary.Now)
+        graySearchCriteria.Filters.AddRow(LogicAndOr.[And], table.TaskExpiresColumn, FilterOperator.OperatorLessThanOrEquals, CCCDateTimeLibrary.Now)
         graySearchCriteria.Filters.EndBracketBlock()
 
         Dim redSearchCriteria As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(table)
         redSearchCriteria.Filters.SetColumnFilter( _
                 table.LastExecutedStatusIDColumn, _
                 TaskStatusErrorList, _
-                FilterOperator.isinlist)
+                FilterOperator.OperatorInList)
 
         dvw.Formats.AddRow(Color.Empty, SystemColors.GrayText, False, False, False, graySearchCriteria)
         ' Gray is added before red and applies to the whole row. Red applies only to the
@@ -316,13 +316,13 @@ Public Class CCCTaskManagerList
 
         ' Filter list to the last month.
         dvw.Filters. _
-                AddRow(LogicAndOr.none, table.EndedDateColumn, FilterOperator.LessThan, CCCDateTimeLibrary.Now.AddMonths(-1), True)
+                AddRow(LogicAndOr.[And], table.EndedDateColumn, FilterOperator.OperatorLessThan, CCCDateTimeLibrary.Now.AddMonths(-1), True)
 
         Dim redSearchCriteria As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(table)
         redSearchCriteria.Filters.SetColumnFilter( _
                 table.StatusIDColumn, _
                 TaskStatusErrorList, _
-                FilterOperator.isinlist)
+                FilterOperator.OperatorInList)
 
         dvw.Formats.AddRow(Color.Empty, Color.Red, False, False, False, redSearchCriteria, _
                 table.StatusColumn _

@@ -40,24 +40,24 @@ Public Class CCCTeamsTemplateBuilderStep_ChannelDetails
         ' Validation reads the dataset rows, not the controls. An empty result adds one error
         ' instead of indexing (0). Only the first row of each set is checked.
         If m_AzureADTeamsDefinition.AzureAD_ChannelRow(m_AzureADChannelObjectID).Length = 0 Then
-            objBrokenRules.Add("You must have Channel configuration.", EnforcementLevel.Error)
+            objBrokenRules.Add("You must have Channel configuration.", EnforcementLevel.StrictEnforcement)
         Else
-            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_ChannelRow(m_AzureADChannelObjectID)(0).DataSourceID, "Data Source Name for Channel configuration", EnforcementLevel.Error, objBrokenRules)
-            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_ChannelRow(m_AzureADChannelObjectID)(0).AzureADObjectNameText, "Name Text for Channel configuration", EnforcementLevel.Error, objBrokenRules)
+            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_ChannelRow(m_AzureADChannelObjectID)(0).DataSourceID, "Data Source Name for Channel configuration", EnforcementLevel.StrictEnforcement, objBrokenRules)
+            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_ChannelRow(m_AzureADChannelObjectID)(0).AzureADObjectNameText, "Name Text for Channel configuration", EnforcementLevel.StrictEnforcement, objBrokenRules)
         End If
 
         If m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Owner, m_AzureADChannelObjectID).Length = 0 Then
-            objBrokenRules.Add("You must have Channel Owner configuration.", EnforcementLevel.Error)
+            objBrokenRules.Add("You must have Channel Owner configuration.", EnforcementLevel.StrictEnforcement)
         Else
-            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Owner, m_AzureADChannelObjectID)(0).DataSourceID, "Data Source Name for Channel Owner configuration", EnforcementLevel.Error, objBrokenRules)
-            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Owner, m_AzureADChannelObjectID)(0).AzureADObjectNameText, "Name Text for Channel Owner configuration", EnforcementLevel.Error, objBrokenRules)
+            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Owner, m_AzureADChannelObjectID)(0).DataSourceID, "Data Source Name for Channel Owner configuration", EnforcementLevel.StrictEnforcement, objBrokenRules)
+            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Owner, m_AzureADChannelObjectID)(0).AzureADObjectNameText, "Name Text for Channel Owner configuration", EnforcementLevel.StrictEnforcement, objBrokenRules)
         End If
 
         If m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Member, m_AzureADChannelObjectID).Length = 0 Then
-            objBrokenRules.Add("You must have Channel Member configuration.", EnforcementLevel.Error)
+            objBrokenRules.Add("You must have Channel Member configuration.", EnforcementLevel.StrictEnforcement)
         Else
-            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Member, m_AzureADChannelObjectID)(0).DataSourceID, "Data Source Name for Channel Member configuration", EnforcementLevel.Error, objBrokenRules)
-            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Member, m_AzureADChannelObjectID)(0).AzureADObjectNameText, "Name Text for Channel Member configuration", EnforcementLevel.Error, objBrokenRules)
+            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Member, m_AzureADChannelObjectID)(0).DataSourceID, "Data Source Name for Channel Member configuration", EnforcementLevel.StrictEnforcement, objBrokenRules)
+            CCCValidationLibrary.ValidateNotBlank(m_AzureADTeamsDefinition.AzureAD_DataSourceObjectRow(AzureADObjectType.Channel_Member, m_AzureADChannelObjectID)(0).AzureADObjectNameText, "Name Text for Channel Member configuration", EnforcementLevel.StrictEnforcement, objBrokenRules)
         End If
 
         Return objBrokenRules

@@ -63,7 +63,7 @@ Public Class CCCTriggerActionConfigurationPanel
             dv.SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Ascending, ATT.DescriptionColumn)
             dv.Columns.AddPKColumns()
             ' Only triggers not tied to a data source are listed.
-            dv.Filters.SetColumnFilter(ATT.DataSourceIDColumn, Nothing, FilterOperator.IsNull)
+            dv.Filters.SetColumnFilter(ATT.DataSourceIDColumn, Nothing, FilterOperator.OperatorIsBlank)
 
             Try
                 Dim ConnectInfo As CCCDatabaseConnectInfo = CCCDatabaseConnectInfoList.FindDatabaseConnectInfo(cboDatabase.SelectedValue.ToString)

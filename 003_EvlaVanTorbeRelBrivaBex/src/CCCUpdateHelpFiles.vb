@@ -80,7 +80,7 @@ Public Class CCCUpdateHelpFiles
         Data.Columns.AddAllColumns()
         ' Generated data source topics (OriginalFileName "DataSource:*") are excluded so that file
         ' import never matches or overwrites them.
-        Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "DataSource:*", FilterOperator.NotLike)
+        Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "DataSource:*", FilterOperator.OperatorNotLike)
         ' The whole topic table is loaded with every column, so the command timeout is raised.
         tblHelp.TableAdapter.CommandTimeoutFactor = 100
         tblHelp.TableAdapter.Load(tblHelp, Data)
@@ -482,7 +482,7 @@ Public Class CCCUpdateHelpFiles
         Dim tblHelp = CCCObjectFactory.CreateObject(Of CCC_HelpTopicDataTable)
         Dim Data = CCCDataViewDataSet.CreateDataView(tblHelp)
         Data.Columns.AddDBColumns(False, False)
-        Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "DataSource:*", FilterOperator.Like)
+        Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "DataSource:*", FilterOperator.OperatorLike)
         tblHelp.TableAdapter.Load(tblHelp, Data)
 
         Dim tblHelpDataSource = CCCObjectFactory.CreateObject(Of CCC_HelpTopicContextDataSourceDataTable)
@@ -569,7 +569,7 @@ Public Class CCCUpdateHelpFiles
                 UserView.Columns.AddAllColumns(False, False)
                 ' The report is filtered to this one data source, so its email body text describes
                 ' only it.
-                UserView.Filters.AddRow(LogicAndOr.And, "DataSourceID", FilterOperator.Equals, row.DataSourceID, False)
+                UserView.Filters.AddRow(LogicAndOr.And, "DataSourceID", FilterOperator.OperatorEquals, row.DataSourceID, False)
                 Message.InitialiseForProcessing(ReportDesign, DataView, UserView, False, False)
 
                 Message.LoadDataForProcessing()
@@ -1204,7 +1204,7 @@ Public Class CCCUpdateHelpFiles
         Dim tblHelp = CCCObjectFactory.CreateObject(Of CCC_HelpTopicDataTable)
         Dim Data = CCCDataViewDataSet.CreateDataView(tblHelp)
         Data.Columns.AddDBColumns(False, False)
-        Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "SystemSettingsHelp", FilterOperator.Equals)
+        Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "SystemSettingsHelp", FilterOperator.OperatorEquals)
         tblHelp.Load(Data)
 
         ' Only rows named "SystemSettingsHelp" are loaded. The list topic is found by its title
@@ -1259,8 +1259,8 @@ Public Class CCCUpdateHelpFiles
             Dim tblHelpSystemSettingsChild = CCCObjectFactory.CreateObject(Of CCC_HelpTopicDataTable)
             Dim dataHelpSystemSettingsChild = CCCDataViewDataSet.CreateDataView(tblHelpSystemSettingsChild)
             dataHelpSystemSettingsChild.Columns.AddDBColumns(False, False)
-            dataHelpSystemSettingsChild.Filters.SetColumnFilter(tblHelpSystemSettingsChild.ContentTextColumn, "*" & LinkHeader & "*", FilterOperator.Like)
-            Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "SystemSettingsHelp", FilterOperator.NotEquals)
+            dataHelpSystemSettingsChild.Filters.SetColumnFilter(tblHelpSystemSettingsChild.ContentTextColumn, "*" & LinkHeader & "*", FilterOperator.OperatorLike)
+            Data.Filters.SetColumnFilter(tblHelp.OriginalFileNameColumn, "SystemSettingsHelp", FilterOperator.OperatorNotEquals)
             ' Only fixed, non-developer topics that link into this area are collected as related
             ' topics.
             dataHelpSystemSettingsChild.Filters.SetColumnFilter(tblHelpSystemSettingsChild.IsDevelOnlyColumn, False)

@@ -139,7 +139,7 @@ Public Class CCCbaseCriteriaForm
         ' copied value back with CancelEdit.
         m_row.BeginEdit()
         ' Set before the copy so a subclass can still choose another type.
-        m_row.Expression2Type = ColumnType.Text
+        m_row.Expression2Type = ColumnType.HardCodedValue
 
         CopyFromControlsIntoCriteriaRow()
 
@@ -176,12 +176,12 @@ Public Class CCCbaseCriteriaForm
 
         If brokenRules.IsAllValid Then
             If m_row._Operator.HasValue = True AndAlso _
-                    FENSALIX_DataView_FilterExpressionDataTable.DoesFilterOperatorRequireExpression2(m_row._Operator, ColumnType.Text) = True AndAlso _
+                    FENSALIX_DataView_FilterExpressionDataTable.DoesFilterOperatorRequireExpression2(m_row._Operator, ColumnType.HardCodedValue) = True AndAlso _
                     Len(m_row.Expression2) = 0 Then
                 brokenRules.Add("Please enter a value")
             End If
 
-            If brokenRules.IsAllValid AndAlso m_row._Operator.HasValue AndAlso m_row._Operator.Value = FilterOperator.Between Then
+            If brokenRules.IsAllValid AndAlso m_row._Operator.HasValue AndAlso m_row._Operator.Value = FilterOperator.OperatorBetween Then
                 If m_row.BetweenFlag = 1 Then
                     ' Expression2 holds "from,to"; if it does not split into exactly two parts,
                     ' this block adds no rule.
@@ -239,7 +239,7 @@ Public Class CCCbaseCriteriaForm
                 If brokenRules.IsAllValid Then
 
                     ' An empty Expression2 is accepted only with the NullValue operator.
-                    If (m_row.Expression2 Is Nothing OrElse Len(m_row.Expression2) = 0) AndAlso (m_row._Operator <> FilterOperator.NullValue) Then
+                    If (m_row.Expression2 Is Nothing OrElse Len(m_row.Expression2) = 0) AndAlso (m_row._Operator <> FilterOperator.OperatorIsBlank) Then
                         brokenRules.Add("Please enter the value for date.")
                     End If
 

@@ -682,7 +682,7 @@ Partial Public Class CCCbaseDetailsForm
         Catch ex As FENSALIXDataValidationException
             brl.AppendRules(ex.Rules)
         Catch ex As FENSALIXBusinessException
-            brl.Add(ex.Message, EnforcementLevel.MustBeCorrected)
+            brl.Add(ex.Message, EnforcementLevel.StrictEnforcement)
         Catch
             Throw
         End Try
@@ -742,7 +742,7 @@ Partial Public Class CCCbaseDetailsForm
         Catch ex As Exception
             ' The first exception stops the remaining steps and becomes a single MustBeCorrected
             ' rule.
-            brl.Value.Add(ex.Message, EnforcementLevel.MustBeCorrected)
+            brl.Value.Add(ex.Message, EnforcementLevel.StrictEnforcement)
         End Try
 
         If brl.IsValueCreated Then
@@ -762,7 +762,7 @@ Partial Public Class CCCbaseDetailsForm
             Try
                 ctrl.EnsureDataBindingsAreWritten()
             Catch ex As Exception
-                brl.Value.Add(ex.Message, EnforcementLevel.MustBeCorrected)
+                brl.Value.Add(ex.Message, EnforcementLevel.StrictEnforcement)
             End Try
         Next
 

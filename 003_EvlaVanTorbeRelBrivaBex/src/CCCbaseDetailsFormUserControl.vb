@@ -137,7 +137,7 @@ Partial Public Class CCCbaseDetailsFormUserControl
             Next
         Catch ex As Exception
             objWarningList = New FENSALIXBrokenRulesList()
-            objWarningList.Add(ex.Message, EnforcementLevel.Must)
+            objWarningList.Add(ex.Message, EnforcementLevel.StrictEnforcement)
         End Try
         Return objWarningList
     End Function

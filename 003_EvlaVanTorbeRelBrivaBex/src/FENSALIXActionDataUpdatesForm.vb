@@ -102,12 +102,12 @@ Public Class FENSALIXActionDataUpdatesForm
             ' Only a bound data column selected in the calling grid is pre-added; any other
             ' selected column is ignored. The CType requires SelectedColumn to be a
             ' FENSALIXDataColumn.
-            If CType(DataListCalledFrom.SelectedColumn, FENSALIXDataColumn).ColumnType = ColumnType.BoundGridDataColumn Then
+            If CType(DataListCalledFrom.SelectedColumn, FENSALIXDataColumn).ColumnType = ColumnType.DBColumn Then
                 ' The grid was bound to this table above, so the cast finds it.
                 Dim drColumnsToUpdate As FENSALIX_ActionDataUpdateColumnRow = TryCast(GridUpdateColumns.DataSource, FENSALIX_ActionDataUpdateColumnDataTable).NewRow
                 drColumnsToUpdate.DBColumnName = DataListCalledFrom.SelectedColumn.ToString
                 drColumnsToUpdate.ValueExpression = ""
-                drColumnsToUpdate.ValueExpressionType = ColumnType.SimpleValue
+                drColumnsToUpdate.ValueExpressionType = ColumnType.HardCodedValue
                 drColumnsToUpdate.ValueIsNull = Nothing
                 ' Defaults are applied in the same order as in GridUpdateColumns_AddingRecord;
                 ' keep the two in step.
@@ -556,7 +556,7 @@ Public Class FENSALIXActionDataUpdatesForm
                             Dim objColumn As ICCCAvailableColumn = Me.GetAvailableColumns.FindByColumnName(row.DBColumnName)
                             Dim typeField As Type = FENSALIXFieldLibrary.GetFieldType(objColumn)
                             If typeField IsNot Nothing AndAlso typeField.Name.Equals("DateTime") Then
-                                If row.ValueExpressionType.HasValue AndAlso row.ValueExpressionType = ColumnType.SimpleValue Then
+                                If row.ValueExpressionType.HasValue AndAlso row.ValueExpressionType = ColumnType.HardCodedValue Then
                                     ' Only SimpleValue entries are rewritten; expressions are left
                                     ' as typed. Convert.ToDateTime parses with the current culture
                                     ' and throws FormatException on text it cannot parse, which
@@ -678,8 +678,8 @@ Public Class FENSALIXActionDataUpdatesForm
         If optActionsUser.Checked Then
 
             dv.Filters.StartBracketBlock()
-            dv.Filters.AddRow(LogicAndOr.And, dt.IsSharedColumn, FilterOperator.Equals, False, False)
-            dv.Filters.AddRow(LogicAndOr.And, dt.CreatedByColumn, FilterOperator.Equals, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), False)
+            dv.Filters.AddRow(LogicAndOr.And, dt.IsSharedColumn, FilterOperator.OperatorEquals, False, False)
+            dv.Filters.AddRow(LogicAndOr.And, dt.CreatedByColumn, FilterOperator.OperatorEquals, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), False)
             dv.Filters.EndBracketBlock()
         Else
             dv.Filters.SetColumnFilter(dt.IsSharedColumn, True)

@@ -42,7 +42,7 @@ Partial Class FENSALIXActionDataUpdatesFormSave
                 ' shared ones are listed regardless of creator.
                 If Me.optUpdatesMy.Checked Then
                     .Filters.SetColumnFilter(m_DataUpdateList.IsSharedColumn, False)
-                    .Filters.AddRow(LogicAndOr.And, m_DataUpdateList.CreatedByColumn, FilterOperator.Equal, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), False)
+                    .Filters.AddRow(LogicAndOr.And, m_DataUpdateList.CreatedByColumn, FilterOperator.OperatorEquals, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), False)
                 Else
                     .Filters.SetColumnFilter(m_DataUpdateList.IsSharedColumn, True)
                 End If
@@ -62,7 +62,7 @@ Partial Class FENSALIXActionDataUpdatesFormSave
         Dim Rules As New FENSALIXBrokenRulesList
 
         'Validate
-        FENSALIXValidationLibrary.ValidateNotBlank(Me.txtUpdateName.Text, "Save Bulk Update Definition As", EnforcementLevel.Error, Rules)
+        FENSALIXValidationLibrary.ValidateNotBlank(Me.txtUpdateName.Text, "Save Bulk Update Definition As", EnforcementLevel.StrictEnforcement, Rules)
         If Rules.IsAllValid Then
             Dim DataSet As FENSALIXActionDataUpdateDataSet = m_CallingForm.EditableCopyOfView.Copy(txtUpdateName.Text)
             DataSet.FENSALIX_ActionDataUpdate(0).IsShared = optUpdatesSystem.Checked
@@ -76,7 +76,7 @@ Partial Class FENSALIXActionDataUpdatesFormSave
                         ' The name goes through the formatter before being put in the Select
                         ' expression, so quotes in it cannot break the filter. Only rows loaded
                         ' for the current category are searched.
-                        Dim rows As FENSALIX_ActionDataUpdateRow() = Me.m_DataUpdateList.Select("ActionDataUpdateName=" & formatter.FormatFilterValue(GetType(System.String), Me.txtUpdateName.Text, FilterOperator.Equal, True))
+                        Dim rows As FENSALIX_ActionDataUpdateRow() = Me.m_DataUpdateList.Select("ActionDataUpdateName=" & formatter.FormatFilterValue(GetType(System.String), Me.txtUpdateName.Text, FilterOperator.OperatorEquals, True))
                         If rows.Length > 0 Then
                             If FENSALIXMessagePresentation.ShowAskQuestion("Are you sure you want to overwrite the existing bulk update definition '" & Me.txtUpdateName.Text & "'?", "Confirm overwrite bulk update", Me, btnOK) Then
                                 FENSALIXActionDataUpdateDataSet.DeleteDataView(rows(0).ActionDataUpdateID.Value)

@@ -124,13 +124,13 @@ Public Class FENSALIXActionWithFilterDetailsForm
         If Me.DataRow.ContainsFilters Then
             If Me.DataSet.ViewFilter.Select.Length = 0 Then
                 ' Missing filters only warn. Missing columns to update are Critical.
-                brl.Add("No filters are present", VallaDor.EnforcementLevel.Warning)
+                brl.Add("No filters are present", VallaDor.EnforcementLevel.WarningEnforcement)
             End If
         End If
 
         If Me.DataRow.ContainsUpdates Then
             If DirectCast(Me.DataSet, FENSALIXActionDataUpdateDataSet).UpdateColumn.Select.Length = 0 Then
-                brl.Add("No Columns to Update are present", VallaDor.EnforcementLevel.Critical)
+                brl.Add("No Columns to Update are present", VallaDor.EnforcementLevel.StrictEnforcement)
             End If
         End If
 
@@ -428,7 +428,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
                                     ' example, with TextFieldFormat "yyyy-MM-dd" the time part is
                                     ' dropped. Text that Convert.ToDateTime cannot parse throws
                                     ' FormatException, which is rethrown.
-                                    If updateColumnRow.ValueExpressionType = VallaDor.ColumnType.ColumnTypeValue Then
+                                    If updateColumnRow.ValueExpressionType = VallaDor.ColumnType.HardCodedValue Then
                                         Dim DefaultDateValue As DateTime = Convert.ToDateTime(ValueExpression)
                                         If Not FENSALIXBlankLibrary.IsBlank(dsf.TextFieldFormat) Then
                                             updateColumnRow.ValueExpression = DefaultDateValue.ToString(dsf.TextFieldFormat)

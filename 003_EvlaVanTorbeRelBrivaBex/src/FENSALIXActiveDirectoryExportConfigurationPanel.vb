@@ -141,12 +141,12 @@ Public Class FENSALIXActiveDirectoryExportConfigurationPanel
     Public Overrides Function ValidatePanel() As FENSALIXBrokenRulesList
         Dim brokenRules As FENSALIXBrokenRulesList = MyBase.ValidatePanel()
 
-        FENSALIXValidationLibrary.ValidateNotBlank(cboDataSource.Value, FENSALIXActionPanelLibrary.GetLabelText(lblDataSource), EnforcementLevel.Error, brokenRules)
-        FENSALIXValidationLibrary.ValidateNotBlank(txtOU.Text, FENSALIXActionPanelLibrary.GetLabelText(lblLPDALPath), EnforcementLevel.Error, brokenRules)
-        FENSALIXValidationLibrary.ValidateNotBlank(txtUsername.Text, FENSALIXActionPanelLibrary.GetLabelText(lblUsername), EnforcementLevel.Error, brokenRules)
-        FENSALIXValidationLibrary.ValidateNotBlank(txtPassword.Text, FENSALIXActionPanelLibrary.GetLabelText(lblPassword), EnforcementLevel.Error, brokenRules)
-        FENSALIXValidationLibrary.ValidateNotBlank(txtFirstnames.Text, FENSALIXActionPanelLibrary.GetLabelText(lblFirstnames), EnforcementLevel.Error, brokenRules)
-        FENSALIXValidationLibrary.ValidateNotBlank(txtSurname.Text, FENSALIXActionPanelLibrary.GetLabelText(lblSurname), EnforcementLevel.Error, brokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(cboDataSource.Value, FENSALIXActionPanelLibrary.GetLabelText(lblDataSource), EnforcementLevel.StrictEnforcement, brokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(txtOU.Text, FENSALIXActionPanelLibrary.GetLabelText(lblLPDALPath), EnforcementLevel.StrictEnforcement, brokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(txtUsername.Text, FENSALIXActionPanelLibrary.GetLabelText(lblUsername), EnforcementLevel.StrictEnforcement, brokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(txtPassword.Text, FENSALIXActionPanelLibrary.GetLabelText(lblPassword), EnforcementLevel.StrictEnforcement, brokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(txtFirstnames.Text, FENSALIXActionPanelLibrary.GetLabelText(lblFirstnames), EnforcementLevel.StrictEnforcement, brokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(txtSurname.Text, FENSALIXActionPanelLibrary.GetLabelText(lblSurname), EnforcementLevel.StrictEnforcement, brokenRules)
 
         ' To Address is not checked, so it may be left empty.
         Return brokenRules

@@ -106,22 +106,22 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
         brl = MyBase.ValidatePanel()
 
         ' make sure we have a data source
-        FENSALIXValidationLibrary.ValidateNotBlank(cboDataSource.Value, FENSALIXActionPanelLibrary.GetLabelText(lblDataSource), EnforcementLevel.Enforced, brl)
+        FENSALIXValidationLibrary.ValidateNotBlank(cboDataSource.Value, FENSALIXActionPanelLibrary.GetLabelText(lblDataSource), EnforcementLevel.StrictEnforcement, brl)
 
         Select Case SelectedActionOption
             Case ADUserAccountActionOptions.DisableAccount
-                FENSALIXValidationLibrary.ValidateNotBlank(txtUsername.Text, FENSALIXActionPanelLibrary.GetLabelText(lblUsername), EnforcementLevel.Enforced, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtUsername.Text, FENSALIXActionPanelLibrary.GetLabelText(lblUsername), EnforcementLevel.StrictEnforcement, brl)
             Case ADUserAccountActionOptions.MoveAccount
-                FENSALIXValidationLibrary.ValidateNotBlank(txtUsername.Text, FENSALIXActionPanelLibrary.GetLabelText(lblUsername), EnforcementLevel.Enforced, brl)
-                FENSALIXValidationLibrary.ValidateNotBlank(txtLDAPPath.Text, FENSALIXActionPanelLibrary.GetLabelText(lblLPDALPath), EnforcementLevel.Enforced, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtUsername.Text, FENSALIXActionPanelLibrary.GetLabelText(lblUsername), EnforcementLevel.StrictEnforcement, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtLDAPPath.Text, FENSALIXActionPanelLibrary.GetLabelText(lblLPDALPath), EnforcementLevel.StrictEnforcement, brl)
             Case ADUserAccountActionOptions.CreateMailbox
-                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Username.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Username), EnforcementLevel.Enforced, brl)
-                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Password.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Password), EnforcementLevel.Enforced, brl)
-                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Domain.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_domain), EnforcementLevel.Enforced, brl)
-                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Database.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Database), EnforcementLevel.Enforced, brl)
-                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Firstnames.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Firstnames), EnforcementLevel.Enforced, brl)
-                FENSALIXValidationLibrary.ValidateNotBlank(txtMainbox_Surname.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Surname), EnforcementLevel.Enforced, brl)
-                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_OU.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_OU), EnforcementLevel.Enforced, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Username.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Username), EnforcementLevel.StrictEnforcement, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Password.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Password), EnforcementLevel.StrictEnforcement, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Domain.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_domain), EnforcementLevel.StrictEnforcement, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Database.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Database), EnforcementLevel.StrictEnforcement, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Firstnames.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Firstnames), EnforcementLevel.StrictEnforcement, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtMainbox_Surname.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Surname), EnforcementLevel.StrictEnforcement, brl)
+                FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_OU.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_OU), EnforcementLevel.StrictEnforcement, brl)
         End Select
 
         Return brl

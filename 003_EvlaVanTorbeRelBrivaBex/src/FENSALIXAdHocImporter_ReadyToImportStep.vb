@@ -57,8 +57,8 @@ Public Class FENSALIXAdHocImporter_ReadyToImportStep
         Catch ex As Exception
             ' Failures are turned into two emphasized broken rules, a general heading first and
             ' then the exception message, rather than being thrown.
-            e.BrokenRules.Add("Cannot start importing", EnforcementLevel.Emphasized)
-            e.BrokenRules.Add(ex.Message, EnforcementLevel.Emphasized)
+            e.BrokenRules.Add("Cannot start importing", EnforcementLevel.WarningEnforcement)
+            e.BrokenRules.Add(ex.Message, EnforcementLevel.WarningEnforcement)
         End Try
     End Sub
 End Class

@@ -52,7 +52,7 @@ Public Class FENSALIXAdHocImporter_SaveImportDefinitionStep
         ' Going back, or leaving the box unticked, validates nothing and saves nothing.
         If e.Direction = WizardDirection.NextClicked AndAlso Me.chkSaveImportDefinition.Checked Then
             Dim objbrokenrules As New FENSALIXBrokenRulesList()
-            FENSALIXValidationLibrary.ValidateNotBlank(Me.txtImportDefinitionName.Text, "Import Name", EnforcementLevel.Mandatory, objbrokenrules, False)
+            FENSALIXValidationLibrary.ValidateNotBlank(Me.txtImportDefinitionName.Text, "Import Name", EnforcementLevel.StrictEnforcement, objbrokenrules, False)
             If Me.cboImportType.NotInList() Then
                 objbrokenrules.Add("Please select an import type from the list.")
             End If
@@ -72,7 +72,7 @@ Public Class FENSALIXAdHocImporter_SaveImportDefinitionStep
                 Try
                     Me.MyWizard.ImportDefinition.Save()
                 Catch ex As Exception
-                    e.BrokenRules.Add(ex.Message, EnforcementLevel.Mandatory)
+                    e.BrokenRules.Add(ex.Message, EnforcementLevel.StrictEnforcement)
                 End Try
             End If
         End If

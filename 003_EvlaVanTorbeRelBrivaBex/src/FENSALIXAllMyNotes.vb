@@ -128,10 +128,10 @@ Public Class FENSALIXAllMyNotes
             ' current user). It shows the user's notes that are unassigned or assigned to
             ' themselves.
             v.Filters.StartBracketBlock()
-            v.Filters.AddRow(LogicAndOr.None, tbl.CreatedByColumn, FilterOperator.Equals, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing))
+            v.Filters.AddRow(LogicAndOr.[And], tbl.CreatedByColumn, FilterOperator.OperatorEquals, FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing))
             v.Filters.StartBracketBlock()
-            v.Filters.AddRow(LogicAndOr.And, tbl.AssignedToSystemUserIDColumn, FilterOperator.IsNull)
-            v.Filters.AddRow(LogicAndOr.Or, tbl.AssignedToSystemUserIDColumn, FilterOperator.Equals, FENSALIX_SystemUserDataTable.CurrentSystemUserID)
+            v.Filters.AddRow(LogicAndOr.And, tbl.AssignedToSystemUserIDColumn, FilterOperator.OperatorIsBlank)
+            v.Filters.AddRow(LogicAndOr.Or, tbl.AssignedToSystemUserIDColumn, FilterOperator.OperatorEquals, FENSALIX_SystemUserDataTable.CurrentSystemUserID)
             v.Filters.EndBracketBlock()
             v.Filters.EndBracketBlock()
             v.SortOrders.SetColumnsSortOrder(SortDirection.Descending, tbl.CreatedDateColumn)

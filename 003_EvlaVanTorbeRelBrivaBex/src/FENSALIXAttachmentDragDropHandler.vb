@@ -62,7 +62,7 @@ Public Class FENSALIXAttachmentDragDropHandler
                             intFailCount += 1
                         End If
                     Catch ex As Exception
-                        BrokenRulesList.Add(ex.Message, EnforcementLevel.CriticalMessage)
+                        BrokenRulesList.Add(ex.Message, EnforcementLevel.StrictEnforcement)
                     End Try
                 Next
 

@@ -68,7 +68,7 @@ Public Class FENSALIXAttachmentLibrary
         Call FENSALIXFileLibrary.AddFileToFileManager(LocalPath, AddAsLibraryFile, FileStorageType.Default, CallingControl)
       Next
     Else
-      Call brs.Add("No clipboard data was available that could be added as an attachment", EnforcementLevel.Warning)
+      Call brs.Add("No clipboard data was available that could be added as an attachment", EnforcementLevel.WarningEnforcement)
     End If
     Return brs
   End Function
@@ -88,7 +88,7 @@ Public Class FENSALIXAttachmentLibrary
             Call FENSALIXTempFilesLibrary.RegisterTempFile(FilePath)
             LocalFilePaths.Add(FilePath)
           Else
-            Call brs.Add("Attachment Not Found, " & attrow.Caption, EnforcementLevel.Critical)
+            Call brs.Add("Attachment Not Found, " & attrow.Caption, EnforcementLevel.StrictEnforcement)
           End If
         Next
       End If
@@ -102,7 +102,7 @@ Public Class FENSALIXAttachmentLibrary
         Clipboard.SetDataObject(dob)
       End If
     Catch ex As Exception
-      Call brs.Add(ex.Message, EnforcementLevel.Critical)
+      Call brs.Add(ex.Message, EnforcementLevel.StrictEnforcement)
     End Try
 
     Return brs
@@ -117,7 +117,7 @@ Public Class FENSALIXAttachmentLibrary
         Call brs.AddRange(AddAttachmentFromLocalFile(Path.GetFileName(LocalPath), LocalPath, LinkedDataRow))
       Next
     Else
-      Call brs.Add("No clipboard data was available that could be added as an attachment", EnforcementLevel.Warning)
+      Call brs.Add("No clipboard data was available that could be added as an attachment", EnforcementLevel.WarningEnforcement)
     End If
     Return brs
   End Function
@@ -137,7 +137,7 @@ Public Class FENSALIXAttachmentLibrary
     ' This loop acts as an If: a blank or whitespace-only caption returns before any row is
     ' created.
     Do While Len(Trim(strCaption)) = 0
-      Call brs.Add(String.Format("Could not attach '{0}' - You must supply an unique file name", strCaption), EnforcementLevel.Critical)
+      Call brs.Add(String.Format("Could not attach '{0}' - You must supply an unique file name", strCaption), EnforcementLevel.StrictEnforcement)
       Return brs
     Loop
 
@@ -167,7 +167,7 @@ Public Class FENSALIXAttachmentLibrary
     Catch ex As Exception
       ' Every failure in this block is reported with the same caption message, whatever the
       ' cause.
-      Call brs.Add(String.Format("Could not attach '{0}' - You must supply an unique file name", strCaption), EnforcementLevel.Critical)
+      Call brs.Add(String.Format("Could not attach '{0}' - You must supply an unique file name", strCaption), EnforcementLevel.StrictEnforcement)
       Return brs
     End Try
 
@@ -228,7 +228,7 @@ Public Class FENSALIXAttachmentLibrary
 
     ' A missing file is reported before anything is written to the file table.
     If Not System.IO.File.Exists(strFileNameOfFileToAttach) Then
-      Call brs.Add("The file '" & strFileNameOfFileToAttach & "' could not be located, please check the path and try again", EnforcementLevel.Critical)
+      Call brs.Add("The file '" & strFileNameOfFileToAttach & "' could not be located, please check the path and try again", EnforcementLevel.StrictEnforcement)
       Return brs
     End If
 
@@ -236,7 +236,7 @@ Public Class FENSALIXAttachmentLibrary
       'Add the File to the File Table first so we may attach it
       FileID = FENSALIXFileLibrary.AddFileIncludingThumbnail(strFileNameOfFileToAttach, False, Nothing, Nothing, FileStorageType, strCaption)
     Catch ex As Exception
-      Call brs.Add(String.Format("Could not attach '{0}' - {1}", strCaption, ex.Message), EnforcementLevel.Critical)
+      Call brs.Add(String.Format("Could not attach '{0}' - {1}", strCaption, ex.Message), EnforcementLevel.StrictEnforcement)
       Return brs
     End Try
 

@@ -202,12 +202,12 @@ Public Class FENSALIXAuditDetails
         'Add a filter
         Dim f As VallaDor.CCC_DataView_FilterExpressionDataTable = v.Filters
         f.StartBracketBlock()
-        f.AddRow(VallaDor.LogicAndOr.Normal, t.WhereClauseColumn, VallaDor.FilterOperator.EqualTo, VallaDor.CCCDataSetLibrary.GetRowSQLWhereClause(R), False)
-        f.AddRow(VallaDor.LogicAndOr.Normal, t.TableNameColumn, VallaDor.FilterOperator.EqualTo, R.Table.TableName, False)
+        f.AddRow(VallaDor.LogicAndOr.[And], t.WhereClauseColumn, VallaDor.FilterOperator.OperatorEquals, VallaDor.CCCDataSetLibrary.GetRowSQLWhereClause(R), False)
+        f.AddRow(VallaDor.LogicAndOr.[And], t.TableNameColumn, VallaDor.FilterOperator.OperatorEquals, R.Table.TableName, False)
         ' Len of Nothing or an empty string is 0, so no context filter is added and every context
         ' is shown. This also happens when "Current Context Only" is chosen but there is no form.
         If Len(CurrentContext) > 0 Then
-            f.AddRow(VallaDor.LogicAndOr.Normal, t.ContextColumn, VallaDor.FilterOperator.EqualTo, CurrentContext, False)
+            f.AddRow(VallaDor.LogicAndOr.[And], t.ContextColumn, VallaDor.FilterOperator.OperatorEquals, CurrentContext, False)
         End If
         f.EndBracketBlock()
         'If there are any additional items, add them as well...
@@ -217,10 +217,10 @@ Public Class FENSALIXAuditDetails
                 f.StartBracketBlock()
                 ' Each related row's block is joined to the earlier blocks with Or. Inside a
                 ' block, the where clause, table name and optional context must all match.
-                f.AddRow(VallaDor.LogicAndOr.[Or], t.WhereClauseColumn, VallaDor.FilterOperator.EqualTo, TorbeRel.VallaDor.CCCDataSetLibrary.GetRowSQLWhereClause(AddRow), False)
-                f.AddRow(VallaDor.LogicAndOr.Normal, t.TableNameColumn, VallaDor.FilterOperator.EqualTo, AddRow.Table.TableName, False)
+                f.AddRow(VallaDor.LogicAndOr.[Or], t.WhereClauseColumn, VallaDor.FilterOperator.OperatorEquals, TorbeRel.VallaDor.CCCDataSetLibrary.GetRowSQLWhereClause(AddRow), False)
+                f.AddRow(VallaDor.LogicAndOr.[And], t.TableNameColumn, VallaDor.FilterOperator.OperatorEquals, AddRow.Table.TableName, False)
                 If Len(CurrentContext) > 0 Then
-                    f.AddRow(VallaDor.LogicAndOr.Normal, t.ContextColumn, VallaDor.FilterOperator.EqualTo, CurrentContext, False)
+                    f.AddRow(VallaDor.LogicAndOr.[And], t.ContextColumn, VallaDor.FilterOperator.OperatorEquals, CurrentContext, False)
                 End If
                 f.EndBracketBlock()
 

@@ -132,7 +132,7 @@ Public Class FENSALIXAuditList
         Dim DateTo As Date = Me.datTo.Value + New TimeSpan(23, 59, 59)
         Dim DateFrom As Date = Me.datFrom.Value + New TimeSpan(0, 0, 0)
 
-        AuditTrailDataView.Filters.SetColumnFilter(AuditTrailTable.RequestDateTimeColumn, CStr(DateFrom) & "," & CStr(DateTo), FilterOperator.Between)
+        AuditTrailDataView.Filters.SetColumnFilter(AuditTrailTable.RequestDateTimeColumn, CStr(DateFrom) & "," & CStr(DateTo), FilterOperator.OperatorBetween)
         grdAuditAPIList.SetDataSource(AuditTrailTable, AuditTrailDataView)
     End Sub
 
@@ -141,7 +141,7 @@ Public Class FENSALIXAuditList
         ' The upper bound is the day after To, so changes made at any time on the To day fall
         ' inside the Between filter. For example, From 1 March and To 5 March filter from 1 March
         ' 00:00 to 6 March 00:00.
-        FilterTable.SetColumnFilter(Table.ModifiedOnColumn, CStr(Me.datFrom.Value) & "," & CStr(Me.datTo.Value.AddDays(1)), FilterOperator.Between)
+        FilterTable.SetColumnFilter(Table.ModifiedOnColumn, CStr(Me.datFrom.Value) & "," & CStr(Me.datTo.Value.AddDays(1)), FilterOperator.OperatorBetween)
         FilterTable.SetOrRemoveColumnFilter(Table.DataSourceIDColumn, Me.cboDataSource.SelectedValue)
 
     End Sub

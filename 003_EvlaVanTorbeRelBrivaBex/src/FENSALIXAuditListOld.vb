@@ -73,17 +73,17 @@ Public Class FENSALIXAuditListOld
         ' first so the filters do not pile up across reloads.
         DataViewFilter.RemoveAllNonUserExpressions()
         DataViewFilter.AddRow( _
-            LogicAndOr.AND_, _
+            LogicAndOr.[And], _
             Table.ModifiedOnColumn, _
-            FilterOperator.GREATER_TEHN_OR_EQUALS, _
+            FilterOperator.OperatorGreaterThanOrEquals, _
             Me.datFrom.Value, _
             False)
         ' The upper bound uses less-than on the day after To, which includes the whole To day. For
         ' example, To set to the 10th gives ModifiedOn before the 11th.
         DataViewFilter.AddRow( _
-            LogicAndOr.AND_, _
+            LogicAndOr.[And], _
             Table.ModifiedOnColumn, _
-            FilterOperator.LESS_TEHN, _
+            FilterOperator.OperatorLessThan, _
             Me.datTo.Value.AddDays(1), _
             False)
         ' Filters by the selected data source, or drops that filter when no source is chosen.
@@ -101,15 +101,15 @@ Public Class FENSALIXAuditListOld
 
         DataViewFilter.RemoveAllNonUserExpressions()
         DataViewFilter.AddRow( _
-            LogicAndOr.AND_, _
+            LogicAndOr.[And], _
             Table.ModifiedOnColumn, _
-            FilterOperator.GREATER_TEHN_OR_EQUALS, _
+            FilterOperator.OperatorGreaterThanOrEquals, _
             Me.datFrom.Value, _
             False)
         DataViewFilter.AddRow( _
-            LogicAndOr.AND_, _
+            LogicAndOr.[And], _
             Table.ModifiedOnColumn, _
-            FilterOperator.LESS_TEHN, _
+            FilterOperator.OperatorLessThan, _
             Me.datTo.Value.AddDays(1), _
             False)
         DataViewFilter.SetOrRemoveColumnFilter(Table.DataSourceIDColumn, cboDataSource.SelectedValue)

@@ -311,7 +311,7 @@ Public Class FENSALIXAuditRecordPanel
                         Else
                             ' With no table name, only trail records that have a non-empty table
                             ' name are shown.
-                            .SetColumnFilter(t.TableNameColumn, "", FilterOperator.NotEqualTo)
+                            .SetColumnFilter(t.TableNameColumn, "", FilterOperator.OperatorNotEquals)
                         End If
 
                         '-- Filter output if "current context" option is set
@@ -322,14 +322,14 @@ Public Class FENSALIXAuditRecordPanel
 
                     Else
                         .StartBracketBlock()
-                        .AddRow(LogicAndOr.Or, t.WhereClauseColumn, FilterOperator.EqualTo, FENSALIXDataSetLibrary.GetRowSQLWhereClause(selectedRow), False)
-                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.EqualTo, Me.MyContextDataTableName, False)
+                        .AddRow(LogicAndOr.Or, t.WhereClauseColumn, FilterOperator.OperatorEquals, FENSALIXDataSetLibrary.GetRowSQLWhereClause(selectedRow), False)
+                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.OperatorEquals, Me.MyContextDataTableName, False)
                         .EndBracketBlock()
 
                         For Each objRelatedRow As FENSALIXDataRow In MyContext.GetRelatedItems
                             .StartBracketBlock()
-                            .AddRow(LogicAndOr.Or, t.WhereClauseColumn, FilterOperator.EqualTo, FENSALIXDataSetLibrary.GetRowSQLWhereClause(objRelatedRow), False)
-                            .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.EqualTo, objRelatedRow.Table.TableName, False)
+                            .AddRow(LogicAndOr.Or, t.WhereClauseColumn, FilterOperator.OperatorEquals, FENSALIXDataSetLibrary.GetRowSQLWhereClause(objRelatedRow), False)
+                            .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.OperatorEquals, objRelatedRow.Table.TableName, False)
                             .EndBracketBlock()
                         Next
 
@@ -345,27 +345,27 @@ Public Class FENSALIXAuditRecordPanel
                     '-- The details form for each of the related items contains the parent table
                     .StartBracketBlock()
                     If MyContext.IsDetailsForm AndAlso selectedRow IsNot Nothing Then
-                        .AddRow(LogicAndOr.And, t.WhereClauseColumn, FilterOperator.EqualTo, FENSALIXDataSetLibrary.GetRowSQLWhereClause(selectedRow), False)
+                        .AddRow(LogicAndOr.And, t.WhereClauseColumn, FilterOperator.OperatorEquals, FENSALIXDataSetLibrary.GetRowSQLWhereClause(selectedRow), False)
                     End If
                     If Len(Me.MyContextDataTableName) > 0 Then
-                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.EqualTo, Me.MyContextDataTableName, False)
+                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.OperatorEquals, Me.MyContextDataTableName, False)
                     Else
-                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.NotEqualTo, "", False)
+                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.OperatorNotEquals, "", False)
                     End If
                     '-- Filter output if "current context" option is set
                     If Len(strContextOption) > 0 Then
                         ' Inside the additional-rows shape, each block carries its own context
                         ' condition, so the option restricts every row's records.
-                        .AddRow(LogicAndOr.And, t.ContextColumn, FilterOperator.EqualTo, strContextOption, False)
+                        .AddRow(LogicAndOr.And, t.ContextColumn, FilterOperator.OperatorEquals, strContextOption, False)
                     End If
                     .EndBracketBlock()
                     For Each objAdditionalRow As FENSALIXDataRow In m_AdditionalRows
                         .StartBracketBlock()
-                        .AddRow(LogicAndOr.Or, t.WhereClauseColumn, FilterOperator.EqualTo, FENSALIXDataSetLibrary.GetRowSQLWhereClause(objAdditionalRow), False)
-                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.EqualTo, objAdditionalRow.Table.TableName, False)
+                        .AddRow(LogicAndOr.Or, t.WhereClauseColumn, FilterOperator.OperatorEquals, FENSALIXDataSetLibrary.GetRowSQLWhereClause(objAdditionalRow), False)
+                        .AddRow(LogicAndOr.And, t.TableNameColumn, FilterOperator.OperatorEquals, objAdditionalRow.Table.TableName, False)
                         '-- Filter audit trail output if "current context" option is set
                         If Len(strContextOption) > 0 Then
-                            .AddRow(LogicAndOr.And, t.ContextColumn, FilterOperator.EqualTo, strContextOption, False)
+                            .AddRow(LogicAndOr.And, t.ContextColumn, FilterOperator.OperatorEquals, strContextOption, False)
                         End If
                         .EndBracketBlock()
                     Next

@@ -288,8 +288,8 @@ Public Class FENSALIXAvailableColumnListNew
 
         ' While searching, grouping is turned off so matches show as one flat list.
         If Len(strSearch) > 0 Then
-            vDSColumns.Filters.AddRow(LogicAndOr.And_, tblDSColumns.CaptionColumn, FilterOperator.Like, strSearch, False).SearchForFactor = 3
-            vDSColumns.Filters.AddRow(LogicAndOr.And_, tblDSColumns.DescriptiveTextColumn, FilterOperator.Like, strSearch, False)
+            vDSColumns.Filters.AddRow(LogicAndOr.[And], tblDSColumns.CaptionColumn, FilterOperator.OperatorLike, strSearch, False).SearchForFactor = 3
+            vDSColumns.Filters.AddRow(LogicAndOr.[And], tblDSColumns.DescriptiveTextColumn, FilterOperator.OperatorLike, strSearch, False)
             UseCategories = False
         End If
         If UseCategories Then
@@ -311,7 +311,7 @@ Public Class FENSALIXAvailableColumnListNew
         If ExcludedColumns IsNot Nothing Then
             ColumnNamesToIgnore.AddRange(ExcludedColumns)
         End If
-        vDSColumns.Filters.SetOrRemoveColumnFilter(tblDSColumns.DataSourceColumnNameColumn, ColumnNamesToIgnore, FilterOperator.NotInList)
+        vDSColumns.Filters.SetOrRemoveColumnFilter(tblDSColumns.DataSourceColumnNameColumn, ColumnNamesToIgnore, FilterOperator.OperatorNotInList)
 
         If HideInvisibleColumns Then
             vDSColumns.Filters.SetColumnFilter(tblDSColumns.IsVisibleColumn, True)
@@ -320,7 +320,7 @@ Public Class FENSALIXAvailableColumnListNew
         End If
 
         ' LoadColumnsForDataSource always passes Nothing here.
-        vDSColumns.Filters.SetOrRemoveColumnFilter(tblDSColumns.CodeDataTypeColumn, TypeToFilterOn, FilterOperator.EqualTo)
+        vDSColumns.Filters.SetOrRemoveColumnFilter(tblDSColumns.CodeDataTypeColumn, TypeToFilterOn, FilterOperator.OperatorEquals)
     End Sub
 
 

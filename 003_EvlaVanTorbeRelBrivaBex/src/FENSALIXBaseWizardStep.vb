@@ -90,7 +90,7 @@ Public Class FENSALIXBaseWizardStep
     End Property
 
     Friend Sub CancelStep()
-        Me.OnWizardCancelStep(Me, New WizardArgs(Me, Nothing, NavigationDirection.Forwards))
+        Me.OnWizardCancelStep(Me, New WizardArgs(Me, Nothing, NavigationDirection.Forward))
     End Sub
 
     Friend Sub LeaveStep(ByVal e As CancelWizardArgs)
@@ -136,7 +136,7 @@ Public Class FENSALIXBaseWizardStep
         Me.m_IsValidatingStep = True
         Try
             e.BrokenRules.AppendRules(Me.EnsureDataBindingsAreWritten())
-            If e.Direction = NavigationDirection.Forwards Then
+            If e.Direction = NavigationDirection.Forward Then
                 e.BrokenRules.AppendRules(Me.ValidateIsRequiredFieldOverride())
             End If
             If e.BrokenRules.IsAllValid Then
@@ -221,7 +221,7 @@ Public Class FENSALIXBaseWizardStep
             Next
         Catch ex As Exception
             ResultingBrokenRules = New FENSALIXBrokenRulesList()
-            ResultingBrokenRules.Add(ex.Message, EnforcementLevel.MandatoryRule)
+            ResultingBrokenRules.Add(ex.Message, EnforcementLevel.StrictEnforcement)
         End Try
         Return ResultingBrokenRules
     End Function

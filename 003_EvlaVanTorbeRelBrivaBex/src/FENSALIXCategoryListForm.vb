@@ -99,12 +99,12 @@ Public Class FENSALIXCategoryListForm
         objCategoryListDataView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, objTable.CategoryColumn)
 
         ' Only categories belonging to the given data source are listed.
-        objCategoryListDataView.Filters.AddRow(LogicAndOr._And, objTable.DataSourceIDColumn, FilterOperator.Equal, LimitToDataSourceID, False)
+        objCategoryListDataView.Filters.AddRow(LogicAndOr.[And], objTable.DataSourceIDColumn, FilterOperator.OperatorEquals, LimitToDataSourceID, False)
 
         ' This view only serves as a formatting condition: rows with IsTemporary = True are drawn
         ' in gray text.
         Dim objIsTemporaryDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(objTable)
-        objIsTemporaryDataView.Filters.SetColumnFilter(objTable.IsTemporaryColumn, True, FilterOperator.Equal)
+        objIsTemporaryDataView.Filters.SetColumnFilter(objTable.IsTemporaryColumn, True, FilterOperator.OperatorEquals)
 
         '' Set formating
         objCategoryListDataView.Formats.AddRow(Color.Transparent, SystemColors.GrayText, False, False, False, objIsTemporaryDataView)

@@ -110,7 +110,7 @@ Public Class FENSALIXChangePasswordControl
                         FENSALIXMessagePresentation.ShowMessage(strMessage, "Invalid Password", Me.FindForm, CallingControl, MessageIconType.ErrorMessage)
                     End If
                 End If
-                m_BrokenRules.Add(strMessage, EnforcementLevel.Error)
+                m_BrokenRules.Add(strMessage, EnforcementLevel.StrictEnforcement)
                 Return Nothing
             End If
         End If
@@ -124,7 +124,7 @@ Public Class FENSALIXChangePasswordControl
                     FENSALIXMessagePresentation.ShowMessage(strMessage, "New Passwords Did Not Match", Me.FindForm, CallingControl, MessageIconType.ErrorMessage)
                 End If
             End If
-            m_BrokenRules.Add(strMessage, EnforcementLevel.Error)
+            m_BrokenRules.Add(strMessage, EnforcementLevel.StrictEnforcement)
             Return Nothing
         End If
 
@@ -141,7 +141,7 @@ Public Class FENSALIXChangePasswordControl
                     FENSALIXMessagePresentation.ShowMessage(strMessage, "New Password Insecure", Me.FindForm, CallingControl, MessageIconType.ErrorMessage)
                 End If
             End If
-            m_BrokenRules.Add(strMessage, EnforcementLevel.Error)
+            m_BrokenRules.Add(strMessage, EnforcementLevel.StrictEnforcement)
             Return Nothing
         End If
 
@@ -164,7 +164,7 @@ Public Class FENSALIXChangePasswordControl
                     End If
                 End If
                 ' Recorded as a warning, not an error, and the info is still returned.
-                m_BrokenRules.Add(strMessage, EnforcementLevel.Warning)
+                m_BrokenRules.Add(strMessage, EnforcementLevel.WarningEnforcement)
             End If
         End If
 

@@ -88,7 +88,7 @@ Partial Public Class FENSALIXChangePasswordForm
                      mFENSALIX_SystemUserDataTable.ForceChangePasswordColumn, _
                      mFENSALIX_SystemUserDataTable.FailedLoginAttemptsColumn, _
                      mFENSALIX_SystemUserDataTable.IsLockedOutColumn)
-            mDataView.Filters.SetColumnFilter(mFENSALIX_SystemUserDataTable.UserNameColumn, m_UserName, FilterOperator.Equal)
+            mDataView.Filters.SetColumnFilter(mFENSALIX_SystemUserDataTable.UserNameColumn, m_UserName, FilterOperator.OperatorEquals)
             mFENSALIX_SystemUserDataTable.TableAdapter.Load(mFENSALIX_SystemUserDataTable, mDataView)
             ' Exactly one row is required; no match or duplicate user names both stop the form.
             FENSALIXCheck.CheckCondition(mFENSALIX_SystemUserDataTable.Count = 1, "Could not locate user record to be updated")
@@ -138,7 +138,7 @@ Partial Public Class FENSALIXChangePasswordForm
 
             Catch ex As Exception
                 ' update DB failed 
-                mBrokenRules.Add(ex.Message, EnforcementLevel.AllowWithWarningLevel3)
+                mBrokenRules.Add(ex.Message, EnforcementLevel.WarningEnforcement)
             End Try
         End If 'mBrokenRules.IsAllValid
         Return mBrokenRules

@@ -72,11 +72,11 @@ Public Class FENSALIXColumnTypeControls
         ' leaves all three panels hidden.
         Dim ColType As ColumnType = CType(CByte(FENSALIXBlankLibrary.NoNull(ColumnTypeFENSALIXField.Value, Nothing)), ColumnType)
         Select Case ColType
-          Case ColumnType.DataSourceColumn
+          Case ColumnType.DBColumn
             pnlDataSourceColumns.Visible = True
-          Case ColumnType.ExpressionText, ColumnType.Formula, ColumnType.Constant
+          Case ColumnType.ExpressionColumn, ColumnType.ExpressionColumn, ColumnType.HardCodedValue
             pnlExpressions.Visible = True
-          Case ColumnType.LinkedTableLookup
+          Case ColumnType.LinkedColumn
             pnlLinkedColumns.Visible = True
             ' Order matters: tables load first, because the column list depends on the table
             ' selected in cboLinkedTable.

@@ -162,7 +162,7 @@ Public Property IncludeStandardContexts() As Boolean
             Dim LiveContext As String = SelectedContexts
 
             If Len(LiveContext) > 0 AndAlso LiveContext.IndexOf(",") >= 0 Then
-                BadRules.Add("Only one context may be picked", EnforcementLevel.Disallow)
+                BadRules.Add("Only one context may be picked", EnforcementLevel.StrictEnforcement)
             End If
 
         End If

@@ -190,7 +190,7 @@ Public Class FENSALIXContextStringPickerDialog
       Me.SelectedContexts.IndexOf(",") >= 0 Then
       ' A comma in the joined string means more than one row is ticked.
       brokenRules = New FENSALIXBrokenRulesList()
-      brokenRules.Add("Only one context may be picked", EnforcementLevel.Serious)
+      brokenRules.Add("Only one context may be picked", EnforcementLevel.StrictEnforcement)
       FENSALIXMessagePresentation.ShowValidationMessage(brokenRules, Me, TryCast(Me.AcceptButton, Control))
     Else
       ' The picker changes only once both checks pass.

@@ -18,7 +18,7 @@ Public Class FENSALIXCriteriaFormForBooleans
         optBlank.Visible = IsBlankAvailable
 
         ' If we are dealing with Blank Criteria ONLY then need to check the Blank box
-        Dim IsBlankChecked As Boolean? = CriteriaExpressionRow._Operator = VallaDor.FilterOperator.empty
+        Dim IsBlankChecked As Boolean? = CriteriaExpressionRow._Operator = VallaDor.FilterOperator.OperatorIsBlank
         ' Blank is selected only when the row's operator is empty and blank is allowed. Otherwise
         ' Expression2 decides the choice.
         If (Not IsBlankChecked Is Nothing AndAlso IsBlankChecked = True) AndAlso IsBlankAvailable AndAlso Not IsBlankChecked Is Nothing Then
@@ -38,13 +38,13 @@ Public Class FENSALIXCriteriaFormForBooleans
     Protected Overrides Sub CopyFromControlsIntoCriteriaRow()
         If optTrue.Checked Then
             CriteriaExpressionRow.Expression2 = "True"
-            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.exists
+            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.OperatorExists
         ElseIf optFalse.Checked Then
             CriteriaExpressionRow.Expression2 = "False"
-            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.exists
+            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.OperatorExists
         Else
             CriteriaExpressionRow.Expression2 = Nothing
-            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.empty
+            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.OperatorIsBlank
         End If
         ' The display text is worked out after Expression2 and the operator are set, so it shows
         ' the new choice.

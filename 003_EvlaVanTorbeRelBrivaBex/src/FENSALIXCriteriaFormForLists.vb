@@ -131,9 +131,9 @@ Public Class FENSALIXCriteriaFormForLists : Inherits CCCbaseCriteriaForm
             ' The grid stops at the group box, e.g. 375 - 6 = 369.
             Me.grdSelectedItems.Height = Me.grpShowData.Top - Me.grdSelectedItems.Top
 
-            If Me.CriteriaExpressionRow._Operator = FilterOperator.InTheSelectedList Then
+            If Me.CriteriaExpressionRow._Operator = FilterOperator.OperatorInList Then
                 Me.optSelected.Checked = True
-            ElseIf Me.CriteriaExpressionRow._Operator = FilterOperator.NotInTheSelectedList AndAlso Me.optNotSelected.Enabled Then
+            ElseIf Me.CriteriaExpressionRow._Operator = FilterOperator.OperatorNotInList AndAlso Me.optNotSelected.Enabled Then
                 Me.optNotSelected.Checked = True
             End If
         End If
@@ -242,9 +242,9 @@ Public Class FENSALIXCriteriaFormForLists : Inherits CCCbaseCriteriaForm
 
         ' If neither option is checked, the operator keeps its previous value.
         If optSelected.Checked Then
-            Me.CriteriaExpressionRow._Operator = FilterOperator.InTheSelectedList
+            Me.CriteriaExpressionRow._Operator = FilterOperator.OperatorInList
         ElseIf optNotSelected.Checked Then
-            Me.CriteriaExpressionRow._Operator = FilterOperator.NotInTheSelectedList
+            Me.CriteriaExpressionRow._Operator = FilterOperator.OperatorNotInList
         End If
 
     End Sub

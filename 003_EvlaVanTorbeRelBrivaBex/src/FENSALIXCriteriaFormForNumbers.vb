@@ -33,7 +33,7 @@ Public Class FENSALIXCriteriaFormForNumbers
         optBlank.Enabled = IsBlankAvailable
 
         Select Case CriteriaExpressionRow._Operator
-            Case FilterOperator.Between
+            Case FilterOperator.OperatorBetween
                 Dim GuidNumericArray() As String
                 GuidNumericArray = Nothing
                 ' Between stores both bounds in Expression2 as "start,end", for example "1.5,10".
@@ -50,16 +50,16 @@ Public Class FENSALIXCriteriaFormForNumbers
                         txtBetweenEnd.Value = GuidNumericArray(1)
                     End If
                 End If
-            Case FilterOperator.LessThan
+            Case FilterOperator.OperatorLessThan
                 optBefore.Checked = True
                 txtBefore.Value = CriteriaExpressionRow.Expression2
-            Case FilterOperator.GreaterThan
+            Case FilterOperator.OperatorGreaterThan
                 optAfter.Checked = True
                 txtAfter.Value = CriteriaExpressionRow.Expression2
-            Case FilterOperator.Equals
+            Case FilterOperator.OperatorEquals
                 optEquals.Checked = True
                 txtEquals.Value = CriteriaExpressionRow.Expression2
-            Case FilterOperator.IsBlank
+            Case FilterOperator.OperatorIsBlank
                 ' A saved IsBlank filter is ignored when blank is unavailable, so the designer
                 ' default of Equals stays checked.
                 If IsBlankAvailable Then
@@ -77,20 +77,20 @@ Public Class FENSALIXCriteriaFormForNumbers
             ' This must stay in the "start,end" form, because loading splits on the comma and
             ' needs exactly two parts.
             CriteriaExpressionRow.Expression2 = FENSALIXDataTypeConverter.Convert(Of String)(txtBetweenStart.Value) & "," & FENSALIXDataTypeConverter.Convert(Of String)(txtBetweenEnd.Value)
-            CriteriaExpressionRow._Operator = FilterOperator.Between
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween
         ElseIf optEquals.Checked Then
             CriteriaExpressionRow.Expression2 = FENSALIXDataTypeConverter.Convert(Of String)(txtEquals.Value)
-            CriteriaExpressionRow._Operator = FilterOperator.Equals
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorEquals
         ElseIf optAfter.Checked Then
             CriteriaExpressionRow.Expression2 = FENSALIXDataTypeConverter.Convert(Of String)(txtAfter.Value)
-            CriteriaExpressionRow._Operator = FilterOperator.GreaterThan
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorGreaterThan
         ElseIf optBefore.Checked Then
             CriteriaExpressionRow.Expression2 = FENSALIXDataTypeConverter.Convert(Of String)(txtBefore.Value)
-            CriteriaExpressionRow._Operator = FilterOperator.LessThan
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThan
         ElseIf optBlank.Checked Then
             ' Blank has no operand, so no value is stored.
             CriteriaExpressionRow.Expression2 = Nothing
-            CriteriaExpressionRow._Operator = FilterOperator.IsBlank
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorIsBlank
         End If
         Dim DVAvailableColumn As ICCCAvailableColumn
         DVAvailableColumn = ReportUserViews.GetAvailableColumn(CriteriaExpressionRow)

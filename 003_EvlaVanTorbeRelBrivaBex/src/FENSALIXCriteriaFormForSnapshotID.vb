@@ -68,7 +68,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
             Dim view As VallaDor.FENSALIXDataViewDataSet = grdSelectedItems.GetView(table)
             view.Filters.SetColumnFilter(table.DataSourceIDColumn, ReportUserViews.DataSourceID)
             ' Excludes ID 0, which is kept for the "Most Recent Snapshot" option.
-            view.Filters.SetColumnFilter(table.SnapshotIDColumn, 0, VallaDor.FilterOperator.NotEqual)
+            view.Filters.SetColumnFilter(table.SnapshotIDColumn, 0, VallaDor.FilterOperator.OperatorNotEquals)
             view.Columns.EnsureColumnsAreSelected(False, False, table.SnapshotIDColumn, table.SnapshotDateColumn)
             view.Columns.EnsureColumnIsSelected(True, False, table.SnapshotDescriptionColumn)
             view.SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Ascending, table.SnapshotDateColumn)
@@ -233,11 +233,11 @@ Public Class FENSALIXCriteriaFormForSnapshotID
 
                     Select Case Me.cmbPeriodType.SelectedIndex
                         Case 0
-                            keysView.Filters.SetColumnFilter(keysTable.DailySnapshotColumn, 1, VallaDor.FilterOperator.Equal)
+                            keysView.Filters.SetColumnFilter(keysTable.DailySnapshotColumn, 1, VallaDor.FilterOperator.OperatorEquals)
                         Case 1
-                            keysView.Filters.SetColumnFilter(keysTable.WeeklySnapshotColumn, 1, VallaDor.FilterOperator.Equal)
+                            keysView.Filters.SetColumnFilter(keysTable.WeeklySnapshotColumn, 1, VallaDor.FilterOperator.OperatorEquals)
                         Case 2
-                            keysView.Filters.SetColumnFilter(keysTable.MonthlySnapshotColumn, 1, VallaDor.FilterOperator.Equal)
+                            keysView.Filters.SetColumnFilter(keysTable.MonthlySnapshotColumn, 1, VallaDor.FilterOperator.OperatorEquals)
                     End Select
 
                     ' This text is parsed back by SelectItems, so keep the "Last N Unit" layout.
@@ -269,7 +269,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
             End If
 
             ' All three modes use In, so both the single "0" and a list of IDs are valid values.
-            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.[In]
+            CriteriaExpressionRow._Operator = VallaDor.FilterOperator.OperatorInList
         End If
     End Sub
 
@@ -286,7 +286,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
         If optPeriod.Checked Then
             ' Period Number must be at least 1 and has no upper bound. Decimal.Parse throws on
             ' non-numeric text.
-            EvlaVan.TorbeRel.VallaDor.FENSALIXValidationLibrary.ValidateDecimalWithinRange(1, Nothing, Decimal.Parse(txtNumber.Text), "Period Number", VallaDor.EnforcementLevel.[Error], currentlist)
+            EvlaVan.TorbeRel.VallaDor.FENSALIXValidationLibrary.ValidateDecimalWithinRange(1, Nothing, Decimal.Parse(txtNumber.Text), "Period Number", VallaDor.EnforcementLevel.StrictEnforcement, currentlist)
         End If
 
         Return currentlist

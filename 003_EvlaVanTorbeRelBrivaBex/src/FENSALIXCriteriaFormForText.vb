@@ -18,7 +18,7 @@ Public Class FENSALIXCriteriaFormForText
 
             Dim IsBlank As Boolean?
             With Me.CriteriaExpressionRow
-                IsBlank = ._Operator = FilterOperator.isBlank
+                IsBlank = ._Operator = FilterOperator.OperatorIsBlank
             End With
 
             If IsBlank.HasValue AndAlso IsBlank.Value Then
@@ -31,7 +31,7 @@ Public Class FENSALIXCriteriaFormForText
             Else
                 Dim ExactMatch As Boolean?
                 With Me.CriteriaExpressionRow
-                    ExactMatch = ._Operator = FilterOperator.Equals
+                    ExactMatch = ._Operator = FilterOperator.OperatorEquals
                 End With
 
                 ' A Nothing result counts as false and falls through to the caption checks.
@@ -61,21 +61,21 @@ Public Class FENSALIXCriteriaFormForText
 
         If optExactMatch.Checked Then
             CriteriaExpressionRow.Expression2 = txtExactMatch.Text
-            CriteriaExpressionRow._Operator = FilterOperator.Equals
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorEquals
         ElseIf optContaining.Checked Then
             ' For example, abc is saved as *abc*.
             CriteriaExpressionRow.Expression2 = "*" & txtContaining.Text & "*" ' make it a wildcard
-            CriteriaExpressionRow._Operator = FilterOperator.Like
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorLike
         ElseIf optStartsWith.Checked Then
             ' For example, abc is saved as abc*.
             CriteriaExpressionRow.Expression2 = txtStartsWith.Text & "*" ' make it a wildcard
-            CriteriaExpressionRow._Operator = FilterOperator.Like
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorLike
         ElseIf optLike.Checked Then
             CriteriaExpressionRow.Expression2 = txtLike.Text
-            CriteriaExpressionRow._Operator = FilterOperator.Like
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorLike
         ElseIf optBlank.Checked Then
             CriteriaExpressionRow.Expression2 = CType(Nothing, String)
-            CriteriaExpressionRow._Operator = FilterOperator.isBlank
+            CriteriaExpressionRow._Operator = FilterOperator.OperatorIsBlank
         End If
 
         Dim ReportColumn As ICCCAvailableColumn = Me.ReportUserViews.GetAvailableColumn(CriteriaExpressionRow)

@@ -167,10 +167,10 @@ Public Class FENSALIXCriteriaPanelItem
             ' instead.
             btnHeading.Text = "      " & btnHeading.Text
 
-            If m_row._Operator = VallaDor.FilterOperator.In Then
+            If m_row._Operator = VallaDor.FilterOperator.OperatorInList Then
                 btnIcon.Image = BrivaBexResourcesLibrary.FilterBySelection
                 btnIcon.ToolTipText = "Criteria Applied: In list"
-            ElseIf m_row._Operator = VallaDor.FilterOperator.NotIn Then
+            ElseIf m_row._Operator = VallaDor.FilterOperator.OperatorNotInList Then
                 btnIcon.Image = BrivaBexResourcesLibrary.FilterExcludeSelection
                 btnIcon.ToolTipText = "Criteria Applied: Not In list"
             Else

@@ -41,7 +41,7 @@ Partial Public Class FENSALIXDataEntryWizardFinalStep
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If (e.Direction = NavigationDirection.Forwards) Then
+        If (e.Direction = NavigationDirection.Forward) Then
             ' Removed any messages which might be on screen (Success or Info messages e.g. Update success)
             FENSALIXMessagePresentation.RemoveAnyMessages()
             FENSALIXCheck.CheckNotNothing(Me.MyDataSet, "DataSet")
@@ -55,7 +55,7 @@ Partial Public Class FENSALIXDataEntryWizardFinalStep
     ''' are logged and added as a mandatory rule.
     ''' </summary>
     Protected Overrides Sub OnWizardLeaveStep(ByVal sender As Object, ByVal e As CancelWizardArgs)
-        If (e.Direction = NavigationDirection.Forwards) Then
+        If (e.Direction = NavigationDirection.Forward) Then
             ' Check that no broken rules exist e.g. certain fields are blank
             If e.BrokenRules Is Nothing OrElse e.BrokenRules.IsAllValid Then
                 Try
@@ -75,7 +75,7 @@ Partial Public Class FENSALIXDataEntryWizardFinalStep
                     e.BrokenRules.AppendRules(ex.Rules)
                 Catch ex As Exception
                     FENSALIXApplicationLoggingLibrary.WriteException(ex, "Error saving report/message", Nothing)
-                    e.BrokenRules.Add("Error whilst saving data: " + ex.Message, EnforcementLevel.MandatoryRule)
+                    e.BrokenRules.Add("Error whilst saving data: " + ex.Message, EnforcementLevel.StrictEnforcement)
                 End Try
 
                 ' Warnings alone do not block leaving; only mandatory rules cancel.

@@ -91,6 +91,10 @@ Public Interface ICCCDataGrid
     ReadOnly Property ScreenID() As Guid?
     'This should only be overridden to disable pane docking features etc at this stage.
     ReadOnly Property ShouldDisableSettingOfCategories() As Boolean
+    ReadOnly Property SelectedRowNumber() As Integer
+    ReadOnly Property DataTable() As Common.FENSALIXDataTable
+    ReadOnly Property DataView() As Common.FENSALIXDataViewDataSet
+    ReadOnly Property PreventAddingDataToParentForm() As Boolean
 End Interface
 
 ''' <summary>

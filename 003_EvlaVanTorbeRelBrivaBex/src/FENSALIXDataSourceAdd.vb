@@ -138,8 +138,8 @@ Public Class FENSALIXDataSourceAdd
         ' Only SQL mode is validated. In object mode the dialog returns OK even when no grid rows
         ' are selected.
         If optSQL.Checked Then
-            FENSALIXValidationLibrary.ValidateNotBlank(txtDataSourceName.Text, "Data Source Name", EnforcementLevel.Error, FENSALIXBrokenRulesList)
-            FENSALIXValidationLibrary.ValidateNotBlank(txtSQLText.Text, "SQL Text", EnforcementLevel.Error, FENSALIXBrokenRulesList)
+            FENSALIXValidationLibrary.ValidateNotBlank(txtDataSourceName.Text, "Data Source Name", EnforcementLevel.StrictEnforcement, FENSALIXBrokenRulesList)
+            FENSALIXValidationLibrary.ValidateNotBlank(txtSQLText.Text, "SQL Text", EnforcementLevel.StrictEnforcement, FENSALIXBrokenRulesList)
         End If
         If FENSALIXBrokenRulesList.IsAllValid Then
             Me.DialogResult = DialogResult.OK

@@ -19,7 +19,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
 
             ' Only fields bound to Core columns are checked. A Core field is hidden when its
             ' column is missing from the _FENSALIX_DataSource_Column table in the metadata schema.
-            If fld.BoundColumn IsNot Nothing AndAlso fld.BoundColumn.DataSourceColumnInfo IsNot Nothing AndAlso fld.BoundColumn.DataSourceColumnInfo.ColumnType = VallaDor.ColumnType.Core Then
+            If fld.BoundColumn IsNot Nothing AndAlso fld.BoundColumn.DataSourceColumnInfo IsNot Nothing AndAlso fld.BoundColumn.DataSourceColumnInfo.ColumnType = VallaDor.ColumnType.DBColumn Then
                 If dataSchema.DBColumns.FindByColumnName("_FENSALIX_DataSource_Column", fld.BoundColumn.ColumnName) Is Nothing Then
                     fld.Visible = False
                 End If
@@ -34,7 +34,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
 
         ' Locked if either the row or the column type control says Core, so the lock holds even
         ' before the row is saved.
-        If Row.ColumnType = VallaDor.ColumnType.Core OrElse CByte(VallaDor.FENSALIXBlankLibrary.NoNull(FensalixColumnTypeControls1.ColumnTypeFENSALIXField.Value, Nothing)) = VallaDor.ColumnType.Core Then
+        If Row.ColumnType = VallaDor.ColumnType.DBColumn OrElse CByte(VallaDor.FENSALIXBlankLibrary.NoNull(FensalixColumnTypeControls1.ColumnTypeFENSALIXField.Value, Nothing)) = VallaDor.ColumnType.DBColumn Then
             'You cannot change the data type for system columns, as the system needs to know the REAL data type so it can show the relevant controls
             FensalixColumnTypeControls1.ColumnTypeFENSALIXField.IsReadOnlyOverride = True
             cboCodeDataType.ReadOnly = True
@@ -95,7 +95,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
 
         If Not DataRow.LookupType.HasValue AndAlso Len(DataRow.LookupDataSourceName) > 0 Then
             ' Low enforcement makes this a warning, not a blocking error.
-            RulesList.Add("If specify a Lookup Data Source but don't specify a Lookup Type, no lookup will be used in the system.", VallaDor.EnforcementLevel.Low)
+            RulesList.Add("If specify a Lookup Data Source but don't specify a Lookup Type, no lookup will be used in the system.", VallaDor.EnforcementLevel.WarningEnforcement)
         End If
 
         ' Each side counts its comma-separated entries, so "A,B" against "A" gives 2 against 1 and
@@ -170,7 +170,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
             If Not IsInitialisingFormForDataRow Then
                 SetupControls()
                 'Set the default value to 4000 for string fields (which we can display comfortably)
-                If DataRow.ColumnType.GetValueOrDefault() = VallaDor.ColumnType.User AndAlso CStr(cboCodeDataType.SelectedValue) = "System.String" AndAlso VallaDor.FENSALIXBlankLibrary.IsBlank(MaxTextLengthFENSALIXField.Value) Then
+                If DataRow.ColumnType.GetValueOrDefault() = VallaDor.ColumnType.DBColumn AndAlso CStr(cboCodeDataType.SelectedValue) = "System.String" AndAlso VallaDor.FENSALIXBlankLibrary.IsBlank(MaxTextLengthFENSALIXField.Value) Then
                     MaxTextLengthFENSALIXField.Value = 4000
                 End If
             End If
@@ -225,7 +225,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
             End If
             ' Refresh of the column name applies only to Linked columns, and never when the link
             ' uses custom SQL.
-            If DataRow.ColumnType.HasValue AndAlso DataRow.ColumnType.Value = VallaDor.ColumnType.Linked Then
+            If DataRow.ColumnType.HasValue AndAlso DataRow.ColumnType.Value = VallaDor.ColumnType.LinkedColumn Then
                 Return True
             Else
                 Return False

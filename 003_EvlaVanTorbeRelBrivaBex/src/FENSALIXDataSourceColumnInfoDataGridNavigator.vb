@@ -33,7 +33,7 @@ Public Class FENSALIXDataSourceColumnInfoDataGridNavigator
       dataSourceColumnRow = FENSALIX_DataSource_ColumnDataTable.LoadForDataSourceColumnName(columnOptionsRow.DataSourceID.Value, columnOptionsRow.DataSourceColumnName)
       If dataSourceColumnRow IsNot Nothing Then
         ' Key and calculated columns are always handed out read-only.
-        If columnOptionsRow.ColumnType = ColumnType.SurrogateKeyColumn OrElse columnOptionsRow.ColumnType = ColumnType.CalculatedColumn Then
+        If columnOptionsRow.ColumnType = ColumnType.Unspecified OrElse columnOptionsRow.ColumnType = ColumnType.ExpressionColumn Then
           If Not dataSourceColumnRow.IsReadOnly.GetValueOrDefault() Then
             dataSourceColumnRow.IsReadOnly = True
             ' Accepting the forced flag makes it part of the row's current values rather than a

@@ -221,8 +221,8 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
             '--- If we have a system column for this user-defined column, then
             '    ensure that it is marked as readonly
             If rowDSColumn IsNot Nothing AndAlso _
-               (rowDSColumnOption.ColumnType.GetValueOrDefault = ColumnType.DataSourceRecordFooterRecordMarkRecord OrElse _
-                rowDSColumnOption.ColumnType.GetValueOrDefault = ColumnType.DataSourceRecordTitleForRecord) AndAlso _
+               (rowDSColumnOption.ColumnType.GetValueOrDefault = ColumnType.ReadOnlyColumn OrElse _
+                rowDSColumnOption.ColumnType.GetValueOrDefault = ColumnType.ReadOnlyColumn) AndAlso _
                Not rowDSColumn.IsReadOnly.GetValueOrDefault Then
                 ' Footer and title column options always show as read-only, even when the system
                 ' column is not marked that way.
@@ -333,7 +333,7 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
         With Me.DataSourceColumnRow
             ' A column the system already makes read-only, or any non-data column, cannot have its
             ' read-only option changed.
-            Return .IsReadOnly.GetValueOrDefault OrElse .ColumnType.GetValueOrDefault <> ColumnType.DataSourceColumn
+            Return .IsReadOnly.GetValueOrDefault OrElse .ColumnType.GetValueOrDefault <> ColumnType.DBColumn
         End With
     End Function
 
@@ -341,7 +341,7 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
         With Me.DataSourceColumnRow
             ' A column whose primary-key flag is unknown counts as a key, so its Required setting
             ' stays locked until the system row says otherwise.
-            Return .DBIsRequired.GetValueOrDefault OrElse .ColumnType.GetValueOrDefault <> ColumnType.DataSourceColumn OrElse .IsPrimaryKey.GetValueOrDefault(True)
+            Return .DBIsRequired.GetValueOrDefault OrElse .ColumnType.GetValueOrDefault <> ColumnType.DBColumn OrElse .IsPrimaryKey.GetValueOrDefault(True)
         End With
     End Function
 
@@ -360,7 +360,7 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
 
     Protected Overridable Function AllowEditingOfPermissionsRequiredForSpecifiedColumnRow() As Boolean
         With Me.DataSourceColumnRow
-            If .ColumnType.GetValueOrDefault = ColumnType.DataSourceColumn OrElse .ColumnType.GetValueOrDefault = ColumnType.DataSourceRecordFooterRecordMarkRecord OrElse .ColumnType.GetValueOrDefault = ColumnType.DataSourceRecordCreatedByRecord OrElse .ColumnType.GetValueOrDefault = ColumnType.DataSourceRecordTitleForRecord Then
+            If .ColumnType.GetValueOrDefault = ColumnType.DBColumn OrElse .ColumnType.GetValueOrDefault = ColumnType.ReadOnlyColumn OrElse .ColumnType.GetValueOrDefault = ColumnType.ReadOnlyColumn OrElse .ColumnType.GetValueOrDefault = ColumnType.ReadOnlyColumn Then
                 ' Permissions are editable only when the column allows selected permissions and
                 ' both the feature switch and the data source option are on.
                 Return .AllowPermissions.GetValueOrDefault = AllowPermissions.Selected AndAlso PermissionsRequiredFieldAvailable
@@ -379,7 +379,7 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
         With Me.DataSourceColumnRow
             ' Locked when the system column already supports spell checking, when the column is
             ' not a data column, or when it is not a string.
-            Return .SupportsSpellChecking.GetValueOrDefault OrElse .ColumnType.GetValueOrDefault <> ColumnType.DataSourceColumn OrElse String.Compare(.CodeDataType, "System.String", StringComparison.OrdinalIgnoreCase) <> 0
+            Return .SupportsSpellChecking.GetValueOrDefault OrElse .ColumnType.GetValueOrDefault <> ColumnType.DBColumn OrElse String.Compare(.CodeDataType, "System.String", StringComparison.OrdinalIgnoreCase) <> 0
         End With
     End Function
 
@@ -389,7 +389,7 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
 
     Protected Overridable Function GetIsFieldTextCaseReadOnly() As Boolean
         With Me.DataSourceColumnRow
-            Return .ColumnType.GetValueOrDefault <> ColumnType.DataSourceColumn OrElse String.Compare(.CodeDataType, "System.String", StringComparison.OrdinalIgnoreCase) <> 0
+            Return .ColumnType.GetValueOrDefault <> ColumnType.DBColumn OrElse String.Compare(.CodeDataType, "System.String", StringComparison.OrdinalIgnoreCase) <> 0
         End With
     End Function
 
@@ -415,7 +415,7 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
     Protected Overridable Function GetIsFieldDefaultValueReadOnly() As Boolean
         With Me.DataSourceColumnRow
             ' Byte-array columns and non-data columns take no default value.
-            Return .ColumnType.GetValueOrDefault <> ColumnType.DataSourceColumn OrElse String.Compare(.CodeDataType, "System.Byte()", StringComparison.OrdinalIgnoreCase) = 0
+            Return .ColumnType.GetValueOrDefault <> ColumnType.DBColumn OrElse String.Compare(.CodeDataType, "System.Byte()", StringComparison.OrdinalIgnoreCase) = 0
         End With
     End Function
 
@@ -613,9 +613,9 @@ Public Class FENSALIXDataSourceColumnOptionsDetailsForm
         dvs.Filters.StartBracketBlock()
 
         'Select filter criteria      Or              Include columns            Or              Include sort order
-        dvs.Filters.AddRow(LogicAndOr.And, store_DataViewDataTable.IncludesFilterColumn, FilterOperator.Equals, True, False)
-        dvs.Filters.AddRow(LogicAndOr.Or, store_DataViewDataTable.IncludesColumnsColumn, FilterOperator.Equals, True, False)
-        dvs.Filters.AddRow(LogicAndOr.Or, store_DataViewDataTable.IncludesSortOrderColumn, FilterOperator.Equals, True, False)
+        dvs.Filters.AddRow(LogicAndOr.And, store_DataViewDataTable.IncludesFilterColumn, FilterOperator.OperatorEquals, True, False)
+        dvs.Filters.AddRow(LogicAndOr.Or, store_DataViewDataTable.IncludesColumnsColumn, FilterOperator.OperatorEquals, True, False)
+        dvs.Filters.AddRow(LogicAndOr.Or, store_DataViewDataTable.IncludesSortOrderColumn, FilterOperator.OperatorEquals, True, False)
 
         dvs.Filters.EndBracketBlock()
 

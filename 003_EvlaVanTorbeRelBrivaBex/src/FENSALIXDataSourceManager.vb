@@ -72,7 +72,7 @@ Public Class FENSALIXDataSourceManager
                 ' This block runs only on the view's first setup. Repeated calls from the Show
                 ' options therefore don't add the temp-table filter or the column settings a
                 ' second time.
-                objDataView.Filters.AddRow(0, dtDataSources.IsTempTableColumn, FilterOperator.IsEqualTo, False, True)
+                objDataView.Filters.AddRow(0, dtDataSources.IsTempTableColumn, FilterOperator.OperatorEquals, False, True)
                 'specify some columns that may be hidden in the dataview by default ...
                 With dtDataSources
                     ' ID and name stay available but are not requested or selected by default.

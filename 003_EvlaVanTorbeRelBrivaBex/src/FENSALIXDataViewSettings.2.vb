@@ -155,7 +155,7 @@ Partial Public Class FENSALIXDataViewSettings
             ' exception is rethrown to the caller.
             clsBrokenRules.AppendRules(ex.Rules)
         Catch ex As FENSALIXBusinessException
-            clsBrokenRules.Add(ex.Message, EnforcementLevel.Error)
+            clsBrokenRules.Add(ex.Message, EnforcementLevel.StrictEnforcement)
         Catch ex As Exception
             Throw
         End Try
@@ -421,7 +421,7 @@ Partial Public Class FENSALIXDataViewSettings
                 strGroups = FENSALIXDataSetLibrary.GetListFromColumn(clsGroupObjectActionDataTable.GroupNameColumn,
                                                                                 False, False)
             End If
-            dvwPermissionGroup.Filters.SetOrRemoveColumnFilter(clsPermissionGroups.GroupNameColumn, strGroups, FilterOperator.NotIn)
+            dvwPermissionGroup.Filters.SetOrRemoveColumnFilter(clsPermissionGroups.GroupNameColumn, strGroups, FilterOperator.OperatorNotInList)
             .SetDataSource(clsPermissionGroups, dvwPermissionGroup)
         End With
 

@@ -188,7 +188,7 @@ Partial Public Class FENSALIXDataViewSettings
         Dim rows = DataSet.Filters.Select
         ' Only the second expression of each filter row is checked. Any built-in column there
         ' requires SQL validation.
-        Dim rowsWithAdvSQL = rows.Where(Function(r) r.Expression2Type = ColumnType.BuiltInColumn).ToArray
+        Dim rowsWithAdvSQL = rows.Where(Function(r) r.Expression2Type = ColumnType.SQLOnlyExpressionColumn).ToArray
         Return rowsWithAdvSQL.Length > 0
     End Function
 

@@ -64,7 +64,7 @@ Public Class FENSALIXDefaultViewManager
         dvOur.Filters.SetColumnFilter(dtDefaultViews.DataSourceIDColumn, DataSourceID)
         ' Only rows with no ReportID are shown. Default views tied to a report are left out of
         ' this screen.
-        dvOur.Filters.SetColumnFilter(dtDefaultViews.ReportIDColumn, Nothing, FilterOperator.IsNull)
+        dvOur.Filters.SetColumnFilter(dtDefaultViews.ReportIDColumn, Nothing, FilterOperator.OperatorIsBlank)
         dvOur.SortOrders.SetColumnSortOrder(SortDirection.Ascending, dtDefaultViews.DataViewNameColumn)
 
         ' Associate the DataView with a grid on your form

@@ -405,18 +405,18 @@ Public Class FENSALIXEmailSupportForm
         If Len(sFromAddress) > 0 Then
             ' The from address must be both present and valid. Each failure adds its own error
             ' rule.
-            If Not FENSALIXValidationLibrary.IsValidEmailAddress(sFromAddress) Then objBrokenRules.Add("The From Email Address, '" & sFromAddress & "', is not valid", EnforcementLevel.Error)
+            If Not FENSALIXValidationLibrary.IsValidEmailAddress(sFromAddress) Then objBrokenRules.Add("The From Email Address, '" & sFromAddress & "', is not valid", EnforcementLevel.StrictEnforcement)
         Else
-            objBrokenRules.Add("From Email Address cannot be blank", EnforcementLevel.Error)
+            objBrokenRules.Add("From Email Address cannot be blank", EnforcementLevel.StrictEnforcement)
         End If
-        FENSALIXValidationLibrary.ValidateNotBlank(txtSubject.Text, "Subject", EnforcementLevel.Error, objBrokenRules)
-        FENSALIXValidationLibrary.ValidateNotBlank(txtMessage.Text, "Message", EnforcementLevel.Error, objBrokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(txtSubject.Text, "Subject", EnforcementLevel.StrictEnforcement, objBrokenRules)
+        FENSALIXValidationLibrary.ValidateNotBlank(txtMessage.Text, "Message", EnforcementLevel.StrictEnforcement, objBrokenRules)
 
         Dim sFilename As String = Trim(txtFilename.Text)
         ' The file is checked again at send time because it may have been moved or deleted after
         ' it was chosen. A blank name means no attachment and is not an error.
         If Len(sFilename) > 0 AndAlso Not File.Exists(sFilename) Then
-            objBrokenRules.Add("The attachment file '" & sFilename & "' could not be found", EnforcementLevel.Error)
+            objBrokenRules.Add("The attachment file '" & sFilename & "' could not be found", EnforcementLevel.StrictEnforcement)
         End If
 
         If objBrokenRules.IsAllValid Then

@@ -303,11 +303,11 @@ Public Class FENSALIXEnvelopeDetails
         Dim FileDefault As FENSALIXDataViewDataSet = grdAdditionalDocuments.GetViewDefault(FileTable)
 
         If Not FENSALIXBlankLibrary.IsBlank(FileList) Then
-            FileDefault.Filters.SetColumnFilter(FileTable.FileIDColumn, FileList, FilterOperator.IsInList)
+            FileDefault.Filters.SetColumnFilter(FileTable.FileIDColumn, FileList, FilterOperator.OperatorInList)
         Else
             ' With no attachments, filtering on a fresh random Guid makes the grid show no files
             ' instead of every file.
-            FileDefault.Filters.SetColumnFilter(FileTable.FileIDColumn, Guid.NewGuid().ToString(), FilterOperator.Equals)
+            FileDefault.Filters.SetColumnFilter(FileTable.FileIDColumn, Guid.NewGuid().ToString(), FilterOperator.OperatorEquals)
         End If
         FileDefault.Columns.EnsureColumnsAreSelected(True, False, FileTable.OriginalFileNameColumn, FileTable.FileCreatedByColumn, FileTable.FileCreatedDateColumn)
         FileDefault.Columns.EnsureColumnIsSelected(False, False, FileTable.FileIDColumn)

@@ -80,7 +80,7 @@ Public Class FENSALIXErrorPanel
             Me.ClearAllErrors()
         End If
         For Each r As FENSALIXBrokenRule In BrokenRules
-            If (r.RuleEnforcementLevel = VallaDor.EnforcementLevel.MandatoryRule) Then
+            If (r.RuleEnforcementLevel = VallaDor.EnforcementLevel.StrictEnforcement) Then
                 Me.AddErrorLine(r.Description, FENSALIXErrorPanelErrorType.TypeError)
             Else
                 Me.AddErrorLine(r.Description, FENSALIXErrorPanelErrorType.TypeWarning)

@@ -161,9 +161,9 @@ Public Class FENSALIXExpressionField
         If Not objFilterOperator.HasValue Then
             objFilterOperator = CType(0, VallaDor.FilterOperator)
         Else
-            If (Not (objFilterOperator.Value = VallaDor.FilterOperator.Contains)) AndAlso _
-               (Not (objFilterOperator.Value = VallaDor.FilterOperator.Equals)) AndAlso _
-            Not (objFilterOperator.Value = VallaDor.FilterOperator.OtherWhere) Then
+            If (Not (objFilterOperator.Value = VallaDor.FilterOperator.OperatorLike)) AndAlso _
+               (Not (objFilterOperator.Value = VallaDor.FilterOperator.OperatorEquals)) AndAlso _
+            Not (objFilterOperator.Value = VallaDor.FilterOperator.OperatorNone) Then
                 objFilterOperator = CType(0, VallaDor.FilterOperator)
             End If
         End If

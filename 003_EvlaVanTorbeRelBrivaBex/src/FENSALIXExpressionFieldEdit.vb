@@ -144,7 +144,7 @@ Public Class FENSALIXExpressionFieldEdit
         ' gets SQL mode.
         If GenerateRDL Then
             m_ExpressionEditMode = ExpressionEditMode.RDLExpression
-        ElseIf ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.CustomExpression Then
+        ElseIf ColumnType = EvlaVan.TorbeRel.VallaDor.ColumnType.ExpressionColumn Then
             m_ExpressionEditMode = ExpressionEditMode.SimpleExpression
         Else
             m_ExpressionEditMode = ExpressionEditMode.SQL
@@ -274,7 +274,7 @@ Public Class FENSALIXExpressionFieldEdit
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         ' btnOK has no DialogResult of its own, so the dialog only closes with OK after
         ' ParseExpression accepts the expression.
-        Me.ParseExpression(btnOK, EnforcementLevel.ReportBlocking)
+        Me.ParseExpression(btnOK, EnforcementLevel.StrictEnforcement)
     End Sub
 
     Public Property ExpressionText() As String
@@ -371,7 +371,7 @@ Public Class FENSALIXExpressionFieldEdit
 
     Private Sub btnParse_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnParse.Click
 
-        Me.ParseExpression(btnParse, EnforcementLevel.ComponentEntry)
+        Me.ParseExpression(btnParse, EnforcementLevel.WarningEnforcement)
 
     End Sub
 
@@ -382,7 +382,7 @@ Public Class FENSALIXExpressionFieldEdit
         ' BETWEEN is checked before the blank test and leaves without building any broken rules.
         ' Text such as "1,10" splits into two values. Fewer than two values stop both Validate and
         ' OK here.
-        If m_ExpressionEditMode = ExpressionEditMode.SQL AndAlso m_FieldOperator = FilterOperator.Between Then
+        If m_ExpressionEditMode = ExpressionEditMode.SQL AndAlso m_FieldOperator = FilterOperator.OperatorBetween Then
             Dim vstrValues() As String = FENSALIXStringEscapingLibrary.SplitString(ExpressionText)
 
             If vstrValues Is Nothing OrElse vstrValues.Length < 2 Then

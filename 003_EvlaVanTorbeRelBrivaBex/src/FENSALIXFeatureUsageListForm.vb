@@ -87,7 +87,7 @@ Public Class FENSALIXFeatureUsageListForm
                     .Filters.SetColumnFilter(grid_Table.FeatureTypeColumn, m_FeatureType)
 
                     .Filters.StartBracketBlock()
-                    .Filters.AddRow(LogicAndOr.And, grid_Table.FeatureNameColumn, FilterOperator.Equal, m_FeatureName, False)
+                    .Filters.AddRow(LogicAndOr.And, grid_Table.FeatureNameColumn, FilterOperator.OperatorEquals, m_FeatureName, False)
                     .Filters.EndBracketBlock()
 
                     .SortOrders.SetColumnsSortOrder(SortDirection.Descending, grid_Table._DateColumn)
@@ -158,7 +158,7 @@ Public Class FENSALIXFeatureUsageListForm
     Private Sub SetFilterValues(ByVal Table As FENSALIX_FeatureUsageDataTable, ByVal DataViewDataSet As FENSALIXDataViewDataSet)
         With DataViewDataSet.Filters
             ' The range includes both end dates, passed as "from,to" text.
-            .SetColumnFilter(Table._DateColumn, CStr(Me.datFrom.Value) & "," & CStr(Me.datTo.Value), FilterOperator.BetweenEqual)
+            .SetColumnFilter(Table._DateColumn, CStr(Me.datFrom.Value) & "," & CStr(Me.datTo.Value), FilterOperator.OperatorBetween)
             .SetOrRemoveColumnFilter(Table.UserNameColumn, Me.cboUserName.SelectedValue)
         End With
     End Sub

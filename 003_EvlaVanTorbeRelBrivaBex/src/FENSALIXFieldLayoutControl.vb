@@ -265,7 +265,7 @@ Public Class FENSALIXFieldLayoutControl
                 ParentKeyField = ParentKeyField.Trim()
                 ' Filters take each child key from the matching parent column of the current row.
                 Dim Value = DataRow.GetItemData(ParentKeyField)
-                ThisDataView.Filters.SetColumnFilter(ChildKeyField, Nothing, Value, TorbeRel.VallaDor.FilterOperator.Equals)
+                ThisDataView.Filters.SetColumnFilter(ChildKeyField, Nothing, Value, TorbeRel.VallaDor.FilterOperator.OperatorEquals)
 
 
             Next

@@ -110,7 +110,7 @@ Public Class FENSALIXFileDetailsForm
 		If Me.FormDataMode = BrivaBex.FormDataMode.NewRecord Then
 			' A file name is not needed for Link Only, where the URL holds the path.
 			If Me.fldFileName.Value Is String.Empty AndAlso Not Me.optLinkOnly.Checked Then
-				result.Add(String.Format("File name is required."), VallaDor.EnforcementLevel.Blocking)
+				result.Add(String.Format("File name is required."), VallaDor.EnforcementLevel.StrictEnforcement)
 			End If
 		End If
 		Return result

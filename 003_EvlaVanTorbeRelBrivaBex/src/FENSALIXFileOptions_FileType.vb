@@ -256,13 +256,13 @@ Public Class FENSALIXFileOptions_FileType
         ' typed text.
         If txtFieldDelimiter.Enabled Then
             If txtFieldDelimiter.TextLength = 0 Then
-                BRL.Add("You must specify the text for the Field/Column Delimiter", EnforcementLevel.HARD)
+                BRL.Add("You must specify the text for the Field/Column Delimiter", EnforcementLevel.StrictEnforcement)
             End If
         End If
 
         If txtRowDelimiter.Enabled Then
             If txtRowDelimiter.TextLength = 0 Then
-                BRL.Add("You must specify the text for the Row Delimiter", EnforcementLevel.HARD)
+                BRL.Add("You must specify the text for the Row Delimiter", EnforcementLevel.StrictEnforcement)
             End If
         End If
 
@@ -271,7 +271,7 @@ Public Class FENSALIXFileOptions_FileType
         If Len(txtFilename.Text) = 0 Then
             ' If not designed to accept a general filename, return an error as a filename is required
             If m_blnFileNameIsRequired Then
-                BRL.Add("No import filename entered", EnforcementLevel.HARD)
+                BRL.Add("No import filename entered", EnforcementLevel.StrictEnforcement)
             End If
         Else
             Dim fileFound As Boolean = IO.File.Exists(txtFilename.Text)
@@ -279,9 +279,9 @@ Public Class FENSALIXFileOptions_FileType
                 ' A missing file blocks the ad hoc wizard with a HARD rule. Other wizards get a
                 ' SOFT rule for the same message.
                 If m_Wizard.IsAdHocImportWizard Then
-                    BRL.Add(String.Format("The file path '{0}' does not exist", txtFilename.Text), EnforcementLevel.HARD)
+                    BRL.Add(String.Format("The file path '{0}' does not exist", txtFilename.Text), EnforcementLevel.StrictEnforcement)
                 Else
-                    BRL.Add(String.Format("The file path '{0}' does not exist", txtFilename.Text), EnforcementLevel.SOFT)
+                    BRL.Add(String.Format("The file path '{0}' does not exist", txtFilename.Text), EnforcementLevel.WarningEnforcement)
                 End If
             End If
         End If

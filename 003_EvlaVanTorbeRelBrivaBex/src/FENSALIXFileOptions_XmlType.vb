@@ -111,12 +111,12 @@ Public Class FENSALIXFileOptions_XmlType
 
         If Len(txtFilename.Text) = 0 Then
             If m_blnFileNameIsRequired = True Then
-                objBrokenRules.Add("No import filename entered", EnforcementLevel.Message)
+                objBrokenRules.Add("No import filename entered", EnforcementLevel.WarningEnforcement)
             End If
         Else
             If File.Exists(txtFilename.Text) = False Then
                 If m_Wizard.IsAdHocImportWizard = True Then
-                    objBrokenRules.Add(String.Format("The file path '{0}' does not exist", txtFilename.Text), EnforcementLevel.Message)
+                    objBrokenRules.Add(String.Format("The file path '{0}' does not exist", txtFilename.Text), EnforcementLevel.WarningEnforcement)
                 Else
                     objBrokenRules.Add(String.Format("The file path '{0}' does not exist", txtFilename.Text))
                 End If

@@ -38,12 +38,12 @@ Public Class FENSALIXGridColumnCustomEditorExpressionType
         End If
         Select Case optOperator
             ' Range and list comparisons are the only ones that also offer constants.
-            Case FilterOperator.Between
+            Case FilterOperator.OperatorBetween
                 FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=False, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=True, fld:=fldMultiColumn)
-            Case FilterOperator.InList
+            Case FilterOperator.OperatorInList
                 FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=False, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=True, fld:=fldMultiColumn)
             ' Greater or less than offers numeric kinds only, without constants.
-            Case FilterOperator.GreaterThan, FilterOperator.LessThan
+            Case FilterOperator.OperatorGreaterThan, FilterOperator.OperatorLessThan
                 FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=True, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=False, fld:=fldMultiColumn)
             Case Else
                 FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=False, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=False, fld:=fldMultiColumn)

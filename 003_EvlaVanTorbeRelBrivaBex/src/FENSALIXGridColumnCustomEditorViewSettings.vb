@@ -176,14 +176,14 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				lbl.AutoSize = False
 				Return lbl
 			End If
-		ElseIf (FilterOperator = FilterOperator.Exists) Or (FilterOperator = FilterOperator.NotExists) Then
+		ElseIf (FilterOperator = FilterOperator.OperatorExists) Or (FilterOperator = FilterOperator.OperatorNotExists) Then
 			Dim ControlType As FENSALIXFieldType = FENSALIXFieldType.None
 			Select Case ExpressionType
-				Case ColumnType.LinkedDataSourceDefinition
+				Case ColumnType.LinkedColumn
 					ControlType = FENSALIXFieldType.LinkedDataSource
-				Case ColumnType.ExistsInSentMessagesCondition
+				Case ColumnType.DataUsedInMessage
 					ControlType = FENSALIXFieldType.SentMessagesCondition
-				Case ColumnType.NotExistsInSentMessagesCondition
+				Case ColumnType.DataUsedInMessage
 					ControlType = FENSALIXFieldType.SentMessagesCondition
 				Case Else
 					'' do nothing
@@ -196,7 +196,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				lbl.AutoSize = False
 				Return lbl
 			End If
-		ElseIf (FilterOperator = FilterOperator.IsOneOf) Then
+		ElseIf (FilterOperator = FilterOperator.OperatorInList) Then
 			' IsOneOf always uses the SearchQuery control, whatever the expression type.
 			Dim ControlType As FENSALIXFieldType = FENSALIXFieldType.None
 			ControlType = FENSALIXFieldType.SearchQuery
@@ -255,15 +255,15 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 
 			Return
 
-		ElseIf (filterOperator = FilterOperator.Exists) Or (filterOperator = FilterOperator.NotExists) Then
+		ElseIf (filterOperator = FilterOperator.OperatorExists) Or (filterOperator = FilterOperator.OperatorNotExists) Then
 			InitialValue = Me.ConvertInitialValue(Nothing, row, InitialValue)
 			Dim ControlType As FENSALIXFieldType = FENSALIXFieldType.None
 			Select Case expressionType
-				Case ColumnType.LinkedDataSourceDefinition
+				Case ColumnType.LinkedColumn
 					ControlType = FENSALIXFieldType.LinkedDataSource
-				Case ColumnType.ExistsInSentMessagesCondition
+				Case ColumnType.DataUsedInMessage
 					ControlType = FENSALIXFieldType.SentMessagesCondition
-				Case ColumnType.NotExistsInSentMessagesCondition
+				Case ColumnType.DataUsedInMessage
 					ControlType = FENSALIXFieldType.SentMessagesCondition
 				Case Else
 					'' do nothing
@@ -271,7 +271,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 			If (ControlType <> FENSALIXFieldType.None) Then
 				MyBase.SetEditControlValue(InitialValue, ctl, row, otherColumnName, False)
 			End If
-		ElseIf (filterOperator = FilterOperator.IsOneOf) Then
+		ElseIf (filterOperator = FilterOperator.OperatorInList) Then
 			InitialValue = Me.ConvertInitialValue(Nothing, row, InitialValue)
 
 			MyBase.SetEditControlValue(InitialValue, ctl, row, otherColumnName, False)
@@ -293,8 +293,8 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 		Dim expressionType As ColumnType = Me.GetExpressionType(row)
 
 		Dim filterOperator = Me.GetOperator(row)
-		If (filterOperator = FilterOperator.Exists OrElse filterOperator = FilterOperator.NotExists) Then
-			If (expressionType = ColumnType.LinkedDataSourceDefinition) Then
+		If (filterOperator = FilterOperator.OperatorExists OrElse filterOperator = FilterOperator.OperatorNotExists) Then
+			If (expressionType = ColumnType.LinkedColumn) Then
 				If (newInitialValue IsNot System.DBNull.Value) Then
 					Try
 						newInitialValue = FENSALIXDataTypeConverter.Convert(newInitialValue, GetType(Guid))
@@ -304,7 +304,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				End If
 			End If
 		Else
-			If (expressionType = ColumnType.CriteriaValue) Then
+			If (expressionType = ColumnType.HardCodedValue) Then
 				If (newInitialValue IsNot System.DBNull.Value) Then
 					If (FENSALIX_DataView_FilterExpressionDataTable.DoesFilterOperatorMakeDirectComparisons(filterOperator) = True) Then
 						Try
@@ -317,7 +317,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 						End Try
 					End If
 				End If
-			ElseIf (expressionType = ColumnType.Field) Then
+			ElseIf (expressionType = ColumnType.DBColumn) Then
 				If (newInitialValue IsNot System.DBNull.Value) Then
 					Try
 						newInitialValue = FENSALIXDataTypeConverter.Convert(newInitialValue, GetType(String))
@@ -349,7 +349,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 		Dim otherColumnName As String = Me.GetOtherColumnName(row)
 		Dim expressionType As ColumnType = Me.GetExpressionType(row)
 		Dim filterOperator = Me.GetOperator(row)
-		If (expressionType = ColumnType.CriteriaValue) Then
+		If (expressionType = ColumnType.HardCodedValue) Then
 			If (FENSALIX_DataView_FilterExpressionDataTable.DoesFilterOperatorMakeDirectComparisons(filterOperator)) Then
 				If (Len(otherColumnName) <> 0) Then
 					Dim ColInfo As ICCCAvailableColumn = m_AvailableColumns.FindByColumnName(otherColumnName)
@@ -383,7 +383,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 					newValue = Nothing
 				End Try
 			End If
-		ElseIf (expressionType = ColumnType.Field) Then
+		ElseIf (expressionType = ColumnType.DBColumn) Then
 			' For Field expressions the control must be a FENSALIXAvailableColumnComboNew, or
 			' DirectCast throws. Permissions are validated before the selected column name is
 			' read.
@@ -413,7 +413,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 
 				' CriteriaValue is kept when the row is neither a filter expression row nor a
 				' data update row.
-				Dim exprType As Nullable(Of ColumnType) = ColumnType.CriteriaValue
+				Dim exprType As Nullable(Of ColumnType) = ColumnType.HardCodedValue
 				'' this is a bit complicated but it will see if the row we are using is a normal one or a data update one and 
 				'' then get the correct data type
 				'' (each has the data type stored in a slightly different column => implementing a common interface could
@@ -430,7 +430,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 					End If
 				End If
 
-				Dim IsCriteriaValue As Boolean = exprType.HasValue AndAlso (exprType = ColumnType.CriteriaValue)
+				Dim IsCriteriaValue As Boolean = exprType.HasValue AndAlso (exprType = ColumnType.HardCodedValue)
 				' bUseColour is True only when the expression type is known, equals
 				' CriteriaValue, and the other column was found in the available columns. In
 				' every other case it is False.
@@ -498,7 +498,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 			Dim OtherColumnName As String = Me.GetOtherColumnName(row)
 
 			Dim ExpressionType = Me.GetExpressionType(row)
-			If (ExpressionType = ColumnType.DataViewFilterExpressionSet) Then
+			If (ExpressionType = ColumnType.LinkedFilter) Then
 				' The result is Nothing only when the table has no DataSet. A dataset of any
 				' other type makes DirectCast throw.
 				Dim dvDataset = DirectCast(row.Table.DataSet, FENSALIXDataViewDataSet)
@@ -517,7 +517,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				Else
 					str = ""
 				End If
-			ElseIf (ExpressionType = ColumnType.LinkedDataSourceDefinition) Then
+			ElseIf (ExpressionType = ColumnType.LinkedColumn) Then
 				If (FENSALIXBlankLibrary.IsBlank(Value) = False) Then
 					Try
 						' The value is a Guid held as text. Text that does not parse shows as
@@ -530,7 +530,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				Else
 					str = ""
 				End If
-			ElseIf (ExpressionType = ColumnType.ExistsInSentMessagesCondition) OrElse (ExpressionType = ColumnType.NotExistsInSentMessagesCondition) Then
+			ElseIf (ExpressionType = ColumnType.DataUsedInMessage) OrElse (ExpressionType = ColumnType.DataUsedInMessage) Then
 				If (FENSALIXBlankLibrary.IsBlank(Value) = False) Then
 					Try
 						str = FENSALIX_DataView_FilterExpressionDataTable.GetDescriptionForExistsInSentMessagesValue(FENSALIXDataTypeConverter.Convert(Of String)(Value))
@@ -541,7 +541,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				Else
 					str = ""
 				End If
-			ElseIf (ExpressionType = ColumnType.Field) Then
+			ElseIf (ExpressionType = ColumnType.DBColumn) Then
 				'' the value is the column name
 				If (FENSALIXBlankLibrary.IsBlank(Value) = False) Then
 					' The value is a column name. Its caption is shown, or the column name
@@ -560,7 +560,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				Else
 					str = ""
 				End If
-			ElseIf (Len(OtherColumnName) > 0) AndAlso (ExpressionType = ColumnType.CriteriaValue) AndAlso (FENSALIXBlankLibrary.IsBlank(Value) = False) Then
+			ElseIf (Len(OtherColumnName) > 0) AndAlso (ExpressionType = ColumnType.HardCodedValue) AndAlso (FENSALIXBlankLibrary.IsBlank(Value) = False) Then
 
 				Dim col As ICCCAvailableColumn = m_AvailableColumns.FindByColumnName(OtherColumnName)
 				If (col IsNot Nothing) Then
@@ -583,8 +583,8 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 							End If
 							Dim newValue = Value
 							Dim FilterOperator = GetOperator(row)
-							If (FilterOperator = FilterOperator.IsGreaterThan) Then
-							ElseIf (FilterOperator = FilterOperator.IsGreaterThanOrEqualTo) Then
+							If (FilterOperator = FilterOperator.OperatorGreaterThan) Then
+							ElseIf (FilterOperator = FilterOperator.OperatorGreaterThanOrEquals) Then
 								newValue = FENSALIXDataTypeConverter.Convert(newValue, fldType)
 							End If
 
@@ -599,7 +599,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 				Else
 					str = FENSALIXDataTypeConverter.Convert(Of String)(Value)
 				End If
-			ElseIf (ExpressionType = ColumnType.CriteriaValueWithSubs) Or (ExpressionType = ColumnType.WhereClause) Then
+			ElseIf (ExpressionType = ColumnType.ExpressionColumn) Or (ExpressionType = ColumnType.SQLOnlyExpressionColumn) Then
 				' These types are shown as their raw text.
 				str = FENSALIXDataTypeConverter.Convert(Of String)(Value)
 			Else
@@ -618,7 +618,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 		If (Len(m_strColumnTypeColumnName) > 0) AndAlso (Row.IsNull(m_strColumnTypeColumnName) = False) Then
 			Return FENSALIXDataTypeConverter.Convert(Of ColumnType)(Row(m_strColumnTypeColumnName))
 		Else
-			Return ColumnType.Unused
+			Return ColumnType.Unspecified
 		End If
 	End Function
 	''' <summary>
@@ -627,11 +627,11 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 	Protected Function GetOperator(ByVal Row As DataRow) As FilterOperator
 		' created a function to get the value of the operator irrespective of its name - in case it changes to be different from "FilterOperator"
 		If (Len(m_strOperatorColumnName) = 0) Then
-			Return FilterOperator.None
+			Return FilterOperator.OperatorNone
 		ElseIf (Row.IsNull(m_strOperatorColumnName) = False) Then
 			Return FENSALIXDataTypeConverter.Convert(Of FilterOperator)(Row(m_strOperatorColumnName))
 		Else
-			Return FilterOperator.None
+			Return FilterOperator.OperatorNone
 		End If
 	End Function
 	''' <summary>

@@ -51,7 +51,7 @@ Public Class FENSALIXGridSearchPanel
         ' holds no search expressions.
         If EditableCopyOfView.Filters.GetCountOfSearchExpressions() = 0 Then
             For Each col In m_table.GetSearchColumns
-                EditableCopyOfView.Filters.AddRow(VallaDor.LogicAndOr.And, col, VallaDor.FilterOperator.IsNotNull, "", False)
+                EditableCopyOfView.Filters.AddRow(VallaDor.LogicAndOr.And, col, VallaDor.FilterOperator.OperatorNotIsBlank, "", False)
             Next
         End If
 
@@ -88,7 +88,7 @@ Public Class FENSALIXGridSearchPanel
 
     Private Function NeedsToValidateSQL() As Boolean
 
-        Return EditableCopyOfView.Filters.Select.Where(Function(r) r.Expression2Type = VallaDor.ColumnType.Script).ToArray.Length > 0
+        Return EditableCopyOfView.Filters.Select.Where(Function(r) r.Expression2Type = VallaDor.ColumnType.SQLOnlyExpressionColumn).ToArray.Length > 0
     End Function
 
 
@@ -102,7 +102,7 @@ Public Class FENSALIXGridSearchPanel
         ' RowFilter in SetupSearch shows only such rows, so other defaults would hide added rows
         ' from the grid.
         m_viewEditableCopy.IsUserEditableDefaultValue = False
-        m_viewEditableCopy.Filters.FilterOperatorDefaultValue = VallaDor.FilterOperator.IsNotNull
+        m_viewEditableCopy.Filters.FilterOperatorDefaultValue = VallaDor.FilterOperator.OperatorNotIsBlank
 
 
     End Sub
@@ -115,7 +115,7 @@ Public Class FENSALIXGridSearchPanel
         If m_ShowAdvanced = True Then
             Dim row As VallaDor.FENSALIX_DataView_FilterExpressionRow
             For Each row In m_viewEditableCopy.Filters
-                If row._Operator = VallaDor.FilterOperator.IsNotNull Then
+                If row._Operator = VallaDor.FilterOperator.OperatorNotIsBlank Then
                     Dim newRow As VallaDor.FENSALIX_DataView_FilterExpressionRow = m_viewOriginal.Filters.NewRow(row, True)
                     newRow.IsUserEditable = False
                     m_viewOriginal.Filters.AddRow(newRow)
@@ -235,7 +235,7 @@ Public Class FENSALIXGridSearchPanel
             ' ExpressionOrder.
             vw.RowFilter =
                 .IsUserEditableColumn.ColumnName & " = False" &
-                " AND " & ._OperatorColumn.ColumnName & " = '" & VallaDor.FilterOperator.IsNotNull.ToString & "'"
+                " AND " & ._OperatorColumn.ColumnName & " = '" & VallaDor.FilterOperator.OperatorNotIsBlank.ToString & "'"
             vw.Sort = .ExpressionOrderColumn.ColumnName
         End With
         With vw

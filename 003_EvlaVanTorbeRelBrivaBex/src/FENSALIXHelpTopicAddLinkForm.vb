@@ -77,19 +77,19 @@ Public Class FENSALIXHelpTopicAddLinkForm
         '' Gather the selected link to return to caller.
         If Me.optHelpPage.Checked = True Then
             '' Internal link to help page.
-            FENSALIXValidationLibrary.ValidateNotBlank(Me.cboHelpPage.SelectedValue, Me.optHelpPage.Text, EnforcementLevel.Mandatory, ValidationErrors)
+            FENSALIXValidationLibrary.ValidateNotBlank(Me.cboHelpPage.SelectedValue, Me.optHelpPage.Text, EnforcementLevel.StrictEnforcement, ValidationErrors)
 
         Else
             '' External website link.
-            FENSALIXValidationLibrary.ValidateNotBlank(Me.txtURL.Text, Me.optWebSite.Text, EnforcementLevel.Mandatory, ValidationErrors)
+            FENSALIXValidationLibrary.ValidateNotBlank(Me.txtURL.Text, Me.optWebSite.Text, EnforcementLevel.StrictEnforcement, ValidationErrors)
             ' The URL format check runs at warning level, while the blank checks are mandatory.
-            FENSALIXValidationLibrary.ValidateURL(Me.txtURL.Text, Me.optWebSite.Text, EnforcementLevel.Warning, ValidationErrors, True)
+            FENSALIXValidationLibrary.ValidateURL(Me.txtURL.Text, Me.optWebSite.Text, EnforcementLevel.WarningEnforcement, ValidationErrors, True)
 
         End If
 
         '' Check the caption
         FENSALIXValidationLibrary.ValidateNotBlank(Me.txtCaption.Text, Me.lblLinkCaption.Text,
-                                              EnforcementLevel.Mandatory, ValidationErrors)
+                                              EnforcementLevel.StrictEnforcement, ValidationErrors)
 
         '' Show results to user
         ValidationErrors = FENSALIXMessagePresentation.CheckValidationRulesWithUser(ValidationErrors,

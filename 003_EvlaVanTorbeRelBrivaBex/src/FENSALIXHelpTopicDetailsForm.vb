@@ -397,7 +397,7 @@ Public Class FENSALIXHelpTopicDetailsForm
             ' file names.
             Dim html As String = DataRow.HelpTopicID.ToString & ".htm"
 
-            view.Filters.SetColumnFilter(table.ContentTextColumn, "%" & html & "%", FilterOperator.ContainsIgnoringCasing)
+            view.Filters.SetColumnFilter(table.ContentTextColumn, "%" & html & "%", FilterOperator.OperatorLike)
 
             grdLinks.SetDataSource(table, view)
 

@@ -125,7 +125,7 @@ Public Class FENSALIXHelpTopicFileDetailsForm
     ' Topics are matched by a LIKE on their content text for the file ID plus the original file's
     ' extension, e.g. ID 42 with "chart.jpg" gives "%42.jpg%".
     Dim strFileName As String = System.IO.Path.ChangeExtension(DataRow.HelpTopicFileID.ToString, System.IO.Path.GetExtension(DataRow.OriginalFileName))
-    vueHelp.Filters.SetColumnFilter(tblHelp.ContentTextColumn, "%" & strFileName & "%", FilterOperator.Like)
+    vueHelp.Filters.SetColumnFilter(tblHelp.ContentTextColumn, "%" & strFileName & "%", FilterOperator.OperatorLike)
     grdLinks.SetDataSource(tblHelp, vueHelp)
   End Sub
 

@@ -56,7 +56,7 @@ Public Class FENSALIXHelpTopicFileListForm
         HelpTopicFileDVDS.Filters.SetColumnFilter(HelpTopicFileDT.IsDeletedColumn, False)   'never display soft deleted files
 
         If optImagesTopic.Checked Then
-            HelpTopicFileDVDS.Filters.SetOrRemoveColumnFilter(HelpTopicFileDT.HelpTopicFileIDColumn, FilterHelpTopicFileIDs, FilterOperator.In)
+            HelpTopicFileDVDS.Filters.SetOrRemoveColumnFilter(HelpTopicFileDT.HelpTopicFileIDColumn, FilterHelpTopicFileIDs, FilterOperator.OperatorInList)
         Else
             ' All mode drops only the ID filter, so deleted files stay hidden.
             HelpTopicFileDVDS.Filters.RemoveColumnFilter(HelpTopicFileDT.HelpTopicFileIDColumn)

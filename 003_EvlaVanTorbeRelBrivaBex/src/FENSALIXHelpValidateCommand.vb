@@ -60,7 +60,7 @@ Public Class FENSALIXHelpValidateCommand
                     gridDV.Filters.RemoveAllUserExpressions()
                     gridDV.Filters.AddRow(LogicAndOr.And,
                                                 gridDT.HelpTopicIDColumn,
-                                                FilterOperator.IsInList, invalidHelpTopicIDs, True)
+                                                FilterOperator.OperatorInList, invalidHelpTopicIDs, True)
                 Else
                     gridDV.Filters.RemoveAllUserExpressions()
                 End If
@@ -75,7 +75,7 @@ Public Class FENSALIXHelpValidateCommand
                     "(Click [X] to remove this filter)" & vbCrLf &
                     "NOTE: See also list of Invalid Links or Images below..."
                 'Add the above message as the first 'broken rule'
-                result.Insert(0, New FENSALIXBrokenRule(message, EnforcementLevel.Information))
+                result.Insert(0, New FENSALIXBrokenRule(message, EnforcementLevel.WarningEnforcement))
 
                 FENSALIXMessagePresentation.ShowValidationMessage(result, f, ctl)
             Else

@@ -73,7 +73,7 @@ Public Class FENSALIXImportDataSourceCommand
                             brokenRules = New FENSALIXBrokenRulesList
                         End If
                         Dim brokenRuleMessage = String.Format("A data source with the name ""{0}"" is 'flagged' as a system data source and cannot be imported.", objDSDef.DataSource(0).DataSourceName)
-                        brokenRules.Add(brokenRuleMessage, EnforcementLevel.Serious)
+                        brokenRules.Add(brokenRuleMessage, EnforcementLevel.StrictEnforcement)
                     End If
                 Next
 

@@ -141,7 +141,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_FinalStep
             br.AppendRules(MyImportDefinition.Validate)
 
             ' Must enter a name
-            FENSALIXValidationLibrary.ValidateFileName(txtImportName.Text, EnforcementLevel.Mandatory, br)
+            FENSALIXValidationLibrary.ValidateFileName(txtImportName.Text, EnforcementLevel.StrictEnforcement, br)
 
             If cboImportType.NotInList Then
                 br.Add("Please select an import type from the list.")

@@ -77,7 +77,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         If e.Direction = WizardDirection.Forward Then
 
             ' A blank behaviour is an error, and the behaviour checks below are skipped.
-            ValidateNotBlank(Me.cboImportBehaviour.SelectedValue, ChangeNameToFriendlyName(FENSALIX_FileImportDefinitionDataTable.ImportBehaviourColumnName), EnforcementLevel.Error, Rules)
+            ValidateNotBlank(Me.cboImportBehaviour.SelectedValue, ChangeNameToFriendlyName(FENSALIX_FileImportDefinitionDataTable.ImportBehaviourColumnName), EnforcementLevel.StrictEnforcement, Rules)
 
             If Rules.IsAllValid Then
                 Dim CurrentlySelectedImportBehaviour As ImportBehaviour = FENSALIXDataTypeConverter.Convert(Of ImportBehaviour)(Me.cboImportBehaviour.SelectedValue)
@@ -213,7 +213,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         Else
             ' Turns "A,B" into "'A','B'" for the list filter.
             Dim BehaviourList As String = UpdateImportBehavioursToFilterList(Me.AllowedImportBehaviours)
-            SelectedView.Filters.SetColumnFilter(m_SelectedBehaviours.Columns(ImportBehaviourColumnName), BehaviourList, FilterOperator.InsideList)
+            SelectedView.Filters.SetColumnFilter(m_SelectedBehaviours.Columns(ImportBehaviourColumnName), BehaviourList, FilterOperator.OperatorInList)
         End If
 
         SelectedView.Columns.FindByDataViewColumnName("Description").Caption = "Selected " & ChangeNameToFriendlyName(ImportBehaviourColumnName)
@@ -228,7 +228,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
 
         ElseIf Not FENSALIXBlankLibrary.IsBlank(Me.AllowedImportBehaviours) Then
             Dim BehaviourList As String = UpdateImportBehavioursToFilterList(Me.AllowedImportBehaviours)
-            AvailableView.Filters.SetColumnFilter(m_AvailableBehaviours.Columns(ImportBehaviourColumnName), BehaviourList, FilterOperator.NotInsideList)
+            AvailableView.Filters.SetColumnFilter(m_AvailableBehaviours.Columns(ImportBehaviourColumnName), BehaviourList, FilterOperator.OperatorNotInList)
         End If
 
         AvailableView.Columns.FindByDataViewColumnName("Description").Caption = "Available " & ChangeNameToFriendlyName(ImportBehaviourColumnName)

@@ -58,7 +58,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_MultiLineFormat
         ' destination list.
         If e.Direction <> TorbeRel.VallaDor.WizardNavigationDirection.Forwards Then Exit Sub
 
-        If grdLineFormats.RecordCount = 0 Then e.BrokenRules.Add("At least one Import Destination must be specified for the Import.", TorbeRel.VallaDor.EnforcementLevel.MustEnforce)
+        If grdLineFormats.RecordCount = 0 Then e.BrokenRules.Add("At least one Import Destination must be specified for the Import.", TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement)
 
         ' This stays False unless the per-row loop runs, so the 'Ignore Line' rule below is raised
         ' only when the earlier rules passed.
@@ -102,7 +102,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_MultiLineFormat
             e.BrokenRules.Add("There must be at least one Import Destination that is not set as 'Ignore Line'")
         ElseIf MyImportDefinition.LineFormats.SelectOrdered().Length > 1 Then
             If MyImportDefinition.ShouldUseTempTables() Is Nothing Then
-                e.BrokenRules.Add("You are using Multi-Import Destination imports, however some destination tables are temp tables whilst others are not", TorbeRel.VallaDor.EnforcementLevel.MustEnforce)
+                e.BrokenRules.Add("You are using Multi-Import Destination imports, however some destination tables are temp tables whilst others are not", TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement)
             End If
         End If
 

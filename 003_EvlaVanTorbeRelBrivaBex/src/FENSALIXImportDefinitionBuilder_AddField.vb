@@ -166,7 +166,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
         Dim dstDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(MyImportDefinition.Fields)
         Call dstDataView.Columns.AddPKColumns()
         Call dstDataView.Columns.EnsureColumnIsSelected(True, False, MyImportDefinition.Fields.DataSourceColumnNameColumn)
-        Call dstDataView.Filters.SetColumnFilter(MyImportDefinition.Fields.FileImportDefinitionLineFormatIDColumn, LineFormatRow.FileImportDefinitionLineFormatID, FilterOperator.Equal)
+        Call dstDataView.Filters.SetColumnFilter(MyImportDefinition.Fields.FileImportDefinitionLineFormatIDColumn, LineFormatRow.FileImportDefinitionLineFormatID, FilterOperator.OperatorEquals)
 
         For Each rowField As FENSALIX_FileImportDefinition_FieldRow In MyImportDefinition.Fields.Select(dstDataView)
             If Len(rowField.DataSourceColumnName) > 0 Then
@@ -199,7 +199,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
             ' Stored DB columns come first, then calculated columns are appended to the same
             ' table.
             Dim dtblDefinedDataSourceColumns As FENSALIX_DataView_ColumnDataTable = FENSALIXDataSourceDataSet.GetAvailableColumnsFromDataSource(MyDataSourceDefinition.Columns.GetDBColumns(), True, Nothing)
-            For Each rowCalculatedColumn As FENSALIX_DataView_ColumnRow In FENSALIXDataSourceDataSet.GetAvailableColumnsFromDataSource(MyDataSourceDefinition.Columns.GetColumnsByColumnType(ColumnType.Calculated, True), True, Nothing).Select()
+            For Each rowCalculatedColumn As FENSALIX_DataView_ColumnRow In FENSALIXDataSourceDataSet.GetAvailableColumnsFromDataSource(MyDataSourceDefinition.Columns.GetColumnsByColumnType(ColumnType.ExpressionColumn, True), True, Nothing).Select()
                 dtblDefinedDataSourceColumns.AddColumn(False, False, rowCalculatedColumn)
             Next
             grdDataSourceColumns.Initialise(dtblDefinedDataSourceColumns, strRowFilter, True, grdDataSourceColumns.ChooseByCategory)
@@ -220,7 +220,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
         Dim dstDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(MyImportDefinition.Fields)
         Call dstDataView.Columns.AddPKColumns()
         Call dstDataView.Columns.EnsureColumnIsSelected(True, False, MyImportDefinition.Fields.OLEDBColumnNameColumn)
-        Call dstDataView.Filters.SetColumnFilter(MyImportDefinition.Fields.FileImportDefinitionLineFormatIDColumn, LineFormatRow.FileImportDefinitionLineFormatID, FilterOperator.Equal)
+        Call dstDataView.Filters.SetColumnFilter(MyImportDefinition.Fields.FileImportDefinitionLineFormatIDColumn, LineFormatRow.FileImportDefinitionLineFormatID, FilterOperator.OperatorEquals)
 
         For Each rowField As FENSALIX_FileImportDefinition_FieldRow In MyImportDefinition.Fields.Select(dstDataView)
             If Len(rowField.OLEDBColumnName) > 0 Then
@@ -331,7 +331,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
                         MyImportDefinition.Fields.Rows.Add(rowNewField)
                     Next
                 Else
-                    lstBrokenRules.Add("No column from the data source has been selected", EnforcementLevel.Error)
+                    lstBrokenRules.Add("No column from the data source has been selected", EnforcementLevel.StrictEnforcement)
                 End If
             End If
 
@@ -365,7 +365,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
                         End If
                     Next
                 Else
-                    lstBrokenRules.Add("No column from the data source has been selected", EnforcementLevel.Error)
+                    lstBrokenRules.Add("No column from the data source has been selected", EnforcementLevel.StrictEnforcement)
                 End If
             End If
 

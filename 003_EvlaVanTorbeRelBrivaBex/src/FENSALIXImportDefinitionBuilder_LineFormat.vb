@@ -163,7 +163,7 @@ Public Class FENSALIXImportDefinitionBuilder_LineFormat
 
         ' Shows only fields of this line format, ordered by FieldOrder so the up/down buttons
         ' match the visible order.
-        dvsFields.Filters.SetColumnFilter(dtbFields.FileImportDefinitionLineFormatIDColumn, MyLineFormat.FileImportDefinitionLineFormatID, FilterOperator.EqualTo)
+        dvsFields.Filters.SetColumnFilter(dtbFields.FileImportDefinitionLineFormatIDColumn, MyLineFormat.FileImportDefinitionLineFormatID, FilterOperator.OperatorEquals)
         dvsFields.SortOrders.SetColumnSortOrder(SortDirection.Ascending, dtbFields.FieldOrderColumn, False)
 
         grdField.SetDataSource(dtbFields, dvsFields)

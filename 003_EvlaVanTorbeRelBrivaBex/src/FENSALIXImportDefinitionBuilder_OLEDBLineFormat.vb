@@ -184,7 +184,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
         dvFields.Columns.EnsureColumnsAreSelected(True, True, tblFields.IsOneOfUniqueFieldsColumn, tblFields.IsRequiredFieldColumn)
 
         ' The grid shows only fields of this line format, in FieldOrder.
-        dvFields.Filters.SetColumnFilter(tblFields.FileImportDefinitionLineFormatIDColumn, MyLineFormat.FileImportDefinitionLineFormatID, FilterOperator.Equal)
+        dvFields.Filters.SetColumnFilter(tblFields.FileImportDefinitionLineFormatIDColumn, MyLineFormat.FileImportDefinitionLineFormatID, FilterOperator.OperatorEquals)
         dvFields.SortOrders.SetColumnSortOrder(SortDirection.Ascending, tblFields.FieldOrderColumn, False)
 
         grdField.SetDataSource(tblFields, dvFields)
@@ -227,7 +227,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
 
                 Dim lstAlreadyMappedColumns As New List(Of String)
                 ' The list holds every destination column whose type is not PrimaryKey.
-                For Each DSCRow As FENSALIX_DataSource_ColumnRow In DSDS.Columns.Select().Where(Function(r) r.ColumnType.GetValueOrDefault() <> ColumnType.PrimaryKey)
+                For Each DSCRow As FENSALIX_DataSource_ColumnRow In DSDS.Columns.Select().Where(Function(r) r.ColumnType.GetValueOrDefault() <> ColumnType.Unspecified)
                     lstAlreadyMappedColumns.Add(DSCRow.DataSourceColumnName)
                 Next
 
@@ -360,7 +360,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
         While Not exCurrent Is Nothing
             ' Each exception in the chain becomes its own Invalid rule, e.g. an outer exception
             ' with one inner exception gives two rules.
-            rules.Add(exCurrent.Message, EnforcementLevel.Invalid)
+            rules.Add(exCurrent.Message, EnforcementLevel.StrictEnforcement)
             exCurrent = exCurrent.InnerException
         End While
     End Sub
@@ -385,7 +385,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
         ' With no connection string there is nothing to connect to, and the Invalid rule makes
         ' sure the column lookup below is skipped.
         If m_ConnectionType Is Nothing OrElse Len(m_ConnectionType.ConnectionString) = 0 Then
-            allRules.Add("You have not entered a connection string", EnforcementLevel.Invalid)
+            allRules.Add("You have not entered a connection string", EnforcementLevel.StrictEnforcement)
         Else
 
             ' Ad hoc imports pass False for both arguments.
@@ -451,13 +451,13 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
                         ' the source field name has an appropriate value
                         If Len(FieldRow.OLEDBColumnName) = 0 Then
                             ' A 'source' field name has NOT been entered
-                            allRules.Add(String.Format("No 'Source' Column Name specified for the 'Destination' Data Source Column '{0}'.", strColumnName), EnforcementLevel.Warning)
+                            allRules.Add(String.Format("No 'Source' Column Name specified for the 'Destination' Data Source Column '{0}'.", strColumnName), EnforcementLevel.WarningEnforcement)
                             FieldRow.RowError = String.Format("No 'Source' Column Name specified for the 'Destination' Data Source Column '{0}'.", strColumnName)
                         Else
                             ' Does our OLEDB Source column exist?
                             If Not tblAvailableOLEDBColumns Is Nothing AndAlso tblAvailableOLEDBColumns.Select(String.Format("[ColumnName]='{0}'", Replace(FieldRow.OLEDBColumnName, "'", "''"))).Length < 1 Then
                                 ' OLEDB column name specified doesn't actually exist 
-                                allRules.Add(String.Format("Database Source Column '{0}' specified for the Data Source Column '{1}' is not available or does not exist.", FieldRow.OLEDBColumnName, strColumnName), EnforcementLevel.Warning)
+                                allRules.Add(String.Format("Database Source Column '{0}' specified for the Data Source Column '{1}' is not available or does not exist.", FieldRow.OLEDBColumnName, strColumnName), EnforcementLevel.WarningEnforcement)
                                 ' The lookup above doubles single quotes so that names with quotes
                                 ' still match, e.g. Owner's becomes [ColumnName]='Owner''s'.
                                 FieldRow.RowError = String.Format("Database Source Column '{0}' specified for the Data Source Column '{1}' is not available or does not exist.", FieldRow.OLEDBColumnName, strColumnName)
@@ -470,7 +470,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
                         If Not blnIsFirstTime Then
                             ' Only one warning is added however many fields lack a destination,
                             ' but every such row still gets its own RowError.
-                            allRules.Add(String.Format("At least one field had no 'Destination' data source column specified.", strColumnName), EnforcementLevel.Warning)
+                            allRules.Add(String.Format("At least one field had no 'Destination' data source column specified.", strColumnName), EnforcementLevel.WarningEnforcement)
                             blnIsFirstTime = True
                         End If
 
@@ -496,7 +496,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
 
             If blnIsOLEDBConnectionCannotBeModified Then
                 If Len(MyLineFormat.OLEDBSource) = 0 Then
-                    allRules.Add("Source must be specified when 'Connection details' is set to 'cannot modify'", EnforcementLevel.Warning)
+                    allRules.Add("Source must be specified when 'Connection details' is set to 'cannot modify'", EnforcementLevel.WarningEnforcement)
                 End If
             End If
 

@@ -80,7 +80,7 @@ Inherits CCCbaseGridCommand
                     Catch ex As Exception
                         ' A failing file is recorded as an error and the other files are still
                         ' read, but the error stops the save at the end.
-                        BrokenRules.Add($"Could not import file '{FileName}' due to an error: {ex.Message}", EnforcementLevel.Error)
+                        BrokenRules.Add($"Could not import file '{FileName}' due to an error: {ex.Message}", EnforcementLevel.StrictEnforcement)
                     End Try
                 Next
                 ' A single error-level rule from any file blocks saving for every file. Warnings
@@ -129,26 +129,26 @@ Inherits CCCbaseGridCommand
                 If Not Result2.IsAllValid Then
                     InvalidLicences.Add(Licence.LicenceID)
                     For Each OneError In Result2
-                        BadLicences.Add("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & OneError.Description, EnforcementLevel.Warning)
+                        BadLicences.Add("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & OneError.Description, EnforcementLevel.WarningEnforcement)
                     Next
                 End If
             End If
             Dim OneStatus = FENSALIXLicence.GetLicenceStatus(Licence.ModuleCode, Licence.OrganisationCode, Licence.LicenceKey)
             If OneStatus.Status = FENSALIXLicenceStatus.LicenceStatus.Expired Then
                 InvalidLicences.Add(Licence.LicenceID)
-                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & "The Licence Key '{0}' has expired - It expired on {1}", Licence.LicenceKey, OneStatus.ExpiryDate.Value), EnforcementLevel.Warning)
+                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & "The Licence Key '{0}' has expired - It expired on {1}", Licence.LicenceKey, OneStatus.ExpiryDate.Value), EnforcementLevel.WarningEnforcement)
             ElseIf OneStatus.Status <> FENSALIXLicenceStatus.LicenceStatus.Valid Then
                 InvalidLicences.Add(Licence.LicenceID)
-                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & "The Licence Key '{0}' is invalid", Licence.LicenceKey), EnforcementLevel.Warning)
+                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & "The Licence Key '{0}' is invalid", Licence.LicenceKey), EnforcementLevel.WarningEnforcement)
             End If
             ' An inactive module only raises a warning. The licence is still imported.
             If Not FENSALIX_ProductDataTable.IsModuleActive(Licence.ModuleCode, Licence.OrganisationCode) Then
-                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has been imported however the module it relates to has been deactivated so the licence key will not work until you get an activation code from Fabrikam", Licence.LicenceKey), EnforcementLevel.Warning)
+                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has been imported however the module it relates to has been deactivated so the licence key will not work until you get an activation code from Fabrikam", Licence.LicenceKey), EnforcementLevel.WarningEnforcement)
             End If
             ' Module codes are matched without regard to case.
             If Modules.Where(Function(r) String.Equals(r.ModuleCode, Licence.ModuleCode, StringComparison.OrdinalIgnoreCase)).FirstOrDefault Is Nothing Then
                 InvalidLicences.Add(Licence.LicenceID)
-                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & "The Licence Module '{0}' is invalid", Licence.ModuleCode), EnforcementLevel.Warning)
+                BadLicences.Add(String.Format("The licence '" & Licence.GetRowDescription & "' in file '" & FileName & "' has not been imported due to the following reason - " & "The Licence Module '{0}' is invalid", Licence.ModuleCode), EnforcementLevel.WarningEnforcement)
             End If
         Next
         ' An error from ds.Validate rejects the whole file. Warnings only skip the rows listed in

@@ -162,14 +162,14 @@ Public Class FENSALIXImportSourcePanel
     ''' errors; the flag only lowers a missing file and the connection checks to warnings.
     ''' </summary>
     Public Function ValidateDetails(ByVal ImportSession As FENSALIXImportSession, ByVal blnTreatFileAndConnectionErrorsAsWarnings As Boolean) As FENSALIXBrokenRulesList
-        Dim EL As EnforcementLevel = EnforcementLevel.Error_All
+        Dim EL As EnforcementLevel = EnforcementLevel.StrictEnforcement
         If (blnTreatFileAndConnectionErrorsAsWarnings) Then
-            EL = EnforcementLevel.Warning_All
+            EL = EnforcementLevel.WarningEnforcement
         End If
         Dim ReturnList As FENSALIXBrokenRulesList = Nothing
         If (m_ImportDefinition Is Nothing) Then
             ReturnList = New FENSALIXBrokenRulesList
-            ReturnList.Add("You must select an Import Definition", EnforcementLevel.Error_All)
+            ReturnList.Add("You must select an Import Definition", EnforcementLevel.StrictEnforcement)
             Return ReturnList
         End If
 
@@ -181,7 +181,7 @@ Public Class FENSALIXImportSourcePanel
             Try
                 If (Len(txtFileName.Text) = 0) Then
                     ReturnList = New FENSALIXBrokenRulesList
-                    ReturnList.Add(String.Format("No file name was entered", txtFileName.Text), EnforcementLevel.Error_All)
+                    ReturnList.Add(String.Format("No file name was entered", txtFileName.Text), EnforcementLevel.StrictEnforcement)
                     Return ReturnList
                 ElseIf (Not System.IO.File.Exists(txtFileName.Text)) Then
                     blnFileCheck = False
@@ -201,12 +201,12 @@ Public Class FENSALIXImportSourcePanel
             If (ImportSession IsNot Nothing) Then
                 If (Not ImportSession.DoesFileMatchImportDefinition(txtFileName.Text, m_ImportDefinition, False)) Then
                     ReturnList = New FENSALIXBrokenRulesList
-                    ReturnList.Add(String.Format("File '{0}' does not appear to be valid for the selected import type", txtFileName.Text), EnforcementLevel.Warning_All)
+                    ReturnList.Add(String.Format("File '{0}' does not appear to be valid for the selected import type", txtFileName.Text), EnforcementLevel.WarningEnforcement)
                 End If
             Else
                 If (Not FENSALIXImportSession.DoesFileNameMatchImportDefinition(txtFileName.Text, m_ImportDefinition)) Then
                     ReturnList = New FENSALIXBrokenRulesList
-                    ReturnList.Add(String.Format("File '{0}' does not appear to have a valid filename for the selected import type", txtFileName.Text), EnforcementLevel.Warning_All)
+                    ReturnList.Add(String.Format("File '{0}' does not appear to have a valid filename for the selected import type", txtFileName.Text), EnforcementLevel.WarningEnforcement)
                 End If
             End If
         Else
@@ -214,7 +214,7 @@ Public Class FENSALIXImportSourcePanel
             Dim CT As CCCOLEDBBaseConnectionType = SelectedConnectionType
             If (CT Is Nothing) Then
                 ReturnList = New FENSALIXBrokenRulesList
-                ReturnList.Add("No connection type selected", EnforcementLevel.Error_All)
+                ReturnList.Add("No connection type selected", EnforcementLevel.StrictEnforcement)
                 Return ReturnList
             End If
             ' The connection type's own validation result is returned as it stands.

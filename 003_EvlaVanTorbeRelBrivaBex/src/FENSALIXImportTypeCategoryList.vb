@@ -56,23 +56,23 @@ Public Class FENSALIXImportTypeCategoryList
             With dvs
                 .Filters.StartBracketBlock()
                 .Filters.StartBracketBlock()
-                .Filters.AddRow(LogicAndOr.[And], tblImportTypeCategory.ImportSourceTypeColumn, FilterOperator.IsNull, Nothing, False)
+                .Filters.AddRow(LogicAndOr.[And], tblImportTypeCategory.ImportSourceTypeColumn, FilterOperator.OperatorIsBlank, Nothing, False)
                 ' Circulation and Pagination only see entries that have no import source.
                 If Not (ImportSourceTypeValue = ImportSourceType.Circulation OrElse ImportSourceTypeValue = ImportSourceType.Pagination) Then
-                    .Filters.AddRow(LogicAndOr.[Or], tblImportTypeCategory.ImportSourceTypeColumn, FilterOperator.EqualTo, CInt(ImportSourceTypeValue), False)
+                    .Filters.AddRow(LogicAndOr.[Or], tblImportTypeCategory.ImportSourceTypeColumn, FilterOperator.OperatorEquals, CInt(ImportSourceTypeValue), False)
                 End If
                 .Filters.EndBracketBlock()
                 ' Keeps the type the file currently uses in the list even when it falls outside
                 ' the source filter.
                 If Not FENSALIXBlankLibrary.IsBlank(Me.ImportFileImportTypeID) Then
-                    .Filters.AddRow(LogicAndOr.[Or], tblImportTypeCategory.FileImportTypeIDColumn, FilterOperator.EqualTo, Me.ImportFileImportTypeID, False)
+                    .Filters.AddRow(LogicAndOr.[Or], tblImportTypeCategory.FileImportTypeIDColumn, FilterOperator.OperatorEquals, Me.ImportFileImportTypeID, False)
                 End If
                 .Filters.EndBracketBlock()
             End With
         End If
 
 
-        dvs.Filters.AddRow(LogicAndOr.[And], tblImportTypeCategory.SystemTypeForImportDefinitionIDColumn, FilterOperator.EqualTo, Guid.Empty, False)
+        dvs.Filters.AddRow(LogicAndOr.[And], tblImportTypeCategory.SystemTypeForImportDefinitionIDColumn, FilterOperator.OperatorEquals, Guid.Empty, False)
 
         grdImportType.SetDataSource(tblImportTypeCategory, dvs)
 

@@ -41,7 +41,7 @@ Public Class FENSALIXImportValidateCommand : Inherits CCCbaseGridCommand
             If ImportBrokenRules.IsAllValid Then
                 ' Successful imports add an Information entry, so they appear in the summary
                 ' alongside any errors.
-                Errors.Add(String.Format("'{0}' has been validated successfully.", SelectedImport.FileImportDefinitionName), EnforcementLevel.Information)
+                Errors.Add(String.Format("'{0}' has been validated successfully.", SelectedImport.FileImportDefinitionName), EnforcementLevel.WarningEnforcement)
             Else
                 Errors.AppendRules(ImportBrokenRules)
             End If

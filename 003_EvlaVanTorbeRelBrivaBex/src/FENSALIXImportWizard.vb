@@ -119,14 +119,14 @@ Public Class FENSALIXImportWizard
     End Sub
 
     Public Sub SetImportTypeImportCategoryFilters(FilteredImportCategoryName As IEnumerable(Of String), FilteredImportTypeID As IEnumerable(Of Guid))
-        SetImportTypeImportCategoryFilters(FilteredImportCategoryName, LogicAndOr.AND1, FilteredImportTypeID)
+        SetImportTypeImportCategoryFilters(FilteredImportCategoryName, LogicAndOr.[And], FilteredImportTypeID)
     End Sub
 
     ''' <summary>
     ''' Also clears any import type ID filter and resets the operator to AND1.
     ''' </summary>
     Public Sub SetImportTypeImportCategoryFilters(FilteredImportCategoryName As IEnumerable(Of String))
-        SetImportTypeImportCategoryFilters(FilteredImportCategoryName, LogicAndOr.AND1, Nothing)
+        SetImportTypeImportCategoryFilters(FilteredImportCategoryName, LogicAndOr.[And], Nothing)
     End Sub
 
     ''' <summary>

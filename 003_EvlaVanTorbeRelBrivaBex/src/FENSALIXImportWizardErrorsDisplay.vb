@@ -70,9 +70,9 @@ Public Class FENSALIXImportWizardErrorsDisplay
                 Dim eLevel As EnforcementLevel = FENSALIXIntegerLibrary.ForceToByte(e.Row.Cells("LineErrorLevel").Value)
                 ' Optional rules get the exclamation icon. Both system rule levels get the
                 ' critical icon.
-                If eLevel = EnforcementLevel.OptionalBusinessRule Then
+                If eLevel = EnforcementLevel.OverridableEnforcement Then
                     e.Row.Cells("LineErrorLevel").Image = BrivaBexResourcesLibrary.ExclamationSmall
-                ElseIf eLevel = EnforcementLevel.SystemSuggestedBusinessRule Or eLevel = EnforcementLevel.SystemIntegrityRule Then
+                ElseIf eLevel = EnforcementLevel.OverridableEnforcement Or eLevel = EnforcementLevel.StrictEnforcement Then
                     e.Row.Cells("LineErrorLevel").Image = BrivaBexResourcesLibrary.CriticalSmall
                 Else
                     e.Row.Cells("LineErrorLevel").ImageKey = Nothing

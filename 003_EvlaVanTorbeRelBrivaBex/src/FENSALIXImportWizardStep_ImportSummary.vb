@@ -118,12 +118,12 @@ Public Class FENSALIXImportWizardStep_ImportSummary
             If BrokenRules.IsAllValid = False Then
                 If BrokenRules.IsAllValidAllowWarnings Then
                     If DoSummbuilder.Length > 0 Then
-                        e.BrokenRules.Add("One or more files contain warnings. The following data won't be imported due to errors:" & vbNewLine & DoSummbuilder.ToString, EnforcementLevel.Valid)
+                        e.BrokenRules.Add("One or more files contain warnings. The following data won't be imported due to errors:" & vbNewLine & DoSummbuilder.ToString, EnforcementLevel.WarningEnforcement)
                     Else
-                        e.BrokenRules.Add("One or more files contain warnings.", EnforcementLevel.Valid)
+                        e.BrokenRules.Add("One or more files contain warnings.", EnforcementLevel.WarningEnforcement)
                     End If
                 Else
-                    e.BrokenRules.Add("One or more files contain errors and cannot be imported." & vbNewLine & "To continue importing, remove the files with import errors from the list", EnforcementLevel.Invalid)
+                    e.BrokenRules.Add("One or more files contain errors and cannot be imported." & vbNewLine & "To continue importing, remove the files with import errors from the list", EnforcementLevel.StrictEnforcement)
                 End If
             End If
 

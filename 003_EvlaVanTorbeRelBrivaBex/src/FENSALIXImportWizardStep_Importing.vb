@@ -56,7 +56,7 @@ Public Class FENSALIXImportWizardStep_Importing
         If e.Direction = NavigationDirection.Forward Then
 
             If MyImportSession.IsImportingInProgress Then
-                e.BrokenRules.Add("Cannot proceed until import is complete", EnforcementLevel.Error)
+                e.BrokenRules.Add("Cannot proceed until import is complete", EnforcementLevel.StrictEnforcement)
             End If
 
         End If

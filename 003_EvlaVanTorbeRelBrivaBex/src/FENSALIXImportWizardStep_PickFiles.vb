@@ -233,13 +233,13 @@ Public Class FENSALIXImportWizardStep_PickFiles
             .Columns.AddAllColumns(False, False)
 
             ' Import types with no definitions never appear.
-            .Filters.SetColumnFilter(dtFileImportType.CountOfDefinitionColumn, 0, FilterOperator.NotEqualTo)
+            .Filters.SetColumnFilter(dtFileImportType.CountOfDefinitionColumn, 0, FilterOperator.OperatorNotEquals)
 
             ' The bracket groups the non-fixed filter with the filters added for filtered-out
             ' definitions.
             .Filters.StartBracketBlock()
             If MyWizard.ShowNonFixedImportOnly Then
-                .Filters.AddRow(LogicAndOr.And, dtFileImportType.CountOfNonFixedDefinitionColumn, FilterOperator.NotEqualTo, 0, False)
+                .Filters.AddRow(LogicAndOr.And, dtFileImportType.CountOfNonFixedDefinitionColumn, FilterOperator.OperatorNotEquals, 0, False)
             End If
             dtFileImportType.AddFiltersToViewForFilteredOutImportDefinitions(dv, MyWizard.FilteredFileImportCategoryName, MyWizard.FilteredFileImportTypeID, MyWizard.FilteredFileImportOperator)
 
@@ -250,7 +250,7 @@ Public Class FENSALIXImportWizardStep_PickFiles
             If MyImportSession.AvailableImportDefinitions.Count > 0 Then
                 Dim sTypes As String = FENSALIX_FileImportTypeDataTable.FindImportTypes(MyImportSession.AvailableImportDefinitions)
                 If FENSALIXBlankLibrary.IsBlank(sTypes) = False Then
-                    .Filters.SetColumnFilter(dtFileImportType.FileImportTypeIDColumn, sTypes, FilterOperator.InList)
+                    .Filters.SetColumnFilter(dtFileImportType.FileImportTypeIDColumn, sTypes, FilterOperator.OperatorInList)
 
                     Dim ol As New List(Of FENSALIXFileImportDefinitionDataSet)
                     For Each dsdef As FENSALIXFileImportDefinitionDataSet In MyImportSession.AvailableImportDefinitions
@@ -315,9 +315,9 @@ Public Class FENSALIXImportWizardStep_PickFiles
                         ' A header line names the item, as a Warning if only warnings were raised
                         ' and as a Problem otherwise. The detailed rules follow it.
                         If dbrs.IsAllValidAllowWarnings Then
-                            dbRules.Add(String.Format("The item '{0}' produced the following warning(s)", lst.Source), EnforcementLevel.Warning)
+                            dbRules.Add(String.Format("The item '{0}' produced the following warning(s)", lst.Source), EnforcementLevel.WarningEnforcement)
                         Else
-                            dbRules.Add(String.Format("The item '{0}' produced the following error(s)", lst.Source), EnforcementLevel.Problem)
+                            dbRules.Add(String.Format("The item '{0}' produced the following error(s)", lst.Source), EnforcementLevel.WarningEnforcement)
                         End If
                         dbRules.AddRange(dbrs)
                     End If

@@ -26,7 +26,7 @@ Public Class FENSALIXLicenceDetailsForm
 
         If Not FENSALIX_ProductDataTable.IsModuleActive(rowLicence.ModuleCode, rowLicence.OrganisationCode) Then
             Dim brokenRulesList As New FENSALIXBrokenRulesList()
-            brokenRulesList.Add("This module is not currently active, you may enter the licence key but it will not work until you get an activation code from Brightline", EnforcementLevel.WarningMessage)
+            brokenRulesList.Add("This module is not currently active, you may enter the licence key but it will not work until you get an activation code from Brightline", EnforcementLevel.WarningEnforcement)
             brokenRulesList = FENSALIXMessagePresentation.CheckValidationRulesWithUser(brokenRulesList, "Source", "DataCaption", Me, Me.DetailsToolbar.OKButton)
 
             ' A Nothing result from the prompt is treated as permission to continue.
@@ -54,7 +54,7 @@ Public Class FENSALIXLicenceDetailsForm
             ' A MaxLength of zero or less means the column sets no limit, so the check is skipped.
             If dtb.LicenceKeyColumn.MaxLength > 0 AndAlso Len(licenceKey) > dtb.LicenceKeyColumn.MaxLength Then
                 brokenRules = New FENSALIXBrokenRulesList()
-                brokenRules.Add(String.Format("The Licence Key '{0}' is invalid", licenceKey), EnforcementLevel.Invalid)
+                brokenRules.Add(String.Format("The Licence Key '{0}' is invalid", licenceKey), EnforcementLevel.StrictEnforcement)
                 Return brokenRules
             End If
 
@@ -70,16 +70,16 @@ Public Class FENSALIXLicenceDetailsForm
             Dim crtStatus As FENSALIXLicenceStatus = FENSALIXLicence.GetLicenceStatus(rowLicence.ModuleCode, rowLicence.OrganisationCode, rowLicence.LicenceKey)
             If crtStatus.Status = FENSALIXLicenceStatus.LicenceStatus.Expired Then
                 'Messaging includes the expiry date
-                brokenRules.Add(String.Format("The Licence Key '{0}' has expired - It expired on {1}", rowLicence.LicenceKey, crtStatus.ExpiryDate.Value), EnforcementLevel.Invalid)
+                brokenRules.Add(String.Format("The Licence Key '{0}' has expired - It expired on {1}", rowLicence.LicenceKey, crtStatus.ExpiryDate.Value), EnforcementLevel.StrictEnforcement)
             ElseIf crtStatus.Status <> FENSALIXLicenceStatus.LicenceStatus.Valid Then
-                brokenRules.Add(String.Format("The Licence Key '{0}' is invalid", rowLicence.LicenceKey), EnforcementLevel.Invalid)
+                brokenRules.Add(String.Format("The Licence Key '{0}' is invalid", rowLicence.LicenceKey), EnforcementLevel.StrictEnforcement)
             End If
             If Not brokenRules.IsAllValid Then Return brokenRules
 
             'Warn the user if they are installing a Licence for an Inactive module and allow it to be cancelled
             If Not WarnUserIfModuleIsNotActive(rowLicence) Then
                 ' A cancel is added as a warning and returned without storing.
-                brokenRules.Add("The save was cancelled by the user", EnforcementLevel.WarningMessage)
+                brokenRules.Add("The save was cancelled by the user", EnforcementLevel.WarningEnforcement)
                 Return brokenRules
             End If
 

@@ -48,12 +48,12 @@ Public Class FENSALIXLoginAuditGrid
     ' Filters added here are cleared before being rebuilt, so repeated loads don't stack them.
     ' User filters are kept.
     vExpressions.RemoveAllNonUserExpressions()
-    vExpressions.AddRow(LogicAndOr.AndExpression, auditTable.DateTimeColumn, FilterOperator.GreaterThanOrEqual, Me.datFrom.Value, False)
+    vExpressions.AddRow(LogicAndOr.[And], auditTable.DateTimeColumn, FilterOperator.OperatorGreaterThanOrEquals, Me.datFrom.Value, False)
     ' The upper bound is exclusive at the next day, so a To date of Monday includes all of Monday.
-    vExpressions.AddRow(LogicAndOr.AndExpression, auditTable.DateTimeColumn, FilterOperator.LessThan, Me.datTo.Value.AddDays(1), False)
+    vExpressions.AddRow(LogicAndOr.[And], auditTable.DateTimeColumn, FilterOperator.OperatorLessThan, Me.datTo.Value.AddDays(1), False)
     ' Nothing, empty and blank all give length 0, so no user filter is applied.
     If Len(Trim(m_strFilterForUser)) > 0 Then
-      vExpressions.AddRow(LogicAndOr.AndExpression, auditTable.UserNameColumn, FilterOperator.Equal, m_strFilterForUser, False)
+      vExpressions.AddRow(LogicAndOr.[And], auditTable.UserNameColumn, FilterOperator.OperatorEquals, m_strFilterForUser, False)
     End If
 
     Me.grdLoginAudit.SetDataSource(auditTable, view)

@@ -73,7 +73,7 @@ Public Class FENSALIXLoginForm
                 Dim User = FENSALIX_SystemUserDataTable.FindUserRow(txtUsername.Text)
                 If User IsNot Nothing Then
                     If FENSALIXBlankLibrary.IsBlank(User.EmailAddress) Then
-                        BrokenRules.Add(New FENSALIXBrokenRule("Can't send Verification Code, User Email Address is blank", EnforcementLevel.ErrorEnforcement))
+                        BrokenRules.Add(New FENSALIXBrokenRule("Can't send Verification Code, User Email Address is blank", EnforcementLevel.StrictEnforcement))
                         ShowFailedLogon(BrokenRules, True)
                         Return BrokenRules.IsAllValid
                     Else

@@ -261,7 +261,7 @@ Public Class FENSALIXLookupFieldLibrary
         dsType.Columns.AddAllColumns(True, False)
 
         ' The load is restricted to the single ID requested.
-        dsType.Filters.AddRow(LogicAndOr.Blank, tableType.DataViewFilterExpressionTypeIDColumn, FilterOperator.EqualTo, Value, False)
+        dsType.Filters.AddRow(LogicAndOr.[And], tableType.DataViewFilterExpressionTypeIDColumn, FilterOperator.OperatorEquals, Value, False)
         tableType.TableAdapter.Load(tableType, dsType)
 
         If tableType.Rows.Count = 1 Then

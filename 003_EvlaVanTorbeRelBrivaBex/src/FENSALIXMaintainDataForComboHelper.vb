@@ -151,7 +151,7 @@ Public Class FENSALIXMaintainDataForComboHelper
                         Dim DataView As DataTable = grid.DataTable
 
                         Dim FilterManager As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(grid.DataTable)
-                        FilterManager.Filters.SetColumnFilter(PrimaryKeyColumn, SelectedValueAsString, FilterOperator.FENSALIXIn)
+                        FilterManager.Filters.SetColumnFilter(PrimaryKeyColumn, SelectedValueAsString, FilterOperator.OperatorInList)
                         Dim rows() As DataRow = grid.DataTable.Select(FilterManager)
 
                         FENSALIXJanusGridExLibrary.SelectItemsFromRowCollection(grid.DataGrid, rows)

@@ -31,7 +31,7 @@ Public Class FENSALIXMakeChartAvailableFromDashboardOptions
                         ' A report that has been saved is left out of its own list, so it cannot
                         ' name itself as its alternative. A new report has no ReportID yet, so
                         ' nothing is excluded.
-                        lup.DataView.Filters.SetColumnFilter(CType(lup.DataTable, FENSALIX_ReportDataTable).ReportIDColumn, m_ReportDefinition.ReportRow.ReportID.Value, FilterOperator.NotEqual)
+                        lup.DataView.Filters.SetColumnFilter(CType(lup.DataTable, FENSALIX_ReportDataTable).ReportIDColumn, m_ReportDefinition.ReportRow.ReportID.Value, FilterOperator.OperatorNotEquals)
                     End If
                     ' The list keeps report rows where ReportSourceID is 2, 3 or 4, or where it is
                     ' 1 or 5 and the row is a paper report or a chart. Move the bracket calls with
@@ -39,20 +39,20 @@ Public Class FENSALIXMakeChartAvailableFromDashboardOptions
                     lup.DataView.Filters.SetColumnFilter(.IsReportColumn, True)
                     lup.DataView.Filters.StartBracketBlock()
                         lup.DataView.Filters.StartBracketBlock()
-                            lup.DataView.Filters.AddRow(LogicAndOr.And, .ReportSourceIDColumn, FilterOperator.Equal, 1)
+                            lup.DataView.Filters.AddRow(LogicAndOr.And, .ReportSourceIDColumn, FilterOperator.OperatorEquals, 1)
                             lup.DataView.Filters.StartBracketBlock()
-                                lup.DataView.Filters.AddRow(LogicAndOr.And, .IsPaperColumn, FilterOperator.Equal, True)
-                                lup.DataView.Filters.AddRow(LogicAndOr.Or, .IsChartColumn, FilterOperator.Equal, True)
+                                lup.DataView.Filters.AddRow(LogicAndOr.And, .IsPaperColumn, FilterOperator.OperatorEquals, True)
+                                lup.DataView.Filters.AddRow(LogicAndOr.Or, .IsChartColumn, FilterOperator.OperatorEquals, True)
                             lup.DataView.Filters.EndBracketBlock()
                         lup.DataView.Filters.EndBracketBlock()
-                        lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.Equal, 3)
-                        lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.Equal, 4)
-                        lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.Equal, 2)
+                        lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.OperatorEquals, 3)
+                        lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.OperatorEquals, 4)
+                        lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.OperatorEquals, 2)
                         lup.DataView.Filters.StartBracketBlock()
-                            lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.Equal, 5)
+                            lup.DataView.Filters.AddRow(LogicAndOr.Or, .ReportSourceIDColumn, FilterOperator.OperatorEquals, 5)
                             lup.DataView.Filters.StartBracketBlock()
-                                lup.DataView.Filters.AddRow(LogicAndOr.And, .IsPaperColumn, FilterOperator.Equal, True)
-                                lup.DataView.Filters.AddRow(LogicAndOr.Or, .IsChartColumn, FilterOperator.Equal, True)
+                                lup.DataView.Filters.AddRow(LogicAndOr.And, .IsPaperColumn, FilterOperator.OperatorEquals, True)
+                                lup.DataView.Filters.AddRow(LogicAndOr.Or, .IsChartColumn, FilterOperator.OperatorEquals, True)
                             lup.DataView.Filters.EndBracketBlock()
                         lup.DataView.Filters.EndBracketBlock()
                     lup.DataView.Filters.EndBracketBlock()

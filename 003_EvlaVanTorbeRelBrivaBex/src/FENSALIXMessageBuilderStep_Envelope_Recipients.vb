@@ -83,7 +83,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_Recipients : Inherits FENSALIXB
         If e.Direction = WizardDirection.Next Then
             'Recipients
             If grdRecipients.AllRows.Count = 0 Then
-                e.BrokenRules.Add("You must add at least one recipient.", EnforcementLevel.Deny)
+                e.BrokenRules.Add("You must add at least one recipient.", EnforcementLevel.StrictEnforcement)
             End If
 
         End If
@@ -128,7 +128,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_Recipients : Inherits FENSALIXB
                 If Not lstBooleanColumnNames.Contains(row.BooleanDataSourceColumnName.ToLower) Then
                     lstBooleanColumnNames.Add(row.BooleanDataSourceColumnName.ToLower)
                 Else
-                    rules.Add("Boolean Column: " & row.BooleanDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.Deny)
+                    rules.Add("Boolean Column: " & row.BooleanDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.StrictEnforcement)
                     ' Exit For ends the whole scan at the first duplicate of either kind. At most
                     ' one rule is returned, even when several clashes exist.
                     Exit For
@@ -138,7 +138,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_Recipients : Inherits FENSALIXB
                 If Not lstDateColumnNames.Contains(row.DateDataSourceColumnName.ToLower) Then
                     lstDateColumnNames.Add(row.DateDataSourceColumnName.ToLower)
                 Else
-                    rules.Add("Date Column: " & row.DateDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.Deny)
+                    rules.Add("Date Column: " & row.DateDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.StrictEnforcement)
                     Exit For
                 End If
             End If

@@ -134,7 +134,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
             ' Only Data columns of type System.Boolean are kept. Other rows are collected first
             ' and removed after the loop, so the table's rows are not changed while they are being
             ' enumerated.
-            If Not row.ColumnType = ColumnType.Data Or Not row.CodeDataType.ToString.Equals("System.Boolean") Then
+            If Not row.ColumnType = ColumnType.DBColumn Or Not row.CodeDataType.ToString.Equals("System.Boolean") Then
                 ColumList.Add(row)
             End If
         Next
@@ -150,7 +150,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
         For Each row As FENSALIX_DataSource_ColumnRow In Date_RecipientsDefinition.Rows
             ' Only Data columns of type System.DateTime are kept, and the CreatedDate and
             ' LastModifiedDate columns are left out.
-            If Not row.ColumnType = ColumnType.Data Or Not row.CodeDataType.ToString.Equals("System.DateTime") _
+            If Not row.ColumnType = ColumnType.DBColumn Or Not row.CodeDataType.ToString.Equals("System.DateTime") _
                 Or row.DataSourceColumnName.ToString.Equals("CreatedDate") Or row.DataSourceColumnName.ToString.Equals("LastModifiedDate") Then
                 DateColList.Add(row)
             End If

@@ -217,13 +217,13 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
         FensalixReportDataToUse1.ValidateOptions(e.BrokenRules)
 
         If FENSALIXBlankLibrary.IsBlank(Me.cboDataSourceID.SelectedValue) Then
-            e.BrokenRules.Add("Main data source is not a valid selection from the list.", EnforcementLevel.Mandatory)
+            e.BrokenRules.Add("Main data source is not a valid selection from the list.", EnforcementLevel.StrictEnforcement)
             ' Stops here because the later checks need a main data source ID.
             Exit Sub
         End If
 
         If Me.optSendToPersonDataSource.Checked AndAlso Me.cboPersonDataSourceLinkID.GetSelectedRow Is Nothing Then
-            e.BrokenRules.Add("Person data source is not a valid selection from the list.", EnforcementLevel.Mandatory)
+            e.BrokenRules.Add("Person data source is not a valid selection from the list.", EnforcementLevel.StrictEnforcement)
             Exit Sub
         End If
 
@@ -239,7 +239,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
                 strMsg &= vbNewLine & "(Either choose a different data source or select a Person Data Source to log the Messages against)"
                 ' Applies only to one message per main record. Logging needs exactly one primary
                 ' key column on the main data source, so none or several are rejected.
-                e.BrokenRules.Add(New FENSALIXBrokenRule(strMsg, EnforcementLevel.Mandatory))
+                e.BrokenRules.Add(New FENSALIXBrokenRule(strMsg, EnforcementLevel.StrictEnforcement))
             End If
         End If
 
@@ -255,7 +255,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
                     'It still sorts out the Link ID later though so it cannot be checked here. 
                     'However if blnIsNotification is null then we've invoked Set DS as personDs.
                     Dim strMsg As String = "Notifications cannot be sent to the selected Person data source. (Only the System User Data Source)"
-                    e.BrokenRules.Add(New FENSALIXBrokenRule(strMsg, EnforcementLevel.Mandatory))
+                    e.BrokenRules.Add(New FENSALIXBrokenRule(strMsg, EnforcementLevel.StrictEnforcement))
                 End If
             End If
         End If
@@ -272,7 +272,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
                 blnWillBeDeleted = selectedDataSources.WarningWillBeRemoved.Value
             End If
             If blnWillBeDeleted = True Then
-                e.BrokenRules.Add("The selected built-in data source will be removed from the system at some point in the future and is recommended not to be used.", EnforcementLevel.Notice)
+                e.BrokenRules.Add("The selected built-in data source will be removed from the system at some point in the future and is recommended not to be used.", EnforcementLevel.WarningEnforcement)
             End If
 
             'Save Last Options

@@ -324,10 +324,10 @@ Public Class FENSALIXMessageBuilderStep_SMSLayout
 			'Ensure As data field is supplied
 			Dim mReportDefinitionRow As TorbeRel.VallaDor.FENSALIX_ReportRow = MyReportDefinition.ReportRow
 			If ShouldMarkToPhoneNumberAsRequired Then
-				FENSALIXValidationLibrary.ValidateNotBlank(mReportDefinitionRow.SMSRecipientText, "Recipient", VallaDor.EnforcementLevel.MustBeEntered, e.BrokenRules, False)
+				FENSALIXValidationLibrary.ValidateNotBlank(mReportDefinitionRow.SMSRecipientText, "Recipient", VallaDor.EnforcementLevel.StrictEnforcement, e.BrokenRules, False)
 			Else
 				If FENSALIXBlankLibrary.IsBlank(mReportDefinitionRow.SMSRecipientText) Then
-					e.BrokenRules.Add("Recipient is blank, the end user of the message will have to fill in the Recipient field manually in order to send messages", VallaDor.EnforcementLevel.ShouldBeEntered)
+					e.BrokenRules.Add("Recipient is blank, the end user of the message will have to fill in the Recipient field manually in order to send messages", VallaDor.EnforcementLevel.WarningEnforcement)
 				End If
 			End If
 

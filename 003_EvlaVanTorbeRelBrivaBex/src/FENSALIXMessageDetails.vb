@@ -209,7 +209,7 @@ Public Class FENSALIXMessageDetails
                                                              udtImageFiles.OriginalFileNameColumn, _
                                                              udtImageFiles.FileColumn)
 
-                udtFilesView.Filters.SetColumnFilter(udtImageFiles.FileIDColumn, udtEmbeddedImageGUID, FilterOperator.EqualTo)
+                udtFilesView.Filters.SetColumnFilter(udtImageFiles.FileIDColumn, udtEmbeddedImageGUID, FilterOperator.OperatorEquals)
                 udtImageFiles.TableAdapter.Load(udtImageFiles, udtFilesView)
 
                 ' Exactly one row is required; zero rows means the file was removed from the File
@@ -264,13 +264,13 @@ Public Class FENSALIXMessageDetails
 
                 Else
 
-                    udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message has been removed from the File Store.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.Warning)
+                    udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message has been removed from the File Store.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.WarningEnforcement)
 
                 End If
 
             Catch udtExcept As InvalidCastException
 
-                udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.Warning)
+                udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.WarningEnforcement)
 
             Catch udtExcept As Exception
 
@@ -350,13 +350,13 @@ Public Class FENSALIXMessageDetails
 
                 Else
 
-                    udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message has been removed from the File Store.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.Warning)
+                    udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message has been removed from the File Store.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.WarningEnforcement)
 
                 End If
 
             Catch udtExcept As InvalidCastException
 
-                udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.Warning)
+                udtBrokenRulesList.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strSRC) & vbCrLf & "Embedded Image not found", EnforcementLevel.WarningEnforcement)
 
             Catch udtExcept As Exception
 
@@ -433,7 +433,7 @@ Public Class FENSALIXMessageDetails
 
         If blnHasEmbeddedImages Then
 
-            udtBrokenRulesList.Add("This message contains at least one embedded image which may not be visible in some email clients, especially web based clients (GMail, Yahoo! Mail, Hotmail, etc...)", EnforcementLevel.Warning)
+            udtBrokenRulesList.Add("This message contains at least one embedded image which may not be visible in some email clients, especially web based clients (GMail, Yahoo! Mail, Hotmail, etc...)", EnforcementLevel.WarningEnforcement)
 
         End If
 
@@ -613,8 +613,8 @@ Public Class FENSALIXMessageDetails
             tblAttachments = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailAttachmentDataTable)(Me)
             Dim udtAttachmentView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblAttachments)
             udtAttachmentView.Columns.AddAllColumns(True, False)
-            udtAttachmentView.Filters.SetColumnFilter(tblAttachments.EmailIDColumn, DataRow.EmailID, FilterOperator.EqualTo)
-            udtAttachmentView.Filters.SetColumnFilter(tblAttachments.IsEmbeddedResourceColumn, False, FilterOperator.EqualTo)
+            udtAttachmentView.Filters.SetColumnFilter(tblAttachments.EmailIDColumn, DataRow.EmailID, FilterOperator.OperatorEquals)
+            udtAttachmentView.Filters.SetColumnFilter(tblAttachments.IsEmbeddedResourceColumn, False, FilterOperator.OperatorEquals)
             tblAttachments.TableAdapter.Load(tblAttachments, udtAttachmentView)
 
             Dim strFoiList As String = FENSALIXDataSetLibrary.GetListFromColumn(tblAttachments.FileIDColumn, False, tblAttachments.IsEmbeddedResourceColumn.ColumnName & "=False", False)
@@ -622,7 +622,7 @@ Public Class FENSALIXMessageDetails
             Dim udtFilesView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(udtFiles)
             udtFilesView.Columns.AddPKColumns()
             udtFilesView.Columns.EnsureColumnsAreSelected(True, False, udtFiles.OriginalFileNameColumn, udtFiles.SizeColumn)
-            udtFilesView.Filters.AddRow(TorbeRel.VallaDor.LogicAndOr.And, udtFiles.FileIDColumn, TorbeRel.VallaDor.FilterOperator.IsInList, strFoiList, False)
+            udtFilesView.Filters.AddRow(TorbeRel.VallaDor.LogicAndOr.And, udtFiles.FileIDColumn, TorbeRel.VallaDor.FilterOperator.OperatorInList, strFoiList, False)
             udtFiles.TableAdapter.Load(udtFiles, udtFilesView)
 
             FensalixFileAttachmentPicker1.Initialise(udtFiles)

@@ -71,7 +71,7 @@ Partial Public Class FENSALIXMessageExplorer
         Dim messageDataFilter As FENSALIXDataViewDataSet = _
                 FENSALIXDataViewDataSet.CreateDataView(MessageDataTable)
         'Where row primary key is in the table list
-        messageDataFilter.Filters.SetColumnFilter(MessageDataTable.DataSourceIDColumn, strAllDSIDsCSV, FilterOperator.InList)
+        messageDataFilter.Filters.SetColumnFilter(MessageDataTable.DataSourceIDColumn, strAllDSIDsCSV, FilterOperator.OperatorInList)
         ' Narrows the message data to this row's primary key value.
         messageDataFilter.Filters.SetColumnFilter(MessageDataTable.RowPrimaryKeyValueColumn, Row.RowPrimaryKey)
         'Also want all the SMS that sent to other datasources
@@ -112,16 +112,16 @@ Partial Public Class FENSALIXMessageExplorer
             .StartBracketBlock()
             'Where row PK on this document table matches the Row primary key specified. 
             'Note that row PK can be the same as MessageID or AutoIncrementMessageID, depending on DS.
-            .AddRow(LogicAndOr.None, DocumentTable.RowPrimaryKeyValueColumn, FilterOperator.EqualTo, Row.RowPrimaryKey, False)
+            .AddRow(LogicAndOr.[And], DocumentTable.RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, Row.RowPrimaryKey, False)
             'Open bracket 2. 
             .StartBracketBlock()
             'Open bracket 3, nested inside bracket 2, to OR in messages sent by that DS or also by other external DS for that person
             .StartBracketBlock()
             'And the messages directly sent from that datasource
-            .AddRow(LogicAndOr.None, DocumentTable.DataSourceLinkIDColumn, FilterOperator.EqualTo, Guid.Empty, False)
+            .AddRow(LogicAndOr.[And], DocumentTable.DataSourceLinkIDColumn, FilterOperator.OperatorEquals, Guid.Empty, False)
             ' Inside bracket 3 a message qualifies only if it has no link and came from one of
             ' the equivalent sources.
-            .AddRow(LogicAndOr.None, DocumentTable.DataSourceIDColumn, FilterOperator.InList, strAllDSIDsCSV, False)
+            .AddRow(LogicAndOr.[And], DocumentTable.DataSourceIDColumn, FilterOperator.OperatorInList, strAllDSIDsCSV, False)
             'Close bracket 3
             .EndBracketBlock()
             'Now add up the documents that have been sent to other datasources
@@ -129,7 +129,7 @@ Partial Public Class FENSALIXMessageExplorer
                 ' Added only when the row's table has links, so bracket 2 otherwise holds just
                 ' bracket 3.
                 .AddRow(LogicAndOr.Or, DocumentTable. _
-                        DataSourceLinkIDColumn, FilterOperator.InList, strLinksCSV, False)
+                        DataSourceLinkIDColumn, FilterOperator.OperatorInList, strLinksCSV, False)
             End If
             'Close bracket 2
             .EndBracketBlock()
@@ -150,20 +150,20 @@ Partial Public Class FENSALIXMessageExplorer
             .StartBracketBlock()
             'Where row PK on this Email table matches the Row primary key specified. 
             'Note that row PK can be the same as MessageID or AutoIncrementMessageID, depending on DS.
-            .AddRow(LogicAndOr.None, EmailTable.RowPrimaryKeyValueColumn, FilterOperator.EqualTo, Row.RowPrimaryKey, False)
+            .AddRow(LogicAndOr.[And], EmailTable.RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, Row.RowPrimaryKey, False)
             'Open bracket 2. 
             .StartBracketBlock()
             'Open bracket 3, nested inside bracket 2, to OR in messages sent by that DS or also by other external DS for that person
             .StartBracketBlock()
             'And the messages directly sent from that datasource
-            .AddRow(LogicAndOr.None, EmailTable.DataSourceLinkIDColumn, FilterOperator.EqualTo, Guid.Empty, False)
-            .AddRow(LogicAndOr.None, EmailTable.DataSourceIDColumn, FilterOperator.InList, strAllDSIDsCSV, False)
+            .AddRow(LogicAndOr.[And], EmailTable.DataSourceLinkIDColumn, FilterOperator.OperatorEquals, Guid.Empty, False)
+            .AddRow(LogicAndOr.[And], EmailTable.DataSourceIDColumn, FilterOperator.OperatorInList, strAllDSIDsCSV, False)
             'Close bracket 3
             .EndBracketBlock()
             'Now add up the Emails that have been sent to other datasources
             If Len(strLinksCSV) > 0 Then
                 .AddRow(LogicAndOr.Or, EmailTable. _
-                        DataSourceLinkIDColumn, FilterOperator.InList, strLinksCSV, False)
+                        DataSourceLinkIDColumn, FilterOperator.OperatorInList, strLinksCSV, False)
             End If
             'Close bracket 2
             .EndBracketBlock()
@@ -187,11 +187,11 @@ Partial Public Class FENSALIXMessageExplorer
             .StartBracketBlock()
             'Where row PK on this Envelope table matches the Row primary key specified. 
             'Note that row PK can be the same as MessageID or AutoIncrementMessageID, depending on DS.
-            .AddRow(LogicAndOr.None, EnvelopeTable.RowPrimaryKeyValueColumn, FilterOperator.EqualTo, Row.RowPrimaryKey, False)
+            .AddRow(LogicAndOr.[And], EnvelopeTable.RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, Row.RowPrimaryKey, False)
             'Open bracket 2
             .StartBracketBlock()
             'And the messages directly sent from that datasource
-            .AddRow(LogicAndOr.None, EnvelopeTable.DataSourceIDColumn, FilterOperator.InList, strAllDSIDsCSV, False)
+            .AddRow(LogicAndOr.[And], EnvelopeTable.DataSourceIDColumn, FilterOperator.OperatorInList, strAllDSIDsCSV, False)
             'Close bracket 2
             .EndBracketBlock()
             'Close bracket 1
@@ -214,11 +214,11 @@ Partial Public Class FENSALIXMessageExplorer
             .StartBracketBlock()
             'Where row PK on this Teams message table matches the Row primary key specified. 
             'Note that row PK can be the same as MessageID or AutoIncrementMessageID, depending on DS.
-            .AddRow(LogicAndOr.None, TeamsMessageTable.RowPrimaryKeyValueColumn, FilterOperator.EqualTo, Row.RowPrimaryKey, False)
+            .AddRow(LogicAndOr.[And], TeamsMessageTable.RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, Row.RowPrimaryKey, False)
             'Open bracket 2
             .StartBracketBlock()
             'And the messages directly sent from that datasource
-            .AddRow(LogicAndOr.None, TeamsMessageTable.DataSourceIDColumn, FilterOperator.InList, strAllDSIDsCSV, False)
+            .AddRow(LogicAndOr.[And], TeamsMessageTable.DataSourceIDColumn, FilterOperator.OperatorInList, strAllDSIDsCSV, False)
             'Close bracket 2
             .EndBracketBlock()
             'Close bracket 1
@@ -239,20 +239,20 @@ Partial Public Class FENSALIXMessageExplorer
             .StartBracketBlock()
             'Where row PK on this SMS table matches the Row primary key specified. 
             'Note that row PK can be the same as MessageID or AutoIncrementMessageID, depending on DS.
-            .AddRow(LogicAndOr.None, SMSTable. _
-                    RowPrimaryKeyValueColumn, FilterOperator.EqualTo, Row.RowPrimaryKey, False)
+            .AddRow(LogicAndOr.[And], SMSTable. _
+                    RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, Row.RowPrimaryKey, False)
             'Open bracket 2. 
             .StartBracketBlock()
 
             .StartBracketBlock()
-            .AddRow(LogicAndOr.None, SMSTable.DataSourceLinkIDColumn, FilterOperator.EqualTo, Guid.Empty, False)
-            .AddRow(LogicAndOr.None, SMSTable.DataSourceIDColumn, FilterOperator.InList, strAllDSIDsCSV, False)
+            .AddRow(LogicAndOr.[And], SMSTable.DataSourceLinkIDColumn, FilterOperator.OperatorEquals, Guid.Empty, False)
+            .AddRow(LogicAndOr.[And], SMSTable.DataSourceIDColumn, FilterOperator.OperatorInList, strAllDSIDsCSV, False)
             .EndBracketBlock()
 
             'Now add up the SMS that have been sent to other datasources
             If Len(strLinksCSV) > 0 Then
                 ' Added only when links exist, as for documents and emails.
-                .AddRow(LogicAndOr.Or, SMSTable.DataSourceLinkIDColumn, FilterOperator.InList, strLinksCSV, False)
+                .AddRow(LogicAndOr.Or, SMSTable.DataSourceLinkIDColumn, FilterOperator.OperatorInList, strLinksCSV, False)
             End If
 
             'Close bracket 2
@@ -276,14 +276,14 @@ Partial Public Class FENSALIXMessageExplorer
             .StartBracketBlock()
             'Where row PK on this Notification table matches the Row primary key specified. 
             'Note that row PK can be the same as MessageID or AutoIncrementMessageID, depending on DS.
-            .AddRow(LogicAndOr.None, NotificationTable. _
-                    RowPrimaryKeyValueColumn, FilterOperator.EqualTo, Row.RowPrimaryKey, False)
+            .AddRow(LogicAndOr.[And], NotificationTable. _
+                    RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, Row.RowPrimaryKey, False)
             'Open bracket 2.
             .StartBracketBlock()
             'Open bracket 3
             .StartBracketBlock()
             'And the messages directly sent from that datasource
-            .AddRow(LogicAndOr.None, NotificationTable.DataSourceIDColumn, FilterOperator.InList, strAllDSIDsCSV, False)
+            .AddRow(LogicAndOr.[And], NotificationTable.DataSourceIDColumn, FilterOperator.OperatorInList, strAllDSIDsCSV, False)
             'Close bracket 3
             .EndBracketBlock()
             'Close bracket 2
@@ -970,8 +970,8 @@ Partial Public Class FENSALIXMessageExplorer
         ' notifications plus those with no SystemUserID.
         If SystemUserID <> Guid.Empty Then
             DataView.Filters.StartBracketBlock()
-            DataView.Filters.AddRow(LogicAndOr.None, dt.SystemUserIDColumn, FilterOperator.EqualTo, SystemUserID, False)
-            DataView.Filters.AddRow(LogicAndOr.Or, dt.SystemUserIDColumn, FilterOperator.IsNull, Nothing, False)
+            DataView.Filters.AddRow(LogicAndOr.[And], dt.SystemUserIDColumn, FilterOperator.OperatorEquals, SystemUserID, False)
+            DataView.Filters.AddRow(LogicAndOr.Or, dt.SystemUserIDColumn, FilterOperator.OperatorIsBlank, Nothing, False)
             DataView.Filters.EndBracketBlock()
         End If
 

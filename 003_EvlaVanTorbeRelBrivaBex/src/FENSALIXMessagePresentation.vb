@@ -1184,7 +1184,7 @@ Public Class FENSALIXMessagePresentation
             If DataSourcez IsNot Nothing Then
                 ColumnInfo = DataSourcez.FindByColumnName(ColumnInfo.ColumnName)
             ElseIf AreporlingColumn IsNot Nothing Then
-                If AreporlingColumn.ColumnExpressionType = ColumnType.DatabaseColumn Then
+                If AreporlingColumn.ColumnExpressionType = ColumnType.DBColumn Then
                     'get the Info from the metadata.
                     ColumnInfo = AreporlingColumn.Table.FindDataSourceColumnDefinition(AreporlingColumn)
                 End If
@@ -1217,7 +1217,7 @@ Public Class FENSALIXMessagePresentation
         Dim DataSourceColumn As FENSALIX_DataSource_ColumnRow = TryCast(ColumnInfo, FENSALIX_DataSource_ColumnRow)
         If AreporlingColumn IsNot Nothing Then
 
-            If AreporlingColumn.ColumnExpressionType = ColumnType.DatabaseColumn Then
+            If AreporlingColumn.ColumnExpressionType = ColumnType.DBColumn Then
                 'get the Info from the metadata.
                 DataSourceColumn = AreporlingColumn.Table.FindDataSourceColumnDefinition(AreporlingColumn)
             End If
@@ -1266,7 +1266,7 @@ Public Class FENSALIXMessagePresentation
 
                     Select Case DataSourceColumn.ColumnType.Value
 
-                        Case ColumnType.DatabaseColumn
+                        Case ColumnType.DBColumn
                             If Len(DataSourceName) = 0 Then
                                 DataSourceName = DataSourceColumn.DataSource
                             End If
@@ -1274,12 +1274,12 @@ Public Class FENSALIXMessagePresentation
                             ' For example, this adds "DB Column: [Invoice].[Amount]".
                             DataSourceColumnCaption = DataSourceColumnCaption & vbNewLine & "DB Column:                     [" & DataSource.DataSourceName & "].[" & ColumnName & "]"
 
-                        Case ColumnType.ReportLink
+                        Case ColumnType.LinkedColumn
                             DataSourceColumnCaption = DataSourceColumnCaption & vbNewLine & "DB Column:                     [" & DataSourceColumn.LinkLinkedTable & "].[" & DataSourceColumn.LinkColumnToUseFromLinkedTable & "]"
                             DataSourceColumnCaption = DataSourceColumnCaption & vbNewLine & "Linked from Column:       [" & DataSource.DataSourceName & "].[" & DataSourceColumn.LinkKeyColumnFromThisDataSource & "]"
 
 
-                        Case ColumnType.ColumnFunction, ColumnType.SimpleExpression
+                        Case ColumnType.SQLOnlyExpressionColumn, ColumnType.ExpressionColumn
                             If Len(DataSourceColumn.ColumnExpressionText) > 0 Then
                                 DataSourceColumnCaption = DataSourceColumnCaption & vbNewLine & "DB SQL Expression: " & vbNewLine & "'" & DataSourceColumn.ColumnExpressionText & "'" & vbNewLine
                             End If
@@ -1365,12 +1365,12 @@ Public Class FENSALIXMessagePresentation
                 'Give some information about boolean values status
                 If ColumnInfo.DBIsRequired Then
                     Message.AppendLine.Append("NOTE: This field can either be ticked or unticked but cannot be left blank. ")
-                    If ColumnInfo.ColumnType = ColumnType.DatabaseColumn Then
+                    If ColumnInfo.ColumnType = ColumnType.DBColumn Then
                         Message.Append("To toggle between ticked and unticked you can also press the [Space] key.")
                     End If
                 Else
                     Message.AppendLine.Append("NOTE: This field can either be ticked, unticked or blank. ")
-                    If ColumnInfo.ColumnType = ColumnType.DatabaseColumn Then
+                    If ColumnInfo.ColumnType = ColumnType.DBColumn Then
                         Message.Append("To toggle between ticked and unticked you can also press the [Space] key. To make it blank (NULL) press the [Delete] key while the control has focus.")
 
                     End If
@@ -1411,7 +1411,7 @@ Public Class FENSALIXMessagePresentation
 
             MadeMessage = True
 
-            If AreporlingColumn.ColumnExpressionType = ColumnType.ColumnFunction Then
+            If AreporlingColumn.ColumnExpressionType = ColumnType.SQLOnlyExpressionColumn Then
                 'get the Info from the metadata.
                 Message.AppendLine("Report Column SQL Expression " & vbNewLine & AreporlingColumn.ColumnExpressionText)
 

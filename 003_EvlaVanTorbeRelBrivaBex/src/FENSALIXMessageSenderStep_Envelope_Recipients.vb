@@ -47,7 +47,7 @@ Public Class FENSALIXMessageSenderStep_Envelope_Recipients
         ' An empty recipient list blocks only forward movement, so the user can still step back.
         If e.Direction = MovementDirection.Forward Then
             If Me.grdRecipients.AllRows.Count = 0 Then
-                e.BrokenRules.Add("You must add at least one recipients.", EnforcementLevel.Prevent)
+                e.BrokenRules.Add("You must add at least one recipients.", EnforcementLevel.StrictEnforcement)
             End If
         End If
 
@@ -74,7 +74,7 @@ Public Class FENSALIXMessageSenderStep_Envelope_Recipients
                     If Not YesNoList.Contains(MyFENSALIXEnvelopeRecipientRow.BooleanDataSourceColumnName.ToLower()) Then
                         YesNoList.Add(MyFENSALIXEnvelopeRecipientRow.BooleanDataSourceColumnName.ToLower())
                     Else
-                        bRetVal.Add("Boolean Column: " & MyFENSALIXEnvelopeRecipientRow.BooleanDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.Prevent)
+                        bRetVal.Add("Boolean Column: " & MyFENSALIXEnvelopeRecipientRow.BooleanDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.StrictEnforcement)
                         ' Exit For ends the whole loop, so at most one broken rule comes back even
                         ' if both kinds of duplicate exist.
                         Exit For
@@ -88,7 +88,7 @@ Public Class FENSALIXMessageSenderStep_Envelope_Recipients
                     If Not DateList.Contains(MyFENSALIXEnvelopeRecipientRow.DateDataSourceColumnName.ToLower()) Then
                         DateList.Add(MyFENSALIXEnvelopeRecipientRow.DateDataSourceColumnName.ToLower())
                     Else
-                        bRetVal.Add("Date Column: " & MyFENSALIXEnvelopeRecipientRow.DateDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.Prevent)
+                        bRetVal.Add("Date Column: " & MyFENSALIXEnvelopeRecipientRow.DateDataSourceColumnName & " should be unique between all recipients.", EnforcementLevel.StrictEnforcement)
                         Exit For
                     End If
                 End If

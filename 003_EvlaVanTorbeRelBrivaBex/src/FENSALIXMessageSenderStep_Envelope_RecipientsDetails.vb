@@ -141,7 +141,7 @@ Public Class FENSALIXMessageSenderStep_Envelope_RecipientsDetails
 		For Each row As FENSALIX_DataSource_ColumnRow In sourceCopy.Rows
 			' Rows listed here are removed below, so only Cache columns of type System.Boolean
 			' remain.
-			If Not (row.ColumnType = ColumnType.Cache) Or Not (row.CodeDataType.ToString.Equals("System.Boolean")) Then dtbRowsToKeep.Add(row)
+			If Not (row.ColumnType = ColumnType.DBColumn) Or Not (row.CodeDataType.ToString.Equals("System.Boolean")) Then dtbRowsToKeep.Add(row)
 		Next
 
 		For Each item In dtbRowsToKeep
@@ -153,7 +153,7 @@ Public Class FENSALIXMessageSenderStep_Envelope_RecipientsDetails
 
 		For Each row As FENSALIX_DataSource_ColumnRow In sourceCopyDate.Rows
 			' Only Cache DateTime columns other than CreatedDate and LastModifiedDate remain.
-			If Not (row.ColumnType = ColumnType.Cache) Or (Not row.CodeDataType.ToString.Equals("System.DateTime") Or row.DataSourceColumnName.ToString.Equals("CreatedDate") Or row.DataSourceColumnName.ToString.Equals("LastModifiedDate")) Then dtbRowsToKeepDate.Add(row)
+			If Not (row.ColumnType = ColumnType.DBColumn) Or (Not row.CodeDataType.ToString.Equals("System.DateTime") Or row.DataSourceColumnName.ToString.Equals("CreatedDate") Or row.DataSourceColumnName.ToString.Equals("LastModifiedDate")) Then dtbRowsToKeepDate.Add(row)
 		Next
 
 		For Each item In dtbRowsToKeepDate

@@ -166,7 +166,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
         ' button.
         If e.Direction = NavigationDirection.Backward Then
             'disallow the back button on the last step
-            e.BrokenRules.Add("Cannot go back, you are on the last step.", EnforcementLevel.Notification)
+            e.BrokenRules.Add("Cannot go back, you are on the last step.", EnforcementLevel.WarningEnforcement)
         End If
 
     End Sub
@@ -210,7 +210,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 If EmailIdList.Length > 0 Then
                     Dim a_EmailDataTable As FENSALIX_EmailDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EmailDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_EmailDataTable)
-                    a_dataView.Filters.SetColumnFilter(a_EmailDataTable.EmailIDColumn, EmailIdList.ToString, FilterOperator.ListedIn)
+                    a_dataView.Filters.SetColumnFilter(a_EmailDataTable.EmailIDColumn, EmailIdList.ToString, FilterOperator.OperatorInList)
                 End If
 
             ElseIf .IsDocument.HasValue AndAlso .IsDocument.Value Then
@@ -218,7 +218,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 If EmailIdList.Length > 0 Then
                     Dim a_DocumentDataTable As FENSALIX_DocumentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DocumentDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_DocumentDataTable)
-                    a_dataView.Filters.SetColumnFilter(a_DocumentDataTable.DocumentIDColumn, EmailIdList.ToString, FilterOperator.ListedIn)
+                    a_dataView.Filters.SetColumnFilter(a_DocumentDataTable.DocumentIDColumn, EmailIdList.ToString, FilterOperator.OperatorInList)
                     a_dataView.SortOrders.SetColumnsSortOrder(SortDirection.ascending, a_DocumentDataTable.RowDescriptionColumn)
                 End If
 
@@ -227,7 +227,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 If EmailIdList.Length > 0 Then
                     Dim a_SMSDataTable As FENSALIX_SMSDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SMSDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_SMSDataTable)
-                    a_dataView.Filters.SetColumnFilter(a_SMSDataTable.SMSIDColumn, EmailIdList.ToString, FilterOperator.ListedIn)
+                    a_dataView.Filters.SetColumnFilter(a_SMSDataTable.SMSIDColumn, EmailIdList.ToString, FilterOperator.OperatorInList)
                 End If
 
             ElseIf .IsNotification.HasValue AndAlso .IsNotification.Value Then
@@ -235,7 +235,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 If EmailIdList.Length > 0 Then
                     Dim a_NotificationDataTable As FENSALIX_NotificationDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_NotificationDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_NotificationDataTable)
-                    a_dataView.Filters.SetColumnFilter(a_NotificationDataTable.NotificationIDColumn, EmailIdList.ToString, FilterOperator.ListedIn)
+                    a_dataView.Filters.SetColumnFilter(a_NotificationDataTable.NotificationIDColumn, EmailIdList.ToString, FilterOperator.OperatorInList)
                 End If
 
             ElseIf .IsEnvelope.HasValue AndAlso .IsEnvelope.Value Then
@@ -243,7 +243,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 If EmailIdList.Length > 0 Then
                     Dim a_EnvelopeDataTable As FENSALIX_EnvelopeDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EnvelopeDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_EnvelopeDataTable)
-                    a_dataView.Filters.SetColumnFilter(a_EnvelopeDataTable.EnvelopeIDColumn, EmailIdList.ToString, FilterOperator.ListedIn)
+                    a_dataView.Filters.SetColumnFilter(a_EnvelopeDataTable.EnvelopeIDColumn, EmailIdList.ToString, FilterOperator.OperatorInList)
                 End If
 
             ElseIf .IsTeams.HasValue AndAlso .IsTeams.Value Then
@@ -251,7 +251,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 If EmailIdList.Length > 0 Then
                     Dim a_TeamsMessageDataTable As FENSALIX_TeamsMessageDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_TeamsMessageDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_TeamsMessageDataTable)
-                    a_dataView.Filters.SetColumnFilter(a_TeamsMessageDataTable.TeamsMessageIDColumn, EmailIdList.ToString, FilterOperator.ListedIn)
+                    a_dataView.Filters.SetColumnFilter(a_TeamsMessageDataTable.TeamsMessageIDColumn, EmailIdList.ToString, FilterOperator.OperatorInList)
                 End If
             End If
 
@@ -310,7 +310,7 @@ Handles btnPreview.Click, btnPrint.Click
                                                                         a_DocumentDataTable.ReportIDColumn)
 
                     ' Add in some filters. We want to filter to just the documents that have been selected for printing.
-                    a_DocumentDataView.Filters.SetColumnFilter(a_DocumentDataTable.DocumentIDColumn, strtemp.ToString, FilterOperator.ListedIn)
+                    a_DocumentDataView.Filters.SetColumnFilter(a_DocumentDataTable.DocumentIDColumn, strtemp.ToString, FilterOperator.OperatorInList)
 
                     ' Make sure they are in the order of original list 
                     a_DocumentDataView.SortOrders.SetColumnSortOrder(SortDirection.ascending, a_DocumentDataTable.CreatedDateColumn)

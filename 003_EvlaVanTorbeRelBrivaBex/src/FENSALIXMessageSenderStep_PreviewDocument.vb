@@ -60,7 +60,7 @@ Public Class FENSALIXMessageSenderStep_PreviewDocument
 
         ' This second view is used only as the condition for the format. Rows with a non-empty
         ' ErrorMessage are drawn white on red.
-        filter_dataset.Filters.SetColumnFilter(fensalix_document.ErrorMessageColumn, "", FilterOperator.NotEqual)
+        filter_dataset.Filters.SetColumnFilter(fensalix_document.ErrorMessageColumn, "", FilterOperator.OperatorNotEquals)
         view_dataset.Formats.AddRow(Color.White, Color.Red, False, False, False, filter_dataset, "")
 
         ' Only documents for this run's PendingID are shown, in the order they were generated.

@@ -107,7 +107,7 @@ Public Class FENSALIXMessageSenderStep_PreviewEnvelope
             RowFilterView = FENSALIXDataViewDataSet.CreateDataView(EnvelopeTable)
             ' Matches rows whose ErrorMessage is not empty, and those rows are drawn in white and
             ' red.
-            RowFilterView.Filters.SetColumnFilter(EnvelopeTable.ErrorMessageColumn, "", FilterOperator.NotEqualTo)
+            RowFilterView.Filters.SetColumnFilter(EnvelopeTable.ErrorMessageColumn, "", FilterOperator.OperatorNotEquals)
             view.Formats.AddRow(Color.White, Color.Red, False, False, False, RowFilterView, "")
             view.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, EnvelopeTable.CreatedDateColumn, EnvelopeTable.RowDescriptionColumn)
         End If

@@ -161,7 +161,7 @@ Public Class FENSALIXMessageSenderStep_PreviewMessage
 
         ' This view acts only as a condition: rows with an ErrorMessage are drawn white on red.
         Dim lDataError As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(ds)
-        lDataError.Filters.SetColumnFilter(ds.ErrorMessageColumn, "", FilterOperator.NotIsNull)
+        lDataError.Filters.SetColumnFilter(ds.ErrorMessageColumn, "", FilterOperator.OperatorNotIsBlank)
         dv.Formats.AddRow(Color.White, Color.Red, False, False, False, lDataError, "")
         dv.Columns.EnsureColumnsAreSelected(False, False, ds.CreatedDateColumn)
         dv.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, ds.CreatedDateColumn)

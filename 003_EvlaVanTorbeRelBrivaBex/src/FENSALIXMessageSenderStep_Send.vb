@@ -41,7 +41,7 @@ Public Class FENSALIXMessageSenderStep_Send
         Catch ex As Exception
             ' A failure is recorded as an error rule instead of being rethrown, so the bar still
             ' reaches 100 and the wizard still moves on.
-            MyWizard.SendingRules.Add(ex.Message, VallaDor.EnforcementLevel.ErrorRule)
+            MyWizard.SendingRules.Add(ex.Message, VallaDor.EnforcementLevel.StrictEnforcement)
         End Try
 
         prgSending.Value = 100

@@ -459,7 +459,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                     If AddToItemValue IsNot Nothing Then AddToRow = AddToItemValue.Row
                 End If
                 If AddToRow Is Nothing Then
-                    BrokenRules.Add("Add To cannot be blank", EnforcementLevel.MustValidate)
+                    BrokenRules.Add("Add To cannot be blank", EnforcementLevel.StrictEnforcement)
                 End If
             End If
 
@@ -502,7 +502,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                                         NewFileRow = FENSALIX_FileDataTable.FindFileByFileID(FENSALIXAttachmentLibrary.LastAddedFileID.Value)
                                     End If
                                     If NewFileRow Is Nothing Then
-                                        BrokenRules.Add("Could not locate the file that was just added", EnforcementLevel.MustValidate)
+                                        BrokenRules.Add("Could not locate the file that was just added", EnforcementLevel.StrictEnforcement)
                                     Else
                                         SelectedFileList.Add(NewFileRow)
                                     End If
@@ -510,7 +510,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                             End If
                         Next
                     Else
-                        BrokenRules.Add("No files selected to attach", EnforcementLevel.MustValidate)
+                        BrokenRules.Add("No files selected to attach", EnforcementLevel.StrictEnforcement)
                     End If
 
                 ElseIf optFromClipBoard.Checked Then
@@ -527,7 +527,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                                 NewFileRow = FENSALIX_FileDataTable.FindFileByFileID(FENSALIXAttachmentLibrary.LastAddedFileID.Value)
                             End If
                             If NewFileRow Is Nothing Then
-                                BrokenRules.Add("Could not locate the file that was just added", EnforcementLevel.MustValidate)
+                                BrokenRules.Add("Could not locate the file that was just added", EnforcementLevel.StrictEnforcement)
                             Else
                                 SelectedFileList.Add(NewFileRow)
                             End If
@@ -535,7 +535,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                         Next
 
                     Else
-                        BrokenRules.Add("No clipboard data was available that could be added as an attachment", EnforcementLevel.ShowInfo)
+                        BrokenRules.Add("No clipboard data was available that could be added as an attachment", EnforcementLevel.WarningEnforcement)
                     End If
                 Else
 

@@ -43,9 +43,9 @@ Public Class FENSALIXNewsFeedPanel
             .SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Desc, CCCRSSLibrary.DateColumnName)
             ' Keeps items dated on or after six months before today; on 15 August that is 15
             ' February.
-            .Filters.AddRow(VallaDor.LogicAndOr.AndOp, _
+            .Filters.AddRow(VallaDor.LogicAndOr.[And], _
                             CCCRSSLibrary.DateColumnName, _
-                            VallaDor.FilterOperator.GreaterThanEquals, _
+                            VallaDor.FilterOperator.OperatorGreaterThanOrEquals, _
                             VallaDor.FENSALIXDateTimeLibrary.Today.AddMonths(-6), _
                             True)
         End With
@@ -58,11 +58,11 @@ Public Class FENSALIXNewsFeedPanel
             .Filters.SetColumnFilter(CCCRSSLibrary.DateColumnName, _
                                      GetType(Date), _
                                      VallaDor.FENSALIXDateTimeLibrary.Today.AddDays(-7), _
-                                     VallaDor.FilterOperator.GreaterThanEquals)
+                                     VallaDor.FilterOperator.OperatorGreaterThanOrEquals)
             .Filters.StartBracketBlock()
-            .Filters.AddRow(VallaDor.LogicAndOr.AndOp, _
+            .Filters.AddRow(VallaDor.LogicAndOr.[And], _
                             CCCRSSLibrary.DateColumnName, _
-                            VallaDor.FilterOperator.LessThanEquals, _
+                            VallaDor.FilterOperator.OperatorLessThanOrEquals, _
                             Now(), _
                             False)
             .Filters.EndBracketBlock()

@@ -346,7 +346,7 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
         With viewOfData
             .Columns.AddAllColumns(includeOrderingColumns:=False, includeLookupDescriptions:=False)
             .Filters.SetColumnFilter(columnName:=dt.PermissionGroupObjectActionIDColumn, _
-                                     Value:=GetFilterValues_PermissionGroupObjectActionID, FilterOperator:=FilterOperator.In)
+                                     Value:=GetFilterValues_PermissionGroupObjectActionID, FilterOperator:=FilterOperator.OperatorInList)
         End With
 
         dt.TableAdapter.Load(DataTable:=dt, sdvdsViewDefinition:=viewOfData)
@@ -372,7 +372,7 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
         With viewOfData
             .Columns.AddAllColumns(includeOrderingColumns:=False, includeLookupDescriptions:=False)
             .Filters.SetColumnFilter(columnName:=dt.PermissionObjectActionIDColumn, _
-                                     Value:=GetFilterValues_PermissionObjectActionID, FilterOperator:=FilterOperator.In)
+                                     Value:=GetFilterValues_PermissionObjectActionID, FilterOperator:=FilterOperator.OperatorInList)
         End With
 
         dt.TableAdapter.Load(DataTable:=dt, sdvdsViewDefinition:=viewOfData)

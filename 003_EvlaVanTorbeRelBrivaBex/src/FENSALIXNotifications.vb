@@ -56,8 +56,8 @@ Public Class FENSALIXNotifications
             View.Filters.StartBracketBlock()
             ' This matches notifications for the current user, plus those with no user set, which
             ' go to everyone.
-            View.Filters.AddRow(LogicAndOr.And, Table.SystemUserIDColumn, FilterOperator.Equals, SystemUserID, False)
-            View.Filters.AddRow(LogicAndOr.Or, Table.SystemUserIDColumn, FilterOperator.IsNull, Nothing, False)
+            View.Filters.AddRow(LogicAndOr.And, Table.SystemUserIDColumn, FilterOperator.OperatorEquals, SystemUserID, False)
+            View.Filters.AddRow(LogicAndOr.Or, Table.SystemUserIDColumn, FilterOperator.OperatorIsBlank, Nothing, False)
             View.Filters.EndBracketBlock()
 
             ' Unread rows are singled out by this second view and drawn with the format below, so

@@ -115,9 +115,9 @@ Public Class FENSALIXPercentExpressionWizard_PickColumnsStep
         ' Only one error is reported per side: a missing aggregate first, then a missing column.
         ' The datatype check runs only when both pass and a column datatype is known.
         If AggregateFunction.HasValue = False Then
-            BrokenRules.Add("You must pick an Aggregate Function for the " & Numervsdenom, EnforcementLevel.Error)
+            BrokenRules.Add("You must pick an Aggregate Function for the " & Numervsdenom, EnforcementLevel.StrictEnforcement)
         ElseIf RequiresColumn = True AndAlso Len(Expression) = 0 Then
-            BrokenRules.Add("You must pick a column or expression from the " & Numervsdenom & " data source", EnforcementLevel.Error)
+            BrokenRules.Add("You must pick a column or expression from the " & Numervsdenom & " data source", EnforcementLevel.StrictEnforcement)
         Else
             'if we have selected a column, check that our aggregation function is valid for its datatype
             Dim DataType As String = Nothing
@@ -197,7 +197,7 @@ Public Class FENSALIXPercentExpressionWizard_PickColumnsStep
 			' saved above.
 			If e.BrokenRules.IsAllValidAllowWarnings = True Then
 				If AreNumeratorAndDenominatorTheSame() = True Then
-					e.BrokenRules.Add("The numerator and denominator appear to be using the same expression", EnforcementLevel.Warning)
+					e.BrokenRules.Add("The numerator and denominator appear to be using the same expression", EnforcementLevel.WarningEnforcement)
 				End If
 			End If
 

@@ -111,7 +111,7 @@ Partial Class FENSALIXPercentWizardReportAvailableColumns
         Me.txtExpression.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtExpression.ExpressionDataType = Nothing
-        Me.txtExpression.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.None
+        Me.txtExpression.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.Unspecified
         Me.txtExpression.Location = New System.Drawing.Point(0, 51)
         Me.txtExpression.Name = "txtExpression"
         Me.txtExpression.Size = New System.Drawing.Size(272, 20)

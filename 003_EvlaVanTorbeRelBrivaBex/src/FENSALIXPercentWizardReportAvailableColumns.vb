@@ -144,9 +144,9 @@ Partial Public Class FENSALIXPercentWizardReportAvailableColumns
         ' Must run after m_AvailableColumns is set, because the combo is filled from that list.
         SetupColumnsGrid()
 
-        Dim tblExpressionType As ColumnType = ColumnType.All
+        Dim tblExpressionType As ColumnType = ColumnType.Unspecified
         If GenerateRDL Then
-            tblExpressionType = ColumnType.Summary
+            tblExpressionType = ColumnType.Unspecified
         End If
 
         ' The expression is initialised as a Decimal expression.

@@ -237,7 +237,7 @@ Public Class FENSALIXPermissionGroupDetails
 
             ' Available users are those with no mapping row for this group, so a user can never be
             ' listed as both available and allocated.
-            View.Filters.AddLinkedFilter(View2)._Operator = VallaDor.FilterOperator.DoesNotExistInList
+            View.Filters.AddLinkedFilter(View2)._Operator = VallaDor.FilterOperator.OperatorNotExists
 
             AdditionalFilterForGridOfAvailableUsers(View, tblSystemUsers)
             .SetDataSource(tblSystemUsers, View)
@@ -322,11 +322,11 @@ Public Class FENSALIXPermissionGroupDetails
 
                 ' The rows are reloaded by ID before deleting, so the delete works on current
                 ' database rows rather than the grid's copies.
-                View.Filters.AddRow(VallaDor.LogicAndOr.None, tblMapping.PermissionGroupUserIDColumn, VallaDor.FilterOperator.InList, strListOfRowsToDelete.ToString(), False)
+                View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblMapping.PermissionGroupUserIDColumn, VallaDor.FilterOperator.OperatorInList, strListOfRowsToDelete.ToString(), False)
                 ' These IsFixed filters repeat the check in the loop above; a null IsFixed counts
                 ' as not fixed.
-                View.Filters.AddRow(VallaDor.LogicAndOr.None, tblMapping.IsFixedColumn, VallaDor.FilterOperator.IsNull, Nothing, False)
-                View.Filters.AddRow(VallaDor.LogicAndOr.None, tblMapping.IsFixedColumn, VallaDor.FilterOperator.EqualTo, False, False)
+                View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblMapping.IsFixedColumn, VallaDor.FilterOperator.OperatorIsBlank, Nothing, False)
+                View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblMapping.IsFixedColumn, VallaDor.FilterOperator.OperatorEquals, False, False)
 
                 View.Columns.AddDescriptionColumns()
                 View.Columns.AddPKColumns()
@@ -439,7 +439,7 @@ Public Class FENSALIXPermissionGroupDetails
 
         View2.Filters.SetColumnFilter(tblGroupUser.PermissionGroupIDColumn, Me.DataRow.PermissionGroupID.Value)
 
-        v.Filters.AddLinkedFilter(View2)._Operator = VallaDor.FilterOperator.DoesNotExistInList
+        v.Filters.AddLinkedFilter(View2)._Operator = VallaDor.FilterOperator.OperatorNotExists
 
 
         Dim strObjectType As String = Me.FensalixPermissionObjectTypePickerAvailable.SelectedObjectType
@@ -536,11 +536,11 @@ Public Class FENSALIXPermissionGroupDetails
                     Dim View As VallaDor.FENSALIXDataViewDataSet = _
                         VallaDor.FENSALIXDataViewDataSet.CreateDataView(tblActions)
 
-                    View.Filters.AddRow(VallaDor.LogicAndOr.None, tblActions.PermissionGroupObjectActionIDColumn, VallaDor.FilterOperator.InList, strListOfRowsToDelete.ToString(), False)
+                    View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblActions.PermissionGroupObjectActionIDColumn, VallaDor.FilterOperator.OperatorInList, strListOfRowsToDelete.ToString(), False)
                     ' Repeats the fixed check of the loop above at load time; a null IsFixed
                     ' counts as not fixed.
-                    View.Filters.AddRow(VallaDor.LogicAndOr.None, tblActions.IsFixedColumn, VallaDor.FilterOperator.IsNull, Nothing, False)
-                    View.Filters.AddRow(VallaDor.LogicAndOr.None, tblActions.IsFixedColumn, VallaDor.FilterOperator.EqualTo, False, False)
+                    View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblActions.IsFixedColumn, VallaDor.FilterOperator.OperatorIsBlank, Nothing, False)
+                    View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblActions.IsFixedColumn, VallaDor.FilterOperator.OperatorEquals, False, False)
 
                     View.Columns.AddDescriptionColumns()
                     View.Columns.AddPKColumns()

@@ -80,7 +80,7 @@ Public Class FENSALIXPermissionUserDetails
 
         If NewRecord = False Then
             If DataRow.IsLockedOut Then
-                brl.Add("You can not lock out a fixed account", EnforcementLevel.MustBeComplete)
+                brl.Add("You can not lock out a fixed account", EnforcementLevel.StrictEnforcement)
             End If
         End If
 
@@ -175,7 +175,7 @@ Public Class FENSALIXPermissionUserDetails
         ' Overriding ShowFixedGroupUserMemberships to False hides fixed memberships from the
         ' allocated grid.
         If ShowFixedGroupUserMemberships = False Then
-            v_PermissionGroupUser.Filters.SetColumnFilter(R_PermissionGroupUser.IsFixedColumn, False, FilterOperator.Equals)
+            v_PermissionGroupUser.Filters.SetColumnFilter(R_PermissionGroupUser.IsFixedColumn, False, FilterOperator.OperatorEquals)
         End If
 
         grdUserGroups.SetDataSource(R_PermissionGroupUser, v_PermissionGroupUser)
@@ -201,11 +201,11 @@ Public Class FENSALIXPermissionUserDetails
 
         Dim R_PermissionGroupUser_Filter As FENSALIX_Permission_GroupUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Permission_GroupUserDataTable)(Me)
         Dim v_PermissionGroupUser_Filter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(R_PermissionGroupUser_Filter)
-        v_PermissionGroupUser_Filter.Filters.SetColumnFilter(R_PermissionGroupUser_Filter.SystemUserIDColumn, DataRow.SystemUserID, FilterOperator.Equals)
+        v_PermissionGroupUser_Filter.Filters.SetColumnFilter(R_PermissionGroupUser_Filter.SystemUserIDColumn, DataRow.SystemUserID, FilterOperator.OperatorEquals)
 
         ' The available list holds only groups with no group-user row for this user, so a group is
         ' never offered while it is already allocated.
-        dvPermissionGroup.Filters.AddLinkedFilter(v_PermissionGroupUser_Filter)._Operator = FilterOperator.DoesNotExist
+        dvPermissionGroup.Filters.AddLinkedFilter(v_PermissionGroupUser_Filter)._Operator = FilterOperator.OperatorNotExists
         gridAvailableGroups.SetDataSource(R_PermissionGroup, dvPermissionGroup)
     End Sub
 #End Region
@@ -321,7 +321,7 @@ Public Class FENSALIXPermissionUserDetails
                 ' This is raised at ShouldBeComplete level, unlike the MustBeComplete rule for
                 ' fixed users.
                 If Len(txtPassword.Text) = 0 Then
-                    brl.Add("Password for user has not been entered", EnforcementLevel.ShouldBeComplete)
+                    brl.Add("Password for user has not been entered", EnforcementLevel.WarningEnforcement)
                 End If
             End If
         End If
@@ -383,9 +383,9 @@ Public Class FENSALIXPermissionUserDetails
             Next
             If UserGroupUserIDs.Length > 0 Then
                 Dim v_PermissionUserGroup As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(table)
-                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.PermissionGroupUserIDColumn, FilterOperator.IsIn, UserGroupUserIDs.ToString, False)
-                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.IsFixedColumn, FilterOperator.IsNull, Nothing, False)
-                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.IsFixedColumn, FilterOperator.Equals, False, False)
+                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.PermissionGroupUserIDColumn, FilterOperator.OperatorInList, UserGroupUserIDs.ToString, False)
+                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.IsFixedColumn, FilterOperator.OperatorIsBlank, Nothing, False)
+                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.IsFixedColumn, FilterOperator.OperatorEquals, False, False)
                 v_PermissionUserGroup.Columns.AddDescriptionColumns()
                 v_PermissionUserGroup.Columns.AddPKColumns()
 

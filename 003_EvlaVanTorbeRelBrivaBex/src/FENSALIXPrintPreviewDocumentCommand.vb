@@ -61,7 +61,7 @@ Public Class FENSALIXPrintPreviewDocumentCommand
                 astrExportedDocuments = FENSALIXDocumentLibrary.SaveDocumentsToFiles(listEnvelopes)
 
             Catch objBusinessException As FENSALIXBusinessException
-                objBrokenRulesList.Add(objBusinessException.Message, EnforcementLevel.Error)
+                objBrokenRulesList.Add(objBusinessException.Message, EnforcementLevel.StrictEnforcement)
 
             Catch
                 ' Only business exceptions become user messages. Any other exception
@@ -86,7 +86,7 @@ Public Class FENSALIXPrintPreviewDocumentCommand
                 astrExportedDocuments = FENSALIXDocumentLibrary.SaveDocumentsToFiles(list)
 
             Catch objBusinessException As FENSALIXBusinessException
-                objBrokenRulesList.Add(objBusinessException.Message, EnforcementLevel.Error)
+                objBrokenRulesList.Add(objBusinessException.Message, EnforcementLevel.StrictEnforcement)
 
             Catch
                 Throw
@@ -127,7 +127,7 @@ Public Class FENSALIXPrintPreviewDocumentCommand
                 Catch objBusinessException As FENSALIXBusinessException
                     ' A business failure on one file is recorded and the loop moves on, so the
                     ' other files are still printed or opened.
-                    objBrokenRulesList.Add(objBusinessException.Message, EnforcementLevel.Error)
+                    objBrokenRulesList.Add(objBusinessException.Message, EnforcementLevel.StrictEnforcement)
 
                 Catch
                     Throw

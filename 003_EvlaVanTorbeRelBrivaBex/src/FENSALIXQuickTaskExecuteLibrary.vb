@@ -215,13 +215,13 @@ Public Class FENSALIXQuickTaskExecuteLibrary
 
         View.Filters.AddRow(LogicAndOr.Or _
                             , Table.TriggerTypeIDColumn _
-                            , FilterOperator.EqualTo _
+                            , FilterOperator.OperatorEquals _
                             , CInt(TaskTriggerType.Manual) _
                             , False)
 
         View.Filters.AddRow(LogicAndOr.Or _
                             , Table.TriggerTypeIDColumn _
-                            , FilterOperator.EqualTo _
+                            , FilterOperator.OperatorEquals _
                             , CInt(TaskTriggerType.Scheduled) _
                             , False)
 
@@ -230,7 +230,7 @@ Public Class FENSALIXQuickTaskExecuteLibrary
         ' Disabled tasks never reach the menu or ExecuteTask.
         View.Filters.AddRow(LogicAndOr.And _
                             , Table.IsEnabledColumn _
-                            , FilterOperator.EqualTo _
+                            , FilterOperator.OperatorEquals _
                             , True _
                             , False)
 
@@ -238,7 +238,7 @@ Public Class FENSALIXQuickTaskExecuteLibrary
 
         View.Filters.AddRow(LogicAndOr.And _
                             , Table.TaskExpiresColumn _
-                            , FilterOperator.IsNull _
+                            , FilterOperator.OperatorIsBlank _
                             , Nothing _
                             , False)
 
@@ -247,7 +247,7 @@ Public Class FENSALIXQuickTaskExecuteLibrary
         ' expired while the menu was open is refused.
         View.Filters.AddRow(LogicAndOr.Or _
                             , Table.TaskExpiresColumn _
-                            , FilterOperator.GreaterThanOrEqualTo _
+                            , FilterOperator.OperatorGreaterThanOrEquals _
                             , FENSALIXDateTimeLibrary.Now _
                             , False)
 
@@ -259,7 +259,7 @@ Public Class FENSALIXQuickTaskExecuteLibrary
             'Only need one specific record
             View.Filters.AddRow(LogicAndOr.And _
                                 , Table.ConfiguredTaskIDColumn _
-                                , FilterOperator.EqualTo _
+                                , FilterOperator.OperatorEquals _
                                 , TaskID.Value _
                                 , False)
 

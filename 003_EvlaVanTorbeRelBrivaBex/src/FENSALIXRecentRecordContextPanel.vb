@@ -32,8 +32,8 @@ Public Class FENSALIXRecentRecordContextPanel
       'create a data view on the datatable and sort it
       Dim dv As FENSALIXDataViewDataSet
       dv = FENSALIXDataViewDataSet.CreateDataView(dt)
-      dv.Filters.SetColumnFilter(dt.DataSourceIDColumn, MyContext.DataSourceID, FilterOperator.EqualTo)
-      dv.Filters.SetColumnFilter(dt.SystemUserIDColumn, FENSALIX_SystemUserDataTable.CurrentSystemUserID, FilterOperator.EqualTo)
+      dv.Filters.SetColumnFilter(dt.DataSourceIDColumn, MyContext.DataSourceID, FilterOperator.OperatorEquals)
+      dv.Filters.SetColumnFilter(dt.SystemUserIDColumn, FENSALIX_SystemUserDataTable.CurrentSystemUserID, FilterOperator.OperatorEquals)
 
       dv.SortOrders.SetColumnSortOrder(SortDirection.Descending, dt.LastAccessedColumn, False)
 

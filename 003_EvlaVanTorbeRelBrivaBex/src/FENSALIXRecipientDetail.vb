@@ -112,7 +112,7 @@ Public Class FENSALIXRecipientDetail
         DataRow.Name = txtNameText.Text
         DataRow.Message = EditBox1.Text
 
-        FENSALIXValidationLibrary.ValidateEmail(DataRow.EmailAddress, "Email Address", TorbeRel.VallaDor.EnforcementLevel.Mandatory_ErrorIfBlank, BrokenRules, False)
+        FENSALIXValidationLibrary.ValidateEmail(DataRow.EmailAddress, "Email Address", TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement, BrokenRules, False)
 
         If FENSALIXBlankLibrary.IsBlankIgnoreSpaces(DataRow.Name) Then
             BrokenRules.Add("'Name' cannot be blank. ")
@@ -130,9 +130,9 @@ Public Class FENSALIXRecipientDetail
             ' "<envelope: Recipient 2 Signature>". Other starting roles give no warning.
             If oldRoleValue <> DataRow.Role.Value.ToString Then
                 If oldRoleValue = EnvelopeRecipientRole.Signer.ToString Then
-                    BrokenRules.Add("Make sure you need to remove " & String.Format("<envelope: Recipient {0} {1}>", DataRow.SequenceNum, "Signature") & " tag from the preview document as 'Role' changed.", TorbeRel.VallaDor.EnforcementLevel.Optional_WarningOnly)
+                    BrokenRules.Add("Make sure you need to remove " & String.Format("<envelope: Recipient {0} {1}>", DataRow.SequenceNum, "Signature") & " tag from the preview document as 'Role' changed.", TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement)
                 ElseIf oldRoleValue = EnvelopeRecipientRole.Viewer.ToString Then
-                    BrokenRules.Add("Make sure you need to add " & String.Format("<envelope: Recipient {0} {1}>", DataRow.SequenceNum, "Signature") & " tag from the preview document as 'Role' changed.", TorbeRel.VallaDor.EnforcementLevel.Optional_WarningOnly)
+                    BrokenRules.Add("Make sure you need to add " & String.Format("<envelope: Recipient {0} {1}>", DataRow.SequenceNum, "Signature") & " tag from the preview document as 'Role' changed.", TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement)
                 End If
             End If
         End If

@@ -247,7 +247,7 @@ Public Class FENSALIXRegExValidationPanel
       ' dealing with DS Options, is there a default regex that is worth displaying?
       If (m_DataSourceColumnRow.ValidationRegexEnforcementLevel.HasValue = False) _
         OrElse (m_DataSourceColumnRow.ValidationRegexRuleType Is Nothing) _
-        OrElse (m_DataSourceColumnRow.ValidationRegexEnforcementLevel.Value = EnforcementLevel.NotEnforced) Then
+        OrElse (m_DataSourceColumnRow.ValidationRegexEnforcementLevel.Value = EnforcementLevel.NoEnforcement) Then
         ' no default regex to display
         grpDefaultValidation.Visible = False
       Else
@@ -325,13 +325,13 @@ Public Class FENSALIXRegExValidationPanel
     Get
       If Me.IsDesignTimeTool = True Then
         If ReturnDefaultIfNULL AndAlso (m_DataSourceColumnRow.ValidationRegexEnforcementLevel.HasValue = False) Then
-          Return EnforcementLevel.NotEnforced
+          Return EnforcementLevel.NoEnforcement
         Else
           Return m_DataSourceColumnRow.ValidationRegexEnforcementLevel
         End If
       Else
         If ReturnDefaultIfNULL AndAlso (m_DataSourceColumnOptionsRow.ValidationRegexEnforcementLevel.HasValue = False) Then
-          Return EnforcementLevel.NotEnforced
+          Return EnforcementLevel.NoEnforcement
         Else
           Return m_DataSourceColumnOptionsRow.ValidationRegexEnforcementLevel
         End If
@@ -424,22 +424,22 @@ Public Class FENSALIXRegExValidationPanel
   Private Property RegexEnforcementLevel() As EnforcementLevel
     Get
       If optRegexNotEnforced.Checked = True Then
-        Return EnforcementLevel.NotEnforced
+        Return EnforcementLevel.NoEnforcement
       ElseIf optRegexOverridable.Checked = True Then
-        Return EnforcementLevel.Overridable
+        Return EnforcementLevel.OverridableEnforcement
       ElseIf optRegexWarning.Checked = True Then
-        Return EnforcementLevel.Warning
+        Return EnforcementLevel.WarningEnforcement
       Else
-        Return EnforcementLevel.StrictlyEnforced
+        Return EnforcementLevel.StrictEnforcement
       End If
     End Get
     Set(ByVal value As EnforcementLevel)
       Select Case value
-        Case EnforcementLevel.NotEnforced
+        Case EnforcementLevel.NoEnforcement
           optRegexNotEnforced.Checked = True
-        Case EnforcementLevel.Overridable
+        Case EnforcementLevel.OverridableEnforcement
           optRegexOverridable.Checked = True
-        Case EnforcementLevel.Warning
+        Case EnforcementLevel.WarningEnforcement
           optRegexWarning.Checked = True
         Case Else
           optRegexStrict.Checked = True
@@ -673,7 +673,7 @@ Public Class FENSALIXRegExValidationPanel
   Private Function GetDescriptionForRegexValidationRules(ByVal RegexEnforcementLevel As EnforcementLevel, ByVal RegexValidationRuleType As ValidationRuleType) As String
     Dim sbMessage As New System.Text.StringBuilder
 
-    If RegexEnforcementLevel = EnforcementLevel.NotEnforced Then
+    If RegexEnforcementLevel = EnforcementLevel.NoEnforcement Then
       sbMessage.Append("The regular expression validation is disabled for this column and will not be applied")
     Else
       sbMessage.Append("The regular expression specified will be checked against this column when data is saved. ")
@@ -683,15 +683,15 @@ Public Class FENSALIXRegExValidationPanel
         sbMessage.Append("If the regular expression matches the value for this column then the validation will fail. ")
       End If
 
-      If RegexEnforcementLevel = EnforcementLevel.Overridable Then
+      If RegexEnforcementLevel = EnforcementLevel.OverridableEnforcement Then
         sbMessage.Append("If the validation fails then the validation message will usually be an error" & _
                          " that the user may NOT choose to ignore and the data cannot be saved. ")
         sbMessage.Append("However, if the user saving the data has appropriate permissions" & _
                          " then the validation message will be a warning that the user may choose to ignore and save the data")
-      ElseIf RegexEnforcementLevel = EnforcementLevel.StrictlyEnforced Then
+      ElseIf RegexEnforcementLevel = EnforcementLevel.StrictEnforcement Then
         sbMessage.Append("If the validation fails then the validation message will be an error" & _
                          " that the user may NOT choose to ignore and the data cannot be saved")
-      ElseIf RegexEnforcementLevel = EnforcementLevel.Warning Then
+      ElseIf RegexEnforcementLevel = EnforcementLevel.WarningEnforcement Then
         sbMessage.Append("If the validation fails then the validation message will be a warning" & _
                          " that the user may choose to ignore and save the data")
       End If
@@ -722,7 +722,7 @@ Public Class FENSALIXRegExValidationPanel
     End If
 
     ' Datasource option values must be validated if not null
-    If Not (Len(Me.RowValidationRegex) = 0) Then VallaDor.FENSALIXValidationLibrary.ValidateRegularExpression(Me.RowValidationRegex, Me.fldRegEx.GetCaption, EnforcementLevel.StrictlyEnforced, brList)
+    If Not (Len(Me.RowValidationRegex) = 0) Then VallaDor.FENSALIXValidationLibrary.ValidateRegularExpression(Me.RowValidationRegex, Me.fldRegEx.GetCaption, EnforcementLevel.StrictEnforcement, brList)
 
     Return brList
   End Function

@@ -94,7 +94,7 @@ Public Class FENSALIXRegExValidationPickColumnForm
         Dim AuditColumnNames As String = String.Join(",", FENSALIXDataSetLibrary.AuditColumnNames)
         ' With no audit columns, the NotIn filter is skipped rather than set with an empty list.
         If Len(AuditColumnNames) > 0 Then
-            ColumnOptionsDV.Filters.SetColumnFilter(ColumnOptionsDT.DataSourceColumnNameColumn, AuditColumnNames, FilterOperator.NotIn)
+            ColumnOptionsDV.Filters.SetColumnFilter(ColumnOptionsDT.DataSourceColumnNameColumn, AuditColumnNames, FilterOperator.OperatorNotInList)
         End If
 
         ' Only plain columns are listed; other column types cannot take a validation rule.

@@ -235,14 +235,14 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
     Dim mstrEdit As String = FENSALIXDataSetLibrary.GetListFromColumn(m_dstReportPermissions.GroupObjectAction.PermissionGroupIDColumn, False, m_dstReportPermissions.GroupObjectAction.ActionNameColumn.ColumnName & " ='Edit'", False)
     If Len(mstrEdit) = 0 Then mstrEdit = Guid.Empty.ToString
     viwAvailableGroups = FENSALIXDataViewDataSet.CreateDataView(m_tblAvailablePermissionGroupsOpen)
-    viwAvailableGroups.Filters.SetColumnFilter(m_tblAvailablePermissionGroupsOpen.PermissionGroupIDColumn, mstrOpen, FilterOperator.NotIn)
+    viwAvailableGroups.Filters.SetColumnFilter(m_tblAvailablePermissionGroupsOpen.PermissionGroupIDColumn, mstrOpen, FilterOperator.OperatorNotInList)
 
     viwAvailableGroups.Columns.EnsureColumnIsSelected(True, False, m_tblAvailablePermissionGroupsOpen.GroupNameColumn)
     viwAvailableGroups.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, m_tblAvailablePermissionGroupsOpen.GroupNameColumn)
     Me.grdPermissionsOpen.SetDataSource(m_tblAvailablePermissionGroupsOpen, viwAvailableGroups)
 
     viwAvaliableGroupsEdit = FENSALIXDataViewDataSet.CreateDataView(m_tblAvailablePermissionGroupsEdit)
-    viwAvaliableGroupsEdit.Filters.SetColumnFilter(m_tblAvailablePermissionGroupsEdit.PermissionGroupIDColumn, mstrEdit, FilterOperator.NotIn)
+    viwAvaliableGroupsEdit.Filters.SetColumnFilter(m_tblAvailablePermissionGroupsEdit.PermissionGroupIDColumn, mstrEdit, FilterOperator.OperatorNotInList)
 
     viwAvaliableGroupsEdit.Columns.EnsureColumnIsSelected(True, False, m_tblAvailablePermissionGroupsEdit.GroupNameColumn)
     viwAvaliableGroupsEdit.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, m_tblAvailablePermissionGroupsEdit.GroupNameColumn)
@@ -280,8 +280,8 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
     If e.Direction = DataObjectEvent.Forward Then
 
       ' First ensure the report name is not Just a zero-length string
-      FENSALIXValidationLibrary.ValidateNotBlank(CStr(fldReportName.Value), "Report Name", EnforcementLevel.Prevent, e.BrokenRules)
-      FENSALIXValidationLibrary.ValidateFileName(fldReportName.Value, EnforcementLevel.Prevent, e.BrokenRules)
+      FENSALIXValidationLibrary.ValidateNotBlank(CStr(fldReportName.Value), "Report Name", EnforcementLevel.StrictEnforcement, e.BrokenRules)
+      FENSALIXValidationLibrary.ValidateFileName(fldReportName.Value, EnforcementLevel.StrictEnforcement, e.BrokenRules)
 
       If Not IsReplacementReport Then
         ' The check ignores surrounding spaces and letter case.
@@ -290,7 +290,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
           If IsMessage Then
             m = "messages"
           End If
-          e.BrokenRules.Add("Only replacement " & m & " may have a name which ends with the text ""(Replacement)""", EnforcementLevel.Prevent)
+          e.BrokenRules.Add("Only replacement " & m & " may have a name which ends with the text ""(Replacement)""", EnforcementLevel.StrictEnforcement)
         End If
       End If
 
@@ -298,7 +298,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
       If Not DoesHaveEditPermissionsDefined Then
         Dim m As String = "You have specified no Edit permissions for this Report and you do not have permission to edit all reports so will not be able to edit or delete the report if you continue." & vbNewLine &
          "NOTE: AllowEditAllReportsAndMessages is the permission to edit all Reports/Messages."
-        e.BrokenRules.Add(m, EnforcementLevel.Warn)
+        e.BrokenRules.Add(m, EnforcementLevel.WarningEnforcement)
       End If
 
 
@@ -308,8 +308,8 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
         Dim mdtReportDuplicate As FENSALIX_ReportDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)(Me)
         Dim dvwDuplicateReportCheck = FENSALIXDataViewDataSet.CreateDataViewDefault(mdtReportDuplicate)
         'Load any Reports which have the same name as the tested one.
-        dvwDuplicateReportCheck.Filters.SetColumnFilter(mdtReportDuplicate.ReportIDColumn, oReport.ReportID, FilterOperator.NotEquals)
-        dvwDuplicateReportCheck.Filters.SetColumnFilter(mdtReportDuplicate.ReportNameColumn, oReport.ReportName, FilterOperator.Equals)
+        dvwDuplicateReportCheck.Filters.SetColumnFilter(mdtReportDuplicate.ReportIDColumn, oReport.ReportID, FilterOperator.OperatorNotEquals)
+        dvwDuplicateReportCheck.Filters.SetColumnFilter(mdtReportDuplicate.ReportNameColumn, oReport.ReportName, FilterOperator.OperatorEquals)
 
         mdtReportDuplicate.Load(dvwDuplicateReportCheck)
         If mdtReportDuplicate.Count > 0 Then

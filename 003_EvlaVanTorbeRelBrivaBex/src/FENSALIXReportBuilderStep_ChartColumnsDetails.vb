@@ -403,19 +403,19 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
 
                 'Make sure indicator icons have been set
                 If DataRow.HasIndicatorIconsSet(True) = False Then
-                    BrokenRules.Add("Gauge Type is set to 'Indicator' but no indicator icons have been added. Please use the 'Chart Layout Indicator Icons' tab to add indicator icons", EnforcementLevel.Stop)
+                    BrokenRules.Add("Gauge Type is set to 'Indicator' but no indicator icons have been added. Please use the 'Chart Layout Indicator Icons' tab to add indicator icons", EnforcementLevel.StrictEnforcement)
                 End If
             End If
         End If
 
         FENSALIXValidationLibrary.ValidateNotBlank(cboChartAxis.Value, _
-        "Chart Axis", EnforcementLevel.Stop, BrokenRules)
+        "Chart Axis", EnforcementLevel.StrictEnforcement, BrokenRules)
 
         ' The aggregation check runs only when no earlier rule has broken, so a missing axis is
         ' reported on its own.
         If BrokenRules.IsAllValid Then
             If cboChartAxis.Value = ChartAxis.Vertical Then
-                FENSALIXValidationLibrary.ValidateNotBlank(fldChartAggregationTypeID.Value, fldChartAggregationTypeID.GetCaption, EnforcementLevel.Stop, BrokenRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(fldChartAggregationTypeID.Value, fldChartAggregationTypeID.GetCaption, EnforcementLevel.StrictEnforcement, BrokenRules)
             End If
         End If
         ' The table-level chart option rules run whatever the earlier results were.
@@ -436,7 +436,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
         ' A Number chart cannot use the horizontal axis. This is enforced here at save time as
         ' well.
         If CCCRDLLibrary.IsNumberChartType(ReportRow.ChartTypeID) AndAlso cboChartAxis.Value = ChartAxis.Horizontal Then
-            BrokenRules.Add("Chart Type is set to 'Number' so, Its not allow Chart Axis as 'X'. Please use axis as 'Y' or 'None'", EnforcementLevel.Stop)
+            BrokenRules.Add("Chart Type is set to 'Number' so, Its not allow Chart Axis as 'X'. Please use axis as 'Y' or 'None'", EnforcementLevel.StrictEnforcement)
         End If
 
         Return BrokenRules

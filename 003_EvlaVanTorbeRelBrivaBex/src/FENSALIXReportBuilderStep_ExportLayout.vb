@@ -78,7 +78,7 @@ Public Class FENSALIXReportBuilderStep_ExportLayout
             Dim excelSanitizedSheetName As String = FENSALIXStringLibrary.SanitizeForExcelSheetName(txtSheetName.Text, "")
             If Len(excelSanitizedSheetName) = 0 Then
 
-                e.BrokenRules.Add("The sheet name '" & txtSheetName.Text & "' will not be used in the generated export file. This is most likely caused by the sheet containing only characters that are not valid as a sheet name. Invalid characters include most symbol characters.", EnforcementLevel.Warning)
+                e.BrokenRules.Add("The sheet name '" & txtSheetName.Text & "' will not be used in the generated export file. This is most likely caused by the sheet containing only characters that are not valid as a sheet name. Invalid characters include most symbol characters.", EnforcementLevel.WarningEnforcement)
             End If
         End If
         ' Saving happens even when a warning was just added, so the typed sheet name is kept as

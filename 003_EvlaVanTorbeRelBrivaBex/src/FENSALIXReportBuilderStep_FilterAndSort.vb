@@ -303,7 +303,7 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
 				End If
 
 				' if the filter is comparing to a column - check that all columns in the filter are displayed by default
-				If filterRow.Expression2Type = ColumnType.Column Then
+				If filterRow.Expression2Type = ColumnType.DBColumn Then
 					columnRow = MyReportDefinition.Columns.FindByCaption(filterRow.Expression2)
 					If columnRow IsNot Nothing AndAlso Not columnRow.ShowByDefault Then
 						ReportRules.Add(String.Format("The column '{0}' cannot be used in a report filter for aggregate reports because ""show By default"" is not ticked", filterRow.Expression2))
@@ -486,11 +486,11 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
 	End Sub
 
 	Private Sub btnExcludeSentData_Click(sender As Object, e As EventArgs) Handles btnExcludeSentData.Click
-		ExcludeMessageData(ColumnType.IgnoreBookmark)
+		ExcludeMessageData(ColumnType.DataUsedInMessage)
 	End Sub
 
 	Private Sub btnExcludeSentPeople_Click(sender As Object, e As EventArgs) Handles btnExcludeSentPeople.Click
-		ExcludeMessageData(ColumnType.IgnoreAllMatchingBookmarks)
+		ExcludeMessageData(ColumnType.PersonSentMessage)
 	End Sub
 	Private Sub ExcludeMessageData(ByVal ExcludeExpressionType As ColumnType)
 		Dim reportID As Guid = MyReportDefinition.Report(0).ReportID.GetValueOrDefault
@@ -498,9 +498,9 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
 		' Without a report ID no filter is added and no message is shown.
 		If reportID <> Guid.Empty Then
 			' Each click adds another NoneOf row; an existing exclusion filter is not checked for.
-			DataSourceView.Filters.AddRow(reportID, FilterOperator.NoneOf, ExcludeExpressionType).IsUserEditable = True
+			DataSourceView.Filters.AddRow(reportID, FilterOperator.OperatorNotExists, ExcludeExpressionType).IsUserEditable = True
 			Dim TextForLabel As String
-			If ExcludeExpressionType = ColumnType.IgnoreAllMatchingBookmarks Then
+			If ExcludeExpressionType = ColumnType.PersonSentMessage Then
 				TextForLabel = "Added a filter to exclude people that have already been sent this Message"
 			Else
 				TextForLabel = "Added a filter to exclude records that have already been used to generate this Message"

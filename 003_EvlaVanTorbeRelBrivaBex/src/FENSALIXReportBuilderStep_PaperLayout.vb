@@ -262,13 +262,13 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
                 ' Custom needs a layout, which comes from an import or from the RDL generated when
                 ' switching to custom.
                 If FENSALIXBlankLibrary.IsBlank(MyReportDefinition.Report(0).PaperLayoutCustom) Then
-                    e.BrokenRules.Add("Custom layout has been selected but the layout has not been set, click 'Edit Layout'/'Import Layout' to set the report layout.", EnforcementLevel.HardError)
+                    e.BrokenRules.Add("Custom layout has been selected but the layout has not been set, click 'Edit Layout'/'Import Layout' to set the report layout.", EnforcementLevel.StrictEnforcement)
                 End If
             Else
                 If optAutomatic.Checked Then
-                    FENSALIXValidationLibrary.ValidateNotBlank(cboTemplate.SelectedValue, "Automatic Layout Option: - Template", EnforcementLevel.HardError, e.BrokenRules)
-                    FENSALIXValidationLibrary.ValidateNotBlank(IndentSizeUpDown.Value, "Automatic Layout Option: - Indent Size", EnforcementLevel.HardError, e.BrokenRules)
-                    FENSALIXValidationLibrary.ValidateNotBlank(SpaceUpDown.Value, "Automatic Layout Option: - Heading Space", EnforcementLevel.HardError, e.BrokenRules)
+                    FENSALIXValidationLibrary.ValidateNotBlank(cboTemplate.SelectedValue, "Automatic Layout Option: - Template", EnforcementLevel.StrictEnforcement, e.BrokenRules)
+                    FENSALIXValidationLibrary.ValidateNotBlank(IndentSizeUpDown.Value, "Automatic Layout Option: - Indent Size", EnforcementLevel.StrictEnforcement, e.BrokenRules)
+                    FENSALIXValidationLibrary.ValidateNotBlank(SpaceUpDown.Value, "Automatic Layout Option: - Heading Space", EnforcementLevel.StrictEnforcement, e.BrokenRules)
                 End If
             End If
         End If

@@ -202,12 +202,12 @@ Public Class FENSALIXReportBuilderStep_PickColumns
             ' In aggregated mode a grouping column or a statistical column is enough. In list mode
             ' at least one report column is required.
             If (Me.grdReportColumns.RecordCount + Me.grdStatColumns.RecordCount) = 0 Then
-                clnBrokenRules.Add(Me.MyWizard.SetTextBasedOnWizardTypeFromText("You must select at least one Grouping and/or Statistical Column for the report."), EnforcementLevel.Mandatory)
+                clnBrokenRules.Add(Me.MyWizard.SetTextBasedOnWizardTypeFromText("You must select at least one Grouping and/or Statistical Column for the report."), EnforcementLevel.StrictEnforcement)
             End If
 
         Else
             If Me.grdReportColumns.RecordCount = 0 Then
-                clnBrokenRules.Add(Me.MyWizard.SetTextBasedOnWizardTypeFromText("You must select at least one Report Column for the report."), EnforcementLevel.Mandatory)
+                clnBrokenRules.Add(Me.MyWizard.SetTextBasedOnWizardTypeFromText("You must select at least one Report Column for the report."), EnforcementLevel.StrictEnforcement)
             End If
 
         End If
@@ -217,7 +217,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
                 ' This check runs only when the earlier count checks passed. At least one column
                 ' must be shown by default and must not be a heading column.
                 If (.Columns.Select.Where(Function(r) r.ShowByDefault.GetValueOrDefault AndAlso Not r.ReportHeadingLevel.HasValue).Count.Equals(0)) Then
-                    clnBrokenRules.Add(Me.MyWizard.SetTextBasedOnWizardTypeFromText("At least one Report Column must have the 'Show by Default' option checked."), EnforcementLevel.Mandatory)
+                    clnBrokenRules.Add(Me.MyWizard.SetTextBasedOnWizardTypeFromText("At least one Report Column must have the 'Show by Default' option checked."), EnforcementLevel.StrictEnforcement)
                 End If
             End With
         End If
@@ -251,7 +251,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
                     Dim rdfColumn2 As FENSALIX_Report_ColumnRow = arrColumns(iColumnIndex2)
                     If (iColumnIndex2 <> iColumnIndex1) AndAlso (String.Equals(rdfColumn1.Caption, rdfColumn2.Caption, StringComparison.OrdinalIgnoreCase)) Then
                         Dim strWarning As String = Me.MyWizard.SetTextBasedOnWizardTypeFromText("The Report Column Caption '" & rdfColumn1.Caption & "' is not unique in this report. Report Column Captions can only appear once in a given report.")
-                        clnBrokenRules.Add(strWarning, EnforcementLevel.Mandatory)
+                        clnBrokenRules.Add(strWarning, EnforcementLevel.StrictEnforcement)
                     End If
                 Next
             End If
@@ -289,7 +289,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
             'Build a string of the field names so they can be used in a sql select statement.
             Dim stbOutput As New System.Text.StringBuilder
             For Each column As FENSALIX_Report_ColumnRow In Me.MyReportDefinition.Columns.SelectVisibleOrdered()
-                If column.ColumnExpressionType.Value = ColumnType.DatabaseColumn Then
+                If column.ColumnExpressionType.Value = ColumnType.DBColumn Then
                     If stbOutput.Length > 0 Then stbOutput.Append(",")
                     ' Single quotes are doubled to build a quoted SQL list. For example, O'Brien
                     ' becomes 'O''Brien'. A null expression text becomes ''.
@@ -321,7 +321,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
                     If Me.optUnusedColumns.Checked Then
                         Dim dvColumns() As FENSALIX_Report_ColumnRow = Me.MyReportDefinition.Columns.SelectVisibleOrdered()
                         Dim selectedcolumns() As FENSALIX_Report_ColumnRow = (From r As FENSALIX_Report_ColumnRow In dvColumns
-                                                                         Where r.ColumnExpressionType.GetValueOrDefault = ColumnType.DatabaseColumn).ToArray
+                                                                         Where r.ColumnExpressionType.GetValueOrDefault = ColumnType.DBColumn).ToArray
                         lstColumnExpressions = FENSALIXDataSetLibrary.GetListOfValuesFromColumnAndRows(Of String)(Me.MyReportDefinition.Columns.ColumnExpressionTextColumn, selectedcolumns)
 
                     Else
@@ -358,7 +358,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
 
             Me.SetupGrids_UpdateView(tblColumns2, dvReportColumns2, True)
 
-            dvReportColumns2.Filters.SetColumnFilter(tblColumns2.ColumnAggregationTypeIDColumn, AggregateFunction.None, FilterOperator.NotEqual)
+            dvReportColumns2.Filters.SetColumnFilter(tblColumns2.ColumnAggregationTypeIDColumn, AggregateFunction.None, FilterOperator.OperatorNotEquals)
             Me.grdStatColumns.SetDataSource(tblColumns2, dvReportColumns2, True)
         End If
         SetupAllocatedReportHeadingGrid()
@@ -385,7 +385,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
             End With
             ' When headings are in use, heading columns are left out of this view and appear only
             ' in the headings grid, which filters on a non-null level.
-            v.Filters.SetColumnFilter(t.ReportHeadingLevelColumn, Nothing, FilterOperator.IsNull)
+            v.Filters.SetColumnFilter(t.ReportHeadingLevelColumn, Nothing, FilterOperator.OperatorIsBlank)
         End If
 
         v.Filters.SetColumnFilter(t.IsHiddenColumn, False)
@@ -395,7 +395,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         Dim vNotStatisticalColumn As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(t)
         ' Rows whose total type is not Custom, including null, get the custom-total cell shown
         ' read-only. This matches the edit cancel in grdReportColumns_ColumnEditing.
-        vNotStatisticalColumn.Filters.SetColumnFilter(t.ColumnTotalAggregationTypeIDColumn, AggregateFunction.Custom, FilterOperator.NotEqualOrIsNull)
+        vNotStatisticalColumn.Filters.SetColumnFilter(t.ColumnTotalAggregationTypeIDColumn, AggregateFunction.Custom, FilterOperator.OperatorNotEqualsAllowBlank)
         v.Formats.AddRow(BrivaBexStandardAppearanceLibrary.ReadOnlyColourGridCell, Nothing, False, False, False, vNotStatisticalColumn, t.ColumnTotalAggregationCustomExpressionTextColumn)
 
         'Added above line so that not selectable rows remain consistent with normal rows appearance 
@@ -472,7 +472,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
                 ' Only statistical and expression columns count toward the warning, because
                 ' removing them loses their expression text. Plain database columns are removed
                 ' without asking.
-                If clnColumn.ColumnExpressionType.HasValue AndAlso (clnColumn.ColumnExpressionType.Value = ColumnType.StatisticalColumn OrElse clnColumn.ColumnExpressionType.Value = ColumnType.Expression) Then
+                If clnColumn.ColumnExpressionType.HasValue AndAlso (clnColumn.ColumnExpressionType.Value = ColumnType.SQLOnlyExpressionColumn OrElse clnColumn.ColumnExpressionType.Value = ColumnType.ExpressionColumn) Then
                     stbRemovedExpressionColumns.Append(" - ").AppendLine(clnColumn.Caption)
                 End If
             Next
@@ -579,7 +579,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
             End If
             .ColumnExpressionText = "" 'By default blank instead of null which creates bad expressions and caused the FENSALIX_ReportColumn validation to break
             .Caption = "New Expression Column"
-            .ColumnExpressionType = ColumnType.Expression
+            .ColumnExpressionType = ColumnType.ExpressionColumn
             .LabelSameAsText = True
             If IsStatisticalColumn Then
                 ' New statistical expressions default to Int32 and other new expressions to
@@ -676,7 +676,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
 
             'Remove any aggregation types that might happen when the user is viewing grouped data.
             Dim viewColumns As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(MyReportDefinition.Columns)
-            viewColumns.Filters.SetColumnFilter(MyReportDefinition.Columns.ColumnAggregationTypeIDColumn, AggregateFunction.None, FilterOperator.NotEqual)
+            viewColumns.Filters.SetColumnFilter(MyReportDefinition.Columns.ColumnAggregationTypeIDColumn, AggregateFunction.None, FilterOperator.OperatorNotEquals)
             'Remove those columns from the collection.
             MyReportDefinition.Columns.RemoveRows(viewColumns)
 
@@ -890,7 +890,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
 
     Private Sub ValidateHeadings(ByVal BrokenRules As FENSALIXBrokenRulesList)
         If Not (Me.IsValidHeadingLevels) Then
-            BrokenRules.Add("Any Heading Levels defined must start at Level 1 and be consecutive i.e. 1,2,2,3.", EnforcementLevel.Mandatory)
+            BrokenRules.Add("Any Heading Levels defined must start at Level 1 and be consecutive i.e. 1,2,2,3.", EnforcementLevel.StrictEnforcement)
         End If
 
         Me.MyReportDefinition.Columns.ValidateNonHeadingColumns(BrokenRules)
@@ -1102,7 +1102,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         'Show these columns:
         v.Columns.EnsureColumnIsSelected(True, True, t.CaptionColumn)
         v.Columns.EnsureColumnIsSelected(True, True, t.ReportHeadingLevelColumn).ColumnWidth = 100
-        v.Filters.SetColumnFilter(t.ReportHeadingLevelColumn, Nothing, FilterOperator.IsNotNull)
+        v.Filters.SetColumnFilter(t.ReportHeadingLevelColumn, Nothing, FilterOperator.OperatorNotIsBlank)
         v.SortOrders.SetColumnSortOrder(SortDirection.Ascending, t.ReportColumnOrderColumn, False)
 
         Me.grdHeadings.UseJanusBuiltInColumnResize = True
@@ -1290,10 +1290,10 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         ' totals shown, or totals shown without any total types, are both mandatory errors.
         If Not (Me.chkShowGrandTotals.Checked OrElse Me.chkShowSubTotals.Checked) Then
             If (Me.HasAnyTotalColumnsDefined) Then
-                BrokenRules.Add("You have chosen to not add Grand Totals or Sub Totals but have specified total columns. Please either remove the Total Type to all columns or tick ""Grand Totals"" and/or ""Heading Sub Totals""", EnforcementLevel.Mandatory)
+                BrokenRules.Add("You have chosen to not add Grand Totals or Sub Totals but have specified total columns. Please either remove the Total Type to all columns or tick ""Grand Totals"" and/or ""Heading Sub Totals""", EnforcementLevel.StrictEnforcement)
             End If
         ElseIf Not (Me.HasAnyTotalColumnsDefined) Then
-            BrokenRules.Add("You have chosen to add Grand Totals or Sub Totals but have not specified total columns. Please either select a Total Type to one or more columns or untick ""Grand Totals"" and ""Heading Sub Totals""", EnforcementLevel.Mandatory)
+            BrokenRules.Add("You have chosen to add Grand Totals or Sub Totals but have not specified total columns. Please either select a Total Type to one or more columns or untick ""Grand Totals"" and ""Heading Sub Totals""", EnforcementLevel.StrictEnforcement)
         End If
 
         If (Me.chkShowSubTotals.Checked) Then
@@ -1301,7 +1301,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
             ' Sub totals with no heading columns are only a warning, so the step can still
             ' continue.
             If (c.Where(Function(r) r.ReportHeadingLevel.HasValue).Count = 0) Then
-                BrokenRules.Add("Heading Sub Totals aren't relevant as no headings have been defined", EnforcementLevel.Warning)
+                BrokenRules.Add("Heading Sub Totals aren't relevant as no headings have been defined", EnforcementLevel.WarningEnforcement)
             End If
 
 
@@ -1311,7 +1311,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         ' ones.
         If Me.DefaultFrozenColumnsUpDown.Visible AndAlso Me.DefaultFrozenColumnsUpDown.Value > 0 AndAlso Me.DefaultFrozenColumnsUpDown.Value > Me.MyReportDefinition.Columns.Count Then
             'has to happen else might break display when viewing report
-            BrokenRules.Add("Can't have Default Frozen Columns > Actual Count of columns visible in Report", EnforcementLevel.Mandatory)
+            BrokenRules.Add("Can't have Default Frozen Columns > Actual Count of columns visible in Report", EnforcementLevel.StrictEnforcement)
 
         End If
 

@@ -221,12 +221,12 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
 
         If FENSALIXReportLibrary.SupportsLinkingToReportsInOtherApplications Then
           ' The database is only required when linking is supported.
-          FENSALIXValidationLibrary.ValidateNotBlank(Me.cboDatabase.SelectedValue, "Database", EnforcementLevel.Mandatory, e.BrokenRules)
+          FENSALIXValidationLibrary.ValidateNotBlank(Me.cboDatabase.SelectedValue, "Database", EnforcementLevel.StrictEnforcement, e.BrokenRules)
         End If
 
         Dim lguiID As Guid? = Me.SelectedDataSourceID
         If Not lguiID.HasValue Then
-          e.BrokenRules.Add("Data source is not a valid selection from the list.", EnforcementLevel.Mandatory)
+          e.BrokenRules.Add("Data source is not a valid selection from the list.", EnforcementLevel.StrictEnforcement)
           ' Stops before anything is written to the report, including ReportDataToUse.
           Exit Sub
         End If
@@ -250,7 +250,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
                 lblnWarningWillBeRemoved = lobjDataSourceRow.WarningWillBeRemoved.Value
               End If
               If lblnWarningWillBeRemoved Then
-                e.BrokenRules.Add("The selected built-in data source will be removed from the system at some point in the future and is recommended not to be used.", EnforcementLevel.Warning)
+                e.BrokenRules.Add("The selected built-in data source will be removed from the system at some point in the future and is recommended not to be used.", EnforcementLevel.WarningEnforcement)
               End If
 
               ' InitialiseReport overwrites the report source and the output-type flags, so they
@@ -346,7 +346,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
 
             ' A missing or disabled snapshot database is a warning, so the user can still move on.
             If lobjOfflineDBInfo Is Nothing OrElse (Not lobjOfflineDBInfo.IsEnabled) Then
-              e.BrokenRules.Add("Offline/Snapshot Database (For main database " & lstrDBName & ") is either not available or not enabled, please check this before running the report with Snapshotted data", EnforcementLevel.Warning)
+              e.BrokenRules.Add("Offline/Snapshot Database (For main database " & lstrDBName & ") is either not available or not enabled, please check this before running the report with Snapshotted data", EnforcementLevel.WarningEnforcement)
             End If
           End If
           ' Saved whenever a data source ID was selected, even if other rules failed.

@@ -116,7 +116,7 @@ Public Class FENSALIXReportBuilderStep_PickFormats
 
                 If Not (Me.chkPaper.Checked Or Me.chkGrid.Checked Or Me.chkChart.Checked Or Me.chkExport.Checked Or Me.chkDocument.Checked) Then
 
-                    e.BrokenRules.Add("You must select at least one report format for the 'Standard Report Type'", VallaDor.EnforcementLevel.Mandatory)
+                    e.BrokenRules.Add("You must select at least one report format for the 'Standard Report Type'", VallaDor.EnforcementLevel.StrictEnforcement)
                 End If
             End If
 

@@ -191,8 +191,8 @@ Partial Public Class FENSALIXReportBuilderStep_SelectLinkedReport
                 End If
 
                 'Validate Database and Report
-                Call FENSALIXValidationLibrary.ValidateNotBlank(Me.cboDatabase.SelectedValue, "Database", EnforcementLevel.Error, e.BrokenRules)
-                Call FENSALIXValidationLibrary.ValidateNotBlank(Me.cboReport.SelectedValue, "Report", EnforcementLevel.Error, e.BrokenRules)
+                Call FENSALIXValidationLibrary.ValidateNotBlank(Me.cboDatabase.SelectedValue, "Database", EnforcementLevel.StrictEnforcement, e.BrokenRules)
+                Call FENSALIXValidationLibrary.ValidateNotBlank(Me.cboReport.SelectedValue, "Report", EnforcementLevel.StrictEnforcement, e.BrokenRules)
             Case Else
                 'No validation needed
         End Select

@@ -49,19 +49,19 @@ Public Class FENSALIXReportBuilderStep_SelectSQLReportURL
             If Not String.Equals(NewSQLReportServer, OldSQLReportServer, StringComparison.OrdinalIgnoreCase) _
                 OrElse Not String.Equals(newSQLReportPath, OldSQLReportPath, StringComparison.OrdinalIgnoreCase) Then
                 If NewSQLReportServer.Trim = "" Then
-                    e.BrokenRules.Add("the Server was blank", EnforcementLevel.Errored)
+                    e.BrokenRules.Add("the Server was blank", EnforcementLevel.StrictEnforcement)
                 Else
                     ' Reachability is tested only while no rule is broken, and a failure only
                     ' warns.
                     If e.BrokenRules.IsAllValid Then
                         If FENSALIXValidationLibrary.DoesURLExist(NewSQLReportServer, False) = False Then
-                            e.BrokenRules.Add(String.Concat("The server '", NewSQLReportServer, "' may not be valid"), EnforcementLevel.Warning)
+                            e.BrokenRules.Add(String.Concat("The server '", NewSQLReportServer, "' may not be valid"), EnforcementLevel.WarningEnforcement)
                         End If
                     End If
                 End If
                 ' Not trimmed, unlike the server, so a path of spaces passes.
                 If newSQLReportPath = "" Then
-                    e.BrokenRules.Add("the Path was blank", EnforcementLevel.Errored)
+                    e.BrokenRules.Add("the Path was blank", EnforcementLevel.StrictEnforcement)
                 End If
             End If
         End If

@@ -24,13 +24,13 @@ Public Class FENSALIXReportBuilderStep_SelectWebReportURL
             ' Checked only going forwards and only if the URL changed ignoring case.
             If Not String.Equals(NewSQLReportServer, OldSQLReportServer, StringComparison.OrdinalIgnoreCase) Then
                 If Len(NewSQLReportServer.Trim) = 0 Then
-                    e.BrokenRules.Add("The URL cannot be blank", EnforcementLevel.Errored)
+                    e.BrokenRules.Add("The URL cannot be blank", EnforcementLevel.StrictEnforcement)
                 Else
                     If e.BrokenRules.IsAllValid Then
                         ' Passes if either the URL answers or the text names an existing file;
                         ' otherwise only a warning.
                         If FENSALIXValidationLibrary.DoesURLExist(NewSQLReportServer, False) = False AndAlso System.IO.File.Exists(NewSQLReportServer) = False Then
-                            e.BrokenRules.Add(String.Concat("The URL '", NewSQLReportServer, "' does not appear to be valid at this time, please check you have entered it correctly"), EnforcementLevel.Warning)
+                            e.BrokenRules.Add(String.Concat("The URL '", NewSQLReportServer, "' does not appear to be valid at this time, please check you have entered it correctly"), EnforcementLevel.WarningEnforcement)
                         End If
                     End If
                 End If

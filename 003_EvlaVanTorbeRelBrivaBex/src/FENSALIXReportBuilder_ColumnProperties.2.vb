@@ -11,13 +11,13 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
     Private Sub SetupLists()
         ' SetupLists runs on every tab change, so the type choices are added only once.
         If cboColumnType.Items.Count = 0 Then
-            cboColumnType.Items.Add("Column", ColumnType.DataSourceColumn)
-            cboColumnType.Items.Add("Expression (Advanced SQL)", ColumnType.AdvancedExpression)
+            cboColumnType.Items.Add("Column", ColumnType.DBColumn)
+            cboColumnType.Items.Add("Expression (Advanced SQL)", ColumnType.SQLOnlyExpressionColumn)
 
             ' Don't Add this until FogBugz Case 2324 is resolved
             If FENSALIXFeatures.ShowADONETExpressions Then
 
-                cboColumnType.Items.Add("Expression (ADO.NET SQL)", ColumnType.Expression)
+                cboColumnType.Items.Add("Expression (ADO.NET SQL)", ColumnType.ExpressionColumn)
 
             End If
 
@@ -281,7 +281,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
         Select Case DirectCast(Me.cboColumnType.SelectedValue, ColumnType)
 
-            Case ColumnType.DataSourceColumn
+            Case ColumnType.DBColumn
                 If FENSALIXBlankLibrary.IsBlank(DataRow.ColumnExpressionText) Then
                     brc.Add("No data source column is selected.")
                 Else
@@ -292,7 +292,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                     End If
                 End If
 
-            Case ColumnType.AdvancedExpression
+            Case ColumnType.SQLOnlyExpressionColumn
                 If FENSALIXBlankLibrary.IsBlank(DataRow.ColumnExpressionText) Then
                     brc.Add("No column expression text is specified.")
                 End If
@@ -301,7 +301,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                     brc.Add("No column Data Type has been specified.")
                 End If
 
-            Case ColumnType.Expression
+            Case ColumnType.ExpressionColumn
                 If FENSALIXBlankLibrary.IsBlank(DataRow.ColumnExpressionText) Then
                     brc.Add("No column expression text is specified.")
                 End If
@@ -311,10 +311,10 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 End If
 
             ' Row count, blank and percentage columns add no rules here.
-            Case ColumnType.RowCount
+            Case ColumnType.Unspecified
                 ' No data required
 
-            Case ColumnType.BlankColumn
+            Case ColumnType.Unspecified
 
             Case ColumnType.Percentage
 
@@ -348,12 +348,12 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
             brc.AddRange(Me.CccIndicatorSelectionPanel1.Validate())
 
             If Not DataRow.HasIndicatorIconsSet(False) Then
-                brc.Add("Add Indicator Icons is checked but no indicator icons have been added", EnforcementLevel.Incorrect)
+                brc.Add("Add Indicator Icons is checked but no indicator icons have been added", EnforcementLevel.StrictEnforcement)
             End If
         End If
 
         If DataRow.ReportHeadingLevel IsNot Nothing AndAlso DataRow.ColumnTotalAggregationTypeID IsNot Nothing Then
-            brc.Add("Can't have a Column as a Heading and also having a Column Total", EnforcementLevel.Incorrect)
+            brc.Add("Can't have a Column as a Heading and also having a Column Total", EnforcementLevel.StrictEnforcement)
 
         End If
 
@@ -383,7 +383,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
             ' aggregation value plus the same expression text is reported.
             If denominator = Numerator OrElse (denominator Is Nothing AndAlso Numerator Is Nothing) Then
                 If (DataRow.DenominatorColumnExpressionText = DataRow.ColumnExpressionText) AndAlso Not (denominator Is Nothing AndAlso Numerator Is Nothing) Then
-                    brc.Add("Numerator and Denominator cannot return the same values for Percentage Expressions to work (" & DataRow.Caption & ")", EnforcementLevel.Notset)
+                    brc.Add("Numerator and Denominator cannot return the same values for Percentage Expressions to work (" & DataRow.Caption & ")", EnforcementLevel.StrictEnforcement)
                 End If
             End If
             ' The format is defaulted only for a new percentage column with no format, and it is
@@ -601,12 +601,12 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 ' e.g.  If Column A is "Filename" and column B is the same but renamed as "Filename_1" then an error is not thrown unless
                 ' both columns are represented on the report but the temp table will be created with just one.
                 Using scope As FENSALIXTransactionScope = DataSet.CreateTransactionScope()
-                    brc.AppendRules(FENSALIXExpressionValidation.ValidateExpressionSQL(ExpressionText, DataRow.Caption, ds, Nothing, ds_key_format, GroupByExpressions, Nothing, EnforcementLevel.Notset, True, Me.DataSet))
+                    brc.AppendRules(FENSALIXExpressionValidation.ValidateExpressionSQL(ExpressionText, DataRow.Caption, ds, Nothing, ds_key_format, GroupByExpressions, Nothing, EnforcementLevel.StrictEnforcement, True, Me.DataSet))
                     scope.Complete()
                 End Using
             Else
                 ' Without a dataset, the check runs with no transaction scope.
-                brc.AppendRules(FENSALIXExpressionValidation.ValidateExpressionSQL(ExpressionText, DataRow.Caption, ds, Nothing, ds_key_format, GroupByExpressions, Nothing, EnforcementLevel.Notset, True, Me.DataSet))
+                brc.AppendRules(FENSALIXExpressionValidation.ValidateExpressionSQL(ExpressionText, DataRow.Caption, ds, Nothing, ds_key_format, GroupByExpressions, Nothing, EnforcementLevel.StrictEnforcement, True, Me.DataSet))
             End If
         End If
         Return brc
@@ -624,7 +624,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
             ' A blank expression is reported without running the SQL check.
             If Len(DataRow.ReportColumnExpressionText) = 0 Then
-                brc.Add("The Table Report Column Expression Text cannot be blank", EnforcementLevel.Incorrect)
+                brc.Add("The Table Report Column Expression Text cannot be blank", EnforcementLevel.StrictEnforcement)
             Else
                 Dim brcReportColumnExpressionText As FENSALIXBrokenRulesList = ValidateReportColumnExpressionText(DataRow.ReportColumnExpressionText)
                 brc.AddRange(brcReportColumnExpressionText)
@@ -634,7 +634,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
             ' expression.
             If IsChartReportColumnExpressionTextApplicable AndAlso Not Me.chkUseTheSameExpressionForTheChart.Checked Then
                 If Len(DataRow.ReportColumnExpressionTextChart) = 0 Then
-                    brc.Add("The Chart Report Column Expression Text cannot be blank", EnforcementLevel.Incorrect)
+                    brc.Add("The Chart Report Column Expression Text cannot be blank", EnforcementLevel.StrictEnforcement)
                 Else
                     Dim brcReportColumnExpressionTextChart As FENSALIXBrokenRulesList = ValidateReportColumnExpressionText(DataRow.ReportColumnExpressionTextChart)
                     brc.AddRange(brcReportColumnExpressionTextChart)

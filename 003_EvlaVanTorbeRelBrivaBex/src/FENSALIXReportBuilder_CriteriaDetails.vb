@@ -179,7 +179,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         ' option, otherwise non-empty display values select the picker, otherwise none. This must
         ' run before SetupDefaultValue, which reads the radios.
         Select Case DataRow.Expression2Type
-            Case VallaDor.ColumnType.Expression
+            Case VallaDor.ColumnType.ExpressionColumn
                 optDefaultValueExpression.Checked = True
             Case Else
                 If Len(DataRow.Expression2DisplayValues) > 0 Then
@@ -201,15 +201,15 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         'Need to check this value to stop lots of error messages while the NewRecordCommand is being run
         If Not FENSALIXExecutionContext.Contains("IgnoreDefaultValue") Then
             If optDefaultValuePicker.Checked Then
-                FENSALIXValidationLibrary.ValidateNotBlank(Expression2DisplayValuesFensalixField_Value.Value, "Default Value", EnforcementLevel.Block, CurrentRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(Expression2DisplayValuesFensalixField_Value.Value, "Default Value", EnforcementLevel.StrictEnforcement, CurrentRules)
             ElseIf optDefaultValueExpression.Checked Then
-                FENSALIXValidationLibrary.ValidateNotBlank(OperatorFensalixField.Value, "Operator", EnforcementLevel.Block, CurrentRules)
-                FENSALIXValidationLibrary.ValidateNotBlank(Expression2DisplayValuesFensalixField_Expression.Value, "Default Value", EnforcementLevel.Block, CurrentRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(OperatorFensalixField.Value, "Operator", EnforcementLevel.StrictEnforcement, CurrentRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(Expression2DisplayValuesFensalixField_Expression.Value, "Default Value", EnforcementLevel.StrictEnforcement, CurrentRules)
 
                 ' Not In List cannot be combined with any MaxValues limit; this blocks saving.
-                If DataRow._Operator = FilterOperator.NotInList Then
+                If DataRow._Operator = FilterOperator.OperatorNotInList Then
                     If DataRow.MaxValues IsNot Nothing Then
-                        CurrentRules.Add("Not In List is not applicable if you have set an upper limit of the number of criteria items that can be selected", EnforcementLevel.Block)
+                        CurrentRules.Add("Not In List is not applicable if you have set an upper limit of the number of criteria items that can be selected", EnforcementLevel.StrictEnforcement)
                     End If
                 End If
                 ' Operator suitability is only checked once every rule so far passes, so it
@@ -231,7 +231,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
                     Dim CriteriaType = FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(Column.CodeDataType)
                     If Not FENSALIXDataTypeConverter.AllowImplicitConvert(CriteriaType, GetType(String), False) Then
                         CurrentRules.Add("The data type of the Criteria Column (" & CriteriaType.Name & ") might not be compatible with the Values in the Lookup Value Lists (These are all strings)" & vbCrLf & _
-                                         "(Please make sure that all the Values in the Value List are of the correct '" & CriteriaType.Name & "' format otherwise users may get errors while trying to run the Report)", EnforcementLevel.Warn)
+                                         "(Please make sure that all the Values in the Value List are of the correct '" & CriteriaType.Name & "' format otherwise users may get errors while trying to run the Report)", EnforcementLevel.WarningEnforcement)
                     End If
                 End If
             End If
@@ -244,19 +244,19 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         Select Case ReportUserViews.GetCriteriaType(row, True)
 
             Case CriteriaType.MultiValueCriteria
-                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.InList, FilterOperator.NotInList)
+                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorInList, FilterOperator.OperatorNotInList)
 
             Case CriteriaType.AutoCompleteCriteria
-                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.Like, FilterOperator.LessThan, FilterOperator.MoreThan, FilterOperator.IsBlank, FilterOperator.LessThanOrEqual, FilterOperator.MoreThanOrEqual, FilterOperator.Equals)
+                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorLike, FilterOperator.OperatorLessThan, FilterOperator.OperatorGreaterThan, FilterOperator.OperatorIsBlank, FilterOperator.OperatorLessThanOrEquals, FilterOperator.OperatorGreaterThanOrEquals, FilterOperator.OperatorEquals)
 
             Case CriteriaType.SingleValueFromListCriteria
-                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.Like, FilterOperator.Equals, FilterOperator.LessThan, FilterOperator.MoreThan, FilterOperator.IsBlank)
+                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorLike, FilterOperator.OperatorEquals, FilterOperator.OperatorLessThan, FilterOperator.OperatorGreaterThan, FilterOperator.OperatorIsBlank)
 
             Case CriteriaType.LookupCriteria
-                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.Equals, FilterOperator.IsBlank)
+                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorEquals, FilterOperator.OperatorIsBlank)
 
             Case Else
-                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.Equals, FilterOperator.NotEqual, FilterOperator.IsBlank)
+                ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorEquals, FilterOperator.OperatorNotEquals, FilterOperator.OperatorIsBlank)
         End Select
 
     End Sub
@@ -281,7 +281,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
                 End If
             Next
             Dim operatorName = Operators.FindByFilterOperator(row._Operator.Value).ShortDescription
-            Rules.Add("The selected operator is '" & operatorName & "' but in order to allow report users to more easily change criteria it's best to use the operators that are available by default for that criteria (" & AllowedList & ").", EnforcementLevel.Warn)
+            Rules.Add("The selected operator is '" & operatorName & "' but in order to allow report users to more easily change criteria it's best to use the operators that are available by default for that criteria (" & AllowedList & ").", EnforcementLevel.WarningEnforcement)
         End If
 
     End Sub
@@ -481,8 +481,8 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         ' Together with the filters above: saved, shared views of this data source that include a
         ' filter or include columns.
         dsDataViews.Filters.StartBracketBlock()
-        dsDataViews.Filters.AddRow(LogicAndOr.[and], dtDataViews.IncludesFilterColumn, FilterOperator.Equals, True, False)
-        dsDataViews.Filters.AddRow(LogicAndOr.[or], dtDataViews.IncludesColumnsColumn, FilterOperator.Equals, True, False)
+        dsDataViews.Filters.AddRow(LogicAndOr.[and], dtDataViews.IncludesFilterColumn, FilterOperator.OperatorEquals, True, False)
+        dsDataViews.Filters.AddRow(LogicAndOr.[or], dtDataViews.IncludesColumnsColumn, FilterOperator.OperatorEquals, True, False)
         dsDataViews.Filters.EndBracketBlock()
 
         Dim lookupDataView = New FENSALIXLookup(dtDataViews, dsDataViews)
@@ -545,8 +545,8 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
 
                 ' Switching from an expression to a fixed value discards the old expression, its
                 ' display text and its operator.
-                If DataRow.Expression2Type = ColumnType.Expression Then
-                    DataRow.Expression2Type = ColumnType.Value
+                If DataRow.Expression2Type = ColumnType.ExpressionColumn Then
+                    DataRow.Expression2Type = ColumnType.HardCodedValue
                     DataRow.Expression2 = Nothing
                     DataRow.Expression2DisplayValues = Nothing
                     DataRow._Operator = Nothing
@@ -575,8 +575,8 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
             If ValidaionRules.IsAllValid Then
                 ' Switching from a fixed value to an expression discards the old value, its
                 ' display text and its operator.
-                If DataRow.Expression2Type = ColumnType.Value Then
-                    DataRow.Expression2Type = ColumnType.Expression
+                If DataRow.Expression2Type = ColumnType.HardCodedValue Then
+                    DataRow.Expression2Type = ColumnType.ExpressionColumn
                     DataRow.Expression2 = Nothing
                     DataRow.Expression2DisplayValues = Nothing
                     DataRow._Operator = Nothing
@@ -590,7 +590,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
                 End If
 
                 Dim [Operator] = FENSALIXDataTypeConverter.Convert(Of FilterOperator)(OperatorFensalixField.Value)
-                expressionPicker.Initialise(DataRow.Expression2, Nothing, ColumnType.Expression, ColumnDataType, Nothing, Nothing, Nothing, Nothing, Nothing, [Operator])
+                expressionPicker.Initialise(DataRow.Expression2, Nothing, ColumnType.ExpressionColumn, ColumnDataType, Nothing, Nothing, Nothing, Nothing, Nothing, [Operator])
                 OpenChildForm(expressionPicker)
             Else
                 FENSALIXMessagePresentation.ShowValidationMessage(ValidaionRules, Me, btnExpression)
@@ -605,11 +605,11 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
                 DataRow.Expression2 = EditForm.ExpressionText
                 ' For example, ExpressionText "Today" is displayed as "Expression:Today".
                 DataRow.Expression2DisplayValues = "Expression:" & EditForm.ExpressionText
-                DataRow.Expression2Type = ColumnType.Expression
+                DataRow.Expression2Type = ColumnType.ExpressionColumn
 
                 ' Equals is the fallback operator when none was chosen.
                 If DataRow._Operator Is Nothing Then
-                    DataRow._Operator = FilterOperator.Equals
+                    DataRow._Operator = FilterOperator.OperatorEquals
                 End If
                 ' The values above were written straight to the row, so bound controls are
                 ' refreshed to show them.
@@ -629,11 +629,11 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
             If optDefaultValueNone.Checked Then
                 ' Both "No Default Value" and "Fixed Default Value" store the Value type. On load
                 ' they are told apart only by whether Expression2DisplayValues is empty.
-                DataRow.Expression2Type = ColumnType.Value
+                DataRow.Expression2Type = ColumnType.HardCodedValue
             ElseIf optDefaultValuePicker.Checked Then
-                DataRow.Expression2Type = ColumnType.Value
+                DataRow.Expression2Type = ColumnType.HardCodedValue
             Else
-                DataRow.Expression2Type = ColumnType.Expression
+                DataRow.Expression2Type = ColumnType.ExpressionColumn
             End If
             ' The row edit is committed and the cleared values are re-read into the operator and
             ' expression controls.

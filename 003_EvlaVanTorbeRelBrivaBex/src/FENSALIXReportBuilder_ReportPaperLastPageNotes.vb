@@ -119,9 +119,9 @@ Public Class FENSALIXReportBuilder_ReportPaperLastPageNotes
 
   Private Sub AddSystemValuesButtonClicked(ByVal IsFormatUsed As Boolean)
     Dim brokenlist As New FENSALIXBrokenRulesList
-    FENSALIXValidationLibrary.ValidateNotBlank(cboSystemValues.Value, "System Value", EnforcementLevel.Hard, brokenlist)
+    FENSALIXValidationLibrary.ValidateNotBlank(cboSystemValues.Value, "System Value", EnforcementLevel.StrictEnforcement, brokenlist)
     If FENSALIXBlankLibrary.IsBlank(cboSystemValues.Value) Then
-      brokenlist.Add("System Data Value is not a valid selection from the list.", EnforcementLevel.Hard)
+      brokenlist.Add("System Data Value is not a valid selection from the list.", EnforcementLevel.StrictEnforcement)
     End If
     If brokenlist.IsAllValid Then
       If IsFormatUsed Then

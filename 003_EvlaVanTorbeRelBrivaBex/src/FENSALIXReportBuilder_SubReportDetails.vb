@@ -550,7 +550,7 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
             End If
             If Not ColRow Is Nothing Then
                 If ColRow.ReportHeadingLevel.HasValue Then
-                    rules.Add(String.Format("The selected column '{0}' is a heading column and cannot be used as a Drill-through column.", FENSALIXDataTypeConverter.Convert(Of String)(fldLinkColumnName.Value)), EnforcementLevel.Prevent)
+                    rules.Add(String.Format("The selected column '{0}' is a heading column and cannot be used as a Drill-through column.", FENSALIXDataTypeConverter.Convert(Of String)(fldLinkColumnName.Value)), EnforcementLevel.StrictEnforcement)
                 End If
             End If
 

@@ -148,9 +148,9 @@ Public Class FENSALIXReportBuilder_SubReportList
     Protected Overrides Sub OnOKClick()
         Dim brl As New FENSALIXBrokenRulesList
         If Me.SelectedSubReport Is Nothing Then
-            brl.Add("You must select a Sub " & m_MyReportDefinition.EntityName & " to Add", EnforcementLevel.Error)
+            brl.Add("You must select a Sub " & m_MyReportDefinition.EntityName & " to Add", EnforcementLevel.StrictEnforcement)
         ElseIf Me.SelectedSubReport.IsDrillthroughReport Then
-            brl.Add("You can't add a Sub " & m_MyReportDefinition.EntityName & " that is set up to be a Drill Through " & m_MyReportDefinition.EntityName, EnforcementLevel.Error)
+            brl.Add("You can't add a Sub " & m_MyReportDefinition.EntityName & " that is set up to be a Drill Through " & m_MyReportDefinition.EntityName, EnforcementLevel.StrictEnforcement)
         End If
 
         If Not brl.IsAllValid Then

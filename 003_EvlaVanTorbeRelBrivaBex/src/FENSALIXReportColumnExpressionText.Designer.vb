@@ -41,7 +41,7 @@ Partial Class FENSALIXReportColumnExpressionText
         Me.txtReportColumnExpressionText.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtReportColumnExpressionText.ExpressionDataType = Nothing
-        Me.txtReportColumnExpressionText.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.NumericData
+        Me.txtReportColumnExpressionText.ExpressionType = EvlaVan.TorbeRel.VallaDor.ColumnType.Unspecified
         Me.txtReportColumnExpressionText.Location = New System.Drawing.Point(0, 1)
         Me.txtReportColumnExpressionText.Name = "txtReportColumnExpressionText"
         Me.txtReportColumnExpressionText.Size = New System.Drawing.Size(300, 20)

@@ -27,8 +27,8 @@ Public Class FENSALIXReportColumnExpressionText
                 Dim ColumnDataType As Type = GetType(String)
                 Dim ReportDataSet As FENSALIXReportDataSet = CType(m_ReportColumnRow.Table.DataSet, FENSALIXReportDataSet)
 
-                txtReportColumnExpressionText.ExpressionType = ColumnType.MultipleColumn
-                txtReportColumnExpressionText.Initialise(lookupDataSource, ColumnType.MultipleColumn, ColumnDataType, lookupDataSource.GetDBObjectName(), CType(Report.OriginalDataSet, FENSALIXReportDataSet), m_ReportColumnRow.Caption, m_ReportColumnRow.ColumnAggregationTypeID)
+                txtReportColumnExpressionText.ExpressionType = ColumnType.Unspecified
+                txtReportColumnExpressionText.Initialise(lookupDataSource, ColumnType.Unspecified, ColumnDataType, lookupDataSource.GetDBObjectName(), CType(Report.OriginalDataSet, FENSALIXReportDataSet), m_ReportColumnRow.Caption, m_ReportColumnRow.ColumnAggregationTypeID)
             Else
                 txtReportColumnExpressionText.Enabled = False
                 btnUseDefaultReportColumnExpressionText.Enabled = False

@@ -177,12 +177,12 @@ Public Class FENSALIXReportDataToUse
                     ' Example: a live-only source "Sales" with snapshot chosen gives "The report's
                     ' data source 'Sales' is set to use live data but the report has been set to
                     ' use snapshotted data".
-                    BrokenRules.Add(String.Format("The {0}'s data source '{1}' is set to use live data but the {0} has been set to use snapshotted data", IIf(m_blnIsMessage, "message", "report"), m_strSelectedDataSourceCaption), EnforcementLevel.Warning)
+                    BrokenRules.Add(String.Format("The {0}'s data source '{1}' is set to use live data but the {0} has been set to use snapshotted data", IIf(m_blnIsMessage, "message", "report"), m_strSelectedDataSourceCaption), EnforcementLevel.WarningEnforcement)
                 End If
             Else
                 If Me.m_DataSourceAvailability = DataToUse.OfflineDataOnly Then
                     If Me.optOnline.Checked Then
-                        BrokenRules.Add(String.Format("The {0}'s data source '{1}' is set to use snapshotted data but the {0} has been set to use live data", IIf(m_blnIsMessage, "message", "report"), m_strSelectedDataSourceCaption), EnforcementLevel.Warning)
+                        BrokenRules.Add(String.Format("The {0}'s data source '{1}' is set to use snapshotted data but the {0} has been set to use live data", IIf(m_blnIsMessage, "message", "report"), m_strSelectedDataSourceCaption), EnforcementLevel.WarningEnforcement)
                     End If
                 End If
             End If

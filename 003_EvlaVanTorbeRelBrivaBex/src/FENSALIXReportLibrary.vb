@@ -231,7 +231,7 @@ Public Class FENSALIXReportLibrary
                                                                  NewDocumentTable.DueDateColumn, _
                                                                  NewDocumentTable.CreatedByColumn, _
                                                                  NewDocumentTable.ReportIDColumn)
-                NewDocumentView.Filters.SetColumnFilter(NewDocumentTable.DocumentIDColumn, strbld.ToString, FilterOperator.IsInSet)
+                NewDocumentView.Filters.SetColumnFilter(NewDocumentTable.DocumentIDColumn, strbld.ToString, FilterOperator.OperatorInList)
                 NewDocumentTable.TableAdapter.Load(NewDocumentTable, NewDocumentView)
                 NewDocumentTable.BodyColumn.IsColumnLoadedIgnore = True
                 ' Rows are ordered by FENSALIXCompareDocumentRowStrings before saving, so the

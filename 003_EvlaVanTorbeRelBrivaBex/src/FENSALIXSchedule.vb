@@ -448,7 +448,7 @@ Public Property ToDate() As Date?
                 ' Remove any existing date filter expressions
                 For Each View_FilterExpressionRow As FENSALIX_DataView_FilterExpressionRow In Me.m_View.Filters.ToArray()
                     If View_FilterExpressionRow.DataViewID = Me.m_View.Filters.MainDataViewID Then
-                        If (View_FilterExpressionRow.Expression2Type = ColumnType.SingleValue) Then
+                        If (View_FilterExpressionRow.Expression2Type = ColumnType.HardCodedValue) Then
                             If View_FilterExpressionRow.Expression1 = Me.m_StartTimeColumn.ColumnName OrElse (Not Me.m_OptionalEndTimeColumn Is Nothing AndAlso View_FilterExpressionRow.Expression1 = Me.m_OptionalEndTimeColumn.ColumnName) Then
                                 Me.m_View.Filters.RemoveRow(View_FilterExpressionRow)
                             End If
@@ -464,7 +464,7 @@ Public Property ToDate() As Date?
                 Me.m_View.Filters.AddRow(
                         LogicAndOr.And,
                         Me.m_StartTimeColumn,
-                        FilterOperator.IsBetweenIncDates,
+                        FilterOperator.OperatorBetween,
                         Me.FromDate.ToString & "," & Me.ToDate.ToString,
                         False)
 
@@ -473,7 +473,7 @@ Public Property ToDate() As Date?
                     Me.m_View.Filters.AddRow(
                             LogicAndOr.Or,
                             Me.m_OptionalEndTimeColumn,
-                            FilterOperator.IsBetweenIncDates,
+                            FilterOperator.OperatorBetween,
                             Me.FromDate.ToString & "," & Me.ToDate.ToString,
                             False)
 
@@ -482,14 +482,14 @@ Public Property ToDate() As Date?
                     Me.m_View.Filters.AddRow(
                             LogicAndOr.Or,
                             Me.m_StartTimeColumn,
-                            FilterOperator.IsLessThanOrEqualTo,
+                            FilterOperator.OperatorLessThanOrEquals,
                             Me.FromDate.ToString,
                             False)
 
                     Me.m_View.Filters.AddRow(
                             LogicAndOr.And,
                             Me.m_OptionalEndTimeColumn,
-                            FilterOperator.IsGreaterThanOrEqualTo,
+                            FilterOperator.OperatorGreaterThanOrEquals,
                             Me.ToDate.ToString,
                             False)
 
@@ -1442,7 +1442,7 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
                 ' and view are not changed.
                 Dim DataBeforeView As FENSALIXDataViewDataSet = Me.m_View.Copy
 
-                DataBeforeView.Filters.SetColumnFilter(Me.m_StartTimeColumn, CurrentDateValue, FilterOperator.IsLessThan)
+                DataBeforeView.Filters.SetColumnFilter(Me.m_StartTimeColumn, CurrentDateValue, FilterOperator.OperatorLessThan)
                 DataBeforeTable.RowLoadLimit = 1
                 DataBeforeView.SortOrders.Clear()
                 DataBeforeView.SortOrders.SetColumnSortOrder(SortDirection.Descend, Me.m_StartTimeColumn)
@@ -1474,7 +1474,7 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
                 Dim DataAfterTable As FENSALIXDataTable = DirectCast(Me.m_Table.Clone, FENSALIXDataTable)
                 Dim DataAfterView As FENSALIXDataViewDataSet = Me.m_View.Copy
 
-                DataAfterView.Filters.SetColumnFilter(Me.m_StartTimeColumn, CurrentDateValue, FilterOperator.IsGreaterThan)
+                DataAfterView.Filters.SetColumnFilter(Me.m_StartTimeColumn, CurrentDateValue, FilterOperator.OperatorGreaterThan)
                 DataAfterTable.RowLoadLimit = 1
                 DataAfterView.SortOrders.Clear()
                 DataAfterView.SortOrders.SetColumnSortOrder(SortDirection.Ascend, Me.m_StartTimeColumn)
@@ -1717,7 +1717,7 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
                             Dim ColumnValue As Object = Row.GetItemData(Row.Table.Columns(Column.ColumnName))
                             ' Blank key values use the null-aware equality operator.
                             If FENSALIXBlankLibrary.IsBlank(ColumnValue) Then
-                                .SetColumnFilter(Column, ColumnValue, FilterOperator.IsEqualTo_CheckForNull)
+                                .SetColumnFilter(Column, ColumnValue, FilterOperator.OperatorEquals)
                             Else
                                 .SetColumnFilter(Column, ColumnValue)
                             End If

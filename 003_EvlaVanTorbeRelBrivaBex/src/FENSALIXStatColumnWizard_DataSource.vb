@@ -46,7 +46,7 @@ Public Class FENSALIXStatColumnWizard_DataSource
         ' The pickers are rebuilt only when moving forward into the step. Coming back keeps the
         ' existing bindings and only re-selects the row whose ColumnName matches the wizard's
         ' column.
-        If e.Direction = NavigationDirection.NextClicked Then
+        If e.Direction = NavigationDirection.Forward Then
             Me.InitialiseDataSourcePicker(Me.MainDataSource)
             Me.InitialiseAggregateFunctions()
         Else
@@ -186,7 +186,7 @@ Public Class FENSALIXStatColumnWizard_DataSource
         Dim formatter As New DataAccess.CCCSQLLanguageFormatterADONET
 
         ' Only links where the report's main data source is the parent are offered.
-        Dim DefinitionsLinks() As FENSALIX_DataSource_LinkRow = MainDataSource.Links.Select(String.Format("ParentDataSourceID = {0}", formatter.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.Equal, True)))
+        Dim DefinitionsLinks() As FENSALIX_DataSource_LinkRow = MainDataSource.Links.Select(String.Format("ParentDataSourceID = {0}", formatter.FormatFilterValue(GetType(Guid), MainDataSource.DataSourceRow.DataSourceID, FilterOperator.OperatorEquals, True)))
 
         ' With no links, an empty table is returned and the definition list is never loaded.
         If DefinitionsLinks.Count > 0 Then

@@ -45,7 +45,7 @@ Public Class FENSALIXStatColumnWizard_FinalStep
             Dim row As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow = MyWizard.DataRow
             row.Caption = txtReportColumnName.Text
             row.ReportColumnOrder = row.Table.GetNextReportColumnOrder
-            row.ColumnExpressionType = VallaDor.ColumnType.StatColumn
+            row.ColumnExpressionType = VallaDor.ColumnType.SQLOnlyExpressionColumn
             row.ColumnExpressionText = BuildSQL(MyWizard.Column, MyWizard.AggregateFunction, MyWizard.Filter, MyWizard.ReportDefinition)
 
             ' Count and SumValueOf_Distinct_Column always yield Int32. Other aggregates take the

@@ -101,7 +101,7 @@ Public MustInherit Class FENSALIXTaskManager_ConfiguredTask_BaseEnableDisableSel
                 'Tweak the filter operator to ListOR, to filter on the list of IDs
                 view.Filters.SetColumnFilter(tasks.ConfiguredTaskIDColumn _
                                             , sbIDList.ToString _
-                                            , FilterOperator.ListOR)
+                                            , FilterOperator.OperatorInList)
             End If
 
             ' Rows that no longer exist are simply absent, so the count can be lower than the

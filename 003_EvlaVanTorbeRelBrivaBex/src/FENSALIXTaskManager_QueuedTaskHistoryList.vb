@@ -46,9 +46,9 @@ Public Class FENSALIXTaskManager_QueuedTaskHistoryList
             ' This matches rows whose status is Failed or Aborted. Only the Status column of those
             ' rows is coloured red.
             Dim SucceededFormat As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(TaskHistoryDT)
-            SucceededFormat.Filters.SetColumnFilter(TaskHistoryDT.StatusIDColumn, TaskHistoryEntryStatus.Failed, FilterOperator.Equals)
+            SucceededFormat.Filters.SetColumnFilter(TaskHistoryDT.StatusIDColumn, TaskHistoryEntryStatus.Failed, FilterOperator.OperatorEquals)
             SucceededFormat.Filters.StartBracketBlock()
-            SucceededFormat.Filters.AddRow(LogicAndOr.Or_, TaskHistoryDT.StatusIDColumn, FilterOperator.Equals, TaskHistoryEntryStatus.Aborted, False)
+            SucceededFormat.Filters.AddRow(LogicAndOr.[Or], TaskHistoryDT.StatusIDColumn, FilterOperator.OperatorEquals, TaskHistoryEntryStatus.Aborted, False)
             SucceededFormat.Filters.EndBracketBlock()
             .Formats.AddRow(Drawing.Color.Empty, Drawing.Color.Red, False, False, False, SucceededFormat, TaskHistoryDT.StatusColumn)
 
@@ -56,7 +56,7 @@ Public Class FENSALIXTaskManager_QueuedTaskHistoryList
 
             ' This keeps runs that ended within one month of now. AddMonths clamps the date to the
             ' last day of a shorter month.
-            .Filters.AddRow(LogicAndOr.And_, TaskHistoryDT.EndedDateColumn, FilterOperator.GreaterOrEqualTo, FENSALIXDateTimeLibrary.Now().AddMonths(-1), True)
+            .Filters.AddRow(LogicAndOr.[And], TaskHistoryDT.EndedDateColumn, FilterOperator.OperatorGreaterThanOrEquals, FENSALIXDateTimeLibrary.Now().AddMonths(-1), True)
             .SortOrders.SetColumnsSortOrder(SortDirection.Descending, TaskHistoryDT.EndedDateColumn)
             .SortOrders.SetColumnsSortOrder(SortDirection.Ascending, TaskHistoryDT.DescriptionColumn)
 

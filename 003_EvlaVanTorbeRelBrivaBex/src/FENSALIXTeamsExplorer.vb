@@ -67,9 +67,9 @@ Public Class FENSALIXTeamsExplorer
 
         ' Active means the team has both an external ID and a web link. SentButExpired is excluded
         ' because those teams are listed on the expired tab.
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.ExternalAzureADTeamsIDColumn, FilterOperator.IsNotNull, Nothing, False)
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADTeamsWebLinkColumn, FilterOperator.IsNotNull, Nothing, False)
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.IsNotEqualTo, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.SentButExpired), False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.ExternalAzureADTeamsIDColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADTeamsWebLinkColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.OperatorNotEquals, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.SentButExpired), False)
 
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.TeamNameColumn)
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.CountOfChannelColumn)
@@ -116,7 +116,7 @@ Public Class FENSALIXTeamsExplorer
 
         dvTeams = Me.grdPendingInactiveTeams.GetView(tblTeams)
 
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.DueDateColumn, FilterOperator.IsNull, Nothing, False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.DueDateColumn, FilterOperator.OperatorIsBlank, Nothing, False)
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.TeamNameColumn)
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.DueDateColumn).Caption = "Create in Azure on"
         ' This is the column whose edits are handled in grdPendingInactiveTeams_ValueUpdated. This
@@ -191,21 +191,21 @@ Public Class FENSALIXTeamsExplorer
         ' For example, a team with an external ID, status None and CountOfPendingChannel = 2 is
         ' listed, but the same team with all four pending counts at 0 is not.
         dvTeams.Filters.StartBracketBlock()
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.DueDateColumn, FilterOperator.IsNotNull, Nothing, False)
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.ExternalAzureADTeamsIDColumn, FilterOperator.IsNull, Nothing, False)
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.IsEqualTo, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.None), False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.DueDateColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.ExternalAzureADTeamsIDColumn, FilterOperator.OperatorIsBlank, Nothing, False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.OperatorEquals, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.None), False)
         dvTeams.Filters.EndBracketBlock()
 
         dvTeams.Filters.StartBracketBlock()
         ' The Or on this first row is what joins this group to the first bracket. With And, only
         ' rows matching both groups would show.
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.ExternalAzureADTeamsIDColumn, FilterOperator.IsNotNull, Nothing, False)
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.IsEqualTo, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.None), False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.ExternalAzureADTeamsIDColumn, FilterOperator.OperatorNotIsBlank, Nothing, False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.OperatorEquals, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.None), False)
         dvTeams.Filters.StartBracketBlock()
-        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.CountOfPendingChannelColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfPendingChannelMemberColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfPendingChannelOwnerColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfPendingTeamOwnerColumn, FilterOperator.IsGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.And, tblTeams.CountOfPendingChannelColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfPendingChannelMemberColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfPendingChannelOwnerColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfPendingTeamOwnerColumn, FilterOperator.OperatorGreaterThan, 0, False)
         dvTeams.Filters.EndBracketBlock()
         dvTeams.Filters.EndBracketBlock()
 
@@ -259,11 +259,11 @@ Public Class FENSALIXTeamsExplorer
         ' Every row is joined by Or, so a team is listed if its status is FailedSending or if any
         ' failed count is above zero. A team that also matches the active filter, for example one
         ' with CountOfFailedChannelMember = 1, shows on both tabs.
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.IsEqualTo, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.FailedSending), False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedChannelColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedChannelMemberColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedChannelOwnerColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedTeamOwnerColumn, FilterOperator.IsGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.OperatorEquals, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.FailedSending), False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedChannelColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedChannelMemberColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedChannelOwnerColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfFailedTeamOwnerColumn, FilterOperator.OperatorGreaterThan, 0, False)
 
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.TeamNameColumn)
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.CountOfFailedChannelColumn)
@@ -309,11 +309,11 @@ Public Class FENSALIXTeamsExplorer
 
         ' As with failed teams, any single condition is enough. A team whose status is not
         ' SentButExpired still shows here if, for example, CountOfExpiredChannel = 1.
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.IsEqualTo, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.SentButExpired), False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredChannelColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredChannelMemberColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredChannelOwnerColumn, FilterOperator.IsGreaterThan, 0, False)
-        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredTeamOwnerColumn, FilterOperator.IsGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.AzureADSendingStatusIDColumn, FilterOperator.OperatorEquals, FENSALIXDataTypeConverter.Convert(Of Integer)(AzureADSendingStatus.SentButExpired), False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredChannelColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredChannelMemberColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredChannelOwnerColumn, FilterOperator.OperatorGreaterThan, 0, False)
+        dvTeams.Filters.AddRow(LogicAndOr.Or, tblTeams.CountOfExpiredTeamOwnerColumn, FilterOperator.OperatorGreaterThan, 0, False)
 
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.TeamNameColumn)
         dvTeams.Columns.EnsureColumnIsSelected(True, False, tblTeams.CountOfExpiredChannelColumn)

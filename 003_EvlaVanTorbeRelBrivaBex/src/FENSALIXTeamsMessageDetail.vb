@@ -85,7 +85,7 @@ Public Class FENSALIXTeamsMessageDetail
 
         ' The recipient address is mandatory and must pass the email check, even though it cannot
         ' be edited here.
-        VallaDor.FENSALIXValidationLibrary.ValidateEmail(DataRow.RecipientAddress, "Recipient Address", VallaDor.EnforcementLevel.Mandatory, L, False)
+        VallaDor.FENSALIXValidationLibrary.ValidateEmail(DataRow.RecipientAddress, "Recipient Address", VallaDor.EnforcementLevel.StrictEnforcement, L, False)
         Return L
     End Function
 

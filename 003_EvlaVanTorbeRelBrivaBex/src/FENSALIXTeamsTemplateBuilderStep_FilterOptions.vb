@@ -91,7 +91,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_FilterOptions
                 ' rejected. The check runs only when both are filled, so a team with no due date
                 ' or no expiry always passes.
                 If MyAzureADTeamsDefinition.AzureADDueDate >= MyAzureADTeamsDefinition.AzureADExpiresOn Then
-                    e.BrokenRules.Add("ExpiresOn date should always be greater than DueDate.", EnforcementLevel.Medium)
+                    e.BrokenRules.Add("ExpiresOn date should always be greater than DueDate.", EnforcementLevel.WarningEnforcement)
                 End If
             End If
         End If

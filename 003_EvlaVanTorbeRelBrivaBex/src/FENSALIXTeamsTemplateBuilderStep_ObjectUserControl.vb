@@ -238,9 +238,9 @@ Friend Class FENSALIXTeamsTemplateBuilderStep_ObjectUserControl
         dvwPrincipalSelection.Filters.StartBracketBlock()
         ' Bracketed so the three ORs form one group. It keeps links where the main source is the
         ' parent or the child, plus the row whose link ID is uidDEFAULTSYSTEM.
-        dvwPrincipalSelection.Filters.AddRow(LogicAndOr._None, objDataSourceLinkDataTable.ParentDataSourceIDColumn, FilterOperator.EqualTo, m_MainDataSourceID, False)
-        dvwPrincipalSelection.Filters.AddRow(LogicAndOr.[Or], objDataSourceLinkDataTable.ChildDataSourceIDColumn, FilterOperator.EqualTo, m_MainDataSourceID, False)
-        dvwPrincipalSelection.Filters.AddRow(LogicAndOr.[Or], objDataSourceLinkDataTable.DataSourceLinkIDColumn, FilterOperator.EqualTo, FENSALIXDataViewDataSet.uidDEFAULTSYSTEM, False)
+        dvwPrincipalSelection.Filters.AddRow(LogicAndOr.[And], objDataSourceLinkDataTable.ParentDataSourceIDColumn, FilterOperator.OperatorEquals, m_MainDataSourceID, False)
+        dvwPrincipalSelection.Filters.AddRow(LogicAndOr.[Or], objDataSourceLinkDataTable.ChildDataSourceIDColumn, FilterOperator.OperatorEquals, m_MainDataSourceID, False)
+        dvwPrincipalSelection.Filters.AddRow(LogicAndOr.[Or], objDataSourceLinkDataTable.DataSourceLinkIDColumn, FilterOperator.OperatorEquals, FENSALIXDataViewDataSet.uidDEFAULTSYSTEM, False)
         dvwPrincipalSelection.Filters.EndBracketBlock()
 
         objDataSourceLinkDataTable.Load(dvwPrincipalSelection)

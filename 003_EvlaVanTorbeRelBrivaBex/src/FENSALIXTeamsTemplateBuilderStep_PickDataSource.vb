@@ -139,16 +139,16 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 
 			Dim selRecID As System.Nullable(Of Guid) = SelectedDataSourceID
 			If (Not selRecID.HasValue) Then
-				e.BrokenRules.Add("Data source is not a valid selection from the list.", EnforcementLevel.Mandatory)
+				e.BrokenRules.Add("Data source is not a valid selection from the list.", EnforcementLevel.StrictEnforcement)
 			End If
 			Dim selTemplateID As System.Nullable(Of Integer) = SelectedTeamsTemplateID
 			If (Not selTemplateID.HasValue) Then
-				e.BrokenRules.Add("Template type is not a valid selection from the list.", EnforcementLevel.Mandatory)
+				e.BrokenRules.Add("Template type is not a valid selection from the list.", EnforcementLevel.StrictEnforcement)
 			End If
 			Dim dfnDataSource As FENSALIX_AzureAD_DataSourceRow = MyAzureADTeamsDefinition.AzureAD_DataSourceRow
 			If (dfnDataSource IsNot Nothing) Then
 				If (Not dfnDataSource.FilterTeamsBasedOnFirstDataSource.HasValue) Then
-					e.BrokenRules.Add("An option for 'Top Level Filter' must be selected (Ticked/Unticked and not blank).", EnforcementLevel.Mandatory)
+					e.BrokenRules.Add("An option for 'Top Level Filter' must be selected (Ticked/Unticked and not blank).", EnforcementLevel.StrictEnforcement)
 				End If
 			End If
 
@@ -161,7 +161,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 			End If
 
 			' Ensure the system setting has been setup completely. (If not will tell Developer on the step.)
-			FENSALIXValidationLibrary.ValidateNotBlank(FENSALIXConfigLibrary.GetValue(Of String)("AzureADPrimaryUserUPN", False), "AzureADPrimaryUserUPN system setting", EnforcementLevel.Mandatory, e.BrokenRules)
+			FENSALIXValidationLibrary.ValidateNotBlank(FENSALIXConfigLibrary.GetValue(Of String)("AzureADPrimaryUserUPN", False), "AzureADPrimaryUserUPN system setting", EnforcementLevel.StrictEnforcement, e.BrokenRules)
 
 			' Database work runs only when every mandatory rule passed, so selRecID holds a value
 			' inside this block.
@@ -201,7 +201,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 					Dim selRow As FENSALIX_DataSourceRow = TryCast(cboDataSourceID.GetSelectedRow, FENSALIX_DataSourceRow)
 					Dim bWillBeRemoved As Boolean = If(selRow.WarningWillBeRemoved.HasValue, selRow.WarningWillBeRemoved.Value, False)
 					If bWillBeRemoved Then
-						e.BrokenRules.Add("The selected built-in data source will be removed from the system at some point in the future and is recommended not to be used.", EnforcementLevel.Advisory)
+						e.BrokenRules.Add("The selected built-in data source will be removed from the system at some point in the future and is recommended not to be used.", EnforcementLevel.WarningEnforcement)
 					End If
 
 					_TransactionScope.Complete()

@@ -21,21 +21,21 @@ Public Class FENSALIXTeamsTemplateBuilderStep_TeamsAndChannels
             ' The length check comes first so that reading row 0 below cannot go out of range.
             ' Only the first row is validated.
             If MyAzureADTeamsDefinition.AzureAD_TeamRow.Length = 0 Then
-                e.BrokenRules.Add("You must have Team configuration.", EnforcementLevel.Mandatory)
+                e.BrokenRules.Add("You must have Team configuration.", EnforcementLevel.StrictEnforcement)
             Else
-                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamRow(0).DataSourceID, "Data Source Name for Team configuration", EnforcementLevel.Mandatory, e.BrokenRules)
-                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamRow(0).AzureADObjectNameText, "Name Text for Team configuration", EnforcementLevel.Mandatory, e.BrokenRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamRow(0).DataSourceID, "Data Source Name for Team configuration", EnforcementLevel.StrictEnforcement, e.BrokenRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamRow(0).AzureADObjectNameText, "Name Text for Team configuration", EnforcementLevel.StrictEnforcement, e.BrokenRules)
             End If
 
             If MyAzureADTeamsDefinition.AzureAD_TeamOwnerRow.Length = 0 Then
-                e.BrokenRules.Add("You must have Team Owner configuration.", EnforcementLevel.Mandatory)
+                e.BrokenRules.Add("You must have Team Owner configuration.", EnforcementLevel.StrictEnforcement)
             Else
-                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamOwnerRow(0).DataSourceID, "Data Source Name for Team Owner configuration", EnforcementLevel.Mandatory, e.BrokenRules)
-                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamOwnerRow(0).AzureADObjectNameText, "Name Text for Team Owner configuration", EnforcementLevel.Mandatory, e.BrokenRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamOwnerRow(0).DataSourceID, "Data Source Name for Team Owner configuration", EnforcementLevel.StrictEnforcement, e.BrokenRules)
+                FENSALIXValidationLibrary.ValidateNotBlank(MyAzureADTeamsDefinition.AzureAD_TeamOwnerRow(0).AzureADObjectNameText, "Name Text for Team Owner configuration", EnforcementLevel.StrictEnforcement, e.BrokenRules)
             End If
 
             If MyAzureADTeamsDefinition.AzureAD_ChannelRow(Nothing).Length = 0 Then
-                e.BrokenRules.Add("You must have Channel configuration.", EnforcementLevel.Mandatory)
+                e.BrokenRules.Add("You must have Channel configuration.", EnforcementLevel.StrictEnforcement)
             End If
 
             ' Views are imported only when every rule passed, so a blocked Next leaves the

@@ -11,7 +11,7 @@ Public Class FENSALIXTroubleshooterTaskIssuesDetailsForm
         Me.txtAdviceToFix.Text = Issues.AdviceToFix
         ' Any level other than Advisory shows as "Potential Issue", in the same way as in the grid
         ' rows.
-        If Issues.Severity = EnforcementLevel.Advisory Then
+        If Issues.Severity = EnforcementLevel.WarningEnforcement Then
             Me.txtSeverity.Text = "Warning"
         Else
             Me.txtSeverity.Text = "Potential Issue"
@@ -58,7 +58,7 @@ Public Class FENSALIXTroubleshooterTaskIssuesDetailsForm
             ' rules share the same description.
             Dim RuleID As Guid = Guid.NewGuid()
 
-            If Rule.RuleEnforcementLevel = EvlaVan.TorbeRel.VallaDor.EnforcementLevel.Advisory Then
+            If Rule.RuleEnforcementLevel = EvlaVan.TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement Then
                 BrokenRulesResults.Rows.Add(RuleID, "Warning", Rule.Description)
             Else
                 BrokenRulesResults.Rows.Add(RuleID, "Potential Issue", Rule.Description)
@@ -87,7 +87,7 @@ Public Class FENSALIXTroubleshooterTaskIssuesDetailsForm
             Dim RulesID As Guid = CType(CurrentRow.Item("BrokenRulesID"), Guid)
             If m_BrokenRules.ContainsKey(RulesID) Then
                 Dim lrule As FENSALIXBrokenRule = m_BrokenRules.Item(RulesID)
-                If lrule.RuleEnforcementLevel = EnforcementLevel.Advisory Then
+                If lrule.RuleEnforcementLevel = EnforcementLevel.WarningEnforcement Then
                     FENSALIXMessagePresentation.ShowMessage(lrule.Description, "Warning", Me, grdIssues, MessageIconType.WarningMessage, MessageType.DialogMessage)
                 Else
                     FENSALIXMessagePresentation.ShowMessage(lrule.Description, "Potential Issue", Me, grdIssues, MessageIconType.ErrorMessage, MessageType.DialogMessage)

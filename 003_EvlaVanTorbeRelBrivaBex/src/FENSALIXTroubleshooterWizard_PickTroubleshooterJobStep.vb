@@ -89,19 +89,19 @@ Public Class FENSALIXTroubleshooterWizard_PickTroubleshooterJobStep
                             Me.MyWizard.SelectedJob = objJob
                         Else
                             'could not create job - cannot progress
-                            e.BrokenRules.Add("Could not load the selected troubleshooter job", EnforcementLevel.High)
+                            e.BrokenRules.Add("Could not load the selected troubleshooter job", EnforcementLevel.StrictEnforcement)
                         End If
                     Else
                         'could not find job - cannot progress
-                        e.BrokenRules.Add("Could not load the selected troubleshooter job", EnforcementLevel.High)
+                        e.BrokenRules.Add("Could not load the selected troubleshooter job", EnforcementLevel.StrictEnforcement)
                     End If
                 Catch ex As Exception
                     'could not get ID - cannot progress
-                    e.BrokenRules.Add("Could not load the selected troubleshooter job - " & ex.Message, EnforcementLevel.High)
+                    e.BrokenRules.Add("Could not load the selected troubleshooter job - " & ex.Message, EnforcementLevel.StrictEnforcement)
                 End Try
             Else
                 'no selected rows - cannot progress
-                e.BrokenRules.Add("No troubleshooter job selected", EnforcementLevel.High)
+                e.BrokenRules.Add("No troubleshooter job selected", EnforcementLevel.StrictEnforcement)
             End If
         End If
     End Sub

@@ -53,7 +53,7 @@ Public Class FENSALIXTroubleshooterWizard_ResultsStep
         For Each objIssue As FENSALIXTroubleshootingTaskIssues In JobResult.Issues
             Dim objTaskIssueID As Guid = Guid.NewGuid
             'add new row
-            If objIssue.Severity = EnforcementLevel.Medium Then
+            If objIssue.Severity = EnforcementLevel.WarningEnforcement Then
                 objTable.Rows.Add(New Object() {objTaskIssueID, objIssue.TaskName, "Warning", "(Please double click for more details)"})
             Else
                 objTable.Rows.Add(New Object() {objTaskIssueID, objIssue.TaskName, "Potential Issue", "(Please double click for more details)"})

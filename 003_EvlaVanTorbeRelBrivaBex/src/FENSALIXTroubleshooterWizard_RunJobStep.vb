@@ -99,8 +99,8 @@ Public Class FENSALIXTroubleshooterWizard_RunJobStep
             ' and shows the error as a result.
             JobResult = FENSALIXObjectFactory.CreateObject(Of FENSALIXTroubleshootingJobResult)
             Dim Issues As FENSALIXTroubleshootingTaskIssues = FENSALIXObjectFactory.CreateObject(Of FENSALIXTroubleshootingTaskIssues)
-            Issues.BrokenRules.Add("Error executing job - " & ex.Message, EnforcementLevel.HighImportance)
-            Issues.Severity = EnforcementLevel.HighImportance
+            Issues.BrokenRules.Add("Error executing job - " & ex.Message, EnforcementLevel.StrictEnforcement)
+            Issues.Severity = EnforcementLevel.StrictEnforcement
             Issues.TaskName = "Unknown"
             JobResult.Issues.Add(Issues)
         Finally

@@ -30,7 +30,7 @@ Public Class FENSALIXUserSignatureForm
         objBaseTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SystemUserDataTable)(Me)
         objDataView = FENSALIXDataViewDataSet.CreateDataView(objBaseTable)
         objDataView.Columns.AddAllColumns(False, False)
-        objDataView.Filters.SetColumnFilter(objBaseTable.UserNameColumn, strUserName, FilterOperator.Equal)
+        objDataView.Filters.SetColumnFilter(objBaseTable.UserNameColumn, strUserName, FilterOperator.OperatorEquals)
         objBaseTable.TableAdapter.Load(objBaseTable, objDataView)
         ' The user name must match exactly one row; zero or duplicate matches stop here.
         FENSALIXCheck.CheckCondition(objBaseTable.Count = 1, "Expected 1 user row, but got, " & objBaseTable.Count)

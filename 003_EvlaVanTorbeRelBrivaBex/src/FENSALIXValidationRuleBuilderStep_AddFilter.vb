@@ -174,7 +174,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
             If FENSALIXBlankLibrary.IsBlank(cboDataSourceID.SelectedValue) Then
                 ' A missing data source halts the step, so the checks below can rely on DataView
                 ' being available.
-                e.BrokenRules.Add("Data source is not a valid selection from the list.", EnforcementLevel.Halt)
+                e.BrokenRules.Add("Data source is not a valid selection from the list.", EnforcementLevel.StrictEnforcement)
             Else
                 ' Control values are written to the row and view first, so the checks below see
                 ' the current choices.
@@ -190,7 +190,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
 
                 ' A rule with no filter expressions is rejected.
                 If DataView.Filters.Select.Length <= 0 Then
-                    e.BrokenRules.Add(String.Format("The Validation Rule '{0}' must have a Filter defined for it", FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(DataRow)), EnforcementLevel.Halt)
+                    e.BrokenRules.Add(String.Format("The Validation Rule '{0}' must have a Filter defined for it", FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(DataRow)), EnforcementLevel.StrictEnforcement)
                 End If
 
                 FENSALIX_DataValidationRuleDataTable.ValidateDataOptions(DataRow, e.BrokenRules)
@@ -218,13 +218,13 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
                             Try
                                 FENSALIXDataTableValidation.ADONetFiltering(dataTable, Me.DataView, DataRow, Nothing)
                             Catch ex As Exception
-                                e.BrokenRules.Add(ex.Message, EnforcementLevel.Warning)
+                                e.BrokenRules.Add(ex.Message, EnforcementLevel.WarningEnforcement)
                             End Try
                         Case Else
                             Try
                                 FENSALIXDataTableValidation.SQLFiltering(dataTable, Me.DataView, DataRow, Nothing)
                             Catch ex As Exception
-                                e.BrokenRules.Add(ex.Message, EnforcementLevel.Warning)
+                                e.BrokenRules.Add(ex.Message, EnforcementLevel.WarningEnforcement)
                             End Try
                     End Select
                 End If
@@ -275,7 +275,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
 
             rules.Add("WARNING: 1 or more columns have been added to the Validation Rule filter that are not loaded by default." & vbCrLf & _
                         "As users are entering data, these columns will be loaded from the database which can slow the system down. (Columns: " & sb.ToString & ")" _
-                        , EnforcementLevel.Warning)
+                        , EnforcementLevel.WarningEnforcement)
         End If
     End Sub
 

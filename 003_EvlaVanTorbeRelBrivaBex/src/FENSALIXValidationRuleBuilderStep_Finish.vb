@@ -47,28 +47,28 @@ Public Class FENSALIXValidationRuleBuilderStep_Finish
   Private Property MyEnforcementLevel() As EnforcementLevel
     Get
       If optNotEnforced.Checked Then
-        Return TorbeRel.VallaDor.EnforcementLevel.NotEnforced
+        Return TorbeRel.VallaDor.EnforcementLevel.NoEnforcement
       ElseIf optOverridable.Checked Then
-        Return TorbeRel.VallaDor.EnforcementLevel.Overridable
+        Return TorbeRel.VallaDor.EnforcementLevel.OverridableEnforcement
       ElseIf optStrict.Checked Then
-        Return TorbeRel.VallaDor.EnforcementLevel.StrictlyEnforced
+        Return TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement
       ElseIf optWarning.Checked Then
-        Return TorbeRel.VallaDor.EnforcementLevel.Warning
+        Return TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement
       End If
     End Get
     Set(value As EnforcementLevel)
       Select Case value
 
-        Case TorbeRel.VallaDor.EnforcementLevel.NotEnforced
+        Case TorbeRel.VallaDor.EnforcementLevel.NoEnforcement
           optNotEnforced.Checked = True
 
-        Case TorbeRel.VallaDor.EnforcementLevel.Overridable
+        Case TorbeRel.VallaDor.EnforcementLevel.OverridableEnforcement
           optOverridable.Checked = True
 
-        Case TorbeRel.VallaDor.EnforcementLevel.StrictlyEnforced
+        Case TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement
           optStrict.Checked = True
 
-        Case TorbeRel.VallaDor.EnforcementLevel.Warning
+        Case TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement
           optWarning.Checked = True
 
       End Select
@@ -103,7 +103,7 @@ Public Class FENSALIXValidationRuleBuilderStep_Finish
           MyEnforcementLevel = .RuleEnforcementLevel.Value
         Else
           ' A rule with no stored level starts as StrictlyEnforced.
-          MyEnforcementLevel = TorbeRel.VallaDor.EnforcementLevel.StrictlyEnforced
+          MyEnforcementLevel = TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement
         End If
       End With
     End If
@@ -176,7 +176,7 @@ Public Class FENSALIXValidationRuleBuilderStep_Finish
       'Check that the user has added a message to the validation rule.
       '  There should already be some default text from when they chose a rule,
       '  but they might have deleted it.  
-      FENSALIXValidationLibrary.ValidateNotBlank(txtMessageBox.Text, "Validation Rule Message", EnforcementLevel.StrictlyEnforced, e.BrokenRules)
+      FENSALIXValidationLibrary.ValidateNotBlank(txtMessageBox.Text, "Validation Rule Message", EnforcementLevel.StrictEnforcement, e.BrokenRules)
 
       'write datarow entries into the variables so validation funcs can find it
       Call StoreChanges()

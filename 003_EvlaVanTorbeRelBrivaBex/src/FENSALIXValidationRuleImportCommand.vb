@@ -49,7 +49,7 @@ Public Class FENSALIXValidationRuleImportCommand
                 Catch ex As Exception
                     ' Any other failure becomes a Severe broken rule, and the remaining files are
                     ' still processed.
-                    BrokenRules.Add("Error whilst importing the validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(dstValidationRuleDefinition.ValidationRule(0)) & ") - " & ex.Message, EnforcementLevel.Severe)
+                    BrokenRules.Add("Error whilst importing the validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(dstValidationRuleDefinition.ValidationRule(0)) & ") - " & ex.Message, EnforcementLevel.StrictEnforcement)
                 End Try
                 'Reset the dataset ready for the next dataset
                 dstValidationRuleDefinition.Clear()
@@ -93,13 +93,13 @@ Public Class FENSALIXValidationRuleImportCommand
 
         ' Both checks always run, so a single file can report both problems.
         If ValidationRuleDefinition.ValidationRule(0).IsFixed Then
-            BrokenRules.Add("The validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(ValidationRuleDefinition.ValidationRule(0)) & ") is 'flagged' as a system validation rule and cannot be imported.", EnforcementLevel.HardRule)
+            BrokenRules.Add("The validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(ValidationRuleDefinition.ValidationRule(0)) & ") is 'flagged' as a system validation rule and cannot be imported.", EnforcementLevel.StrictEnforcement)
             blnContainsSevereValidationError = True
         End If
 
         'Make sure the required DataSource for this Rule is found on this system
         If FENSALIXMetaData.FindDataSource(ValidationRuleDefinition.ValidationRule(0).DataSourceID.GetValueOrDefault, Nothing, Nothing) Is Nothing Then
-            BrokenRules.Add("The data source for the validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(ValidationRuleDefinition.ValidationRule(0)) & ") does not exist.", EnforcementLevel.Severe)
+            BrokenRules.Add("The data source for the validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(ValidationRuleDefinition.ValidationRule(0)) & ") does not exist.", EnforcementLevel.StrictEnforcement)
             blnContainsSevereValidationError = True
         End If
 

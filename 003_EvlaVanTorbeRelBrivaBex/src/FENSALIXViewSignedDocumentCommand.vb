@@ -44,7 +44,7 @@ Public Class FENSALIXViewSignedDocumentCommand
             End SyncLock
         Catch ex As Exception
             'We could not display, most probably an error in retrieving from the cloud
-            BrokenRules.Add(ex.Message, EnforcementLevel.Error)
+            BrokenRules.Add(ex.Message, EnforcementLevel.StrictEnforcement)
         End Try
 
         ' The file is opened only when the download added no broken rule, which means
@@ -53,9 +53,9 @@ Public Class FENSALIXViewSignedDocumentCommand
             Try
                 FENSALIXShellLibrary.OpenFile(LocalDocumentName)
             Catch ex As FENSALIXBusinessException
-                BrokenRules.Add(ex.Message, EnforcementLevel.Error)
+                BrokenRules.Add(ex.Message, EnforcementLevel.StrictEnforcement)
             Catch ex As Exception
-                BrokenRules.Add(ex.Message, EnforcementLevel.Error)
+                BrokenRules.Add(ex.Message, EnforcementLevel.StrictEnforcement)
             End Try
         End If
         If Not BrokenRules.IsAllValid Then

@@ -18,7 +18,7 @@ Public Class FENSALIXWebErrorExplorer
         Dim ts As New TimeSpan(5, 0, 0, 0)
         ' The column is TimeUtc, so the cutoff uses UtcNow rather than local time. The user may
         ' change this filter from the grid.
-        dsv.Filters.SetColumnFilter(dtb.TimeUtcColumn, FENSALIXDateTimeLibrary.UtcNow.Subtract(ts), FilterOperator.GreaterThanOrEqual).IsUserEditable = True
+        dsv.Filters.SetColumnFilter(dtb.TimeUtcColumn, FENSALIXDateTimeLibrary.UtcNow.Subtract(ts), FilterOperator.OperatorGreaterThanOrEquals).IsUserEditable = True
 
         grdWebError.SetDataSource(dtb, dsv)
     End Sub

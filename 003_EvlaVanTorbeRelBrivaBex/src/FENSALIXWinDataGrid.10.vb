@@ -69,7 +69,7 @@ Partial Public Class FENSALIXWinDataGrid
                                 ' A blank key is matched with IsEmpty rather than compared by
                                 ' value.
                                 If FENSALIXBlankLibrary.IsBlank(keyvalue) Then
-                                    .SetColumnFilter(col, keyvalue, FilterOperator.IsEmpty)
+                                    .SetColumnFilter(col, keyvalue, FilterOperator.OperatorIsBlank)
                                 Else
                                     .SetColumnFilter(col, keyvalue)
                                 End If
@@ -154,6 +154,13 @@ Partial Public Class FENSALIXWinDataGrid
             Return SelectedRowNumber
         End Get
     End Property
+
+    ''' <summary>
+    ''' Set where the grid's rows belong to a parent form that must not gain rows through this grid;
+    ''' the add commands then stay disabled.
+    ''' </summary>
+    <System.ComponentModel.DefaultValue(False)>
+    Public Property PreventAddingDataToParentForm As Boolean Implements ICCCDataGrid.PreventAddingDataToParentForm
 
 
     'added as columns maybe embedded within tabpages and need to find the form through the form find mechanism used on tabpages

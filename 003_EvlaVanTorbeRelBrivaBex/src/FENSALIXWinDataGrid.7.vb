@@ -124,7 +124,7 @@ Partial Public Class FENSALIXWinDataGrid
 #End Region
 
     <System.ComponentModel.Browsable(False)>
-    Public ReadOnly Property DataTable() As TorbeRel.VallaDor.CCCDataTable
+    Public ReadOnly Property DataTable() As TorbeRel.VallaDor.CCCDataTable Implements ICCCDataGrid.DataTable
         Get
             Return Me.m_table
         End Get
@@ -213,7 +213,7 @@ Partial Public Class FENSALIXWinDataGrid
     End Property
 
     <System.ComponentModel.Browsable(False)>
-    Public ReadOnly Property DataView() As TorbeRel.VallaDor.FENSALIXDataViewDataSet
+    Public ReadOnly Property DataView() As TorbeRel.VallaDor.FENSALIXDataViewDataSet Implements ICCCDataGrid.DataView
         Get
             Return Me.m_view
         End Get

@@ -578,7 +578,7 @@ Partial Public Class FENSALIXWinDataGrid
      If datColumn IsNot Nothing Then
        ' Blank master values filter with the IsBlank operator rather than equality.
        If FENSALIXBlankLibrary.IsBlank(m_LinkValue) Then
-         m_view.Filters.SetColumnFilter(datColumn, Nothing, TorbeRel.VallaDor.FilterOperator.IsBlank)
+         m_view.Filters.SetColumnFilter(datColumn, Nothing, TorbeRel.VallaDor.FilterOperator.OperatorIsBlank)
        Else
          m_view.Filters.SetColumnFilter(datColumn, m_LinkValue)
        End If

@@ -21,7 +21,7 @@ Public Class FENSALIXGridFilterBySelectionCommand
 	End Function
 	Protected Overridable ReadOnly Property FilterOperator() As FilterOperator
 		Get
-			Return FilterOperator.Equals
+			Return FilterOperator.OperatorEquals
 		End Get
 	End Property
 	Protected Overrides Sub ExecuteCore(ByVal ctl As Control)
@@ -80,7 +80,7 @@ Public Class FENSALIXGridFilterExcludingSelectionCommand
 	End Sub
 	Protected Overrides ReadOnly Property FilterOperator() As FilterOperator
 		Get
-			Return FilterOperator.DoesNotEqual
+			Return FilterOperator.OperatorNotEquals
 		End Get
 	End Property
 End Class

@@ -154,12 +154,12 @@ Public Class FENSALIXRegExValidationList
         Dim auditColNamesStr = String.Join(",", auditColNames)
         ' The NotIn filter is skipped when there are no audit column names.
         If Len(auditColNamesStr) > 0 Then
-            v.Filters.SetColumnFilter(dt.DataSourceColumnNameColumn, auditColNamesStr, VallaDor.FilterOperator.NotIn)
+            v.Filters.SetColumnFilter(dt.DataSourceColumnNameColumn, auditColNamesStr, VallaDor.FilterOperator.OperatorNotInList)
         End If
         ' Only string database columns that have their own rule, rather than the default one, are
         ' listed.
         v.Filters.SetColumnFilter(dt.UseDefaultRegExValidationColumn, False)
-        v.Filters.SetColumnFilter(dt.ColumnTypeColumn, VallaDor.ColumnType.Database)
+        v.Filters.SetColumnFilter(dt.ColumnTypeColumn, VallaDor.ColumnType.DBColumn)
         v.Filters.SetColumnFilter(dt.CodeDataTypeColumn, "System.String")
         If Not grdRegExValidationRules.GetHasBeenInitialised Then
             With dt

@@ -221,37 +221,37 @@ Public Class TorbeRelSettingsDetailsForm
                     ' the table has that column, and Obsolete is the one matched against False.
                     If Not IsNothing(dt.Columns("Active")) Then
                         dv.Columns.EnsureColumnIsSelected(False, False, "Active")
-                        dv.Filters.SetColumnFilter("Active", GetType(Boolean), True, FilterOperator.IsEqualTo)
+                        dv.Filters.SetColumnFilter("Active", GetType(Boolean), True, FilterOperator.OperatorEquals)
                     End If
 
                     If Not IsNothing(dt.Columns("Enabled")) Then
                         dv.Columns.EnsureColumnIsSelected(False, False, "Enabled")
-                        dv.Filters.SetColumnFilter("Enabled", GetType(Boolean), True, FilterOperator.IsEqualTo)
+                        dv.Filters.SetColumnFilter("Enabled", GetType(Boolean), True, FilterOperator.OperatorEquals)
                     End If
 
                     If Not IsNothing(dt.Columns("Available")) Then
                         dv.Columns.EnsureColumnIsSelected(False, False, "Available")
-                        dv.Filters.SetColumnFilter("Available", GetType(Boolean), True, FilterOperator.IsEqualTo)
+                        dv.Filters.SetColumnFilter("Available", GetType(Boolean), True, FilterOperator.OperatorEquals)
                     End If
 
                     If Not IsNothing(dt.Columns("IsAvailable")) Then
                         dv.Columns.EnsureColumnIsSelected(False, False, "IsAvailable")
-                        dv.Filters.SetColumnFilter("IsAvailable", GetType(Boolean), True, FilterOperator.IsEqualTo)
+                        dv.Filters.SetColumnFilter("IsAvailable", GetType(Boolean), True, FilterOperator.OperatorEquals)
                     End If
 
                     If Not IsNothing(dt.Columns("IsCurrent")) Then
                         dv.Columns.EnsureColumnIsSelected(False, False, "IsCurrent")
-                        dv.Filters.SetColumnFilter("IsCurrent", GetType(Boolean), True, FilterOperator.IsEqualTo)
+                        dv.Filters.SetColumnFilter("IsCurrent", GetType(Boolean), True, FilterOperator.OperatorEquals)
                     End If
 
                     If Not IsNothing(dt.Columns("Obsolete")) Then
                         dv.Columns.EnsureColumnIsSelected(False, False, "Obsolete")
-                        dv.Filters.SetColumnFilter("Obsolete", GetType(Boolean), False, FilterOperator.IsEqualTo)
+                        dv.Filters.SetColumnFilter("Obsolete", GetType(Boolean), False, FilterOperator.OperatorEquals)
                     End If
 
                     If Not IsNothing(dt.Columns("IsEnabled")) Then
                         dv.Columns.EnsureColumnIsSelected(False, False, "IsEnabled")
-                        dv.Filters.SetColumnFilter("IsEnabled", GetType(Boolean), True, FilterOperator.IsEqualTo)
+                        dv.Filters.SetColumnFilter("IsEnabled", GetType(Boolean), True, FilterOperator.OperatorEquals)
                     End If
 
                     'Modifications from form_List
@@ -370,7 +370,7 @@ Public Class TorbeRelSettingsDetailsForm
         ' Falls back to the general system settings topic.
         If TypedDataTableFENSALIX_HelpTopic.Count = 0 Then
             DataViewDataSetFENSALIX_HelpTopic.Filters.RemoveAllNonUserExpressions()
-            DataViewDataSetFENSALIX_HelpTopic.Filters.SetColumnFilter(TypedDataTableFENSALIX_HelpTopic.OriginalFileNameColumn, "SystemSettingsHelp", FilterOperator.IsEqualTo)
+            DataViewDataSetFENSALIX_HelpTopic.Filters.SetColumnFilter(TypedDataTableFENSALIX_HelpTopic.OriginalFileNameColumn, "SystemSettingsHelp", FilterOperator.OperatorEquals)
             TypedDataTableFENSALIX_HelpTopic.Load(DataViewDataSetFENSALIX_HelpTopic)
         End If
 

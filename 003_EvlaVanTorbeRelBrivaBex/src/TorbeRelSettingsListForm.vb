@@ -31,7 +31,7 @@ Public Class TorbeRelSettingsListForm
             InfoColumnRow.AutoAdjustFieldWidth = False
 
             'Apply filters
-            dataView.Filters.AddRow(LogicAndOr.None, table.IsInUseColumn, FilterOperator.Equal, 1, False)
+            dataView.Filters.AddRow(LogicAndOr.[And], table.IsInUseColumn, FilterOperator.OperatorEquals, 1, False)
         Else
             'System Settings dataview has been laid out
         End If
@@ -39,7 +39,7 @@ Public Class TorbeRelSettingsListForm
         'Apply the filters
         If SystemSettingArea <> ALLGUID Then
             ' Replaces any earlier area filter. The in-use filter stays.
-            dataView.Filters.SetColumnFilter(table.SystemSettingAreaIDColumn, SystemSettingArea, FilterOperator.Equal)
+            dataView.Filters.SetColumnFilter(table.SystemSettingAreaIDColumn, SystemSettingArea, FilterOperator.OperatorEquals)
         Else
             ' For "[All]", only the in-use filter limits the rows.
             dataView.Filters.RemoveColumnFilter(table.SystemSettingAreaIDColumn)

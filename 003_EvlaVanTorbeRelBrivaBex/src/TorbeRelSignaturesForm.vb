@@ -187,7 +187,7 @@ Public Class TorbeRelSignaturesForm
             Try
                 SystemUserTable.TableAdapter.Save(SystemUserTable)
             Catch ex As Exception
-                br.Add(ex.Message, EnforcementLevel.Severe)
+                br.Add(ex.Message, EnforcementLevel.StrictEnforcement)
             End Try
         End If
         Return br

@@ -71,7 +71,7 @@ Public Class CCCResendTeamsMessageCommand
         Dim TeamsMessages As CCC_TeamsMessageDataTable = CCCObjectFactory.CreateObject(Of CCC_TeamsMessageDataTable)(Me)
         Dim Vu = CCCDataViewDataSet.CreateDataView(TeamsMessages)
         Vu.Columns.AddAllColumns(False, True)
-        Vu.Filters.SetColumnFilter(TeamsMessages.TeamsMessageIDColumn, IDListStr.ToString, FilterOperator.IsIn)
+        Vu.Filters.SetColumnFilter(TeamsMessages.TeamsMessageIDColumn, IDListStr.ToString, FilterOperator.OperatorInList)
         TeamsMessages.TableAdapter.Load(TeamsMessages, Vu)
 
         Return TeamsMessages
@@ -164,7 +164,7 @@ Public Class CCCResendEnvelopeCommand
         Dim Envelopes As CCC_EnvelopeDataTable = CCCObjectFactory.CreateObject(Of CCC_EnvelopeDataTable)(Me)
         Dim Vu = CCCDataViewDataSet.CreateDataView(Envelopes)
         Vu.Columns.AddAllColumns(False, True)
-        Vu.Filters.SetColumnFilter(Envelopes.EnvelopeIDColumn, IDListStr.ToString, FilterOperator.IsIn)
+        Vu.Filters.SetColumnFilter(Envelopes.EnvelopeIDColumn, IDListStr.ToString, FilterOperator.OperatorInList)
         Envelopes.TableAdapter.Load(Envelopes, Vu)
 
         Return Envelopes

@@ -500,7 +500,7 @@ Partial Public Class CCCSQLLanguageWriter
     ' becomes 'O''Neil'.
     Dim strSubQuery As String =
       String.Format("SELECT {0} FROM " & m_SQLFormatter.FormatDBObjectName("{1}") & ".." & m_SQLFormatter.FormatDBObjectName("_CCC_ListItem") & m_SQLFormatter.SQLServerNOLOCKHint & " WHERE " & m_SQLFormatter.FormatDBObjectName("ListID") & " = '{2}'",
-                    strSelectColumnSQL, strCCCDB, Replace(strValue2, "'", "''"))
+                    strSelectColumnSQL, strCCCDB, Strings.Replace(strValue2, "'", "''"))
 
 
     Return String.Format("{0}EXISTS (SELECT * FROM ({1}) AS " & m_SQLFormatter.FormatDBObjectName("ListItemValues") & " WHERE {2})",

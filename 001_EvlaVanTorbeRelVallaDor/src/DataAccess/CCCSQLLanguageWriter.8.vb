@@ -121,7 +121,7 @@ Namespace DataAccess
                     strSelect = "(" & strSelect & ")"
                     strSelect = strSelect & " AS " & accessor.SQLLanguageFormatter.GetDBObjectAlias(Table.DataSourceDefinition, False)
 
-                    sql = Replace(sbComplete.ToString, maintableTag, strSelect)
+                    sql = Strings.Replace(sbComplete.ToString, maintableTag, strSelect)
 
                 Catch ex As Exception
                     Throw

@@ -332,6 +332,20 @@ Public Class CCC_DataView_ColumnDataTable
         Next
     End Sub
 
+    ''' <summary>
+    ''' Adds a copy of a column row of another column list after the columns already selected,
+    ''' with the same available column; a column the view selects already is returned as it is.
+    ''' </summary>
+    Public Function AddColumn(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Source As CCC_DataView_ColumnRow) As CCC_DataView_ColumnRow
+        FENSALIXCheck.CheckNotNothing(Source, "Source")
+        Dim Existing As CCC_DataView_ColumnRow = FindByDataViewColumnName(Source.DataViewColumnName)
+        If Existing IsNot Nothing Then Return Existing
+        ImportColumnRows({Source}, True)
+        Dim Row As CCC_DataView_ColumnRow = FindByDataViewColumnName(Source.DataViewColumnName)
+        Row.AvailableColumn = Source.AvailableColumn
+        Return Row
+    End Function
+
     Public Overloads Sub RemoveRow(ByVal DataViewColumnName As String)
         Dim Row As CCC_DataView_ColumnRow = FindByDataViewColumnName(DataViewColumnName)
         If Row IsNot Nothing Then Me.RemoveRow(Row)
@@ -345,6 +359,122 @@ Public Class CCC_DataView_ColumnDataTable
     Public Sub RemoveVisibleColumns()
         For Each Row As CCC_DataView_ColumnRow In SelectVisibleColumns().ToList()
             Me.RemoveRow(Row)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes the columns the view reads through a link keyed on the given column of its data
+    ''' source (those whose LinkKeyColumnFromThisDataSource names it).
+    ''' </summary>
+    Public Sub RemoveColumnsLinkedFromThisColumn(ByVal ColumnName As String)
+        For Each Row As CCC_DataView_ColumnRow In CurrentRows().ToList()
+            Dim Col As CCC_DataSource_ColumnRow = TryCast(Row.AvailableColumn, CCC_DataSource_ColumnRow)
+            If Col Is Nothing OrElse Len(Col.LinkKeyColumnFromThisDataSource) = 0 Then Continue For
+            If Col.LinkKeyColumnFromThisDataSource.Split(","c).Any(Function(k) String.Equals(k.Trim(), ColumnName, StringComparison.OrdinalIgnoreCase)) Then
+                Me.RemoveRow(Row)
+            End If
+        Next
+    End Sub
+
+#End Region
+
+#Region " Order, grouping and widths "
+
+    ''' <summary>The highest column order, or Nothing when no column has one.</summary>
+    Public Function FindMaxColumnOrder() As Short?
+        Dim Orders As List(Of Short) = CurrentRows().Where(Function(r) r.DataViewColumnOrder.HasValue).Select(Function(r) r.DataViewColumnOrder.Value).ToList()
+        If Orders.Count = 0 Then Return Nothing
+        Return Orders.Max()
+    End Function
+
+    ''' <summary>
+    ''' Renumbers the columns 1..n in their current order; with HiddenColumnsLast the visible
+    ''' columns take the first numbers and the hidden ones follow.
+    ''' </summary>
+    Public Sub RecalculateColumnOrder(ByVal HiddenColumnsLast As Boolean)
+        Dim Ordered As IEnumerable(Of CCC_DataView_ColumnRow) = SelectOrdered()
+        If HiddenColumnsLast Then Ordered = Ordered.OrderBy(Function(r) If(r.IsVisible.GetValueOrDefault(), 0, 1)).ToList()
+        Dim Order As Short = 0
+        For Each Row As CCC_DataView_ColumnRow In Ordered
+            Order += 1S
+            Row.SetItemDataIfChanged(DataViewColumnOrderColumn, Order)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Puts a column the user has just selected right after the last visible column (it was added
+    ''' after all the columns, hidden ones included), moving the columns behind it up one.
+    ''' </summary>
+    Public Sub AdjustDefaultOrderForManuallyAddedColumn(ByVal Row As CCC_DataView_ColumnRow)
+        FENSALIXCheck.CheckNotNothing(Row, "Row")
+        Dim Others As List(Of CCC_DataView_ColumnRow) = CurrentRows().Where(Function(r) r IsNot Row).ToList()
+        Dim LastVisible As Short = Others.Where(Function(r) r.IsVisible.GetValueOrDefault()).Select(Function(r) r.DataViewColumnOrder.GetValueOrDefault()).DefaultIfEmpty(0S).Max()
+        Dim NewOrder As Short = CShort(LastVisible + 1)
+        If Row.DataViewColumnOrder.GetValueOrDefault() = NewOrder Then Exit Sub
+        For Each Other As CCC_DataView_ColumnRow In Others.Where(Function(r) r.DataViewColumnOrder.GetValueOrDefault() >= NewOrder)
+            Other.DataViewColumnOrder = CShort(Other.DataViewColumnOrder.Value + 1)
+        Next
+        Row.DataViewColumnOrder = NewOrder
+    End Sub
+
+    ''' <summary>Whether any column groups the rows (visible columns only, unless IncludeHiddenColumns).</summary>
+    Public Function AreThereCurrentGroupingColumns(ByVal IncludeHiddenColumns As Boolean) As Boolean
+        Return CurrentRows().Any(Function(r) r.IsGroupingColumn.GetValueOrDefault() AndAlso (IncludeHiddenColumns OrElse r.IsVisible.GetValueOrDefault()))
+    End Function
+
+    Public Sub RemoveGroupings()
+        For Each Row As CCC_DataView_ColumnRow In CurrentRows().ToList()
+            If Row.IsGroupingColumn.GetValueOrDefault() Then Row.IsGroupingColumn = False
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Fills in, for each column, the settings it leaves unset from the same column of the system
+    ''' view (caption, width, totals, formatting and so on).
+    ''' </summary>
+    Public Sub EnsureColumnAttributesFromSystemViewArePresent(ByVal SystemView As FENSALIXDataViewDataSet)
+        If SystemView Is Nothing Then Exit Sub
+        Dim KeyColumns As String() = {DataViewColumnIDColumn.ColumnName, DataViewIDColumn.ColumnName, DataViewColumnNameColumn.ColumnName}
+        For Each Row As CCC_DataView_ColumnRow In CurrentRows().ToList()
+            Dim SystemRow As CCC_DataView_ColumnRow = SystemView.Columns.FindByDataViewColumnName(Row.DataViewColumnName)
+            If SystemRow Is Nothing Then Continue For
+            For Each Col As DataColumn In Me.Columns
+                If Col.ReadOnly OrElse KeyColumns.Contains(Col.ColumnName) Then Continue For
+                If Not SystemRow.Table.Columns.Contains(Col.ColumnName) Then Continue For
+                If Row.IsNull(Col) AndAlso Not SystemRow.IsNull(Col.ColumnName) Then Row(Col) = SystemRow(Col.ColumnName)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Sets the widths of the visible columns so that together they fill TotalWidth (less the
+    ''' horizontal scroll offset). Columns that do not adjust their width, and the column just
+    ''' sized by the user (OptionalColumn), keep theirs; the others share the rest in proportion
+    ''' to their widths.
+    ''' </summary>
+    Public Sub UpdateColumnWidthsToFit(ByVal TotalWidth As Integer, ByVal HorizScrollOffset As Integer, ByVal OptionalColumn As CCC_DataView_ColumnRow)
+        Dim Visible As List(Of CCC_DataView_ColumnRow) = SelectVisibleColumns().ToList()
+        If Visible.Count = 0 Then Exit Sub
+        Dim Fixed As List(Of CCC_DataView_ColumnRow) = Visible.Where(Function(r) r Is OptionalColumn OrElse Not r.GetAutoAdjustFieldWidth()).ToList()
+        Dim Adjustable As List(Of CCC_DataView_ColumnRow) = Visible.Except(Fixed).ToList()
+        If Adjustable.Count = 0 Then Exit Sub
+
+        Dim Available As Integer = TotalWidth - HorizScrollOffset - Fixed.Sum(Function(r) r.GetFullWidthWithPadding())
+        Const MinimumWidth As Integer = 10
+        If Available < MinimumWidth * Adjustable.Count Then Available = MinimumWidth * Adjustable.Count
+        Dim CurrentTotal As Integer = Adjustable.Sum(Function(r) Math.Max(r.ColumnWidth.GetValueOrDefault(), MinimumWidth))
+
+        Dim Used As Integer = 0
+        For i As Integer = 0 To Adjustable.Count - 1
+            Dim Width As Integer
+            If i = Adjustable.Count - 1 Then
+                Width = Available - Used
+            Else
+                Width = CInt(Math.Floor(CDbl(Available) * Math.Max(Adjustable(i).ColumnWidth.GetValueOrDefault(), MinimumWidth) / CurrentTotal))
+            End If
+            Width = Math.Max(Width, MinimumWidth)
+            Used += Width
+            If Adjustable(i).ColumnWidth.GetValueOrDefault() <> Width Then Adjustable(i).ColumnWidth = Width
         Next
     End Sub
 
