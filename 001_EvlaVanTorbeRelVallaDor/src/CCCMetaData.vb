@@ -838,7 +838,7 @@ Public Class CCCMetaData
 	Public Shared Sub EnsureDataSourceOptionsAreCreated(ByVal DataSourceID As Guid, Optional UserProps As CCCUserProps = Nothing)
 
 		' MultiTenant
-		Dim TenantID As Guid
+		Dim TenantID As Integer?
 		If UserProps IsNot Nothing Then
 			TenantID = UserProps.TenantID
 		End If

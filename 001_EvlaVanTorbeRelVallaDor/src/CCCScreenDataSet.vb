@@ -33,7 +33,7 @@ Public Class CCCScreenDataSet
     If screenTable.Count = 1 Then
       ' The relation is fetched by name, so this string has to stay in step with the relation
       ' InitClass adds between Screen and AlternateDataSource.
-      ds.LoadRelatedChildData(ds.Relations("FK_CCC_Screen_parentof_CCC_Screen_AlternateDataSource_ScreenID"), Nothing)
+      ds.LoadRelatedChildData(ds.Relations("FK_CCC_Screen_parentof_CCC_Screen_AlternateDataSource_ScreenID"))
       Return ds
     Else
       Return Nothing

@@ -54,12 +54,12 @@ Public Class CCCXLSXGenerator
         WriteCore(ExcelFileItemPath(ExcelFileItemType.Core, strSheetName))
         WriteRels(ExcelFileItemPath(ExcelFileItemType.Rels, strSheetName))
 
-        Dim file As New Ionic.Utils.Zip.ZipFile(ExportStream)
+        Dim file As New Ionic.Zip.ZipFile()
         ' The folder layout becomes the package part names, so xl\worksheets\sheet1.xml is stored
         ' as /xl/worksheets/sheet1.xml. Every path in ExcelFileItemPath must match the part names
         ' in WriteContentTypes and the relationship targets.
         file.AddDirectory(RootTempPath, "")
-        file.Save()
+        file.Save(ExportStream)
 
         ' Runs only after a successful save. A folder left behind by an exception is cleared by
         ' EnsureTempPathIsEmpty on the next call.

@@ -16,7 +16,7 @@ Public Class CCC_EmailDataTable
     ''' Lets derived classes and the factory construct the table without the Obsolete warning.
     ''' </summary>
     Protected Sub New(ThisOverloadIgnoresObsoleteWarning As Boolean)
-        MyBase.New(ThisOverloadIgnoresObsoleteWarning)
+        MyBase.New()
     End Sub
 
 

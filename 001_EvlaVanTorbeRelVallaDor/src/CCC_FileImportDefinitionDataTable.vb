@@ -511,7 +511,7 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
                                                                CCCDataViewDataSet.CreateDataView(_FileImportDefinitionLF)
     ' The line format view reuses the definition filter's rows, so every column the filter uses
     ' must also exist on the line format table.
-    _FileImportDefinitionLF_View.Filters.ImportFilterRows(filter.Filters.Select())
+    _FileImportDefinitionLF_View.Filters.ImportFilterRows(filter.Filters.Select(), False)
 
     ' get the command to delete the line format
     Dim _DelLineFormat As CCCDataCommandParameters = MyBase.BuildDeleteCommandForFilter(_FileImportDefinitionLF,
@@ -536,7 +536,7 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
     ' The inner select on _CCC_FileImportDefinition uses the same WHERE as the definition
     ' delete, so only fields of the definitions being removed are touched. The two closing
     ' brackets end both IN lists.
-    Del_FldOnFF.AppendLine(Me.SQLLanguageWriter.BuildWhereClause(filter, True, True) & "))")
+    Del_FldOnFF.AppendLine(Me.SQLLanguageWriter.BuildWhereClause(filter, True, True, Nothing, False) & "))")
 
     ' delete import logs linked to the import
     If IncludeChildData Then
@@ -547,7 +547,7 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
       Del_FldOnFF.AppendLine("WHERE [FileImportDefinitionID] IN ( ")
       Del_FldOnFF.AppendLine("SELECT [FileImportDefinitionID] ")
       Del_FldOnFF.AppendLine("FROM [_CCC_FileImportDefinition] ")
-      Del_FldOnFF.AppendLine(Me.SQLLanguageWriter.BuildWhereClause(filter, True, True) & ")")
+      Del_FldOnFF.AppendLine(Me.SQLLanguageWriter.BuildWhereClause(filter, True, True, Nothing, False) & ")")
     End If
 
     ' Prepending again gives the final statement order: field deletes, then the optional log

@@ -17,7 +17,7 @@ Public Class CCC_Report_ColumnDataTable
 	End Sub
 
 	Protected Sub New(ByVal ThisOverloadIgnoresObsoleteWarning As Boolean)
-		MyBase.New(ThisOverloadIgnoresObsoleteWarning)
+		MyBase.New()
 	End Sub
 
 	Public Overrides Sub JustBuiltSelectCommandText(ByVal CommandText As String)
@@ -790,7 +790,7 @@ Public Class CCC_Report_ColumnDataTable
 				' This reads the Current version as the old caption and ProposedValue as the
 				' new one, so it depends on the new caption not yet being stored when this
 				' runs.
-				Dim oldCaption = e.Row(e.Column, DataRowVersion.Current).ToString()
+				Dim oldCaption = e.Row.Item(e.Column, DataRowVersion.Current).ToString()
 				For Each sortOrder As CCC_DataView_SortOrderExpressionRow In ds.SortOrders.
 					Where(Function(r) String.Equals(r.DataSourceColumnName, oldCaption, StringComparison.OrdinalIgnoreCase))
 					sortOrder.DataSourceColumnName = e.ProposedValue

@@ -120,73 +120,73 @@ Public Class baseCCC_Web_ErrorDataTable
             Me.columnAllXml = CType(Me.Columns("AllXml"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnAllXml Is Nothing)) Then
                 Me.columnAllXml.DataSourceColumnID = New System.Guid("b5cb8b85-54b0-4f0c-95fd-b648553fd1bb")
-                Me.columnAllXml.ColumnType = ColumnType.DBColumn
+                Me.columnAllXml.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnAllXml.DBIsRequired = True
             End If
             Me.columnApplication = CType(Me.Columns("Application"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnApplication Is Nothing)) Then
                 Me.columnApplication.DataSourceColumnID = New System.Guid("1d887f1e-a7a3-46d9-9bde-98cfe4134ac1")
-                Me.columnApplication.ColumnType = ColumnType.DBColumn
+                Me.columnApplication.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnApplication.DBIsRequired = True
             End If
             Me.columnErrorId = CType(Me.Columns("ErrorId"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnErrorId Is Nothing)) Then
                 Me.columnErrorId.DataSourceColumnID = New System.Guid("750af578-bd86-4c53-9c0e-bcbea31ebf87")
-                Me.columnErrorId.ColumnType = ColumnType.DBColumn
+                Me.columnErrorId.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnErrorId.DBIsRequired = True
             End If
             Me.columnHost = CType(Me.Columns("Host"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnHost Is Nothing)) Then
                 Me.columnHost.DataSourceColumnID = New System.Guid("20f3a813-8a22-4e24-8d8e-95f00508c88f")
-                Me.columnHost.ColumnType = ColumnType.DBColumn
+                Me.columnHost.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnHost.DBIsRequired = True
             End If
             Me.columnMessage = CType(Me.Columns("Message"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnMessage Is Nothing)) Then
                 Me.columnMessage.DataSourceColumnID = New System.Guid("c0a7788d-be69-4ad1-a8b6-1385347e5b14")
-                Me.columnMessage.ColumnType = ColumnType.DBColumn
+                Me.columnMessage.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnMessage.DBIsRequired = True
             End If
             Me.columnSequence = CType(Me.Columns("Sequence"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnSequence Is Nothing)) Then
                 Me.columnSequence.DataSourceColumnID = New System.Guid("15d6e138-6331-4eb2-989d-1dc31b8b4dc5")
-                Me.columnSequence.ColumnType = ColumnType.DBColumn
+                Me.columnSequence.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnSequence.DBIsRequired = True
             End If
             Me.columnSource = CType(Me.Columns("Source"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnSource Is Nothing)) Then
                 Me.columnSource.DataSourceColumnID = New System.Guid("38873074-11dc-474c-93c7-4f97025b70b7")
-                Me.columnSource.ColumnType = ColumnType.DBColumn
+                Me.columnSource.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnSource.DBIsRequired = True
             End If
             Me.columnStatusCode = CType(Me.Columns("StatusCode"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnStatusCode Is Nothing)) Then
                 Me.columnStatusCode.DataSourceColumnID = New System.Guid("4ea3e09b-700a-4e52-9569-c58a39df9e55")
-                Me.columnStatusCode.ColumnType = ColumnType.DBColumn
+                Me.columnStatusCode.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnStatusCode.DBIsRequired = True
             End If
             Me.columnTimeUtc = CType(Me.Columns("TimeUtc"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnTimeUtc Is Nothing)) Then
                 Me.columnTimeUtc.DataSourceColumnID = New System.Guid("a50ce0df-9f7c-49b9-9275-43e787f1c2c9")
-                Me.columnTimeUtc.ColumnType = ColumnType.DBColumn
+                Me.columnTimeUtc.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnTimeUtc.DBIsRequired = True
             End If
             Me.columnType = CType(Me.Columns("Type"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnType Is Nothing)) Then
                 Me.columnType.DataSourceColumnID = New System.Guid("947c9bf6-4b93-4469-a64f-a02e7ffc337a")
-                Me.columnType.ColumnType = ColumnType.DBColumn
+                Me.columnType.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnType.DBIsRequired = True
             End If
             Me.columnUrl = CType(Me.Columns("Url"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnUrl Is Nothing)) Then
                 Me.columnUrl.DataSourceColumnID = New System.Guid("0b3bac22-b0cc-4137-8cbc-0ff839e96e65")
-                Me.columnUrl.ColumnType = ColumnType.DBColumn
+                Me.columnUrl.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnUrl.DBIsRequired = False
             End If
             Me.columnUser = CType(Me.Columns("User"), EvlaVan.TorbeRel.VallaDor.CCCDataColumn)
             If (Not (Me.columnUser Is Nothing)) Then
                 Me.columnUser.DataSourceColumnID = New System.Guid("5fe779a4-238f-4a37-8b9b-eb1fbc941a4e")
-                Me.columnUser.ColumnType = ColumnType.DBColumn
+                Me.columnUser.ColumnType = VallaDor.ColumnType.DBColumn
                 Me.columnUser.DBIsRequired = True
             End If
         End If
@@ -197,58 +197,58 @@ Public Class baseCCC_Web_ErrorDataTable
 
         Me.columnAllXml = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("AllXml", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("b5cb8b85-54b0-4f0c-95fd-b648553fd1bb"))
         Me.Columns.Add(Me.columnAllXml)
-        Me.columnAllXml.ColumnType = ColumnType.DBColumn
+        Me.columnAllXml.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnAllXml.DBIsRequired = True
         Me.columnApplication = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("Application", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("1d887f1e-a7a3-46d9-9bde-98cfe4134ac1"))
         Me.Columns.Add(Me.columnApplication)
-        Me.columnApplication.ColumnType = ColumnType.DBColumn
+        Me.columnApplication.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnApplication.DBIsRequired = True
         Me.columnApplication.MaxLength = 60
         Me.columnErrorId = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("ErrorId", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New Guid("750af578-bd86-4c53-9c0e-bcbea31ebf87"))
         Me.Columns.Add(Me.columnErrorId)
-        Me.columnErrorId.ColumnType = ColumnType.DBColumn
+        Me.columnErrorId.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnErrorId.DBIsRequired = True
         Me.columnErrorId.AllowDBNull = False
         Me.columnHost = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("Host", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("20f3a813-8a22-4e24-8d8e-95f00508c88f"))
         Me.Columns.Add(Me.columnHost)
-        Me.columnHost.ColumnType = ColumnType.DBColumn
+        Me.columnHost.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnHost.DBIsRequired = True
         Me.columnHost.MaxLength = 50
         Me.columnMessage = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("Message", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("c0a7788d-be69-4ad1-a8b6-1385347e5b14"))
         Me.Columns.Add(Me.columnMessage)
-        Me.columnMessage.ColumnType = ColumnType.DBColumn
+        Me.columnMessage.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnMessage.DBIsRequired = True
         Me.columnMessage.MaxLength = 500
         Me.columnSequence = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("Sequence", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("15d6e138-6331-4eb2-989d-1dc31b8b4dc5"))
         Me.Columns.Add(Me.columnSequence)
-        Me.columnSequence.ColumnType = ColumnType.DBColumn
+        Me.columnSequence.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnSequence.DBIsRequired = True
         Me.columnSource = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("Source", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("38873074-11dc-474c-93c7-4f97025b70b7"))
         Me.Columns.Add(Me.columnSource)
-        Me.columnSource.ColumnType = ColumnType.DBColumn
+        Me.columnSource.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnSource.DBIsRequired = True
         Me.columnSource.MaxLength = 60
         Me.columnStatusCode = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("StatusCode", GetType(Integer), Nothing, System.Data.MappingType.Element, New Guid("4ea3e09b-700a-4e52-9569-c58a39df9e55"))
         Me.Columns.Add(Me.columnStatusCode)
-        Me.columnStatusCode.ColumnType = ColumnType.DBColumn
+        Me.columnStatusCode.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnStatusCode.DBIsRequired = True
         Me.columnTimeUtc = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("TimeUtc", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New Guid("a50ce0df-9f7c-49b9-9275-43e787f1c2c9"))
         Me.Columns.Add(Me.columnTimeUtc)
-        Me.columnTimeUtc.ColumnType = ColumnType.DBColumn
+        Me.columnTimeUtc.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnTimeUtc.DBIsRequired = True
         Me.columnType = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("Type", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("947c9bf6-4b93-4469-a64f-a02e7ffc337a"))
         Me.Columns.Add(Me.columnType)
-        Me.columnType.ColumnType = ColumnType.DBColumn
+        Me.columnType.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnType.DBIsRequired = True
         Me.columnType.MaxLength = 100
         Me.columnUrl = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("Url", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("0b3bac22-b0cc-4137-8cbc-0ff839e96e65"))
         Me.Columns.Add(Me.columnUrl)
-        Me.columnUrl.ColumnType = ColumnType.DBColumn
+        Me.columnUrl.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnUrl.DBIsRequired = False
         Me.columnUrl.MaxLength = 255
         Me.columnUser = New EvlaVan.TorbeRel.VallaDor.CCCDataColumn("User", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("5fe779a4-238f-4a37-8b9b-eb1fbc941a4e"))
         Me.Columns.Add(Me.columnUser)
-        Me.columnUser.ColumnType = ColumnType.DBColumn
+        Me.columnUser.ColumnType = VallaDor.ColumnType.DBColumn
         Me.columnUser.DBIsRequired = True
         Me.columnUser.MaxLength = 50
         Me.Constraints.Add(New System.Data.UniqueConstraint("PK_CCC_Web_Error", New System.Data.DataColumn() {Me.columnErrorId}, True))

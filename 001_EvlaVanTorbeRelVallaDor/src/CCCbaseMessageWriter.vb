@@ -427,7 +427,7 @@ Public MustInherit Class CCCbaseMessageWriter
         ' check above guarantees that index 0 exists.
         Dim strKeyColumn = lstMessageKeyColumns(0)
         Dim KeyColumn As DataColumn = m_reportDataTable.Columns(strKeyColumn)
-        m_data = FENSALIXDataTableNavigator.CreateNavigatorForGroupings(m_reportDataTable.DefaultView, ReportDataLoader, KeyColumn)
+        m_data = FENSALIXDataTableNavigator.CreateNavigatorForGroupings(m_reportDataTable.DefaultView, ReportDataLoader, {KeyColumn})
 
         ' Sub-report data is generated after the main data has been loaded into m_data.
         LoadSubReportDataForProcessing()

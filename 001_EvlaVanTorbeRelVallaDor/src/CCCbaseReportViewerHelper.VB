@@ -274,7 +274,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
         If CCCFeatures.AllowOLEDBDataSources Then
             Dim aryOLEDBDataSources As CCCDataSourceDataSet() = GetAllOLEDBDataSourcesForReportToLoad(Report)
             For Each datasource In aryOLEDBDataSources
-                datasource.TransferOLEDBDataToDatabaseIfNecessary()
+                datasource.TransferOLEDBDataToDatabaseIfNecessary(False)
             Next
         End If
     End Sub
@@ -511,7 +511,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
         If SubTableIndent > 0 Then SubreportWidth -= SubTableIndent
 
         Using clonedSubreport As CCCReportDataSet = subReport.Copy
-            ReportDataLoader.EnsureColumnsAreAddedToReport(clonedSubreport)
+            ReportDataLoader.EnsureColumnsAreAddedToReport(clonedSubreport, Nothing)
 
             Dim rdl As CCCRDLGenerator = CCCObjectFactory.CreateObject(Of CCCRDLGenerator)(Me)
             rdl.UseCollapsibleHeadingsOverride = UseCollapsibleHeadingsOverride
@@ -549,7 +549,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
     Protected Overridable Sub LoadSubreportDefinitionOnly(subReport As CCCReportDataSet, row As CCC_Report_AllocatedSubReportRow)
         Dim ReportDataLoader As CCCbaseReportDataLoader = Me.CurrentReportDataLoader
         Using clonedSubreport As CCCReportDataSet = subReport.Copy
-            ReportDataLoader.EnsureColumnsAreAddedToReport(clonedSubreport)
+            ReportDataLoader.EnsureColumnsAreAddedToReport(clonedSubreport, Nothing)
 
             For Each rwChildSubReport As CCC_Report_AllocatedSubReportRow In clonedSubreport.AllocatedSubReports.SelectOrdered(CCC_Report_AllocatedSubReportDataTable.SubReportFilterType.SubReport)
                 Dim childSubreport As CCCReportDataSet = rwChildSubReport.Report
@@ -677,7 +677,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
 
                             ' check permissions of the Drillthrough report (need to handle different databases)
                             If dstDataSource IsNot Nothing Then
-                                Dim dbNewDataSource As CCCDatabaseConnectInfo = CCCDatabaseConnectInfoList.FindDatabaseConnectInfo(dstDataSource.DataSourceRow)
+                                Dim dbNewDataSource As CCCDatabaseConnectInfo = CCCDatabaseConnectInfoList.FindDatabaseConnectInfo(dstDataSource.DataSourceRow, False)
                                 blnPermittedToViewReport = dbNewDataSource Is Nothing OrElse dbNewDataSource Is CCCDatabaseConnectInfo.MainSystemDatabaseDBInfo
 
                             End If
@@ -874,7 +874,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
         End If
 
         If MainReport.ReportRow.ReportTypeID = ReportType.AggregatedData Then
-            Dim colColumnNames As List(Of String) = CCCbaseRDL.GetColumnsToLinkAggregatedData(MainReport, ReportToAdd)
+            Dim colColumnNames As List(Of String) = CCCbaseRDL.GetColumnsToLinkAggregatedData(MainReport, ReportToAdd, True)
 
             If colColumnNames.Count > 0 Then
 

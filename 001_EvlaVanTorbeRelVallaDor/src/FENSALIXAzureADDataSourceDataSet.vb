@@ -354,7 +354,7 @@ Public Class FENSALIXAzureADDataSourceDataSet
                 Row.DataViewID = Guid.NewGuid()
                 Row.IsFixed = False
                 Row.IsSavedView = False
-                FENSALIX_DataViewDataTable.SetSystemDataViewName(Row)
+                FENSALIX_DataViewDataTable.SetSystemDataViewName(Row, True)
                 Me.View.AddRow(Row)
                 ObjectsRow.AzureADDataViewID = Row.DataViewID
                 Return
@@ -402,7 +402,7 @@ Public Class FENSALIXAzureADDataSourceDataSet
 
                 .IsSavedView = False
                 .IsFixed = False
-                FENSALIX_DataViewDataTable.SetSystemDataViewName(MainRow)
+                FENSALIX_DataViewDataTable.SetSystemDataViewName(MainRow, True)
             End With
 
             ViewDS.Filters.ImportFilterRows(Me.Filter.SelectOrdered(ViewDS.GetMainDataViewRow()), False, GenerateNewPKValues)
@@ -445,7 +445,7 @@ Public Class FENSALIXAzureADDataSourceDataSet
                 Row.DataViewID = Guid.NewGuid()
                 Row.IsFixed = False
                 Row.IsSavedView = False
-                FENSALIX_DataViewDataTable.SetSystemDataViewName(Row)
+                FENSALIX_DataViewDataTable.SetSystemDataViewName(Row, True)
                 Me.View.AddRow(Row)
                 Me.AzureAD_DataSourceRow.AzureADDataViewID = Row.DataViewID
                 Return
@@ -498,7 +498,7 @@ Public Class FENSALIXAzureADDataSourceDataSet
 
                 .IsSavedView = False
                 .IsFixed = False
-                FENSALIX_DataViewDataTable.SetSystemDataViewName(MainRow)
+                FENSALIX_DataViewDataTable.SetSystemDataViewName(MainRow, True)
             End With
 
             ViewDS.Filters.ImportFilterRows(Me.Filter.SelectOrdered(ViewDS.GetMainDataViewRow()), False, GenerateNewPKValues)

@@ -224,8 +224,9 @@ Public Class FENSALIXBaseDataTable
         Return FENSALIXObjectFactory.CreateObject(Of FENSALIXDataSet)(Me)
     End Function
 
-    Public Function FindColumn(ByVal ColumnName As String, Optional ByVal AddColumnIfNeeded As Boolean = True) As FENSALIXDataColumn
-        Return TryCast(FENSALIXDataSetLibrary.FindColumn(Me, ColumnName, AddColumnIfNeeded), FENSALIXDataColumn)
+    Public Function FindColumn(ByVal ColumnName As String, Optional ByVal AddColumnIfNeeded As Boolean = True, Optional ByVal throwError As Boolean = False) As FENSALIXDataColumn
+        FindColumn = TryCast(FENSALIXDataSetLibrary.FindColumn(Me, ColumnName, AddColumnIfNeeded), FENSALIXDataColumn)
+        FENSALIXCheck.CheckCondition(FindColumn IsNot Nothing OrElse Not throwError, "Column '" & ColumnName & "' was not found in table '" & TableName & "'")
     End Function
 
 #Region "Filter"

@@ -73,7 +73,7 @@ Public Class FENSALIXDataTypeConverter
                     If strValue.Contains("/") OrElse strValue.Contains("-") OrElse strValue.Contains(":") Then
                         objNewValue = FENSALIXDataTypeConverter.Convert(SourceValue, DestinationType)
                         ' A date that parses but fails the range check also gives Nothing.
-                        Dim strError As String = FENSALIXDataTableValidation.ValidateDateWithinRange(objNewValue, "Date")
+                        Dim strError As FENSALIXBrokenRule = FENSALIXDataTableValidation.ValidateDateWithinRange(objNewValue, "Date")
                         If strError IsNot Nothing Then
                             objNewValue = Nothing
                         End If

@@ -125,7 +125,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
 
                 ' The configured key text is passed as its UTF-8 bytes, so the setting must hold
                 ' the private key itself rather than a file path.
-                Dim tokenData As Auth.OAuth.OAuthToken = Configuration.Default.ApiClient.RequestJWTUserToken(m_IntegratorKey, m_UserID, m_AUTH_SERVER, Text.Encoding.UTF8.GetBytes(m_RSAKeyPair), 1, Nothing)
+                Dim tokenData As Auth.OAuth.OAuthToken = Configuration.Default.ApiClient.RequestJWTUserToken(m_IntegratorKey, m_UserID, m_AUTH_SERVER, System.Text.Encoding.UTF8.GetBytes(m_RSAKeyPair), 1, Nothing)
 
                 ' Save the token and its lifespan
                 m_AccessToken = tokenData.access_token

@@ -93,7 +93,7 @@ UserViews.UserDataViewDataSource = Item.UserViewForReportDataSource
 
 Dim columnName As String = m_dstReportDefinition.ReportRow.ReportName
 Dim SubData As FENSALIXDataTableNavigator = ParentData.GetDataNavigatorForSubReport(columnName, Item.SubReportName).GetChildDataNavigatorForCurrentGroupings
-Dim ReportData As FENSALIXDataViewDataSet = Item.Data
+Dim ReportData As FENSALIXReportDataForChartAndPaper = Item.Data
 
 
         ' This is the parent's own loader, not a copy. The paper and chart tables set on it
@@ -647,7 +647,7 @@ End If
                         Dim objBrokenRule As FENSALIXBrokenRule = New FENSALIXBrokenRule("The data field '" & strColName & "' referred to in one or more repeat sections is not valid", EnforcementLevel.StrictEnforcement)
                         Dim objBRList As FENSALIXBrokenRulesList = New FENSALIXBrokenRulesList()
                         objBRList.Add(objBrokenRule)
-                        Throw New FENSALIXDataValidationException("Data Field Not Found", objBRList)
+                        Throw New FENSALIXDataValidationException("Data Field Not Found", objBRList, Nothing)
                     Else
                         lstGroupingColumns.Add(col)
                     End If

@@ -425,7 +425,7 @@ Public Class FENSALIXDocumentRichTextParser
 
         FENSALIXCheck.CheckCondition(Not buffer Is Nothing AndAlso buffer.Length <> 0, "Byte array must not be Nothing or 0 Length")
 
-        Dim sbResult As New Text.StringBuilder(3 * buffer.Length)
+        Dim sbResult As New System.Text.StringBuilder(3 * buffer.Length)
 
         'Loop through the contents of the started array and add the value
         For iPos As Integer = 0 To buffer.Length - 1

@@ -234,7 +234,7 @@ Public Class FENSALIXEmailSMTP
             ' sends only the plain-text body.
             If BodyFormatID = TextFormat.HTML Then
                 'Create an alternate Html view of the email. The plain text version is set as the message body below with 'ConvertBodyToPlainText(BodyFormatID, BodyText)'
-                Dim Html As New Mime.ContentType("text/html")
+                Dim Html As New System.Net.Mime.ContentType("text/html")
                 Dim htmlView As AlternateView = AlternateView.CreateAlternateViewFromString(BodyText, Html)
 
                 Dim linkedResources As List(Of LinkedResource) = GetLinkedResources(MessageID)

@@ -337,7 +337,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
                     ' The main row's link text is trusted only while its bound key still equals
                     ' the requested key. Otherwise the text could describe a different record.
                     If IsEqual(GetRowItemData(MainDataRow, PK), PKValueForLookup) Then
-                        Text = Convert(Of String)(GetRowItemData(MainDataRow, FK))
+                        Text = FENSALIXDataTypeConverter.Convert(Of String)(GetRowItemData(MainDataRow, FK))
                         ' A blank link value means the main row had no linked row to follow, so
                         ' the lookup is loaded without its data filters.
                         If IsBlank(Text) Then
@@ -553,7 +553,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
             ' A detached row, or a view with no visible column, gives "".
             If visColumns.Length > 0 AndAlso RowFromLookup.RowState <> DataRowState.Detached Then
                 Dim visColName As String = visColumns(0).DataViewColumnName
-                Text = Convert(Of String)(RowFromLookup(visColName))
+                Text = FENSALIXDataTypeConverter.Convert(Of String)(RowFromLookup(visColName))
             Else
                 Text = ""
             End If

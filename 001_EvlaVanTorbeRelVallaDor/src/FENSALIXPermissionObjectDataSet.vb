@@ -77,7 +77,7 @@ Public Class FENSALIXPermissionObjectDataSet
       groupView.Columns.AddAllColumns()
 
       ' Includes rows added just above, which have no group rows yet.
-      Dim strPermissionActionIDs As String = FENSALIXDataSetLibrary.GetListFromColumn(ObjectAction.PermissionObjectActionIDColumn)
+      Dim strPermissionActionIDs As String = FENSALIXDataSetLibrary.GetListFromColumn(ObjectAction.PermissionObjectActionIDColumn, False)
 
       groupView.Filters.SetColumnFilter(.PermissionObjectActionIDColumn, strPermissionActionIDs, FilterOperator.OperatorInList)
       .TableAdapter.Load(GroupObjectAction, groupView)

@@ -160,7 +160,7 @@ Public Class FENSALIXWebAPICallLibrary
 
         Dim request = New HttpRequestMessage(HttpMethod.Post, strAPIURI)
 
-        Dim body = FENSALIXDataSerializationLibraryJSON.GetJSONFromValue(Of FENSALIX_NotificationRow)(NotificationRow, Nothing)
+        Dim body = FENSALIXDataSerializationLibraryJSON.GetJSONFromValue(NotificationRow, Nothing)
 
         request.Content = New StringContent(body.ToString(), System.Text.Encoding.UTF8, "application/json")
 

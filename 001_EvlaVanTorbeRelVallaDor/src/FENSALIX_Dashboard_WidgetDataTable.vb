@@ -19,7 +19,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 	''' <param name="ThisOverloadIgnoresObsoleteWarning"></param>
 	''' <remarks></remarks>
 	Protected Sub New(ByVal ThisOverloadIgnoresObsoleteWarning As Boolean)
-		MyBase.New(ThisOverloadIgnoresObsoleteWarning)
+		MyBase.New()
 	End Sub
 
 

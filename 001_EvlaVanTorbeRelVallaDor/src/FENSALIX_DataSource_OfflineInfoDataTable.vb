@@ -16,7 +16,7 @@ Public Class FENSALIX_DataSource_OfflineInfoDataTable
   ''' </summary>
   ''' <remarks></remarks>
   Protected Sub New(ByVal ThisOverloadIgnoresObsoleteWarning As Boolean)
-    MyBase.New(ThisOverloadIgnoresObsoleteWarning)
+    MyBase.New()
     ' Code any special constraints that should be added here
   End Sub
 

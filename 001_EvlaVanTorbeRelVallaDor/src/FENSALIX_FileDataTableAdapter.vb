@@ -43,7 +43,7 @@ Public Class FENSALIX_FileDataTableAdapter
    Public Function FindByFileNameAndExtension(OriginalFileName As String) As FENSALIX_FileRow()
       ' Only the name part of the path is matched. Path.GetFileName returns Nothing for
       ' Nothing, so the pattern then becomes '%%' and matches every non-null name.
-      Dim fileName As String = IO.Path.GetFileName(OriginalFileName)
+      Dim fileName As String = System.IO.Path.GetFileName(OriginalFileName)
       Dim Sql As String = ""
       ' Single quotes are doubled so they stay inside the SQL literal. LIKE with % on both
       ' sides also matches names that merely contain this one.

@@ -224,37 +224,37 @@ Public Class baseFENSALIX_SMSReceivedDataTable
             columnCategories = CType(Columns("Categories"), CCCDataColumn)
             If columnCategories IsNot Nothing Then
                 columnCategories.DataSourceColumnID = New System.Guid("83e9aeeb-bb45-402d-a1e9-aefd5d7d5932")
-                ColumnType = ColumnType.DBColumn
+                columnCategories.ColumnType = ColumnType.DBColumn
                 columnCategories.DBIsRequired = False
             End If
             columnMessage = CType(Columns("Message"), CCCDataColumn)
             If columnMessage IsNot Nothing Then
                 columnMessage.DataSourceColumnID = New System.Guid("93c6ef78-fada-43b8-9957-2689804b04e6")
-                ColumnType = ColumnType.DBColumn
+                columnMessage.ColumnType = ColumnType.DBColumn
                 columnMessage.DBIsRequired = False
             End If
             columnMobileNo = CType(Columns("MobileNo"), CCCDataColumn)
             If columnMobileNo IsNot Nothing Then
                 columnMobileNo.DataSourceColumnID = New System.Guid("f8b8a116-b8b7-4a48-bdf6-aa92f95eea70")
-                ColumnType = ColumnType.DBColumn
+                columnMobileNo.ColumnType = ColumnType.DBColumn
                 columnMobileNo.DBIsRequired = False
             End If
             columnReceivedDate = CType(Columns("ReceivedDate"), CCCDataColumn)
             If columnReceivedDate IsNot Nothing Then
                 columnReceivedDate.DataSourceColumnID = New System.Guid("93d267c1-1546-4f9d-ac42-4d804fa66310")
-                ColumnType = ColumnType.DBColumn
+                columnReceivedDate.ColumnType = ColumnType.DBColumn
                 columnReceivedDate.DBIsRequired = False
             End If
             columnSMSReceivedID = CType(Columns("SMSReceivedID"), CCCDataColumn)
             If columnSMSReceivedID IsNot Nothing Then
                 columnSMSReceivedID.DataSourceColumnID = New System.Guid("858b451d-b7a8-42bc-9779-07b792be0579")
-                ColumnType = ColumnType.DBColumn
+                columnSMSReceivedID.ColumnType = ColumnType.DBColumn
                 columnSMSReceivedID.DBIsRequired = True
             End If
             columnUniqueMessageID = CType(Columns("UniqueMessageID"), CCCDataColumn)
             If columnUniqueMessageID IsNot Nothing Then
                 columnUniqueMessageID.DataSourceColumnID = New System.Guid("51af03b0-0188-4b89-b997-06dedb292304")
-                ColumnType = ColumnType.DBColumn
+                columnUniqueMessageID.ColumnType = ColumnType.DBColumn
                 columnUniqueMessageID.DBIsRequired = False
             End If
         End If
@@ -270,7 +270,7 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         If columnCategories Is Nothing Then
             columnCategories = New CCCDataColumn("Categories", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("83e9aeeb-bb45-402d-a1e9-aefd5d7d5932"))
             Me.Columns.Add(columnCategories)
-            ColumnType = ColumnType.DBColumn
+            columnCategories.ColumnType = ColumnType.DBColumn
             columnCategories.DBIsRequired = False
             columnCategories.MaxLength = 255
         End If
@@ -278,14 +278,14 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         If columnMessage Is Nothing Then
             columnMessage = New CCCDataColumn("Message", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("93c6ef78-fada-43b8-9957-2689804b04e6"))
             Me.Columns.Add(columnMessage)
-            ColumnType = ColumnType.DBColumn
+            columnMessage.ColumnType = ColumnType.DBColumn
             columnMessage.DBIsRequired = False
         End If
         columnMobileNo = FindColumn("MobileNo", False)
         If columnMobileNo Is Nothing Then
             columnMobileNo = New CCCDataColumn("MobileNo", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("f8b8a116-b8b7-4a48-bdf6-aa92f95eea70"))
             Me.Columns.Add(columnMobileNo)
-            ColumnType = ColumnType.DBColumn
+            columnMobileNo.ColumnType = ColumnType.DBColumn
             columnMobileNo.DBIsRequired = False
             columnMobileNo.MaxLength = 20
         End If
@@ -293,14 +293,14 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         If columnReceivedDate Is Nothing Then
             columnReceivedDate = New CCCDataColumn("ReceivedDate", GetType(System.DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("93d267c1-1546-4f9d-ac42-4d804fa66310"))
             Me.Columns.Add(columnReceivedDate)
-            ColumnType = ColumnType.DBColumn
+            columnReceivedDate.ColumnType = ColumnType.DBColumn
             columnReceivedDate.DBIsRequired = False
         End If
         columnSMSReceivedID = FindColumn("SMSReceivedID", False)
         If columnSMSReceivedID Is Nothing Then
             columnSMSReceivedID = New CCCDataColumn("SMSReceivedID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("858b451d-b7a8-42bc-9779-07b792be0579"))
             Me.Columns.Add(columnSMSReceivedID)
-            ColumnType = ColumnType.DBColumn
+            columnSMSReceivedID.ColumnType = ColumnType.DBColumn
             columnSMSReceivedID.DBIsRequired = True
             ' AllowDBNull is set to False only when the column is created here. A reused column
             ' keeps its own setting.
@@ -310,7 +310,7 @@ Public Class baseFENSALIX_SMSReceivedDataTable
         If columnUniqueMessageID Is Nothing Then
             columnUniqueMessageID = New CCCDataColumn("UniqueMessageID", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("51af03b0-0188-4b89-b997-06dedb292304"))
             Me.Columns.Add(columnUniqueMessageID)
-            ColumnType = ColumnType.DBColumn
+            columnUniqueMessageID.ColumnType = ColumnType.DBColumn
             columnUniqueMessageID.DBIsRequired = False
             columnUniqueMessageID.MaxLength = 255
         End If

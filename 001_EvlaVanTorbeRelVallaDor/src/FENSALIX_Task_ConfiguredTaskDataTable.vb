@@ -18,9 +18,8 @@ Public Class FENSALIX_Task_ConfiguredTaskDataTable
   ''' This MUST be declared on an Overloaded New() constructor that is marked as Obsolete so we don't break
   ''' other existing code. It can be called falsely to ensure that Obsolete constructors can call FENSALIXObjectFactory Overloads without a Warning.</remarks>
   Protected Sub New(ByVal ThisOverloadIgnoresObsoleteWarning As Boolean)
-    ' Passing True calls the base overload without going through the obsolete parameterless
-    ' constructor.
-    MyBase.New(True)
+    ' The base table's constructor is not obsolete, so it is called directly.
+    MyBase.New()
   End Sub
 #Enable Warning BC42309 ' XML comment tag 'param' does not have a corresponding parameter on the related 'Sub New' declaration
 
