@@ -153,7 +153,15 @@ Public Class WebApiApplication
     Private Sub RemoveHeader(headerName As String)
         ' The header is removed only when it has a value.
         If Not String.IsNullOrEmpty(HttpContext.Current.Request.Headers(headerName)) Then
-            HttpContext.Current.Request.Headers.Remove(headerName)
+            Try
+                HttpContext.Current.Request.Headers.Remove(headerName)
+            Catch ex As PlatformNotSupportedException
+                ' Outside IIS's integrated pipeline (classic mode, Mono) Remove refuses: the name is taken out of the
+                ' collection's own store instead.
+                Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                GetType(Specialized.NameObjectCollectionBase).GetProperty("IsReadOnly", flags).SetValue(HttpContext.Current.Request.Headers, False)
+                GetType(Specialized.NameObjectCollectionBase).GetMethod("BaseRemove", flags).Invoke(HttpContext.Current.Request.Headers, {headerName})
+            End Try
         End If
     End Sub
 

@@ -1,0 +1,48 @@
+''' <summary>
+''' Bearer token claims and the OpenAPI validation, in front of every forwarded call.
+''' </summary>
+Public Class GuardTests
+
+    <Theory>
+    <InlineData(Nothing)>
+    <InlineData("{""iss"":""https://id.example"",""azp"":""client-1""}")>
+    Public Sub MissingTokenOrClaimIs401AndNothingIsForwarded(claims As String)
+        Dim r = Send("GET", "http://localhost/api/v1/Students", "{""data"":[]}", token:=If(claims Is Nothing, Nothing, Jwt(claims)))
+
+        Assert.Equal(HttpStatusCode.Unauthorized, r.Response.StatusCode)
+        Assert.Null(r.Forwarded)
+    End Sub
+
+    <Theory>
+    <InlineData("GET", "http://localhost/api/v1/Teachers", Nothing, HttpStatusCode.NotFound)>
+    <InlineData("DELETE", "http://localhost/api/v1/Students/S1001", Nothing, HttpStatusCode.MethodNotAllowed)>
+    <InlineData("GET", "http://localhost/api/v1/Students", "text/xml", HttpStatusCode.NotAcceptable)>
+    Public Sub RequestsOutsideTheDefinitionAreRefused(method As String, url As String, accept As String, expected As HttpStatusCode)
+        Dim r = Send(method, url, "{""data"":[]}", accept:=accept)
+
+        Assert.Equal(expected, r.Response.StatusCode)
+        Assert.Equal("application/problem+json", r.Response.Content.Headers.ContentType.MediaType)
+        Assert.Null(r.Forwarded)
+    End Sub
+
+    <Fact>
+    Public Sub BadAndUndeclaredQueryParametersAre400WithEachIssue()
+        Dim r = Send("GET", "http://localhost/api/v1/Fees?colour=red&pageSize=500&transactionAfter=soon", "{""data"":[]}")
+
+        Assert.Equal(HttpStatusCode.BadRequest, r.Response.StatusCode)
+        Dim issues = Json(r.Response)("issues").Select(Function(i) i("fieldName").ToString() & ": " & i("error").ToString()).ToList()
+        Assert.Contains("colour: Invalid query parameter.", issues)
+        Assert.Contains("pageSize: Parameter exceeds the maximum value of 100", issues)
+        Assert.Contains("transactionAfter: Parameter must be a valid date.", issues)
+        Assert.Null(r.Forwarded)
+    End Sub
+
+    <Fact>
+    Public Sub PathParameterOfTheWrongTypeIs400()
+        Dim r = Send("GET", "http://localhost/api/v1/Fees/abc", "{""data"":[]}")
+
+        Assert.Equal(HttpStatusCode.BadRequest, r.Response.StatusCode)
+        Assert.Equal("feeId", Json(r.Response)("issues")(0)("fieldName").ToString())
+    End Sub
+
+End Class
