@@ -8,7 +8,7 @@ Public Class CCCAssignUserToGroup
 
     End Sub
 
-    Public Overloads Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_Permission_GroupUserRow, Optional ByVal MakeFieldsReadOnly As Boolean = False)
+    Public Overloads Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_Permission_GroupUserRow, ByVal MakeFieldsReadOnly As Boolean)
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
 
         ' Only new records get the filter. An existing row's lookup is left unfiltered.

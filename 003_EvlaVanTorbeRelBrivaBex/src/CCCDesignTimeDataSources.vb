@@ -20,7 +20,7 @@ Public Class CCCDesignTimeDataSources
     Private m_blnHasShown As Boolean = False
     Private m_DetailsForm As CCCbaseDetailsForm
     Private m_Table As CCCDataTable
-    Private m_DataSourceProperties As BrivaBexDesignTimeLibrary.CCCDataSourceProperties
+    Private m_DataSourceProperties As BrivaBexDesignTimeLibrary.FENSALIXDataSourceProperties
 
     ''' <summary>
     ''' The hide and re-show run only on the first Shown. The flag is set before MyBase.Show so they

@@ -299,7 +299,7 @@ Public Class CCCFieldFactory
             Case CCCFieldType.Calculation
                 Dim lbcTemp As CCCExpressionField = CCCObjectFactory.CreateObject(Of CCCExpressionField)()
                 ' Plain calculations may use any column.
-                lbcTemp.Initialise(AvailableColumns, ColumnType.Unspecified, Nothing, MainDataTableName)
+                lbcTemp.Initialise(AvailableColumns, VallaDor.ColumnType.Unspecified, Nothing, MainDataTableName)
                 Control = lbcTemp
             Case CCCFieldType.ReportCalculation
                 Dim lbcTemp As CCCExpressionField = CCCObjectFactory.CreateObject(Of CCCExpressionField)()
@@ -309,7 +309,7 @@ Public Class CCCFieldFactory
                 End If
                 ' Report calculations are limited to aggregate columns and use the grid's report
                 ' definition when a grid view is given.
-                lbcTemp.Initialise(AvailableColumns, ColumnType.Unspecified, Nothing, MainDataTableName, ReportDataset, "", Nothing, False)
+                lbcTemp.Initialise(AvailableColumns, VallaDor.ColumnType.Unspecified, Nothing, MainDataTableName, ReportDataset, "", Nothing, False)
                 Control = lbcTemp
             Case CCCFieldType.Guid
                 ' Guid fields get no control; callers receive Nothing.

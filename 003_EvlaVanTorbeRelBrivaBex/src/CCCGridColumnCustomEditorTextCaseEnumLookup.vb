@@ -41,7 +41,7 @@ Public Class CCCGridColumnCustomEditorTextCaseEnumLookup
 
                 'We only want to set the cell to a blank drop down where the column type is NOT a string.  If it's a string field, then we MUST treat it as a dropdown.
                 'This is a bit yucky but it should work - also capture the situation where the column type is a string but code type is not.
-                If Not (ColumnInfo.ColumnType = ColumnType.DBColumn) OrElse (ColumnInfo.ColumnType = ColumnType.DBColumn AndAlso ColumnInfo.CodeDataType.ToLower <> "System.String".ToLower) Then
+                If Not (ColumnInfo.ColumnType = VallaDor.ColumnType.DBColumn) OrElse (ColumnInfo.ColumnType = VallaDor.ColumnType.DBColumn AndAlso ColumnInfo.CodeDataType.ToLower <> "System.String".ToLower) Then
                     e.Row.Cells(Me.ColumnName).FormatStyle = gridFormat
                     e.Row.Cells(Me.ColumnName).Text = ""
                     Exit Sub

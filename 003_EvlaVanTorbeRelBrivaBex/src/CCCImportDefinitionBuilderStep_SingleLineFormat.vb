@@ -125,7 +125,7 @@ Public Class CCCImportDefinitionBuilderStep_SingleLineFormat
 
 #Region " Database Column Validation Handler "
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = WizardDirection.NextStep Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Validate the Line Formats
             e.BrokenRules.AddRange(MyImportDefinition.LineFormats.Validate)
             ' Validate the fields

@@ -334,7 +334,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
                 If Len(.EmailToAddressText) > 0 Then
                     txtToAddress.Text = .EmailToAddressText
                     txtToAddress.SelectionStart = Len(txtToAddress.Text)
-                ElseIf ToAddressIsRequired = AutoBoolean.Auto AndAlso e.Direction = WizardNavigationDirections.ForwardOneStep Then
+                ElseIf ToAddressIsRequired = AutoBoolean.Auto AndAlso e.Direction = NavigationDirection.Forward Then
                     'Make a guess on which field is the "To address"
                     Call GuessReportColumnHoldingEmailAddress()
                 End If
@@ -399,7 +399,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
         'If the user has 'typed' the from address and we drop-down and click Next,
         'give the combobox a chance to lose the focus and for the click event to 'complete first
         If Not IsEnvelopeOptionSelected() AndAlso cboFromEmailAddress.NotInList Then
-            If e.Direction = WizardNavigationDirections.ForwardOneStep Then
+            If e.Direction = NavigationDirection.Forward Then
                 'user must choose one of the selectable From Addresses
                 e.BrokenRules.Add("The From address specified is not a valid selection from the list")
             End If
@@ -407,7 +407,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
 
             StoreData()
 
-            If e.Direction = WizardNavigationDirections.ForwardOneStep Then
+            If e.Direction = NavigationDirection.Forward Then
                 With MyReportDefinition.ReportRow
                     If Not IsEnvelopeOptionSelected() Then
 

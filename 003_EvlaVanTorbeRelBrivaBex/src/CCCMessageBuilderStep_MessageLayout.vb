@@ -60,7 +60,7 @@ Public Class CCCMessageBuilderStep_MessageLayout
             Else
                 ' The guess runs only for a blank recipient that is required and only when moving
                 ' forward, so stepping back never overwrites the field.
-                If Me.ToPhoneNumberIsRequired = AutoBoolean.True AndAlso e.Direction = WizardArgs.WizardDirection.Forward Then
+                If Me.ToPhoneNumberIsRequired = AutoBoolean.True AndAlso e.Direction = NavigationDirection.Forward Then
                     'going forwards - we should try to guess which column holds the recipient phone number
                     GuessReportColumnHoldingRecipientPhoneNumber()
                 End If
@@ -111,7 +111,7 @@ Public Class CCCMessageBuilderStep_MessageLayout
         'save the data from the screen into the report
         StoreData()
 
-        If e.Direction = WizardArgs.WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             With Me.MyReportDefinition.ReportRow
                 ' A required recipient blocks progress when blank. Otherwise a blank recipient
                 ' only produces an informational rule.

@@ -20,7 +20,7 @@ Public Class CCCMessageBuilderStep_NotificationLayout
         ' Runs before the direction check, so entries are saved on Back as well as Next.
         Me.StoreData()
 
-        If e.Direction = Janus.Windows.Wizard.Wizard.ButtonClick.MoveNext Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Perform  validation rules
             '
             If e.BrokenRules.IsAllValid() Then

@@ -120,7 +120,7 @@ Public Class CCCMessageSenderStep_PreviewData
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(sender As Object, e As WizardArgs)
-        If e.Direction = WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Only checked going forward, and counts rows after any exclusions, so excluding
             ' everything blocks sending.
             If grdData.RecordCount = 0 Then

@@ -135,7 +135,7 @@ Public Class CCCMessageSenderStep_PreviewEmails
 
         ' Emails are generated only when moving forward. Coming back from a later step just
         ' reloads the grid for the existing pending batch.
-        If e.Direction = Windows.Forms.Control.WizardDirection.NextStep Then
+        If e.Direction = NavigationDirection.Forward Then
             Try
                 'Set the cursor to a wait cursor
                 Me.Cursor = Cursors.WaitCursor
@@ -195,7 +195,7 @@ Public Class CCCMessageSenderStep_PreviewEmails
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = Windows.Forms.Control.WizardDirection.NextStep Then
+        If e.Direction = NavigationDirection.Forward Then
             'Only Update the table if we are moving forwards
             e.BrokenRules.AppendRules(ValidateStep())
 

@@ -104,7 +104,7 @@ Partial Public Class CCCMessageSenderStep_PreviewNotifications
         Me.LoadDueDateValues()
 
         'If we have a new message writer, process the messages
-        If e.Direction = WizardArgs.WizardDirection.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             With CType(Me.MyWizard.MessageWriter, CCCNotificationMessageWriter)
                 'initialise and load the message writer properly
                 .SendMeAnEmailOnError = Me.MyWizard.SendMeAnEmailOnError
@@ -142,7 +142,7 @@ Partial Public Class CCCMessageSenderStep_PreviewNotifications
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
 
-        If e.Direction = WizardArgs.WizardDirection.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             e.BrokenRules.AppendRules(Me.ValidateStep())
             ' The count comes from the rows left in the grid, so removed messages are not counted,
             ' and it is recorded even when the rules above are broken.

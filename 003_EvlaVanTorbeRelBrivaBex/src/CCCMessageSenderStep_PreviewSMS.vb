@@ -175,7 +175,7 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
 
         ' Messages are generated only when arriving forward. Coming back from a later step just
         ' reloads the grid.
-        If e.Direction = WizardArgs.WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             'Process the SMS
             With CType(Me.MyWizard.MessageWriter, CCCSMSMessageWriter)
                 .SendMeAnEmailOnError = Me.MyWizard.SendMeAnEmailOnError
@@ -201,7 +201,7 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         ' Going back skips validation but still keeps the schedule choices, so they reappear on
         ' return.
-        If e.Direction = WizardArgs.WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             e.BrokenRules.AppendRules(Me.ValidateStep())
         Else
             'Store the results

@@ -79,7 +79,7 @@ Public Class CCCPercentExpressionWizard_ColumnNameAndFormatStep
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As BrivaBex.WizardArgs)
 
-        If e.Direction = WizardDirection.NextStep Then
+        If e.Direction = NavigationDirection.Forward Then
 
             If Me.MyWizard.IsNew Then
                 ' Trim makes a name of only spaces count as blank.

@@ -251,7 +251,7 @@ Public Class CCCReportBuilderStep_ChartLayout
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
 
         ' Only forward moves are validated and stored.
-        If e.Direction = CancelWizardArgs.Directions.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
 
             'PaperOrChartReport
             Dim blnIsGauge As Boolean

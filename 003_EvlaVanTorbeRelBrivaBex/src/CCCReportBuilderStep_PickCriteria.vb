@@ -156,7 +156,7 @@ Public Class CCCReportBuilderStep_PickCriteria
 
     Private Sub ValidateStepCriteria(e As WizardArgs)
         ' Criteria are only validated when moving forward; going back never adds criteria rules.
-        If e.Direction = WizardStepDirectionEnum.To_Step_Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             Dim CriteriaLinks = MyReportDefinition.ExportViewForReportDataSource(False, True, False)
             e.BrokenRules.AppendRules(CriteriaLinks.Validate(True))
 
@@ -350,7 +350,7 @@ Public Class CCCReportBuilderStep_PickCriteria
     End Sub
 
     Private Sub ValidateStepApplicationScreens(e As WizardArgs)
-        If e.Direction = WizardStepDirectionEnum.To_Step_Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             'Validate the grids before any datadiddling
             Dim NumSelected As Integer = grdSelectedScreens.RecordCount
             If NumSelected > 0 Then

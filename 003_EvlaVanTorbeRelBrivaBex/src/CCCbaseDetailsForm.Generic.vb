@@ -13,6 +13,15 @@ Public Class CCCbaseDetailsForm(Of R As {VallaDor.FENSALIXDataRow}, DS As {Valla
         Return GetType(R)
     End Function
 
+    ''' <summary>
+    ''' The form's row as R; Nothing before a row is given.
+    ''' </summary>
+    Public Shadows ReadOnly Property DataRow() As R
+        Get
+            Return TryCast(MyBase.DataRow, R)
+        End Get
+    End Property
+
     Public Shadows ReadOnly Property DataSet() As DS
         Get
             ' Returns Nothing if the base data set is not of type DS.

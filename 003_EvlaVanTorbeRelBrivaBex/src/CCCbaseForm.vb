@@ -1081,7 +1081,7 @@ Public Class CCCbaseForm
     Return Nothing
   End Function
 
-  Protected Overridable ReadOnly Property ContextDescription As String
+  Protected Overridable ReadOnly Property ContextDescription As String Implements ICCCApplicationContext.ContextDescription
     Get
       Dim objGrid As ICCCDataGrid = Me.FindGrid
       If objGrid IsNot Nothing Then

@@ -302,7 +302,7 @@ Public Class CCCbaseMainForm
         End Try
         StoreSettings()
         Try
-            CCC_LoginAuditDataTable.AuditLogoutEventIfNecessary(GetCurrentUserName(Nothing))
+            CCC_LoginAuditDataTable.AuditLogoutEventIfNecessary(CCCAuthenticationLibrary.GetCurrentUserName(Nothing))
             SyncOLEDBUpdatesWithDatabase()
             SyncCacheInfoWithDatabase(Nothing)
             StoreCacheToDisk()
@@ -1352,7 +1352,7 @@ Public Class CCCbaseMainForm
                 strPath = row.MainMenuItemFullPath
             End If
             If Len(strPath) > 0 Then
-                Dim HasPermission As Boolean = DoesUserHavePermission(GetCurrentUserName(Nothing), row.ScreenName, "Open", PermissionObjectType.Screen, False, Nothing)
+                Dim HasPermission As Boolean = DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), row.ScreenName, "Open", PermissionObjectType.Screen, False, Nothing)
                 EnableDisableMenuItem(strPath, HasPermission)
             End If
         Next

@@ -32,7 +32,7 @@ Public Class FENSALIXAdHocImporter_ReadyToImportStep
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         Try
             Select Case e.Direction
-                Case WizardArgs.WizardDirection.Forward
+                Case NavigationDirection.Forward
                     ' Runs each time the user moves forward, so the session is reset before a
                     ' controller is added.
                     MyWizard.ImportSession.ResetSession()

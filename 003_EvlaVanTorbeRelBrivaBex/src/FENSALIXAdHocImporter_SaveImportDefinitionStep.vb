@@ -50,7 +50,7 @@ Public Class FENSALIXAdHocImporter_SaveImportDefinitionStep
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         MyBase.OnWizardValidateStep(sender, e)
         ' Going back, or leaving the box unticked, validates nothing and saves nothing.
-        If e.Direction = WizardDirection.NextClicked AndAlso Me.chkSaveImportDefinition.Checked Then
+        If e.Direction = NavigationDirection.Forward AndAlso Me.chkSaveImportDefinition.Checked Then
             Dim objbrokenrules As New FENSALIXBrokenRulesList()
             FENSALIXValidationLibrary.ValidateNotBlank(Me.txtImportDefinitionName.Text, "Import Name", EnforcementLevel.StrictEnforcement, objbrokenrules, False)
             If Me.cboImportType.NotInList() Then

@@ -151,10 +151,10 @@ Public Class FENSALIXAvailableColumnList
         If Me.cboDataSourcePicker.DropDownList.Columns.Count = 0 Then
             Me.cboDataSourcePicker.ValueMember = "DataSourceLinkID"
             Me.cboDataSourcePicker.DisplayMember = "ParentDataSourceLinkCaption"
-            Me.cboDataSourcePicker.DropDownList.Columns.Add("DataSourceLinkID", ColumnType.Text, EditType.NoEdit).Visible = False
-            Dim col1 As GridEXColumn = Me.cboDataSourcePicker.DropDownList.Columns.Add("ParentDataSourceLinkCaption", ColumnType.Text, EditType.NoEdit)
+            Me.cboDataSourcePicker.DropDownList.Columns.Add("DataSourceLinkID", Janus.Windows.GridEX.ColumnType.Text, EditType.NoEdit).Visible = False
+            Dim col1 As GridEXColumn = Me.cboDataSourcePicker.DropDownList.Columns.Add("ParentDataSourceLinkCaption", Janus.Windows.GridEX.ColumnType.Text, EditType.NoEdit)
             col1.Caption = "Data Source"
-            Dim Col2 = Me.cboDataSourcePicker.DropDownList.Columns.Add("Description", ColumnType.Text, EditType.NoEdit)
+            Dim Col2 = Me.cboDataSourcePicker.DropDownList.Columns.Add("Description", Janus.Windows.GridEX.ColumnType.Text, EditType.NoEdit)
             Col2.Caption = Nothing
             Col2.Visible = False
             Dim GRP = cboDataSourcePicker.DropDownList.Groups.Add(Col2)

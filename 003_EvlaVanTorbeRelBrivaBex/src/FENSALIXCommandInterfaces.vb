@@ -84,6 +84,7 @@ Public Interface ICCCApplicationContext
     ReadOnly Property ShouldDisplayNotes As Boolean
     ReadOnly Property IsFloatingWindow As Boolean
     ReadOnly Property ContextName As String 'Returns "Packages", "Categories" etc
+    ReadOnly Property ContextDescription As String
 End Interface
 
 Public Interface ICCCApplicationContextProvider

@@ -92,8 +92,8 @@ Public Interface ICCCDataGrid
     'This should only be overridden to disable pane docking features etc at this stage.
     ReadOnly Property ShouldDisableSettingOfCategories() As Boolean
     ReadOnly Property SelectedRowNumber() As Integer
-    ReadOnly Property DataTable() As Common.FENSALIXDataTable
-    ReadOnly Property DataView() As Common.FENSALIXDataViewDataSet
+    ReadOnly Property DataTable() As FENSALIXDataTable
+    ReadOnly Property DataView() As FENSALIXDataViewDataSet
     ReadOnly Property PreventAddingDataToParentForm() As Boolean
 End Interface
 

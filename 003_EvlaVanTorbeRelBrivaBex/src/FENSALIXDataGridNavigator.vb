@@ -96,7 +96,7 @@ Public Class FENSALIXDataGridNavigator
         End Get
     End Property
 
-    Public Overridable ReadOnly Property SelectedRowNumber() As Integer
+    Public Overridable ReadOnly Property SelectedRowNumber() As Integer Implements ICCCDataGrid.SelectedRowNumber
         Get
             Return DataGrid.SelectedRowNumber
         End Get
@@ -108,13 +108,13 @@ Public Class FENSALIXDataGridNavigator
         End Get
     End Property
 
-    Public Overridable ReadOnly Property DataTable() As FENSALIXDataTable
+    Public Overridable ReadOnly Property DataTable() As FENSALIXDataTable Implements ICCCDataGrid.DataTable
         Get
             Return DataGrid.DataTable
         End Get
     End Property
 
-    Public Overridable ReadOnly Property DataView() As FENSALIXDataViewDataSet
+    Public Overridable ReadOnly Property DataView() As FENSALIXDataViewDataSet Implements ICCCDataGrid.DataView
         Get
             Return DataGrid.DataView
         End Get
@@ -241,7 +241,7 @@ Public Class FENSALIXDataGridNavigator
         Dim Result As FENSALIXDataRow = Nothing
 
         Select Case FormDataMode
-            Case FormDataMode.EditRecord, FormDataMode.ViewRecord
+            Case FormDataMode.EditRecord, FormDataMode.ReadOnlyRecord
 
                 Dim CurrentRow As FENSALIXDataRow = Nothing
                 ' If the grid cannot supply its selection, the row already held by the form is
@@ -453,6 +453,12 @@ Public Class FENSALIXDataGridNavigator
             Else
                 Return DataGrid.ShouldDisableSettingOfCategories
             End If
+        End Get
+    End Property
+
+    Public ReadOnly Property PreventAddingDataToParentForm As Boolean Implements ICCCDataGrid.PreventAddingDataToParentForm
+        Get
+            Return DataGrid.PreventAddingDataToParentForm
         End Get
     End Property
 End Class

@@ -28,7 +28,7 @@ Public Class FENSALIXDataSourceManagerWizardStep_ConfigureColumns
     MyBase.OnWizardArriveAtStep(sender, e)
     ' Columns are rebuilt only when moving forward into this step, so coming back from a later
     ' step keeps edits made in the grid.
-    If e.Direction = FENSALIXWizardDirection.IncomingFromPrevious Then
+    If e.Direction = NavigationDirection.Forward Then
       Me.RefreshColumns()
 
       Dim cols As FENSALIX_DataSource_ColumnDataTable = Me.MyDataSet.Columns
@@ -44,7 +44,7 @@ Public Class FENSALIXDataSourceManagerWizardStep_ConfigureColumns
   End Sub
 
   Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-    If e.Direction = FENSALIXWizardDirection.IncomingFromPrevious Then
+    If e.Direction = NavigationDirection.Forward Then
       ' Checked only for the IncomingFromPrevious direction: an empty column table blocks leaving
       ' the step. Base validation runs afterwards, so its rules are added as well.
       If Me.grdColumns.DataTable.Rows.Count = 0 Then

@@ -66,7 +66,7 @@ Public Class FENSALIXDataSourceManagerWizardStep_PickDatabase
     End Function
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = WizardArgs.Directions.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             Dim myDataRow As FENSALIX_DataSourceRow = CType(MyWizard.DataRow, FENSALIX_DataSourceRow)
 
             ' Required fields are checked first. The SQL below is only executed when nothing is

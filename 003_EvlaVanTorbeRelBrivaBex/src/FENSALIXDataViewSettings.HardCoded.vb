@@ -335,7 +335,7 @@ Partial Public Class FENSALIXDataViewSettings
                 If FENSALIXBlankLibrary.IsBlank(ref) Then
                     e.Row.Cells("ColumnTotalAggregationTypeID").Text = ""
                 Else
-                    Dim reftext = [Enum].GetName(GetType(AggregateFunction), ref)
+                    Dim reftext = [Enum].GetName(GetType(VallaDor.AggregateFunction), ref)
                     e.Row.Cells("ColumnTotalAggregationTypeID").Text = FENSALIXStringLibrary.ChangeNameToFriendlyName(reftext)
                 End If
             Catch ex As Exception

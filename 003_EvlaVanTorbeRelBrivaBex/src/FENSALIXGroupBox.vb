@@ -204,7 +204,7 @@ Public Class FENSALIXGroupBox
 
     Protected Overrides Sub ScaleControl(factor As System.Drawing.SizeF, specified As System.Windows.Forms.BoundsSpecified)
         MyBase.ScaleControl(factor, specified)
-        SetHasControlBeenScaled(Me, True)
+        ControlExtensions.SetHasControlBeenScaled(Me, True)
     End Sub
 
     <Browsable(True), DefaultValue(GetType(AutoBoolean), "Auto"), Description("Specify whether or not to have the tab order auto-generated for this container.")> _

@@ -55,7 +55,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_FinalStep
 
         ' Prefill happens only going forward and only into empty boxes, so text kept from an
         ' earlier visit is not overwritten.
-        If e.Direction = WizardArgs.WizardStepDirection.GoForward Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Prefill
             With MyImportDefinition.ImportDefinition(0)
                 ' Import Name
@@ -136,7 +136,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_FinalStep
 
         Dim br As New FENSALIXBrokenRulesList
 
-        If e.Direction = WizardArgs.WizardStepDirection.GoForward Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Validate data
             br.AppendRules(MyImportDefinition.Validate)
 
@@ -167,7 +167,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_FinalStep
 
         RemoveHandler optNoImportType.CheckedChanged, AddressOf optNoImportType_CheckedChanged
 
-        If e.Direction = WizardArgs.WizardStepDirection.GoForward Then
+        If e.Direction = NavigationDirection.Forward Then
 
             ' Save
             Using ts As New FENSALIXTransactionScope

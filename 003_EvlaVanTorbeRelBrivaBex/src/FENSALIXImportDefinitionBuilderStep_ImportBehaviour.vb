@@ -60,7 +60,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
 
         ' Controls are reloaded from the definition only when arriving forward. Coming back from a
         ' later step keeps what is on screen.
-        If e.Direction = WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             SetupCombos()
             ReadData()
         End If
@@ -74,7 +74,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         MyBase.OnWizardValidateStep(sender, e)
 
         Dim Rules As New FENSALIXBrokenRulesList
-        If e.Direction = WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
 
             ' A blank behaviour is an error, and the behaviour checks below are skipped.
             ValidateNotBlank(Me.cboImportBehaviour.SelectedValue, ChangeNameToFriendlyName(FENSALIX_FileImportDefinitionDataTable.ImportBehaviourColumnName), EnforcementLevel.StrictEnforcement, Rules)

@@ -56,7 +56,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_MultiLineFormat
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         ' Checks run only when moving forwards, so going back never blocks on an unfinished
         ' destination list.
-        If e.Direction <> TorbeRel.VallaDor.WizardNavigationDirection.Forwards Then Exit Sub
+        If e.Direction <> NavigationDirection.Forward Then Exit Sub
 
         If grdLineFormats.RecordCount = 0 Then e.BrokenRules.Add("At least one Import Destination must be specified for the Import.", TorbeRel.VallaDor.EnforcementLevel.StrictEnforcement)
 

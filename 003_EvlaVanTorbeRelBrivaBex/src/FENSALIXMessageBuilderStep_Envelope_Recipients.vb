@@ -80,7 +80,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_Recipients : Inherits FENSALIXB
         ValidateStepCriteria(e)
 
         ' These rules are added only when moving forward, so going back is never blocked.
-        If e.Direction = WizardDirection.Next Then
+        If e.Direction = NavigationDirection.Forward Then
             'Recipients
             If grdRecipients.AllRows.Count = 0 Then
                 e.BrokenRules.Add("You must add at least one recipient.", EnforcementLevel.StrictEnforcement)
@@ -95,7 +95,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_Recipients : Inherits FENSALIXB
     End Sub
 
     Private Sub ValidateStepCriteria(e As WizardArgs)
-        If e.Direction = WizardDirection.Next Then
+        If e.Direction = NavigationDirection.Forward Then
             Dim result As FENSALIXDataViewDataSet
             'Report Data Source
             result = MyReportDefinition.ExportViewForReportDataSource(False, True, False)

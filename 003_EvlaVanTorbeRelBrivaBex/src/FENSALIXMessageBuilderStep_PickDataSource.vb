@@ -210,7 +210,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
         End If
 
         ' The rules below run only when moving forward, so going back is never blocked.
-        If e.Direction <> NavigationDirections.Forwards Then
+        If e.Direction <> NavigationDirection.Forward Then
             Exit Sub
         End If
 

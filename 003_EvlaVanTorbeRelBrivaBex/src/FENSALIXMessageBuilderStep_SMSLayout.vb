@@ -295,7 +295,7 @@ Public Class FENSALIXMessageBuilderStep_SMSLayout
 			Else
 				' A guess is only made when stepping forward under Auto with no stored recipient,
 				' so a recipient the user cleared is not refilled when returning to this step.
-				If ToPhoneNumberIsRequired = VallaDor.AutoBoolean.Auto AndAlso e.Direction = WizardArgs.WizardDirection.StepForward Then
+				If ToPhoneNumberIsRequired = VallaDor.AutoBoolean.Auto AndAlso e.Direction = NavigationDirection.Forward Then
 					GuessReportColumnHoldingRecipientPhoneNumber()
 				End If
 			End If
@@ -319,7 +319,7 @@ Public Class FENSALIXMessageBuilderStep_SMSLayout
 		StoreData()
 
 
-		If e.Direction = WizardArgs.WizardDirection.StepForward Then
+		If e.Direction = NavigationDirection.Forward Then
 
 			'Ensure As data field is supplied
 			Dim mReportDefinitionRow As TorbeRel.VallaDor.FENSALIX_ReportRow = MyReportDefinition.ReportRow

@@ -45,7 +45,7 @@ Public Class FENSALIXMessageSenderStep_Envelope_Recipients
         e.BrokenRules.AppendRules(ValidateDateAndBooleanColumn())
 
         ' An empty recipient list blocks only forward movement, so the user can still step back.
-        If e.Direction = MovementDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             If Me.grdRecipients.AllRows.Count = 0 Then
                 e.BrokenRules.Add("You must add at least one recipients.", EnforcementLevel.StrictEnforcement)
             End If

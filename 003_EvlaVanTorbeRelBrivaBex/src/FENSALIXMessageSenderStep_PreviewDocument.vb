@@ -84,7 +84,7 @@ Public Class FENSALIXMessageSenderStep_PreviewDocument
 
         ' Documents are generated only when arriving forward. Coming back from a later step keeps
         ' the current grid.
-        If e.Direction = Direction.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             Me.btnPreview.Image = BrivaBexResourcesLibrary.PrintPreview
             Try
 
@@ -128,7 +128,7 @@ Public Class FENSALIXMessageSenderStep_PreviewDocument
 
         MyBase.OnWizardValidateStep(sender, e)
 
-        If e.Direction = Direction.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
 
             Dim document_datatable As FENSALIX_DocumentDataTable = Me.grdDocuments.GetTable(Of FENSALIX_DocumentDataTable)()
 

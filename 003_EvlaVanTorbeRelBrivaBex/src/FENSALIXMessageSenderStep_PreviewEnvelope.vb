@@ -35,7 +35,7 @@ Public Class FENSALIXMessageSenderStep_PreviewEnvelope
     Protected Overrides Sub OnWizardArriveAtStep(ByVal sender As Object, ByVal e As WizardArgs)
         ' Messages are generated only when arriving forwards. Coming back to this step just
         ' reloads the grid.
-        If e.Direction = MovementDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             With DirectCast(Me.MyWizard.MessageWriter, FENSALIXEnvelopeMessageWriter)
                 .SendMeAnEmailOnError = Me.MyWizard.SendMeAnEmailOnError
                 .InitialiseForProcessing(Me.MyWizard.ReportDefinition, Me.MyWizard.UserViewReport, Me.MyWizard.UserViewDataSource)
@@ -58,7 +58,7 @@ Public Class FENSALIXMessageSenderStep_PreviewEnvelope
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = MovementDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             e.BrokenRules.AppendRules(ValidateStep)
         End If
     End Sub

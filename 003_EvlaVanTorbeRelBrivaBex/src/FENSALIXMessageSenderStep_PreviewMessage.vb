@@ -61,7 +61,7 @@ Public Class FENSALIXMessageSenderStep_PreviewMessage
         ' This runs in both directions, so the Now and Later options always reflect
         ' MyWizard.SendDate.
         LoadDueDateValues()
-        If e.Direction = eWizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             Try
                 Me.Cursor = Cursors.WaitCursor
                 lblLoadingDataHeading.BackColor = BrivaBexStandardAppearanceLibrary.ControlBackgroundLightColour
@@ -101,7 +101,7 @@ Public Class FENSALIXMessageSenderStep_PreviewMessage
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = eWizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             e.BrokenRules.AppendRules(ValidateStep)
         Else
             ' Going back saves the send choice without validating. Going forward saves it only

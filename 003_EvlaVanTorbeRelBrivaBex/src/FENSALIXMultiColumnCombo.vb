@@ -728,7 +728,7 @@ Public Class FENSALIXMultiColumnCombo : Inherits MultiColumnCombo
     ''' </summary>
     Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
         MyBase.ScaleControl(factor, specified)
-        SetHasControlBeenScaled(Me, True)
+        ControlExtensions.SetHasControlBeenScaled(Me, True)
     End Sub
 
     Private Sub FENSALIXMultiColumnCombo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown

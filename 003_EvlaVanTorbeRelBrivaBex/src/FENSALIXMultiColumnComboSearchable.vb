@@ -749,6 +749,12 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
         Return GetSelectedRow(True)
     End Function
     ''' <summary>
+    ''' The selected row as the caller's row type; Nothing where none is selected or it is another type.
+    ''' </summary>
+    Public Function GetSelectedRow(Of R As FENSALIXDataRow)() As R
+        Return TryCast(GetSelectedRow(True), R)
+    End Function
+    ''' <summary>
     ''' Empty text always gives Nothing, even if a key is still stored. A cached row is preferred
     ''' over a lookup by key.
     ''' </summary>

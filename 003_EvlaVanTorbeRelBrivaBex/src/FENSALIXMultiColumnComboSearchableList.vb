@@ -265,7 +265,7 @@ Public Class FENSALIXMultiColumnComboSearchableList
                 If colRow.ColumnTotalAggregationTypeID.HasValue Then
                     ' Check-box columns count as 16 pixels whatever width is stored; a missing
                     ' width counts as 0.
-                    If colRow.ColumnTotalAggregationTypeID.Value = AggregateFunction.CheckBox Then
+                    If colRow.ColumnTotalAggregationTypeID.Value = VallaDor.AggregateFunction.CheckBox Then
                         width += 16
                         Continue For
                     End If

@@ -36,7 +36,7 @@ Public Class FENSALIXNumericEditBox : Inherits NumericEditBox
     ''' </summary>
     Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
         MyBase.ScaleControl(factor, specified)
-        SetHasControlBeenScaled(Me, True)
+        ControlExtensions.SetHasControlBeenScaled(Me, True)
     End Sub
 #End Region
 

@@ -20,6 +20,7 @@ Public Module ControlExtensions
         Return props
     End Function
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Function GetHasControlBeenScaled(ctl As System.Windows.Forms.Control) As Boolean
         Dim Result As Boolean
         ' A control with no Tag reports False and is left unchanged. A control that has a foreign
@@ -32,10 +33,12 @@ Public Module ControlExtensions
         Return Result
     End Function
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub SetHasControlBeenScaled(ctl As System.Windows.Forms.Control, HasBeenScaled As Boolean)
         EnsureHasControlExtensionProperites(ctl).HasControlBeenScaled = HasBeenScaled
     End Sub
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Function GetHasControlFontBeenScaled(ctl As System.Windows.Forms.Control) As Boolean
         Dim Result As Boolean
         If ctl.Tag Is Nothing Then
@@ -46,6 +49,7 @@ Public Module ControlExtensions
         Return Result
     End Function
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub SetHasControlFontBeenScaled(ctl As System.Windows.Forms.Control, HasBeenScaled As Boolean)
         EnsureHasControlExtensionProperites(ctl).HasControlFontBeenScaled = HasBeenScaled
     End Sub
@@ -53,6 +57,7 @@ Public Module ControlExtensions
     ''' <summary>
     ''' Writes OldTag, so the wrapper stays in Tag and the scaling flags are kept.
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub SetTag(ctl As System.Windows.Forms.Control, value As Object)
         EnsureHasControlExtensionProperites(ctl).OldTag = value
     End Sub
@@ -60,6 +65,7 @@ Public Module ControlExtensions
     ''' <summary>
     ''' Returns the caller's tag whether or not it has been wrapped.
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Public Function GetTag(ctl As System.Windows.Forms.Control) As Object
         Dim Result As Object
         If ctl.Tag Is Nothing Then

@@ -186,7 +186,7 @@ Public Class FENSALIXPercentExpressionWizard_PickColumnsStep
 		MyBase.OnWizardValidateStep(sender, e)
 
 		' Values are validated and saved only when moving forward.
-		If e.Direction = WizardArgs.MovementDirection.Fwd Then
+		If e.Direction = NavigationDirection.Forward Then
 
 			' Both sides are always validated, numerator first, so all errors show together.
 			Call ValidateAndSaveValues(False, e.BrokenRules)

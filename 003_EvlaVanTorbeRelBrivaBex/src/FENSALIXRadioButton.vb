@@ -23,7 +23,7 @@ Public Class FENSALIXRadioButton : Inherits UIRadioButton
     ''' </summary>
     Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
         MyBase.ScaleControl(factor, specified)
-        SetHasControlBeenScaled(Me, True)
+        ControlExtensions.SetHasControlBeenScaled(Me, True)
     End Sub
 #End Region
 

@@ -19,7 +19,7 @@ Public Class FENSALIXReportBuilder
     ''' <summary>
     ''' a shortcut to the report definition currently being edited (it also resides in the datatable)
     ''' </summary>
-    Public ReadOnly Property ReportDefinition() As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet
+    Public ReadOnly Property ReportDefinition() As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet Implements ICCCMessageWizard.ReportDefinition
         Get
             ' The cast throws if DataSet is not a report data set. OnCreateDataSet always supplies
             ' one.

@@ -8,7 +8,7 @@ Public Class FENSALIXReportBuilderStep_ExportLayout
     ''' backwards keeps whatever the user last left on the page.
     ''' </summary>
     Protected Overrides Sub OnWizardArriveAtStep(sender As Object, e As WizardArgs)
-        If e.Direction = StepDirectionType.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             With MyReportDefinition.Report(0)
                 'Export Format
                 If .ExportFormatID.HasValue Then

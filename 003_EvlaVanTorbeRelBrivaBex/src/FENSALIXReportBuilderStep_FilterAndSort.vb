@@ -334,7 +334,7 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
 		Return ReportRules
 	End Function
 	Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-		If e.Direction = WizardStepDirection.Forward Then
+		If e.Direction = NavigationDirection.Forward Then
 			e.BrokenRules.AppendRules(MergeDataViewsToReport)
 			' The row limits are written whatever rules the merge returned. They are only written
 			' for report types whose limit control is enabled. DBNull in the control clears the

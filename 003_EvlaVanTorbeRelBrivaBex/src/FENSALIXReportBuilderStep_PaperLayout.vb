@@ -257,7 +257,7 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
     Protected Overrides Sub OnWizardValidateStep(sender As Object, e As WizardArgs)
         StoreData()
 
-        If e.Direction = FENSALIXBaseWizardStep.eWizardMoveDirection.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             If optCustom.Checked Then
                 ' Custom needs a layout, which comes from an import or from the RDL generated when
                 ' switching to custom.

@@ -83,7 +83,7 @@ Public Class FENSALIXReportBuilderStep_PickApplicationScreens
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         ' Going forward validates first and stores only if the rules pass. Going back stores
         ' without validating, so leaving backwards is never blocked by invalid links.
-        If e.Direction = WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             e.BrokenRules.AppendRules(ValidateStep())
         Else
             StoreData()

@@ -158,7 +158,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(sender As Object, e As WizardArgs)
-        If e.Direction = WizardDirection.Next Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Broken rules left on a column from an earlier attempt are cleared before this one is
             ' validated.
             For Each column As FENSALIX_Report_ColumnRow In Me.MyReportDefinition.Columns.SelectVisibleOrdered
@@ -634,7 +634,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
 
         Me.MyReportDefinition.Columns.AllowAutoUpdateColumns = False
 
-        If (e.Direction = WizardDirection.Next) Then
+        If (e.Direction = NavigationDirection.Forward) Then
             ' Expression text is pruned only on moving forward, so going back keeps it in case the
             ' report type is changed again.
             ClearAllReportColumnExpressionTextIfNotApplicable()

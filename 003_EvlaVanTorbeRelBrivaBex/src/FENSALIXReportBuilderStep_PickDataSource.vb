@@ -216,7 +216,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(sender As Object, e As WizardArgs)
-      If e.Direction = WizardDirection.[Next] Then
+      If e.Direction = NavigationDirection.Forward Then
         Me.FensalixReportDataToUse1.ValidateOptions(e.BrokenRules)
 
         If FENSALIXReportLibrary.SupportsLinkingToReportsInOtherApplications Then

@@ -109,7 +109,7 @@ Public Class FENSALIXReportBuilderStep_PickFormats
     Protected Overrides Sub OnWizardValidateStep(sender As Object, e As WizardArgs)
 
         ' The rule is enforced only when moving forward. Backing out of the step is never blocked.
-        If e.Direction = VallaDor.WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
 
             ' Validate that a standard report type has at least one format type selected.
             If Me.optStandard.Checked Then

@@ -148,7 +148,7 @@ Public Class FENSALIXReportBuilderStep_PickSubreports
                 ' It turns out that the wrapping works right, but due to the fact that the description can be 250 chars long and wrapped to 
                 ' two rows, the tooltip gets difficult to read.  We now just have an information icon that gets populated with the tooltip
                 ' and was to only read the tooltip if you choose to.  Don't like that UI, but better options not available right now.
-                oCell.Column.ColumnType = ColumnType.Image
+                oCell.Column.ColumnType = Janus.Windows.GridEX.ColumnType.Image
                 oCell.Column.CellStyle.ImageHorizontalAlignment = Janus.Windows.GridEX.ImageHorizontalAlignment.Center
                 oCell.Column.CellToolTip = CellToolTip.None
                 oCell.Image = FENSALIXImageStore.GetImage(FENSALIXImageStore.ImageType.IconInfo)

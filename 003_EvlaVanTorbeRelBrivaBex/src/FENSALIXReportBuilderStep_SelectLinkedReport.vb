@@ -182,7 +182,7 @@ Partial Public Class FENSALIXReportBuilderStep_SelectLinkedReport
     ''' -----------------------------------------------------------------------------
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         Select Case e.Direction
-            Case WizardDirection.MovingNext
+            Case NavigationDirection.Forward
                 'Store the changes so they can be validated
                 If e.IsPassingThrough = False Then
                     ' Skipped when passing through, so the row is not overwritten; the checks

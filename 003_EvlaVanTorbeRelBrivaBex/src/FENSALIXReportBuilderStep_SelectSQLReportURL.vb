@@ -43,7 +43,7 @@ Public Class FENSALIXReportBuilderStep_SelectSQLReportURL
         Dim OldSQLReportServer As String = MyReportDefinition.Report(0).SQLReportServer
         Dim OldSQLReportPath As String = MyReportDefinition.Report(0).SQLReportPath
 
-        If e.Direction = MovingDirection.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Checks run only going forwards and only if server or path changed ignoring case; an
             ' unchanged blank entry passes.
             If Not String.Equals(NewSQLReportServer, OldSQLReportServer, StringComparison.OrdinalIgnoreCase) _

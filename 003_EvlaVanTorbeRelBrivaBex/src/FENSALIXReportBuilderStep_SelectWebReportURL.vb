@@ -20,7 +20,7 @@ Public Class FENSALIXReportBuilderStep_SelectWebReportURL
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As System.Object, ByVal e As WizardArgs)
         Dim OldSQLReportServer As String = MyReportDefinition.Report(0).ReportSourceURL
         Dim NewSQLReportServer As String = txtURL.Text
-        If e.Direction = MovingDirection.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Checked only going forwards and only if the URL changed ignoring case.
             If Not String.Equals(NewSQLReportServer, OldSQLReportServer, StringComparison.OrdinalIgnoreCase) Then
                 If Len(NewSQLReportServer.Trim) = 0 Then

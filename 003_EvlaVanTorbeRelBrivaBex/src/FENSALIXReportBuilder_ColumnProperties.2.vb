@@ -11,17 +11,17 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
     Private Sub SetupLists()
         ' SetupLists runs on every tab change, so the type choices are added only once.
         If cboColumnType.Items.Count = 0 Then
-            cboColumnType.Items.Add("Column", ColumnType.DBColumn)
-            cboColumnType.Items.Add("Expression (Advanced SQL)", ColumnType.SQLOnlyExpressionColumn)
+            cboColumnType.Items.Add("Column", VallaDor.ColumnType.DBColumn)
+            cboColumnType.Items.Add("Expression (Advanced SQL)", VallaDor.ColumnType.SQLOnlyExpressionColumn)
 
             ' Don't Add this until FogBugz Case 2324 is resolved
             If FENSALIXFeatures.ShowADONETExpressions Then
 
-                cboColumnType.Items.Add("Expression (ADO.NET SQL)", ColumnType.ExpressionColumn)
+                cboColumnType.Items.Add("Expression (ADO.NET SQL)", VallaDor.ColumnType.ExpressionColumn)
 
             End If
 
-            cboColumnType.Items.Add("Percentage", ColumnType.Percentage)
+            cboColumnType.Items.Add("Percentage", VallaDor.ColumnType.Percentage)
 
         End If
 
@@ -103,17 +103,17 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         End If
 
 
-        Dim ct As ColumnType = DataRow.ColumnExpressionType.GetValueOrDefault
+        Dim ct As VallaDor.ColumnType = DataRow.ColumnExpressionType.GetValueOrDefault
         ' The combo's current choice overrides the stored type, because it may not have been
         ' written to the row yet.
         If FENSALIXBlankLibrary.IsNotBlank(Me.cboColumnType.SelectedValue) Then
-            ct = FENSALIXDataTypeConverter.TryConvert(Of ColumnType)(Me.cboColumnType.SelectedValue)
+            ct = FENSALIXDataTypeConverter.TryConvert(Of VallaDor.ColumnType)(Me.cboColumnType.SelectedValue)
         End If
 
         ' On table reports the aggregation is cleared unless the column is a percentage, which
         ' keeps its aggregation.
         If ReportDataSet.ReportRow.ReportTypeID.GetValueOrDefault = ReportType.TableReport Then
-            If DataRow.ColumnAggregationTypeID.HasValue AndAlso ct <> ColumnType.Percentage Then DataRow.ColumnAggregationTypeID = Nothing
+            If DataRow.ColumnAggregationTypeID.HasValue AndAlso ct <> VallaDor.ColumnType.Percentage Then DataRow.ColumnAggregationTypeID = Nothing
         End If
 
 
@@ -279,7 +279,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
     Private Function ValidateColumnType() As FENSALIXBrokenRulesList
         Dim brc As New FENSALIXBrokenRulesList
 
-        Select Case DirectCast(Me.cboColumnType.SelectedValue, ColumnType)
+        Select Case DirectCast(Me.cboColumnType.SelectedValue, VallaDor.ColumnType)
 
             Case ColumnType.DBColumn
                 If FENSALIXBlankLibrary.IsBlank(DataRow.ColumnExpressionText) Then
@@ -375,7 +375,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         brc.AppendRules(D.ValidateReportColumnTotals(ds, DataRow))
 
         'Validating Denominator/Numerator so they don't return the same values !!!
-        If CType(DataRow.ColumnExpressionType, ColumnType) = ColumnType.Percentage Then
+        If CType(DataRow.ColumnExpressionType, VallaDor.ColumnType) = VallaDor.ColumnType.Percentage Then
             Dim denominator As Byte? = CType(DataRow.DenominatorColumnAggregationTypeID, Byte?)
             Dim Numerator As Byte? = CType(DataRow.ColumnAggregationTypeID, Byte?)
             ' A nullable comparison with either side empty gives Nothing, which the If treats as
@@ -474,9 +474,9 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
                 ' Set the Data Type and Aggregate Options
                 ' so they are consistent
-                Dim aggFunction As AggregateFunction = 0
+                Dim aggFunction As VallaDor.AggregateFunction = 0
                 Try
-                    aggFunction = FENSALIXDataTypeConverter.TryConvert(Of AggregateFunction)(Me.ColumnAggregationTypeIDCccField.Value)
+                    aggFunction = FENSALIXDataTypeConverter.TryConvert(Of VallaDor.AggregateFunction)(Me.ColumnAggregationTypeIDCccField.Value)
                 Catch ex As Exception
 
                 End Try

@@ -1,5 +1,5 @@
-<EvlaVan.TorbeRel.VallaDor.FENSALIXSpellCheckerFilteredIgnore("cmdFontColor1")>
-<EvlaVan.TorbeRel.VallaDor.FENSALIXSpellCheckerFilteredIgnore("cmdFontColor2")>
+<EvlaVan.TorbeRel.VallaDor.CCCSpellCheckerFilteredIgnore("cmdFontColor1")>
+<EvlaVan.TorbeRel.VallaDor.CCCSpellCheckerFilteredIgnore("cmdFontColor2")>
 Public Class FENSALIXRichTextEditorControl
     Implements IBrivaBexStandardAppearanceLibraryCustomAppearance
 

@@ -982,7 +982,7 @@ Public Property ToDate() As Date?
         End Get
     End Property
 
-    Public ReadOnly Property SelectedRowNumber() As Integer
+    Public ReadOnly Property SelectedRowNumber() As Integer Implements ICCCDataGrid.SelectedRowNumber
         Get
             If Not Me.m_Schedule.CurrentAppointment Is Nothing Then
                 Return Me.m_Schedule.CurrentAppointment.Index
@@ -1232,13 +1232,13 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
     End Property
 
     <Browsable(False)> _
-    Public ReadOnly Property DataTable() As FENSALIXDataTable
+    Public ReadOnly Property DataTable() As FENSALIXDataTable Implements ICCCDataGrid.DataTable
         Get
             Return Me.m_Table
         End Get
     End Property
 
-    Public ReadOnly Property DataView() As FENSALIXDataViewDataSet
+    Public ReadOnly Property DataView() As FENSALIXDataViewDataSet Implements ICCCDataGrid.DataView
         Get
             Return Me.m_View
         End Get
@@ -1881,6 +1881,12 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
             Return Me.DisableSettingOfCategories
         End Get
     End Property
+
+    ''' <summary>
+    ''' Set where the schedule's rows belong to a parent form that must not gain rows through it.
+    ''' </summary>
+    <DefaultValue(False)>
+    Public Property PreventAddingDataToParentForm As Boolean Implements ICCCDataGrid.PreventAddingDataToParentForm
 #End Region
 
     ''' <summary>

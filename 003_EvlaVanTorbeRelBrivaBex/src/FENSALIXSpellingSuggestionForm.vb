@@ -129,7 +129,7 @@ Public Class FENSALIXSpellingSuggestionForm
         For intIndex As Integer = intStartIndex - 1 To 0 Step -1
             ' AndAlso binds tighter than OrElse, so a word counts when it is Unchanged, or
             ' Replaced with non-blank text. Deleted words and blank replacements are skipped.
-            If m_SpellChecker.SpellCheckTextProcessor.WordList(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Unchanged OrElse m_SpellChecker.SpellCheckTextProcessor.WordList(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.WordReplaced AndAlso Len(Trim(m_SpellChecker.SpellCheckTextProcessor.WordList(intIndex).ReplacementWord)) > 0 Then
+            If m_SpellChecker.SpellCheckTextProcessor.WordList(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.LeaveAsIs OrElse m_SpellChecker.SpellCheckTextProcessor.WordList(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Replace AndAlso Len(Trim(m_SpellChecker.SpellCheckTextProcessor.WordList(intIndex).ReplacementWord)) > 0 Then
                 Return intIndex
             End If
         Next intIndex
@@ -228,8 +228,8 @@ Public Class FENSALIXSpellingSuggestionForm
     Private Function IsCurrentWordValid(ByVal blnAllowIgnoredWords As Boolean) As CurrentWordStatusEnum
         Dim Word As String = CurrentWord
         Dim CleanedWord As String = CurrentWordCleaned
-        Dim strWithoutDot As String = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(Word, prefix:=String.Empty, suffix:=".")
-        Dim strWithDot As String = FENSALIXStringLibrary.EnsureStringIsEnclosed(Word, prefix:=String.Empty, suffix:=".")
+        Dim strWithoutDot As String = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(Word, StartString:=String.Empty, EndString:=".")
+        Dim strWithDot As String = FENSALIXStringLibrary.EnsureStringIsEnclosed(Word, StartString:=String.Empty, EndString:=".")
 
         ' Check if the word is not an empty word
         If Len(CleanedWord) = 0 OrElse (blnAllowIgnoredWords AndAlso (m_IgnoreWords.Contains(strWithoutDot) OrElse m_IgnoreWords.Contains(strWithDot))) Then
@@ -255,7 +255,7 @@ Public Class FENSALIXSpellingSuggestionForm
             Dim strPreviousWord As String = PreviousWordItem.OriginalWord
             ' Compare against what the previous word will become. If "teh" was replaced with "the"
             ' and the next word is "the", it can be flagged as doubled.
-            If PreviousWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Unchanged Then
+            If PreviousWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.LeaveAsIs Then
                 strPreviousWord = PreviousWordItem.OriginalWord
             Else
                 strPreviousWord = PreviousWordItem.ReplacementWord
@@ -295,7 +295,7 @@ Public Class FENSALIXSpellingSuggestionForm
         While Not AtEndOfWords
             ' Only Unchanged words are tested, so words already replaced or deleted by Replace All
             ' are passed over.
-            If CurrentWordItem IsNot Nothing AndAlso CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Unchanged Then
+            If CurrentWordItem IsNot Nothing AndAlso CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.LeaveAsIs Then
                 Select Case IsCurrentWordValid(True)
                     Case CurrentWordStatusEnum.Doubled
                         m_blnCurrentWordIsDoubledWord = True
@@ -323,19 +323,19 @@ Public Class FENSALIXSpellingSuggestionForm
             Dim OriginalWord As String = m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).OriginalWord
             ' Matching runs from the current word to the end only. It compares against the
             ' original word with or without one trailing period, so "teh" also matches "teh.".
-            If strReplaceWord = OriginalWord OrElse strReplaceWord = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(OriginalWord, prefix:="", suffix:=".") Then
+            If strReplaceWord = OriginalWord OrElse strReplaceWord = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(OriginalWord, StartString:="", EndString:=".") Then
                 If Len(strReplaceWith) > 0 Then
                     If OriginalWord.EndsWith(".") Then
-                        strReplaceWith = FENSALIXStringLibrary.EnsureStringIsEnclosed(strReplaceWith, prefix:="", suffix:=".")
+                        strReplaceWith = FENSALIXStringLibrary.EnsureStringIsEnclosed(strReplaceWith, StartString:="", EndString:=".")
                     End If
                     m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).ReplacementWord = Trim(strReplaceWith)
-                    m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.WordReplaced
+                    m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Replace
                     ' Each occurrence counts as one change, and the count decides what FormClosing
                     ' does.
                     m_intNumberOfChanges += 1
                 Else
                     m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).ReplacementWord = ""
-                    m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.WordDeleted
+                    m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Delete
                     m_intNumberOfChanges += 1
                 End If
             End If
@@ -486,16 +486,16 @@ Public Class FENSALIXSpellingSuggestionForm
             If Len(txtReplaceWith.Text) = 0 Then
                 'this is a word deletion
                 CurrentWordItem.ReplacementWord = ""
-                CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.WordDeleted
+                CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Delete
                 m_intNumberOfChanges += 1
             Else
                 Dim strReplacement As String = Trim(txtReplaceWith.Text)
                 ' Keeps a sentence-ending period, e.g. "teh." replaced by "the" becomes "the.".
                 If CurrentWordItem.OriginalWord.EndsWith(".") Then
-                    strReplacement = FENSALIXStringLibrary.EnsureStringIsEnclosed(strReplacement, prefix:="", suffix:=".")
+                    strReplacement = FENSALIXStringLibrary.EnsureStringIsEnclosed(strReplacement, StartString:="", EndString:=".")
                 End If
                 CurrentWordItem.ReplacementWord = strReplacement
-                CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.WordReplaced
+                CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Replace
                 m_intNumberOfChanges += 1
             End If
 
@@ -514,7 +514,7 @@ Public Class FENSALIXSpellingSuggestionForm
     Private Sub btnDeleteWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteWord.Click
         If CurrentWordItem IsNot Nothing Then
             CurrentWordItem.ReplacementWord = ""
-            CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.WordDeleted
+            CurrentWordItem.WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Delete
             m_intNumberOfChanges += 1
 
             If FindNextBadWord() = False Then

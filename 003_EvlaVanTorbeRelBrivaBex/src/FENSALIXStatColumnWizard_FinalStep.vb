@@ -18,7 +18,7 @@ Public Class FENSALIXStatColumnWizard_FinalStep
 
     Protected Overrides Sub OnWizardArriveAtStep(ByVal sender As Object, ByVal e As WizardArgs)
         MyBase.OnWizardArriveAtStep(sender, e)
-        If e.Direction = WizardDirection.NextStep Then
+        If e.Direction = NavigationDirection.Forward Then
             ' Arriving from the previous step; summarise the decisions made so far
             UpdateSummary()
 
@@ -41,7 +41,7 @@ Public Class FENSALIXStatColumnWizard_FinalStep
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
         ' The row is written only when moving forward. This happens before the base call so base
         ' validation sees the new values.
-        If e.Direction = WizardDirection.NextStep Then
+        If e.Direction = NavigationDirection.Forward Then
             Dim row As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow = MyWizard.DataRow
             row.Caption = txtReportColumnName.Text
             row.ReportColumnOrder = row.Table.GetNextReportColumnOrder

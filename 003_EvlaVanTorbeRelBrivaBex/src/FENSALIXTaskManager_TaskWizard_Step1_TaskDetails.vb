@@ -51,7 +51,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
 #Region " Wizard Step Handling "
 
     Protected Overrides Sub OnWizardArriveAtStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = WizardArgs.MoveDirection.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             ' m_IsInitialising stays True until the end of this block. Value-changed handlers
             ' check it and skip clearing data or resetting views while the stored row is being
             ' loaded into the controls.
@@ -158,7 +158,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
 
         ' Required-field and trigger checks run only when moving forwards and nothing is already
         ' broken. Moving backwards skips them.
-        If e.BrokenRules.IsAllValid = True AndAlso e.Direction = WizardArgs.MoveDirection.Forwards Then
+        If e.BrokenRules.IsAllValid = True AndAlso e.Direction = NavigationDirection.Forward Then
             e.BrokenRules.AppendRules(BrivaBexCCCFieldLibrary.ValidateRequiredFENSALIXFields(Me, True))
 
             If e.BrokenRules.IsAllValid = True Then

@@ -26,7 +26,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step2_Actions
 
     Protected Overrides Sub OnWizardArriveAtStep(ByVal sender As Object, ByVal e As WizardArgs)
         ' Coming back onto this step keeps the grid as it was, so it is not rebuilt.
-        If e.Direction = WizardNavigationDirection.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             'LoadGridDatasource sets the grid datasource. We have chosen to do it here to make sure that the record is updated when the grid is populated
             Me.LoadGridDatasource()
             ' Read-only mode blocks only add and delete here. Row edits are blocked through the

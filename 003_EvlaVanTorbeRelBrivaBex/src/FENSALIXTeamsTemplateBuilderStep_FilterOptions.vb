@@ -83,7 +83,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_FilterOptions
         FENSALIX_AzureAD_DataSourceDataTableBindingSource.EndEdit()
 
         ' Moving back skips the date check.
-        If e.Direction = FENSALIXEnums.eWizardDirection.NextClicked Then
+        If e.Direction = NavigationDirection.Forward Then
             ''Validate all date ranges
             If FENSALIXBlankLibrary.IsNotBlank(MyAzureADTeamsDefinition.AzureADDueDate) AndAlso
             FENSALIXBlankLibrary.IsNotBlank(MyAzureADTeamsDefinition.AzureADExpiresOn) Then

@@ -103,7 +103,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 
 		' The saved template type is only re-selected when arriving forward. Arriving backward
 		' keeps whatever the combo already shows.
-		If e.Direction = EnumStepDirection.StepForward Then
+		If e.Direction = NavigationDirection.Forward Then
 			If dfnDataSource.TeamsTemplateID.HasValue Then
 				cboTemplateTypeID.SelectedValue = FENSALIXDataTypeConverter.Convert(Of Integer?)(dfnDataSource.TeamsTemplateID)
 			End If
@@ -135,7 +135,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 		' Filter check below reads the value the user just entered.
 		FENSALIX_AzureAD_DataSourceDataTableBindingSource.EndEdit()
 
-		If e.Direction = EnumStepDirection.StepForward Then
+		If e.Direction = NavigationDirection.Forward Then
 
 			Dim selRecID As System.Nullable(Of Guid) = SelectedDataSourceID
 			If (Not selRecID.HasValue) Then

@@ -19,7 +19,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PreviewTeam
 
     Protected Overrides Sub OnWizardArriveAtStep(sender As Object, e As WizardArgs)
 
-        If e.Direction = WizardDirection.Forward Then
+        If e.Direction = NavigationDirection.Forward Then
             Try
                 Me.Cursor = Cursors.WaitCursor
                 lblLoadingDataHeading.BackColor = BrivaBexStandardAppearanceLibrary.ControlBackgroundLightColour

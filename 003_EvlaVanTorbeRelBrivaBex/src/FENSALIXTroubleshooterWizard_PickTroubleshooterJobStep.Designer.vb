@@ -27,13 +27,13 @@ Partial Class FENSALIXTroubleshooterWizard_PickTroubleshooterJobStep
         '
         'grdJobs
         '
-        Me.grdJobs.AllowEdit = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.AllowFindPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.AllowListDragDrop = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.AllowMultiSelect = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.AllowSearchPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.AllowSelectAll = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.AllowUserToShowOrHideFindPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
+        Me.grdJobs.AllowEdit = False
+        Me.grdJobs.AllowFindPanel = False
+        Me.grdJobs.AllowListDragDrop = False
+        Me.grdJobs.AllowMultiSelect = False
+        Me.grdJobs.AllowSearchPanel = False
+        Me.grdJobs.AllowSelectAll = False
+        Me.grdJobs.AllowUserToShowOrHideFindPanel = False
         Me.grdJobs.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -57,8 +57,8 @@ Partial Class FENSALIXTroubleshooterWizard_PickTroubleshooterJobStep
         '
         Me.grdJobs.NewRecordCommand.IsEnabled = False
         Me.grdJobs.NewRecordCommand.IsVisible = False
-        Me.grdJobs.ShowButtonsPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.ShowRightClickMenu = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
+        Me.grdJobs.ShowButtonsPanel = False
+        Me.grdJobs.ShowRightClickMenu = False
         Me.grdJobs.Size = New System.Drawing.Size(698, 422)
         Me.grdJobs.SizeColumnstoFitGrid = True
         Me.grdJobs.TabIndex = 9
@@ -70,13 +70,13 @@ Partial Class FENSALIXTroubleshooterWizard_PickTroubleshooterJobStep
         '
         '
         '
-        Me.grdJobs.ViewSettingsCommand.AllowChangeColumns = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.ViewSettingsCommand.AllowConditionalFormatting = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.ViewSettingsCommand.AllowFiltering = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.ViewSettingsCommand.AllowLinkedDataSourceColumns = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.ViewSettingsCommand.AllowSavingLoadingViews = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.ViewSettingsCommand.AllowSettingsRestoreDefault = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdJobs.ViewSettingsCommand.AllowSorting = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
+        Me.grdJobs.ViewSettingsCommand.AllowChangeColumns = False
+        Me.grdJobs.ViewSettingsCommand.AllowConditionalFormatting = False
+        Me.grdJobs.ViewSettingsCommand.AllowFiltering = False
+        Me.grdJobs.ViewSettingsCommand.AllowLinkedDataSourceColumns = False
+        Me.grdJobs.ViewSettingsCommand.AllowSavingLoadingViews = False
+        Me.grdJobs.ViewSettingsCommand.AllowSettingsRestoreDefault = False
+        Me.grdJobs.ViewSettingsCommand.AllowSorting = False
         Me.grdJobs.ViewSettingsCommand.IsEnabled = False
         Me.grdJobs.ViewSettingsCommand.IsVisible = False
         Me.grdJobs.ViewSettingsCommand.SelectingViewsIsEnabled = False

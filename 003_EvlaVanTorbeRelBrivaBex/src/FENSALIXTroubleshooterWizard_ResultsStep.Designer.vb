@@ -31,13 +31,13 @@ Partial Class FENSALIXTroubleshooterWizard_ResultsStep
         '
         'grdResults
         '
-        Me.grdResults.AllowEdit = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.AllowFindPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.AllowListDragDrop = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.AllowMultiSelect = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.AllowSearchPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.AllowSelectAll = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.AllowUserToShowOrHideFindPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
+        Me.grdResults.AllowEdit = False
+        Me.grdResults.AllowFindPanel = False
+        Me.grdResults.AllowListDragDrop = False
+        Me.grdResults.AllowMultiSelect = False
+        Me.grdResults.AllowSearchPanel = False
+        Me.grdResults.AllowSelectAll = False
+        Me.grdResults.AllowUserToShowOrHideFindPanel = False
         Me.grdResults.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.grdResults.BackColor = System.Drawing.Color.Transparent
@@ -60,8 +60,8 @@ Partial Class FENSALIXTroubleshooterWizard_ResultsStep
         '
         Me.grdResults.NewRecordCommand.IsEnabled = False
         Me.grdResults.NewRecordCommand.IsVisible = False
-        Me.grdResults.ShowButtonsPanel = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.ShowRightClickMenu = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
+        Me.grdResults.ShowButtonsPanel = False
+        Me.grdResults.ShowRightClickMenu = False
         Me.grdResults.Size = New System.Drawing.Size(698, 202)
         Me.grdResults.SizeColumnstoFitGrid = True
         Me.grdResults.TabIndex = 10
@@ -73,13 +73,13 @@ Partial Class FENSALIXTroubleshooterWizard_ResultsStep
         '
         '
         '
-        Me.grdResults.ViewSettingsCommand.AllowChangeColumns = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.ViewSettingsCommand.AllowConditionalFormatting = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.ViewSettingsCommand.AllowFiltering = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.ViewSettingsCommand.AllowLinkedDataSourceColumns = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.ViewSettingsCommand.AllowSavingLoadingViews = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.ViewSettingsCommand.AllowSettingsRestoreDefault = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
-        Me.grdResults.ViewSettingsCommand.AllowSorting = EvlaVan.TorbeRel.VallaDor.ExtendedBoolean.[False]
+        Me.grdResults.ViewSettingsCommand.AllowChangeColumns = False
+        Me.grdResults.ViewSettingsCommand.AllowConditionalFormatting = False
+        Me.grdResults.ViewSettingsCommand.AllowFiltering = False
+        Me.grdResults.ViewSettingsCommand.AllowLinkedDataSourceColumns = False
+        Me.grdResults.ViewSettingsCommand.AllowSavingLoadingViews = False
+        Me.grdResults.ViewSettingsCommand.AllowSettingsRestoreDefault = False
+        Me.grdResults.ViewSettingsCommand.AllowSorting = False
         Me.grdResults.ViewSettingsCommand.IsEnabled = False
         Me.grdResults.ViewSettingsCommand.IsVisible = False
         Me.grdResults.ViewSettingsCommand.SelectingViewsIsEnabled = False

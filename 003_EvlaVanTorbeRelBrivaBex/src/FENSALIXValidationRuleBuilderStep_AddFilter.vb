@@ -95,7 +95,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
             ' Rule settings are loaded from the row only when moving forwards. Coming back from a
             ' later step keeps what the user left in the controls. The data source is restored
             ' either way.
-            If e.Direction = Direction.Forwards Then
+            If e.Direction = NavigationDirection.Forward Then
                 If .RuleType.HasValue Then
                     If .RuleType.Value = ValidationRuleType.Include Then
                         optGoodFilter.Checked = True
@@ -168,7 +168,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = Direction.Forwards Then
+        If e.Direction = NavigationDirection.Forward Then
             'validating this step (pressing 'next' on this screen)
 
             If FENSALIXBlankLibrary.IsBlank(cboDataSourceID.SelectedValue) Then

@@ -116,7 +116,7 @@ Partial Public Class FENSALIXWinDataGrid
         If e.Row.RowType = RowType.GroupAggregateRow Then
             For Each col As GridEXColumn In e.Row.Table.Columns
                 Dim cell As GridEXCell = e.Row.Cells(col)
-                If Len(cell.Text) > 0 AndAlso col.AggregateFunction <> AggregateFunction.None Then
+                If Len(cell.Text) > 0 AndAlso col.AggregateFunction <> Janus.Windows.GridEX.AggregateFunction.None Then
                     cell.Text = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(cell.Text, "(", ")")
                 End If
             Next

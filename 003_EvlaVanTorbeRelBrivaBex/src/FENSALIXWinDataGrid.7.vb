@@ -130,6 +130,13 @@ Partial Public Class FENSALIXWinDataGrid
         End Get
     End Property
 
+    ''' <summary>
+    ''' The grid's table as the caller's table type; Nothing where the grid holds another type.
+    ''' </summary>
+    Public Function GetTable(Of T As TorbeRel.VallaDor.CCCDataTable)() As T
+        Return TryCast(Me.m_table, T)
+    End Function
+
     <System.ComponentModel.Browsable(False)>
     Public ReadOnly Property BoundDataView() As System.Data.DataView
         Get
@@ -142,7 +149,7 @@ Partial Public Class FENSALIXWinDataGrid
 
     <System.ComponentModel.Category("Data"), _
     System.ComponentModel.Description("Bind this directly to a BindingSource component"), _
-    System.ComponentModel.DefaultValue(Nothing), _
+    System.ComponentModel.DefaultValue(CObj(Nothing)), _
     System.ComponentModel.Browsable(True)> _
     Public Property DataSource() As Object
         Get

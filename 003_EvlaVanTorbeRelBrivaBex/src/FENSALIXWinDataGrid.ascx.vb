@@ -58,8 +58,8 @@ Public Class FENSALIXGridFindPanel
             cboFindColumn.DropDownList.ColumnAutoResize = True  ' Shows both columns - otherwise you can't see the caption.
             ' ColumnName is hidden but is still the ValueMember, so Value holds the data member
             ' while the caption is shown.
-            cboFindColumn.DropDownList.Columns.Add("ColumnName", ColumnType.Text).Visible = False
-            cboFindColumn.DropDownList.Columns.Add("ColumnCaption", ColumnType.Text).Caption = "Column Caption"
+            cboFindColumn.DropDownList.Columns.Add("ColumnName", Janus.Windows.GridEX.ColumnType.Text).Visible = False
+            cboFindColumn.DropDownList.Columns.Add("ColumnCaption", Janus.Windows.GridEX.ColumnType.Text).Caption = "Column Caption"
 
             m_blnInitialised = True ' Stops this code from being run multiple times.
         End If

@@ -17,6 +17,11 @@ Public Class HTMLEditBox
     Public WithEvents webBrowserBody As WebBrowser
     Private WithEvents tlsEdit As ToolStrip
     Private m_strHtmlText As String = ""
+    ' Design view and HTML code view of the same markup.
+    Public WithEvents tabView As TabControl
+    Public pagDesign As TabPage
+    Public pagHTMLCode As TabPage
+    Public txtHTMLCode As TextBox
 
     Public Sub New()
         MyBase.New()
@@ -27,7 +32,15 @@ Public Class HTMLEditBox
         tlsEdit.Items.Add(New ToolStripButton("Link", Nothing, Sub() InsertLink()) With {.ToolTipText = "Insert Link"})
         tlsEdit.Items.Add(New ToolStripButton("Image", Nothing, Sub() InsertImage()) With {.ToolTipText = "Insert Image"})
         webBrowserBody = New WebBrowser With {.Dock = DockStyle.Fill, .IsWebBrowserContextMenuEnabled = False, .AllowWebBrowserDrop = False}
-        Controls.Add(webBrowserBody)
+        txtHTMLCode = New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .AcceptsReturn = True, .AcceptsTab = True}
+        pagDesign = New TabPage("Design")
+        pagHTMLCode = New TabPage("HTML")
+        pagDesign.Controls.Add(webBrowserBody)
+        pagHTMLCode.Controls.Add(txtHTMLCode)
+        tabView = New TabControl With {.Dock = DockStyle.Fill, .Alignment = TabAlignment.Bottom}
+        tabView.TabPages.Add(pagDesign)
+        tabView.TabPages.Add(pagHTMLCode)
+        Controls.Add(tabView)
         Controls.Add(tlsEdit)
     End Sub
 
@@ -42,13 +55,112 @@ Public Class HTMLEditBox
         Set(ByVal value As String)
             m_strHtmlText = If(value, "")
             Try
-                webBrowserBody.DocumentText = m_strHtmlText
+                If Len(LocalPath) > 0 Then
+                    ' Relative images and links resolve against the local folder.
+                    webBrowserBody.DocumentText = "<html><head><base href=""" & New Uri(System.IO.Path.GetFullPath(LocalPath) & System.IO.Path.DirectorySeparatorChar).AbsoluteUri & """></head><body>" & m_strHtmlText & "</body></html>"
+                Else
+                    webBrowserBody.DocumentText = m_strHtmlText
+                End If
             Catch ex As Exception
                 ' No browser engine: the markup is kept in m_strHtmlText.
             End Try
+            If tabView.SelectedTab Is pagHTMLCode Then txtHTMLCode.Text = m_strHtmlText
             RaiseEvent HTMLTextChanged(Me, EventArgs.Empty)
         End Set
     End Property
+
+    ''' <summary>
+    ''' The folder relative image and link paths in the markup are read from.
+    ''' </summary>
+    <DefaultValue("")>
+    Public Property LocalPath As String = ""
+
+    Public Sub SetDocumentHtmlText(ByVal Html As String)
+        HtmlText = Html
+    End Sub
+
+    ''' <summary>
+    ''' Shows the design view, taking over any markup typed in the code view.
+    ''' </summary>
+    Public Sub SwitchToHtmlTextInHtmlEditor()
+        tabView.SelectedTab = pagDesign
+    End Sub
+
+    Public Overrides Sub ResetText()
+        MyBase.ResetText()
+        HtmlText = ""
+    End Sub
+
+    Private Sub tabView_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles tabView.Selecting
+        If e.TabPage Is pagHTMLCode Then
+            txtHTMLCode.Text = HtmlText
+        ElseIf e.TabPage Is pagDesign AndAlso txtHTMLCode.Text <> HtmlText Then
+            HtmlText = txtHTMLCode.Text
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The text the markup shows, without tags.
+    ''' </summary>
+    Public Function GetAllPlainText() As String
+        If webBrowserBody.Document IsNot Nothing AndAlso webBrowserBody.Document.Body IsNot Nothing Then
+            Return If(webBrowserBody.Document.Body.InnerText, "")
+        End If
+        Dim strText As String = System.Text.RegularExpressions.Regex.Replace(m_strHtmlText, "<br\s*/?>|</p>|</div>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        strText = System.Text.RegularExpressions.Regex.Replace(strText, "<[^>]*>", "")
+        Return System.Net.WebUtility.HtmlDecode(strText).Trim()
+    End Function
+
+    ''' <summary>
+    ''' True where the document shows any text or image.
+    ''' </summary>
+    Public ReadOnly Property DocumentHasContent As Boolean
+        Get
+            Return Len(Trim(GetAllPlainText())) > 0 OrElse HtmlText.IndexOf("<img", StringComparison.OrdinalIgnoreCase) >= 0
+        End Get
+    End Property
+
+    Private Function GetSelectionRange() As Object
+        If webBrowserBody.Document Is Nothing Then Return Nothing
+        Dim doc As Object = webBrowserBody.Document.DomDocument
+        If doc Is Nothing Then Return Nothing
+        Return doc.selection.createRange()
+    End Function
+
+    Public Function GetSelectedPlainText() As String
+        Dim rng As Object = GetSelectionRange()
+        If rng Is Nothing Then Return ""
+        Return If(CStr(rng.text), "")
+    End Function
+
+    ''' <summary>
+    ''' Puts markup where the caret is, or at the end where there is no browser document.
+    ''' </summary>
+    Private Sub PasteHtmlInSelectedLocation(ByVal Html As String)
+        Dim rng As Object = GetSelectionRange()
+        If rng Is Nothing Then
+            HtmlText = HtmlText & Html
+        Else
+            rng.pasteHTML(Html)
+            RaiseEvent HTMLTextChanged(Me, EventArgs.Empty)
+        End If
+    End Sub
+
+    Public Sub AddPlainText(ByVal Text As String)
+        PasteHtmlInSelectedLocation(System.Net.WebUtility.HtmlEncode(Text).Replace(vbCrLf, "<br>").Replace(vbLf, "<br>"))
+    End Sub
+
+    ''' <summary>
+    ''' A link to Link showing Caption; a link to a help file opens in place, any other in a new window.
+    ''' </summary>
+    Public Sub PasteHtmlInSelectedLocation_HyperLink(ByVal Link As String, ByVal Caption As String, ByVal IsHelpFile As Boolean)
+        Dim strTarget As String = If(IsHelpFile, "", " target=""_blank""")
+        PasteHtmlInSelectedLocation(String.Format("<a href=""{0}""{1}>{2}</a>", System.Net.WebUtility.HtmlEncode(Link), strTarget, System.Net.WebUtility.HtmlEncode(If(Len(Caption) > 0, Caption, Link))))
+    End Sub
+
+    Public Sub PasteHtmlInSelectedLocation_Image(ByVal Path As String, ByVal Caption As String)
+        PasteHtmlInSelectedLocation(String.Format("<img src=""{0}"" alt=""{1}"" title=""{1}"">", System.Net.WebUtility.HtmlEncode(Path), System.Net.WebUtility.HtmlEncode(Caption)))
+    End Sub
 
     Private Sub webBrowserBody_DocumentCompleted(sender As Object, e As WebBrowserDocumentCompletedEventArgs) Handles webBrowserBody.DocumentCompleted
         If webBrowserBody.Document IsNot Nothing AndAlso Not DesignMode Then

@@ -22,15 +22,47 @@ Namespace Windows.EditControls
         Public Property VisualStyle As VisualStyle
         Public Property ImageSize As Size
 
+        Private m_ImageVAlign As ImageVerticalAlignment = ImageVerticalAlignment.Center
+
         Public Property ImageHorizontalAlignment As ImageHorizontalAlignment
             Get
                 Return m_ImageAlign
             End Get
             Set(value As ImageHorizontalAlignment)
                 m_ImageAlign = value
-                Me.ImageAlign = If(value = ImageHorizontalAlignment.Near, ContentAlignment.MiddleLeft, If(value = ImageHorizontalAlignment.Far, ContentAlignment.MiddleRight, ContentAlignment.MiddleCenter))
+                Me.SetImageAlign()
             End Set
         End Property
+
+        Public Property ImageVerticalAlignment As ImageVerticalAlignment
+            Get
+                Return m_ImageVAlign
+            End Get
+            Set(value As ImageVerticalAlignment)
+                m_ImageVAlign = value
+                Me.SetImageAlign()
+            End Set
+        End Property
+
+        Private Sub SetImageAlign()
+            Dim top = (m_ImageVAlign = ImageVerticalAlignment.Near)
+            Select Case m_ImageAlign
+                Case ImageHorizontalAlignment.Near
+                    Me.ImageAlign = If(top, ContentAlignment.TopLeft, ContentAlignment.MiddleLeft)
+                Case ImageHorizontalAlignment.Far
+                    Me.ImageAlign = If(top, ContentAlignment.TopRight, ContentAlignment.MiddleRight)
+                Case Else
+                    Me.ImageAlign = If(top, ContentAlignment.TopCenter, ContentAlignment.MiddleCenter)
+            End Select
+        End Sub
+
+        ''' <summary>Whether the button shows itself as the form's active (default) button; False keeps it plain.</summary>
+        <DefaultValue(True)>
+        Public Property HighlightActiveButton As Boolean = True
+
+        Public Overrides Sub NotifyDefault(value As Boolean)
+            MyBase.NotifyDefault(value AndAlso Me.HighlightActiveButton)
+        End Sub
 
         Public Property TextHorizontalAlignment As TextAlignment
             Get
@@ -149,6 +181,10 @@ Namespace Windows.EditControls
         Private m_Color As Color = Color.Empty
 
         Public Event SelectedColorChanged As EventHandler
+        ''' <summary>Raised when the user picks "Automatic" (no colour of its own).</summary>
+        Public Event AutomaticButtonClick As EventHandler
+        ''' <summary>Raised when the user opens the full colour dialog.</summary>
+        Public Event MoreColorsButtonClick As EventHandler
 
         Public Property ColorPicker As Object
 
@@ -164,11 +200,25 @@ Namespace Windows.EditControls
             End Set
         End Property
 
+        ''' <summary>A click offers Automatic or More Colors...</summary>
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
-            Using dlg As New ColorDialog() With {.Color = m_Color}
-                If dlg.ShowDialog(Me.FindForm()) = DialogResult.OK Then Me.SelectedColor = dlg.Color
-            End Using
+            Dim menu As New ContextMenuStrip()
+            menu.Items.Add("Automatic", Nothing, Sub(s, a)
+                                                     If AutomaticButtonClickEvent Is Nothing Then Me.SelectedColor = Color.Empty
+                                                     RaiseEvent AutomaticButtonClick(Me, EventArgs.Empty)
+                                                 End Sub)
+            menu.Items.Add("More Colors...", Nothing, Sub(s, a)
+                                                          ' A handler shows its own dialog; without one the button does.
+                                                          If MoreColorsButtonClickEvent IsNot Nothing Then
+                                                              RaiseEvent MoreColorsButtonClick(Me, EventArgs.Empty)
+                                                              Return
+                                                          End If
+                                                          Using dlg As New ColorDialog() With {.Color = m_Color}
+                                                              If dlg.ShowDialog(Me.FindForm()) = DialogResult.OK Then Me.SelectedColor = dlg.Color
+                                                          End Using
+                                                      End Sub)
+            menu.Show(Me, New Point(0, Me.Height))
         End Sub
 
         Protected Overrides Sub OnPaint(pevent As PaintEventArgs)

@@ -76,9 +76,46 @@ Namespace Windows.EditControls
             MyBase.OnKeyPress(e)
         End Sub
 
+        ''' <summary>Raised before the list drops down; Cancel keeps it closed.</summary>
+        Public Event DroppingDown As CancelEventHandler
+
+        Private m_InDropList As Boolean
+
+        ''' <summary>
+        ''' Shows the drop-down list. A derived combo overrides this to show its own list instead of
+        ''' the built-in one.
+        ''' </summary>
+        Protected Overridable Sub DropListControl(setCapture As Boolean)
+            m_InDropList = True
+            Try
+                Me.DroppedDown = True
+            Finally
+                m_InDropList = False
+            End Try
+        End Sub
+
+        Private Function HasOwnDropList() As Boolean
+            Return Me.GetType().GetMethod("DropListControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).DeclaringType IsNot GetType(UIComboBase)
+        End Function
+
         Protected Overrides Sub OnDropDown(e As EventArgs)
+            If Not m_InDropList Then
+                Dim args As New CancelEventArgs()
+                RaiseEvent DroppingDown(Me, args)
+                If args.Cancel OrElse Me.ReadOnly Then
+                    Me.BeginInvoke(New MethodInvoker(Sub() Me.DroppedDown = False))
+                    Return
+                End If
+                If HasOwnDropList() Then
+                    ' The built-in list closes and the derived control's own list shows instead.
+                    Me.BeginInvoke(New MethodInvoker(Sub()
+                                                         Me.DroppedDown = False
+                                                         Me.DropListControl(True)
+                                                     End Sub))
+                    Return
+                End If
+            End If
             MyBase.OnDropDown(e)
-            If Me.ReadOnly Then Me.BeginInvoke(New MethodInvoker(Sub() Me.DroppedDown = False))
         End Sub
     End Class
 
@@ -140,9 +177,13 @@ Namespace Windows.EditControls
             End Get
         End Property
 
+        ''' <summary>Raised when another item is chosen.</summary>
+        Public Event SelectedItemChanged As EventHandler
+
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
             If Me.DataSource Is Nothing Then Me.OnSelectedValueChanged(e)
+            RaiseEvent SelectedItemChanged(Me, e)
         End Sub
 
     End Class

@@ -44,6 +44,8 @@ Namespace Windows.GridEX
         Public Event EndCustomEdit As EndCustomEditEventHandler
         Public Event FetchCellToolTipText As FetchCellToolTipTextEventHandler
         Public Event DrawGridArea As DrawGridAreaEventHandler
+        ''' <summary>Raised before a row the user added is committed to the data source; Cancel keeps it in edit.</summary>
+        Public Event AddingRecord As CancelEventHandler
 
         Public Sub New()
             MyBase.New()
@@ -922,6 +924,17 @@ Namespace Windows.GridEX
             If args.DataChanged Then
                 args.Row.Cells(args.Column).Value = args.Value
                 RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(args.Column))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowValidating(e As DataGridViewCellCancelEventArgs)
+            MyBase.OnRowValidating(e)
+            If e.Cancel OrElse e.RowIndex < 0 OrElse e.RowIndex >= MyBase.Rows.Count Then Return
+            Dim view = TryCast(MyBase.Rows(e.RowIndex).DataBoundItem, DataRowView)
+            If view IsNot Nothing AndAlso view.IsNew Then
+                Dim args As New CancelEventArgs()
+                RaiseEvent AddingRecord(Me, args)
+                e.Cancel = args.Cancel
             End If
         End Sub
 

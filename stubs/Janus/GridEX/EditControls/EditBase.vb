@@ -5,7 +5,7 @@ Namespace Windows.GridEX.EditControls
     Public Class EditBase
         Inherits UserControl
 
-        Private ReadOnly m_TextBox As New System.Windows.Forms.TextBox()
+        Private ReadOnly m_TextBox As System.Windows.Forms.TextBox
         Private ReadOnly m_Button As New System.Windows.Forms.Button()
         Private m_ButtonStyle As EditButtonStyle = EditButtonStyle.NoButton
         Private m_ScrollBars As ScrollBars
@@ -15,6 +15,7 @@ Namespace Windows.GridEX.EditControls
         Public Event ButtonClick As EventHandler
 
         Public Sub New()
+            m_TextBox = Me.DefaultEditControl
             m_TextBox.BorderStyle = System.Windows.Forms.BorderStyle.None
             m_TextBox.Dock = DockStyle.Fill
             m_Button.Dock = DockStyle.Right
@@ -39,6 +40,15 @@ Namespace Windows.GridEX.EditControls
         End Sub
 
         Private ReadOnly m_EditButton As New EditButton()
+
+        Private m_DefaultTextBox As System.Windows.Forms.TextBox
+        ''' <summary>The text box the control edits in; a derived control may give its own (read once, while constructing).</summary>
+        Protected Overridable ReadOnly Property DefaultEditControl As System.Windows.Forms.TextBox
+            Get
+                If m_DefaultTextBox Is Nothing Then m_DefaultTextBox = New System.Windows.Forms.TextBox()
+                Return m_DefaultTextBox
+            End Get
+        End Property
 
         Protected Overridable Sub OnButtonClick(editButton As EditButton)
             RaiseEvent ButtonClick(Me, EventArgs.Empty)

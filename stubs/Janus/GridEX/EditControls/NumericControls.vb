@@ -18,8 +18,8 @@ Namespace Windows.GridEX.EditControls
             buttons.Controls.Add(m_Up)
             buttons.Controls.Add(m_Down)
             Me.Controls.Add(buttons)
-            AddHandler m_Up.Click, Sub(s, e) Me.StepBy(Me.Increment)
-            AddHandler m_Down.Click, Sub(s, e) Me.StepBy(-Me.Increment)
+            AddHandler m_Up.Click, Sub(s, e) Me.UpButton()
+            AddHandler m_Down.Click, Sub(s, e) Me.DownButton()
             Me.TextAlignment = TextAlignment.Far
             Me.ShowValue()
         End Sub
@@ -72,11 +72,13 @@ Namespace Windows.GridEX.EditControls
             m_Setting = False
         End Sub
 
-        Public Sub UpButton()
+        ''' <summary>Steps the value up, as the up button and the Up key do.</summary>
+        Protected Overridable Sub UpButton()
             Me.StepBy(Me.Increment)
         End Sub
 
-        Public Sub DownButton()
+        ''' <summary>Steps the value down, as the down button and the Down key do.</summary>
+        Protected Overridable Sub DownButton()
             Me.StepBy(-Me.Increment)
         End Sub
 
@@ -111,8 +113,8 @@ Namespace Windows.GridEX.EditControls
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             If e.Handled Then Return
-            If e.KeyCode = Keys.Up Then Me.StepBy(Me.Increment) : e.Handled = True
-            If e.KeyCode = Keys.Down Then Me.StepBy(-Me.Increment) : e.Handled = True
+            If e.KeyCode = Keys.Up Then Me.UpButton() : e.Handled = True
+            If e.KeyCode = Keys.Down Then Me.DownButton() : e.Handled = True
         End Sub
 
     End Class

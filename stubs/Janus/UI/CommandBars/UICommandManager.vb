@@ -8,6 +8,10 @@ Namespace Windows.UI.CommandBars
         Implements ISupportInitialize
 
         Public Event CommandClick As CommandEventHandler
+        ''' <summary>Raised when the value of a text-box or combo command is changed by the user.</summary>
+        Public Event CommandControlValueChanged As CommandEventHandler
+        ''' <summary>Raised when the mouse rests on a command's item.</summary>
+        Public Event CommandMouseHover As CommandEventHandler
 
         Public Sub New()
             Me.Commands = New UICommandCollection(Me)
@@ -48,6 +52,14 @@ Namespace Windows.UI.CommandBars
             RaiseEvent CommandClick(Me, New CommandEventArgs(command))
         End Sub
 
+        Friend Sub RaiseCommandControlValueChanged(command As UICommand)
+            RaiseEvent CommandControlValueChanged(Me, New CommandEventArgs(command))
+        End Sub
+
+        Friend Sub RaiseCommandMouseHover(command As UICommand)
+            RaiseEvent CommandMouseHover(Me, New CommandEventArgs(command))
+        End Sub
+
         ''' <summary>The manager's own command of that key, or the command itself.</summary>
         Friend Function Resolve(command As UICommand) As UICommand
             Dim own = Me.Commands(command.Key)
@@ -76,11 +88,17 @@ Namespace Windows.UI.CommandBars
                         item = If(asMenu, CType(New ToolStripSeparator(), ToolStripItem), New ToolStripSeparator())
                     Case CommandType.TextBox
                         Dim tb As New ToolStripTextBox() With {.Text = Convert.ToString(cmd.ControlValue)}
-                        AddHandler tb.TextChanged, Sub(s, e) cmd.ControlValue = tb.Text
+                        AddHandler tb.TextChanged, Sub(s, e)
+                                                       cmd.ControlValue = tb.Text
+                                                       If manager IsNot Nothing Then manager.RaiseCommandControlValueChanged(cmd)
+                                                   End Sub
                         item = tb
                     Case CommandType.ComboBoxCommand, CommandType.UIComboBox
                         Dim cb As New ToolStripComboBox() With {.Text = Convert.ToString(cmd.ControlValue)}
-                        AddHandler cb.TextChanged, Sub(s, e) cmd.ControlValue = cb.Text
+                        AddHandler cb.TextChanged, Sub(s, e)
+                                                       cmd.ControlValue = cb.Text
+                                                       If manager IsNot Nothing Then manager.RaiseCommandControlValueChanged(cmd)
+                                                   End Sub
                         item = cb
                     Case Else
                         Dim text = If(cmd.Text, c.Text)
@@ -107,6 +125,7 @@ Namespace Windows.UI.CommandBars
                         End If
                 End Select
                 item.ToolTipText = cmd.ToolTipText
+                If manager IsNot Nothing Then AddHandler item.MouseHover, Sub(s, e) manager.RaiseCommandMouseHover(cmd)
                 item.Enabled = cmd.Enabled <> InheritableBoolean.False AndAlso c.Enabled <> InheritableBoolean.False
                 item.Tag = cmd
                 items.Add(item)

@@ -40,7 +40,7 @@ Namespace Windows.UI.Tab
         Private m_Last As UITabPage
 
         Public Event SelectedTabChanged As TabEventHandler
-        Public Event SelectedTabChanging As TabCancelEventHandler
+        Public Event ChangingSelectedTab As TabCancelEventHandler
 
         Public Sub New()
             Me.TabPages = New UITabPageCollection(Me)
@@ -141,7 +141,7 @@ Namespace Windows.UI.Tab
         Protected Overrides Sub OnSelecting(e As TabControlCancelEventArgs)
             MyBase.OnSelecting(e)
             Dim args As New TabCancelEventArgs(TryCast(e.TabPage, UITabPage))
-            RaiseEvent SelectedTabChanging(Me, args)
+            RaiseEvent ChangingSelectedTab(Me, args)
             e.Cancel = args.Cancel
         End Sub
 

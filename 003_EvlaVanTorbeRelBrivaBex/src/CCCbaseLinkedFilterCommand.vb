@@ -45,7 +45,7 @@ Public MustInherit Class CCCbaseLinkedFilterCommand
     ''' </summary>
     Private Shared Function GetRowCaption(ByVal Row As DataRow, ByVal PKColumnName As String, ByVal DescriptionColumnName As String) As String
         If Len(DescriptionColumnName) > 0 AndAlso Row.Table.Columns.Contains(DescriptionColumnName) Then
-            Return CStr(CCCBlankLibrary.NoBlank(Row(DescriptionColumnName), ""))
+            Return Row(DescriptionColumnName).ToString()
         End If
         Dim lstParts As New List(Of String)
         For Each col As DataColumn In Row.Table.Columns

@@ -1,0 +1,59 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+' WinForms under Xvfb: the run gives DISPLAY (Xvfb :99 on the test machine).
+Public Class BrivaBexTests
+
+    ''' <summary>
+    ''' The dictionary list form shows a pre-loaded dictionary table in its FENSALIXWinDataGrid;
+    ''' stepping through the grid gives back the rows it shows.
+    ''' </summary>
+    <Fact>
+    Public Sub DictionaryListForm_GridShowsTheTablesRows()
+        Dim t As FENSALIX_DictionaryDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DictionaryDataTable)()
+        For Each w As String In {"apple", "pear", "quince"}
+            Dim r As FENSALIX_DictionaryRow = t.NewRow()
+            r.DictionaryID = Guid.NewGuid()
+            r.Word = w
+            r.IsFixed = False
+            t.AddRow(r)
+        Next
+        t.AcceptChanges()
+        t.AllowReloadData = False
+
+        Using frm As New FENSALIXDictionaryListForm()
+            frm.InitialiseWithPreLoadedList(t)
+            frm.Show()
+            Application.DoEvents()
+            Dim grid As FENSALIXWinDataGrid = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXWinDataGrid)(frm).Single()
+            grid.WaitForDataToLoad()
+            Application.DoEvents()
+
+            Assert.Equal(3, grid.RecordCount)
+            Dim shown As New List(Of String)
+            For i As Integer = 0 To grid.RecordCount - 1
+                grid.MoveToNearestRow(i)
+                shown.Add(CStr(grid.SelectedRow("Word")))
+            Next
+            Assert.Equal({"apple", "pear", "quince"}, shown.OrderBy(Function(s) s).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A word held in lower case passes in any case; a name must keep its capital; a misspelling
+    ''' is offered the dictionary words one edit away.
+    ''' </summary>
+    <Fact>
+    Public Sub Spelling_TestsWordsAndSuggestsFromTheWordList()
+        FENSALIXFeatures.AllowUserDictionary = False
+        Dim sp As New EvlaVan.TorbeRel.FENSALIXSpelling()
+        Assert.True(sp.TestWord("Apple."))
+        Assert.True(sp.TestWord("APPLE"))
+        Assert.True(sp.TestWord("Aaron"))
+        Assert.False(sp.TestWord("aaron"))
+        Assert.False(sp.TestWord("teh"))
+        Assert.Contains("the", sp.GetWordSuggestions("teh").Cast(Of String)())
+        Assert.Equal("Apple", EvlaVan.TorbeRel.FENSALIXSpelling.CleanWord("(Apple),"))
+    End Sub
+
+End Class
