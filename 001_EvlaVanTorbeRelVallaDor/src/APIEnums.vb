@@ -43,6 +43,8 @@ Public Enum ReportSource
     SQLReportServices
     Container
     Linked
+    DashBoard
+    Dialler
 End Enum
 #End Region
 

@@ -371,7 +371,7 @@ Public Class CCCDataSourceDataSet
                 Select Case CType(aryFreq, SnapshotFrequency)
                     Case SnapshotFrequency.Daily
                         blnRtn = CCCOfflineDataLibrary.GetIsSnapshotOverdue(Me)
-                    Case SnapshotFrequency.None
+                    Case SnapshotFrequency.Manual
                         blnRtn = False
                     Case SnapshotFrequency.Monthly
                         ' On the 1st of the month a snapshot is due at any time of day, without

@@ -338,7 +338,7 @@ Public Class CCCDataTableGenerator
         For Each r In cols
             ' Only calculated columns with non-empty expression text get an Expression; other
             ' columns stay plain data columns.
-            If r.ColumnType = ColumnType.DBColumn And Len(r.ColumnExpressionText) > 0 Then
+            If r.ColumnType = ColumnType.ExpressionColumn And Len(r.ColumnExpressionText) > 0 Then
                 Dim colName As String = CCCDesignTimeLibrary.FixName(r.DataSourceColumnName, True)
                 sb.AppendFormat("{0}{0}Me.column{1}.Expression = ""{2}""{3}", vbTab, colName, r.ColumnExpressionText, vbCrLf)
             End If

@@ -116,13 +116,13 @@ Public Class CCCDataUpdateAction
     ' match the table's.
     CCCCheck.CheckNotNothing(table, "table")
     CCCCheck.CheckNotNothing(rowfilter, "rowfilter")
-    CCCCheck.CheckCondition(table.DataSourceID.Equals(m_ActionDefinition.CCC_ActionDataUpdate.Item(0).DataSourceID), "DataSourceID for table and ActionDefinition don't match.")
+    CCCCheck.CheckCondition(table.DataSourceID.Equals(m_ActionDefinition.FENSALIX_ActionDataUpdate.Item(0).DataSourceID), "DataSourceID for table and ActionDefinition don't match.")
 
     Using SetTargetSession As New CCCExecutionContext("BulkUpdates")
 
       ' With no update columns, nothing runs, Nothing is returned, and NumberRowsLastUpdated keeps
       ' its previous value.
-      If m_ActionDefinition.CCC_ActionDataUpdateColumn.Count > 0 Then
+      If m_ActionDefinition.FENSALIX_ActionDataUpdateColumn.Count > 0 Then
         If GetInMemoryUpdatesOnly(table) Then
           Dim rules As CCCBrokenRulesList = Nothing
 
@@ -263,11 +263,11 @@ Public Class CCCDataUpdateAction
     ' not the number whose values would change.
     CCCCheck.CheckNotNothing(table, "table")
     CCCCheck.CheckNotNothing(rowfilter, "rowfilter")
-    CCCCheck.CheckCondition(table.DataSourceID.Equals(m_ActionDefinition.CCC_ActionDataUpdate.Item(0).DataSourceID), "DataSourceID for table and ActionDefinition don't match.")
+    CCCCheck.CheckCondition(table.DataSourceID.Equals(m_ActionDefinition.FENSALIX_ActionDataUpdate.Item(0).DataSourceID), "DataSourceID for table and ActionDefinition don't match.")
 
     Dim numRows As Integer = 0
 
-    If m_ActionDefinition.CCC_ActionDataUpdateColumn.Count > 0 Then
+    If m_ActionDefinition.FENSALIX_ActionDataUpdateColumn.Count > 0 Then
 
       If UseSelectedRows Then
         numRows = SelectedRows.Count
@@ -331,8 +331,8 @@ Public Class CCCDataUpdateAction
     ' value.
     Dim i As Integer
     Dim AffectedRowMatrix(rows.Length - 1) As Boolean
-    For i = 0 To ActionDefinition.CCC_ActionDataUpdateColumn.Count - 1
-      Dim updatecolumn As CCC_ActionDataUpdateColumnRow = ActionDefinition.CCC_ActionDataUpdateColumn.Item(i)
+    For i = 0 To ActionDefinition.FENSALIX_ActionDataUpdateColumn.Count - 1
+      Dim updatecolumn As CCC_ActionDataUpdateColumnRow = ActionDefinition.FENSALIX_ActionDataUpdateColumn.Item(i)
       Dim t As DataColumn = table.FindColumn(updatecolumn.DBColumnName, True)
 
       If updatecolumn.ValueIsNull.Value Then
@@ -382,8 +382,8 @@ Public Class CCCDataUpdateAction
 
     Dim AffectedRowMatrix(intsInMemoryData.Length - 1) As Boolean
     ' SQL-only expression columns have no case here, so they add nothing to the count.
-    For i = 0 To ActionDefinition.CCC_ActionDataUpdateColumn.Count - 1
-      Dim updatecolumn As CCC_ActionDataUpdateColumnRow = ActionDefinition.CCC_ActionDataUpdateColumn.Item(i)
+    For i = 0 To ActionDefinition.FENSALIX_ActionDataUpdateColumn.Count - 1
+      Dim updatecolumn As CCC_ActionDataUpdateColumnRow = ActionDefinition.FENSALIX_ActionDataUpdateColumn.Item(i)
       Dim t As DataColumn = table.FindColumn(updatecolumn.DBColumnName, True)
 
       If updatecolumn.ValueIsNull.Value Then

@@ -288,6 +288,7 @@ Public Class CCCMetaData
 	''' GetDataSource passes ThrowExceptionIfNotFound = True, so load errors throw. A data
 	''' source that is simply not found still comes back as Nothing.
 	''' </summary>
+	<System.Runtime.CompilerServices.OverloadResolutionPriority(1)>
 	Public Shared Function GetDataSource(DataSourceID As Guid, Optional UserProps As CCCUserProps = Nothing, Optional IncludeDataSourceOptions As Boolean? = Nothing) As CCCDataSourceDataSet
 		Return GetDataSource(DataSourceID, Nothing, UserProps, IncludeDataSourceOptions)
 	End Function
@@ -412,6 +413,7 @@ Public Class CCCMetaData
 	''' <param name="DataSourceID"></param>
 	''' <returns></returns>
 	''' <remarks></remarks>
+	<System.Runtime.CompilerServices.OverloadResolutionPriority(1)>
 	Public Shared Function FindDataSource(DataSourceID As Guid, Optional UserProps As CCCUserProps = Nothing, Optional IncludeDataSourceOptions As Boolean? = Nothing) As CCCDataSourceDataSet
 
 		Return FindDataSource(DataSourceID, Nothing, UserProps, IncludeDataSourceOptions)
@@ -471,7 +473,7 @@ Public Class CCCMetaData
 		End If
 
 		Dim tblDataSourceLink As CCC_DataSource_LinkDataTable = CCCObjectFactory.CreateObject(Of CCC_DataSource_LinkDataTable)()
-		Dim tblDataSourceLinkView As CCCDataViewDataSet = tblDataSourceLink.CreateDefaultDataView()
+		Dim tblDataSourceLinkView As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataViewDefault(tblDataSourceLink)
 		tblDataSourceLinkView.Columns.AddAllColumns(False, False)
 		'== the code below is used to only get the link parents or child or only links are available
 		If IncludeParentDataSources AndAlso Not IncludeChildDataSources = False Then
@@ -1713,7 +1715,7 @@ Public Class CCCMetaData
 
 				If dsc.DateTimeOptions Is Nothing Then
 					ds.Columns.DateTimeOptionsColumn.ReadOnly = False
-					dsc.DateTimeOptions = DateTimeOptions.AsDateTime
+					dsc.DateTimeOptions = DateTimeOptions.DateAndTime
 				End If
 
 				Exit For
@@ -1728,7 +1730,7 @@ Public Class CCCMetaData
 
 				If dsc.DateTimeOptions Is Nothing Then
 					ds.Columns.DateTimeOptionsColumn.ReadOnly = False
-					dsc.DateTimeOptions = DateTimeOptions.AsDateTime
+					dsc.DateTimeOptions = DateTimeOptions.DateAndTime
 				End If
 
 				Exit For
@@ -2839,7 +2841,7 @@ Public Class CCCMetaData
 			ccc_ds_col = AddCAFExpressionColumn(DataSource, "SnapshotID", SQLExpression, GetType(Integer), "Snapshot", Nothing, DBInfo)
 			ccc_ds_col.AlternativeCaption = "Snapshot"
 			ccc_ds_col.DescriptiveText = "Used to select copies of snapshotted data for use in Reports."
-			ccc_ds_col.LookupType = LookupType.Many_to_One
+			ccc_ds_col.LookupType = LookupType.UseLookupDataSource
 			ccc_ds_col.LookupDataSourceName = "_CCC_DataSource_OfflineInfo"
 			ccc_ds_col.LookupDataSourceColumnName = "SnapshotID"
 			ccc_ds_col.IsVisible = False
@@ -2928,7 +2930,7 @@ Public Class CCCMetaData
 		ds_col.ColumnCategoryText = ColumnCategoryText
 		ds_col.DescriptiveText = DescriptiveText
 
-		ds_col.GenerateCode = GenerateCode.FormattedValue
+		ds_col.GenerateCode = GenerateCode.DynamicallyAddedColumn
 
 		' Try to default the alignment if appropriate
 		Dim TextAlign As TextAlign? = GetTextAlignForDataType(DataType)

@@ -165,7 +165,7 @@ Public Class CCCMetaDataLibrary
 
 			' Keys are lowercased and prefixed with the database name when there is one, so
 			' 'Sales.Orders' and 'sales.orders' are queried once.
-			If DSCRow.ColumnType = ColumnType.DBColumn AndAlso Len(DSCRow.LinkLinkedTable) > 0 Then
+			If DSCRow.ColumnType = ColumnType.LinkedColumn AndAlso Len(DSCRow.LinkLinkedTable) > 0 Then
 				Dim TableName As String = DSCRow.LinkLinkedTable.ToLower()
 				If Len(DSCRow.LinkDatabaseName) > 0 Then
 					TableName = DSCRow.LinkDatabaseName.ToLower() & "." & TableName
@@ -410,7 +410,7 @@ Public Class CCCMetaDataLibrary
 					dsColumn.Delete()
 				End If
 				colSchemaMain = Nothing
-			ElseIf dsColumn.ColumnType = ColumnType.DBColumn Then
+			ElseIf dsColumn.ColumnType = ColumnType.LinkedColumn Then
 
 
 				' A linked column is matched against the linked table's schema, not the data

@@ -341,31 +341,31 @@ Public Class CCCRDLLibrary
     Public Shared Function GetChartTypeAndSubType(ByVal ChartTypeID As Byte) As String()
         Dim strChartTypes(0 To 1) As String
         Select Case ChartTypeID
-            Case TorbeRel.VallaDor.ChartType.AreaStacked100
+            Case TorbeRel.VallaDor.ChartType.AreaPercentStacked
                 strChartTypes(0) = "Area"
                 strChartTypes(1) = "PercentStacked"
-            Case TorbeRel.VallaDor.ChartType.Area
+            Case TorbeRel.VallaDor.ChartType.AreaPlain
                 strChartTypes(0) = "Area"
                 strChartTypes(1) = "Plain"
             Case TorbeRel.VallaDor.ChartType.AreaStacked
                 strChartTypes(0) = "Area"
                 strChartTypes(1) = "Stacked"
-            Case TorbeRel.VallaDor.ChartType.Bar100
+            Case TorbeRel.VallaDor.ChartType.BarPercentStacked
                 strChartTypes(0) = "Bar"
                 strChartTypes(1) = "PercentStacked"
-            Case TorbeRel.VallaDor.ChartType.Bar
+            Case TorbeRel.VallaDor.ChartType.BarPlain
                 strChartTypes(0) = "Bar"
                 strChartTypes(1) = "Plain"
             Case TorbeRel.VallaDor.ChartType.BarStacked
                 strChartTypes(0) = "Bar"
                 strChartTypes(1) = "Stacked"
-            Case TorbeRel.VallaDor.ChartType.Bubble
+            Case TorbeRel.VallaDor.ChartType.BubblePlain
                 strChartTypes(0) = "Scatter"
                 strChartTypes(1) = "Bubble"
-            Case TorbeRel.VallaDor.ChartType.Column100
+            Case TorbeRel.VallaDor.ChartType.ColumnPercentStacked
                 strChartTypes(0) = "Column"
                 strChartTypes(1) = "PercentStacked"
-            Case TorbeRel.VallaDor.ChartType.Column
+            Case TorbeRel.VallaDor.ChartType.ColumnPlain
                 strChartTypes(0) = "Column"
                 strChartTypes(1) = "Plain"
             Case TorbeRel.VallaDor.ChartType.ColumnStacked
@@ -377,10 +377,10 @@ Public Class CCCRDLLibrary
             Case TorbeRel.VallaDor.ChartType.DoughnutExploded
                 strChartTypes(0) = "Shape"
                 strChartTypes(1) = "Doughnut"
-            Case TorbeRel.VallaDor.ChartType.Line
+            Case TorbeRel.VallaDor.ChartType.LinePlain
                 strChartTypes(0) = "Line"
                 strChartTypes(1) = "Plain"
-            Case TorbeRel.VallaDor.ChartType.LineSpline
+            Case TorbeRel.VallaDor.ChartType.LineSmooth
                 strChartTypes(0) = "Line"
                 strChartTypes(1) = "Smooth"
             Case TorbeRel.VallaDor.ChartType.PiePlain
@@ -389,7 +389,7 @@ Public Class CCCRDLLibrary
             Case TorbeRel.VallaDor.ChartType.PieExploded
                 strChartTypes(0) = "Shape"
                 strChartTypes(1) = "Pie"
-            Case TorbeRel.VallaDor.ChartType.Scatter
+            Case TorbeRel.VallaDor.ChartType.ScatterPlain
                 strChartTypes(0) = "Scatter"
                 strChartTypes(1) = "Plain"
             Case TorbeRel.VallaDor.ChartType.Number

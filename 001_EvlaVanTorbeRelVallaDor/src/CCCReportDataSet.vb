@@ -843,7 +843,7 @@ Public Class CCCReportDataSet
         ' Changing the wizard step modifies the report row as a side effect of validating. The
         ' envelope flag stays set on this instance afterwards.
         Me.m_IsEnvelopeFromSendingWizard = True
-        Me.ReportRow.MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.EnvelopeEditor
+        Me.ReportRow.MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.PreviewEnvelope
         Return Me.Validate(ValidateUnchangedRowsAlso, Nothing)
     End Function
 
@@ -1369,7 +1369,7 @@ Public Class CCCReportDataSet
 
         'LOGIC: Use offline data if the data source has 100% of the data.
 
-        If DataSourceRow.DataSourceAvailability = DataToUse.Offline Then
+        If DataSourceRow.DataSourceAvailability = DataToUse.OfflineOnly Then
             ' Data use is recomputed every time, even when existing data is kept. Only an Offline
             ' data source gives an Offline report.
             drRow.ReportDataToUse = ReportDataToUse.Offline
@@ -3759,7 +3759,7 @@ Public Class CCCReportDataSet
         End If
 
         'only standard and merged reports include the data sources of their sub reports
-        If Me.ReportRow.ReportSourceID = ReportSource.Standard OrElse Me.ReportRow.ReportSourceID = ReportSource.MergedReports Then
+        If Me.ReportRow.ReportSourceID = ReportSource.Standard OrElse Me.ReportRow.ReportSourceID = ReportSource.Container Then
             ' A replacement from ReportViewerHelper wins over the stored sub report. IDs are not
             ' deduplicated.
             If CheckSubReports AndAlso Me.AllocatedSubReports.Count > 0 Then
@@ -3852,7 +3852,7 @@ Public Class CCCReportDataSet
         ' attachments included. IsAttachment must be non-null.
         If Me.ReportRow.ReportSourceID.Value = ReportSource.Standard Then
             For Each rAllocatedSubReport As CCC_Report_AllocatedSubReportRow In Me.AllocatedSubReports.Select()
-                If Not rAllocatedSubReport.IsAttachment.Value AndAlso (rAllocatedSubReport.SubReportLocation Is Nothing OrElse rAllocatedSubReport.SubReportLocation.Value = SubReportLocation.NoSelection) Then
+                If Not rAllocatedSubReport.IsAttachment.Value AndAlso (rAllocatedSubReport.SubReportLocation Is Nothing OrElse rAllocatedSubReport.SubReportLocation.Value = SubReportLocation.Container) Then
                     ' Delete leaves existing rows marked Deleted for the next save. Clear at the
                     ' end removes rows without that state.
                     rAllocatedSubReport.Delete()
@@ -3861,7 +3861,7 @@ Public Class CCCReportDataSet
         ElseIf Me.ReportRow.ReportSourceID.Value = ReportSource.Container Then
             For Each rAllocatedSubReport As CCC_Report_AllocatedSubReportRow In Me.AllocatedSubReports.Select()
                 'don't remove any attachments allocated
-                If Not rAllocatedSubReport.IsAttachment.Value AndAlso (rAllocatedSubReport.SubReportLocation Is Nothing OrElse rAllocatedSubReport.SubReportLocation.Value <> SubReportLocation.NoSelection) Then
+                If Not rAllocatedSubReport.IsAttachment.Value AndAlso (rAllocatedSubReport.SubReportLocation Is Nothing OrElse rAllocatedSubReport.SubReportLocation.Value <> SubReportLocation.Container) Then
                     rAllocatedSubReport.Delete()
                 End If
             Next
@@ -3976,9 +3976,9 @@ Public Class CCCReportDataSet
                 If .IsEnvelope = True Then
                     If .MessageBuilderWizardArrivedStep IsNot Nothing Then
 
-                        If .MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.DocumentEditor Then
+                        If .MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.DocumentLayout Then
                             Return ReportFormat.Document
-                        ElseIf .MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.EmailEditor Then
+                        ElseIf .MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.EmailLayout Then
                             Return ReportFormat.Email
                         Else
                             Return ReportFormat.Envelope

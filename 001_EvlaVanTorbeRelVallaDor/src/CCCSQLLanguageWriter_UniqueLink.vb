@@ -70,7 +70,7 @@ Public Class CCCSQLLanguageWriter_UniqueLink
     ''' </summary>
     Public ReadOnly Property LocalTableName As String
         Get
-            If Me.LocalDataSourceColumn.ColumnType = ColumnType.DBColumn Then
+            If Me.LocalDataSourceColumn.ColumnType = ColumnType.LinkedColumn Then
                 Return Me.LocalDataSourceColumn.LinkLinkedTable
             Else
                 Return m_DataSourceName
@@ -82,7 +82,7 @@ Public Class CCCSQLLanguageWriter_UniqueLink
     ''' </summary>
     Public ReadOnly Property LocalTableAlias As String
         Get
-            If Me.LocalDataSourceColumn.ColumnType = ColumnType.DBColumn Then
+            If Me.LocalDataSourceColumn.ColumnType = ColumnType.LinkedColumn Then
                 Return (Me.LocalDataSourceColumn.LinkLinkedTable & "_" & Me.LocalDataSourceColumn.LinkKeyColumnFromThisDataSource & "_link").Replace(",", "_")
             Else
                 Return m_DataSourceName

@@ -48,7 +48,7 @@ Public Class CCCSQLLanguageWriter_UniqueLinkList
 
     objSourceColumn = Me.m_DataSource.Columns.FindByDataSourceColumnName(ColumnName)
 
-    If Not objSourceColumn Is Nothing AndAlso objSourceColumn.ColumnType = ColumnType.DBColumn Then
+    If Not objSourceColumn Is Nothing AndAlso objSourceColumn.ColumnType = ColumnType.LinkedColumn Then
       ' A null HasLocalCopyOfValue counts as no local copy, so the join is kept.
       If Not objSourceColumn.HasLocalCopyOfValue.GetValueOrDefault() OrElse Not DataViewDefinition.UseLocalCopiesOfValues Then
         'if we have a local copy and we are using a local copy of the marix then we dont need to 
@@ -60,7 +60,7 @@ Public Class CCCSQLLanguageWriter_UniqueLinkList
         ' e.g. "CustId,SiteId" gives "CustId".
         objSourceTableColumn = Me.m_DataSource.Columns.FindByDataSourceColumnName(strSourceColumnName)
 
-        If Not objSourceTableColumn Is Nothing AndAlso objSourceColumn.ColumnType = ColumnType.DBColumn Then
+        If Not objSourceTableColumn Is Nothing AndAlso objSourceColumn.ColumnType = ColumnType.LinkedColumn Then
           ' we need the link in the DB to work out the join to the current table
           ' we actually expect ColumnType to have been recursively resolved, by the application,
           ' ie. if A links with B, and B links with C then A links with C.  

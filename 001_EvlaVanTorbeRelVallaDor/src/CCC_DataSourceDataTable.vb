@@ -97,7 +97,7 @@ Public Class CCC_DataSourceDataTable
         Row.IsAvailableForTriggering = False
         Row.IsFixed = False
         Row.SupportsNotes = False
-        Row.CacheLevel = CacheLevel.None
+        Row.CacheLevel = CacheLevel.Never
         Row.IsTempTable = False
         ' The field-level permission default comes from the shared metadata instance rather
         ' than a fixed value.

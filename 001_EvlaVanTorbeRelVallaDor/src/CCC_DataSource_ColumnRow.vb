@@ -1202,7 +1202,7 @@ Public Class CCC_DataSource_ColumnRow
                 ' Only the three listed levels return a value. Any other level falls out of the
                 ' Select, and the getter then returns False, the Boolean default.
                 Select Case ColumnBulkUpdateAvailabilityLevel
-                    Case Global.EvlaVan.TorbeRel.VallaDor.ColumnBulkUpdateAvailability.NotAvailable
+                    Case Global.EvlaVan.TorbeRel.VallaDor.ColumnBulkUpdateAvailability.Never
                         Return False
                     Case Global.EvlaVan.TorbeRel.VallaDor.ColumnBulkUpdateAvailability.Automatic
                         ' ColumnType must have a value when the level is Automatic, because .Value
@@ -1345,7 +1345,7 @@ Public Class CCC_DataSource_ColumnRow
             If Me.LookupType.HasValue = True Then
                 Return Me.LookupType
             ElseIf Len(Me.LookupDataSourceName) > 0 AndAlso Len(Me.LookupDataSourceColumnName) > 0 Then
-                Return Global.EvlaVan.TorbeRel.VallaDor.LookupType.SingleColumn
+                Return Global.EvlaVan.TorbeRel.VallaDor.LookupType.UseLookupDataSource
             Else
                 ' This branch only runs when LookupType has no value, so it returns Nothing.
                 Return Me.LookupType

@@ -55,7 +55,7 @@ Public Class CCC_ListDataTable
     r.DataSourceID = DataSourceID
     r.IsShared = IsSharedList
     r.CreatedBy = GetCurrentUserName
-    r.OwnerSystemUserID = CurrentSystemUserID
+    r.OwnerSystemUserID = GetCurrentSystemUserID
     r.OwnerUserName = CCC_SystemUserDataTable.GetCurrentUserRecord.UserName
     Return r
   End Function
@@ -81,7 +81,7 @@ Public Class CCC_ListDataTable
     Row.IsShared = False
     Row.ListName = "[Enter List Name]"
     Row.CreatedBy = GetCurrentUserName
-    Row.OwnerSystemUserID = CurrentSystemUserID
+    Row.OwnerSystemUserID = GetCurrentSystemUserID
     Row.OwnerUserName = GetCurrentUserName
   End Sub
 

@@ -615,7 +615,7 @@ Public Class CCC_Report_ColumnDataTable
 					' MaxTextLength is passed on only when it has a value.
 					Result.CodeDataType = CCCFieldLibrary.GetDataTypeForAggregateFunction(.ColumnAggregationTypeID.Value, Column.CodeDataType, Column.MaxTextLength)
 				Else
-					Result.CodeDataType = CCCFieldLibrary.GetDataTypeForAggregateFunction(.ColumnAggregationTypeID.Value, Column.CodeDataType)
+					Result.CodeDataType = CCCFieldLibrary.GetDataTypeForAggregateFunction(.ColumnAggregationTypeID.Value, Column.CodeDataType, Nothing)
 				End If
 				Dim AggType As String = System.Enum.GetName(GetType(AggregateFunction), .ColumnAggregationTypeID)
 				.Caption = String.Format("{0} Of {1}", AggType, .Caption)
@@ -1457,10 +1457,10 @@ Public Class CCC_Report_ColumnDataTable
 				If (GetScaleRangeStartValue(row.ScaleRange1StartValue, row) > GetScaleRangeEndValue(row.ScaleRange1EndValue, row)) Then
 					Result.Add("Scale range 1 Start Value must be less than the End Value", EnforcementLevel.StrictEnforcement)
 				End If
-				If (row.IsScaleRange2StartValueSet AndAlso GetScaleRangeStartValue(row.ScaleRange2StartValue, row) > GetScaleRangeEndValue(row.ScaleRange2EndValue, row)) Then
+				If (row.ScaleRange2StartValue.HasValue AndAlso GetScaleRangeStartValue(row.ScaleRange2StartValue, row) > GetScaleRangeEndValue(row.ScaleRange2EndValue, row)) Then
 					Result.Add("Scale range 2 Start Value must be less than the End Value", EnforcementLevel.StrictEnforcement)
 				End If
-				If (row.IsScaleRange3StartValueSet AndAlso GetScaleRangeStartValue(row.ScaleRange3StartValue, row) > GetScaleRangeEndValue(row.ScaleRange3EndValue, row)) Then
+				If (row.ScaleRange3StartValue.HasValue AndAlso GetScaleRangeStartValue(row.ScaleRange3StartValue, row) > GetScaleRangeEndValue(row.ScaleRange3EndValue, row)) Then
 					Result.Add("Scale range 3 Start Value must be less than the End Value", EnforcementLevel.StrictEnforcement)
 				End If
 			End If

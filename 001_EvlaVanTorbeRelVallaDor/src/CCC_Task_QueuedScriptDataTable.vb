@@ -47,7 +47,7 @@ Public Class CCC_Task_QueuedScriptDataTable
     Dim qsd As CCC_Task_QueuedScriptDataTable = CCCObjectFactory.CreateObject(Of CCC_Task_QueuedScriptDataTable)()
     Dim view As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(qsd)
     view.Columns.AddAllColumns(False, False)
-    view.Columns.EnsureColumnIsSelected(False, False, qsd.CreatedDateColumn, CCCDataTable.AggregateFunction.Minimum)
+    view.Columns.EnsureColumnIsSelected(False, False, qsd.CreatedDateColumn, AggregateFunction.Minimum)
 
     ' Overdue means created before now and still Pending. The Minimum aggregate makes the totals
     ' row hold the earliest such CreatedDate.

@@ -68,7 +68,7 @@ Public MustInherit Class CCCbaseEnvelopeSender
                 Else
                     Row.ErrorMessage = "Unknown Error"
                 End If
-            ElseIf (MessageStatus = EnvelopeMessageSendingStatus.NotSent) Then
+            ElseIf (MessageStatus = EnvelopeMessageSendingStatus.Pending) Then
                 Row.SentDate = Nothing
                 Row.ErrorMessage = Nothing
             Else

@@ -130,7 +130,7 @@ Public MustInherit Class CCCbaseReportDataLoader
 		' Also if the report is a summary report, then do not 
 		' add additional columns
 		If ParentReport.IsChartOnlyReport OrElse _
-		 ParentReport.ReportRow.ReportTypeID.GetValueOrDefault(ReportType.MultiRowPerParentRow) = ReportType.Aggregated Then
+		 ParentReport.ReportRow.ReportTypeID.GetValueOrDefault(ReportType.Standard) = ReportType.Aggregated Then
 			blnGetSubReportData = False
 		End If
 
@@ -632,7 +632,7 @@ Public MustInherit Class CCCbaseReportDataLoader
 	End Function
 
 	Public Shared Function GetExistSQLForReportLinkedToSubreportJoin(ByVal SubReport As FENSALIX_Report_AllocatedSubReportRow, ByVal Report As FENSALIXReportDataSet) As String
-		FENSALIXCheck.CheckParameter(SubReport.DataSourceLinkID.GetValueOrDefault)
+		FENSALIXCheck.CheckGuidNotEmpty(SubReport.DataSourceLinkID.GetValueOrDefault, "DataSourceLinkID")
 		Dim strSubReportName As String = SubReport.ReportName
 		Dim strParentReportName As String = Report.ReportRow.ReportName
 

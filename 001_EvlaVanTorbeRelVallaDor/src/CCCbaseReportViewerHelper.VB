@@ -520,7 +520,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
             rdl.ScaleRangeMinimumValueOverride = ScaleRangeMinimumValueOverride
             rdl.TargetDashboardHeight = Me.TargetDashboardHeight
             rdl.TargetDashboardWidth = Me.TargetDashboardWidth
-            rdl.Initialise(clonedSubreport, Nothing, Nothing, RDLDataRegion.SubreportPaperOnly, row, SubreportWidth, row.IncludeLastPageNotes, ReportDataLoader.SubReportDataCollection.SubreportCounter)
+            rdl.Initialise(clonedSubreport, Nothing, Nothing, RDLDataRegion.TableOnly, row, SubreportWidth, row.IncludeLastPageNotes, ReportDataLoader.SubReportDataCollection.SubreportCounter)
 
             Using rdlStream As StreamReader = rdl.GetRDLAsStreamReader()
                 If Len(MainReport.ReportRow.PaperLayoutCustom) > 0 AndAlso Not m_blnHasResetSubreportCounterForCustomLayout Then
@@ -873,7 +873,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
             End If
         End If
 
-        If MainReport.ReportRow.ReportTypeID = ReportType.AggregatedData Then
+        If MainReport.ReportRow.ReportTypeID = ReportType.Aggregated Then
             Dim colColumnNames As List(Of String) = CCCbaseRDL.GetColumnsToLinkAggregatedData(MainReport, ReportToAdd, True)
 
             If colColumnNames.Count > 0 Then

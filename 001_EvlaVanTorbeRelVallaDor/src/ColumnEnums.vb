@@ -86,7 +86,7 @@ End Enum
 
 #Region "Enum ImportSourceType"
 ''' <summary>
-''' No member has the value 3. Custom is 4, and the members after it take 5 to 7.
+''' No member has the value 3. Custom is 4, and the members after it take 5 to 9.
 ''' </summary>
 Public Enum ImportSourceType
     SQLServer = 0
@@ -96,6 +96,8 @@ Public Enum ImportSourceType
     Delimited = 5
     FixedWidth = 6
     XML = 7
+    Import
+    ISPImport
 End Enum
 
 #End Region

@@ -492,7 +492,7 @@ Public Class FENSALIXActiveDirectoryLibrary
     Protected Overridable Function CreateGroupTableCore() As FENSALIXDataTable
 
         Dim dataSource As FENSALIXDataSourceDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataSourceDataSet)()
-        dataSource.DataSource.Add_FENSALIX_DataSourceRow("ActiveDirectoryGroupDataTable")
+        dataSource.DataSource.Add_CCC_DataSourceRow("ActiveDirectoryGroupDataTable")
         dataSource.DataSourceRow.Caption = "Active Directory Group"
 
         Dim PKColumn As New FENSALIXDataColumn(GroupPKColumnName)
@@ -515,7 +515,7 @@ Public Class FENSALIXActiveDirectoryLibrary
 
     Protected Overridable Function CreateUserTableCore() As FENSALIXDataTable
         Dim dataSource As FENSALIXDataSourceDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataSourceDataSet)()
-        dataSource.DataSource.Add_FENSALIX_DataSourceRow("ActiveDirectoryUserDataTable")
+        dataSource.DataSource.Add_CCC_DataSourceRow("ActiveDirectoryUserDataTable")
         dataSource.DataSourceRow.Caption = "Active Directory User"
 
         Dim PKColumn As New FENSALIXDataColumn(UserPKColumnName)

@@ -142,9 +142,9 @@ Public Class FENSALIXAuditTrail
 										Dim currentvaluenull As Boolean = (row.Item(currentcolumn, DataRowVersion.Current) Is DBNull.Value)
 										If Not originalvaluenull OrElse Not currentvaluenull Then
 											Try
-												If currentdatasourcecolumn.LookupType = LookupType.None Then
+												If currentdatasourcecolumn.LookupType = LookupType.UseLookupDataSource Then
 													' Nothing to do
-												ElseIf currentdatasourcecolumn.LookupType = LookupType.DropDownBox Then
+												ElseIf currentdatasourcecolumn.LookupType = LookupType.Custom Then
 													' Nothing to do
 												ElseIf FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(currentdatasourcecolumn.CodeDataType) Is FENSALIXTypeLibrary.StringType Then
 													' Already have string values, so nothing to do.

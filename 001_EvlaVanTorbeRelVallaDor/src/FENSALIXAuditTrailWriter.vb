@@ -375,7 +375,7 @@ Public Class FENSALIXAuditTrailWriter
             End If
 
             'Get current userName as we must (may) write it below
-            Dim CurrentUserName As String = GetCurrentUserName(CurrentUserProps)
+            Dim CurrentUserName As String = FENSALIXAuthenticationLibrary.GetCurrentUserName(CurrentUserProps)
 
             'Set Context to "[Unknown]" if none was given
             If Len(Context) = 0 Then

@@ -994,7 +994,7 @@ Public Class FENSALIXAzureADWriter
 					' m_ChannelObjectID.
 					rowODataObject.TeamsObjectName = "Dummy"
 					rowODataObject.ObjectRowPrimaryKeyValue = Guid.NewGuid()
-					rowODataObject.ChannelObjectName = GetValue(Of String)("AzureADPrimaryUserUPN", True)
+					rowODataObject.ChannelObjectName = FENSALIXConfigLibrary.GetValue(Of String)("AzureADPrimaryUserUPN", True)
 					rowODataObject.AzureADObjectTypeID = EvlaVan.TorbeRel.VallaDor.AzureADObjectType.ChannelMember
 					rowODataObject.AzureADProcessingStatusID = AzureADProcessingStatus.Added
 					rowODataObject.AzureADProcessingStatus = "Added"

@@ -107,7 +107,7 @@ Public Class FENSALIXDataCachePermanentStorage
     End Property
 
     ''' <summary>
-    ''' Only Always and LongDurationOnly items reach disk, and EnsureItemIsStored skips items
+    ''' Only Always items reach disk, and EnsureItemIsStored skips items
     ''' already written. The updates info is rewritten for every database key on each call.
     ''' </summary>
     Public Overridable Sub StoreCacheToDisk(ByVal CachedItems() As FENSALIXCacheItem, ByVal DataSourceInfos As Dictionary(Of String, FENSALIX_DataSource_UpdatesDataTable))
@@ -115,7 +115,7 @@ Public Class FENSALIXDataCachePermanentStorage
             'First the cached data
             For Each CachedItem In CachedItems
                 Select Case CachedItem.CacheLevel
-                    Case CacheLevel.Always, CacheLevel.LongDurationOnly
+                    Case CacheLevel.Always
                         EnsureItemIsStored(CachedItem)
                     Case CacheLevel.ShortDurationOnly
                         'Short duration data is never stored on disk

@@ -240,7 +240,7 @@ Public Class FENSALIXDataSerializationLibraryJSON
         If WriteChildData = True Then
 
             ' Unless posting, write the child data and then the table that follows this one in the data set
-            If ds IsNot Nothing AndAlso ds.HTTPMethod <> FENSALIXDataSet.HttpMethodType.Post Then
+            If ds IsNot Nothing AndAlso ds.HTTPMethod <> HTTPMethods.HTTPPost Then
                 WriteJson_DataRow_ChildData(writer, serializer, row)
 
                 ' True only when t is not the last table; for t at index 1 of 3, the table at

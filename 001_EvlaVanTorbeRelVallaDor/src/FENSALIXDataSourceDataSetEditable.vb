@@ -81,6 +81,21 @@ Public Class FENSALIXDataSourceDataSetEditable
 		End If
 	End Sub
 
+	''' <summary>
+	''' Loads, from the database, the rows of every table that hangs off DataSource (columns,
+	''' links, options ...) that belong to this one data source. The DataSource row itself must
+	''' already be in this data set.
+	''' </summary>
+	Public Sub LoadChildDataForDataSourceID(ByVal DataSourceID As Guid)
+		For Each Relation As DataRelation In Me.Relations
+			If Relation.ParentTable Is Me.DataSource Then
+				Dim ChildFilter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DirectCast(Relation.ChildTable, FENSALIXDataTable))
+				ChildFilter.Filters.SetColumnFilter(Relation.ChildColumns(0), DataSourceID)
+				Me.LoadRelatedChildData(Relation, ChildFilter)
+			End If
+		Next
+	End Sub
+
 	Public ReadOnly Property DataSource As FENSALIX_DataSourceDataTable
 		Get
 			Return Me.Tables("FENSALIX_DataSource")
@@ -185,11 +200,11 @@ Public Class FENSALIXDataSourceDataSetEditable
 
 		MyBase.Save()
 
-		' Needs row 0. Only FullCache and PartialCache sources have their cached data marked as
+		' Needs row 0. Only Always and ShortDurationOnly sources have their cached data marked as
 		' updated; other cache levels are left alone.
 		dsRow = DataSource(0)
 		Select Case dsRow.CacheLevel
-			Case CacheLevel.FullCache, CacheLevel.PartialCache
+			Case CacheLevel.Always, CacheLevel.ShortDurationOnly
 				FENSALIXDataCache.MarkDataSourceAsUpdated(FENSALIXDatabaseConnectInfoList.FindDatabaseConnectInfo(dsRow, True), dsRow.DataSourceName, dsRow.DataSourceID, UserProps)
 		End Select
 	End Sub

@@ -129,8 +129,8 @@ Public Class FENSALIXDataTableFactory
 		Dim AutomaticallyPopulateGroupBy As Boolean = False
 
 
-		' Only data source reports get aggregate-based type changes.
-		If ReportDefinition.ReportRow.ReportTypeID = ReportType.DataSourceReport Then
+		' Only aggregated reports get aggregate-based type changes.
+		If ReportDefinition.ReportRow.ReportTypeID = ReportType.Aggregated Then
 			AutomaticallyPopulateGroupBy = True
 		End If
 
@@ -194,7 +194,7 @@ Public Class FENSALIXDataTableFactory
 						RTColumn.Expression = ReportColumn.ColumnExpressionText
 				End Select
 
-				If (ReportColumn.ValueShowAs = ReportColumnShowAs.Both) Then
+				If (ReportColumn.ValueShowAs = ReportColumnShowAs.Link) Then
 					' Can't swap the bits for the link, so add a string column
 					Dim strLinkColumnName As String = ReportColumn.GetColumnNameForLink()
 					If Not ReportDataTable.Columns.Contains(strLinkColumnName) Then
@@ -356,7 +356,7 @@ Public Class FENSALIXDataTableFactory
 		Dim dtColumn As New FENSALIXDataColumn(IIf(Len(strColumnNameOverride) > 0, strColumnNameOverride, dsCol.DataSourceColumnName), DataType, Nothing, MappingType.Element, dsCol.DataSourceColumnID.GetValueOrDefault())
 		' An expression is attached only when expressions are requested, the column is
 		' calculated, and its text is not blank.
-		If (UseADOExpressionColumns) AndAlso dsCol.ColumnType = ColumnType.DBColumn Then
+		If (UseADOExpressionColumns) AndAlso dsCol.ColumnType = ColumnType.ExpressionColumn Then
 			If (Not FENSALIXBlankLibrary.IsBlank(dsCol.ColumnExpressionText)) Then
 				dtColumn.Expression = dsCol.ColumnExpressionText
 			End If

@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 
 ''' <summary>
 ''' Checks configured database connections and reports failures as broken rules rather than
@@ -78,7 +79,7 @@ Public Class FENSALIXDatabaseConnectionLibrary
 
     ' Valid infos are never retested. Invalid ones are retested only on request. Skipped infos
     ' return an empty list.
-    If DBInfo.DBConnectionStatus = DBConnectionStatus.NotTested OrElse (DBInfo.DBConnectionStatus = DBConnectionStatus.Invalid AndAlso RecheckConnectionIfInvalid) Then
+    If DBInfo.DBConnectionStatus = DBConnectionStatus.Untested OrElse (DBInfo.DBConnectionStatus = DBConnectionStatus.Invalid AndAlso RecheckConnectionIfInvalid) Then
       objBrokenRules = TestDatabaseConnection(DBInfo)
       ' Only the default login gets one retry with the other password version. If that retry
       ' fails too, the original version is restored, and the rules returned are those from the

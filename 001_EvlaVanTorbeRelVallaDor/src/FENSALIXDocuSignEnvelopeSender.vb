@@ -52,7 +52,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
         If proxy IsNot Nothing Then
             apiClient = New ApiClient(basePath, proxy)
         Else
-            apiClient = New ApiClient(basePath, Nothing)
+            apiClient = New ApiClient(basePath)
         End If
         ' Configuration.Default is shared process-wide, so every later API object and token
         ' request uses this client and its proxy.
@@ -201,11 +201,11 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
 
             For Each row As FENSALIX_EnvelopeRecipientRow In tblRecipient
 
-                ' Rows with the Recipient role become signers with signature and date fields;
+                ' Rows with the NeedsToSign role become signers with signature and date fields;
                 ' every other role becomes a carbon copy with no fields.
                 Select Case row.Role.Value
 
-                    Case EnvelopeRecipientRole.Recipient
+                    Case EnvelopeRecipientRole.NeedsToSign
                         Dim Message As String = String.Empty
 
                         ' The check ignores case because of ToUpper; HTML bodies lose their line
@@ -315,7 +315,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
             SetEnvelopeRecipientRowStatus(tblRecipient, listRecip)
             ' Uses the status that was requested ("sent") rather than one read back from the
             ' service.
-            SetEnvelopeRowStatus(RowEnvelope, envDef.Status)
+            SetEnvelopeRowStatus(RowEnvelope, envDef.Status, Providers.DocuSign)
 
         Catch ex As DocuSign.eSign.Client.ApiException
 
@@ -357,7 +357,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
             SetEnvelopeRecipientRowStatus(tblRecipient, listRecip)
             UpdateEnvelopeMappedColumns(tblRecipient, RowEnvelope)
             Dim envelope As Envelope = eApi.GetEnvelope(m_accountID, RowEnvelope.ExternalEnvelopeID)
-            SetEnvelopeRowStatus(RowEnvelope, envelope.Status)
+            SetEnvelopeRowStatus(RowEnvelope, envelope.Status, Providers.DocuSign)
 
             DownloadAndAttachCompletedDocument(RowEnvelope, Me)
 
@@ -401,7 +401,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
 
                             If RecipientRow.EnvelopeRecipientID.ToString() = Signer.RecipientId Then
                                 RecipientRow.ExternalEnvelopeRecipientID = Signer.RecipientIdGuid
-                                RecipientRow.EnvelopeRecipientSigningStatusID = FENSALIX_EnvelopeRecipient_SigningStatusDataTable.GetSigningStatusIDByStatus(Signer.Status)
+                                RecipientRow.EnvelopeRecipientSigningStatusID = FENSALIX_EnvelopeRecipient_SigningStatusDataTable.GetSigningStatusIDByStatus(Signer.Status, Providers.DocuSign)
 
                                 ' An existing signed date is kept when the service reports none.
                                 If Signer.SignedDateTime IsNot Nothing Then

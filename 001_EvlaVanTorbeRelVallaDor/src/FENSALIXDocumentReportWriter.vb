@@ -65,7 +65,7 @@ Public Class FENSALIXDocumentReportWriter
 			ReportDataLoader.GenerateSubreportDataCollectionForReport(ReportDefinition, UserViewForReport, UserViewForReportDataSource, Nothing, Nothing)
 		End If
 
-		rptData = ReportDataLoader.GetReportData(ReportDefinition, UserViewForReport, UserViewForReportDataSource, RDLDataRegion.None, False)
+		rptData = ReportDataLoader.GetReportData(ReportDefinition, UserViewForReport, UserViewForReportDataSource, RDLDataRegion.AllDataRegion, False)
 		If Not ReportDefinition Is Nothing Then ReportDefinition.CheckCancelCurrentReportOrMessage()
 
 		With CCCSQLLanguageWriter.CreateSQLWriterForADONET

@@ -600,7 +600,7 @@ Public Class FENSALIXEmailMessageWriter
                 End If
                 Dim drwOpStat = FindWorkerServiceOperationalStatisticsRow()
                 If drwOpStat IsNot Nothing Then
-                    If drwOpStat.Status = OperationalStatisticStatus.Normal Then
+                    If drwOpStat.Status = OperationalStatisticStatus.OK Then
                         Return EmailServiceAvailability.EnabledAndWorking
                     ElseIf drwOpStat.HasExpired Then
                         Return EmailServiceAvailability.EnabledOpStatNotUpdated

@@ -108,7 +108,7 @@ Public Class FENSALIXExpressionValidation
         Using SQLTS As New FENSALIXTransactionScope(DBInfo, TransactionScopeOption.Suppress, IsolationLevel.ReadUncommitted)
 
             Dim sb As New System.Text.StringBuilder
-            If DBInfo.GetProviderType = DBProviderType.SQLServer Then
+            If DBInfo.GetProviderType = FENSALIXDatabaseConnectInfo.ProviderType.SQLServer Then
                 sb.Append("SET PARSEONLY ON ")
             End If
             sb.Append(Expression)

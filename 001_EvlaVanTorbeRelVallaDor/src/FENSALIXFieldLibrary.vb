@@ -1453,7 +1453,7 @@ Public Class FENSALIXFieldLibrary
 	#Region " GetControlType(ColumnInfo) - Deprecated July 2020 "
 
 	Public Shared Function GetControlType(ByVal ColumnInfo As FENSALIX_DataSource_ColumnRow) As FENSALIXFieldType
-		Return GetControlType(ColumnInfo.AvailableColumn)
+		Return GetControlType(DirectCast(ColumnInfo, ICCCAvailableColumn))
 	End Function
 
 

@@ -124,7 +124,7 @@ Public Class FENSALIXFileImportDefinitionDataSet
 		If blnTempTables.HasValue Then
 			If blnTempTables Then
 				'=== If you are doing a temp table import, then ImportBehaviour is always CreateAndInsertTempRows
-				ImportDefinition(0).ImportBehaviour = ImportBehaviour.CreateAndInsertTempRows
+				ImportDefinition(0).ImportBehaviour = ImportBehaviour.Insert
 			End If
 		Else
 			Throw New FENSALIXBusinessException("You are using Multi-Import Destination imports, however some destination tables are temp tables whilst others are not")

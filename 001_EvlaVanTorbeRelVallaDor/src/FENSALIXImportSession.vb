@@ -196,11 +196,11 @@ Public Class FENSALIXImportSession
             Return False
         Else
             If ImportDefinition IsNot Nothing Then
-                ' (FileNameOrConnectionMode <> SingleFileOnly) is a nullable Boolean here. An
-                ' OLEDB-family definition in SingleFileOnly mode, or with no mode set, never
+                ' (FileNameOrConnectionMode <> CannotModifyConnection) is a nullable Boolean here. An
+                ' OLEDB-family definition in CannotModifyConnection mode, or with no mode set, never
                 ' matches by file name. Only other modes go on to the mask checks.
                 If CheckIsImportSourceTypeOLEDBType(ImportDefinition.ImportDefinition(0).ImportSourceType.GetValueOrDefault) AndAlso
-                   Not (ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode <> ImportFileNameOrConnectionMode.SingleFileOnly).GetValueOrDefault Then
+                   Not (ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode <> ImportFileNameOrConnectionMode.CannotModifyConnection).GetValueOrDefault Then
                     Return False
                 End If
 

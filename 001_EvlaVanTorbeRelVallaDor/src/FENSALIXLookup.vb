@@ -176,8 +176,8 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
                         'case because the display list text is dependent on the given ID's which will most likely
                         'be different based on each individual client data
                         'use a clone so that existing data can be kept.
-                        Select Case col.ControlType
-                            Case ControlType.HierarchyLH, ControlType.HierarchyRH
+                        Select Case FENSALIXFieldLibrary.GetControlType(col)
+                            Case FENSALIXFieldType.IDTier1Combo, FENSALIXFieldType.IDTier2Combo
                                 ' As a heirarchy should only pass children of the previous tier, we really only need to load an extra layer of data. 
                                 ' A more appropriate method to display lookup text might be warranted, for now, check that the lookup (Passed or generated) is keyed on Primary Key.
                                 Dim SubLookupTable As FENSALIXDataTable = Table
@@ -336,7 +336,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
                     Dim PK As DataColumn = MainDataRow.Table.Columns(BoundColumnName)
                     ' The main row's link text is trusted only while its bound key still equals
                     ' the requested key. Otherwise the text could describe a different record.
-                    If IsEqual(GetRowItemData(MainDataRow, PK), PKValueForLookup) Then
+                    If FENSALIXDataTypeConverter.IsEqual(GetRowItemData(MainDataRow, PK), PKValueForLookup) Then
                         Text = FENSALIXDataTypeConverter.Convert(Of String)(GetRowItemData(MainDataRow, FK))
                         ' A blank link value means the main row had no linked row to follow, so
                         ' the lookup is loaded without its data filters.
@@ -381,7 +381,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
         ' requested value. Clearing the table detaches the row, so the Detached test drops a
         ' cached row after a full reload.
         If m_PreviousRowForLookup IsNot Nothing AndAlso m_PreviousRowForLookup.RowState <> DataRowState.Detached AndAlso
-                IsEqual(PKValueForLookup, m_PreviousRowForLookup.RowPrimaryKey) Then
+                FENSALIXDataTypeConverter.IsEqual(PKValueForLookup, m_PreviousRowForLookup.RowPrimaryKey) Then
             lookupRow = m_PreviousRowForLookup
         End If
         If lookupRow Is Nothing Then
@@ -602,7 +602,7 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
                     'for the 'ValueMember' column (ie the Primary Key column)
 
                     If (cc IsNot Nothing) AndAlso (dsc IsNot Nothing) AndAlso
-                            dsc.ColumnType = ColumnType.DBColumn AndAlso
+                            dsc.ColumnType = ColumnType.LinkedColumn AndAlso
                             dsc.LinkColumnToUseFromLinkedTable = ViewColName AndAlso
                             dsc.LinkLinkedTable = Lookup.DataTable.TableName Then
 

@@ -107,7 +107,7 @@ Public Class FENSALIXLookupFactory
         Dim LookupType As LookupType? = ColumnInfo.LookupType
         ' Only Datasource and UseEnum lookups are built. An unset or any other lookup type returns
         ' Nothing.
-        If LookupType.HasValue = True AndAlso LookupType.Value = LookupType.Datasource Then
+        If LookupType.HasValue = True AndAlso LookupType.Value = VallaDor.LookupType.UseLookupDataSource Then
             'get the lookup data source and display the lookup from that datasource
 
             Dim s As String = ColumnInfo.LookupDataSourceName
@@ -150,7 +150,7 @@ Public Class FENSALIXLookupFactory
             End If
 
             lookup = New FENSALIXLookup(t, view, LookupKeyField)
-        ElseIf LookupType.HasValue = True AndAlso LookupType.Value = LookupType.UseEnum Then
+        ElseIf LookupType.HasValue = True AndAlso LookupType.Value = VallaDor.LookupType.UseEnum Then
             Dim enumType As Type = Nothing
             If Len(m_columnInfo.EnumName) > 0 Then
                 ' The search is limited to enum types. No match leaves enumType Nothing, and the

@@ -135,7 +135,7 @@ Public Class FENSALIXMessageLibrary
       If (.IsEnvelope = True) Then
         If (.MessageBuilderWizardArrivedStep IsNot Nothing) Then
           Select Case .MessageBuilderWizardArrivedStep
-            Case MessageWizardArrivedStep.Recipients : Return MessageDefinition.ReportRow.DocumentTypeID.GetValueOrDefault    '2
+            Case MessageWizardArrivedStep.DocumentLayout : Return MessageDefinition.ReportRow.DocumentTypeID.GetValueOrDefault    '2
             Case MessageWizardArrivedStep.EmailLayout : Return MessageDefinition.ReportRow.EmailFormatID.GetValueOrDefault    '1
             Case MessageWizardArrivedStep.PreviewEnvelope : Return MessageDefinition.ReportRow.DocumentTypeID.GetValueOrDefault    '6
             Case Else
@@ -198,7 +198,7 @@ Public Class FENSALIXMessageLibrary
           If (.MessageBuilderWizardArrivedStep IsNot Nothing) Then
             Select Case .MessageBuilderWizardArrivedStep
 
-              Case MessageWizardArrivedStep.Recipients
+              Case MessageWizardArrivedStep.DocumentLayout
                 Return FENSALIXObjectFactory.CreateObject(Of FENSALIXDocumentMessageWriter)()
 
               Case MessageWizardArrivedStep.EmailLayout
@@ -254,7 +254,7 @@ Public Class FENSALIXMessageLibrary
             Select Case .MessageBuilderWizardArrivedStep
 
               ' DocumentText is read only after EnsureDocumentTextIsLoaded has run for the row.
-              Case MessageWizardArrivedStep.Recipients ' MessageWizardArrivedStep.DocumentMessage
+              Case MessageWizardArrivedStep.DocumentLayout ' MessageWizardArrivedStep.DocumentMessage
                 '' NOTE: The document text of the report is the definition of the main message body 
                 MessageDefinition.Report.EnsureDocumentTextIsLoaded(MessageDefinition.Report(0))
                 Return MessageDefinition.ReportRow.DocumentText
@@ -270,11 +270,11 @@ Public Class FENSALIXMessageLibrary
 
                 Return strText
 
-              Case MessageWizardArrivedStep.PreviewEnvelope, MessageWizardArrivedStep.EnvelopeRecipients
+              Case MessageWizardArrivedStep.PreviewEnvelope, MessageWizardArrivedStep.Recipients
 
                 Return String.Empty
 
-              Case MessageWizardArrivedStep.MultipleAttachmentsSummary, MessageWizardArrivedStep.SMSMessageText
+              Case MessageWizardArrivedStep.NotificationLayout, MessageWizardArrivedStep.SMSTextLayout
                 Return .SMSText
               Case Else
                 Return ""

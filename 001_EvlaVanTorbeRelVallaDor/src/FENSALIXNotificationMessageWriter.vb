@@ -39,7 +39,7 @@ Public Class FENSALIXNotificationMessageWriter
         End If
         'Set default parameters for Push Notification
 
-        Dim m_Row = m_DataTable.NewFENSALIX_NotificationRow(MessageDefinition, strMessage, data.CurrentRow(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
+        Dim m_Row = m_DataTable.NewCCC_NotificationRow(MessageDefinition, strMessage, data.CurrentRow(True), PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
 
         m_Row.Title = strTitle
         m_Row.Message = strMessage

@@ -137,7 +137,6 @@ Public Class FENSALIXRecentRecordLibrary
     If (FENSALIXFeatures.EnableRecentRecords) Then
       FENSALIXCheck.CheckNotNothing(Row, "Row")
       Dim dsid As Guid = Row.Table.DataSourceID
-      Dim intTempID As Integer = Row.Table.Item(True)
       ' Any failure inside this block is discarded, so recording a recent record never stops the
       ' caller. A null Row is still rejected above.
       Try

@@ -18,7 +18,7 @@ Public Class FENSALIXTwoFactorAuthenticationLibrary
         Dim drEmail As FENSALIX_EmailRow = clnEmailer.NewRow
         drEmail.RecipientAddress = UserDetails.EmailAddress
         drEmail.Subject = Subject
-        drEmail.BodyFormatID = FENSALIX_EmailRow.TextFormat.HTML
+        drEmail.BodyFormatID = TextFormat.HTML
         drEmail.Body = Body
         drEmail.FromAddress = FromAddress
         drEmail.SendErrorToEmailOnError = FromAddress

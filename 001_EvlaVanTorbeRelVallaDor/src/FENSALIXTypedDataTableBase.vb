@@ -108,7 +108,7 @@ Public Class FENSALIXTypedDataTableBase(Of R As {FENSALIXDataRow}, TA As {DataAc
     Return CType(MyBase.Select(view), R())
   End Function
 
-  Public Sub RemoveRows(ByVal Rows As IEnumerable(Of R))
+  Public Overloads Sub RemoveRows(ByVal Rows As IEnumerable(Of R))
     ' Copy to an array first, because the source may be this table's own enumerator, and
     ' removing rows while enumerating it would change the collection mid-loop.
     For Each VarRow As R In Rows.ToArray()

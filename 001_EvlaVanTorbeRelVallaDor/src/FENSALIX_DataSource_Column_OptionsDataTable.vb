@@ -67,7 +67,7 @@ Public Class FENSALIX_DataSource_Column_OptionsDataTable
         ' So, do checks in here for valid data only. Do not do any checks for broken rules where the settings in the database could 
         ' previously have been correct using an old stored proc or snapshot that was superceeded. Those checks are run from other procedures.
 
-        Dim DataSource As FENSALIX_DataSourceDataSet = FENSALIXMetaData.GetDataSource(Row.DataSourceID.Value, UserProps, Nothing)
+        Dim DataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(Row.DataSourceID.Value, UserProps, Nothing)
         Dim SourceColumn As FENSALIX_DataSource_ColumnRow = DataSource.Columns.FindByDataSourceColumnName(Row.DataSourceColumnName)
         Dim HasDefaultValue As Boolean
         ' Any non-empty default counts as a default here, even when its type could not be

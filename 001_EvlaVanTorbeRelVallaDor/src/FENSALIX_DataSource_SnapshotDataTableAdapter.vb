@@ -1,7 +1,6 @@
 Imports EvlaVan.TorbeRel.VallaDor.DataAccess
 Imports System.ComponentModel
 Imports Newtonsoft.Json
-Imports EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataCommandParameters
 Public Class FENSALIX_DataSource_SnapshotDataTableAdapter
     Inherits FENSALIXDataTableAdapter
     Public Sub DeleteRedundantSnapshots()
@@ -18,7 +17,7 @@ Public Class FENSALIX_DataSource_SnapshotDataTableAdapter
         Dim NewCommandParameters As New FENSALIXDataCommandParameters(Command, CommandType.Text, "_FENSALIX_DataSource_Snapshot", UserProps)
         ' The join covers every snapshot and OfflineInfo row, so the long-operations timeout
         ' is used.
-        NewCommandParameters.TimeoutType = FENSALIXDataCommandParameters.TimeOutType.LongOperations
+        NewCommandParameters.TimeoutType = VallaDor.TimeOutType.LongOperations
         DataCommandLibrary.CommandExecute(NewCommandParameters)
     End Sub
     ''' <summary>

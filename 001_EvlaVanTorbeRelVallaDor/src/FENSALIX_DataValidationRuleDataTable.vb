@@ -27,7 +27,7 @@ Public Class FENSALIX_DataValidationRuleDataTable
 
     Row.RuleEnforcementLevel = EnforcementLevel.WarningEnforcement
 
-    Row.CreatedBy = FENSALIXDataTable.GetCurrentUserName
+    Row.CreatedBy = Me.GetCurrentUserName
     Row.CreatedDate = FENSALIXDateTimeLibrary.Now
 
     With Row

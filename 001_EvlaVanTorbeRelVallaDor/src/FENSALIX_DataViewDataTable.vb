@@ -310,7 +310,7 @@ Public Class FENSALIX_DataViewDataTable
             lReturnValue = lSubset(0)
         Else
             Dim lArray2() As FENSALIX_DataViewRow = Me.Select()
-            lSubset = lArray2.Where(Function(r) r.ViewType Is Nothing OrElse r.ViewType <> FENSALIXDataViewDataSet.ViewType.ConditionalFormattingFilter.ToString())
+            lSubset = lArray2.Where(Function(r) r.ViewType Is Nothing OrElse r.ViewType <> ViewType.ConditionalFormattingFilter.ToString())
             lReturnValue = lSubset(0)
         End If
 

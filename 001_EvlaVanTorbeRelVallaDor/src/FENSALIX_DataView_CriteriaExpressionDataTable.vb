@@ -701,7 +701,7 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
                         DisplayText = NotPrefix & "Exactly matching '" & GetSingleValueDisplayText(Row.Expression2, CriteriaType, col, Row) & "'"
                     ElseIf CriteriaType = CriteriaType.BooleanPicker Then
                         DisplayText = NotPrefix & GetSingleValueDisplayText(Row.Expression2, CriteriaType, col, Row)
-                    ElseIf CriteriaType = CriteriaType.Combo Then
+                    ElseIf CriteriaType = VallaDor.CriteriaType.Lookup Then
                         DisplayText = NotPrefix & GetSingleValueDisplayText(Row.Expression2, CriteriaType, col, Row)
                     Else
                         DisplayText = NotPrefix & "Equals " & GetSingleValueDisplayText(Row.Expression2, CriteriaType, col, Row)

@@ -19,7 +19,7 @@ Public Class FENSALIX_DocumentDataTableAdapter
      Using Tran As New FENSALIXTransactionScope(FENSALIXDatabaseConnectInfoList.FindDatabaseConnectInfo(Table.DataSourceDefinitionRow, True))
        'this code solves a problem where if new rows are saved to this table after the report was generated (when a row is novalid and pending) then the old rows become valid.
        'so this code will find rows with the same ReportID, Pkey and link value as rows being saved here as new rows. These pending or canceled old rows are deleted so they are not viewable anymore.
-       Dim Cmdtext As String = "DELETE FROM _FENSALIX_Document WHERE DocumentStatusID IN (" & DocumentStatus.Pending & "," & DocumentStatus.Canceled & ") AND ReportID = @ReportID AND RowPrimaryKeyValue = @RowPrimaryKeyValue AND DataSourceLinkID = @DataSourceLinkID"
+       Dim Cmdtext As String = "DELETE FROM _FENSALIX_Document WHERE DocumentStatusID IN (" & DocumentStatus.Pending & "," & DocumentStatus.Failed & ") AND ReportID = @ReportID AND RowPrimaryKeyValue = @RowPrimaryKeyValue AND DataSourceLinkID = @DataSourceLinkID"
        ' One command object serves every Added row. Only the three parameters change per row, and
        ' the status filter is fixed in the text.
        Dim CMD As FENSALIXDataCommandParameters = New FENSALIXDataCommandParameters(Cmdtext, CommandType.Text, "_FENSALIX_Document", UserProps)

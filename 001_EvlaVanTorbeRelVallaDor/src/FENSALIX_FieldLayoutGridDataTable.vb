@@ -79,7 +79,7 @@ Public Class FENSALIX_FieldLayoutGridDataTable
       If Row IsNot Nothing Then
         ' Loads FieldLayoutDataSourceID from the database first, so the row holds the value read
         ' on the next line.
-        Row.Table.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.ReloadAllColumns, Nothing, Row.Table.FieldLayoutDataSourceIDColumn)
+        Row.Table.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.ReloadAllColumns, Nothing, {Row.Table.FieldLayoutDataSourceIDColumn})
       End If
       Dim FieldLayoutDataSourceID As Guid? = FENSALIXDataSetLibrary.GetValueFromRowOrView(Of Guid?)(Me.FieldLayoutDataSourceIDColumn, Row, ViewFromGrid)
       If Not FieldLayoutDataSourceID.HasValue AndAlso Me.DataSet IsNot Nothing Then
@@ -133,7 +133,7 @@ Public Class FENSALIX_FieldLayoutGridDataTable
     Dim ConnectedDataSourceID As Guid? = FENSALIXDataSetLibrary.GetValueFromRowOrView(Of Guid?)(DataSourceIDColumn.ColumnName, Row, ViewFromGrid)
     If Not ConnectedDataSourceID.HasValue Then
       If Row IsNot Nothing Then
-        Row.Table.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.ReloadAllColumns, Nothing, Row.Table.FieldLayoutDataSourceIDColumn)
+        Row.Table.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.ReloadAllColumns, Nothing, {Row.Table.FieldLayoutDataSourceIDColumn})
       End If
       ConnectedDataSourceID = FENSALIXDataSetLibrary.GetValueFromRowOrView(Of Guid?)(Me.FieldLayoutDataSourceIDColumn, Row, ViewFromGrid)
       If Not ConnectedDataSourceID.HasValue Then

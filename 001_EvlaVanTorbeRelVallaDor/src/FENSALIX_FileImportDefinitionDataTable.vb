@@ -41,7 +41,7 @@ Public Class FENSALIX_FileImportDefinitionDataTable
          .FileNameFormat = ""
          .FirstLineFormat = ""
          .ImportSourceType = ImportSourceType.Delimited
-         .ImportBehaviour = ImportBehaviour.GovernedByUser
+         .ImportBehaviour = ImportBehaviour.InsertWhereNotExists
          .AllowUserToPreviewData = False
          .UseRowHeaderFindColumns = False
          .IncludesRowHeader = False

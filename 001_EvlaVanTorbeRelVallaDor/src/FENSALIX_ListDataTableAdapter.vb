@@ -78,7 +78,7 @@ Public Class FENSALIX_ListDataTableAdapter
                     If rowList.IsShared.HasValue Then
                         If rowList.IsShared.Value = True Then
                             'Shared with owner, do not delete these records which includes system user selectors
-                            If rowList.OwnerSystemUserID.HasValue AndAlso rowList.OwnerSystemUserID.Value = colLists.CurrentUserID Then
+                            If rowList.OwnerSystemUserID.HasValue AndAlso rowList.OwnerSystemUserID.Value = colLists.GetCurrentSystemUserID Then
                                 Continue For
                             End If
 

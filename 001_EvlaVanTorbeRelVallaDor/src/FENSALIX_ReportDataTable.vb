@@ -101,7 +101,7 @@ Partial Public Class FENSALIX_ReportDataTable
         Row.CanModifyProcessedMessages = False 'disabled by default for all
         Row.IsLinkedToDataSourceScreens = True 'linked by default
         Row.IsAvailableFromDashBoards = False 'not available from dashboards by default
-        Row.ChartPaletteID = ChartPalette.Default
+        Row.ChartPaletteID = ChartPalette.DefaultPalette
         ' Follows the library-wide Word flag, which EnsureDocumentTextIsLoaded checks again
         ' before optimising text.
         Row.DocumentEditExternally = FENSALIXDocumentLibrary.ShouldOptimiseForMSWord
@@ -274,7 +274,7 @@ Partial Public Class FENSALIX_ReportDataTable
         row.EmailPriorityOrder = 1
         row.ChartHeight = Nothing
         row.IsLinkedToDataSourceScreens = True
-        row.MessageRecordingOptionID = MessageRecordingOption.Success
+        row.MessageRecordingOptionID = MessageRecordingOption.DetailsOnly
         ' Messages are always Standard, whatever DefaultNewReportsAsLinkedReport says.
         row.ReportSourceID = ReportSource.Standard
         row.EmailFromAddress = Nothing

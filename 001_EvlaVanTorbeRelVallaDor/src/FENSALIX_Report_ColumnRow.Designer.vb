@@ -847,7 +847,7 @@ Public Class FENSALIX_Report_ColumnRow
                 If (ParentDataSource IsNot Nothing) Then
                     Dim ColumnRow As FENSALIX_DataSource_ColumnRow = ParentDataSource.Columns.FindByDataSourceColumnName(Me.ColumnExpressionText)
                     If (ColumnRow IsNot Nothing) Then
-                        If (((ColumnRow.LookupType Is Nothing OrElse ColumnRow.LookupType = VallaDor.LookupType.AnyRecord) _
+                        If (((ColumnRow.LookupType Is Nothing OrElse ColumnRow.LookupType = VallaDor.LookupType.UseLookupDataSource) _
                             AndAlso (Len(ColumnRow.LookupDataSourceColumnName) > 0)) _
                             AndAlso (Len(ColumnRow.LookupDataSourceName) > 0)) Then
 
@@ -1123,7 +1123,7 @@ Public Class FENSALIX_Report_ColumnRow
             Dim DatasourceColumnDefinitionRow As FENSALIX_DataSource_ColumnRow = Me.FindDataSourceColumn()
             If (DatasourceColumnDefinitionRow IsNot Nothing) Then
                 If (Me.UseSnapshotIDDefaultExpressionText) Then
-                    Return VallaDor.DateTimeOptions.DateTimeDay
+                    Return VallaDor.DateTimeOptions.DateOnly
                 Else
                     Return DatasourceColumnDefinitionRow.DateTimeOptions
                 End If
@@ -1364,7 +1364,7 @@ Public Class FENSALIX_Report_ColumnRow
             If ((AvailableColumn IsNot Nothing) AndAlso (AvailableColumn.LookupType IsNot Nothing)) Then
                 Return AvailableColumn.LookupType
             ElseIf ((Me.LookupDataSourceName IsNot Nothing) AndAlso (Me.LookupDataSourceColumnName IsNot Nothing)) Then
-                Return VallaDor.LookupType.AnyRecord
+                Return VallaDor.LookupType.UseLookupDataSource
             Else
                 Return Nothing
             End If

@@ -73,7 +73,7 @@ Public Class FENSALIX_TeamsMessageDataTable
             If Row.RecipientAddress IsNot Nothing Then
                 Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.RecipientAddress, EnforcementLevel.NoEnforcement, "To Address"))
             End If
-            Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.Body, EnforcementLevel.NoEnforcement, "Report/Message", TextFormat.MergeTerms_AndUserSearch))
+            Row.BrokenRules.AppendRules(FENSALIXMessageLibrary.ValidateTextForInvalidTags(Row.Body, EnforcementLevel.NoEnforcement, "Report/Message", TextFormat.HTML))
         End If
     End Sub
 

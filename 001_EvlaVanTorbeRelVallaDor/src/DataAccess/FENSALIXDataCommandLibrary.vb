@@ -273,7 +273,7 @@ Namespace DataAccess
                     ' Stores the result only if the table started empty, caching is on, the table
                     ' allows caching, and, under OnlyEmptyResults, no rows came back. For example,
                     ' OnlyEmptyResults with 3 loaded rows stores nothing.
-                    If PreviousCountBeforeLoad = 0 AndAlso FENSALIXTable IsNot Nothing AndAlso CacheLevel <> CacheLevel.Never AndAlso (CacheLevel <> Caching.CacheLevel.OnlyEmptyResults OrElse FENSALIXTable.Rows.Count <= 0) AndAlso FENSALIXTable.GetCanCache Then
+                    If PreviousCountBeforeLoad = 0 AndAlso FENSALIXTable IsNot Nothing AndAlso CacheLevel <> CacheLevel.Never AndAlso (CacheLevel <> VallaDor.CacheLevel.OnlyEmptyResults OrElse FENSALIXTable.Rows.Count <= 0) AndAlso FENSALIXTable.GetCanCache Then
                         FENSALIXDataCache.StoreDataFromTable(FENSALIXTable, Params, DBInfoDataWillComeFrom)
                     End If
                 End If

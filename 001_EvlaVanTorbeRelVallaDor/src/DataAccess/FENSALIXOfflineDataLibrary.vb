@@ -1489,10 +1489,10 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         If FENSALIXBlankLibrary.IsNotBlank(ErrorMessage) Then
             oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Failed
         ElseIf IsInitialCall Then
-            oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Queued
+            oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Pending
         Else
             oflinfo.WasSnapshotCompleted = True
-            oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Completed
+            oflinfo.SnapshotStatus = TorbeRel.VallaDor.SnapshotStatus.Complete
         End If
         oflinfo.LastSnapshotTime = UtcNow ' Set it to UTCNow on both begin and end of snapshot so that if it fails then the time isn't a time that suggests it succeeded
         If FENSALIXBlankLibrary.IsNotBlank(ManualSnapshotName) Then

@@ -121,7 +121,7 @@ Namespace DataAccess
       ' will include the use offline data flag, but the filters will be applied in the same way, due to the
       ' presences of the Snapshot ID filter.
 
-      UseOfflineData = UseOfflineData AndAlso dstDataSource IsNot Nothing AndAlso (dstDataSource.DataSourceRow.DataSourceAvailability = DataToUse.Online OrElse dstDataSource.DataSourceRow.DataSourceAvailability = DataToUse.OfflineOrOnline)
+      UseOfflineData = UseOfflineData AndAlso dstDataSource IsNot Nothing AndAlso (dstDataSource.DataSourceRow.DataSourceAvailability = DataToUse.OnlineOnly OrElse dstDataSource.DataSourceRow.DataSourceAvailability = DataToUse.OfflineOrOnline)
 
       ' When the data source has no snapshot column, the "Snapshot ID" column is dropped from the
       ' report view.
