@@ -76,4 +76,16 @@ Public Class SQLWriterTests
         Assert.Contains("LEFT JOIN [_FENSALIX_Contact] AS [_FENSALIX_Contact_MobileNo_link] WITH (NOLOCK) ON [_FENSALIX_Contact_MobileNo_link].[MobileNumber] = [_FENSALIX_SMSReceived].[MobileNo]", sql)
     End Sub
 
+    ''' <summary>A filter on a column the view has not selected still reaches the WHERE clause.</summary>
+    <Fact>
+    Public Sub FilterOnUnselectedColumn_IsWritten()
+        Dim def As CCCDataSourceDataSet = Nothing
+        Dim table = CreateTable(def)
+        Dim view = FENSALIXDataViewDataSet.CreateDataView(table)
+        view.Columns.EnsureColumnsAreSelected(False, False, table.MessageColumn)
+        view.Filters.AddRow(LogicAndOr.And, table.MobileNoColumn, FilterOperator.OperatorEquals, "07700 900123", False)
+
+        Assert.Contains("WHERE ([_FENSALIX_SMSReceived].[MobileNo] = '07700 900123')", SelectSQL(table, def, view, SqlServer))
+    End Sub
+
 End Class

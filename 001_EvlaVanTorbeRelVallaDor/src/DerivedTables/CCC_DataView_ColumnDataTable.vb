@@ -220,6 +220,8 @@ Public Class CCC_DataView_ColumnDataTable
         For Each Column As Object In Columns
             If TypeOf Column Is DataColumn Then
                 EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, DirectCast(Column, DataColumn))
+            ElseIf TypeOf Column Is ICCCAvailableColumn Then
+                EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, DirectCast(Column, ICCCAvailableColumn))
             Else
                 EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, CStr(Column))
             End If
