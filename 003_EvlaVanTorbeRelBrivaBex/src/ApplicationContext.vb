@@ -55,12 +55,12 @@ Public Class CCCOpenAttachmentCommand
                 If attachmentRecord.IsConfidential.Value Then
                     'check permissions to see if the user can view the attachment
                     Dim CurrentUser As String = CCCAuthenticationLibrary.GetCurrentUserName(Nothing)
-                    If CCCPermissionsLibrary.DoesUserHavePermission(CurrentUser, "AllowViewConfidentialAttachments", "Allow", "Action", True, Nothing) = False Then
+                    If CCCPermissionsLibrary.DoesUserHavePermission(CurrentUser, "AllowViewConfidentialAttachments", "Allow", "Action", True) = False Then
                         ' The creator match ignores case, so user names differing only in case
                         ' count as the creator.
                         If String.Equals(attachmentRecord.CreatedBy, CurrentUser, StringComparison.OrdinalIgnoreCase) = False Then
                             'check they have permission to open this instance of attachment
-                            If CCCPermissionsLibrary.DoesUserHavePermission(CurrentUser, attachmentRecord.AttachmentID.Value.ToString(), "Open", PermissionObjectType.Attachment, True, Nothing) = False Then
+                            If CCCPermissionsLibrary.DoesUserHavePermission(CurrentUser, attachmentRecord.AttachmentID.Value.ToString(), "Open", PermissionObjectType.Attachment, True) = False Then
                                 AllowOpen = False
                             End If
                         End If

@@ -2545,7 +2545,7 @@ Public Class BrivaBexStandardAppearanceLibrary
         ' Any ScaleMode value not listed keeps a scale of 1. In LocalMachine mode at 120 dpi, 120
         ' / 96 gives 1.25.
         Select Case ScaleMode
-            Case EvlaVan.TorbeRel.VallaDor.ScaleMode.LocalMachine
+            Case EvlaVan.TorbeRel.VallaDor.ScaleMode.DPI
                 scale = GetLocalMachineDpi() / 96
             Case EvlaVan.TorbeRel.VallaDor.ScaleMode.Custom
                 scale = CustomScale

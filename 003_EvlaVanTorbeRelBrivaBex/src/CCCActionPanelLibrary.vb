@@ -32,7 +32,7 @@ Public Class CCCActionPanelLibrary
 
     Public Shared Function CreateFilterDataViewDataSet(ByVal DatasourceID As Guid, ByVal ShouldImportFilterDataView As Boolean, ByVal FilterValueList As List(Of CCCFilterValue)) As CCCDataViewDataSet
         Dim FilterDataView As CCCDataViewDataSet = Nothing
-        FilterDataView = CCCActiveDirectoryLibrary.CreateDefaultDataViewDataSet(CCCDataTableFactory.CreateDataTable(CCCMetaData.GetDataSource(DatasourceID, Nothing, Nothing), True))
+        FilterDataView = CCCActiveDirectoryLibrary.CreateDefaultDataViewDataSet(CCCDataTableFactory.CreateDataTable(CCCMetaData.GetDataSource(DatasourceID), True))
         ' Without the flag the view keeps its default filters and FilterValueList is not read.
         If ShouldImportFilterDataView Then
             CCCFilterValue.ImportFilterToDataViewDataSet(FilterDataView.Filters, FilterValueList)

@@ -98,7 +98,7 @@ Public Class CCCActiveDirectoryExportConfigurationPanel_StringBuilder
             If CCCBlankLibrary.IsBlank(Me.MyDataSourceID) Then
                 Return Nothing
             Else
-                Return CCCMetaData.GetDataSource(Me.MyDataSourceID, Nothing, Nothing)
+                Return CCCMetaData.GetDataSource(Me.MyDataSourceID)
             End If
 
         End Get

@@ -48,13 +48,13 @@ Partial Public Class CCCAllocateUnallocateVertical
     Private Sub btnDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDown.Click
         ' A click only raises the event while the button is enabled.
         If btnDown.Enabled Then
-            RaiseEvent AllocateUnallocate(Me, New CCCAllocateUnallocateEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.Allocate))
+            RaiseEvent AllocateUnallocate(Me, New CCCAllocateUnallocateEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
         End If
     End Sub
 
     Private Sub btnUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUp.Click
         If btnUp.Enabled Then
-            RaiseEvent AllocateUnallocate(Me, New CCCAllocateUnallocateEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.UnAllocate))
+            RaiseEvent AllocateUnallocate(Me, New CCCAllocateUnallocateEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.UnallocateSelectedRow))
         End If
     End Sub
 

@@ -660,7 +660,7 @@ Public Class CCCApplicationStartup
 
     Public Overridable Sub InitialiseApplication_DataCacheCheck()
         'Make sure we are in sync with server
-        CCCDataCache.SyncCacheInfoWithDatabase(Nothing)
+        CCCDataCache.SyncCacheInfoWithDatabase()
     End Sub
 
     Public Overridable Sub InitialiseApplication_SetApplicationID()

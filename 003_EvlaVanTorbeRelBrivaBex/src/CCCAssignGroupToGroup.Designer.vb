@@ -71,7 +71,7 @@ Partial Class CCCAssignGroupToGroup
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.IgnoreMeImNotHere
         Me.Controls.Add(Me.CccField1)
         Me.Controls.Add(Me.ChildPermissionGroupIDCCCField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.DisplayAll
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCAssignGroupToGroup"
         Me.ShowDetailsToolbar = True
         Me.Text = "Permission Group Child Group"

@@ -57,7 +57,7 @@ Partial Class CCCAssignObjectActionToGroup
         Me.ClientSize = New System.Drawing.Size(410, 175)
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.IgnoreMeImNotHere
         Me.Controls.Add(Me.PermissionGroupIDCCCField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.DisplayAll
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCAssignObjectActionToGroup"
         Me.ShowDetailsToolbar = True
         Me.Text = "Permission Group Object Action"

@@ -46,7 +46,7 @@ Partial Class CCCBrowseDataSet
         '
         'CccWinDataGrid1
         '
-        Me.CccWinDataGrid1.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.DoNotAddDataView
+        Me.CccWinDataGrid1.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.False
         Me.CccWinDataGrid1.AllowEdit = False
         Me.CccWinDataGrid1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _

@@ -59,7 +59,7 @@ Public Class CCCCriteriaFormForDates
                 optBetweenTop.Checked = True
                 Dim Values() As String = Nothing
                 If (Len(CriteriaExpressionRow.Expression2) > 0) Then
-                    Values = CriteriaExpressionRow.Expression2.EnsureStringIsNotEnclosed().Split(",")
+                    Values = CCCStringLibrary.EnsureStringIsNotEnclosed(CriteriaExpressionRow.Expression2, "'").Split(",")
                 End If
                 ' The check for "Ago"/"Ahead" is case sensitive. These are the exact item texts of
                 ' the AgoAhead combos, which are written into the display text at 1009.
@@ -68,9 +68,9 @@ Public Class CCCCriteriaFormForDates
 
                     If (Len(CriteriaExpressionRow.Expression2) > 0) AndAlso (Values IsNot Nothing AndAlso Values.Length = 2) Then
 
-                        CalenderBetweenTimeFrom.Value = Values(0).Convert(Of Date)()
+                        CalenderBetweenTimeFrom.Value = FENSALIXDataTypeConverter.Convert(Of Date)(Values(0))
                         CalenderBetweenTimeFrom.IsNullDate = False
-                        CalenderBetweenTimeTo.Value = Values(1).Convert(Of Date)()
+                        CalenderBetweenTimeTo.Value = FENSALIXDataTypeConverter.Convert(Of Date)(Values(1))
                         CalenderBetweenTimeTo.IsNullDate = False
                     End If
                 Else
@@ -80,7 +80,7 @@ Public Class CCCCriteriaFormForDates
                     If CriteriaExpressionRow.Expression2DisplayValues.StartsWith("During", StringComparison.OrdinalIgnoreCase) Then
                         optEqualsTop.Checked = True
                         optEqualsDuring.Checked = True
-                        calenderDuringDateTime.Value = Values(0).Convert(Of Date)()
+                        calenderDuringDateTime.Value = FENSALIXDataTypeConverter.Convert(Of Date)(Values(0))
                         calenderDuringDateTime.IsNullDate = False
                     ElseIf CriteriaExpressionRow.Expression2DisplayValues.Contains("AND") Then
                         optBetweenPeriods.Checked = True
@@ -96,7 +96,7 @@ Public Class CCCCriteriaFormForDates
 
                     Else
                         optBetweenInDay.Checked = True
-                        CalendarBetweenInDay.Value = Values(0).Convert(Of Date)()
+                        CalendarBetweenInDay.Value = FENSALIXDataTypeConverter.Convert(Of Date)(Values(0))
                         CalendarBetweenInDay.IsNullDate = False
                     End If
                 End If
@@ -112,7 +112,7 @@ Public Class CCCCriteriaFormForDates
                     optFromPeriod.Checked = True
                 Else
                     optFromDate.Checked = True
-                    CalenderFromDate.Value = CriteriaExpressionRow.Expression2.EnsureStringIsNotEnclosed().Convert(Of Date)()
+                    CalenderFromDate.Value = FENSALIXDataTypeConverter.Convert(Of Date)(CCCStringLibrary.EnsureStringIsNotEnclosed(CriteriaExpressionRow.Expression2, "'"))
                     CalenderFromDate.IsNullDate = False
                 End If
             ElseIf (CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThanOrEquals OrElse CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThan) Then
@@ -127,7 +127,7 @@ Public Class CCCCriteriaFormForDates
                     optToPeriod.Checked = True
                 Else
                     optToDate.Checked = True
-                    CalenderToDate.Value = CriteriaExpressionRow.Expression2.EnsureStringIsNotEnclosed().Convert(Of Date)()
+                    CalenderToDate.Value = FENSALIXDataTypeConverter.Convert(Of Date)(CCCStringLibrary.EnsureStringIsNotEnclosed(CriteriaExpressionRow.Expression2, "'"))
                     CalenderToDate.IsNullDate = False
                 End If
 
@@ -135,7 +135,7 @@ Public Class CCCCriteriaFormForDates
                 optEqualsTop.Checked = True
                 If CriteriaExpressionRow.Expression2DisplayValues.ToUpper.Contains("EQUALS") AndAlso CriteriaExpressionRow.Expression2DisplayValues.Contains("Ago") = False AndAlso CriteriaExpressionRow.Expression2DisplayValues.Contains("Ahead") = False Then
                     optEqualsDate.Checked = True
-                    CalendeEqualsDate.Value = CriteriaExpressionRow.Expression2.EnsureStringIsNotEnclosed().Convert(Of Date)()
+                    CalendeEqualsDate.Value = FENSALIXDataTypeConverter.Convert(Of Date)(CCCStringLibrary.EnsureStringIsNotEnclosed(CriteriaExpressionRow.Expression2, "'"))
                     CalendeEqualsDate.IsNullDate = False
                 Else
                     optEqualsPeriods.Checked = True
@@ -156,10 +156,10 @@ Public Class CCCCriteriaFormForDates
         ' AdditionalExpression1 holds two TimeOfDay strings joined by a comma, such as
         ' "08:30:00,17:00:00", as written at 1039.
         If CCCBlankLibrary.IsBlank(CriteriaExpressionRow.AdditionalExpression1) = False Then
-            Dim Values() As String = CriteriaExpressionRow.AdditionalExpression1.EnsureStringIsNotEnclosed().Split(",")
+            Dim Values() As String = CCCStringLibrary.EnsureStringIsNotEnclosed(CriteriaExpressionRow.AdditionalExpression1, "'").Split(",")
             chkAdditionalTime.Checked = True
-            CalenderAdditionTimeFrom.Value = Values(0).Convert(Of Date)()
-            CalenderAdditionTimeTo.Value = Values(1).Convert(Of Date)()
+            CalenderAdditionTimeFrom.Value = FENSALIXDataTypeConverter.Convert(Of Date)(Values(0))
+            CalenderAdditionTimeTo.Value = FENSALIXDataTypeConverter.Convert(Of Date)(Values(1))
         End If
         If CCCBlankLibrary.IsBlank(CriteriaExpressionRow.AdditionalExpression2) = False Then
             chkAdditionalPeriods.Checked = True
@@ -385,7 +385,7 @@ Public Class CCCCriteriaFormForDates
         If DateControl.IsNullDate = True Then
             Return Nothing
         End If
-        Return DateControl.Value.Convert(Of String)
+        Return FENSALIXDataTypeConverter.Convert(Of String)(DateControl.Value)
     End Function
     Private Sub SetDatePickerOptions(ByVal Picker As CCCCalendarCombo, ByVal Options As Nullable(Of VallaDor.DateTimeOptions))
         With Picker
@@ -394,9 +394,9 @@ Public Class CCCCriteriaFormForDates
             If Options IsNot Nothing Then
 
                 Select Case Options.Value
-                    Case VallaDor.DateTimeOptions.DateAndTime, VallaDor.DateTimeOptions.DateAndTimeWithSeconds, VallaDor.DateTimeOptions.DateTimeUpToSeconds
+                    Case VallaDor.DateTimeOptions.DateAndTime, VallaDor.DateTimeOptions.DateAndTimeWithSeconds, VallaDor.DateTimeOptions.DateAndTimeWithSeconds
                         .DateFormat = Janus.Windows.CalendarCombo.DateFormat.DateTime
-                    Case VallaDor.DateTimeOptions.TimeWithoutSeconds, VallaDor.DateTimeOptions.TimeWithSeconds, VallaDor.DateTimeOptions.TimeUpToSeconds
+                    Case VallaDor.DateTimeOptions.TimeOnly, VallaDor.DateTimeOptions.TimeOnlyWithSeconds, VallaDor.DateTimeOptions.TimeOnlyWithSeconds
                         .DateFormat = Janus.Windows.CalendarCombo.DateFormat.Time
                     ' DateOnly and any other unlisted option also hide the time-of-day filter and
                     ' During, move the periods panel up into the space that frees, and shrink the
@@ -637,7 +637,7 @@ Public Class CCCCriteriaFormForDates
     ''' Date.ToString uses the general format.
     ''' </summary>
     Private Function GetFormatedDateValues(ByVal dVal As String) As String
-        Dim DateVal As Date = dVal.Convert(Of Date)
+        Dim DateVal As Date = FENSALIXDataTypeConverter.Convert(Of Date)(dVal)
         Dim format As String = CCCFieldLibrary.GetFormat(ReportUserViews.GetAvailableColumn(CriteriaExpressionRow))
 
 

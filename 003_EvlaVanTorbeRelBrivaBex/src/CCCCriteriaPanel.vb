@@ -71,7 +71,7 @@ Public Class CCCCriteriaPanel
 
         If Not m_ReportUserViews Is Nothing AndAlso Not m_ReportUserViews.Report Is Nothing AndAlso
             Not m_ReportUserViews.Report.ReportRow Is Nothing Then
-            BlnIsProductionReport = m_ReportUserViews.Report.ReportRow.ReportSourceID.GetValueOrDefault() = ReportSource.Production
+            BlnIsProductionReport = m_ReportUserViews.Report.ReportRow.ReportSourceID.GetValueOrDefault() = ReportSource.Standard
         End If
 
         ' Production reports never show the view picker, even when ShowDataViewPicker is set.
@@ -304,7 +304,7 @@ Public Class CCCCriteriaPanel
             Dim blnShowColumnWidth As Boolean = True
 
             ' Production reports hide all settings except filters.
-            If RptRow.ReportSourceID = ReportSource.Production Then
+            If RptRow.ReportSourceID = ReportSource.Standard Then
                 blnShowSortUnit = False
                 blnShowCriteria = False
                 blnShowColumnFunctions = False

@@ -371,7 +371,7 @@ Partial Class CCCDataSourceLinkDetailsForm
 		Me.Controls.Add(Me.ChildDataSourceIDCCCField)
 		Me.Controls.Add(Me.ParentDataSourceIDCCCField)
 		Me.Controls.Add(Me.ParentKeyFieldsCCCField)
-		Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.AllAuditDetails
+		Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
 		Me.Name = "CCCDataSourceLinkDetailsForm"
 		Me.ShowDetailsToolbar = True
 		Me.Text = "Data Source Link"

@@ -17,16 +17,16 @@ Public Class CCCDataSourceLinkDetailsForm
 		' The key list is rebuilt for the new data source, then the bound value is read back
 		' so the field shows the row's value against the new list.
 		ParentKeyFieldsCCCField.ReloadDropDownList()
-		ReadCCCFieldValueFromBindingSource(ParentKeyFieldsCCCField)
+		ReadFENSALIXFieldValueFromBindingSource(ParentKeyFieldsCCCField)
 	End Sub
 
 	Private Sub ChildDataSourceIDCCCField_ValueChanged(sender As Object, e As EventArgs)
 		ChildKeyFieldsCCCField.ReloadDropDownList()
-		ReadCCCFieldValueFromBindingSource(ChildKeyFieldsCCCField)
+		ReadFENSALIXFieldValueFromBindingSource(ChildKeyFieldsCCCField)
 	End Sub
 
 	Private Sub ParentKeyFieldsCCCField_ValueChanged(sender As Object, e As EventArgs) Handles ParentKeyFieldsCCCField.ValueChanged
-		ReadCCCFieldValueFromBindingSource(ChildKeyFieldsCCCField)
+		ReadFENSALIXFieldValueFromBindingSource(ChildKeyFieldsCCCField)
 		Dim objLookup = TryCast(ParentKeyFieldsCCCField.DataControl, ICCCLookupControl)
 		If objLookup IsNot Nothing Then
 			objLookup.Text = ParentKeyFieldsCCCField.Value

@@ -360,7 +360,7 @@ Partial Class CCCDataSourceManagerColumnDetails
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
     Me.ClientSize = New System.Drawing.Size(528, 630)
     Me.Controls.Add(Me.UiTab1)
-    Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Show
+    Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
     Me.Name = "CCCDataSourceManagerColumnDetails"
     Me.ShowDetailsToolbar = True
     Me.Text = "CCCDataSourceManagerColumnDetails"

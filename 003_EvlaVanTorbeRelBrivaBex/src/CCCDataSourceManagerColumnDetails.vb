@@ -12,13 +12,13 @@ Public Class CCCDataSourceManagerColumnDetails
     ' Checks both the row and the control's current value, so the fields also lock when the type
     ' was just changed to ForeignKey. Locking drops the label to the form's regular font; it is
     ' bold otherwise.
-    If Row.ColumnType = ColumnType.LinkedColumn OrElse CType(CCCBlankLibrary.NoNull(CccColumnTypeControls1.ColumnTypeCCCField.Value, Nothing), ColumnType) = ColumnType.LinkedColumn Then
-      CccColumnTypeControls1.ColumnTypeCCCField.IsReadOnlyOverride = True
+    If Row.ColumnType = ColumnType.LinkedColumn OrElse CType(CCCBlankLibrary.NoNull(CccColumnTypeControls1.ColumnTypeFENSALIXField.Value, Nothing), ColumnType) = ColumnType.LinkedColumn Then
+      CccColumnTypeControls1.ColumnTypeFENSALIXField.IsReadOnlyOverride = True
       cboCodeDataType.ReadOnly = True
       CodeDataTypeLabel.Font = Font
       fldDataSourceColumnName.IsReadOnlyOverride = True
     Else
-      CccColumnTypeControls1.ColumnTypeCCCField.IsReadOnlyOverride = False
+      CccColumnTypeControls1.ColumnTypeFENSALIXField.IsReadOnlyOverride = False
       cboCodeDataType.ReadOnly = False
       CodeDataTypeLabel.Font = New Font(Font, FontStyle.Bold)
       fldDataSourceColumnName.IsReadOnlyOverride = False
@@ -36,7 +36,7 @@ Public Class CCCDataSourceManagerColumnDetails
 
     ' With no data-source row, the ?. comparison is not True, so the Else branch runs.
     Dim DataSourceRow = DataSet.DataSource.Select().FirstOrDefault
-    If DataSourceRow?.DataSourceObjectTypeForRow = DataSourceObjectType.LegacyTable Then
+    If DataSourceRow?.DataSourceObjectTypeForRow = DataSourceObjectType.Standard Then
       DefaultFieldOrderCCCField.CaptionOverride = "Field Order"
       DefaultFieldOrderCCCField.IsRequiredFieldOverride = True
     Else
@@ -47,8 +47,8 @@ Public Class CCCDataSourceManagerColumnDetails
 
     ' Removing the handler before adding it keeps repeated calls to this method from attaching it
     ' more than once.
-    RemoveHandler Me.CccColumnTypeControls1.ColumnTypeCCCField.ValueChanged, AddressOf CccColumnTypeControls1_ColumnTypeCCCField_OnValueChanged
-    AddHandler Me.CccColumnTypeControls1.ColumnTypeCCCField.ValueChanged, AddressOf CccColumnTypeControls1_ColumnTypeCCCField_OnValueChanged
+    RemoveHandler Me.CccColumnTypeControls1.ColumnTypeFENSALIXField.ValueChanged, AddressOf CccColumnTypeControls1_ColumnTypeCCCField_OnValueChanged
+    AddHandler Me.CccColumnTypeControls1.ColumnTypeFENSALIXField.ValueChanged, AddressOf CccColumnTypeControls1_ColumnTypeCCCField_OnValueChanged
   End Sub
 
   Private Sub CccColumnTypeControls1_ColumnTypeCCCField_OnValueChanged(sender As Object, e As EventArgs)
@@ -57,7 +57,7 @@ Public Class CCCDataSourceManagerColumnDetails
 
   Private Sub UpdateDefaultFieldOrderCCCField()
     Dim DataSourceRow = DataSet.DataSource.Select().FirstOrDefault
-    If DataSourceRow?.DataSourceObjectTypeForRow = DataSourceObjectType.LegacyTable Then
+    If DataSourceRow?.DataSourceObjectTypeForRow = DataSourceObjectType.Standard Then
       DefaultFieldOrderCCCField.CaptionOverride = "Field Order"
       DefaultFieldOrderCCCField.IsRequiredFieldOverride = True
     Else

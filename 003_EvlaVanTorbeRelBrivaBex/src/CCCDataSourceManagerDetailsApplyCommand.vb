@@ -115,10 +115,10 @@ Public Class CCCDataSourceManagerDetailsApplyCommand
         Dim objSchema As CCCDatabaseSchemaDataSet = Nothing
         ' Tables and views read the schema from the named database, and SQL expressions from the
         ' query text. Any other type needs OLE DB support, otherwise the columns stay unchanged.
-        If Me.DataEntryForm.DataSourceObjectType = DataSourceObjectType.DatabaseTableOrView Then
-            Dim objConnectionInfo As CCCDatabaseConnectInfo = CCC_DatabaseDataTable.GetDBInfo(Me.DataEntryForm.DataRow.DatabaseName, Nothing)
+        If Me.DataEntryForm.DataSourceObjectType = DataSourceObjectType.Standard Then
+            Dim objConnectionInfo As CCCDatabaseConnectInfo = CCC_DatabaseDataTable.GetDBInfo(Me.DataEntryForm.DataRow.DatabaseName)
             objSchema = CCCDatabaseSchemaLibrary.GetInstance.GetSchema(objConnectionInfo, Me.DataEntryForm.DataRow.DataSourceName, False)
-        ElseIf Me.DataEntryForm.DataSourceObjectType = DataSourceObjectType.SQLExpression Then
+        ElseIf Me.DataEntryForm.DataSourceObjectType = DataSourceObjectType.SQLText Then
             objSchema = CCCDatabaseSchemaLibrary.GetInstance.GetSchemaFromSQLText(Me.DataEntryForm.DataRow.SQLText, Me.DataEntryForm.DataRow.DataSourceName)
 
         ElseIf CCCFeatures.AllowOLEDBDataSources Then
@@ -132,7 +132,7 @@ Public Class CCCDataSourceManagerDetailsApplyCommand
     End Sub
 
     Private Sub RefreshData()
-        Dim objDataSource As CCCDataSourceDataSet = CCCMetaData.GetDataSource(Me.DataEntryForm.DataRow.DataSourceID.GetValueOrDefault(), Nothing, Nothing)
+        Dim objDataSource As CCCDataSourceDataSet = CCCMetaData.GetDataSource(Me.DataEntryForm.DataRow.DataSourceID.GetValueOrDefault())
         If Not objDataSource Is Nothing Then
             Debug.Print("Running refresh data OLEDB before saving at " & Now.ToLongTimeString)
             objDataSource.TransferOLEDBDataToDatabaseIfNecessary(True)

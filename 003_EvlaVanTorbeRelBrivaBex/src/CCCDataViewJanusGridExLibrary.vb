@@ -554,9 +554,9 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         If Not IgnorePermissions Then
             Select Case GetFieldPermissions(col)
                 ' NoAccess leaves the column unchanged here.
-                Case VallaDor.FieldPermissions.NoAccess
+                Case VallaDor.FieldPermissions.FieldDataHidden
                     'no further action.
-                Case VallaDor.FieldPermissions.DataOnly
+                Case VallaDor.FieldPermissions.FieldReadonly
                     ' Read-only and data-only permissions switch off IsEditable on the view
                     ' row itself. AddColumnsCore reads IsEditable only after this call
                     ' returns, so the permission check must run before the editability check
@@ -565,7 +565,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                     colGrid.ColumnType = ColumnType.Text
                     ' Data-only columns are forced to plain text and tagged "hide_data".
                     colGrid.Tag = ("hide_data")
-                Case VallaDor.FieldPermissions.ReadOnly
+                Case VallaDor.FieldPermissions.FieldReadonly
                     viewcol.IsEditable = False
                 Case Else
                     'nothing changes
@@ -710,7 +710,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
             Select Case col.TextAlignID.GetValueOrDefault(VallaDor.TextAlign.Left)
                 Case VallaDor.TextAlign.Right
                     FormatStyle.TextAlignment = TextAlignment.Far
-                Case VallaDor.TextAlign.Centre
+                Case VallaDor.TextAlign.Center
                     FormatStyle.TextAlignment = TextAlignment.Center
                 Case VallaDor.TextAlign.Left
                     FormatStyle.TextAlignment = TextAlignment.Near
@@ -951,7 +951,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
             If col.TextAlignID IsNot Nothing Then
                 Select Case col.TextAlignID.Value
                     Case VallaDor.TextAlign.Left : .CellStyle.TextAlignment = TextAlignment.Near
-                    Case VallaDor.TextAlign.Centre : .CellStyle.TextAlignment = TextAlignment.Center
+                    Case VallaDor.TextAlign.Center : .CellStyle.TextAlignment = TextAlignment.Center
                     Case VallaDor.TextAlign.Right : .CellStyle.TextAlignment = TextAlignment.Far
                 End Select
             End If
@@ -977,7 +977,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
             If col.LabelAlignID IsNot Nothing Then
                 Select Case col.LabelAlignID.Value
                     Case VallaDor.TextAlign.Left : .HeaderStyle.TextAlignment = TextAlignment.Near
-                    Case VallaDor.TextAlign.Centre : .HeaderStyle.TextAlignment = TextAlignment.Center
+                    Case VallaDor.TextAlign.Center : .HeaderStyle.TextAlignment = TextAlignment.Center
                     Case VallaDor.TextAlign.Right : .HeaderStyle.TextAlignment = TextAlignment.Far
                 End Select
             End If
@@ -1011,7 +1011,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
                     Case VallaDor.TextAlign.Left
                         .TextAlignment = TextAlignment.Near
-                    Case VallaDor.TextAlign.Centre
+                    Case VallaDor.TextAlign.Center
                         .TextAlignment = TextAlignment.Center
                     Case VallaDor.TextAlign.Right
                         .TextAlignment = TextAlignment.Far
@@ -1056,7 +1056,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
         Dim EditableCol As VallaDor.ICCCAvailableColumn = viewcol.AvailableColumn
 
-        Dim coltype As Type = VallaDor.FENSALIXFieldLibrary.CCCConvertDataTypeFromString(EditableCol.CodeDataType)
+        Dim coltype As Type = VallaDor.FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(EditableCol.CodeDataType)
 
         If coltype Is Nothing Then coltype = GetType(String)
 
@@ -1087,7 +1087,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         If eventArgs.EditableColumnCustomEditor Is Nothing Then
             'We are not using a custom editor from the CustomEditorProvider.
 
-            Dim coltype As Type = VallaDor.FENSALIXFieldLibrary.CCCConvertDataTypeFromString(EditableColumn.CodeDataType)
+            Dim coltype As Type = VallaDor.FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(EditableColumn.CodeDataType)
 
             If coltype Is Nothing Then coltype = GetType(String)
 

@@ -12,7 +12,7 @@ Partial Public Class FENSALIXDataViewSettings
 		DataSet.GetReportDefinition()
 
 		' For now only allow access to managing default view settings if the user has the allow MANAGEDEFAULTVIEWS permission
-		Dim blnFoundDefaultViewPermission As Boolean = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "ManageDefaultViews", "Allow", "Action", True, Nothing)
+		Dim blnFoundDefaultViewPermission As Boolean = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "ManageDefaultViews", "Allow", "Action", True)
 		If Not blnFoundDefaultViewPermission Then
 			grdDefaultViews.Visible = False
 			UserToFilterForDefaultViewFensalixTooltip.Visible = False

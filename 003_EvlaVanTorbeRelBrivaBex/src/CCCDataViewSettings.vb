@@ -54,7 +54,7 @@ Partial Public Class FENSALIXDataViewSettings
     ''' </summary>
     Private Sub ctlAllocSort_AllocateUnallocate(sender As Object, e As CCCAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles ctlAllocSort.AllocateUnallocate
         SetAsEdited()
-        If e.Direction = CCCDataSetLibrary.CCCMoveAllocatedRows.MoveRight Then
+        If e.Direction = CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
             Dim i As Integer = GridSortOrderAvailableColumns.grdSearch.DataGrid.Row
             Dim countRejectedDueToPermission = 0
             For Each _drSourceColumn As CCCDataRow In GridSortOrderAvailableColumns.grdSearch.SelectedRows
@@ -90,7 +90,7 @@ Partial Public Class FENSALIXDataViewSettings
     ''' A double click does the same as allocating to the right.
     ''' </summary>
     Private Sub GridSortOrderAvailableColumns_ColumnDoubleClicked(sender As Object, e As EventArgs) Handles GridSortOrderAvailableColumns.ColumnDoubleClicked
-        Dim CCCAllocateUnallocateEventArgs As New CCCAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.MoveRight)
+        Dim CCCAllocateUnallocateEventArgs As New CCCAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow)
         Me.ctlAllocSort_AllocateUnallocate(sender, CCCAllocateUnallocateEventArgs)
     End Sub
 
@@ -179,8 +179,8 @@ Partial Public Class FENSALIXDataViewSettings
     ''' checked, this returns False.
     ''' </summary>
     Protected Friend Overridable Function GetCanSaveForUser() As Boolean
-        Dim CanCreateNewView = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName, "_CCC_DataView", "Add", PermissionObjectType.Table, False)
-        Dim CanEditOwnExistingView = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName, "_CCC_DataView", "Edit", PermissionObjectType.Table, False)
+        Dim CanCreateNewView = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName, "_CCC_DataView", "Add", PermissionObjectType.DataSource, False)
+        Dim CanEditOwnExistingView = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName, "_CCC_DataView", "Edit", PermissionObjectType.DataSource, False)
         If optViewSaveCurrent.Checked = True AndAlso CanEditOwnExistingView = True Then
             Return True
         ElseIf optViewSaveNew.Checked = True AndAlso CanCreateNewView = True Then
@@ -344,7 +344,7 @@ Partial Public Class FENSALIXDataViewSettings
                 Else
                     s += vbCrLf & "NOTE: You don't have the AllowAccessToAllSharedDataViews permission so you won't be able to select or open and edit this view."
                 End If
-                ReturnBreakingRules.Add(s, Enforcementlevel.Information)
+                ReturnBreakingRules.Add(s, Enforcementlevel.WarningEnforcement)
             End If
             ' ValidateMainRow runs only when the earlier rules all passed, so the user does not
             ' get a second round of errors for the same problem.

@@ -42,9 +42,9 @@ Public Class CCCDefaultReportGenerator
 		UserViewForReportDataSource.CopyLocalValues(View)
 
 		' Any other option does nothing.
-		If PrintPreviewOption = PrintPreviewOption.PreviewReport Then
+		If PrintPreviewOption = PrintPreviewOption.Preview Then
 			CCCReportLibrary.PreviewReport(r, UserViewForReport, UserViewForReportDataSource, Nothing, True)
-		ElseIf PrintPreviewOption = PrintPreviewOption.DirectPrint Then
+		ElseIf PrintPreviewOption = PrintPreviewOption.Print Then
 			CCCReportLibrary.PrintReport(r, UserViewForReport, UserViewForReportDataSource, ReportFormat.Paper, True)
 		End If
 
@@ -58,8 +58,8 @@ Public Class CCCDefaultReportGenerator
 		With r.Report(0)
 			.IsAvailableFromCentralReports = True
 			.IsLinkedToDataSourceScreens = True
-			.ReportTypeID = ReportType.Report
-			.ReportSourceID = ReportSource.DataSourceReport
+			.ReportTypeID = ReportType.Standard
+			.ReportSourceID = ReportSource.Standard
 			.IsPaper = True
 			.IsGrid = True
 
@@ -306,10 +306,10 @@ Public Class CCCDefaultReportGenerator
 					Dim crType = CCCReportUserViews.GetCriteriaDefaultType(ci, View.GetAvailableColumnList())
 					' Date criteria always use EqualToOrBetween, whatever operator the view
 					' filter had.
-					If crType = CriteriaType.Date_ Then
+					If crType = CriteriaType.DatePicker Then
 						._Operator = FilterOperator.OperatorBetween
 						Dim report As New CCCReportUserViews(r, UserViewForReport, UserViewForReportDataSource)
-						report.WorkOutCriteriaDisplayText(critRow, CriteriaType.Date_, ci)
+						report.WorkOutCriteriaDisplayText(critRow, CriteriaType.DatePicker, ci)
 					Else
 						._Operator = viewFilterRow._Operator
 						CCC_DataView_CriteriaExpressionDataTable.WorkOutCriteriaDisplayText(critRow, crType, ci)

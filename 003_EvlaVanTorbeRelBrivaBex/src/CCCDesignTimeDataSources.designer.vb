@@ -33,7 +33,7 @@ Partial Class CCCDesignTimeDataSources
         '
         'grdDataSources
         '
-        Me.grdDataSources.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.NamedDataViews
+        Me.grdDataSources.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdDataSources.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -51,7 +51,7 @@ Partial Class CCCDesignTimeDataSources
         Me.grdDataSources.TabIndex = 2
         Me.grdDataSources.ViewDetailsCommand.DataEntryFormName = "CCCDataSourceDetailsForm"
         Me.grdDataSources.ViewSettingsCommand.AllowLinkedDataSourceColumns = False
-        Me.grdDataSources.ViewSettingsCommand.DataViewSaveOptions = EvlaVan.TorbeRel.VallaDor.DataViewSaveOptions.StoreToUserProfileTable
+        Me.grdDataSources.ViewSettingsCommand.DataViewSaveOptions = EvlaVan.TorbeRel.VallaDor.DataViewSaveOptions.SaveForAllScreens
         '
         'btnSyncWithDB
         '

@@ -581,14 +581,14 @@ Public Class CCCDesignTimeDataSources
                 ' NeverOverwrite files are written only when absent or empty, so edits to them
                 ' survive regeneration. Designer files use OverwriteIfCodeChanged and are
                 ' rewritten whenever the generated text differs.
-                AttemptToWriteCode(tablegen.GenerateDataTableCode(), row.CodePath, OverwriteExistingCode.NeverOverwrite, rules)
+                AttemptToWriteCode(tablegen.GenerateDataTableCode(), row.CodePath, OverwriteExistingCode.Never, rules)
 
-                AttemptToWriteCode(tablegen.GenerateDataTableDesignerCode(), row.CodeDesignerPath, OverwriteExistingCode.OverwriteIfCodeChanged, rules)
+                AttemptToWriteCode(tablegen.GenerateDataTableDesignerCode(), row.CodeDesignerPath, OverwriteExistingCode.WhenChanged, rules)
 
                 If Not CCCBlankLibrary.IsBlank(micro) _
                         OrElse CCCDesignTimeLibrary.UseXMLFilesAsDefinativeSourceOfMetaData _
                         OrElse CCCDesignTimeLibrary.UseXMLFilesToStoreCopyOfMetaData Then
-                    AttemptToWriteCode(tablegen.GenerateDataTableMetaData(), row.CodeDesignerPath.Replace(".cccdt.Designer.vb", ".cccdt.xml"), OverwriteExistingCode.OverwriteIfCodeChanged, rules)
+                    AttemptToWriteCode(tablegen.GenerateDataTableMetaData(), row.CodeDesignerPath.Replace(".cccdt.Designer.vb", ".cccdt.xml"), OverwriteExistingCode.WhenChanged, rules)
                 End If
             Else
                 AttemptToDeleteCode(row.CodePath)
@@ -603,15 +603,15 @@ Public Class CCCDesignTimeDataSources
                 Dim codepath As String = row.CodeDesignerPath.Replace(".cccdt.Designer.vb", ".cccdt.xml")
                 If row.HasXML Then
                     'this ensures XML file is always regenerated when .Designer.vb file changes
-                    AttemptToWriteCode(tablegen.GenerateDataTableMetaData(), codepath, OverwriteExistingCode.OverwriteIfCodeChanged, rules)
+                    AttemptToWriteCode(tablegen.GenerateDataTableMetaData(), codepath, OverwriteExistingCode.WhenChanged, rules)
                 Else
                     AttemptToDeleteCode(codepath)
                 End If
             End If
 
             If row.HasCode AndAlso row.HasTableAdapter Then
-                AttemptToWriteCode(tablegen.GenerateTableAdapterCode(), row.TableAdapterPath, OverwriteExistingCode.NeverOverwrite, rules)
-                AttemptToWriteCode(tablegen.GenerateTableAdapterDesignerCode(), row.TableAdapterDesignerPath, OverwriteExistingCode.OverwriteIfCodeChanged, rules)
+                AttemptToWriteCode(tablegen.GenerateTableAdapterCode(), row.TableAdapterPath, OverwriteExistingCode.Never, rules)
+                AttemptToWriteCode(tablegen.GenerateTableAdapterDesignerCode(), row.TableAdapterDesignerPath, OverwriteExistingCode.WhenChanged, rules)
             Else
                 AttemptToDeleteCode(row.TableAdapterDesignerPath)
                 AttemptToDeleteCode(row.TableAdapterPath)
@@ -635,8 +635,8 @@ Public Class CCCDesignTimeDataSources
                         If CCCDesignTimeLibrary.UseXMLFilesAsDefinativeSourceOfMetaData _
                         OrElse CCCDesignTimeLibrary.UseXMLFilesToStoreCopyOfMetaData _
                         OrElse Not CCCBlankLibrary.IsBlank(micro) Then
-                            AttemptToWriteCode(tablegen.GenerateTypeScriptDataTableCode(), typeScriptPath, OverwriteExistingCode.NeverOverwrite, rules)
-                            AttemptToWriteCode(tablegen.GenerateTypeScriptDataTableDesignerCode(), typeScriptPathDesigner, OverwriteExistingCode.OverwriteIfCodeChanged, rules)
+                            AttemptToWriteCode(tablegen.GenerateTypeScriptDataTableCode(), typeScriptPath, OverwriteExistingCode.Never, rules)
+                            AttemptToWriteCode(tablegen.GenerateTypeScriptDataTableDesignerCode(), typeScriptPathDesigner, OverwriteExistingCode.WhenChanged, rules)
                         End If
                     Else
                         AttemptToDeleteCode(typeScriptPath)
@@ -659,7 +659,7 @@ Public Class CCCDesignTimeDataSources
                 DataSQLPath = tablename & "\" & tableCAFName & ".ds.sql"
                 Dim SQLWriter As DataAccess.CCCSQLLanguageWriter = CCCObjectFactory.CreateObject(Of DataAccess.CCCSQLLanguageWriter)()
                 SQLWriter.SetDBInfo(CCCDatabaseConnectInfo.MainSystemDatabaseDBInfo)
-                AttemptToWriteCode(tablegen.GenerateDataTableMetaDataSQL(SQLWriter), DataSQLPath, OverwriteExistingCode.OverwriteIfCodeChanged, rules)
+                AttemptToWriteCode(tablegen.GenerateDataTableMetaDataSQL(SQLWriter), DataSQLPath, OverwriteExistingCode.WhenChanged, rules)
 
                 DataSQLPath = tablename & "\" & tableCAFName & ".ds.mysql"
                 Dim SQLWriterMySQL As DataAccess.CCCSQLLanguageWriter = CCCObjectFactory.CreateObject(Of DataAccess.CCCSQLLanguageWriter)()
@@ -674,9 +674,9 @@ Public Class CCCDesignTimeDataSources
                                                                              mainDBSystemdbinfoMySQL.LoginName,
                                                                              mainDBSystemdbinfoMySQL.Password)
                 newmainDBSystemdbinfoMySQL.ProviderName = "MySql.Data.MySqlClient"
-                newmainDBSystemdbinfoMySQL.DBConnectionStatus = DBConnectionStatus.ConnectInfo
+                newmainDBSystemdbinfoMySQL.DBConnectionStatus = DBConnectionStatus.Untested
                 SQLWriterMySQL.SetDBInfo(newmainDBSystemdbinfoMySQL)
-                AttemptToWriteCode(tablegen.GenerateDataTableMetaDataSQL(SQLWriterMySQL), DataSQLPath, OverwriteExistingCode.OverwriteIfCodeChanged, rules)
+                AttemptToWriteCode(tablegen.GenerateDataTableMetaDataSQL(SQLWriterMySQL), DataSQLPath, OverwriteExistingCode.WhenChanged, rules)
             End If
         Catch ex As Exception
 
@@ -711,15 +711,15 @@ Public Class CCCDesignTimeDataSources
 
         Dim WriteFile As Boolean
         ' With any other option value WriteFile stays False and nothing is written.
-        If OverwriteExistingCodeFile = OverwriteExistingCode.AlwaysOverwrite Then
+        If OverwriteExistingCodeFile = OverwriteExistingCode.Always Then
             WriteFile = True
-        ElseIf OverwriteExistingCodeFile = OverwriteExistingCode.NeverOverwrite Then
+        ElseIf OverwriteExistingCodeFile = OverwriteExistingCode.Never Then
             If Len(OldCode) > 0 Then
                 WriteFile = False
             Else
                 WriteFile = True
             End If
-        ElseIf OverwriteExistingCodeFile = OverwriteExistingCode.OverwriteIfCodeChanged Then
+        ElseIf OverwriteExistingCodeFile = OverwriteExistingCode.WhenChanged Then
             If IsCodeTheSame(OldCode, NewCode) Then
                 WriteFile = False
             Else
@@ -768,9 +768,9 @@ Public Class CCCDesignTimeDataSources
                 Dim ds As DataSourceAndCodeDataTable = originalds.DataSource
                 Dim columns As CCC_DataSource_ColumnDataTable = originalds.Columns
                 Dim dbSchema As CCCDatabaseSchemaDataSet
-                If Row.DataSourceObjectType = DataSourceObjectType.Query Then
+                If Row.DataSourceObjectType = DataSourceObjectType.SQLText Then
                     dbSchema = CCCbaseSharedReplaceableLibrary(Of CCCDatabaseSchemaLibrary).GetInstance().GetSchemaFromSQLText(Row.SQLText, Row.DataSourceName)
-                ElseIf Row.DataSourceObjectType = DataSourceObjectType.StoredProcedureOrFunctionOrView Then
+                ElseIf Row.DataSourceObjectType = DataSourceObjectType.StoredProcedure Then
                     dbSchema = CCCbaseSharedReplaceableLibrary(Of CCCDatabaseSchemaLibrary).GetInstance().GetSchemaFromStoredProcedure(Row.DataSourceName, Row.DatabaseName)
                 Else
                     dbSchema = New CCCDatabaseSchemaDataSet
@@ -1016,7 +1016,7 @@ Public Class CCCDesignTimeDataSources
                         ' from the parsed SQL.
                         Dim row As DataSourceAndCodeRow = .NewRow
                         row.DatabaseName = selectedDatabase.LogicalDatabaseName
-                        row.DataSourceObjectType = DataSourceObjectType.Query
+                        row.DataSourceObjectType = DataSourceObjectType.SQLText
                         row.SQLText = frm.txtSQLText.Text
                         row.DataSourceName = frm.txtDataSourceName.Text
                         row.Caption = frm.txtDataSourceName.Text
@@ -1033,7 +1033,7 @@ Public Class CCCDesignTimeDataSources
                         With DataSourceTable()
                             Dim row As DataSourceAndCodeRow = .NewRow
                             row.DatabaseName = selectedDatabase.LogicalDatabaseName
-                            row.DataSourceObjectType = DataSourceObjectType.StoredProcedureOrFunctionOrView
+                            row.DataSourceObjectType = DataSourceObjectType.StoredProcedure
                             row.SQLText = ""
                             row.DataSourceName = sp.ObjectName
                             row.Caption = CCCFieldLibrary.ChangeDBColumnNameToCaption(sp.ObjectName)

@@ -86,9 +86,9 @@ Public Class CCCDeveloperContextPanel
                     ElseIf CCCTypeLibrary.IsSameOrInheritedFrom(BaseForm, GetType(CCCbaseWizardForm)) Then
                         .Type = ScreenType.Wizard
                     ElseIf BaseForm.FindGrid IsNot Nothing Then
-                        .Type = ScreenType.SimpleGrid
+                        .Type = ScreenType.ListForm
                     Else
-                        .Type = ScreenType.BlankForm
+                        .Type = ScreenType.Form
                     End If
                     .IsCAF = False
                     .IsPrimaryScreen = False

@@ -10,7 +10,7 @@ Public Class CCCEditTabTemplateCommand
 
   Public Overrides Function GetIsEnabled() As Boolean
     Dim canEditTemplates As Boolean = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), _
-      "CCCCanEditDashboardTemplates", "Allow", "Action", True, Nothing)
+      "CCCCanEditDashboardTemplates", "Allow", "Action", True)
     ' Rows still in the Added state are excluded, so only existing templates can be opened in the
     ' web editor.
     Return MyBase.GetIsEnabled AndAlso canEditTemplates AndAlso DataEntryForm IsNot Nothing AndAlso _

@@ -312,7 +312,7 @@ Public Class CCCField
                         '
                         Try
 
-                            Dim t As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(Me.ColumnInfo.UICodeDataType)
+                            Dim t As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(Me.ColumnInfo.UICodeDataType)
                             ' Value here is the setter's own parameter, so this assignment and the
                             ' one below change only what is passed to SetControlValue. They do not
                             ' re-enter the property. A failed conversion leaves the value
@@ -499,7 +499,7 @@ Public Class CCCField
             If Me.m_Column IsNot Nothing Then
 
                 ' Both None and ReadOnly permissions make the field read-only.
-                Return (GetFieldPermissions(Me.m_Column) = FieldPermissions.None OrElse GetFieldPermissions(Me.m_Column) = FieldPermissions.ReadOnly)
+                Return (GetFieldPermissions(Me.m_Column) = FieldPermissions.FieldDataHidden OrElse GetFieldPermissions(Me.m_Column) = FieldPermissions.FieldReadonly)
 
             End If
             Return False
@@ -942,7 +942,7 @@ Public Class CCCField
         If Me.BoundColumn IsNot Nothing Then
 
             ' A BoundColumn of Nothing means no permission check is made, and the value is shown.
-            Return GetFieldPermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), Me.BoundColumn) <> VallaDor.FieldPermissions.None
+            Return GetFieldPermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), Me.BoundColumn) <> VallaDor.FieldPermissions.FieldDataHidden
 
         Else
 
@@ -1066,7 +1066,7 @@ Public Class CCCField
 
                 ' Check if the user is allowed to see this field or not
                 '
-                If Me.GetFieldPermissions(m_Column) = VallaDor.FieldPermissions.None Then
+                If Me.GetFieldPermissions(m_Column) = VallaDor.FieldPermissions.FieldDataHidden Then
                     m_blnDataIsHidden = True
                     If Not btnFind Is Nothing Then
                         btnFind.Visible = False
@@ -1784,11 +1784,11 @@ Public Class CCCField
                     ' DateTime. Exit Select here leaves the outer Select, skipping the type-based
                     ' guesses.
                     If m_ControlTypeOverride = CCCFieldType.ControlTypeNotSpecified Then
-                        Dim NewFieldType As DateTimeOptions = DateTimeOptions.DateTime
+                        Dim NewFieldType As DateTimeOptions = DateTimeOptions.DateAndTime
                         If Not DataSourceColumnInfo.DateTimeOptions Is Nothing Then
                             NewFieldType = DataSourceColumnInfo.DateTimeOptions
                         ElseIf String.Equals(DataSourceColumnInfo.CodeDataType, "System.TimeSpan", StringComparison.OrdinalIgnoreCase) Then
-                            NewFieldType = DateTimeOptions.TimeOfDay
+                            NewFieldType = DateTimeOptions.TimeOnly
                         End If
 
                         Width = CCCFieldLibrary.GuessColumnWidthForText(GetType(Date), 0, NewFieldType, True)
@@ -1807,15 +1807,15 @@ Public Class CCCField
 
                         Case CCCFieldType.DateDropDown
 
-                            Width = CCCFieldLibrary.GuessColumnWidthForText(GetType(Date), 0, DateTimeOptions.ShortDate, True)
+                            Width = CCCFieldLibrary.GuessColumnWidthForText(GetType(Date), 0, DateTimeOptions.DateOnly, True)
 
                         Case CCCFieldType.TimeDropDown
 
-                            Width = CCCFieldLibrary.GuessColumnWidthForText(GetType(Date), 0, DateTimeOptions.TimeOfDay, True)
+                            Width = CCCFieldLibrary.GuessColumnWidthForText(GetType(Date), 0, DateTimeOptions.TimeOnly, True)
 
                         Case Else
 
-                            Width = CCCFieldLibrary.GuessColumnWidthForText(GetType(Date), 0, DateTimeOptions.DateTime, True)
+                            Width = CCCFieldLibrary.GuessColumnWidthForText(GetType(Date), 0, DateTimeOptions.DateAndTime, True)
 
                     End Select
 
@@ -1958,7 +1958,7 @@ Public Class CCCField
                 Select Case dscol.LookupType
                     ' Only AllRecords lookups get the built-in maintenance form. Other lookup
                     ' types do nothing when clicked.
-                    Case VallaDor.LookupType.AllRecords
+                    Case VallaDor.LookupType.UseLookupDataSource
 
                         'Maintain in form
                         '

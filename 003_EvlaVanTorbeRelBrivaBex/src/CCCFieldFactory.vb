@@ -45,7 +45,7 @@ Public Class CCCFieldFactory
      ByVal MainDataTableName As String, _
      ByVal ControlWidth As Integer?) As Control
         ' Defaults to a single-select lookup with no range values and no grid view.
-        Return CreateEditControl(ColumnName, ControlType, VallaDor.LookupType.SingleSelect, LookupDataSourceName, LookupKeyField, MaxTextLength, CustomFormat, AvailableColumns, Row, MainDataTableName, ControlWidth, Nothing, Nothing, Nothing)
+        Return CreateEditControl(ColumnName, ControlType, VallaDor.LookupType.UseLookupDataSource, LookupDataSourceName, LookupKeyField, MaxTextLength, CustomFormat, AvailableColumns, Row, MainDataTableName, ControlWidth, Nothing, Nothing, Nothing)
     End Function
 
     ''' <summary>
@@ -74,7 +74,7 @@ Public Class CCCFieldFactory
     ByVal MainDataTableName As String, _
     ByVal ControlWidth As Integer?) As Control
         ' Defaults to a single-select lookup with no range values and no grid view.
-        Return CreateEditControl(ColumnName, ControlType, VallaDor.LookupType.SingleSelect, LookupDatabaseLogicalName, LookupDataSourceName, LookupKeyField, MaxTextLength, CustomFormat, AvailableColumns, Row, MainDataTableName, ControlWidth, Nothing, Nothing, Nothing)
+        Return CreateEditControl(ColumnName, ControlType, VallaDor.LookupType.UseLookupDataSource, LookupDatabaseLogicalName, LookupDataSourceName, LookupKeyField, MaxTextLength, CustomFormat, AvailableColumns, Row, MainDataTableName, ControlWidth, Nothing, Nothing, Nothing)
     End Function
 
     ''' <summary>
@@ -424,15 +424,15 @@ Public Class CCCFieldFactory
                 ' A recognised standard format is cleared here so the CCCDateTimeCalendarCombo
                 ' below is used. Any other non-empty format falls through to a CCCCalendarCombo
                 ' with a custom format.
-                If CCCFieldLibrary.GetDateFormat(DateTimeOptions.hmm_ss) = CustomFormat Then
+                If CCCFieldLibrary.GetDateFormat(DateTimeOptions.TimeOnlyWithSeconds) = CustomFormat Then
                     CustomFormat = Nothing
-                ElseIf CCCFieldLibrary.GetDateFormat(DateTimeOptions.yyyymmd_hhmm_sss) = CustomFormat Then
+                ElseIf CCCFieldLibrary.GetDateFormat(DateTimeOptions.DateAndTimeWithMilliseconds) = CustomFormat Then
                     CustomFormat = Nothing
                     IncludeSeconds = True
-                ElseIf CCCFieldLibrary.GetDateFormat(DateTimeOptions.hmm) = CustomFormat Then
+                ElseIf CCCFieldLibrary.GetDateFormat(DateTimeOptions.TimeOnly) = CustomFormat Then
                     CustomFormat = Nothing
                     IncludeSeconds = False
-                ElseIf CCCFieldLibrary.GetDateFormat(DateTimeOptions.hmmss) = CustomFormat Then
+                ElseIf CCCFieldLibrary.GetDateFormat(DateTimeOptions.TimeOnlyWithSeconds) = CustomFormat Then
                     CustomFormat = Nothing
                     IncludeSeconds = True
                 End If
@@ -563,7 +563,7 @@ Public Class CCCFieldFactory
             Dim ColInfo As ICCCAvailableColumn = CType(CType(Row.Table, DataTable).Columns(ColumnName), CCCDataColumn).DataSourceColumnInfo
             Dim ColumnDataType As System.Type = Nothing
             If ColInfo IsNot Nothing Then
-                ColumnDataType = CCCFieldLibrary.CCCConvertDataTypeFromString(ColInfo.CodeDataType)
+                ColumnDataType = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(ColInfo.CodeDataType)
             End If
             If ColumnDataType Is GetType(Byte) Then
                 txtNumber.Minimum = 0

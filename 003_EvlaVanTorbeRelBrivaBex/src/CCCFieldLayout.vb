@@ -153,7 +153,7 @@ Public Class CCCFieldLayout
 
         For Each r In t.Select(v)
             'This is nice, but really increases the time taken on this form (0.37 seconds).
-            Dim canopen = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), r.FieldLayoutID.ToString(), "Open", PermissionObjectType.DataRow, True, Nothing)
+            Dim canopen = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), r.FieldLayoutID.ToString(), "Open", PermissionObjectType.DataSource, True)
             Dim tsi = MenuItem.DropDownItems.Add(r.FieldLayoutName)
             ' The click handler reads this Guid back from the Tag.
             tsi.Tag = r.FieldLayoutID.Value

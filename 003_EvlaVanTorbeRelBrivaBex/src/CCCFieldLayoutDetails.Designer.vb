@@ -351,7 +351,7 @@ Partial Class CCCFieldLayoutDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(800, 513)
         Me.Controls.Add(Me.tabDetails)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Bottom
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCFieldLayoutDetails"
         Me.Padding = New System.Windows.Forms.Padding(1)
         Me.ShowDetailsToolbar = True

@@ -43,7 +43,7 @@ Public Class CCCFieldLayoutDetails
         ' Edit rights are checked against the Edit action of the _CCC_FieldLayoutField data
         ' source. Without them the move buttons are switched off and the handlers below do
         ' nothing.
-        UserEditPermission = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "_CCC_FieldLayoutField", "Edit", PermissionObjectType.DataSource, False, Nothing)
+        UserEditPermission = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "_CCC_FieldLayoutField", "Edit", PermissionObjectType.DataSource, False)
 
 
         If UserEditPermission Then
@@ -158,7 +158,7 @@ Public Class CCCFieldLayoutDetails
             End If
         End If
 
-        Dim d As CCCDataSourceDataSet = CCCMetaData.FindDataSource(dataSourceID.GetValueOrDefault, Nothing, Nothing)
+        Dim d As CCCDataSourceDataSet = CCCMetaData.FindDataSource(dataSourceID.GetValueOrDefault)
 
         If d IsNot Nothing Then
 
@@ -190,7 +190,7 @@ Public Class CCCFieldLayoutDetails
         If DataRow.DataSourceID IsNot Nothing Then
             DefaultDataSourceID = DataRow.DataSourceID
             v.Filters.SetColumnFilter(l.IsTempTableColumn, False)
-            v.Filters.SetColumnFilter(l.DataSourceObjectTypeColumn, DataSourceObjectType.Table)
+            v.Filters.SetColumnFilter(l.DataSourceObjectTypeColumn, DataSourceObjectType.Standard)
 
 
         Else
@@ -201,7 +201,7 @@ Public Class CCCFieldLayoutDetails
                 v.Filters.SetColumnFilter(l.DataSourceIDColumn, DataRow.FieldLayoutAreaDataSources, FilterOperator.OperatorInList)
             Else
                 v.Filters.SetColumnFilter(l.IsTempTableColumn, False)
-                v.Filters.SetColumnFilter(l.DataSourceObjectTypeColumn, DataSourceObjectType.Table)
+                v.Filters.SetColumnFilter(l.DataSourceObjectTypeColumn, DataSourceObjectType.Standard)
             End If
 
             Dim arr As String() = Nothing
@@ -255,7 +255,7 @@ Public Class CCCFieldLayoutDetails
 
         If dataSourceID IsNot Nothing Then
 
-            Dim ds As CCCDataSourceDataSet = CCCMetaData.GetDataSource(dataSourceID.Value, Nothing, Nothing)
+            Dim ds As CCCDataSourceDataSet = CCCMetaData.GetDataSource(dataSourceID.Value)
 
             grdDataSourceColumns.Visible = True
 
@@ -322,7 +322,7 @@ Public Class CCCFieldLayoutDetails
 
         Dim r As CCC_FieldLayoutFieldRow = TryCast(grdFields.SelectedRow, CCC_FieldLayoutFieldRow)
 
-        If Direction = CCCDataSetLibrary.CCCMoveAllocatedRows.Right Then
+        If Direction = CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
 
             'Add 
 
@@ -459,7 +459,7 @@ Public Class CCCFieldLayoutDetails
 
         If DataRow.DataSourceID IsNot Nothing Then
 
-            Dim ds As CCCDataSourceDataSet = CCCMetaData.FindDataSource(DataRow.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+            Dim ds As CCCDataSourceDataSet = CCCMetaData.FindDataSource(DataRow.DataSourceID.GetValueOrDefault)
 
             If ds IsNot Nothing Then
 
@@ -675,7 +675,7 @@ Public Class CCCFieldLayoutDetails
 
             If DataRow.IsCustomDataSourceFieldLayout Then
 
-                Dim ds As CCCDataSourceDataSet = CCCMetaData.FindDataSource(DataRow.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+                Dim ds As CCCDataSourceDataSet = CCCMetaData.FindDataSource(DataRow.DataSourceID.GetValueOrDefault)
 
                 If ds IsNot Nothing AndAlso ds.DataSourceRow IsNot Nothing Then
 
@@ -725,7 +725,7 @@ Public Class CCCFieldLayoutDetails
                         ' The ID text is shown when the data source cannot be found by its ID.
                         Dim dsName As String = r.DataSourceID.ToString
 
-                        Dim ds As CCCDataSourceDataSet = CCCMetaData.FindDataSource(r.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+                        Dim ds As CCCDataSourceDataSet = CCCMetaData.FindDataSource(r.DataSourceID.GetValueOrDefault)
 
                         If ds IsNot Nothing Then
                             dsName = ds?.DataSourceRow?.DataSourceName

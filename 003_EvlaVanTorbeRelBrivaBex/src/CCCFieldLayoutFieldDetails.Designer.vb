@@ -241,7 +241,7 @@ Partial Class CCCFieldLayoutFieldDetails
         Me.Controls.Add(Me.KeepOnPreviousLineCccField)
         Me.Controls.Add(Me.FieldOrderCccField)
         Me.Controls.Add(Me.DataSourceIDCccField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.TwoTablesLeftRight
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCFieldLayoutFieldDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "FieldLayoutFieldDetails"

@@ -39,7 +39,7 @@ Public Class CCCGSMModemStatusForm
             ' Any exception while reading the status shows "Unknown" in red bold instead of
             ' stopping the form.
             Try
-                If (dr.Status = OperationalStatisticStatus.Error_) Then
+                If (dr.Status = OperationalStatisticStatus.[Error]) Then
                     txtServiceErrorStatus.Text = "Error"
                     txtServiceErrorStatus.ForeColor = Color.Red
                     txtServiceErrorStatus.Font = New Font(txtServiceErrorStatus.Font.FontFamily, txtServiceErrorStatus.Font.Size, FontStyle.Bold)
@@ -197,7 +197,7 @@ Public Class CCCGSMModemStatusForm
 
     Private Function IsModemStatusAWebService(ByVal StatusType As ModemStatusType) As Boolean
         ' Every status type except Serial_GSM_Modem, including any new one, gets the web layout.
-        Return (Not (StatusType = ModemStatusType.Serial_GSM_Modem))
+        Return (Not (StatusType = ModemStatusType.GSMModem))
     End Function
 
     Private Sub ShowHideAppropriateFields(ByVal StatusType As ModemStatusType)

@@ -208,7 +208,7 @@ Public Class CCCGridColumnCustomEditorDefaultValueLookup
 
     Protected Overrides Function GetLookupType(ByVal ColumnInfo As ICCCAvailableColumn) As System.Nullable(Of LookupType)
         If IsUserDefinedFieldWithLookup Then
-            Return LookupType.SimpleLookup
+            Return LookupType.UseEnum
         End If
         Return MyBase.GetLookupType(ColumnInfo)
     End Function

@@ -79,7 +79,7 @@ Public Class CCCGridColumnCustomEditorTextCaseEnumLookup
         Dim Result As CCCLookup = MyBase.GetLookupFromEnum()
 
         'The only change that we need to make is that we need to adjust the value of the Global case setting. 
-        Dim rows() As DataRow = Result.DataTable.Select("TextCaseID=" & CByte(TextCase.GlobalCaseSetting))
+        Dim rows() As DataRow = Result.DataTable.Select("TextCaseID=" & CByte(TextCase.UseGlobalSetting))
         ' The Description is changed only when exactly one row has the GlobalCaseSetting ID;
         ' otherwise the lookup is returned unchanged.
         If rows IsNot Nothing AndAlso rows.Length = 1 Then

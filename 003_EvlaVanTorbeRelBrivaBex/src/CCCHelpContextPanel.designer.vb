@@ -72,7 +72,7 @@ Partial Class CCCHelpContextPanel
         Me.grdHelp.ViewSettingsCommand.AllowSavingLoadingViews = False
         Me.grdHelp.ViewSettingsCommand.AllowSettingsRestoreDefault = False
         Me.grdHelp.ViewSettingsCommand.AllowSorting = False
-        Me.grdHelp.ViewSettingsCommand.DataViewSaveOptions = EvlaVan.TorbeRel.VallaDor.DataViewSaveOptions.Grid
+        Me.grdHelp.ViewSettingsCommand.DataViewSaveOptions = EvlaVan.TorbeRel.VallaDor.DataViewSaveOptions.SaveForCurrentScreen
         Me.grdHelp.ViewSettingsCommand.IsEnabled = False
         Me.grdHelp.ViewSettingsCommand.IsVisible = False
         Me.grdHelp.ViewSettingsCommand.SelectingViewsIsEnabled = False

@@ -31,7 +31,7 @@ Public Class CCCHelpContextPanel
         If thisFrm IsNot Nothing Then
             Dim contextType = thisFrm.ContextType
             ' The main menu root with no description counts as no context at all.
-            If contextType = ContextType.MainMenuRoot AndAlso Len(MyContext.ContextDescription) = 0 Then
+            If contextType = ContextType.NoContext AndAlso Len(MyContext.ContextDescription) = 0 Then
                 contextType = ContextType.NoContext
             End If
             Return MyContext Is Nothing OrElse contextType <> ContextType.NoContext

@@ -102,7 +102,7 @@ Partial Class CCCHelpTopicContextDataSourceDetailsForm
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.IgnoreMeImNotHereEvenForHelp
         Me.Controls.Add(Me.grpContextFilter)
         Me.Controls.Add(Me.HelpTopicIDCccField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.All
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCHelpTopicContextDataSourceDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "CCCHelpTopicContextDataSourceDetailsForm"

@@ -101,7 +101,7 @@ Partial Class CCCHelpTopicContextDetailsForm
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.IgnoreMeImNotHereEvenForHelp
         Me.Controls.Add(Me.grpContextFilter)
         Me.Controls.Add(Me.HelpTopicIDCccField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.All
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCHelpTopicContextDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "CCCHelpTopicContextDetailsForm"

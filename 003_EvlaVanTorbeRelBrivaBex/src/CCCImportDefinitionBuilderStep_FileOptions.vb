@@ -87,7 +87,7 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
         If MyWizard.IsAdHocImportWizard Then
             ' Ad hoc import wizard - force the data source to be ad hoc and prevent it being changed
             ' Also, tweak data to ensure user is asked for connection string and that data preview does not occur
-            Me.MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode = ImportFileNameOrConnectionMode.DeveloperConnectionOption
+            Me.MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode = ImportFileNameOrConnectionMode.AllowConnectionToBeModified
             Me.MyImportDefinition.ImportDefinition(0).AllowUserToPreviewData = False
             Me.grpWhenImporting.Visible = False
             Me.chkAllowMultipleFilesPerSession.Visible = False
@@ -112,7 +112,7 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
 
 #Region "On Step Leave"
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        If e.Direction = Windows.Forms.Wizard.WizardPageDirection.Next Then
+        If e.Direction = NavigationDirection.Forward Then
             Dim Rules As New CCCBrokenRulesList
             CCCValidationLibrary.ValidateNotBlank(Me.cboImportSourceType.Value, "Import Source Type", EnforcementLevel.StrictEnforcement, Rules)
             If Me.cboImportSourceType.NotInList Then
@@ -262,7 +262,7 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
                 Me.cboImportSourceType.Value = .ImportSourceType.Value
             Else
                 ' With no stored source type, the step defaults to flat text.
-                Me.cboImportSourceType.Value = ImportSourceType.Text
+                Me.cboImportSourceType.Value = ImportSourceType.Delimited
             End If
             ' IsFixed and IsMultiLineFile must have values here because .Value is read directly.
             ' AllowMultipleFilesPerSession falls back to False.
@@ -273,11 +273,11 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
             If .FileNameOrConnectionMode.HasValue Then
                 ' An unknown or missing mode shows as "Allow modify".
                 Select Case .FileNameOrConnectionMode.Value
-                    Case ImportFileNameOrConnectionMode.CurrentBusinessModeOption
+                    Case ImportFileNameOrConnectionMode.AllowConnectionToBeModified
                         Me.optWhenImportingAllowUserToModifyConnectionString.Checked = True
-                    Case ImportFileNameOrConnectionMode.DeveloperConnectionOption
+                    Case ImportFileNameOrConnectionMode.AllowConnectionToBeModified
                         Me.optWhenImportingUserCannotModifyConnectionString.Checked = True
-                    Case ImportFileNameOrConnectionMode.UserPromptOption
+                    Case ImportFileNameOrConnectionMode.PromptForNewConnection
                         Me.optWhenImportingPromptForConnection.Checked = True
                     Case Else
                         Me.optWhenImportingAllowUserToModifyConnectionString.Checked = True
@@ -310,11 +310,11 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
             ' This maps back to the modes read in ReadData. When neither of the first two options
             ' is checked, the result is "Cannot modify".
             If Me.optWhenImportingAllowUserToModifyConnectionString.Checked Then
-                .FileNameOrConnectionMode = ImportFileNameOrConnectionMode.CurrentBusinessModeOption
+                .FileNameOrConnectionMode = ImportFileNameOrConnectionMode.AllowConnectionToBeModified
             ElseIf optWhenImportingPromptForConnection.Checked Then
-                .FileNameOrConnectionMode = ImportFileNameOrConnectionMode.UserPromptOption
+                .FileNameOrConnectionMode = ImportFileNameOrConnectionMode.PromptForNewConnection
             Else
-                .FileNameOrConnectionMode = ImportFileNameOrConnectionMode.DeveloperConnectionOption
+                .FileNameOrConnectionMode = ImportFileNameOrConnectionMode.AllowConnectionToBeModified
             End If
             .ImportOptionPanelName = Me.txtOptionPanel.Text
         End With
@@ -334,13 +334,13 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
         Me.cboImportSourceType.DropDownList.ClearItems()
         ' Each item is {value, description}, matching ValueMember "ImportSourceType" and
         ' DisplayMember "ImportSourceTypeDescription".
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Text, String.Format("Flat Text File ({0})", ImportSourceType.Text.ToString)})
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.TitanFormat, String.Format("Flat Text File ({0})", CCCStringLibrary.ChangeNameToFriendlyName(ImportSourceType.TitanFormat.ToString))})
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.KCRFormat, CCCStringLibrary.ChangeNameToFriendlyName(ImportSourceType.KCRFormat.ToString)})
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.MicrosoftAccess, ImportSourceType.MicrosoftAccess.ToString})
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Microsoft_Excel, ImportSourceType.Microsoft_Excel.ToString})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Delimited, String.Format("Flat Text File ({0})", ImportSourceType.Delimited.ToString)})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Custom, String.Format("Flat Text File ({0})", CCCStringLibrary.ChangeNameToFriendlyName(ImportSourceType.Custom.ToString))})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Custom, CCCStringLibrary.ChangeNameToFriendlyName(ImportSourceType.Custom.ToString)})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Access, ImportSourceType.Access.ToString})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Excel, ImportSourceType.Excel.ToString})
         Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.XML, ImportSourceType.XML.ToString})
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.DBase, ImportSourceType.DBase.ToString})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Custom, ImportSourceType.Custom.ToString})
     End Sub
 
 #End Region

@@ -89,7 +89,7 @@ Public Class CCCImportDefinitionBuilderStep_SingleLineFormat
         If rowLFs.Length > 0 Then
             rowLineFormat = rowLFs(0)
         Else
-            rowLineFormat = MyImportDefinition.LineFormats.AddCCC_FileImportDefinition_LineFormatRow()
+            rowLineFormat = MyImportDefinition.LineFormats.AddFENSALIX_FileImportDefinition_LineFormatRow()
         End If
 
         initialisePanel(rowLineFormat)

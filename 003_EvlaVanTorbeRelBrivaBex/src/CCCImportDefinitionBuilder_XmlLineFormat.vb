@@ -203,7 +203,7 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
                 m_CustomEditorDestinationColumns = CCCObjectFactory.CreateObject(Of CCCGridColumnCustomEditorAvailableColumns)(Me)
                 grdField.DataGrid.RootTable.Columns("DataSourceColumnName").EditType = Janus.Windows.GridEX.EditType.DropDownList 'limit the user to only selecting import destination columns
 
-                Dim dstDataSource As CCCDataSourceDataSet = CCCMetaData.GetDataSource(MyLineFormat.DataSourceID.Value, Nothing, Nothing)
+                Dim dstDataSource As CCCDataSourceDataSet = CCCMetaData.GetDataSource(MyLineFormat.DataSourceID.Value)
                 Dim lstDestinationCols As New List(Of String)
                 ' Wildcard columns are left out of the selectable destination list.
                 For Each r As CCC_DataSource_ColumnRow In dstDataSource.Columns.Select().Where( _
@@ -277,7 +277,7 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
         Dim intImportSourceType As Integer? = MyImportDefinition.ImportDefinition(0).ImportSourceType
         ' Start positions are only resequenced for fixed-width sources. A missing source type
         ' skips the step.
-        If intImportSourceType.HasValue AndAlso intImportSourceType.Value = ImportSourceType.FIXEDWIDTHCOLUMNS Then
+        If intImportSourceType.HasValue AndAlso intImportSourceType.Value = ImportSourceType.FixedWidth Then
             MyImportDefinition.Fields.SortFieldStartPositions(MyLineFormat.FileImportDefinitionLineFormatID.Value)
         End If
     End Sub
@@ -298,7 +298,7 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
             ' values.
             MyLineFormat.EndEdit()
         End If
-        brc.AppendRules(ValidateRequiredCCCFields(Me, True))
+        brc.AppendRules(ValidateRequiredFENSALIXFields(Me, True))
 
         ' The parser name is only required while the box is ticked.
         If chkCustomParser.Checked AndAlso CCCBlankLibrary.IsBlank(txtCustomParser.Text) Then
@@ -310,7 +310,7 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
 
             Dim blnRequiresSource As Boolean = False
             If MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue Then
-                If MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.USECONNECTIONDETAILS_CANNOTSPECIFY Then
+                If MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection Then
                     blnRequiresSource = True
                 End If
             End If

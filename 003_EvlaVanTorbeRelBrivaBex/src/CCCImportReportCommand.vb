@@ -62,7 +62,7 @@ Public Class CCCImportReportCommand
                             Dim strOriginalFileName As String = CCC_FileDataTable.TryToExtractOriginalFileNameFromImportedEmbeddedFile(strFileToImportPath, attachment.FileID)
                             If Len(strOriginalFileName) > 0 Then
                                 'Save a new file from the file that was just exported
-                                Dim fileToImport As CCC_FileRow = fileTable.NewRow(strFileToImportPath, False, FileStorageType.SQL)
+                                Dim fileToImport As CCC_FileRow = fileTable.NewRow(strFileToImportPath, False, FileStorageType.Database)
                                 fileToImport.OriginalFileName = strOriginalFileName
 
                                 'Import the file with the same File ID as was used in the original report definition
@@ -268,7 +268,7 @@ Public Class CCCImportReportCommand
             With ReportDefinition.Report(0)
                 If .IsEmail Then
                     ' MIME-format e-mails are converted to single-part plain text.
-                    If .EmailFormatID = TextFormat.Mime Then .EmailFormatID = TextFormat.SinglePartPlainFormat
+                    If .EmailFormatID = TextFormat.HTML Then .EmailFormatID = TextFormat.PlainTextFile
                 End If
             End With
 

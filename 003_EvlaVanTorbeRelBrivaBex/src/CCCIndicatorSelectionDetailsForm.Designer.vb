@@ -100,7 +100,7 @@ Partial Class CCCIndicatorSelectionDetailsForm
         Me.Controls.Add(Me.fldReportIndicatorID)
         Me.Controls.Add(Me.fldMaxValue)
         Me.Controls.Add(Me.fldMinValue)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Set
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCIndicatorSelectionDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "CCCIndicatorSelectionDetailsForm"

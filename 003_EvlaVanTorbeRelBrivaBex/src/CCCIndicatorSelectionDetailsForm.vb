@@ -23,7 +23,7 @@ Public Class CCCIndicatorSelectionDetailsForm
     Protected Friend Overrides Function StoreChangesIfValid(ByVal IgnoreDataConflicts As Boolean) As CCCBrokenRulesList
         ' The linked column values are reloaded before the base store, so the row carries them
         ' when it is saved.
-        DataRow.Table.SetLinkedColumnValuesFromDatabase(DataRow, True, ColumnsToLoad.All)
+        DataRow.Table.SetLinkedColumnValuesFromDatabase(DataRow, True, ColumnsToLoad.ReloadAllColumns)
         Return MyBase.StoreChangesIfValid(IgnoreDataConflicts)
     End Function
 

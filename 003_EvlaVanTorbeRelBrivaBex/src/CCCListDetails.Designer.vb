@@ -237,7 +237,7 @@ Partial Class CCCListDetails
         Me.Controls.Add(Me.grpType)
         Me.Controls.Add(Me.fldDescription)
         Me.Controls.Add(Me.ListNameCCCField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Read
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.Name = "CCCListDetails"
         Me.ShowDetailsToolbar = True

@@ -180,7 +180,7 @@ Public Class CCCListDetails
     Private Sub CreateNewObjectActionRowWithDefaultValues()
         'CREATE A NEW OBJECT ACTION ROW (THERE WILL ONLY EVER BE 1 OF THESE FOR EACH SHARED LIST)
         Dim row As CCC_Permission_ObjectActionRow = CType(DataSet.PermissionObjectAction.NewRowWithDefaults(), CCC_Permission_ObjectActionRow)
-        row.ObjectType = PermissionObjectType.List.ToString()
+        row.ObjectType = PermissionObjectType.SharedList.ToString()
         row.ActionName = "Open"
         row.ObjectName = DataRow.ListName
         DataSet.PermissionObjectAction.AddRow(row)
@@ -299,7 +299,7 @@ Public Class CCCListDetails
         Dim objDataView As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(objPermissionGroupObjectActionDataTable)
         With objDataView
             .Columns.AddAllColumns(False, False)
-            .Filters.SetColumnFilter(objPermissionGroupObjectActionDataTable.PermissionGroupObjectActionIDColumn, GetFilterValues_PermissionGroupObjectActionID, filterOperator.In)
+            .Filters.SetColumnFilter(objPermissionGroupObjectActionDataTable.PermissionGroupObjectActionIDColumn, GetFilterValues_PermissionGroupObjectActionID, filterOperator.OperatorInList)
             objPermissionGroupObjectActionDataTable.TableAdapter.Load(objPermissionGroupObjectActionDataTable, objDataView)
             DataSet.PermissionGroupObjectAction.TableAdapter.Delete(DataSet.PermissionGroupObjectAction, objDataView)
         End With
@@ -309,7 +309,7 @@ Public Class CCCListDetails
         Dim objDataView As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(objPermissionObjectActionDataTable)
         With objDataView
             .Columns.AddAllColumns(False, False)
-            .Filters.SetColumnFilter(objPermissionObjectActionDataTable.PermissionObjectActionIDColumn, GetFilterValues_PermissionObjectActionID, filterOperator.In)
+            .Filters.SetColumnFilter(objPermissionObjectActionDataTable.PermissionObjectActionIDColumn, GetFilterValues_PermissionObjectActionID, filterOperator.OperatorInList)
             objPermissionObjectActionDataTable.TableAdapter.Load(objPermissionObjectActionDataTable, objDataView)
             DataSet.PermissionObjectAction.TableAdapter.Delete(DataSet.PermissionObjectAction, objDataView)
         End With

@@ -300,7 +300,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
 
         With MyReportDefinition.Report(0)
             If IsNothing(.EmailFormatID) Then
-                .EmailFormatID = TextFormat.PlainText
+                .EmailFormatID = TextFormat.PlainTextFile
             End If
 
             ' Format 1 is the RTF format named in the message. It is switched to plain text, and a
@@ -309,7 +309,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
                 CCCMessagePresentation.ShowMessage( _
                     "Rich Text Format emails not yet supported. Click 'Ok' to continue and the wizard will change the original 'RTF' to 'Plain Text' format.", "RTF Not Supported", FindForm, Me, MessageIconType.WarningMessage, MessageType.DialogMessage)
 
-                .EmailFormatID = TextFormat.PlainText
+                .EmailFormatID = TextFormat.PlainTextFile
 
                 If Len(.EmailBodyText) > 0 Then .EmailBodyText = CCCDocumentLibrary.ConvertRichtextToPlainText(.EmailBodyText)
             End If
@@ -445,9 +445,9 @@ Public Class CCCMessageBuilderStep_EmailLayout
                         ' Spaces are removed from the step name before comparing it with the enum
                         ' name. For example, "Message Builder" becomes "MessageBuilder".
                         If (((e.CurrentStep.StepName IsNot Nothing) AndAlso _
-                        (e.CurrentStep.StepName.Replace(" ", "") = MessageWizardArrivedStep.MessageBuilder.ToString()))) Then
+                        (e.CurrentStep.StepName.Replace(" ", "") = MessageWizardArrivedStep.EmailLayout.ToString()))) Then
 
-                            .MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.MessageBuilder
+                            .MessageBuilderWizardArrivedStep = MessageWizardArrivedStep.EmailLayout
                         End If
                         e.BrokenRules.AppendRules(MyReportDefinition.ValidateMessageFields())
                     End If
@@ -532,7 +532,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
     Private Sub SetupEditControls()
         ' A null format matches no case and leaves both editors as they were.
         Select Case SelectedEmailFormat
-            Case TextFormat.PlainText
+            Case TextFormat.PlainTextFile
                 txtPlainText.Visible = True
                 HtmlTextBox1.Visible = False
 
@@ -707,7 +707,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
     ''' </summary>
     Protected Overridable Sub CopyEmailTextBetweenFormats()
         If Not SelectedEmailFormat Is Nothing Then
-            If m_PreviousEmailFormat = TextFormat.Html AndAlso SelectedEmailFormat = TextFormat.PlainText Then
+            If m_PreviousEmailFormat = TextFormat.Html AndAlso SelectedEmailFormat = TextFormat.PlainTextFile Then
                 'Get the document body plain text from the WebBrowser control, it
                 'gives us a reasonable plain test equivalent
                 If HtmlTextBox1.tabView.SelectedTab Is HtmlTextBox1.pagHTMLCode Then
@@ -720,7 +720,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
                     Dim strText As String = HtmlTextBox1.GetAllPlainText()
                     SetEmailText(strText)
                 End If
-            ElseIf m_PreviousEmailFormat = TextFormat.PlainText AndAlso SelectedEmailFormat = TextFormat.Html Then
+            ElseIf m_PreviousEmailFormat = TextFormat.PlainTextFile AndAlso SelectedEmailFormat = TextFormat.Html Then
                 'Instead of trying to correct a 'dodgy' 'clean' (HTML) version of the fields,
                 'Why not simply clear out the html version (the results at any rate) and
                 'store the plain text version:

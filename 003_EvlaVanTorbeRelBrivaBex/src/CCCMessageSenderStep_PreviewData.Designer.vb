@@ -29,7 +29,7 @@ Partial Class CCCMessageSenderStep_PreviewData
         '
         'grdData
         '
-        Me.grdData.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.CheckReadOnly
+        Me.grdData.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdData.AllowEdit = False
         Me.grdData.AllowMultiSelect = False
         Me.grdData.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _

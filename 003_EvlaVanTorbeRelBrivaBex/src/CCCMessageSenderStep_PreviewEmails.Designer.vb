@@ -102,7 +102,7 @@ Partial Class CCCMessageSenderStep_PreviewEmails
         '
         'grdEmails
         '
-        Me.grdEmails.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.NonDeleted
+        Me.grdEmails.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdEmails.AllowEdit = False
         Me.grdEmails.AllowMultiSelect = False
         Me.grdEmails.AllowSelectAll = False

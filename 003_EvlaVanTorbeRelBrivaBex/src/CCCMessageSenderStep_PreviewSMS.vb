@@ -148,7 +148,7 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
             ' With the AllowSendingLongSMSMessages permission the long-message rule is only a
             ' warning. Without it the rule is critical and the step cannot go forward until those
             ' rows are removed.
-            Dim ShowWarningInsteadOfError As Boolean = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowSendingLongSMSMessages", "Allow", "Action", True, Nothing)
+            Dim ShowWarningInsteadOfError As Boolean = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowSendingLongSMSMessages", "Allow", "Action", True)
             Dim strErrorLevel As EnforcementLevel
             Dim strLongSMSErrorAdditional As String = ""
             If ShowWarningInsteadOfError Then

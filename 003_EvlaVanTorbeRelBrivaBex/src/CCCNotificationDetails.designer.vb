@@ -181,7 +181,7 @@ Partial Class CCCNotificationDetails
         Me.Controls.Add(Me.txtMessageToSend)
         Me.Controls.Add(Me.btnDisplayMessage)
         Me.Controls.Add(Me.grpNotificationFor)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Show
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MaximiseWhenOpening = False
         Me.MinimumSize = New System.Drawing.Size(537, 285)

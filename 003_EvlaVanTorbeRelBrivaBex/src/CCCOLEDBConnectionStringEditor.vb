@@ -353,13 +353,13 @@ Public Class CCCOLEDBConnectionStringEditor
     Private Sub ConnectionTypeValueChangedHandler(ByVal e As CCCOLEDBConnectionTypeChangesArgs) Handles Me.ConnectionTypeValueUpdated
         'Selects the matching connection type in the drop down list
         Select Case e.ConnectionType
-            Case ImportSourceType.OLEDBSQLServer
+            Case ImportSourceType.SQLServer
                 cboConnectionType.SelectedIndex = 0
-            Case ImportSourceType.OLEDBAccess
+            Case ImportSourceType.Access
                 cboConnectionType.SelectedIndex = 1
-            Case ImportSourceType.OLEDBExcel
+            Case ImportSourceType.Excel
                 cboConnectionType.SelectedIndex = 2
-            Case ImportSourceType.OLEDBCustom 'Custom
+            Case ImportSourceType.Custom 'Custom
                 cboConnectionType.SelectedIndex = 3
         End Select
     End Sub

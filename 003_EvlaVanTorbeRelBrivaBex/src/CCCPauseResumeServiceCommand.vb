@@ -69,7 +69,7 @@ Public Class CCCPauseResumeServiceCommand
     Public Overrides Function GetIsVisible() As Boolean
         ' The command is shown only when the base allows it and the current user has the
         ' AllowPauseServiceProcessing permission.
-        Return MyBase.GetIsVisible AndAlso CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowPauseServiceProcessing", "Allow", "Action", True, Nothing)
+        Return MyBase.GetIsVisible AndAlso CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowPauseServiceProcessing", "Allow", "Action", True)
     End Function
 
 End Class

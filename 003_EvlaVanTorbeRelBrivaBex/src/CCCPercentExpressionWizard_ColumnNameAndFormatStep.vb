@@ -184,7 +184,7 @@ Public Class CCCPercentExpressionWizard_ColumnNameAndFormatStep
 
     Private Function GetAggregateExpression(ByVal AggregateFunction As AggregateFunction, ByVal ColumnExpression As String) As String
         'Get the aggregagetion function either in sqo or rdl format depending on if this is a rdlc expression
-        Dim strAggFunc As String = DataAccess.CCCSQLLanguageWriter.GetAggregateFunction(AggregateFunction, DataFilteringType.Field)
+        Dim strAggFunc As String = DataAccess.CCCSQLLanguageWriter.GetAggregateFunction(AggregateFunction, DataFilteringType.ADO_NET_InMemory)
         Dim strExpression As String
         Dim blnChartExpression As Boolean
 

@@ -325,7 +325,7 @@ Partial Class CCCPermissionActionDetails
         '
         'grdUsers
         '
-        Me.grdUsers.AllowDefaultViews = CType(VallaDor.DefaultViewSettingsOptions.ShowDefaultGrid, VallaDor.DefaultViewSettingsOptions)
+        Me.grdUsers.AllowDefaultViews = CType(VallaDor.DefaultViewSettingsOptions.True, VallaDor.DefaultViewSettingsOptions)
         Me.grdUsers.AllowEdit = False
         Me.grdUsers.AllowListDragDrop = False
         Me.grdUsers.AllowMultiSelect = False
@@ -390,7 +390,7 @@ Partial Class CCCPermissionActionDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(800, 550)
         Me.Controls.Add(Me.tabObject)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.DefaultsToTrue
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.Name = "CCCPermissionActionDetails"
         Me.ShowDetailsToolbar = True

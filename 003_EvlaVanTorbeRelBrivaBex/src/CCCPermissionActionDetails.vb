@@ -216,7 +216,7 @@ Public Class CCCPermissionActionDetails
 
         Table = CCCObjectFactory.CreateObject(Of CCC_Permission_GroupObjectActionDataTable)
 
-        If e.Direction = CCCDataSetLibrary.CCCMoveAllocatedRows.MoveAllocatedRightTowardCentre Then
+        If e.Direction = CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
             ' One assignment row is added per selected available group, and all are saved in a
             ' single call.
             For Each Row As CCCDataRow In grdUserGroups.SelectedRows

@@ -86,7 +86,7 @@ Public Class CCCPermissionsList
         End If
         ' This overrides the ViewSettingsOnly value set in the designer and must be set before
         ' SetDataSource.
-        Me.grdGroups.AllowDefaultViews = DefaultViewSettingsOptions.GridViewsOnly
+        Me.grdGroups.AllowDefaultViews = DefaultViewSettingsOptions.True
         Me.grdGroups.SetDataSource(W, V)
 
         SetupGroupsGridCommands()
@@ -150,7 +150,7 @@ Public Class CCCPermissionsList
         DescriptionColumnRow.UseIndicatorIcon = True
         DescriptionColumnRow.ColumnWidth = 60
 
-        Me.grdActions.AllowDefaultViews = DefaultViewSettingsOptions.GridViewsOnly
+        Me.grdActions.AllowDefaultViews = DefaultViewSettingsOptions.True
         Me.grdActions.SetDataSource(W, V)
     End Sub
 

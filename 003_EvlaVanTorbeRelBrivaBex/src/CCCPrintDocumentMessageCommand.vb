@@ -27,7 +27,7 @@ Public Class CCCPrintDocumentMessageCommand
             ' Start and end are both taken at call time. Report must hold at least one Report row,
             ' or Item(0) throws.
             .LogFeatureUsage(Report.Report.Item(0).ReportName, _
-                             VallaDor.FeatureUsageType.PrintingAndPreview)
+                             VallaDor.FeatureUsageType.Report)
         End With
     End Sub
 End Class

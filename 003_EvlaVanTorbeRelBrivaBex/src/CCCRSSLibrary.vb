@@ -83,7 +83,7 @@ Public Class CCCRSSLibrary
         DataSource.DataSourceID = Guid.NewGuid
         DataSource.DataSourceName = TableName
         DataSource.Caption = TableName
-        CollectionDataSet.DataSource.Add_FENSALIX_DataSourceRow(DataSource)
+        CollectionDataSet.DataSource.Add_CCC_DataSourceRow(DataSource)
 
         ' Create and populate some Datasource columns.
         Dim ColTitle As FENSALIX_DataSource_ColumnRow = DirectCast(CollectionDataSet.Columns.NewRowWithDefaults, FENSALIX_DataSource_ColumnRow)

@@ -13,7 +13,7 @@ Public Class CCCReplaceTabOnDashboardCommand
 
   Public Overrides Function GetIsEnabled() As Boolean
     Dim canCopyTemplates As Boolean = CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), _
-      "CCCDashboardTemplate_CopyTo", "Open", "Screen", True, Nothing)
+      "CCCDashboardTemplate_CopyTo", "Open", "Screen", True)
     ' This uses the same gating as the web edit command, but checks the screen permission for the
     ' copy form.
     Return MyBase.GetIsEnabled AndAlso canCopyTemplates AndAlso DataEntryForm IsNot Nothing AndAlso _

@@ -68,13 +68,13 @@ Public Class CCCReportActionConfigurationPanel
                         Me.pagLinks.TabVisible = False
                     End If
 
-                Case TaskTriggerType.ContinuallyMonitored
+                Case TaskTriggerType.DataSource
 
                     Me.pagReportCriteria.TabVisible = False
                     Me.pagLinks.TabVisible = True
                     Me.CccReportMessageLinkPanel1.Initialise(Me, Me.SelectedReport, Me.ConfiguredTaskStepRow)
 
-                Case TaskTriggerType.EventDriven, TaskTriggerType.Scheduled
+                Case TaskTriggerType.DataSource, TaskTriggerType.Scheduled
                     Me.pagReportCriteria.TabVisible = True
                     Me.pagLinks.TabVisible = False
 
@@ -200,7 +200,7 @@ Public Class CCCReportActionConfigurationPanel
 
         ' Link validation runs for every trigger type except EventDriven and Scheduled. Those are
         ' the types for which SetControls can show the links tab.
-        If Not (Me.TaskType = TaskTriggerType.EventDriven Or Me.TaskType = TaskTriggerType.Scheduled) Then
+        If Not (Me.TaskType = TaskTriggerType.DataSource Or Me.TaskType = TaskTriggerType.Scheduled) Then
             res.AppendRules(Me.CccReportMessageLinkPanel1.ValidatePanel())
         End If
 
@@ -256,10 +256,10 @@ Public Class CCCReportActionConfigurationPanel
         ElseIf Me.SelectedReportFormat = ReportFormat.Document Then
 
             ' This assumes SelectedReport is set and its Report table has at least one row.
-            If Me.SelectedReport.Report.Item(0).DocumentTypeID.GetValueOrDefault = TextFormat.PlainText Then
+            If Me.SelectedReport.Report.Item(0).DocumentTypeID.GetValueOrDefault = TextFormat.PlainTextFile Then
                 Return "Plain Text Files|*.txt"
 
-            ElseIf Me.SelectedReport.Report.Item(0).DocumentTypeID.GetValueOrDefault = TextFormat.WordXML Then
+            ElseIf Me.SelectedReport.Report.Item(0).DocumentTypeID.GetValueOrDefault = TextFormat.XML Then
                 Return "Word XML Files|*.xml"
 
             Else
@@ -268,13 +268,13 @@ Public Class CCCReportActionConfigurationPanel
 
         Else
 
-            If Me.SelectedReport.Report.Item(0).ExportFormatID.GetValueOrDefault = ExportFormat.CSV Then
+            If Me.SelectedReport.Report.Item(0).ExportFormatID.GetValueOrDefault = ExportFormat.ExportCSV Then
                 Return "CSV Files|*.csv"
 
-            ElseIf Me.SelectedReport.Report.Item(0).ExportFormatID.GetValueOrDefault = ExportFormat.ExcelXML Then
+            ElseIf Me.SelectedReport.Report.Item(0).ExportFormatID.GetValueOrDefault = ExportFormat.ExportExcel Then
                 Return "Excel XML Files|*.xlsx"
 
-            ElseIf Me.SelectedReport.Report.Item(0).ExportFormatID.GetValueOrDefault = ExportFormat.XML Then
+            ElseIf Me.SelectedReport.Report.Item(0).ExportFormatID.GetValueOrDefault = ExportFormat.ExportXML Then
                 Return "XML Files|*.xml"
             ElseIf Len(Me.SelectedReport.Report.Item(0).ExportFileExtension) > 0 Then
                 Return String.Format("{0} Files|*.{1}", UCase(Me.SelectedReport.Report.Item(0).ExportFileExtension), Me.SelectedReport.Report.Item(0).ExportFileExtension)
@@ -324,7 +324,7 @@ Public Class CCCReportActionConfigurationPanel
                 ' This also covers the case where neither format radio is checked, keeping the
                 ' radio in step with the PlainText value saved.
                 Me.optEmailFormatPlainText.Checked = True
-                Me.ActionData.EmailFormat = TextFormat.PlainText
+                Me.ActionData.EmailFormat = TextFormat.PlainTextFile
             End If
 
             Me.ActionData.EmailToAddress = Me.txtToAddress.Text
@@ -341,7 +341,7 @@ Public Class CCCReportActionConfigurationPanel
         Else
             Me.ActionData.OutputReportTo = CCCReportActionData.ReportOutputMode.File
             Me.ActionData.ClearEmailData()
-            Me.ActionData.EmailFormat = TextFormat.PlainText
+            Me.ActionData.EmailFormat = TextFormat.PlainTextFile
             Me.ActionData.FilePath = Me.txtFilename.Text
         End If
 
@@ -470,7 +470,7 @@ Public Class CCCReportActionConfigurationPanel
 
         Dim lookup As CCCLookup
 
-        lookup = CCCLookupFactory.GetLookupFromEnum(Of RenderFormat)(True, "PaperRenderFormat", RenderFormat.Undefined)
+        lookup = CCCLookupFactory.GetLookupFromEnum(Of RenderFormat)(True, "PaperRenderFormat", RenderFormat.PDF)
         CCCLookupFieldLibrary.LoadComboBox(Me.cboRenderFormat, lookup)
 
     End Sub

@@ -275,7 +275,7 @@ Public Class CCCReportBuilderSelectionForm
             ' returns 0 for Nothing, so null strings count as empty in every check here.
             If ReportRow IsNot Nothing AndAlso Len(ReportRow.DataSourceCaptionOverride) > 0 AndAlso Len(GridCell.Text) = 0 Then
                 GridCell.Text = ReportRow.DataSourceCaptionOverride
-            ElseIf ReportRow IsNot Nothing AndAlso ReportRow.ReportSourceID = ReportSource.DynamicSQL Then
+            ElseIf ReportRow IsNot Nothing AndAlso ReportRow.ReportSourceID = ReportSource.Standard Then
                 If Len(GridCell.Text) = 0 Then
                     If Len(ReportRow.LinkedReportDatabase) > 0 Then
                         Dim C As Janus.Windows.GridEX.GridEXFormatStyle
@@ -284,7 +284,7 @@ Public Class CCCReportBuilderSelectionForm
                         GridCell.FormatStyle = C
                         GridCell.Text = "Linked Data Source"
                     Else
-                        Dim DS As CCCDataSourceDataSet = CCCMetaData.FindDataSource(ReportRow.DataSourceID.GetValueOrDefault(), Nothing, Nothing)
+                        Dim DS As CCCDataSourceDataSet = CCCMetaData.FindDataSource(ReportRow.DataSourceID.GetValueOrDefault())
                         ' A data source that cannot be found, or one found with no rows, is shown
                         ' in red as invalid rather than left blank.
                         If DS IsNot Nothing AndAlso DS.DataSource.Count > 0 Then

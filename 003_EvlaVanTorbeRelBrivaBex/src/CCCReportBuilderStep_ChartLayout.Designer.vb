@@ -119,7 +119,7 @@ Partial Class CCCReportBuilderStep_ChartLayout
         '
         'grdColumns
         '
-        Me.grdColumns.AllowDefaultViews = TorbeRel.VallaDor.DefaultViewSettingsOptions.None
+        Me.grdColumns.AllowDefaultViews = TorbeRel.VallaDor.DefaultViewSettingsOptions.False
         Me.grdColumns.BackColor = System.Drawing.Color.Transparent
         Me.grdColumns.BulkUpdatesCommand.IsEnabled = False
         Me.grdColumns.BulkUpdatesCommand.IsVisible = False

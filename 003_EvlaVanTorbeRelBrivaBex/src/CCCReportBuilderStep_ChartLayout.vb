@@ -192,7 +192,7 @@ Public Class CCCReportBuilderStep_ChartLayout
             ' Defaults are written into the report row itself, so they are saved even if the user
             ' changes nothing.
             If thisPaperRow.ChartTypeID Is Nothing Then thisPaperRow.ChartTypeID = ChartType.ColumnPlain
-            If thisPaperRow.ChartPaletteID Is Nothing Then thisPaperRow.ChartPaletteID = ChartPalette.Palette1
+            If thisPaperRow.ChartPaletteID Is Nothing Then thisPaperRow.ChartPaletteID = ChartPalette.DefaultPalette
             If thisPaperRow.Chart3DOptions Is Nothing Then thisPaperRow.Chart3DOptions = Chart3DOptions.None
             If thisPaperRow.ChartHeight Is Nothing Then thisPaperRow.ChartHeight = ChartOriginalHeight
             ' NumericUpDown.Value throws if the value is outside 1 to 25.
@@ -431,7 +431,7 @@ Public Class CCCReportBuilderStep_ChartLayout
             'Set all null entries to "Default"/"Auto" ChartColumnGaugeTypeID
             For Each c As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow In MyReportDefinition.Columns
                 If c.ChartColumnGaugeTypeID Is Nothing Then
-                    c.ChartColumnGaugeTypeID = ChartColumnGaugeType.Auto
+                    c.ChartColumnGaugeTypeID = ChartColumnGaugeType.Linear
                 End If
             Next
         End If
@@ -553,7 +553,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                 ' caption.
                 If Row.ChartAggregationTypeID Is Nothing = False AndAlso Row.ChartAggregationTypeID > AggregateFunction.None Then
                     ' ReportTypeID is read with .Value, so it must be set by this point.
-                    If MyReportDefinition.Report.Item(0).ReportTypeID.Value = ReportType.SummaryData Then
+                    If MyReportDefinition.Report.Item(0).ReportTypeID.Value = ReportType.Aggregated Then
                         Dim AggregateName As String = System.Enum.GetName(GetType(AggregateFunction), Row.ChartAggregationTypeID)
                         Row.ChartCaption = String.Format("{0} Of {1}", AggregateName, Row.Caption)
                     End If
@@ -701,13 +701,13 @@ Public Class CCCReportBuilderStep_ChartLayout
 
         tblChartTypes.Rows.Add(ChartType.Gauge, "Gauge", My.Resources.GaugeRadial, "Gauge", "Gauge")
         tblChartTypes.Rows.Add(ChartType.Number, "Number", My.Resources.ChartTypeNumber, "Number", "Number")
-        tblChartTypes.Rows.Add(ChartType.Area, "Area", My.Resources.ChartTypeAreaPlain, "Plain", "Area - Plain")
+        tblChartTypes.Rows.Add(ChartType.AreaPlain, "Area", My.Resources.ChartTypeAreaPlain, "Plain", "Area - Plain")
         tblChartTypes.Rows.Add(ChartType.AreaStacked, "Area", My.Resources.ChartTypeAreaStacked, "Stacked", "Area - Stacked")
-        tblChartTypes.Rows.Add(ChartType.BarPercent, "Bar", My.Resources.ChartTypeBarPercentStacked, "100% Stacked", "Bar - 100% Stacked")
+        tblChartTypes.Rows.Add(ChartType.BarPercentStacked, "Bar", My.Resources.ChartTypeBarPercentStacked, "100% Stacked", "Bar - 100% Stacked")
         tblChartTypes.Rows.Add(ChartType.BarPlain, "Bar", My.Resources.ChartTypeBarPlain, "Plain", "Bar - Plain")
         tblChartTypes.Rows.Add(ChartType.BarStacked, "Bar", My.Resources.ChartTypeBarStacked, "Stacked", "Bar - Stacked")
 
-        tblChartTypes.Rows.Add(ChartType.ColumnPercent, "Column", My.Resources.ChartTypeColumnPercentStacked, "100% Stacked", "Column - 100% Stacked")
+        tblChartTypes.Rows.Add(ChartType.ColumnPercentStacked, "Column", My.Resources.ChartTypeColumnPercentStacked, "100% Stacked", "Column - 100% Stacked")
         tblChartTypes.Rows.Add(ChartType.ColumnPlain, "Column", My.Resources.ChartTypeColumnPlain, "Plain", "Column - Plain")
         tblChartTypes.Rows.Add(ChartType.ColumnStacked, "Column", My.Resources.ChartTypeColumnStacked, "Stacked", "Column - Stacked")
 
@@ -720,7 +720,7 @@ Public Class CCCReportBuilderStep_ChartLayout
         tblChartTypes.Rows.Add(ChartType.PiePlain, "Pie", My.Resources.ChartTypePiePlain, "Plain", "Pie - Plain")
 
         tblChartTypes.Rows.Add(ChartType.ScatterPlain, "Scatter", My.Resources.ChartTypeScatterPlain, "Plain", "Scatter - Plain")
-        tblChartTypes.Rows.Add(ChartType.ScatterBubble, "Scatter", My.Resources.ChartTypeBubblePlain, "Bubble", "Scatter - Bubble")
+        tblChartTypes.Rows.Add(ChartType.BubblePlain, "Scatter", My.Resources.ChartTypeBubblePlain, "Bubble", "Scatter - Bubble")
 
         cboChartType.DisplayMember = "Description"
         cboChartType.ValueMember = "ChartTypeID"
@@ -775,7 +775,7 @@ Public Class CCCReportBuilderStep_ChartLayout
         If ShowShowLegendComboShowDashboardOptions = True Then
             cboShowLegend.Items.Add("Never", ChartShowLegend.Never)
             cboShowLegend.Items.Add("Main Chart Only", ChartShowLegend.MainChartOnly)
-            cboShowLegend.Items.Add("Main Chart and Dashboard", ChartShowLegend.Both)
+            cboShowLegend.Items.Add("Main Chart and Dashboard", ChartShowLegend.MainChartAndDashboard)
         Else
             cboShowLegend.Items.Add("No", ChartShowLegend.Never)
             cboShowLegend.Items.Add("Yes", ChartShowLegend.MainChartOnly)
@@ -796,7 +796,7 @@ Public Class CCCReportBuilderStep_ChartLayout
 
             If ChartShowLegendValue Is Nothing = False Then
                 If ShowShowLegendComboShowDashboardOptions = True Then
-                    If ChartShowLegendValue = ChartShowLegend.Both Then
+                    If ChartShowLegendValue = ChartShowLegend.MainChartAndDashboard Then
                         thisPaperRow.ChartShowLegend = True
                         thisPaperRow.ChartShowLegendDashBoard = True
                     Else
@@ -839,13 +839,13 @@ Public Class CCCReportBuilderStep_ChartLayout
             cboShowLegend.SelectedValue = ChartShowLegend.MainChartOnly
         ElseIf blnCCC_ReportDataTable_ChartShowLegend = True AndAlso blnCCC_ReportDataTable_ChartShowLegendDashBoard = True Then
             If ShowShowLegendComboShowDashboardOptions = True Then
-                cboShowLegend.SelectedValue = ChartShowLegend.Both
+                cboShowLegend.SelectedValue = ChartShowLegend.MainChartAndDashboard
             Else
                 cboShowLegend.SelectedValue = ChartShowLegend.MainChartOnly
             End If
         Else
             If ShowShowLegendComboShowDashboardOptions = True Then
-                cboShowLegend.SelectedValue = ChartShowLegend.Both
+                cboShowLegend.SelectedValue = ChartShowLegend.MainChartAndDashboard
             Else
                 cboShowLegend.SelectedValue = ChartShowLegend.Never
             End If
@@ -927,7 +927,7 @@ Public Class CCCReportBuilderStep_ChartLayout
                                 'load the master chart render report
                                 'MyReportDefinition contains a report with all subreports produced
                                 ReportLoader = CCCbaseReportDataLoader.CreateReportLoader(Report, True)
-                                .LoadReportDefinition(Report, Nothing, Nothing, ReportLoader, RDLDataRegion.ChartType)
+                                .LoadReportDefinition(Report, Nothing, Nothing, ReportLoader, RDLDataRegion.ChartOnly)
                             End With
                         Catch ex As Exception
                             If IsCurrentStep = True Then
@@ -956,7 +956,7 @@ Public Class CCCReportBuilderStep_ChartLayout
         Dim col As Janus.Windows.GridEX.GridEXColumn
         col = grdColumns.DataGrid.RootTable.Columns(MyReportDefinition.Columns.ChartShowDataAsLineColumn.ColumnName)
         Select Case SelectedChartType
-            Case ChartType.ColumnPlain, ChartType.ColumnStacked, ChartType.ColumnPercent
+            Case ChartType.ColumnPlain, ChartType.ColumnStacked, ChartType.ColumnPercentStacked
                 col.Visible = True
             Case Else
                 col.Visible = False
@@ -964,7 +964,7 @@ Public Class CCCReportBuilderStep_ChartLayout
 
         col = grdColumns.DataGrid.RootTable.Columns(MyReportDefinition.Columns.ChartDataMarkerTypeIDColumn.ColumnName)
         Select Case SelectedChartType
-            Case ChartType.ColumnPlain, ChartType.ColumnStacked, ChartType.ColumnPercent
+            Case ChartType.ColumnPlain, ChartType.ColumnStacked, ChartType.ColumnPercentStacked
                 col.Visible = True
             Case Else
                 col.Visible = False

@@ -59,7 +59,7 @@ Public Class CCCReportBuilderStep_PickCriteria
                 If AllocatedLink.ChildDataSourceID.HasValue = False OrElse AllocatedLink.ParentDataSourceID.HasValue = False Then
                     'Something has gone wrong and we've got blank child and parent/
                     'They should have been picked up at load
-                    MyReportDefinition.AllocatedLinks.SetLinkedColumnValuesFromDatabase(AllocatedLink, True, ColumnsToLoad.All)
+                    MyReportDefinition.AllocatedLinks.SetLinkedColumnValuesFromDatabase(AllocatedLink, True, ColumnsToLoad.ReloadAllColumns)
                 End If
                 ' A link whose parent is the report data source contributes its child; one whose
                 ' child is the report data source contributes its parent. A link touching neither
@@ -223,7 +223,7 @@ Public Class CCCReportBuilderStep_PickCriteria
         Dim DataView = CCCDataViewDataSet.CreateDataView(DV)
         DataView.Columns.AddPKColumns()
         DataView.Columns.EnsureColumnsAreSelected(True, True, DV.CriteriaNameColumn, DV.IsRequiredColumn)
-        DataView.SortOrders.SetColumnsSortOrder(SortDirection.Asc, DV.CriteriaEffectiveOrderColumn)
+        DataView.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, DV.CriteriaEffectiveOrderColumn)
         grdCriteria.SetDataSource(DV, DataView)
 
         lblCriteria.ForeColor = BrivaBexStandardAppearanceLibrary.EditableColourFieldText
@@ -490,7 +490,7 @@ Public Class CCCReportBuilderStep_PickCriteria
                 'Get selected datasource links from split form, and add them to the 
                 For Each Row In frmLinks.grdAvailableLinks.SelectedRows
                     Dim DataSourceLink As CCC_vDataSourceLinkRow = CType(Row, CCC_vDataSourceLinkRow)
-                    MyReportDefinition.AllocatedLinks.AddCCC_Report_AllocatedLinkRow(DataSourceLink.DataSourceLinkID.Value)
+                    MyReportDefinition.AllocatedLinks.AddFENSALIX_Report_AllocatedLinkRow(DataSourceLink.DataSourceLinkID.Value)
                 Next
                 SetupGrids_ApplicationScreens()
                 Me.SetupContextPicker()

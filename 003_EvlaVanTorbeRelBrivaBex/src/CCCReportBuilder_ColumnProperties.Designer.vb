@@ -1734,7 +1734,7 @@ Partial Class FENSALIXReportBuilder_ColumnProperties
         Me.Controls.Add(Me.CccReportBuilderColumnPreview1)
         Me.Controls.Add(Me.lblInfoImage)
         Me.Controls.Add(Me.Label4)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.[True]
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCReportBuilder_ColumnProperties"
         Me.ShowDetailsToolbar = True
         Me.Text = "Report Column Properties"

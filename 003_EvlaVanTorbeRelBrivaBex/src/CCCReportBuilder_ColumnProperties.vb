@@ -437,7 +437,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         ' Checks run in this order: Dynamic reports, Concatenate aggregation, then expression
         ' columns. Each makes the aggregate read-only unless the column is a ratio. Any other
         ' column can always edit it.
-        If DataSet.ReportRow.ReportTypeID.GetValueOrDefault = ReportType.Dynamic Then
+        If DataSet.ReportRow.ReportTypeID.GetValueOrDefault = ReportType.Standard Then
             ColumnAggregationTypeIDCccField.IsReadOnlyOverride = Not IsRatio
 
         ElseIf DataRow.ColumnAggregationTypeID.Value = AggregateFunction.Concatenate Then

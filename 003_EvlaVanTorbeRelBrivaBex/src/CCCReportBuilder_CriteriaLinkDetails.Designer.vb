@@ -78,7 +78,7 @@ Partial Class CCCReportBuilder_CriteriaLinkDetails
         Me.Controls.Add(Me.lblHelpExample)
         Me.Controls.Add(Me.LinkedDataSourceColumnNameCccField)
         Me.Controls.Add(Me.LinkedToDataViewCriteriaCccField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Read_Only
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCReportBuilder_CriteriaLinkDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "CCCReportBuilder_CriteriaLinkDetails"

@@ -224,12 +224,12 @@ Public Class CCCReportBuilder_CriteriaLinkDetails
                     Len(toCriteriaAvailableColumn.CodeDataType) > 0 AndAlso
                     linkedDsrc IsNot Nothing Then
 
-                    Dim toCriteriaDataType As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(toCriteriaAvailableColumn.CodeDataType)
+                    Dim toCriteriaDataType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(toCriteriaAvailableColumn.CodeDataType)
 
                     linkedSourceColumnRow = linkedDsrc.Columns.FindByDataSourceColumnName(Me.DataRow.LinkedDataSourceColumnName)
 
                     If linkedSourceColumnRow IsNot Nothing AndAlso len(linkedSourceColumnRow.CodeDataType) > 0 Then
-                        Dim linkedDataType As Type = CCCFieldLibrary.CCCConvertDataTypeFromString(linkedSourceColumnRow.CodeDataType)
+                        Dim linkedDataType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(linkedSourceColumnRow.CodeDataType)
 
                         If Not CCCDataTypeConverter.AllowImplicitConvert(linkedDataType, toCriteriaDataType, True) Then
                             brokenRules.Add("The data type of the " & Me.LinkedToDataViewCriteriaCccField.GetCaption & " (" & toCriteriaDataType.Name & ") isn't compatible with the data type of the " & Me.LinkedDataSourceColumnNameCccField.GetCaption & " (" & linkedDataType.Name & ")")

@@ -118,7 +118,7 @@ Public Class CCCReportContextPanel
     End Sub
 
     Protected Overridable Sub InitialiseContextTableDataViewSetColumnSortOrder(ByVal dstView As CCCDataViewDataSet, ByVal tblContext As CCC_vReportsWithDataSourceLinksDataTable)
-        dstView.SortOrders.SetColumnSortOrder(SortDirection.Asc, tblContext.ReportNameColumn)
+        dstView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, tblContext.ReportNameColumn)
     End Sub
 
     Protected Overridable Sub InitialiseContextTableDataViewAddCcolumns(ByVal dstView As CCCDataViewDataSet, ByVal tblContext As CCC_vReportsWithDataSourceLinksDataTable)
@@ -219,7 +219,7 @@ Public Class CCCReportContextPanel
             ' One identifier is shared by every row added in this pass.
             Dim PrintableUID As Guid = Guid.NewGuid
             For Each pritem As ICCCPrintableItem In m_CurrentPrintableItems
-                Dim ReportRow As EvlaVan.TorbeRel.VallaDor.CCC_vReportsWithDataSourceLinksDataRow = DirectCast(Me.grdContextItem.DataTable, EvlaVan.TorbeRel.VallaDor.FENSALIX_vReportsWithDataSourceLinksDataTable).AddRow(PrintableUID, pritem, pritem.ItemDescription)
+                Dim ReportRow As EvlaVan.TorbeRel.VallaDor.FENSALIX_vReportsWithDataSourceLinksRow = DirectCast(Me.grdContextItem.DataTable, EvlaVan.TorbeRel.VallaDor.FENSALIX_vReportsWithDataSourceLinksDataTable).AddRow(PrintableUID, pritem, pritem.ItemDescription)
                 ReportRow.Tooltip = pritem.ItemTooltip
             Next
         End If

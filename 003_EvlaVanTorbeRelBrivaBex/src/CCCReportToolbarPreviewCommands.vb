@@ -27,7 +27,7 @@ Public Class CCCPreviewPaperReportCommand
         Dim blnIsVisible As Boolean = MyBase.GetIsVisible()
         If blnIsVisible Then
             Dim dr = ReportDataRow
-            blnIsVisible = (dr.ReportSourceID.GetValueOrDefault() = ReportSource.FENSALIXQuery OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.CustomReportSource OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.UserQuery) AndAlso
+            blnIsVisible = (dr.ReportSourceID.GetValueOrDefault() = ReportSource.Standard OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.Standard OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.Standard) AndAlso
                 (dr.IsPaper.GetValueOrDefault() OrElse dr.IsChart.GetValueOrDefault()) AndAlso
                 FENSALIXFeatures.IsReportingEnabled
         End If

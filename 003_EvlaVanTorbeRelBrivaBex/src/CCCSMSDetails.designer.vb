@@ -178,7 +178,7 @@ Partial Class CCCSMSDetails
         Me.Controls.Add(Me.FensalixField3)
         Me.Controls.Add(Me.FensalixField1)
         Me.Controls.Add(Me.FensalixField2)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.ShowAuditDetailsTextBox
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.Name = "CCCSMSDetails"
         Me.ShowDetailsToolbar = True

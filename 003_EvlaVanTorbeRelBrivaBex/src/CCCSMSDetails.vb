@@ -35,16 +35,16 @@ Public Class CCCSMSDetails
         ' A null status hides the icon. Only timed-out and failed messages show it.
         Me.imgError.Visible = m_AllowDisplayError AndAlso
             DataRow.SMSStatusID.HasValue AndAlso
-            (DataRow.SMSStatusID.Value = SMSMessageStatus.MessageReceiptWaitTimedOut Or
-            DataRow.SMSStatusID.Value = SMSMessageStatus.Failure)
+            (DataRow.SMSStatusID.Value = SMSMessageStatus.Expired Or
+            DataRow.SMSStatusID.Value = SMSMessageStatus.Failed)
     End Sub
 
     Private Sub imgError_Click(sender As Object, e As EventArgs) Handles imgError.Click
         If m_AllowDisplayError Then
             If DataRow.SMSStatusID.HasValue Then
                 ' Keep this status test in step with the icon visibility test above.
-                If DataRow.SMSStatusID.Value = SMSMessageStatus.MessageReceiptWaitTimedOut Or
-                    DataRow.SMSStatusID.Value = SMSMessageStatus.Failure Then
+                If DataRow.SMSStatusID.Value = SMSMessageStatus.Expired Or
+                    DataRow.SMSStatusID.Value = SMSMessageStatus.Failed Then
                     ' Len returns 0 for Nothing as well as for an empty string, so both fall back
                     ' to the generic text.
                     If Len(DataRow.ErrorMessage) > 0 Then

@@ -98,7 +98,7 @@ Partial Class CCCSMSReceivedDetails
         Me.Controls.Add(Me.txtSMSMessage)
         Me.Controls.Add(Me.CccField1)
         Me.Controls.Add(Me.CccField2)
-        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.ExcludeInactive
+        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.Name = "CCCSMSReceivedDetails"
         Me.ShowDetailsToolbar = True

@@ -36,7 +36,7 @@ Public Class CCCScriptManagerList
         ' Skipped in the designer so that opening the form there never reads the paused-services
         ' table.
         If Not CCCEnvironmentLibrary.IsDesignTime() Then
-            lblProcessingPaused.Text = CCC_ServicePausedDataTable.GetPausedServicesText(New ServiceType() {ServiceType.Tasks})
+            lblProcessingPaused.Text = CCC_ServicePausedDataTable.GetPausedServicesText(New ServiceType() {ServiceType.TasksAndScripts})
         End If
     End Sub
 

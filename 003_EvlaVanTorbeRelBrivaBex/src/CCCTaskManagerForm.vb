@@ -143,7 +143,7 @@ Public Class CCCTaskManager_ConfiguredTask_ExecuteCommand
             ' missing value counts as its type's default.
             IsEnabled = TaskDataRow IsNot Nothing _
                         AndAlso TaskDataRow.IsEnabled.GetValueOrDefault() = True _
-                        AndAlso (TaskDataRow.TriggerTypeID.GetValueOrDefault() = TaskTriggerType.WhenAnyNewRecordIsCreated _
+                        AndAlso (TaskDataRow.TriggerTypeID.GetValueOrDefault() = TaskTriggerType.DataSource _
                                  Or TaskDataRow.TriggerTypeID.GetValueOrDefault() = TaskTriggerType.Manual)
         End If
 

@@ -56,7 +56,7 @@ Public Class CCCTaskManagerList
 
     Private Sub SetProcessingPausedLabel()
         If Not CCCEnvironmentLibrary.IsDesignTime Then
-            lblProcessingPaused.Text = CCC_ServicePausedDataTable.GetPausedServicesText(ServiceType.QueuedTaskProcessing)
+            lblProcessingPaused.Text = CCC_ServicePausedDataTable.GetPausedServicesText(ServiceType.TasksAndScripts)
         End If
     End Sub
 

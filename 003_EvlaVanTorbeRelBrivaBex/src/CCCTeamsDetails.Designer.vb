@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class CCCTeamsDetails
-    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.FENSALIX_AzureADTeamsRow, VallaDor.CCCAzureADTeamsDataSet)
+    Inherits BrivaBex.CCCbaseDetailsForm(Of VallaDor.FENSALIX_AzureADTeamsRow, VallaDor.FENSALIXAzureADTeamsDataSet)
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -73,7 +73,7 @@ Partial Class CCCTeamsDetails
         '
         'grdChannels
         '
-        Me.grdChannels.AllowDefaultViews = VallaDor.DefaultViewSettingsOptions.AllViews
+        Me.grdChannels.AllowDefaultViews = VallaDor.DefaultViewSettingsOptions.True
         Me.grdChannels.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -114,7 +114,7 @@ Partial Class CCCTeamsDetails
         '
         'grdOwners
         '
-        Me.grdOwners.AllowDefaultViews = VallaDor.DefaultViewSettingsOptions.AllViews
+        Me.grdOwners.AllowDefaultViews = VallaDor.DefaultViewSettingsOptions.True
         Me.grdOwners.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -139,7 +139,7 @@ Partial Class CCCTeamsDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(800, 450)
         Me.Controls.Add(Me.tabTeams)
-        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.FullDetails
+        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.Yes
         Me.Name = "CCCTeamsDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "CCCTeamDetails"

@@ -2,7 +2,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 
 Public Class CCCTeamsDetails
     Inherits CCCbaseDetailsForm(Of VallaDor.FENSALIX_AzureADTeamsRow,
-                                    VallaDor.CCCAzureADTeamsDataSet)
+                                    VallaDor.FENSALIXAzureADTeamsDataSet)
 
     Overrides Sub InitialiseFormForDataRow(ByVal Row As VallaDor.FENSALIX_AzureADTeamsRow, MakeFieldsReadOnly As Boolean)
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)

@@ -22,7 +22,7 @@ Partial Class CCCTextEditForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim ControlExtensionProperites1 As CCCTools.ControlExtensionProperites = New CCCTools.ControlExtensionProperites()
+        Dim ControlExtensionProperites1 As ControlExtensionProperites = New ControlExtensionProperites()
         Me.CccEditBox1 = New EvlaVan.TorbeRel.BrivaBex.FENSALIXEditBox()
         Me.SuspendLayout()
         '

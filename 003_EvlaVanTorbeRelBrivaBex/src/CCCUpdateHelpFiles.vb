@@ -528,7 +528,7 @@ Public Class CCCUpdateHelpFiles
             End If
         End If
 
-        Dim Datasource = CCCMetaData.GetDataSource(row.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+        Dim Datasource = CCCMetaData.GetDataSource(row.DataSourceID.GetValueOrDefault)
         Dim HelpTemplate_DataSource As CCC_HelpTopicRow
         If Datasource IsNot Nothing Then
             ' A data source that is excluded from help has its existing topic deleted.

@@ -738,7 +738,7 @@ Partial Class CCCbaseAboutBox
         '
         'grdLicences
         '
-        Me.grdLicences.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.DefaultViewAndMyDefaultView
+        Me.grdLicences.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdLicences.AllowEdit = False
         Me.grdLicences.AllowFindPanel = False
         Me.grdLicences.AllowListDragDrop = False

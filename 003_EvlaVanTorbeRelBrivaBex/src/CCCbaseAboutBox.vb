@@ -644,7 +644,7 @@ Public Class CCCbaseAboutBox
     End Sub
 
     Private Sub btnSyncCache_Click(sender As Object, e As EventArgs) Handles btnSyncCache.Click
-        FENSALIXDataCache.SyncCacheInfoWithDatabase(Nothing)
+        FENSALIXDataCache.SyncCacheInfoWithDatabase()
         DisplayUpdatedTime()
         FENSALIXMessagePresentation.ShowMessage("Successfully synchronised data cache information with the database server.", "Cache Synchronised", Me, Me.btnSyncCache, MessageIconType.InfoMessage)
     End Sub

@@ -27,7 +27,7 @@ Public MustInherit Class CCCbaseAttachmentCommand
     ''' </summary>
     Public Overrides Function GetIsVisible() As Boolean
         If AttachmentPanel IsNot Nothing AndAlso AttachmentPanel.MyContext IsNot Nothing AndAlso _
-                    CCCApplicationContext.GetContextType(AttachmentPanel.MyContext) = CCCApplicationContext.ContextType.Client AndAlso _
+                    CCCApplicationContext.GetContextType(AttachmentPanel.MyContext) = ContextType.HasContext AndAlso _
                     AttachmentPanel.MyContext.IsDetailsForm Then
             Return True
         Else

@@ -1,4 +1,4 @@
-Imports EvlaVan.TorbeRel.VallaDor
+﻿Imports EvlaVan.TorbeRel.VallaDor
 
 ''' <summary>
 ''' Base of every command: holds the name, description, icon and shortcut keys given by
@@ -20,6 +20,8 @@ Public MustInherit Class CCCbaseCommand
     Private m_imgIcon As System.Drawing.Image
     Private m_lstShortCutKeys As New List(Of Keys)
     Private m_blnIsExecuting As Boolean
+    ''' <summary>Set while any command runs, so that no second command starts inside it; a command that hands over to another resets it.</summary>
+    Protected Shared m_blnIsExecutingAnyCommand As Boolean
     Private m_blnIsInitialised As Boolean
     Private m_blnIsDisposed As Boolean
 
@@ -110,10 +112,14 @@ Public MustInherit Class CCCbaseCommand
         End Get
     End Property
 
-    Public ReadOnly Property CommandName() As String
+    Public Property CommandName() As String
         Get
             Return GetCommandName()
         End Get
+        Set(ByVal Value As String)
+            m_strCommandName = Value
+            SetPropertiesIfInitialised()
+        End Set
     End Property
 
     Public Property CommandDescription() As String
@@ -266,7 +272,7 @@ Public MustInherit Class CCCbaseCommand
     ''' No data layer here checks concurrency, so DisableConcurrencyChecking changes nothing.
     ''' </summary>
     Public Sub Execute(ByVal ctl As System.Windows.Forms.Control, ByVal DisableConcurrencyChecking As Boolean) Implements ICCCCommand.Execute
-        If m_blnIsExecuting Then Exit Sub
+        If m_blnIsExecuting OrElse m_blnIsExecutingAnyCommand Then Exit Sub
         If Not (GetIsVisible() AndAlso GetIsEnabled()) Then Exit Sub
         If m_Owner IsNot Nothing Then
             Dim lst = m_Owner.GetCommands(False)
@@ -278,10 +284,12 @@ Public MustInherit Class CCCbaseCommand
         If e.Cancel Then Exit Sub
 
         m_blnIsExecuting = True
+        m_blnIsExecutingAnyCommand = True
         Try
             ExecuteCore(ctl)
         Finally
             m_blnIsExecuting = False
+            m_blnIsExecutingAnyCommand = False
         End Try
 
         RaiseEvent Executed(Me, New FENSALIXCommandEventArgs(Me))

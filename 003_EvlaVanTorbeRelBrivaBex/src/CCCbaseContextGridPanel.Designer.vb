@@ -35,7 +35,7 @@ Partial Public Class CCCbaseContextGridPanel
         '
         'grdContextItem
         '
-        Me.grdContextItem.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.Loading
+        Me.grdContextItem.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdContextItem.AllowFindPanel = False
         Me.grdContextItem.AllowMultiSelect = False
         Me.grdContextItem.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _

@@ -205,7 +205,7 @@ Public Class CCCbaseCriteriaForm
             End If
 
 
-            If m_row.CalculatedCriteriaType = CriteriaType.DynamicCriteria Then
+            If m_row.CalculatedCriteriaType = CriteriaType.TextPicker Then
 
 
                 ' For a range of relative periods, text containing AND must not hold a doubled or

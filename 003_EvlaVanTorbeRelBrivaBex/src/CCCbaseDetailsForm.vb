@@ -91,7 +91,7 @@ Partial Public Class CCCbaseDetailsForm
                 ' Only existing records are added to recent records, and only when the context
                 ' type is Current. At design time neither the caption nor the recent list is
                 ' touched.
-                If ContextType = ContextType.Current Then
+                If ContextType = ContextType.HasContext Then
                     UpdateRecordAsRecentRecord(m_Row)
                 End If
             End If

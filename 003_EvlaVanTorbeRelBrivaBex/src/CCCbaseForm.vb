@@ -382,7 +382,7 @@ Public Class CCCbaseForm
   End Property
 
   Public Overridable Function DoesUserHavePermissionToOpenForm() As Boolean
-    Return CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), Me.Name, "Open", PermissionObjectType.Form, False, Nothing)
+    Return CCCPermissionsLibrary.DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), Me.Name, "Open", PermissionObjectType.Screen, False)
   End Function
 
   Public Overridable Sub ThrowExceptionIfFormShouldNotBeOpened()
@@ -939,7 +939,7 @@ Public Class CCCbaseForm
   Protected Overridable Function GetContextType() As ContextType
     If Me.HasEmptyParentForm Then
       Return ContextType.IgnoreMeImNotHere
-    ElseIf Me.ContextType <> ContextType.NotSet Then
+    ElseIf Me.ContextType <> ContextType.NoContext Then
       Return Me.ContextType
     ElseIf Me.IsGrid = False Then
       Return ContextType.NoContext
@@ -1298,7 +1298,7 @@ Public Class CCCbaseForm
       If Me.CallingForm IsNot Nothing Then
         Me.CallingForm.TimeSpentOnChildForm += m_FeatureUsage.GetUsageDuration
       End If
-      m_FeatureUsage.LogFeatureUsage(Me.GetScreenCaption(), FeatureUsageType.Form, TimeSpentOnChildForm)
+      m_FeatureUsage.LogFeatureUsage(Me.GetScreenCaption(), FeatureUsageType.Screen, TimeSpentOnChildForm)
     End If
 
     ' This logging ignores AllowFeatureUsageLogging but needs the usage object, which exists only

@@ -24,6 +24,27 @@ Public MustInherit Class CCCbaseGridCommand
         Return GetIsEnabledForGrid()
     End Function
 
+    ''' <summary>Whether the owning grid may reload its data from the database.</summary>
+    Protected ReadOnly Property AllowReloadData As Boolean
+        Get
+            Return Grid IsNot Nothing AndAlso Grid.AllowReloadData
+        End Get
+    End Property
+
+    Protected ReadOnly Property IsDesignTime As Boolean
+        Get
+            Return BrivaBexLibrary.GetIsDesignTime(TryCast(Owner, Control))
+        End Get
+    End Property
+
+    ''' <summary>The execution context of the form the grid sits on, or of the grid's context.</summary>
+    Protected Function CreateExecutionContext() As CCCExecutionContext
+        Dim ctl As Control = TryCast(Owner, Control)
+        Dim frm As CCCbaseForm = If(ctl Is Nothing, Nothing, TryCast(ctl.FindForm(), CCCbaseForm))
+        If frm IsNot Nothing Then Return frm.CreateExecutionContext()
+        Return New CCCExecutionContext({If(Grid Is Nothing, Nothing, Grid.GetContextName())})
+    End Function
+
     ''' <summary>
     ''' The enabled rule every grid command shares, for commands whose direct base adds its own.
     ''' </summary>

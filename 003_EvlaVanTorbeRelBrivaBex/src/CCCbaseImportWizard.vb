@@ -80,11 +80,11 @@ Public Class CCCbaseImportWizard
             ' Deployed imports count as complete, and Validated or Imported ones count as in
             ' progress. Imports at any other stage are not counted, so if none are counted the
             ' cancel goes ahead without asking.
-            If FileImportController.ImportStage = ImportStage.Deployed Then
+            If FileImportController.ImportStage = ImportStage.Completed Then
                 ImportsCompleted += 1
                 ImportsToCancelCount += 1
-            ElseIf (FileImportController.ImportStage = ImportStage.Validated) Or _
-                   (FileImportController.ImportStage = ImportStage.Imported) Then
+            ElseIf (FileImportController.ImportStage = ImportStage.ReadyForPreviewInMemory) Or _
+                   (FileImportController.ImportStage = ImportStage.Completed) Then
                 ImportsInProgress += 1
                 ImportsToCancelCount += 1
             End If

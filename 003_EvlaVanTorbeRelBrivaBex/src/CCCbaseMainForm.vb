@@ -304,7 +304,7 @@ Public Class CCCbaseMainForm
         Try
             CCC_LoginAuditDataTable.AuditLogoutEventIfNecessary(CCCAuthenticationLibrary.GetCurrentUserName(Nothing))
             SyncOLEDBUpdatesWithDatabase()
-            SyncCacheInfoWithDatabase(Nothing)
+            SyncCacheInfoWithDatabase()
             StoreCacheToDisk()
             ClearTempFiles()
         Catch ex As Exception
@@ -1197,7 +1197,7 @@ Public Class CCCbaseMainForm
         If EnableFeatureUsageLogging Then
             If Not Me.DesignMode AndAlso m_FeatureUsage IsNot Nothing Then
                 m_FeatureUsage.EndTime = CCCDateTimeLibrary.Now
-                m_FeatureUsage.LogFeatureUsage(Me.ProductName, FeatureUsageType.ApplicationUsage)
+                m_FeatureUsage.LogFeatureUsage(Me.ProductName, FeatureUsageType.Application)
             End If
 
             ' Save any usage data that has been added
@@ -1352,7 +1352,7 @@ Public Class CCCbaseMainForm
                 strPath = row.MainMenuItemFullPath
             End If
             If Len(strPath) > 0 Then
-                Dim HasPermission As Boolean = DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), row.ScreenName, "Open", PermissionObjectType.Screen, False, Nothing)
+                Dim HasPermission As Boolean = DoesUserHavePermission(CCCAuthenticationLibrary.GetCurrentUserName(Nothing), row.ScreenName, "Open", PermissionObjectType.Screen, False)
                 EnableDisableMenuItem(strPath, HasPermission)
             End If
         Next
@@ -1695,7 +1695,7 @@ Public Class CCCbaseMainForm
                             ' "->" as the end marker. The item is then shown as "CSV
                             ' (File->Export)".
                             Dim strParentKey As String = Item.Key.Substring(0, Item.Key.Length - Item.Value.Text.Length)
-                            strParentKey = EnsureStringIsNotEnclosed(strParentKey.Trim(), "", "->")
+                            strParentKey = CCCStringLibrary.EnsureStringIsNotEnclosed(strParentKey.Trim(), "", "->")
                             strTextToDisplay &= " (" & strParentKey & ")"
                         End If
                         Dim lstItem As New CCCToolStripItemsSearchItem(strTextToDisplay, Item.Value.Image, AddressOf ItemSearchClicked)

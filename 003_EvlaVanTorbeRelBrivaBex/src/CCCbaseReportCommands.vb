@@ -416,9 +416,9 @@ Public Class FENSALIXReportFeatureUsageCommand
 
     Private Function GetFeatureUsageType(IsMessage As Boolean) As FeatureUsageType
         If IsMessage Then
-            Return FeatureUsageType.DescriptionMessages
+            Return FeatureUsageType.Message
         Else
-            Return FeatureUsageType.DescriptionReports
+            Return FeatureUsageType.Report
         End If
     End Function
 

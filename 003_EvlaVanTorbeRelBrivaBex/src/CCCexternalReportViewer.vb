@@ -78,8 +78,8 @@ Public Class CCCExternalReportViewer
             CCCCheck.CheckCondition(Me.ExternalReportSource.HasValue, "The Report Source Was Invalid")
             ' Only the two known sources get a visible tab; any other value leaves both tabs
             ' hidden.
-            Me.pagSQLServerReport.TabVisible = (Me.ExternalReportSource.Value = ReportSource.SQLServerReport)
-            Me.pagWebPageReport.TabVisible = (Me.ExternalReportSource.Value = ReportSource.LiveWebPageReport)
+            Me.pagSQLServerReport.TabVisible = (Me.ExternalReportSource.Value = ReportSource.SQLReportServices)
+            Me.pagWebPageReport.TabVisible = (Me.ExternalReportSource.Value = ReportSource.URL)
 
             ' Checked first because the typed ReportName property throws on a null column.
             If Not .IsNull(ReportDefinition.Report.ReportNameColumn.ColumnName) Then
@@ -94,7 +94,7 @@ Public Class CCCExternalReportViewer
         CCCCheck.CheckCondition(Me.ExternalReportSource.HasValue, "The Report Source Was Invalid")
 
         Select Case ExternalReportSource.Value
-            Case ReportSource.SQLServerReport
+            Case ReportSource.SQLReportServices
                 ' Reset discards the viewer's report objects, so the EnableExternalImages setting
                 ' from the designer has to be applied again.
                 Me.ReportViewer.Reset()

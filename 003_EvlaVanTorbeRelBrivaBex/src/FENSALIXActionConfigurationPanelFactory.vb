@@ -28,16 +28,16 @@ Public Class FENSALIXActionConfigurationPanelFactory
             Case TaskActionType.Message
                 Return FENSALIXObjectFactory.CreateObject(Of FENSALIXMessageActionConfigurationPanel)(Me)
 
-            Case TaskActionType.DataImport
+            Case TaskActionType.Import
                 Return FENSALIXObjectFactory.CreateObject(Of FENSALIXImportActionConfigurationPanel)(Me)
 
             Case TaskActionType.Script
                 Return FENSALIXObjectFactory.CreateObject(Of FENSALIXScriptActionConfigurationPanel)(Me)
 
-            Case TaskActionType.BulkUpdate
+            Case TaskActionType.FilteredBulkUpdate
                 Return FENSALIXObjectFactory.CreateObject(Of FENSALIXBulkUpdateActionConfigurationPanel)(Me)
 
-            Case TaskActionType.ApplicationSpecific
+            Case TaskActionType.ApplicationSpecificAction
                 Return GetApplicationSpecificActionConfigurationPanel(ActionID)
 
             ' An unrecognised action type gives Nothing, so callers must handle a missing panel.

@@ -268,7 +268,7 @@ Partial Class FENSALIXActionWithFilterDetailsForm
         Me.Controls.Add(Me.FensalixTab1)
         Me.Controls.Add(Me.DataSourceIDFensalixField)
         Me.Controls.Add(Me.ActionWithFilterNameFENSALIXField)
-        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.Enable
+        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXActionWithFilterDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXActionDataUpdateDetailsForm"

@@ -29,7 +29,7 @@ Public Class FENSALIXActionWithFilterDetailsForm
 
             If m_DataSource Is Nothing AndAlso Not Me.DataRow Is Nothing Then
                 If Not DataRow.DataSourceID Is Nothing Then
-                    m_DataSource = VallaDor.CCCMetaData.FindDataSource(DataRow.DataSourceID.Value, Nothing, Nothing)
+                    m_DataSource = VallaDor.CCCMetaData.FindDataSource(DataRow.DataSourceID.Value)
                 End If
             End If
 

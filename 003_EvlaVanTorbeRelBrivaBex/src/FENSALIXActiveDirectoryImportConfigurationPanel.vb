@@ -338,7 +338,7 @@ Public Class FENSALIXActiveDirectoryImportConfigurationPanel
             Me.txtPSScript_Users.Text = PowershellScript_Users
             Me.txtPSScript_Groups.Text = PowershellScript_Groups
 
-            If .NewAccountPasswordOption = FENSALIXActiveDirectoryImportActionData.AccountPasswordOption.UseUserNameAsPassword Then
+            If .NewAccountPasswordOption = FENSALIXActiveDirectoryImportActionData.AccountPasswordOption.UseUserName Then
                 Me.optNewAccountPasswordOption_UseUserName.Checked = True
                 Me.txtNewAccountCustomPassword.Text = ""
             ElseIf .NewAccountPasswordOption = FENSALIXActiveDirectoryImportActionData.AccountPasswordOption.UseCustomPassword Then
@@ -404,7 +404,7 @@ Public Class FENSALIXActiveDirectoryImportConfigurationPanel
     Private Sub CopyPasswordOptionsFromControlsIntoActionData()
         With Me.ActionData
             If Me.optNewAccountPasswordOption_UseUserName.Checked Then
-                .NewAccountPasswordOption = FENSALIXActiveDirectoryImportActionData.AccountPasswordOption.UseUserNameAsPassword
+                .NewAccountPasswordOption = FENSALIXActiveDirectoryImportActionData.AccountPasswordOption.UseUserName
                 .NewAccountCustomPassword = Nothing
             ElseIf Me.optNewAccountPasswordOption_UseCustomPassword.Checked Then
                 .NewAccountPasswordOption = FENSALIXActiveDirectoryImportActionData.AccountPasswordOption.UseCustomPassword

@@ -41,7 +41,7 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
                 Return ADUserAccountActionOptions.MoveAccount
             Else
                 ' they have to have selected a radio button because one can be selected once open the panel
-                Return ADUserAccountActionOptions.CreateMailbox
+                Return ADUserAccountActionOptions.CreateMailAccount
             End If
         End Get
     End Property
@@ -53,9 +53,9 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
     Private ReadOnly Property SelectedExchangeServerVersion() As ExchangeServerVersion
         Get
             If optExchange2007.Checked Then
-                Return ExchangeServerVersion.Exchange_Server_2007
+                Return ExchangeServerVersion.Exchange2007
             ElseIf optExchange2010.Checked Then
-                Return ExchangeServerVersion.Exchange_Server_2010
+                Return ExchangeServerVersion.Exchange2010
             End If
         End Get
     End Property
@@ -114,7 +114,7 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
             Case ADUserAccountActionOptions.MoveAccount
                 FENSALIXValidationLibrary.ValidateNotBlank(txtUsername.Text, FENSALIXActionPanelLibrary.GetLabelText(lblUsername), EnforcementLevel.StrictEnforcement, brl)
                 FENSALIXValidationLibrary.ValidateNotBlank(txtLDAPPath.Text, FENSALIXActionPanelLibrary.GetLabelText(lblLPDALPath), EnforcementLevel.StrictEnforcement, brl)
-            Case ADUserAccountActionOptions.CreateMailbox
+            Case ADUserAccountActionOptions.CreateMailAccount
                 FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Username.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Username), EnforcementLevel.StrictEnforcement, brl)
                 FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Password.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_Password), EnforcementLevel.StrictEnforcement, brl)
                 FENSALIXValidationLibrary.ValidateNotBlank(txtMailbox_Domain.Text, FENSALIXActionPanelLibrary.GetLabelText(lblMailbox_domain), EnforcementLevel.StrictEnforcement, brl)
@@ -154,14 +154,14 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
                     optMoveAccount.Checked = True
                     txtUsername.Text = AD.Username
                     txtLDAPPath.Text = AD.LDAPPath
-                Case ADUserAccountActionOptions.CreateMailbox
+                Case ADUserAccountActionOptions.CreateMailAccount
                     ' Checking this raises optCreateMailbox_CheckedChanged, which shows the
                     ' mailbox fields and hides the script tab.
                     optCreateMailbox.Checked = True
                     Select Case AD.ExchangeServerVersion
-                        Case ExchangeServerVersion.Exchange_Server_2007
+                        Case ExchangeServerVersion.Exchange2007
                             optExchange2007.Checked = True
-                        Case ExchangeServerVersion.Exchange_Server_2010
+                        Case ExchangeServerVersion.Exchange2010
                             optExchange2010.Checked = True
                     End Select
                     txtMailbox_Username.Text = AD.Mailbox_alias
@@ -198,7 +198,7 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
                 Case ADUserAccountActionOptions.MoveAccount
                     .LDAPPath = txtLDAPPath.Text
                     .Username = txtUsername.Text
-                Case ADUserAccountActionOptions.CreateMailbox
+                Case ADUserAccountActionOptions.CreateMailAccount
                     .ExchangeServerVersion = SelectedExchangeServerVersion
                     .Mailbox_alias = txtMailbox_Username.Text
                     .Mailbox_password = txtMailbox_Password.Text
@@ -298,7 +298,7 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
         e.Sender.Text = e.StringToBuild
         ' Create mailbox has no script template, so the script is rebuilt only for the other
         ' actions.
-        If Not SelectedActionOption = ADUserAccountActionOptions.CreateMailbox Then
+        If Not SelectedActionOption = ADUserAccountActionOptions.CreateMailAccount Then
             BuildScript()
         End If
         OnActionDataChanged()

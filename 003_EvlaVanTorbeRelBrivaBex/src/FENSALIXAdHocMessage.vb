@@ -22,7 +22,7 @@ Public Class FENSALIXSendNotificationMessageCommand
         FeatureUsageLibrary.StartTime = VallaDor.FENSALIXDateTimeLibrary.Now
         FeatureUsageLibrary.EndTime = VallaDor.FENSALIXDateTimeLibrary.Now
         ' Expects at least one row in Report.Report; an empty table fails here.
-        FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, VallaDor.FeatureUsageType.FENSALIXReportToolbarCommandMessage)
+        FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, VallaDor.FeatureUsageType.Message)
     End Sub
 
     Public Overrides Function GetIsVisible() As Boolean
@@ -66,7 +66,7 @@ Public Class FENSALIXSendTeamsMessageCommand
         Dim FeatureUsageLibrary As VallaDor.FENSALIXFeatureUsageLibrary = VallaDor.FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIXFeatureUsageLibrary)(Me)
         FeatureUsageLibrary.StartTime = VallaDor.FENSALIXDateTimeLibrary.Now
         FeatureUsageLibrary.EndTime = VallaDor.FENSALIXDateTimeLibrary.Now
-        FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, VallaDor.FeatureUsageType.FENSALIXReportToolbarCommandMessage)
+        FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, VallaDor.FeatureUsageType.Message)
     End Sub
 
     Public Overrides Function GetIsVisible() As Boolean

@@ -39,9 +39,9 @@ Public Class FENSALIXAdHocSummaryPanel
         ' Any source type other than the two file types falls to "Database", including a missing
         ' value.
         Select Case ImportDefinition.ImportDefinition(0).ImportSourceType
-            Case ImportSourceType.DelimitedFile
+            Case ImportSourceType.Delimited
                 strImportType = "Delimited"
-            Case ImportSourceType.FixedWidthFile
+            Case ImportSourceType.FixedWidth
                 strImportType = "Fixed Width"
             Case Else
                 strImportType = "Database"
@@ -58,7 +58,7 @@ Public Class FENSALIXAdHocSummaryPanel
 
         ' Field delimiter and text qualifier apply only to delimited files. Fixed-width files skip
         ' straight to the row delimiter.
-        If ImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.DelimitedFile Then
+        If ImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.Delimited Then
 
             ' An empty delimiter is shown as "None" rather than left blank.
             If Len(ImportDefinition.ImportDefinition(0).FieldDelimiter) > 0 Then
@@ -157,7 +157,7 @@ Public Class FENSALIXAdHocSummaryPanel
                 strImportBehaviour = "Insert"
             Case ImportBehaviour.InsertAndUpdate
                 strImportBehaviour = "Insert And Update"
-            Case ImportBehaviour.InsertWhereNoExists
+            Case ImportBehaviour.InsertWhereNotExists
                 strImportBehaviour = "Insert Where Not Exists"
             Case ImportBehaviour.UpdateWhereExists
                 strImportBehaviour = "Update Where Exists"

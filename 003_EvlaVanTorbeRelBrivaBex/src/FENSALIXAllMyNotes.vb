@@ -31,7 +31,7 @@ Public Class FENSALIXAllMyNotes
     ''' </summary>
     Private ReadOnly Property CanShowOtherUsersNotes() As Boolean
         Get
-            Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowViewNotesFromOtherUsers", "Allow", "Action", True, Nothing)
+            Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowViewNotesFromOtherUsers", "Allow", "Action", True)
         End Get
     End Property
 

@@ -84,7 +84,7 @@ Partial Public Class FENSALIXAllocateUnallocate
         ' AllocateUnallocateButtons = False, or a disabled control, stops the event for all of
         ' them.
         If Me.btnRight.Enabled Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXMoveAllocatedRows.Allocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXMoveAllocatedRows.AllocateSelectedRow))
         End If
     End Sub
 
@@ -95,7 +95,7 @@ Partial Public Class FENSALIXAllocateUnallocate
     Public Sub UnAllocateSelectedRow()
         ' Same gate as AllocateSelectedRow, keyed on the left button.
         If Me.btnLeft.Enabled Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXMoveAllocatedRows.Unallocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXMoveAllocatedRows.UnallocateSelectedRow))
         End If
     End Sub
 

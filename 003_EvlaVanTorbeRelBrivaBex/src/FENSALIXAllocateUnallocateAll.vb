@@ -50,25 +50,25 @@ Partial Public Class FENSALIXAllocateUnallocateAll
     Private Sub btnAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllocate.Click
         ' No event is raised while this button is disabled, however the click arrived.
         If (btnAllocate.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
         End If
     End Sub
 
     Private Sub btnUnallocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnAllocate.Click
         If (btnUnAllocate.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Unallocate))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.UnallocateSelectedRow))
         End If
     End Sub
 
     Private Sub btnAllocateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAllocateAll.Click
         If (btnAllocateAll.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateAll))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateAllRows))
         End If
     End Sub
 
     Private Sub btnUnAllocateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnAllocateAll.Click
         If (btnUnAllocateAll.Enabled = True) Then
-            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.UnallocateAll))
+            RaiseEvent AllocateUnallocate(Me, New FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.UnallocateAllRows))
         End If
     End Sub
 

@@ -158,7 +158,7 @@ Partial Class FENSALIXAttachmentContextPanel
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FensalixFileViewMode1.Location = New System.Drawing.Point(3, 3)
         Me.FensalixFileViewMode1.Name = "FensalixFileViewMode1"
-        Me.FensalixFileViewMode1.SelectedFileViewMode = EvlaVan.TorbeRel.VallaDor.FileViewMode.Tiled
+        Me.FensalixFileViewMode1.SelectedFileViewMode = EvlaVan.TorbeRel.VallaDor.FileViewMode.Thumbnail
         Me.FensalixFileViewMode1.Size = New System.Drawing.Size(216, 31)
         Me.FensalixFileViewMode1.TabIndex = 7
         '

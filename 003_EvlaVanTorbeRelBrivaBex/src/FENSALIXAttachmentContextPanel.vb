@@ -231,7 +231,7 @@ Partial Public Class FENSALIXAttachmentContextPanel
 
 
     Protected Overrides Function ShouldClearContext() As Boolean
-        Dim AppContextType As FENSALIXApplicationContext.ContextType
+        Dim AppContextType As ContextType
         If MyContext IsNot Nothing Then
             AppContextType = FENSALIXApplicationContext.GetContextType(MyContext)
 
@@ -239,7 +239,7 @@ Partial Public Class FENSALIXAttachmentContextPanel
         ' The panel is cleared unless the context is a FENSALIX_FORM that is not a grid. OrElse
         ' stops AppContextType being read when MyContext is Nothing. Drag-drop is switched off or
         ' on to match.
-        If MyContext Is Nothing OrElse AppContextType <> FENSALIXApplicationContext.ContextType.FENSALIX_FORM OrElse MyContext.IsGrid Then
+        If MyContext Is Nothing OrElse AppContextType <> ContextType.HasContext OrElse MyContext.IsGrid Then
             m_DragDropHandler.Clear()
             Return True
         Else
@@ -469,7 +469,7 @@ Partial Public Class FENSALIXAttachmentContextPanel
         Dim blnVisibleDuringAdd As Boolean
         ' Add, Paste, Remove and Open appear only on a details form whose record already exists in
         ' the database.
-        If MyContext IsNot Nothing AndAlso FENSALIXApplicationContext.GetContextType(MyContext) = FENSALIXApplicationContext.ContextType.FENSALIX_FORM AndAlso MyContext.IsDetailsForm AndAlso MyContext.KeyExistsInDatabase Then
+        If MyContext IsNot Nothing AndAlso FENSALIXApplicationContext.GetContextType(MyContext) = ContextType.HasContext AndAlso MyContext.IsDetailsForm AndAlso MyContext.KeyExistsInDatabase Then
             blnVisibleDuringAdd = True
 
         Else

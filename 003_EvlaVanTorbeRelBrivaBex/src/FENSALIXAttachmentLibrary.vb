@@ -65,7 +65,7 @@ Public Class FENSALIXAttachmentLibrary
     If PathsToImport IsNot Nothing AndAlso PathsToImport.Length > 0 Then
       For Each LocalPath As String In PathsToImport
         ' Only the empty-clipboard warning is reported; this loop adds nothing to brs.
-        Call FENSALIXFileLibrary.AddFileToFileManager(LocalPath, AddAsLibraryFile, FileStorageType.Default, CallingControl)
+        Call FENSALIXFileLibrary.AddFileToFileManager(LocalPath, AddAsLibraryFile, FileStorageType.Database, CallingControl)
       Next
     Else
       Call brs.Add("No clipboard data was available that could be added as an attachment", EnforcementLevel.WarningEnforcement)
@@ -194,7 +194,7 @@ Public Class FENSALIXAttachmentLibrary
   End Function
   Public Shared Function AddAttachmentFromLocalFile(ByVal strCaption As String, ByVal strFileNameOfFileToAttach As String, ByVal LinkedDataRow As FENSALIXDataRow, ByVal Categories As String) As FENSALIXBrokenRulesList
     ' This overload passes FileStorageType.Default instead of reading the configured default.
-    Return AddAttachmentFromLocalFile(strCaption, strFileNameOfFileToAttach, LinkedDataRow, FileStorageType.Default, Categories, "", False, Nothing)
+    Return AddAttachmentFromLocalFile(strCaption, strFileNameOfFileToAttach, LinkedDataRow, FileStorageType.Database, Categories, "", False, Nothing)
   End Function
   Public Shared Function AddAttachmentFromLocalFile(ByVal strCaption As String, ByVal strFileNameOfFileToAttach As String, ByVal LinkedDataRow As FENSALIXDataRow, ByVal Categories As String, ByVal Notes As String, ByVal IsConfidential As Boolean, ByVal ParamArray AllowedGroups() As Guid) As FENSALIXBrokenRulesList
     Dim fst As FileStorageType
@@ -204,11 +204,11 @@ Public Class FENSALIXAttachmentLibrary
     ' 0 maps to database, 1 to network share, 2 to cloud; any other value leaves fst at the
     ' enum's zero value.
     If DefaultFileValue = 0 Then
-      fst = FileStorageType.StoredInDatabase
+      fst = FileStorageType.Database
     ElseIf DefaultFileValue = 2 Then
-      fst = FileStorageType.StoredExternallyCloud
+      fst = FileStorageType.AWSBucket
     ElseIf DefaultFileValue = 1 Then
-      fst = FileStorageType.StoredExternallyNetworkShare
+      fst = FileStorageType.LinkOnly
     End If
 
     Return AddAttachmentFromLocalFile(strCaption, strFileNameOfFileToAttach, LinkedDataRow, fst, Categories, Notes, IsConfidential, AllowedGroups)

@@ -222,9 +222,9 @@ Public Class FENSALIXAuditDetailsControl
         End If
 
         Dim displaySetting As FullAuditDetails = m_cmd.DataEntryForm.GetDisplayFullAuditDetailsSetting
-        If displaySetting = FullAuditDetails.Show Then
+        If displaySetting = FullAuditDetails.Yes Then
             Me.lblAuditTrail.Visible = True
-        ElseIf displaySetting = FullAuditDetails.Hide Then
+        ElseIf displaySetting = FullAuditDetails.No Then
             Me.lblAuditTrail.Visible = False
         Else
             ' Only reached when the setting is neither Show nor Hide. At the designer width of 466

@@ -201,7 +201,7 @@ Partial Class FENSALIXAuditListDetails
         Me.Controls.Add(Me.TableNameFENSALIXField)
         Me.Controls.Add(Me.ModifiedOnFENSALIXField)
         Me.Controls.Add(Me.ModifiedByFENSALIXField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.None
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MaximiseWhenOpening = False
         Me.MinimumSize = New System.Drawing.Size(540, 225)

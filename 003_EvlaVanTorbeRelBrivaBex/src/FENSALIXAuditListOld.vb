@@ -60,7 +60,7 @@ Public Class FENSALIXAuditListOld
             Table.ModifiedOnColumn, _
             Table.ChangeInfoColumn)
 
-            View.SortOrders.SetColumnSortOrder(SortDirection.ASCEND, Table.ModifiedOnColumn)
+            View.SortOrders.SetColumnSortOrder(SortDirection.Ascending, Table.ModifiedOnColumn)
 
             FENSALIX_AuditTrailDataTable.AddConditionalFormatting(Table, View)
 

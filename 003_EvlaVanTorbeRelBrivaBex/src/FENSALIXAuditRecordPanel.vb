@@ -118,7 +118,7 @@ Public Class FENSALIXAuditRecordPanel
 
             ' Basic fields are filled only for non-grid data entry contexts. Elsewhere the labels
             ' stay empty, which hides the created/modified panels below.
-            If MyContext.GetContextType = ContextTypes.DataEntry AndAlso Not MyContext.IsGrid Then
+            If MyContext.GetContextType = ContextType.HasContext AndAlso Not MyContext.IsGrid Then
                 ' Any failure, including a missing selected row or table, is swallowed. Labels
                 ' keep whatever was set before the exception.
                 Try

@@ -99,7 +99,7 @@ Public Class FENSALIXAvailableColumnCombo
               (TorbeRel.VallaDor.CCCAuthenticationLibrary.GetCurrentUserName(Nothing), _
                Column, _
                Nothing) _
-              <> TorbeRel.VallaDor.FieldPermissions.FieldIsInaccessible)
+              <> TorbeRel.VallaDor.FieldPermissions.FieldDataHidden)
 
     ElseIf (m_PermissionMode = TorbeRel.VallaDor.AvailableColumnPermissionMode.EditOnly) Then
       'return true if the columns permission is "EDIT"
@@ -107,7 +107,7 @@ Public Class FENSALIXAvailableColumnCombo
                 (TorbeRel.VallaDor.CCCAuthenticationLibrary.GetCurrentUserName(Nothing), _
                  Column, _
                  Nothing) _
-                 = TorbeRel.VallaDor.FieldPermissions.FieldCanBeEdited
+                 = TorbeRel.VallaDor.FieldPermissions.FieldEditable
 
     Else 'default
       Return True
@@ -411,7 +411,7 @@ Public Class FENSALIXAvailableColumnCombo
                                              Nothing, _
                                              column, _
                                              Nothing, _
-                                             FieldPermissions.FieldCanBeEdited, _
+                                             FieldPermissions.FieldEditable, _
                                              "NOTE: This is information about the Column Selected in this list." _
                                             )
       End If

@@ -84,9 +84,9 @@ Public Class FENSALIXAvailableColumnComboNew
     ''' </summary>
     Private Function AllowColumnToBeSelected(ByVal Column As ICCCAvailableColumn) As Boolean
         If m_PermissionMode = AvailableColumnPermissionMode.AllowViewableFields Then
-            Return FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), Column, Nothing) <> FieldPermissions.NoAccess
+            Return FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), Column, Nothing) <> FieldPermissions.FieldDataHidden
         ElseIf m_PermissionMode = AvailableColumnPermissionMode.AllowEditableFields Then
-            Return FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), Column, Nothing) = FieldPermissions.ReadWriteData
+            Return FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), Column, Nothing) = FieldPermissions.FieldEditable
         Else
             Return True
         End If
@@ -328,7 +328,7 @@ Public Class FENSALIXAvailableColumnComboNew
                     Nothing,
                     SelectedColumn,
                     Nothing,
-                    FieldPermissions.ReadWriteData,
+                    FieldPermissions.FieldEditable,
                     "NOTE: This is information about the Column Selected in this list.")
             End If
         End If

@@ -29,7 +29,7 @@ Partial Class FENSALIXAvailableColumnComboNewList
         Me.grdSearch.Location = New System.Drawing.Point(0, 29)
         Me.grdSearch.NewRecordCommand.IsEnabled = False
         Me.grdSearch.NewRecordCommand.IsVisible = False
-        Me.grdSearch.ShowColumnTotals = EvlaVan.TorbeRel.VallaDor.ShowColumnTotalsMode.None
+        Me.grdSearch.ShowColumnTotals = EvlaVan.TorbeRel.VallaDor.ShowColumnTotalsMode.GroupTotalsOnly
         Me.grdSearch.Size = New System.Drawing.Size(208, 263)
         Me.grdSearch.ViewDetailsCommand.IsEnabled = False
         Me.grdSearch.ViewDetailsCommand.IsVisible = False

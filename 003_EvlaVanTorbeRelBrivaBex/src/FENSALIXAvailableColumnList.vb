@@ -537,7 +537,7 @@ Public Class FENSALIXAvailableColumnList
             Dim ListItems = GetSelectedItems()
             If ListItems IsNot Nothing AndAlso ListItems.Count > 0 Then
                 Dim objColumn = ListItems(0)
-                FENSALIXMessagePresentation.ShowFieldInfo(GridAvailableColumns, "", Nothing, Nothing, objColumn, Nothing, FieldPermissions.NotSpecified, Nothing)
+                FENSALIXMessagePresentation.ShowFieldInfo(GridAvailableColumns, "", Nothing, Nothing, objColumn, Nothing, FieldPermissions.FieldEditable, Nothing)
             End If
         End If
     End Sub

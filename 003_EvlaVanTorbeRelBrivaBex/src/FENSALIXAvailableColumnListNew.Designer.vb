@@ -37,7 +37,7 @@ Partial Class FENSALIXAvailableColumnListNew
         '
         'grdSearch
         '
-        Me.grdSearch.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.WhereColumnHasValue
+        Me.grdSearch.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdSearch.AllowEdit = False
         Me.grdSearch.AllowFindPanel = False
         Me.grdSearch.AllowListDragDrop = False

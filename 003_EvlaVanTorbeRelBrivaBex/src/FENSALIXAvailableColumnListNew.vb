@@ -446,7 +446,7 @@ Public Class FENSALIXAvailableColumnListNew
                 e.SuppressKeyPress = True
                 Dim R As FENSALIX_DataSource_ColumnRow = Me.SelectedDataSourceColumn
                 If R IsNot Nothing Then
-                    FENSALIXMessagePresentation.ShowFieldInfo(Me, "", Nothing, Nothing, R, Nothing, FieldPermissions.None, Nothing)
+                    FENSALIXMessagePresentation.ShowFieldInfo(Me, "", Nothing, Nothing, R, Nothing, FieldPermissions.FieldDataHidden, Nothing)
                 End If
             End If
         End If

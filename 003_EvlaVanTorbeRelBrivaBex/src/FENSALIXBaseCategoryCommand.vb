@@ -20,7 +20,7 @@ Public MustInherit Class FENSALIXBaseCategoryCommand
             If Me.DoesUserHaveEditPermission Then
                 If Me.Grid.DataTable.SupportsCategories Then
                     If objCategoryColumn.IsColumnLoadedIgnore OrElse objCategoryColumn.IsColumnLoaded Then
-                        If FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowSetCategories", "Allow", "Action", False, Nothing) Then
+                        If FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowSetCategories", "Allow", "Action", False) Then
                             If Me.Grid.IsSingleRecordSelected OrElse Me.Grid.AreMultipleRecordsSelected Then
                                 Return Not Me.Grid.ShouldDisableSettingOfCategories
                             End If

@@ -366,7 +366,7 @@ Public Class FENSALIXBaseDataEntryWizardForm
 
         ' Only records that already exist and are opened for navigation are added to the recent
         ' list.
-        If Not IsDesignTime AndAlso Me.FormDataMode <> FormDataMode.NewRecord AndAlso Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.Navigation Then
+        If Not IsDesignTime AndAlso Me.FormDataMode <> FormDataMode.NewRecord AndAlso Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.HasContext Then
             UpdateRecordAsRecentRecord(m_Row)
         End If
 
@@ -501,7 +501,7 @@ Public Class FENSALIXBaseDataEntryWizardForm
     ''' edited row whose match in the original data set is still Added also gets NoContext.
     ''' </summary>
     Protected Overrides Function GetContextType() As ContextType
-        If Me.ContextType <> ContextType.Navigation Then
+        If Me.ContextType <> ContextType.HasContext Then
             Return Me.ContextType
         ElseIf m_tbl Is Nothing OrElse Not Me.Visible Then
             Return ContextType.IgnoreMeImNotHere

@@ -40,7 +40,7 @@ Partial Class FENSALIXBrowseDataTable
         '
         'FensalixWinDataGrid1
         '
-        Me.FensalixWinDataGrid1.AllowDefaultViews = CType((EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.CanAddViewSettings Or EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.CanModifyViewSettings), EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.FensalixWinDataGrid1.AllowDefaultViews = CType((EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True Or EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True), EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.FensalixWinDataGrid1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)

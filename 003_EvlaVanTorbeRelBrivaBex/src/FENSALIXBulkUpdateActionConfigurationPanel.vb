@@ -23,7 +23,7 @@ Public Class FENSALIXBulkUpdateActionConfigurationPanel
 						Me.LoadLinkDataSource()
 					End If
 				End If
-			Case TorbeRel.VallaDor.TaskTriggerType.Trigger, TorbeRel.VallaDor.TaskTriggerType.ScheduledThenTrigger
+			Case TorbeRel.VallaDor.TaskTriggerType.DataSource, TorbeRel.VallaDor.TaskTriggerType.Scheduled
 				'if the task is a trigger or "schedule then trigger" Task,
 				'do nothing
 			Case Else

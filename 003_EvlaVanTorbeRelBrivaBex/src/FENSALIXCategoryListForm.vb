@@ -36,7 +36,7 @@ Public Class FENSALIXCategoryListForm
     End Sub
 
     Private Sub UpdateCaption(ByVal DataSourceID As Guid)
-        Dim objDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(DataSourceID, Nothing, Nothing)
+        Dim objDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(DataSourceID)
         If objDataSource IsNot Nothing Then
             Me.Text = String.Format("Categories for {0}", objDataSource.DataSourceRow.Caption)
         Else

@@ -90,7 +90,7 @@ Public Class FENSALIXColumnPickerPanel
         If (Len(StatsColumns) > 0 AndAlso
             StatsColumns <> "N/A") OrElse
            (FENSALIXReportDetails IsNot Nothing AndAlso
-            FENSALIXReportDetails.ReportRow.ReportTypeID = ReportType.Matrix) Then
+            FENSALIXReportDetails.ReportRow.ReportTypeID = ReportType.Aggregated) Then
            ' Matrix report
 
             lblColumns.Text = "(Breakdown) " & ColumnsStr & vbCrLf & "(Stats) " & StatsColumns

@@ -155,7 +155,7 @@ Public Class FENSALIXColumnTypeControls
     ' A blank name skips the database table lookup. If neither lookup finds the name, the default
     ' database info is returned.
     If DBInfo Is Nothing AndAlso Len(LinkedDatabaseName) > 0 Then
-      DBInfo = FENSALIX_DatabaseDataTable.GetDBInfo(LinkedDatabaseName, Nothing)
+      DBInfo = FENSALIX_DatabaseDataTable.GetDBInfo(LinkedDatabaseName)
     End If
     If DBInfo Is Nothing Then
       DBInfo = FENSALIXDatabaseConnectInfo.DefaultDatabaseDBInfo

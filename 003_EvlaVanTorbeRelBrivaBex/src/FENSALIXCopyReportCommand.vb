@@ -268,14 +268,14 @@ Public Class FENSALIXCopyReportCommand
 
             If ReportRow IsNot Nothing Then
                 Dim ReportPemType As PermissionObjectType
-                ReportPemType = PermissionObjectType.ReportPermission
+                ReportPemType = PermissionObjectType.Report
                 ' A null IsMessage is treated as a report.
                 If ReportRow.IsMessage.GetValueOrDefault Then
-                    ReportPemType = PermissionObjectType.MessagePermission
+                    ReportPemType = PermissionObjectType.Message
                 End If
                 ' Either Open permission or edit permission is enough; no selected report row
                 ' means disabled.
-                If FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), ReportRow.ReportName, "Open", ReportPemType, True, Nothing) Then
+                If FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), ReportRow.ReportName, "Open", ReportPemType, True) Then
                     ReturnResult = True
                 ElseIf FENSALIX_ReportDataTable.DoesUserHavePermissionToEditReport(ReportRow) Then
                     ReturnResult = True

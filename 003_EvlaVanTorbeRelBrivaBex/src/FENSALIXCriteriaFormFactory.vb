@@ -21,7 +21,7 @@ Public Class FENSALIXCriteriaFormFactory
 
         Dim resultCriteriaType As VallaDor.CriteriaType = ReportUserViews.GetCriteriaType(row, False)
         Select Case resultCriteriaType
-            Case VallaDor.CriteriaType.List
+            Case VallaDor.CriteriaType.Lookup
                 ' A List criterion whose Expression1 is "_SNAPSHOTID" (any case, surrounding
                 ' spaces ignored) gets the snapshot form instead of the list form. The Nothing and
                 ' length checks stop ToUpper from running on Nothing.
@@ -30,7 +30,7 @@ Public Class FENSALIXCriteriaFormFactory
                 Else
                     Return VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForLists)
                 End If
-            Case VallaDor.CriteriaType.DateTime
+            Case VallaDor.CriteriaType.DatePicker
                 Dim dateForm As New FENSALIXCriteriaFormForDates
                 dateForm = VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForDates)
                 Dim Column As VallaDor.ICCCAvailableColumn = ReportUserViews.GetAvailableColumn(row)
@@ -43,11 +43,11 @@ Public Class FENSALIXCriteriaFormFactory
                     dateForm.Height = 377
                 End If
                 Return dateForm
-            Case VallaDor.CriteriaType.Number
+            Case VallaDor.CriteriaType.NumberPicker
                 Dim NumberForm As FENSALIXCriteriaFormForLists
                 NumberForm = VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForNumbers)
                 Return NumberForm
-            Case VallaDor.CriteriaType.Boolean
+            Case VallaDor.CriteriaType.BooleanPicker
                 Return VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForBooleans)
             Case VallaDor.CriteriaType.SnapshotId
                 Return VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForSnapshotID)

@@ -49,7 +49,7 @@ Public Class FENSALIXCriteriaFormForBooleans
         ' The display text is worked out after Expression2 and the operator are set, so it shows
         ' the new choice.
         Dim Column As VallaDor.ICCCAvailableColumn = ReportUserViews.GetAvailableColumn(CriteriaExpressionRow)
-        VallaDor.FENSALIX_DataView_CriteriaExpressionDataTable.WorkOutCriteriaDisplayText(CriteriaExpressionRow, VallaDor.CriteriaType.Boolean, Column)
+        VallaDor.FENSALIX_DataView_CriteriaExpressionDataTable.WorkOutCriteriaDisplayText(CriteriaExpressionRow, VallaDor.CriteriaType.BooleanPicker, Column)
 
     End Sub
 

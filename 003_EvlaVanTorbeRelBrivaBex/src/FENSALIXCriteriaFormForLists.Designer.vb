@@ -38,7 +38,7 @@ Partial Class FENSALIXCriteriaFormForLists
         '
         'grdSelectedItems
         '
-        Me.grdSelectedItems.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.AllowColumnChooser
+        Me.grdSelectedItems.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdSelectedItems.AllowEdit = False
         Me.grdSelectedItems.AllowListDragDrop = False
         Me.grdSelectedItems.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _

@@ -96,7 +96,7 @@ Public Class FENSALIXCriteriaFormForNumbers
         DVAvailableColumn = ReportUserViews.GetAvailableColumn(CriteriaExpressionRow)
         ' Display text is worked out from the operator and value just written, so it must come
         ' last.
-        FENSALIX_DataView_CriteriaExpressionDataTable.WorkOutCriteriaDisplayText(CriteriaExpressionRow, CriteriaType.OpreatorExp, DVAvailableColumn)
+        FENSALIX_DataView_CriteriaExpressionDataTable.WorkOutCriteriaDisplayText(CriteriaExpressionRow, CriteriaType.TextPicker, DVAvailableColumn)
     End Sub
 
     Private Sub SetFieldOptions(ByVal Control As FENSALIXNumericEditBox, ByVal col As ICCCAvailableColumn)
@@ -131,9 +131,9 @@ Public Class FENSALIXCriteriaFormForNumbers
     Private Sub SetFieldOptions(ByVal Control As FENSALIXNumericEditBox, CustomCriteriaDataType As CustomCriteriaDataType)
         With Control
             ' Any other custom type leaves the control unchanged.
-            If CustomCriteriaDataType = TorbeRel.VallaDor.CustomCriteriaDataType.Integer Then
+            If CustomCriteriaDataType = TorbeRel.VallaDor.CustomCriteriaDataType.IntegerNumber Then
                 .ValueType = NumericEditValueType.Int32
-            ElseIf CustomCriteriaDataType = TorbeRel.VallaDor.CustomCriteriaDataType.Decimal Then
+            ElseIf CustomCriteriaDataType = TorbeRel.VallaDor.CustomCriteriaDataType.DecimalNumber Then
                 .ValueType = NumericEditValueType.Decimal
                 .DecimalDigits = 2
             End If

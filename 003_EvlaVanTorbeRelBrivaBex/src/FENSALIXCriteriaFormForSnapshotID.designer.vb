@@ -45,7 +45,7 @@ Partial Class FENSALIXCriteriaFormForSnapshotID
         '
         'grdSelectedItems
         '
-        Me.grdSelectedItems.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.LoadSaved
+        Me.grdSelectedItems.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdSelectedItems.AllowEdit = False
         Me.grdSelectedItems.AllowListDragDrop = False
         Me.grdSelectedItems.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _

@@ -82,7 +82,7 @@ Public Class FENSALIXCriteriaFormForText
 
         ' This must run after the operator and value are set, because reloading reads the display
         ' text it produces.
-        FENSALIX_DataView_CriteriaExpressionDataTable.WorkOutCriteriaDisplayText(CriteriaExpressionRow, CriteriaType.Text, ReportColumn)
+        FENSALIX_DataView_CriteriaExpressionDataTable.WorkOutCriteriaDisplayText(CriteriaExpressionRow, CriteriaType.TextPicker, ReportColumn)
 
     End Sub
 

@@ -105,7 +105,7 @@ Partial Class FENSALIXDashboardTemplateDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(528, 231)
         Me.Controls.Add(Me.FensalixTab1)
-        Me.DisplayFullAuditDetails = Global.EvlaVan.TorbeRel.VallaDor.FullAuditDetails.DisableAll
+        Me.DisplayFullAuditDetails = Global.EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.Name = "FENSALIXDashboardTemplateDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "Dashboard Template Details"

@@ -22,6 +22,7 @@ Public Interface ICCCDataGrid
     Sub ReloadSingleRowToShowChangedData(ByVal Row As Common.FENSALIXDataRow)
     Sub ReloadListToShowChangedData()
     ReadOnly Property AllowReloadData() As Boolean
+    ReadOnly Property ShouldReloadFormWhenNavigate() As Boolean
     ReadOnly Property IsEndOfData() As Boolean
     ReadOnly Property IsBeginningOfData() As Boolean
     ReadOnly Property IsCurrentlyEditingData() As Boolean

@@ -71,7 +71,7 @@ Public Class FENSALIXDataGridNavigator
         End Get
     End Property
 
-    Public Overridable ReadOnly Property ShouldReloadFormWhenNavigate() As Boolean
+    Public Overridable ReadOnly Property ShouldReloadFormWhenNavigate() As Boolean Implements ICCCDataGrid.ShouldReloadFormWhenNavigate
         Get
             'Bug 11651 - let the original SelectedRowChange event be handled by DataGrid rather than navigator
             Return DataGrid.ShouldReloadFormWhenNavigate
@@ -400,7 +400,7 @@ Public Class FENSALIXDataGridNavigator
     End Sub
 
     Protected Overridable Sub SetLinkedColumnValues(Row As FENSALIXDataRow)
-        Row.Table.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.All)
+        Row.Table.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.ReloadAllColumns)
     End Sub
 
     Public Overridable Function GetCurrentDataRowForEditing(ByVal DataEntryForm As ICCCDataEntryForm, SelectedRow As FENSALIXDataRow) As FENSALIXDataRow Implements ICCCDataGridNavigator.GetCurrentDataRowForEditing

@@ -185,11 +185,11 @@ Public Class FENSALIXDataSourceAdd
     Public ReadOnly Property CacheLevel() As VallaDor.CacheLevel
         Get
             If optCacheLevelAlways.Checked Then
-                Return VallaDor.CacheLevel.LoadAllData
+                Return VallaDor.CacheLevel.Always
             ElseIf optCacheLevelEmptyResults.Checked Then
-                Return VallaDor.CacheLevel.LoadIfNoDataLoaded
+                Return VallaDor.CacheLevel.OnlyEmptyResults
             Else
-                Return VallaDor.CacheLevel.None
+                Return VallaDor.CacheLevel.Never
             End If
         End Get
     End Property
@@ -200,11 +200,11 @@ Public Class FENSALIXDataSourceAdd
     Public ReadOnly Property DataSourceAvailability() As DataToUse
         Get
             If optDataSourceOnline.Checked Then
-                Return DataToUse.OnlineData
+                Return DataToUse.OnlineOnly
             ElseIf optDataSourceOffline.Checked Then
-                Return DataToUse.OfflineData
+                Return DataToUse.OfflineOnly
             Else
-                Return DataToUse.OnlineThenOffline
+                Return DataToUse.OfflineOrOnline
             End If
         End Get
     End Property

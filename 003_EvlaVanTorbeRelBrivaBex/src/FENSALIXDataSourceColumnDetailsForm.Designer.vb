@@ -819,7 +819,7 @@ Partial Class FENSALIXDataSourceColumnDetailsForm
         AutoScaleMode = AutoScaleMode.None
         ClientSize = New Size(532, 649)
         Controls.Add(UiTab1)
-        DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Combined
+        DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Name = "FENSALIXDataSourceColumnDetailsForm"
         ShowDetailsToolbar = True
         Text = "Data Source Column"

@@ -84,7 +84,7 @@ Public Class FENSALIXDataSourceColumnDetailsForm
         ' This is an ElseIf chain, so at most one lookup rule is reported per validation.
         If DataRow.LookupType.HasValue AndAlso DataRow.LookupType = VallaDor.LookupType.UseEnum AndAlso Len(DataRow.EnumName) = 0 Then
             RulesList.Add("There must be an Enum Name specified if the Lookup Type is 'Use Enum'")
-        ElseIf DataRow.LookupType.HasValue AndAlso DataRow.LookupType = VallaDor.LookupType.DataSource AndAlso (Len(DataRow.LookupDataSourceName) = 0 OrElse Len(DataRow.LookupDataSourceColumnName) = 0) Then
+        ElseIf DataRow.LookupType.HasValue AndAlso DataRow.LookupType = VallaDor.LookupType.UseLookupDataSource AndAlso (Len(DataRow.LookupDataSourceName) = 0 OrElse Len(DataRow.LookupDataSourceColumnName) = 0) Then
             RulesList.Add("There must be an Lookup Data Source and a Lookup Data Source Column specified if the Lookup Type is 'Use Lookup Data Source'")
         ElseIf DataRow.LookupType.HasValue AndAlso DataRow.LookupType.Value = VallaDor.LookupType.Colour Then
             ' The Int32 check ignores case, so "system.int32" also passes.

@@ -901,7 +901,7 @@ Partial Public Class FENSALIXDataSourceColumnOptionsDetailsForm
         '
         'grdValueList
         '
-        Me.grdValueList.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.All
+        Me.grdValueList.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdValueList.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -960,7 +960,7 @@ Partial Public Class FENSALIXDataSourceColumnOptionsDetailsForm
         Me.ClientSize = New System.Drawing.Size(602, 610)
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.NoContext
         Me.Controls.Add(Me.tabOptions)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.ChangedByAndChangedOn
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXDataSourceColumnOptionsDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Controls.SetChildIndex(Me.DetailsToolbar, 0)

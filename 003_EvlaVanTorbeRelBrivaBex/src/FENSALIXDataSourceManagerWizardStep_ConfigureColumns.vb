@@ -38,7 +38,7 @@ Public Class FENSALIXDataSourceManagerWizardStep_ConfigureColumns
       v.Columns.EnsureColumnsAreSelected(True, False, cols.DataSourceColumnNameColumn, cols.CodeDataTypeColumn)
       v.Columns.EnsureColumnsAreSelected(True, True, cols.CaptionColumn)
       v.Columns.EnsureColumnsAreSelected(True, False, cols.LookupDataSourceNameColumn)
-      v.SortOrders.SetColumnSortOrder(SortDirection.ASC, cols.DataSourceColumnNameColumn)
+      v.SortOrders.SetColumnSortOrder(SortDirection.Ascending, cols.DataSourceColumnNameColumn)
       Me.grdColumns.SetDataSource(cols, v)
     End If
   End Sub
@@ -64,15 +64,15 @@ Public Class FENSALIXDataSourceManagerWizardStep_ConfigureColumns
 
     Dim schema As FENSALIXDatabaseSchemaDataSet = Nothing
     If row.DataSourceObjectType.Value = DataSourceObjectType.StoredProcedure Then
-      Dim info As FENSALIXDatabaseConnectInfo = FENSALIX_DatabaseDataTable.GetDBInfo(row.DatabaseName, Nothing)
+      Dim info As FENSALIXDatabaseConnectInfo = FENSALIX_DatabaseDataTable.GetDBInfo(row.DatabaseName)
       schema = FENSALIXDatabaseSchemaLibrary.GetInstance().GetSchema(info, row.DataSourceName, False)
-    ElseIf row.DataSourceObjectType.Value = DataSourceObjectType.SQLQuery Then
+    ElseIf row.DataSourceObjectType.Value = DataSourceObjectType.SQLText Then
       schema = FENSALIXDatabaseSchemaLibrary.GetInstance().GetSchemaFromSQLText(row.SQLText, row.DataSourceName)
-    ElseIf row.DataSourceObjectType.Value = DataSourceObjectType.OLEDBAccessFilePath OrElse row.DataSourceObjectType.Value = DataSourceObjectType.OLEDBExcelFilePath Then
+    ElseIf row.DataSourceObjectType.Value = DataSourceObjectType.Access OrElse row.DataSourceObjectType.Value = DataSourceObjectType.Excel Then
       ' With OLEDB sources turned off, the existing columns are left as they are.
       If Not FENSALIXFeatures.AllowOLEDBDataSources Then Exit Sub
       schema = FENSALIXDataSourceDataSet.GetSchemaForOLEDBDataSource(FENSALIXDataSourceDataSet.CreateOLEDBConnectionType(row.DataSourceObjectType.Value, row.OLEDBFilePath, row.OLEDBPassword), row)
-    ElseIf row.DataSourceObjectType.Value = DataSourceObjectType.SharedDataSource Then
+    ElseIf row.DataSourceObjectType.Value = DataSourceObjectType.Standard Then
       schema = FENSALIXDatabaseSchemaLibrary.GetInstance().GetSchemaFromStoredProcedure(row.DataSourceName, row.DatabaseName)
     End If
 

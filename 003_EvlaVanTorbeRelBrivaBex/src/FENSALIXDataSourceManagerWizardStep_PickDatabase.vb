@@ -71,7 +71,7 @@ Public Class FENSALIXDataSourceManagerWizardStep_PickDatabase
 
             ' Required fields are checked first. The SQL below is only executed when nothing is
             ' broken so far.
-            e.BrokenRules.AppendRules(ValidateRequiredFENSALIXFields(Me))
+            e.BrokenRules.AppendRules(ValidateRequiredFENSALIXFields(Me, True))
             If optSQL.Checked Then
                 ' SQL text has no database picker (the field is hidden), so the row takes the
                 ' default database's logical name.
@@ -125,7 +125,7 @@ Public Class FENSALIXDataSourceManagerWizardStep_PickDatabase
             End If
 
             If optTables.Checked OrElse optViews.Checked Then
-                myDataRow.DataSourceObjectType = DataSourceObjectType.TableOrView
+                myDataRow.DataSourceObjectType = DataSourceObjectType.Standard
             ElseIf optSQL.Checked Then
                 myDataRow.DataSourceObjectType = DataSourceObjectType.SQLText
             ElseIf optStoredProcedure.Checked Then

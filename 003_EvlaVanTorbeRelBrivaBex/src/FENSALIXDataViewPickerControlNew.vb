@@ -243,8 +243,8 @@ Public Class FENSALIXDataViewPickerControlNew
 
         SetLabelAppearance()
 
-        Dim CanAdd As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Add", PermissionObjectType.Table, False, Nothing)
-        Dim CanEdit As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Edit", PermissionObjectType.Table, False, Nothing)
+        Dim CanAdd As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Add", PermissionObjectType.DataSource, False)
+        Dim CanEdit As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "_FENSALIX_DataView", "Edit", PermissionObjectType.DataSource, False)
 
         ' The settings button is enabled when the user may either add or edit data views.
         btnViewSettings.Enabled = If(CanEdit, True, CanAdd)
@@ -420,7 +420,7 @@ Public Class FENSALIXDataViewPickerControlNew
                 Else
                     description = String.Format("""{0}""", ReplaceOptionRow.DataViewName)
                 End If
-                m.LogFeatureUsage(description, FeatureUsageType.OpenView)
+                m.LogFeatureUsage(description, FeatureUsageType.DataView)
             End If
         Catch ex As Exception
             Throw

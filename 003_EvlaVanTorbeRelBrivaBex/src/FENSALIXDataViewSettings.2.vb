@@ -213,8 +213,8 @@ Partial Public Class FENSALIXDataViewSettings
 
         ' These are bit flag tests. Each option counts as set only when its bit is present in
         ' DataViewSaveOptions.
-        Dim blnEnableChangeAllScreensContext As Boolean = (Me.DataViewSaveOptions And DataViewSaveOptions.CanChangeCurrentContext) = DataViewSaveOptions.CanChangeCurrentContext
-        Dim blnEnableChangeCurrentScreenContext As Boolean = (Me.DataViewSaveOptions And DataViewSaveOptions.CanChangeFixedContext) = DataViewSaveOptions.CanChangeFixedContext
+        Dim blnEnableChangeAllScreensContext As Boolean = (Me.DataViewSaveOptions And DataViewSaveOptions.SaveForCurrentScreen) = DataViewSaveOptions.SaveForCurrentScreen
+        Dim blnEnableChangeCurrentScreenContext As Boolean = (Me.DataViewSaveOptions And DataViewSaveOptions.SaveForAllScreens) = DataViewSaveOptions.SaveForAllScreens
 
         'check to see if context can be changed on the screen where the view was loaded from
         If FENSALIXDataTypeConverter.Convert(Of Boolean?)(Me.IsAvailableInViewPickerFENSALIXField.Value).GetValueOrDefault Then
@@ -431,7 +431,7 @@ Partial Public Class FENSALIXDataViewSettings
         Handles AllocateUnallocatePermissions.AllocateUnallocate
 
         ' Each selected group is linked to the view's single object action row.
-        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Add_From_List_Of_Available Then
+        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
             'add the row to the group view list.
             Dim rowView As FENSALIX_Permission_ObjectActionRow
             rowView = Me.m_dstViewPermissions.ObjectAction.Select.FirstOrDefault

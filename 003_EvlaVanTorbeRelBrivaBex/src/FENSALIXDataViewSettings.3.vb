@@ -35,7 +35,7 @@ Partial Public Class FENSALIXDataViewSettings
     Private Sub btnCopySQL_Click(sender As Object, e As EventArgs) Handles btnCopySQL.Click
         Dim Data_View_Data_Set = DirectCast(DataSet.OriginalDataSet, FENSALIXDataViewDataSet)
         ' A view with no data source ID passes zero here.
-        Dim theDataTable As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.GetDataSource(Data_View_Data_Set.GetMainDataViewRow.DataSourceID.GetValueOrDefault, Nothing, Nothing))
+        Dim theDataTable As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.GetDataSource(Data_View_Data_Set.GetMainDataViewRow.DataSourceID.GetValueOrDefault))
 
         Dim theSQLText As String = DataTable.TableAdapter.BuildSelectCommand(theDataTable, theDataTable.DataSourceDefinition, Data_View_Data_Set, theDataTable.UseOfflineData, theDataTable.GetDBInfoDataWillComeFrom, theDataTable.GetDBInfoQueryWillBeExecutedUsing, Nothing, Nothing).CommandText
         ' Clipboard.SetText throws if the text is null or empty, and then no confirmation is

@@ -902,7 +902,7 @@ Partial Public Class FENSALIXDataViewSettings
         '
         'grdAvailablePermissions
         '
-        Me.grdAvailablePermissions.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.RestoringOnly
+        Me.grdAvailablePermissions.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdAvailablePermissions.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -943,7 +943,7 @@ Partial Public Class FENSALIXDataViewSettings
         '
         'grdViewPermissions
         '
-        Me.grdViewPermissions.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.RestoringOnly
+        Me.grdViewPermissions.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdViewPermissions.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -1473,7 +1473,7 @@ Partial Public Class FENSALIXDataViewSettings
         '
         'grdDefaultViews
         '
-        Me.grdDefaultViews.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.RestoringOnly
+        Me.grdDefaultViews.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdDefaultViews.AllowEdit = False
         Me.grdDefaultViews.AllowListDragDrop = False
         Me.grdDefaultViews.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
@@ -1776,7 +1776,7 @@ Partial Public Class FENSALIXDataViewSettings
         Me.ClientSize = New System.Drawing.Size(884, 581)
         Me.Controls.Add(Me.FensalixTooltipOKInfo)
         Me.Controls.Add(Me.TabControl)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Display
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MaximiseWhenOpening = False
         Me.MinimumSize = New System.Drawing.Size(650, 500)

@@ -83,7 +83,7 @@ Partial Public Class FENSALIXDataViewSettings
             If Not rptDef Is Nothing Then
                 isReportTable = True
                 isChart = rptDef.ReportRow.IsChart.GetValueOrDefault
-                isBarcodeLabel = rptDef.ReportRow.IsPaper.GetValueOrDefault AndAlso rptDef.ReportRow.PaperDataRegionTypeID.GetValueOrDefault = PaperDataRegion.Barcode
+                isBarcodeLabel = rptDef.ReportRow.IsPaper.GetValueOrDefault AndAlso rptDef.ReportRow.PaperDataRegionTypeID.GetValueOrDefault = PaperDataRegion.TableDataRegion
             End If
 
             'populate the actual datagrid with all currently selected columns
@@ -153,7 +153,7 @@ Partial Public Class FENSALIXDataViewSettings
         FENSALIXCheck.CheckNotNothing(col, "col")
         Dim user = FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing)
         Dim perms = FENSALIXPermissionsLibrary.GetFieldPermissions(user, col, Nothing)
-        Return perms <> FieldPermissions.NoAccess
+        Return perms <> FieldPermissions.FieldDataHidden
     End Function
 
     ''' <summary>
@@ -165,7 +165,7 @@ Partial Public Class FENSALIXDataViewSettings
     Protected Friend Overridable Sub ctlAllocColumns_AllocateUnallocate(ByVal sender As Object, ByVal e As FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles ctlAllocColumns.AllocateUnallocate
         SetAsEdited()
 
-        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.MoveRight Then
+        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
 
             'store the current row number so we can set where we stayed after
             Dim rowNumber = GridColumnSelectionAvailableColumns.grdSearch.SelectedRowNumber
@@ -250,7 +250,7 @@ Partial Public Class FENSALIXDataViewSettings
 
         ' Double-clicking reuses the allocate path, so the same permission check and refresh
         ' apply.
-        Dim eMove As New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.MoveRight)
+        Dim eMove As New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow)
 
         ctlAllocColumns_AllocateUnallocate(sender, eMove)
     End Sub
@@ -300,7 +300,7 @@ Partial Public Class FENSALIXDataViewSettings
                 Dim dvCol = DataSet.GetAvailableColumnList.FindByColumnName(col.DataViewColumnName)
                 'have to find out the correct current table above, setting it to nothing wont do
                 If dvCol IsNot Nothing Then
-                    FENSALIXMessagePresentation.ShowFieldInfo(grdSelectedColumns, col.Caption, Nothing, Nothing, dvCol, Nothing, FieldPermissions.NotSet, Nothing)
+                    FENSALIXMessagePresentation.ShowFieldInfo(grdSelectedColumns, col.Caption, Nothing, Nothing, dvCol, Nothing, FieldPermissions.FieldEditable, Nothing)
                 End If
             End If
             e.Handled = True

@@ -26,7 +26,7 @@ Partial Public Class FENSALIXDataViewSettings
         End Set
     End Property
 
-    Public Property DataViewSaveOptions As DataViewSaveOptions = DataViewSaveOptions.All
+    Public Property DataViewSaveOptions As DataViewSaveOptions = DataViewSaveOptions.SaveForBothAllAndCurrent
 
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DefaultValue(False)>
     Public Property ForceLoadDataEvenAtDesignTime As Boolean = False
@@ -238,7 +238,7 @@ Partial Public Class FENSALIXDataViewSettings
                 Dim rptDS As FENSALIXReportDataSet = DataSet.GetReportDefinition
                 ' For ADO-based reports, report columns whose ShowByDefault is False or missing
                 ' are dropped. Columns that are not report columns are always kept.
-                If rptDS IsNot Nothing AndAlso rptDS.ReportRow.ReportTypeID.GetValueOrDefault = ReportType.ADOBasedReport Then
+                If rptDS IsNot Nothing AndAlso rptDS.ReportRow.ReportTypeID.GetValueOrDefault = ReportType.Standard Then
                     Dim tbl As FENSALIX_DataView_ColumnDataTable = DataSet.GetAvailableColumnList.GetColumnsAsTable(False, DataSet)
                     ' Select returns a separate array of rows, so removing rows from tbl inside
                     ' this loop does not disturb the iteration.

@@ -53,7 +53,7 @@ Public Class FENSALIXDataViewSettings_FiltersPanel
             If (m_DataSource Is Nothing) AndAlso (DataRow IsNot Nothing) Then
                 If (DataRow.DataSourceID.HasValue) Then
                     ' It is looked up once and then reused until the row's DataSourceID changes.
-                    m_DataSource = FENSALIXMetaData.FindDataSource(DataRow.DataSourceID.Value, Nothing, Nothing)
+                    m_DataSource = FENSALIXMetaData.FindDataSource(DataRow.DataSourceID.Value)
                 End If
             End If
             Return m_DataSource

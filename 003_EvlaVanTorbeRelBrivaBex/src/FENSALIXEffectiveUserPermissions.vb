@@ -150,7 +150,7 @@ Public Class FENSALIXEffectiveUserPermissions
                 End If
             Next
 
-            aarrPermissionRow4 = dsPerms.Permission.Select(String.Format("[{0}] = '{1}'", dsPerms.Permission.ObjectTypeColumn.ColumnName, PermissionObjectType.FieldPermission.ToString()))
+            aarrPermissionRow4 = dsPerms.Permission.Select(String.Format("[{0}] = '{1}'", dsPerms.Permission.ObjectTypeColumn.ColumnName, PermissionObjectType.DataSourceColumn.ToString()))
             lstPerms4 = New List(Of FENSALIXUserPermissionsDataSet.PermissionRow)
             For Each dr As FENSALIXUserPermissionsDataSet.PermissionRow In aarrPermissionRow4
                 If dr.IsAllowed Then
@@ -160,7 +160,7 @@ Public Class FENSALIXEffectiveUserPermissions
 
             ' Catch-all for the "Other" tab. The type list must match the types selected above, or
             ' rows show on two tabs or on none.
-            aarrPermissionRow6 = dsPerms.Permission.Select(String.Format("[{0}] NOT IN ('{1}','{2}','{3}','{4}','{5}')", dsPerms.Permission.ObjectTypeColumn.ColumnName, PermissionObjectType.Screen, PermissionObjectType.Report, PermissionObjectType.Message, PermissionObjectType.DataSource, PermissionObjectType.FieldPermission))
+            aarrPermissionRow6 = dsPerms.Permission.Select(String.Format("[{0}] NOT IN ('{1}','{2}','{3}','{4}','{5}')", dsPerms.Permission.ObjectTypeColumn.ColumnName, PermissionObjectType.Screen, PermissionObjectType.Report, PermissionObjectType.Message, PermissionObjectType.DataSource, PermissionObjectType.DataSourceColumn))
             lstPerms6 = New List(Of FENSALIXUserPermissionsDataSet.PermissionRow)
             For Each dr As FENSALIXUserPermissionsDataSet.PermissionRow In aarrPermissionRow6
                 If dr.IsAllowed Then

@@ -333,7 +333,7 @@ Public Class FENSALIXEmailSupportForm
                 End If
 
                 Dim rowUser As FENSALIX_SystemUserRow = FENSALIX_SystemUserDataTable.FindUserRow(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing))
-                FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEmailSupportDirectly", "Allow", PermissionObjectType.Option, True, Nothing)
+                FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEmailSupportDirectly", "Allow", PermissionObjectType.Action, True)
                 sTechnicalDetails = sTechnicalDetails & GetTechnicalDetails(rowUser)
 
                 ' This read-only text is what btnSend_Click appends under "Auto generated
@@ -453,7 +453,7 @@ Public Class FENSALIXEmailSupportForm
 
             ' An empty sFilename passes no attachment. The form closes only after this call
             ' returns.
-            FENSALIXEmailMessageWriter.SendAdHocEmail(m_ToAddress, sFromAddress, "", "", sSubject, sEmailBody.ToString, Nothing, TextFormat.PlainText, sFilename)
+            FENSALIXEmailMessageWriter.SendAdHocEmail(m_ToAddress, sFromAddress, "", "", sSubject, sEmailBody.ToString, Nothing, TextFormat.PlainTextFile, sFilename)
 
             '--------------------------------------------------------------
             ' close the form

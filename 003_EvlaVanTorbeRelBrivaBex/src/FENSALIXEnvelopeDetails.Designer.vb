@@ -88,7 +88,7 @@ Partial Class FENSALIXEnvelopeDetails
         '
         'grdRecipients
         '
-        Me.grdRecipients.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.Read
+        Me.grdRecipients.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdRecipients.AllowEdit = False
         Me.grdRecipients.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
@@ -150,7 +150,7 @@ Partial Class FENSALIXEnvelopeDetails
         '
         'grdDocuments
         '
-        Me.grdDocuments.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.Read
+        Me.grdDocuments.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdDocuments.AllowEdit = False
         Me.grdDocuments.AllowMultiSelect = False
         Me.grdDocuments.AllowSelectAll = False
@@ -183,7 +183,7 @@ Partial Class FENSALIXEnvelopeDetails
         '
         'grdAdditionalDocuments
         '
-        Me.grdAdditionalDocuments.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.Read
+        Me.grdAdditionalDocuments.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdAdditionalDocuments.AllowEdit = False
         Me.grdAdditionalDocuments.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
@@ -206,7 +206,7 @@ Partial Class FENSALIXEnvelopeDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(800, 450)
         Me.Controls.Add(Me.tabEmail)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Show
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXEnvelopeDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXEnvelopeDetails"

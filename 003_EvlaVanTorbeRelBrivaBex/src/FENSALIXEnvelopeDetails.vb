@@ -113,7 +113,7 @@ Public Class FENSALIXEnvelopeDetails
         ' or Pending gets the signed-document view. Those two, or no row, get print preview.
         If Not m_AllowEditEnvelope Then
             If DocumentTable(0) IsNot Nothing Then
-                If DocumentTable(0).EnvelopeSendingStatus <> EnvelopeMessageSendingStatus.Completed.ToString() Then
+                If DocumentTable(0).EnvelopeSendingStatus <> EnvelopeMessageSendingStatus.SentSuccessfully.ToString() Then
                     If DocumentTable(0).EnvelopeSendingStatus <> EnvelopeMessageSendingStatus.Pending.ToString() Then
                         SetupEnvelopeGridCommands(True)
                     Else
@@ -248,9 +248,9 @@ Public Class FENSALIXEnvelopeDetails
                                 ' The preview is capped at 1000 characters. For example, a
                                 ' 2500-character body keeps its first 1000, and a 300-character
                                 ' body is kept whole.
-                                DocumentTable(0).BodyPlainTextPreview = Left(DocumentTable(0).Body, 1000)
+                                DocumentTable(0).BodyPlainTextPreview = Strings.Left(DocumentTable(0).Body, 1000)
                             Else
-                                DocumentTable(0).BodyPlainTextPreview = Left(FENSALIXDocumentLibrary.ConvertRichtextToPlainText(DocumentTable(0).Body), 1000)
+                                DocumentTable(0).BodyPlainTextPreview = Strings.Left(FENSALIXDocumentLibrary.ConvertRichtextToPlainText(DocumentTable(0).Body), 1000)
                             End If
 
 

@@ -63,7 +63,7 @@ Public Class FENSALIXExportSaveAsCommand
     ' Start and end are both set to now, so the logged usage is a point event with no duration.
     FeatureUsageLibrary.StartTime = FENSALIXDateTimeLibrary.Now
     FeatureUsageLibrary.EndTime = FENSALIXDateTimeLibrary.Now
-    FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.ExpotedReport)
+    FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Export)
   End Sub
 
 #Region "Show/Hide & Enabled/Disabled Logic"

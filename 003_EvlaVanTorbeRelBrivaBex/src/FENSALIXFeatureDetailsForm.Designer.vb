@@ -117,7 +117,7 @@ Partial Class FENSALIXFeatureDetailsForm
         Me.Controls.Add(Me.btnValdateKey)
         Me.Controls.Add(Me.btnGenerateKey)
         Me.Controls.Add(Me.fldCode)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.WithMilliseconds
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXFeatureDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "Customer Type Details Form"

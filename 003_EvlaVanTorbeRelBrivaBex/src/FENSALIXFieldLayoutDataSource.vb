@@ -29,7 +29,7 @@ Public Class FENSALIXFieldLayoutDataSource
 
             ' The grid's table is built from the layout's data source, and its columns come from
             ' SetupCreateDefaultView, which subclasses may override.
-            Dim tbl = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.FindDataSource(DataSourceID.Value, Nothing, Nothing))
+            Dim tbl = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.FindDataSource(DataSourceID.Value))
 
             Dim Dvf = SetupCreateDefaultView(tbl, FieldLayout)
             Me.grd.SetDataSource(tbl, Dvf)

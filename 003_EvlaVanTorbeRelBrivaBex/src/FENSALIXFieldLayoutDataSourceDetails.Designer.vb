@@ -47,7 +47,7 @@ Partial Class FENSALIXFieldLayoutDataSourceDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(706, 450)
         Me.Controls.Add(Me.ctl)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Show
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXFieldLayoutDataSourceDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "CCCFIeldLayoutDataSourceDetails"

@@ -124,7 +124,7 @@ Partial Class FENSALIXFieldLayoutGridDetails
         Me.Controls.Add(Me.DataSourceLinkFensalixField)
         Me.Controls.Add(Me.TabNameFensalixField)
         Me.Controls.Add(Me.TabOrderFensalixField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.None
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.Name = "FENSALIXFieldLayoutGridDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXFieldLayoutGridDetails"

@@ -190,7 +190,7 @@ Public Class FENSALIXFileLibrary
                 Else
                     FENSALIXShellLibrary.OpenFile(M.URL, True)
                 End If
-            ElseIf M.FileStorageType.HasValue AndAlso M.FileStorageType = FileStorageType.AmazonS3 Then
+            ElseIf M.FileStorageType.HasValue AndAlso M.FileStorageType = FileStorageType.AWSBucket Then
                 Dim strType As String = String.Empty
                 If Not FENSALIXBlankLibrary.IsBlank(M.FilePathUploadedFrom.Length) Then
                     strType = Path.GetExtension(M.FilePathUploadedFrom)
@@ -428,7 +428,7 @@ Public Class FENSALIXFileLibrary
 
         'Only show warning here if linking to file, and not necessarily adding the linked file to disk
 
-        If FileStorageType = FileStorageType.Linked AndAlso Not IsOkToAddLinkedFile(FileNameAndPath, CallingControl) Then
+        If FileStorageType = FileStorageType.LinkOnly AndAlso Not IsOkToAddLinkedFile(FileNameAndPath, CallingControl) Then
             ' Returning Nothing from a Guid function yields Guid.Empty, which callers see as
             ' cancelled.
             Return Nothing
@@ -461,7 +461,7 @@ Public Class FENSALIXFileLibrary
         If FENSALIXAttachmentThumbnailGenerator.FilenameIndicatesFileIsCompatibleImage(FileNameAndPath) Then
             Try
                 ' Linked rows carry no bytes, so the thumbnail is built from the file on disk.
-                If FileStorageType = VallaDor.FileStorageType.Linked Then
+                If FileStorageType = VallaDor.FileStorageType.LinkOnly Then
                     M.ImageThumb = FENSALIXAttachmentThumbnailGenerator.CreateThumbnailAsByteArray(File.ReadAllBytes(FileNameAndPath), 96)
                 ElseIf Not FENSALIXBlankLibrary.IsBlank(M.File) Then
                     M.ImageThumb = FENSALIXAttachmentThumbnailGenerator.CreateThumbnailAsByteArray(M.File, 96)

@@ -181,7 +181,7 @@ Public Class FENSALIXFileOptions_FileType
                 End If
 
             Case cboRowDelimiter.Name
-                If CByte(cboRowDelimiter.SelectedValue) = RowDelimiter.OtherString Then
+                If CByte(cboRowDelimiter.SelectedValue) = RowDelimiter.Other Then
                     txtRowDelimiter.Enabled = True
                 Else
                     txtRowDelimiter.Enabled = False
@@ -351,9 +351,9 @@ Public Class FENSALIXFileOptions_FileType
         If Len(ImpRow.RowDelimiter) > 0 Then
             Select Case ImpRow.RowDelimiter
                 Case vbCrLf
-                    cboRowDelimiter.SelectedIndex = RowDelimiter.CRLF
+                    cboRowDelimiter.SelectedIndex = RowDelimiter.NewLine
                 Case Else
-                    cboRowDelimiter.SelectedIndex = RowDelimiter.OtherString
+                    cboRowDelimiter.SelectedIndex = RowDelimiter.Other
                     txtRowDelimiter.Text = ImpRow.RowDelimiter
             End Select
         End If
@@ -361,9 +361,9 @@ Public Class FENSALIXFileOptions_FileType
         If Len(ImpRow.TextQualifier) > 0 Then
             Select Case ImpRow.TextQualifier
                 Case "'"
-                    cboTextQualifier.SelectedIndex = CInt(TextQualifier.Apostrophe)
+                    cboTextQualifier.SelectedIndex = CInt(TextQualifier.SingleQuotes)
                 Case """"
-                    cboTextQualifier.SelectedIndex = CInt(TextQualifier.DoubleQuote)
+                    cboTextQualifier.SelectedIndex = CInt(TextQualifier.DoubleQuotes)
                 Case Else
                     ' Any qualifier other than an apostrophe or double quote is read back as None,
                     ' so the next StoreData overwrites it with Nothing.
@@ -414,9 +414,9 @@ Public Class FENSALIXFileOptions_FileType
             End Select
 
             Select Case CByte(cboTextQualifier.SelectedValue)
-                Case TextQualifier.Apostrophe
+                Case TextQualifier.SingleQuotes
                     ImpRow.TextQualifier = "'"
-                Case TextQualifier.DoubleQuote
+                Case TextQualifier.DoubleQuotes
                     ImpRow.TextQualifier = """"
                 Case TextQualifier.None
                     ImpRow.TextQualifier = Nothing
@@ -430,9 +430,9 @@ Public Class FENSALIXFileOptions_FileType
         ' The row delimiter is stored for every source type, unlike the field delimiter and
         ' qualifier above.
         Select Case CByte(cboRowDelimiter.SelectedValue)
-            Case RowDelimiter.CRLF
+            Case RowDelimiter.NewLine
                 ImpRow.RowDelimiter = vbCrLf
-            Case RowDelimiter.OtherString
+            Case RowDelimiter.Other
                 ImpRow.RowDelimiter = txtRowDelimiter.Text
         End Select
 

@@ -13,7 +13,7 @@
 
         If objFile IsNot Nothing Then
             If ShowCompressedSize Then
-                If objFile.FileStorageType >= 0 AndAlso objFile.FileStorageType <> EvlaVan.TorbeRel.VallaDor.FileStorageType.MultipartForm Then
+                If objFile.FileStorageType >= 0 AndAlso objFile.FileStorageType <> EvlaVan.TorbeRel.VallaDor.FileStorageType.Database Then
                     ' A ratio of zero or less keeps the bound value, which also avoids dividing by
                     ' zero. Example: Size 1000 with ratio 4.0 shows 250.
                     If objFile.CompressionRatio > 0.0 Then

@@ -14,13 +14,13 @@ Public Class FENSALIXFileViewMode
     ''' </summary>
     Private Sub SetupCombo()
         Me.cboView.Items.Clear()
-        Me.cboView.Items.Add("Details", FileViewMode.DetailView)
-        Me.cboView.Items.Add("List", FileViewMode.TileView)
-        Me.cboView.Items.Add("Thumbnail", FileViewMode.ThumbnailView)
+        Me.cboView.Items.Add("Details", FileViewMode.Details)
+        Me.cboView.Items.Add("List", FileViewMode.Thumbnail)
+        Me.cboView.Items.Add("Thumbnail", FileViewMode.Thumbnail)
         SetupEventHandlers(False)
 
         ' The setter detaches the handler while selecting, so this default raises no ValueChanged.
-        Me.SelectedFileViewMode = FileViewMode.ThumbnailView
+        Me.SelectedFileViewMode = FileViewMode.Thumbnail
 
     End Sub
 

@@ -262,7 +262,7 @@ Public Class FENSALIXFormOpener
             FormToOpenWinUI.ThrowExceptionIfFormShouldNotBeOpened()
         Else
             'Confirm if User Permitted to open this Form
-            Dim Permitted As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), FormToOpen.Name, "Open", PermissionObjectType.Form, False, Nothing)
+            Dim Permitted As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), FormToOpen.Name, "Open", PermissionObjectType.Screen, False)
             If Not Permitted Then
                 Throw New FENSALIXPermissionException("Cannot open form '" & FormToOpen.Text & "', user has no permission", Nothing)
             End If

@@ -454,7 +454,7 @@ Public Class FENSALIXFormShowDataSourceManagerCommand
   Private ReadOnly Property DataSourceOptionsAreApplicable() As Boolean
     Get
       ' When the data source is not found, the command is hidden rather than failing.
-      Dim DataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(Table.DataSourceID, Nothing, Nothing)
+      Dim DataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(Table.DataSourceID)
 
       Return IsNothing(DataSource) = False AndAlso FENSALIXDataSourceDataSetEditable.AllowSetDataSourceOptions(DataSource.DataSourceRow, True)
     End Get

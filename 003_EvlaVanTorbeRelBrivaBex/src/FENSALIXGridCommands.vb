@@ -64,7 +64,7 @@ Public Class FENSALIXGridViewSettingsCommand
     Public Property AllowSavingLoadingViews As Boolean = True
     Public Property AllowSettingsRestoreDefault As Boolean = True
     Public Property AllowSorting As Boolean = True
-    Public Property DataViewSaveOptions As DataViewSaveOptions = DataViewSaveOptions.All
+    Public Property DataViewSaveOptions As DataViewSaveOptions = DataViewSaveOptions.SaveForBothAllAndCurrent
 
     Private m_blnSelectingViewsIsEnabled As Boolean = True
     Public Property SelectingViewsIsEnabled As Boolean
@@ -126,7 +126,7 @@ Public Class FENSALIXGridShowDataSourceManagerCommand
 
     Public Overrides Function GetIsVisible() As Boolean
         If Not MyBase.GetIsVisible() OrElse Table Is Nothing Then Return False
-        Dim DataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(Table.DataSourceID, Nothing, Nothing)
+        Dim DataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(Table.DataSourceID)
         Return DataSource IsNot Nothing AndAlso FENSALIXDataSourceDataSetEditable.AllowSetDataSourceOptions(DataSource.DataSourceRow, True)
     End Function
 

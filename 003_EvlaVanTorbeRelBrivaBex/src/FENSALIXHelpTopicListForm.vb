@@ -58,7 +58,7 @@ Public Class FENSALIXHelpTopicListForm
     Protected Overrides Sub OnLoadSafe(ByVal e As EventArgs)
         MyBase.OnLoadSafe(e)
 
-        Dim AllowEdit As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEditHelp", "Allow", "Action", True, Nothing)
+        Dim AllowEdit As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEditHelp", "Allow", "Action", True)
 
         If AllowEdit AndAlso FENSALIX_HelpTopicDataTable.AllowEditSystemHelp Then
             btnDSUpdates.Visible = True
@@ -122,7 +122,7 @@ Public Class FENSALIXHelpTopicListForm
 
                 ' The sort order column is shown and the grid made editable only when system help
                 ' may be edited and the user has the edit permission.
-                If FENSALIX_HelpTopicDataTable.AllowEditSystemHelp AndAlso FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEditHelp", "Allow", "Action", True, Nothing) Then
+                If FENSALIX_HelpTopicDataTable.AllowEditSystemHelp AndAlso FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEditHelp", "Allow", "Action", True) Then
                     v.Columns.EnsureColumnIsSelected(True, True, t.SortOrderColumn).ColumnWidth = 30
                     .AllowEdit = True
                 End If

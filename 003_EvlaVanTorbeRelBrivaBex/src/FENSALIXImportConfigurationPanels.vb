@@ -80,7 +80,7 @@ Public Class FENSALIXImportActionConfigurationPanel
                     ' Connection string mode builds the type from the source type name; any other
                     ' mode builds it from the whole definition.
                     If FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue = True _
-                        AndAlso FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.ImportConnectionString Then
+                        AndAlso FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.AllowConnectionToBeModified Then
                         Dim ConnectionType As CCCOLEDBBaseConnectionType = CCCOLEDBConnectionTypeFactory.CreateConnectionType(FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).ImportSourceType.GetValueOrDefault.ToString)
                         ConnectionType.DataSourceFileNameMask = FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameFormat
                         FensalixImportSourcePanel1.SetConnectionType(ConnectionType)
@@ -95,7 +95,7 @@ Public Class FENSALIXImportActionConfigurationPanel
                 Else
                     ' In connection string mode the file name is left as it is, rather than
                     ' replaced by the definition's text file name.
-                    If FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue = False OrElse FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value <> ImportFileNameOrConnectionMode.ImportConnectionString Then
+                    If FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue = False OrElse FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value <> ImportFileNameOrConnectionMode.AllowConnectionToBeModified Then
                         FensalixImportSourcePanel1.ImportFileName = FensalixImportSourcePanel1.ImportDefinition.ImportDefinition(0).TextImportFileName
                     End If
                 End If
@@ -213,7 +213,7 @@ Public Class FENSALIXMessageActionConfigurationPanel
 
         ValidatePanel = MyBase.ValidatePanel()
         ' Data view triggers hide the report link panel, so it is not validated.
-        If TaskType = TorbeRel.VallaDor.TaskTriggerType.Report_Dataview_Empty Or TaskType = TorbeRel.VallaDor.TaskTriggerType.Report_Dataview_Populated Then
+        If TaskType = TorbeRel.VallaDor.TaskTriggerType.DataSource Or TaskType = TorbeRel.VallaDor.TaskTriggerType.DataSource Then
             'Do Nothing
         Else
             ValidatePanel.AppendRules(FensalixReportMessageLinkPanel1.ValidatePanel)
@@ -226,7 +226,7 @@ Public Class FENSALIXMessageActionConfigurationPanel
 
     Private Sub SetupControls()
         Select Case TaskType
-            Case TorbeRel.VallaDor.TaskTriggerType.Report_ReportOutput
+            Case TorbeRel.VallaDor.TaskTriggerType.DataSource
 
 
                 ' The report link is only offered when the trigger has a data source.
@@ -242,8 +242,8 @@ Public Class FENSALIXMessageActionConfigurationPanel
                 pnlCriteria.Visible = False
                 FensalixReportMessageLinkPanel1.Initialise(Me, SelectedReport, ConfiguredTaskStepRow)
 
-            Case TorbeRel.VallaDor.TaskTriggerType.Report_Dataview_Empty,
-                 TorbeRel.VallaDor.TaskTriggerType.Report_Dataview_Populated
+            Case TorbeRel.VallaDor.TaskTriggerType.DataSource,
+                 TorbeRel.VallaDor.TaskTriggerType.DataSource
                 pnlCriteria.Dock = DockStyle.Fill
                 FensalixReportMessageLinkPanel1.Visible = False
 

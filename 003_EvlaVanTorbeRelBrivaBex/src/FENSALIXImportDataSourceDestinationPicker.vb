@@ -106,7 +106,7 @@ Public Class FENSALIXImportDataSourceDestinationPicker
 
             Dim uidID As System.Nullable(Of Guid) = SelectedDataSourceID
             If uidID.HasValue Then
-                Dim objDataSourceDefinition As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(uidID.Value, Nothing, Nothing)
+                Dim objDataSourceDefinition As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(uidID.Value)
                 If objDataSourceDefinition IsNot Nothing Then
                     Return objDataSourceDefinition.DataSourceRow.Caption
                 Else
@@ -153,7 +153,7 @@ Public Class FENSALIXImportDataSourceDestinationPicker
 
         Dim uidID As System.Nullable(Of Guid) = SelectedDataSourceID
         If uidID.HasValue Then
-            Dim objDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(uidID.Value, Nothing, Nothing)
+            Dim objDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(uidID.Value)
             If objDataSourceDS IsNot Nothing Then
                 txtDataSourceDescription.Text = objDataSourceDS.DataSourceRow.DescriptiveText
                 btnBrowse.Enabled = True
@@ -200,7 +200,7 @@ Public Class FENSALIXImportDataSourceDestinationPicker
 
         ' Browse is enabled only when UpdateControls located the data source, so the value
         ' here is a Guid that FindDataSource resolved.
-        Dim objDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(FENSALIXMetaData.GetDataSource(CType(cfcDataSourceID.Value, Guid), Nothing, Nothing), Nothing)
+        Dim objDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(FENSALIXMetaData.GetDataSource(CType(cfcDataSourceID.Value, Guid)), Nothing)
         objDataView.Columns.AddDefaultColumns()
 
         Dim frmBrowseData As FENSALIXBrowseDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIXBrowseDataTable)(Me)

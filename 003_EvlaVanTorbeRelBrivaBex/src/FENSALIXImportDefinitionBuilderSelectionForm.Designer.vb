@@ -26,7 +26,7 @@ Partial Class FENSALIXImportDefinitionBuilderSelectionForm
         '
         'grdImportDefinition
         '
-        Me.grdImportDefinition.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.DataMembersOnly
+        Me.grdImportDefinition.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdImportDefinition.AllowEdit = False
         Me.grdImportDefinition.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.grdImportDefinition.BackColor = System.Drawing.Color.Transparent

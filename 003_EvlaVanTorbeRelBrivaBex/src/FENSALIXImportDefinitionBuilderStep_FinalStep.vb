@@ -193,7 +193,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_FinalStep
 
     Private Sub btnTaskInfo_Click(sender As Object, e As EventArgs) Handles btnTaskInfo.Click
 
-        Dim info As String = EvlaVan.TorbeRel.VallaDor.FENSALIXTaskLibrary.GetTaskInfoText(TaskActionType.FileImportDefinition, MyImportDefinition.ImportDefinition(0).FileImportDefinitionID.GetValueOrDefault)
+        Dim info As String = EvlaVan.TorbeRel.VallaDor.FENSALIXTaskLibrary.GetTaskInfoText(TaskActionType.Import, MyImportDefinition.ImportDefinition(0).FileImportDefinitionID.GetValueOrDefault)
         Dim Caption As String = "Scheduling && Triggering Information"
 
         If Not FENSALIXBlankLibrary.IsBlank(info) Then

@@ -160,7 +160,7 @@ Partial Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         '
         'grdSelected
         '
-        Me.grdSelected.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.OnlyDefaultViewFromMetaData
+        Me.grdSelected.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdSelected.AllowFindPanel = False
         Me.grdSelected.BackColor = System.Drawing.Color.Transparent
         Me.grdSelected.BulkUpdatesCommand.IsEnabled = False
@@ -194,7 +194,7 @@ Partial Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         '
         'grdAvailable
         '
-        Me.grdAvailable.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.OnlyDefaultViewFromMetaData
+        Me.grdAvailable.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdAvailable.AllowFindPanel = False
         Me.grdAvailable.BackColor = System.Drawing.Color.Transparent
         Me.grdAvailable.BulkUpdatesCommand.IsEnabled = False

@@ -77,7 +77,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         If e.Direction = NavigationDirection.Forward Then
 
             ' A blank behaviour is an error, and the behaviour checks below are skipped.
-            ValidateNotBlank(Me.cboImportBehaviour.SelectedValue, ChangeNameToFriendlyName(FENSALIX_FileImportDefinitionDataTable.ImportBehaviourColumnName), EnforcementLevel.StrictEnforcement, Rules)
+            ValidateNotBlank(Me.cboImportBehaviour.SelectedValue, CCCStringLibrary.ChangeNameToFriendlyName(FENSALIX_FileImportDefinitionDataTable.ImportBehaviourColumnName), EnforcementLevel.StrictEnforcement, Rules)
 
             If Rules.IsAllValid Then
                 Dim CurrentlySelectedImportBehaviour As ImportBehaviour = FENSALIXDataTypeConverter.Convert(Of ImportBehaviour)(Me.cboImportBehaviour.SelectedValue)
@@ -216,7 +216,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
             SelectedView.Filters.SetColumnFilter(m_SelectedBehaviours.Columns(ImportBehaviourColumnName), BehaviourList, FilterOperator.OperatorInList)
         End If
 
-        SelectedView.Columns.FindByDataViewColumnName("Description").Caption = "Selected " & ChangeNameToFriendlyName(ImportBehaviourColumnName)
+        SelectedView.Columns.FindByDataViewColumnName("Description").Caption = "Selected " & CCCStringLibrary.ChangeNameToFriendlyName(ImportBehaviourColumnName)
         Me.grdSelected.SetDataSource(m_SelectedBehaviours, SelectedView)
 
         Dim AvailableView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(m_AvailableBehaviours)
@@ -231,7 +231,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
             AvailableView.Filters.SetColumnFilter(m_AvailableBehaviours.Columns(ImportBehaviourColumnName), BehaviourList, FilterOperator.OperatorNotInList)
         End If
 
-        AvailableView.Columns.FindByDataViewColumnName("Description").Caption = "Available " & ChangeNameToFriendlyName(ImportBehaviourColumnName)
+        AvailableView.Columns.FindByDataViewColumnName("Description").Caption = "Available " & CCCStringLibrary.ChangeNameToFriendlyName(ImportBehaviourColumnName)
         Me.grdAvailable.SetDataSource(m_AvailableBehaviours, AvailableView)
 
     End Sub
@@ -250,7 +250,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
             If lineformat.RowState = DataRowState.Deleted Then Continue For
 
             Select Case CurrentlySelectedImportBehaviour
-                Case ImportBehaviour.UpdateWhereExists, ImportBehaviour.OverwriteWhereExists
+                Case ImportBehaviour.UpdateWhereExists, ImportBehaviour.UpdateWhereExists
                 Case Else
                     ShouldValidateBaseImportBehaviour = True
             End Select
@@ -262,7 +262,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
                 'First create arraylist of behaviours that should be checked for uniqueness
                 For Each behaviour As String In Me.AllowedImportBehaviours.Split(","c)
                     Select Case behaviour
-                        Case ImportBehaviour.UpdateWhereExists.ToString, ImportBehaviour.OverwriteWhereExists.ToString
+                        Case ImportBehaviour.UpdateWhereExists.ToString, ImportBehaviour.UpdateWhereExists.ToString
                         Case Else
                             RestrictedImportBehaviours.Add(behaviour)
                             ShouldValidateBaseImportBehaviour = True
@@ -277,7 +277,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
                 Next
 
                 If UniqueColCount = 0 Then
-                    rules.Add("When using the Import Behaviour Type: " & ChangeNameToFriendlyName(CurrentlySelectedImportBehaviour.ToString) & ", at least 1 column must be defined as being unique. (Import Destination '" & lineformat.Description & "')")
+                    rules.Add("When using the Import Behaviour Type: " & CCCStringLibrary.ChangeNameToFriendlyName(CurrentlySelectedImportBehaviour.ToString) & ", at least 1 column must be defined as being unique. (Import Destination '" & lineformat.Description & "')")
 
                     If RestrictedImportBehaviours.Count > 0 Then
                         Dim FriendlyBehaviours As String = String.Empty
@@ -285,9 +285,9 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
                         ' "A, B".
                         For i As Integer = 0 To RestrictedImportBehaviours.Count - 1
                             If i = RestrictedImportBehaviours.Count - 1 Then
-                                FriendlyBehaviours &= ChangeNameToFriendlyName(RestrictedImportBehaviours(i).ToString)
+                                FriendlyBehaviours &= CCCStringLibrary.ChangeNameToFriendlyName(RestrictedImportBehaviours(i).ToString)
                             Else
-                                FriendlyBehaviours &= String.Format("{0}, ", ChangeNameToFriendlyName(RestrictedImportBehaviours(i).ToString))
+                                FriendlyBehaviours &= String.Format("{0}, ", CCCStringLibrary.ChangeNameToFriendlyName(RestrictedImportBehaviours(i).ToString))
                             End If
                         Next
                         rules.Add("When allowing user to change the Import Behaviour Type(s): " & FriendlyBehaviours & ", at least 1 column must be defined as being unique. (Import Destination '" & lineformat.Description & "')")
@@ -366,7 +366,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
         Dim AllowedBehaviours As String = String.Empty
         Dim ImportBehaviourColumn As String = FENSALIX_FileImportDefinitionDataTable.ImportBehaviourColumnName
 
-        If Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Forward Then
+        If Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
 
             For Each selectedImportBehaviour As FENSALIXDataRow In Me.grdSelected.DataTable.Select(Me.grdSelected.DataView)
                 AllowedBehaviours &= String.Format("'{0}',", selectedImportBehaviour(ImportBehaviourColumn).ToString)
@@ -405,7 +405,7 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
     End Function
 
     Private Function GetAllowedBehaviourDescription() As String
-        Return ChangeNameToFriendlyName(MyImportDefinition.ImportDefinition(0).AllowedImportBehaviours)
+        Return CCCStringLibrary.ChangeNameToFriendlyName(MyImportDefinition.ImportDefinition(0).AllowedImportBehaviours)
     End Function
 
 #End Region

@@ -193,7 +193,7 @@ Partial Class FENSALIXImportDefinitionBuilder_AddField
         Me.ClientSize = New System.Drawing.Size(403, 494)
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.NoContext
         Me.Controls.Add(Me.TableLayoutPanel1)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.None
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.Name = "FENSALIXImportDefinitionBuilder_AddField"
         Me.NextRecordCommand.IsEnabled = False
         Me.PreviousRecordCommand.IsEnabled = False

@@ -23,7 +23,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
             ' Nothing when the line format has no DataSourceID.
             If m_DataSourceDefinition Is Nothing Then
                 If LineFormatRow.DataSourceID.HasValue Then
-                    m_DataSourceDefinition = FENSALIXMetaData.GetDataSource(LineFormatRow.DataSourceID.Value, Nothing, Nothing)
+                    m_DataSourceDefinition = FENSALIXMetaData.GetDataSource(LineFormatRow.DataSourceID.Value)
                 End If
             End If
             Return m_DataSourceDefinition
@@ -80,7 +80,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
             If LineFormat.DataSourceID.HasValue Then
                 ' A failure to load the data source only drops its name from the caption.
                 Try
-                    Dim dstDataSourceDefinition As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(LineFormat.DataSourceID.Value, Nothing, Nothing)
+                    Dim dstDataSourceDefinition As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(LineFormat.DataSourceID.Value)
                     If dstDataSourceDefinition.DataSource.Count > 0 Then
                         strDestinationDescription = dstDataSourceDefinition.DataSourceRow.DataSourceName
                     End If

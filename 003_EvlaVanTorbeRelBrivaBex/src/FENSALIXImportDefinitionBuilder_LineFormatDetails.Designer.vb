@@ -45,7 +45,7 @@ Partial Class FENSALIXImportDefinitionBuilder_LineFormatDetails
         Me.ClientSize = New System.Drawing.Size(718, 568)
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.NoContext
         Me.Controls.Add(Me.Panel)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.NoAuditDetails
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.Name = "FENSALIXImportDefinitionBuilder_LineFormatDetails"
         Me.ShowDetailsToolbar = True

@@ -38,7 +38,7 @@ Partial Public Class FENSALIXImportDefinitionBuilder_LineFormatDetails
     Private ReadOnly Property IsXMLType() As Boolean
         Get
             Return DataSet.ImportDefinition(0).ImportSourceType.GetValueOrDefault() =
-                   ImportSourceType.XmlOther
+                   ImportSourceType.XML
         End Get
     End Property
 

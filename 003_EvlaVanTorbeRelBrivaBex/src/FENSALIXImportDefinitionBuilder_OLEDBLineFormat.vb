@@ -112,7 +112,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
                 End If
 
             End If
-            m_OLEDBConLib.SourceType = CCCOLEDBConnectionLibrary.ParameterTypeEnum.Table
+            m_OLEDBConLib.SourceType = CCCOLEDBConnectionLibrary.ParameterTypeEnum.TableName
         End If
 
         ' SetupFieldsGrid passes m_OLEDBConLib to the source column editor, so the library and its
@@ -178,7 +178,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
         dvFields.Columns.EnsureColumnsAreSelected(True, True, tblFields.OLEDBColumnNameColumn)
         dvFields.Columns.EnsureColumnsAreSelected(True, True, tblFields.DataSourceColumnNameColumn)
         ' Start position and length columns are shown only for fixed-width files.
-        If MyImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.MFWorksFixedWidthFile Then
+        If MyImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.FixedWidth Then
             dvFields.Columns.EnsureColumnsAreSelected(True, True, tblFields.FieldStartPositionColumn, tblFields.FieldLengthColumn)
         End If
         dvFields.Columns.EnsureColumnsAreSelected(True, True, tblFields.IsOneOfUniqueFieldsColumn, tblFields.IsRequiredFieldColumn)
@@ -223,7 +223,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
 
                 grdField.DataGrid.RootTable.Columns("DataSourceColumnName").EditType = Janus.Windows.GridEX.EditType.Combo
 
-                Dim DSDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(MyLineFormat.DataSourceID.Value, Nothing, Nothing)
+                Dim DSDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(MyLineFormat.DataSourceID.Value)
 
                 Dim lstAlreadyMappedColumns As New List(Of String)
                 ' The list holds every destination column whose type is not PrimaryKey.
@@ -273,7 +273,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
     Private Sub RefreshFixedWidthFileStartPosition()
         ' Start positions are recalculated only for fixed-width files. Other import types keep
         ' their values.
-        If MyImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.MFWorksFixedWidthFile Then
+        If MyImportDefinition.ImportDefinition(0).ImportSourceType = ImportSourceType.FixedWidth Then
             MyImportDefinition.Fields.SortFieldStartPositions(MyLineFormat.FileImportDefinitionLineFormatID.Value)
         End If
     End Sub
@@ -284,7 +284,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
         ' checked.
         If optTable.Checked Then
             MyLineFormat.OLEDBMethod = "Table"
-            m_OLEDBConLib.SourceType = CCCOLEDBConnectionLibrary.ParameterTypeEnum.Table
+            m_OLEDBConLib.SourceType = CCCOLEDBConnectionLibrary.ParameterTypeEnum.TableName
 
             btnEditQuery.Visible = False
             btnEditQuery.Enabled = False
@@ -328,7 +328,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
     Private Sub btnBrowseOLEDBData_Click(sender As Object, e As EventArgs) Handles btnBrowseOLEDBData.Click
         Dim fBrowseOLEDBData As FENSALIXBrowseOLEDBData = FENSALIXObjectFactory.CreateObject(Of FENSALIXBrowseOLEDBData)(Me)
         If optTable.Checked Then
-            fBrowseOLEDBData.Initialise(m_ConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.Table, MyLineFormat.OLEDBSource)
+            fBrowseOLEDBData.Initialise(m_ConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.TableName, MyLineFormat.OLEDBSource)
         Else
             fBrowseOLEDBData.Initialise(m_ConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.Query, MyLineFormat.OLEDBSource)
         End If
@@ -405,7 +405,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
                 Dim conLib As New CCCOLEDBConnectionLibrary(m_ConnectionType)
 
                 If optTable.Checked Then
-                    conLib.SourceType = CCCOLEDBConnectionLibrary.ParameterTypeEnum.Table
+                    conLib.SourceType = CCCOLEDBConnectionLibrary.ParameterTypeEnum.TableName
                 Else
                     conLib.SourceType = CCCOLEDBConnectionLibrary.ParameterTypeEnum.Query
                 End If
@@ -489,7 +489,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
             If MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue Then
                 ' The source is only checked when connection details cannot be modified. A blank
                 ' source then gives a warning, not an error.
-                If MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.ConnectionDetailsCannotBeModified Then
+                If MyImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection Then
                     blnIsOLEDBConnectionCannotBeModified = True
                 End If
             End If

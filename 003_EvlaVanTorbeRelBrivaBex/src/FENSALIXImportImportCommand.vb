@@ -63,7 +63,7 @@ Public Class FENSALIXImportImportCommand
             'AC if the line is not ignored
             If dtrowLineFormat.IgnoreLine IsNot Nothing AndAlso Not dtrowLineFormat.IgnoreLine Then
                 'AC Make sure the Data sources linked with the Import do exist
-                If FENSALIXMetaData.FindDataSource(dtrowLineFormat.DataSourceID.GetValueOrDefault, Nothing, Nothing) Is Nothing Then
+                If FENSALIXMetaData.FindDataSource(dtrowLineFormat.DataSourceID.GetValueOrDefault) Is Nothing Then
                     brksrules.Add("The data source for the line format (" & dtrowLineFormat.LineFormat & ") does not exist.", EnforcementLevel.StrictEnforcement)
                 End If
             End If

@@ -43,7 +43,7 @@ Public Class FENSALIXImportLog
                                                   table.ImportedByColumn, _
                                                   table.ImportedDateColumn, _
                                                   table.OriginalSourceColumn)
-            Dim col As FENSALIXGridViewColumn = view.Columns.EnsureColumnIsSelected(True, False, table.FileImportDefinitionNameColumn)
+            Dim col As FENSALIX_DataView_ColumnRow = view.Columns.EnsureColumnIsSelected(True, False, table.FileImportDefinitionNameColumn)
             col.ColumnWidth = 50
         End If
 

@@ -314,15 +314,15 @@ Public Class FENSALIXImportSourcePanel
 
         ' A missing mode counts as UserEntersFileName; the stored file name is only copied in for
         ' that mode or FixedFileName.
-        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.UserEntersFileName OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.FixedFileName) Then
+        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.PromptForNewConnection OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection) Then
             txtFileName.Text = ImpDef.ImportDefinition(0).TextImportFileName
         End If
-        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.UserEntersFileName) Then
+        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.PromptForNewConnection) Then
             ' user allowed to enter filename - make it so
             txtFileName.ReadOnly = False
             btnBrowse.Enabled = True
             lblSourceEditMode.Visible = False
-        ElseIf (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.FixedFileName) Then
+        ElseIf (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection) Then
             txtFileName.ReadOnly = True
             btnBrowse.Enabled = False
             lblSourceEditMode.Visible = False
@@ -340,7 +340,7 @@ Public Class FENSALIXImportSourcePanel
 
         ' A missing mode counts as UserEntersFileName, so stored connection details are loaded for
         ' that mode and for FixedFileName; any other mode starts from a cleared editor.
-        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.UserEntersFileName OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.FixedFileName) Then
+        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.PromptForNewConnection OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection) Then
             CCCOLEDBConnectionStringEditor1.SetParameters(ImpDef.ImportDefinition(0).ImportSourceType.GetValueOrDefault().ToString,
                                                           ImpDef.ImportDefinition(0).OLEDBCustomConnectionString,
                                                           ImpDef.ImportDefinition(0).OLEDBDataSource,
@@ -354,12 +354,12 @@ Public Class FENSALIXImportSourcePanel
 
         End If
 
-        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.UserEntersFileName) Then
+        If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.PromptForNewConnection) Then
             ' user allowed to enter filename - make it so
             CCCOLEDBConnectionStringEditor1.IsReadOnly = False
 
             lblSourceEditMode.Visible = False
-        ElseIf (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.FixedFileName) Then
+        ElseIf (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection) Then
             CCCOLEDBConnectionStringEditor1.IsReadOnly = True
             lblSourceEditMode.Visible = False
         Else
@@ -383,7 +383,7 @@ Public Class FENSALIXImportSourcePanel
                 Dim blnIsReadOnly As Boolean = False
                 ' AndAlso binds tighter than OrElse, so this reads as (fixed file name mode)
                 ' OrElse panel read-only; either one locks the table/query entry.
-                If (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue AndAlso ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.FixedFileName OrElse m_blnIsReadOnly) Then
+                If (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue AndAlso ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection OrElse m_blnIsReadOnly) Then
                     blnIsReadOnly = True
                 End If
                 Dim LineFormat As FENSALIX_FileImportDefinition_LineFormatRow = ImpDef.LineFormats(0)
@@ -467,7 +467,7 @@ Public Class FENSALIXImportSourcePanel
             BD.Initialise(CCCOLEDBConnectionStringEditor1.SelectedConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.TableName, OLEDBTableSource1.TableName)
 
         Else
-            BD.Initialise(CCCOLEDBConnectionStringEditor1.SelectedConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.SQLString, txtOLEDBSourceQuery.Text)
+            BD.Initialise(CCCOLEDBConnectionStringEditor1.SelectedConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.Query, txtOLEDBSourceQuery.Text)
         End If
         OpenChildForm(BD)
     End Sub
@@ -490,7 +490,7 @@ Public Class FENSALIXImportSourcePanel
                 ' Same grouping as in SetupConnectionString: read-only when the mode is
                 ' FixedFileName or the panel is read-only; with no definition loaded the query
                 ' button is always disabled.
-                If (m_ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue AndAlso m_ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.FixedFileName OrElse m_blnIsReadOnly) Then
+                If (m_ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue AndAlso m_ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection OrElse m_blnIsReadOnly) Then
                     blnIsReadOnly = True
                 End If
             Else

@@ -58,7 +58,7 @@ Public Class FENSALIXImportTypeCategoryList
                 .Filters.StartBracketBlock()
                 .Filters.AddRow(LogicAndOr.[And], tblImportTypeCategory.ImportSourceTypeColumn, FilterOperator.OperatorIsBlank, Nothing, False)
                 ' Circulation and Pagination only see entries that have no import source.
-                If Not (ImportSourceTypeValue = ImportSourceType.Circulation OrElse ImportSourceTypeValue = ImportSourceType.Pagination) Then
+                If Not (ImportSourceTypeValue = ImportSourceType.Custom OrElse ImportSourceTypeValue = ImportSourceType.Custom) Then
                     .Filters.AddRow(LogicAndOr.[Or], tblImportTypeCategory.ImportSourceTypeColumn, FilterOperator.OperatorEquals, CInt(ImportSourceTypeValue), False)
                 End If
                 .Filters.EndBracketBlock()

@@ -24,10 +24,10 @@ Public Class FENSALIXImportWizardStep_FinalStep
         For Each importer As TorbeRel.VallaDor.CCCbaseImportController In MyImportSession.FileImportControllers
             ' A source counts as imported only when it is at CleanImportComplete with no errors or
             ' with warnings only. Any other stage or status is listed as failed.
-            If importer.ImportStage = TorbeRel.VallaDor.ImportStage.CleanImportComplete And importer.ImportErrorStatus = TorbeRel.VallaDor.ImportErrorStatus.NoErrorsNoWarnings Then
+            If importer.ImportStage = TorbeRel.VallaDor.ImportStage.Completed And importer.ImportErrorStatus = TorbeRel.VallaDor.ImportErrorStatus.Success Then
                 'have imported
                 importsSuccessful.AppendLine(importer.ImportDescription + vbCrLf + GetDataSummary(importer))
-            ElseIf importer.ImportStage = TorbeRel.VallaDor.ImportStage.CleanImportComplete And importer.ImportErrorStatus = TorbeRel.VallaDor.ImportErrorStatus.WarningsEncountered Then
+            ElseIf importer.ImportStage = TorbeRel.VallaDor.ImportStage.Completed And importer.ImportErrorStatus = TorbeRel.VallaDor.ImportErrorStatus.Warnings Then
                 'have imported with warnings
                 importsSuccessfulWithWarnings.AppendLine(importer.ImportDescription + vbCrLf + GetDataSummary(importer))
             Else

@@ -72,10 +72,10 @@ Public Class FENSALIXImportWizardStep_ImportSummary
 
         Me.GridImportFileList.RootTable.Columns(0).HasValueList = True
         With Me.GridImportFileList.RootTable.Columns(0).ValueList
-            .Add(New GridEXValueListItem(ImportErrorStatus.None, "", 0))
+            .Add(New GridEXValueListItem(ImportErrorStatus.Unknown, "", 0))
             .Add(New GridEXValueListItem(ImportErrorStatus.Success, "Success", 1))
-            .Add(New GridEXValueListItem(ImportErrorStatus.ContainsWarnings, "Warnings (Click Display Errors button to see details)", 2))
-            .Add(New GridEXValueListItem(ImportErrorStatus.ContainsErrors, "Errors (Click Display Errors button to see details)", 3))
+            .Add(New GridEXValueListItem(ImportErrorStatus.Warnings, "Warnings (Click Display Errors button to see details)", 2))
+            .Add(New GridEXValueListItem(ImportErrorStatus.Errors, "Errors (Click Display Errors button to see details)", 3))
         End With
     End Sub
 
@@ -100,8 +100,8 @@ Public Class FENSALIXImportWizardStep_ImportSummary
             For Each controller As CCCbaseImportController In Me.MyImportSession.FileImportControllers
                 ' Complete and TempDataWritten count as done. Any other stage adds its errors and
                 ' the summary of data that will be skipped.
-                If controller.ImportStage <> ImportStage.Complete And _
-                   controller.ImportStage <> ImportStage.TempDataWritten Then
+                If controller.ImportStage <> ImportStage.Completed And _
+                   controller.ImportStage <> ImportStage.ReadyForPreviewInTempTables Then
                     BrokenRules.AppendRules(controller.ImportErrorsSummary)
 
                     Dim data As String = controller.GetDataThatWillNotBeImportedSummary()
@@ -176,7 +176,7 @@ Public Class FENSALIXImportWizardStep_ImportSummary
             End If
 
             ' Enable/Disable the remove button, can only use if not imported yet
-            Me.btnRemove.Enabled = (importer.ImportStage <> ImportStage.Complete)
+            Me.btnRemove.Enabled = (importer.ImportStage <> ImportStage.Completed)
         End If
     End Sub
 
@@ -218,7 +218,7 @@ Public Class FENSALIXImportWizardStep_ImportSummary
         ' passes the forward validation check in OnWizardValidateStep.
         If BrowseDataForm.DataChanged Then
             ' Changes have been made, need to set status to allow saving again
-            BrowseDataForm.ImportController.ImportStage = ImportStage.TempDataWritten
+            BrowseDataForm.ImportController.ImportStage = ImportStage.ReadyForPreviewInTempTables
         End If
     End Sub
 
@@ -234,11 +234,11 @@ Public Class FENSALIXImportWizardStep_ImportSummary
         Dim OpenForEditing As Boolean
         ' The data is editable only when the import has errors or warnings and is still in one of
         ' these three stages. A Complete or error-free import opens read-only.
-        If (importer.ImportErrorStatus = ImportErrorStatus.ContainsErrors _
-            Or importer.ImportErrorStatus = ImportErrorStatus.ContainsWarnings) _
-            AndAlso (importer.ImportStage = ImportStage.TempDataWritten _
-            Or importer.ImportStage = ImportStage.InsertedToFinalDb _
-            Or importer.ImportStage = ImportStage.RevisionsApplied) Then
+        If (importer.ImportErrorStatus = ImportErrorStatus.Errors _
+            Or importer.ImportErrorStatus = ImportErrorStatus.Warnings) _
+            AndAlso (importer.ImportStage = ImportStage.ReadyForPreviewInTempTables _
+            Or importer.ImportStage = ImportStage.Completed _
+            Or importer.ImportStage = ImportStage.Completed) Then
 
             ' Import has errors or warnings and the data can still be corrected
             OpenForEditing = True
@@ -257,7 +257,7 @@ Public Class FENSALIXImportWizardStep_ImportSummary
 
         ' reset the DataChanged flag now we're opening, 
         ' because there has been no changes
-        If importer.ImportStage = ImportStage.TempDataWritten Then
+        If importer.ImportStage = ImportStage.ReadyForPreviewInTempTables Then
             ' Import has no errors but not yet written to the final database
             NewForm.DataChanged = True
         Else

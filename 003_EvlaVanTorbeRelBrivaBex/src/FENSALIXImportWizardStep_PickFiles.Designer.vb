@@ -103,7 +103,7 @@ Partial Class FENSALIXImportWizardStep_PickFiles
         '
         'FensalixImportWizard_PickMultipleFiles_Type
         '
-        Me.FensalixImportWizard_PickMultipleFiles_Type.CurrentImportSelectFileType = EvlaVan.TorbeRel.VallaDor.ImportSelectFileType.Unknown
+        Me.FensalixImportWizard_PickMultipleFiles_Type.CurrentImportSelectFileType = EvlaVan.TorbeRel.VallaDor.ImportSelectFileType.SelectFiles
         Me.FensalixImportWizard_PickMultipleFiles_Type.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FensalixImportWizard_PickMultipleFiles_Type.Location = New System.Drawing.Point(0, 216)
         Me.FensalixImportWizard_PickMultipleFiles_Type.Margin = New System.Windows.Forms.Padding(0)
@@ -126,7 +126,7 @@ Partial Class FENSALIXImportWizardStep_PickFiles
         '
         'grdImportType
         '
-        Me.grdImportType.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.UseColumnsWithTitleSaved
+        Me.grdImportType.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdImportType.AllowMultiSelect = False
         Me.grdImportType.BackColor = System.Drawing.Color.Transparent
         Me.grdImportType.BulkUpdatesCommand.IsEnabled = False
@@ -171,7 +171,7 @@ Partial Class FENSALIXImportWizardStep_PickFiles
         '
         'FensalixImportWizard_PickMultipleFiles_Files
         '
-        Me.FensalixImportWizard_PickMultipleFiles_Files.CurrentImportSelectFileType = EvlaVan.TorbeRel.VallaDor.ImportSelectFileType.Unknown
+        Me.FensalixImportWizard_PickMultipleFiles_Files.CurrentImportSelectFileType = EvlaVan.TorbeRel.VallaDor.ImportSelectFileType.SelectFiles
         Me.FensalixImportWizard_PickMultipleFiles_Files.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FensalixImportWizard_PickMultipleFiles_Files.Location = New System.Drawing.Point(3, 3)
         Me.FensalixImportWizard_PickMultipleFiles_Files.Name = "FensalixImportWizard_PickMultipleFiles_Files"

@@ -176,9 +176,9 @@ Public Class FENSALIXImportWizardStep_PickFiles
             If MyImportSession.IsPickImportTypeFirstSelected Then
                 ' The example button shows only in pick-type-first mode, and only for these three
                 ' source types.
-                If MyImportSession.SelectedImportType.ImportSourceType = ImportSourceType.AlternativeSCS OrElse
-                    MyImportSession.SelectedImportType.ImportSourceType = ImportSourceType.SmartReaderSQLQuery OrElse
-                    MyImportSession.SelectedImportType.ImportSourceType = ImportSourceType.SmartReaderXMLQuery Then
+                If MyImportSession.SelectedImportType.ImportSourceType = ImportSourceType.Custom OrElse
+                    MyImportSession.SelectedImportType.ImportSourceType = ImportSourceType.SQLServer OrElse
+                    MyImportSession.SelectedImportType.ImportSourceType = ImportSourceType.XML Then
                     FensalixImportWizard_PickMultipleFiles_Type.ShouldHideOpenExampleButton = False
                 Else
                     FensalixImportWizard_PickMultipleFiles_Type.ShouldHideOpenExampleButton = True
@@ -222,11 +222,11 @@ Public Class FENSALIXImportWizardStep_PickFiles
 
         With dv
 
-            Dim dcName As FENSALIXDataViewColumn = .Columns.EnsureColumnIsSelected(True, False, dtFileImportType.NameColumn)
+            Dim dcName As FENSALIX_DataView_ColumnRow = .Columns.EnsureColumnIsSelected(True, False, dtFileImportType.NameColumn)
             dcName.ColumnWidth = 100
             .Columns.EnsureColumnIsSelected(True, False, dtFileImportType.DescriptionColumn)
 
-            Dim dcCategories As FENSALIXDataViewColumn = .Columns.EnsureColumnIsSelected(True, False, dtFileImportType.CategoriesColumn)
+            Dim dcCategories As FENSALIX_DataView_ColumnRow = .Columns.EnsureColumnIsSelected(True, False, dtFileImportType.CategoriesColumn)
             dcCategories.IsGroupingColumn = True
             .View.Item(0).ShouldHideGroupedColumns = True
 
@@ -352,7 +352,7 @@ Public Class FENSALIXImportWizardStep_PickFiles
 
     Overridable Function CurrentImportSelectFileType() As ImportSelectFileType
         ' Pick-files mode, or no selected type, never implies a select type.
-        If grdImportType.SelectedRow Is Nothing OrElse optPickFiles.Checked Then Return ImportSelectFileType.Unknown
+        If grdImportType.SelectedRow Is Nothing OrElse optPickFiles.Checked Then Return ImportSelectFileType.SelectFiles
 
         ' Only a type with exactly one definition maps to a specific select type. The query and
         ' user-param sources are checked before the DefinedInDefinition mode, so they return
@@ -361,24 +361,24 @@ Public Class FENSALIXImportWizardStep_PickFiles
             Dim dt As FENSALIX_FileImportDefinitionDataTable = FindFileImportDefinitions()
             If dt IsNot Nothing Then
                 If dt.Rows.Count = 1 Then
-                    If dt(0).ImportSourceType = ImportSourceType.SmartReaderSQLQuery OrElse dt(0).ImportSourceType = ImportSourceType.SmartReaderXMLQuery OrElse dt(0).ImportSourceType = ImportSourceType.ReadUserParam Then
-                        Return ImportSelectFileType.Unknown
-                    ElseIf dt(0).FileNameOrConnectionMode = ImportFileNameOrConnectionMode.DefinedInDefinition Then
-                        Return ImportSelectFileType.ForDefinitionFile
-                    ElseIf dt(0).ImportSourceType = ImportSourceType.SCS OrElse dt(0).ImportSourceType = ImportSourceType.AlternativeSCS Then
-                        Return ImportSelectFileType.SingleCollectionSystem
+                    If dt(0).ImportSourceType = ImportSourceType.SQLServer OrElse dt(0).ImportSourceType = ImportSourceType.XML OrElse dt(0).ImportSourceType = ImportSourceType.Custom Then
+                        Return ImportSelectFileType.SelectFiles
+                    ElseIf dt(0).FileNameOrConnectionMode = ImportFileNameOrConnectionMode.CannotModifyConnection Then
+                        Return ImportSelectFileType.AddItemReadonly
+                    ElseIf dt(0).ImportSourceType = ImportSourceType.Custom OrElse dt(0).ImportSourceType = ImportSourceType.Custom Then
+                        Return ImportSelectFileType.AddItem
                     Else
-                        Return ImportSelectFileType.MultipleFiles
+                        Return ImportSelectFileType.SelectFilesAddItem
                     End If
                 Else
-                    Return ImportSelectFileType.Unknown
+                    Return ImportSelectFileType.SelectFiles
                 End If
             Else
-                Return ImportSelectFileType.Unknown
+                Return ImportSelectFileType.SelectFiles
             End If
         End If
 
-        Return ImportSelectFileType.Unknown
+        Return ImportSelectFileType.SelectFiles
 
     End Function
 

@@ -8,7 +8,7 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
     Inherits System.Windows.Forms.UserControl
 
 
-    Protected m_CurrentImportSelectFileType As ImportSelectFileType = ImportSelectFileType.SelectSingleFile
+    Protected m_CurrentImportSelectFileType As ImportSelectFileType = ImportSelectFileType.SelectFiles
 
     Public Property CurrentImportSelectFileType() As ImportSelectFileType
         Get
@@ -36,7 +36,7 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
         ' The setter re-runs SetSelectFilesButtonCaption, which for SelectSingleFile gives
         ' btnSelectFiles a new, empty drop-down menu. Anything set on btnSelectFiles before this
         ' line can therefore be replaced here.
-        CurrentImportSelectFileType = ImportSelectFileType.[SelectSingleFile]
+        CurrentImportSelectFileType = ImportSelectFileType.SelectFiles
         m_ImportSession = ImportSession
         m_ImportList = ImportList
 
@@ -116,8 +116,8 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
 
         ' Both file modes open the same dialog, and BrowseFiles has Multiselect on, so
         ' SelectSingleFile still accepts several files. AddItem and any other value go to AddItem.
-        If CurrentImportSelectFileType = ImportSelectFileType.SelectSingleFile OrElse _
-            CurrentImportSelectFileType = ImportSelectFileType.SelectMultipleFiles Then
+        If CurrentImportSelectFileType = ImportSelectFileType.SelectFiles OrElse _
+            CurrentImportSelectFileType = ImportSelectFileType.SelectFilesAddItem Then
             SelectMultipleFiles()
         Else
             AddItem()
@@ -188,7 +188,7 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
         ' Only SelectMultipleFiles uses the split DropDownButton style with the shared menu
         ' offering both commands. The other cases give the button a new, empty menu.
         Select Case CurrentImportSelectFileType
-            Case ImportSelectFileType.[SelectSingleFile]
+            Case ImportSelectFileType.SelectFiles
                 btnSelectFiles.Text = "Select &Files..."
                 btnSelectFiles.ToolTipText = "Pick a new file to be imported"
                 btnSelectFiles.ButtonStyle = Janus.Windows.EditControls.ButtonStyle.DropDown
@@ -200,7 +200,7 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
                 btnSelectFiles.ButtonStyle = Janus.Windows.EditControls.ButtonStyle.DropDown
                 btnSelectFiles.DropDownContextMenu = New Janus.Windows.UI.CommandBars.UIContextMenu
                 btnSelectFiles.Image = BrivaBexResourcesLibrary.NewRecord
-            Case ImportSelectFileType.SelectMultipleFiles
+            Case ImportSelectFileType.SelectFilesAddItem
                 btnSelectFiles.Text = "Select &Files..."
                 btnSelectFiles.ToolTipText = "Pick a new file to be imported"
                 btnSelectFiles.ButtonStyle = Janus.Windows.EditControls.ButtonStyle.DropDownButton

@@ -168,7 +168,7 @@ Public Class FENSALIXImportWizard_PickTableOrQuery
         ' Anything other than Table being checked, including neither option checked, browses the
         ' text as a query.
         If Me.optTable.Checked Then
-            objBrowseOLEDBDataForm.Initialise(Me.OLEDBConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.Table, Me.txtOLEDBSource.Text)
+            objBrowseOLEDBDataForm.Initialise(Me.OLEDBConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.TableName, Me.txtOLEDBSource.Text)
         Else
             objBrowseOLEDBDataForm.Initialise(Me.OLEDBConnectionType, CCCOLEDBConnectionLibrary.ParameterTypeEnum.Query, Me.txtOLEDBSource.Text)
         End If
@@ -195,7 +195,7 @@ Public Class FENSALIXImportWizard_PickTableOrQuery
             If Me.ImportDefinition IsNot Nothing Then
                 ' Only the first definition row is read. An empty table throws here.
                 If Me.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.HasValue Then
-                    If Me.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.OLEDB_Dataset Then
+                    If Me.ImportDefinition.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.AllowConnectionToBeModified Then
                         blnOLEDBDataset = True
                     End If
                 End If

@@ -215,13 +215,13 @@ Public Class FENSALIXJanusGridExLibrary
             For Each item As GridEXSelectedItem In Grid.SelectedItems
                 ' If any selected row is already at the edge in the move direction, the whole
                 ' block stays put rather than moving only some rows.
-                If item.Position = LastRow AndAlso Direction = FENSALIXMoveOrderedRows.Down Then Exit Sub
-                If item.Position = 0 AndAlso Direction = FENSALIXMoveOrderedRows.Up Then Exit Sub
+                If item.Position = LastRow AndAlso Direction = FENSALIXMoveOrderedRows.MoveItemDownList Then Exit Sub
+                If item.Position = 0 AndAlso Direction = FENSALIXMoveOrderedRows.MoveItemUpList Then Exit Sub
             Next
             ' Rows are passed in grid order, not click order.
             MoveOrderedRows(GetDataRowsFromSelectedItems(Grid.SelectedItems), OrderColumnName, Direction, AdditionalRowFilter)
 
-            If Direction = FENSALIXMoveOrderedRows.Down Then
+            If Direction = FENSALIXMoveOrderedRows.MoveItemDownList Then
                 Grid.Row = CurrentGridPos + 1
             Else
                 Grid.Row = CurrentGridPos - 1
@@ -231,7 +231,7 @@ Public Class FENSALIXJanusGridExLibrary
             ' Reselects each old position shifted by one and clamped to 0..RowCount-1. For
             ' example, rows 2 and 3 moved Up are reselected as 1 and 2.
             For Each Pos In oldPositions
-                If Direction = FENSALIXMoveOrderedRows.Down Then
+                If Direction = FENSALIXMoveOrderedRows.MoveItemDownList Then
                     Pos = Pos + 1
                 Else
                     Pos = Pos - 1

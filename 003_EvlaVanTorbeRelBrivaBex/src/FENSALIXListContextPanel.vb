@@ -79,7 +79,7 @@ Public Class FENSALIXListContextPanel
       Dim CmdShowNotInList As New FENSALIXShowNotInListCommand
       m_CmdAddToList = New FENSALIXAddToListCommand
       Dim CmdRemoveFromList As New FENSALIXRemoveItemsFromListCommand
-      Dim grdCmd As FENSALIXNewRecordCommand = grdList.NewRecordCommand
+      Dim grdCmd As FENSALIXGridNewRecordCommand = grdList.NewRecordCommand
 
       Dim CmdDeleteList As New FENSALIXDeleteListCommand
       ' Delete on this grid deletes a whole list, not rows of the grid.

@@ -126,7 +126,7 @@ Partial Class FENSALIXLoginAuditDetails
         Me.Controls.Add(Me.fldIsSuccess)
         Me.Controls.Add(Me.fldDateTime)
         Me.Controls.Add(Me.fldUserName)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Edit
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXLoginAuditDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXLoginAuditDetails"

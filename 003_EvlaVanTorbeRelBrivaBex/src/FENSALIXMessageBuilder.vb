@@ -24,7 +24,7 @@ Public Class FENSALIXMessageBuilder
     Public Overrides Sub OnWizardInitialise()
         ' Every step is always added and runs in this order. Which steps are skipped is
         ' decided per message type in OnWizardShouldStepOccur.
-        AddWizardStep(FENSALIXObjectFactory.CreateObject(Of FENSALIXMessageBuilderStep_PickFormats)(Me))
+        AddWizardStep(FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilderStep_PickFormats)(Me))
         AddWizardStep(FENSALIXObjectFactory.CreateObject(Of FENSALIXMessageBuilderStep_PickDataSource)(Me))
         AddWizardStep(FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilderStep_PickColumns)(Me))
         AddWizardStep(FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilderStep_PickCriteria)(Me))
@@ -51,7 +51,7 @@ Public Class FENSALIXMessageBuilder
         ' keep a derived step type above its base. A step matching no branch keeps whatever
         ' ShouldStepOccur it arrived with, so PickCriteria, AllocatePermissions and the final
         ' step are never skipped here.
-        If FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXMessageBuilderStep_PickFormats)) Then
+        If FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickFormats)) Then
             ' Restricted mode hides format, data source, column and filter choice, but
             ' criteria can still be picked.
             e.ShouldStepOccur = Not FENSALIXFeatures.RestrictedReportBuilder

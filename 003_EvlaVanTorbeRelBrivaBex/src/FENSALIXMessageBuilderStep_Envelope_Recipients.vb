@@ -56,7 +56,7 @@ Public Class FENSALIXMessageBuilderStep_Envelope_Recipients : Inherits FENSALIXB
                 ' A link missing either end is filled from the database first, so the direction
                 ' checks below can see both IDs.
                 If Not (row.ChildDataSourceID.HasValue AndAlso row.ParentDataSourceID.HasValue) Then
-                    MyReportDefinition.AllocatedLinks.SetLinkedColumnValuesFromDatabase(row, True, ColumnsToLoad.NotSet)
+                    MyReportDefinition.AllocatedLinks.SetLinkedColumnValuesFromDatabase(row, True, ColumnsToLoad.ReloadAlreadyLoadedColumns)
                 End If
 
                 ' The report source may be either end of a link. Whichever end it is, the other

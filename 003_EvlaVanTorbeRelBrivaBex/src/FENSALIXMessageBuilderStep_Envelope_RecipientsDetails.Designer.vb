@@ -266,7 +266,7 @@ Partial Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
         Me.Controls.Add(Me.lblEmailAddress)
         Me.Controls.Add(Me.txtEmailAddress)
         Me.Controls.Add(Me.fldRole)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Minimal
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Auto
         Me.Name = "FENSALIXMessageBuilderStep_Envelope_RecipientsDetails"
         Me.ShowDetailsToolbar = True
         Me.Controls.SetChildIndex(Me.DetailsToolbar, 0)

@@ -89,7 +89,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
             Return
         End If
 
-        Dim MainDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(MainDataSourceID.Value, Nothing, Nothing)
+        Dim MainDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(MainDataSourceID.Value)
         If MainDataSourceDS Is Nothing Then
             cboPersonDataSourceLinkID.Lookup = Nothing
             Return
@@ -227,7 +227,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
             Exit Sub
         End If
 
-        Dim DataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(CType(Me.cboDataSourceID.SelectedValue, Guid), Nothing, Nothing)
+        Dim DataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.GetDataSource(CType(Me.cboDataSourceID.SelectedValue, Guid))
         Dim DataSourceCaption As String = DataSourceDS.DataSourceRow.Caption
 
         'Can we log the message in the Message History sensibly?
@@ -311,7 +311,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
                     Dim renamer As FENSALIXColumnNameRepairer = FENSALIXObjectFactory.CreateObject(Of FENSALIXColumnNameRepairer)(Me)
                     ' This lookup comes after InitialiseReport, so it uses the report's
                     ' DataSourceID as it now stands.
-                    Dim dsNewDatasource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(CurrentReport.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+                    Dim dsNewDatasource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(CurrentReport.DataSourceID.GetValueOrDefault)
                     renamer.Initialise(DataSourceDS, dsNewDatasource, Nothing)
                     MyReportDefinition.AttemptToFixReportForDataSource(renamer)
 
@@ -400,7 +400,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
 
         'Find Data Source
         If cboDataSourceID.SelectedValue IsNot Nothing Then
-            Dim dsDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(FENSALIXDataTypeConverter.Convert(Of Guid)(Me.cboDataSourceID.SelectedValue), Nothing, Nothing)
+            Dim dsDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(FENSALIXDataTypeConverter.Convert(Of Guid)(Me.cboDataSourceID.SelectedValue))
             If dsDataSource IsNot Nothing Then
                 Dim DataSourceRow As FENSALIX_DataSourceRow = dsDataSource.DataSourceRow
                 Me.iconMainDataSourceInfo1.Tooltip = DataSourceRow.Caption & vbNewLine & DataSourceRow.DescriptiveText
@@ -443,7 +443,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
         ' Shown in the history text when no person data source resolves.
         Dim PersonDataSourceCaption As String = "{Not specified}"
         If PersonDataSourceID.HasValue Then
-            Dim PersonDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(PersonDataSourceID.Value, Nothing, Nothing)
+            Dim PersonDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(PersonDataSourceID.Value)
             'Display the people explorer information
             If PersonDataSourceDS IsNot Nothing Then
                 Dim PersonDataSourceRow As FENSALIX_DataSourceRow = PersonDataSourceDS.DataSourceRow
@@ -503,7 +503,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
 
     Private Sub BrowseData(ByVal DataSourceID As Guid, ByVal UseOfflineData As Boolean)
         'Show Data
-        Dim dsDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(FENSALIXMetaData.GetDataSource(DataSourceID, Nothing, Nothing), Nothing)
+        Dim dsDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(FENSALIXMetaData.GetDataSource(DataSourceID), Nothing)
         dsDataView.Columns.AddDefaultColumns()
         Dim form As FENSALIXBrowseDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIXBrowseDataTable)(Me)
         form.Initialise(dsDataView.GetDataSourceDefinition, dsDataView, UseOfflineData, True, True, True, False, True)

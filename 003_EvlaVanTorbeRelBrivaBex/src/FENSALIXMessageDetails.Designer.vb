@@ -320,7 +320,7 @@ Partial Class FENSALIXMessageDetails
         Me.Controls.Add(Me.FensalixField7)
         Me.Controls.Add(Me.FensalixField3)
         Me.Controls.Add(Me.FensalixField6)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.ShowFullAuditDetails
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MaximiseWhenOpening = False
         Me.MinimumSize = New System.Drawing.Size(625, 480)

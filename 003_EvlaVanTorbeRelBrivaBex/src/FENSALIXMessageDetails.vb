@@ -86,7 +86,7 @@ Public Class FENSALIXMessageDetails
         ' the visibility of the body controls as it was.
         Select Case udtDataRow.BodyFormatID.Value
 
-            Case TextFormat.PlainText
+            Case TextFormat.PlainTextFile
                 ' Write Plain Text
                 EditBox1.Visible = True
                 EditBox1.ScrollBars = ScrollBars.Vertical
@@ -96,7 +96,7 @@ Public Class FENSALIXMessageDetails
 
                 EditBox1.Text = udtDataRow.Body.Replace(vbLf, vbCrLf)
 
-            Case TextFormat.RichText
+            Case TextFormat.RichTextFile
                 ' Write RichText
                 FensalixRichTextEditorControl1.Visible = True
                 EditBox1.Visible = False
@@ -179,7 +179,7 @@ Public Class FENSALIXMessageDetails
         imgError.Visible = m_AllowDisplayError AndAlso _
                                     (udtDataRow.EmailMessageStatusID.HasValue AndAlso _
                                     (udtDataRow.EmailMessageStatusID.Value = EmailMessageStatus.Failed OrElse _
-                                    udtDataRow.EmailMessageStatusID.Value = EmailMessageStatus.SentWithWarnings))
+                                    udtDataRow.EmailMessageStatusID.Value = EmailMessageStatus.SentSuccessfully))
 
     End Sub
 
@@ -714,7 +714,7 @@ Public Class FENSALIXMessageDetails
         If m_AllowDisplayError AndAlso _
             (DataRow.EmailMessageStatusID.HasValue AndAlso _
             (DataRow.EmailMessageStatusID.Value = EmailMessageStatus.Failed OrElse _
-            DataRow.EmailMessageStatusID.Value = EmailMessageStatus.SentWithWarnings)) Then
+            DataRow.EmailMessageStatusID.Value = EmailMessageStatus.SentSuccessfully)) Then
 
             If Len(DataRow.ErrorMessage) > 0 Then
                 FENSALIXMessagePresentation.ShowMessage(DataRow.ErrorMessage, "Email Failed", Me, imgError, MessageIconType.ErrorMessage, MessageType.PersistantMessage)
@@ -827,11 +827,11 @@ Public Class FENSALIXMessageDetails
         ' Save the body
         Select Case DataRow.BodyFormatID.Value
 
-            Case TextFormat.PlainText
+            Case TextFormat.PlainTextFile
 
                 DataRow.Body = EditBox1.Text
 
-            Case TextFormat.RichText
+            Case TextFormat.RichTextFile
 
                 DataRow.Body = FensalixRichTextEditorControl1.Rtf
 

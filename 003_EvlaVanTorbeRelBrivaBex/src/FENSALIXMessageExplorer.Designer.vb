@@ -196,7 +196,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdEmail
         '
-        Me.grdEmail.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdEmail.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdEmail.AllowEdit = False
         Me.grdEmail.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -270,7 +270,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdEmailQueue
         '
-        Me.grdEmailQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdEmailQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdEmailQueue.AllowEdit = False
         Me.grdEmailQueue.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -349,7 +349,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdDocuments
         '
-        Me.grdDocuments.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdDocuments.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdDocuments.AllowEdit = False
         Me.grdDocuments.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -405,7 +405,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdDocumentsQueue
         '
-        Me.grdDocumentsQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdDocumentsQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdDocumentsQueue.AllowEdit = False
         Me.grdDocumentsQueue.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -476,7 +476,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdSMS
         '
-        Me.grdSMS.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdSMS.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdSMS.AllowEdit = False
         Me.grdSMS.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -560,7 +560,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdSMSQueue
         '
-        Me.grdSMSQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdSMSQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdSMSQueue.AllowEdit = False
         Me.grdSMSQueue.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -744,7 +744,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdEnvelopeHistory
         '
-        Me.grdEnvelopeHistory.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdEnvelopeHistory.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdEnvelopeHistory.AllowEdit = False
         Me.grdEnvelopeHistory.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -836,7 +836,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdEnvelopeQueue
         '
-        Me.grdEnvelopeQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdEnvelopeQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdEnvelopeQueue.AllowEdit = False
         Me.grdEnvelopeQueue.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -898,7 +898,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdTeamsMessageHistory
         '
-        Me.grdTeamsMessageHistory.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdTeamsMessageHistory.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdTeamsMessageHistory.AllowEdit = False
         Me.grdTeamsMessageHistory.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
@@ -945,7 +945,7 @@ Partial Class FENSALIXMessageExplorer
         '
         'grdTeamsMessageQueue
         '
-        Me.grdTeamsMessageQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.LoadAndSave, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
+        Me.grdTeamsMessageQueue.AllowDefaultViews = CType(DefaultViewSettingsOptions.True, EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions)
         Me.grdTeamsMessageQueue.AllowEdit = False
         Me.grdTeamsMessageQueue.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _

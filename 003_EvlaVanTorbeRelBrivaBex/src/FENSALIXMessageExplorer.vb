@@ -17,7 +17,7 @@ Partial Public Class FENSALIXMessageExplorer
     ''' <summary>
     ''' Email is the tab selected when no Initialise overload sets another.
     ''' </summary>
-    Private m_TabToSelect As ReportFormat = ReportFormat.FENSALIX_Email
+    Private m_TabToSelect As ReportFormat = ReportFormat.Email
     Private m_UseQueueSubTab As Boolean
     Private m_row As FENSALIXDataRow
     ''' <summary>
@@ -305,7 +305,7 @@ Partial Public Class FENSALIXMessageExplorer
         ' Email is the default tab and the History sub-tabs stay selected. The other show
         ' flags keep their True defaults, so every feature-enabled tab except received SMS is
         ' shown.
-        Initialise(ReportFormat.FENSALIX_Email, False, FormCaption, EmailFilter, DocumentFilter, SMSFilter, NotificationFilter, EnvelopeFilter, TeamsMessageFilter)
+        Initialise(ReportFormat.Email, False, FormCaption, EmailFilter, DocumentFilter, SMSFilter, NotificationFilter, EnvelopeFilter, TeamsMessageFilter)
     End Sub
 
     ''' <summary>
@@ -324,17 +324,17 @@ Partial Public Class FENSALIXMessageExplorer
         Dim TeamsMessageFilter As FENSALIXDataViewDataSet = Nothing
 
         Select Case DefaultTab
-            Case ReportFormat.FENSALIX_Email
+            Case ReportFormat.Email
                 EmailFilter = FilterForDefaultTab
-            Case ReportFormat.FENSALIX_Documents
+            Case ReportFormat.Document
                 DocumentFilter = FilterForDefaultTab
-            Case ReportFormat.FENSALIX_SMS
+            Case ReportFormat.SMS
                 SMSFilter = FilterForDefaultTab
-            Case ReportFormat.FENSALIX_Notification
+            Case ReportFormat.Notification
                 NotificationFilter = FilterForDefaultTab
-            Case ReportFormat.FENSALIX_Envelope
+            Case ReportFormat.Envelope
                 EnvelopeFilter = FilterForDefaultTab
-            Case ReportFormat.FENSALIX_TeamsMessage
+            Case ReportFormat.Teams
                 TeamsMessageFilter = FilterForDefaultTab
 
         End Select
@@ -467,7 +467,7 @@ Partial Public Class FENSALIXMessageExplorer
         End If
     End Sub
     Private Sub UpdateMaxEnvelopeRateExceeded()
-        Dim ServicesText As String = FENSALIX_ServicePausedDataTable.GetMaxRateExceededServicesText(New ServiceType() {ServiceType.Envelopes})
+        Dim ServicesText As String = FENSALIX_ServicePausedDataTable.GetMaxRateExceededServicesText(New ServiceType() {ServiceType.Envelope})
         If Len(ServicesText) > 0 Then
             lblMaxEnvelopeRateExceeded.Visible = True
             infoMaxEnvelopeRateExceeded.Visible = True
@@ -507,7 +507,7 @@ Partial Public Class FENSALIXMessageExplorer
     Protected Overridable Sub SetSelectedTab(ByVal TabToSelect As ReportFormat, ByVal UseQueueSubTab As Boolean)
         Dim blnTabSelected As Boolean = False
         'Emails
-        If TabToSelect = ReportFormat.FENSALIX_Email Then
+        If TabToSelect = ReportFormat.Email Then
             If pagEmail.TabVisible Then
                 tabMessageType.SelectedTab = Me.pagEmail
                 blnTabSelected = True
@@ -517,7 +517,7 @@ Partial Public Class FENSALIXMessageExplorer
             End If
         End If
         'Documents
-        If TabToSelect = ReportFormat.FENSALIX_Documents AndAlso blnTabSelected = False Then
+        If TabToSelect = ReportFormat.Document AndAlso blnTabSelected = False Then
             If pagDocuments.TabVisible Then
                 tabMessageType.SelectedTab = Me.pagDocuments
                 blnTabSelected = True
@@ -527,7 +527,7 @@ Partial Public Class FENSALIXMessageExplorer
             End If
         End If
         'SMS
-        If TabToSelect = ReportFormat.FENSALIX_SMS AndAlso blnTabSelected = False Then
+        If TabToSelect = ReportFormat.SMS AndAlso blnTabSelected = False Then
             If pagSMS.TabVisible Then
                 tabMessageType.SelectedTab = Me.pagSMS
                 blnTabSelected = True
@@ -538,7 +538,7 @@ Partial Public Class FENSALIXMessageExplorer
         End If
 
         'Envelopes
-        If TabToSelect = ReportFormat.FENSALIX_Envelope AndAlso blnTabSelected = False Then
+        If TabToSelect = ReportFormat.Envelope AndAlso blnTabSelected = False Then
             If pagEnvelopes.TabVisible Then
                 tabMessageType.SelectedTab = Me.pagEnvelopes
                 blnTabSelected = True
@@ -549,7 +549,7 @@ Partial Public Class FENSALIXMessageExplorer
         End If
 
         'TeamsMessage
-        If TabToSelect = ReportFormat.FENSALIX_TeamsMessage AndAlso blnTabSelected = False Then
+        If TabToSelect = ReportFormat.Teams AndAlso blnTabSelected = False Then
             If pagTeamsMessage.TabVisible Then
                 tabMessageType.SelectedTab = Me.pagTeamsMessage
                 blnTabSelected = True

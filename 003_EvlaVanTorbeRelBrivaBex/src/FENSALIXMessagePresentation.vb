@@ -1177,7 +1177,7 @@ Public Class FENSALIXMessagePresentation
             ' the same name. Otherwise, a report column of database type is resolved through
             ' its table.
             If ColumnInfo.DataSourceID.HasValue Then
-                DataSourcez = FENSALIXMetaData.FindDataSource(ColumnInfo.DataSourceID.Value, Nothing, Nothing)
+                DataSourcez = FENSALIXMetaData.FindDataSource(ColumnInfo.DataSourceID.Value)
 
 
             End If
@@ -1235,7 +1235,7 @@ Public Class FENSALIXMessagePresentation
 
             ' When the metadata source is found, it replaces any DataSource taken from the
             ' bound column.
-            Dim DSCs As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(ColumnInfo.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+            Dim DSCs As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(ColumnInfo.DataSourceID.GetValueOrDefault)
             If DSCs IsNot Nothing Then
                 DataSource = DSCs.DataSourceRow
                 DataSourceName = "'" & DataSource.Caption & "'"
@@ -1325,7 +1325,7 @@ Public Class FENSALIXMessagePresentation
                     Dim ThisDatasource As FENSALIX_DataSource_LinkRow = OriginalDataSources.LinkDataSourceWasMadeWith
 
                     Dim ParentDS As String = ""
-                    Dim Ds As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(ThisDatasource.ParentDataSourceID.GetValueOrDefault, Nothing, Nothing)
+                    Dim Ds As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(ThisDatasource.ParentDataSourceID.GetValueOrDefault)
                     If Ds IsNot Nothing Then
                         ParentDS = Ds.DataSourceRow.DataSourceName
                     End If
@@ -1333,7 +1333,7 @@ Public Class FENSALIXMessagePresentation
 
                     Dim RelationToUse As String = ""
 
-                    Dim Ds2 As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(ThisDatasource.ChildDataSourceID.GetValueOrDefault, Nothing, Nothing)
+                    Dim Ds2 As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(ThisDatasource.ChildDataSourceID.GetValueOrDefault)
                     If Ds2 IsNot Nothing Then
                         RelationToUse = Ds2.DataSourceRow.DataSourceName
                     End If
@@ -1457,7 +1457,7 @@ Public Class FENSALIXMessagePresentation
 
             ' The current value is hidden only when the column needs permissions and the field
             ' is DataHidden. It is also shown only when a FieldName was given.
-            If Not IsPermissionDependent OrElse FieldPermissions <> FieldPermissions.DataHidden Then
+            If Not IsPermissionDependent OrElse FieldPermissions <> FieldPermissions.FieldDataHidden Then
                 Dim Display As String = "(Blank)"
                 'if there has been a value passed in, then test for it.
                 If Not FENSALIXBlankLibrary.IsBlank(Value) Then
@@ -1497,7 +1497,7 @@ Public Class FENSALIXMessagePresentation
             End If
 
         ElseIf DataSourceColumn IsNot Nothing Then
-            If DataSourceColumn.LookupType = LookupType.ColourPicker Then
+            If DataSourceColumn.LookupType = LookupType.Colour Then
                 Message.AppendLine("This field is a Colour Picker.")
             End If
 
@@ -1508,13 +1508,13 @@ Public Class FENSALIXMessagePresentation
             Message.AppendLine("Permissions for the Column are Required")
             ' A permission value other than these three prints no status line.
             Select Case FieldPermissions
-                Case FieldPermissions.Editable
+                Case FieldPermissions.FieldEditable
                     Message.AppendLine("Permission Status: Editable")
 
-                Case FieldPermissions.ReadOnly
+                Case FieldPermissions.FieldReadonly
                     Message.AppendLine("Permission Status: Readonly")
 
-                Case FieldPermissions.DataHidden
+                Case FieldPermissions.FieldDataHidden
                     Message.AppendLine("Permission Status: Data Hidden")
             End Select
 

@@ -339,7 +339,7 @@ Partial Class FENSALIXMessageSMSTypeDetailsForm
         Me.ClientSize = New System.Drawing.Size(624, 392)
         Me.Controls.Add(Me.FensalixGroupBox1)
         Me.Controls.Add(Me.FensalixTab1)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Default
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Auto
         Me.Name = "FENSALIXMessageSMSTypeDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXMessageSMSTypeDetailsForm"

@@ -265,7 +265,7 @@ Partial Class FENSALIXMessageSenderStep_Envelope_RecipientsDetails
         Me.Controls.Add(Me.lblEmailAddress)
         Me.Controls.Add(Me.txtEmailAddress)
         Me.Controls.Add(Me.fldRole)
-        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.Audit
+        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXMessageSenderStep_Envelope_RecipientsDetails"
         Me.ShowDetailsToolbar = True
         Me.Controls.SetChildIndex(Me.DetailsToolbar, 0)

@@ -204,7 +204,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
         ' first report item picks the format.
         With Me.MyWizard.ReportDefinition.Report.Item(0)
             If .IsEmail.HasValue AndAlso .IsEmail.Value Then
-                ctlReportFormat = ReportFormat.type_email
+                ctlReportFormat = ReportFormat.Email
                 ' With no sent IDs, a_dataView stays Nothing and no filter is built for the
                 ' explorer.
                 If EmailIdList.Length > 0 Then
@@ -214,7 +214,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 End If
 
             ElseIf .IsDocument.HasValue AndAlso .IsDocument.Value Then
-                ctlReportFormat = ReportFormat.type_document
+                ctlReportFormat = ReportFormat.Document
                 If EmailIdList.Length > 0 Then
                     Dim a_DocumentDataTable As FENSALIX_DocumentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DocumentDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_DocumentDataTable)
@@ -223,7 +223,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 End If
 
             ElseIf .IsSMS.HasValue AndAlso .IsSMS.Value Then
-                ctlReportFormat = ReportFormat.type_sms
+                ctlReportFormat = ReportFormat.SMS
                 If EmailIdList.Length > 0 Then
                     Dim a_SMSDataTable As FENSALIX_SMSDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SMSDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_SMSDataTable)
@@ -231,7 +231,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 End If
 
             ElseIf .IsNotification.HasValue AndAlso .IsNotification.Value Then
-                ctlReportFormat = ReportFormat.type_notification
+                ctlReportFormat = ReportFormat.Notification
                 If EmailIdList.Length > 0 Then
                     Dim a_NotificationDataTable As FENSALIX_NotificationDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_NotificationDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_NotificationDataTable)
@@ -239,7 +239,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 End If
 
             ElseIf .IsEnvelope.HasValue AndAlso .IsEnvelope.Value Then
-                ctlReportFormat = ReportFormat.type_envelope
+                ctlReportFormat = ReportFormat.Envelope
                 If EmailIdList.Length > 0 Then
                     Dim a_EnvelopeDataTable As FENSALIX_EnvelopeDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EnvelopeDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_EnvelopeDataTable)
@@ -247,7 +247,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                 End If
 
             ElseIf .IsTeams.HasValue AndAlso .IsTeams.Value Then
-                ctlReportFormat = ReportFormat.type_teams
+                ctlReportFormat = ReportFormat.Teams
                 If EmailIdList.Length > 0 Then
                     Dim a_TeamsMessageDataTable As FENSALIX_TeamsMessageDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_TeamsMessageDataTable)(Me)
                     a_dataView = FENSALIXDataViewDataSet.CreateDataView(a_TeamsMessageDataTable)

@@ -64,7 +64,7 @@ Partial Class FENSALIXMessageSenderStep_PreviewDocument
         '
         'grdDocuments
         '
-        Me.grdDocuments.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.TemplateOnly
+        Me.grdDocuments.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdDocuments.AllowEdit = False
         Me.grdDocuments.AllowMultiSelect = False
         Me.grdDocuments.AllowSelectAll = False

@@ -271,7 +271,7 @@ Public Class FENSALIXMessageSenderStep_PreviewDocument
 
                 doc_dt(0).Body = stream_reader.ReadToEnd
 
-                If doc_dt(0).BodyFormatID.Value = TextFormat.PlainText Then
+                If doc_dt(0).BodyFormatID.Value = TextFormat.PlainTextFile Then
 
                     ' The preview holds at most 1000 characters, so a 2500-character body keeps
                     ' its first 1000.

@@ -24,7 +24,7 @@ Partial Class FENSALIXMessageSenderStep_PreviewEnvelope
         '
         'grdEnvelopesHistory
         '
-        Me.grdEnvelopesHistory.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.Refresh
+        Me.grdEnvelopesHistory.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdEnvelopesHistory.AllowEdit = False
         Me.grdEnvelopesHistory.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _

@@ -374,7 +374,7 @@ Public Class FENSALIXMultiColumnCombo : Inherits MultiColumnCombo
         Dim objColumn As FENSALIXDataColumn =
             TryCast(FENSALIXLookup.FindMainColumnForLookup(BoundColumnName, Row, Lookup), FENSALIXDataColumn)
         If Not objColumn Is Nothing AndAlso
-            FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), objColumn) = FieldPermissions.NoView Then
+            FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), objColumn) = FieldPermissions.FieldDataHidden Then
             ' The value is kept; only the displayed text is masked.
             SetSelectedValue(FENSALIXBlankLibrary.NoBlank(SelectedValue, Nothing), "******")
         End If
@@ -605,7 +605,7 @@ Public Class FENSALIXMultiColumnCombo : Inherits MultiColumnCombo
                 TryCast(FENSALIXLookup.FindMainColumnForLookup(m_BoundColumnName, m_Row, Lookup), FENSALIXDataColumn)
             End If
             If Not objColumn Is Nothing AndAlso
-                FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), objColumn) = FieldPermissions.NoView Then
+                FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), objColumn) = FieldPermissions.FieldDataHidden Then
                 SetSelectedValue(FENSALIXBlankLibrary.NoBlank(SelectedValue, Nothing), "******")
             Else
                 If HasDropDownListThatNeedsLoading OrElse NotInList Then

@@ -1140,7 +1140,7 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
                     e.Handled = True
                     e.SuppressKeyPress = True
 
-                    FENSALIXMessagePresentation.ShowFieldInfo(Me, "", Me.SelectedValue, Nothing, Nothing, Lookup, FieldPermissions.None, Nothing)
+                    FENSALIXMessagePresentation.ShowFieldInfo(Me, "", Me.SelectedValue, Nothing, Nothing, Lookup, FieldPermissions.FieldDataHidden, Nothing)
 
                 End If
 

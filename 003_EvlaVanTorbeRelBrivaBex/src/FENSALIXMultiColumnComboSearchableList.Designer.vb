@@ -24,7 +24,7 @@ Partial Class FENSALIXMultiColumnComboSearchableList
         '
         'grdSearch
         '
-        Me.grdSearch.AllowDefaultViews = Global.EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.SaveLoadViews
+        Me.grdSearch.AllowDefaultViews = Global.EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.True
         Me.grdSearch.AllowEdit = False
         Me.grdSearch.AllowFindPanel = False
         Me.grdSearch.AllowListDragDrop = False

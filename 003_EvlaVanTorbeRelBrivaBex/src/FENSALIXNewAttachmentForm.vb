@@ -145,7 +145,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
             optDatabase.Checked = True
         ElseIf stored = FileStorageType.LinkOnly Then
             optLinkOnly.Checked = True
-        ElseIf stored = FileStorageType.AWS_BucketBinary Then
+        ElseIf stored = FileStorageType.AWSBucket Then
             optAWSBucket.Checked = True
         End If
 
@@ -167,7 +167,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                     optDatabaseReadOnly.Checked = True
                 Case FileStorageType.LinkOnly
                     optLinkOnlyReadOnly.Checked = True
-                Case FileStorageType.AWS_BucketBinary
+                Case FileStorageType.AWSBucket
                     optAWSBucketReadOnly.Checked = True
             End Select
         Else
@@ -267,7 +267,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                     optDatabase.Checked = True
                 Case FileStorageType.LinkOnly
                     optLinkOnly.Checked = True
-                Case FileStorageType.AWS_BucketBinary
+                Case FileStorageType.AWSBucket
                     optAWSBucket.Checked = True
             End Select
 
@@ -478,7 +478,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                             ' adding a broken rule.
                             If chkAddAsLinked.Checked = False OrElse FENSALIXFileLibrary.IsOkToAddLinkedFile(aPath, btnOK) Then
                                 If optAWSBucket.Checked Then
-                                    FileStorageTypeSelected = FileStorageType.AWS_BucketBinary
+                                    FileStorageTypeSelected = FileStorageType.AWSBucket
                                 ElseIf optDatabase.Checked Then
                                     FileStorageTypeSelected = FileStorageType.Database
                                 ElseIf optLinkOnly.Checked Then
@@ -643,7 +643,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                 If Attachment IsNot Nothing Then
                     ' Filter
                     ViewObjects.Filters.SetColumnFilter(m_Permissions.ObjectAction.ObjectNameColumn, Attachment.AttachmentID.Value.ToString)
-                    ViewObjects.Filters.SetColumnFilter(m_Permissions.ObjectAction.ObjectTypeColumn, PermissionObjectType.LinkedItem.ToString)
+                    ViewObjects.Filters.SetColumnFilter(m_Permissions.ObjectAction.ObjectTypeColumn, PermissionObjectType.Attachment.ToString)
                     ViewObjects.Filters.SetColumnFilter(m_Permissions.ObjectAction.ActionNameColumn, "Open")
                     ' Empty data source and screen IDs tie the permission to the attachment alone,
                     ' not to a screen or data source.
@@ -661,7 +661,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                         Dim NewRecord As FENSALIX_Permission_ObjectActionRow = CType(m_Permissions.ObjectAction.NewRowWithDefaults, FENSALIX_Permission_ObjectActionRow)
                         NewRecord.PermissionObjectActionID = Guid.NewGuid
                         NewRecord.ObjectName = Attachment.AttachmentID.Value.ToString
-                        NewRecord.ObjectType = PermissionObjectType.LinkedItem.ToString
+                        NewRecord.ObjectType = PermissionObjectType.Attachment.ToString
                         NewRecord.ActionName = "Open"
                         NewRecord.IsFixed = False
                         NewRecord.IsCAF = False
@@ -706,7 +706,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
             Dim NewRecord As FENSALIX_Permission_ObjectActionRow = CType(m_Permissions.ObjectAction.NewRowWithDefaults, FENSALIX_Permission_ObjectActionRow)
             NewRecord.PermissionObjectActionID = Guid.NewGuid
             NewRecord.ObjectName = Guid.NewGuid.ToString
-            NewRecord.ObjectType = PermissionObjectType.LinkedItem.ToString
+            NewRecord.ObjectType = PermissionObjectType.Attachment.ToString
             NewRecord.ActionName = "Open"
             NewRecord.IsFixed = False
             NewRecord.IsCAF = False
@@ -748,9 +748,9 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
             ' attachment.
             If Attachment.IsConfidential.Value Then
                 Dim Me_ID As String = FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing)
-                If FENSALIXPermissionsLibrary.DoesUserHavePermission(Me_ID, "AllowViewConfidentialAttachments", "Allow", "Action", True, Nothing) = False Then
+                If FENSALIXPermissionsLibrary.DoesUserHavePermission(Me_ID, "AllowViewConfidentialAttachments", "Allow", "Action", True) = False Then
                     If String.Equals(Attachment.CreatedBy, Me_ID, StringComparison.OrdinalIgnoreCase) = False Then
-                        If FENSALIXPermissionsLibrary.DoesUserHavePermission(Me_ID, Attachment.AttachmentID.Value.ToString, "Open", PermissionObjectType.LinkedItem, True, Nothing) = False Then
+                        If FENSALIXPermissionsLibrary.DoesUserHavePermission(Me_ID, Attachment.AttachmentID.Value.ToString, "Open", PermissionObjectType.Attachment, True) = False Then
                             AllowedToViewConfidential = False
                         End If
                     End If

@@ -40,7 +40,7 @@ Public Class FENSALIXNewsFeedPanel
             .Columns.EnsureColumnIsSelected(True, False, CCCRSSLibrary.DescriptionColumnName)
             .Columns.EnsureColumnIsSelected(True, False, CCCRSSLibrary.DateColumnName)
             .Columns.EnsureColumnIsSelected(False, False, CCCRSSLibrary.LinkColumnName)
-            .SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Desc, CCCRSSLibrary.DateColumnName)
+            .SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Descending, CCCRSSLibrary.DateColumnName)
             ' Keeps items dated on or after six months before today; on 15 August that is 15
             ' February.
             .Filters.AddRow(VallaDor.LogicAndOr.[And], _

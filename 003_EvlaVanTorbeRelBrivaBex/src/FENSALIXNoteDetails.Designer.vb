@@ -319,7 +319,7 @@ Partial Class FENSALIXNoteDetails
         Me.ClientSize = New System.Drawing.Size(657, 391)
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.IgnoreMeImNotHere
         Me.Controls.Add(Me.tabMain)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Create
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MaximiseWhenOpening = false
         Me.MinimumSize = New System.Drawing.Size(583, 317)

@@ -178,8 +178,8 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
                 .Columns.AddPKColumns()
                 .Columns.AddAllColumns(includeOrderingColumns:=False, includeLookupDescriptions:=False)
                 .Columns.EnsureColumnIsSelected(True, False, DataSet.PermissionGroupObjectAction.GroupNameColumn)
-                .Filters.SetColumnFilter(columnName:=DataSet.PermissionGroupObjectAction.ObjectNameColumn, _
-                Value:=DataRow.NoteID)
+                .Filters.SetColumnFilter(DataSet.PermissionGroupObjectAction.ObjectNameColumn, _
+                DataRow.NoteID)
             End With
 
             'Load the data
@@ -190,16 +190,16 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
             viewOfData.Filters.Clear()
 
             'Bind the newly loaded data
-            grdObjectGroups.SetDataSource(DataTable:=DataSet.PermissionGroupObjectAction, _
-                                         sdvdsViewDefinition:=viewOfData)
+            grdObjectGroups.SetDataSource(DataSet.PermissionGroupObjectAction, _
+                                         viewOfData)
         Else
 
-            grdObjectGroups.DataView.Filters.SetColumnFilter(columnName:= _
-                DataSet.PermissionGroupObjectAction.ObjectNameColumn, Value:=DataRow.NoteID)
+            grdObjectGroups.DataView.Filters.SetColumnFilter( _
+                DataSet.PermissionGroupObjectAction.ObjectNameColumn, DataRow.NoteID)
 
             'Data table already has data so we only need to rebind it to the grid
-            grdObjectGroups.SetDataSource(DataTable:=DataSet.PermissionGroupObjectAction, _
-                                         sdvdsViewDefinition:=grdObjectGroups.DataView)
+            grdObjectGroups.SetDataSource(DataSet.PermissionGroupObjectAction, _
+                                         grdObjectGroups.DataView)
 
         End If
     End Sub
@@ -345,14 +345,14 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
 
         With viewOfData
             .Columns.AddAllColumns(includeOrderingColumns:=False, includeLookupDescriptions:=False)
-            .Filters.SetColumnFilter(columnName:=dt.PermissionGroupObjectActionIDColumn, _
-                                     Value:=GetFilterValues_PermissionGroupObjectActionID, FilterOperator:=FilterOperator.OperatorInList)
+            .Filters.SetColumnFilter(dt.PermissionGroupObjectActionIDColumn, _
+                                     GetFilterValues_PermissionGroupObjectActionID, FilterOperator.OperatorInList)
         End With
 
-        dt.TableAdapter.Load(DataTable:=dt, sdvdsViewDefinition:=viewOfData)
+        dt.TableAdapter.Load(dt, viewOfData)
 
-        DataSet.PermissionGroupObjectAction.TableAdapter.Delete(DataTable:=DataSet.PermissionGroupObjectAction, _
-                                                                sdvdsViewDefinition:=viewOfData)
+        DataSet.PermissionGroupObjectAction.TableAdapter.Delete(DataSet.PermissionGroupObjectAction, _
+                                                                viewOfData)
     End Sub
 
     Private Sub DeletePermissionObjectActionRows()
@@ -371,14 +371,14 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
 
         With viewOfData
             .Columns.AddAllColumns(includeOrderingColumns:=False, includeLookupDescriptions:=False)
-            .Filters.SetColumnFilter(columnName:=dt.PermissionObjectActionIDColumn, _
-                                     Value:=GetFilterValues_PermissionObjectActionID, FilterOperator:=FilterOperator.OperatorInList)
+            .Filters.SetColumnFilter(dt.PermissionObjectActionIDColumn, _
+                                     GetFilterValues_PermissionObjectActionID, FilterOperator.OperatorInList)
         End With
 
-        dt.TableAdapter.Load(DataTable:=dt, sdvdsViewDefinition:=viewOfData)
+        dt.TableAdapter.Load(dt, viewOfData)
 
-        DataSet.PermissionObjectAction.TableAdapter.Delete(DataTable:=DataSet.PermissionObjectAction, _
-                                                           sdvdsViewDefinition:=viewOfData)
+        DataSet.PermissionObjectAction.TableAdapter.Delete(DataSet.PermissionObjectAction, _
+                                                           viewOfData)
     End Sub
 
     Private Sub DeletePermissionRows()

@@ -649,7 +649,7 @@ Public Class FENSALIXNoteList
                 Dim drNote As FENSALIX_NoteRow = tblNotes.NewRow
 
                 drNote.DataSourceID = c.DataSourceID
-                Dim DS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(c.DataSourceID, Nothing, Nothing)
+                Dim DS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(c.DataSourceID)
                 drNote.DataSource = DS.DataSourceRow.Caption
                 drNote.RowPrimaryKeyValue = FENSALIXDataTypeConverter.Convert(Of String)(CurrentRow.RowPrimaryKey)
                 drNote.RowDescription = selectedRows.Length.ToString & " selected item(s)"

@@ -47,7 +47,7 @@ Public Class FENSALIXAddFileURLCommand
   Protected Overrides Function AddFile(ByVal FileNameAndPath As String, ByVal IsLibraryFile As Boolean, CallingControl As Control) As System.Guid
 
     ' FileStorageType.TypeFile stores only the path as a link, not the file's contents.
-    Return FENSALIXFileLibrary.AddFileToFileManager(FileNameAndPath, IsLibraryFile, FileStorageType.TypeFile, CallingControl)
+    Return FENSALIXFileLibrary.AddFileToFileManager(FileNameAndPath, IsLibraryFile, FileStorageType.LinkOnly, CallingControl)
 
   End Function
 

@@ -34,21 +34,21 @@ Public Class FENSALIXPauseResumeServiceForm
 
     Private Sub LoadSettings()
 
-        chkEmailPaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.EmailProcessor)
+        chkEmailPaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.Email)
         ' A disabled box still shows and keeps the stored flag, which SaveSettings writes back
         ' unchanged.
         chkEmailPaused.Enabled = FENSALIXFeatures.IsMessagingEnabled AndAlso FENSALIXFeatures.IsMessageEmailEnabled
 
-        chkSMSPaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.SMSProcessor)
+        chkSMSPaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.SMS)
         chkSMSPaused.Enabled = FENSALIXFeatures.IsMessagingEnabled AndAlso FENSALIXFeatures.IsMessageSMSEnabled
 
-        chkTasksAndScriptsPaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.TaskManager)
+        chkTasksAndScriptsPaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.TasksAndScripts)
         chkTasksAndScriptsPaused.Enabled = FENSALIXFeatures.IsTasksFeatureEnabled
 
-        chkEnvelopePaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.EnvelopeProcessor)
+        chkEnvelopePaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.Envelope)
         chkEnvelopePaused.Enabled = FENSALIXFeatures.IsMessagingEnabled AndAlso FENSALIXFeatures.IsMessageEnvelopeEnabled
 
-        chkTeamsMessagePaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.TeamsProcessor)
+        chkTeamsMessagePaused.Checked = FENSALIX_ServicePausedDataTable.GetTaskPausedByServiceType(ServiceType.TeamsMessage)
         chkTeamsMessagePaused.Enabled = FENSALIXFeatures.IsMessagingEnabled AndAlso FENSALIXFeatures.IsTeamsMessageEnabled
 
         ' Taken after the boxes are filled from the stored flags, so GetChanges compares against
@@ -65,11 +65,11 @@ Public Class FENSALIXPauseResumeServiceForm
 
         ' Every flag is written from its checkbox, so unchanged ones are rewritten with the same
         ' value.
-        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.TaskManager, chkTasksAndScriptsPaused.Checked)
-        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.EmailProcessor, chkEmailPaused.Checked)
-        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.SMSProcessor, chkSMSPaused.Checked)
-        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.EnvelopeProcessor, chkEnvelopePaused.Checked)
-        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.TeamsProcessor, chkTeamsMessagePaused.Checked)
+        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.TasksAndScripts, chkTasksAndScriptsPaused.Checked)
+        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.Email, chkEmailPaused.Checked)
+        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.SMS, chkSMSPaused.Checked)
+        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.Envelope, chkEnvelopePaused.Checked)
+        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.TeamsMessage, chkTeamsMessagePaused.Checked)
 
     End Sub
 

@@ -28,7 +28,7 @@ Partial Class FENSALIXPercentExpressionWizardForm
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(860, 538)
-        Me.DisplayFullAuditDetails = Global.EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Hidden
+        Me.DisplayFullAuditDetails = Global.EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.MinimumSize = New System.Drawing.Size(650, 550)
         Me.Name = "FENSALIXPercentExpressionWizardForm"
         Me.Text = "Percentage Expression Wizard"

@@ -90,7 +90,7 @@ Public Class FENSALIXPermissionGroupDetails
 
     Protected Overridable Sub SetupPermissionGroupGroupGrid()
 
-        Dim tblChildGroups As VallaDor.FENSALIX_Permission_GroupGroupDataTable = FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIX_Permission_GroupGroupDataTable)(Me)
+        Dim tblChildGroups As VallaDor.CCC_Permission_GroupGroupDataTable = FENSALIXObjectFactory.CreateObject(Of VallaDor.CCC_Permission_GroupGroupDataTable)(Me)
         Dim View As VallaDor.FENSALIXDataViewDataSet = _
             VallaDor.FENSALIXDataViewDataSet.CreateDataView(tblChildGroups)
 
@@ -132,7 +132,7 @@ Public Class FENSALIXPermissionGroupDetails
 
         With Me.grdParentGroups
 
-            Dim tblChildGroups As VallaDor.FENSALIX_Permission_GroupGroupDataTable = .GetTable(Of VallaDor.FENSALIX_Permission_GroupGroupDataTable)()
+            Dim tblChildGroups As VallaDor.CCC_Permission_GroupGroupDataTable = .GetTable(Of VallaDor.CCC_Permission_GroupGroupDataTable)()
             Dim View As VallaDor.FENSALIXDataViewDataSet = .GetView(tblChildGroups)
 
             ' Column setup happens only on the first initialisation, so later calls keep the
@@ -263,7 +263,7 @@ Public Class FENSALIXPermissionGroupDetails
 
         ' Copies the display columns from each selected user into a new mapping row so the grid
         ' shows them without a reload.
-        If (e.Direction = VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.MoveAllocated) Then
+        If (e.Direction = VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow) Then
 
             Dim rowsSelected As VallaDor.FENSALIXDataRow() = Me.grdAvailableUsers.SelectedRows
             For intRow As Integer = 0 To rowsSelected.Length - 1
@@ -482,7 +482,7 @@ Public Class FENSALIXPermissionGroupDetails
 
             ' Copies the display fields from each selected action into a new group-action row, all
             ' saved together in one call.
-            If (e.Direction = VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.MoveAllocated) Then
+            If (e.Direction = VallaDor.CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow) Then
 
                 Dim rowsSelected As VallaDor.FENSALIXDataRow() = Me.grdAvailableItems.SelectedRows
                 For intRow As Integer = 0 To rowsSelected.Length - 1

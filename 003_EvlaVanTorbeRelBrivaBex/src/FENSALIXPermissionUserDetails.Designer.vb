@@ -603,7 +603,7 @@ Partial Class FENSALIXPermissionUserDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(837, 603)
         Me.Controls.Add(Me.tabUser)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.AllUsersPlusMe
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MinimumSize = New System.Drawing.Size(533, 448)
         Me.Name = "FENSALIXPermissionUserDetails"

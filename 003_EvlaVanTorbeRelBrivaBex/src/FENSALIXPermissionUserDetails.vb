@@ -94,7 +94,7 @@ Public Class FENSALIXPermissionUserDetails
         Get
             ' New records never show the login audit tab, nor does a system whose audit mode is
             ' None.
-            Return FENSALIXFeatures.LoginAuditMode <> LoginAuditMode.None AndAlso Me.FormDataMode <> FormDataMode.NewRecord
+            Return FENSALIXFeatures.LoginAuditMode <> LoginAuditMode.Off AndAlso Me.FormDataMode <> FormDataMode.NewRecord
         End Get
     End Property
 
@@ -347,7 +347,7 @@ Public Class FENSALIXPermissionUserDetails
         Dim row As FENSALIX_Permission_GroupUserRow = Nothing
         ' New memberships are saved straight away, independent of the form's Save, and the group
         ' cache is cleared so both grids reload current data.
-        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate Then
+        If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
             For Each selectedRow As FENSALIXDataRow In grdAvailabelGroups.SelectedRows
                 Dim NewRow As FENSALIX_Permission_GroupUserRow = table.NewRow
                 NewRow.SystemUserID = DataRow.SystemUserID

@@ -23,7 +23,7 @@ Public Class FENSALIXPreviewChartOnlyReportCommand
 #Region " Public Functions "
 
     Protected Overrides Sub ExecuteInnerCore(ByVal Report As FENSALIXReportDataSet, ByVal UserViewReport As FENSALIXDataViewDataSet, ByVal UserViewDataSource As FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
-        FENSALIXReportLibrary.PreviewReport(Report, UserViewReport, UserViewDataSource, ctl.FindForm, ReportFormat.PaperForm, Toolbar.PreventDefaultViewsLoading)
+        FENSALIXReportLibrary.PreviewReport(Report, UserViewReport, UserViewDataSource, ctl.FindForm, ReportFormat.Paper, Toolbar.PreventDefaultViewsLoading)
     End Sub
 
     ''' <summary>
@@ -35,9 +35,9 @@ Public Class FENSALIXPreviewChartOnlyReportCommand
         If blnIsVisible Then
             With Me.Toolbar.ReportDataRow
                 blnIsVisible = blnIsVisible AndAlso _
-                    (.ReportSourceID.GetValueOrDefault = ReportSource.User OrElse _
-                     .ReportSourceID.GetValueOrDefault = ReportSource.Admin OrElse _
-                     .ReportSourceID.GetValueOrDefault = ReportSource.UserDefinedGroup) AndAlso _
+                    (.ReportSourceID.GetValueOrDefault = ReportSource.Standard OrElse _
+                     .ReportSourceID.GetValueOrDefault = ReportSource.Standard OrElse _
+                     .ReportSourceID.GetValueOrDefault = ReportSource.Container) AndAlso _
                     .IsPaper.GetValueOrDefault AndAlso _
                     .IsChart.GetValueOrDefault AndAlso _
                     FENSALIXFeatures.IsReportingEnabled

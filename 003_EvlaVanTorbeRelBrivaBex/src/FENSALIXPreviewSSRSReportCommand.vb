@@ -13,7 +13,7 @@ Public Class FENSALIXPreviewSSRSReportCommand
   Protected Overrides Sub ExecuteInnerCore(ByVal Report As FENSALIXReportDataSet, ByVal UserViewReport As FENSALIXDataViewDataSet, ByVal UserViewDataSource As FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
     ' If ctl sits on a form that is not a CCCbaseForm, the CType call throws
     ' InvalidCastException.
-    FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, CType(ctl.FindForm(), CCCbaseForm), ReportFormat.HTML, Me.Toolbar.PreventDefaultViewsLoading)
+    FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, CType(ctl.FindForm(), CCCbaseForm), ReportFormat.Email, Me.Toolbar.PreventDefaultViewsLoading)
   End Sub
 
   Protected Overrides Sub LogFeatureUsage(ByVal Report As FENSALIXReportDataSet)
@@ -24,7 +24,7 @@ Public Class FENSALIXPreviewSSRSReportCommand
     ' same type as exports.
     FeatureUsageLibrary.StartTime = FENSALIXDateTimeLibrary.Now
     FeatureUsageLibrary.EndTime = FENSALIXDateTimeLibrary.Now
-    FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.ExpotedReport)
+    FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Export)
   End Sub
 
 #Region "Show/Hide & Enabled/Disabled Logic"
@@ -34,7 +34,7 @@ Public Class FENSALIXPreviewSSRSReportCommand
 
     If IsVisible Then
       ' A ReportSourceID with no value hides the command, the same as a different source.
-      result = result AndAlso Me.Toolbar.ReportDataRow.ReportSourceID.HasValue AndAlso Me.Toolbar.ReportDataRow.ReportSourceID.Value = ReportSource.SQLReportingServices
+      result = result AndAlso Me.Toolbar.ReportDataRow.ReportSourceID.HasValue AndAlso Me.Toolbar.ReportDataRow.ReportSourceID.Value = ReportSource.SQLReportServices
 
       result = result AndAlso FENSALIXFeatures.IsReportingEnabled
     Else

@@ -29,7 +29,7 @@ Public Class FENSALIXPreviewSSRSReportContextCommand
 
   Protected Overrides Sub ExecuteInnerCore(ByVal Report As FENSALIXReportDataSet, ByVal UserViewReport As FENSALIXDataViewDataSet, ByVal UserViewDataSource As FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
 
-    FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, ctl.FindForm, ReportFormat.SSRS, ReportBuilder.PreventDefaultViewsLoading)
+    FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, ctl.FindForm, ReportFormat.Paper, ReportBuilder.PreventDefaultViewsLoading)
 
   End Sub
 
@@ -47,7 +47,7 @@ Public Class FENSALIXPreviewSSRSReportContextCommand
     flu.StartTime = FENSALIXDateTimeLibrary.Now
     flu.EndTime = FENSALIXDateTimeLibrary.Now
     ' Report(0) needs at least one report row in the dataset. An empty table throws here.
-    flu.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.PreviewSSRSReport)
+    flu.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Report)
   End Sub
 
 #End Region
@@ -61,7 +61,7 @@ Public Class FENSALIXPreviewSSRSReportContextCommand
   Public Overrides Function GetIsVisible() As Boolean
     'Only show this if the FENSALIX_Report is a SSRS report
     Return IsVisible AndAlso ReportBuilder.DataRow.ReportSourceID IsNot Nothing AndAlso _
-            ReportBuilder.DataRow.ReportSourceID = ReportSource.ReportServer AndAlso FENSALIXFeatures.IsReportingEnabled
+            ReportBuilder.DataRow.ReportSourceID = ReportSource.SQLReportServices AndAlso FENSALIXFeatures.IsReportingEnabled
   End Function
 
 #End Region

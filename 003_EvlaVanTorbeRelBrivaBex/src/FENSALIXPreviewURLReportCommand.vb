@@ -16,7 +16,7 @@ Public Class FENSALIXPreviewURLReportCommand
 		' PreviewInApplication returns True here, so this class always previews in-app. The
 		' shell branch runs only when a subclass returns False.
 		If Me.PreviewInApplication Then
-			FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, CType(ctl.FindForm(), CCCbaseForm), ReportFormat.HTML, Me.Toolbar.PreventDefaultViewsLoading)
+			FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, CType(ctl.FindForm(), CCCbaseForm), ReportFormat.Email, Me.Toolbar.PreventDefaultViewsLoading)
 		Else
 			' The URL is taken from the first report row. It is passed to the shell as given.
 			Dim fileName As String = Report.Report(0).ReportSourceURL
@@ -31,7 +31,7 @@ Public Class FENSALIXPreviewURLReportCommand
 		Dim FeatureUsageLibrary As FENSALIXFeatureUsageLibrary = FENSALIXObjectFactory.CreateObject(Of FENSALIXFeatureUsageLibrary)(Me)
 		FeatureUsageLibrary.StartTime = FENSALIXDateTimeLibrary.Now
 		FeatureUsageLibrary.EndTime = FENSALIXDateTimeLibrary.Now
-		FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.ExpotedReport)
+		FeatureUsageLibrary.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Export)
 	End Sub
 
 	''' <summary>

@@ -27,7 +27,7 @@ Public Class FENSALIXPreviewURLReportContextCommand
 
   Protected Overrides Sub ExecuteInnerCore(ByVal Report As FENSALIXReportDataSet, ByVal UserViewReport As FENSALIXDataViewDataSet, ByVal UserViewDataSource As FENSALIXDataViewDataSet, ByVal ctl As System.Windows.Forms.Control)
 
-    FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, ctl.FindForm, ReportFormat.SSRS, ReportBuilder.PreventDefaultViewsLoading)
+    FENSALIXReportLibrary.PreviewReport(Report, Nothing, Nothing, ctl.FindForm, ReportFormat.Paper, ReportBuilder.PreventDefaultViewsLoading)
 
   End Sub
 
@@ -45,7 +45,7 @@ Public Class FENSALIXPreviewURLReportContextCommand
     flu.StartTime = FENSALIXDateTimeLibrary.Now
     flu.EndTime = FENSALIXDateTimeLibrary.Now
     ' Report(0) needs at least one report row. An empty report table throws here.
-    flu.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.PreviewSSRSReport)
+    flu.LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Report)
   End Sub
 
 #End Region

@@ -18,9 +18,9 @@ Public Class FENSALIXQuickTaskExecuteLibrary
         Return FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing) _
                                                             , "FENSALIXTaskManagerList" _
                                                             , "Open" _
-                                                            , PermissionObjectType.Form _
+                                                            , PermissionObjectType.Screen _
                                                             , True _
-                                                            , Nothing)
+                                                            )
     End Function
 #End Region
 
@@ -95,7 +95,7 @@ Public Class FENSALIXQuickTaskExecuteLibrary
 
                 ' Each section keeps the first rows up to its limit, so this sort makes the limit
                 ' cut off alphabetically by description.
-                view.SortOrders.SetColumnSortOrder(SortDirection.Asc _
+                view.SortOrders.SetColumnSortOrder(SortDirection.Ascending _
                                                       , table.DescriptionColumn)
 
                 table.TableAdapter.Load(table, view)

@@ -62,7 +62,7 @@ Public Class FENSALIXRecentRecordContextPanel
       End If
 
       'tempory code, but hopefully will work
-      If MyContext Is Nothing OrElse ctxtType <> ContextType.DatasourceContext OrElse Not MyContext.IsGrid Then
+      If MyContext Is Nothing OrElse ctxtType <> ContextType.HasContext OrElse Not MyContext.IsGrid Then
          Return True
       Else
          Return False

@@ -268,7 +268,7 @@ Partial Class FENSALIXRecipientDetail
         Me.Controls.Add(Me.lblEmailAddress)
         Me.Controls.Add(Me.txtEmailAddress)
         Me.Controls.Add(Me.cfcSubject)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Created_ModifiedOnly
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.MinimumSize = New System.Drawing.Size(770, 475)
         Me.Name = "FENSALIXRecipientDetail"
         Me.ShowDetailsToolbar = True

@@ -129,9 +129,9 @@ Public Class FENSALIXRecipientDetail
             ' Warning only. Example: Signer changed to Viewer with SequenceNum 2 warns about
             ' "<envelope: Recipient 2 Signature>". Other starting roles give no warning.
             If oldRoleValue <> DataRow.Role.Value.ToString Then
-                If oldRoleValue = EnvelopeRecipientRole.Signer.ToString Then
+                If oldRoleValue = EnvelopeRecipientRole.NeedsToSign.ToString Then
                     BrokenRules.Add("Make sure you need to remove " & String.Format("<envelope: Recipient {0} {1}>", DataRow.SequenceNum, "Signature") & " tag from the preview document as 'Role' changed.", TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement)
-                ElseIf oldRoleValue = EnvelopeRecipientRole.Viewer.ToString Then
+                ElseIf oldRoleValue = EnvelopeRecipientRole.ReceivesACopy.ToString Then
                     BrokenRules.Add("Make sure you need to add " & String.Format("<envelope: Recipient {0} {1}>", DataRow.SequenceNum, "Signature") & " tag from the preview document as 'Role' changed.", TorbeRel.VallaDor.EnforcementLevel.WarningEnforcement)
                 End If
             End If

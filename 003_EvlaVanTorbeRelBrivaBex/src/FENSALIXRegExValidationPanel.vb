@@ -365,13 +365,13 @@ Public Class FENSALIXRegExValidationPanel
     Get
       If Me.IsDesignTimeTool = True Then
         If ReturnDefaultIfNULL AndAlso (m_DataSourceColumnRow.ValidationRegexRuleType.HasValue = False) Then
-          Return ValidationRuleType.GoodFilter
+          Return ValidationRuleType.FindValidData
         Else
           Return m_DataSourceColumnRow.ValidationRegexRuleType
         End If
       Else
         If ReturnDefaultIfNULL AndAlso (m_DataSourceColumnOptionsRow.ValidationRegexRuleType.HasValue = False) Then
-          Return ValidationRuleType.GoodFilter
+          Return ValidationRuleType.FindValidData
         Else
           Return m_DataSourceColumnOptionsRow.ValidationRegexRuleType
         End If
@@ -454,14 +454,14 @@ Public Class FENSALIXRegExValidationPanel
   Private Property RegexValidationRuleType() As ValidationRuleType
     Get
       If optRegexBadFilter.Checked = True Then
-        Return ValidationRuleType.BadFilter
+        Return ValidationRuleType.FindInvalidData
       Else
-        Return ValidationRuleType.GoodFilter
+        Return ValidationRuleType.FindValidData
       End If
     End Get
     Set(ByVal value As ValidationRuleType)
       Select Case value
-        Case ValidationRuleType.BadFilter
+        Case ValidationRuleType.FindInvalidData
           optRegexBadFilter.Checked = True
         Case Else
           optRegexGoodFilter.Checked = True
@@ -645,7 +645,7 @@ Public Class FENSALIXRegExValidationPanel
           End If
           ' A null rule type is described as GoodFilter, matching
           ' RowValidationRegexRuleType(True).
-          RuleType = ValidationRuleType.GoodFilter
+          RuleType = ValidationRuleType.FindValidData
           If m_DataSourceColumnRow.ValidationRegexRuleType.HasValue Then
             RuleType = m_DataSourceColumnRow.ValidationRegexRuleType.Value
           End If
@@ -677,7 +677,7 @@ Public Class FENSALIXRegExValidationPanel
       sbMessage.Append("The regular expression validation is disabled for this column and will not be applied")
     Else
       sbMessage.Append("The regular expression specified will be checked against this column when data is saved. ")
-      If RegexValidationRuleType = ValidationRuleType.GoodFilter Then
+      If RegexValidationRuleType = ValidationRuleType.FindValidData Then
         sbMessage.Append("If the regular expression does NOT match the value for this column then the validation will fail. ")
       Else
         sbMessage.Append("If the regular expression matches the value for this column then the validation will fail. ")

@@ -57,7 +57,7 @@ Partial Class FENSALIXReportAllocatedLinkDetailsForm
 		Me.ClientSize = New System.Drawing.Size(470, 161)
 		Me.Controls.Add(Me.ChildKeyFieldsFensalixField)
 		Me.Controls.Add(Me.DataSourceLinkIDCCCField)
-		Me.DisplayFullAuditDetails = Global.EvlaVan.TorbeRel.VallaDor.FullAuditDetails.On
+		Me.DisplayFullAuditDetails = Global.EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
 		Me.Name = "FENSALIXReportAllocatedLinkDetailsForm"
 		Me.ShowDetailsToolbar = True
 		Me.Text = "FENSALIXReportAllocatedLinkDetailsForm"

@@ -423,14 +423,14 @@ Public Class FENSALIXReportBuilder
             ' Message reports allow subreports unless the builder is restricted or the type is
             ' SMS. For all other reports, a restricted builder disables them outright.
             If ReportRow.IsMessage.GetValueOrDefault() Then
-                Return (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso Not ReportRow.ReportTypeID.GetValueOrDefault() = ReportType.SMS)
+                Return (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso Not ReportRow.ReportTypeID.GetValueOrDefault() = ReportType.Standard)
             ElseIf FENSALIXFeatures.RestrictedReportBuilder Then
                 Return False
             Else
                 ' Example: a paper report of type Report qualifies, as does a document of any type
                 ' except SMS.
-                Return (ReportRow.IsPaper.GetValueOrDefault() AndAlso ReportRow.ReportTypeID.GetValueOrDefault() = ReportType.Report) OrElse
-                (ReportRow.IsDocument.GetValueOrDefault() AndAlso Not ReportRow.ReportTypeID.GetValueOrDefault() = ReportType.SMS)
+                Return (ReportRow.IsPaper.GetValueOrDefault() AndAlso ReportRow.ReportTypeID.GetValueOrDefault() = ReportType.Standard) OrElse
+                (ReportRow.IsDocument.GetValueOrDefault() AndAlso Not ReportRow.ReportTypeID.GetValueOrDefault() = ReportType.Standard)
             End If
 
         End Get
@@ -459,7 +459,7 @@ Public Class FENSALIXReportBuilder
             ' A missing source ID defaults to Crystal. Tags take the form "Key:Value", for example
             ' "ReportSource:Crystal" followed by "ReportType:IsChart" and "ReportType:IsPaper" for
             ' a paper chart.
-            Dim rs As ReportSource = ReportSource.Crystal
+            Dim rs As ReportSource = ReportSource.Standard
 
             If r.ReportSourceID.HasValue Then
                 rs = r.ReportSourceID.Value
@@ -494,7 +494,7 @@ Public Class FENSALIXReportBuilder
         Dim rwReport As FENSALIX_ReportRow = ReportDefinition.ReportRow
 
         ' A missing source ID is treated as Crystal, the same default used for the help contexts.
-        Dim rs As ReportSource = ReportSource.Crystal
+        Dim rs As ReportSource = ReportSource.Standard
         If rwReport.ReportSourceID.HasValue Then rs = rwReport.ReportSourceID.Value
 
         ' In the Crystal case only the steps named below are assigned. PickCriteria,
@@ -502,7 +502,7 @@ Public Class FENSALIXReportBuilder
         ' every other case the whole expression is assigned, so only the listed steps occur. A
         ' source with no matching Case leaves e untouched.
         Select Case rs
-            Case ReportSource.Crystal
+            Case ReportSource.Standard
                 If FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickFormats)) Then
                     e.ShouldStepOccur = Not FENSALIXFeatures.RestrictedReportBuilder
                 ElseIf FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickDataSource)) Then
@@ -536,26 +536,26 @@ Public Class FENSALIXReportBuilder
                     e.ShouldStepOccur = False
                 End If
             ' In restricted mode only the permissions and final steps remain for SSRS.
-            Case ReportSource.SSRS
+            Case ReportSource.SQLReportServices
                 e.ShouldStepOccur = _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickFormats))) OrElse _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickSubreports))) OrElse _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_SubreportLayout))) OrElse _
                  (FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_AllocatePermissions))) OrElse _
                  (FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_FinalWizardStep)))
-            Case ReportSource.SQL
+            Case ReportSource.Standard
                 e.ShouldStepOccur = _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickFormats))) OrElse _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_SelectSQLReportURL))) OrElse _
                  (FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_AllocatePermissions))) OrElse _
                  (FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_FinalWizardStep)))
-            Case ReportSource.WebPage
+            Case ReportSource.URL
                 e.ShouldStepOccur = _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickFormats))) OrElse _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_SelectWebReportURL))) OrElse _
                  (FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_AllocatePermissions))) OrElse _
                  (FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_FinalWizardStep)))
-            Case ReportSource.LinkedReport
+            Case ReportSource.Linked
                 e.ShouldStepOccur = _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_PickFormats))) OrElse _
                  (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(e.WizardStep, GetType(FENSALIXReportBuilderStep_SelectLinkedReport))) OrElse _

@@ -88,7 +88,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
 
     ' Grids are only rebuilt when moving forward, so stepping back keeps the current allocations
     ' on screen.
-    If e.Direction = DataObjectEvent.Forward Then
+    If e.Direction = NavigationDirection.Forward Then
       SetupGrids()
       LoadGrids()
     End If
@@ -263,7 +263,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
     drdBaseReport.IsSampleReport = FENSALIXDataTypeConverter.Convert(Of Boolean?)(fldIsSample.Value)
 
     ' Wipe out the table and datasource columns for the chosen type
-    If drdBaseReport.ReportSourceID <> TorbeRel.VallaDor.ReportSource.Sql Then
+    If drdBaseReport.ReportSourceID <> TorbeRel.VallaDor.ReportSource.Standard Then
       ' Non-SQL sources lose their data source and columns every time StoreData runs, which
       ' includes cancel and toolbar commands.
       drdBaseReport.DataSourceID = Guid.Empty
@@ -277,7 +277,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
     ' Field values are stored whichever way the user moves.
     StoreData()
 
-    If e.Direction = DataObjectEvent.Forward Then
+    If e.Direction = NavigationDirection.Forward Then
 
       ' First ensure the report name is not Just a zero-length string
       FENSALIXValidationLibrary.ValidateNotBlank(CStr(fldReportName.Value), "Report Name", EnforcementLevel.StrictEnforcement, e.BrokenRules)
@@ -358,7 +358,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
   Private Sub AllocateUnallocatePermissions_AllocateUnallocateOpen(sender As Object, e As FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles AllocateUnallocatePermissionsOpen.AllocateUnallocate
     Dim objIDToUse As Guid?
 
-    If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate Then
+    If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
 
       objIDToUse = m_dstReportPermissions.FindSinglePermissionObjectActionIDForActionName("Open")
       ' Selected rows in the available grid are group rows; in the allocated grid they are group
@@ -381,7 +381,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
   Private Sub AllocateUnallocatePermissions_AllocateUnallocateEdit(sender As Object, e As FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs) Handles AllocateUnallocatePermissionsEdit.AllocateUnallocate
     Dim objIDToUse As Guid?
 
-    If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate Then
+    If e.Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
 
       objIDToUse = m_dstReportPermissions.FindSinglePermissionObjectActionIDForActionName("Edit")
       ' Edit allocations are skipped when this report has no Edit object action.
@@ -434,7 +434,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
   Private ReadOnly Property DoesHaveEditPermissionsDefined As Boolean
     Get
       ' Users who may edit all reports and messages never get the missing-Edit warning.
-      Dim mblnCanEditAll As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEditAllReportsAndMessages", "Allow", "Action", Nothing)
+      Dim mblnCanEditAll As Boolean = FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "AllowEditAllReportsAndMessages", "Allow", "Action")
       If Not mblnCanEditAll Then
         Return (From c As FENSALIX_Permission_GroupObjectActionRow In m_dstReportPermissions.GroupObjectAction
                 Where c.ActionName = "Edit"

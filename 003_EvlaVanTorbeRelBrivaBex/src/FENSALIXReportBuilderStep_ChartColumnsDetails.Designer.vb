@@ -945,7 +945,7 @@ Partial Class FENSALIXReportBuilderStep_ChartColumnsDetails
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(609, 592)
         Me.Controls.Add(Me.FensalixTab1)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.NoAuditDetails
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.Name = "FENSALIXReportBuilderStep_ChartColumnsDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXReportBuilderStep_ChartColumnsDetails"

@@ -132,10 +132,10 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
             .CaptionOverride = ""
             .CustomDataControlToolTipText = ""
 
-            If ReportRow.ChartTypeID = ChartType.Line OrElse ReportRow.ChartTypeID = ChartType.LineArrayGroup _
-            OrElse ReportRow.ChartTypeID = ChartType.LineArraySeries Then
+            If ReportRow.ChartTypeID = ChartType.LinePlain OrElse ReportRow.ChartTypeID = ChartType.LinePlain _
+            OrElse ReportRow.ChartTypeID = ChartType.LinePlain Then
                 .Visible = True
-            ElseIf ReportRow.ChartTypeID = ChartType.Scatter Then
+            ElseIf ReportRow.ChartTypeID = ChartType.ScatterPlain Then
                 .Visible = True
                 .CaptionOverride = "Use As Scatter Chart Size"
                 .CustomDataControlToolTipText = "This column will be used as the size of the previous Statistical Column in the Chart"
@@ -145,11 +145,11 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
         End With
 
         With ChartShowPieLabelAsPercentageFensalixField
-            If ReportRow.ChartTypeID = ChartType.MultiplePie OrElse ReportRow.ChartTypeID = ChartType.MultiplePieArrayGroup _
-            OrElse ReportRow.ChartTypeID = ChartType.MultiplePieArraySeries Then
+            If ReportRow.ChartTypeID = ChartType.PiePlain OrElse ReportRow.ChartTypeID = ChartType.PiePlain _
+            OrElse ReportRow.ChartTypeID = ChartType.PiePlain Then
                 .Visible = True
-            ElseIf ReportRow.ChartTypeID = ChartType.Pie OrElse ReportRow.ChartTypeID = ChartType.PieArrayGroup _
-            OrElse ReportRow.ChartTypeID = ChartType.PieArraySeries Then
+            ElseIf ReportRow.ChartTypeID = ChartType.PiePlain OrElse ReportRow.ChartTypeID = ChartType.PiePlain _
+            OrElse ReportRow.ChartTypeID = ChartType.PiePlain Then
                 .Visible = True
             Else
                 .Visible = False
@@ -280,7 +280,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
         End If
 
         Select Case cboChartAxis.Value
-            Case ChartAxis.Horizontal
+            Case ChartAxis.X
                 fldChartAggregationTypeID.Visible = False
                 fldChartAggregationTypeID.IsRequiredFieldOverride = False
                 fldChartAggregationTypeID.IsReadOnlyOverride = True
@@ -294,7 +294,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
                     DataRow.IncludeInChartByDefault = True
                 End If
 
-            Case ChartAxis.Vertical
+            Case ChartAxis.Y
                 fldChartAggregationTypeID.Visible = True
                 fldChartAggregationTypeID.IsRequiredFieldOverride = True
                 fldChartAggregationTypeID.IsReadOnlyOverride = False
@@ -414,7 +414,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
         ' The aggregation check runs only when no earlier rule has broken, so a missing axis is
         ' reported on its own.
         If BrokenRules.IsAllValid Then
-            If cboChartAxis.Value = ChartAxis.Vertical Then
+            If cboChartAxis.Value = ChartAxis.Y Then
                 FENSALIXValidationLibrary.ValidateNotBlank(fldChartAggregationTypeID.Value, fldChartAggregationTypeID.GetCaption, EnforcementLevel.StrictEnforcement, BrokenRules)
             End If
         End If
@@ -435,7 +435,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
 
         ' A Number chart cannot use the horizontal axis. This is enforced here at save time as
         ' well.
-        If CCCRDLLibrary.IsNumberChartType(ReportRow.ChartTypeID) AndAlso cboChartAxis.Value = ChartAxis.Horizontal Then
+        If CCCRDLLibrary.IsNumberChartType(ReportRow.ChartTypeID) AndAlso cboChartAxis.Value = ChartAxis.X Then
             BrokenRules.Add("Chart Type is set to 'Number' so, Its not allow Chart Axis as 'X'. Please use axis as 'Y' or 'None'", EnforcementLevel.StrictEnforcement)
         End If
 
@@ -462,7 +462,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
         pnlSettings.Visible = cboChartAxis.Value IsNot Nothing AndAlso cboChartAxis.Value <> ChartAxis.None
         pnlCharts.Visible = IsGauge = False AndAlso cboChartAxis.Value IsNot Nothing AndAlso cboChartAxis.Value <> ChartAxis.None
         fldIncludeByDefault.Visible = cboChartAxis.Value IsNot Nothing AndAlso cboChartAxis.Value <> ChartAxis.None
-        ChartDisplayAsSeriesGroupFensalixField.Visible = cboChartAxis.Value IsNot Nothing AndAlso cboChartAxis.Value = ChartAxis.Horizontal
+        ChartDisplayAsSeriesGroupFensalixField.Visible = cboChartAxis.Value IsNot Nothing AndAlso cboChartAxis.Value = ChartAxis.X
     End Sub
 
     '------------------------------------------------------------------
@@ -473,9 +473,9 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
             ' The axis is derived from aggregation: None gives Horizontal, any other value gives
             ' Vertical, and no value gives None.
             If DataRow.ChartAggregationTypeID.Value = AggregateFunction.None Then
-                Me.cboChartAxis.Value = ChartAxis.Horizontal
+                Me.cboChartAxis.Value = ChartAxis.X
             Else
-                Me.cboChartAxis.Value = ChartAxis.Vertical
+                Me.cboChartAxis.Value = ChartAxis.Y
             End If
 
         Else
@@ -493,7 +493,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
 
         'Gauges and statistical charts get a restricted set of chart axis values
         If IsGauge OrElse IsStatistical Then
-            ChartAxisLookup = FENSALIXLookupFactory.GetLookupFromEnum(Of ChartAxis)(True, "ID", ChartAxis.Horizontal)
+            ChartAxisLookup = FENSALIXLookupFactory.GetLookupFromEnum(Of ChartAxis)(True, "ID", ChartAxis.X)
         Else
             ChartAxisLookup = FENSALIXLookupFactory.GetLookupFromEnum(GetType(ChartAxis))
         End If

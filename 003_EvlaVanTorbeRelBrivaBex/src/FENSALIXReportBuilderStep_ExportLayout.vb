@@ -13,10 +13,10 @@ Public Class FENSALIXReportBuilderStep_ExportLayout
                 'Export Format
                 If .ExportFormatID.HasValue Then
                     Select Case .ExportFormatID.Value
-                        Case ExportFormat.CSV
+                        Case ExportFormat.ExportCSV
                             optCSV.Checked = True
 
-                        Case ExportFormat.OtherDelimited
+                        Case ExportFormat.ExportTabDelimited
                             optOtherDelimited.Checked = True
 
                             If Len(.ExportFileExtension) > 0 Then
@@ -29,10 +29,10 @@ Public Class FENSALIXReportBuilderStep_ExportLayout
                             ' "txt" and comma defaults.
                             cboColumnDelimiter.SelectedValue = .ExportColumnDelimiter
 
-                        Case ExportFormat.XML
+                        Case ExportFormat.ExportXML
                             optXML.Checked = True
 
-                        Case ExportFormat.Excel2007
+                        Case ExportFormat.ExportExcel
                             optExcel.Checked = True
 
                         Case Else
@@ -131,26 +131,26 @@ Public Class FENSALIXReportBuilderStep_ExportLayout
             .ExportXMLRowElementName = vbNullString
 
             If optCSV.Checked Then
-                .ExportFormatID = ExportFormat.CSV
+                .ExportFormatID = ExportFormat.ExportCSV
                 .ExportFileExtension = "csv"
                 .ExportColumnDelimiter = ","
                 .ExcelExportSheetName = Nothing
 
             ElseIf optOtherDelimited.Checked Then
-                .ExportFormatID = ExportFormat.OtherDelimited
+                .ExportFormatID = ExportFormat.ExportTabDelimited
                 .ExportFileExtension = txtSaveAs.Text
                 .ExportColumnDelimiter = cboColumnDelimiter.SelectedValue
                 .ExcelExportSheetName = Nothing
 
             ElseIf optXML.Checked Then
-                .ExportFormatID = ExportFormat.XML
+                .ExportFormatID = ExportFormat.ExportXML
                 .ExportFileExtension = "xml"
                 .ExportColumnDelimiter = ""
                 .ExportXMLDocElementName = txtDocName.Text
                 .ExportXMLRowElementName = txtRowName.Text
                 .ExcelExportSheetName = Nothing
             ElseIf optExcel.Checked Then
-                .ExportFormatID = ExportFormat.Excel2007
+                .ExportFormatID = ExportFormat.ExportExcel
                 .ExcelExportSheetName = txtSheetName.Text
                 .ExportFileExtension = ""
                 .ExportColumnDelimiter = ""

@@ -291,7 +291,7 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
         ReportRules.AddRange(dataViewRules)
 		ReportRules.AddRange(dataViewDataSourceRules)
 
-		If MyReportDefinition.Report(0).ReportTypeID = ReportType.Aggregate Then
+		If MyReportDefinition.Report(0).ReportTypeID = ReportType.Aggregated Then
 			' Aggregate reports only have columns that are shown by default. Every filter column,
 			' including a compared column, and every sort column must have ShowByDefault. Captions
 			' not found among the report columns are not flagged.
@@ -426,7 +426,7 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
         DataView.Columns.AddDefaultColumns()
 
         ' if we are browsing the data with Live data - then don't show and Snapshot Filters
-        Dim UseLive As Boolean = MyReportDefinition.ReportRow.ReportDataToUse = ReportDataToUse.LiveOnly
+        Dim UseLive As Boolean = MyReportDefinition.ReportRow.ReportDataToUse = ReportDataToUse.Online
         ' Snapshot filters are adjusted only on the data source view, and only to match whether
         ' live data is used.
         If IsDataSourceView Then FENSALIXOfflineDataLibrary.AddOrRemoveFilterOnSnapshotIDAsAppropriate(UseLive, MyReportDefinition.GetDataSourceDefinition(), DataView)

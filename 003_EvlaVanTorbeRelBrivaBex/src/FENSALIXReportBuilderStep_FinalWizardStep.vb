@@ -185,7 +185,7 @@ Public Class FENSALIXReportBuilderStep_FinalWizardStep
             ' ".cccrpt.json".
             System.IO.File.WriteAllText(System.IO.Path.Combine(FENSALIXFeatures.GetEmbeddedReportFolder, row.ReportName + "." + row.ReportID.ToString() + ".cccrpt.json"), json)
         Catch ex As Exception
-            ErrMsg.Add(New FENSALIXBrokenRule("Error Saving to " + row.ReportName.NoBlank("(unknown)") + ".cccrpt.json", EnforcementLevel.StrictEnforcement))
+            ErrMsg.Add(New FENSALIXBrokenRule("Error Saving to " + FENSALIXBlankLibrary.NoBlank(row.ReportName, "(unknown)") + ".cccrpt.json", EnforcementLevel.StrictEnforcement))
         End Try
         Return ErrMsg
     End Function

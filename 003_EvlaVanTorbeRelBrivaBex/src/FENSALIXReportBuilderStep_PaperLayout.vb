@@ -53,18 +53,18 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
                 ' Matrix aggregation types are set for matrix and cleared for tabular, keeping the
                 ' columns in line with the chosen data region.
                 Select Case .PaperDataRegionTypeID.GetValueOrDefault
-                    Case PaperDataRegion.Tabular
+                    Case PaperDataRegion.TableDataRegion
                         optTabular.Checked = True
                         MyReportDefinition.Columns.ClearMatrixColumnAggregationTypes()
-                    Case PaperDataRegion.Matrix
+                    Case PaperDataRegion.MatrixDataRegion
                         optMatrix.Checked = True
                         MyReportDefinition.Columns.SetMatrixColumnAggregationTypes()
                 End Select
 
                 Select Case .MatrixOrientationID.GetValueOrDefault
-                    Case MatrixOrientation.Horizontal
+                    Case MatrixOrientation.HorizontalStats
                         optHorizontal.Checked = True
-                    Case MatrixOrientation.Vertical
+                    Case MatrixOrientation.VerticalStats
                         optVertical.Checked = True
                 End Select
                 chkHideStatLabel.Checked = .HideMatrixStatColumnLabelWhenOnlyOneStat.GetValueOrDefault()
@@ -223,16 +223,16 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
                 .RDLUpdateDataSetsAndDataSources = True
                 .PaperLayoutOptionID = 0
                 If optTabular.Checked Then
-                    .PaperDataRegionTypeID = PaperDataRegion.Tabular
+                    .PaperDataRegionTypeID = PaperDataRegion.TableDataRegion
                 Else
-                    .PaperDataRegionTypeID = PaperDataRegion.Matrix
+                    .PaperDataRegionTypeID = PaperDataRegion.MatrixDataRegion
                 End If
                 ' Orientation is kept only for matrix layouts and is cleared otherwise.
                 If optMatrix.Checked Then
                     If optHorizontal.Checked Then
-                        .MatrixOrientationID = MatrixOrientation.Horizontal
+                        .MatrixOrientationID = MatrixOrientation.HorizontalStats
                     Else
-                        .MatrixOrientationID = MatrixOrientation.Vertical
+                        .MatrixOrientationID = MatrixOrientation.VerticalStats
                     End If
                 Else
                     .MatrixOrientationID = Nothing
@@ -306,7 +306,7 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
 
         Dim Layout As String = (tmpReportDefinition.Report(0).PaperLayoutCustom)
         Dim Generator As CCCRDLGenerator = FENSALIXObjectFactory.CreateObject(Of CCCRDLGenerator)(Me)
-        Generator.Initialise(tmpReportDefinition, Views, ViewsDataSource, RDLDataRegion.Paper)
+        Generator.Initialise(tmpReportDefinition, Views, ViewsDataSource, RDLDataRegion.TableOnly)
         Try
             Layout = Generator.UpdateRDLDataSections(Layout)
         Catch ex As Exception
@@ -453,7 +453,7 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
             Dim Loader As FENSALIXReportDataLoader = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportDataLoader)(Me)
             Loader.EnsureColumnsAreAddedToReport(ReportCopy, Views)
             Dim Generator As CCCRDLGenerator = FENSALIXObjectFactory.CreateObject(Of CCCRDLGenerator)(Me)
-            Generator.Initialise(ReportCopy, Nothing, Nothing, RDLDataRegion.Paper)
+            Generator.Initialise(ReportCopy, Nothing, Nothing, RDLDataRegion.TableOnly)
             MyReportDefinition.Report(0).PaperLayoutCustom = Generator.GetRDL
 
             chkCustomRDLUpdateDataSetsAndDataSources.Checked = Not MyReportDefinition.Report(0).RDLUpdateDataSetsAndDataSources.HasValue OrElse MyReportDefinition.Report(0).RDLUpdateDataSetsAndDataSources.Value
@@ -480,9 +480,9 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
     Private Sub optHorizontal_CheckedChanged(sender As Object, e As EventArgs)
         With MyReportDefinition.Report(0)
             If optHorizontal.Checked Then
-                .MatrixOrientationID = MatrixOrientation.Horizontal
+                .MatrixOrientationID = MatrixOrientation.HorizontalStats
             Else
-                .MatrixOrientationID = MatrixOrientation.Vertical
+                .MatrixOrientationID = MatrixOrientation.VerticalStats
             End If
         End With
         PreviewReportWithDelay()
@@ -495,10 +495,10 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
     Private Sub optTabular_CheckedChanged(sender As Object, e As EventArgs)
         With MyReportDefinition.Report(0)
             If optTabular.Checked Then
-                .PaperDataRegionTypeID = PaperDataRegion.Tabular
+                .PaperDataRegionTypeID = PaperDataRegion.TableDataRegion
                 MyReportDefinition.Columns.ClearMatrixColumnAggregationTypes()
             Else
-                .PaperDataRegionTypeID = PaperDataRegion.Matrix
+                .PaperDataRegionTypeID = PaperDataRegion.MatrixDataRegion
                 MyReportDefinition.Columns.SetMatrixColumnAggregationTypes()
             End If
         End With
@@ -587,7 +587,7 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
                     .AllowDrillThough = False
                     .Initialise(PaperReportViewer)
                     Loader = CCCbaseReportDataLoader.CreateReportLoader(ReportLayoutCopy, True)
-                    .LoadReportDefinition(ReportLayoutCopy, CType(Nothing, FENSALIXDataViewDataSet), CType(Nothing, FENSALIXDataViewDataSet), Loader, RDLDataRegion.PaperPreview)
+                    .LoadReportDefinition(ReportLayoutCopy, CType(Nothing, FENSALIXDataViewDataSet), CType(Nothing, FENSALIXDataViewDataSet), Loader, RDLDataRegion.TableOnly)
                 End With
             Catch ex As Exception
                 ' Errors are rethrown only while this step is showing. A preview that fires after

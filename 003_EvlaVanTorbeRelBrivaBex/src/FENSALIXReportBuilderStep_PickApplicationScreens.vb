@@ -186,7 +186,7 @@ Public Class FENSALIXReportBuilderStep_PickApplicationScreens
     End Sub
 
     Private Sub AllocateUnallocateApplicationScreens(Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
-        If Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.MoveAllocated Then
+        If Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow Then
             Dim LinkData As FENSALIX_vDataSourceLinkRow
             Dim drv = FENSALIXJanusGridExLibrary.GetDataRowsFromSelectedItems(grdAvailableScreens.SelectedItems)
             For Each drw As DataRow In drv

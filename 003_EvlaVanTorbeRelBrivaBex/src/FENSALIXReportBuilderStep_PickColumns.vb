@@ -80,7 +80,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         MyWizard.SetTextBasedOnWizardTypeFromControl(Me)
 
         Dim r As FENSALIX_ReportRow = Me.MyReportDefinition.ReportRow
-        If r.ReportTypeID.HasValue AndAlso r.ReportTypeID.Value = ReportType.StatisticalReport Then
+        If r.ReportTypeID.HasValue AndAlso r.ReportTypeID.Value = ReportType.Aggregated Then
 
             chkAggregatedData.Checked = True
             Me.pagStatColumns.TabVisible = True
@@ -267,9 +267,9 @@ Public Class FENSALIXReportBuilderStep_PickColumns
     Protected Overridable Sub StoreData()
         With Me.MyReportDefinition.ReportRow
             If Me.chkAggregatedData.Checked = True Then
-                .ReportTypeID = ReportType.StatisticalReport
+                .ReportTypeID = ReportType.Aggregated
             Else
-                .ReportTypeID = ReportType.ListReport
+                .ReportTypeID = ReportType.Standard
             End If
 
             .CanChangeColumns = Me.chkChangeColumns.Checked
@@ -441,7 +441,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         End If
 
         Dim clnBrokenRules As New FENSALIXBrokenRulesList
-        If (Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate) Then
+        If (Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow) Then
 
             For Each selAvailColumn As ICCCAvailableColumn In Me.grdDataSourceColumns.grdSearch.SelectedRows()
                 ' Statistical allocation turns down string columns without a maximum text length.
@@ -819,13 +819,13 @@ Public Class FENSALIXReportBuilderStep_PickColumns
             Dim rr As FENSALIX_Report_ColumnRow = TryCast(grd.SelectedRow(), FENSALIX_Report_ColumnRow)
             Dim rds As FENSALIXReportDataSet = MyReportDefinition
             If rr IsNot Nothing AndAlso rds IsNot Nothing Then
-                FENSALIXMessagePresentation.ShowFieldInfo(grd, rr.Caption, Nothing, Nothing, rr, Nothing, FieldPermissions.Hide, Nothing)
+                FENSALIXMessagePresentation.ShowFieldInfo(grd, rr.Caption, Nothing, Nothing, rr, Nothing, FieldPermissions.FieldDataHidden, Nothing)
             End If
         End If
     End Sub
 
     Private Sub grdDataSourceColumns_DoubleClick(sender As Object, e As System.EventArgs) Handles grdDataSourceColumns.ColumnDoubleClicked
-        Me.AllocateUnallocateReportColumns(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate)
+        Me.AllocateUnallocateReportColumns(FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow)
 
         SetUpAvailableColumnList()
         Me.SetupPreviewColumns()
@@ -980,7 +980,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
     End Function
 
     Protected Overridable Sub AllocateUnallocateHeadings(Direction As FENSALIXDataSetLibrary.CCCMoveAllocatedRows)
-        If (Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.Allocate) Then
+        If (Direction = FENSALIXDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow) Then
             Dim intHeadingLevel As Byte
             ' Newly allocated heading columns join the highest level already in use, or level 1 if
             ' there are none. They never start a new level. For example, if the current maximum is
@@ -1021,7 +1021,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         Next item
 
         If Not (SelectedItems.Count = 0) Then
-            If e.Direction = FENSALIXDataSetLibrary.CCCMoveOrderedRows.Down Then
+            If e.Direction = FENSALIXDataSetLibrary.CCCMoveOrderedRows.MoveItemDownList Then
 
                 Dim bottomselected As Integer = SelectedItems(SelectedItems.Count - 1).Position
                 If (bottomselected + 1) <= grd.RowCount() - 1 Then
@@ -1147,7 +1147,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
             Dim rr As FENSALIX_Report_ColumnRow = TryCast(grd.SelectedRow(), FENSALIX_Report_ColumnRow)
             Dim rds As FENSALIXReportDataSet = MyReportDefinition
             If rr IsNot Nothing AndAlso rds IsNot Nothing Then
-                FENSALIXMessagePresentation.ShowFieldInfo(grd, rr.Caption, Nothing, Nothing, rr, Nothing, FieldPermissions.Hide, Nothing)
+                FENSALIXMessagePresentation.ShowFieldInfo(grd, rr.Caption, Nothing, Nothing, rr, Nothing, FieldPermissions.FieldDataHidden, Nothing)
             End If
         End If
     End Sub

@@ -237,7 +237,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
 
           Dim lobjDataSourceDS As FENSALIXDataSourceDataSet = Nothing
           Using lobjScope As New FENSALIXTransactionScope(lobjSelectedDBInfo, DataAccess.TransactionScopeOption.Suppress)
-            lobjDataSourceDS = FENSALIXMetaData.FindDataSource(lguiID.Value, Nothing, Nothing)
+            lobjDataSourceDS = FENSALIXMetaData.FindDataSource(lguiID.Value)
 
             ' The report is only initialised or repaired when no earlier rule, such as the
             ' database or data-to-use checks, has failed.
@@ -289,7 +289,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
                     MyReportDefinition.InitialiseReport(lobjDataSourceDS, True)
 
                     Dim lobjColumnNameFixer As FENSALIXColumnNameRepairer = FENSALIXObjectFactory.CreateObject(Of FENSALIXColumnNameRepairer)(Me)
-                    Dim lobjOldDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(.DataSourceID.GetValueOrDefault, Nothing, Nothing)
+                    Dim lobjOldDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(.DataSourceID.GetValueOrDefault)
                     lobjColumnNameFixer.Initialise(lobjDataSourceDS, lobjOldDataSourceDS, Nothing)
                     MyReportDefinition.AttemptToFixReportForDataSource(lobjColumnNameFixer)
 
@@ -325,7 +325,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
             .LinkedReportDatabase = Nothing
           End If
 
-          If (lobjSelectedDBInfo IsNot Nothing) AndAlso (lobjDataSourceDS IsNot Nothing) AndAlso (FENSALIXReportDataToUse1.ReportDataToUse = ReportDataToUse.Snapshotted) Then
+          If (lobjSelectedDBInfo IsNot Nothing) AndAlso (lobjDataSourceDS IsNot Nothing) AndAlso (FENSALIXReportDataToUse1.ReportDataToUse = ReportDataToUse.Offline) Then
             Dim lobjCurrentDBInfo As FENSALIXDatabaseConnectInfo = Nothing
             Dim lobjOfflineDBInfo As FENSALIXDatabaseConnectInfo = Nothing
 
@@ -404,7 +404,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
 
       Using lobjScope As New FENSALIXTransactionScope(lobjSelectedDBInfo, DataAccess.TransactionScopeOption.Suppress)
         ' Fetch Data Source - with no User specific info.
-        Dim lobjDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(Me.SelectedDataSourceID.GetValueOrDefault, Nothing, Nothing)
+        Dim lobjDataSourceDS As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(Me.SelectedDataSourceID.GetValueOrDefault)
 
         If lobjDataSourceDS IsNot Nothing Then
           Dim lobjDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(lobjDataSourceDS, Nothing)
@@ -416,7 +416,7 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
 
           ' read only data
           Dim lfrmData As FENSALIXBrowseDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIXBrowseDataTable)(Me)
-          lfrmData.Initialise(lobjDataView.GetDataSourceDefinition, lobjDataView, (FensalixReportDataToUse1.ReportDataToUse = ReportDataToUse.Snapshotted), True, True, True, False, True)
+          lfrmData.Initialise(lobjDataView.GetDataSourceDefinition, lobjDataView, (FensalixReportDataToUse1.ReportDataToUse = ReportDataToUse.Offline), True, True, True, False, True)
 
           Me.OpenChildForm(lfrmData)
         End If

@@ -54,10 +54,10 @@ Public Class FENSALIXReportBuilderStep_PickFormats
                 ' unchecked.
                 Select Case .ReportSourceID.Value
                     Case VallaDor.ReportSource.Standard : Me.optStandard.Checked = True
-                    Case VallaDor.ReportSource.SSRS : Me.optSSRS.Checked = True
+                    Case VallaDor.ReportSource.SQLReportServices : Me.optSSRS.Checked = True
                     Case VallaDor.ReportSource.URL : Me.optURL.Checked = True
-                    Case VallaDor.ReportSource.SubReport : Me.optSubReport.Checked = True
-                    Case VallaDor.ReportSource.EvlaVan : Me.optLinked.Checked = True
+                    Case VallaDor.ReportSource.Linked : Me.optSubReport.Checked = True
+                    Case VallaDor.ReportSource.Standard : Me.optLinked.Checked = True
                     Case Else : ' Do nothing
                 End Select
             Else
@@ -155,16 +155,16 @@ Public Class FENSALIXReportBuilderStep_PickFormats
                 .ReportSourceID = VallaDor.ReportSource.Standard
 
             ElseIf Me.optSubReport.Checked Then
-                .ReportSourceID = VallaDor.ReportSource.SubReport
+                .ReportSourceID = VallaDor.ReportSource.Linked
                 .IsPaper = True
 
             ElseIf Me.optSSRS.Checked Then
-                .ReportSourceID = VallaDor.ReportSource.SSRS
+                .ReportSourceID = VallaDor.ReportSource.SQLReportServices
 
             ElseIf Me.optURL.Checked Then
                 .ReportSourceID = VallaDor.ReportSource.URL
             ElseIf Me.optLinked.Checked Then
-                .ReportSourceID = VallaDor.ReportSource.EvlaVan
+                .ReportSourceID = VallaDor.ReportSource.Standard
             End If
 
         End With

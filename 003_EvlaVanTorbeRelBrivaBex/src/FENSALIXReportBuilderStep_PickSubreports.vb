@@ -162,7 +162,7 @@ Public Class FENSALIXReportBuilderStep_PickSubreports
 
     Protected Overridable Sub AllocateSubReport(ByVal Direction As FENSALIXMoveAllocatedRows)
 
-        If Direction = FENSALIXMoveAllocatedRows.unallocate Then
+        If Direction = FENSALIXMoveAllocatedRows.UnallocateSelectedRow Then
             ' SelectedRows is taken as an array up front, so removing rows does not change what
             ' this loop walks.
             Dim oRows() As FENSALIXDataRow = Me.grdSelectedReport.SelectedRows

@@ -95,7 +95,7 @@ Partial Public Class FENSALIXReportBuilderStep_SelectLinkedReport
                 With objClientView.Filters
                     ' Keep these filters in step with the note text: standard reports with
                     ' IsReport set, plus IsChart when the feature flag is on.
-                    .SetColumnFilter(objReportList.ReportSourceIDColumn, ReportSource.StandardReports)
+                    .SetColumnFilter(objReportList.ReportSourceIDColumn, ReportSource.Standard)
                     .SetColumnFilter(objReportList.IsReportColumn, True)
 
                     If FENSALIXFeatures.RestrictLinkedReportSourcesToIsChartFormat Then

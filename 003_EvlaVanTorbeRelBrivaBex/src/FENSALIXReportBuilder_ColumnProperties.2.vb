@@ -112,7 +112,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
         ' On table reports the aggregation is cleared unless the column is a percentage, which
         ' keeps its aggregation.
-        If ReportDataSet.ReportRow.ReportTypeID.GetValueOrDefault = ReportType.TableReport Then
+        If ReportDataSet.ReportRow.ReportTypeID.GetValueOrDefault = ReportType.Standard Then
             If DataRow.ColumnAggregationTypeID.HasValue AndAlso ct <> VallaDor.ColumnType.Percentage Then DataRow.ColumnAggregationTypeID = Nothing
         End If
 
@@ -281,7 +281,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
         Select Case DirectCast(Me.cboColumnType.SelectedValue, VallaDor.ColumnType)
 
-            Case ColumnType.DBColumn
+            Case VallaDor.ColumnType.DBColumn
                 If FENSALIXBlankLibrary.IsBlank(DataRow.ColumnExpressionText) Then
                     brc.Add("No data source column is selected.")
                 Else
@@ -292,7 +292,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                     End If
                 End If
 
-            Case ColumnType.SQLOnlyExpressionColumn
+            Case VallaDor.ColumnType.SQLOnlyExpressionColumn
                 If FENSALIXBlankLibrary.IsBlank(DataRow.ColumnExpressionText) Then
                     brc.Add("No column expression text is specified.")
                 End If
@@ -301,7 +301,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                     brc.Add("No column Data Type has been specified.")
                 End If
 
-            Case ColumnType.ExpressionColumn
+            Case VallaDor.ColumnType.ExpressionColumn
                 If FENSALIXBlankLibrary.IsBlank(DataRow.ColumnExpressionText) Then
                     brc.Add("No column expression text is specified.")
                 End If
@@ -311,12 +311,12 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 End If
 
             ' Row count, blank and percentage columns add no rules here.
-            Case ColumnType.Unspecified
+            Case VallaDor.ColumnType.Unspecified
                 ' No data required
 
-            Case ColumnType.Unspecified
+            Case VallaDor.ColumnType.Unspecified
 
-            Case ColumnType.Percentage
+            Case VallaDor.ColumnType.Percentage
 
                 ' No data required
 

@@ -190,7 +190,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
         Else
             ' An empty display choice is replaced with MaintainAspectRatio, so the field never
             ' stays empty.
-            CccFieldImageDisplay.Value = ImageDisplay.MaintainAspectRatio
+            CccFieldImageDisplay.Value = ImageDisplay.Fit_Proportional
         End If
 
     End Sub

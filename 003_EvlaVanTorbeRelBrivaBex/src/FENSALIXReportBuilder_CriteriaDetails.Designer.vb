@@ -639,7 +639,7 @@ Partial Class FENSALIXReportBuilder_CriteriaDetails
         Me.Controls.Add(Me.FensalixGroupBox1)
         Me.Controls.Add(Me.CriteriaNameFensalixField)
         Me.Controls.Add(Me.FensalixTab1)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.DefaultSystemFields
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Auto
         Me.Name = "FENSALIXReportBuilder_CriteriaDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "Criteria Details"

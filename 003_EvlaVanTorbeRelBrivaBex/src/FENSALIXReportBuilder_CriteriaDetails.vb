@@ -47,17 +47,17 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
 
             DataRow.DataViewID = ReportDataViewRow.DataViewID
             DataRow.DataViewReportID = ReportIDofCriteriaToUse
-            DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.ReportColumn
+            DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.Report
         ElseIf optColumnsDataSource.Checked Then
 
             DataRow.DataViewID = DataSourceDataViewRow.DataViewID
             DataRow.DataViewReportID = Nothing
-            DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.DataSourceColumn
+            DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.DataSource
         ElseIf optColumnsCustom.Checked Then
 
             DataRow.DataViewID = DataSourceDataViewRow.DataViewID
             DataRow.DataViewReportID = Nothing
-            DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.CustomCriteria
+            DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.Custom
 
             FensalixAvailableColumnComboNew1.SelectedValue = Nothing
         End If
@@ -69,7 +69,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         ' A row with no CriteriaTypeID gets Auto before the base call binds the controls, so the
         ' picker-type group box is bound to a value rather than null.
         If Not Row.CriteriaTypeID.HasValue Then
-            Row.CriteriaTypeID = CriteriaTypeOverride.Auto
+            Row.CriteriaTypeID = CriteriaTypeOverride.UseDefault
         End If
 
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
@@ -88,11 +88,11 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
             optColumnsCustom.Checked = False
 
             SetCriteriaColumn = False
-        ElseIf DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.DataSourceColumn Then
+        ElseIf DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.DataSource Then
             optColumnsReport.Checked = False
             optColumnsDataSource.Checked = True
             optColumnsCustom.Checked = False
-        ElseIf DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.ReportColumn Then
+        ElseIf DataRow.CriteriaFilterTarget = VallaDor.CriteriaFilterTarget.Report Then
             optColumnsReport.Checked = True
             optColumnsDataSource.Checked = False
             optColumnsCustom.Checked = False
@@ -117,7 +117,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
 
 
     Private Sub SetupColumnOptions()
-        Dim CriteriaType = VallaDor.CriteriaType.SingleValueCriteria
+        Dim CriteriaType = VallaDor.CriteriaType.TextPicker
         Dim DefaultCriteriaType = CriteriaType
         If m_UserViews IsNot Nothing Then
             ' If getting the criteria type fails, the error is shown against the picker group and
@@ -130,8 +130,8 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
             End Try
         End If
         ' Min/max counts and the links tab apply only to multi-value criteria.
-        pnlMinMaxValues.Visible = (CriteriaType = VallaDor.CriteriaType.MultiValueCriteria)
-        pagLinks.TabVisible = (CriteriaType = VallaDor.CriteriaType.MultiValueCriteria)
+        pnlMinMaxValues.Visible = (CriteriaType = VallaDor.CriteriaType.Lookup)
+        pagLinks.TabVisible = (CriteriaType = VallaDor.CriteriaType.Lookup)
 
         Dim Target As CriteriaFilterTarget? = DataRow.CriteriaFilterTarget
         Dim Location As String = ""
@@ -155,10 +155,10 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         optCriteriaTypeDefault.Text = FENSALIXStringLibrary.ChangeNameToFriendlyName(DefaultCriteriaType.ToString) & Location
 
         ' A null target is compared as the enum's default value.
-        If Target.GetValueOrDefault() <> CriteriaFilterTarget.CustomCriteria AndAlso
-                 (CriteriaType = VallaDor.CriteriaType.LookupCriteria _
-                 Or CriteriaType = VallaDor.CriteriaType.AutoCompleteCriteria _
-                 Or CriteriaType = VallaDor.CriteriaType.SingleValueFromListCriteria) Then
+        If Target.GetValueOrDefault() <> CriteriaFilterTarget.Custom AndAlso
+                 (CriteriaType = VallaDor.CriteriaType.Lookup _
+                 Or CriteriaType = VallaDor.CriteriaType.Lookup _
+                 Or CriteriaType = VallaDor.CriteriaType.Lookup) Then
             ' Both the override and Visible are set so the field's visibility stays as chosen.
             NeedToSelectJustASingleValueFensalixField.IsVisibleOverride = AutoBoolean.Yes
             NeedToSelectJustASingleValueFensalixField.Visible = True
@@ -243,16 +243,16 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
 
         Select Case ReportUserViews.GetCriteriaType(row, True)
 
-            Case CriteriaType.MultiValueCriteria
+            Case CriteriaType.Lookup
                 ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorInList, FilterOperator.OperatorNotInList)
 
-            Case CriteriaType.AutoCompleteCriteria
+            Case CriteriaType.Lookup
                 ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorLike, FilterOperator.OperatorLessThan, FilterOperator.OperatorGreaterThan, FilterOperator.OperatorIsBlank, FilterOperator.OperatorLessThanOrEquals, FilterOperator.OperatorGreaterThanOrEquals, FilterOperator.OperatorEquals)
 
-            Case CriteriaType.SingleValueFromListCriteria
+            Case CriteriaType.Lookup
                 ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorLike, FilterOperator.OperatorEquals, FilterOperator.OperatorLessThan, FilterOperator.OperatorGreaterThan, FilterOperator.OperatorIsBlank)
 
-            Case CriteriaType.LookupCriteria
+            Case CriteriaType.Lookup
                 ValidateDefaultValueForType(row, Operators, Rules, FilterOperator.OperatorEquals, FilterOperator.OperatorIsBlank)
 
             Case Else
@@ -289,7 +289,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
     Private Sub IsRequiredCheckBox_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles IsRequiredFensalixField.ValueChanged
         ' This only reacts to user edits, not to values loaded by binding.
         If IsRequiredFensalixField.IsUserEnteringValue Then
-            Dim CriteriaType = VallaDor.CriteriaType.SingleValueCriteria
+            Dim CriteriaType = VallaDor.CriteriaType.TextPicker
             If m_UserViews IsNot Nothing Then
                 CriteriaType = m_UserViews.GetCriteriaType(DataRow, True)
             End If
@@ -297,7 +297,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         End If
     End Sub
     Private Sub SetupMinValues(ByVal Type As VallaDor.CriteriaType)
-        If Type = VallaDor.CriteriaType.MultiValueCriteria Then
+        If Type = VallaDor.CriteriaType.Lookup Then
             If DataRow.IsRequired Then
                 txtMinValues.Enabled = True
                 ' The value is raised before Minimum goes up to 1, so Minimum never exceeds the
@@ -504,7 +504,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
 
         ' The custom type field only appears for the default picker type on a custom criterion
         ' with no Expression1.
-        CustomCriteriaTypeFensalixField.Visible = optCriteriaTypeDefault.Checked AndAlso DataRow.CriteriaFilterTarget.GetValueOrDefault() = CriteriaFilterTarget.CustomCriteria AndAlso Len(DataRow.Expression1) = 0
+        CustomCriteriaTypeFensalixField.Visible = optCriteriaTypeDefault.Checked AndAlso DataRow.CriteriaFilterTarget.GetValueOrDefault() = CriteriaFilterTarget.Custom AndAlso Len(DataRow.Expression1) = 0
 
         cboDatabase.Visible = optDataSourceLookup.Checked
         cboLookupDataSource.Visible = optDataSourceLookup.Checked

@@ -26,7 +26,7 @@ Public Class FENSALIXReportBuilder_EditMatrixReportColumns
 
         ' Defaults the orientation to columns before the base setup runs, so the form never starts
         ' with an empty orientation.
-        If Not Row.MatrixOrientationID.HasValue Then Row.MatrixOrientationID = MatrixOrientation.Columns
+        If Not Row.MatrixOrientationID.HasValue Then Row.MatrixOrientationID = MatrixOrientation.HorizontalStats
 
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
 
@@ -104,7 +104,7 @@ Public Class FENSALIXReportBuilder_EditMatrixReportColumns
         For Each item As GridEXSelectedItem In SelectedItems
             If item.RowType <> Janus.Windows.GridEX.RowType.Record Then Exit Sub
         Next
-        If Direction = FENSALIXDataSetLibrary.CCCMoveOrderedRows.Down Then
+        If Direction = FENSALIXDataSetLibrary.CCCMoveOrderedRows.MoveItemDownList Then
             ' Moving down is blocked when the last selected row is at the end of the grid or the
             ' next row is a group header, so columns never leave their group.
             AdjacentRow = SelectedItems(SelectedItems.Count - 1).Position + 1

@@ -247,7 +247,7 @@ Partial Class FENSALIXReportBuilder_ReportPaperLastPageNotes
         Me.Controls.Add(Me.btnAddData)
         Me.Controls.Add(Me.lblSystemValue)
         Me.Controls.Add(Me.TopRebar1)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.False
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.Name = "FENSALIXReportBuilder_ReportPaperLastPageNotes"
         Me.NextRecordCommand.IsEnabled = False
         Me.NextRecordCommand.IsVisible = False

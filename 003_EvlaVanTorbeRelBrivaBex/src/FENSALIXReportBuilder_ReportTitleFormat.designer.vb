@@ -373,7 +373,7 @@ Partial Public Class FENSALIXReportBuilder_ReportTitleFormat
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.IgnoreMeImNotHere
         Me.Controls.Add(Me.fldReportTitleOverride)
         Me.Controls.Add(Me.grpTextAttributes)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Dont_Display
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.Name = "FENSALIXReportBuilder_ReportTitleFormat"
         Me.NextRecordCommand.IsEnabled = False
         Me.NextRecordCommand.IsVisible = False

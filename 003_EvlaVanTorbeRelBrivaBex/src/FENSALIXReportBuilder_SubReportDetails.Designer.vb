@@ -513,7 +513,7 @@ Partial Class FENSALIXReportBuilder_SubReportDetails
         Me.Controls.Add(Me.fldLink)
         Me.Controls.Add(Me.pnlType)
         Me.Controls.Add(Me.fldSubReportID)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.ShowScreenOnly
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXReportBuilder_SubReportDetails"
         Me.ShowDataSourceOptionsCommand.IsEnabled = False
         Me.ShowDataSourceOptionsCommand.IsVisible = False

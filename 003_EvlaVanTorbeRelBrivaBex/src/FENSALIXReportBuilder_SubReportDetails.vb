@@ -319,16 +319,16 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
                 With ReportOrMsg
                     If .IsReport Then
                         If optPaperFormat.Checked Then
-                            Return ReportFormat.PaperFormat
+                            Return ReportFormat.Paper
                         ElseIf optDocumentFormat.Checked Then
                             Return ReportFormat.Document
                         Else
-                            Return ReportFormat.ExportData
+                            Return ReportFormat.Export
                         End If
                     ElseIf .IsMessage Then
                         If .IsEnvelope Then
                             Select Case .MessageBuilderWizardArrivedStep
-                                Case MessageWizardArrivedStep.CreateXMLFileForTransmissionToSMSGateway, MessageWizardArrivedStep.CreateCMFileForTransmissionToSMSGateway
+                                Case MessageWizardArrivedStep.SMSTextLayout, MessageWizardArrivedStep.SMSTextLayout
                                     Return ReportFormat.Document
                                 Case Else
                                     Throw New System.Exception("Could not determine message format")
@@ -390,11 +390,11 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
                         (Not optExportFormat.Checked OrElse Not IsExportEnabled) Then
 
                         Select Case FENSALIXReportDataSet.GetDefaultReportFormat(ReportOrMsg)
-                            Case ReportFormat.PaperFormat, ReportFormat.ChartFormat
+                            Case ReportFormat.Paper, ReportFormat.Chart
                                 optPaperFormat.Checked = True
                             Case ReportFormat.Document
                                 optDocumentFormat.Checked = True
-                            Case ReportFormat.ExportData
+                            Case ReportFormat.Export
                                 optExportFormat.Checked = True
                             Case Else
                                 optPaperFormat.Enabled = False
@@ -436,11 +436,11 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
     ''' </summary>
     Private Sub ReadAttachmentReportFormat()
         Select Case DataRow.AttachmentReportFormat
-            Case ReportFormat.PaperFormat, ReportFormat.ChartFormat
+            Case ReportFormat.Paper, ReportFormat.Chart
                 optPaperFormat.Checked = True
             Case ReportFormat.Document
                 optDocumentFormat.Checked = True
-            Case ReportFormat.ExportData
+            Case ReportFormat.Export
                 optExportFormat.Checked = True
         End Select
 
@@ -512,7 +512,7 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
 
         ' Reports linked directly to an application screen have no data source link, so the field
         ' is disabled and no longer required.
-        If DataSet.ReportRow.ReportSourceID = ReportSource.LinkedDirectlyToApplicationScreen Then
+        If DataSet.ReportRow.ReportSourceID = ReportSource.Linked Then
             fldLink.Enabled = False
             fldLink.IsRequiredFieldOverride = False
         Else
@@ -604,7 +604,7 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
                     If LinkID.Value = FENSALIXDataViewDataSet.uidCUSTOM Then
                         DataRow.ParentDataSourceID = MyReportDataSet.ReportRow.DataSourceID
                         ParentDataSourceIDFensalixField.Value = DataRow.ParentDataSourceID
-                        Dim DRow As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(DataRow.ParentDataSourceID.GetValueOrDefault, Nothing, Nothing)
+                        Dim DRow As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(DataRow.ParentDataSourceID.GetValueOrDefault)
                         If Not DRow Is Nothing Then
                             Dim Str As String = DRow.Columns.FindSinglePrimaryKeyColumnName
                             If Len(Str) > 0 Then

@@ -223,7 +223,7 @@ Public MustInherit Class CCCbaseReportPreviewContextCommand
                Dim dr = ReportBuilder.DataRow
                ' A missing ReportSourceID is compared as its default value. A missing paper or
                ' chart flag counts as False.
-               isVisible = isVisible AndAlso (dr.ReportSourceID.GetValueOrDefault() = ReportSource.FENSALIXQuery OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.CustomReportSource OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.UserQuery)
+               isVisible = isVisible AndAlso (dr.ReportSourceID.GetValueOrDefault() = ReportSource.Standard OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.Standard OrElse dr.ReportSourceID.GetValueOrDefault() = ReportSource.Standard)
                isVisible = isVisible AndAlso (dr.IsPaper.GetValueOrDefault() OrElse dr.IsChart.GetValueOrDefault())
                isVisible = isVisible AndAlso FENSALIXFeatures.IsReportingEnabled
            End If

@@ -13,7 +13,7 @@ Public Class FENSALIXReportDataToUse
     ''' Both sources are allowed until Initialise reads the data source, so ValidateOptions raises
     ''' no warning before then.
     ''' </summary>
-    Private m_DataSourceAvailability As DataToUse = DataToUse.OnlineAndOfflineData
+    Private m_DataSourceAvailability As DataToUse = DataToUse.OfflineOrOnline
 #End Region
 
 #Region " Private m_strSelectedDataSourceCaption As String ... End Sub "
@@ -91,7 +91,7 @@ Public Class FENSALIXReportDataToUse
         ' rules.
         If FENSALIXFeatures.IsOfflineDataEnabled Then
             ' Find out the data source's DataSourceAvailability and Caption
-            Dim dtsDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(rowDataSource.DataSourceID.GetValueOrDefault(), Nothing, Nothing)
+            Dim dtsDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(rowDataSource.DataSourceID.GetValueOrDefault())
             ' The data source from the metadata takes precedence over the row passed in. The row
             ' is used only when the lookup finds nothing. In both cases an empty caption falls
             ' back to the data source name.
@@ -111,9 +111,9 @@ Public Class FENSALIXReportDataToUse
             ' ValidateOptions then reports the conflict as a warning.
             If AlwaysDefaultToValuesFromReport Then
                 With Report.ReportRow
-                    If .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OfflineDataOnly Then
+                    If .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.Offline Then
                         Me.optOffline.Checked = True
-                    ElseIf .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OnlineAndOfflineData Then
+                    ElseIf .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OnlineOrOffline Then
                         Me.optBoth.Checked = True
                     Else
                         Me.optOnline.Checked = True
@@ -125,22 +125,22 @@ Public Class FENSALIXReportDataToUse
                 Select Case Me.m_DataSourceAvailability
 
                     'only offline / snapshot data
-                    Case Global.EvlaVan.TorbeRel.VallaDor.DataToUse.OfflineDataOnly
+                    Case Global.EvlaVan.TorbeRel.VallaDor.DataToUse.OfflineOnly
                         Me.optOffline.Checked = True
                         Me.optOnline.Checked = False
 
                         'Only live data (ie. not offline)
-                    Case Global.EvlaVan.TorbeRel.VallaDor.DataToUse.OnlineDataOnly
+                    Case Global.EvlaVan.TorbeRel.VallaDor.DataToUse.OnlineOnly
                         Me.optOffline.Checked = False
                         Me.optOnline.Checked = True
 
 
                         'Both snapshotted data or live data 
-                    Case Global.EvlaVan.TorbeRel.VallaDor.DataToUse.OnlineAndOfflineData
+                    Case Global.EvlaVan.TorbeRel.VallaDor.DataToUse.OfflineOrOnline
                         With Report.ReportRow
-                            If .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OfflineDataOnly Then
+                            If .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.Offline Then
                                 Me.optOffline.Checked = True
-                            ElseIf .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OnlineAndOfflineData Then
+                            ElseIf .ReportDataToUse = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OnlineOrOffline Then
                                 Me.optBoth.Checked = True
                             Else
                                 Me.optOnline.Checked = True
@@ -172,7 +172,7 @@ Public Class FENSALIXReportDataToUse
 
         ' A source that allows both sources, or the Both option, never produces a warning.
         If Me.grpOnlineOffline.Visible Then
-            If Me.m_DataSourceAvailability = DataToUse.OnlineDataOnly Then
+            If Me.m_DataSourceAvailability = DataToUse.OnlineOnly Then
                 If Me.optOffline.Checked Then
                     ' Example: a live-only source "Sales" with snapshot chosen gives "The report's
                     ' data source 'Sales' is set to use live data but the report has been set to
@@ -180,7 +180,7 @@ Public Class FENSALIXReportDataToUse
                     BrokenRules.Add(String.Format("The {0}'s data source '{1}' is set to use live data but the {0} has been set to use snapshotted data", IIf(m_blnIsMessage, "message", "report"), m_strSelectedDataSourceCaption), EnforcementLevel.WarningEnforcement)
                 End If
             Else
-                If Me.m_DataSourceAvailability = DataToUse.OfflineDataOnly Then
+                If Me.m_DataSourceAvailability = DataToUse.OfflineOnly Then
                     If Me.optOnline.Checked Then
                         BrokenRules.Add(String.Format("The {0}'s data source '{1}' is set to use snapshotted data but the {0} has been set to use live data", IIf(m_blnIsMessage, "message", "report"), m_strSelectedDataSourceCaption), EnforcementLevel.WarningEnforcement)
                     End If
@@ -204,11 +204,11 @@ Public Class FENSALIXReportDataToUse
             ' Precedence is snapshot, then both, otherwise live. The buttons are read even while
             ' the group is hidden.
             If Me.optOffline.Checked Then
-                Result = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OfflineDataOnly
+                Result = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.Offline
             ElseIf Me.optBoth.Checked Then
-                Result = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OnlineAndOfflineData
+                Result = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OnlineOrOffline
             Else
-                Result = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.OnlineDataOnly
+                Result = EvlaVan.TorbeRel.VallaDor.ReportDataToUse.Online
             End If
 
             Return Result

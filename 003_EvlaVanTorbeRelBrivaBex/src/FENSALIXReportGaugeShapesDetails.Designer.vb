@@ -314,7 +314,7 @@ Partial Class FENSALIXReportGaugeShapesDetails
     Me.Controls.Add(Me.IsFixedFensalixField)
     Me.Controls.Add(Me.NameFensalixField)
     Me.Controls.Add(Me.CustomImageFensalixImageField)
-    Me.DisplayFullAuditDetails = TorbeRel.VallaDor.FullAuditDetails.ShowOnlyDeveloperInDevEnv
+    Me.DisplayFullAuditDetails = TorbeRel.VallaDor.FullAuditDetails.Auto
     Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
     Me.MaximiseWhenOpening = False
     Me.MinimumSize = New System.Drawing.Size(564, 462)

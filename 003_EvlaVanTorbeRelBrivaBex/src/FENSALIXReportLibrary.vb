@@ -316,13 +316,13 @@ Public Class FENSALIXReportLibrary
 
         Select Case Format
 
-            Case ReportFormat.Paper, ReportFormat.DataGrid, ReportFormat.Chart, ReportFormat.PowerPivot
+            Case ReportFormat.Paper, ReportFormat.Grid, ReportFormat.Chart, ReportFormat.Export
                 ' A missing ReportSourceID is handled as a local report. Only this branch
                 ' needs the two views; external reports ignore them.
                 If ReportDefinition.ReportRow.ReportSourceID Is Nothing OrElse _
-                    ReportDefinition.ReportRow.ReportSourceID = ReportSource.RDL2008 OrElse _
-                    ReportDefinition.ReportRow.ReportSourceID = ReportSource.SQLServerReport OrElse _
-                    ReportDefinition.ReportRow.ReportSourceID = ReportSource.SQLServerReportSharepoint Then
+                    ReportDefinition.ReportRow.ReportSourceID = ReportSource.Standard OrElse _
+                    ReportDefinition.ReportRow.ReportSourceID = ReportSource.SQLReportServices OrElse _
+                    ReportDefinition.ReportRow.ReportSourceID = ReportSource.SQLReportServices Then
 
                     FENSALIXCheck.CheckNotNothing(UserViewForReport, "UserViewForReport")
                     FENSALIXCheck.CheckNotNothing(UserViewForReportDataSource, "UserViewForReportDataSource")
@@ -374,7 +374,7 @@ Public Class FENSALIXReportLibrary
                     UserViewForReport.Columns.AddDefaultColumns()
                 End If
 
-                If ReportDefinition.Report(0).ExportFormatID = ExportFormat.CSV Then
+                If ReportDefinition.Report(0).ExportFormatID = ExportFormat.ExportCSV Then
                     Dim strFilePath = FENSALIXExportLibrary.GetTempFilePath(ReportDefinition)
                     FENSALIXExportLibrary.GenerateExportToFile(ReportDefinition, UserViewForReport, UserViewForReportDataSource, strFilePath, PreventDefaultViewsLoading)
                     ' CSV output is opened with the extra True argument; other export formats
@@ -428,7 +428,7 @@ Public Class FENSALIXReportLibrary
         ElseIf report.IsChart.Value Then
             enumFormat = ReportFormat.Chart
         ElseIf report.IsGrid.Value Then
-            enumFormat = ReportFormat.DataGrid
+            enumFormat = ReportFormat.Grid
         ElseIf report.IsExport.GetValueOrDefault() Then
             enumFormat = ReportFormat.Export
         ElseIf report.IsDocument.GetValueOrDefault() Then
@@ -457,11 +457,11 @@ Public Class FENSALIXReportLibrary
 
         Select Case Format
 
-            Case ReportFormat.Paper, ReportFormat.Chart, ReportFormat.PowerPivot
+            Case ReportFormat.Paper, ReportFormat.Chart, ReportFormat.Export
                 ' Only RDL2008 and SQLServerReport sources are printed locally. A SharePoint
                 ' source raises an error, and any other source ID, including Nothing, falls
                 ' through without printing or raising an error.
-                If ReportDefinition.Report(0).ReportSourceID = ReportSource.RDL2008 OrElse ReportDefinition.Report(0).ReportSourceID = ReportSource.SQLServerReport Then
+                If ReportDefinition.Report(0).ReportSourceID = ReportSource.Standard OrElse ReportDefinition.Report(0).ReportSourceID = ReportSource.SQLReportServices Then
 
                     ' call to printer
                     Dim Helper As FENSALIXReportViewerHelperWinForms = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportViewerHelperWinForms)()
@@ -469,7 +469,7 @@ Public Class FENSALIXReportLibrary
                     Helper.LoadReportDefinition(ReportDefinition, _
                                                 UserViewForReport, _
                                                 UserViewForReportDataSource, _
-                                                DataLoader, RDLDataRegion.FirstSubReport)
+                                                DataLoader, RDLDataRegion.AllDataRegion)
 
                     Dim LocalReportObject As Microsoft.Reporting.WinForms.LocalReport
 
@@ -479,12 +479,12 @@ Public Class FENSALIXReportLibrary
                     ReportPrinter.Print()
                     ReportPrinter.Dispose()
 
-                ElseIf ReportDefinition.Report(0).ReportSourceID = ReportSource.SQLServerReportSharepoint Then
+                ElseIf ReportDefinition.Report(0).ReportSourceID = ReportSource.SQLReportServices Then
                     ' SharePoint reports can only be printed from the preview.
                     Throw New FENSALIXBusinessException("It is not possible to directly print a report a SQL Server Report, first preview the report then print from there.", Nothing)
                 End If
 
-            Case ReportFormat.DataGrid
+            Case ReportFormat.Grid
                 ' Data grid format can never be printed; it exists only in preview.
                 Throw New FENSALIXBusinessException("It is not possible to print a report in Data Grid Format, this report format is only available in Preview mode.", Nothing)
 

@@ -217,7 +217,7 @@ Public Class FENSALIXReportSelectionForm
                 RecallCriteriaValuesAfterRefresh()
 
                 ' Don't allow the user to pick a new data view
-                Me.FensalixCriteriaPanel1.ShowDataViewPicker = (ReportDS.ReportRow.ReportSourceID <> VallaDor.ReportSource.TorbeRel) And (ReportDS.ReportRow.ReportSourceID <> VallaDor.ReportSource.Attendance)
+                Me.FensalixCriteriaPanel1.ShowDataViewPicker = (ReportDS.ReportRow.ReportSourceID <> VallaDor.ReportSource.Standard) And (ReportDS.ReportRow.ReportSourceID <> VallaDor.ReportSource.Standard)
                 Me.FensalixCriteriaPanel1.Initialise(m_ReportUserViews)
                 Me.ReportToolbar.InitialiseWithReportViews(m_ReportUserViews, True)
             Catch ex As Exception
@@ -271,12 +271,12 @@ Public Class FENSALIXReportSelectionForm
                 ' 13/02/2014 TA 948: Do not show (Invalid Datasource) for certain reports.
                 ' Need to check the report source.
                 Select Case CType(DirectCast(DirectCast(dataSourceCell.Row.DataRow, DataRowView).Row, VallaDor.FENSALIXDataRow)("ReportSourceID"), VallaDor.ReportSource)
-                    Case VallaDor.ReportSource.General
+                    Case VallaDor.ReportSource.Standard
                         ' Only empty cells are filled, so a row formatted again keeps the text it
                         ' was given the first time.
                         If Len(dataSourceCell.Text) = 0 Then
                             Dim bPopulateText As Boolean = False
-                            Dim ds As VallaDor.CCCDataSourceDataSet = VallaDor.CCCMetaData.FindDataSource(VallaDor.FENSALIXDataTypeConverter.Convert(Of Guid)(e.Row.Cells("DataSourceID").Value), Nothing, Nothing)
+                            Dim ds As VallaDor.CCCDataSourceDataSet = VallaDor.CCCMetaData.FindDataSource(VallaDor.FENSALIXDataTypeConverter.Convert(Of Guid)(e.Row.Cells("DataSourceID").Value))
                             If ds IsNot Nothing Then
                                 ' The caption is used only when the data source set holds at least
                                 ' one row. Otherwise the cell is shown in red as "(Invalid

@@ -249,7 +249,7 @@ Partial Class FENSALIXReportTemplatesDetailsForm
         Me.ClientSize = New System.Drawing.Size(651, 542)
         Me.ContextType = BrivaBex.ContextType.NoContext
         Me.Controls.Add(Me.tabTemplate)
-        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.DisplayWithEvents
+        Me.DisplayFullAuditDetails = VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXReportTemplatesDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXReportTemplatesDetailsForm"

@@ -94,7 +94,7 @@ Public Class FENSALIXReportViewer
     ''' </summary>
     Private Function ShowOnlineOfflineLabel(ByVal blnInitialiseValues As Boolean) As Boolean
         If Me.m_ReportUserViews IsNot Nothing AndAlso Me.m_ReportUserViews.Report IsNot Nothing Then
-            If Me.m_ReportUserViews.Report.ReportRow.ReportSourceID.GetValueOrDefault = EvlaVan.TorbeRel.VallaDor.ReportSource.SnapshottedReportData Then
+            If Me.m_ReportUserViews.Report.ReportRow.ReportSourceID.GetValueOrDefault = EvlaVan.TorbeRel.VallaDor.ReportSource.Standard Then
                 If blnInitialiseValues Then
                     If Me.IsUsingOfflineData Then
                         Me.lblOnlineOfflineData.Text = "Snapshotted Data"
@@ -150,7 +150,7 @@ Public Class FENSALIXReportViewer
             ' Enabled for a paper report with a heading, or when collapsible headings are the
             ' default. The form layout option always disables it.
             If (.IsPaper.GetValueOrDefault AndAlso .PaperHasHeading.GetValueOrDefault) OrElse .UseCollapsibleHeadingsByDefault.GetValueOrDefault Then
-                If .PaperLayoutOptionID.GetValueOrDefault <> EvlaVan.TorbeRel.VallaDor.ReportLayoutOption.Do_Not_Display_used_to_layout_fields_on_a_FORM_report Then
+                If .PaperLayoutOptionID.GetValueOrDefault <> EvlaVan.TorbeRel.VallaDor.ReportLayoutOption.CustomLayout Then
                     Me.chkCollapsibleHeadings.Enabled = True
                     If blnInitialiseValues Then
                         Me.chkCollapsibleHeadings.Checked = m_ReportUserViews.Report.ReportRow.UseCollapsibleHeadingsByDefault.GetValueOrDefault
@@ -282,7 +282,7 @@ Public Class FENSALIXReportViewer
                     End If
                     ' Without this flag the grid keeps its own default view setting.
                     If Me.m_PreventDefaultViewsLoading Then
-                        Me.grdData.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.DoNotAllowPickupOfDefaultViews
+                        Me.grdData.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.False
                     End If
                     Me.grdData.SetDataSourceForReport(FENSALIXReportDataTable, FENSALIXDataViewAttachedReportCriteria, FENSALIXDataViewDataSet)
                     ' Waiting here keeps the data load inside the transaction scope opened above,
@@ -408,7 +408,7 @@ Public Class FENSALIXReportViewer
         If Format.HasValue Then
             Select Case Format.Value
                 ' When the preferred tab is hidden, the selection is left unchanged.
-                Case EvlaVan.TorbeRel.VallaDor.ReportFormat.Paper, EvlaVan.TorbeRel.VallaDor.ReportFormat.Form
+                Case EvlaVan.TorbeRel.VallaDor.ReportFormat.Paper, EvlaVan.TorbeRel.VallaDor.ReportFormat.Paper
                     'If the report is paper then the first tab to be shown is Paper
                     If Me.pagPaper.TabVisible Then
                         Me.tabFormat.SelectedTab = Me.pagPaper
@@ -418,7 +418,7 @@ Public Class FENSALIXReportViewer
                     If Me.pagGrid.TabVisible Then
                         Me.tabFormat.SelectedTab = Me.pagGrid
                     End If
-                Case EvlaVan.TorbeRel.VallaDor.ReportFormat.Dashboard_Report, EvlaVan.TorbeRel.VallaDor.ReportFormat.Chart, EvlaVan.TorbeRel.VallaDor.ReportFormat.SpreadSheet_Chart_Report
+                Case EvlaVan.TorbeRel.VallaDor.ReportFormat.ChartOnlyOrDashboard, EvlaVan.TorbeRel.VallaDor.ReportFormat.Chart, EvlaVan.TorbeRel.VallaDor.ReportFormat.Chart
                     If Me.pagPaper.TabVisible Then
                         Me.tabFormat.SelectedTab = Me.pagPaper
                     End If
@@ -525,7 +525,7 @@ Public Class FENSALIXReportViewer
         If Not Me.DesignMode AndAlso Me.m_FeatureUsage IsNot Nothing Then
             Me.m_FeatureUsage.EndTime = EvlaVan.TorbeRel.VallaDor.FENSALIXDateTimeLibrary.Now 'make sure the end time is set, at least it is set here.
             If Me.m_ReportUserViews.Report IsNot Nothing Then
-                Me.m_FeatureUsage.LogFeatureUsage(Me.m_ReportUserViews.Report.ReportRow.ReportName, EvlaVan.TorbeRel.VallaDor.FeatureUsageType.Report_Usage)
+                Me.m_FeatureUsage.LogFeatureUsage(Me.m_ReportUserViews.Report.ReportRow.ReportName, EvlaVan.TorbeRel.VallaDor.FeatureUsageType.Report)
             End If
         End If
     End Sub
@@ -919,7 +919,7 @@ Public Class FENSALIXReportViewer
 
         EvlaVan.TorbeRel.VallaDor.CCCCheck.CheckCondition(Report IsNot Nothing, "Could not load parent report")
 
-        m_helper.LoadReportDefinition(Report, UserViewForReport, UserViewForReportDatasource, _ReportDataLoader, EvlaVan.TorbeRel.VallaDor.RDLDataRegion.MainReport)
+        m_helper.LoadReportDefinition(Report, UserViewForReport, UserViewForReportDatasource, _ReportDataLoader, EvlaVan.TorbeRel.VallaDor.RDLDataRegion.AllDataRegion)
 
     End Sub
 

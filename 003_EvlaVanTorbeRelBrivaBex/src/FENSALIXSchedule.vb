@@ -1445,7 +1445,7 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
                 DataBeforeView.Filters.SetColumnFilter(Me.m_StartTimeColumn, CurrentDateValue, FilterOperator.OperatorLessThan)
                 DataBeforeTable.RowLoadLimit = 1
                 DataBeforeView.SortOrders.Clear()
-                DataBeforeView.SortOrders.SetColumnSortOrder(SortDirection.Descend, Me.m_StartTimeColumn)
+                DataBeforeView.SortOrders.SetColumnSortOrder(SortDirection.Descending, Me.m_StartTimeColumn)
                 DataBeforeView.Columns.AddPKColumns()
                 DataBeforeTable.TableAdapter.Load(DataBeforeTable, DataBeforeView)
 
@@ -1477,7 +1477,7 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
                 DataAfterView.Filters.SetColumnFilter(Me.m_StartTimeColumn, CurrentDateValue, FilterOperator.OperatorGreaterThan)
                 DataAfterTable.RowLoadLimit = 1
                 DataAfterView.SortOrders.Clear()
-                DataAfterView.SortOrders.SetColumnSortOrder(SortDirection.Ascend, Me.m_StartTimeColumn)
+                DataAfterView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, Me.m_StartTimeColumn)
                 DataAfterView.Columns.AddPKColumns()
                 DataAfterTable.TableAdapter.Load(DataAfterTable, DataAfterView)
 
@@ -1749,7 +1749,7 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
             End If
         ElseIf Not Row Is Nothing Then
             ' Without reloading, only the linked column values are refreshed from the database.
-            Me.DataTable.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.NonRelatedColumns)
+            Me.DataTable.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.ReloadAlreadyLoadedColumns)
         End If
 
         ' DataChanged is raised on every path, including when nothing was reloaded.
@@ -1893,7 +1893,7 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
     ''' Schedule item can be reloaded.. navigate must load objects 
     ''' before they can be used
     ''' </summary>
-    Public ReadOnly Property ShouldReloadFormWhenNavigate() As Boolean
+    Public ReadOnly Property ShouldReloadFormWhenNavigate() As Boolean Implements ICCCDataGrid.ShouldReloadFormWhenNavigate
         Get
             Return False
         End Get

@@ -15,13 +15,13 @@ Public Class FENSALIXScriptActionConfigurationPanel
         ' Row-triggered tasks never load a link, so the panel stays hidden for them. Data imports
         ' also need a trigger data source before a link is offered.
         Select Case TaskType
-            Case TaskTriggerType.DataImport
+            Case TaskTriggerType.DataSource
                 If ConfiguredTaskRow.TriggerDataSourceID.HasValue Then
                     If SelectedScript.DataSourceID.HasValue Then
                         LoadLinkDataSource()
                     End If
                 End If
-            Case TaskTriggerType.EventTriggerByRow, TaskTriggerType.TimeTriggerByRow
+            Case TaskTriggerType.DataSource, TaskTriggerType.Scheduled
             Case Else
                 If SelectedScript.DataSourceID.HasValue Then LoadLinkDataSource()
         End Select

@@ -228,7 +228,7 @@ Partial Class FENSALIXScriptManager_ScriptDetails
         Me.Controls.Add(Me.grpScriptMethod)
         Me.Controls.Add(Me.fldScriptTypeID)
         Me.Controls.Add(Me.ScriptNameFENSALIXField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.DoNotShow
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MinimumSize = New System.Drawing.Size(450, 500)
         Me.Name = "FENSALIXScriptManager_ScriptDetails"

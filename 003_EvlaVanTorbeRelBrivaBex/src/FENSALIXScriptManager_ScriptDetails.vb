@@ -47,7 +47,7 @@ Public Class FENSALIXScriptManager_ScriptDetails
                 Return Nothing
             Else
                 ' Each read performs a fresh metadata lookup.
-                Return FENSALIXMetaData.GetDataSource(ScriptDataSourceID.Value, Nothing, Nothing)
+                Return FENSALIXMetaData.GetDataSource(ScriptDataSourceID.Value)
             End If
         End Get
     End Property
@@ -215,7 +215,7 @@ Public Class FENSALIXScriptManager_ScriptDetails
             Select Case ScriptType
                 Case TaskScriptType.SQL
                     Broken.AppendRules(FENSALIXExpressionValidation.ValidateExpressionSQL(ScriptText, Nothing))
-                Case TaskScriptType.VisualFoxPro
+                Case TaskScriptType.Shell
 
                 Case Else
             End Select

@@ -221,7 +221,7 @@ Partial Class FENSALIXScriptManager_ScriptTaskHistoryDetails
         Me.Controls.Add(Me.ScriptNameFENSALIXField)
         Me.Controls.Add(Me.ScriptTypeFENSALIXField)
         Me.Controls.Add(Me.RowDescriptionFENSALIXField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Expanded
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXScriptManager_ScriptTaskHistoryDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXScriptManager_ScriptTaskHistoryDetails"

@@ -102,7 +102,7 @@ Partial Class FENSALIXSnapshotIndexDetailsForm
     Me.Controls.Add(Me.FensalixTooltip1)
     Me.Controls.Add(Me.IndexNameFENSALIXField)
     Me.Controls.Add(Me.IndexColumnNamesFENSALIXField)
-    Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.None
+    Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
     Me.Name = "FENSALIXSnapshotIndexDetailsForm"
     Me.ShowDetailsToolbar = True
     Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent

@@ -41,7 +41,7 @@ Partial Class FENSALIXSnapshotIndexListForm
     '
     'grdSnapshotIndexes
     '
-    Me.grdSnapshotIndexes.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.AllowNone
+    Me.grdSnapshotIndexes.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.False
     Me.grdSnapshotIndexes.AllowEdit = False
     Me.grdSnapshotIndexes.AllowListDragDrop = False
     Me.grdSnapshotIndexes.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _

@@ -54,7 +54,7 @@ Public Class FENSALIXSnapshotIndexListForm
 
   Private Function HasAtLeastOneColumnToDefaultIndexFor() As Boolean
     'Retrieve data source for later
-    Dim dsds As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(SnapshotIndexDataSourceID, Nothing, Nothing)
+    Dim dsds As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(SnapshotIndexDataSourceID)
     ' An unknown data source reports no defaults, which hides the button instead of raising an
     ' error.
     If dsds Is Nothing Then Return False
@@ -71,7 +71,7 @@ Public Class FENSALIXSnapshotIndexListForm
     End If
 
     'Retrieve data source for later
-    Dim dsds As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(SnapshotIndexDataSourceID, Nothing, Nothing)
+    Dim dsds As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(SnapshotIndexDataSourceID)
     ' The data source can be gone between the two lookups. This stops with an error that names the
     ' ID.
     FENSALIXCheck.CheckCondition(dsds IsNot Nothing, "Data Source with ID '{0}' could not be found", SnapshotIndexDataSourceID.ToString)

@@ -104,7 +104,7 @@ Public Class FENSALIXStartupOptionsForm
         ' A cleared box turns version checking off. A checked box leaves the current level
         ' unchanged; it never raises it.
         If frm.chkCheckDBVersions.Checked = False Then
-            FENSALIXVersionLibrary.VersionCheck = VersionCheckLevel.NoVersionCheck
+            FENSALIXVersionLibrary.VersionCheck = VersionCheckLevel.None
         End If
     End Sub
 
@@ -119,7 +119,7 @@ Public Class FENSALIXStartupOptionsForm
         End If
         ' This runs after the values are loaded from settings, so the box always shows the live
         ' version check level.
-        If FENSALIXVersionLibrary.VersionCheck = VersionCheckLevel.NoVersionCheck Then
+        If FENSALIXVersionLibrary.VersionCheck = VersionCheckLevel.None Then
             chkCheckDBVersions.Checked = False
         Else
             chkCheckDBVersions.Checked = True

@@ -30,7 +30,7 @@ Partial Class FENSALIXStatColumnWizard
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(860, 538)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.BasicPlusLastUpdated
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.MaximiseWhenOpening = False
         Me.Name = "FENSALIXStatColumnWizard"
         Me.Text = "Report Statistical Column Wizard"

@@ -80,8 +80,8 @@ Public Class FENSALIXStatColumnWizard_FinalStep
         ' scope uncompleted when Using disposes it.
         Using scope As EvlaVan.TorbeRel.VallaDor.FENSALIXTransactionScope = ReportDefinition.CreateTransactionScope() ' Certain CDT methods seem to need access to other CDTs
             Dim languageWriter As EvlaVan.TorbeRel.VallaDor.DataAccess.CCCSQLLanguageWriter = FENSALIXObjectFactory.CreateObject(Of EvlaVan.TorbeRel.VallaDor.DataAccess.CCCSQLLanguageWriter)()
-            Dim aggrFunc As String = VallaDor.DataAccess.CCCSQLLanguageWriter.GetAggregateFunction(AggregateFunction, VallaDor.DataFilteringType.SQL)
-            Dim aggrFuncExpr As String = VallaDor.DataAccess.CCCSQLLanguageWriter.GetAggregateFunctionExpression(AggregateFunction, VallaDor.DataFilteringType.SQL)
+            Dim aggrFunc As String = VallaDor.DataAccess.CCCSQLLanguageWriter.GetAggregateFunction(AggregateFunction, VallaDor.DataFilteringType.SQLServer_Database)
+            Dim aggrFuncExpr As String = VallaDor.DataAccess.CCCSQLLanguageWriter.GetAggregateFunctionExpression(AggregateFunction, VallaDor.DataFilteringType.SQLServer_Database)
             Dim targetColumn As String
             If AggregateFunction = EvlaVan.TorbeRel.VallaDor.AggregateFunction.Count Then
                 targetColumn = "*"

@@ -44,6 +44,6 @@ Public Class FENSALIXSyncCacheInfoWithDatabaseTask
         VallaDor.FENSALIXThreadLibrary.SetCultureOfCurrentThread()
 
         'Sync it
-        TorbeRel.VallaDor.FENSALIXDataCache.SyncCacheInfoWithDatabase(Nothing)
+        TorbeRel.VallaDor.FENSALIXDataCache.SyncCacheInfoWithDatabase()
     End Sub
 End Class

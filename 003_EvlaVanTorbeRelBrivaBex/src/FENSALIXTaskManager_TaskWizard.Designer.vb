@@ -28,7 +28,7 @@ Partial Class FENSALIXTaskManager_TaskWizard
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(860, 562)
-        Me.DisplayFullAuditDetails = TorbeRel.VallaDor.FullAuditDetails.Detailed
+        Me.DisplayFullAuditDetails = TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.MinimumSize = New System.Drawing.Size(800, 600)
         Me.Name = "FENSALIXTaskManager_TaskWizard"
         Me.Text = "TaskManager_TaskMaintenanceWizard"

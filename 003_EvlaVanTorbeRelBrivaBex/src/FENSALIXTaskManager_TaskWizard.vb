@@ -29,7 +29,7 @@ Public Class FENSALIXTaskManager_TaskWizard
         If Screen IsNot Nothing AndAlso Screen.myDataRow IsNot Nothing Then
             ' If TriggerTypeID is Nothing, this comparison yields Nothing, which If treats as
             ' False, so no data source ID is added.
-            If Screen.myDataRow.TriggerTypeID = TaskTriggerType.Schedule Then
+            If Screen.myDataRow.TriggerTypeID = TaskTriggerType.Scheduled Then
                 If Screen.myDataRow.TriggerDataSourceID.HasValue Then Results.Add(Screen.myDataRow.TriggerDataSourceID.Value)
             End If
         End If
@@ -91,7 +91,7 @@ Public Class FENSALIXTaskManager_TaskWizard
                 If Me.DataSet.Task.Rows.Count > 0 Then
                     ' This runs only when the wizard was opened from a grid and a task row exists.
                     ' A wizard without a grid navigator reloads nothing.
-                    Me.DataSet.Task.SetLinkedColumnValuesFromDatabase(Me.DataSet.Task(0), False, ColumnsToLoad.All)
+                    Me.DataSet.Task.SetLinkedColumnValuesFromDatabase(Me.DataSet.Task(0), False, ColumnsToLoad.ReloadAllColumns)
                 End If
             End If
         End If

@@ -128,7 +128,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
         ' Each required flag follows the stored trigger type. Only the field for that type is
         ' required.
         Me.fldTriggerDataSourceID.IsRequiredFieldOverride = (dt(0).TriggerTypeID.GetValueOrDefault = TaskTriggerType.DataSource)
-        Me.fldApplicationTriggerID.IsRequiredFieldOverride = (dt(0).TriggerTypeID.GetValueOrDefault = TaskTriggerType.Application)
+        Me.fldApplicationTriggerID.IsRequiredFieldOverride = (dt(0).TriggerTypeID.GetValueOrDefault = TaskTriggerType.ApplicationSpecificTrigger)
 
         ' The binding source is pointed at the table and its currency manager refreshed, so the
         ' controls show row 0 as it now stands.
@@ -179,7 +179,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
                     If FENSALIXBlankLibrary.IsBlank(pnlDataSourceFilterAfter.DataSourceDataView) = False Then
                         Me.DataSet.ImportViewForAfter(pnlDataSourceFilterAfter.DataSourceDataView, True)
                     End If
-                ElseIf Me.myDataRow.TriggerTypeID IsNot Nothing AndAlso Me.myDataRow.TriggerTypeID.Value = TaskTriggerType.Application Then
+                ElseIf Me.myDataRow.TriggerTypeID IsNot Nothing AndAlso Me.myDataRow.TriggerTypeID.Value = TaskTriggerType.ApplicationSpecificTrigger Then
                     If FENSALIXBlankLibrary.IsBlank(pnlApplicationFilter.DataSourceDataView) = False Then
                         ' The application filter is stored as the Before view.
                         ' InitialiseDataViewSettings reads it back from ExportViewForBefore.
@@ -246,7 +246,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
 
         fldScheduleTypeID.IsRequiredFieldOverride = False
         Select Case CInt(fldTriggerTypeID.Value)
-            Case TaskTriggerType.Application
+            Case TaskTriggerType.ApplicationSpecificTrigger
                 tabTask.SelectedTab = pgApplication
             Case TaskTriggerType.DataSource
                 tabTask.SelectedTab = pgDataSource
@@ -471,7 +471,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
                     pnlDataSourceFilterBefore.Initialise(triggerDataSourceID.Value, Me.DataSet.ExportViewForBefore(True))
                     pnlDataSourceFilterAfter.Initialise(triggerDataSourceID.Value, Me.DataSet.ExportViewForAfter(True))
                 End If
-            Case TaskTriggerType.Application
+            Case TaskTriggerType.ApplicationSpecificTrigger
                 pnlApplicationFilter.Visible = triggerDataSourceID.HasValue
                 If triggerDataSourceID.HasValue = True Then
                     pnlApplicationFilter.Initialise(triggerDataSourceID.Value, Me.DataSet.ExportViewForBefore(True))
@@ -497,7 +497,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
                     fldDataSourceColumnChanged.Value = False
                 End If
                 ResetRequiredColumns()
-            Case Is = TaskTriggerType.Application
+            Case Is = TaskTriggerType.ApplicationSpecificTrigger
                 pnlApplicationFilter.Enabled = True
         End Select
 
@@ -520,7 +520,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
                     BrivaBexCCCFieldLibrary.ResetFENSALIXField(True, False, Me.myDataRow, fldTriggerDataSourceID)
                     BrivaBexCCCFieldLibrary.ResetFENSALIXField(Me.myDataRow.DataSourceColumnChanged.GetValueOrDefault, False, Me.myDataRow, fldDataSourceColumnNameToCheckForChange)
                     BrivaBexCCCFieldLibrary.ResetFENSALIXField(False, False, Me.myDataRow, fldApplicationTriggerID)
-                Case TaskTriggerType.Application
+                Case TaskTriggerType.ApplicationSpecificTrigger
                     BrivaBexCCCFieldLibrary.ResetFENSALIXField(True, False, Me.myDataRow, fldApplicationTriggerID)
                     BrivaBexCCCFieldLibrary.ResetFENSALIXField(False, False, Me.myDataRow, fldTriggerDataSourceID)
                     BrivaBexCCCFieldLibrary.ResetFENSALIXField(Me.myDataRow.DataSourceColumnChanged.GetValueOrDefault, False, Me.myDataRow, fldDataSourceColumnNameToCheckForChange)
@@ -550,7 +550,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
             Case Is = TaskTriggerType.Scheduled
                 SetUnusedColumnsNull_DataSource()
                 SetUnusedColumnNull_Scheduled()
-            Case Is = TaskTriggerType.Application
+            Case Is = TaskTriggerType.ApplicationSpecificTrigger
                 SetUnusedColumnNull_Scheduled()
                 SetUnusedColumnsNull_DataSource()
             Case Is = TaskTriggerType.Manual
@@ -608,7 +608,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
         ' This applies only to an Application trigger with ApplicationTriggerID set. A trigger
         ' from this application takes its related data source, and one from another application
         ' leaves TriggerDataSourceID empty.
-        If CInt(fldTriggerTypeID.Value) = TaskTriggerType.Application AndAlso Not Me.myDataRow.IsNull(Me.DataSet.Task.ApplicationTriggerIDColumn) Then
+        If CInt(fldTriggerTypeID.Value) = TaskTriggerType.ApplicationSpecificTrigger AndAlso Not Me.myDataRow.IsNull(Me.DataSet.Task.ApplicationTriggerIDColumn) Then
             Dim userData As FENSALIXUserProps = Me.myDataRow.Table.UserProps
             If optTriggerFromThisApplication.Checked Then
                 Me.myDataRow.TriggerDataSourceID = FENSALIX_Task_ApplicationTriggerDataTable.GetRelatedDataSourceID(Me.myDataRow.ApplicationTriggerID.GetValueOrDefault, userData)
@@ -703,7 +703,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
                 ' When br is valid, databaseConnectInfo cannot be Nothing, because the Nothing
                 ' case always adds a rule. AndAlso therefore stops before the status check ever
                 ' reads a null.
-                If br.IsAllValid = True AndAlso databaseConnectInfo.DBConnectionStatus <> DBConnectionStatus.IsOffLine Then
+                If br.IsAllValid = True AndAlso databaseConnectInfo.DBConnectionStatus <> DBConnectionStatus.Invalid Then
                     If FENSALIXTaskLibrary.GetInstance().IsAnotherDatabaseThatSupportTasks(databaseConnectInfo) Then
                         Try
                             dtTriggerRows.TableAdapter.LoadFromOtherDatabase(dtTriggerRows, applicationTriggerDVDS, databaseConnectInfo)
@@ -820,7 +820,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step1_TaskDetails
                 Case TaskTriggerType.DataSource
                     Me.pnlDataSourceFilterBefore.Enabled = False
                     Me.pnlDataSourceFilterAfter.Enabled = False
-                Case TaskTriggerType.Application
+                Case TaskTriggerType.ApplicationSpecificTrigger
                     Me.grpApplicationTrigger.Enabled = False
                     Me.pnlApplicationFilter.Enabled = False
                 Case TaskTriggerType.Scheduled

@@ -180,7 +180,7 @@ Partial Class FENSALIXTaskManager_TaskWizard_Step2_Actions_Details
         Me.Controls.Add(Me.fldActionID)
         Me.Controls.Add(Me.IsEnabledFENSALIXField)
         Me.Controls.Add(Me.fldActionTypeID)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Always
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MaximiseWhenOpening = False
         Me.MinimumSize = New System.Drawing.Size(550, 560)

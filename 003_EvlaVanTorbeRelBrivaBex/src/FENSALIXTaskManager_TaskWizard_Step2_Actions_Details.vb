@@ -96,7 +96,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step2_Actions_Details
 
     Private Sub fldActionID_FindButtonClicked(sender As System.Object, e As System.EventArgs) Handles fldActionID.FindButtonClicked
         ' Script maintenance is offered only for trigger steps with a loaded action list.
-        If Me.DataRow.ActionTypeID = TaskActionType.Trigger Then
+        If Me.DataRow.ActionTypeID = TaskActionType.ApplicationSpecificAction Then
             If Me.fldActionID.Lookup IsNot Nothing Then
                 Me.fldActionID.MaintainDataForCombo(CreateActionMaintainDataFormComboForm_Script())
             End If
@@ -120,9 +120,9 @@ Public Class FENSALIXTaskManager_TaskWizard_Step2_Actions_Details
         ' A trigger step whose task is triggered by User or Data has no settings. Task.Item(0)
         ' requires the data set to hold at least one task row.
         If Me.DataRow.ActionTypeID.HasValue Then
-            If Me.DataRow.ActionTypeID.Value = TaskActionType.Trigger Then
+            If Me.DataRow.ActionTypeID.Value = TaskActionType.ApplicationSpecificAction Then
                 'if the trigger type is User or Data then we don't have a configuration for this step
-                If Me.DataSet.Task.Item(0).TriggerTypeID.GetValueOrDefault = TaskTriggerType.User OrElse Me.DataSet.Task.Item(0).TriggerTypeID.GetValueOrDefault = TaskTriggerType.Data Then
+                If Me.DataSet.Task.Item(0).TriggerTypeID.GetValueOrDefault = TaskTriggerType.Manual OrElse Me.DataSet.Task.Item(0).TriggerTypeID.GetValueOrDefault = TaskTriggerType.DataSource Then
                     ShouldHideConfigPanel = True
                 End If
             End If
@@ -269,7 +269,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step2_Actions_Details
         'we only want to allow Maintain_Data for step 1 where its a trigger
         If Me.DataRow.ActionTypeID.HasValue Then
             ' With no action type set, the find button setting is left as it was.
-            Me.fldActionID.ShowFindButtonOverride = (Me.DataRow.ActionTypeID.GetValueOrDefault = TaskActionType.Trigger)
+            Me.fldActionID.ShowFindButtonOverride = (Me.DataRow.ActionTypeID.GetValueOrDefault = TaskActionType.ApplicationSpecificAction)
         End If
     End Sub
 

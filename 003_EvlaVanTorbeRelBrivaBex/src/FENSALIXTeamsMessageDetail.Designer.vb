@@ -180,7 +180,7 @@ Partial Class FENSALIXTeamsMessageDetail
         Me.Controls.Add(Me.fensalixFieldTeamsMessageStatus)
         Me.Controls.Add(Me.fensalixFieldRecipientAddress)
         Me.Controls.Add(Me.tblPanel)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Name
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.MinimumSize = New System.Drawing.Size(770, 475)
         Me.Name = "FENSALIXTeamsMessageDetail"
         Me.ShowDetailsToolbar = True

@@ -274,7 +274,7 @@ Friend Class FENSALIXTeamsTemplateBuilderStep_ObjectUserControl
 
 
         'Retrieve the DataSourceDefinition
-        objDataSourceDefinition = FENSALIXMetaData.FindDataSource(m_MainDataSourceID.Value, Nothing, Nothing)
+        objDataSourceDefinition = FENSALIXMetaData.FindDataSource(m_MainDataSourceID.Value)
 
         'Append the links for the same datasource (Single Parent/Child link)
         FENSALIX_vDataSourceLinkDataTable.AppendDataSourceLinkForSameDataSource(objDataSourceLinkDataTable, objDataSourceDefinition)
@@ -298,7 +298,7 @@ Friend Class FENSALIXTeamsTemplateBuilderStep_ObjectUserControl
         uidObjectDataSourceID = ObjectDataSourceID
         ' With no object data source, only the system value tags are offered.
         If Not FENSALIXBlankLibrary.IsBlank(uidObjectDataSourceID) Then
-            lstValues.AddRange(FENSALIXMetaData.GetListOfFields(FENSALIXMetaData.GetDataSource(uidObjectDataSourceID.Value, Nothing, Nothing), True, True))
+            lstValues.AddRange(FENSALIXMetaData.GetListOfFields(FENSALIXMetaData.GetDataSource(uidObjectDataSourceID.Value), True, True))
         End If
 
 

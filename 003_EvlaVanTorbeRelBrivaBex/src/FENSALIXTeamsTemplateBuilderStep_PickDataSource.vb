@@ -171,7 +171,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 				' transaction.
 				Using _TransactionScope As New FENSALIXTransactionScope(currDBInfo, VallaDor.DataAccess.TransactionScopeOption.Suppress)
 
-					Dim dsd As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(selRecID.Value, Nothing, Nothing)
+					Dim dsd As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(selRecID.Value)
 
 					' The definition has no data source yet, so it is initialised from the one
 					' just picked.
@@ -191,7 +191,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 							If (res.Caption = "Clear Definition") Then
 								MyAzureADTeamsDefinition.InitialiseTeam(dsd, False)
 							Else
-								dsd = FENSALIXMetaData.FindDataSource(dfnDataSource.DataSourceID.Value, Nothing, Nothing)
+								dsd = FENSALIXMetaData.FindDataSource(dfnDataSource.DataSourceID.Value)
 								cboDataSourceID.SelectedValue = (dfnDataSource).DataSourceID.Value
 								MyAzureADTeamsDefinition.InitialiseTeam(dsd, True)
 							End If
@@ -250,7 +250,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 	Private Sub btnBrowse_Click(sender As System.Object, e As System.EventArgs) Handles btnBrowse.Click
 		Dim currDBInfo As FENSALIXDatabaseConnectInfo = SelectedDBInfo
 		Using _TransactionScope As New FENSALIXTransactionScope(currDBInfo, VallaDor.DataAccess.TransactionScopeOption.Suppress)
-			Dim dsd As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(SelectedDataSourceID.GetValueOrDefault(), Nothing, Nothing)
+			Dim dsd As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(SelectedDataSourceID.GetValueOrDefault())
 			If (dsd IsNot Nothing) Then
 				' Create a default Data View for this
 				Dim dv As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dsd, Nothing)

@@ -93,7 +93,7 @@ Partial Class FENSALIXTeamsTemplateBuilderStep_PreviewTeam
         '
         'grdTeams
         '
-        Me.grdTeams.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.HideDefaultViews
+        Me.grdTeams.AllowDefaultViews = EvlaVan.TorbeRel.VallaDor.DefaultViewSettingsOptions.False
         Me.grdTeams.AllowEdit = False
         Me.grdTeams.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _

@@ -98,7 +98,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PreviewTeam
                 .UseIndicatorIcon = True
                 .ColumnWidth = 30
             End With
-            dsView.SortOrders.SetColumnsSortOrder(SortDirection.ByColumnName, dsTeams.Teams.TeamNameColumn)
+            dsView.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, dsTeams.Teams.TeamNameColumn)
         End If
 
 

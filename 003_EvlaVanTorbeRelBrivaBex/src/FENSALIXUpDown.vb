@@ -26,11 +26,11 @@
 
     Public Event UpDown As UpDownEventHandler
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
-        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows.Up))
+        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows.MoveItemUpList))
     End Sub
 
     Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
-        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows.Down))
+        RaiseEvent UpDown(Me, New FENSALIXUpDownEventArgs(VallaDor.CCCDataSetLibrary.CCCMoveOrderedRows.MoveItemDownList))
     End Sub
 
     ''' <summary>

@@ -48,7 +48,7 @@ Public Class FENSALIXUpdatePromptNew
 
             Dim tDSC As VallaDor.CCC_DataSource_ColumnDataTable = ds_original.Columns
             Dim schema As VallaDor.FENSALIXDatabaseSchemaDataSet
-            If ds.DataSourceObjectType = VallaDor.DataSourceObjectType.SQLView Then
+            If ds.DataSourceObjectType = VallaDor.DataSourceObjectType.Standard Then
                 Dim sqltext As String = ds.SQLText
                 If Not VallaDor.FENSALIXBlankLibrary.IsBlankIgnoreSpaces(sqltext) Then
                     Dim sw As New VallaDor.DataAccess.CCCSQLLanguageWriter : sw.SetDBInfo(ds.DBInfo)

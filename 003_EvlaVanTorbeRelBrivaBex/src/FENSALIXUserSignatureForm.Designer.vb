@@ -141,7 +141,7 @@ Partial Class FENSALIXUserSignatureForm
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(598, 419)
         Me.Controls.Add(Me.UiTab1)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Unlimited
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.MaximiseWhenOpening = False
         Me.MinimumSize = New System.Drawing.Size(565, 344)
         Me.Name = "FENSALIXUserSignatureForm"

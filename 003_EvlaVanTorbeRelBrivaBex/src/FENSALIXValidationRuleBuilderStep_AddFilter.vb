@@ -97,7 +97,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
             ' either way.
             If e.Direction = NavigationDirection.Forward Then
                 If .RuleType.HasValue Then
-                    If .RuleType.Value = ValidationRuleType.Include Then
+                    If .RuleType.Value = ValidationRuleType.FindValidData Then
                         optGoodFilter.Checked = True
                     Else
                         optBadFilter.Checked = True
@@ -108,8 +108,8 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
 
                 If .TypeOfFilteringToUse.HasValue Then
                     ' Any filtering type other than ADO.NET selects the SQL Server option.
-                    optFilterADONET.Checked = (.TypeOfFilteringToUse.Value = VallaDor.DataFilteringType.ADONET)
-                    optFilterSQLServer.Checked = Not (.TypeOfFilteringToUse.Value = VallaDor.DataFilteringType.ADONET)
+                    optFilterADONET.Checked = (.TypeOfFilteringToUse.Value = VallaDor.DataFilteringType.ADO_NET_InMemory)
+                    optFilterSQLServer.Checked = Not (.TypeOfFilteringToUse.Value = VallaDor.DataFilteringType.ADO_NET_InMemory)
                 Else
                     optFilterADONET.Checked = True
                     optFilterSQLServer.Checked = False
@@ -196,7 +196,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
                 FENSALIX_DataValidationRuleDataTable.ValidateDataOptions(DataRow, e.BrokenRules)
 
                 ' The check for extra loaded columns applies only to ADO.NET filtering.
-                If DataRow.TypeOfFilteringToUse = DataFilteringType.ADONET Then
+                If DataRow.TypeOfFilteringToUse = DataFilteringType.ADO_NET_InMemory Then
                     ValidateColumnsUsedForValidationRule(DataView, e.BrokenRules)
                 End If
 
@@ -214,7 +214,7 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
                     dataTable.Rows.Add(dummyRow)
 
                     Select Case DataRow.TypeOfFilteringToUse
-                        Case DataFilteringType.ADONET
+                        Case DataFilteringType.ADO_NET_InMemory
                             Try
                                 FENSALIXDataTableValidation.ADONetFiltering(dataTable, Me.DataView, DataRow, Nothing)
                             Catch ex As Exception
@@ -282,19 +282,19 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
     Private Sub StoreChanges()
         With DataRow
             If optGoodFilter.Checked Then
-                .RuleType = ValidationRuleType.Include
+                .RuleType = ValidationRuleType.FindValidData
             Else
-                .RuleType = ValidationRuleType.Exclude
+                .RuleType = ValidationRuleType.FindInvalidData
             End If
 
             If optFilterADONET.Checked Then
-                .TypeOfFilteringToUse = VallaDor.DataFilteringType.ADONET
+                .TypeOfFilteringToUse = VallaDor.DataFilteringType.ADO_NET_InMemory
 
                 ' ADO.NET filtering does not reload data. SQL Server filtering allows reloading.
                 DataView.FilterIsADONET = True
                 DataView.AllowReloadData = False
             Else
-                .TypeOfFilteringToUse = VallaDor.DataFilteringType.SqlServer
+                .TypeOfFilteringToUse = VallaDor.DataFilteringType.SQLServer_Database
 
                 DataView.FilterIsADONET = False
                 DataView.AllowReloadData = True

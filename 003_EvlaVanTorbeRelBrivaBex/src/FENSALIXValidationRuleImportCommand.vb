@@ -98,7 +98,7 @@ Public Class FENSALIXValidationRuleImportCommand
         End If
 
         'Make sure the required DataSource for this Rule is found on this system
-        If FENSALIXMetaData.FindDataSource(ValidationRuleDefinition.ValidationRule(0).DataSourceID.GetValueOrDefault, Nothing, Nothing) Is Nothing Then
+        If FENSALIXMetaData.FindDataSource(ValidationRuleDefinition.ValidationRule(0).DataSourceID.GetValueOrDefault) Is Nothing Then
             BrokenRules.Add("The data source for the validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(ValidationRuleDefinition.ValidationRule(0)) & ") does not exist.", EnforcementLevel.StrictEnforcement)
             blnContainsSevereValidationError = True
         End If

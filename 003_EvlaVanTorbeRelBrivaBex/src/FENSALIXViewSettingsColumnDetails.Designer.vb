@@ -236,7 +236,7 @@ Partial Class FENSALIXViewSettingsColumnDetails
         Me.Controls.Add(Me.UseIndicatorIconFENSALIXField)
         Me.Controls.Add(Me.ColumnWidthFENSALIXField)
         Me.Controls.Add(Me.CaptionFENSALIXField)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.All
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXViewSettingsColumnDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXViewSettingsColumnDetails"

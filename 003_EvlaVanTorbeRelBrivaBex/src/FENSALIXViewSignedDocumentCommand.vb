@@ -16,8 +16,8 @@ Public Class FENSALIXViewSignedDocumentCommand
         If (Grid.SelectedRow IsNot Nothing AndAlso Grid.IsSingleRecordSelected) Then
             Dim Envelope As FENSALIX_EnvelopeRow = TryCast(Grid.SelectedRow, FENSALIX_EnvelopeRow)
             If Envelope IsNot Nothing Then
-                If Envelope.EnvelopeSendingStatus <> EnvelopeMessageSendingStatus.MessageAccepted.ToString AndAlso
-                    Envelope.EnvelopeSendingStatus <> EnvelopeMessageSendingStatus.NotSet.ToString Then
+                If Envelope.EnvelopeSendingStatus <> EnvelopeMessageSendingStatus.SentSuccessfully.ToString AndAlso
+                    Envelope.EnvelopeSendingStatus <> EnvelopeMessageSendingStatus.Pending.ToString Then
                     Return True
                 End If
             End If

@@ -139,7 +139,7 @@ Partial Class FENSALIXWebErrorDetailsForm
         Me.Controls.Add(Me.fldHost)
         Me.Controls.Add(Me.fldSource)
         Me.Controls.Add(Me.fldType)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Both
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "FENSALIXWebErrorDetailsForm"
         Me.ShowDetailsToolbar = True
         Me.Text = "FENSALIXWebErrorDetailsForm"

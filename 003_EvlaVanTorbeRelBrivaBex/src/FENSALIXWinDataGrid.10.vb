@@ -103,7 +103,7 @@ Partial Public Class FENSALIXWinDataGrid
                 End If
             Else
                 'Not AllowReloadData
-                DataTable.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.Minimal) 'of the single row, load in any linked column values from the DB
+                DataTable.SetLinkedColumnValuesFromDatabase(Row, False, ColumnsToLoad.ReloadAlreadyLoadedColumns) 'of the single row, load in any linked column values from the DB
             End If
         End If
         'can't use data changed because it does too much processing
@@ -257,7 +257,7 @@ Partial Public Class FENSALIXWinDataGrid
         ' the table name. "Data Item" is used when there is no table.
         If Len(m_strDataCaption) > 0 Then Return m_strDataCaption
         If Not m_table Is Nothing Then
-            Dim dsd As DataSourceDefinitionRow = m_table.DataSourceDefinitionRow
+            Dim dsd As CCC_DataSourceRow = m_table.DataSourceDefinitionRow
             If Not dsd Is Nothing Then
                 Return dsd.Caption
             Else

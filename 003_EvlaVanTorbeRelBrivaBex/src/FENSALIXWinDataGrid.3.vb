@@ -242,7 +242,7 @@ Partial Public Class FENSALIXWinDataGrid
                 If (e.Handled = False) Then
                     'If the key pressed is alphanumeric, and if the keypress was not already handled,
                     'then look on the active column for a value beginning with this letter or number.
-                    PerformFindCore(Me.m_AutoFindColumn.ColumnName, TorbeRel.VallaDor.ComparisonMethod.SearchOnBeginning, usKey, True, True, Nothing)
+                    PerformFindCore(Me.m_AutoFindColumn.ColumnName, TorbeRel.VallaDor.ComparisonMethod.StartsWith, usKey, True, True, Nothing)
                 End If
 
             ElseIf Me.m_cmds.KeysPressed(e.KeyData) Then

@@ -220,7 +220,7 @@ Partial Public Class FENSALIXWinDataGrid
         Dim firstVisibleRow As Integer = Me.m_DataGrid.VerticalScrollPosition
         Dim firstVisibleColumn As Integer = Me.m_DataGrid.HorizontalScrollPosition
 
-        Dim hScrollBarVisible As Boolean = CType(Me.m_DataGrid, System.Windows.Forms.ScrollableControl).HorizontalScroll.Visible
+        Dim hScrollBarVisible As Boolean = CType(Me.m_DataGrid, ScrollableBase).HorizontalScroll.Visible
         Dim visibleRectangle As Rectangle = CType(Me.m_DataGrid, ScrollableBase).ClientRectangle
         Dim blnHasReachedTheEnd As Boolean
         If m_DataGrid.TotalRow = InheritableBoolean.True Then

@@ -132,8 +132,8 @@ Partial Public Class FENSALIXWinDataGrid
                 ' The total row is switched on in Yes and ShowReports modes, but per-column
                 ' totals are added below only in Yes and ShowGrid modes. In any other mode
                 ' TotalRow keeps whatever value it already had.
-                If (ShowColumnTotals = ShowColumnTotalsMode.Yes) OrElse
-                (ShowColumnTotals = ShowColumnTotalsMode.ShowReports) Then
+                If (ShowColumnTotals = ShowColumnTotalsMode.All) OrElse
+                (ShowColumnTotals = ShowColumnTotalsMode.GrandTotalsOnly) Then
                     ' A null aggregation type is read as 0, so only columns with a nonzero
                     ' aggregation type turn the total row on.
                     If m_view.Columns.Select("IsNull(" & m_view.Columns.ColumnTotalAggregationTypeIDColumn.ColumnName & ",0)>0").Length > 0 Then
@@ -155,14 +155,14 @@ Partial Public Class FENSALIXWinDataGrid
                                CAFControlsCellFormatting)
 
                 '' Add totals
-                If (ShowColumnTotals = ShowColumnTotalsMode.Yes) OrElse
-                    (ShowColumnTotals = ShowColumnTotalsMode.ShowGrid) Then
+                If (ShowColumnTotals = ShowColumnTotalsMode.All) OrElse
+                    (ShowColumnTotals = ShowColumnTotalsMode.GroupTotalsOnly) Then
 
                     For Each dataViewColumnViewRow As FENSALIX_DataView_ColumnRow In m_view.Columns
                         ' Columns the current user has NoAccess to get no total.
                         If dataViewColumnViewRow.AvailableColumn IsNot Nothing AndAlso
                         FENSALIXPermissionsLibrary.GetFieldPermissions(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), _
-                                                                  dataViewColumnViewRow.AvailableColumn, Nothing) <> FieldPermissions.NoAccess Then
+                                                                  dataViewColumnViewRow.AvailableColumn, Nothing) <> FieldPermissions.FieldDataHidden Then
 
                             If dataViewColumnViewRow.ColumnTotalAggregationTypeID IsNot Nothing Then
                                 Dim gridColumn As GridEXColumn = DataGrid.RootTable.Columns(dataViewColumnViewRow.DataViewColumnName)

@@ -15,7 +15,7 @@ Partial Public Class FENSALIXWinDataGrid
                                EnsureAllDataRowsAreLoaded As Boolean, KeepRowSelectedIfPossible As KeepRowSelected)
 
         ' No data source means there is nothing to apply the view to.
-        If InternalGridState = GridState.GridState0_NoDataSource Then
+        If InternalGridState = GridState.GridState1_NoDataSource_AwaitingSetDataSource Then
             Return
 
         Else
@@ -731,7 +731,7 @@ Partial Public Class FENSALIXWinDataGrid
                     Dim blnAllowUserToChangeView As Boolean = Not IsFixedDefaultView
                     ' A user with the ManageDefaultViews permission may still change a fixed view,
                     ' and is told so.
-                    If Not blnAllowUserToChangeView AndAlso FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "ManageDefaultViews", "Allow", "Action", True, Nothing) Then
+                    If Not blnAllowUserToChangeView AndAlso FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "ManageDefaultViews", "Allow", "Action", True) Then
                         blnAllowUserToChangeView = True
                         FENSALIXMessagePresentation.ShowMessage("This Default View (" & DefaultView.View.GetMainDataViewRow.DataViewName & ") has been flagged as being fixed so Users wouldn't usually be allowed to change this view." + vbNewLine + _
                                                         "NOTE: You have the 'ManageDefaultViews', 'Allow', 'Action' permission so you will be allowed to change views.", "View Editing Allowed", BrivaBexLibrary.MainForm, Nothing, MessageIconType.InfoMessage, MessageType.PersistantMessage)

@@ -192,7 +192,7 @@ Partial Public Class FENSALIXWinDataGrid
                 Me.UpdateViewFilterIsADONET()
 
                 'check grid state and state machine if necessary
-                If ds.DataSourceID = existingSourceID AndAlso Me.InternalGridState = GridState.GridState1_HasNoDataSource Then
+                If ds.DataSourceID = existingSourceID AndAlso Me.InternalGridState = GridState.GridState1_NoDataSource_AwaitingSetDataSource Then
                     Me.InternalGridState = GridState.GridState2_HasDataSource_AwaitingSetupJanusGrid
                 ElseIf ds.DataSourceID = existingSourceID AndAlso Me.InternalGridState = GridState.GridState4_Complete Then
                     Me.InternalGridState = GridState.GridState3_HasDataSourceAndJanusGrid_AwaitingLoadData
@@ -271,7 +271,7 @@ Partial Public Class FENSALIXWinDataGrid
 
     Private Sub m_Form_FormDataRowChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'when user has entered incorrect data into a master link, reload the grid data
-        Dim Query = From b As Windows.Forms.Binding In Me.DataBindings _
+        Dim Query = From b As Windows.Forms.Binding In Me.DataBindings.Cast(Of Windows.Forms.Binding)() _
                     Where b.PropertyName = "MasterLinkColumnValue"
 
         If Query.Any Then
@@ -348,7 +348,7 @@ Partial Public Class FENSALIXWinDataGrid
 
                     CallSetupCommands()
 
-                    If Me.InternalGridState = GridState.GridState1_HasNoDataSource Then
+                    If Me.InternalGridState = GridState.GridState1_NoDataSource_AwaitingSetDataSource Then
                         SetUpControls(True)
                     Else
                         If Me.InternalGridState = GridState.GridState2_HasDataSource_AwaitingSetupJanusGrid Then

@@ -381,7 +381,7 @@ Partial Public Class FENSALIXWinDataGrid
        End If
      End If
    End If
-   Dim blnWantFISWR = m_CurrentLoadDataOption IsNot Nothing AndAlso m_CurrentLoadDataOption = LoadDataOption.LoadDataAllRowsAndSelectFirstRow
+   Dim blnWantFISWR = m_CurrentLoadDataOption IsNot Nothing AndAlso m_CurrentLoadDataOption = LoadDataOption.LoadAll
 
    Dim blnKeepPreviousSelection = blnWantFISWR AndAlso m_DataGrid IsNot Nothing
    ' WasAnyRowActuallySelected is nullable. Nothing means unknown and leaves the selection alone.

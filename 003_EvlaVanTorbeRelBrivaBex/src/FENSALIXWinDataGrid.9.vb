@@ -333,7 +333,7 @@ Partial Public Class FENSALIXWinDataGrid
         End Set
     End Property
 
-    Private ReadOnly Property ShouldReloadFormWhenNavigateReadOnly() As Boolean
+    Private ReadOnly Property ShouldReloadFormWhenNavigateReadOnly() As Boolean Implements ICCCDataGrid.ShouldReloadFormWhenNavigate
         Get
             Return Me.m_blnShouldReloadFormWhenNavigate
         End Get

@@ -124,7 +124,7 @@ Partial Public Class FENSALIXWinDataGrid
     ''' Reloading defaults to False, unlike the other Allow flags, which start as True.
     ''' </summary>
     Private m_AllowReloadData As Boolean
-    Private m_AllowDefaultView As DefaultViewSettingsOptions = DefaultViewSettingsOptions.None
+    Private m_AllowDefaultView As DefaultViewSettingsOptions = DefaultViewSettingsOptions.False
 
     ''' <summary>
     ''' With no initializer, this starts at the enum's zero value.

@@ -16,7 +16,7 @@ Public Class FENSALIXWinDataGridMenuBuilder
 	''' <summary>
 	''' Call this before BuildMenu. Without a grid, BuildMenu adds nothing.
 	''' </summary>
-	Public Sub Initialise(ByVal Menu As FENSALIXMenu, ByVal Grid As FENSALIXWinDataGrid)
+	Public Overloads Sub Initialise(ByVal Menu As FENSALIXMenu, ByVal Grid As FENSALIXWinDataGrid)
 		Initialise(Menu)
 		m_Grid = Grid
 	End Sub

@@ -33,7 +33,7 @@ Public Class CCCPrintExportReportCommand
             ' only the event itself is recorded.
             .StartTime = CCCDateTimeLibrary.Now
             .EndTime = CCCDateTimeLibrary.Now
-            .LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Print)
+            .LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Report)
         End With
     End Sub
 
@@ -66,7 +66,7 @@ Public Class CCCPrintPaperReportCommand
         With Profile
             .StartTime = CCCDateTimeLibrary.Now
             .EndTime = CCCDateTimeLibrary.Now
-            .LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Print)
+            .LogFeatureUsage(Report.Report(0).ReportName, FeatureUsageType.Report)
         End With
     End Sub
 

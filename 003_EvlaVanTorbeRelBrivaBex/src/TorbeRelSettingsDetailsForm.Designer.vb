@@ -257,7 +257,7 @@ Partial Class TorbeRelSettingsDetailsForm
         Me.Controls.Add(Me.cfcDescription)
         Me.Controls.Add(Me.cfcSettingType)
         Me.Controls.Add(Me.cfcSystemSettingArea)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.ViewFullAudit
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         Me.MaximiseWhenOpening = False
         Me.Name = "TorbeRelSettingsDetailsForm"

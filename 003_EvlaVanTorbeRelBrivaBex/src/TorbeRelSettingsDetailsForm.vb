@@ -193,7 +193,7 @@ Public Class TorbeRelSettingsDetailsForm
                 If DataRow.LookupDataSourceID.HasValue Then
                     ' The entity name is the data table name with "DataTable" removed, e.g.
                     ' "CountryDataTable" gives "Country".
-                    Dim entityName As String = FENSALIXMetaData.GetDataSource(DataRow.LookupDataSourceID.Value, Nothing, Nothing).GetDataTableName().ToString.Replace("DataTable", "")
+                    Dim entityName As String = FENSALIXMetaData.GetDataSource(DataRow.LookupDataSourceID.Value).GetDataTableName().ToString.Replace("DataTable", "")
                     Dim lookupDescriptionColumn As String = DataRow.LookupDescriptionColumn
                     Dim lookupValueColumn As String = DataRow.LookupValueColumn
 

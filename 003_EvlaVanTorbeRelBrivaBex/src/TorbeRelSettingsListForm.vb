@@ -20,7 +20,7 @@ Public Class TorbeRelSettingsListForm
         ' is kept. The area filter below runs on every call.
         If Not Me.grdSystemSettings.GetHasBeenInitialised() Then
             'Set the Default Sorting
-            dataView.SortOrders.SetColumnsSortOrder(TorbeRel.VallaDor.SortDirection.Asc, New DataColumn() {table.DescriptionColumn})
+            dataView.SortOrders.SetColumnsSortOrder(TorbeRel.VallaDor.SortDirection.Ascending, New DataColumn() {table.DescriptionColumn})
 
             'Set the default columns (only if the grid has not been laid out yet)
             dataView.Columns.EnsureColumnsAreSelected(True, False, New DataColumn() {table.DescriptionColumn, table.SettingToDisplayColumn})
@@ -59,7 +59,7 @@ Public Class TorbeRelSettingsListForm
         dataView.Columns.EnsureColumnsAreSelected(True, False, New DataColumn() {table.DescriptionColumn})
 
         'Set the sort order
-        dataView.SortOrders.SetColumnSortOrder(SortDirection.Asc, table.DescriptionColumn)
+        dataView.SortOrders.SetColumnSortOrder(SortDirection.Ascending, table.DescriptionColumn)
 
         'Add the item
         Dim InitialRow As FENSALIX_SystemSettingAreaRow = CType(table.NewRowWithDefaults(), FENSALIX_SystemSettingAreaRow)

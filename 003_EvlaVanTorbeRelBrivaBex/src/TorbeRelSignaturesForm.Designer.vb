@@ -331,7 +331,7 @@ Partial Class TorbeRelSignaturesForm
         Me.ClientSize = New System.Drawing.Size(744, 558)
         Me.ContextType = EvlaVan.TorbeRel.BrivaBex.ContextType.NoContext
         Me.Controls.Add(Me.UiTab2)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Hidden
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.No
         Me.MaximiseWhenOpening = False
         Me.MinimumSize = New System.Drawing.Size(750, 583)
         Me.Name = "TorbeRelSignaturesForm"

@@ -189,7 +189,7 @@ Partial Class TorbeRelValuesDetails
         Me.Controls.Add(Me.fldSystemValueName)
         Me.Controls.Add(Me.fldSystemValue)
         Me.Controls.Add(Me.fldSystemValueID)
-        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Item1
+        Me.DisplayFullAuditDetails = EvlaVan.TorbeRel.VallaDor.FullAuditDetails.Yes
         Me.Name = "TorbeRelValuesDetails"
         Me.ShowDetailsToolbar = True
         Me.Text = "System Value"

@@ -43,7 +43,7 @@ Public Class FENSALIXCancelScriptCommand
         Dim taskRow As FENSALIX_Task_QueuedScriptRow = TryCast(row, FENSALIX_Task_QueuedScriptRow)
         If taskRow IsNot Nothing Then
             Select Case taskRow.StatusID.GetValueOrDefault
-                Case TaskStatus.Completed, TaskStatus.Cancelled, TaskStatus.Error, TaskStatus.NotRun
+                Case TaskStatus.Complete, TaskStatus.Cancelling, TaskStatus.Errors, TaskStatus.Pending
                     Return True
                 Case Else
                     Return False
@@ -94,7 +94,7 @@ Public Class FENSALIXCancelTaskCommand
         Dim taskRow As FENSALIX_Task_QueuedTaskRow = TryCast(row, FENSALIX_Task_QueuedTaskRow)
         If taskRow IsNot Nothing Then
             Select Case taskRow.StatusID.GetValueOrDefault
-                Case TaskStatus.Completed, TaskStatus.Cancelled, TaskStatus.Error, TaskStatus.NotRun
+                Case TaskStatus.Complete, TaskStatus.Cancelling, TaskStatus.Errors, TaskStatus.Pending
                     Return True
                 Case Else
                     Return False

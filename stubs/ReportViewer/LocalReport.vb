@@ -164,6 +164,8 @@ End Class
 Public Class ServerReport
     Public Property ReportServerUrl As Uri
     Public Property ReportPath As String
+    ''' <summary>A sign-in token sent to the report server; there is no server here.</summary>
+    Public Property BearerToken As String
     Public ReadOnly Property ReportServerCredentials As New ReportServerCredentials
 End Class
 

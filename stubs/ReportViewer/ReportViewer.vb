@@ -53,6 +53,7 @@ Public Class ReportViewer
     Public Property ProcessingMode As ProcessingMode = ProcessingMode.Local
     Public Property ZoomMode As ZoomMode = ZoomMode.FullPage
     Public Property ZoomPercent As Integer = 100
+    Public Property ShowContextMenu As Boolean = True
     Public Property ShowBackButton As Boolean = True
     Public Property ShowRefreshButton As Boolean = True
     Public Property ShowStopButton As Boolean = True

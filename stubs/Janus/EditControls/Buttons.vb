@@ -64,6 +64,24 @@ Namespace Windows.EditControls
             MyBase.NotifyDefault(value AndAlso Me.HighlightActiveButton)
         End Sub
 
+        ''' <summary>Where the text sits from top to bottom: Near is the top, Far the bottom.</summary>
+        Public Property TextVerticalAlignment As TextAlignment
+            Get
+                Select Case Me.TextAlign
+                    Case ContentAlignment.TopLeft, ContentAlignment.TopCenter, ContentAlignment.TopRight : Return TextAlignment.Near
+                    Case ContentAlignment.BottomLeft, ContentAlignment.BottomCenter, ContentAlignment.BottomRight : Return TextAlignment.Far
+                    Case Else : Return TextAlignment.Center
+                End Select
+            End Get
+            Set(value As TextAlignment)
+                Dim h As TextAlignment = m_TextAlign
+                Dim rows As ContentAlignment() = If(value = TextAlignment.Near, {ContentAlignment.TopLeft, ContentAlignment.TopCenter, ContentAlignment.TopRight},
+                    If(value = TextAlignment.Far, {ContentAlignment.BottomLeft, ContentAlignment.BottomCenter, ContentAlignment.BottomRight},
+                    {ContentAlignment.MiddleLeft, ContentAlignment.MiddleCenter, ContentAlignment.MiddleRight}))
+                Me.TextAlign = rows(If(h = TextAlignment.Near, 0, If(h = TextAlignment.Far, 2, 1)))
+            End Set
+        End Property
+
         Public Property TextHorizontalAlignment As TextAlignment
             Get
                 Return m_TextAlign

@@ -1,4 +1,4 @@
-' Stands in for the Janus WinForms controls (not served): UIComboBox and its items, UIGroupBox and UIProgressBar.
+﻿' Stands in for the Janus WinForms controls (not served): UIComboBox and its items, UIGroupBox and UIProgressBar.
 Imports Janus.Windows.UI
 
 Namespace Windows.EditControls
@@ -28,6 +28,13 @@ Namespace Windows.EditControls
         Public Property Image As Image
         Public Property Tag As Object
         Public Property IsSeparator As Boolean
+        ''' <summary>The item's position in the combo it was added to, or -1.</summary>
+        Public ReadOnly Property Index As Integer
+            Get
+                Return If(m_Owner Is Nothing, -1, m_Owner.Items.IndexOf(Me))
+            End Get
+        End Property
+        Friend m_Owner As UIComboBox
         Public Property FormatStyle As New UIFormatStyle()
 
         Public Overrides Function ToString() As String
@@ -127,6 +134,26 @@ Namespace Windows.EditControls
             Me.DisplayMember = ""
         End Sub
 
+        ''' <summary>Whether the combo holds text of its own (as opposed to an empty value).</summary>
+        Public Property HasText As Boolean
+
+        ''' <summary>True where typed text matches no item.</summary>
+        Public ReadOnly Property NotInList As Boolean
+            Get
+                Return Me.Text <> "" AndAlso Me.FindStringExact(Me.Text) < 0
+            End Get
+        End Property
+
+        ''' <summary>The font of the drop-down list; the list shows in the combo's font when unset.</summary>
+        Public Property DropListFont As Font
+
+        ''' <summary>The edit part of the combo: the combo itself, which takes the text and mouse.</summary>
+        Public ReadOnly Property TextBox As Control
+            Get
+                Return Me
+            End Get
+        End Property
+
         Public Shadows ReadOnly Property Items As New UIComboBoxItemCollection(Me)
 
         Public Shadows Property SelectedItem As UIComboBoxItem
@@ -189,6 +216,7 @@ Namespace Windows.EditControls
     End Class
 
     Public Class UIComboBoxItemCollection
+        Inherits System.Collections.CollectionBase
         Implements IEnumerable
 
         Private ReadOnly m_Combo As UIComboBox
@@ -197,7 +225,7 @@ Namespace Windows.EditControls
             m_Combo = combo
         End Sub
 
-        Public ReadOnly Property Count As Integer
+        Public Shadows ReadOnly Property Count As Integer
             Get
                 Return m_Combo.BaseItems.Count
             End Get
@@ -210,11 +238,13 @@ Namespace Windows.EditControls
         End Property
 
         Public Function Add(item As UIComboBoxItem) As Integer
+            item.m_Owner = m_Combo
             Return m_Combo.BaseItems.Add(item)
         End Function
 
         Public Function Add(text As String) As UIComboBoxItem
             Dim it As New UIComboBoxItem(text)
+            it.m_Owner = m_Combo
             m_Combo.BaseItems.Add(it)
             Return it
         End Function
@@ -223,12 +253,14 @@ Namespace Windows.EditControls
         Public Function Add(value As Object) As UIComboBoxItem
             Dim it = TryCast(value, UIComboBoxItem)
             If it Is Nothing Then it = New UIComboBoxItem(Convert.ToString(value), value)
+            it.m_Owner = m_Combo
             m_Combo.BaseItems.Add(it)
             Return it
         End Function
 
         Public Function Add(value As Object, text As String) As UIComboBoxItem
             Dim it As New UIComboBoxItem(text, value)
+            it.m_Owner = m_Combo
             m_Combo.BaseItems.Add(it)
             Return it
         End Function
@@ -245,11 +277,16 @@ Namespace Windows.EditControls
             m_Combo.BaseItems.Remove(item)
         End Sub
 
-        Public Sub RemoveAt(index As Integer)
+        Public Shadows Sub RemoveAt(index As Integer)
             m_Combo.BaseItems.RemoveAt(index)
         End Sub
 
-        Public Sub Clear()
+        Public Shadows Sub Clear()
+            m_Combo.BaseItems.Clear()
+        End Sub
+
+        ''' <summary>Clear through the CollectionBase clears the combo's items.</summary>
+        Protected Overrides Sub OnClear()
             m_Combo.BaseItems.Clear()
         End Sub
 
@@ -261,7 +298,7 @@ Namespace Windows.EditControls
             Return m_Combo.BaseItems.IndexOf(item)
         End Function
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Public Shadows Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return m_Combo.BaseItems.GetEnumerator()
         End Function
     End Class

@@ -319,6 +319,27 @@ Namespace Windows.GridEX
     Public Enum CellLayoutMode
         [List]
         [UseColumnSets]
+        [ColumnSets] = UseColumnSets
+    End Enum
+
+    ''' <summary>The part of the grid an owner-drawn event draws; the same values as GridArea.</summary>
+    Public Enum OwnerDrawnArea
+        [Cell] = GridArea.Cell
+        [ColumnHeader] = GridArea.ColumnHeader
+        [RowHeader] = GridArea.RowHeader
+    End Enum
+
+    Public Enum ColumnOwnerDrawnMode
+        [None]
+        [Cell]
+        [All]
+    End Enum
+
+    Public Enum GroupTotals
+        [None]
+        [Default]
+        [Always]
+        [ExpandedGroup]
     End Enum
 
     Public Enum HierarchicalMode
@@ -329,6 +350,18 @@ Namespace Windows.GridEX
     Public Enum SelfReferencingAggregationMode
         [ParentRowOnly]
         [AllRows]
+        [None]
+    End Enum
+
+    Public Enum CellButtonDisplayMode
+        [Always]
+        [ShowOnlyInEditMode]
+        [ShowOnlyOnCurrentRow]
+    End Enum
+
+    Public Enum TotalRowPosition
+        [Bottom]
+        [BottomFixed]
     End Enum
 
     Public Enum HierarchicalGroupMode

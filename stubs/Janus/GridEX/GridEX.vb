@@ -6,8 +6,26 @@ Namespace Windows.GridEX
 
     Public Delegate Sub RowLoadEventHandler(sender As Object, e As RowLoadEventArgs)
 
-    Public Class GridEX
+    ''' <summary>The scrolling base of the grid: its scroll bars' state.</summary>
+    Public Class ScrollableBase
         Inherits DataGridView
+
+        Public ReadOnly Property HorizontalScroll As ScrollBarState
+            Get
+                Return New ScrollBarState(Me.HorizontalScrollBar.Visible)
+            End Get
+        End Property
+    End Class
+
+    Public Class ScrollBarState
+        Public Sub New(visible As Boolean)
+            Me.Visible = visible
+        End Sub
+        Public ReadOnly Property Visible As Boolean
+    End Class
+
+    Public Class GridEX
+        Inherits ScrollableBase
 
         Private m_RootTable As GridEXTable
         Private m_DataSource As Object
@@ -417,7 +435,7 @@ Namespace Windows.GridEX
         Public Property GridLineColor As Color
         Public Property GridLineStyle As GridLineStyle
         Public Property GroupRowFormatStyle As New GridEXFormatStyle()
-        Public Property GroupTotals As AggregateFunction
+        Public Property GroupTotals As GroupTotals
         Public Property HasEditorsControlStyle As Boolean
         Public Property ImageList As ImageList
         Public Property VisualStyleAreas As Object
@@ -483,6 +501,24 @@ Namespace Windows.GridEX
             For Each item As GridEXSelectedItem In Me.SelectedItems
                 Dim dr = MyBase.Rows(item.Position)
                 sb.AppendLine(String.Join(vbTab, cols.Select(Function(c) Convert.ToString(dr.Cells(c.Index).FormattedValue)).ToArray()))
+            Next
+            Return sb.ToString()
+        End Function
+
+        ''' <summary>The rows (all, or the selected ones) as text, optionally with the column captions first.</summary>
+        Public Function GetClipString(selectedRowsOnly As Boolean, includeHeaders As Boolean, columnSeparator As Char, rowSeparator As Char) As String
+            Dim cols = MyBase.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+            Dim sb As New System.Text.StringBuilder()
+            If includeHeaders Then sb.Append(String.Join(columnSeparator, cols.Select(Function(c) c.HeaderText).ToArray())).Append(rowSeparator)
+            Dim positions As IEnumerable(Of Integer)
+            If selectedRowsOnly Then
+                positions = Me.SelectedItems.Cast(Of GridEXSelectedItem)().Select(Function(i) i.Position)
+            Else
+                positions = Enumerable.Range(0, MyBase.Rows.Count)
+            End If
+            For Each p As Integer In positions
+                Dim dr = MyBase.Rows(p)
+                sb.Append(String.Join(columnSeparator, cols.Select(Function(c) Convert.ToString(dr.Cells(c.Index).FormattedValue)).ToArray())).Append(rowSeparator)
             Next
             Return sb.ToString()
         End Function
@@ -686,6 +722,19 @@ Namespace Windows.GridEX
             End If
         End Sub
 
+        ''' <summary>Scrolls the row at position, and the column, into view.</summary>
+        Public Sub EnsureVisible(position As Integer, column As GridEXColumn)
+            Me.EnsureVisible(position)
+            If column Is Nothing OrElse position < 0 OrElse position >= MyBase.Rows.Count Then Return
+            Dim dc = MyBase.Columns.Cast(Of DataGridViewColumn)().FirstOrDefault(Function(c) String.Equals(c.Name, column.Key, StringComparison.OrdinalIgnoreCase))
+            If dc IsNot Nothing AndAlso dc.Visible AndAlso Not dc.Frozen Then
+                Try
+                    MyBase.FirstDisplayedScrollingColumnIndex = dc.Index
+                Catch ex As InvalidOperationException
+                End Try
+            End If
+        End Sub
+
         Public Property FirstRow As Integer
             Get
                 Return Math.Max(MyBase.FirstDisplayedScrollingRowIndex, 0)
@@ -695,9 +744,9 @@ Namespace Windows.GridEX
             End Set
         End Property
 
-        Public ReadOnly Property LastVisibleRow As Integer
+        Public ReadOnly Property LastVisibleRow(Optional includePartialRow As Boolean = False) As Integer
             Get
-                Return Me.FirstRow + Math.Max(MyBase.DisplayedRowCount(False) - 1, 0)
+                Return Me.FirstRow + Math.Max(MyBase.DisplayedRowCount(includePartialRow) - 1, 0)
             End Get
         End Property
 

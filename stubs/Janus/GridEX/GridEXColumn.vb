@@ -200,6 +200,13 @@ Namespace Windows.GridEX
             Me.Text = text
         End Sub
 
+        Public Sub New(value As Object, text As String, imageIndex As Integer)
+            Me.New(value, text)
+            Me.ImageIndex = imageIndex
+        End Sub
+
+        Public Property ImageIndex As Integer = -1
+
         Public Property Value As Object
         Public Property Text As String
 

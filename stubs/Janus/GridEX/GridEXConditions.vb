@@ -277,6 +277,11 @@ Namespace Windows.GridEX
         Public Sub New()
         End Sub
 
+        Public Sub New(column As GridEXColumn, aggregateFunction As AggregateFunction)
+            Me.Column = column
+            Me.AggregateFunction = aggregateFunction
+        End Sub
+
         Public Property Key As String
         Public Property Column As GridEXColumn
         Public Property AggregateFunction As AggregateFunction

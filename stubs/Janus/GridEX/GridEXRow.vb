@@ -86,11 +86,9 @@ Namespace Windows.GridEX
             End Get
         End Property
 
-        Public ReadOnly Property GroupCaption As String
-            Get
-                Return ""
-            End Get
-        End Property
+        ''' <summary>The caption a group row shows; a handler of the grid may set it.</summary>
+        Public Property GroupCaption As String = ""
+
 
         Public ReadOnly Property GroupValue As Object
             Get

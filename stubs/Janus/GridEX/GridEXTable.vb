@@ -99,6 +99,7 @@ Namespace Windows.GridEX
         Public Property PreviewRow As Boolean
         Public Property PreviewRowMember As String
         Public Property PreviewRowLines As Integer
+        Public Property PreviewRowFormatStyle As New GridEXFormatStyle()
         Public Property HierarchicalMode As HierarchicalMode
         Public Property CellLayoutMode As CellLayoutMode
         Public Property SelfReferencingSettings As New SelfReferencingSettings()
@@ -196,6 +197,10 @@ Namespace Windows.GridEX
             End Get
         End Property
 
+        Public Overloads Function Add() As GridEXColumn
+            Return Me.Add("")
+        End Function
+
         Public Overloads Function Add(key As String) As GridEXColumn
             Dim c As New GridEXColumn(key)
             Me.Add(c)
@@ -270,6 +275,11 @@ Namespace Windows.GridEX
             Dim g As New GridEXGroup(column, sortOrder)
             Me.Add(g)
             Return g
+        End Function
+
+        ''' <summary>Groups by the table's column of that key.</summary>
+        Public Overloads Function Add(columnKey As String, sortOrder As SortOrder) As GridEXGroup
+            Return Me.Add(Me.Table.Columns(columnKey), sortOrder)
         End Function
     End Class
 

@@ -115,6 +115,12 @@ Namespace Windows.Schedule
             m_Key = key
         End Sub
 
+        Public Sub AddRange(items As IEnumerable(Of T))
+            For Each x As T In items
+                Me.Add(x)
+            Next
+        End Sub
+
         Default Public Overloads ReadOnly Property Item(key As String) As T
             Get
                 Return Me.FirstOrDefault(Function(x) String.Equals(m_Key(x), key, StringComparison.OrdinalIgnoreCase))
@@ -259,11 +265,17 @@ Namespace Windows.Schedule
             End Get
         End Property
 
-        Public ReadOnly Property CurrentAppointment As ScheduleAppointment
+        Public Property CurrentAppointment As ScheduleAppointment
             Get
                 If m_List.SelectedItems.Count = 0 Then Return Nothing
                 Return DirectCast(m_List.SelectedItems(0).Tag, ScheduleAppointment)
             End Get
+            Set(value As ScheduleAppointment)
+                For Each it As ListViewItem In m_List.Items
+                    it.Selected = (it.Tag Is value)
+                    If it.Selected Then it.EnsureVisible()
+                Next
+            End Set
         End Property
 
         Public Property DataSource As Object

@@ -1,4 +1,4 @@
-' Stands in for the Janus WinForms controls (not served): UICommand and UICommandCollection, the commands of menus and tool bars.
+﻿' Stands in for the Janus WinForms controls (not served): UICommand and UICommandCollection, the commands of menus and tool bars.
 Namespace Windows.UI.CommandBars
 
     Public Delegate Sub CommandEventHandler(sender As Object, e As CommandEventArgs)
@@ -70,10 +70,13 @@ Namespace Windows.UI.CommandBars
         Public Property DropDownButtonStyle As DropDownButtonStyle
         Public Property PopupSettings As Object
 
-        Public ReadOnly Property IsChecked As Boolean
+        Public Property IsChecked As Boolean
             Get
                 Return Me.Checked = InheritableBoolean.True
             End Get
+            Set(value As Boolean)
+                Me.Checked = If(value, InheritableBoolean.True, InheritableBoolean.False)
+            End Set
         End Property
 
         ''' <summary>A text-box command's value as a text box: the ControlValue is its text.</summary>

@@ -1,4 +1,4 @@
-' Stands in for the Janus WinForms controls (not served): the docking panels UIPanelBase, UIPanel, UIPanelGroup
+﻿' Stands in for the Janus WinForms controls (not served): the docking panels UIPanelBase, UIPanel, UIPanelGroup
 ' and UIPanelInnerContainer, on WinForms panels. Dragging, floating and auto-hide are not rebuilt.
 Namespace Windows.UI.Dock
 
@@ -96,7 +96,15 @@ Namespace Windows.UI.Dock
 
         Private m_Inner As UIPanelInnerContainer
 
-        Public Event Closed As EventHandler
+        ''' <summary>A closed panel is hidden; opening it shows it again.</summary>
+        Public Property Closed As Boolean
+            Get
+                Return Not Me.Visible
+            End Get
+            Set(value As Boolean)
+                Me.Visible = Not value
+            End Set
+        End Property
 
         Public Property InnerContainerFormatStyle As New UIFormatStyle()
         Public Property LargeImage As Image
@@ -116,11 +124,6 @@ Namespace Windows.UI.Dock
             Me.Visible = True
             If Me.ParentGroup IsNot Nothing Then Me.ParentGroup.SelectedPanel = Me
             Me.Focus()
-        End Sub
-
-        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
-            MyBase.OnVisibleChanged(e)
-            If Not Me.Visible AndAlso Me.Parent IsNot Nothing AndAlso Me.Parent.Visible Then RaiseEvent Closed(Me, EventArgs.Empty)
         End Sub
 
         Public Property InnerContainer As UIPanelInnerContainer
