@@ -306,6 +306,20 @@ Namespace Windows.EditControls
     Public Class UIGroupBox
         Inherits System.Windows.Forms.GroupBox
 
+        Implements System.ComponentModel.ISupportInitialize
+
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+
+        End Sub
+
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+
+        End Sub
+
         Public Property BorderColor As Color
         Public Property UseThemes As Boolean
         Public Property VisualStyle As VisualStyle

@@ -43,12 +43,6 @@ Namespace Windows.EditControls
         [Near]
     End Enum
 
-    Public Enum NumericEditMode
-        [Number]
-        [Currency]
-        [Percent]
-    End Enum
-
     Public Enum TextAlignment
         [Near]
         [Center]

@@ -27,6 +27,20 @@ Namespace Windows.GridEX
     Public Class GridEX
         Inherits ScrollableBase
 
+        Implements System.ComponentModel.ISupportInitialize
+
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+
+        End Sub
+
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+
+        End Sub
+
         Private m_RootTable As GridEXTable
         Private m_DataSource As Object
         Private m_DataMember As String = ""

@@ -135,6 +135,20 @@ Namespace Windows.Schedule
     Public Class Schedule
         Inherits UserControl
 
+        Implements System.ComponentModel.ISupportInitialize
+
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+
+        End Sub
+
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+
+        End Sub
+
         Private ReadOnly m_List As New ListView() With {.Dock = DockStyle.Fill, .View = System.Windows.Forms.View.Details, .FullRowSelect = True, .HideSelection = False}
         Private ReadOnly m_Bound As New List(Of ScheduleAppointment)
         Private m_DataSource As Object

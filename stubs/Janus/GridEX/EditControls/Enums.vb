@@ -1,6 +1,12 @@
 ' Stands in for the Janus WinForms controls (not served): the enumerations of Janus.Windows.GridEX.EditControls that the callers name.
 Namespace Windows.GridEX.EditControls
 
+    Public Enum NumericEditMode
+        [Number]
+        [Currency]
+        [Percent]
+    End Enum
+
     Public Enum EditButtonStyle
         [Combo]
         [ComboBox]

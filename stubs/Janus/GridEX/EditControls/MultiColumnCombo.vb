@@ -5,6 +5,20 @@ Namespace Windows.GridEX.EditControls
     Public Class MultiColumnCombo
         Inherits EditBase
 
+        Implements System.ComponentModel.ISupportInitialize
+
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+
+        End Sub
+
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+
+        End Sub
+
         Private ReadOnly m_DropDown As New ToolStripDropDown() With {.AutoSize = False, .Padding = Padding.Empty}
         Private ReadOnly m_List As New GridEXDropDown()
         Private m_Value As Object

@@ -136,7 +136,7 @@ Namespace Windows.GridEX.EditControls
         Public Property NullBehavior As NumericEditNullBehavior = NumericEditNullBehavior.SetZeroIfNothing
         Public Property FormatString As String = ""
         Public Property DecimalDigits As Integer = -1
-        Public Property EditMode As Janus.Windows.EditControls.NumericEditMode
+        Public Property EditMode As NumericEditMode
 
         <Bindable(True)>
         Public Property Value As Object

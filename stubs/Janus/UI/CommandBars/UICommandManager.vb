@@ -181,6 +181,14 @@ Namespace Windows.UI.CommandBars
     ''' <summary>A command bar, shown as a ToolStrip (a menu bar where its commands have child commands).</summary>
     Public Class UICommandBar
         Inherits ToolStrip
+        Implements System.ComponentModel.ISupportInitialize
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Public Sub New()
             MyBase.New()
@@ -227,6 +235,14 @@ Namespace Windows.UI.CommandBars
     ''' <summary>The band that holds command bars on one side of a form.</summary>
     Public Class UIRebar
         Inherits FlowLayoutPanel
+        Implements System.ComponentModel.ISupportInitialize
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Public Sub New()
             Me.AutoSize = True
@@ -244,6 +260,14 @@ Namespace Windows.UI.CommandBars
     ''' <summary>A context menu of commands; shown as a ContextMenuStrip built from its commands.</summary>
     Public Class UIContextMenu
         Inherits Component
+        Implements System.ComponentModel.ISupportInitialize
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Private m_Strip As ContextMenuStrip
 

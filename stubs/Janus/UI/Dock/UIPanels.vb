@@ -94,6 +94,20 @@ Namespace Windows.UI.Dock
     Public Class UIPanel
         Inherits UIPanelBase
 
+        Implements System.ComponentModel.ISupportInitialize
+
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+
+        End Sub
+
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+
+        End Sub
+
         Private m_Inner As UIPanelInnerContainer
 
         ''' <summary>A closed panel is hidden; opening it shows it again.</summary>
@@ -145,6 +159,14 @@ Namespace Windows.UI.Dock
     ''' <summary>A group of panels: shown as tabs (GroupStyle Tab) or stacked top to bottom.</summary>
     Public Class UIPanelGroup
         Inherits UIPanelBase
+        Implements System.ComponentModel.ISupportInitialize
+
+        ' The designer brackets its settings with these; nothing waits on them here.
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Private ReadOnly m_Tabs As New TabControl() With {.Dock = DockStyle.Fill, .Visible = False}
         Private m_GroupStyle As PanelGroupStyle = PanelGroupStyle.Tab
