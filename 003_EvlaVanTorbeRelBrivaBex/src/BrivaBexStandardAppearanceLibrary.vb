@@ -711,6 +711,13 @@ Public Class BrivaBexStandardAppearanceLibrary
         End Set
     End Property
 
+    ''' <summary>The colour with its lightness held within Min to Max; hue, saturation and alpha kept.</summary>
+    Private Shared Function EnsureBrightnessIsInRange(ByVal Colour As Color, ByVal Min As Double, ByVal Max As Double) As Color
+        Dim Hsl As CCCHSLColour = RGB_to_HSL(Colour)
+        Hsl.L = Math.Min(Math.Max(Hsl.L, Min), Max)
+        Return HSL_to_RGB(Hsl)
+    End Function
+
     <FENSALIXSpellCheckerIgnore(False)>
     Public Shared Property TabTextColour As Color
         Get

@@ -472,8 +472,8 @@ Step2:
         If DataRow.IsSavedView.GetValueOrDefault = False AndAlso Len(m_ContextName) > 0 Then
             DataRow.ViewContext = m_ContextName
         End If
-        Dim AllScreens = ((DataViewSaveOptions And DataViewSaveOption.AllScreens) = DataViewSaveOption.AllScreens)
-        Dim CurrentScreenOnly = ((DataViewSaveOptions And DataViewSaveOption.CurrentScreenOnly) = DataViewSaveOption.CurrentScreenOnly)
+        Dim AllScreens = ((DataViewSaveOptions And VallaDor.DataViewSaveOptions.SaveForAllScreens) = VallaDor.DataViewSaveOptions.SaveForAllScreens)
+        Dim CurrentScreenOnly = ((DataViewSaveOptions And VallaDor.DataViewSaveOptions.SaveForCurrentScreen) = VallaDor.DataViewSaveOptions.SaveForCurrentScreen)
         ' Current Screen Only is picked when the view has a context and that option is allowed.
         ' Otherwise All Screens is picked if allowed, and Current Screen Only is the fallback.
         If Len(DataRow.ViewContext) > 0 AndAlso CurrentScreenOnly Then

@@ -6,7 +6,7 @@ Public Class CCCMessageBuilderStep_NotificationLayout
     Public Sub New()
 
         Me.lblSMSRecipientField.Text = "Title"
-        Me.CccRequiredFieldIcon1.Visible = False
+        Me.FensalixRequiredFieldIcon1.Visible = False
         Me.cmdAddToRecipient.Text = "Add to Title"
 
         Me.StepName = "Notification Layout"

@@ -466,6 +466,35 @@ Public Class CCCReportActionConfigurationPanel
 
 #Region " Render Formats "
 
+    ''' <summary>
+    ''' Offers the formats the selected report has and checks the stored one (the first the report
+    ''' has where it lacks the stored one); the render formats are loaded with the stored one picked.
+    ''' </summary>
+    Private Sub SetupReportFormat()
+        LoadRenderFormatDropdownList()
+
+        With Me.SelectedReport.Report(0)
+            Me.optReportFormatPaper.Enabled = .IsPaper.GetValueOrDefault
+            Me.optReportFormatDocument.Enabled = .IsDocument.GetValueOrDefault
+            Me.optReportFormatExport.Enabled = .IsExport.GetValueOrDefault
+        End With
+
+        If Me.ActionData.OutputReportFormat = ReportFormat.Document AndAlso Me.optReportFormatDocument.Enabled Then
+            Me.optReportFormatDocument.Checked = True
+        ElseIf Me.ActionData.OutputReportFormat = ReportFormat.Export AndAlso Me.optReportFormatExport.Enabled Then
+            Me.optReportFormatExport.Checked = True
+        ElseIf Me.optReportFormatPaper.Enabled OrElse Not (Me.optReportFormatDocument.Enabled OrElse Me.optReportFormatExport.Enabled) Then
+            Me.optReportFormatPaper.Checked = True
+        ElseIf Me.optReportFormatDocument.Enabled Then
+            Me.optReportFormatDocument.Checked = True
+        Else
+            Me.optReportFormatExport.Checked = True
+        End If
+
+        Me.cboRenderFormat.SelectedValue = CInt(Me.ActionData.PaperRenderFormat)
+        Me.cboRenderFormat.Enabled = Me.optReportFormatPaper.Checked
+    End Sub
+
     Protected Overridable Sub LoadRenderFormatDropdownList()
 
         Dim lookup As CCCLookup

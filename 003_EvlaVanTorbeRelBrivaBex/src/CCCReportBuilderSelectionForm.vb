@@ -770,6 +770,21 @@ Public Class CCCReportBuilderSelectionForm
         End Set
     End Property
 
+    ''' <summary>The paused label shows which message services are paused, and hides when none is.</summary>
+    Private Sub UpdateSendingPaused()
+        Dim PausedText As String = CCC_ServicePausedDataTable.GetPausedServicesText(ServiceType.Email, ServiceType.SMS, ServiceType.Envelope, ServiceType.TeamsMessage)
+        lblSendingPaused.Text = PausedText
+        lblSendingPaused.Visible = Len(PausedText) > 0
+    End Sub
+
+    ''' <summary>The backlog label and its info icon show, with the services as the tooltip, while any message service is over its maximum rate.</summary>
+    Private Sub UpdateMaxMessageRateExceeded()
+        Dim ServicesText As String = CCC_ServicePausedDataTable.GetMaxRateExceededServicesText(ServiceType.Email, ServiceType.SMS, ServiceType.Envelope, ServiceType.TeamsMessage)
+        lblMaxMessageRateExceeded.Visible = Len(ServicesText) > 0
+        infoMaxMessageRateExceeded.Visible = Len(ServicesText) > 0
+        If Len(ServicesText) > 0 Then infoMaxMessageRateExceeded.Tooltip = ServicesText
+    End Sub
+
     Private Sub SetSendingPausedAndMaxRateExceeded()
         ' Nothing is updated in the designer.
         If Not CCCEnvironmentLibrary.IsDesignTime Then

@@ -45,7 +45,7 @@ Public Class CCCSnapshotIndividualDatasourcesConfigurationPanel
         ' The caption column has to be in the view because the sort on the next line uses it.
         dv.Columns.EnsureColumnIsSelected(True, False, dataSourceList.OverriddenCaptionColumn)
         dv.SortOrders.SetColumnSortOrder(SortDirection.Ascending, dataSourceList.OverriddenCaptionColumn)
-        dv.Filters.SetColumnFilter(dataSourceList.OverriddenDataSourceAvailabilityColumn, DataSourceAvailabilityEnum.Available)
+        dv.Filters.SetColumnFilter(dataSourceList.OverriddenDataSourceAvailabilityColumn, DataToUse.OfflineOrOnline)
 
         Dim lookup As New CCCLookup(dataSourceList, dv)
 

@@ -26,7 +26,7 @@ Public Class CCCTaskManagerList
         Get
             ' Builds a comma-separated list of the integer values of Error_ and Terminated, for
             ' use with the isinlist filters. Both status grids use it.
-            Return String.Format("{0},{1}", CInt(CCC_TaskStatus.Error_), CInt(CCC_TaskStatus.Terminated))
+            Return String.Format("{0},{1}", CInt(TaskStatus.Errors), CInt(TaskStatus.Cancelling))
         End Get
     End Property
 

@@ -46,7 +46,7 @@ Public Class WizardArgs
     ''' <summary>
     ''' Direction keeps the default value of NavigationDirection with this overload.
     ''' </summary>
-    Public Sub New(ByVal CurrentStep As CCCBaseWizardStep, ByVal TargetStep As CCCBaseWizardStep)
+    Public Sub New(ByVal CurrentStep As CCCBaseWizardStep, Optional ByVal TargetStep As CCCBaseWizardStep = Nothing)
         Me.CurrentStep = CurrentStep
         ' Every constructor creates its own BrokenRules list, so handlers can add rules
         ' without a null check and never share a list between events.

@@ -126,6 +126,9 @@ Public Class FENSALIXFormAddAnotherCommand
         SetProperties("Save && Add Another", "Save data and start another new record", BrivaBexResourcesLibrary.NewRecord, Keys.N Or Keys.Control Or Keys.Alt)
     End Sub
 
+    ''' <summary>Whether the list behind the form is reloaded to show each record stored.</summary>
+    Public Property ReloadGridWhenAddAnother As Boolean = True
+
     Public Overrides Function GetIsVisible() As Boolean
         Return MyBase.GetIsVisible() AndAlso DataEntryForm IsNot Nothing AndAlso DataEntryForm.FormDataMode = FormDataMode.NewRecord AndAlso DataEntryForm.DataGridNavigator IsNot Nothing
     End Function
@@ -137,8 +140,10 @@ Public Class FENSALIXFormAddAnotherCommand
     Protected Overrides Sub ExecuteCore(ByVal ctl As System.Windows.Forms.Control)
         If AttemptValidateFormAndStoreChanges(ctl) Then
             Dim Navigator As ICCCDataGridNavigator = DataEntryForm.DataGridNavigator
-            Navigator.ReloadListToShowChangedData()
-            Navigator.SetCurrentItem(DataEntryForm.DataRow)
+            If ReloadGridWhenAddAnother Then
+                Navigator.ReloadListToShowChangedData()
+                Navigator.SetCurrentItem(DataEntryForm.DataRow)
+            End If
             DataEntryForm.SetGridNavigator(FormDataMode.NewRecord, Navigator)
             DataEntryForm.InitialiseFormForDataRow(Navigator.GetEditableRow(FormDataMode.NewRecord, DataEntryForm), False)
         End If

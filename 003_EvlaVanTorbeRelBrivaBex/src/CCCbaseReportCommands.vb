@@ -232,7 +232,7 @@ Public Class FENSALIXReportDeleteCommand
         Dim MsgOrReports As String = tbl.DataSourceDefinition.DataSourceRow.Caption
         ' Two confirmations, in order: the general delete prompt, then the usage warning.
         ' Declining either leaves the report untouched.
-        If PromptUserToConfirmDelete(MsgOrReports, 1, True, r.GetRowDescription, CallingControl, r) Then
+        If PromptUserToConfirmDelete(MsgOrReports, 1, True, r.GetRowDescription, CallingControl, {r}) Then
             If GetConformationToDeleteReportReferencedElsewhere(tbl, r, CallingControl) Then
                 'Delete
                 Try

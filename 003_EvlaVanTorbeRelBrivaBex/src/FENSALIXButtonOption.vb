@@ -10,7 +10,7 @@ Public Class FENSALIXButtonOption
 	Public ReadOnly Tooltip As String
 	Public ReadOnly IconResourceName As String
 
-	Public Sub New(ByVal Caption As String, ByVal Tooltip As String)
+	Public Sub New(ByVal Caption As String, Optional ByVal Tooltip As String = "")
 		Me.Caption = Caption
 		Me.Tooltip = Tooltip
 	End Sub

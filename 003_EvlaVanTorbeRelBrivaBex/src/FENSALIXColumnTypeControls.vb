@@ -107,6 +107,11 @@ Public Class FENSALIXColumnTypeControls
     End If
   End Sub
 
+  ''' <summary>The column type drop-down lists the stored column types.</summary>
+  Private Sub SetupDropDownLists()
+    ColumnTypeFENSALIXField.ReloadDropDownList(FENSALIXLookupFactory.GetLookupFromEnum(Of ColumnType)(True, "ColumnType"))
+  End Sub
+
   Private Sub SetupControls_LinkedColumns()
     cboLinkedTable.Visible = Not chkLinkedCustomSQL.Checked
     txtLinkedTable.Visible = chkLinkedCustomSQL.Checked

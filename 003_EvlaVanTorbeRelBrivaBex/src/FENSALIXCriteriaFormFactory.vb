@@ -44,7 +44,7 @@ Public Class FENSALIXCriteriaFormFactory
                 End If
                 Return dateForm
             Case VallaDor.CriteriaType.NumberPicker
-                Dim NumberForm As FENSALIXCriteriaFormForLists
+                Dim NumberForm As FENSALIXCriteriaFormForNumbers
                 NumberForm = VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForNumbers)
                 Return NumberForm
             Case VallaDor.CriteriaType.BooleanPicker

@@ -173,8 +173,8 @@ Public Class FENSALIXExpressionFieldEdit
 
         Dim dtbFilterOperatorsData As FENSALIX_Reference_FilterOperatorDataTable = FENSALIXMetaData.GetFilterOperators()
         ' Only operators without a negative form are listed. The filter is a DataTable.Select
-        ' expression, so the boolean must be in the form ShowBoolean gives.
-        Me.cboOperators.SetDataBinding(dtbFilterOperatorsData.Select(dtbFilterOperatorsData.IncludesNegativeColumn.ColumnName + "=" + ShowBoolean(False)), Nothing)
+        ' expression, so the boolean must be in the form Boolean.FalseString gives.
+        Me.cboOperators.SetDataBinding(dtbFilterOperatorsData.Select(dtbFilterOperatorsData.IncludesNegativeColumn.ColumnName + "=" + Boolean.FalseString), Nothing)
         Me.cboOperators.ValueMember = "Expression"
         Me.cboOperators.DisplayMember = "Expression"
 

@@ -39,14 +39,14 @@ Public Class FENSALIXGridColumnCustomEditorExpressionType
         Select Case optOperator
             ' Range and list comparisons are the only ones that also offer constants.
             Case FilterOperator.OperatorBetween
-                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=False, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=True, fld:=fldMultiColumn)
+                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(False, m_GridAllowReloadData, False, fldMultiColumn)
             Case FilterOperator.OperatorInList
-                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=False, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=True, fld:=fldMultiColumn)
+                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(False, m_GridAllowReloadData, False, fldMultiColumn)
             ' Greater or less than offers numeric kinds only, without constants.
             Case FilterOperator.OperatorGreaterThan, FilterOperator.OperatorLessThan
-                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=True, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=False, fld:=fldMultiColumn)
+                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(False, m_GridAllowReloadData, False, fldMultiColumn)
             Case Else
-                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(NumbersOnly:=False, GridAllowReloadData:=m_GridAllowReloadData, AllowConstant:=False, fld:=fldMultiColumn)
+                FENSALIXLookupFieldLibrary.BuildExpressionTypeDropDownList(False, m_GridAllowReloadData, False, fldMultiColumn)
         End Select
 
         BrivaBexStandardAppearanceLibrary.SetStandardFormAppearance(fldMultiColumn)

@@ -149,7 +149,7 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
 
         ' If the user declines, the list and grid stay unchanged.
         If Not FENSALIXMessagePresentation.ShowAskConfirmDelete(ImportItem.ShortDescription, "", _
-                                                        DeleteTypeSpecifier.Singular, _
+                                                        1, _
                                                         ImportItem.Source, Me.FindForm, Me.btnRemove) Then
             Return
         End If

@@ -289,7 +289,7 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
                 CurrentReport.IsEmail = blnIsEmail
                 CurrentReport.IsDocument = blnIsDocument
             ElseIf Me.cboDataSourceID.SelectedValue.ToString <> CurrentReport.DataSourceID.ToString Then
-                Dim eResult As FENSALIXMessageResult = FENSALIXMessagePresentation.ShowAskCustomQuestion("You have changed the data source the Message is based on." & vbNewLine &
+                Dim eResult As FENSALIXButtonOption = FENSALIXMessagePresentation.ShowAskCustomQuestion("You have changed the data source the Message is based on." & vbNewLine &
                     "Some portions of the Message (Filter, Criteria and Columns) may become invalid because the new data source will contain different columns from the old data source." & vbNewLine &
                     vbNewLine &
                     "Would you like to?",

@@ -441,6 +441,13 @@ Partial Public Class FENSALIXMessageExplorer
     ''' The label and info icon appear together, only when GetMaxRateExceededServicesText
     ''' returns text. That text becomes the tooltip.
     ''' </summary>
+    ''' <summary>The paused label shows which message services are paused, and hides when none is.</summary>
+    Private Sub UpdateSendingPaused()
+        Dim PausedText As String = FENSALIX_ServicePausedDataTable.GetPausedServicesText(ServiceType.Email, ServiceType.SMS, ServiceType.Envelope, ServiceType.TeamsMessage)
+        lblSendingPaused.Text = PausedText
+        lblSendingPaused.Visible = Len(PausedText) > 0
+    End Sub
+
     Private Sub UpdateMaxEmailRateExceeded()
         Dim ServicesText As String = FENSALIX_ServicePausedDataTable. _
                     GetMaxRateExceededServicesText(New ServiceType() {ServiceType.Email})

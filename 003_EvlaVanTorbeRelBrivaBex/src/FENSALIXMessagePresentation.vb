@@ -632,7 +632,7 @@ Public Class FENSALIXMessagePresentation
     ''' <summary>
     ''' Tries to Display the Help Language defined in the Metadata associated with the Control.
     ''' </summary>
-    Public Shared Sub ShowFieldInfo(ByVal Control As Control, ByVal FieldName As String, ByVal Value As Object, ByVal BoundColumn As FENSALIXDataColumn, ByVal ColumnInfo As ICCCAvailableColumn, ByVal Lookup As FENSALIXLookup, ByVal FieldPermissions As FieldPermissions, ByVal ExtraInfo As String)
+    Public Shared Sub ShowFieldInfo(ByVal Control As Control, ByVal FieldName As String, Optional ByVal Value As Object = Nothing, Optional ByVal BoundColumn As FENSALIXDataColumn = Nothing, Optional ByVal ColumnInfo As ICCCAvailableColumn = Nothing, Optional ByVal Lookup As FENSALIXLookup = Nothing, Optional ByVal FieldPermissions As FieldPermissions = Nothing, Optional ByVal ExtraInfo As String = Nothing)
 
         GetInstance.ShowFieldInfoCore(Control, FieldName, Value, BoundColumn, ColumnInfo, Lookup, FieldPermissions, ExtraInfo)
 

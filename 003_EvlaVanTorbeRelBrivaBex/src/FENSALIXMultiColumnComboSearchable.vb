@@ -751,8 +751,8 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
     ''' <summary>
     ''' The selected row as the caller's row type; Nothing where none is selected or it is another type.
     ''' </summary>
-    Public Function GetSelectedRow(Of R As FENSALIXDataRow)() As R
-        Return TryCast(GetSelectedRow(True), R)
+    Public Function GetSelectedRow(Of R As FENSALIXDataRow)(Optional AllowLoadLookup As Boolean = True) As R
+        Return TryCast(GetSelectedRow(AllowLoadLookup), R)
     End Function
     ''' <summary>
     ''' Empty text always gives Nothing, even if a key is still stored. A cached row is preferred

@@ -198,7 +198,7 @@ Public Class FENSALIXNoteList
         Dim shouldRefreshNotes As Boolean = False
         ' Notes load only for a Form context. Any other context type, or no context, clears the
         ' panel.
-        If context IsNot Nothing AndAlso FENSALIXApplicationContext.GetContextType(context) = ApplicationContextType.Form Then
+        If context IsNot Nothing AndAlso FENSALIXApplicationContext.GetContextType(context) = ContextType.HasContext Then
             currentRow = context.GetSelectedItem
             shouldRefreshNotes = context.ShouldDisplayNotes
         End If

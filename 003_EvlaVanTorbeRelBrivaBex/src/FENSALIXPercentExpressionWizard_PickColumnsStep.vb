@@ -66,9 +66,9 @@ Public Class FENSALIXPercentExpressionWizard_PickColumnsStep
 		InitialiseAggregateFunctions()
 
         FensalixPercentWizardReportAvailableColumnsNumerator.Initialise(MyWizard.ReportDefinition, _
-            MyWizard.ReportColumnExpressionFieldToUpdate <> ExpressionFieldEnum.None)
+            MyWizard.GenerateRDLCompatibleExpression)
         FensalixPercentWizardReportAvailableColumnsDenominator.Initialise(MyWizard.ReportDefinition, _
-            MyWizard.ReportColumnExpressionFieldToUpdate <> ExpressionFieldEnum.None)
+            MyWizard.GenerateRDLCompatibleExpression)
 
 	End Sub
 

@@ -98,7 +98,7 @@ Public Class FENSALIXRegExValidationPickColumnForm
         End If
 
         ' Only plain columns are listed; other column types cannot take a validation rule.
-        ColumnOptionsDV.Filters.SetColumnFilter(ColumnOptionsDT.ColumnTypeColumn, FENSALIXDataSourceColumnType.Column)
+        ColumnOptionsDV.Filters.SetColumnFilter(ColumnOptionsDT.ColumnTypeColumn, ColumnType.DBColumn)
 
         'RegEx only applies to string data types
         ColumnOptionsDV.Filters.SetColumnFilter(ColumnOptionsDT.CodeDataTypeColumn, "System.String")

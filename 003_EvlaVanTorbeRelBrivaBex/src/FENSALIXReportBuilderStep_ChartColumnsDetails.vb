@@ -484,6 +484,18 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
 
     End Sub
 
+    ''' <summary>
+    ''' Loads the chart aggregations a column can take; None (an X axis column is not aggregated)
+    ''' only when IncludeNone.
+    ''' </summary>
+    Private Sub LoadChartAggregationTypeCombo(ByVal IncludeNone As Boolean)
+        If IncludeNone Then
+            fldChartAggregationTypeID.ReloadDropDownList(FENSALIXLookupFactory.GetLookupFromEnum(Of AggregateFunction)(True, "ID", AggregateFunction.Pivot, AggregateFunction.CustomSQL))
+        Else
+            fldChartAggregationTypeID.ReloadDropDownList(FENSALIXLookupFactory.GetLookupFromEnum(Of AggregateFunction)(True, "ID", AggregateFunction.None, AggregateFunction.Pivot, AggregateFunction.CustomSQL))
+        End If
+    End Sub
+
     '------------------------------------------------------------------
     Protected Overridable Sub LoadChartAxisCombo()
 

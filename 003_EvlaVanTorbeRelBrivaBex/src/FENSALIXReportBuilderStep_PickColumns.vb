@@ -538,6 +538,25 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         Me.fensalixReportBuilderColumnPreview1.PreviewColumns()
     End Sub
 
+    ''' <summary>
+    ''' The aggregation columns take their lists from the aggregate functions, less those the
+    ''' report column table leaves out of each list.
+    ''' </summary>
+    Private Sub grd_CreateGridColumnCustomEditor(ByVal sender As Object, ByVal e As FENSALIXCreateGridColumnCustomEditorEventArgs)
+        Dim t As FENSALIX_Report_ColumnDataTable = Me.MyReportDefinition.Columns
+        Dim Excluded() As AggregateFunction = Nothing
+        If e.EditableColumnName = t.ColumnAggregationTypeIDColumn.ColumnName Then
+            Excluded = {AggregateFunction.Pivot, AggregateFunction.CustomSQL}
+        ElseIf e.EditableColumnName = t.ColumnTotalAggregationTypeIDColumn.ColumnName Then
+            Excluded = {AggregateFunction.GroupBy, AggregateFunction.Pivot}
+        End If
+        If Excluded IsNot Nothing Then
+            Dim editor As FENSALIXGridColumnCustomEditorEnumLookup(Of AggregateFunction) = FENSALIXObjectFactory.CreateObject(Of FENSALIXGridColumnCustomEditorEnumLookup(Of AggregateFunction))(Me)
+            editor.Initialise(e.Grid, e.EditableColumnName, Excluded)
+            e.EditableColumnCustomEditor = editor
+        End If
+    End Sub
+
     Private Sub grdGrids_CreateDetailsForm(sender As Object, e As TorbeRel.BrivaBex.BrivaBexDetailsFormEventArgs) Handles grdReportColumns.CreateDetailsForm, grdStatColumns.CreateDetailsForm
         Dim columnBuilderStep4 As FENSALIXReportBuilder_ColumnProperties = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilder_ColumnProperties)(Me)
         columnBuilderStep4.Initialise(MyReportDefinition.GetDataSourceDefinition())

@@ -42,7 +42,7 @@ Public Class FENSALIXReportBuilderStep_PickSubreports
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
 
         ' Need to force one subreport to be selected for 'Container report'
-        If e.Direction = FENSALIXWizardPanelControl.WizardDirections.FORWARD AndAlso MyReportDefinition.AllocatedSubReports.CountOfSubReports(FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType.All) = 0 Then
+        If e.Direction = NavigationDirection.Forward AndAlso MyReportDefinition.AllocatedSubReports.CountOfSubReports(FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType.All) = 0 Then
             ' This is checked only when moving forward, so going back with nothing selected is
             ' allowed.
             e.BrokenRules.Add("At least one subreport should be selected for 'Container Report' types")

@@ -132,6 +132,15 @@ Public Class FENSALIXReportBuilder_EditMatrixReportColumns
 
     End Sub
 
+    ''' <summary>The matrix aggregation is picked from the aggregate functions, less the custom ones.</summary>
+    Private Sub grdAvailableColumns_CreateGridColumnCustomEditor(ByVal sender As Object, ByVal e As FENSALIXCreateGridColumnCustomEditorEventArgs)
+        If e.EditableColumnName = DataSet.Columns.MatrixAggregationTypeIDColumn.ColumnName Then
+            Dim editor As FENSALIXGridColumnCustomEditorEnumLookup(Of VallaDor.AggregateFunction) = FENSALIXObjectFactory.CreateObject(Of FENSALIXGridColumnCustomEditorEnumLookup(Of VallaDor.AggregateFunction))(Me)
+            editor.Initialise(e.Grid, e.EditableColumnName, VallaDor.AggregateFunction.Custom, VallaDor.AggregateFunction.CustomSQL)
+            e.EditableColumnCustomEditor = editor
+        End If
+    End Sub
+
     Private Sub grdAvailableColumns_ValueUpdated(sender As Object, e As FENSALIXDataRowDataColumnChangeEventArgs) Handles grdAvailableColumns.ValueUpdated
 
         If e.Column.ColumnName = DataSet.Columns.MatrixAggregationTypeIDColumn.ColumnName Then

@@ -34,6 +34,18 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
         End If
         Return ctxs
     End Function
+    ''' <summary>
+    ''' The row picked in a lookup field's drop-down, as the caller's row type; Nothing where none
+    ''' is picked.
+    ''' </summary>
+    Private Function FindLookupFieldSelectedRow(Of R As FENSALIXDataRow)(ByVal fld As FENSALIXField) As R
+        Dim cboSearchable As FENSALIXMultiColumnComboSearchable = TryCast(fld.DataControl, FENSALIXMultiColumnComboSearchable)
+        If cboSearchable IsNot Nothing Then Return cboSearchable.GetSelectedRow(Of R)()
+        Dim cbo As Janus.Windows.GridEX.EditControls.MultiColumnCombo = TryCast(fld.DataControl, Janus.Windows.GridEX.EditControls.MultiColumnCombo)
+        If cbo IsNot Nothing Then Return TryCast(FENSALIXDataSetLibrary.FindDataRow(cbo.SelectedItem), R)
+        Return Nothing
+    End Function
+
 #Region " Linked Report Functionality "
     Public Property SubReportFilterType As FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType = 0
 

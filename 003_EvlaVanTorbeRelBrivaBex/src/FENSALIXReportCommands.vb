@@ -31,7 +31,7 @@ Public MustInherit Class CCCbaseReportPreviewContextCommand
 
                ' The criteria are replaced before MyBase.ExecuteCore runs, so the base command
                ' sees criteria from the validated copy.
-               ReportBuilder.SetCriteria(dstNewReport.InitialiseAndSetupCriteria())
+               ReportBuilder.SetCriteria(dstNewReport.InitialiseAndSetupCriteria(Nothing, Nothing, True))
 
                MyBase.ExecuteCore(ctl)
            Else

@@ -202,7 +202,7 @@ Public Class FENSALIXStatColumnWizard_DataSource
                 linkRow.Description = "Related Data Sources"
 
                 'find linked data source
-                Dim dsRow As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(linkRow.ChildDataSourceID, Nothing, Nothing)
+                Dim dsRow As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(linkRow.ChildDataSourceID.GetValueOrDefault)
                 ' Links whose child data source cannot be found are dropped from the list.
                 If dsRow IsNot Nothing Then
 
@@ -249,7 +249,7 @@ Public Class FENSALIXStatColumnWizard_DataSource
         Else
             Dim dtDataSourceLinks As FENSALIX_DataSource_LinkRow = TryCast(FENSALIXDataSetLibrary.FindDataRow(Me.cboDataSourcePicker.SelectedItem), FENSALIX_DataSource_LinkRow)
             If dtDataSourceLinks IsNot Nothing Then
-                Dim ChildDataSourceDataSet = FENSALIXMetaData.FindDataSource(dtDataSourceLinks.ChildDataSourceID, Nothing, Nothing)
+                Dim ChildDataSourceDataSet = FENSALIXMetaData.FindDataSource(dtDataSourceLinks.ChildDataSourceID.GetValueOrDefault)
 
                 If ChildDataSourceDataSet IsNot Nothing Then
                     For Each JoinedColumn As ICCCAvailableColumn In ChildDataSourceDataSet.GetAllColumns()

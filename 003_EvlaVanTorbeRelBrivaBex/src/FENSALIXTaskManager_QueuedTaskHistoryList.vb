@@ -46,9 +46,9 @@ Public Class FENSALIXTaskManager_QueuedTaskHistoryList
             ' This matches rows whose status is Failed or Aborted. Only the Status column of those
             ' rows is coloured red.
             Dim SucceededFormat As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(TaskHistoryDT)
-            SucceededFormat.Filters.SetColumnFilter(TaskHistoryDT.StatusIDColumn, TaskHistoryEntryStatus.Failed, FilterOperator.OperatorEquals)
+            SucceededFormat.Filters.SetColumnFilter(TaskHistoryDT.StatusIDColumn, TaskStatus.Errors, FilterOperator.OperatorEquals)
             SucceededFormat.Filters.StartBracketBlock()
-            SucceededFormat.Filters.AddRow(LogicAndOr.[Or], TaskHistoryDT.StatusIDColumn, FilterOperator.OperatorEquals, TaskHistoryEntryStatus.Aborted, False)
+            SucceededFormat.Filters.AddRow(LogicAndOr.[Or], TaskHistoryDT.StatusIDColumn, FilterOperator.OperatorEquals, TaskStatus.Cancelling, False)
             SucceededFormat.Filters.EndBracketBlock()
             .Formats.AddRow(Drawing.Color.Empty, Drawing.Color.Red, False, False, False, SucceededFormat, TaskHistoryDT.StatusColumn)
 

@@ -17,7 +17,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_TeamsAndChannels
         MyBase.OnWizardValidateStep(sender, e)
 
         ' Only moving forward is checked, so going back is never blocked by missing configuration.
-        If e.Direction = WizardNavigation.Direction_Next Then
+        If e.Direction = NavigationDirection.Forward Then
             ' The length check comes first so that reading row 0 below cannot go out of range.
             ' Only the first row is validated.
             If MyAzureADTeamsDefinition.AzureAD_TeamRow.Length = 0 Then

@@ -30,7 +30,7 @@ Public Class FENSALIXTooltip
             If Len(Me.HelpTopicURL) > 0 Then
                 ' Two line breaks separate the tooltip text from the help note, and they are left
                 ' out when there is no tooltip text.
-                If Len(SuperTipText) > 0 Then SuperTipText = SuperTipText & NL & NL
+                If Len(SuperTipText) > 0 Then SuperTipText = SuperTipText & vbNewLine & vbNewLine
                 SuperTipText = SuperTipText & "NOTE: Double-click to open more information in help"
             End If
 

@@ -130,8 +130,8 @@ Public Class CCCResendEnvelopeCommand
             For Each aEnvelope In EnvelopesToResend.Select
                 ' As with Teams messages, a status of Nothing or zero is reported, not reset, and
                 ' a Pending row is set to Pending again.
-                If (CType(aEnvelope.EnvelopeSendingStatusID, Boolean?) AndAlso Not aEnvelope.EnvelopeSendingStatusID = EnvelopeSendingStatus.Sent) Then
-                    aEnvelope.EnvelopeSendingStatusID = EnvelopeSendingStatus.Pending
+                If (CType(aEnvelope.EnvelopeSendingStatusID, Boolean?) AndAlso Not aEnvelope.EnvelopeSendingStatusID = EnvelopeMessageSendingStatus.SentSuccessfully) Then
+                    aEnvelope.EnvelopeSendingStatusID = EnvelopeMessageSendingStatus.Pending
                     DataChanged = True
                 Else
                     IsWarning = True
@@ -186,7 +186,7 @@ Public Class CCCResendEnvelopeCommand
         Dim result As Boolean = False
         If Me.Grid.IsSingleRecordSelected OrElse Me.Grid.AreMultipleRecordsSelected Then
             For Each aRow As CCC_EnvelopeRow In Me.Grid.SelectedRows
-                If aRow.EnvelopeSendingStatusID.Value <> EnvelopeSendingStatus.Pending AndAlso aRow.EnvelopeSendingStatusID.Value <> EnvelopeSendingStatus.Sent Then
+                If aRow.EnvelopeSendingStatusID.Value <> EnvelopeMessageSendingStatus.Pending AndAlso aRow.EnvelopeSendingStatusID.Value <> EnvelopeMessageSendingStatus.SentSuccessfully Then
                     result = True
                     Exit For
                 End If

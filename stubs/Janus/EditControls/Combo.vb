@@ -137,6 +137,12 @@ Namespace Windows.EditControls
         ''' <summary>Whether the combo holds text of its own (as opposed to an empty value).</summary>
         Public Property HasText As Boolean
 
+        ''' <summary>
+        ''' Whether picking an item moves the bound list's current position to it; a bound
+        ''' ComboBox's currency manager already follows the selection.
+        ''' </summary>
+        Public Property SelectInDataSource As Boolean = True
+
         ''' <summary>True where typed text matches no item.</summary>
         Public ReadOnly Property NotInList As Boolean
             Get
@@ -249,6 +255,7 @@ Namespace Windows.EditControls
             Return it
         End Function
 
+
         ''' <summary>Adds any object: shown by its ToString, the object itself as the value.</summary>
         Public Function Add(value As Object) As UIComboBoxItem
             Dim it = TryCast(value, UIComboBoxItem)
@@ -258,7 +265,8 @@ Namespace Windows.EditControls
             Return it
         End Function
 
-        Public Function Add(value As Object, text As String) As UIComboBoxItem
+        ''' <summary>Adds an item shown as text, holding value (every caller passes the text first).</summary>
+        Public Function Add(text As String, value As Object) As UIComboBoxItem
             Dim it As New UIComboBoxItem(text, value)
             it.m_Owner = m_Combo
             m_Combo.BaseItems.Add(it)

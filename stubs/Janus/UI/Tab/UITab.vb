@@ -46,6 +46,16 @@ Namespace Windows.UI.Tab
             Me.TabPages = New UITabPageCollection(Me)
         End Sub
 
+        ''' <summary>The space kept inside the control's edges (a control's padding, not the tab header's).</summary>
+        Public Shadows Property Padding As System.Windows.Forms.Padding
+            Get
+                Return CType(Me, Control).Padding
+            End Get
+            Set(value As System.Windows.Forms.Padding)
+                CType(Me, Control).Padding = value
+            End Set
+        End Property
+
         Public Shadows ReadOnly Property TabPages As UITabPageCollection
         Public Property VisualStyle As TabVisualStyle
         Public Property UseThemes As Boolean
