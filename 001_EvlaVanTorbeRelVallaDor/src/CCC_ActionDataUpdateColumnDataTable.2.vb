@@ -31,7 +31,7 @@ Public Class baseCCC_ActionDataUpdateColumnDataTable
 	End Sub
 
 	Friend Sub New()
-		MyBase.New("CCC_ActionDataUpdateColumn")
+		MyBase.New("FENSALIX_ActionDataUpdateColumn")
 		InitClass()
 
 	End Sub

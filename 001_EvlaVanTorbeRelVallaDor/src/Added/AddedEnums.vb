@@ -218,3 +218,36 @@ Public Enum CCCHelpContextLevel
     Developer = 3
 End Enum
 #End Region
+
+#Region "Enum AvailableColumnPermissionMode"
+''' <summary>
+''' Which columns a column picker offers the current user: viewable ones, editable ones, or all.
+''' </summary>
+Public Enum AvailableColumnPermissionMode
+    None = 0
+    NoRestrictions = None
+    ViewOnly = 1
+    AllowViewableFields = ViewOnly
+    EditOnly = 2
+    AllowEditableFields = EditOnly
+    Editable = EditOnly
+    [ReadOnly] = 3
+    [Default] = 4
+    Normal = 5
+    AllVisible = 6
+    DataviewListMode = 7
+    MustExistInSSRSAndCommon = 8
+    NotMandatory = 9
+    Resultant = 10
+End Enum
+#End Region
+
+#Region "Enum ApplicationIdleState"
+''' <summary>
+''' Handed to each idle task: the first idle check after user activity, or a later one.
+''' </summary>
+Public Enum ApplicationIdleState
+    Entering_Idle = 0
+    Still_Idle = 1
+End Enum
+#End Region

@@ -331,7 +331,7 @@ Public Class FENSALIXDataViewDataSet
     ''' Every available column a filter or sort order names is added to the view's columns (not
     ''' shown), so the select provides it.
     ''' </summary>
-    Public Sub EnsureAllReferencedColumnsAreAdded(ByVal SQLLanguageWriter As Object)
+    Public Sub EnsureAllReferencedColumnsAreAdded(Optional ByVal SQLLanguageWriter As Object = Nothing)
         Dim Names As New List(Of String)
         For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.Rows
             If Filter.RowState <> DataRowState.Deleted Then Names.Add(Filter.Expression1)
@@ -525,16 +525,22 @@ Public Class FENSALIXDataViewDataSet
     Public Function GetLinkedFilterText() As String
         Dim Parts As New List(Of String)
         For Each Filter As FENSALIX_DataView_FilterExpressionRow In Filters.SelectOrdered(GetMainDataViewRow())
-            If Not Filter.LinkedFilterDataViewID.HasValue Then Continue For
-            Dim LinkedView As FENSALIX_DataViewRow = View.FindByDataViewID(Filter.LinkedFilterDataViewID.Value)
-            If LinkedView Is Nothing Then Continue For
-            Dim Caption As String = LinkedView.DataSourceCaption
-            If FENSALIXBlankLibrary.IsBlank(Caption) AndAlso LinkedView.DataSourceID.HasValue Then
-                Caption = FENSALIXMetaData.GetDataSource(LinkedView.DataSourceID.Value, UserProps, Nothing).DataSourceRow.Caption
-            End If
-            Parts.Add(Caption & ": " & BuildFilterDescriptionForRows(Filters.SelectOrdered(LinkedView), True, " "))
+            Dim Text As String = GetLinkedFilterText(Filter)
+            If Text.Length > 0 Then Parts.Add(Text)
         Next
         Return String.Join(vbNewLine, Parts)
+    End Function
+
+    ''' <summary>The linked data source filter of one filter row as "Data source: filter"; "" when the row links none.</summary>
+    Public Function GetLinkedFilterText(ByVal Filter As FENSALIX_DataView_FilterExpressionRow) As String
+        If Not Filter.LinkedFilterDataViewID.HasValue Then Return ""
+        Dim LinkedView As FENSALIX_DataViewRow = View.FindByDataViewID(Filter.LinkedFilterDataViewID.Value)
+        If LinkedView Is Nothing Then Return ""
+        Dim Caption As String = LinkedView.DataSourceCaption
+        If FENSALIXBlankLibrary.IsBlank(Caption) AndAlso LinkedView.DataSourceID.HasValue Then
+            Caption = FENSALIXMetaData.GetDataSource(LinkedView.DataSourceID.Value, UserProps, Nothing).DataSourceRow.Caption
+        End If
+        Return Caption & ": " & BuildFilterDescriptionForRows(Filters.SelectOrdered(LinkedView), True, " ")
     End Function
 
     ''' <summary>
@@ -777,20 +783,20 @@ Public Class FENSALIXDataViewDataSet
     End Sub
 
     ''' <summary>The main view's first filter on a linked data source, or Nothing.</summary>
-    Private Function FindMainDataSourceLinkFilter() As FENSALIX_DataView_FilterExpressionRow
+    Public Function FindMainDataSourceLinkFilterRow() As FENSALIX_DataView_FilterExpressionRow
         Return Filters.SelectOrdered(GetMainDataViewRow()).FirstOrDefault(Function(f) f.LinkID.HasValue AndAlso f.LinkedFilterDataViewID.HasValue)
     End Function
 
     ''' <summary>The data source link the view is filtered through, or Guid.Empty.</summary>
     Public Function GetMainDataSourceLinkID() As Guid
-        Dim Filter As FENSALIX_DataView_FilterExpressionRow = FindMainDataSourceLinkFilter()
+        Dim Filter As FENSALIX_DataView_FilterExpressionRow = FindMainDataSourceLinkFilterRow()
         If Filter Is Nothing Then Return Guid.Empty
         Return Filter.LinkID.Value
     End Function
 
     ''' <summary>The view row of the linked data source the view is filtered through, or Nothing.</summary>
     Public Function FindMainDataSourceLinkFilterViewRow() As FENSALIX_DataViewRow
-        Dim Filter As FENSALIX_DataView_FilterExpressionRow = FindMainDataSourceLinkFilter()
+        Dim Filter As FENSALIX_DataView_FilterExpressionRow = FindMainDataSourceLinkFilterRow()
         If Filter Is Nothing Then Return Nothing
         Return View.FindByDataViewID(Filter.LinkedFilterDataViewID.Value)
     End Function
@@ -826,6 +832,13 @@ Public Class FENSALIXDataViewDataSet
         Filters.RemoveAllUserExpressions(False)
         SortOrders.RemoveAllUserExpressions()
         Formats.RemoveAllUserExpressions()
+    End Sub
+
+    ''' <summary>Removes the filters, sort orders and conditional formats the user did not make; the user's own stay.</summary>
+    Public Sub RemoveAllNonUserExpressions()
+        Filters.RemoveAllNonUserExpressions()
+        SortOrders.RemoveAllNonUserExpressions()
+        Formats.RemoveAllNonUserExpressions()
     End Sub
 
     ''' <summary>The logical database a lookup's view loads from (set by the lookup factory).</summary>

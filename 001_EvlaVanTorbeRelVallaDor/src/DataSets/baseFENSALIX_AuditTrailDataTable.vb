@@ -25,6 +25,7 @@ Public Class baseFENSALIX_AuditTrailDataTable
   Private columnAuditTrailAPILinkID As FENSALIXDataColumn
   Private columnWasUpdated As FENSALIXDataColumn
   Private columnMissingRecords As FENSALIXDataColumn
+  Private columnDataSourceID As FENSALIXDataColumn
 
   Friend Sub New()
     MyBase.New("FENSALIX_AuditTrail")
@@ -121,6 +122,16 @@ Public Class baseFENSALIX_AuditTrailDataTable
     End Get
   End Property
 
+  ''' <summary>
+  ''' The data source of the changed table, worked out by the data source's SQL from TableName;
+  ''' each data-entry data source links to the audit trail through it and WhereClause.
+  ''' </summary>
+  Public ReadOnly Property DataSourceIDColumn() As FENSALIXDataColumn
+    Get
+      Return Me.columnDataSourceID
+    End Get
+  End Property
+
   Public Overrides Sub InitVars()
     If (Me.columnAuditTrailID.Table Is Me) = False Then
       Me.columnAuditTrailID = CType(MyBase.Columns("AuditTrailID"), FENSALIXDataColumn)
@@ -206,6 +217,12 @@ Public Class baseFENSALIX_AuditTrailDataTable
         Me.columnMissingRecords.DataSourceColumnID = New Guid("1417cfa7-e269-511a-aee1-74424bafb07b")
         Me.columnMissingRecords.ColumnType = ColumnType.SQLOnlyExpressionColumn
         Me.columnMissingRecords.DBIsRequired = False
+      End If
+      Me.columnDataSourceID = CType(MyBase.Columns("DataSourceID"), FENSALIXDataColumn)
+      If (Me.columnDataSourceID IsNot Nothing) Then
+        Me.columnDataSourceID.DataSourceColumnID = New Guid("a2a3a3b4-079b-570f-81dc-78c3a6289772")
+        Me.columnDataSourceID.ColumnType = ColumnType.SQLOnlyExpressionColumn
+        Me.columnDataSourceID.DBIsRequired = False
       End If
     End If
   End Sub
@@ -334,6 +351,14 @@ Public Class baseFENSALIX_AuditTrailDataTable
       MyBase.Columns.Add(Me.columnMissingRecords)
       Me.columnMissingRecords.ColumnType = ColumnType.SQLOnlyExpressionColumn
       Me.columnMissingRecords.DBIsRequired = False
+    End If
+
+    Me.columnDataSourceID = MyBase.FindColumn("DataSourceID", False)
+    If (Me.columnDataSourceID Is Nothing) Then
+      Me.columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, MappingType.Element, New Guid("a2a3a3b4-079b-570f-81dc-78c3a6289772"))
+      MyBase.Columns.Add(Me.columnDataSourceID)
+      Me.columnDataSourceID.ColumnType = ColumnType.SQLOnlyExpressionColumn
+      Me.columnDataSourceID.DBIsRequired = False
     End If
 
     Me.Constraints.Add(New UniqueConstraint("PK_FENSALIX_AuditTrail", New DataColumn() {Me.columnAuditTrailID}, True))

@@ -142,48 +142,50 @@ Public Class CCC_DataView_ColumnDataTable
     End Function
 
     ''' <summary>
-    ''' The row of the column, added (visible, after the others, with the caption, width and
-    ''' settings of the available column) when the view does not select it yet.
+    ''' The row of the column, added (after the others, with the caption, width and settings of
+    ''' the available column) when the view does not select it yet: shown when Visible, else
+    ''' hidden but still read by the SQL.
     ''' </summary>
-    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ColumnName As String) As CCC_DataView_ColumnRow
+    Public Function EnsureColumnIsSelected(ByVal Visible As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ColumnName As String) As CCC_DataView_ColumnRow
         FENSALIXCheck.CheckNotBlank(ColumnName, "ColumnName")
         Dim Row As CCC_DataView_ColumnRow = FindByDataViewColumnName(ColumnName)
         If Row Is Nothing Then
             Dim Col As ICCCAvailableColumn = FindAvailableColumn(ColumnName)
             Row = NewRow(Col, ColumnName)
+            If Not Visible Then Row.SetColumnAsHiddenButIncludeInSQLByDefault(False)
             Me.AddRow(Row)
             ' A lookup column also brings the columns that describe the looked-up row.
             If includeLookupDescriptions AndAlso Col IsNot Nothing AndAlso Len(Col.LookupDataSourceName) > 0 Then
                 For Each Linked As ICCCAvailableColumn In GetAvailableColumns().Where(Function(c) c.ColumnType = ColumnType.LinkedColumn AndAlso c.ColumnName.StartsWith(Col.ColumnName, StringComparison.OrdinalIgnoreCase) AndAlso c.IsDescriptionColumn.GetValueOrDefault())
-                    If Not ContainsColumn(Linked.ColumnName) Then EnsureColumnIsSelected(False, False, Linked.ColumnName)
+                    If Not ContainsColumn(Linked.ColumnName) Then EnsureColumnIsSelected(Visible, False, Linked.ColumnName)
                 Next
             End If
         End If
         Return Row
     End Function
 
-    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As DataColumn) As CCC_DataView_ColumnRow
+    Public Function EnsureColumnIsSelected(ByVal Visible As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As DataColumn) As CCC_DataView_ColumnRow
         FENSALIXCheck.CheckNotNothing(Column, "Column")
-        Return EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Column.ColumnName)
+        Return EnsureColumnIsSelected(Visible, includeLookupDescriptions, Column.ColumnName)
     End Function
 
-    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As ICCCAvailableColumn) As CCC_DataView_ColumnRow
+    Public Function EnsureColumnIsSelected(ByVal Visible As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As ICCCAvailableColumn) As CCC_DataView_ColumnRow
         FENSALIXCheck.CheckNotNothing(Column, "Column")
-        Return EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Column.ColumnName)
+        Return EnsureColumnIsSelected(Visible, includeLookupDescriptions, Column.ColumnName)
     End Function
 
     ''' <summary>
     ''' As EnsureColumnIsSelected, and the column totals (or groups) by the given aggregate.
     ''' </summary>
-    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ColumnName As String, ByVal Aggregate As AggregateFunction) As CCC_DataView_ColumnRow
-        Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, ColumnName)
+    Public Function EnsureColumnIsSelected(ByVal Visible As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ColumnName As String, ByVal Aggregate As AggregateFunction) As CCC_DataView_ColumnRow
+        Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(Visible, includeLookupDescriptions, ColumnName)
         Row.ColumnTotalAggregationTypeID = Aggregate
         Return Row
     End Function
 
-    Public Function EnsureColumnIsSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As DataColumn, ByVal Aggregate As AggregateFunction) As CCC_DataView_ColumnRow
+    Public Function EnsureColumnIsSelected(ByVal Visible As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal Column As DataColumn, ByVal Aggregate As AggregateFunction) As CCC_DataView_ColumnRow
         FENSALIXCheck.CheckNotNothing(Column, "Column")
-        Return EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Column.ColumnName, Aggregate)
+        Return EnsureColumnIsSelected(Visible, includeLookupDescriptions, Column.ColumnName, Aggregate)
     End Function
 
     ''' <summary>
@@ -199,31 +201,40 @@ Public Class CCC_DataView_ColumnDataTable
         Dim Row As CCC_DataView_ColumnRow = Me.NewRow()
         Row.DataViewColumnID = Guid.NewGuid()
         If Me.DataSet IsNot Nothing AndAlso Me.DataSet.GetMainDataViewRow() IsNot Nothing Then Row.DataViewID = Me.DataSet.GetMainDataViewRow().DataViewID
-        Row.DataViewColumnName = If(Col IsNot Nothing, Col.ColumnName, ColumnName)
-        Row.Caption = If(Col IsNot Nothing AndAlso Len(Col.Caption) > 0, Col.Caption, ColumnName)
+        Row.DataViewColumnName = ColumnName
+        Row.Caption = ColumnName
         Row.DataViewColumnOrder = NextColumnOrder()
         Row.IsVisible = True
         Row.IsFixed = False
-        Row.IsEditable = Col IsNot Nothing AndAlso Col.IsEditable
-        If Col IsNot Nothing Then
-            Row.ColumnWidth = Col.ColumnWidth
-            Row.ChartColumnType = Col.ChartColumnType
-            Row.UseIndicatorIcon = Col.UseIndicatorIcon
-            Row.IncludeInChart = Col.IncludeInChartByDefault
-            Row.ColumnTotalAggregationTypeID = Col.ColumnTotalAggregationTypeID
-        End If
-        Row.AvailableColumn = Col
+        Row.IsEditable = False
+        If Col IsNot Nothing Then UpdateRowFromAvailableColumn(Row, Col)
         Return Row
     End Function
 
-    Public Sub EnsureColumnsAreSelected(ByVal includeOrderingColumns As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ParamArray Columns() As Object)
+    ''' <summary>
+    ''' Points the row at another available column: its name, caption, width and settings.
+    ''' </summary>
+    Public Shared Sub UpdateRowFromAvailableColumn(ByVal Row As CCC_DataView_ColumnRow, ByVal Col As ICCCAvailableColumn)
+        FENSALIXCheck.CheckNotNothing(Col, "Col")
+        Row.DataViewColumnName = Col.ColumnName
+        Row.Caption = If(Len(Col.Caption) > 0, Col.Caption, Col.ColumnName)
+        Row.IsEditable = Col.IsEditable
+        Row.ColumnWidth = Col.ColumnWidth
+        Row.ChartColumnType = Col.ChartColumnType
+        Row.UseIndicatorIcon = Col.UseIndicatorIcon
+        Row.IncludeInChart = Col.IncludeInChartByDefault
+        Row.ColumnTotalAggregationTypeID = Col.ColumnTotalAggregationTypeID
+        Row.AvailableColumn = Col
+    End Sub
+
+    Public Sub EnsureColumnsAreSelected(ByVal Visible As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ParamArray Columns() As Object)
         For Each Column As Object In Columns
             If TypeOf Column Is DataColumn Then
-                EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, DirectCast(Column, DataColumn))
+                EnsureColumnIsSelected(Visible, includeLookupDescriptions, DirectCast(Column, DataColumn))
             ElseIf TypeOf Column Is ICCCAvailableColumn Then
-                EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, DirectCast(Column, ICCCAvailableColumn))
+                EnsureColumnIsSelected(Visible, includeLookupDescriptions, DirectCast(Column, ICCCAvailableColumn))
             Else
-                EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, CStr(Column))
+                EnsureColumnIsSelected(Visible, includeLookupDescriptions, CStr(Column))
             End If
         Next
     End Sub
@@ -233,7 +244,7 @@ Public Class CCC_DataView_ColumnDataTable
     ''' </summary>
     Private Sub EnsureColumnIsIncluded(ByVal Col As ICCCAvailableColumn)
         Dim Existed As Boolean = ContainsColumn(Col.ColumnName)
-        Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(False, False, Col.ColumnName)
+        Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(True, False, Col.ColumnName)
         If Not Existed AndAlso Not Col.IsVisible Then Row.SetColumnAsHiddenButIncludeInSQLByDefault(False)
     End Sub
 
@@ -261,7 +272,7 @@ Public Class CCC_DataView_ColumnDataTable
     Public Sub AddDBColumns(Optional ByVal includeOrderingColumns As Boolean = False, Optional ByVal includeLookupDescriptions As Boolean = False)
         For Each Col As ICCCAvailableColumn In GetAvailableColumns().Where(Function(c) c.ColumnType = ColumnType.DBColumn).ToList()
             Dim Existed As Boolean = ContainsColumn(Col.ColumnName)
-            Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(includeOrderingColumns, includeLookupDescriptions, Col.ColumnName)
+            Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(True, includeLookupDescriptions, Col.ColumnName)
             If Not Existed AndAlso Not Col.IsVisible Then Row.SetColumnAsHiddenButIncludeInSQLByDefault(False)
         Next
     End Sub
@@ -278,22 +289,23 @@ Public Class CCC_DataView_ColumnDataTable
             If First IsNot Nothing Then Described.Add(First)
         End If
         For Each Col As ICCCAvailableColumn In Described
-            EnsureColumnIsSelected(False, False, Col.ColumnName)
+            EnsureColumnIsSelected(True, False, Col.ColumnName)
         Next
     End Sub
 
     ''' <summary>
     ''' Selects the columns the data source shows by default with the primary key; the
-    ''' description columns where it names none.
+    ''' description columns where it names none, or where LookupDescriptionColumnsOnly asks for
+    ''' the columns a lookup shows.
     ''' </summary>
-    Public Sub AddDefaultColumns()
+    Public Sub AddDefaultColumns(Optional ByVal LookupDescriptionColumnsOnly As Boolean = False)
         Dim Defaults As List(Of ICCCAvailableColumn) = GetAvailableColumns().Where(Function(c) c.ShouldShowByDefault.GetValueOrDefault()).ToList()
-        If Defaults.Count = 0 Then
+        If Defaults.Count = 0 OrElse LookupDescriptionColumnsOnly Then
             AddDescriptionColumns(True)
         Else
             AddPKColumns()
             For Each Col As ICCCAvailableColumn In Defaults
-                EnsureColumnIsSelected(False, False, Col.ColumnName)
+                EnsureColumnIsSelected(True, False, Col.ColumnName)
             Next
         End If
         For Each Col As ICCCAvailableColumn In GetColumnsThatShouldBeAutoAdded(Me.DataSet)
