@@ -786,7 +786,7 @@ Public Class CCCDataTableGenerator
             '    So, it Needs to already Exist in the Generated
             '    So, It Should only show the Links to the existing Parent DataSources
             '    So, lets create a DBDataSourceSet for generating the Meta Data
-            Dim tlink As CCC_DataSource_LinkDataTable = TryCast(DataSourceRow.Table.DataSet.Tables("CCC_DataSource_Link"), CCC_DataSource_LinkDataTable)
+            Dim tlink As CCC_DataSource_LinkDataTable = TryCast(DataSourceRow.Table.DataSet.Tables("FENSALIX_DataSource_Link"), CCC_DataSource_LinkDataTable)
             Dim cccDS As CCCDataSourceDataSetEditable = TryCast(m_ds.Copy, CCCDataSourceDataSetEditable)
             ' Only links where this data source is the child are added; IDs already in the
             ' copy are skipped.

@@ -16,7 +16,7 @@ Public Class CCCDataViewImportExportDataSet
 
     Public ReadOnly Property PermissionObjectAction As CCC_Permission_ObjectActionDataTable
         Get
-            Return Me.Tables("CCC_Permission_ObjectAction")
+            Return Me.Tables("FENSALIX_Permission_ObjectAction")
         End Get
     End Property
 

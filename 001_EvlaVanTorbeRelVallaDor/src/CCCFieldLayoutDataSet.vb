@@ -48,13 +48,13 @@ Public Class CCCFieldLayoutDataSet
 
     Public ReadOnly Property FieldLayoutField As CCC_FieldLayoutFieldDataTable
         Get
-            Return Me.Tables("CCC_FieldLayoutField")
+            Return Me.Tables("FENSALIX_FieldLayoutField")
         End Get
     End Property
 
     Public ReadOnly Property FieldLayout As CCC_FieldLayoutDataTable
         Get
-            Return Me.Tables("CCC_FieldLayout")
+            Return Me.Tables("FENSALIX_FieldLayout")
         End Get
     End Property
 

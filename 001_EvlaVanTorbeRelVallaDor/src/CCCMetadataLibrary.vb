@@ -1020,10 +1020,10 @@ Public Class CCCMetaDataLibrary
 					' ------------------------------------------------------------------------------
 					' Set dataset, table, and column names back to original default value.
 					' ------------------------------------------------------------------------------
-					.DataSetName = "CCCDataSourceDataSetEditable"
-					.Tables("_CCC_DataSource").TableName = "CCC_DataSource"
-					.Tables("_CCC_DataSource_Column").TableName = "CCC_DataSource_Column"
-					.Tables("_CCC_DataSource_Link").TableName = "CCC_DataSource_Link"
+					.DataSetName = "FENSALIXDataSourceDataSetEditable"
+					.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
+					.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
+					.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
 				End With
 				SetAllColumnsAsLoaded(DataSource)
 			Catch ex As System.Data.ConstraintException
@@ -1120,10 +1120,10 @@ Public Class CCCMetaDataLibrary
 			' ------------------------------------------------------------------------------
 			' Set dataset, table, and column names back to original default value.
 			' ------------------------------------------------------------------------------
-			.DataSetName = "CCCDataSourceDataSetEditable"
-			.Tables("_CCC_DataSource").TableName = "CCC_DataSource"
-			.Tables("_CCC_DataSource_Column").TableName = "CCC_DataSource_Column"
-			.Tables("_CCC_DataSource_Link").TableName = "CCC_DataSource_Link"
+			.DataSetName = "FENSALIXDataSourceDataSetEditable"
+			.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
+			.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
+			.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
 		End With
 		Return ReturnXML
 	End Function

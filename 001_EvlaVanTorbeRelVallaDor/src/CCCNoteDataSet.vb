@@ -11,13 +11,13 @@ Public Class CCCNoteDataSet
 
     Public ReadOnly Property Note As CCC_NoteDataTable
         Get
-            Return Me.Tables("CCC_Note")
+            Return Me.Tables("FENSALIX_Note")
         End Get
     End Property
 
     Public ReadOnly Property PermissionObjectAction As CCC_Permission_ObjectActionDataTable
         Get
-            Return Me.Tables("CCC_Permission_ObjectAction")
+            Return Me.Tables("FENSALIX_Permission_ObjectAction")
         End Get
     End Property
 

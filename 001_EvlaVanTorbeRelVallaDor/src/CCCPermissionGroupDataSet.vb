@@ -21,7 +21,7 @@ Public Class CCCPermissionGroupDataSet
 
   Public ReadOnly Property Group() As CCC_Permission_GroupDataTable
     Get
-      Return CType(Tables.Item("CCC_Permission_Group"), CCC_Permission_GroupDataTable)
+      Return CType(Tables.Item("FENSALIX_Permission_Group"), CCC_Permission_GroupDataTable)
     End Get
   End Property
 
@@ -39,7 +39,7 @@ Public Class CCCPermissionGroupDataSet
 
   Public ReadOnly Property GroupUser() As CCC_Permission_GroupUserDataTable
     Get
-      Return CType(Tables.Item("CCC_Permission_GroupUser"), CCC_Permission_GroupUserDataTable)
+      Return CType(Tables.Item("FENSALIX_Permission_GroupUser"), CCC_Permission_GroupUserDataTable)
     End Get
   End Property
 

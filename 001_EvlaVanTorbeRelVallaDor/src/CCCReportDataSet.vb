@@ -198,7 +198,7 @@ Public Class CCCReportDataSet
 
     Public ReadOnly Property Report() As CCC_ReportDataTable
         Get
-            Return Me.Tables("CCC_Report")      'Do not use member variable as table instance may not be the same (due to loading)
+            Return Me.Tables("FENSALIX_Report")      'Do not use member variable as table instance may not be the same (due to loading)
         End Get
     End Property
     Public ReadOnly Property Columns() As CCC_Report_ColumnDataTable
@@ -214,7 +214,7 @@ Public Class CCCReportDataSet
 
     Public ReadOnly Property Views() As CCC_DataViewDataTable
         Get
-            Return Me.Tables("CCC_DataView")        'Do not use member variable as table instance may not be the same (due to loading)
+            Return Me.Tables("FENSALIX_DataView")        'Do not use member variable as table instance may not be the same (due to loading)
         End Get
     End Property
 
@@ -225,7 +225,7 @@ Public Class CCCReportDataSet
     End Property
     Public ReadOnly Property Filters() As CCC_DataView_FilterExpressionDataTable
         Get
-            Return Me.Tables("CCC_DataView_FilterExpression")          'Do not use member variable as table instance may not be the same (due to loading)
+            Return Me.Tables("FENSALIX_DataView_FilterExpression")          'Do not use member variable as table instance may not be the same (due to loading)
         End Get
     End Property
     Public ReadOnly Property SortOrders() As CCC_DataView_SortOrderExpressionDataTable
@@ -240,7 +240,7 @@ Public Class CCCReportDataSet
     End Property
     Public ReadOnly Property CriteriaLinks() As CCC_DataView_CriteriaLinkDataTable
         Get
-            Return Me.Tables("CCC_DataView_CriteriaLink")
+            Return Me.Tables("FENSALIX_DataView_CriteriaLink")
         End Get
     End Property
     Public ReadOnly Property MessageAttachments() As CCC_Report_MessageAttachmentDataTable
@@ -255,7 +255,7 @@ Public Class CCCReportDataSet
     End Property
     Public ReadOnly Property AllocatedSubReports() As CCC_Report_AllocatedSubReportDataTable
         Get
-            Return Me.Tables("CCC_Report_AllocatedSubReport")      'Do not use member variable as table instance may not be the same (due to loading)
+            Return Me.Tables("FENSALIX_Report_AllocatedSubReport")      'Do not use member variable as table instance may not be the same (due to loading)
         End Get
     End Property
     Public ReadOnly Property Report_EnvelopeRecipients() As CCC_Report_EnvelopeRecipientDataTable
@@ -266,7 +266,7 @@ Public Class CCCReportDataSet
 
     Public ReadOnly Property EnvelopeRecipients() As CCC_EnvelopeRecipientDataTable
         Get
-            Return Me.Tables("CCC_EnvelopeRecipient")      'Do not use member variable as table instance may not be the same (due to loading)
+            Return Me.Tables("FENSALIX_EnvelopeRecipient")      'Do not use member variable as table instance may not be the same (due to loading)
         End Get
     End Property
 

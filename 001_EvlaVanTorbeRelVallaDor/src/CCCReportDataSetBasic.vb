@@ -70,7 +70,7 @@ Public Class CCCReportDataSetBasic
 
   Public ReadOnly Property Report() As CCC_ReportDataTable
     Get
-      Return CType(Tables.Item("CCC_Report"), CCC_ReportDataTable)
+      Return CType(Tables.Item("FENSALIX_Report"), CCC_ReportDataTable)
     End Get
   End Property
 
@@ -88,7 +88,7 @@ Public Class CCCReportDataSetBasic
 
   Public ReadOnly Property Views() As CCC_DataViewDataTable
     Get
-      Return CType(Tables.Item("CCC_DataView"), CCC_DataViewDataTable)
+      Return CType(Tables.Item("FENSALIX_DataView"), CCC_DataViewDataTable)
     End Get
   End Property
 
@@ -100,7 +100,7 @@ Public Class CCCReportDataSetBasic
 
   Public ReadOnly Property Filters() As CCC_DataView_FilterExpressionDataTable
     Get
-      Return CType(Tables.Item("CCC_DataView_FilterExpression"), CCC_DataView_FilterExpressionDataTable)
+      Return CType(Tables.Item("FENSALIX_DataView_FilterExpression"), CCC_DataView_FilterExpressionDataTable)
     End Get
   End Property
 
@@ -118,7 +118,7 @@ Public Class CCCReportDataSetBasic
 
   Public ReadOnly Property CriteriaLinks() As CCC_DataView_CriteriaLinkDataTable
     Get
-      Return CType(Tables.Item("CCC_DataView_CriteriaLink"), CCC_DataView_CriteriaLinkDataTable)
+      Return CType(Tables.Item("FENSALIX_DataView_CriteriaLink"), CCC_DataView_CriteriaLinkDataTable)
     End Get
   End Property
 
@@ -136,7 +136,7 @@ Public Class CCCReportDataSetBasic
 
   Public ReadOnly Property AllocatedSubReports() As CCC_Report_AllocatedSubReportDataTable
     Get
-      Return CType(Tables.Item("CCC_Report_AllocatedSubReport"), CCC_Report_AllocatedSubReportDataTable)
+      Return CType(Tables.Item("FENSALIX_Report_AllocatedSubReport"), CCC_Report_AllocatedSubReportDataTable)
     End Get
   End Property
 

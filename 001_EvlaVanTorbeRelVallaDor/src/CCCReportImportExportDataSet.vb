@@ -18,7 +18,7 @@ Public Class CCCReportImportExportDataSet
 
   Public ReadOnly Property PermissionObjectAction() As CCC_Permission_ObjectActionDataTable
     Get
-      Return CType(Tables.Item("CCC_Permission_ObjectAction"), CCC_Permission_ObjectActionDataTable)
+      Return CType(Tables.Item("FENSALIX_Permission_ObjectAction"), CCC_Permission_ObjectActionDataTable)
     End Get
   End Property
 

@@ -94,7 +94,7 @@ Public Class CCC_ActionDataUpdateColumnDataTable
 
 		' Uses the first row of the CCC_ActionDataUpdate table in the same data set. That table
 		' must be present, have a row and carry a DataSourceID.
-		Dim d As CCC_ActionDataUpdateRow = CType(DataSet.Tables("CCC_ActionDataUpdate").Rows(0), CCC_ActionDataUpdateRow)
+		Dim d As CCC_ActionDataUpdateRow = CType(DataSet.Tables("FENSALIX_ActionDataUpdate").Rows(0), CCC_ActionDataUpdateRow)
 		Dim DataSourceID As Guid = d.DataSourceID.Value
 		Dim cmds As CCCDataSourceDataSet = CCCMetaData.GetDataSource(DataSourceID, UserProps, Nothing)
 

@@ -518,8 +518,8 @@ Public Class CCC_DataView_FilterExpressionDataTable
     Public ReadOnly Property DataViewTable() As CCC_DataViewDataTable
         Get
             Dim dt As CCC_DataViewDataTable = Nothing
-            If MyBase.DataSet IsNot Nothing AndAlso MyBase.DataSet.Tables.Contains("CCC_DataView") Then
-                dt = TryCast(MyBase.DataSet.Tables("CCC_DataView"), CCC_DataViewDataTable)
+            If MyBase.DataSet IsNot Nothing AndAlso MyBase.DataSet.Tables.Contains("FENSALIX_DataView") Then
+                dt = TryCast(MyBase.DataSet.Tables("FENSALIX_DataView"), CCC_DataViewDataTable)
             End If
 
             Return dt

@@ -31,7 +31,7 @@ Public Class baseCCC_FileImportDefinition_FieldDataTable
   ''' property or Find is used.
   ''' </summary>
   Friend Sub New()
-    MyBase.New("CCC_FileImportDefinition_Field")
+    MyBase.New("FENSALIX_FileImportDefinition_Field")
     Me.InitClass()
   End Sub
 

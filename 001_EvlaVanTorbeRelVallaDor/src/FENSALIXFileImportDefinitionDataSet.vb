@@ -48,7 +48,7 @@ Public Class FENSALIXFileImportDefinitionDataSet
 
 	Public ReadOnly Property ImportType() As FENSALIX_FileImportTypeDataTable
 		Get
-			Return CType(Tables("FENSALIX_FileImportType"), FENSALIX_FileImportTypeDataTable)
+			Return CType(Tables("CCC_FileImportType"), FENSALIX_FileImportTypeDataTable)
 		End Get
 	End Property
 	''' <summary>

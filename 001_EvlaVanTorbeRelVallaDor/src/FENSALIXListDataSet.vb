@@ -25,7 +25,7 @@ Public Class FENSALIXListDataSet
 
 	Public ReadOnly Property List() As FENSALIX_ListDataTable
 		Get
-			Return CType(Tables("FENSALIX_List"), FENSALIX_ListDataTable)
+			Return CType(Tables("CCC_List"), FENSALIX_ListDataTable)
 		End Get
 	End Property
 
@@ -42,7 +42,7 @@ Public Class FENSALIXListDataSet
 	End Property
    Public ReadOnly Property PermissionGroupObjectAction() As FENSALIX_Permission_GroupObjectActionDataTable
      Get
-       Return CType(Tables("FENSALIX_Permission_GroupObjectAction"), FENSALIX_Permission_GroupObjectActionDataTable)
+       Return CType(Tables("CCC_Permission_GroupObjectAction"), FENSALIX_Permission_GroupObjectActionDataTable)
      End Get
 	End Property
 

@@ -26,7 +26,7 @@ Public Class FENSALIXPermissionObjectDataSet
   End Property
   Public ReadOnly Property GroupObjectAction() As FENSALIX_Permission_GroupObjectActionDataTable
     Get
-      Return CType(Tables("FENSALIX_Permission_GroupObjectAction"), FENSALIX_Permission_GroupObjectActionDataTable)
+      Return CType(Tables("CCC_Permission_GroupObjectAction"), FENSALIX_Permission_GroupObjectActionDataTable)
     End Get
   End Property
 

@@ -30,7 +30,7 @@ Public Class FENSALIXValueListDataSet : Inherits FENSALIXDataSet
 
     Public ReadOnly Property ValueListValue() As FENSALIX_ValueListValueDataTable
         Get
-            ValueListValue = Me.Tables("FENSALIX_ValueListValue")
+            ValueListValue = Me.Tables("CCC_ValueListValue")
         End Get
     End Property
 

@@ -369,7 +369,7 @@ Public Class baseFENSALIX_Report_AllocatedLinkDataTable
     ''' the columns before anything can use them.
     ''' </summary>
     Friend Sub New()
-        MyBase.New("FENSALIX_Report_AllocatedLink")
+        MyBase.New("CCC_Report_AllocatedLink")
         InitClass()
     End Sub
 

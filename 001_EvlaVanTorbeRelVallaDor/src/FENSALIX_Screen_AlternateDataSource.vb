@@ -22,7 +22,7 @@ Public Class baseFENSALIX_Screen_AlternateDataSourceDataTable
   End Sub
 
   Friend Sub New()
-    MyBase.New("FENSALIX_Screen_AlternateDataSource")
+    MyBase.New("CCC_Screen_AlternateDataSource")
     InitClass()
   End Sub
 

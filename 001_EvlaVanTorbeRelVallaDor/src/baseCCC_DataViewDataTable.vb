@@ -64,12 +64,12 @@ Public Class baseCCC_DataViewDataTable
   End Sub
 
   ''' <summary>
-  ''' Friend, so only code in this assembly can create the table. The name "CCC_DataView" is
+  ''' Friend, so only code in this assembly can create the table. The name "FENSALIX_DataView" is
   ''' passed to the base before InitClass builds the columns, so the table is named before any
   ''' column or constraint exists.
   ''' </summary>
   Friend Sub New()
-    MyBase.New("CCC_DataView")
+    MyBase.New("FENSALIX_DataView")
     Me.InitClass()
   End Sub
 

@@ -27,7 +27,7 @@ Public Class baseCCC_DataView_FilterExpressionDataTable
     End Sub
 
     Friend Sub New()
-        MyBase.New("CCC_DataView_FilterExpression")
+        MyBase.New("FENSALIX_DataView_FilterExpression")
         InitClass()
     End Sub
 

@@ -85,7 +85,7 @@ Public Class baseCCC_Task_ConfiguredTaskDataTable
     ''' returns.
     ''' </summary>
     Friend Sub New()
-        MyBase.New("CCC_Task_ConfiguredTask")
+        MyBase.New("FENSALIX_Task_ConfiguredTask")
         InitClass()
     End Sub
 

@@ -44,7 +44,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
     Friend Sub New()
         ' The base constructor receives the table name before any column exists. InitClass then
         ' builds the columns on top of that.
-        MyBase.New("FENSALIX_DataSource_OfflineInfo")
+        MyBase.New("CCC_DataSource_OfflineInfo")
         InitClass()
     End Sub
 

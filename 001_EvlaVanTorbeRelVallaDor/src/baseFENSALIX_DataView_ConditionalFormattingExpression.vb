@@ -46,7 +46,7 @@ Public Class baseFENSALIX_DataView_ConditionalFormattingExpressionDataTable
 	''' base constructor so that the columns exist before anything reads them.
 	''' </summary>
 	Friend Sub New()
-		MyBase.New("FENSALIX_DataView_ConditionalFormattingExpression")
+		MyBase.New("CCC_DataView_ConditionalFormattingExpression")
 		InitClass
 	End Sub
 	

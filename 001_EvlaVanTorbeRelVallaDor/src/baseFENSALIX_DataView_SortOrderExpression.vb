@@ -33,7 +33,7 @@ Public Class baseFENSALIX_DataView_SortOrderExpressionDataTable
     ''' the columns and key are registered under.
     ''' </summary>
     Friend Sub New()
-        MyBase.New("FENSALIX_DataView_SortOrderExpression")
+        MyBase.New("CCC_DataView_SortOrderExpression")
         InitClass()
     End Sub
 

@@ -26,7 +26,7 @@ Public Class baseFENSALIX_Permission_GroupObjectActionDataTable
 	Friend Sub New()
 		' The name passed here becomes the table name. InitClass then builds the columns and the
 		' primary key.
-		MyBase.New("FENSALIX_Permission_GroupObjectAction")
+		MyBase.New("CCC_Permission_GroupObjectAction")
 		InitClass()
 	End Sub
 

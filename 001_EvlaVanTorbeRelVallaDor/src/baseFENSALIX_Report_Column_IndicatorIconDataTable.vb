@@ -36,7 +36,7 @@ Option Infer Off
   ''' every column getter and the key lookup read the fields it fills.
   ''' </summary>
   Friend Sub New()
-    MyBase.New("FENSALIX_Report_Column_IndicatorIcon")
+    MyBase.New("CCC_Report_Column_IndicatorIcon")
     InitClass()
   End Sub
 

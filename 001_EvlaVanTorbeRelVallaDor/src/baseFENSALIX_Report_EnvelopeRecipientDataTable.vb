@@ -53,7 +53,7 @@ Public Class baseFENSALIX_Report_EnvelopeRecipientDataTable
     ''' exists.
     ''' </summary>
     Friend Sub New()
-        MyBase.New("FENSALIX_Report_EnvelopeRecipient")
+        MyBase.New("CCC_Report_EnvelopeRecipient")
         InitClass()
     End Sub
 

@@ -32,7 +32,7 @@ Public Class baseFENSALIX_ScreenDataTable
     End Sub
 
     Friend Sub New()
-        MyBase.New("FENSALIX_Screen")
+        MyBase.New("CCC_Screen")
         InitClass()
     End Sub
 

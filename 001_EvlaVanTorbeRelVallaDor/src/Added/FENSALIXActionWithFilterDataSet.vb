@@ -31,13 +31,13 @@ Public Class FENSALIXActionWithFilterDataSet
 
     Public ReadOnly Property View As FENSALIX_DataViewDataTable
         Get
-            Return DirectCast(Me.Tables("CCC_DataView"), FENSALIX_DataViewDataTable)
+            Return DirectCast(Me.Tables("FENSALIX_DataView"), FENSALIX_DataViewDataTable)
         End Get
     End Property
 
     Public ReadOnly Property ViewFilter As FENSALIX_DataView_FilterExpressionDataTable
         Get
-            Return DirectCast(Me.Tables("CCC_DataView_FilterExpression"), FENSALIX_DataView_FilterExpressionDataTable)
+            Return DirectCast(Me.Tables("FENSALIX_DataView_FilterExpression"), FENSALIX_DataView_FilterExpressionDataTable)
         End Get
     End Property
 
