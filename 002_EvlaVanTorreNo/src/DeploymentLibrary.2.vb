@@ -90,7 +90,7 @@ Public Class InstallWorkerServiceTask
     ''' </summary>
     Public Property ServiceUserName() As String
         Get
-            If CheckCondition(UseLocalSystem) Then
+            If Vars.CheckCondition(UseLocalSystem) Then
                 ServiceUserName = ""
             Else
                 ServiceUserName = Me.m_strServiceUserName
@@ -106,7 +106,7 @@ Public Class InstallWorkerServiceTask
     ''' </summary>
     Public Property ServicePassword() As String
         Get
-            If CheckCondition(UseLocalSystem) Then
+            If Vars.CheckCondition(UseLocalSystem) Then
                 ServicePassword = ""
             Else
                 ServicePassword = Me.m_strServicePassword
@@ -127,10 +127,10 @@ Public Class InstallWorkerServiceTask
         FENSALIXCheck.CheckNotBlank(UseLocalSystem, "UseLocalSystem (Check the Install WorkerService Task property is set)")
         FENSALIXCheck.CheckNotBlank(PathToMSI, "PathToMSI (Check the Install WorkerService Task property is set)")
         FENSALIXCheck.CheckNotBlank(TargetPath, "TargetPath (Check the Install WorkerService Task property is set)")
-        If Not CheckCondition(UseLocalSystem) Then
+        If Not Vars.CheckCondition(UseLocalSystem) Then
             FENSALIXCheck.CheckNotBlank(ServiceUserName, "ServiceUserName (Check the Install WorkerService Task property is set)")
         End If
-        If Not CheckCondition(UseLocalSystem) Then
+        If Not Vars.CheckCondition(UseLocalSystem) Then
             FENSALIXCheck.CheckNotBlank(ServicePassword, "ServicePassword (Check the Install WorkerService Task property is set)")
         End If
         ' The whole msiexec command sits in one outer pair of quotes after /c. /q runs msiexec
@@ -185,7 +185,7 @@ Public Class InstallWorkerServiceTask
                 strArguments = ""
                 ' SC needs a space after each "option=", so "start= " and "binPath= " must
                 ' keep that spacing. Without an obj= account the service runs as LocalSystem.
-                If CheckCondition(UseLocalSystem) Then
+                If Vars.CheckCondition(UseLocalSystem) Then
 
                     ' use MY LOCAL SYSTEM account when it comes to running the windows service.
 
@@ -724,7 +724,7 @@ Public Class CreateDatabaseTask
 
         ' IgnoreIfExists wins over DropIfExists. With neither set, an existing database raises
         ' DatabaseAlreadyExistsError.
-        If Server.Databases.Contains(m_DatabaseName) Then
+        If Vars.Server.Databases.Contains(m_DatabaseName) Then
             If IgnoreIfExists Then
                 Exit Sub
             Else
@@ -732,10 +732,10 @@ Public Class CreateDatabaseTask
                     'Attempt to drop any users using the DB
                     'This is still unsuccessful if logged in as Windows
                     '(rather than SQL Server) authentication
-                    Server.KillAllProcesses(m_DatabaseName)
+                    Vars.Server.KillAllProcesses(m_DatabaseName)
                     ' Connections are killed first because the drop fails while the database
                     ' is in use.
-                    Server.Databases(m_DatabaseName).Drop()
+                    Vars.Server.Databases(m_DatabaseName).Drop()
                 Else
                     Throw New DatabaseAlreadyExistsError(m_DatabaseName)
                 End If
@@ -743,7 +743,7 @@ Public Class CreateDatabaseTask
         End If
 
         Dim db As Microsoft.SqlServer.Management.Smo.Database
-        db = New Microsoft.SqlServer.Management.Smo.Database(Server, m_DatabaseName)
+        db = New Microsoft.SqlServer.Management.Smo.Database(Vars.Server, m_DatabaseName)
 
         ' A Nothing RecoveryModel throws on ToLower. Any other unrecognised value falls back
         ' to Simple.

@@ -6,7 +6,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 ''' </summary>
 <FENSALIXReplaceType()> _
 Public Class DeploymentPermissionsLibrary
-    Inherits TorbeRel.VallaDor.FENSALIXPermissionsLibrary
+    Inherits TorbeRel.VallaDor.CCCPermissionsLibrary
 
     Protected Overrides Function DoesUserHavePermissionCore(UserName As String, ObjectName As String, ActionName As String, strObjectType As String, _
                                                       RequirePermissionsObjectToExist As Boolean, DataSourceID As Nullable(Of Guid), ScreenID As Nullable(Of Guid), Optional UserProps As TorbeRel.VallaDor.FENSALIXUserProps = Nothing) As Boolean

@@ -35,7 +35,7 @@ Public Class SetAnonymousAuthTask
 
     Protected Overridable Sub SetApplicationAuthentication()
 
-        TorbeRel.VallaDor.FENSALIXCheck.CheckNotBlank(AppName, "AppName")
+        TorbeRel.VallaDor.CCCCheck.CheckNotBlank(AppName, "AppName")
 
         Using srvrmgr As New Microsoft.Web.Administration.ServerManager()
             'Find our website
@@ -47,7 +47,7 @@ Public Class SetAnonymousAuthTask
                 End If
             Next
 
-            TorbeRel.VallaDor.FENSALIXCheck.CheckNotNothing(OurSite, "website")
+            TorbeRel.VallaDor.CCCCheck.CheckNotNothing(OurSite, "website")
             If Not OurSite Is Nothing AndAlso Not TorbeRel.VallaDor.FENSALIXBlankLibrary.IsBlank(AppName) Then
                 ' The configuration path is "SiteName/AppName", for example "Default Web
                 ' Site/Shop".

@@ -61,7 +61,7 @@ Partial Class basestepFinish
         Me.btnOpenfolder.MinimumSize = New System.Drawing.Size(40, 32)
         Me.btnOpenfolder.Name = "btnOpenfolder"
         Me.btnOpenfolder.Size = New System.Drawing.Size(40, 32)
-        Me.btnOpenfolder.StandardButtonSize = EvlaVan.TorbeRel.BrivaBex.StandardButtonSize.NormalIcon32
+        Me.btnOpenfolder.StandardButtonSize = EvlaVan.TorbeRel.BrivaBex.StandardButtonSize.RegularNarrow
         Me.btnOpenfolder.TabIndex = 1
         Me.btnOpenfolder.Tag = ControlExtensionProperites8
         Me.btnOpenfolder.ToolTipText = "Open the folder that contains the Log File (In windows explorer)"

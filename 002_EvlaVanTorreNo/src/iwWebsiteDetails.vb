@@ -304,7 +304,7 @@ Public Class iwWebsiteDetails
 
 #Region " Public Methods "
 
-    Public Overridable Sub InitialiseInstallControl(ByVal Install As VallaDor.Install) Implements IiwControl.InitialiseInstallControl
+    Public Overridable Sub InitialiseInstallControl(ByVal Install As EvlaVan.TorreNo.Install) Implements IiwControl.InitialiseInstallControl
         With Install
             ' The names are stored already expanded, so later reads of these variables get the
             ' resolved name rather than the token. This runs for both new installs and upgrades.
@@ -346,7 +346,7 @@ Public Class iwWebsiteDetails
     ''' <summary>
     ''' Left empty here. It is Overridable so derived panels can write extra variables.
     ''' </summary>
-    Public Overridable Sub UpdateVars(ByVal Install As VallaDor.Install) Implements IiwControl.UpdateVars
+    Public Overridable Sub UpdateVars(ByVal Install As EvlaVan.TorreNo.Install) Implements IiwControl.UpdateVars
     End Sub
 
     Public Overridable Function ValidateInstallControl() As TorbeRel.VallaDor.FENSALIXBrokenRulesList Implements IiwControl.ValidateInstallControl
@@ -376,7 +376,7 @@ Public Class iwWebsiteDetails
     ''' is blank or non-numeric, or the app name is blank, nothing changes and the current path
     ''' stays.
     ''' </summary>
-    Protected Overridable Sub SetInstallPath(ByVal Install As VallaDor.Install)
+    Protected Overridable Sub SetInstallPath(ByVal Install As EvlaVan.TorreNo.Install)
         Dim strSiteID As String = Install.Vars(InstallVar_WebSiteID)
         Dim strWebAppName As String = Install.Vars(InstallVar_WebAppName)
 

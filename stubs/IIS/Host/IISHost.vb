@@ -36,12 +36,10 @@ Module IISHost
             End If
             ' This program also stands in for aspnet_regiis.exe under %SystemRoot%\Microsoft.NET.
             Dim systemRoot As String = Path.Combine(home, "Windows")
-            ' The path is built as the installer builds it (Website.RegisterASPNETWithVirtualDir), so it is found
-            ' where the backslashes are not separators too.
             For Each framework As String In New String() {"Framework", "Framework64"}
-                Dim tool As String = Path.Combine(systemRoot, String.Format("Microsoft.NET\{0}\v4.0.30319\aspnet_regiis.exe", framework))
-                Directory.CreateDirectory(Path.GetDirectoryName(tool))
-                File.Copy(Reflection.Assembly.GetExecutingAssembly().Location, tool, True)
+                Dim folder As String = Path.Combine(systemRoot, "Microsoft.NET", framework, "v4.0.30319")
+                Directory.CreateDirectory(folder)
+                File.Copy(Reflection.Assembly.GetExecutingAssembly().Location, Path.Combine(folder, "aspnet_regiis.exe"), True)
             Next
             Console.WriteLine("IIS stand-in installed: " & metabase)
             Console.WriteLine("SystemRoot=" & systemRoot)

@@ -302,6 +302,14 @@ Namespace Windows.EditControls
             Return m_Combo.BaseItems.Contains(item)
         End Function
 
+        ''' <summary>True when an item holds the value, or shows it as its text.</summary>
+        Public Function Contains(value As Object) As Boolean
+            For Each it As UIComboBoxItem In m_Combo.BaseItems
+                If Object.Equals(it.Value, value) OrElse String.Equals(it.Text, Convert.ToString(value)) Then Return True
+            Next
+            Return False
+        End Function
+
         Public Function IndexOf(item As UIComboBoxItem) As Integer
             Return m_Combo.BaseItems.IndexOf(item)
         End Function

@@ -24,6 +24,11 @@ Namespace Windows.GridEX
         Public ReadOnly Property Visible As Boolean
     End Class
 
+    ''' <summary>The visual style of each area of the grid; only the edit controls' style is set.</summary>
+    Public Class GridEXVisualStyleAreas
+        Public Property EditControlsStyle As VisualStyle
+    End Class
+
     Public Class GridEX
         Inherits ScrollableBase
 
@@ -452,7 +457,7 @@ Namespace Windows.GridEX
         Public Property GroupTotals As GroupTotals
         Public Property HasEditorsControlStyle As Boolean
         Public Property ImageList As ImageList
-        Public Property VisualStyleAreas As Object
+        Public ReadOnly Property VisualStyleAreas As New GridEXVisualStyleAreas()
         Public ReadOnly Property DropDowns As New List(Of GridEXDropDown)
 
         Public Event ColumnMoved As ColumnActionEventHandler

@@ -99,9 +99,14 @@ Namespace Windows.UI.CommandBars
         ''' <summary>The manager, menu or bar holding this command.</summary>
         Public Property CommandManager As UICommandManager
 
-        Public Overridable Function IsEnabled() As Boolean
-            Return Me.Enabled <> InheritableBoolean.False
-        End Function
+        Public Property IsEnabled As Boolean
+            Get
+                Return Me.Enabled <> InheritableBoolean.False
+            End Get
+            Set(value As Boolean)
+                Me.Enabled = If(value, InheritableBoolean.True, InheritableBoolean.False)
+            End Set
+        End Property
 
         ''' <summary>Runs the command as a click: raises its Click and the manager's CommandClick.</summary>
         Public Sub PerformClick()

@@ -35,6 +35,25 @@ Namespace Windows.UI.Dock
             Me.Controls.Add(Me.CaptionLabel)
         End Sub
 
+        ''' <summary>Janus writes -1 for a side without a limit; WinForms writes 0.</summary>
+        Public Shadows Property MaximumSize As Size
+            Get
+                Return MyBase.MaximumSize
+            End Get
+            Set(value As Size)
+                MyBase.MaximumSize = New Size(Math.Max(value.Width, 0), Math.Max(value.Height, 0))
+            End Set
+        End Property
+
+        Public Shadows Property MinimumSize As Size
+            Get
+                Return MyBase.MinimumSize
+            End Get
+            Set(value As Size)
+                MyBase.MinimumSize = New Size(Math.Max(value.Width, 0), Math.Max(value.Height, 0))
+            End Set
+        End Property
+
         Public Property Id As Guid
         Public Property Image As Image
         Public Property Manager As UIPanelManager

@@ -228,6 +228,10 @@ Namespace Windows.UI.Tab
             Return m_Tab.AllPages.Contains(page)
         End Function
 
+        Public Function Contains(key As String) As Boolean
+            Return Item(key) IsNot Nothing
+        End Function
+
         Public Function IndexOf(page As UITabPage) As Integer
             Return m_Tab.AllPages.IndexOf(page)
         End Function
