@@ -712,7 +712,7 @@ Public Class CCCApplicationStartup
 
     Protected Overridable Sub InitialiseApplication_LoadSystemSettingsFromDB()
         'Make sure we get the latest settings set in CASD
-        CCCConfigLibrary.SetCCCSettingsValues(Nothing)
+        CCCConfigLibrary.SetFENSALIXSettingsValues(Nothing)
 
         'Authentication:
         'Load domain

@@ -36,7 +36,7 @@ Partial Public Class FENSALIXDataViewSettings
     Private Sub grdSortOrder_CreateGridColumnCustomEditor(sender As Object, e As CCCCreateGridColumnCustomEditorEventArgs) Handles grdSortOrder.CreateGridColumnCustomEditor
         If e.EditableColumnName = CType(DataSet.SortOrders, baseCCC_DataView_SortOrderExpressionDataTable).SortDirectionColumn.ColumnName Then
             Dim cbo As New CCCGridColumnCustomEditor
-            cbo.Initialise(e.Grid, CType(DataSet.SortOrders, baseCCC_DataView_SortOrderExpressionDataTable).SortDirectionColumn.DataSourceColumnInfo)
+            cbo.Initialise(e.Grid, CType(DataSet.SortOrders, baseCCC_DataView_SortOrderExpressionDataTable).SortDirectionColumn.DataSourceColumnInfo, Nothing)
             e.EditableColumnCustomEditor = cbo
         End If
     End Sub

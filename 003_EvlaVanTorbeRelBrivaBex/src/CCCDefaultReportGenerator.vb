@@ -112,7 +112,7 @@ Public Class CCCDefaultReportGenerator
 			r.ImportViewForReport(ViewForReport, True, True, True, True, False)
 			r.ImportViewForReportDataSource(ViewForReportDataSource, True, True, False)
 
-			For Each filter In r.Filters
+			For Each filter As CCC_DataView_FilterExpressionRow In r.Filters
 				filter.IsUserEditable = True
 			Next
 

@@ -178,13 +178,13 @@ Public Class CCCDesignTimeDataSources
             Dim dvcLocation As CCC_DataView_ColumnRow = dvAll.Columns.EnsureColumnIsSelected(True, True, .LocationColumn)
             dvcLocation.ColumnWidth = 200
 
-            dvAll.Columns.EnsureColumnsAreSelected(visible:=False, currentrow:=False, columns:={.AllowColumnPermissionsColumn, .IncludeInHelpColumn, .IsAvailableForImportsColumn, _
+            dvAll.Columns.EnsureColumnsAreSelected(False, False, {.AllowColumnPermissionsColumn, .IncludeInHelpColumn, .IsAvailableForImportsColumn, _
                 .IsAvailableForMessagesColumn, .IsAvailableForReportsColumn, .IsAvailableForTriggeringColumn, _
                 .DailySnapshotColumn, .WeeklySnapshotColumn, .MonthlySnapshotColumn, .SupportsListsColumn, _
                 .SupportsNotesColumn})
             dvAll.Columns.AddDBColumns()
 
-            dvAll.Columns.EnsureColumnsAreSelected(visible:=False, currentrow:=False, columns:=.EstimatedRowCountColumn)
+            dvAll.Columns.EnsureColumnsAreSelected(False, False, .EstimatedRowCountColumn)
 
             dvAll.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, .DataSourceNameColumn)
 

@@ -82,7 +82,7 @@ Public Class CCCGridBulkUpdatesCommand
 
   Protected Overridable Function GetActionForm(ByVal action As CCCDataUpdateAction) As CCCActionDataUpdatesForm
     Dim frmMove As CCCActionDataUpdatesForm = CCCObjectFactory.CreateObject(Of CCCActionDataUpdatesForm)(Me)
-    frmMove.Initialise(Grid, action, Table, Grid.DataView, Grid.GetContextName, True, True, True, True, True)
+    frmMove.Initialise(Grid, action, Table, Grid.DataView, Grid.GetContextName, True, True, True, True, True, False)
     Return frmMove
   End Function
 

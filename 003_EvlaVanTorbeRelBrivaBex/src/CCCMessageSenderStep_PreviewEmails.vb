@@ -106,7 +106,7 @@ Public Class CCCMessageSenderStep_PreviewEmails
             Dim UnBoundRowsFilter As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(TempEmailTable)
             ' Rows with a non-empty ErrorMessage get the white and red format.
             UnBoundRowsFilter.Filters.SetColumnFilter(TempEmailTable.ErrorMessageColumn, "", FilterOperator.OperatorNotEquals)
-            Dim UnBoundRowsFormat As CCC_DataView_FormatRow
+            Dim UnBoundRowsFormat As FENSALIX_DataView_ConditionalFormattingExpressionRow
             UnBoundRowsFormat = .Formats.AddRow(Color.White, Color.Red, False, False, False, UnBoundRowsFilter, "")
 
             ' These columns are loaded but not shown. CreatedDate drives the sort, and the preview

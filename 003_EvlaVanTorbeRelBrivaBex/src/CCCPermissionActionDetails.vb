@@ -202,7 +202,7 @@ Public Class CCCPermissionActionDetails
             PermissionView = CCCDataViewDataSet.CreateDataView(PermissionTable)
             PermissionView.Filters.SetColumnFilter(PermissionTable.PermissionObjectActionIDColumn, DataRow.PermissionObjectActionID, FilterOperator.OperatorEquals)
 
-            Dim LinkedFilter As CCCLinkedFilterCondition = View.Filters.AddLinkedFilter(PermissionView)
+            Dim LinkedFilter As FENSALIX_DataView_FilterExpressionRow = View.Filters.AddLinkedFilter(PermissionView)
             ' Available groups are those with no assignment row for this action.
             LinkedFilter._Operator = FilterOperator.OperatorNotExists
 

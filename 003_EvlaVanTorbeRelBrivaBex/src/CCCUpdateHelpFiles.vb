@@ -877,11 +877,11 @@ Public Class CCCUpdateHelpFiles
                 ' generated class topics are excluded from the second source. The dictionary is
                 ' keyed by title, so each title appears once and a later match replaces an earlier
                 ' one.
-                For Each contextName In tblContext.Select.Where(Function(r) String.Equals(r.ContextName, rowHelp.Title, StringComparison.OrdinalIgnoreCase) OrElse r.ContextName.StartsWith(rowHelp.Title & ".", StringComparison.OrdinalIgnoreCase))
+                For Each contextName As CCC_HelpTopicContextRow In tblContext.Select.Where(Function(r) String.Equals(r.ContextName, rowHelp.Title, StringComparison.OrdinalIgnoreCase) OrElse r.ContextName.StartsWith(rowHelp.Title & ".", StringComparison.OrdinalIgnoreCase))
                     Dim Link As String = "<A href=""" & contextName.HelpTopicID.GetValueOrDefault.ToString & ".htm"">" & contextName.HelpTopicTitle & "</A>"
                     links(contextName.HelpTopicTitle) = Link
                 Next
-                For Each contextName In tblHelp.Select.Where(Function(r) r.ContentText Like "*""" & rowHelp.HelpTopicID.ToString & ".htm*" AndAlso (Len(r.OriginalFileName) = 0 OrElse Not r.OriginalFileName.StartsWith("EvlaVan.TorbeRel.", StringComparison.OrdinalIgnoreCase)))
+                For Each contextName As CCC_HelpTopicRow In tblHelp.Select.Where(Function(r) r.ContentText Like "*""" & rowHelp.HelpTopicID.ToString & ".htm*" AndAlso (Len(r.OriginalFileName) = 0 OrElse Not r.OriginalFileName.StartsWith("EvlaVan.TorbeRel.", StringComparison.OrdinalIgnoreCase)))
                     Dim Link As String = "<A href=""" & contextName.HelpTopicID.GetValueOrDefault.ToString & ".htm"">" & contextName.Title & "</A>"
                     links(contextName.Title) = Link
                 Next

@@ -82,13 +82,13 @@ Public Class FENSALIXActionWithFilterDetailsForm
         If Row.ContainsFilters.GetValueOrDefault Then
             If Not ds Is Nothing Then
                 ds.LoadRelatedParentData(ds.Relations("PK_FENSALIX_DataView_parentof_FENSALIX_ActionWithFilter"), Nothing)
-                ds.LoadRelatedChildData(ds.Relations("PK_FENSALIX_DataView_parentof_FENSALIX_DataView_FilterExpression"), Nothing)
+                ds.LoadRelatedChildData(ds.Relations("PK_FENSALIX_DataView_parentof_FENSALIX_DataView_FilterExpression"))
             End If
         End If
 
         If Row.ContainsUpdates Then
             ds.LoadRelatedParentData(ds.Relations("PK_FENSALIX_ActionDataUpdate_parentof_FENSALIX_ActionWithFilter"), Nothing)
-            ds.LoadRelatedChildData(ds.Relations("PK_FENSALIX_ActionDataUpdate_parentof_FENSALIX_ActionDataUpdateColumn"), Nothing)
+            ds.LoadRelatedChildData(ds.Relations("PK_FENSALIX_ActionDataUpdate_parentof_FENSALIX_ActionDataUpdateColumn"))
         End If
 
         ' Runs after the related rows are loaded and the new View and Update rows are added, so

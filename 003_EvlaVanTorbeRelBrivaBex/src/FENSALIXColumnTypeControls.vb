@@ -127,7 +127,7 @@ Public Class FENSALIXColumnTypeControls
   Private Sub SetupLinkedColumns1()
     If Not Me.IsDisposed Then
       Try
-        DataSet.OriginalDataSet.Columns.Select(DataSet.Columns.ColumnTypeColumn.ColumnName & "<>" & 3)
+        TryCast(DataSet.OriginalDataSet, FENSALIXDataSourceDataSetEditable).Columns.Select(DataSet.Columns.ColumnTypeColumn.ColumnName & "<>" & 3)
 
         Dim DBInfo As FENSALIXDatabaseConnectInfo = GetDbInfoForLinkedColumns()
 
@@ -307,7 +307,7 @@ Public Class FENSALIXColumnTypeControls
 
           ' Only the first name of a comma-separated key is used to find lookup info. For example,
           ' "CustID,Branch" looks up "CustID".
-          Dim LookupInfo As FENSALIX_DataSource_ColumnRow = DataSet.OriginalDataSet.Columns.FindByDataSourceColumnName(DataRow.LinkKeyColumnFromThisDataSource.Split(","c)(0))
+          Dim LookupInfo As FENSALIX_DataSource_ColumnRow = TryCast(DataSet.OriginalDataSet, FENSALIXDataSourceDataSetEditable).Columns.FindByDataSourceColumnName(DataRow.LinkKeyColumnFromThisDataSource.Split(","c)(0))
           If LookupInfo IsNot Nothing AndAlso Len(LookupInfo.LookupDataSourceColumnName) > 0 AndAlso Len(LookupInfo.LookupDataSourceName) > 0 Then
             ' Prefills the linked table and key column from that column's lookup definition. Any
             ' error is swallowed so leaving the field cannot fail.

@@ -477,26 +477,26 @@ Public Class FENSALIXDataSourceManager
 
                 With dt
                     'make sure these columns are not displayed bt default
-                    dv.Columns.EnsureColumnsAreSelected(UserHasRequestedColumn:=False,
-                                                     IsDefaultSelected:=False,
-                                                     cols:={
+                    dv.Columns.EnsureColumnsAreSelected(False,
+                                                     False,
+                                                     {
                                                             .DataValidationRuleIDColumn,
                                                             .DataViewIDColumn,
                                                             .DataSourceIDColumn
                                                             })
 
                     'make sure those columns listed are selected
-                    dv.Columns.EnsureColumnsAreSelected(UserHasRequestedColumn:=True,
-                                                     IsDefaultSelected:=True,
-                                                     cols:={
+                    dv.Columns.EnsureColumnsAreSelected(True,
+                                                     False,
+                                                     {
                                                             .ScreenContextColumn,
                                                             .RuleEnforcementLevelColumn,
                                                             .MessageTextColumn
                                                             })
 
-                    dv.Columns.EnsureColumnIsSelected(UserHasRequestedColumn:=True,
-                                                   IsDefaultSelected:=False,
-                                                   col:=.IsFixedColumn)
+                    dv.Columns.EnsureColumnIsSelected(True,
+                                                   False,
+                                                   .IsFixedColumn)
                     dv.SortOrders.SetColumnSortOrder(SortDirection.Ascending, .DataSourceCaptionColumn)
                     dv.SortOrders.SetColumnSortOrder(SortDirection.Ascending, .MessageTextColumn)
 

@@ -286,9 +286,9 @@ Public Class FENSALIXDataSourceManagerWizardStep_PickDatabase
                     If optStoredProcedure.Checked Then
                         ' Stored procedures and tables/views come from different schema fills into
                         ' the same DBTables table.
-                        FENSALIXDatabaseSchemaLibrary.CurrentFactory.FillStoredProcedures(DBSchema.DBTables, DBInfo)
+                        FENSALIXDatabaseSchemaLibrary.GetInstance().FillStoredProcedures(DBSchema.DBTables, DBInfo)
                     Else
-                        FENSALIXDatabaseSchemaLibrary.CurrentFactory.FillDBTable(DBSchema.DBTables, "*", DBInfo)
+                        FENSALIXDatabaseSchemaLibrary.GetInstance().FillDBTable(DBSchema.DBTables, "*", DBInfo, True)
                     End If
 
                     'Reduce the number of columns/rows to what we want.

@@ -37,7 +37,7 @@ Partial Public Class FENSALIXDataViewSettings
         ' A view with no data source ID passes zero here.
         Dim theDataTable As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.GetDataSource(Data_View_Data_Set.GetMainDataViewRow.DataSourceID.GetValueOrDefault))
 
-        Dim theSQLText As String = DataTable.TableAdapter.BuildSelectCommand(theDataTable, theDataTable.DataSourceDefinition, Data_View_Data_Set, theDataTable.UseOfflineData, theDataTable.GetDBInfoDataWillComeFrom, theDataTable.GetDBInfoQueryWillBeExecutedUsing, Nothing, Nothing).CommandText
+        Dim theSQLText As String = DataTable.TableAdapter.BuildSelectCommand(theDataTable, theDataTable.DataSourceDefinition, Data_View_Data_Set, theDataTable.UseOfflineData, theDataTable.GetDBInfoDataWillComeFrom, theDataTable.GetDBInfoQueryWillBeExecutedUsing).CommandText
         ' Clipboard.SetText throws if the text is null or empty, and then no confirmation is
         ' shown.
         Clipboard.SetText(theSQLText)

@@ -617,7 +617,7 @@ Partial Public Class FENSALIXDataViewSettings
 
     Protected Overridable Sub UpdateAdvancedFilterText()
         If EditableCopyOfViewAdvancedDataSource IsNot Nothing Then
-            lblViewForReportDataSourceText.Text = EditableCopyOfViewAdvancedDataSource.GetFilterDescription
+            lblViewForReportDataSourceText.Text = EditableCopyOfViewAdvancedDataSource.GetFilterDescription(False)
         Else
             lblViewForReportDataSourceText.Text = ""
         End If

@@ -60,7 +60,7 @@ Public Class FENSALIXExpressionFieldEdit_SystemValues
     Private Sub btnAddSystemValue_Click(sender As Object, e As EventArgs) Handles btnAddSystemValue.Click, btnAddSystemValueOptions.Click
         Dim DataRow As FENSALIX_Reference_SystemValueRow = SelectedSystemValueItem
         If DataRow IsNot Nothing Then
-            AddText(DataRow.TextToInsert())
+            AddText(DataRow.TextToInsert(AutoBoolean.Auto))
             cboDataField.SelectedValue = Nothing
         End If
     End Sub
@@ -82,7 +82,7 @@ Public Class FENSALIXExpressionFieldEdit_SystemValues
                 Exit Sub
             End If
             If e.Command Is cmdAddWithNoQuotes Then
-                AddText(DataRow.TextToInsert(False))
+                AddText(DataRow.TextToInsert(AutoBoolean.False))
                 cboDataField.SelectedValue = Nothing
                 Exit Sub
             End If
@@ -158,7 +158,7 @@ Public Class FENSALIXExpressionFieldEdit_SystemValuesAddCommand
     Protected Overrides Sub ExecuteCore(ctl As Control)
         Dim DataRow As FENSALIX_Reference_SystemValueRow = m_parent.SelectedSystemValueItem
         If DataRow IsNot Nothing Then
-            m_parent.AddText(DataRow.TextToInsert)
+            m_parent.AddText(DataRow.TextToInsert(AutoBoolean.Auto))
         End If
     End Sub
 #End Region

@@ -125,7 +125,7 @@ Public Class FENSALIXFieldLayoutControl
             FensalixTab1.TabPages.Clear()
 
 
-            For Each tab In uniqueTabs.OrderBy(Function(tab As String) tab)
+            For Each tab As String In uniqueTabs.OrderBy(Function(tabName As String) tabName)
 
                 Dim thistab As String = tab
                 Dim ThisTabLastFENSALIXFieldPosition As Point? = Nothing
@@ -199,7 +199,7 @@ Public Class FENSALIXFieldLayoutControl
         Dim NewDataSourceID As Guid?
 
         For Each GridRow As FENSALIX_FieldLayoutGridRow In FieldLayoutGrid
-            Dim DataSourceLinkRow As FENSALIX_DataSource_LinkRow = ThisDataSource.FindDataSourceLink(GridRow.DataSourceLink)
+            Dim DataSourceLinkRow As FENSALIX_DataSource_LinkRow = ThisDataSource.FindDataSourceLink(GridRow.DataSourceLink, False, True)
             If DataSourceLinkRow Is Nothing Then Throw New FENSALIXBusinessException("Failed to find link " & GridRow.DataSourceLink)
             NewDataSourceID = DataSourceLinkRow.ChildDataSourceID
             Dim ChildDataSource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(NewDataSourceID)

@@ -223,7 +223,7 @@ Public Class FENSALIXFileAttachmentPicker
                     Dim rowNew As FENSALIX_FileRow = m_tblFile.NewRow()
                     ' Columns are matched by name because the source row belongs to a different
                     ' table.
-                    For Each colSource As FENSALIXDataColumn In rowSelected.Table.GetFENSALIXColumns(False)
+                    For Each colSource As FENSALIXDataColumn In rowSelected.Table.GetCCCColumns(False)
                         Dim colTarget As FENSALIXDataColumn = m_tblFile.FindColumn(colSource.ColumnName, True)
                         rowNew(colTarget) = rowSelected(colSource)
                     Next

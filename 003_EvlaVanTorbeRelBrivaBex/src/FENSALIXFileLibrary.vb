@@ -213,7 +213,7 @@ Public Class FENSALIXFileLibrary
                 Dim stream As Stream = T.Result.ResponseStream
                 Dim streamReader As New StreamReader(stream)
 
-                Dim bytes As Byte() = CType(streamReader.BaseStream, Amazon.Runtime.Internal.Util.CachingWrapperStream).AllReadBytes
+                Dim bytes As Byte() = CType(streamReader.BaseStream, Amazon.Runtime.Internal.Util.CachingWrapperStream).AllReadBytes.ToArray()
 
                 Dim strOriginalFileName As String = Path.GetFileName(M.OriginalFileName)
                 ' This relative path resolves against the process's current directory, and

@@ -98,7 +98,7 @@ Public Class FENSALIXFormFilterDisplay
         ' of the data dictionary.  Does not bother with "Table Lookups" section fields
         ' because the row filter  should be the same, regardless of whether the user chooses
         ' "Show Table Lookups" in the explode/implode settings.
-        Dim filter As FENSALIXDataViewDataSet = Me.m_DataEntryForm.DataRow.GetRowFilter(blnAddDetailsFormFieldsForListRowLookups:=False)
+        Dim filter As FENSALIXDataViewDataSet = Me.m_DataEntryForm.DataRow.GetRowFilter(False, True)
 
         ' Add in the row filter for the clicked on row
         Dim dt As FENSALIXDataTable = DirectCast(Me.m_row.Table.Copy(), FENSALIXDataTable)

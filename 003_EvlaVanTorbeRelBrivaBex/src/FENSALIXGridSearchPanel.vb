@@ -152,7 +152,7 @@ Public Class FENSALIXGridSearchPanel
             Else
                 If Not winDataGrid Is Nothing Then
 
-                    winDataGrid.DataViewHasChanged(False, True, False) 'When we run a search, we probably don't want to have a specific row selected as the rows may change
+                    winDataGrid.DataViewHasChanged(False, True, False, EvlaVan.TorbeRel.BrivaBex.FENSALIXWinDataGrid.KeepRowSelected.None) 'When we run a search, we probably don't want to have a specific row selected as the rows may change
                 End If
 
             End If
@@ -165,7 +165,7 @@ Public Class FENSALIXGridSearchPanel
         Dim brl As New VallaDor.FENSALIXBrokenRulesList
         ' SQL validation runs only when the grid may reload data and at least one row uses a
         ' Script expression.
-        brl.AppendRules(VallaDor.FENSALIXDataViewValidationLibrary.ValidateDataView(m_GridAllowReloadData = True AndAlso NeedsToValidateSQL(), EditableCopyOfView, True))
+        brl.AppendRules(VallaDor.FENSALIXDataViewValidationLibrary.ValidateDataView(m_GridAllowReloadData = True AndAlso NeedsToValidateSQL(), EditableCopyOfView, True, False, False))
 
         If brl.IsAllValid = True Then
             WriteViewDefinition(False, True)

@@ -81,7 +81,7 @@ Public Class FENSALIXHelpImportCommand
       'Second pass - links (both images and hyperlinks)
       For Each rowHelp In tblHelp.Select.Where(Function(r) r.RowState = DataRowState.Added Or r.RowState = DataRowState.Modified)
         Me.HTMLEditBox.HtmlText = rowHelp.ContentText
-        Dim doc As HtmlDocument = Me.HTMLEditBox.webBrowserBody.Document
+        Dim doc As System.Windows.Forms.HtmlDocument = Me.HTMLEditBox.webBrowserBody.Document
         DoLinks(doc, rowHelp, tblHelp, RootPath)
         rowHelp.ContentText = doc.Body.InnerHtml
       Next
@@ -120,7 +120,7 @@ Public Class FENSALIXHelpImportCommand
     HTMLText = HTMLText.Replace("<![endif]>", "")
 
     Me.HTMLEditBox.HtmlText = HTMLText
-    Dim doc As HtmlDocument = Me.HTMLEditBox.webBrowserBody.Document
+    Dim doc As System.Windows.Forms.HtmlDocument = Me.HTMLEditBox.webBrowserBody.Document
 
     'Set title
     rowHelp.Title = doc.Title
@@ -172,7 +172,7 @@ Public Class FENSALIXHelpImportCommand
 
   End Sub
 
-  Private Sub DoImages(HTMLText As HtmlDocument, rowHelp As FENSALIX_HelpTopicRow, tblHelpFile As FENSALIX_HelpTopicFileDataTable, RootPath As String, FolderPath As String)
+  Private Sub DoImages(HTMLText As System.Windows.Forms.HtmlDocument, rowHelp As FENSALIX_HelpTopicRow, tblHelpFile As FENSALIX_HelpTopicFileDataTable, RootPath As String, FolderPath As String)
 
     'Add any images
     For Each Img As HtmlElement In HTMLText.Images
@@ -212,7 +212,7 @@ Public Class FENSALIXHelpImportCommand
   ''' <summary>
   ''' tblHelpFile here is the topic table, so only topics in it can be link targets.
   ''' </summary>
-  Private Sub DoLinks(HTMLText As HtmlDocument, rowHelp As FENSALIX_HelpTopicRow, tblHelpFile As FENSALIX_HelpTopicDataTable, RootPath As String)
+  Private Sub DoLinks(HTMLText As System.Windows.Forms.HtmlDocument, rowHelp As FENSALIX_HelpTopicRow, tblHelpFile As FENSALIX_HelpTopicDataTable, RootPath As String)
 
     'Redirect any links
     For Each SRC As HtmlElement In HTMLText.Links

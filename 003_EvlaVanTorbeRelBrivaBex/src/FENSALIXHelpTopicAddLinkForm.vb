@@ -203,7 +203,7 @@ Public Class FENSALIXHelpTopicAddLinkForm
                 ' order. When zero or several rows match the ID, no anchors are added and the
                 ' combo is disabled below.
                 Anchors = FENSALIX_HelpTopicDataTable.GetReferencedAnchors(DataTable(0).ContentText)
-                For Each Anchor In Anchors.ToArray.OrderBy(Function(str) str)
+                For Each Anchor As String In Anchors.ToArray.OrderBy(Function(str) str)
                     AnchorDataTable.Rows.Add(Anchor)
                 Next
 

@@ -22,7 +22,7 @@ Public Class FENSALIXHelpValidateCommand
             dt = FENSALIXObjectFactory.CreateObject(Of FENSALIX_HelpTopicDataTable)()
 
             dv = FENSALIXDataViewDataSet.CreateDataView(dt)
-            dv.Columns.AddDBColumns(allowBufferColumns:=False, allowSystemColumns:=False)
+            dv.Columns.AddDBColumns(False, False)
 
             ' Only one kind of topic is checked per run: fixed system topics when system help
             ' may be edited, otherwise only non-fixed topics.

@@ -91,7 +91,7 @@ Public Class FENSALIXImportImportCommand
                     Case "Replace"
                         ' The existing definition with the clashing name is deleted by its ID.
                         ' The imported one keeps the ID it has in the file.
-                        FENSALIX_FileImportDefinitionDataTable.TableAdapter.Delete(ImportDefinition.ImportDefinition, FENSALIXDataViewDataSet.CreateDataViewForSinglePrimaryKey(ImportDefinition.ImportDefinition, ImportID.Value))
+                        ImportDefinition.ImportDefinition.TableAdapter.Delete(ImportDefinition.ImportDefinition, FENSALIXDataViewDataSet.CreateDataViewForSinglePrimaryKey(ImportDefinition.ImportDefinition, ImportID.Value))
                     Case Else
                         'Cancel was selected
                         Return False

@@ -18,7 +18,7 @@ Public Class FENSALIXImportTypeCategoryCommand
 
     Private Sub FENSALIXImportTypeCategoryList_Closed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
         'AC Invalidate and recache datasource/datasource grid
-        FENSALIXDataCache.InvalidateCacheForDataSource(Grid.DataTable)
+        FENSALIXDataCache.InvalidateCacheForDataSource(Grid.DataTable, False)
         ' Reloaded only after the cache is invalidated; otherwise the reload could show stale
         ' types and categories.
         Grid.ReloadListToShowChangedData()

@@ -25,7 +25,7 @@ Public Class FENSALIXMakeChartAvailableFromDashboardOptions
             If LoadList Then
 
                 With m_ReportDefinition.Report
-                    Dim lup As FENSALIXLookup = .CreateLookupForColumn(.DashboardAlternateReportIDColumn)
+                    Dim lup As FENSALIXLookup = .CreateLookupForColumn(.DashboardAlternateReportIDColumn, Nothing, Nothing)
                     lup.DataView.Filters.Clear()
                     If m_ReportDefinition.ReportRow.ReportID.HasValue Then
                         ' A report that has been saved is left out of its own list, so it cannot

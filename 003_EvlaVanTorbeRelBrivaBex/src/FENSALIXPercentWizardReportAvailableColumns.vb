@@ -167,7 +167,7 @@ Partial Public Class FENSALIXPercentWizardReportAvailableColumns
 
                 With Me.m_ReportDefinition
 
-                    SelectedColumns = FENSALIXDataSetLibrary.GetListFromColumn(.Criteria.Expression1Column, True, False)
+                    SelectedColumns = FENSALIXDataSetLibrary.GetListFromColumn(.Criteria.Expression1Column, True, False).Split(","c).ToList()
 
                     Me.cboAvailableColumns.Initialise(Me.m_AvailableColumns, Nothing, AvailableColumnPermissionMode.None, False)
 

@@ -104,7 +104,7 @@ Public Class FENSALIXReportBuilderColumnPreview
 
         If viewcol IsNot Nothing Then
 
-            Dim gexc As GridEXColumn = FENSALIXDataViewJanusGridExLibrary.AddColumn(Me.grdPreview.RootTable, viewcol)
+            Dim gexc As GridEXColumn = FENSALIXDataViewJanusGridExLibrary.AddColumn(Me.grdPreview.RootTable, viewcol, False)
 
             If gexc IsNot Nothing Then
                 gexc.AllowSort = False
@@ -212,7 +212,7 @@ Public Class FENSALIXReportBuilderColumnPreview
 
         ' One sample row is enough to show the column layout.
         Return FENSALIXSampleDataGenerator.CreateSampleDataTable _
-                                    (Me.m_dstReport, 1, Me.ShowHiddenColumns)
+                                    (Me.m_dstReport, 1, Me.ShowHiddenColumns, False)
 
     End Function
     Private Sub GridEXPreview_SizingColumn(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.SizingColumnEventArgs) Handles grdPreview.SizingColumn

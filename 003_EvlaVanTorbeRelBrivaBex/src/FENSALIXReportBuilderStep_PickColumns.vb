@@ -861,7 +861,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
 
             Dim dsds As FENSALIXDataSourceDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataSourceDataSet)(Me)
 
-            dsds.DataSource.Add_FENSALIX_DataSourceRow("HeadingLevel")
+            dsds.DataSource.Add_CCC_DataSourceRow("HeadingLevel")
             dsds.Columns.AddColumns(New FENSALIXDataColumn("HeadingLevelID", GetType(Int32)), New FENSALIXDataColumn("Caption", GetType(String)))
 
             Dim tblHeadings As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(dsds)
@@ -926,7 +926,7 @@ Public Class FENSALIXReportBuilderStep_PickColumns
                         ' ValidateStep_Columns has already added the basic rules for each column.
                         ' A rule is added here only if no rule with the same description is
                         ' already in the list, so messages are not shown twice.
-                        If BrokenRules.Count(Function(rule) rule.Description = rl.Description) = 0 Then
+                        If Enumerable.Count(BrokenRules, Function(rule) rule.Description = rl.Description) = 0 Then
                             BrokenRules.Add(rl)
                         End If
                     Next

@@ -62,7 +62,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
     Private Sub ReportAllocatedSubReportIDFensalixField_FindButtonClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportAllocatedSubReportIDCccField.FindButtonClicked
         Dim SubReportListForm As FENSALIXReportBuilder_SubReportList = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilder_SubReportList)(Me)
-        Dim aSubReport As FENSALIX_Report_AllocatedSubReportRow = DataSet.AllocatedSubReports
+        Dim aSubReport As FENSALIX_Report_AllocatedSubReportRow = DataSet.AllocatedSubReports.FindByReportAllocatedSubReportID(DataRow.ReportAllocatedSubReportID.GetValueOrDefault)
         Dim aSubReportDataControl As FENSALIXMultiColumnComboSearchable = TryCast(ReportAllocatedSubReportIDCccField.DataControl, FENSALIXMultiColumnComboSearchable)
         If aSubReportDataControl IsNot Nothing Then
             aSubReport = aSubReportDataControl.GetSelectedRow(Of FENSALIX_Report_AllocatedSubReportRow)()

@@ -243,9 +243,9 @@ Public Class FENSALIXReportViewer
                     Dim Report As EvlaVan.TorbeRel.VallaDor.CCCReportDataSet = Me.m_ReportUserViews.Report
 
                     Dim FENSALIXDataViewDataSet As EvlaVan.TorbeRel.VallaDor.FENSALIXDataViewDataSet = Me.m_ReportUserViews.UserDataViewReport(False)
-                    Dim ColDT As EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnDataTable = Nothing
-                    If FENSALIXDataViewDataSet IsNot Nothing AndAlso FENSALIXDataViewDataSet.Tables.Contains("FENSALIX_DataView_Column") Then
-                        ColDT = TryCast(FENSALIXDataViewDataSet.Tables("FENSALIX_DataView_Column"), EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnDataTable)
+                    Dim ColDT As EvlaVan.TorbeRel.VallaDor.CCC_DataView_ColumnDataTable = Nothing
+                    If FENSALIXDataViewDataSet IsNot Nothing AndAlso FENSALIXDataViewDataSet.Tables.Contains("CCC_DataView_Column") Then
+                        ColDT = TryCast(FENSALIXDataViewDataSet.Tables("CCC_DataView_Column"), EvlaVan.TorbeRel.VallaDor.CCC_DataView_ColumnDataTable)
                     End If
                     Dim intTotalWidth As Integer = Convert.ToInt32(ColDT.Compute("SUM(ColumnWidth)", "IsVisible = TRUE"))
                     Dim intColumns As Integer = Convert.ToInt32(ColDT.Compute("COUNT(ColumnWidth)", "IsVisible = TRUE"))

@@ -44,7 +44,7 @@ Public Class FENSALIXUpdatePromptNew
                 ' Otherwise the row's own dataset is compared directly.
                 ds_original = CType(ds.Table.DataSet, VallaDor.FENSALIXDataSourceDataSetEditable)
             End If
-            Dim dt As VallaDor.FENSALIXDataSourceDataSetEditable.DataSourceDataTable = ds_original.DataSource
+            Dim dt As VallaDor.CCC_DataSourceDataTable = ds_original.DataSource
 
             Dim tDSC As VallaDor.CCC_DataSource_ColumnDataTable = ds_original.Columns
             Dim schema As VallaDor.FENSALIXDatabaseSchemaDataSet

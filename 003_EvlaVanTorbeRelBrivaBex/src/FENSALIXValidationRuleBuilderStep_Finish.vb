@@ -142,7 +142,7 @@ Public Class FENSALIXValidationRuleBuilderStep_Finish
       Dim strDataViewName As String = FENSALIX_DataValidationRuleDataTable.GetViewNameForRule(DataSet.View, DataRow)
       ' This needs DataviewID to be set and to match a row in DataSet.View. If FindByDataViewID
       ' finds no row, the next line fails on Nothing.
-      Dim rowView As baseFENSALIX_DataViewRow = DataSet.View.FindByDataViewID(.DataviewID.Value)
+      Dim rowView As FENSALIX_DataViewRow = DataSet.View.FindByDataViewID(.DataviewID.Value)
       rowView.DataViewName = strDataViewName
     End With
 

@@ -76,7 +76,7 @@ Public Class FENSALIXValidationRuleCopyCommand
     End Function
 
     Protected Overridable Function GetCopyOfValidationRule(ByVal ValidationRuleToCopy As FENSALIXDataValidationRuleDataSet) As FENSALIXDataValidationRuleDataSet
-        Dim CopyValidationRuleDataset As FENSALIXDataValidationRuleDataSet = CopyValidationRuleDataSet(ValidationRuleToCopy)
+        Dim CopyValidationRuleDataset As FENSALIXDataValidationRuleDataSet = Me.CopyValidationRuleDataSet(ValidationRuleToCopy)
         ' The dataset is made editable before any field is changed.
         FENSALIXDataSetLibrary.MakeDataSetEditable(CopyValidationRuleDataset)
         With CopyValidationRuleDataset.ValidationRule(0)

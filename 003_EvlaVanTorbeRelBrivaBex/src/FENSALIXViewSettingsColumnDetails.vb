@@ -49,7 +49,7 @@ Public Class FENSALIXViewSettingsColumnDetails
             Dim ColumnSetValues As New List(Of String)
             ' Keeps the first spelling of each column set and skips case-insensitive repeats and
             ' blanks; "Totals" then "TOTALS" yields only "Totals".
-            For Each dr As FENSALIX_DataView_ColumnRow In CType(ds, FENSALIXDataSet).Tables("FENSALIX_DataView_Column").Rows
+            For Each dr As FENSALIX_DataView_ColumnRow In CType(ds, FENSALIXDataSet).Tables("CCC_DataView_Column").Rows
                 If FENSALIXBlankLibrary.IsBlank(dr.ColumnSets) Then Continue For
                 Dim lowerCaseVersion = CStr(dr.ColumnSets).ToLower
                 If ColumnSetValues.ConvertAll(Function(low) low.ToLowerInvariant).ToList.Contains(lowerCaseVersion) Then

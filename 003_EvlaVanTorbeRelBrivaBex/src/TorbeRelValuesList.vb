@@ -38,15 +38,15 @@ Public Class TorbeRelValuesList
         Dim DT As Common.CCC_Reference_SystemValueDataTable = Common.FENSALIXObjectFactory.CreateObject(Of Common.CCC_Reference_SystemValueDataTable)(Me)
         Dim DV As Common.FENSALIXDataViewDataSet = Common.FENSALIXDataViewDataSet.CreateDataView(DT)
         ' The fixed tab shows IsEditable, and IsCAF stays hidden.
-        DV.Columns.EnsureColumnsAreSelected(IsSelected:=True _
-                                          , DefaultViewOnly:=False _
-                                          , Columns:={DT.SystemValueIDColumn _
+        DV.Columns.EnsureColumnsAreSelected(True _
+                                          , False _
+                                          , {DT.SystemValueIDColumn _
                                                     , DT.SystemValueNameColumn _
                                                     , DT.SystemValueColumn _
                                                     , DT.IsEditableColumn})
-        DV.Columns.EnsureColumnIsSelected(IsSelected:=False _
-                                        , DefaultViewOnly:=False _
-                                        , TheColumn:=DT.IsCAFColumn)
+        DV.Columns.EnsureColumnIsSelected(False _
+                                        , False _
+                                        , DT.IsCAFColumn)
         ' Only rows with IsFixed = True appear on this tab.
         DV.Filters.SetColumnFilter(DT.IsFixedColumn, True)
         Me.grdSystemValues.SetDataSource(DT, DV)
@@ -57,14 +57,14 @@ Public Class TorbeRelValuesList
         Dim DTUserValues As Common.CCC_Reference_SystemValueDataTable = Common.FENSALIXObjectFactory.CreateObject(Of Common.CCC_Reference_SystemValueDataTable)(Me)
         Dim DVUserValues As Common.FENSALIXDataViewDataSet = Common.FENSALIXDataViewDataSet.CreateDataViewDefault(DTUserValues)
         ' IsEditable is not shown on the user tab.
-        DVUserValues.Columns.EnsureColumnsAreSelected(IsSelected:=True _
-                                          , DefaultViewOnly:=False _
-                                          , Columns:={DT.SystemValueIDColumn _
+        DVUserValues.Columns.EnsureColumnsAreSelected(True _
+                                          , False _
+                                          , {DT.SystemValueIDColumn _
                                                     , DT.SystemValueNameColumn _
                                                     , DT.SystemValueColumn})
-        DVUserValues.Columns.EnsureColumnIsSelected(IsSelected:=False _
-                                        , DefaultViewOnly:=False _
-                                        , TheColumn:=DT.IsCAFColumn)
+        DVUserValues.Columns.EnsureColumnIsSelected(False _
+                                        , False _
+                                        , DT.IsCAFColumn)
         ' Only rows with IsFixed = False appear on this tab.
         DVUserValues.Filters.SetColumnFilter(DT.IsFixedColumn, False)
         Me.grdUserValues.SetDataSource(DTUserValues, DVUserValues)

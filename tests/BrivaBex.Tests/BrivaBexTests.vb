@@ -19,7 +19,11 @@ Public Class BrivaBexTests
             t.AddRow(r)
         Next
         t.AcceptChanges()
+        ' An in-memory table as the program keeps one (no database): its definition is inferred
+        ' from its columns, and its rows count as loaded so the grid does not query.
+        t.InferMissingMetaData()
         t.AllowReloadData = False
+        t.HasLoadedData = True
 
         Using frm As New FENSALIXDictionaryListForm()
             frm.InitialiseWithPreLoadedList(t)
