@@ -97,16 +97,18 @@ Public Class CCCbaseWizardForm
         grdStepList.SelectedInactiveFormatStyle.ForeColor = Color.Empty
         grdStepList.FocusCellFormatStyle.ForeColor = Color.Empty
 
-        ' Restyles the first format condition of the design-time layout, so that layout must
-        ' define at least one.
-        With grdStepList.RootTable.FormatConditions(0)
-            .FormatStyle.BackColorAlphaMode = Janus.Windows.GridEX.AlphaMode.Opaque
-            .FormatStyle.Blend = 0
-            .FormatStyle.BackColor = BrivaBexStandardAppearanceLibrary.TabHighlightColour
-            .FormatStyle.BackgroundGradientMode = Janus.Windows.GridEX.BackgroundGradientMode.None
-            .FormatStyle.ForeColor = BrivaBexStandardAppearanceLibrary.TabHighlightTextColour
-            .FormatStyle.FontBold = Janus.Windows.GridEX.TriState.True
-        End With
+        ' Restyles the first format condition of the design-time layout. That layout was lost with
+        ' the form's .resx, so where it defines none there is nothing to restyle.
+        If grdStepList.RootTable.FormatConditions.Count > 0 Then
+            With grdStepList.RootTable.FormatConditions(0)
+                .FormatStyle.BackColorAlphaMode = Janus.Windows.GridEX.AlphaMode.Opaque
+                .FormatStyle.Blend = 0
+                .FormatStyle.BackColor = BrivaBexStandardAppearanceLibrary.TabHighlightColour
+                .FormatStyle.BackgroundGradientMode = Janus.Windows.GridEX.BackgroundGradientMode.None
+                .FormatStyle.ForeColor = BrivaBexStandardAppearanceLibrary.TabHighlightTextColour
+                .FormatStyle.FontBold = Janus.Windows.GridEX.TriState.True
+            End With
+        End If
 
     End Sub
 

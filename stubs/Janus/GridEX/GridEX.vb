@@ -151,6 +151,9 @@ Namespace Windows.GridEX
             If list Is Nothing Then Return
             For Each p As PropertyDescriptor In ListBindingHelper.GetListItemProperties(list)
                 If GetType(IList).IsAssignableFrom(p.PropertyType) Then Continue For
+                ' Only values a cell can show: a Font or Control property of a bound object has no cell.
+                Dim t = If(Nullable.GetUnderlyingType(p.PropertyType), p.PropertyType)
+                If Not (t.IsPrimitive OrElse t.IsEnum OrElse t Is GetType(String) OrElse t Is GetType(Decimal) OrElse t Is GetType(Date) OrElse t Is GetType(Guid) OrElse GetType(Image).IsAssignableFrom(t)) Then Continue For
                 Dim c As New GridEXColumn(p.Name) With {.DataMember = p.Name, .Caption = p.DisplayName, .Type = p.PropertyType}
                 If p.PropertyType Is GetType(Boolean) Then c.ColumnType = ColumnType.CheckBox
                 Me.RootTable.Columns.AddSilently(c)
