@@ -2141,8 +2141,10 @@ Public Class CCCDataTable
                         CCCDataSetLibrary.MakeDataTableEditable(tbl)
                     Next tbl
                 Else
-                    'Create a New DataSource DataSet if it is not found.
+                    'Create a New DataSource DataSet if it is not found, for this table's own data source.
                     set1 = CCCObjectFactory.CreateObject(Of CCCDataSourceDataSet)(Me)
+                    set1.DataSource.AddCCC_DataSourceRow(Me.DataSourceID, Me.TableName, Me.TableName)
+                    set1.DataSource.AcceptChanges()
                 End If
 
             ElseIf (CCCDataSetLibrary.IsDataSetEditable(Me.m_dstDataSourceDefinition) = False) Then
