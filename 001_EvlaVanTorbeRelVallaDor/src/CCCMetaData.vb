@@ -288,7 +288,6 @@ Public Class CCCMetaData
 	''' GetDataSource passes ThrowExceptionIfNotFound = True, so load errors throw. A data
 	''' source that is simply not found still comes back as Nothing.
 	''' </summary>
-	<System.Runtime.CompilerServices.OverloadResolutionPriority(1)>
 	Public Shared Function GetDataSource(DataSourceID As Guid, Optional UserProps As CCCUserProps = Nothing, Optional IncludeDataSourceOptions As Boolean? = Nothing) As CCCDataSourceDataSet
 		Return GetDataSource(DataSourceID, Nothing, UserProps, IncludeDataSourceOptions)
 	End Function
@@ -413,7 +412,6 @@ Public Class CCCMetaData
 	''' <param name="DataSourceID"></param>
 	''' <returns></returns>
 	''' <remarks></remarks>
-	<System.Runtime.CompilerServices.OverloadResolutionPriority(1)>
 	Public Shared Function FindDataSource(DataSourceID As Guid, Optional UserProps As CCCUserProps = Nothing, Optional IncludeDataSourceOptions As Boolean? = Nothing) As CCCDataSourceDataSet
 
 		Return FindDataSource(DataSourceID, Nothing, UserProps, IncludeDataSourceOptions)

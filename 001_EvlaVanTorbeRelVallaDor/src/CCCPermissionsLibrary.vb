@@ -152,28 +152,23 @@ Public Class CCCPermissionsLibrary
     End Function
 
 
-    <System.Runtime.CompilerServices.OverloadResolutionPriority(1)>
     Public Shared Function DoesUserHavePermission(UserName As String, ObjectName As String, ActionName As String, ObjectType As PermissionObjectType, RequirePermissionsObjectToExist As Boolean, DataSourceID As Guid?, Optional UserProps As CCCUserProps = Nothing) As Boolean
         Return GetInstance.DoesUserHavePermissionCore(UserName, ObjectName, ActionName, [Enum].GetName(GetType(PermissionObjectType), ObjectType), RequirePermissionsObjectToExist, DataSourceID, Nothing, UserProps)
 
     End Function
 
-    <System.Runtime.CompilerServices.OverloadResolutionPriority(1)>
     Public Shared Function DoesUserHavePermission(UserName As String, ObjectName As String, ActionName As String, strObjectType As String, RequirePermissionsObjectToExist As Boolean, Optional UserProps As CCCUserProps = Nothing) As Boolean
         Return GetInstance.DoesUserHavePermissionCore(UserName, ObjectName, ActionName, strObjectType, RequirePermissionsObjectToExist, Nothing, Nothing, UserProps)
     End Function
 
-    <System.Runtime.CompilerServices.OverloadResolutionPriority(2)>
     Public Shared Function DoesUserHavePermission(UserName As String, ObjectName As String, ActionName As String, strObjectType As String, Optional UserProps As CCCUserProps = Nothing) As Boolean
         Return GetInstance.DoesUserHavePermissionCore(UserName, ObjectName, ActionName, strObjectType, False, Nothing, Nothing, UserProps)
     End Function
 
-    <System.Runtime.CompilerServices.OverloadResolutionPriority(2)>
     Public Shared Function DoesUserHavePermission(UserName As String, ObjectName As String, ActionName As String, ObjectType As PermissionObjectType, RequirePermissionsObjectToExist As Boolean, Optional UserProps As CCCUserProps = Nothing) As Boolean
         Return GetInstance.DoesUserHavePermissionCore(UserName, ObjectName, ActionName, [Enum].GetName(GetType(PermissionObjectType), ObjectType), RequirePermissionsObjectToExist, Nothing, Nothing, UserProps)
     End Function
 
-    <System.Runtime.CompilerServices.OverloadResolutionPriority(3)>
     Public Shared Function DoesUserHavePermission(UserName As String, ObjectName As String, ActionName As String, ObjectType As PermissionObjectType, Optional UserProps As CCCUserProps = Nothing) As Boolean
         Return GetInstance.DoesUserHavePermissionCore(UserName, ObjectName, ActionName, [Enum].GetName(GetType(PermissionObjectType), ObjectType), False, Nothing, Nothing, UserProps)
     End Function
