@@ -614,40 +614,15 @@ Namespace DataAccess
     End Sub
 
     ''' <summary>
-    ''' Removes the notes, attachments and recent-record entries that belong to deleted rows.
+    ''' Removes the notes, attachments, list items and recent-record entries that belong to deleted
+    ''' rows, each as its table's DeleteForRelatedData allows.
     ''' </summary>
     Public Overridable Sub DeleteRelatedSystemData(ByVal DeletedRows() As DataRow)
       If DeletedRows Is Nothing OrElse DeletedRows.Length = 0 Then Exit Sub
-      Dim Table As FENSALIXDataTable = TryCast(DeletedRows(0).Table, FENSALIXDataTable)
-      If Table Is Nothing OrElse Table.PrimaryKey.Length <> 1 OrElse Table.DataSourceID = Guid.Empty Then Exit Sub
-
-      Dim Keys As New List(Of Object)
-      For Each Row As DataRow In DeletedRows
-        Dim Key As Object = Row.Item(Table.PrimaryKey(0), DataRowVersion.Original)
-        If FENSALIXBlankLibrary.IsNotBlank(Key) Then Keys.Add(Key.ToString())
-      Next
-      If Keys.Count = 0 Then Exit Sub
-
-      Dim Notes As FENSALIX_NoteDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_NoteDataTable)(Me)
-      Notes.UserProps = Table.UserProps
-      Dim vNotes As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Notes)
-      vNotes.Filters.SetColumnFilter(Notes.DataSourceIDColumn, Table.DataSourceID)
-      vNotes.Filters.SetColumnFilter(Notes.RowPrimaryKeyValueColumn, Keys, FilterOperator.OperatorInList)
-      Notes.TableAdapter.Delete(Notes, vNotes)
-
-      Dim Attachments As FENSALIX_RecordAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RecordAttachmentDataTable)(Me)
-      Attachments.UserProps = Table.UserProps
-      Dim vAttachments As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Attachments)
-      vAttachments.Filters.SetColumnFilter(Attachments.DataSourceIDColumn, Table.DataSourceID)
-      vAttachments.Filters.SetColumnFilter(Attachments.RowPrimaryKeyValueColumn, Keys, FilterOperator.OperatorInList)
-      Attachments.TableAdapter.Delete(Attachments, vAttachments)
-
-      Dim Recent As FENSALIX_RecentRecordDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_RecentRecordDataTable)(Me)
-      Recent.UserProps = Table.UserProps
-      Dim vRecent As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Recent)
-      vRecent.Filters.SetColumnFilter(Recent.DataSourceIDColumn, Table.DataSourceID)
-      vRecent.Filters.SetColumnFilter(Recent.PKKeyValueColumn, Keys, FilterOperator.OperatorInList)
-      Recent.TableAdapter.Delete(Recent, vRecent)
+      FENSALIX_NoteDataTable.DeleteForRelatedData(DeletedRows)
+      CCC_RecordAttachmentDataTable.DeleteForRelatedData(DeletedRows)
+      FENSALIX_ListItemDataTable.DeleteForRelatedData(DeletedRows)
+      FENSALIX_RecentRecordDataTable.DeleteForRelatedData(DeletedRows)
     End Sub
 
 #End Region
