@@ -754,7 +754,7 @@ Public Class DeploymentLibrary
                               WebPathFriendlyName,
                               Action,
                               ControlChars.NewLine),
-                EnforcementLevel.StrictEnforcement
+                EnforcementLevel.WarningEnforcement
                  )
 
     End Sub

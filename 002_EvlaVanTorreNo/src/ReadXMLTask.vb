@@ -71,7 +71,6 @@ Public Class ReadXMLTask
       ' The variable name gets a "$" prefix, e.g. "Port" becomes "$Port". Each XPath must match a
       ' node.
       Vars.SetVar("$" & setting.Key, x.SelectSingleNode(setting.Value).InnerText)
-      MessageBox.Show(Vars.Item("$" & setting.Key))
 
     Next
 

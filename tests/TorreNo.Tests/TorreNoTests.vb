@@ -77,6 +77,15 @@ Friend Class AnsweringMessagePresentation
 
     Public Answer As Boolean
     Public Questions As New List(Of String)
+    Public Messages As New List(Of String)
+
+    Protected Overrides Sub ShowMessageCore(ByVal Message As String, ByVal Title As String, ByVal CallingForm As Form, ByVal CallingControl As Control, ByVal MessageIconType As MessageIconType, ByVal MessageType As MessageType, ByVal CustomMessageType As FENSALIXMessagePresentation.FENSALIXCustomMessageType, ByVal HelpPath As String, ByVal ShowCopyButton As AutoBoolean)
+        Messages.Add(Message)
+    End Sub
+
+    Protected Overrides Sub ShowExceptionMessageCore(ByVal ex As Exception, ByVal CallingForm As Form, ByVal CallingControl As Control, ByVal AllowEmailSupportButton As Boolean)
+        Messages.Add(ex.ToString())
+    End Sub
 
     Protected Overrides Function ShowAskCustomQuestionCore(ByVal Message As String, ByVal Title As String, ByVal CallingForm As Form, ByVal CallingControl As Control, ByVal MessageIconType As MessageIconType, ByVal HelpPath As String, ByVal ShowCopyButton As AutoBoolean, ByVal Button1Caption As FENSALIXButtonOption, ByVal Button2Caption As FENSALIXButtonOption, Optional ByVal Button3Caption As FENSALIXButtonOption = Nothing, Optional ByVal Button4Caption As FENSALIXButtonOption = Nothing, Optional ByVal Button5Caption As FENSALIXButtonOption = Nothing) As FENSALIXButtonOption
         Questions.Add(Message)
@@ -91,6 +100,12 @@ Friend Class WizardOver
     Inherits baseSetupWizard
     Public Sub New(ByVal Install As Install)
         m_Install = Install
+    End Sub
+
+    ''' <summary>
+    ''' The install is the one given, and the steps are those added.
+    ''' </summary>
+    Public Overrides Sub OnWizardInitialise()
     End Sub
 
     ''' <summary>

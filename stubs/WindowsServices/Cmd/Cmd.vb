@@ -29,7 +29,8 @@ Module Cmd
                 product.SetAttribute("action", tokens(1))
                 doc.DocumentElement.AppendChild(product)
             Case "sc"
-                Dim name As String = tokens(2)
+                ' The name may hold spaces: it runs to the first "key= " or the end.
+                Dim name As String = Regex.Match(line, "^\S+ \S+ (.*?)(?= \w+= |$)").Groups(1).Value
                 Select Case tokens(1).ToLowerInvariant()
                     Case "create"
                         If ServiceStore.Find(doc, name) IsNot Nothing Then Return 1073 ' the service exists

@@ -1,0 +1,1 @@
+INSERT INTO Settings (Name, Value) VALUES ('Customer', '$CustomerName'), ('Edition', '$Edition'), ('PreviousEdition', '$PreviousEdition')
