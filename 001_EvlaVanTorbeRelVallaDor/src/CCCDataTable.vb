@@ -872,7 +872,8 @@ Public Class CCCDataTable
     End Sub
 
     Public Overridable Sub DefaultPrimaryKeyValue(ByVal Row As CCCDataRow)
-        Dim pk() As DataColumn = MyBase.PrimaryKey
+        ' The key as this table reads it: a table built from its definition has no ADO.NET key set.
+        Dim pk() As DataColumn = Me.PrimaryKey
         'Check if it is a Primary Key Column
         If (pk.Length = 1) Then
             Dim col As DataColumn = pk(0)
@@ -2208,7 +2209,7 @@ Public Class CCCDataTable
                     If AllowSavingOfAddedFields = True Then
                         .ColumnType = ColumnType.DBColumn
                     Else
-                        .ColumnType = ColumnType.DBColumn
+                        .ColumnType = ColumnType.Unspecified
                     End If
                     .DataSourceID = DataSourceDefinition.DataSourceRow.DataSourceID
                     .DataSourceColumnID = Guid.NewGuid

@@ -355,8 +355,9 @@ Public Class FENSALIXDataTableFactory
 		' data source column name.
 		Dim dtColumn As New FENSALIXDataColumn(IIf(Len(strColumnNameOverride) > 0, strColumnNameOverride, dsCol.DataSourceColumnName), DataType, Nothing, MappingType.Element, dsCol.DataSourceColumnID.GetValueOrDefault())
 		' An expression is attached only when expressions are requested, the column is
-		' calculated, and its text is not blank.
-		If (UseADOExpressionColumns) AndAlso dsCol.ColumnType = ColumnType.ExpressionColumn Then
+		' calculated, and its text is not blank. The columns the metadata adds on loading are SQL
+		' (CONCAT of the key values), which the database works out and ADO.NET can't.
+		If (UseADOExpressionColumns) AndAlso dsCol.ColumnType = ColumnType.ExpressionColumn AndAlso dsCol.GenerateCode <> GenerateCode.DynamicallyAddedColumn Then
 			If (Not FENSALIXBlankLibrary.IsBlank(dsCol.ColumnExpressionText)) Then
 				dtColumn.Expression = dsCol.ColumnExpressionText
 			End If

@@ -82,8 +82,9 @@ Public Class FENSALIX_Permission_ObjectActionDataTableAdapter
             Dim strDeleteRecentGroupUserActionStatement As String = "DELETE FROM dbo._FENSALIX_Permission_GroupObjectAction " & strOldReportsWhereClause
             Dim strDeleteRecentObjectActionStatement As String = "DELETE FROM dbo._FENSALIX_Permission_ObjectAction " & strOldReportsWhereClause
             ' The group delete must come first because its subquery reads the action rows that the
-            ' second statement removes. Both statements are sent as one command text.
-            Return strDeleteRecentGroupUserActionStatement & vbNewLine & strDeleteRecentObjectActionStatement
+            ' second statement removes. Both statements are sent as one command text, ended by ";" as
+            ' MySQL needs.
+            Return strDeleteRecentGroupUserActionStatement & ";" & vbNewLine & strDeleteRecentObjectActionStatement
         End Function
 
 #End Region

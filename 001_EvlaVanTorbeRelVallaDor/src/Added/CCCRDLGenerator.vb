@@ -136,6 +136,8 @@ Public Class CCCRDLGenerator
     ''' <summary>Writes the chart or gauge region, then the table or matrix region below it.</summary>
     Protected Overridable Sub WriteDataRegions(ByVal Block As CCCRDLLibrary.XMLBlock, ByVal ReportWidth As Single)
         Dim ColumnFormats As CCCRDLColumnFormatList = CreateColumnFormatExpressions()
+        ' The size last set for the reports' text, else the library's default size.
+        Dim FontSize As Decimal? = If(DefaultFontSize, CCCRDLLibrary.c_DefaultFontSize)
 
         If WriteChartRegion Then
             If CCCRDLLibrary.IsGauge(ReportRow.ChartTypeID) Then
@@ -159,7 +161,7 @@ Public Class CCCRDLGenerator
                     .ScaleRangeMaximumValueOverride = ScaleRangeMaximumValueOverride
                     .ScaleRangeMinimumValueOverride = ScaleRangeMinimumValueOverride
                     .ReportHasData = ReportHasData
-                    .InitialiseChart(Report, ViewForReport, ViewForReportDataSource, m_DrillthroughParentReportDataset, ColumnFormats, DefaultFontSize)
+                    .InitialiseChart(Report, ViewForReport, ViewForReportDataSource, m_DrillthroughParentReportDataset, ColumnFormats, FontSize)
                     .WriteChartDataRegion(Block, ReportWidth)
                 End With
             End If
@@ -178,7 +180,7 @@ Public Class CCCRDLGenerator
                 .UseCollapsibleHeadingsOverride = UseCollapsibleHeadingsOverride
                 .SubReportCounter = m_SubReportCounter
                 .InitialiseTable(Report, ViewForReport, ViewForReportDataSource, CCCRDLLibrary.GetReportHeadingCount(Report, ViewForReport),
-                                 DefaultFontName, DefaultFontSize, ReportWidth, ColumnFormats, Block.sngHeightSoFar, m_IncludeLastPageNotes)
+                                 DefaultFontName, FontSize, ReportWidth, ColumnFormats, Block.sngHeightSoFar, m_IncludeLastPageNotes)
                 .WriteTablixDataRegion(Block, ReportWidth)
             End With
         End If

@@ -531,7 +531,8 @@ Namespace DataAccess
             Dim prm As DbParameter = CreateParameter(con)
 
             If String.Equals(con.GetType().Name, "MySqlConnection", StringComparison.OrdinalIgnoreCase) Then
-                Name = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(Name, "[", "]")
+                ' Trimmed too: some callers name a parameter with a trailing space ("@DataSourceID ").
+                Name = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(Name, "[", "]").Trim()
                 If Value IsNot Nothing Then
                     ' The Guid is converted before the string check, so the converted text also
                     ' goes through the quote step below.

@@ -122,13 +122,14 @@ Public Class CCC_DataView_ColumnDataTable
     End Function
 
     ''' <summary>
-    ''' The available columns to be read by the SQL by default that the view does not select yet.
+    ''' The available columns to be read by the SQL by default that the view does not select yet:
+    ''' the visible ones and the hidden ones included in the SQL (as a report's hidden columns).
     ''' </summary>
     Public Function GetColumnsThatShouldBeAutoAdded(ByVal View As FENSALIXDataViewDataSet) As IEnumerable(Of ICCCAvailableColumn)
         Dim List As ICCCAvailableColumnList = If(View IsNot Nothing, View.GetAvailableColumnList(), GetAvailableColumnList())
         If List Is Nothing Then Return New ICCCAvailableColumn() {}
         Dim Target As CCC_DataView_ColumnDataTable = If(View IsNot Nothing, View.Columns, Me)
-        Return List.GetAllColumns().Where(Function(c) c.ShouldIncludeInSQLByDefault AndAlso Not Target.ContainsColumn(c.ColumnName)).ToList()
+        Return List.GetAllColumns().Where(Function(c) (c.IsVisible OrElse c.ShouldIncludeInSQLByDefault) AndAlso Not Target.ContainsColumn(c.ColumnName)).ToList()
     End Function
 
 #End Region
