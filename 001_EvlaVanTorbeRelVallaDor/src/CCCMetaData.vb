@@ -1808,10 +1808,13 @@ Public Class CCCMetaData
 	Public Shared Function GetTableSQLName(DataSourceName As String) As String
 
 		Dim result As String = DataSourceName
-		' Example: "CCC_Note" gives "_CCC_Note". Names that already start with "_" are
-		' unchanged.
+		' Example: "CCC_Note" gives "_CCC_Note", and so does the other spelling "FENSALIX_Note"
+		' (the typed tables' names): the tables are _CCC_ ones. Names that already start with
+		' "_" are unchanged.
 		If result.StartsWith("CCC_") Then
 			result = "_" & result
+		ElseIf result.StartsWith("FENSALIX_") Then
+			result = "_CCC_" & result.Substring(Len("FENSALIX_"))
 		End If
 
 		' Make sure that Quotes are NOT added to SafeDataSourceName.

@@ -595,9 +595,9 @@ Public Class FENSALIXDataCache
     ''' <remarks></remarks>
     Friend Shared Function GetTimeLastUpdated(ByVal DBInfo As FENSALIXDatabaseConnectInfo, ByVal DataSourceName As String, ByVal DataSourceID As Guid?, ByVal UserProps As FENSALIXUserProps) As DateTime?
 
-        ' This code should never be run.  However, if somehow it is called with the _FENSALIX_DataSource list
+        ' This code should never be run.  However, if somehow it is called with the _CCC_DataSource list
         ' then we should ignore the special caching for that data.
-        If String.Equals(DataSourceName, "_FENSALIX_DataSource", StringComparison.OrdinalIgnoreCase) Then
+        If String.Equals(DataSourceName, "_CCC_DataSource", StringComparison.OrdinalIgnoreCase) Then
             ' Nothing means the date is unknown, which lets AddData cache the result.
             Return Nothing
         End If
@@ -1354,7 +1354,7 @@ Public Class FENSALIXDataCache
             ' TimeBetweenCacheSync is not cached at all. Example with the default 15 minutes:
             ' if it was updated at 10:00, a result arriving at 10:10 is dropped and one
             ' arriving at 10:16 is stored. An unknown update date allows caching, and so does
-            ' the _FENSALIX_DataSource list, for which GetTimeLastUpdated returns Nothing.
+            ' the _CCC_DataSource list, for which GetTimeLastUpdated returns Nothing.
             Dim TimeLastUpdated As DateTime? = GetTimeLastUpdated(DBInfo, Params.DataSourceName, Nothing, Params.UserProps)
 
             ' If the last updated date is not known for the data source, the information is always cached.

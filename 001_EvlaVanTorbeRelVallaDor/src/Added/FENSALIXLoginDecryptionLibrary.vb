@@ -5,7 +5,9 @@ Imports System.Text
 ''' <summary>
 ''' The inverse of FENSALIXLoginEncryptionLibrary: the cipher text does not say which seed
 ''' encrypted it, so each seed is tried in turn with the salt, iterations, vector and key size
-''' the encryption uses, and the first that decrypts is taken.
+''' the encryption uses, and the first that decrypts is taken. A text that no seed decrypts is
+''' taken as a password already in plain text (a connection info copied from another hands on
+''' the decrypted password) and returned as it is.
 ''' </summary>
 Public Class FENSALIXLoginDecryptionLibrary
 
@@ -37,7 +39,6 @@ Public Class FENSALIXLoginDecryptionLibrary
 
 	Public Shared Function PerformDecrypt(ByVal cipherText As String) As String
 		Dim Seeds() As String = FENSALIXLoginEncryptionLibrary.m_Seeds
-		Dim LastError As Exception = Nothing
 		For Seed As Integer = 0 To Seeds.GetLength(0) - 1
 			Dim salt As Integer = Seed
 			If salt = 0 Then salt = 1
@@ -48,10 +49,9 @@ Public Class FENSALIXLoginDecryptionLibrary
 				   , FENSALIXLoginEncryptionLibrary.m_passwordIterations _
 				   , FENSALIXLoginEncryptionLibrary.m_initVector _
 				   , FENSALIXLoginEncryptionLibrary.m_keySize)
-			Catch ex As CryptographicException
-				LastError = ex
+			Catch ex As Exception When TypeOf ex Is CryptographicException OrElse TypeOf ex Is FormatException
 			End Try
 		Next
-		Throw New CryptographicException("The password could not be decrypted.", LastError)
+		Return cipherText
 	End Function
 End Class

@@ -1,0 +1,22 @@
+''' <summary>
+''' The VallaDor example: a console host that starts the framework on the database its settings
+''' name (App.config) and runs one command. Each command prints what it did.
+''' </summary>
+Module Program
+
+    Function Main(args As String()) As Integer
+        If args.Length = 0 Then Return Usage()
+        ExampleHost.Start()
+        Select Case args(0).ToLowerInvariant()
+            Case "setup" : Return DatabaseCommands.Setup()
+            Case "view" : Return DatabaseCommands.View(args.Skip(1).ToArray())
+            Case Else : Return Usage()
+        End Select
+    End Function
+
+    Private Function Usage() As Integer
+        Console.WriteLine("usage: VallaDorExample setup | view DATASOURCE [FILTER] [SORT]")
+        Return 2
+    End Function
+
+End Module
