@@ -32,9 +32,47 @@ Public Module DatabaseCommands
         Return CCCSQLUpgradeLibrary.GetDatabaseUpgradeVersion(DBInfo, Area)
     End Function
 
+    ''' <summary>
+    ''' view DATASOURCE [FILTER] [SORT]: FILTER is "COLUMN OP VALUE" (OP one of = <> < > <= >= ~, ~ for like),
+    ''' SORT is "COLUMN [DESC]"; the rows are printed one a line, the view's columns tab-separated.
+    ''' </summary>
     Public Function View(args As String()) As Integer
-        Console.WriteLine("view: not yet")
-        Return 1
+        If args.Length = 0 Then
+            Console.WriteLine("usage: VallaDorExample view DATASOURCE [FILTER] [SORT]")
+            Return 2
+        End If
+        Dim table As CCCDataTable = LoadView(args(0), If(args.Length > 1, args(1), ""), If(args.Length > 2, args(2), ""))
+        Dim cols As List(Of DataColumn) = table.Columns.Cast(Of DataColumn)().Where(Function(c) Not c.ColumnName.StartsWith("_")).ToList()
+        Console.WriteLine(String.Join(vbTab, cols.Select(Function(c) c.ColumnName)))
+        For Each row As DataRow In table.Rows
+            Console.WriteLine(String.Join(vbTab, cols.Select(Function(c) Convert.ToString(row(c)))))
+        Next
+        Console.WriteLine("{0} row(s) of {1}", table.Rows.Count, args(0))
+        Return 0
+    End Function
+
+    ''' <summary>The data source's definition from the database, and its rows through the table adapter.</summary>
+    Public Function LoadView(DataSourceName As String, Filter As String, Sort As String) As CCCDataTable
+        Dim id As Guid? = CCCMetaData.FindDataSourceID(DataSourceName)
+        If id Is Nothing Then Throw New ArgumentException("No data source named " & DataSourceName)
+        Dim table As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.GetDataSource(id.Value))
+        Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(table)
+        view.Columns.AddAllColumns()
+        If Filter <> "" Then
+            Dim m = Text.RegularExpressions.Regex.Match(Filter, "^\s*(\w+)\s*(<=|>=|<>|=|<|>|~)\s*(.*)$")
+            If Not m.Success Then Throw New ArgumentException("FILTER is COLUMN OP VALUE: " & Filter)
+            Dim ops As New Dictionary(Of String, FilterOperator) From {{"=", FilterOperator.OperatorEquals}, {"<>", FilterOperator.OperatorNotEquals},
+                {"<", FilterOperator.OperatorLessThan}, {">", FilterOperator.OperatorGreaterThan}, {"<=", FilterOperator.OperatorLessThanOrEquals},
+                {">=", FilterOperator.OperatorGreaterThanOrEquals}, {"~", FilterOperator.OperatorLike}}
+            view.Filters.AddRow(LogicAndOr.And, table.Columns(m.Groups(1).Value), ops(m.Groups(2).Value), m.Groups(3).Value)
+        End If
+        If Sort <> "" Then
+            Dim parts As String() = Sort.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim descending As Boolean = parts.Length > 1 AndAlso parts(1).Equals("DESC", StringComparison.OrdinalIgnoreCase)
+            view.SortOrders.SetColumnSortOrder(If(descending, SortDirection.Descending, SortDirection.Ascending), table.Columns(parts(0)))
+        End If
+        table.TableAdapter.Load(table, view)
+        Return table
     End Function
 
 End Module
