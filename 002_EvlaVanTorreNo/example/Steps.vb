@@ -5,6 +5,7 @@
 Public Class stepOptions
     Inherits exampleStep
 
+    Public WithEvents txtInstallPath As New iwTextBox With {.InstallVar = "$InstallPath", .FriendlyName = "Install folder", .IsRequired = True}
     Public WithEvents txtCustomer As New iwTextBox With {.InstallVar = "$CustomerName", .FriendlyName = "Customer name", .IsRequired = True}
     Public WithEvents cboEdition As New iwComboBox With {.InstallVar = "$Edition", .FriendlyName = "Edition", .IsRequired = True}
     Public WithEvents chkKeepOldFiles As New iwCheckBox With {.InstallVar = "$KeepOldFiles", .FriendlyName = "Keep old files", .Text = "Keep the files $ProductName no longer uses"}
@@ -16,11 +17,12 @@ Public Class stepOptions
         StepDescription = "Who the install is for, and what it keeps."
         cboEdition.Items.Add(New Janus.Windows.EditControls.UIComboBoxItem("Standard", "Standard"))
         cboEdition.Items.Add(New Janus.Windows.EditControls.UIComboBoxItem("Enterprise", "Enterprise"))
-        AddRow("Customer name:", txtCustomer, 40)
-        AddRow("Edition:", cboEdition, 70)
-        AddRow("", chkKeepOldFiles, 100)
-        AddRow("", optShrink, 130)
-        AddRow("", optKeepSize, 155)
+        AddRow("Install folder:", txtInstallPath, 40)
+        AddRow("Customer name:", txtCustomer, 70)
+        AddRow("Edition:", cboEdition, 100)
+        AddRow("", chkKeepOldFiles, 130)
+        AddRow("", optShrink, 160)
+        AddRow("", optKeepSize, 185)
     End Sub
 
 End Class

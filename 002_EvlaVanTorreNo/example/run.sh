@@ -14,12 +14,12 @@ export IIS_STANDIN_HOME="$MACHINE/iis" SQLSERVER_STANDIN_HOME="$MACHINE/sqlserve
 export SystemRoot="$IIS_STANDIN_HOME/Windows" MONO_EVENTLOG_TYPE="local:$MACHINE/eventlog" MONO_IOMAP=all
 mkdir -p "$MACHINE/eventlog"
 OUT="$HERE/bin/Release/net48"
-[ -f "$OUT/TorreNoExample.exe" ] || dotnet build "$HERE/TorreNoExample.vbproj" -c Release -nologo -v q
+dotnet build "$HERE/TorreNoExample.vbproj" -c Release -nologo -v q >/dev/null || exit 1
 IIS_EXE="$ROOT/stubs/IIS/Host/bin/Release/net48/aspnet_regiis.exe"
 [ -f "$IIS_EXE" ] || dotnet build "$ROOT/stubs/IIS/Host/IISHost.vbproj" -c Release -nologo -v q
 [ -f "$IIS_STANDIN_HOME/metabase.xml" ] || mono "$IIS_EXE" install "$IIS_STANDIN_HOME/wwwroot" >/dev/null
 CMD_DIR="$ROOT/stubs/WindowsServices/Cmd/bin/Release/net48"
-[ -f "$CMD_DIR/cmd.exe" ] || dotnet build "$ROOT/stubs/WindowsServices/Cmd/Cmd.vbproj" -c Release -nologo -v q
+dotnet build "$ROOT/stubs/WindowsServices/Cmd/Cmd.vbproj" -c Release -nologo -v q >/dev/null || exit 1
 export PATH="$CMD_DIR:$PATH"
 
 (cd "$OUT" && mono TorreNoExample.exe "$@")

@@ -5,6 +5,9 @@ Imports Microsoft.Win32
 Imports Microsoft.SqlServer.Management.Smo
 Imports TorreNoExample
 
+' The engine keeps the folder the install runs from, and the stand-ins' folders, for the whole process: one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The TorreNo example (002_EvlaVanTorreNo/example): its .install run one component at a time on the stand-ins, with
 ''' its silent answers, and its wizard steps' controls.
@@ -253,25 +256,33 @@ Public Class ExampleTests
         Assert.DoesNotContain("SQL Server", install.CheckRequirements("").GetBrokenRulesText())
     End Sub
 
-    ' The worker service and launcher tasks: the running service stopped and removed (SC DELETE), the packages
-    ' installed through msiexec with their folders and account. Windows Installer's product list can't be read here,
-    ' so the service is not made again (SC CREATE) and the start task finds none.
+    ' The worker service and launcher tasks: installed through msiexec, the service registered (SC CREATE) once the
+    ' package shows as installed, and started; installed again, the running service is stopped, its package removed
+    ' by product code, the service removed and registered again, and started again as it was running; the launcher's
+    ' old package is removed before the new one goes in.
     <Fact>
-    Public Sub WorkerServiceAndLauncherTasks_StopRemoveInstall()
-        Dim install As Install = ExampleInstall("Service")
-        Assert.Equal(0, Run("mono", """" & Path.Combine(BaseDirectory, "cmd.exe") & """ /c ""SC CREATE ""TorreNoExample Worker"" start= auto binPath= ""/old/Worker.exe"" """, BaseDirectory))
+    Public Sub WorkerServiceAndLauncherTasks_InstallStart_ThenReinstall()
+        Dim first As Install = ExampleInstall("Service")
+        first.Execute()
         Dim service As New System.ServiceProcess.ServiceController("TorreNoExample Worker")
-        service.Start()
-
-        install.Execute()
-
+        Assert.Equal(System.ServiceProcess.ServiceControllerStatus.Running, service.Status)
         Dim calls As String = Recorded("WINSVC_STANDIN_HOME")
-        Assert.Contains("TorreNoExample Worker -> Stopped", calls)
-        Assert.Contains("cmd /c SC DELETE TorreNoExample Worker", calls)
-        Assert.Contains("Worker.msi /q /le " & DeploymentLibrary.InstallLogLocation & " TARGETDIR=" & InFolder(install, "$InstallPath", "Worker") & " SERVICEUSERNAME= SERVICEPASSWORD=", calls)
-        Assert.Contains("Launcher.msi /q /le " & DeploymentLibrary.InstallLogLocation & " TARGETDIR=" & InFolder(install, "$InstallPath", "Launcher") & " dfl=" & InFolder(install, "$InstallPath", "Deploy"), calls)
-        Assert.Empty(System.ServiceProcess.ServiceController.GetServices())
-        Assert.Equal("False", install.Vars("$torrenoexampleworkerwasrunning"))
+        Assert.Contains("TorreNoExample Worker.msi /q /le " & DeploymentLibrary.InstallLogLocation & " TARGETDIR=" & InFolder(first, "$InstallPath", "Worker") & " SERVICEUSERNAME= SERVICEPASSWORD=", calls)
+        Assert.Contains("cmd /c SC CREATE TorreNoExample Worker start= auto binPath= " & InFolder(first, "$InstallPath", "Worker", "Worker.exe"), calls)
+        Assert.DoesNotContain("msiexec /x", calls)
+
+        Dim second As Install = ExampleInstall("Service")
+        second.Execute()
+
+        calls = Recorded("WINSVC_STANDIN_HOME").Substring(calls.Length)
+        Dim order As String() = {"TorreNoExample Worker -> Stopped", "cmd /c msiexec /x{", "cmd /c SC DELETE TorreNoExample Worker", "cmd /c SC CREATE TorreNoExample Worker", "TorreNoExample Worker -> Running", "cmd /c msiexec /x{", "TorreNoExample Launcher.msi"}
+        Dim at As Integer = 0
+        For Each entry As String In order
+            at = calls.IndexOf(entry, at)
+            Assert.True(at >= 0, entry & " missing or out of order in" & Environment.NewLine & calls)
+        Next
+        Assert.Equal("True", second.Vars("$torrenoexampleworkerwasrunning"))
+        Assert.Equal(System.ServiceProcess.ServiceControllerStatus.Running, service.Status)
     End Sub
 
     ' A worker service run under its own account needs the account's name.
@@ -423,17 +434,23 @@ Public Class ExampleTests
         Assert.Equal("", install.Vars("$ServiceUsername"))
     End Sub
 
-    ' The licence agreement step holds the wizard until its box is ticked.
+    ' The wizard: the licence agreement holds it until its box is ticked; then each step is left forward (the web
+    ' folder's notice answered with "Ignore Warnings"), the install runs on the perform update step with what the
+    ' steps wrote, and the wizard ends on its finish step.
     <Fact>
-    Public Sub LicenceAgreement_RefusedUntilAgreed()
-        Dim presentation As New AnsweringMessagePresentation
+    Public Sub Wizard_LicenceRefusedUntilAgreed_StepsThroughInstallToFinish()
+        Dim presentation As New AnsweringMessagePresentation With {.Answer = False}
         CCCbaseSharedReplaceableLibrary(Of FENSALIXMessagePresentation).SetInstance(presentation)
         DeploymentLibrary.LicenceAgreementURL = Path.Combine(ExampleDir, "Licence.txt")
-        Using wizard As New WizardOver(ExampleInstall("Files"))
+        DeploymentLibrary.LoadLocalSQLInstances()
+        Dim install As Install = ExampleInstall("Files", "Web", "DB", "Service")
+        Using wizard As New WizardOver(install)
             Dim licence As basestepLicenceAgreement = FENSALIXObjectFactory.CreateObject(Of basestepLicenceAgreement)()
             Dim options As New stepOptions
-            wizard.AddWizardStep(licence)
-            wizard.AddWizardStep(options)
+            Dim database As New stepDatabase
+            For Each s As baseSetupWizardStep In New baseSetupWizardStep() {licence, options, New stepWeb, database, New stepService, FENSALIXObjectFactory.CreateObject(Of basestepPerformUpdate)(), FENSALIXObjectFactory.CreateObject(Of basestepFinish)()}
+                wizard.AddWizardStep(s)
+            Next
             wizard.Show()
             Assert.Same(licence, wizard.CurrentStep)
 
@@ -444,7 +461,23 @@ Public Class ExampleTests
             Find(Of Janus.Windows.EditControls.UICheckBox)(licence, "chkAgree").Checked = True
             wizard.NextStep()
             Assert.Same(options, wizard.CurrentStep)
+            options.txtCustomer.Text = "Hillside College"
+            wizard.NextStep()
+            wizard.NextStep()
+            Assert.Same(database, wizard.CurrentStep)
+            Find(Of Janus.Windows.EditControls.UIComboBox)(database.ctlReportServer, "cboServerName").SelectedValue = Environment.MachineName
+            wizard.NextStep()
+            wizard.NextStep()
+            Dim until As DateTime = DateTime.Now.AddMinutes(2)
+            While Not TypeOf wizard.CurrentStep Is basestepFinish AndAlso DateTime.Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            End While
+            Assert.IsAssignableFrom(Of basestepFinish)(wizard.CurrentStep)
+            Assert.Empty(wizard.InstallErrors)
         End Using
+        Assert.Equal("Hillside College (Enterprise edition)", File.ReadAllText(InFolder(install, "$InstallPath", "Customer.txt")))
+        Assert.Equal(Environment.MachineName, Setting(InFolder(install, "$WebPath", "dbConfig.xml"), "ReportServer"))
     End Sub
 
 End Class

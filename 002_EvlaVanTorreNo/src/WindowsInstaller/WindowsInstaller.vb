@@ -10,8 +10,7 @@ Namespace Global.WindowsInstaller
 ''' </summary>
 <ComImport(), _
 Guid("000C1090-0000-0000-C000-000000000046"), _
-InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
-TypeIdentifier()> _
+InterfaceType(ComInterfaceType.InterfaceIsIDispatch)> _
 Public Interface Installer
 
     <DispId(18)> _
@@ -27,8 +26,7 @@ End Interface
 
 <ComImport(), _
 Guid("000C1095-0000-0000-C000-000000000046"), _
-InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
-TypeIdentifier()> _
+InterfaceType(ComInterfaceType.InterfaceIsIDispatch)> _
 Public Interface StringList
     Inherits IEnumerable
 

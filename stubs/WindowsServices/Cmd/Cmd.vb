@@ -1,6 +1,7 @@
 ' Stands in for cmd.exe /c with the two commands the installer hands it:
-'   msiexec /i "x.msi" ... NAME="value" ...   records the package as installed (products in services.xml's store)
-'   msiexec /x ...                            records the removal
+'   msiexec /i "x.msi" ... NAME="value" ...   installs the package's product: one named as the package file (x), with a
+'                                             new product code, in services.xml's store; one already there is kept
+'   msiexec /x{code} ... or /x "x.msi" ...    removes the product (1605 when it is not installed)
 '   SC CREATE "name" start= auto binPath= "path" [obj= "account" password= "..."]   adds a stopped service
 '   SC DELETE "name"                          removes it
 ' Everything asked is recorded in calls.log (ServiceStore.vb). Unknown commands exit 1.
@@ -24,10 +25,21 @@ Module Cmd
         Dim doc As Xml.XmlDocument = ServiceStore.Load()
         Select Case tokens(0).ToLowerInvariant()
             Case "msiexec"
-                Dim product As Xml.XmlElement = doc.CreateElement("product")
-                product.SetAttribute("package", Regex.Match(line, "/[ix] (.*?)( /|$)").Groups(1).Value)
-                product.SetAttribute("action", tokens(1))
-                doc.DocumentElement.AppendChild(product)
+                Dim target As String = Regex.Match(line, "^\S+ /[ix] ?(.*?)( /|$)", RegexOptions.IgnoreCase).Groups(1).Value
+                Dim product As Xml.XmlElement = Nothing
+                For Each node As Xml.XmlElement In doc.DocumentElement.SelectNodes("product")
+                    If node.GetAttribute("code") = target OrElse node.GetAttribute("name") = IO.Path.GetFileNameWithoutExtension(target) Then product = node
+                Next
+                If tokens(1).StartsWith("/x", StringComparison.OrdinalIgnoreCase) Then
+                    If product Is Nothing Then Return 1605 ' not installed
+                    doc.DocumentElement.RemoveChild(product)
+                ElseIf product Is Nothing Then
+                    product = doc.CreateElement("product")
+                    product.SetAttribute("code", Guid.NewGuid().ToString("B").ToUpperInvariant())
+                    product.SetAttribute("name", IO.Path.GetFileNameWithoutExtension(target))
+                    product.SetAttribute("package", target)
+                    doc.DocumentElement.AppendChild(product)
+                End If
             Case "sc"
                 ' The name may hold spaces: it runs to the first "key= " or the end.
                 Dim name As String = Regex.Match(line, "^\S+ \S+ (.*?)(?= \w+= |$)").Groups(1).Value
