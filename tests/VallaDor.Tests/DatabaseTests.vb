@@ -1,0 +1,126 @@
+Imports System.IO
+
+' The framework keeps its connections and caches per process: the test classes run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The framework's database on MariaDB, made by its own upgrade scripts (001/src/Database, copied beside the tests)
+''' through CCCSQLUpgradeLibrary, on a database of this class's own name, with the login .ci/run creates.
+''' </summary>
+Public Class DatabaseTests
+    Implements IClassFixture(Of DatabaseTests.FreshDatabase)
+
+    ''' <summary>The test database, made once for the class from nothing: its version after the scripts and the issues they gave.</summary>
+    Public Class FreshDatabase
+        Implements IDisposable
+        Public ReadOnly DBInfo As FENSALIXDatabaseConnectInfo = Connect("vallador_test_database")
+        Public ReadOnly Issues As New FENSALIXBrokenRulesList
+        Public ReadOnly Version As FENSALIXVersion
+
+        Public Sub New()
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
+            CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
+            Version = Upgrade(DBInfo, ScriptsFolder, Issues, "CCCFramework")
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            FENSALIXDatabaseConnectInfoList.Clear()
+        End Sub
+    End Class
+
+    Private ReadOnly Db As FreshDatabase
+
+    Public Sub New(Db As FreshDatabase)
+        Me.Db = Db
+    End Sub
+
+    Private Shared ReadOnly ScriptsFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Database")
+
+    ''' <summary>
+    ''' A connection as a host's settings give it (the password encrypted), registered with the framework as its only
+    ''' one: the first is the default database, where the framework reads its metadata.
+    ''' </summary>
+    Friend Shared Function Connect(DatabaseName As String) As FENSALIXDatabaseConnectInfo
+        FENSALIXConfigLibrary.ReadConfigFromMyAppConfigFile()
+        FENSALIXObjectFactory.InitialiseForAssembly(GetType(CCCDataTable).Assembly, AssemblyType.Common)
+        Dim DBInfo As New FENSALIXDatabaseConnectInfo(DatabaseName, "localhost", DatabaseName, False, "vallador", FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador"))
+        DBInfo.ProviderName = "MySql.Data.MySqlClient"
+        FENSALIXDatabaseConnectInfoList.Clear()
+        FENSALIXDatabaseConnectInfoList.Add(DBInfo)
+        Return DBInfo
+    End Function
+
+    ''' <summary>Runs the folder's upgrade scripts newer than the area's version; returns the version reached.</summary>
+    Friend Shared Function Upgrade(DBInfo As FENSALIXDatabaseConnectInfo, Folder As String, Issues As FENSALIXBrokenRulesList, Area As String) As FENSALIXVersion
+        Dim v As FENSALIXVersion = CCCSQLUpgradeLibrary.GetDatabaseUpgradeVersion(DBInfo, Area)
+        CCCSQLUpgradeLibrary.ExecSQLFromFiles(Path.Combine(Folder, "Upgrade"), DBInfo, Nothing, Issues, "*.mysql", True, v)
+        Return CCCSQLUpgradeLibrary.GetDatabaseUpgradeVersion(DBInfo, Area)
+    End Function
+
+    Private Function History() As DataTable
+        Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT FileName, DatabaseAreaLogicalName, ErrorText FROM _CCC_DatabaseUpgrade_History", Db.DBInfo, "", Nothing)
+    End Function
+
+    ''' <summary>
+    ''' The scripts make the database from nothing, and a data view of a core data source, whose definition is read
+    ''' from it, loads through the table adapter: the columns the database defines for _CCC_DataView are the typed
+    ''' table's, in order.
+    ''' </summary>
+    <Fact>
+    Public Sub UpgradeScripts_MakeAFreshDatabase_ThroughWhichADataViewLoads()
+        Assert.True(Db.Issues.IsAllValid, Db.Issues.GetBrokenRulesText())
+        Assert.True(Db.Version.MajorVersion = 1 AndAlso Db.Version.Build >= 1, Db.Version.ToString())
+
+        Dim Columns As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.GetDataSource(CCCMetaData.FindDataSourceID("_CCC_DataSource_Column").Value))
+        Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Columns)
+        View.Columns.AddAllColumns()
+        Dim DataViewTable As CCCDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataViewDataTable)()
+        View.Filters.AddRow(LogicAndOr.And, Columns.Columns("DataSourceID"), FilterOperator.OperatorEquals, DataViewTable.DataSourceID)
+        View.SortOrders.SetColumnSortOrder(SortDirection.Ascending, Columns.Columns("DefaultFieldOrder"))
+        Columns.TableAdapter.Load(Columns, View)
+
+        Assert.Equal(DataViewTable.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray(),
+                     Columns.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("DataSourceColumnName"))).ToArray())
+    End Sub
+
+    ''' <summary>A second run over an upgraded database finds nothing to do: no script runs again, the version stays.</summary>
+    <Fact>
+    Public Sub SecondRun_DoesNothing()
+        Dim Before As Integer = History().Rows.Count
+        Dim Issues As New FENSALIXBrokenRulesList
+
+        Dim Version As FENSALIXVersion = Upgrade(Db.DBInfo, ScriptsFolder, Issues, "CCCFramework")
+
+        Assert.True(Issues.IsAllValid, Issues.GetBrokenRulesText())
+        Assert.Equal(Db.Version.ToString(), Version.ToString())
+        Assert.Equal(Before, History().Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' A failing statement stops neither the run nor the script's other statements: it comes back as an issue naming
+    ''' the script, the script's history row keeps the error, and the area's version moves on.
+    ''' </summary>
+    <Fact>
+    Public Sub FailingStatement_IsReportedWithItsScript_AndKeptInTheHistory()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "vallador_test_scripts_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(Folder, "Upgrade", "1.0"))
+        File.WriteAllText(Path.Combine(Folder, "Upgrade", "1.0", "001 Broken.mysql"),
+                          "SELECT * FROM NoSuchTable" & vbCrLf & "$$" & vbCrLf & "CREATE TABLE AfterTheError (ID int)" & vbCrLf)
+        Dim Issues As New FENSALIXBrokenRulesList
+        Dim Version As FENSALIXVersion
+        Try
+            Version = Upgrade(Db.DBInfo, Folder, Issues, "BrokenArea")
+        Finally
+            Directory.Delete(Folder, True)
+        End Try
+
+        Assert.Contains("NoSuchTable", Issues.GetBrokenRulesText())
+        Assert.Contains("001 Broken.mysql", Issues.GetBrokenRulesText())
+        Assert.True(CCCSQLUpgradeLibrary.CanUseDataTableName(Db.DBInfo, "AfterTheError", False))
+        Dim Row As DataRow = History().Select("DatabaseAreaLogicalName = 'BrokenArea'").Single()
+        Assert.Equal("001 Broken.mysql", CStr(Row("FileName")))
+        Assert.Contains("NoSuchTable", CStr(Row("ErrorText")))
+        Assert.Equal("1.0.1.0", Version.ToString())
+    End Sub
+
+End Class
