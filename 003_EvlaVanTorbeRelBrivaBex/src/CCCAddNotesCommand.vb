@@ -6,7 +6,7 @@ Public Class CCCAddNoteCommand
     Public Sub New()
         MyBase.New()
         Me.SetProperties("Add...", "Add Note", BrivaBexResourcesLibrary.NewRecord, New Keys() {Keys.A Or Keys.Control Or Keys.Alt})
-        MyBase.DataEntryFormName = "CCCNoteDetails"
+        MyBase.DataEntryFormName = "FENSALIXNoteDetails"
     End Sub
 
     Protected Overrides Function GetCommandDescription() As String

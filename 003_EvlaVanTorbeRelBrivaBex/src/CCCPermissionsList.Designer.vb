@@ -55,12 +55,12 @@ Partial Class CCCPermissionsList
         Me.grdUsers.ForceSaveDirectlyToDatabase = true
         Me.grdUsers.Location = New System.Drawing.Point(6, 6)
         Me.grdUsers.Name = "grdUsers"
-        Me.grdUsers.NewRecordCommand.DataEntryFormName = "CCCPermissionUserDetails"
+        Me.grdUsers.NewRecordCommand.DataEntryFormName = "FENSALIXPermissionUserDetails"
         Me.grdUsers.Size = New System.Drawing.Size(823, 514)
         Me.grdUsers.SizeColumnstoFitGrid = true
         Me.grdUsers.TabIndex = 0
         Me.grdUsers.UseRecentItems = false
-        Me.grdUsers.ViewDetailsCommand.DataEntryFormName = "CCCPermissionUserDetails"
+        Me.grdUsers.ViewDetailsCommand.DataEntryFormName = "FENSALIXPermissionUserDetails"
         '
         'tabPermissions
         '
@@ -123,12 +123,12 @@ Partial Class CCCPermissionsList
         Me.grdGroups.ForceSaveDirectlyToDatabase = true
         Me.grdGroups.Location = New System.Drawing.Point(6, 6)
         Me.grdGroups.Name = "grdGroups"
-        Me.grdGroups.NewRecordCommand.DataEntryFormName = "CCCPermissionGroupDetails"
+        Me.grdGroups.NewRecordCommand.DataEntryFormName = "FENSALIXPermissionGroupDetails"
         Me.grdGroups.Size = New System.Drawing.Size(823, 514)
         Me.grdGroups.SizeColumnstoFitGrid = true
         Me.grdGroups.TabIndex = 1
         Me.grdGroups.UseRecentItems = false
-        Me.grdGroups.ViewDetailsCommand.DataEntryFormName = "CCCPermissionGroupDetails"
+        Me.grdGroups.ViewDetailsCommand.DataEntryFormName = "FENSALIXPermissionGroupDetails"
         '
         'pgActions
         '

@@ -77,11 +77,11 @@ Partial Class CCCScriptManagerList
         Me.grdScripts.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.grdScripts.Location = New System.Drawing.Point(6, 6)
         Me.grdScripts.Name = "grdScripts"
-        Me.grdScripts.NewRecordCommand.DataEntryFormName = "CCCScriptManager_ScriptDetails"
+        Me.grdScripts.NewRecordCommand.DataEntryFormName = "FENSALIXScriptManager_ScriptDetails"
         Me.grdScripts.Size = New System.Drawing.Size(660, 338)
         Me.grdScripts.SizeColumnstoFitGrid = True
         Me.grdScripts.TabIndex = 0
-        Me.grdScripts.ViewDetailsCommand.DataEntryFormName = "CCCScriptManager_ScriptDetails"
+        Me.grdScripts.ViewDetailsCommand.DataEntryFormName = "FENSALIXScriptManager_ScriptDetails"
         '
         'pagScriptQueue
         '
@@ -169,7 +169,7 @@ Partial Class CCCScriptManagerList
         Me.grdScriptHistory.Size = New System.Drawing.Size(660, 338)
         Me.grdScriptHistory.SizeColumnstoFitGrid = True
         Me.grdScriptHistory.TabIndex = 1
-        Me.grdScriptHistory.ViewDetailsCommand.DataEntryFormName = "CCCScriptManager_ScriptTaskHistoryDetails"
+        Me.grdScriptHistory.ViewDetailsCommand.DataEntryFormName = "FENSALIXScriptManager_ScriptTaskHistoryDetails"
         '
         'lblProcessingPaused
         '

@@ -100,11 +100,11 @@ Partial Class CCCTaskManagerList
         Me.grdConfiguredTasks.HeaderLines = 2
         Me.grdConfiguredTasks.Location = New System.Drawing.Point(6, 6)
         Me.grdConfiguredTasks.Name = "grdConfiguredTasks"
-        Me.grdConfiguredTasks.NewRecordCommand.DataEntryFormName = "CCCTaskManager_TaskWizard"
+        Me.grdConfiguredTasks.NewRecordCommand.DataEntryFormName = "FENSALIXTaskManager_TaskWizard"
         Me.grdConfiguredTasks.Size = New System.Drawing.Size(678, 355)
         Me.grdConfiguredTasks.SizeColumnstoFitGrid = True
         Me.grdConfiguredTasks.TabIndex = 0
-        Me.grdConfiguredTasks.ViewDetailsCommand.DataEntryFormName = "CCCTaskManager_TaskWizard"
+        Me.grdConfiguredTasks.ViewDetailsCommand.DataEntryFormName = "FENSALIXTaskManager_TaskWizard"
         '
         'pgQueuedTask
         '
@@ -194,7 +194,7 @@ Partial Class CCCTaskManagerList
         Me.grdQueuedTaskHistory.Size = New System.Drawing.Size(678, 355)
         Me.grdQueuedTaskHistory.SizeColumnstoFitGrid = True
         Me.grdQueuedTaskHistory.TabIndex = 0
-        Me.grdQueuedTaskHistory.ViewDetailsCommand.DataEntryFormName = "CCCTaskManager_QueuedTaskHistoryDetails"
+        Me.grdQueuedTaskHistory.ViewDetailsCommand.DataEntryFormName = "FENSALIXTaskManager_QueuedTaskHistoryDetails"
         '
         'pgDatabases
         '

@@ -298,7 +298,7 @@ Partial Class FENSALIXNoteDetails
         Me.grdObjectGroups.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.grdObjectGroups.Location = New System.Drawing.Point(6, 6)
         Me.grdObjectGroups.Name = "grdObjectGroups"
-        Me.grdObjectGroups.NewRecordCommand.DataEntryFormName = "FENSALIXAssignObjectActionToGroup"
+        Me.grdObjectGroups.NewRecordCommand.DataEntryFormName = "CCCAssignObjectActionToGroup"
         Me.grdObjectGroups.Size = New System.Drawing.Size(631, 304)
         Me.grdObjectGroups.SizeColumnstoFitGrid = true
         Me.grdObjectGroups.TabIndex = 11

@@ -204,7 +204,7 @@ Namespace Windows.EditControls
         ''' <summary>Raised when the user opens the full colour dialog.</summary>
         Public Event MoreColorsButtonClick As EventHandler
 
-        Public Property ColorPicker As Object
+        Public ReadOnly Property ColorPicker As New UIColorPicker()
 
         Public Property SelectedColor As Color
             Get
@@ -222,7 +222,7 @@ Namespace Windows.EditControls
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
             Dim menu As New ContextMenuStrip()
-            menu.Items.Add("Automatic", Nothing, Sub(s, a)
+            menu.Items.Add(ColorPicker.AutomaticButtonText, Nothing, Sub(s, a)
                                                      If AutomaticButtonClickEvent Is Nothing Then Me.SelectedColor = Color.Empty
                                                      RaiseEvent AutomaticButtonClick(Me, EventArgs.Empty)
                                                  End Sub)
@@ -247,6 +247,15 @@ Namespace Windows.EditControls
             End Using
         End Sub
 
+    End Class
+
+    ''' <summary>The colour button's drop-down: the caption of its "Automatic" choice.</summary>
+    Public Class UIColorPicker
+        Inherits Control
+
+        Public Property AutomaticButtonText As String = "Automatic"
+        Public Property AutomaticColor As Color
+        Public Property BorderStyle As Janus.Windows.UI.BorderStyle
     End Class
 
 End Namespace
