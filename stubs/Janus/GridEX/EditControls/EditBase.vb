@@ -39,6 +39,15 @@ Namespace Windows.GridEX.EditControls
             AddHandler m_Button.Click, Sub(s, e) Me.OnButtonClick(m_EditButton)
         End Sub
 
+        ''' <summary>Mono's X11 window needs a caption: a subclass's Text may give Nothing (a watermark box before typing).</summary>
+        Protected Overrides ReadOnly Property CreateParams As CreateParams
+            Get
+                Dim cp As CreateParams = MyBase.CreateParams
+                If cp.Caption Is Nothing Then cp.Caption = ""
+                Return cp
+            End Get
+        End Property
+
         Private ReadOnly m_EditButton As New EditButton()
 
         Private m_DefaultTextBox As System.Windows.Forms.TextBox
