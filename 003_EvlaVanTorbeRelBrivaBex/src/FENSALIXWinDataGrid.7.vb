@@ -131,10 +131,13 @@ Partial Public Class FENSALIXWinDataGrid
     End Property
 
     ''' <summary>
-    ''' The grid's table as the caller's table type; Nothing where the grid holds another type.
+    ''' The grid's table where it holds one of the caller's type, else a new one of that type, which
+    ''' the caller sets up and hands back through SetDataSource.
     ''' </summary>
     Public Function GetTable(Of T As TorbeRel.VallaDor.CCCDataTable)() As T
-        Return TryCast(Me.m_table, T)
+        Dim tbl As T = TryCast(Me.m_table, T)
+        If tbl Is Nothing Then tbl = FENSALIXObjectFactory.CreateObject(Of T)(Me)
+        Return tbl
     End Function
 
     <System.ComponentModel.Browsable(False)>

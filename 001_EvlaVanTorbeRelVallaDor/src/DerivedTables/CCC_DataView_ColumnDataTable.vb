@@ -145,7 +145,7 @@ Public Class CCC_DataView_ColumnDataTable
     ''' <summary>
     ''' The row of the column, added (after the others, with the caption, width and settings of
     ''' the available column) when the view does not select it yet: shown when Visible, else
-    ''' hidden but still read by the SQL.
+    ''' hidden but still read by the SQL. A hidden row asked for visible is shown.
     ''' </summary>
     Public Function EnsureColumnIsSelected(ByVal Visible As Boolean, ByVal includeLookupDescriptions As Boolean, ByVal ColumnName As String) As CCC_DataView_ColumnRow
         FENSALIXCheck.CheckNotBlank(ColumnName, "ColumnName")
@@ -161,6 +161,10 @@ Public Class CCC_DataView_ColumnDataTable
                     If Not ContainsColumn(Linked.ColumnName) Then EnsureColumnIsSelected(Visible, False, Linked.ColumnName)
                 Next
             End If
+        ElseIf Visible AndAlso Not Row.IsVisible.GetValueOrDefault() Then
+            ' A column first selected hidden is shown once a caller asks for it visible.
+            Row.IsVisible = True
+            If Row.AvailableColumn IsNot Nothing Then Row.ColumnWidth = Row.AvailableColumn.ColumnWidth
         End If
         Return Row
     End Function
