@@ -52,27 +52,31 @@ Public Module DatabaseCommands
     End Function
 
     ''' <summary>The data source's definition from the database, and its rows through the table adapter.</summary>
-    Public Function LoadView(DataSourceName As String, Filter As String, Sort As String) As CCCDataTable
+    Public Function LoadView(DataSourceName As String, Filter As String, Sort As String, Optional ByRef LoadedView As FENSALIXDataViewDataSet = Nothing) As CCCDataTable
         Dim id As Guid? = CCCMetaData.FindDataSourceID(DataSourceName)
         If id Is Nothing Then Throw New ArgumentException("No data source named " & DataSourceName)
         Dim table As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.GetDataSource(id.Value))
         Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(table)
         view.Columns.AddAllColumns()
-        If Filter <> "" Then
-            Dim m = Text.RegularExpressions.Regex.Match(Filter, "^\s*(\w+)\s*(<=|>=|<>|=|<|>|~)\s*(.*)$")
-            If Not m.Success Then Throw New ArgumentException("FILTER is COLUMN OP VALUE: " & Filter)
-            Dim ops As New Dictionary(Of String, FilterOperator) From {{"=", FilterOperator.OperatorEquals}, {"<>", FilterOperator.OperatorNotEquals},
-                {"<", FilterOperator.OperatorLessThan}, {">", FilterOperator.OperatorGreaterThan}, {"<=", FilterOperator.OperatorLessThanOrEquals},
-                {">=", FilterOperator.OperatorGreaterThanOrEquals}, {"~", FilterOperator.OperatorLike}}
-            view.Filters.AddRow(LogicAndOr.And, table.Columns(m.Groups(1).Value), ops(m.Groups(2).Value), m.Groups(3).Value)
-        End If
+        If Filter <> "" Then AddFilter(view, Filter)
         If Sort <> "" Then
             Dim parts As String() = Sort.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
             Dim descending As Boolean = parts.Length > 1 AndAlso parts(1).Equals("DESC", StringComparison.OrdinalIgnoreCase)
             view.SortOrders.SetColumnSortOrder(If(descending, SortDirection.Descending, SortDirection.Ascending), table.Columns(parts(0)))
         End If
         table.TableAdapter.Load(table, view)
+        LoadedView = view
         Return table
     End Function
+
+    ''' <summary>FILTER (COLUMN OP VALUE, OP one of = &lt;&gt; &lt; &gt; &lt;= &gt;= ~) added to a view's filters.</summary>
+    Public Sub AddFilter(View As FENSALIXDataViewDataSet, Filter As String)
+        Dim m = Text.RegularExpressions.Regex.Match(Filter, "^\s*(\w+)\s*(<=|>=|<>|=|<|>|~)\s*(.*)$")
+        If Not m.Success Then Throw New ArgumentException("FILTER is COLUMN OP VALUE: " & Filter)
+        Dim ops As New Dictionary(Of String, FilterOperator) From {{"=", FilterOperator.OperatorEquals}, {"<>", FilterOperator.OperatorNotEquals},
+            {"<", FilterOperator.OperatorLessThan}, {">", FilterOperator.OperatorGreaterThan}, {"<=", FilterOperator.OperatorLessThanOrEquals},
+            {">=", FilterOperator.OperatorGreaterThanOrEquals}, {"~", FilterOperator.OperatorLike}}
+        View.Filters.AddRow(LogicAndOr.And, m.Groups(1).Value, ops(m.Groups(2).Value), m.Groups(3).Value, View.IsUserEditableDefaultValue)
+    End Sub
 
 End Module

@@ -5,6 +5,8 @@
 Public Module ExampleHost
 
     Public Sub Start()
+        ' Who runs the program, as a Windows host's principal gives it (the user an import log names).
+        AppDomain.CurrentDomain.SetPrincipalPolicy(Security.Principal.PrincipalPolicy.WindowsPrincipal)
         FENSALIXConfigLibrary.ReadConfigFromMyAppConfigFile()
         FENSALIXDatabaseConnectInfoList.LoadDatabaseInfoFromConfig()
         FENSALIXConfigLibrary.SetAllFrameworkValuesFromConfig()

@@ -10,12 +10,15 @@ Module Program
         Select Case args(0).ToLowerInvariant()
             Case "setup" : Return DatabaseCommands.Setup()
             Case "view" : Return DatabaseCommands.View(args.Skip(1).ToArray())
+            Case "report" : Return ReportCommands.Report(args.Skip(1).ToArray())
+            Case "import" : Return ReportCommands.Import(args.Skip(1).ToArray())
+            Case "export" : Return ReportCommands.Export(args.Skip(1).ToArray())
             Case Else : Return Usage()
         End Select
     End Function
 
     Private Function Usage() As Integer
-        Console.WriteLine("usage: VallaDorExample setup | view DATASOURCE [FILTER] [SORT]")
+        Console.WriteLine("usage: VallaDorExample setup | view DATASOURCE [FILTER] [SORT] | report DATASOURCE OUT.rdl [FILTER] | import DATASOURCE FILE.csv | export DATASOURCE OUT.csv|.xml|.txt|.xlsx|.xls [FILTER]")
         Return 2
     End Function
 
