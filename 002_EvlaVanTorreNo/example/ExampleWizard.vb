@@ -26,4 +26,13 @@ Public Class ExampleWizard
         AddWizardStep(New stepService)
     End Sub
 
+    ''' <summary>
+    ''' The web folders are kept for the next run, which is an upgrade: the web site step then reads the installed
+    ''' web.config from them.
+    ''' </summary>
+    Protected Overrides Sub GetVarsToRemoveBeforeSaveToRegistry(ByVal lstKeysToRemove As List(Of String))
+        lstKeysToRemove.Remove("$WebPath")
+        lstKeysToRemove.Remove("$WebServicePath")
+    End Sub
+
 End Class
