@@ -13,12 +13,16 @@ Module Program
             Case "report" : Return ReportCommands.Report(args.Skip(1).ToArray())
             Case "import" : Return ReportCommands.Import(args.Skip(1).ToArray())
             Case "export" : Return ReportCommands.Export(args.Skip(1).ToArray())
+            Case "adduser" : Return If(args.Length = 3, UserCommands.AddUser(args(1), args(2)), Usage())
+            Case "login" : Return If(args.Length = 3, UserCommands.Login(args(1), args(2)), Usage())
+            Case "save" : Return If(args.Length = 3, SaveCommands.Save(args(1), args(2)), Usage())
+            Case "audit" : Return SaveCommands.Audit()
             Case Else : Return Usage()
         End Select
     End Function
 
     Private Function Usage() As Integer
-        Console.WriteLine("usage: VallaDorExample setup | view DATASOURCE [FILTER] [SORT] | report DATASOURCE OUT.rdl [FILTER] | import DATASOURCE FILE.csv | export DATASOURCE OUT.csv|.xml|.txt|.xlsx|.xls [FILTER]")
+        Console.WriteLine("usage: VallaDorExample setup | view DATASOURCE [FILTER] [SORT] | report DATASOURCE OUT.rdl [FILTER] | import DATASOURCE FILE.csv | export DATASOURCE OUT.csv|.xml|.txt|.xlsx|.xls [FILTER] | adduser NAME PASSWORD | login NAME PASSWORD | save DATASOURCE FILE | audit")
         Return 2
     End Function
 

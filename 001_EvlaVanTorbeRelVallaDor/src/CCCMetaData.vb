@@ -3118,7 +3118,7 @@ Public Class CCCMetaData
 
 				Dim Params As CCCDataCommandParameters = New CCCDataCommandParameters("_CCC_DataValidationRulesGet", CommandType.StoredProcedure, "_CCC_DataValidationRule", Nothing)
 
-				Params.AddParameter("@DataSourceID ", DataSourceID)
+				Params.AddParameter("@DataSourceID", DataSourceID)
 
 				DataCommandLibrary.CommandExecuteFillDataSet(Params, dsDefinition, New DataTable() {dsDefinition.ValidationRule, dsDefinition.View, dsDefinition.Filters})
 

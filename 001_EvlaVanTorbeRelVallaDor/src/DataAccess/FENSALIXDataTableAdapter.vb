@@ -491,11 +491,6 @@ Namespace DataAccess
       Using ts As New FENSALIXTransactionScope(DBInfo)
         If DeletedRows.Length > 0 Then DeleteRelatedSystemData(DeletedRows)
 
-        Dim Level As AuditTrailLevel = GetAuditTrailLevel(data)
-        If Level <> AuditTrailLevel.NoData Then
-          ts.AuditTrail.AddAuditTrailRecords(rows.Where(Function(r) r.RowState <> DataRowState.Unchanged AndAlso r.RowState <> DataRowState.Detached).ToArray(), Level = AuditTrailLevel.AuditTrailAndActionLog)
-        End If
-
         Dim SaveCommand As New FENSALIXDataTableCommandParameters
         SaveCommand.SelectCommand = CreateFENSALIXDataCommandParameters("", CommandType.Text, data.DataSourceName, data.UserProps)
         SaveCommand.InsertCommand = If(rows.Any(Function(r) r.RowState = DataRowState.Added), BuildInsertCommand(data), SaveCommand.SelectCommand)
@@ -505,6 +500,12 @@ Namespace DataAccess
         SaveCommand.UpdateBatchSize = 1
 
         DataCommandLibrary.CommandExecuteSaveDataTable(SaveCommand, data, rows, DBInfo)
+
+        ' Recorded once saved, so that an inserted row's audit names the key the database gave it.
+        Dim Level As AuditTrailLevel = GetAuditTrailLevel(data)
+        If Level <> AuditTrailLevel.NoData Then
+          ts.AuditTrail.AddAuditTrailRecords(rows.Where(Function(r) r.RowState <> DataRowState.Unchanged AndAlso r.RowState <> DataRowState.Detached).ToArray(), Level = AuditTrailLevel.AuditTrailAndActionLog)
+        End If
 
         If ChangedRows.Length > 0 Then ts.AddDataSavedRecords(ChangedRows, False, data.UserProps)
         If DeletedRows.Length > 0 Then ts.AddDataSavedRecords(DeletedRows, True, data.UserProps)

@@ -1,0 +1,140 @@
+Imports System.IO
+
+''' <summary>
+''' The VallaDor example's adduser, login, save and audit commands on their own database
+''' (vallador_test_users), made fresh by the framework's upgrade scripts and the example's.
+''' </summary>
+Public Class LoginSaveTests
+    Implements IClassFixture(Of LoginSaveTests.FreshDatabase)
+
+    Private Const Database As String = "vallador_test_users"
+
+    ''' <summary>
+    ''' The class's database, made once from nothing by the framework's upgrade scripts and the
+    ''' example's; no database is left registered for the classes that run after it.
+    ''' </summary>
+    Public Class FreshDatabase
+        Implements IDisposable
+
+        Public Sub New()
+            Dim Issues As New FENSALIXBrokenRulesList
+            Dim DBInfo As FENSALIXDatabaseConnectInfo = DatabaseTests.Connect(Database)
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
+            CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
+            For i As Integer = 0 To DatabaseCommands.Areas.GetLength(0) - 1
+                DatabaseTests.Upgrade(DBInfo, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DatabaseCommands.Areas(i, 1)), Issues, DatabaseCommands.Areas(i, 0))
+            Next
+            Assert.True(Issues.IsAllValid, Issues.GetBrokenRulesText())
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            FENSALIXDatabaseConnectInfoList.Clear()
+        End Sub
+    End Class
+
+    Public Sub New()
+        DatabaseTests.Connect(Database)
+    End Sub
+
+    Private Shared Function Query(SQL As String) As DataTable
+        Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore(SQL, ExampleHost.DBInfo, "", Nothing)
+    End Function
+
+    ''' <summary>What a command printed, and its exit code.</summary>
+    Private Shared Function Run(Command As Func(Of Integer), ByRef Code As Integer) As String
+        Dim Before As TextWriter = Console.Out
+        Dim Output As New StringWriter
+        Console.SetOut(Output)
+        Try
+            Code = Command()
+        Finally
+            Console.SetOut(Before)
+        End Try
+        Return Output.ToString()
+    End Function
+
+    Private Shared Function Save(ParamArray Lines() As String) As String
+        Dim FilePath As String = Path.GetTempFileName()
+        File.WriteAllLines(FilePath, Lines)
+        Dim Code As Integer
+        Dim Output As String = Run(Function() SaveCommands.Save("Contacts", FilePath), Code)
+        Return Code & ": " & Output
+    End Function
+
+    <Fact>
+    Public Sub AddedUser_LogsIn_AndAWrongPasswordIsRefused()
+        Dim Code As Integer
+        Run(Function() UserCommands.AddUser("ann", "Ann#2026"), Code)
+        Assert.Equal(0, Code)
+        Dim Stored As String = CStr(Query("SELECT Password FROM _CCC_SystemUser WHERE UserName = 'ann'").Rows(0)(0))
+        Assert.DoesNotContain("Ann#2026", Stored)
+
+        Assert.Contains("Logged in as 'ann'", Run(Function() UserCommands.Login("ann", "Ann#2026"), Code))
+        Assert.Equal(0, Code)
+        Assert.Contains("The user name or password is invalid.", Run(Function() UserCommands.Login("ann", "ann#2026"), Code))
+        Assert.Equal(1, Code)
+
+        ' Both attempts are in the login audit, the refusal with its reason.
+        Dim Audit As DataTable = Query("SELECT IsSuccess, ErrorMessage FROM _CCC_LoginAudit WHERE UserName = 'ann' ORDER BY DateTime")
+        Assert.Equal(2, Audit.Rows.Count)
+        Assert.True(CBool(Audit.Rows(0)("IsSuccess")))
+        Assert.False(CBool(Audit.Rows(1)("IsSuccess")))
+        Assert.Contains("The user name or password is invalid.", CStr(Audit.Rows(1)("ErrorMessage")))
+    End Sub
+
+    <Fact>
+    Public Sub Save_InsertsUpdatesAndDeletes_AndWritesTheAuditTrail()
+        Assert.StartsWith("0: Saved Contacts: 1 inserted, 1 updated, 1 deleted",
+                          Save("insert | FirstName=Edsger | LastName=Dijkstra | City=Amsterdam",
+                               "update | LastName=Lovelace | Email=ada@analytical.example.org",
+                               "delete | LastName=Turing"))
+        Dim Inserted As Integer = CInt(Query("SELECT ContactID FROM Contacts WHERE LastName = 'Dijkstra'").Rows(0)(0))
+        Assert.Equal("ada@analytical.example.org", CStr(Query("SELECT Email FROM Contacts WHERE LastName = 'Lovelace'").Rows(0)(0)))
+        Assert.Equal(0, Query("SELECT * FROM Contacts WHERE LastName = 'Turing'").Rows.Count)
+
+        Dim Output As String = Run(Function() SaveCommands.Audit(), 0)
+        Assert.Contains("Email: Changed from 'ada@example.org' to 'ada@analytical.example.org'", Output)
+        ' The inserted row's audit names the key the database gave it, not the table's placeholder.
+        Dim Trail As DataTable = Query("SELECT ChangeType, WhereClause FROM _CCC_AuditTrail WHERE TableName = 'Contacts' ORDER BY AuditTrailID")
+        Assert.Equal(3, Trail.Rows.Count)
+        Assert.Contains(Trail.Rows.Cast(Of DataRow)(), Function(r) CInt(r(0)) = AuditTrailChangeType.Insert AndAlso CStr(r(1)).EndsWith(" = " & Inserted))
+        Assert.Contains(Trail.Rows.Cast(Of DataRow)(), Function(r) CInt(r(0)) = AuditTrailChangeType.Update)
+        Assert.Contains(Trail.Rows.Cast(Of DataRow)(), Function(r) CInt(r(0)) = AuditTrailChangeType.Delete)
+    End Sub
+
+    <Fact>
+    Public Sub WrongPasswordsInARow_LockTheAccount()
+        Dim Code As Integer
+        Run(Function() UserCommands.AddUser("bea", "Bea#2026"), Code)
+        ' The settings allow three; the fourth wrong password in a row locks the account.
+        For i As Integer = 1 To 4
+            Run(Function() UserCommands.Login("bea", "wrong"), Code)
+        Next
+        Dim Output As String = Run(Function() UserCommands.Login("bea", "Bea#2026"), Code)
+        Assert.Equal(1, Code)
+        Assert.Contains("'bea' is currently locked out", Output)
+        Dim Row As DataRow = Query("SELECT FailedLoginAttempts, IsLockedOut, Password FROM _CCC_SystemUser WHERE UserName = 'bea'").Rows(0)
+        Assert.Equal(4, CInt(Row(0)))
+        Assert.True(CBool(Row(1)))
+        ' Saving the counter leaves the password, which that save does not load, as it was.
+        Assert.True(CCCAuthenticationLibrary.DoesSpecifiedPasswordMatchEncryptedPassword("Bea#2026", CStr(Row(2))))
+    End Sub
+
+    <Fact>
+    Public Sub RowsBreakingARule_AreRefused_AndNoneIsSaved()
+        Dim Output As String = Save("insert | FirstName=Kurt | LastName=Goedel", "insert | FirstName=Nobody")
+        Assert.StartsWith("1: Save refused: The requested changes could not be made", Output)
+        Assert.Contains("'LastName' cannot be blank.", Output)
+        Assert.Equal(0, Query("SELECT * FROM Contacts WHERE FirstName IN ('Kurt', 'Nobody')").Rows.Count)
+        Assert.Equal(0, Query("SELECT * FROM _CCC_AuditTrail WHERE RowDescription LIKE '%Goedel%' OR ChangeInfo LIKE '%Goedel%'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TheSystemUsersName_IsRefused()
+        Dim Code As Integer
+        Dim ex As FENSALIXDataValidationException = Assert.Throws(Of FENSALIXDataValidationException)(Sub() Run(Function() UserCommands.AddUser("[SystemUser]", "Sys#2026"), Code))
+        Assert.Contains("The username '[SystemUser]' is reserved", ex.Message)
+        Assert.Equal(0, Query("SELECT * FROM _CCC_SystemUser WHERE UserName = '[SystemUser]'").Rows.Count)
+    End Sub
+
+End Class
