@@ -891,6 +891,10 @@ Public Class FENSALIXDataCache
                 "FROM sys.tables t INNER JOIN sys.dm_db_index_usage_stats i ON t.object_id = i.object_id " & _
                 "WHERE index_id = 1 And DB_NAME(database_id) = DB_NAME() " & _
                 "GROUP BY t.Name"
+            ' MySQL has no sys catalogue: its tables' last update times are in information_schema.
+            If DBInfo.GetProviderType = FENSALIXDatabaseConnectInfo.ProviderType.MySQL Then
+                strSQL = "SELECT TABLE_NAME AS DataSourceName, UPDATE_TIME AS DatabaseLastUpdatedDate FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE()"
+            End If
 
             ' Get the table
             Dim cmd As FENSALIXDataCommandLibrary = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataCommandLibrary)()
