@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.IO
 
 ' The framework keeps its connections and caches per process: the test classes run one after another.
@@ -13,7 +14,8 @@ Public Class DatabaseTests
     ''' <summary>The test database, made once for the class from nothing: its version after the scripts and the issues they gave.</summary>
     Public Class FreshDatabase
         Implements IDisposable
-        Public ReadOnly DBInfo As FENSALIXDatabaseConnectInfo = Connect("vallador_test_database")
+        ' The process's id in the name keeps runs from other worktrees of this machine apart.
+        Public ReadOnly DBInfo As FENSALIXDatabaseConnectInfo = Connect("vallador_test_database_" & Process.GetCurrentProcess().Id)
         Public ReadOnly Issues As New FENSALIXBrokenRulesList
         Public ReadOnly Version As FENSALIXVersion
 
@@ -24,6 +26,7 @@ Public Class DatabaseTests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, New FENSALIXBrokenRulesList)
             FENSALIXDatabaseConnectInfoList.Clear()
         End Sub
     End Class
