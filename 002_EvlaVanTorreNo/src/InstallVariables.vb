@@ -79,7 +79,7 @@ Public Class InstallVariables
     ''' Shadows, not Overrides: code holding this object as a plain Dictionary uses the base
     ''' indexer, which throws on missing keys.
     ''' </summary>
-    Public Shadows Property Item(key As String) As String
+    Default Public Shadows Property Item(key As String) As String
         Get
             Return Me.GetItem(key)
         End Get
