@@ -6,6 +6,10 @@ Public Module UserCommands
 
     Public Function AddUser(UserName As String, Password As String) As Integer
         LoadSystemSettings()
+        If FENSALIX_SystemUserDataTable.CheckIfUserExists(UserName) Then
+            Console.WriteLine("User '{0}' already exists", UserName)
+            Return 1
+        End If
         Dim Users As FENSALIX_SystemUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SystemUserDataTable)()
         Dim Row As FENSALIX_SystemUserRow = Users.NewRow(UserName, Password)
         Users.Rows.Add(Row)
