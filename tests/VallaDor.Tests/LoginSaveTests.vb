@@ -2,16 +2,18 @@ Imports System.IO
 
 ''' <summary>
 ''' The VallaDor example's adduser, login, save and audit commands on their own database
-''' (vallador_test_users), made fresh by the framework's upgrade scripts and the example's.
+''' (vallador_test_users_<process id>, dropped at the end), made fresh by the framework's upgrade
+''' scripts and the example's.
 ''' </summary>
 Public Class LoginSaveTests
     Implements IClassFixture(Of LoginSaveTests.FreshDatabase)
 
-    Private Const Database As String = "vallador_test_users"
+    ' The process's id in the name keeps runs from other worktrees of this machine apart.
+    Private Shared ReadOnly Database As String = "vallador_test_users_" & Process.GetCurrentProcess().Id
 
     ''' <summary>
     ''' The class's database, made once from nothing by the framework's upgrade scripts and the
-    ''' example's; no database is left registered for the classes that run after it.
+    ''' example's; none is left registered for the classes that run after it.
     ''' </summary>
     Public Class FreshDatabase
         Implements IDisposable
@@ -28,6 +30,7 @@ Public Class LoginSaveTests
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DatabaseTests.Connect(Database), Nothing, New FENSALIXBrokenRulesList)
             FENSALIXDatabaseConnectInfoList.Clear()
         End Sub
     End Class
