@@ -52,6 +52,8 @@ Public Class FENSALIXChangeSQLServerIntoMySQL
         ' Null or empty input skips the rewriting, but tenant lines and IDENTITY_INSERT lines are
         ' still processed below.
         If Len(str) > 0 Then
+            ' Table hints such as WITH (NOLOCK) have no MySQL form.
+            str = ReplaceStrings(str, strStringsToReplaceForAll)
             ' These case-sensitive removals of the dbo prefix come before brackets become
             ' backticks. The "`dbo`." form covers input that already uses backticks.
             str = str.Replace("`dbo`.", "")
