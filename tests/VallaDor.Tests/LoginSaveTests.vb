@@ -140,4 +140,29 @@ Public Class LoginSaveTests
         Assert.Equal(0, Query("SELECT * FROM _CCC_SystemUser WHERE UserName = '[SystemUser]'").Rows.Count)
     End Sub
 
+    ''' <summary>
+    ''' A user's permissions are the actions granted to its groups, and to the groups those are in: here
+    ''' All Users (every saved user is put in it) and Editors, which holds Clerks.
+    ''' </summary>
+    <Fact>
+    Public Sub Permissions_AreThoseOfTheUsersGroups()
+        Run(Function() UserCommands.AddUser("dora", "Dora#2026"), 0)
+        Query("INSERT INTO _CCC_Permission_ObjectAction (PermissionObjectActionID, ObjectName, ActionName, ObjectType) VALUES " &
+              "('a0000000-0000-0000-0000-000000000001', 'Contacts', 'Edit', 'DataSource'), ('a0000000-0000-0000-0000-000000000002', 'Contacts', 'Delete', 'DataSource')")
+        Query("INSERT INTO _CCC_Permission_GroupObjectAction (PermissionGroupObjectActionID, PermissionGroupID, PermissionObjectActionID) " &
+              "SELECT UUID(), PermissionGroupID, 'a0000000-0000-0000-0000-000000000001' FROM _CCC_Permission_Group WHERE GroupName = 'All Users'")
+        Assert.True(CCCPermissionsLibrary.DoesUserHavePermission("dora", "Contacts", "Edit", PermissionObjectType.DataSource))
+        Assert.False(CCCPermissionsLibrary.DoesUserHavePermission("dora", "Contacts", "Delete", PermissionObjectType.DataSource))
+        ' An action no object has is allowed, unless the caller requires it to exist.
+        Assert.True(CCCPermissionsLibrary.DoesUserHavePermission("dora", "Contacts", "Add", PermissionObjectType.DataSource))
+        Assert.False(CCCPermissionsLibrary.DoesUserHavePermission("dora", "Contacts", "Add", PermissionObjectType.DataSource, True))
+
+        Query("INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES ('b0000000-0000-0000-0000-000000000001', 'Editors', 0), ('b0000000-0000-0000-0000-000000000002', 'Clerks', 0)")
+        Query("INSERT INTO _CCC_Permission_GroupGroup (PermissionGroupGroupID, ParentPermissionGroupID, ChildPermissionGroupID) VALUES (UUID(), 'b0000000-0000-0000-0000-000000000001', 'b0000000-0000-0000-0000-000000000002')")
+        Query("INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID) SELECT UUID(), 'b0000000-0000-0000-0000-000000000002', SystemUserID FROM _CCC_SystemUser WHERE UserName = 'dora'")
+        Query("INSERT INTO _CCC_Permission_GroupObjectAction (PermissionGroupObjectActionID, PermissionGroupID, PermissionObjectActionID) VALUES (UUID(), 'b0000000-0000-0000-0000-000000000001', 'a0000000-0000-0000-0000-000000000002')")
+        CCCPermissionsLibrary.ResetPermissionCache()
+        Assert.True(CCCPermissionsLibrary.DoesUserHavePermission("dora", "Contacts", "Delete", PermissionObjectType.DataSource))
+    End Sub
+
 End Class
