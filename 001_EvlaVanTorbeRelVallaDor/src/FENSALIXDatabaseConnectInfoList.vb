@@ -434,7 +434,7 @@ Public Class FENSALIXDatabaseConnectInfoList
     ''' These names are settable. The two Find methods below look up whatever value is current when
     ''' they are called.
     ''' </summary>
-    Public Shared Property MessageStoreDatabaseConnectInfoName As String = "FENSALIXMessageStore"
+    Public Shared Property MessageStoreDatabaseConnectInfoName As String = "CCCMessageStore"
     Public Shared Property MasterDatabaseConnectInfoName As String = "master"
 
     Public Shared Function FindMessageStoreDatabaseConnectInfo() As FENSALIXDatabaseConnectInfo

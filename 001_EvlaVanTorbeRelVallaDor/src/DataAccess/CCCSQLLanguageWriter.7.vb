@@ -429,7 +429,7 @@ Namespace DataAccess
                     ' A logical name not found in the connect info list is used as a physical name
                     ' with the suffix added. Only the message store name is redirected to the
                     ' default database first.
-                    If LogicalNameOfDBDataWillComeFrom = "FENSALIXMessageStore" Then
+                    If LogicalNameOfDBDataWillComeFrom = "CCCMessageStore" Then
                         DBInfoDataWillComeFrom = FENSALIXDatabaseConnectInfo.DefaultDatabaseDBInfo
                         If DBInfoDataWillComeFrom IsNot Nothing Then
                             FormatedReturnDBName = Me.FormatDBInfoDatabaseNameWithSuffix(DBInfoDataWillComeFrom)
