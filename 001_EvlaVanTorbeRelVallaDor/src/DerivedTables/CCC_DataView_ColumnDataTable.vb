@@ -212,6 +212,7 @@ Public Class CCC_DataView_ColumnDataTable
         Row.IsVisible = True
         Row.IsFixed = False
         Row.IsEditable = False
+        Row.IsMultiLine = False
         If Col IsNot Nothing Then UpdateRowFromAvailableColumn(Row, Col)
         Return Row
     End Function

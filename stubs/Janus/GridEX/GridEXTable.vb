@@ -238,9 +238,9 @@ Namespace Windows.GridEX
             MyBase.New(table)
         End Sub
 
+        ''' <summary>The grid sorts by the keys the program sets; SortKeysChanged is for the user's own sort (a header click).</summary>
         Protected Overrides Sub Notify()
             If Me.Table IsNot Nothing Then Me.Table.Changed()
-            If Me.Table IsNot Nothing AndAlso Me.Table.GridEX IsNot Nothing Then Me.Table.GridEX.RaiseSortKeysChanged()
         End Sub
 
         Public Overloads Function Add(column As GridEXColumn) As GridEXSortKey

@@ -26,6 +26,12 @@ Namespace Windows.UI
         Public Property FocusFormatStyle As New UIFormatStyle()
     End Class
 
+    ''' <summary>A command's drop-down: the styles of its states and of its side bar.</summary>
+    Public Class UIPopupSettings
+        Public Property StateStyles As New UIStateStyles()
+        Public Property SidebarFormatStyle As New UIFormatStyle()
+    End Class
+
     Public Class UIControlAppearance
         Public Property ButtonAppearance As Object
         Public Property HoverBaseColor As Color

@@ -68,7 +68,7 @@ Namespace Windows.UI.CommandBars
         Public ReadOnly Property Commands As UICommandCollection
         Public Property DefaultItem As InheritableBoolean
         Public Property DropDownButtonStyle As DropDownButtonStyle
-        Public Property PopupSettings As Object
+        Public Property PopupSettings As New Global.Janus.Windows.UI.UIPopupSettings()
 
         Public Property IsChecked As Boolean
             Get

@@ -291,7 +291,7 @@ Namespace Windows.UI.CommandBars
         Public Property UseThemes As Boolean
         Public Property VisualStyle As VisualStyle
         Public Property Animation As DropDownAnimation
-        Public Property PopupSettings As Object
+        Public Property PopupSettings As New Global.Janus.Windows.UI.UIPopupSettings()
         Public Property ShowToolTips As Boolean
 
         Public ReadOnly Property IsVisible As Boolean
