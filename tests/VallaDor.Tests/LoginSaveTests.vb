@@ -130,6 +130,10 @@ Public Class LoginSaveTests
         Assert.Contains("'LastName' cannot be blank.", Output)
         Assert.Equal(0, Query("SELECT * FROM Contacts WHERE FirstName IN ('Kurt', 'Nobody')").Rows.Count)
         Assert.Equal(0, Query("SELECT * FROM _CCC_AuditTrail WHERE RowDescription LIKE '%Goedel%' OR ChangeInfo LIKE '%Goedel%'").Rows.Count)
+        ' The example's own rule, read from the database (_CCC_DataValidationRulesGet): an email address holds an @.
+        Output = Save("insert | FirstName=Kurt | LastName=Goedel | Email=kurt.example.org")
+        Assert.StartsWith("1: Save refused:", Output)
+        Assert.Contains("An email address must hold an @", Output)
     End Sub
 
     <Fact>
