@@ -49,6 +49,7 @@ Public Module ReportCommands
     ''' <summary>The report's RDL on the generator's built-in template, with the rows its data loader reads (FILTER as view takes it).</summary>
     Public Function Report(args As String()) As Integer
         If args.Length < 2 Then Return Usage("report DATASOURCE OUT.rdl [FILTER]")
+        UserCommands.LoadSystemSettings()
         Dim Definition As CCCReportDataSet = GetOrCreateReport(args(0))
         Dim ViewForReport As FENSALIXDataViewDataSet = Definition.CreateDefaultUserViewForReport()
         Dim ViewForReportDataSource As FENSALIXDataViewDataSet = Definition.CreateDefaultUserViewForReportDataSource()
@@ -106,6 +107,7 @@ Public Module ReportCommands
     ''' <summary>The file's rows into the data source's table; each line the controller refuses is printed as it reports it.</summary>
     Public Function Import(args As String()) As Integer
         If args.Length < 2 Then Return Usage("import DATASOURCE FILE.csv")
+        UserCommands.LoadSystemSettings()
         Dim Controller As CCCTextFileImportController = RunImport(args(0), args(1))
         For Each LineError As FENSALIXImportRowErrorsList.FENSALIXImportRowError In Controller.ImportErrorsIndividualLines.Values
             Console.WriteLine("line {0}: {1}", LineError.LineNumber, LineError.LineBrokenRulesText.Trim())

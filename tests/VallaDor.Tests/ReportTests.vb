@@ -1,0 +1,166 @@
+Imports System.IO
+Imports System.Xml.Linq
+
+''' <summary>
+''' The example's report, import and export commands on a database of this class's own name (and the process's id), made from nothing by
+''' the framework's upgrade scripts and the example's (its Contacts table), with the login .ci/run creates.
+''' </summary>
+Public Class ReportTests
+    Implements IClassFixture(Of ReportTests.ExampleDatabase), IDisposable
+
+    ''' <summary>The database, made once for the class; no database is left configured for the classes that run after it.</summary>
+    Public Class ExampleDatabase
+        Implements IDisposable
+
+        Public ReadOnly Issues As New FENSALIXBrokenRulesList
+        Private ReadOnly DBInfo As FENSALIXDatabaseConnectInfo
+
+        Public Sub New()
+            FENSALIXConfigLibrary.ReadConfigFromMyAppConfigFile()
+            FENSALIXObjectFactory.InitialiseForAssembly(GetType(CCCDataTable).Assembly, AssemblyType.Common)
+            ' As the example's host starts: the program runs as its user.
+            AppDomain.CurrentDomain.SetPrincipalPolicy(Security.Principal.PrincipalPolicy.WindowsPrincipal)
+            ' The process's id in the name keeps runs from other worktrees of this machine apart.
+            DBInfo = New FENSALIXDatabaseConnectInfo("VallaDor", "localhost", "vallador_test_report_" & Diagnostics.Process.GetCurrentProcess().Id, False, "vallador", FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador"))
+            DBInfo.ProviderName = "MySql.Data.MySqlClient"
+            FENSALIXDatabaseConnectInfoList.Clear()
+            FENSALIXDatabaseConnectInfoList.AddIfNotExists(DBInfo)
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
+            CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
+            For i As Integer = 0 To DatabaseCommands.Areas.GetLength(0) - 1
+                DatabaseCommands.Upgrade(DBInfo, DatabaseCommands.Areas(i, 0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DatabaseCommands.Areas(i, 1)), Issues)
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, New FENSALIXBrokenRulesList)
+            FENSALIXDatabaseConnectInfoList.Clear()
+        End Sub
+    End Class
+
+    Private ReadOnly Db As ExampleDatabase
+    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "vallador_test_report_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New(Db As ExampleDatabase)
+        Me.Db = Db
+        Directory.CreateDirectory(Folder)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>Runs a command of the example on the test database; returns its exit code and what it printed.</summary>
+    Private Function Run(Command As Func(Of String(), Integer), ParamArray args As String()) As Tuple(Of Integer, String)
+        Assert.True(Db.Issues.IsAllValid, Db.Issues.GetBrokenRulesText())
+        Dim Printed As New StringWriter
+        Dim Before As TextWriter = Console.Out
+        Console.SetOut(Printed)
+        Try
+            Return Tuple.Create(Command(args), Printed.ToString())
+        Finally
+            Console.SetOut(Before)
+        End Try
+    End Function
+
+    Private Function Contacts(Optional Filter As String = "") As CCCDataTable
+        Return DatabaseCommands.LoadView("Contacts", Filter, "")
+    End Function
+
+    Private Function ImportLogRows() As DataTable
+        Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT ImportedBy, OriginalSource FROM _CCC_FileImportLog", ExampleHost.DBInfo, "", Nothing)
+    End Function
+
+    Private Function WriteFile(Name As String, ParamArray Lines As String()) As String
+        Dim FileName As String = Path.Combine(Folder, Name)
+        File.WriteAllText(FileName, String.Join(vbLf, Lines) & vbLf)
+        Return FileName
+    End Function
+
+    ''' <summary>
+    ''' The first report of a data source is saved and loaded back by name, the next is only loaded; the RDL holds a
+    ''' table of the data source's columns and a data set with a field for each, and the rows read follow the filter.
+    ''' </summary>
+    <Fact>
+    Public Sub Report_IsSavedAndLoadedByName_AndItsRDLHoldsTheColumnsAndDataSet()
+        Dim First = Run(AddressOf ReportCommands.Report, "Contacts", Path.Combine(Folder, "all.rdl"))
+        Dim Second = Run(AddressOf ReportCommands.Report, "Contacts", Path.Combine(Folder, "london.rdl"), "City = London")
+
+        Assert.Equal(0, First.Item1)
+        Assert.Contains("saved report definition 'Contacts report'", First.Item2)
+        Assert.DoesNotContain("saved", Second.Item2)
+        Assert.Contains("loaded report definition 'Contacts report' by name (6 columns)", Second.Item2)
+        Assert.Contains(Contacts().Rows.Count & " rows of data", First.Item2)
+        Assert.Contains(Contacts("City = London").Rows.Count & " rows of data", Second.Item2)
+
+        Dim Rdl As XDocument = XDocument.Load(Path.Combine(Folder, "london.rdl"))
+        Dim ns As XNamespace = Rdl.Root.Name.Namespace
+        Assert.Equal({"ContactID", "FirstName", "LastName", "Email", "Phone", "City"}, Rdl.Descendants(ns + "Field").Select(Function(f) f.Attribute("Name").Value).ToArray())
+        Assert.Equal("DataSet1", Rdl.Descendants(ns + "DataSet").Single().Attribute("Name").Value)
+        Assert.Equal(6, Rdl.Descendants(ns + "Tablix").Single().Descendants(ns + "TablixColumn").Count())
+        Assert.Contains("=Fields!City.Value", Rdl.Descendants(ns + "Value").Select(Function(v) v.Value))
+    End Sub
+
+    ''' <summary>A file's rows go into the data source's table through the framework's save (its audit trail too), and the import log names the file and the framework's current user.</summary>
+    <Fact>
+    Public Sub Import_SavesTheFilesRows_AndWritesTheImportLog()
+        Dim FileName As String = WriteFile("new.csv", "FirstName,LastName,Email,City", "Edsger,Dijkstra,edsger@example.org,Austin", "Barbara,Liskov,barbara@example.org,Boston")
+
+        Dim Result = Run(AddressOf ReportCommands.Import, "Contacts", FileName)
+
+        Assert.Equal(0, Result.Item1)
+        Assert.Contains("imported 2 rows", Result.Item2)
+        Dim Imported As DataRow = Contacts("City = Austin").Rows.Cast(Of DataRow).Single()
+        Assert.Equal("Dijkstra", CStr(Imported("LastName")))
+        Dim Audit As DataTable = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT RowDescription FROM _CCC_AuditTrail WHERE TableName = 'Contacts' AND ChangeType = 1", ExampleHost.DBInfo, "", Nothing)
+        Assert.Contains(CStr(Imported("ContactID")), Audit.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("RowDescription"))))
+        Dim Log As DataRow = ImportLogRows().Rows.Cast(Of DataRow).Single(Function(r) CStr(r("OriginalSource")) = FileName)
+        Assert.Equal(CCCAuthenticationLibrary.GetCurrentUserName(), CStr(Log("ImportedBy")))
+    End Sub
+
+    ''' <summary>
+    ''' A value the column refuses (text in the number column) is reported against its line as the controller words
+    ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_RefusedValue_IsReportedWithItsLine_AndNothingIsSaved()
+        Dim FileName As String = WriteFile("bad.csv", "ContactID,FirstName,LastName,City", "101,Ken,Thompson,Murray Hill", "one,Dennis,Ritchie,Murray Hill")
+        Dim Before As Integer = Contacts().Rows.Count
+
+        Dim Result = Run(AddressOf ReportCommands.Import, "Contacts", FileName)
+
+        Assert.Equal(1, Result.Item1)
+        Assert.Contains("line 3: - Error encountered placing value 'one' into column Column 1 (ContactID)", Result.Item2)
+        Assert.DoesNotContain("line 2", Result.Item2)
+        Assert.Equal(Before, Contacts().Rows.Count)
+        Assert.DoesNotContain(ImportLogRows().Rows.Cast(Of DataRow), Function(r) CStr(r("OriginalSource")) = FileName)
+    End Sub
+
+    ''' <summary>The filtered view is written delimited, as XML, fixed width (each field its column's width) and as an Excel workbook.</summary>
+    <Fact>
+    Public Sub Export_WritesTheViewDelimited_AsXML_FixedWidth_AndAsExcel()
+        For Each Extension As String In {"csv", "xml", "txt", "xlsx"}
+            Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", Path.Combine(Folder, "london." & Extension), "City = London").Item1)
+        Next
+
+        Dim Csv As String() = File.ReadAllLines(Path.Combine(Folder, "london.csv"))
+        Assert.StartsWith("""ContactID"",""FirstName"",""LastName""", Csv(0))
+        Assert.Equal({"1,""Ada"",""Lovelace""", "4,""Tim"",""Berners-Lee"""}, Csv.Skip(1).Select(Function(l) String.Join(",", l.Split(","c).Take(3))).ToArray())
+
+        Dim Xml As XDocument = XDocument.Load(Path.Combine(Folder, "london.xml"))
+        Assert.Equal({"Lovelace", "Berners-Lee"}, Xml.Root.Elements().Select(Function(e) e.Element("LastName").Value).ToArray())
+
+        Dim Fixed As String() = File.ReadAllLines(Path.Combine(Folder, "london.txt"))
+        Assert.Equal(3, Fixed.Length)
+        Assert.Equal("Ada" & Space(47) & "Lovelace" & Space(42) & "ada@example.org", Fixed(1).Substring(1, 115))
+
+        Using Workbook As New IO.Compression.ZipArchive(File.OpenRead(Path.Combine(Folder, "london.xlsx")))
+            Using Reader As New StreamReader(Workbook.GetEntry("xl/sharedStrings.xml").Open())
+                Dim Strings As String = Reader.ReadToEnd()
+                Assert.Contains("<t>Lovelace</t>", Strings)
+                Assert.DoesNotContain("<t>Turing</t>", Strings)
+            End Using
+        End Using
+    End Sub
+
+End Class
