@@ -17,12 +17,16 @@ Module Program
             Case "login" : Return If(args.Length = 3, UserCommands.Login(args(1), args(2)), Usage())
             Case "save" : Return If(args.Length = 3, SaveCommands.Save(args(1), args(2)), Usage())
             Case "audit" : Return SaveCommands.Audit()
+            Case "email" : Return If(args.Length = 4 OrElse args.Length = 5, MessageCommands.Email(args(1), args(2), args(3), args.ElementAtOrDefault(4)), Usage())
+            Case "sms" : Return If(args.Length = 3, MessageCommands.Sms(args(1), args(2)), Usage())
+            Case "tasks" : Return If(args.Length = 2, TaskCommands.Tasks(args(1)), Usage())
+            Case "troubleshoot" : Return TaskCommands.Troubleshoot()
             Case Else : Return Usage()
         End Select
     End Function
 
     Private Function Usage() As Integer
-        Console.WriteLine("usage: VallaDorExample setup | view DATASOURCE [FILTER] [SORT] | report DATASOURCE OUT.rdl [FILTER] | import DATASOURCE FILE.csv | export DATASOURCE OUT.csv|.xml|.txt|.xlsx|.xls [FILTER] | adduser NAME PASSWORD | login NAME PASSWORD | save DATASOURCE FILE | audit")
+        Console.WriteLine("usage: VallaDorExample setup | view DATASOURCE [FILTER] [SORT] | report DATASOURCE OUT.rdl [FILTER] | import DATASOURCE FILE.csv | export DATASOURCE OUT.csv|.xml|.txt|.xlsx|.xls [FILTER] | adduser NAME PASSWORD | login NAME PASSWORD | save DATASOURCE FILE | audit | email TO SUBJECT BODY [ATTACHMENT] | sms NUMBER TEXT | tasks DATASOURCE | troubleshoot")
         Return 2
     End Function
 
