@@ -10,7 +10,12 @@ Public Module MessageCommands
     Public Function Email(ToAddress As String, Subject As String, Body As String, Attachment As String) As Integer
         LoadMessageStore()
         If Attachment IsNot Nothing Then Attachment = Path.GetFullPath(Attachment)
-        FENSALIXBaseEmailClass.SendAdHocMail(ToAddress, Nothing, Nothing, Nothing, Subject, Body, Nothing, TextFormat.PlainTextFile, Attachment)
+        Try
+            FENSALIXBaseEmailClass.SendAdHocMail(ToAddress, Nothing, Nothing, Nothing, Subject, Body, Nothing, TextFormat.PlainTextFile, Attachment)
+        Catch ex As FENSALIXDataValidationException
+            Console.WriteLine("refused: " & ex.Message)
+            Return 1
+        End Try
         Console.WriteLine("queued e-mail to {0}: {1}{2}", ToAddress, Subject, If(Attachment Is Nothing, "", " (attached " & Path.GetFileName(Attachment) & ")"))
 
         Dim pending As CCC_EmailDataTable = FENSALIXObjectFactory.CreateObject(Of CCC_EmailDataTable)()
@@ -33,7 +38,12 @@ Public Module MessageCommands
 
     Public Function Sms(Number As String, Text As String) As Integer
         LoadMessageStore()
-        CCCSMSMessageWriter.SendAdHocSMS(Number, Text, Nothing)
+        Try
+            CCCSMSMessageWriter.SendAdHocSMS(Number, Text, Nothing)
+        Catch ex As FENSALIXDataValidationException
+            Console.WriteLine("refused: " & ex.Message)
+            Return 1
+        End Try
         Dim queue As FENSALIX_SMSDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SMSDataTable)()
         queue.TableAdapter.Load(queue, queue.GetPendingSMSForServiceDataView())
         For Each row As FENSALIX_SMSRow In queue
