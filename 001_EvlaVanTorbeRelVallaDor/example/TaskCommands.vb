@@ -13,7 +13,16 @@ Public Module TaskCommands
             Return 1
         End If
         Dim library As FENSALIXTaskLibrary = FENSALIXTaskLibrary.GetInstance()
-        AddHandler FENSALIXTaskLibrary.TaskQueued, Sub(sender, e) Console.WriteLine("queued task '{0}' for {1}", e.Task.Description, e.DataRow.GetRowDescription())
+        Dim printQueued As EventHandler(Of FENSALIXTaskQueuedEventArgs) = Sub(sender, e) Console.WriteLine("queued task '{0}' for {1}", e.Task.Description, e.DataRow.GetRowDescription())
+        AddHandler FENSALIXTaskLibrary.TaskQueued, printQueued
+        Try
+            Return SaveAndRunTasks(DataSourceName, source, library)
+        Finally
+            RemoveHandler FENSALIXTaskLibrary.TaskQueued, printQueued
+        End Try
+    End Function
+
+    Private Function SaveAndRunTasks(DataSourceName As String, source As CCCDataSourceDataSet, library As FENSALIXTaskLibrary) As Integer
 
         ' The save: a new row on the data source, a copy of its first row's values.
         Dim table As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(source)

@@ -1,0 +1,193 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text.RegularExpressions
+
+''' <summary>
+''' The VallaDor example's email, sms, tasks and troubleshoot commands on their own database
+''' (vallador_test_messages), made fresh by the framework's upgrade scripts and the example's; the e-mail goes to
+''' an SMTP server of this class's own (Debian's python3-aiosmtpd) that keeps what it receives in a maildir.
+''' </summary>
+Public Class MessageTaskTests
+    Implements IClassFixture(Of MessageTaskTests.FreshDatabase)
+
+    Private Const Database As String = "vallador_test_messages"
+
+    ''' <summary>The database and the SMTP server, made once for the class.</summary>
+    Public Class FreshDatabase
+        Implements IDisposable
+
+        Public ReadOnly MailFolder As String = Path.Combine(Path.GetTempPath(), "vallador_test_mail_" & Guid.NewGuid().ToString("N"))
+        Public ReadOnly SmtpPort As Integer = FreePort()
+        Private ReadOnly SmtpServer As Process
+
+        Public Sub New()
+            UseDatabase(SmtpPort)
+            Dim issues As New FENSALIXBrokenRulesList
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(ExampleHost.DBInfo, Nothing, issues)
+            CCCSQLUpgradeLibrary.EnsureDatabaseExists(ExampleHost.DBInfo, issues)
+            For i As Integer = 0 To DatabaseCommands.Areas.GetLength(0) - 1
+                DatabaseCommands.Upgrade(ExampleHost.DBInfo, DatabaseCommands.Areas(i, 0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DatabaseCommands.Areas(i, 1)), issues)
+            Next
+            Assert.True(issues.IsAllValid, issues.GetBrokenRulesText())
+            SmtpServer = Process.Start(New ProcessStartInfo("/usr/bin/python3", String.Format("-m aiosmtpd -n -l localhost:{0} -c aiosmtpd.handlers.Mailbox {1}", SmtpPort, MailFolder)) With {.UseShellExecute = False})
+            For i As Integer = 1 To 50
+                Try
+                    Using Client As New TcpClient("localhost", SmtpPort)
+                        Exit For
+                    End Using
+                Catch ex As SocketException
+                    Threading.Thread.Sleep(100)
+                End Try
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            SmtpServer.Kill()
+            SmtpServer.WaitForExit()
+            If Directory.Exists(MailFolder) Then Directory.Delete(MailFolder, True)
+            FENSALIXDatabaseConnectInfoList.Clear()
+        End Sub
+    End Class
+
+    Private ReadOnly Db As FreshDatabase
+
+    Public Sub New(Db As FreshDatabase)
+        Me.Db = Db
+        UseDatabase(Db.SmtpPort)
+    End Sub
+
+    ''' <summary>The example's settings, pointed at this class's database and SMTP server.</summary>
+    Private Shared Sub UseDatabase(SmtpPort As Integer)
+        FENSALIXConfigLibrary.ReadConfigFromMyAppConfigFile()
+        Dim Password As String = FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador")
+        For Each Setting As String() In {({"Connection.DefaultLogicalDatabase", "VallaDor"}),
+                                          ({"Connection.VallaDor.Server", "localhost"}), ({"Connection.VallaDor.Database", Database}),
+                                          ({"Connection.VallaDor.login", "vallador"}), ({"Connection.VallaDor.password", Password}),
+                                          ({"Connection.VallaDor.ProviderName", "MySql.Data.MySqlClient"}),
+                                          ({"Connection.FENSALIXMessageStore.Server", "localhost"}), ({"Connection.FENSALIXMessageStore.Database", Database}),
+                                          ({"Connection.FENSALIXMessageStore.login", "vallador"}), ({"Connection.FENSALIXMessageStore.password", Password}),
+                                          ({"Connection.FENSALIXMessageStore.ProviderName", "MySql.Data.MySqlClient"}),
+                                          ({"SMTPServer", "localhost"}), ({"SMTPServerPort", SmtpPort.ToString()}), ({"UseSSLForSMTP", "False"}),
+                                          ({"SMTPServerUsername", "vallador"}), ({"SMTPServerPassword", "vallador"}), ({"EmailSenderAddress", "vallador@localhost"})}
+            FENSALIXConfigLibrary.SetValue(Setting(0), Setting(1))
+        Next
+        FENSALIXDatabaseConnectInfoList.Clear()
+        FENSALIXDatabaseConnectInfoList.LoadDatabaseInfoFromConfig()
+        FENSALIXObjectFactory.InitialiseForAssembly(GetType(CCCDataTable).Assembly, AssemblyType.Common)
+    End Sub
+
+    Private Shared Function FreePort() As Integer
+        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+        Listener.Start()
+        FreePort = CType(Listener.LocalEndpoint, IPEndPoint).Port
+        Listener.Stop()
+    End Function
+
+    ''' <summary>The rows a query on this class's database returns.</summary>
+    Private Shared Function Query(SQL As String) As DataTable
+        Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore(SQL, ExampleHost.DBInfo, "", Nothing)
+    End Function
+
+    ''' <summary>The messages the SMTP server received: their headers and their parts' decoded text.</summary>
+    Private Function ReceivedMail() As String()
+        Dim Folder As String = Path.Combine(Db.MailFolder, "new")
+        If Not Directory.Exists(Folder) Then Return New String() {}
+        Return Directory.GetFiles(Folder).Select(
+            Function(f)
+                Dim Text As String = File.ReadAllText(f)
+                Dim Parts = Regex.Matches(Text, "base64\r?\n(?:[^\r\n]*\r?\n)*?\r?\n([A-Za-z0-9+/=\r\n]+)")
+                Return Text & String.Concat(Parts.Cast(Of Match)().Select(Function(m) System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(m.Groups(1).Value.Trim()))))
+            End Function).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' email: the message is queued in the message store, the framework's SMTP sender sends it to the server with
+    ''' its subject, body and attachment, and marks it sent.
+    ''' </summary>
+    <Fact>
+    Public Sub Email_IsQueued_SentWithItsAttachment_AndMarkedSent()
+        Dim Attachment As String = Path.Combine(Db.MailFolder & "_attachment.txt")
+        File.WriteAllText(Attachment, "the attached text")
+        Try
+            Assert.Equal(0, MessageCommands.Email("someone@example.org", "A subject", "The body", Attachment))
+        Finally
+            File.Delete(Attachment)
+        End Try
+
+        Dim Mail As String = ReceivedMail().Single(Function(m) m.Contains("Subject: A subject"))
+        Assert.Contains("To: someone@example.org", Mail)
+        Assert.Contains("The body", Mail)
+        Assert.Contains("the attached text", Mail)
+        Dim Row As DataRow = Query("SELECT EmailMessageStatusID, SentDate FROM _CCC_Email WHERE Subject = 'A subject'").Rows.Cast(Of DataRow).Single()
+        Assert.Equal(CInt(EmailMessageStatus.SentSuccessfully), CInt(Row("EmailMessageStatusID")))
+        Assert.False(IsDBNull(Row("SentDate")))
+    End Sub
+
+    ''' <summary>sms: the message is queued in the message store, pending and due.</summary>
+    <Fact>
+    Public Sub Sms_IsQueuedPending()
+        Assert.Equal(0, MessageCommands.Sms("07700900123", "A text message"))
+
+        Dim Row As DataRow = Query("SELECT SMSStatusID, DueDate FROM _CCC_SMS WHERE MobileNo = '07700900123' AND Message = 'A text message'").Rows.Cast(Of DataRow).Single()
+        Assert.Equal(CInt(SMSMessageStatus.Pending), CInt(Row("SMSStatusID")))
+        Assert.False(IsDBNull(Row("DueDate")))
+    End Sub
+
+    ''' <summary>
+    ''' tasks: saving a new contact queues the task configured on Contacts; it is taken from the queue, its script
+    ''' step queues the script for the new row, and the script, taken from its queue, runs: the new contact's surname
+    ''' is in capitals, and both queues are empty.
+    ''' </summary>
+    <Fact>
+    Public Sub Tasks_SaveQueuesTheTask_WhoseScriptRunsForTheNewRow()
+        Dim Before As Integer = CInt(Query("SELECT MAX(ContactID) FROM Contacts").Rows(0)(0))
+
+        Assert.Equal(0, TaskCommands.Tasks("Contacts"))
+
+        Dim Added As DataRow = Query("SELECT LastName FROM Contacts WHERE ContactID > " & Before).Rows.Cast(Of DataRow).Single()
+        Dim Copied As String = CStr(Query("SELECT LastName FROM Contacts ORDER BY ContactID LIMIT 1").Rows(0)(0))
+        Assert.Equal(Copied.ToUpperInvariant(), CStr(Added("LastName")))
+        Assert.Equal(0, Query("SELECT * FROM _CCC_Task_QueuedTask").Rows.Count)
+        Assert.Equal(0, Query("SELECT * FROM _CCC_Task_QueuedScript").Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' troubleshoot: every job the factory finds runs against the database; with no worker service, each service job
+    ''' says so. The factory looks through every type of the library, and under Mono a type it cannot load (the Teams
+    ''' code's Microsoft.Graph.Core 2 types; the registry serves Core 3) spoils the library's later type lookups in
+    ''' that domain: the jobs run in a domain of their own, as they do in the example's own process.
+    ''' </summary>
+    <Fact>
+    Public Sub Troubleshooter_JobsRun_AndFindTheMissingWorkerService()
+        Dim Domain As AppDomain = AppDomain.CreateDomain("troubleshooter", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Dim Findings As String()
+        Try
+            Dim Runner = CType(Domain.CreateInstanceAndUnwrap(GetType(TroubleshooterRunner).Assembly.FullName, GetType(TroubleshooterRunner).FullName), TroubleshooterRunner)
+            Findings = Runner.Run(Db.SmtpPort)
+        Finally
+            AppDomain.Unload(Domain)
+        End Try
+
+        Assert.Equal(5, Findings.Length)
+        For Each Job As String In Findings
+            Assert.DoesNotContain("Unexpected error", Job)
+            If Job.Split(ControlChars.Lf)(0).EndsWith("Execution") Then Assert.Contains("Could not get operational statistics", Job)
+        Next
+    End Sub
+
+    ''' <summary>Runs the troubleshooter jobs in the domain it is made in: each job's name, then its findings.</summary>
+    Public Class TroubleshooterRunner
+        Inherits MarshalByRefObject
+
+        Public Function Run(SmtpPort As Integer) As String()
+            UseDatabase(SmtpPort)
+            Return FENSALIXTroubleshooterJobFactory.GetAllTroubleshooterJobs().Select(
+                Function(Info)
+                    Dim Result As FENSALIXTroubleshootingJobResult = FENSALIXTroubleshooterJobFactory.CreateSpecificTroubleshooter(Info.JobType).Execute()
+                    Return Info.Name & vbLf & String.Join(vbLf, Result.Issues.SelectMany(Function(i) i.BrokenRules.Cast(Of FENSALIXBrokenRule)()).Select(Function(r) r.Description))
+                End Function).ToArray()
+        End Function
+    End Class
+
+End Class
