@@ -52,7 +52,7 @@ Public Module MessageCommands
         Return 0
     End Function
 
-    ''' <summary>The message store's connection, from the settings (Connection.FENSALIXMessageStore.*).</summary>
+    ''' <summary>The message store's connection, from the settings (Connection.CCCMessageStore.*).</summary>
     Private Sub LoadMessageStore()
         If FENSALIXDatabaseConnectInfoList.FindMessageStoreDatabaseConnectInfo() Is Nothing Then
             FENSALIXDatabaseConnectInfoList.LoadDatabaseInfoFromConfig(FENSALIXDatabaseConnectInfoList.MessageStoreDatabaseConnectInfoName, False)

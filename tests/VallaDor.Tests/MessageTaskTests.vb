@@ -5,13 +5,13 @@ Imports System.Text.RegularExpressions
 
 ''' <summary>
 ''' The VallaDor example's email, sms, tasks and troubleshoot commands on their own database
-''' (vallador_test_messages), made fresh by the framework's upgrade scripts and the example's; the e-mail goes to
+''' (vallador_test_messages_ and the process id, dropped at the end), made fresh by the framework's upgrade scripts and the example's; the e-mail goes to
 ''' an SMTP server of this class's own (Debian's python3-aiosmtpd) that keeps what it receives in a maildir.
 ''' </summary>
 Public Class MessageTaskTests
     Implements IClassFixture(Of MessageTaskTests.FreshDatabase)
 
-    Private Const Database As String = "vallador_test_messages"
+    Private Shared ReadOnly Database As String = "vallador_test_messages_" & Process.GetCurrentProcess().Id
 
     ''' <summary>The database and the SMTP server, made once for the class.</summary>
     Public Class FreshDatabase
@@ -46,6 +46,7 @@ Public Class MessageTaskTests
             SmtpServer.Kill()
             SmtpServer.WaitForExit()
             If Directory.Exists(MailFolder) Then Directory.Delete(MailFolder, True)
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DatabaseTests.Connect(Database), Nothing, New FENSALIXBrokenRulesList)
             FENSALIXDatabaseConnectInfoList.Clear()
         End Sub
     End Class
@@ -65,9 +66,9 @@ Public Class MessageTaskTests
                                           ({"Connection.VallaDor.Server", "localhost"}), ({"Connection.VallaDor.Database", Database}),
                                           ({"Connection.VallaDor.login", "vallador"}), ({"Connection.VallaDor.password", Password}),
                                           ({"Connection.VallaDor.ProviderName", "MySql.Data.MySqlClient"}),
-                                          ({"Connection.FENSALIXMessageStore.Server", "localhost"}), ({"Connection.FENSALIXMessageStore.Database", Database}),
-                                          ({"Connection.FENSALIXMessageStore.login", "vallador"}), ({"Connection.FENSALIXMessageStore.password", Password}),
-                                          ({"Connection.FENSALIXMessageStore.ProviderName", "MySql.Data.MySqlClient"}),
+                                          ({"Connection.CCCMessageStore.Server", "localhost"}), ({"Connection.CCCMessageStore.Database", Database}),
+                                          ({"Connection.CCCMessageStore.login", "vallador"}), ({"Connection.CCCMessageStore.password", Password}),
+                                          ({"Connection.CCCMessageStore.ProviderName", "MySql.Data.MySqlClient"}),
                                           ({"SMTPServer", "localhost"}), ({"SMTPServerPort", SmtpPort.ToString()}), ({"UseSSLForSMTP", "False"}),
                                           ({"SMTPServerUsername", "vallador"}), ({"SMTPServerPassword", "vallador"}), ({"EmailSenderAddress", "vallador@localhost"})}
             FENSALIXConfigLibrary.SetValue(Setting(0), Setting(1))
