@@ -86,6 +86,23 @@ Public Class DatabaseTests
                      Columns.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("DataSourceColumnName"))).ToArray())
     End Sub
 
+    ''' <summary>
+    ''' A data source's list of saved views with its system view added loads: the query for a default view among them,
+    ''' written for SQL Server with table hints, runs on MariaDB.
+    ''' </summary>
+    <Fact>
+    Public Sub ViewList_WithItsSystemView_Loads()
+        Dim Views As FENSALIX_DataViewDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataViewDataTable)()
+        Views.AddSystemViewToList = True
+        Dim Selection As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Views)
+        Selection.Columns.AddAllColumns(False, False)
+        Selection.Filters.AddRow(LogicAndOr.And, Views.Columns("DataSourceID"), FilterOperator.OperatorEquals, FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataViewDataTable)().DataSourceID)
+
+        Views.TableAdapter.Load(Views, Selection)
+
+        Assert.True(Views.Rows.Cast(Of FENSALIX_DataViewRow).Single().IsDefaultView.GetValueOrDefault())
+    End Sub
+
     ''' <summary>A second run over an upgraded database finds nothing to do: no script runs again, the version stays.</summary>
     <Fact>
     Public Sub SecondRun_DoesNothing()
