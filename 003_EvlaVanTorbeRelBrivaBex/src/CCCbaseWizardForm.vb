@@ -587,6 +587,8 @@ Public Class CCCbaseWizardForm
     Public Overridable Sub SetupStepList()
         'List Last
         Dim LastStepList As List(Of FENSALIXBaseWizardStep) = GenerateWizardSteps()
+        ' The list shows each step by its name (the design-time layout's column was lost with the form's .resx).
+        If grdStepList.RootTable.Columns.Count = 0 Then grdStepList.RootTable.Columns.Add("StepName")
         grdStepList.SetDataBinding(LastStepList, "")
 
         grdStepList.Refetch()
