@@ -6,7 +6,7 @@ Public Class MainForm
     Inherits CCCbaseMainForm
 
     ''' <summary>The example's own data source (its table and metadata ship with the VallaDor example).</summary>
-    Public Const ExampleDataSourceName As String = "Contact"
+    Public Const ExampleDataSourceName As String = "Contacts"
 
     Private WithEvents MainMenu As New MenuStrip With {.Name = "MainMenu"}
 
@@ -20,7 +20,7 @@ Public Class MainForm
         MainMenu.Items.Clear()
         Dim mnuScreens As New ToolStripMenuItem("&Screens") With {.Name = "mnuScreens"}
         MainMenu.Items.Add(mnuScreens)
-        AddScreen(mnuScreens, ExampleDataSourceName & "s", Function() CreateExampleGridForm(), False)
+        AddScreen(mnuScreens, ExampleDataSourceName, Function() CreateExampleGridForm(), False)
         AddScreen(mnuScreens, "Report Builder", Function() New CCCReportBuilderSelectionForm(), False)
         AddScreen(mnuScreens, "Import Definitions", Function() New FENSALIXImportDefinitionBuilderSelectionForm(), False)
         AddScreen(mnuScreens, "Task Manager", Function() New CCCTaskManagerList(), False)
