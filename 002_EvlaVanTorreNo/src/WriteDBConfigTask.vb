@@ -121,7 +121,7 @@ Public Class WriteDBConfigTask
         End Set
     End Property
 
-    ' Name of the FENSALIXMessageStore database
+    ' Name of the CCCMessageStore database
     Public Property MessageStoreDatabaseName() As String
         Get
             Return m_MessageStoreDatabaseName
@@ -213,7 +213,7 @@ Public Class WriteDBConfigTask
         End If
 
         If FENSALIXBlankLibrary.IsBlank(MessageStoreDatabaseName) = False Then
-            Dim strEntry As String = GetDatabaseEntry(SQLServer, "FENSALIXMessageStore", MessageStoreDatabaseName, blnUseWinAuth, Login, Password)
+            Dim strEntry As String = GetDatabaseEntry(SQLServer, "CCCMessageStore", MessageStoreDatabaseName, blnUseWinAuth, Login, Password)
             sb.Append(strEntry)
         End If
 
