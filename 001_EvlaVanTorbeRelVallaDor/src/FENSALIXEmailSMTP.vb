@@ -568,7 +568,11 @@ Public Class FENSALIXEmailSMTP
         ' This closes the pooled connections in this client's ServicePoint connection group. It
         ' does not dispose the client, so the Using block in SendMailMessage still disposes the
         ' shared client after a failure.
-        client.ServicePoint.CloseConnectionGroup(client.ServicePoint.ConnectionName)
+        Try
+            client.ServicePoint.CloseConnectionGroup(client.ServicePoint.ConnectionName)
+        Catch ex As NotImplementedException
+            ' Mono's SmtpClient has no ServicePoint: its connection closes when the client is disposed.
+        End Try
         ' Assigning Nothing here changes only the local ByVal parameter, so the caller's
         ' SmtpClient reference is unaffected.
         client = Nothing

@@ -177,6 +177,87 @@ Public Class MessageTaskTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' A server that cannot be reached: the command says sending failed, and the e-mail is marked failed with the
+    ''' sender's suggestions; an e-mail past its expiry is marked expired and not sent, while the others are.
+    ''' </summary>
+    <Fact>
+    Public Sub Email_UnreachableServer_MarksItFailed_AndAnExpiredOneIsNotSent()
+        FENSALIXConfigLibrary.SetValue("SMTPServerPort", FreePort().ToString())
+        Assert.Equal(1, MessageCommands.Email("someone@example.org", "Nowhere to go", "The body", Nothing))
+        Dim Failed As DataRow = Query("SELECT EmailMessageStatusID, ErrorMessage FROM _CCC_Email WHERE Subject = 'Nowhere to go'").Rows(0)
+        Assert.Equal(CInt(EmailMessageStatus.Failed), CInt(Failed("EmailMessageStatusID")))
+        Assert.Contains("Suggestions", CStr(Failed("ErrorMessage")))
+
+        FENSALIXConfigLibrary.SetValue("SMTPServerPort", Db.SmtpPort.ToString())
+        FENSALIXBaseEmailClass.SendAdHocMail("someone@example.org", Nothing, Nothing, Nothing, "Too late", "The body", Nothing, TextFormat.PlainTextFile)
+        Query("UPDATE _CCC_Email SET Expires = '2000-01-01' WHERE Subject = 'Too late'")
+        Assert.Equal(0, MessageCommands.Email("someone@example.org", "In time", "The body", Nothing))
+
+        Assert.Equal(CInt(EmailMessageStatus.Expired), CInt(Query("SELECT EmailMessageStatusID FROM _CCC_Email WHERE Subject = 'Too late'").Rows(0)(0)))
+        Assert.Contains(ReceivedMail(), Function(m) m.Contains("Subject: In time"))
+        Assert.DoesNotContain(ReceivedMail(), Function(m) m.Contains("Subject: Too late"))
+    End Sub
+
+    ''' <summary>The framework's validation refuses a number that is no phone number: nothing is queued.</summary>
+    <Fact>
+    Public Sub Sms_NotAPhoneNumber_IsRefused()
+        Assert.Equal(1, MessageCommands.Sms("call me", "A text message"))
+        Assert.Equal(0, Query("SELECT * FROM _CCC_SMS WHERE MobileNo = 'call me'").Rows.Count)
+    End Sub
+
+    ''' <summary>The task is configured for new contacts only: an edit to a contact queues nothing.</summary>
+    <Fact>
+    Public Sub Tasks_AnEdit_QueuesNoTaskConfiguredForNewRows()
+        FENSALIXTaskLibrary.GetInstance()
+        Dim Contacts As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource("Contacts"))
+        Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Contacts)
+        View.Columns.AddDBColumns(False, False)
+        Contacts.TableAdapter.Load(Contacts, View)
+        Contacts.Rows(0)("City") = "Edinburgh"
+        Contacts.TableAdapter.Save(Contacts)
+
+        Assert.Equal("Edinburgh", CStr(Query("SELECT City FROM Contacts WHERE ContactID = " & CStr(Contacts.Rows(0)("ContactID"))).Rows(0)(0)))
+        Assert.Equal(0, Query("SELECT * FROM _CCC_Task_QueuedTask").Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' The queue hands out the due task of the highest priority first, then the next, and none that is not yet due;
+    ''' each task it hands out is marked running.
+    ''' </summary>
+    <Fact>
+    Public Sub TaskQueue_HandsOutDueTasks_HighestPriorityFirst()
+        Query("INSERT INTO _CCC_Task_QueuedTask (QueuedTaskID, TaskDescription, PriorityID, StatusID, DueDate, CreatedDate) VALUES " &
+              "(UUID(), 'Low, due', 3, 1, NOW() - INTERVAL 1 MINUTE, NOW()), (UUID(), 'High, due', 1, 1, NOW() - INTERVAL 1 MINUTE, NOW()), " &
+              "(UUID(), 'High, later', 1, 1, NOW() + INTERVAL 1 HOUR, NOW())")
+        Try
+            Dim Order As New List(Of String)
+            Dim Next1 As CCC_Task_QueuedTaskRow = FENSALIX_Task_QueuedTaskDataTable.GetNextQueuedTaskRow()
+            While Next1 IsNot Nothing
+                Order.Add(Next1.TaskDescription)
+                Assert.Equal(CInt(EvlaVan.TorbeRel.VallaDor.TaskStatus.Running), Next1.StatusID.Value)
+                Next1 = FENSALIX_Task_QueuedTaskDataTable.GetNextQueuedTaskRow()
+            End While
+            Assert.Equal({"High, due", "Low, due"}, Order.ToArray())
+        Finally
+            Query("DELETE FROM _CCC_Task_QueuedTask")
+        End Try
+    End Sub
+
+    ''' <summary>A paused service is reported by its job.</summary>
+    <Fact>
+    Public Sub Troubleshooter_ReportsAPausedService()
+        FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.Email, True)
+        Dim Domain As AppDomain = AppDomain.CreateDomain("troubleshooter", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Try
+            Dim Runner = CType(Domain.CreateInstanceAndUnwrap(GetType(TroubleshooterRunner).Assembly.FullName, GetType(TroubleshooterRunner).FullName), TroubleshooterRunner)
+            Assert.Contains("The Email Service is paused", Runner.Run(Db.SmtpPort).Single(Function(j) j.StartsWith("Email Execution")))
+        Finally
+            AppDomain.Unload(Domain)
+            FENSALIX_ServicePausedDataTable.UpdatePausedStatus(ServiceType.Email, False)
+        End Try
+    End Sub
+
     ''' <summary>Runs the troubleshooter jobs in the domain it is made in: each job's name, then its findings.</summary>
     Public Class TroubleshooterRunner
         Inherits MarshalByRefObject
