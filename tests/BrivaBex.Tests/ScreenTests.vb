@@ -1,0 +1,205 @@
+Imports System.IO
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' The screens the BrivaBex example's Screens menu opens, each doing its job on a database of this class's own
+''' name: the example started through its own start (login as admin), its main form shown, the screens opened from
+''' its menu; a timer answers the dialogs as a user would.
+''' </summary>
+Public Class ScreenTests
+    Implements IClassFixture(Of ScreenTests.ScreensHost)
+
+    ''' <summary>The database made from nothing by the framework's and the VallaDor example's scripts, the example started and its main form shown.</summary>
+    Public Class ScreensHost
+        Public Const Name As String = "brivabex_test_screens"
+        Public ReadOnly Main As BrivaBexExample.MainForm
+
+        Public Sub New()
+            ' Grids load on the calling thread, as the framework does under tests.
+            FENSALIXEnvironmentLibrary.IsRunningInUnitTests = True
+            Dim DBInfo As New FENSALIXDatabaseConnectInfo(Name, "localhost", Name, False, "vallador", FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador"))
+            DBInfo.ProviderName = "MySql.Data.MySqlClient"
+            FENSALIXConfigLibrary.ReadConfigFromMyAppConfigFile()
+            FENSALIXObjectFactory.InitialiseForAssembly(GetType(CCCDataTable).Assembly, AssemblyType.Common)
+            FENSALIXDatabaseConnectInfoList.Clear()
+            FENSALIXDatabaseConnectInfoList.Add(DBInfo)
+            Dim Issues As New FENSALIXBrokenRulesList
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
+            CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
+            Dim Areas = VallaDorExample.DatabaseCommands.Areas
+            For i As Integer = 0 To Areas.GetLength(0) - 1
+                VallaDorExample.DatabaseCommands.Upgrade(DBInfo, Areas(i, 0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Areas(i, 1)), Issues)
+            Next
+            Assert.True(Issues.IsAllValid, Issues.GetBrokenRulesText())
+            Dim Users As FENSALIX_SystemUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SystemUserDataTable)()
+            Users.Rows.Add(Users.NewRow("admin", "Secret1"))
+            Users.TableAdapter.Save(Users)
+            FENSALIXDatabaseConnectInfoList.Clear()
+            For Each Setting In {"Server=localhost", "Database=" & Name, "TrustedConnection=False", "login=vallador",
+                                 "password=" & DBInfo.Password, "ProviderName=MySql.Data.MySqlClient"}
+                FENSALIXConfigLibrary.SetValue("Connection.VallaDor." & Setting.Split("="c)(0), Setting.Substring(Setting.IndexOf("="c) + 1))
+            Next
+            FENSALIXConfigLibrary.SetValue("Connection.DefaultLogicalDatabase", "VallaDor")
+
+            ' The example's own start (My.Application's Startup event), logging in as admin, then its main form.
+            Answer(Sub() Assert.True(ExampleHostTests.StartExample()),
+                   GetType(FENSALIXLoginForm), Sub(f)
+                                                   Dim Login = DirectCast(f, FENSALIXLoginForm)
+                                                   Login.txtUsername.Text = "admin"
+                                                   Login.txtPassword.Text = "Secret1"
+                                                   Login.btnOK.PerformClick()
+                                               End Sub)
+            Main = New BrivaBexExample.MainForm()
+            Main.Show()
+            Pump()
+        End Sub
+    End Class
+
+    Private ReadOnly Host As ScreensHost
+
+    Public Sub New(Host As ScreensHost)
+        Me.Host = Host
+    End Sub
+
+    ''' <summary>Runs Work while the user's part (Act) is done on the first shown form of FormType, a dialog Work waits on.</summary>
+    Public Shared Sub Answer(Work As Action, FormType As Type, Act As Action(Of Form))
+        Assert.Equal(0, ExampleHostTests.WithAnswers(Work, New ExampleHostTests.Answer(FormType, Act)))
+    End Sub
+
+    Public Shared Sub Pump(Optional Milliseconds As Integer = 300)
+        Dim Until = Date.Now.AddMilliseconds(Milliseconds)
+        While Date.Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>The Screens menu item of that caption, as the example names it.</summary>
+    Private Function MenuItem(Caption As String) As ToolStripItem
+        Dim Screens = DirectCast(Host.Main.MainMenuStrip.Items("mnuScreens"), ToolStripMenuItem)
+        Return Screens.DropDownItems("mnu" & Caption.Replace(" ", ""))
+    End Function
+
+    ''' <summary>Opens a screen from the menu (an MDI child of the main form) and gives it back once loaded.</summary>
+    Private Function OpenScreen(Of T As Form)(Caption As String) As T
+        MenuItem(Caption).PerformClick()
+        Pump()
+        Return Application.OpenForms.OfType(Of T).Last()
+    End Function
+
+    Private Shared Function Grid(f As Control, Name As String) As FENSALIXWinDataGrid
+        Return DirectCast(f.Controls.Find(Name, True).Single(), FENSALIXWinDataGrid)
+    End Function
+
+    Private Shared Function GridValues(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
+        g.WaitForDataToLoad()
+        Return g.DataTable.Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(Column))).ToList()
+    End Function
+
+    ''' <summary>
+    ''' The troubleshooter wizard lists the troubleshooting jobs, runs the one picked and ends on its results.
+    ''' </summary>
+    <Fact>
+    Public Sub Troubleshooter_RunsThePickedJobToItsResults()
+        Dim Wizard As FENSALIXTroubleshooterWizard = Nothing
+        Dim LastStep As Object = Nothing
+        Answer(Sub() MenuItem("Troubleshooter").PerformClick(),
+               GetType(FENSALIXTroubleshooterWizard), Sub(f)
+                                                          Wizard = DirectCast(f, FENSALIXTroubleshooterWizard)
+                                                          Dim Jobs = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXWinDataGrid)(Wizard.CurrentStep).Single()
+                                                          Assert.Contains("Check Database Integrity", GridValues(Jobs, "Troubleshooter"))
+                                                          Jobs.FindRow(Jobs.DataTable.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Troubleshooter")) = "Check Database Integrity"), True)
+                                                          Wizard.NextStep()
+                                                          Wizard.NextStep()
+                                                          Dim Until = Date.Now.AddSeconds(60)
+                                                          While Not TypeOf Wizard.CurrentStep Is FENSALIXTroubleshooterWizard_ResultsStep AndAlso Date.Now < Until
+                                                              Pump(100)
+                                                          End While
+                                                          LastStep = Wizard.CurrentStep
+                                                          Wizard.Close()
+                                                      End Sub)
+        Assert.IsType(Of FENSALIXTroubleshooterWizard_ResultsStep)(LastStep)
+        Assert.NotNull(Wizard.JobResult)
+    End Sub
+
+    ''' <summary>
+    ''' A help topic saved through the framework is listed by the help screen; opening it on the topic writes the topic's
+    ''' page, with its text, where the screen's browser is pointed.
+    ''' </summary>
+    <Fact>
+    Public Sub HelpTopics_ListsASavedTopicAndOpensItsPage()
+        Dim Topics As FENSALIX_HelpTopicDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_HelpTopicDataTable)()
+        Dim Topic As CCC_HelpTopicRow = Topics.NewRowWithDefaults()
+        Topic.HelpTopicID = Guid.NewGuid()
+        Topic.Title = "Getting started"
+        Topic.ContentText = "<p>Open a screen from the Screens menu.</p>"
+        Topics.AddRow(Topic)
+        Topics.TableAdapter.Save(Topics)
+
+        Dim Help = OpenScreen(Of FENSALIXHelpTopicListForm)("Help Topics")
+        Assert.Contains("Getting started", GridValues(Grid(Help, "grdHelpTopics"), "Title"))
+        Help.HelpTopicToSelectByDefault = Topic.GetFileName()
+        Pump()
+        Dim Page As String = Topic.GetFilePath()
+        Assert.True(File.Exists(Page), Page)
+        Assert.Contains("Open a screen from the Screens menu.", File.ReadAllText(Page))
+        Help.Close()
+    End Sub
+
+    ''' <summary>The login audit lists the fixture's login of admin.</summary>
+    <Fact>
+    Public Sub LoginAudit_ListsTheLogin()
+        Dim Audit = OpenScreen(Of FENSALIXLoginAuditList)("Login Audit")
+        Assert.Contains("admin", GridValues(Grid(Audit, "grdLoginAudit"), "UserName"))
+        Audit.Close()
+    End Sub
+
+    ''' <summary>A team made in Teams (its ID and link kept) is listed on the Teams explorer's active tab, and only there of the two it cannot be on.</summary>
+    <Fact>
+    Public Sub TeamsExplorer_ListsAnActiveTeam()
+        Dim Teams As FENSALIX_AzureADTeamsDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_AzureADTeamsDataTable)()
+        Dim Team = Teams.NewRowWithDefaults()
+        Team("AzureADTeamsID") = Guid.NewGuid()
+        Team("TeamName") = "Year 7 Science"
+        Team("ExternalAzureADTeamsID") = "19:team-1"
+        Team("AzureADTeamsWebLink") = "https://teams.example/19:team-1"
+        Team("AzureADSendingStatusID") = CInt(AzureADSendingStatus.None)
+        Team("AzureADProcessingStatusID") = CInt(AzureADProcessingStatus.NoChange)
+        Team("AzureADDataSourceID") = Teams.DataSourceID
+        Team("ObjectRowPrimaryKeyValue") = Guid.NewGuid()
+        Teams.AddRow(Team)
+        Teams.TableAdapter.Save(Teams)
+
+        Dim Explorer = OpenScreen(Of FENSALIXTeamsExplorer)("Teams Explorer")
+        Assert.Contains("Year 7 Science", GridValues(Grid(Explorer, "grdActiveTeams"), "TeamName"))
+        Assert.DoesNotContain("Year 7 Science", GridValues(Grid(Explorer, "grdExpiredTeams"), "TeamName"))
+        Explorer.Close()
+    End Sub
+
+    ''' <summary>A file added as the file manager's add command adds it (stored in the database) is listed with its name.</summary>
+    <Fact>
+    Public Sub FileManager_ListsAnAddedFile()
+        Dim Source As String = Path.Combine(Path.GetTempPath(), "brivabex-screens-notes.txt")
+        File.WriteAllText(Source, "Minutes of the meeting")
+        FENSALIXFileLibrary.AddFileToFileManager(Source, True, FileStorageType.DataBase, Host.Main)
+
+        Dim Files = OpenScreen(Of FENSALIXFileManager)("File Manager")
+        Assert.Contains("brivabex-screens-notes.txt", GridValues(Grid(Files, "grdFiles"), "OriginalFileName"))
+        Files.Close()
+    End Sub
+
+    ''' <summary>User preferences: a preference changed and applied is kept and takes effect (sounds off).</summary>
+    <Fact>
+    Public Sub UserPreferences_AppliesAChangedPreference()
+        BrivaBexLibrary.PlaySounds = True
+        Answer(Sub() MenuItem("User Preferences").PerformClick(),
+               GetType(FENSALIXUserPreferences), Sub(f)
+                                                     DirectCast(f.Controls.Find("chkPlaySounds", True).Single(), CheckBox).Checked = False
+                                                     DirectCast(f.Controls.Find("btnApply", True).Single(), Button).PerformClick()
+                                                     f.Close()
+                                                 End Sub)
+        Assert.False(BrivaBexLibrary.PlaySounds)
+    End Sub
+
+End Class
