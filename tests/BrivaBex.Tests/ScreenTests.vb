@@ -202,4 +202,15 @@ Public Class ScreenTests
         Assert.False(BrivaBexLibrary.PlaySounds)
     End Sub
 
+    ''' <summary>The task manager lists the configured tasks and the script manager the scripts.</summary>
+    <Fact>
+    Public Sub TaskAndScriptManagers_ListTheConfiguredTaskAndScript()
+        Dim Tasks = OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        Assert.Contains("Tidy a new contact", GridValues(Grid(Tasks, "grdConfiguredTasks"), "Description"))
+        Tasks.Close()
+        Dim Scripts = OpenScreen(Of CCCScriptManagerList)("Script Manager")
+        Assert.Contains("Surname in capitals", GridValues(Grid(Scripts, "grdScripts"), "ScriptName"))
+        Scripts.Close()
+    End Sub
+
 End Class
