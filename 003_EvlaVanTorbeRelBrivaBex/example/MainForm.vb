@@ -33,6 +33,7 @@ Public Class MainForm
         AddScreen(mnuScreens, "File Manager", Function() New FENSALIXFileManager(), False)
         AddScreen(mnuScreens, "Troubleshooter", Function() New FENSALIXTroubleshooterWizard(), True)
         AddScreen(mnuScreens, "Help Topics", Function() New FENSALIXHelpTopicListForm(), False)
+        AddScreen(mnuScreens, "About", Function() New CCCbaseAboutBox(), True)
     End Sub
 
     ''' <summary>The grid (with its commands) over the example's data source, described by the database's metadata.</summary>

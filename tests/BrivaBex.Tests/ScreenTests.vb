@@ -213,4 +213,22 @@ Public Class ScreenTests
         Scripts.Close()
     End Sub
 
+    ''' <summary>The about box, once active (its tab selected), shows the program's version and the database it runs on (the one connection).</summary>
+    <Fact>
+    Public Sub AboutBox_ShowsTheVersionAndTheDatabase()
+        Dim Shown As String = Nothing
+        Dim Rows As Integer
+        Answer(Sub() MenuItem("About").PerformClick(),
+               GetType(CCCbaseAboutBox), Sub(f)
+                                             DirectCast(f, CCCbaseForm).Activate()
+                                             Pump()
+                                             Shown = ExampleHostTests.ShownText()
+                                             Dim Databases = DirectCast(f.Controls.Find("grdDBInfo", True).Single(), Janus.Windows.GridEX.GridEX)
+                                             Rows = Databases.RowCount
+                                             f.Close()
+                                         End Sub)
+        Assert.Contains("Version: " & FENSALIXVersionLibrary.GetVersionForAboutBox(), Shown)
+        Assert.Equal(1, Rows)
+    End Sub
+
 End Class
