@@ -231,4 +231,14 @@ Public Class ScreenTests
         Assert.Equal(1, Rows)
     End Sub
 
+    ''' <summary>The system settings screen lists the settings of the area picked ([All]: every setting in use).</summary>
+    <Fact>
+    Public Sub SystemSettings_ListsTheSettingsOfThePickedArea()
+        Dim Settings = OpenScreen(Of TorbeRelSettingsListForm)("System Settings")
+        DirectCast(Settings.Controls.Find("cmbSystemArea", True).Single(), Janus.Windows.GridEX.EditControls.MultiColumnCombo).Value = Guid.Empty
+        Pump()
+        Assert.Contains("Record the audit trail", GridValues(Grid(Settings, "grdSystemSettings"), "Description"))
+        Settings.Close()
+    End Sub
+
 End Class
