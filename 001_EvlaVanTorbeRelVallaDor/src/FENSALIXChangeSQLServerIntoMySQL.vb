@@ -62,6 +62,10 @@ Public Class FENSALIXChangeSQLServerIntoMySQL
             ' Every bracket is swapped, wherever it appears in the text.
             str = str.Replace("[", "`")
             str = str.Replace("]", "`")
+            ' SQL Server's "DELETE table FROM table alias JOIN ..." names the alias in MySQL, each such statement
+            ' ended by ";" from the one before it.
+            str = RegularExpressions.Regex.Replace(str, "(?<=([^;\s])?\s*)\bDELETE\s+(\S+)\s+FROM\s+\2\s+(?!(?:WHERE|INNER|LEFT|RIGHT|JOIN|CROSS)\b)(\w+)",
+                Function(m) If(m.Groups(1).Success, ";", "") & "DELETE " & m.Groups(3).Value & " FROM " & m.Groups(2).Value & " " & m.Groups(3).Value, RegularExpressions.RegexOptions.IgnoreCase)
             str = FENSALIXStringLibrary.Replace(str, "GETDATE()", "CURDATE()", StringComparison.OrdinalIgnoreCase)
             ' This must run before the loop below. Its "D" entry would otherwise turn
             ' "DATEDIFF(DAY" into "TIMESTAMPDIFF(DAYAY".

@@ -241,4 +241,15 @@ Public Class ScreenTests
         Settings.Close()
     End Sub
 
+    ''' <summary>The permissions screen lists the users and, on its groups tab, the permission groups (the one every user is in).</summary>
+    <Fact>
+    Public Sub Permissions_ListsUsersAndGroups()
+        Dim Permissions = OpenScreen(Of CCCPermissionsList)("Permissions")
+        Assert.Contains("admin", GridValues(Permissions.GridUsers, "UserName"))
+        Permissions.tabPermissions.SelectedTab = Permissions.pgGroups
+        Pump()
+        Assert.Contains("All Users", GridValues(Permissions.GridGroups, "GroupName"))
+        Permissions.Close()
+    End Sub
+
 End Class
