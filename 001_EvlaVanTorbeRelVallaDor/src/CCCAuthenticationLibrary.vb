@@ -613,7 +613,7 @@ Public Class CCCAuthenticationLibrary
                         ' Raised only while brokenRules.IsAllValid, so a lockout message takes
                         ' precedence over the forced change. Neither this nor the expiry check
                         ' runs for IgnorePassword or directory logins.
-                        brokenRules.Add("An administrator has required you change you password on login, you must enter a new password.", EnforcementLevel.StrictEnforcement)
+                        brokenRules.Add("An administrator has required you change you password on login, you must enter a new password.", EnforcementLevel.WarningEnforcement)
                     ElseIf brokenRules.IsAllValid Then
                         '如果密码没过期，检测密码是否过期
                         If LifetimeOfPasswords.GetValueOrDefault() > 0 Then
@@ -627,7 +627,7 @@ Public Class CCCAuthenticationLibrary
 
                             If intDeltaDays > LifetimeOfPasswords Then
                                 ' 网络登陆不在检查密码过期时间，如果已经过期，判定涉及密码需要更新
-                                brokenRules.Add("The password has expired, you must enter a new password.", EnforcementLevel.StrictEnforcement)
+                                brokenRules.Add("The password has expired, you must enter a new password.", EnforcementLevel.WarningEnforcement)
                             End If
                         End If
                     End If

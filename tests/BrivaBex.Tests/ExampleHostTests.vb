@@ -17,10 +17,17 @@ Public Class ExampleHostTests
 
     ''' <summary>The database, made once for the class from nothing, with a user and a user whose password has expired.</summary>
     Public Class ExampleDatabase
-        Public Const Name As String = "brivabex_test_host"
+        Implements IDisposable
+        ' Named after the process, so runs in other worktrees don't meet it; dropped at the end.
+        Public Shared ReadOnly Name As String = "brivabex_test_host_" & Process.GetCurrentProcess().Id
+        Private ReadOnly DBInfo As FENSALIXDatabaseConnectInfo
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, New FENSALIXBrokenRulesList)
+        End Sub
 
         Public Sub New()
-            Dim DBInfo As New FENSALIXDatabaseConnectInfo(Name, "localhost", Name, False, "vallador", FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador"))
+            DBInfo = New FENSALIXDatabaseConnectInfo(Name, "localhost", Name, False, "vallador", FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador"))
             DBInfo.ProviderName = "MySql.Data.MySqlClient"
             FENSALIXConfigLibrary.ReadConfigFromMyAppConfigFile()
             FENSALIXObjectFactory.InitialiseForAssembly(GetType(CCCDataTable).Assembly, AssemblyType.Common)
@@ -64,21 +71,29 @@ Public Class ExampleHostTests
     Public Shared Function WithAnswers(Work As Action, ParamArray Answers As Answer()) As Integer
         Dim Pending As New Queue(Of Answer)(Answers)
         Dim Ticks As Integer = 0
+        Dim Acting As Integer = 0
         Using t As New Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()
                                    Ticks += 1
                                    If Pending.Count = 0 OrElse Ticks > 150 Then t.Stop() : Return
                                    Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(o) Pending.Peek.FormType.IsInstanceOfType(o) AndAlso o.Visible)
+                                   ' Given from a timer of its own, so this one keeps ticking while an answer waits in a modal form it opened.
                                    If f IsNot Nothing Then
-                                       t.Stop()
-                                       Pending.Dequeue().Act(f)
-                                       t.Start()
+                                       Dim Act = Pending.Dequeue().Act
+                                       Dim Once As New Timer With {.Interval = 1}
+                                       Acting += 1
+                                       AddHandler Once.Tick, Sub()
+                                                                 Once.Dispose()
+                                                                 Act(f)
+                                                                 Acting -= 1
+                                                             End Sub
+                                       Once.Start()
                                    End If
                                End Sub
             t.Start()
             Work()
             Dim Until = Date.Now.AddSeconds(20)
-            While Pending.Count > 0 AndAlso Date.Now < Until
+            While (Pending.Count > 0 OrElse Acting > 0) AndAlso Date.Now < Until
                 Application.DoEvents()
                 Threading.Thread.Sleep(20)
             End While
@@ -137,6 +152,30 @@ Public Class ExampleHostTests
         Assert.True(Started)
         Assert.Contains("Invalid Logon", Refusal)
         Assert.Equal("admin", CCCAuthenticationLibrary.GetCurrentUserName(Nothing))
+    End Sub
+
+    ''' <summary>
+    ''' A user whose password has expired gives the right old password, is asked for a new one, and is logged in; the
+    ''' new password is the one kept.
+    ''' </summary>
+    <Fact>
+    Public Sub Start_ExpiredPasswordIsChangedAtLogin()
+        Dim Changed As String = Nothing
+        Assert.Equal(0, WithAnswers(Sub() Assert.True(StartExample()),
+            New Answer(GetType(FENSALIXLoginForm), Sub(f) LogOn("expired", "Old1", f)),
+            New Answer(GetType(FENSALIXChangePasswordForm), Sub(f)
+                                                                Named(f, "txtNewPassword").Text = "New2"
+                                                                Named(f, "txtNewPasswordConfirm").Text = "New2"
+                                                                DirectCast(Named(f, "btnOK"), Button).PerformClick()
+                                                            End Sub),
+            New Answer(GetType(FENSALIXCustomDialogMessage), Sub(f)
+                                                                 Changed = ShownText()
+                                                                 DirectCast(Named(f, "btn1"), Button).PerformClick()
+                                                             End Sub)))
+        Assert.Contains("Successfully changed password", Changed)
+        Assert.Equal("expired", CCCAuthenticationLibrary.GetCurrentUserName(Nothing))
+        Assert.True(CCCAuthenticationLibrary.IsUserValidReasons("expired", "New2", False, False).IsAllValid)
+        Assert.False(CCCAuthenticationLibrary.IsUserValidReasons("expired", "Old1", False, False).IsAllValid)
     End Sub
 
 End Class
