@@ -24,6 +24,7 @@ Public Class ExampleHostTests
 
         Public Sub Dispose() Implements IDisposable.Dispose
             CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, New FENSALIXBrokenRulesList)
+            FENSALIXDatabaseConnectInfoList.Clear()
         End Sub
 
         Public Sub New()
@@ -176,6 +177,27 @@ Public Class ExampleHostTests
         Assert.Equal("expired", CCCAuthenticationLibrary.GetCurrentUserName(Nothing))
         Assert.True(CCCAuthenticationLibrary.IsUserValidReasons("expired", "New2", False, False).IsAllValid)
         Assert.False(CCCAuthenticationLibrary.IsUserValidReasons("expired", "Old1", False, False).IsAllValid)
+    End Sub
+
+    ''' <summary>
+    ''' Logged in, the main form's Screens menu opens the grid of the example's own data source (Contacts), whose
+    ''' definition comes from the database: it shows the table's rows.
+    ''' </summary>
+    <Fact>
+    Public Sub ContactsGrid_ShowsTheDataSourcesRowsWithItsCommands()
+        FENSALIXEnvironmentLibrary.IsRunningInUnitTests = True
+        Assert.Equal(0, WithAnswers(Sub() Assert.True(StartExample()),
+            New Answer(GetType(FENSALIXLoginForm), Sub(f) LogOn("admin", "Secret1", f))))
+        Using Main As New BrivaBexExample.MainForm()
+            Main.Show()
+            Application.DoEvents()
+            DirectCast(DirectCast(Main.MainMenuStrip.Items("mnuScreens"), ToolStripMenuItem).DropDownItems("mnuContacts"), ToolStripMenuItem).PerformClick()
+            Application.DoEvents()
+            Dim List = Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceListAndDetailsForm).Single()
+            Dim Grid = List.grdList
+            Grid.WaitForDataToLoad()
+            Assert.Equal({"Berners-Lee", "Hopper", "Lovelace", "Turing"}, Grid.DataTable.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("LastName"))).OrderBy(Function(s) s).ToArray())
+        End Using
     End Sub
 
 End Class
