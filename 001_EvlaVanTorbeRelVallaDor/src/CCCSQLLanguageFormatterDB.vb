@@ -131,7 +131,7 @@ Public Class CCCSQLLanguageFormatterDB
                     ret = ret & AliasPart
                 End If
             Next
-        ElseIf ColumnType = FENSALIXDataLibrary.ColumnType.Expression Then
+        ElseIf ColumnType = FENSALIXDataLibrary.ColumnType.Expression OrElse ColumnType = VallaDor.ColumnType.SQLOnlyExpressionColumn Then
             Dim Expression As String = GetColumnSQL_ColumnExpressionText(rowDataSourceColumn)
 
             ' The field is based on an expression.

@@ -90,7 +90,7 @@ Public Class FENSALIX_AuditTrailDataTable
 		With MissingView.Filters
 			.StartBracketBlock()
 			.AddRow(LogicAndOr.And, t.WasUpdatedColumn, FilterOperator.OperatorEquals, True, False)
-			.AddRow(LogicAndOr.And, t.ChangeTypeColumn, FilterOperator.OperatorNotEquals, AuditTrailChangeType.Deleted, False)
+			.AddRow(LogicAndOr.And, t.ChangeTypeColumn, FilterOperator.OperatorNotEquals, CInt(AuditTrailChangeType.Deleted), False)
 			.EndBracketBlock()
 			.AddRow(LogicAndOr.Or, t.MissingRecordsColumn, FilterOperator.OperatorEquals, True, False)
 		End With

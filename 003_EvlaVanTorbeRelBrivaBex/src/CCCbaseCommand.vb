@@ -33,12 +33,17 @@ Public MustInherit Class CCCbaseCommand
     ''' Sets the name, description, icon and shortcut keys shown for the command.
     ''' </summary>
     Protected Sub SetProperties(ByVal CommandName As String, ByVal CommandDescription As String, ByVal Icon As System.Drawing.Image, ByVal ParamArray ShortCutKeys() As Keys)
+        ' The controls are told only of a change: a command whose name reads its own state sets the
+        ' same properties again each time a control asks for its name.
+        Dim Keys As New List(Of Keys)
+        If ShortCutKeys IsNot Nothing Then Keys.AddRange(ShortCutKeys)
+        Dim Changed As Boolean = m_strCommandName <> CommandName OrElse m_strCommandDescription <> CommandDescription OrElse
+            m_imgIcon IsNot Icon OrElse m_lstShortCutKeys Is Nothing OrElse Not m_lstShortCutKeys.SequenceEqual(Keys)
         m_strCommandName = CommandName
         m_strCommandDescription = CommandDescription
         m_imgIcon = Icon
-        m_lstShortCutKeys = New List(Of Keys)
-        If ShortCutKeys IsNot Nothing Then m_lstShortCutKeys.AddRange(ShortCutKeys)
-        SetProperties()
+        m_lstShortCutKeys = Keys
+        If Changed Then SetProperties()
     End Sub
 
     ''' <summary>

@@ -252,4 +252,34 @@ Public Class ScreenTests
         Permissions.Close()
     End Sub
 
+    ''' <summary>
+    ''' After a contact is saved, the audit list (opened as a record's audit panel opens it) lists the change, and its
+    ''' details open on it, with no inconsistency flagged.
+    ''' </summary>
+    <Fact>
+    Public Sub AuditList_ListsAChangeAndOpensItsDetails()
+        ' The program's start sets its thread's culture; the dates the list filters on are written in it.
+        FENSALIXThreadLibrary.SetCultureOfCurrentThread()
+        Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
+        Dim Contact As DataRow = Contacts.NewRowWithDefaults()
+        Contact("LastName") = "Hopper"
+        Contacts.Rows.Add(Contact)
+        Contacts.TableAdapter.Save(Contacts)
+
+        Dim Audit = FENSALIXObjectFactory.CreateObject(Of FENSALIXAuditList)(Host.Main)
+        FENSALIXFormOpener.OpenFormMDI(Audit)
+        Pump()
+        Dim Trail = Audit.grdAuditList
+        Dim Change = GridValues(Trail, "TableName").IndexOf(BrivaBexExample.MainForm.ExampleDataSourceName)
+        Assert.True(Change >= 0)
+        Trail.FindRow(Trail.DataTable.Rows(Change), True)
+        Trail.ViewDetailsCommand.Execute(Trail)
+        Pump()
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXAuditListDetails).Single()
+        Assert.Equal(CInt(AuditTrailChangeType.Insert), Details.DataRow.ChangeType)
+        Assert.False(Details.imgError.Visible)
+        Details.Close()
+        Audit.Close()
+    End Sub
+
 End Class

@@ -217,7 +217,7 @@ Namespace Windows.Schedule
         Public Property GridLineColor As Color
         Public Property HeaderAppearance As Appearance
         Public Property MaxAllDayRows As Integer
-        Public Property ScrollBarStyle As Object
+        Public Property ScrollBarStyle As New Janus.Windows.UI.UIControlAppearance()
         Public Property ShowAllDayAreaScrollBar As Boolean
         Public Property ShowOwnerList As Boolean
         Public Property ShowOwnersHeader As Boolean
