@@ -181,10 +181,10 @@ Public Class ExampleHostTests
 
     ''' <summary>
     ''' Logged in, the main form's Screens menu opens the grid of the example's own data source (Contacts), whose
-    ''' definition comes from the database: it shows the table's rows.
+    ''' definition comes from the database: it shows the table's rows, and its delete command deletes one.
     ''' </summary>
     <Fact>
-    Public Sub ContactsGrid_ShowsTheDataSourcesRowsWithItsCommands()
+    Public Sub ContactsGrid_ShowsTheDataSourcesRowsAndDeletesOne()
         FENSALIXEnvironmentLibrary.IsRunningInUnitTests = True
         Assert.Equal(0, WithAnswers(Sub() Assert.True(StartExample()),
             New Answer(GetType(FENSALIXLoginForm), Sub(f) LogOn("admin", "Secret1", f))))
@@ -197,6 +197,11 @@ Public Class ExampleHostTests
             Dim Grid = List.grdList
             Grid.WaitForDataToLoad()
             Assert.Equal({"Berners-Lee", "Hopper", "Lovelace", "Turing"}, Grid.DataTable.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("LastName"))).OrderBy(Function(s) s).ToArray())
+            ' Its delete command, confirmed, deletes the selected row from the database.
+            Grid.FindRow(Grid.DataTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("LastName")) = "Turing"), True)
+            Assert.Equal(0, WithAnswers(Sub() Grid.DeleteCommand.Execute(Grid),
+                New Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "Confirm &Delete").PerformClick())))
+            Assert.Equal(3L, Convert.ToInt64(CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT COUNT(*) FROM Contacts", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows(0)(0)))
         End Using
     End Sub
 

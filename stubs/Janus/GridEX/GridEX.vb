@@ -431,9 +431,10 @@ Namespace Windows.GridEX
             End Set
         End Property
 
+        ''' <summary>Read: whether a cell is being edited now, as the callers ask it; set: whether cells may be edited.</summary>
         Public Shadows Property EditMode As EditMode
             Get
-                Return If(MyBase.EditMode = DataGridViewEditMode.EditProgrammatically, EditMode.EditOff, EditMode.EditOn)
+                Return If(Me.IsCurrentCellInEditMode, EditMode.EditOn, EditMode.EditOff)
             End Get
             Set(value As EditMode)
                 MyBase.EditMode = If(value = EditMode.EditOff, DataGridViewEditMode.EditProgrammatically, DataGridViewEditMode.EditOnKeystrokeOrF2)
