@@ -205,4 +205,45 @@ Public Class ExampleHostTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The Contacts grid's new command opens the details form, and a contact typed into its fields and confirmed is
+    ''' saved to the database; its details command opens the selected row's details form.
+    ''' </summary>
+    <Fact>
+    Public Sub ContactsGrid_NewSavesATypedContactAndDetailsOpensTheSelectedRow()
+        FENSALIXEnvironmentLibrary.IsRunningInUnitTests = True
+        Assert.Equal(0, WithAnswers(Sub() Assert.True(StartExample()),
+            New Answer(GetType(FENSALIXLoginForm), Sub(f) LogOn("admin", "Secret1", f))))
+        Using Main As New BrivaBexExample.MainForm()
+            Main.Show()
+            Application.DoEvents()
+            DirectCast(DirectCast(Main.MainMenuStrip.Items("mnuScreens"), ToolStripMenuItem).DropDownItems("mnuContacts"), ToolStripMenuItem).PerformClick()
+            Application.DoEvents()
+            Dim Grid = Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceListAndDetailsForm).Last().grdList
+            Grid.WaitForDataToLoad()
+            Dim Fields = Function(f As Form) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True).Where(Function(c) c.DataBindings("Value") IsNot Nothing).ToDictionary(Function(c) c.DataBindings("Value").BindingMemberInfo.BindingField)
+            Assert.Equal(0, WithAnswers(Sub() Grid.NewRecordCommand.Execute(Grid),
+                New Answer(GetType(FENSALIXGenericMaintenanceDetailsForm), Sub(f)
+                                                                             For Each Typed In {"FirstName=Margaret", "LastName=Hamilton", "City=Boston"}
+                                                                                 Dim c = Fields(f)(Typed.Split("="c)(0))
+                                                                                 CallByName(c, "Value", CallType.Set, Typed.Split("="c)(1))
+                                                                                 c.DataBindings("Value").WriteValue()
+                                                                             Next
+                                                                             DirectCast(f, CCCbaseDetailsForm).OKCommand.Execute(f)
+                                                                         End Sub)))
+            Assert.Equal("Boston", CStr(CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT City FROM Contacts WHERE LastName='Hamilton'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows(0)(0)))
+            ' Taken out again, so the class's other test sees the rows the scripts made.
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM Contacts WHERE LastName='Hamilton'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+            ' The details command opens the selected row's form.
+            Dim Shown As String = Nothing
+            Grid.FindRow(Grid.DataTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("LastName")) = "Hopper"), True)
+            Assert.Equal(0, WithAnswers(Sub() Grid.ViewDetailsCommand.Execute(Grid),
+                New Answer(GetType(FENSALIXGenericMaintenanceDetailsForm), Sub(f)
+                                                                             Shown = CStr(CallByName(Fields(f)("LastName"), "Value", CallType.Get))
+                                                                             f.Close()
+                                                                         End Sub)))
+            Assert.Equal("Hopper", Shown)
+        End Using
+    End Sub
+
 End Class
