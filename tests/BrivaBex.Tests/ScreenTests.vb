@@ -12,7 +12,7 @@ Public Class ScreenTests
 
     ''' <summary>The database made from nothing by the framework's and the VallaDor example's scripts, the example started and its main form shown.</summary>
     Public Class ScreensHost
-        Public Const Name As String = "brivabex_test_screens"
+        Public Shared ReadOnly Name As String = "brivabex_test_screens_" & Process.GetCurrentProcess().Id
         Public ReadOnly Main As BrivaBexExample.MainForm
 
         Public Sub New()
