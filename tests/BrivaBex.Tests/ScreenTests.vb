@@ -38,7 +38,9 @@ Public Class ScreenTests
             FENSALIXDatabaseConnectInfoList.Clear()
             For Each Setting In {"Server=localhost", "Database=" & Name, "TrustedConnection=False", "login=vallador",
                                  "password=" & DBInfo.Password, "ProviderName=MySql.Data.MySqlClient"}
-                FENSALIXConfigLibrary.SetValue("Connection.VallaDor." & Setting.Split("="c)(0), Setting.Substring(Setting.IndexOf("="c) + 1))
+                For Each Logical In {"VallaDor", "CCCMessageStore"}
+                    FENSALIXConfigLibrary.SetValue("Connection." & Logical & "." & Setting.Split("="c)(0), Setting.Substring(Setting.IndexOf("="c) + 1))
+                Next
             Next
             FENSALIXConfigLibrary.SetValue("Connection.DefaultLogicalDatabase", "VallaDor")
 
@@ -213,7 +215,7 @@ Public Class ScreenTests
         Scripts.Close()
     End Sub
 
-    ''' <summary>The about box, once active (its tab selected), shows the program's version and the database it runs on (the one connection).</summary>
+    ''' <summary>The about box, once active (its tab selected), shows the program's version and the databases it runs on (the one database and its message store).</summary>
     <Fact>
     Public Sub AboutBox_ShowsTheVersionAndTheDatabase()
         Dim Shown As String = Nothing
@@ -228,7 +230,7 @@ Public Class ScreenTests
                                              f.Close()
                                          End Sub)
         Assert.Contains("Version: " & FENSALIXVersionLibrary.GetVersionForAboutBox(), Shown)
-        Assert.Equal(1, Rows)
+        Assert.Equal(2, Rows)
     End Sub
 
     ''' <summary>The system settings screen lists the settings of the area picked ([All]: every setting in use).</summary>
@@ -280,6 +282,18 @@ Public Class ScreenTests
         Assert.False(Details.imgError.Visible)
         Details.Close()
         Audit.Close()
+    End Sub
+
+    ''' <summary>An e-mail queued through the framework is listed on the message explorer's e-mail queue, opened as the message sender opens it.</summary>
+    <Fact>
+    Public Sub MessageExplorer_ListsAQueuedEmail()
+        FENSALIXBaseEmailClass.SendAdHocMail("ada@example.org", Nothing, Nothing, Nothing, "Term dates", "See the calendar.", Nothing, TextFormat.PlainTextFile, Nothing)
+        Dim Explorer = FENSALIXObjectFactory.CreateObject(Of FENSALIXMessageExplorer)(Host.Main)
+        Explorer.Initialise(ReportFormat.Email, "Term dates", FENSALIXDataViewDataSet.CreateDataView(FENSALIXObjectFactory.CreateObject(Of CCC_EmailDataTable)()))
+        FENSALIXFormOpener.OpenFormMDI(Explorer)
+        Pump()
+        Assert.Contains("Term dates", GridValues(Grid(Explorer, "grdEmailQueue"), "Subject"))
+        Explorer.Close()
     End Sub
 
 End Class
