@@ -52,7 +52,9 @@ Public Class ExampleHostTests
             FENSALIXDatabaseConnectInfoList.Clear()
             For Each Setting In {"Server=localhost", "Database=" & Name, "TrustedConnection=False", "login=vallador",
                                  "password=" & DBInfo.Password, "ProviderName=MySql.Data.MySqlClient"}
-                FENSALIXConfigLibrary.SetValue("Connection.VallaDor." & Setting.Split("="c)(0), Setting.Substring(Setting.IndexOf("="c) + 1))
+                For Each Logical In {"VallaDor", "CCCMessageStore"}
+                    FENSALIXConfigLibrary.SetValue("Connection." & Logical & "." & Setting.Split("="c)(0), Setting.Substring(Setting.IndexOf("="c) + 1))
+                Next
             Next
             FENSALIXConfigLibrary.SetValue("Connection.DefaultLogicalDatabase", "VallaDor")
         End Sub
