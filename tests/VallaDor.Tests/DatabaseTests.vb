@@ -22,7 +22,7 @@ Public Class DatabaseTests
         Public Sub New()
             CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
             CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
-            Version = Upgrade(DBInfo, ScriptsFolder, Issues, "CCCFramework")
+            Version = DatabaseCommands.Upgrade(DBInfo, "CCCFramework", ScriptsFolder, Issues)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -53,12 +53,14 @@ Public Class DatabaseTests
         Return DBInfo
     End Function
 
-    ''' <summary>Runs the folder's upgrade scripts newer than the area's version; returns the version reached.</summary>
-    Friend Shared Function Upgrade(DBInfo As FENSALIXDatabaseConnectInfo, Folder As String, Issues As FENSALIXBrokenRulesList, Area As String) As FENSALIXVersion
-        Dim v As FENSALIXVersion = CCCSQLUpgradeLibrary.GetDatabaseUpgradeVersion(DBInfo, Area)
-        CCCSQLUpgradeLibrary.ExecSQLFromFiles(Path.Combine(Folder, "Upgrade"), DBInfo, Nothing, Issues, "*.mysql", True, v)
-        Return CCCSQLUpgradeLibrary.GetDatabaseUpgradeVersion(DBInfo, Area)
-    End Function
+    ''' <summary>The database made afresh by the example's upgrade areas (the framework's scripts, then the example's).</summary>
+    Friend Shared Sub MakeExampleDatabase(DBInfo As FENSALIXDatabaseConnectInfo, Issues As FENSALIXBrokenRulesList)
+        CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
+        CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
+        For i As Integer = 0 To DatabaseCommands.Areas.GetLength(0) - 1
+            DatabaseCommands.Upgrade(DBInfo, DatabaseCommands.Areas(i, 0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DatabaseCommands.Areas(i, 1)), Issues)
+        Next
+    End Sub
 
     Private Function History() As DataTable
         Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT FileName, DatabaseAreaLogicalName, ErrorText FROM _CCC_DatabaseUpgrade_History", Db.DBInfo, "", Nothing)
@@ -109,7 +111,7 @@ Public Class DatabaseTests
         Dim Before As Integer = History().Rows.Count
         Dim Issues As New FENSALIXBrokenRulesList
 
-        Dim Version As FENSALIXVersion = Upgrade(Db.DBInfo, ScriptsFolder, Issues, "CCCFramework")
+        Dim Version As FENSALIXVersion = DatabaseCommands.Upgrade(Db.DBInfo, "CCCFramework", ScriptsFolder, Issues)
 
         Assert.True(Issues.IsAllValid, Issues.GetBrokenRulesText())
         Assert.Equal(Db.Version.ToString(), Version.ToString())
@@ -129,7 +131,7 @@ Public Class DatabaseTests
         Dim Issues As New FENSALIXBrokenRulesList
         Dim Version As FENSALIXVersion
         Try
-            Version = Upgrade(Db.DBInfo, Folder, Issues, "BrokenArea")
+            Version = DatabaseCommands.Upgrade(Db.DBInfo, "BrokenArea", Folder, Issues)
         Finally
             Directory.Delete(Folder, True)
         End Try

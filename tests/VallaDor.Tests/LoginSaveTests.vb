@@ -21,11 +21,7 @@ Public Class LoginSaveTests
         Public Sub New()
             Dim Issues As New FENSALIXBrokenRulesList
             Dim DBInfo As FENSALIXDatabaseConnectInfo = DatabaseTests.Connect(Database)
-            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
-            CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
-            For i As Integer = 0 To DatabaseCommands.Areas.GetLength(0) - 1
-                DatabaseTests.Upgrade(DBInfo, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DatabaseCommands.Areas(i, 1)), Issues, DatabaseCommands.Areas(i, 0))
-            Next
+            DatabaseTests.MakeExampleDatabase(DBInfo, Issues)
             Assert.True(Issues.IsAllValid, Issues.GetBrokenRulesText())
         End Sub
 

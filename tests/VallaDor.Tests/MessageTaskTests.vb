@@ -24,11 +24,7 @@ Public Class MessageTaskTests
         Public Sub New()
             UseDatabase(SmtpPort)
             Dim issues As New FENSALIXBrokenRulesList
-            CCCSQLUpgradeLibrary.DropDatabaseIfExists(ExampleHost.DBInfo, Nothing, issues)
-            CCCSQLUpgradeLibrary.EnsureDatabaseExists(ExampleHost.DBInfo, issues)
-            For i As Integer = 0 To DatabaseCommands.Areas.GetLength(0) - 1
-                DatabaseCommands.Upgrade(ExampleHost.DBInfo, DatabaseCommands.Areas(i, 0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DatabaseCommands.Areas(i, 1)), issues)
-            Next
+            DatabaseTests.MakeExampleDatabase(ExampleHost.DBInfo, issues)
             Assert.True(issues.IsAllValid, issues.GetBrokenRulesText())
             SmtpServer = Process.Start(New ProcessStartInfo("/usr/bin/python3", String.Format("-m aiosmtpd -n -l localhost:{0} -c aiosmtpd.handlers.Mailbox {1}", SmtpPort, MailFolder)) With {.UseShellExecute = False})
             For i As Integer = 1 To 50

@@ -25,11 +25,7 @@ Public Class ReportTests
             DBInfo.ProviderName = "MySql.Data.MySqlClient"
             FENSALIXDatabaseConnectInfoList.Clear()
             FENSALIXDatabaseConnectInfoList.AddIfNotExists(DBInfo)
-            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, Issues)
-            CCCSQLUpgradeLibrary.EnsureDatabaseExists(DBInfo, Issues)
-            For i As Integer = 0 To DatabaseCommands.Areas.GetLength(0) - 1
-                DatabaseCommands.Upgrade(DBInfo, DatabaseCommands.Areas(i, 0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DatabaseCommands.Areas(i, 1)), Issues)
-            Next
+            DatabaseTests.MakeExampleDatabase(DBInfo, Issues)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
