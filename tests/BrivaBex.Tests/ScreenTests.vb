@@ -7,13 +7,19 @@ Imports EvlaVan.TorbeRel.VallaDor
 ''' name: the example started through its own start (login as admin), its main form shown, the screens opened from
 ''' its menu; a timer answers the dialogs as a user would.
 ''' </summary>
+<Collection("Screens")>
 Public Class ScreenTests
-    Implements IClassFixture(Of ScreenTests.ScreensHost)
+
+    ''' <summary>One host for every screen test class (each marked Collection("Screens")).</summary>
+    <CollectionDefinition("Screens")>
+    Public Class ScreensCollection
+        Implements ICollectionFixture(Of ScreensHost)
+    End Class
 
     ''' <summary>The database made from nothing by the framework's and the VallaDor example's scripts, the example started and its main form shown.</summary>
     Public Class ScreensHost
         Public Shared ReadOnly Name As String = "brivabex_test_screens_" & Process.GetCurrentProcess().Id
-        Public ReadOnly Main As BrivaBexExample.MainForm
+        Public Shared Main As BrivaBexExample.MainForm
 
         Public Sub New()
             ' Grids load on the calling thread, as the framework does under tests.
@@ -58,10 +64,7 @@ Public Class ScreenTests
         End Sub
     End Class
 
-    Private ReadOnly Host As ScreensHost
-
     Public Sub New(Host As ScreensHost)
-        Me.Host = Host
     End Sub
 
     ''' <summary>Runs Work while the user's part (Act) is done on the first shown form of FormType, a dialog Work waits on.</summary>
@@ -78,23 +81,23 @@ Public Class ScreenTests
     End Sub
 
     ''' <summary>The Screens menu item of that caption, as the example names it.</summary>
-    Private Function MenuItem(Caption As String) As ToolStripItem
-        Dim Screens = DirectCast(Host.Main.MainMenuStrip.Items("mnuScreens"), ToolStripMenuItem)
+    Public Shared Function MenuItem(Caption As String) As ToolStripItem
+        Dim Screens = DirectCast(ScreensHost.Main.MainMenuStrip.Items("mnuScreens"), ToolStripMenuItem)
         Return Screens.DropDownItems("mnu" & Caption.Replace(" ", ""))
     End Function
 
     ''' <summary>Opens a screen from the menu (an MDI child of the main form) and gives it back once loaded.</summary>
-    Private Function OpenScreen(Of T As Form)(Caption As String) As T
+    Public Shared Function OpenScreen(Of T As Form)(Caption As String) As T
         MenuItem(Caption).PerformClick()
         Pump()
         Return Application.OpenForms.OfType(Of T).Last()
     End Function
 
-    Private Shared Function Grid(f As Control, Name As String) As FENSALIXWinDataGrid
+    Public Shared Function Grid(f As Control, Name As String) As FENSALIXWinDataGrid
         Return DirectCast(f.Controls.Find(Name, True).Single(), FENSALIXWinDataGrid)
     End Function
 
-    Private Shared Function GridValues(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
+    Public Shared Function GridValues(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
         g.WaitForDataToLoad()
         Return g.DataTable.Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(Column))).ToList()
     End Function
@@ -184,7 +187,7 @@ Public Class ScreenTests
     Public Sub FileManager_ListsAnAddedFile()
         Dim Source As String = Path.Combine(Path.GetTempPath(), "brivabex-screens-notes.txt")
         File.WriteAllText(Source, "Minutes of the meeting")
-        FENSALIXFileLibrary.AddFileToFileManager(Source, True, FileStorageType.DataBase, Host.Main)
+        FENSALIXFileLibrary.AddFileToFileManager(Source, True, FileStorageType.DataBase, ScreensHost.Main)
 
         Dim Files = OpenScreen(Of FENSALIXFileManager)("File Manager")
         Assert.Contains("brivabex-screens-notes.txt", GridValues(Grid(Files, "grdFiles"), "OriginalFileName"))
@@ -268,7 +271,7 @@ Public Class ScreenTests
         Contacts.Rows.Add(Contact)
         Contacts.TableAdapter.Save(Contacts)
 
-        Dim Audit = FENSALIXObjectFactory.CreateObject(Of FENSALIXAuditList)(Host.Main)
+        Dim Audit = FENSALIXObjectFactory.CreateObject(Of FENSALIXAuditList)(ScreensHost.Main)
         FENSALIXFormOpener.OpenFormMDI(Audit)
         Pump()
         Dim Trail = Audit.grdAuditList
@@ -288,7 +291,7 @@ Public Class ScreenTests
     <Fact>
     Public Sub MessageExplorer_ListsAQueuedEmail()
         FENSALIXBaseEmailClass.SendAdHocMail("ada@example.org", Nothing, Nothing, Nothing, "Term dates", "See the calendar.", Nothing, TextFormat.PlainTextFile, Nothing)
-        Dim Explorer = FENSALIXObjectFactory.CreateObject(Of FENSALIXMessageExplorer)(Host.Main)
+        Dim Explorer = FENSALIXObjectFactory.CreateObject(Of FENSALIXMessageExplorer)(ScreensHost.Main)
         Explorer.Initialise(ReportFormat.Email, "Term dates", FENSALIXDataViewDataSet.CreateDataView(FENSALIXObjectFactory.CreateObject(Of CCC_EmailDataTable)()))
         FENSALIXFormOpener.OpenFormMDI(Explorer)
         Pump()
