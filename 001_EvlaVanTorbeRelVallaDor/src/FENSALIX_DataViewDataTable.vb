@@ -474,13 +474,13 @@ Public Class FENSALIX_DataViewDataTable
                     'However to avoid work with users who should always have access to shared views if they have shortcuts etc; only assert permissions if they don't have the above permission.
                     'Check permission IsAllowed = 1 for ObjectName = ViewPermissionName and ObjectType = 'SharedView'
                     Dim lUserName As String = DataAccess.CCCSQLLanguageFormatter.CreateLanguageFormatter(FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo).SanitiseSQLValueString(UserNameToCheckFor, False)
-                    ' The subquery names [_FENSALIX_DataView].[ViewPermissionName] directly, so
+                    ' The subquery names [_CCC_DataView].[ViewPermissionName] directly, so
                     ' the outer query must use that table name. The user name goes through the
                     ' main system database's formatter before it is placed between the quotes.
                     Dim lExistsSQL As String = "EXISTS (SELECT * FROM [_FENSALIX_vPermissions] v " & vbCrLf &
                         "WHERE v.IsAllowed = 1 " &
                         "AND v.ObjectType='SharedView' " &
-                        "AND v.ObjectName = [_FENSALIX_DataView].[ViewPermissionName] " & vbCrLf &
+                        "AND v.ObjectName = [_CCC_DataView].[ViewPermissionName] " & vbCrLf &
                         "AND v.UserName = '" & lUserName & "' )"
                     v.Filters.AddSQLExpression(lExistsSQL)
                     v.Filters.SetColumnFilter(.ViewPermissionNameColumn, Nothing, FilterOperator.OperatorGreaterThan) 'Prevents grabbing blank ViewPermissionNames, begins with '_'

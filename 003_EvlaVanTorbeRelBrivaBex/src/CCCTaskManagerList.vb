@@ -100,11 +100,12 @@ Public Class CCCTaskManagerList
         dvw.Columns.AddPKColumns()
 
         ' LastExecutedStatusID and TaskExpires must stay in the view because the gray and red
-        ' criteria below test them. They are selected with different flags from the displayed
-        ' columns.
+        ' criteria below test them, and TriggerTypeID because the execute command does. They are
+        ' selected with different flags from the displayed columns.
         dvw.Columns.EnsureColumnsAreSelected(False, False, _
             table.LastExecutedStatusIDColumn, _
-            table.TaskExpiresColumn)
+            table.TaskExpiresColumn, _
+            table.TriggerTypeIDColumn)
 
         dvw.Columns.EnsureColumnsAreSelected(True, False, _
             table.DescriptionColumn, _
