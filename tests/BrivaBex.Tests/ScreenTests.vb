@@ -252,7 +252,11 @@ Public Class ScreenTests
         Dim Permissions = OpenScreen(Of CCCPermissionsList)("Permissions")
         Assert.Contains("admin", GridValues(Permissions.GridUsers, "UserName"))
         Permissions.tabPermissions.SelectedTab = Permissions.pgGroups
-        Pump()
+        ' The grid is set up when it is first painted on its page.
+        Dim Until = Date.Now.AddSeconds(10)
+        Do
+            Pump(100)
+        Loop While Permissions.GridGroups.DataTable.Rows.Count = 0 AndAlso Date.Now < Until
         Assert.Contains("All Users", GridValues(Permissions.GridGroups, "GroupName"))
         Permissions.Close()
     End Sub
