@@ -15,6 +15,17 @@ Public Class AdminScreenTests
         Return Convert.ToString(CCCSQLUpgradeLibrary.ExecSQLDataTableCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows(0)(0))
     End Function
 
+    ''' <summary>The grid's row whose column shows that value, once loaded (Nothing if it never shows).</summary>
+    Private Shared Function RowOf(g As FENSALIXWinDataGrid, Column As String, Value As String) As DataRow
+        Dim Until = Date.Now.AddSeconds(20)
+        Do
+            Dim i = ScreenTests.GridValues(g, Column).IndexOf(Value)
+            If i >= 0 Then Return g.DataTable.Rows(i)
+            ScreenTests.Pump(100)
+        Loop While Date.Now < Until
+        Return Nothing
+    End Function
+
     ''' <summary>A setting opened from the list through its details form, changed and saved, is stored.</summary>
     <Fact>
     Public Sub SystemSettings_DetailsFormSavesAChangedSetting()
@@ -22,8 +33,7 @@ Public Class AdminScreenTests
         DirectCast(ExampleHostTests.Named(Settings, "cmbSystemArea"), Janus.Windows.GridEX.EditControls.MultiColumnCombo).Value = Guid.Empty
         ScreenTests.Pump()
         Dim List = ScreenTests.Grid(Settings, "grdSystemSettings")
-        Dim Row = ScreenTests.GridValues(List, "Description").IndexOf("Wrong passwords in a row before an account is locked")
-        List.FindRow(List.DataTable.Rows(Row), True)
+        List.FindRow(RowOf(List, "Description", "Wrong passwords in a row before an account is locked"), True)
         ScreenTests.Answer(Sub() List.ViewDetailsCommand.Execute(List),
                            GetType(TorbeRelSettingsDetailsForm), Sub(f)
                                                                      ExampleHostTests.Named(f, "txtSetting").Text = "5"
@@ -37,13 +47,52 @@ Public Class AdminScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A shipped action granted to a group on the permission screen (the group's details, its actions tab) is saved, and the
+    ''' group's users have it.
+    ''' </summary>
+    <Fact>
+    Public Sub Permissions_AnActionGrantedToAGroupIsSaved()
+        Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Group As Guid = Guid.NewGuid()
+        For Each Statement In {"INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES ('" & Group.ToString() & "', 'Help editors', 0)",
+                               "INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID) SELECT UUID(), '" & Group.ToString() & "', SystemUserID FROM _CCC_SystemUser WHERE UserName = 'admin'"}
+            CCCSQLUpgradeLibrary.ExecSQLCore(Statement, Db, "", New FENSALIXBrokenRulesList, False)
+        Next
+        Try
+            Dim Permissions = ScreenTests.OpenScreen(Of CCCPermissionsList)("Permissions")
+            Permissions.tabPermissions.SelectedTab = Permissions.pgGroups
+            ScreenTests.Pump()
+            Dim Groups = Permissions.GridGroups
+            Groups.FindRow(RowOf(Groups, "GroupName", "Help editors"), True)
+            ScreenTests.Answer(Sub() Groups.ViewDetailsCommand.Execute(Groups),
+                               GetType(FENSALIXPermissionGroupDetails), Sub(f)
+                                                                            Dim Details = DirectCast(f, FENSALIXPermissionGroupDetails)
+                                                                            Details.tabDetails.SelectedTab = Details.pagActions
+                                                                            ScreenTests.Pump()
+                                                                            Dim Available = ScreenTests.Grid(f, "grdAvailableItems")
+                                                                            Available.FindRow(RowOf(Available, "ObjectName", "AllowEditHelp"), True)
+                                                                            DirectCast(ExampleHostTests.Named(f, "allocItems"), FENSALIXAllocateUnallocate).AllocateSelectedRow()
+                                                                            f.Close()
+                                                                        End Sub)
+            Permissions.Close()
+            Assert.Equal("AllowEditHelp", Scalar("SELECT oa.ObjectName FROM _CCC_Permission_GroupObjectAction goa JOIN _CCC_Permission_ObjectAction oa ON oa.PermissionObjectActionID = goa.PermissionObjectActionID WHERE goa.PermissionGroupID = '" & Group.ToString() & "'"))
+            CCCPermissionsLibrary.ResetPermissionCache()
+            Assert.True(CCCPermissionsLibrary.DoesUserHavePermission("admin", "AllowEditHelp", "Allow", "Action", True))
+        Finally
+            For Each Table In {"_CCC_Permission_GroupObjectAction", "_CCC_Permission_GroupUser", "_CCC_Permission_Group"}
+                CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM " & Table & " WHERE PermissionGroupID = '" & Group.ToString() & "'", Db, "", New FENSALIXBrokenRulesList, False)
+            Next
+            CCCPermissionsLibrary.ResetPermissionCache()
+        End Try
+    End Sub
+
     ''' <summary>The configured task selected on the task manager, executed, is queued for the worker, which takes it.</summary>
     <Fact>
     Public Sub TaskManager_ExecuteQueuesTheTaskForTheWorker()
         Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
         Dim List = ScreenTests.Grid(Tasks, "grdConfiguredTasks")
-        Dim Row = ScreenTests.GridValues(List, "Description").IndexOf("Tidy a new contact")
-        List.FindRow(List.DataTable.Rows(Row), True)
+        List.FindRow(RowOf(List, "Description", "Tidy a new contact"), True)
         Dim Execute = List.GetCommands(True).OfType(Of CCCTaskManager_ConfiguredTask_ExecuteCommand).Single()
         Assert.True(Execute.GetIsEnabled())
         Execute.Execute(List)

@@ -310,12 +310,15 @@ Public Class FENSALIXDataViewDataSet
         Return True
     End Function
 
-    ''' <summary>Adds a broken rule when ColumnName is not an available column of the view DataViewID belongs to.</summary>
+    ''' <summary>Adds a broken rule when ColumnName is not an available column of the view DataViewID belongs to (a linked filter's view: its own data source).</summary>
     Public Shared Sub ValidateColumnIsAvailable(ByVal ColumnName As String, ByVal DataViewID As Guid, ByVal Description As String, ByVal DataSet As DataSet, ByVal BrokenRules As FENSALIXBrokenRulesList, ByVal Level As EnforcementLevel)
         If FENSALIXBlankLibrary.IsBlank(ColumnName) Then Exit Sub
         Dim View = TryCast(DataSet, FENSALIXDataViewDataSet)
         If View Is Nothing OrElse View.View.Rows.Count = 0 Then Exit Sub
-        If View.FindAvailableColumnInfo(ColumnName) Is Nothing Then
+        Dim Owner As FENSALIX_DataViewRow = View.View.Select().FirstOrDefault(Function(r) r.DataViewID.GetValueOrDefault() = DataViewID)
+        If Owner IsNot Nothing AndAlso Owner IsNot View.GetMainDataViewRow() AndAlso Owner.DataSourceID.HasValue Then
+            If FENSALIXMetaData.GetDataSource(Owner.DataSourceID.Value, View.UserProps, Nothing).FindByColumnName(ColumnName) Is Nothing Then BrokenRules.Add(String.Format("{0} '{1}' is not an available column", Description, ColumnName), Level)
+        ElseIf View.FindAvailableColumnInfo(ColumnName) Is Nothing Then
             BrokenRules.Add(String.Format("{0} '{1}' is not an available column", Description, ColumnName), Level)
         End If
     End Sub

@@ -209,7 +209,7 @@ Namespace DataAccess
             If FilterExpression.Expression2Type IsNot Nothing Then
               Select Case FilterExpression.Expression2Type
 
-                Case ColumnType.LinkedFilter
+                Case ColumnType.LinkedColumn
                   strSearchFilters.Append(GetWhereClauseForLinkedFilterRow(FilterExpression))
 
                 Case ColumnType.List
