@@ -1,0 +1,44 @@
+Imports System.IO
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' The commands of the example's Contacts grid (BrivaBex's data grid over the example's own data source), each run on
+''' the grid the example's Screens menu opens, as a user would run it.
+''' </summary>
+<Collection("Screens")>
+Public Class GridCommandTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>The Contacts grid of the example's Screens menu, loaded.</summary>
+    Private Shared Function ContactsGrid() As FENSALIXWinDataGrid
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Grid.WaitForDataToLoad()
+        Return Grid
+    End Function
+
+    ''' <summary>Export to Excel writes the grid's rows to the workbook named in the save dialog (the framework's xlsx writer).</summary>
+    <Fact>
+    Public Sub ExportToExcel_WritesTheGridsRowsToTheNamedWorkbook()
+        Dim Grid = ContactsGrid()
+        Dim Workbook As String = Path.Combine(Path.GetTempPath(), "brivabex-grid-contacts.xlsx")
+        File.Delete(Workbook)
+        ' The save dialog (Mono's file dialog form) is given the workbook's path as its file name.
+        ScreenTests.Answer(Sub() Grid.ExportToExcelCommand.Execute(Grid), GetType(Form),
+                           Sub(f)
+                               FENSALIXFormLibrary.GetAllChildControls(Of ComboBox)(f, True).Single(Function(c) c.Text = "Contacts.xlsx").Text = Workbook
+                               FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).Single(Function(b) b.Text = "Save").PerformClick()
+                           End Sub)
+        Using Zip As New IO.Compression.ZipArchive(File.OpenRead(Workbook))
+            Using Reader As New StreamReader(Zip.GetEntry("xl/sharedStrings.xml").Open())
+                Dim Strings As String = Reader.ReadToEnd()
+                Assert.Contains("<t>Lovelace</t>", Strings)
+                Assert.Contains("<t>Turing</t>", Strings)
+            End Using
+        End Using
+        Grid.FindForm().Close()
+    End Sub
+
+End Class
