@@ -7,6 +7,8 @@ Public Class FENSALIXDataSourceManagerDetails
     Inherits FENSALIXDataSourceManagerDetailsInner
 
     Friend WithEvents grdColumns As FENSALIXWinDataGrid
+    ' The form's components, where the data binding adds the binding source of the data source row.
+    Private components As System.ComponentModel.IContainer
 
     Public Sub New()
         MyBase.New()
@@ -43,7 +45,10 @@ Public Class FENSALIXDataSourceManagerDetails
 
     Public Overrides Sub InitialiseFormForDataRowCore(ByVal Row As Object, ByVal MakeFieldsReadOnly As Boolean)
         MyBase.InitialiseFormForDataRowCore(Row, MakeFieldsReadOnly)
-        grdColumns.SetDataSource(DataSet.Columns)
+        ' The grid lists this data source's columns only (the data set holds just its row).
+        Dim ColumnsView = FENSALIXDataViewDataSet.CreateDataViewDefault(DataSet.Columns)
+        ColumnsView.Filters.SetColumnFilter(DataSet.Columns.DataSourceIDColumn, DataRow.DataSourceID).IsUserEditable = False
+        grdColumns.SetDataSource(DataSet.Columns, ColumnsView)
     End Sub
 
 End Class

@@ -41,4 +41,17 @@ Public Class GridCommandTests
         Grid.FindForm().Close()
     End Sub
 
+    ''' <summary>The data source manager command opens the manager on the grid's data source (Contacts), listing its columns.</summary>
+    <Fact>
+    Public Sub DataSourceManager_OpensOnTheGridsDataSourceWithItsColumns()
+        Dim Grid = ContactsGrid()
+        Grid.DisplayDataSourceOptionsCommand.Execute(Grid)
+        ScreenTests.Pump()
+        Dim Manager = Application.OpenForms.OfType(Of FENSALIXDataSourceManagerDetails).Single()
+        Assert.Equal("Contacts", Manager.DataRow.DataSourceName)
+        Assert.Equal({"City", "ContactID", "Email", "FirstName", "LastName", "Phone"}, ScreenTests.GridValues(ScreenTests.Grid(Manager, "grdColumns"), "DataSourceColumnName").OrderBy(Function(c) c).ToArray())
+        Manager.Close()
+        Grid.FindForm().Close()
+    End Sub
+
 End Class
