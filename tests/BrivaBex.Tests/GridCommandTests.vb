@@ -54,4 +54,32 @@ Public Class GridCommandTests
         Grid.FindForm().Close()
     End Sub
 
+    ''' <summary>
+    ''' A criterion on the grid's view (City), given its value in the criteria form the factory picks for it (the text
+    ''' form, opened as the criteria panel opens it), filters the grid's rows to that value once the grid reloads.
+    ''' </summary>
+    <Fact>
+    Public Sub CriteriaForm_FiltersTheGridsRowsToTheValueGiven()
+        Dim Grid = ContactsGrid()
+        Dim View = Grid.DataView
+        Dim Criterion = View.Criteria.NewRow()
+        Criterion.DataViewID = View.GetMainDataViewRow().DataViewID
+        Criterion.Expression1 = "City"
+        Criterion.CriteriaName = "City"
+        Criterion._Operator = FilterOperator.OperatorEquals
+        Criterion.Expression2Type = ColumnType.HardCodedValue
+        Criterion.IsUserEditable = True
+        View.Criteria.AddRow(Criterion)
+        Dim Criteria = FENSALIXCriteriaFormFactory.CreateCriteriaForm(Criterion, New CCCReportUserViews(View))
+        DirectCast(Grid.FindForm(), CCCbaseForm).OpenChildForm(Criteria, Criterion.DataViewCriteriaExpressionID.ToString(), Nothing)
+        Criteria.Initialise(Criterion, New CCCReportUserViews(View))
+        Dim Text = Assert.IsType(Of FENSALIXCriteriaFormForText)(Criteria)
+        Text.optExactMatch.Checked = True
+        Text.txtExactMatch.Text = "London"
+        DirectCast(ExampleHostTests.Named(Text, "btnOK"), Button).PerformClick()
+        Grid.LoadData()
+        Assert.Equal({"Berners-Lee", "Lovelace"}, ScreenTests.GridValues(Grid, "LastName").OrderBy(Function(n) n).ToArray())
+        Grid.FindForm().Close()
+    End Sub
+
 End Class
