@@ -323,6 +323,12 @@ Partial Public Class FENSALIXWinDataGrid
         MyBase.OnPaint(e)
     End Sub
 
+    'A grid shown later (e.g. on a tab page selected after the form loaded) is set up when it shows,
+    'not only when it is painted: a grid covered by its own panels may never be painted itself.
+    Private Sub UserControlShow(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        Call Me.EnsureGridIsSetup(ForceGridSetupEvenIfGridNotVisible:=False)
+    End Sub
+
 
     ''' <summary>Ensures that the grids columns are setup when the grid is shown.
     ''' NO other code should be needed to call <see cref="SetUpJanusGrid"/> 

@@ -18,13 +18,23 @@ Public Class ScreenTests
 
     ''' <summary>The database made from nothing by the framework's and the VallaDor example's scripts, the example started and its main form shown.</summary>
     Public Class ScreensHost
+        Implements IDisposable
+        ' Named after the process, so runs in other worktrees don't meet it; dropped at the end.
         Public Shared ReadOnly Name As String = "brivabex_test_screens_" & Process.GetCurrentProcess().Id
         Public Shared Main As BrivaBexExample.MainForm
+        Private ReadOnly DBInfo As FENSALIXDatabaseConnectInfo
+
+        ' Admin is logged out with the database gone, so later tests look up no one's permissions in it.
+        Public Sub Dispose() Implements IDisposable.Dispose
+            CCCSQLUpgradeLibrary.DropDatabaseIfExists(DBInfo, Nothing, New FENSALIXBrokenRulesList)
+            FENSALIXDatabaseConnectInfoList.Clear()
+            Threading.Thread.CurrentPrincipal = New Security.Principal.GenericPrincipal(New Security.Principal.GenericIdentity(""), New String() {})
+        End Sub
 
         Public Sub New()
             ' Grids load on the calling thread, as the framework does under tests.
             FENSALIXEnvironmentLibrary.IsRunningInUnitTests = True
-            Dim DBInfo As New FENSALIXDatabaseConnectInfo(Name, "localhost", Name, False, "vallador", FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador"))
+            DBInfo = New FENSALIXDatabaseConnectInfo(Name, "localhost", Name, False, "vallador", FENSALIXLoginEncryptionLibrary.PerformEncrypt("vallador"))
             DBInfo.ProviderName = "MySql.Data.MySqlClient"
             FENSALIXConfigLibrary.ReadConfigFromMyAppConfigFile()
             FENSALIXObjectFactory.InitialiseForAssembly(GetType(CCCDataTable).Assembly, AssemblyType.Common)
@@ -252,11 +262,7 @@ Public Class ScreenTests
         Dim Permissions = OpenScreen(Of CCCPermissionsList)("Permissions")
         Assert.Contains("admin", GridValues(Permissions.GridUsers, "UserName"))
         Permissions.tabPermissions.SelectedTab = Permissions.pgGroups
-        ' The grid is set up when it is first painted on its page.
-        Dim Until = Date.Now.AddSeconds(10)
-        Do
-            Pump(100)
-        Loop While Permissions.GridGroups.DataTable.Rows.Count = 0 AndAlso Date.Now < Until
+        Pump()
         Assert.Contains("All Users", GridValues(Permissions.GridGroups, "GroupName"))
         Permissions.Close()
     End Sub
