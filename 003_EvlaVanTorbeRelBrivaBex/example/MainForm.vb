@@ -14,6 +14,9 @@ Public Class MainForm
         MyBase.New()
         Me.Controls.Add(MainMenu)
         Me.MainMenuStrip = MainMenu
+        ' A record's notes and attachments panels are off unless the host turns them on.
+        ShowNotesPanel = True
+        ShowAttachmentsPanel = True
     End Sub
 
     Public Overrides Sub SetupMenus()

@@ -81,11 +81,12 @@ Public Class CCCField
 
                 ' The override can only add the requirement; it never removes one set by metadata.
                 ' A blank screen context makes the metadata flag apply on every screen, because
-                ' Len of Nothing is 0. Otherwise the flag applies only on the listed screens.
-                Return (m_blnIsRequiredFieldOverride OrElse
+                ' Len of Nothing is 0. Otherwise the flag applies only on the listed screens. Flags
+                ' the metadata leaves null count as not required.
+                Return If(m_blnIsRequiredFieldOverride OrElse
                         (Me.DataSourceColumnInfo.DBIsRequired = True OrElse
                          ((Me.DataSourceColumnInfo.IsRequiredField = True And Len(Me.ColumnInfo.IsRequiredScreenContext) = 0) OrElse
-                           (Me.DataSourceColumnInfo.IsRequiredField = True And Len(Me.ColumnInfo.IsRequiredScreenContext) > 0 AndAlso Me.GetIsParentFormContainedInScreenContext(Me.ColumnInfo.IsRequiredScreenContext)))))
+                           (Me.DataSourceColumnInfo.IsRequiredField = True And Len(Me.ColumnInfo.IsRequiredScreenContext) > 0 AndAlso Me.GetIsParentFormContainedInScreenContext(Me.ColumnInfo.IsRequiredScreenContext)))), False)
             Else
 
                 Return m_blnIsRequiredFieldOverride

@@ -45,7 +45,7 @@ Public Class FENSALIXApplicationContext
             [ctype] = ContextType.NoContext
         Else
             [ctype] = Context.GetContextType
-            If [ctype] = ContextType.NoContext Then
+            If [ctype] = ContextType.HasContext Then
                 ' A default context with no data source ID or no description is treated as no
                 ' context.
                 If Context.DataSourceID = Guid.Empty Then [ctype] = ContextType.NoContext
@@ -136,7 +136,7 @@ Public Class FENSALIXApplicationContext
                 Else
                     Dim CurrentContextType As ContextType
                     CurrentContextType = GetContextType(NewCurrentContext)
-                    If CurrentContextType = ContextType.NoContext Then
+                    If CurrentContextType = ContextType.HasContext Then
                         ' We need to establish if this context should change the current context
                         EnsureContextIsUpdated(NewCurrentContext)
                     ElseIf CurrentContextType = ContextType.NoContext Then

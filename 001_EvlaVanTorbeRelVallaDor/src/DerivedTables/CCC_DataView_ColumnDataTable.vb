@@ -100,13 +100,13 @@ Public Class CCC_DataView_ColumnDataTable
     Public Function SelectNonExpressionColumns(ByVal DataSourceDefinition As FENSALIXDataSourceDataSet) As IEnumerable(Of CCC_DataView_ColumnRow)
         Return SelectOrdered().Where(Function(r)
                                          Dim t As ColumnType? = ColumnTypeOf(DataSourceDefinition, r)
-                                         Return t <> ColumnType.ExpressionColumn AndAlso t <> ColumnType.SQLOnlyExpressionColumn
+                                         Return If(t <> ColumnType.ExpressionColumn AndAlso t <> ColumnType.SQLOnlyExpressionColumn, True)
                                      End Function).ToList()
     End Function
 
     ''' <summary>The selected columns whose expression is worked out by the SQL.</summary>
     Public Function SelectSQLExpressionColumns(ByVal DataSourceDefinition As FENSALIXDataSourceDataSet) As IEnumerable(Of CCC_DataView_ColumnRow)
-        Return SelectOrdered().Where(Function(r) ColumnTypeOf(DataSourceDefinition, r) = ColumnType.SQLOnlyExpressionColumn).ToList()
+        Return SelectOrdered().Where(Function(r) If(ColumnTypeOf(DataSourceDefinition, r) = ColumnType.SQLOnlyExpressionColumn, False)).ToList()
     End Function
 
     ''' <summary>
