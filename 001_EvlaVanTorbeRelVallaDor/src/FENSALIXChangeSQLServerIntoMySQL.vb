@@ -66,6 +66,9 @@ Public Class FENSALIXChangeSQLServerIntoMySQL
             ' ended by ";" from the one before it.
             str = RegularExpressions.Regex.Replace(str, "(?<=([^;\s])?\s*)\bDELETE\s+(\S+)\s+FROM\s+\2\s+(?!(?:WHERE|INNER|LEFT|RIGHT|JOIN|CROSS)\b)(\w+)",
                 Function(m) If(m.Groups(1).Success, ";", "") & "DELETE " & m.Groups(3).Value & " FROM " & m.Groups(2).Value & " " & m.Groups(3).Value, RegularExpressions.RegexOptions.IgnoreCase)
+            ' Its "DELETE FROM table FROM ... table alias ..." likewise names the alias the table has in the FROM that follows.
+            str = RegularExpressions.Regex.Replace(str, "(?<=([^;\s])?\s*)\bDELETE\s+FROM\s+(\S+)\s+FROM\s+(?=(?:(?!\bDELETE\b)[\s\S])*?\2\s+(?!(?:WHERE|INNER|LEFT|RIGHT|JOIN|CROSS|ON)\b)(\w+))",
+                Function(m) If(m.Groups(1).Success, ";", "") & "DELETE " & m.Groups(3).Value & " FROM ", RegularExpressions.RegexOptions.IgnoreCase)
             str = FENSALIXStringLibrary.Replace(str, "GETDATE()", "CURDATE()", StringComparison.OrdinalIgnoreCase)
             ' This must run before the loop below. Its "D" entry would otherwise turn
             ' "DATEDIFF(DAY" into "TIMESTAMPDIFF(DAYAY".

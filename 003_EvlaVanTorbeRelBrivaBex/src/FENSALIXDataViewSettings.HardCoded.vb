@@ -350,6 +350,8 @@ Partial Public Class FENSALIXDataViewSettings
     Protected Overridable Sub SetupFilter()
         If m_AllowFiltering Then
 
+            ' The filter grid's columns were in its lost design-time layout: its filters' own columns stand in.
+            If GridFilter.RootTable.Columns.Count = 0 Then GridFilter.SetDataBinding(DataSet.Filters, "")
             'populate all available filter operators
             LoadFilterOperators()
 

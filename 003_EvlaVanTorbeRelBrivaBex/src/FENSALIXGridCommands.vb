@@ -89,6 +89,8 @@ Public Class FENSALIXGridViewSettingsCommand
 
         Dim frm As FENSALIXDataViewSettings = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataViewSettings)(Me)
         frm.DataViewSaveOptions = DataViewSaveOptions
+        ' The form selects and applies a view it saves through the grid's view picker.
+        frm.ViewPicker = m_Grid.DataViewPickerControl
         AddHandler frm.DataViewChanged, AddressOf ViewSettings_DataViewChanged
         frm.Initialise(m_Grid.DataView, Grid.GetDataCaption(), AllowFiltering, AllowFiltering, AllowSorting, AllowChangeColumns, AllowSavingLoadingViews, AllowConditionalFormatting, True, Grid.GetContextName(), Grid.AllowReloadData, AllowSettingsRestoreDefault, AllowLinkedDataSourceColumns)
         OpenChildForm(frm)

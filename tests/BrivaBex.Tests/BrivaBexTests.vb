@@ -26,6 +26,8 @@ Public Class BrivaBexTests
         t.HasLoadedData = True
 
         Using frm As New FENSALIXDictionaryListForm()
+            ' With no database there are no saved views: the grid's view picker (its buttons panel) is closed.
+            FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXWinDataGrid)(frm).Single().ShowButtonsPanel = False
             frm.InitialiseWithPreLoadedList(t)
             frm.Show()
             Application.DoEvents()

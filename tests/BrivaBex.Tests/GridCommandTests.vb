@@ -82,4 +82,22 @@ Public Class GridCommandTests
         Grid.FindForm().Close()
     End Sub
 
+    ''' <summary>
+    ''' View settings: a filter added in the grid's view settings (City equals London, as a row of its filter grid) and
+    ''' applied reloads the grid with only the rows it keeps.
+    ''' </summary>
+    <Fact>
+    Public Sub ViewSettings_AnAppliedFilterLimitsTheGridsRows()
+        Dim Grid = ContactsGrid()
+        Grid.ViewSettingsCommand.Execute(Grid)
+        ScreenTests.Pump()
+        Dim Settings = Application.OpenForms.OfType(Of FENSALIXDataViewSettings).Single()
+        Settings.DataRow.DataViewName = "London contacts"
+        Settings.DataSet.Filters.AddRow(LogicAndOr.And, "City", FilterOperator.OperatorEquals, "London", True)
+        Settings.OKCommand.Execute(Settings)
+        ScreenTests.Pump()
+        Assert.Equal({"Berners-Lee", "Lovelace"}, ScreenTests.GridValues(Grid, "LastName").OrderBy(Function(n) n).ToArray())
+        Grid.FindForm().Close()
+    End Sub
+
 End Class

@@ -668,13 +668,14 @@ Public Class FENSALIXDataViewDataSet
     End Sub
 
     ''' <summary>
-    ''' Marks the view MainRow as a saved view. SaveAsNew gives every part of it new keys and
-    ''' marks all its rows as added, so saving inserts a second view.
+    ''' Marks the view MainRow as a saved view with a permission name (the view pickers list only
+    ''' views that have one). SaveAsNew gives every part of it new keys and marks all its rows as
+    ''' added, so saving inserts a second view.
     ''' </summary>
     Public Sub MakeReadyToSave(ByVal MainRow As FENSALIX_DataViewRow, ByVal SaveAsNew As Boolean)
         FENSALIXCheck.CheckNotNothing(MainRow, "MainRow")
         MainRow.IsSavedView = True
-        If MainRow.IsSharedView.GetValueOrDefault() AndAlso FENSALIXBlankLibrary.IsBlank(MainRow.ViewPermissionName) AndAlso MainRow.DataViewID.HasValue Then
+        If FENSALIXBlankLibrary.IsBlank(MainRow.ViewPermissionName) AndAlso MainRow.DataViewID.HasValue Then
             MainRow.ViewPermissionName = "_" & MainRow.DataViewID.Value.ToString()
         End If
         If SaveAsNew Then

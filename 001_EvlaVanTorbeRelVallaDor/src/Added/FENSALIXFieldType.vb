@@ -40,7 +40,7 @@ Public Enum FENSALIXFieldType
     DateDropDown = 34
     DontShowValue = 35
     DropDown = 36
-    FENSALIXComboBox = 37
+    FENSALIXComboBox = ComboBox
     Filter = 38
     Guid = 39
     HiddenData = 40

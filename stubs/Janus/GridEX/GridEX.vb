@@ -462,7 +462,7 @@ Namespace Windows.GridEX
         Public Property HasEditorsControlStyle As Boolean
         Public Property ImageList As ImageList
         Public ReadOnly Property VisualStyleAreas As New GridEXVisualStyleAreas()
-        Public ReadOnly Property DropDowns As New List(Of GridEXDropDown)
+        Public ReadOnly Property DropDowns As New GridEXDropDownCollection
 
         Public Event ColumnMoved As ColumnActionEventHandler
         Public Event SortKeysChanged As EventHandler
@@ -997,6 +997,12 @@ Namespace Windows.GridEX
                 args.Row.Cells(args.Column).Value = args.Value
                 RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(args.Column))
             End If
+        End Sub
+
+        ' A record is added once the user edits the new row, as the Janus grid adds it; Mono's grid would add one
+        ' whenever the current cell only moves onto that row (as when bound rows change), leaving it pending in the list.
+        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            If Me.IsCurrentCellInEditMode OrElse Me.IsCurrentCellDirty Then MyBase.OnUserAddedRow(e)
         End Sub
 
         Protected Overrides Sub OnRowValidating(e As DataGridViewCellCancelEventArgs)

@@ -34,4 +34,20 @@ Namespace Windows.GridEX
 
     End Class
 
+    ''' <summary>A grid's drop-downs, found by name; one its (lost) design-time layout named is made when first asked for.</summary>
+    Public Class GridEXDropDownCollection
+        Inherits List(Of GridEXDropDown)
+
+        Default Public Overloads ReadOnly Property Item(Name As String) As GridEXDropDown
+            Get
+                Dim Found = Me.FirstOrDefault(Function(d) d.Name = Name)
+                If Found Is Nothing Then
+                    Found = New GridEXDropDown With {.Name = Name}
+                    Me.Add(Found)
+                End If
+                Return Found
+            End Get
+        End Property
+    End Class
+
 End Namespace

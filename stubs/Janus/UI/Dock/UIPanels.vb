@@ -129,12 +129,15 @@ Namespace Windows.UI.Dock
 
         Private m_Inner As UIPanelInnerContainer
 
-        ''' <summary>A closed panel is hidden; opening it shows it again.</summary>
+        Private m_Closed As Boolean
+
+        ''' <summary>A closed panel is hidden; opening it shows it again. It is open while its form is not yet shown.</summary>
         Public Property Closed As Boolean
             Get
-                Return Not Me.Visible
+                Return m_Closed
             End Get
             Set(value As Boolean)
+                m_Closed = value
                 Me.Visible = Not value
             End Set
         End Property
