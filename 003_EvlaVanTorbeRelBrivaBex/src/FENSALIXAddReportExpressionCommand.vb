@@ -10,7 +10,7 @@ Public Class FENSALIXAddReportExpressionCommand
 #Region " Methods "
 
     Protected Overrides Function GetCommandDescription() As String
-        Return CommandDescription
+        Return GetCommandDescriptionAsSet()
     End Function
 
 #End Region

@@ -1,0 +1,78 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>The report builder, opened from the example's Screens menu, on the example's data source.</summary>
+<Collection("Screens")>
+Public Class ReportBuilderTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>
+    ''' A paper report built on the selection screen's New (paper format, the Contacts data source picked by name, three
+    ''' of its columns, a name) is saved with no error shown, and its preview from the selection screen shows every contact.
+    ''' </summary>
+    <Fact>
+    Public Sub NewPaperReport_IsSavedAndItsPreviewShowsTheContacts()
+        Const ReportName As String = "Contacts by name"
+        Dim Selection = ScreenTests.OpenScreen(Of CCCReportBuilderSelectionForm)("Report Builder")
+        Dim Reports = ScreenTests.Grid(Selection, "grdReports")
+        Reports.NewRecordCommand.Execute(Reports)
+        ScreenTests.Pump()
+        Dim Builder = Application.OpenForms.OfType(Of FENSALIXReportBuilder).Last()
+        DirectCast(ExampleHostTests.Named(Builder.CurrentStep, "chkPaper"), CheckBox).Checked = True
+        Builder.NextStep()
+        ScreenTests.Pump()
+        ExampleHostTests.Named(Builder.CurrentStep, "cboDataSourceID").Text = BrivaBexExample.MainForm.ExampleDataSourceName
+        ScreenTests.Pump()
+        Builder.NextStep()
+        ScreenTests.Pump()
+        Dim Columns = DirectCast(Builder.CurrentStep, FENSALIXReportBuilderStep_PickColumns)
+        Dim Available = Columns.grdDataSourceColumns.grdSearch
+        Available.WaitForDataToLoad()
+        For Each Name In {"FirstName", "LastName", "City"}
+            Dim Position = Enumerable.Range(0, Available.DataGrid.RowCount).First(Function(p) CStr(CType(Available.DataGrid.GetRow(p).DataRow, DataRowView)("DataSourceColumnName")) = Name)
+            Available.DataGrid.SelectedItems.Clear()
+            Available.DataGrid.SelectedItems.Add(Position)
+            Columns.ColumnAllocateUnallocate_AllocateUnallocate(Nothing, New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
+        Next
+        ' Criteria, filter and sort, paper layout as they come.
+        For i = 1 To 4
+            Builder.NextStep()
+            ScreenTests.Pump()
+            If TypeOf Builder.CurrentStep Is FENSALIXReportBuilderStep_AllocatePermissions Then Exit For
+        Next
+        CObj(ExampleHostTests.Named(Builder.CurrentStep, "fldReportName")).Value = ReportName
+        ' No group is given the edit permission: the builder warns, and the user goes on.
+        ExampleHostTests.WithAnswers(Sub() Builder.NextStep(),
+                                     New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) DirectCast(ExampleHostTests.Named(f, "btn2"), Janus.Windows.EditControls.UIButton).PerformClick()))
+        ScreenTests.Pump()
+        Assert.IsType(Of FENSALIXReportBuilderStep_FinalWizardStep)(Builder.CurrentStep)
+        Builder.NextStep()
+        ScreenTests.Pump()
+        Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
+
+        Dim Saved As CCCReportDataSet = CCCMetaData.FindReport(ReportName)
+        Assert.NotNull(Saved)
+        Try
+            Assert.Equal({"FirstName", "LastName", "City"}, Saved.Columns.SelectOrdered().Select(Function(c) c.Caption))
+            Reports.FindRow(Reports.DataTable.Rows.Cast(Of DataRow).First(Function(r) Convert.ToString(r("ReportName")) = ReportName), True)
+            ScreenTests.Pump()
+            Selection.ReportToolbar.PreviewPaperCommand.Execute(Selection.ReportToolbar)
+            ScreenTests.Pump()
+            Dim Viewer = Application.OpenForms.OfType(Of FENSALIXReportViewer).Single()
+            Dim Shown As String = FENSALIXFormLibrary.GetAllChildControls(Of Microsoft.Reporting.WinForms.ReportViewer)(Viewer, True).Single().RenderedText
+            Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
+            Contacts.TableAdapter.Load(Contacts, FENSALIXDataViewDataSet.CreateDataViewDefault(Contacts))
+            Assert.NotEmpty(Contacts.Rows)
+            For Each Contact As DataRow In Contacts.Rows
+                Assert.Contains(String.Join(vbTab, Contact("FirstName"), Contact("LastName"), Contact("City")), Shown)
+            Next
+            Viewer.Close()
+            Selection.Close()
+        Finally
+            CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Saved.ReportRow.ReportID.Value, True, Nothing)
+        End Try
+    End Sub
+
+End Class
