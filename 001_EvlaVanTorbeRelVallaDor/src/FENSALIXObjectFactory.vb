@@ -333,6 +333,9 @@ Public Class FENSALIXObjectFactory
 			FindTypeCore = FindTypeInAssemblyList(ApplicationAssemblies, TypeName, TypeOfBaseClass, AssemblyType)
 		End If
 
+		' A CCC name (e.g. a typed table named after its data source) is the same class as its FENSALIX spelling.
+		If FindTypeCore Is Nothing AndAlso TypeName.StartsWith("CCC", StringComparison.OrdinalIgnoreCase) Then FindTypeCore = FindTypeCore("FENSALIX" & TypeName.Substring(3), TypeOfBaseClass, AssemblyType)
+
 	End Function
 
 	Protected Overridable Function FindTypeInAssemblyList(ByVal List As FENSALIXAssemblyList, ByVal TypeName As String, ByVal TypeOfBaseClass As Type, ByVal AssemblyType As AssemblyType) As Type
@@ -368,6 +371,16 @@ Public Class FENSALIXObjectFactory
 		Return newType
 	End Function
 
+	''' <summary>The assembly's types; where some cannot load (a reference of theirs is missing, e.g. Microsoft.Graph.Core's
+	''' older types), the others.</summary>
+	Private Shared Function LoadableTypes(ByVal Assembly As Reflection.Assembly) As Type()
+		Try
+			Return Assembly.GetTypes()
+		Catch ex As Reflection.ReflectionTypeLoadException
+			Return ex.Types.Where(Function(t) t IsNot Nothing).ToArray()
+		End Try
+	End Function
+
 	Protected Overridable Function FindTypeInAssembly(ByVal Assembly As Reflection.Assembly, ByVal TypeName As String, ByVal TypeOfBaseClass As Type) As Type
 
 		'Don't check if assembly has already been checked - otherwise types created in web files won't be found
@@ -379,7 +392,7 @@ Public Class FENSALIXObjectFactory
 			' The first type whose name matches decides the result for this assembly. If that
 			' type fails the base-class test, Nothing is returned without checking any later
 			' types.
-			For Each typ As Type In Assembly.GetTypes()
+			For Each typ As Type In LoadableTypes(Assembly)
 				' For example, nested enum Ns.Outer+Colour becomes Ns.Outer.Colour, which
 				' matches TypeName "Outer.Colour".
 				If (Not TypeIsEnumNamedWithDot AndAlso String.Equals(typ.Name, TypeName, StringComparison.OrdinalIgnoreCase)) OrElse
