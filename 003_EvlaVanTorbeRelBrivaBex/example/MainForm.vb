@@ -42,7 +42,10 @@ Public Class MainForm
     ''' <summary>The grid (with its commands) over the example's data source, described by the database's metadata.</summary>
     Public Shared Function CreateExampleGridForm() As Form
         Dim Table = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(ExampleDataSourceName))
-        Return New FENSALIXGenericMaintenanceListAndDetailsForm(Table, Nothing, GetType(FENSALIXGenericMaintenanceDetailsForm), Nothing, False)
+        Dim List As New FENSALIXGenericMaintenanceListAndDetailsForm(Table, Nothing, GetType(FENSALIXGenericMaintenanceDetailsForm), Nothing, False)
+        ' The list form leaves bulk updates off; the example's grid offers them.
+        List.grdList.BulkUpdatesCommand.IsEnabled = True
+        Return List
     End Function
 
     Private Sub AddScreen(Parent As ToolStripMenuItem, Caption As String, CreateForm As Func(Of Form), Modal As Boolean)

@@ -63,6 +63,12 @@ Public Class FENSALIXActionDataUpdatesForm
         SetLabelToRowCount()
 
         ' Set the datasource for the Grid
+        ' The grid's lost design-time layout showed the column to update first (Apply reads it from the first cell), then its value.
+        If GridUpdateColumns.RootTable.Columns.Count = 0 Then
+            For Each ColumnName As String In {"DBColumnName", "ValueExpressionType", "ValueExpression"}
+                GridUpdateColumns.RootTable.Columns.Add(ColumnName)
+            Next
+        End If
         GridUpdateColumns.SetDataBinding(m_DataUpdateAction.ActionDefinition.FENSALIX_ActionDataUpdateColumn, "")
         m_DataUpdateAction.ActionDefinition.FENSALIX_ActionDataUpdateColumn.AllowAutoUpdateColumns = True
 

@@ -100,4 +100,32 @@ Public Class GridCommandTests
         Grid.FindForm().Close()
     End Sub
 
+    ''' <summary>
+    ''' Bulk update on the City cell of a selected contact: the form offers that column, and the value typed (a SQL
+    ''' text, as the form takes it), applied to the selected row and confirmed, is saved for that row only.
+    ''' </summary>
+    <Fact>
+    Public Sub BulkUpdate_SetsTheSelectedColumnOfTheSelectedRow()
+        Dim Grid = ContactsGrid()
+        Grid.FindRow(Grid.DataTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("LastName")) = "Lovelace"), True)
+        Grid.DataGrid.CurrentColumn = Grid.DataGrid.RootTable.Columns("City")
+        Assert.Equal(0, ExampleHostTests.WithAnswers(Sub() Grid.BulkUpdatesCommand.Execute(Grid),
+            New ExampleHostTests.Answer(GetType(FENSALIXActionDataUpdatesForm), Sub(f)
+                                                                               Dim Updates = DirectCast(f, FENSALIXActionDataUpdatesForm)
+                                                                               Dim Column = Updates.ActionDataUpdateDataSet.FENSALIX_ActionDataUpdateColumn.Single()
+                                                                               Assert.Equal("City", Column.DBColumnName)
+                                                                               Column.ValueExpression = "'Cambridge'"
+                                                                               Updates.optSelectedRows.Checked = True
+                                                                               Updates.btnApply.PerformClick()
+                                                                               f.Close()
+                                                                           End Sub),
+            New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "&Yes").PerformClick())))
+        Dim Cities = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT LastName, City FROM Contacts WHERE City IS NOT NULL", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r(0)), Function(r) CStr(r(1)))
+        ' Put back, as the other tests expect.
+        CCCSQLUpgradeLibrary.ExecSQLCore("UPDATE Contacts SET City='London' WHERE LastName='Lovelace'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+        Assert.Equal("Cambridge", Cities("Lovelace"))
+        Assert.Equal("London", Cities("Berners-Lee"))
+        Grid.FindForm().Close()
+    End Sub
+
 End Class

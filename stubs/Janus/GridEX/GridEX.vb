@@ -634,15 +634,16 @@ Namespace Windows.GridEX
         End Property
 
         ''' <summary>Rows shown (the new-row placeholder not counted).</summary>
+        ''' <summary>The rows shown, the new record row of a grid that adds records among them; RecordCount counts the records.</summary>
         Public Shadows ReadOnly Property RowCount As Integer
             Get
-                Return MyBase.Rows.Count - If(MyBase.AllowUserToAddRows AndAlso MyBase.Rows.Count > 0, 1, 0)
+                Return MyBase.Rows.Count
             End Get
         End Property
 
         Public ReadOnly Property RecordCount As Integer
             Get
-                Return Me.RowCount
+                Return MyBase.Rows.Count - If(MyBase.AllowUserToAddRows AndAlso MyBase.Rows.Count > 0, 1, 0)
             End Get
         End Property
 
@@ -661,7 +662,7 @@ Namespace Windows.GridEX
         End Function
 
         Public Function GetRows() As GridEXRow()
-            Return Enumerable.Range(0, Me.RowCount).Select(Function(i) Me.GetRow(i)).ToArray()
+            Return Enumerable.Range(0, Me.RecordCount).Select(Function(i) Me.GetRow(i)).ToArray()
         End Function
 
         Public Function GetDataRows() As GridEXRow()
@@ -720,7 +721,7 @@ Namespace Windows.GridEX
         End Function
 
         Public Function MoveLast() As Boolean
-            Return Me.MoveTo(Me.RowCount - 1)
+            Return Me.MoveTo(Me.RecordCount - 1)
         End Function
 
         Public Function MoveNext() As Boolean
@@ -804,7 +805,7 @@ Namespace Windows.GridEX
             Dim cond As New GridEXFilterCondition(column, conditionOperator, value1, value2)
             Dim stepBy = If(direction < 0, -1, 1)
             Dim i = Math.Max(startRow, 0)
-            While i >= 0 AndAlso i < Me.RowCount
+            While i >= 0 AndAlso i < Me.RecordCount
                 If cond.Evaluate(Me.GetRow(i)) Then Return Me.MoveTo(i)
                 i += stepBy
             End While
@@ -815,8 +816,8 @@ Namespace Windows.GridEX
         Public Function Find(condition As GridEXFilterCondition, startRow As Integer, direction As Integer) As Boolean
             If condition Is Nothing Then Return False
             Dim stepBy = If(direction < 0, -1, 1)
-            Dim i = If(startRow < 0, If(stepBy > 0, 0, Me.RowCount - 1), startRow)
-            While i >= 0 AndAlso i < Me.RowCount
+            Dim i = If(startRow < 0, If(stepBy > 0, 0, Me.RecordCount - 1), startRow)
+            While i >= 0 AndAlso i < Me.RecordCount
                 If condition.Evaluate(Me.GetRow(i)) Then Return Me.MoveTo(i)
                 i += stepBy
             End While
