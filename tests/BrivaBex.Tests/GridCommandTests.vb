@@ -128,4 +128,21 @@ Public Class GridCommandTests
         Grid.FindForm().Close()
     End Sub
 
+    ''' <summary>Default Report on the Contacts grid opens the report viewer, which shows every contact's row.</summary>
+    <Fact>
+    Public Sub DefaultReport_ShowsTheGridsRowsInTheViewer()
+        Dim Grid = ContactsGrid()
+        Dim LastNames = ScreenTests.GridValues(Grid, "LastName").ToArray()
+        Grid.DefaultReportCommand.Execute(Grid)
+        ScreenTests.Pump()
+        Dim Viewer = Application.OpenForms.OfType(Of FENSALIXReportViewer).Single()
+        Dim Shown As String = FENSALIXFormLibrary.GetAllChildControls(Of Microsoft.Reporting.WinForms.ReportViewer)(Viewer, True).Single().RenderedText
+        Viewer.Close()
+        Grid.FindForm().Close()
+        Assert.NotEmpty(LastNames)
+        For Each Name In LastNames
+            Assert.Contains(Name, Shown)
+        Next
+    End Sub
+
 End Class
