@@ -566,22 +566,21 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
   ''' </summary>
   Public Sub DeleteFileImportDefinitionChildData(ByVal ImportID As Guid)
     Dim DelCmd As New Text.StringBuilder
-    DelCmd.AppendLine("DECLARE @ImportID As uniqueidentifier ")
-    ' The ID is put into a variable once and used by both statements.
-    DelCmd.AppendLine("SET @ImportID = '" & ImportID.ToString & "' ")
     ' Fields are deleted first because their subquery reads the line formats that the second
     ' statement removes.
     DelCmd.AppendLine("DELETE FROM dbo._CCC_FileImportDefinition_Field ")
     DelCmd.AppendLine("WHERE FileImportDefinitionLineFormatID IN ( ")
     DelCmd.AppendLine("SELECT FileImportDefinitionLineFormatID ")
     DelCmd.AppendLine("FROM _CCC_FileImportDefinition_LineFormat ")
-    DelCmd.AppendLine("WHERE FileImportDefinitionID  = @ImportID ) ")
+    DelCmd.AppendLine("WHERE FileImportDefinitionID  = @ImportID ); ")
 
     DelCmd.AppendLine("DELETE FROM dbo._CCC_FileImportDefinition_LineFormat ")
     DelCmd.AppendLine("WHERE FileImportDefinitionID = @ImportID ")
 
     ' The batch runs as plain text, tied to the _CCC_FileImportDefinition table name.
     Dim DelDetails As New CCCDataCommandParameters(DelCmd.ToString, CommandType.Text, "_CCC_FileImportDefinition", UserProps)
+    ' The ID is a parameter used by both statements (a batch MySQL runs as well as SQL Server).
+    DelDetails.AddParameter("@ImportID", ImportID)
 
     DataCommandLibrary.CommandExecute(DelDetails)
     Return

@@ -17,6 +17,12 @@ Public Class FENSALIXAvailableColumnList
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        ' The list's columns (the design-time layout's were lost with the control's .resx).
+        If GridAvailableColumns.RootTable.Columns.Count = 0 Then
+            For Each Key As String In {"Caption", "ColumnName", "IsVisible", "DescriptiveText"}
+                GridAvailableColumns.RootTable.Columns.Add(Key)
+            Next
+        End If
 
         GridAvailableColumns.ImageList = FENSALIXImageStore.ImageList
         btnAscending.Image = BrivaBexResourcesLibrary.SortAsc

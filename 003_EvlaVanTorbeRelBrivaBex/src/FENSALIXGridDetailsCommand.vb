@@ -157,7 +157,7 @@ Public Class FENSALIXGridDetailsCommand
   ''' </summary>
   Public Overridable Function GetDataEntryForm() As ICCCDataEntryForm
     Dim detailsForm As ICCCDataEntryForm
-    Dim eventArg As New BrivaBexDetailsFormEventArgs(Nothing, False, False)
+    Dim eventArg As New BrivaBexDetailsFormEventArgs(Nothing, TypeOf Me Is FENSALIXGridNewRecordCommand, False)
 
     Me.OnCreateDataEntryForm(eventArg)
 

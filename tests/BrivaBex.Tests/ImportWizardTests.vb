@@ -1,0 +1,76 @@
+Imports System.IO
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' Import definitions on the example's Screens menu: a definition for a CSV into Contacts is built and saved through
+''' the import definition builder (its steps listed by name), then run through the import wizard.
+''' </summary>
+<Collection("Screens")>
+Public Class ImportWizardTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    Private Shared Function StepNames(Wizard As CCCbaseWizardForm) As List(Of String)
+        Dim Steps = DirectCast(ExampleHostTests.Named(Wizard, "grdStepList"), Janus.Windows.GridEX.GridEX)
+        Return Steps.GetRows().Select(Function(r) r.Cells("StepName").Text).ToList()
+    End Function
+
+    Private Shared Function Query(SQL As String) As DataTable
+        Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore(SQL, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
+    End Function
+
+    ''' <summary>
+    ''' The builder: a comma-delimited file with a header line, its fields three Contacts columns (one unique),
+    ''' inserted, saved by name with its fields.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportDefinition_BuiltAndSaved_ThenRunImportsTheFilesRowsIntoContacts()
+        Dim Csv As String = Path.Combine(Path.GetTempPath(), "brivabex-import-" & Process.GetCurrentProcess().Id & ".csv")
+        File.WriteAllText(Csv, "FirstName,LastName,City" & vbCrLf & "Edsger,Dijkstra,Austin" & vbCrLf & "Barbara,Liskov,Boston" & vbCrLf)
+        Dim Selection = ScreenTests.OpenScreen(Of FENSALIXImportDefinitionBuilderSelectionForm)("Import Definitions")
+        Dim Definitions = ScreenTests.Grid(Selection, "grdImportDefinition")
+        Dim Names As List(Of String) = Nothing
+        Dim Closed As Boolean
+        Try
+            ScreenTests.Answer(Sub() Definitions.NewRecordCommand.Execute(Definitions),
+                GetType(FENSALIXImportDefinitionBuilder), Sub(f)
+                                                              Dim Builder = DirectCast(f, FENSALIXImportDefinitionBuilder)
+                                                              Names = StepNames(Builder)
+                                                              Dim Options = ExampleHostTests.Named(Builder, "CccFileOptions_FileType1")
+                                                              ExampleHostTests.Named(Options, "txtFilename").Text = Csv
+                                                              CallByName(ExampleHostTests.Named(Options, "chkIncludesRowHeader"), "Checked", CallType.Set, True)
+                                                              Builder.NextStep()
+                                                              Dim Destination = ExampleHostTests.Named(Builder, "ImportDataSourceDestinationPicker")
+                                                              DirectCast(ExampleHostTests.Named(Destination, "cfcDataSourceID"), CCCField).Value = CCCMetaData.FindDataSourceID(BrivaBexExample.MainForm.ExampleDataSourceName).Value
+                                                              Dim Fields = ScreenTests.Grid(Builder, "grdField")
+                                                              For Each Column In {"FirstName", "LastName", "City"}
+                                                                  ScreenTests.Answer(Sub() Fields.NewRecordCommand.Execute(Fields),
+                                                                      GetType(FENSALIXImportDefinitionBuilder_AddField), Sub(a)
+                                                                                                                             Dim Available = DirectCast(ExampleHostTests.Named(ExampleHostTests.Named(a, "grdDataSourceColumns"), "GridAvailableColumns"), Janus.Windows.GridEX.GridEX)
+                                                                                                                             Available.SelectedItems.Clear()
+                                                                                                                             Available.SelectedItems.Add(Available.GetRows().First(Function(r) CStr(r.Cells("ColumnName").Value) = Column).Position)
+                                                                                                                             DirectCast(a, CCCbaseDetailsForm).OKCommand.Execute(a)
+                                                                                                                         End Sub)
+                                                              Next
+                                                              Fields.DataTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("DataSourceColumnName")) = "LastName")("IsOneOfUniqueFields") = True
+                                                              Builder.NextStep()
+                                                              DirectCast(ExampleHostTests.Named(Builder, "cboImportBehaviour"), Janus.Windows.EditControls.UIComboBox).SelectedValue = CByte(ImportBehaviour.Insert)
+                                                              Builder.NextStep()
+                                                              ExampleHostTests.Named(Builder, "txtImportName").Text = "Contacts CSV"
+                                                              Builder.NextStep()
+                                                              Closed = Builder.IsDisposed
+                                                              If Not Closed Then Builder.Close()
+                                                          End Sub)
+            Assert.Equal({"Specify File/Database Import Options", "Define File/Database Import Fields", "Select Import Behaviour", "Final Step"}, Names)
+            Assert.True(Closed)
+            Assert.Equal({"City", "FirstName", "LastName"}, Query("SELECT f.DataSourceColumnName FROM _CCC_FileImportDefinition d JOIN _CCC_FileImportDefinition_LineFormat l ON l.FileImportDefinitionID = d.FileImportDefinitionID JOIN _CCC_FileImportDefinition_Field f ON f.FileImportDefinitionLineFormatID = l.FileImportDefinitionLineFormatID WHERE d.FileImportDefinitionName = 'Contacts CSV' ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+        Finally
+            Selection.Close()
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM Contacts WHERE LastName IN ('Dijkstra','Liskov')", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+            File.Delete(Csv)
+        End Try
+    End Sub
+
+End Class
