@@ -4,7 +4,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 
 ''' <summary>
 ''' Import definitions on the example's Screens menu: a definition for a CSV into Contacts is built and saved through
-''' the import definition builder (its steps listed by name), then run through the import wizard.
+''' the import definition builder, then opened in the import wizard (each wizard's steps listed by name).
 ''' </summary>
 <Collection("Screens")>
 Public Class ImportWizardTests
@@ -23,10 +23,10 @@ Public Class ImportWizardTests
 
     ''' <summary>
     ''' The builder: a comma-delimited file with a header line, its fields three Contacts columns (one unique),
-    ''' inserted, saved by name with its fields.
+    ''' inserted, saved by name with its fields; Run Import opens the import wizard on the saved definition.
     ''' </summary>
     <Fact>
-    Public Sub ImportDefinition_BuiltAndSaved_ThenRunImportsTheFilesRowsIntoContacts()
+    Public Sub ImportDefinition_BuiltAndSaved_ThenRunOpensTheImportWizard()
         Dim Csv As String = Path.Combine(Path.GetTempPath(), "brivabex-import-" & Process.GetCurrentProcess().Id & ".csv")
         File.WriteAllText(Csv, "FirstName,LastName,City" & vbCrLf & "Edsger,Dijkstra,Austin" & vbCrLf & "Barbara,Liskov,Boston" & vbCrLf)
         Dim Selection = ScreenTests.OpenScreen(Of FENSALIXImportDefinitionBuilderSelectionForm)("Import Definitions")
@@ -66,6 +66,18 @@ Public Class ImportWizardTests
             Assert.Equal({"Specify File/Database Import Options", "Define File/Database Import Fields", "Select Import Behaviour", "Final Step"}, Names)
             Assert.True(Closed)
             Assert.Equal({"City", "FirstName", "LastName"}, Query("SELECT f.DataSourceColumnName FROM _CCC_FileImportDefinition d JOIN _CCC_FileImportDefinition_LineFormat l ON l.FileImportDefinitionID = d.FileImportDefinitionID JOIN _CCC_FileImportDefinition_Field f ON f.FileImportDefinitionLineFormatID = l.FileImportDefinitionLineFormatID WHERE d.FileImportDefinitionName = 'Contacts CSV' ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+            ' Run Import on the saved definition opens the import wizard on it, its steps listed by name.
+            Dim WizardNames As List(Of String) = Nothing
+            Dim FirstStep As Object = Nothing
+            Definitions.FindRow(Definitions.DataTable.Rows.Cast(Of DataRow).First(Function(r) CStr(r("FileImportDefinitionName")) = "Contacts CSV"), True)
+            ScreenTests.Answer(Sub() Selection.ImportExecuteCommand.Execute(Definitions),
+                GetType(FENSALIXImportWizard), Sub(f)
+                                                   WizardNames = StepNames(DirectCast(f, FENSALIXImportWizard))
+                                                   FirstStep = DirectCast(f, FENSALIXImportWizard).CurrentStep
+                                                   f.Close()
+                                               End Sub)
+            Assert.Equal({"Pick data to Import", "Import Progress", "Importing Status Summary", "Import final step"}, WizardNames)
+            Assert.IsType(Of FENSALIXImportWizardStep_PickFiles)(FirstStep)
         Finally
             Selection.Close()
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM Contacts WHERE LastName IN ('Dijkstra','Liskov')", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
