@@ -64,6 +64,7 @@ Namespace DataAccess
         Protected Overridable Function GetReportColumnExpression(ByVal Column As FENSALIX_Report_ColumnRow, ByVal MainDbObjectAlias As String, ByVal ForChart As Boolean) As String
             If ForChart AndAlso Column.IsReportColumnExpressionTextChartSet Then Return Column.GetReportColumnExpressionTextChart
             If Column.IsReportColumnExpressionTextSet Then Return Column.GetReportColumnExpressionText
+            If Column.ColumnExpressionType = ColumnType.ExpressionColumn OrElse Column.ColumnExpressionType = ColumnType.SQLOnlyExpressionColumn Then Return m_SQLLanguageWriter.FormatColumnExpression(Column.ColumnExpressionText, Column.ColumnExpressionType.Value, FENSALIXFieldLibrary.FENSALIXConvertDataTypeFromString(Column.CodeDataType), FilterOperator.OperatorNone)
             Return Formatter.FormatDBObjectName(MainDbObjectAlias) & "." & Formatter.FormatDBObjectName(Column.ColumnExpressionText)
         End Function
 

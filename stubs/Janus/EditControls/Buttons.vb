@@ -7,7 +7,7 @@ Namespace Windows.EditControls
         Inherits System.Windows.Forms.Button
 
         Private m_ToolTip As ToolTip
-        Private m_ToolTipText As String
+        Private m_ToolTipText As String = ""
         Private m_ImageAlign As ImageHorizontalAlignment = ImageHorizontalAlignment.Center
         Private m_TextAlign As TextAlignment = TextAlignment.Center
 

@@ -1,0 +1,82 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>The message sender, started on an e-mail message built on the example's data source.</summary>
+<Collection("Screens")>
+Public Class MessageSenderTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>
+    ''' An e-mail message built on Contacts (one per contact, To &lt;Email&gt;, plain text) and started from the message
+    ''' selection's Send Email goes through the sender to its e-mail preview, which makes one e-mail per contact.
+    ''' </summary>
+    <Fact>
+    Public Sub EmailMessage_SenderPreviewsAnEmailForEachContact()
+        Const MessageName As String = "Contacts e-mail"
+        Dim Selection = ScreenTests.OpenScreen(Of CCCReportBuilderSelectionForm)("Report Builder")
+        Dim Tabs = DirectCast(ExampleHostTests.Named(Selection, "tabReportType"), Janus.Windows.UI.Tab.UITab)
+        Tabs.SelectedTab = Tabs.TabPages("pgMessage")
+        ScreenTests.Pump()
+        Dim Messages = ScreenTests.Grid(Selection, "grdMessages")
+        Messages.NewRecordCommand.Execute(Messages)
+        ScreenTests.Pump()
+        Dim Builder = Application.OpenForms.OfType(Of FENSALIXMessageBuilder).Last()
+        Builder.NextStep()
+        ScreenTests.Pump()
+        CObj(ExampleHostTests.Named(Builder.CurrentStep, "cboDataSourceID")).SetSelectedValue(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName).DataSourceRow.DataSourceID)
+        Builder.NextStep()
+        ScreenTests.Pump()
+        Dim Columns = DirectCast(Builder.CurrentStep, FENSALIXReportBuilderStep_PickColumns)
+        Dim Available = Columns.grdDataSourceColumns.grdSearch
+        Available.WaitForDataToLoad()
+        Available.DataGrid.SelectedItems.Add(Enumerable.Range(0, Available.DataGrid.RowCount).First(Function(p) CStr(CType(Available.DataGrid.GetRow(p).DataRow, DataRowView)("DataSourceColumnName")) = "FirstName"))
+        Columns.ColumnAllocateUnallocate_AllocateUnallocate(Nothing, New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
+        ' Criteria, filter and sort as they come; the layout in plain text (the HTML editor needs a web browser).
+        While Not TypeOf Builder.CurrentStep Is CCCMessageBuilderStep_EmailLayout
+            Builder.NextStep()
+            ScreenTests.Pump()
+        End While
+        Application.OpenForms.OfType(Of FENSALIXExceptionMessage).ToList().ForEach(Sub(f) f.Close())
+        CObj(Builder.CurrentStep).SelectedEmailFormat = TextFormat.PlainTextFile
+        ExampleHostTests.Named(Builder.CurrentStep, "txtToAddress").Text = "<Email>"
+        ExampleHostTests.Named(Builder.CurrentStep, "txtEmailSubject").Text = "Club news"
+        ExampleHostTests.Named(Builder.CurrentStep, "txtPlainText").Text = "See the calendar."
+        Builder.NextStep()
+        ScreenTests.Pump()
+        CObj(ExampleHostTests.Named(Builder.CurrentStep, "fldReportName")).Value = MessageName
+        ExampleHostTests.WithAnswers(Sub() Builder.NextStep(),
+                                     New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) DirectCast(ExampleHostTests.Named(f, "btn2"), Janus.Windows.EditControls.UIButton).PerformClick()))
+        ScreenTests.Pump()
+        Builder.NextStep()
+        ScreenTests.Pump()
+        Dim Saved As CCCReportDataSet = CCCMetaData.FindReport(MessageName)
+        Assert.NotNull(Saved)
+        Try
+            Messages.ReloadListToShowChangedData()
+            Messages.WaitForDataToLoad()
+            Messages.FindRow(Messages.DataTable.Rows.Cast(Of DataRow).First(Function(r) Convert.ToString(r("ReportName")) = MessageName), True)
+            ScreenTests.Pump()
+            Dim Shown As String = Nothing, Errors As String = Nothing, MessageCount As Integer = -1
+            ScreenTests.Answer(Sub() Selection.MessageToolbar.SendEmailCommand.Execute(Selection.MessageToolbar), GetType(FENSALIXMessageSender),
+                Sub(f)
+                    Dim Sender = DirectCast(f, FENSALIXMessageSender)
+                    Shown = Sender.CurrentStep.GetType().Name
+                    Errors = String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text))))
+                    MessageCount = CObj(Sender.MessageWriter).Data.MessageCount
+                    Sender.Close()
+                End Sub)
+            Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
+            Contacts.TableAdapter.Load(Contacts, FENSALIXDataViewDataSet.CreateDataViewDefault(Contacts))
+            Assert.NotEmpty(Contacts.Rows)
+            Assert.Equal("", Errors)
+            Assert.Equal("CCCMessageSenderStep_PreviewEmails", Shown)
+            Assert.Equal(Contacts.Rows.Count, MessageCount)
+            Selection.Close()
+        Finally
+            CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Saved.ReportRow.ReportID.Value, True, Nothing)
+        End Try
+    End Sub
+
+End Class
