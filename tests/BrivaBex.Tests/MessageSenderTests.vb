@@ -10,7 +10,7 @@ Public Class MessageSenderTests
 
     ''' <summary>
     ''' An e-mail message built on Contacts (one per contact, To &lt;Email&gt;, plain text) and started from the message
-    ''' selection's Send Email goes through the sender to its e-mail preview, which makes one e-mail per contact.
+    ''' selection's Send Email goes through the sender's e-mail preview (one e-mail per contact) and sending step to its final step, with no error shown.
     ''' </summary>
     <Fact>
     Public Sub EmailMessage_SenderPreviewsAnEmailForEachContact()
@@ -58,13 +58,18 @@ Public Class MessageSenderTests
             Messages.WaitForDataToLoad()
             Messages.FindRow(Messages.DataTable.Rows.Cast(Of DataRow).First(Function(r) Convert.ToString(r("ReportName")) = MessageName), True)
             ScreenTests.Pump()
-            Dim Shown As String = Nothing, Errors As String = Nothing, MessageCount As Integer = -1
+            Dim Shown As String = Nothing, Ended As String = Nothing, Errors As String = Nothing, MessageCount As Integer = -1
             ScreenTests.Answer(Sub() Selection.MessageToolbar.SendEmailCommand.Execute(Selection.MessageToolbar), GetType(FENSALIXMessageSender),
                 Sub(f)
                     Dim Sender = DirectCast(f, FENSALIXMessageSender)
                     Shown = Sender.CurrentStep.GetType().Name
                     Errors = String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text))))
                     MessageCount = CObj(Sender.MessageWriter).Data.MessageCount
+                    ' Next saves the previewed e-mails; the sending step runs and hands on to the final step.
+                    Sender.NextStep()
+                    ScreenTests.Pump()
+                    Ended = Sender.CurrentStep.GetType().Name
+                    Errors &= String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text)))) & Sender.SendingRules.GetBrokenRulesText()
                     Sender.Close()
                 End Sub)
             Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
@@ -73,6 +78,7 @@ Public Class MessageSenderTests
             Assert.Equal("", Errors)
             Assert.Equal("CCCMessageSenderStep_PreviewEmails", Shown)
             Assert.Equal(Contacts.Rows.Count, MessageCount)
+            Assert.Equal("FENSALIXMessageSenderStep_FinalStep", Ended)
             Selection.Close()
         Finally
             CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Saved.ReportRow.ReportID.Value, True, Nothing)
