@@ -9,12 +9,14 @@ Public Class MessageSenderTests
     End Sub
 
     ''' <summary>
-    ''' An e-mail message built on Contacts (one per contact, To &lt;Email&gt;, plain text) and started from the message
-    ''' selection's Send Email goes through the sender's e-mail preview (one e-mail per contact) and sending step to its final step, with no error shown.
+    ''' An e-mail message built on Contacts (one per contact, To a fixed address, plain text) and started from the message
+    ''' selection's Send Email goes through the sender's e-mail preview (one e-mail per contact) and sending step to its final step, with no error shown,
+    ''' and leaves one queued e-mail per contact in the message store.
     ''' </summary>
     <Fact>
     Public Sub EmailMessage_SenderPreviewsAnEmailForEachContact()
         Const MessageName As String = "Contacts e-mail"
+        Const QueuedSQL As String = " FROM _CCC_Email WHERE Subject = 'Club news' AND RecipientAddress = 'club@example.com'"
         Dim Selection = ScreenTests.OpenScreen(Of CCCReportBuilderSelectionForm)("Report Builder")
         Dim Tabs = DirectCast(ExampleHostTests.Named(Selection, "tabReportType"), Janus.Windows.UI.Tab.UITab)
         Tabs.SelectedTab = Tabs.TabPages("pgMessage")
@@ -40,7 +42,7 @@ Public Class MessageSenderTests
         End While
         Application.OpenForms.OfType(Of FENSALIXExceptionMessage).ToList().ForEach(Sub(f) f.Close())
         CObj(Builder.CurrentStep).SelectedEmailFormat = TextFormat.PlainTextFile
-        ExampleHostTests.Named(Builder.CurrentStep, "txtToAddress").Text = "<Email>"
+        ExampleHostTests.Named(Builder.CurrentStep, "txtToAddress").Text = "club@example.com"
         ExampleHostTests.Named(Builder.CurrentStep, "txtEmailSubject").Text = "Club news"
         ExampleHostTests.Named(Builder.CurrentStep, "txtPlainText").Text = "See the calendar."
         Builder.NextStep()
@@ -79,8 +81,13 @@ Public Class MessageSenderTests
             Assert.Equal("CCCMessageSenderStep_PreviewEmails", Shown)
             Assert.Equal(Contacts.Rows.Count, MessageCount)
             Assert.Equal("FENSALIXMessageSenderStep_FinalStep", Ended)
+            Dim Queued = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT EmailMessageStatusID, PendingID" & QueuedSQL, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
+            Assert.Equal(Contacts.Rows.Count, Queued.Rows.Count)
+            Assert.All(Queued.Rows.Cast(Of DataRow), Sub(r) Assert.True(Convert.ToInt32(r("EmailMessageStatusID")) = 0 AndAlso IsDBNull(r("PendingID"))))
             Selection.Close()
         Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_MessageData WHERE MessageID IN (SELECT EmailID" & QueuedSQL & ")", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE" & QueuedSQL, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
             CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Saved.ReportRow.ReportID.Value, True, Nothing)
         End Try
     End Sub
