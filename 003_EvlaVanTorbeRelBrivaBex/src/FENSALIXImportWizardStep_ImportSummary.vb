@@ -70,6 +70,8 @@ Public Class FENSALIXImportWizardStep_ImportSummary
         Me.GridImportFileList.ImageList.Images.Add(BrivaBexResourcesLibrary.ExclamationSmall)
         Me.GridImportFileList.ImageList.Images.Add(BrivaBexResourcesLibrary.CriticalSmall)
 
+        ' The status column, added when the design-time layout (lost with the .resx) gave none.
+        If Me.GridImportFileList.RootTable.Columns.Count = 0 Then Me.GridImportFileList.RootTable.Columns.Add("ImportErrorStatus")
         Me.GridImportFileList.RootTable.Columns(0).HasValueList = True
         With Me.GridImportFileList.RootTable.Columns(0).ValueList
             .Add(New GridEXValueListItem(ImportErrorStatus.Unknown, "", 0))

@@ -177,7 +177,8 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
 
         ' With Custom edit the grid raises InitCustomEdit and EndCustomEdit for this column. The
         ' combo from CreateEditControl and the conversion in OnImportFileListEndCustomEdit depend
-        ' on that.
+        ' on that. The column is added when the design-time layout (lost with the .resx) gave none.
+        If GridImportFileList.RootTable.Columns.Count = 0 Then GridImportFileList.RootTable.Columns.Add("FileImportType").DataMember = "ImportDefinition"
         GridImportFileList.RootTable.Columns("FileImportType").EditType = Janus.Windows.GridEX.EditType.Custom
 
     End Sub

@@ -28,7 +28,7 @@ Public Class ImportWizardTests
     <Fact>
     Public Sub ImportDefinition_BuiltAndSaved_ThenRunOpensTheImportWizard()
         Dim Csv As String = Path.Combine(Path.GetTempPath(), "brivabex-import-" & Process.GetCurrentProcess().Id & ".csv")
-        File.WriteAllText(Csv, "FirstName,LastName,City" & vbCrLf & "Edsger,Dijkstra,Austin" & vbCrLf & "Barbara,Liskov,Boston" & vbCrLf)
+        File.WriteAllText(Csv, "FirstName,LastName,City" & vbCrLf & "Edsger,Dijkstra,Eindhoven" & vbCrLf & "Barbara,Liskov,Boston" & vbCrLf)
         Dim Selection = ScreenTests.OpenScreen(Of FENSALIXImportDefinitionBuilderSelectionForm)("Import Definitions")
         Dim Definitions = ScreenTests.Grid(Selection, "grdImportDefinition")
         Dim Names As List(Of String) = Nothing
@@ -69,15 +69,31 @@ Public Class ImportWizardTests
             ' Run Import on the saved definition opens the import wizard on it, its steps listed by name.
             Dim WizardNames As List(Of String) = Nothing
             Dim FirstStep As Object = Nothing
+            Dim Summary As Object = Nothing
             Definitions.FindRow(Definitions.DataTable.Rows.Cast(Of DataRow).First(Function(r) CStr(r("FileImportDefinitionName")) = "Contacts CSV"), True)
             ScreenTests.Answer(Sub() Selection.ImportExecuteCommand.Execute(Definitions),
                 GetType(FENSALIXImportWizard), Sub(f)
                                                    WizardNames = StepNames(DirectCast(f, FENSALIXImportWizard))
-                                                   FirstStep = DirectCast(f, FENSALIXImportWizard).CurrentStep
-                                                   f.Close()
+                                                   Dim Wizard = DirectCast(f, FENSALIXImportWizard)
+                                                   FirstStep = Wizard.CurrentStep
+                                                   ' The CSV added through the file picker's dialog, matched to the definition; Next imports it.
+                                                   Dim Files = DirectCast(Wizard.CurrentStep.GetType().GetProperty("FensalixImportWizard_PickMultipleFiles_Files", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Wizard.CurrentStep), Control)
+                                                   Dim Browse = DirectCast(Files.GetType().GetProperty("BrowseFiles", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Files), FileDialog)
+                                                   ScreenTests.Answer(Sub() Files.GetType().GetMethod("OnSelectFilesClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Files, Nothing),
+                                                       GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic), Sub(d)
+                                                                                                                                                 DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Browse), ComboBox).Text = Csv
+                                                                                                                                                 d.AcceptButton.PerformClick()
+                                                                                                                                             End Sub)
+                                                   Wizard.NextStep()
+                                                   Summary = Wizard.CurrentStep
+                                                   Wizard.NextStep()
+                                                   Wizard.NextStep()
+                                                   If Not f.IsDisposed Then f.Close()
                                                End Sub)
             Assert.Equal({"Pick data to Import", "Import Progress", "Importing Status Summary", "Import final step"}, WizardNames)
             Assert.IsType(Of FENSALIXImportWizardStep_PickFiles)(FirstStep)
+            Assert.IsType(Of FENSALIXImportWizardStep_ImportSummary)(Summary)
+            Assert.Equal({"Boston", "Eindhoven"}, Query("SELECT City FROM Contacts WHERE LastName IN ('Dijkstra','Liskov') ORDER BY City").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
         Finally
             Selection.Close()
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM Contacts WHERE LastName IN ('Dijkstra','Liskov')", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
