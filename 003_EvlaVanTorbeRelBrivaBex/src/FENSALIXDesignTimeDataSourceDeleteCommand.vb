@@ -54,10 +54,10 @@ Public Class FENSALIXDesignTimeDataSourceDeleteCommand
     End Sub
 
     Protected Overrides Function GetCommandName() As String
-        Return CommandName
+        Return GetCommandNameAsSet()
     End Function
     Protected Overrides Function GetCommandDescription() As String
-        Return CommandDescription
+        Return GetCommandDescriptionAsSet()
     End Function
 
 End Class

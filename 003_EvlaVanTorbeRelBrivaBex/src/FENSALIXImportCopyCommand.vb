@@ -20,12 +20,12 @@ Public Class FENSALIXImportCopyCommand
 
     ''' <exclude/>
     Protected Overrides Function GetCommandDescription() As String
-        Return CommandDescription
+        Return GetCommandDescriptionAsSet()
     End Function
 
     ''' <exclude/>
     Protected Overrides Function GetCommandName() As String
-        Return CommandName
+        Return GetCommandNameAsSet()
     End Function
 
     ''' <summary>

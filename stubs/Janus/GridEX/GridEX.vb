@@ -633,7 +633,6 @@ Namespace Windows.GridEX
             End Set
         End Property
 
-        ''' <summary>Rows shown (the new-row placeholder not counted).</summary>
         ''' <summary>The rows shown, the new record row of a grid that adds records among them; RecordCount counts the records.</summary>
         Public Shadows ReadOnly Property RowCount As Integer
             Get
