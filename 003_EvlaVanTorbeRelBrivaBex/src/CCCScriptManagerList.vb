@@ -123,7 +123,7 @@ Public Class CCCScriptManagerList
         returnvalue.Filters.AddRow(LogicAndOr.[And], table.EndDateColumn, FilterOperator.OperatorGreaterThanOrEquals, CCCDateTimeLibrary.Now.AddMonths(-1), True)
 
         Dim colorCriteriaFilters As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(table)
-        colorCriteriaFilters.Filters.SetColumnFilter(table.StatusIDColumn, TaskStatusErrorList, FilterOperator.OperatorNone)
+        colorCriteriaFilters.Filters.SetColumnFilter(table.StatusIDColumn, TaskStatusErrorList, FilterOperator.OperatorInList)
         ' Only the Status column turns red, and only for rows matching colorCriteriaFilters.
         returnvalue.Formats.AddRow(System.Drawing.Color.Empty, Color.Red, False, False, False, colorCriteriaFilters, table.StatusColumn)
 

@@ -317,7 +317,7 @@ Public Class CCCTaskManagerList
 
         ' Filter list to the last month.
         dvw.Filters. _
-                AddRow(LogicAndOr.[And], table.EndedDateColumn, FilterOperator.OperatorLessThan, CCCDateTimeLibrary.Now.AddMonths(-1), True)
+                AddRow(LogicAndOr.[And], table.EndedDateColumn, FilterOperator.OperatorGreaterThanOrEquals, CCCDateTimeLibrary.Now.AddMonths(-1), True)
 
         Dim redSearchCriteria As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(table)
         redSearchCriteria.Filters.SetColumnFilter( _

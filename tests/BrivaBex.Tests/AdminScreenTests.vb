@@ -26,6 +26,12 @@ Public Class AdminScreenTests
         Return Nothing
     End Function
 
+    ''' <summary>Selects the screen's tab page, as a click on its tab does.</summary>
+    Private Shared Sub ShowTab(f As Form, Tabs As String, Page As String)
+        DirectCast(ExampleHostTests.Named(f, Tabs), Janus.Windows.UI.Tab.UITab).SelectedTab = DirectCast(ExampleHostTests.Named(f, Page), Janus.Windows.UI.Tab.UITabPage)
+        ScreenTests.Pump()
+    End Sub
+
     ''' <summary>A setting opened from the list through its details form, changed and saved, is stored.</summary>
     <Fact>
     Public Sub SystemSettings_DetailsFormSavesAChangedSetting()
@@ -100,6 +106,53 @@ Public Class AdminScreenTests
         Dim Queued As CCC_Task_QueuedTaskRow = FENSALIX_Task_QueuedTaskDataTable.GetNextQueuedTaskRow()
         Assert.Equal("Tidy a new contact", Queued.TaskDescription)
         FENSALIX_Task_QueuedTaskDataTable.RemoveQueuedTaskRowFromQueue(Queued)
+    End Sub
+
+    ''' <summary>
+    ''' The script and task managers open with no error, and their history tabs list a run that ended today with an error
+    ''' (a status the managers show in red).
+    ''' </summary>
+    <Fact>
+    Public Sub ScriptAndTaskManagers_HistoryListsAFailedRunOfToday()
+        Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Run As String = Guid.NewGuid().ToString()
+        For Each Statement In {"INSERT INTO _CCC_Task_QueuedScriptHistory (QueuedScriptHistoryID, ScriptName, Status, StatusID, StartDate, EndDate) VALUES ('" & Run & "', 'Surname in capitals', 'Errors', 3, NOW(), NOW())",
+                               "INSERT INTO _CCC_Task_QueuedTaskHistory (QueuedTaskHistoryID, Description, Status, StatusID, StartedDate, EndedDate, QueuedDate) VALUES ('" & Run & "', 'Tidy a new contact', 'Errors', 3, NOW(), NOW(), NOW())"}
+            CCCSQLUpgradeLibrary.ExecSQLCore(Statement, Db, "", New FENSALIXBrokenRulesList, False)
+        Next
+        Try
+            Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
+            ShowTab(Scripts, "CccTab1", "pagScriptHistory")
+            Assert.NotNull(RowOf(ScreenTests.Grid(Scripts, "grdScriptHistory"), "ScriptName", "Surname in capitals"))
+            Scripts.Close()
+            Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+            ShowTab(Tasks, "tabTask", "pgTaskHistory")
+            Assert.NotNull(RowOf(ScreenTests.Grid(Tasks, "grdQueuedTaskHistory"), "Description", "Tidy a new contact"))
+            Tasks.Close()
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_Task_QueuedScriptHistory WHERE QueuedScriptHistoryID = '" & Run & "'", Db, "", New FENSALIXBrokenRulesList, False)
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_Task_QueuedTaskHistory WHERE QueuedTaskHistoryID = '" & Run & "'", Db, "", New FENSALIXBrokenRulesList, False)
+        End Try
+    End Sub
+
+    ''' <summary>A configured task's details show what its row holds: its alert level, null, blank; its priority, the value.</summary>
+    <Fact>
+    Public Sub TaskManager_DetailsShowTheTasksValues()
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        Dim List = ScreenTests.Grid(Tasks, "grdConfiguredTasks")
+        List.FindRow(RowOf(List, "Description", "Tidy a new contact"), True)
+        Dim Shown As New Dictionary(Of String, String)
+        ScreenTests.Answer(Sub() List.ViewDetailsCommand.Execute(List),
+                           GetType(FENSALIXTaskManager_TaskWizard), Sub(f)
+                                                                        ScreenTests.Pump()
+                                                                        For Each Field In {"AlertLevelIDCCCField", "PriorityIDCCCField"}
+                                                                            Shown(Field) = DirectCast(ExampleHostTests.Named(f, Field), CCCField).DataControl.Text
+                                                                        Next
+                                                                        f.Close()
+                                                                    End Sub)
+        Tasks.Close()
+        Assert.Equal("", Shown("AlertLevelIDCCCField"))
+        Assert.Equal("2", Shown("PriorityIDCCCField"))
     End Sub
 
 End Class

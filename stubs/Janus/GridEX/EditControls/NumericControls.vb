@@ -47,7 +47,9 @@ Namespace Windows.GridEX.EditControls
             End Get
             Set(value As Object)
                 If value Is Nothing OrElse TypeOf value Is DBNull Then
-                    Me.SetValue(If(Me.NullBehavior = NumericEditNullBehavior.SetZeroIfNothing, 0, Me.Minimum), Me.NullBehavior = NumericEditNullBehavior.AllowDBNull)
+                    ' A null shows blank where nulls are allowed, or where only Esc and an emptied box give zero.
+                    Dim KeepNull = Me.NullBehavior = NumericEditNullBehavior.AllowDBNull OrElse Me.NullBehavior = NumericEditNullBehavior.ZeroOnEscAndNullStrings
+                    Me.SetValue(If(Me.NullBehavior = NumericEditNullBehavior.SetZeroIfNothing OrElse KeepNull, 0, Me.Minimum), KeepNull)
                 Else
                     Me.SetValue(Convert.ToInt32(value), False)
                 End If
