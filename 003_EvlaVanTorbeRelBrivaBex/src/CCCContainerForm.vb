@@ -24,6 +24,12 @@ Public Class CCCContainerForm
         FormToContain.Show()
     End Sub
 
+    ''' <summary>Activates the container and the form it holds, which, not being top level, is given no activation of its own.</summary>
+    Public Shadows Sub Activate()
+        MyBase.Activate()
+        CCCbaseForm.ActivateForm(m_Form)
+    End Sub
+
     ''' <summary>A container may be resized when the form it holds has a sizable border.</summary>
     Public ReadOnly Property AllowResize As Boolean
         Get

@@ -319,7 +319,7 @@ Partial Public Class FENSALIXWinDataGrid
                 End If
 
                 If Not DataTable Is Nothing Then
-                    Dim col2 As FENSALIXDataColumn = DataTable.Columns(strClickedColName)
+                    Dim col2 As FENSALIXDataColumn = TryCast(DataTable.Columns(strClickedColName), FENSALIXDataColumn)
                     Dim eColumnChange As New DataColumnChangeEventArgs(Me.SelectedRow, col2, Nothing)
                     OnClickColumn(New FENSALIXColumnClickedEventArgs(Me.SelectedRow, col2, bs))
                 End If
@@ -381,7 +381,7 @@ Partial Public Class FENSALIXWinDataGrid
                 Dim col2 As FENSALIXDataColumn = Nothing
                 If Not Me.DataTable Is Nothing Then
                     If Me.DataTable.Columns.Contains(strClickedColName) Then
-                        col2 = Me.DataTable.Columns(strClickedColName)
+                        col2 = TryCast(Me.DataTable.Columns(strClickedColName), FENSALIXDataColumn)
                     End If
                 End If
 

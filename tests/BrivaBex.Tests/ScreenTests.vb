@@ -114,8 +114,22 @@ Public Class ScreenTests
         Return g.DataTable.Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(Column))).ToList()
     End Function
 
+    ''' <summary>A user's click on the grid's cell of that column in the row showing that value: the mouse over it, pressed and let go.</summary>
+    Public Shared Sub Click(g As FENSALIXWinDataGrid, Column As String, Value As String)
+        Dim Cells = g.DataGrid
+        Dim Row = Cells.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells(Column).Value) = Value)
+        Dim Box = Cells.GetCellDisplayRectangle(Row.Cells(Column).ColumnIndex, Row.Index, False)
+        Dim At As New Drawing.Point(Box.X + Box.Width \ 2, Box.Y + Box.Height \ 2)
+        Cursor.Position = Cells.PointToScreen(At)
+        Pump(100)
+        For Each Raise In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(Control).GetMethod(Raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Cells, {New MouseEventArgs(MouseButtons.Left, 1, At.X, At.Y, 0)})
+        Next
+        Pump(100)
+    End Sub
+
     ''' <summary>
-    ''' The troubleshooter wizard lists the troubleshooting jobs, runs the one picked and ends on its results.
+    ''' The troubleshooter wizard lists the troubleshooting jobs; a click on one picks it, and Next runs it and ends on its results.
     ''' </summary>
     <Fact>
     Public Sub Troubleshooter_RunsThePickedJobToItsResults()
@@ -125,8 +139,8 @@ Public Class ScreenTests
                GetType(FENSALIXTroubleshooterWizard), Sub(f)
                                                           Wizard = DirectCast(f, FENSALIXTroubleshooterWizard)
                                                           Dim Jobs = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXWinDataGrid)(Wizard.CurrentStep).Single()
-                                                          Assert.Contains("Check Database Integrity", GridValues(Jobs, "Troubleshooter"))
-                                                          Jobs.FindRow(Jobs.DataTable.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Troubleshooter")) = "Check Database Integrity"), True)
+                                                          Assert.Contains("Task/Script Execution", GridValues(Jobs, "Troubleshooter"))
+                                                          Click(Jobs, "Troubleshooter", "Task/Script Execution")
                                                           Wizard.NextStep()
                                                           Wizard.NextStep()
                                                           Dim Until = Date.Now.AddSeconds(60)
@@ -137,6 +151,7 @@ Public Class ScreenTests
                                                           Wizard.Close()
                                                       End Sub)
         Assert.IsType(Of FENSALIXTroubleshooterWizard_ResultsStep)(LastStep)
+        Assert.Equal("Task/Script Execution", Wizard.SelectedJob.JobName)
         Assert.NotNull(Wizard.JobResult)
     End Sub
 
@@ -230,16 +245,15 @@ Public Class ScreenTests
         Scripts.Close()
     End Sub
 
-    ''' <summary>The about box, once active (its tab selected), shows the program's version and the databases it runs on (the one database and its message store).</summary>
+    ''' <summary>The about box, as opened, shows the program's version, the logged on user and the databases it runs on (the one database and its message store).</summary>
     <Fact>
     Public Sub AboutBox_ShowsTheVersionAndTheDatabase()
         Dim Shown As String = Nothing
         Dim Rows As Integer
         Answer(Sub() MenuItem("About").PerformClick(),
                GetType(CCCbaseAboutBox), Sub(f)
-                                             DirectCast(f, CCCbaseForm).Activate()
-                                             Pump()
                                              Shown = ExampleHostTests.ShownText()
+                                             Assert.Equal("admin", ExampleHostTests.Named(f, "txtUserName").Text)
                                              Dim Databases = DirectCast(f.Controls.Find("grdDBInfo", True).Single(), Janus.Windows.GridEX.GridEX)
                                              Rows = Databases.RowCount
                                              f.Close()
