@@ -50,6 +50,11 @@ Public Class CCCbaseAboutBox
     ''' duplicate.
     ''' </summary>
     Protected Overridable Sub ConfigureDBInfoGridEx()
+        ' The database with its server, and IsSystem that the grouping reads, added when the design-time layout (lost with the .resx) gave none.
+        If grdDBInfo.RootTable.Columns.Count = 0 Then
+            grdDBInfo.RootTable.Columns.Add("FullDatabaseDescription").Caption = "Database"
+            grdDBInfo.RootTable.Columns.Add("IsSystem").Visible = False
+        End If
         If Not grdDBInfo.RootTable.Columns.Contains("DatabaseVersion") Then
             Dim objColumn As Janus.Windows.GridEX.GridEXColumn
             objColumn = grdDBInfo.RootTable.Columns.Add("DatabaseVersion", Janus.Windows.GridEX.ColumnType.Text)

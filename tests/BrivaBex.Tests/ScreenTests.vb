@@ -245,21 +245,24 @@ Public Class ScreenTests
         Scripts.Close()
     End Sub
 
-    ''' <summary>The about box, as opened, shows the program's version, the logged on user and the databases it runs on (the one database and its message store).</summary>
+    ''' <summary>The about box, as opened, shows the program's version, the logged on user, the databases it runs on (the one database and its message store) and their timeouts.</summary>
     <Fact>
     Public Sub AboutBox_ShowsTheVersionAndTheDatabase()
-        Dim Shown As String = Nothing
+        Dim Shown As String = Nothing, Cells As String = Nothing
         Dim Rows As Integer
         Answer(Sub() MenuItem("About").PerformClick(),
                GetType(CCCbaseAboutBox), Sub(f)
                                              Shown = ExampleHostTests.ShownText()
                                              Assert.Equal("admin", ExampleHostTests.Named(f, "txtUserName").Text)
+                                             Assert.Equal(CStr(EvlaVan.TorbeRel.VallaDor.DataAccess.FENSALIXDataObjectFactory.DefaultTimeOutShort), ExampleHostTests.Named(f, "txtDBTimeout").Text)
                                              Dim Databases = DirectCast(f.Controls.Find("grdDBInfo", True).Single(), Janus.Windows.GridEX.GridEX)
                                              Rows = Databases.RowCount
+                                             Cells = String.Join(" ", Databases.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) Convert.ToString(c.FormattedValue)))
                                              f.Close()
                                          End Sub)
         Assert.Contains("Version: " & FENSALIXVersionLibrary.GetVersionForAboutBox(), Shown)
         Assert.Equal(2, Rows)
+        Assert.Contains("VallaDor (" & ScreensHost.Name & "), localhost", Cells)
     End Sub
 
     ''' <summary>The system settings screen lists the settings of the area picked ([All]: every setting in use).</summary>
