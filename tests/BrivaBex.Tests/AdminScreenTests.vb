@@ -110,7 +110,7 @@ Public Class AdminScreenTests
 
     ''' <summary>
     ''' The script and task managers open with no error, and their history tabs list a run that ended today with an error
-    ''' (a status the managers show in red).
+    ''' (the script's status red, by the manager's list of error statuses).
     ''' </summary>
     <Fact>
     Public Sub ScriptAndTaskManagers_HistoryListsAFailedRunOfToday()
@@ -123,7 +123,11 @@ Public Class AdminScreenTests
         Try
             Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
             ShowTab(Scripts, "CccTab1", "pagScriptHistory")
-            Assert.NotNull(RowOf(ScreenTests.Grid(Scripts, "grdScriptHistory"), "ScriptName", "Surname in capitals"))
+            Dim History = ScreenTests.Grid(Scripts, "grdScriptHistory")
+            Assert.NotNull(RowOf(History, "ScriptName", "Surname in capitals"))
+            Dim Failed = History.DataGrid.GetRow(0)
+            Failed.Format()
+            Assert.Equal(Drawing.Color.Red.ToArgb(), Failed.Cells("Status").FormatStyle.ForeColor.ToArgb())
             Scripts.Close()
             Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
             ShowTab(Tasks, "tabTask", "pgTaskHistory")
