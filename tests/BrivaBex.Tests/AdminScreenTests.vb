@@ -139,7 +139,7 @@ Public Class AdminScreenTests
         End Try
     End Sub
 
-    ''' <summary>A configured task's details show what its row holds: its alert level, null, blank; its priority, the value.</summary>
+    ''' <summary>A configured task's details show what its row holds: its alert level and longest duration, null, blank; its priority, the value.</summary>
     <Fact>
     Public Sub TaskManager_DetailsShowTheTasksValues()
         Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
@@ -149,13 +149,14 @@ Public Class AdminScreenTests
         ScreenTests.Answer(Sub() List.ViewDetailsCommand.Execute(List),
                            GetType(FENSALIXTaskManager_TaskWizard), Sub(f)
                                                                         ScreenTests.Pump()
-                                                                        For Each Field In {"AlertLevelIDCCCField", "PriorityIDCCCField"}
+                                                                        For Each Field In {"AlertLevelIDCCCField", "fldMaxAllowedDuration", "PriorityIDCCCField"}
                                                                             Shown(Field) = DirectCast(ExampleHostTests.Named(f, Field), CCCField).DataControl.Text
                                                                         Next
                                                                         f.Close()
                                                                     End Sub)
         Tasks.Close()
         Assert.Equal("", Shown("AlertLevelIDCCCField"))
+        Assert.Equal("", Shown("fldMaxAllowedDuration"))
         Assert.Equal("2", Shown("PriorityIDCCCField"))
     End Sub
 

@@ -147,7 +147,8 @@ Namespace Windows.GridEX.EditControls
             End Get
             Set(value As Object)
                 If value Is Nothing OrElse TypeOf value Is DBNull Then
-                    value = If(Me.NullBehavior = NumericEditNullBehavior.AllowDBNull, CObj(DBNull.Value), CObj(0D))
+                    ' Null stays null (blank) where nulls are allowed, or where only Esc and an emptied box give zero.
+                    value = If(Me.NullBehavior = NumericEditNullBehavior.AllowDBNull OrElse Me.NullBehavior = NumericEditNullBehavior.ZeroOnEscAndNullStrings, CObj(DBNull.Value), CObj(0D))
                 Else
                     value = Me.Coerce(Convert.ToDecimal(value))
                 End If
