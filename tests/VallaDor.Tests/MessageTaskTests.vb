@@ -100,7 +100,7 @@ Public Class MessageTaskTests
 
     ''' <summary>
     ''' email: the message is queued in the message store, the framework's SMTP sender sends it to the server with
-    ''' its subject, body and attachment, and marks it sent.
+    ''' its subject, body and attachment (named as the file attached), and marks it sent.
     ''' </summary>
     <Fact>
     Public Sub Email_IsQueued_SentWithItsAttachment_AndMarkedSent()
@@ -116,6 +116,7 @@ Public Class MessageTaskTests
         Assert.Contains("To: someone@example.org", Mail)
         Assert.Contains("The body", Mail)
         Assert.Contains("the attached text", Mail)
+        Assert.Contains("content-disposition: attachment; filename=" & Path.GetFileName(Attachment), Mail)
         Dim Row As DataRow = Query("SELECT EmailMessageStatusID, SentDate FROM _CCC_Email WHERE Subject = 'A subject'").Rows.Cast(Of DataRow).Single()
         Assert.Equal(CInt(EmailMessageStatus.SentSuccessfully), CInt(Row("EmailMessageStatusID")))
         Assert.False(IsDBNull(Row("SentDate")))

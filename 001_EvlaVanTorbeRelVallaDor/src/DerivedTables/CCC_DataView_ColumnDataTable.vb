@@ -261,7 +261,7 @@ Public Class CCC_DataView_ColumnDataTable
     ''' </summary>
     Public Sub AddAllColumns(Optional ByVal includeOrderingColumns As Boolean = False, Optional ByVal includeLookupDescriptions As Boolean = False)
         For Each Col As ICCCAvailableColumn In GetAvailableColumns().ToList()
-            If Col.ColumnType = ColumnType.LinkedColumn AndAlso Not includeLookupDescriptions Then Continue For
+            If Col.ColumnType = ColumnType.LinkedColumn AndAlso Col.IsDescriptionColumn.GetValueOrDefault() AndAlso Not includeLookupDescriptions Then Continue For
             If Not Col.IsVisible AndAlso Not includeOrderingColumns AndAlso Not Col.IsPrimaryKey.GetValueOrDefault() Then Continue For
             EnsureColumnIsIncluded(Col)
         Next
