@@ -35,7 +35,7 @@ Public Module ReportCommands
                 .IsPaper = True
                 .IsGrid = True
             End With
-            For Each Column As CCC_DataSource_ColumnRow In Definition.Columns.GetDBColumns()
+            For Each Column As CCC_DataSource_ColumnRow In Definition.Columns.SelectOrdered()
                 If Column.IsVisible.GetValueOrDefault() Then NewReport.Columns.EnsureColumnIsAdded(Column, False, True, False, True)
             Next
             NewReport.Save()

@@ -193,7 +193,8 @@ Public Class CCCSQLLanguageFormatterDB
         Dim ConnectInfo As FENSALIXDatabaseConnectInfo
 
         ' A tag is removed only when its database has no connection info. When the database is
-        ' configured, the tag text is returned unchanged.
+        ' configured, the main and message store databases' tags are given their names here: the
+        ' columns the metadata adds name them, and are read while the system values themselves load.
         If ExpressionText IsNot Nothing Then
             ' Check for system values.  If there is no Message Store database then 
             ' we cannot process the lines with the message store value (we take out those lines instead)
@@ -202,7 +203,12 @@ Public Class CCCSQLLanguageFormatterDB
                 ConnectInfo = FENSALIXDatabaseConnectInfoList.FindMessageStoreDatabaseConnectInfo()
                 If ConnectInfo Is Nothing Then
                     ExpressionText = RemoveLinesWithThisTag(ExpressionText, "<systemvalue:MessageStoreDatabase>")
+                Else
+                    ExpressionText = FENSALIXStringLibrary.Replace(ExpressionText, "<systemvalue:MessageStoreDatabase>", ConnectInfo.PhysicalDatabaseName, StringComparison.OrdinalIgnoreCase)
                 End If
+            End If
+            If FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo IsNot Nothing Then
+                ExpressionText = FENSALIXStringLibrary.Replace(ExpressionText, "<systemvalue:MainDatabase>", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo.PhysicalDatabaseName, StringComparison.OrdinalIgnoreCase)
             End If
 
             If ExpressionText.IndexOf("<systemvalue:OfflineDatabase>",

@@ -14,9 +14,10 @@ Public Class FENSALIXChangeSQLServerIntoMySQL
     Protected DateTimeReplaces As String(,) = {{"DD", "DAY"}, {"D", "DAY"}, {"MM", "MONTH"}, {"MI", "MINUTE"}, {"M", "MONTH"}, {"WK", "WEEK"}, {"MS", "FRAC_SECOND"}, {"SS", "SECOND"}, {"S", "SECOND"}, {"HH", "HOUR"}}
 
     ''' <summary>
-    ''' Replaced with a space rather than removed, so the words on either side stay apart.
+    ''' Replaced with a space rather than removed, so the words on either side stay apart. SQL Server's
+    ''' COLLATE Database_Default (the database's own collation) is what MySQL does with no COLLATE.
     ''' </summary>
-    Protected strStringsToReplaceForAll As String(,) = {{"WITH NOCHECK ", " "}, {"WITH CHECK ", " "}, {"WITH ( NOLOCK )", " "}, {"WITH (NOLOCK)", " "}}
+    Protected strStringsToReplaceForAll As String(,) = {{"WITH NOCHECK ", " "}, {"WITH CHECK ", " "}, {"WITH ( NOLOCK )", " "}, {"WITH (NOLOCK)", " "}, {" COLLATE Database_Default", " "}}
 
     ''' <summary>
     ''' Applied in order, ignoring case. SQL Server tinyint holds 0 to 255, while MySQL's signed

@@ -128,6 +128,29 @@ Public Class GridCommandTests
         Grid.FindForm().Close()
     End Sub
 
+    ''' <summary>
+    ''' The notes columns the metadata adds are worked out by the SQL: once a contact has two notes, one an alert, the grid
+    ''' shows its Count Of Notes 2 and Count Of Alert Notes 1, and 0 for a contact with none.
+    ''' </summary>
+    <Fact>
+    Public Sub NotesColumns_ShowEachContactsCountOfNotes()
+        Dim Grid = ContactsGrid()
+        Dim Contact = Grid.DataTable.Rows.Cast(Of FENSALIXDataRow).First(), Other = Grid.DataTable.Rows.Cast(Of FENSALIXDataRow).Last()
+        Dim ContactID As Object = Contact("ContactID"), OtherID As Object = Other("ContactID")
+        FENSALIX_NoteDataTable.AddNewNote("Phoned about the meeting", False, False, Contact, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
+        FENSALIX_NoteDataTable.AddNewNote("Has not paid", True, False, Contact, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
+        Try
+            Grid.ReloadListToShowChangedData()
+            Grid.WaitForDataToLoad()
+            Dim Counts = Function(ID As Object) Grid.DataTable.Rows.Cast(Of DataRow).Where(Function(r) r("ContactID").Equals(ID)).Select(Function(r) {Convert.ToString(r("_CountOfNotes")), Convert.ToString(r("_CountOfAlertNotes"))}).Single()
+            Assert.Equal({"2", "1"}, Counts(ContactID))
+            Assert.Equal({"0", "0"}, Counts(OtherID))
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_Note", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+            Grid.FindForm().Close()
+        End Try
+    End Sub
+
     ''' <summary>Default Report on the Contacts grid opens the report viewer, which shows every contact's row.</summary>
     <Fact>
     Public Sub DefaultReport_ShowsTheGridsRowsInTheViewer()

@@ -85,16 +85,54 @@ Public Class ReportTests
         Assert.Equal(0, First.Item1)
         Assert.Contains("saved report definition 'Contacts report'", First.Item2)
         Assert.DoesNotContain("saved", Second.Item2)
-        Assert.Contains("loaded report definition 'Contacts report' by name (6 columns)", Second.Item2)
+        Assert.Contains("loaded report definition 'Contacts report' by name (15 columns)", Second.Item2)
         Assert.Contains(Contacts().Rows.Count & " rows of data", First.Item2)
         Assert.Contains(Contacts("City = London").Rows.Count & " rows of data", Second.Item2)
 
         Dim Rdl As XDocument = XDocument.Load(Path.Combine(Folder, "london.rdl"))
         Dim ns As XNamespace = Rdl.Root.Name.Namespace
-        Assert.Equal({"ContactID", "FirstName", "LastName", "Email", "Phone", "City"}, Rdl.Descendants(ns + "Field").Select(Function(f) f.Attribute("Name").Value).ToArray())
+        Assert.Equal({"ContactID", "FirstName", "LastName", "Email", "Phone", "City", "AlertNotes", "AllNotes", "CountOfAlertNotes", "CountOfCompleteNotes",
+                      "CountOfConfidentialNotes", "CountOfNotes", "CountOfToDoNotes", "RecordCount", "TableSinglePKValue"}, Rdl.Descendants(ns + "Field").Select(Function(f) f.Attribute("Name").Value).ToArray())
         Assert.Equal("DataSet1", Rdl.Descendants(ns + "DataSet").Single().Attribute("Name").Value)
         Assert.Equal(6, Rdl.Descendants(ns + "Tablix").Single().Descendants(ns + "TablixColumn").Count())
         Assert.Contains("=Fields!City.Value", Rdl.Descendants(ns + "Value").Select(Function(v) v.Value))
+    End Sub
+
+    ''' <summary>
+    ''' The notes columns the metadata adds are worked out by the SQL (the shipped view _CCC_vNoteInfo): a contact with two
+    ''' notes, one an alert, has Count Of Notes 2 and Count Of Alert Notes 1, one with none 0, and each row's Record Count is
+    ''' 1, in the exported file and in the report's rows.
+    ''' </summary>
+    <Fact>
+    Public Sub NotesAndRecordCountColumns_HoldTheirValues_InExportAndReport()
+        Dim Alan As FENSALIXDataRow = Contacts("LastName = Turing").Rows.Cast(Of FENSALIXDataRow).Single()
+        FENSALIX_NoteDataTable.AddNewNote("Call back on Monday", False, False, Alan, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
+        FENSALIX_NoteDataTable.AddNewNote("Owes the club a book", True, False, Alan, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
+
+        Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", Path.Combine(Folder, "notes.csv")).Item1)
+        Dim Csv As New List(Of String())
+        Using Parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(Path.Combine(Folder, "notes.csv")) With {.HasFieldsEnclosedInQuotes = True}
+            Parser.SetDelimiters(",")
+            While Not Parser.EndOfData
+                Csv.Add(Parser.ReadFields())
+            End While
+        End Using
+        Dim Values = Function(LastName As String) {"Count Of Notes", "Count Of Alert Notes", "Record Count"}.Select(Function(c) Csv.Single(Function(r) r(2) = LastName)(Array.IndexOf(Csv(0), c))).ToArray()
+        Assert.Equal({"2", "1", "1"}, Values("Turing"))
+        Assert.Equal({"0", "0", "1"}, Values("Hopper"))
+
+        Dim Made As Boolean = CCCMetaData.FindReport("Contacts report") Is Nothing
+        Dim Report As CCCReportDataSet = ReportCommands.GetOrCreateReport("Contacts")
+        Try
+            Dim Rows As DataTable = CCCbaseReportDataLoader.CreateReportLoader(Report, False).GetReportDataForChartAndPaper(Report, Report.CreateDefaultUserViewForReport(),
+                Report.CreateDefaultUserViewForReportDataSource(), RDLDataRegion.AllDataRegion, False).PaperDataTable
+            Dim Shown = Function(LastName As String) Rows.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("LastName")) = LastName).Select(Function(r) {CInt(r("Count Of Notes")), CInt(r("Count Of Alert Notes"))}).Single()
+            Assert.Equal({2, 1}, Shown("Turing"))
+            Assert.Equal({0, 0}, Shown("Hopper"))
+        Finally
+            ' The report test sees the report made first.
+            If Made Then CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Report.ReportRow.ReportID.Value, True, Nothing)
+        End Try
     End Sub
 
     ''' <summary>A file's rows go into the data source's table through the framework's save (its audit trail too), and the import log names the file and the framework's current user.</summary>

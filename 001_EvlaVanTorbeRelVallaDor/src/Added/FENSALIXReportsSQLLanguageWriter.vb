@@ -43,11 +43,8 @@ Namespace DataAccess
         Public Shared Function GetAllColumnsForToIncludeInReport(ByVal Report As FENSALIXReportDataSet, ByVal UserViewForReport As FENSALIXDataViewDataSet, ByVal IncludeHiddenColumns As Boolean) As List(Of FENSALIX_Report_ColumnRow)
             FENSALIXCheck.CheckNotNothing(Report, "Report")
             Dim Result As New List(Of FENSALIX_Report_ColumnRow)
-            Dim DataSourceDefinition As FENSALIXDataSourceDataSet = Report.FindDataSourceDefinition()
             For Each Column As FENSALIX_Report_ColumnRow In Report.Columns.SelectOrdered()
                 If Column.IsHidden.GetValueOrDefault() AndAlso Not IncludeHiddenColumns Then Continue For
-                ' A data source column worked out in memory (an expression column) is not in the data source's select, as in a grid's load.
-                If Not Column.IsReportColumnExpressionTextSet AndAlso DataSourceDefinition IsNot Nothing AndAlso If(DataSourceDefinition.FindByColumnName(Column.ColumnExpressionText)?.ColumnType = ColumnType.ExpressionColumn, False) Then Continue For
                 If UserViewForReport IsNot Nothing AndAlso Not Column.IsHidden.GetValueOrDefault() AndAlso
                    UserViewForReport.Columns.FindByDataViewColumnName(Column.Caption) Is Nothing Then Continue For
                 Result.Add(Column)

@@ -149,7 +149,7 @@ Namespace DataAccess
                 theString = FixColumnExpression(theString)
             End If
 
-            Return theString
+            Return GetColumnSQL_ColumnExpressionTextReplaceTags(theString, rowDataSourceColumn)
         End Function
 
         Public Overrides Function GetColumnExpression(ColumnName As String, CodeDataType As Type, MaxTextLength As Short?) As String

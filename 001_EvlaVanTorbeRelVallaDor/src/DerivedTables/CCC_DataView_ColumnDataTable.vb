@@ -93,6 +93,8 @@ Public Class CCC_DataView_ColumnDataTable
         If DataSourceDefinition IsNot Nothing Then Col = DataSourceDefinition.FindByColumnName(Row.DataViewColumnName)
         If Col Is Nothing Then Col = Row.AvailableColumn
         If Col Is Nothing Then Return Nothing
+        ' The columns the metadata adds on loading (notes, attachments, record count...) hold SQL, which the database works out.
+        If Col.ColumnType = ColumnType.ExpressionColumn AndAlso TryCast(Col, FENSALIX_DataSource_ColumnRow)?.GenerateCode = GenerateCode.DynamicallyAddedColumn Then Return ColumnType.SQLOnlyExpressionColumn
         Return Col.ColumnType
     End Function
 
