@@ -206,7 +206,10 @@ Namespace Windows.UI.Dock
                             child.Visible = ci.Visible
                         End If
                     Next
-                    If info IsNot Nothing AndAlso info.HasGroupStyle AndAlso g.GroupStyle = PanelGroupStyle.Tab Then g.GroupStyle = info.GroupStyle Else g.LayoutPanels()
+                    If info IsNot Nothing AndAlso info.HasGroupStyle AndAlso g.GroupStyle = PanelGroupStyle.Tab Then g.GroupStyle = info.GroupStyle
+                    ' The designer gives each member of a tiled group its length; a tab's members have none (-1).
+                    If g.GroupStyle = PanelGroupStyle.Tab AndAlso g.Panels.Count > 1 AndAlso g.Panels.All(Function(c) c.DockSize > 0) Then g.GroupStyle = PanelGroupStyle.HorizontalTiles
+                    g.LayoutPanels()
                 End If
                 If p.Parent IsNot m_Container Then m_Container.Controls.Add(p)
                 Dim ds = If(info Is Nothing, PanelDockStyle.Fill, info.DockStyle)
@@ -243,7 +246,12 @@ Namespace Windows.UI.Dock
             If m_Groups.Count = 0 Then m_Groups.Add(New UIMdiTabGroup(Me))
             m_Strip = New ToolStrip() With {.Dock = DockStyle.Top, .GripStyle = ToolStripGripStyle.Hidden}
             f.Controls.Add(m_Strip)
-            AddHandler f.MdiChildActivate, Sub(s, e) Me.SyncMdiTabs()
+            ' Each child is a tab filling the MDI area: maximized once shown (Mono sizes a child maximized while showing as it was).
+            AddHandler f.MdiChildActivate, Sub(s, e)
+                                               Dim child = f.ActiveMdiChild
+                                               If child IsNot Nothing Then f.BeginInvoke(Sub() child.WindowState = FormWindowState.Maximized)
+                                               Me.SyncMdiTabs()
+                                           End Sub
         End Sub
 
         ''' <summary>Puts a tab for each open MDI child in a group and drops the tabs of closed ones; redraws the strip.</summary>

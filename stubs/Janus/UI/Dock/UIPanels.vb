@@ -73,6 +73,7 @@ Namespace Windows.UI.Dock
         Public Property TabStateStyles As New UIStateStyles()
         Public Property FloatingLocation As Point
         Public Property DockSize As Integer
+        Friend Property Group As UIPanelGroup
 
         Public Property CaptionVisible As InheritableBoolean
             Get
@@ -91,6 +92,7 @@ Namespace Windows.UI.Dock
             Set(value As String)
                 MyBase.Text = value
                 Me.CaptionLabel.Text = value
+                If TypeOf Me.Parent Is TabPage Then Me.Parent.Text = value
                 Me.UpdateCaption()
             End Set
         End Property
@@ -139,6 +141,7 @@ Namespace Windows.UI.Dock
             Set(value As Boolean)
                 m_Closed = value
                 Me.Visible = Not value
+                If Me.Group IsNot Nothing Then Me.Group.LayoutPanels()
             End Set
         End Property
 
@@ -190,7 +193,7 @@ Namespace Windows.UI.Dock
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         End Sub
 
-        Private ReadOnly m_Tabs As New TabControl() With {.Dock = DockStyle.Fill, .Visible = False}
+        Private ReadOnly m_Tabs As New TabControl() With {.Dock = System.Windows.Forms.DockStyle.Fill, .Visible = False, .Multiline = True}
         Private m_GroupStyle As PanelGroupStyle = PanelGroupStyle.Tab
         Private m_Selected As UIPanelBase
 
@@ -228,38 +231,44 @@ Namespace Windows.UI.Dock
             Set(value As UIPanelBase)
                 If value Is m_Selected Then Return
                 m_Selected = value
-                If m_GroupStyle = PanelGroupStyle.Tab AndAlso value IsNot Nothing AndAlso TypeOf value.Parent Is TabPage Then m_Tabs.SelectedTab = DirectCast(value.Parent, TabPage)
+                If value IsNot Nothing AndAlso m_Tabs.TabPages.Contains(TryCast(value.Parent, TabPage)) Then m_Tabs.SelectedTab = DirectCast(value.Parent, TabPage)
                 RaiseEvent SelectedPanelChanged(Me, New PanelActionEventArgs(value))
                 If Me.Manager IsNot Nothing Then Me.Manager.RaiseGroupSelectedPanelChanged(Me, value)
             End Set
         End Property
 
-        ''' <summary>Places the member panels: one tab each, or stacked with the last filling the rest.</summary>
+        ''' <summary>Places the member panels: tiled (the longest filling the rest, the others keeping their lengths
+        ''' on either side of it), or a captioned tab each for the open ones (Tab and the other styles).</summary>
         Friend Sub LayoutPanels()
             Me.SuspendLayout()
+            ' Hidden first, so the focus doesn't move into it while its pages go (Mono's TabControl reads a stale selected tab).
+            m_Tabs.Visible = False
             m_Tabs.TabPages.Clear()
             Dim list = Me.Panels.Cast(Of UIPanelBase)().ToList()
-            If m_GroupStyle = PanelGroupStyle.Tab AndAlso list.Count > 1 Then
-                m_Tabs.Visible = True
+            If m_GroupStyle <> PanelGroupStyle.HorizontalTiles AndAlso m_GroupStyle <> PanelGroupStyle.VerticalTiles AndAlso list.Count > 1 Then
                 For Each p In list
                     Dim page As New TabPage(p.Text)
-                    p.Dock = DockStyle.Fill
+                    p.Dock = System.Windows.Forms.DockStyle.Fill
                     page.Controls.Add(p)
-                    m_Tabs.TabPages.Add(page)
+                    If Not (TypeOf p Is UIPanel AndAlso DirectCast(p, UIPanel).Closed) Then m_Tabs.TabPages.Add(page)
                 Next
+                If m_Selected IsNot Nothing AndAlso m_Tabs.TabPages.Contains(TryCast(m_Selected.Parent, TabPage)) Then m_Tabs.SelectedTab = DirectCast(m_Selected.Parent, TabPage)
+                m_Tabs.Visible = True
                 m_Tabs.BringToFront()
             Else
-                m_Tabs.Visible = False
-                For i = list.Count - 1 To 0 Step -1
-                    Dim p = list(i)
+                Dim fill = list.LastOrDefault(Function(p) p.DockSize = list.Max(Function(q) CType(q.DockSize, Integer?)))
+                ' Docked outermost first: those before the filling one from the top (left), those after from the bottom (right).
+                For Each p In list.TakeWhile(Function(q) q IsNot fill).Concat(list.SkipWhile(Function(q) q IsNot fill).Skip(1).Reverse()).Concat({fill})
+                    If p Is Nothing Then Exit For
                     If p.Parent IsNot Me Then Me.Controls.Add(p)
-                    If i = list.Count - 1 Then
-                        p.Dock = DockStyle.Fill
+                    Dim before = list.IndexOf(p) < list.IndexOf(fill)
+                    If p Is fill Then
+                        p.Dock = System.Windows.Forms.DockStyle.Fill
                     ElseIf m_GroupStyle = PanelGroupStyle.VerticalTiles Then
-                        p.Dock = DockStyle.Left
+                        p.Dock = If(before, System.Windows.Forms.DockStyle.Left, System.Windows.Forms.DockStyle.Right)
                         If p.DockSize > 0 Then p.Width = p.DockSize
                     Else
-                        p.Dock = DockStyle.Top
+                        p.Dock = If(before, System.Windows.Forms.DockStyle.Top, System.Windows.Forms.DockStyle.Bottom)
                         If p.DockSize > 0 Then p.Height = p.DockSize
                     End If
                     p.BringToFront()
@@ -292,6 +301,7 @@ Namespace Windows.UI.Dock
             Dim g = TryCast(m_Owner, UIPanelGroup)
             If g IsNot Nothing Then
                 item.Manager = g.Manager
+                item.Group = g
                 g.LayoutPanels()
             End If
             Dim m = TryCast(m_Owner, UIPanelManager)
