@@ -133,10 +133,17 @@ Namespace Windows.UI.Dock
                 Return m_Container
             End Get
             Set(value As Control)
+                If m_Container IsNot Nothing Then RemoveHandler m_Container.ControlAdded, AddressOf ContainerControlAdded
                 m_Container = value
+                If value IsNot Nothing Then AddHandler value.ControlAdded, AddressOf ContainerControlAdded
                 Me.HookMdi()
             End Set
         End Property
+
+        ''' <summary>A control docked to fill the container, added after the panels, takes the room they leave.</summary>
+        Private Sub ContainerControlAdded(sender As Object, e As ControlEventArgs)
+            If e.Control.Dock = DockStyle.Fill AndAlso Not TypeOf e.Control Is UIPanelBase Then e.Control.BringToFront()
+        End Sub
 
         Public Property TabbedMdi As Boolean
             Get
@@ -221,6 +228,8 @@ Namespace Windows.UI.Dock
                     Case Else : p.Dock = DockStyle.Fill : fills.Add(p)
                 End Select
                 If info IsNot Nothing Then p.Visible = info.Visible
+                ' A group with no panels shows nothing and takes no room.
+                If g IsNot Nothing AndAlso g.Panels.Count = 0 Then p.Visible = False
                 p.SendToBack()
             Next
             For Each f In fills
@@ -246,10 +255,13 @@ Namespace Windows.UI.Dock
             If m_Groups.Count = 0 Then m_Groups.Add(New UIMdiTabGroup(Me))
             m_Strip = New ToolStrip() With {.Dock = DockStyle.Top, .GripStyle = ToolStripGripStyle.Hidden}
             f.Controls.Add(m_Strip)
-            ' Each child is a tab filling the MDI area: maximized once shown (Mono sizes a child maximized while showing as it was).
+            ' Each child is a tab filling the MDI area, without a border of its own.
             AddHandler f.MdiChildActivate, Sub(s, e)
                                                Dim child = f.ActiveMdiChild
-                                               If child IsNot Nothing Then f.BeginInvoke(Sub() child.WindowState = FormWindowState.Maximized)
+                                               If child IsNot Nothing Then
+                                                   child.FormBorderStyle = FormBorderStyle.None
+                                                   child.Dock = DockStyle.Fill
+                                               End If
                                                Me.SyncMdiTabs()
                                            End Sub
         End Sub
