@@ -112,6 +112,28 @@ Namespace Windows.EditControls
             MyBase.OnClick(e)
         End Sub
 
+        ' WinForms keeps moving a hidden control with its anchors; Mono leaves it where it was and anchors it there when it
+        ' is shown again. So its gaps to its parent's right and bottom edges are kept while it is hidden, and put back.
+        Private m_HiddenGaps As Size?
+
+        Protected Overrides Sub SetVisibleCore(value As Boolean)
+            Dim p = Me.Parent
+            If p IsNot Nothing AndAlso Me.Dock = DockStyle.None Then
+                If Not value AndAlso m_HiddenGaps Is Nothing Then
+                    m_HiddenGaps = New Size(p.ClientSize.Width - Me.Right, p.ClientSize.Height - Me.Bottom)
+                ElseIf value AndAlso m_HiddenGaps IsNot Nothing Then
+                    Dim b = Me.Bounds
+                    If (Me.Anchor And AnchorStyles.Right) <> 0 Then b.X = p.ClientSize.Width - m_HiddenGaps.Value.Width - If((Me.Anchor And AnchorStyles.Left) <> 0, 0, b.Width)
+                    If (Me.Anchor And AnchorStyles.Left) <> 0 AndAlso (Me.Anchor And AnchorStyles.Right) <> 0 Then b.Width = b.X - Me.Left : b.X = Me.Left
+                    If (Me.Anchor And AnchorStyles.Bottom) <> 0 Then b.Y = p.ClientSize.Height - m_HiddenGaps.Value.Height - If((Me.Anchor And AnchorStyles.Top) <> 0, 0, b.Height)
+                    If (Me.Anchor And AnchorStyles.Top) <> 0 AndAlso (Me.Anchor And AnchorStyles.Bottom) <> 0 Then b.Height = b.Y - Me.Top : b.Y = Me.Top
+                    m_HiddenGaps = Nothing
+                    Me.Bounds = b
+                End If
+            End If
+            MyBase.SetVisibleCore(value)
+        End Sub
+
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing AndAlso m_ToolTip IsNot Nothing Then m_ToolTip.Dispose()
             MyBase.Dispose(disposing)
