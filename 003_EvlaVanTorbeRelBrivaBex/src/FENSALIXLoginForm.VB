@@ -29,6 +29,14 @@ Public Class FENSALIXLoginForm
 
     End Sub
 
+    ' Mono sizes a form without a control box as captionless while its Text is still blank (the designer sets Text last),
+    ' so the caption later takes its height from the client area; the designer's client size is put back once the window exists.
+    Protected Overrides Sub CreateHandle()
+        Dim DesignedSize = Me.ClientSize
+        MyBase.CreateHandle()
+        Me.ClientSize = DesignedSize
+    End Sub
+
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If ValidateUser() Then
             DialogResult = System.Windows.Forms.DialogResult.OK
