@@ -1,6 +1,6 @@
 ' Stands in for the Janus WinForms controls (not served): UIPanelManager, which docks its panels in its container
 ' from the panel information the designer gives, and its tabbed MDI (UIMdiTabGroup, UIMdiChildTab): each MDI child
-' form gets a tab on a strip at the top of the MDI parent.
+' form gets a tab on a strip at the top of the MDI parent and fills the MDI area.
 Namespace Windows.UI.Dock
 
     Public Delegate Sub GroupSelectedPanelChangedEventHandler(sender As Object, e As GroupSelectedPanelChangedEventArgs)

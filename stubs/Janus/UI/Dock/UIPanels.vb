@@ -256,7 +256,7 @@ Namespace Windows.UI.Dock
                 m_Tabs.Visible = True
                 m_Tabs.BringToFront()
             Else
-                Dim fill = list.LastOrDefault(Function(p) p.DockSize = list.Max(Function(q) CType(q.DockSize, Integer?)))
+                Dim fill = list.LastOrDefault(Function(p) p.DockSize = list.Max(Function(q) q.DockSize))
                 ' Docked outermost first: those before the filling one from the top (left), those after from the bottom (right).
                 For Each p In list.TakeWhile(Function(q) q IsNot fill).Concat(list.SkipWhile(Function(q) q IsNot fill).Skip(1).Reverse()).Concat({fill})
                     If p Is Nothing Then Exit For
