@@ -1,6 +1,6 @@
 ' Stands in for the Janus WinForms controls (not served): UIPanelManager, which docks its panels in its container
 ' from the panel information the designer gives, and its tabbed MDI (UIMdiTabGroup, UIMdiChildTab): each MDI child
-' form gets a tab on a strip at the top of the MDI parent.
+' form gets a tab on a strip at the top of the MDI parent and fills the MDI area.
 Namespace Windows.UI.Dock
 
     Public Delegate Sub GroupSelectedPanelChangedEventHandler(sender As Object, e As GroupSelectedPanelChangedEventArgs)
@@ -133,10 +133,17 @@ Namespace Windows.UI.Dock
                 Return m_Container
             End Get
             Set(value As Control)
+                If m_Container IsNot Nothing Then RemoveHandler m_Container.ControlAdded, AddressOf ContainerControlAdded
                 m_Container = value
+                If value IsNot Nothing Then AddHandler value.ControlAdded, AddressOf ContainerControlAdded
                 Me.HookMdi()
             End Set
         End Property
+
+        ''' <summary>A control docked to fill the container, added after the panels, takes the room they leave.</summary>
+        Private Sub ContainerControlAdded(sender As Object, e As ControlEventArgs)
+            If e.Control.Dock = DockStyle.Fill AndAlso Not TypeOf e.Control Is UIPanelBase Then e.Control.BringToFront()
+        End Sub
 
         Public Property TabbedMdi As Boolean
             Get
@@ -206,7 +213,10 @@ Namespace Windows.UI.Dock
                             child.Visible = ci.Visible
                         End If
                     Next
-                    If info IsNot Nothing AndAlso info.HasGroupStyle AndAlso g.GroupStyle = PanelGroupStyle.Tab Then g.GroupStyle = info.GroupStyle Else g.LayoutPanels()
+                    If info IsNot Nothing AndAlso info.HasGroupStyle AndAlso g.GroupStyle = PanelGroupStyle.Tab Then g.GroupStyle = info.GroupStyle
+                    ' The designer gives each member of a tiled group its length; a tab's members have none (-1).
+                    If g.GroupStyle = PanelGroupStyle.Tab AndAlso g.Panels.Count > 1 AndAlso g.Panels.All(Function(c) c.DockSize > 0) Then g.GroupStyle = PanelGroupStyle.HorizontalTiles
+                    g.LayoutPanels()
                 End If
                 If p.Parent IsNot m_Container Then m_Container.Controls.Add(p)
                 Dim ds = If(info Is Nothing, PanelDockStyle.Fill, info.DockStyle)
@@ -218,6 +228,8 @@ Namespace Windows.UI.Dock
                     Case Else : p.Dock = DockStyle.Fill : fills.Add(p)
                 End Select
                 If info IsNot Nothing Then p.Visible = info.Visible
+                ' A group with no panels shows nothing and takes no room.
+                If g IsNot Nothing AndAlso g.Panels.Count = 0 Then p.Visible = False
                 p.SendToBack()
             Next
             For Each f In fills
@@ -243,7 +255,15 @@ Namespace Windows.UI.Dock
             If m_Groups.Count = 0 Then m_Groups.Add(New UIMdiTabGroup(Me))
             m_Strip = New ToolStrip() With {.Dock = DockStyle.Top, .GripStyle = ToolStripGripStyle.Hidden}
             f.Controls.Add(m_Strip)
-            AddHandler f.MdiChildActivate, Sub(s, e) Me.SyncMdiTabs()
+            ' Each child is a tab filling the MDI area, without a border of its own.
+            AddHandler f.MdiChildActivate, Sub(s, e)
+                                               Dim child = f.ActiveMdiChild
+                                               If child IsNot Nothing Then
+                                                   child.FormBorderStyle = FormBorderStyle.None
+                                                   child.Dock = DockStyle.Fill
+                                               End If
+                                               Me.SyncMdiTabs()
+                                           End Sub
         End Sub
 
         ''' <summary>Puts a tab for each open MDI child in a group and drops the tabs of closed ones; redraws the strip.</summary>
