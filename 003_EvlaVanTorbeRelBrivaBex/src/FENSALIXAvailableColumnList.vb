@@ -531,7 +531,7 @@ Public Class FENSALIXAvailableColumnList
         ' letter. The search runs on Columns(1), by position in the layout. It looks from the
         ' current row onward and wraps to the top when nothing follows.
         If e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.Z Then
-            Dim strX As String = Chr(e.KeyValue)
+            Dim strX As String = Chr(e.KeyCode)
             Dim cRow = Me.GridAvailableColumns.Row
             If Me.GridAvailableColumns.Find(Me.GridAvailableColumns.RootTable.Columns(1), ConditionOperator.BeginsWith, strX, cRow, 1) Then
                 Return

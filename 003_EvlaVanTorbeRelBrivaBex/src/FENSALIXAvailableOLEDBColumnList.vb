@@ -200,7 +200,7 @@ Public Class FENSALIXAvailableOLEDBColumnList
 
         If e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.Z Then
             ' Key-search on first character.
-            Dim char_to_find As String = Chr(e.KeyValue)
+            Dim char_to_find As String = Chr(e.KeyCode)
             Dim start_row As Integer = GridAvailableColumns.Row
             ' Search column 0 forward from the current row first. If nothing matches, search again
             ' from -1 so the key search wraps to the top of the list.

@@ -1147,7 +1147,7 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
             Else
 
                 ' Only letter and digit keys, compared after upper-casing, are marked as handled.
-                Dim k As Char = UCase(Chr(e.KeyValue))
+                Dim k As Char = UCase(Chr(e.KeyCode))
 
                 If (k >= "A" AndAlso k <= "Z") OrElse (k >= "0" AndAlso k <= "9") Then
                     e.Handled = True

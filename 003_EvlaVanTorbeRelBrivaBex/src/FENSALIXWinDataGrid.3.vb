@@ -232,7 +232,7 @@ Partial Public Class FENSALIXWinDataGrid
             End If
         ElseIf Me.m_AutoFindColumn IsNot Nothing AndAlso (Not e.Alt AndAlso Not e.Control AndAlso Not e.Shift) Then
             'The following code will handle keypresses which aren't already handled.
-            Dim usKey As Char = Microsoft.VisualBasic.UCase(Chr(e.KeyValue))
+            Dim usKey As Char = Microsoft.VisualBasic.UCase(Chr(e.KeyCode))
             ' Key codes for A to Z and 0 to 9 equal their uppercase ASCII characters, so Keys.A
             ' (65) becomes "A" and Keys.D5 (53) becomes "5".
             Dim KeyIsAlphanumeric = ((usKey >= "A") AndAlso (usKey <= "Z")) OrElse
