@@ -17,6 +17,7 @@ Public Class FENSALIXExceptionMessage
         Dim lblMessage As New Label With {.Dock = DockStyle.Top, .Height = 60, .Padding = New Padding(8), .Text = If(ex Is Nothing, "", ex.Message)}
         Dim txtDetails As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .WordWrap = False, .Text = If(ex Is Nothing, "", ex.ToString())}
         Dim btnOK As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Dock = DockStyle.Bottom}
+        AddHandler btnOK.Click, Sub() Me.Close()
         Me.Controls.Add(txtDetails)
         Me.Controls.Add(lblMessage)
         Me.Controls.Add(btnOK)

@@ -255,7 +255,10 @@ Namespace Windows.UI.Dock
                 g.Tabs.RemoveAll(Function(t) Not children.Contains(t.Form))
             Next
             For Each c In children
-                If Not m_Groups.Any(Function(g) g.Tabs.Any(Function(t) t.Form Is c)) Then m_Groups(0).Tabs.Add(New UIMdiChildTab(c, m_Groups(0)))
+                If Not m_Groups.Any(Function(g) g.Tabs.Any(Function(t) t.Form Is c)) Then
+                    m_Groups(0).Tabs.Add(New UIMdiChildTab(c, m_Groups(0)))
+                    AddHandler c.FormClosed, Sub(s, e) f.BeginInvoke(New MethodInvoker(AddressOf Me.SyncMdiTabs))
+                End If
             Next
             If m_Strip Is Nothing Then Return
             m_Strip.Items.Clear()
