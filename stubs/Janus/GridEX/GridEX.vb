@@ -930,6 +930,11 @@ Namespace Windows.GridEX
             If c IsNot Nothing Then
                 Dim cell = r.Cells(c)
                 If cell.FormatStyle IsNot Nothing Then cell.FormatStyle.ApplyTo(e.CellStyle)
+                ' Its FormatString is a composite format ("{0:d}"), given the value as String.Format gives it.
+                If c.FormatMode = FormatMode.UseStringFormat AndAlso c.FormatString <> "" AndAlso e.Value IsNot Nothing AndAlso e.Value IsNot DBNull.Value Then
+                    e.Value = String.Format(c.FormatString, e.Value)
+                    e.FormattingApplied = True
+                End If
                 If cell.TextOverride IsNot Nothing Then
                     e.Value = cell.TextOverride
                     e.FormattingApplied = True

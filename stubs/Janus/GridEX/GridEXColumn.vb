@@ -126,7 +126,7 @@ Namespace Windows.GridEX
             End Get
             Set(value As String)
                 m_FormatString = If(value, "")
-                Me.Update(Sub(dc) dc.DefaultCellStyle.Format = m_FormatString)
+                Me.Update(Sub(dc) dc.DataGridView.InvalidateColumn(dc.Index))
             End Set
         End Property
 
@@ -171,7 +171,6 @@ Namespace Windows.GridEX
             dc.Width = Math.Max(m_Width, dc.MinimumWidth)
             dc.ReadOnly = Me.IsReadOnly
             dc.Resizable = If(Me.AllowSize, DataGridViewTriState.True, DataGridViewTriState.False)
-            dc.DefaultCellStyle.Format = m_FormatString
             dc.DefaultCellStyle.Alignment = ToAlignment(Me.TextAlignment)
             dc.DefaultCellStyle.WrapMode = If(Me.WordWrap, DataGridViewTriState.True, DataGridViewTriState.NotSet)
             If Me.CellStyle IsNot Nothing Then Me.CellStyle.ApplyTo(dc.DefaultCellStyle)
