@@ -416,9 +416,6 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
                 If .IsDisposed OrElse Me.IsDisposed Then Exit Sub
 
                 If Not .Visible Then
-                    ' Clearing Owner first lets Show attach the list to the current container
-                    ' form.
-                    .Owner = Nothing
                     .Show(ContainerForm)
                     .Refresh()
 

@@ -328,6 +328,27 @@ Namespace Windows.GridEX.EditControls
             m_TextBox.ForeColor = Me.ForeColor
         End Sub
 
+        ''' <summary>Focused while its text box is, as the user types in it.</summary>
+        Public Overrides ReadOnly Property Focused As Boolean
+            Get
+                Return MyBase.Focused OrElse m_TextBox.Focused
+            End Get
+        End Property
+
+        Private m_LostFocusPending As Boolean
+
+        ''' <summary>Handing the focus to its own text box is no loss of focus (checked once the focus has moved).</summary>
+        Protected Overrides Sub OnLostFocus(e As EventArgs)
+            If m_LostFocusPending OrElse Not Me.IsHandleCreated Then Return
+            m_LostFocusPending = True
+            Me.BeginInvoke(New Action(Of EventArgs)(AddressOf RaiseLostFocusIfLeft), e)
+        End Sub
+
+        Private Sub RaiseLostFocusIfLeft(e As EventArgs)
+            m_LostFocusPending = False
+            If Not Me.ContainsFocus Then MyBase.OnLostFocus(e)
+        End Sub
+
         Protected Overrides Sub OnGotFocus(e As EventArgs)
             MyBase.OnGotFocus(e)
             m_TextBox.Focus()
