@@ -416,9 +416,6 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
                 If .IsDisposed OrElse Me.IsDisposed Then Exit Sub
 
                 If Not .Visible Then
-                    ' Clearing Owner first lets Show attach the list to the current container
-                    ' form.
-                    .Owner = Nothing
                     .Show(ContainerForm)
                     .Refresh()
 
@@ -1147,7 +1144,7 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
             Else
 
                 ' Only letter and digit keys, compared after upper-casing, are marked as handled.
-                Dim k As Char = UCase(Chr(e.KeyValue))
+                Dim k As Char = UCase(Chr(e.KeyCode))
 
                 If (k >= "A" AndAlso k <= "Z") OrElse (k >= "0" AndAlso k <= "9") Then
                     e.Handled = True
