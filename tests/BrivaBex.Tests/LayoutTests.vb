@@ -12,7 +12,8 @@ Public Class LayoutTests
 
     ''' <summary>
     ''' The Contacts list fills the MDI area; its grid fills its panel, as wide as the panel group, and New, Delete and
-    ''' the view picker lie in view just below it.
+    ''' the view picker lie in view just below it. The example's own columns are wide enough to read beside the columns
+    ''' the metadata adds (notes, attachments, record count), which the grid scrolls to.
     ''' </summary>
     <Fact>
     Public Sub ListScreen_GridFillsItsPanelWithItsButtonsInView()
@@ -36,6 +37,9 @@ Public Class LayoutTests
                                     Assert.True(OnScreen(b).Top >= Rows.Bottom, b.Name & " below the grid")
                                     Assert.True(OnScreen(b).Top - Rows.Bottom < 20, b.Name & " just below the grid")
                                 End Sub)
+            Dim Grid = List.grdList.DataGrid
+            Assert.All({"FirstName", "LastName", "Email", "Phone", "City"},
+                       Sub(n) Assert.True(Grid.RootTable.Columns(n).Width >= TextRenderer.MeasureText(Grid.RootTable.Columns(n).Caption, Grid.Font).Width, n & " readable"))
         Finally
             List.Close()
         End Try

@@ -472,19 +472,23 @@ Public Class CCC_DataView_ColumnDataTable
     ''' Sets the widths of the visible columns so that together they fill TotalWidth (less the
     ''' horizontal scroll offset). Columns that do not adjust their width, and the column just
     ''' sized by the user (OptionalColumn), keep theirs; the others share the rest in proportion
-    ''' to their widths.
+    ''' to their widths, none narrower than the width its values and caption call for (the grid
+    ''' scrolls when they don't fit). A column with no width is given that width.
     ''' </summary>
     Public Sub UpdateColumnWidthsToFit(ByVal TotalWidth As Integer, ByVal HorizScrollOffset As Integer, ByVal OptionalColumn As CCC_DataView_ColumnRow)
         Dim Visible As List(Of CCC_DataView_ColumnRow) = SelectVisibleColumns().ToList()
         If Visible.Count = 0 Then Exit Sub
+        Dim MinimumWidth As Func(Of CCC_DataView_ColumnRow, Integer) = Function(r) If(r.AvailableColumn Is Nothing, FENSALIXFieldLibrary.GuessColumnWidthForCaption(r.Caption), FENSALIXFieldLibrary.GuessColumnWidth(r.AvailableColumn, False))
+        For Each Row As CCC_DataView_ColumnRow In Visible.Where(Function(r) Not r.ColumnWidth.HasValue)
+            Row.ColumnWidth = MinimumWidth(Row)
+        Next
         Dim Fixed As List(Of CCC_DataView_ColumnRow) = Visible.Where(Function(r) r Is OptionalColumn OrElse Not r.GetAutoAdjustFieldWidth()).ToList()
         Dim Adjustable As List(Of CCC_DataView_ColumnRow) = Visible.Except(Fixed).ToList()
         If Adjustable.Count = 0 Then Exit Sub
 
         Dim Available As Integer = TotalWidth - HorizScrollOffset - Fixed.Sum(Function(r) r.GetFullWidthWithPadding())
-        Const MinimumWidth As Integer = 10
-        If Available < MinimumWidth * Adjustable.Count Then Available = MinimumWidth * Adjustable.Count
-        Dim CurrentTotal As Integer = Adjustable.Sum(Function(r) Math.Max(r.ColumnWidth.GetValueOrDefault(), MinimumWidth))
+        Available = Math.Max(Available, Adjustable.Sum(MinimumWidth))
+        Dim CurrentTotal As Integer = Adjustable.Sum(Function(r) Math.Max(r.ColumnWidth.GetValueOrDefault(), 10))
 
         Dim Used As Integer = 0
         For i As Integer = 0 To Adjustable.Count - 1
@@ -492,9 +496,9 @@ Public Class CCC_DataView_ColumnDataTable
             If i = Adjustable.Count - 1 Then
                 Width = Available - Used
             Else
-                Width = CInt(Math.Floor(CDbl(Available) * Math.Max(Adjustable(i).ColumnWidth.GetValueOrDefault(), MinimumWidth) / CurrentTotal))
+                Width = CInt(Math.Floor(CDbl(Available) * Math.Max(Adjustable(i).ColumnWidth.GetValueOrDefault(), 10) / CurrentTotal))
             End If
-            Width = Math.Max(Width, MinimumWidth)
+            Width = Math.Max(Width, MinimumWidth(Adjustable(i)))
             Used += Width
             If Adjustable(i).ColumnWidth.GetValueOrDefault() <> Width Then Adjustable(i).ColumnWidth = Width
         Next

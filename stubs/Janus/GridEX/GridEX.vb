@@ -1062,8 +1062,10 @@ Namespace Windows.GridEX
             MyBase.OnColumnWidthChanged(e)
             Dim c = ColumnOf(e.Column)
             If c Is Nothing Then Return
+            ' Janus raises SizingColumn as the user drags a column's edge, not when the code sets its Width.
+            Dim SetByCode As Boolean = e.Column.Width = Math.Max(c.Width, e.Column.MinimumWidth)
             c.SetWidthSilently(e.Column.Width)
-            RaiseEvent SizingColumn(Me, New SizingColumnEventArgs(c, e.Column.Width))
+            If Not SetByCode Then RaiseEvent SizingColumn(Me, New SizingColumnEventArgs(c, e.Column.Width))
         End Sub
 
         Protected Overrides Sub OnDataError(displayErrorDialogIfNoHandler As Boolean, e As DataGridViewDataErrorEventArgs)
