@@ -16,7 +16,7 @@ Public Class CCCContainerForm
         Me.Location = FormToContain.Location
         Me.FormBorderStyle = FormToContain.FormBorderStyle
         Me.MinimizeBox = False
-        Me.ClientSize = FormToContain.Size
+        Me.Size = FormToContain.Size
         FormToContain.TopLevel = False
         FormToContain.FormBorderStyle = FormBorderStyle.None
         FormToContain.Dock = DockStyle.Fill

@@ -129,7 +129,8 @@ Public Class ScreenTests
     End Sub
 
     ''' <summary>
-    ''' The troubleshooter wizard lists the troubleshooting jobs; a click on one picks it, and Next runs it and ends on its results.
+    ''' The troubleshooter wizard lists the troubleshooting jobs; a click on one picks it, and Next (in view on the main
+    ''' form) runs it and ends on its results.
     ''' </summary>
     <Fact>
     Public Sub Troubleshooter_RunsThePickedJobToItsResults()
@@ -141,7 +142,10 @@ Public Class ScreenTests
                                                           Dim Jobs = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXWinDataGrid)(Wizard.CurrentStep).Single()
                                                           Assert.Contains("Task/Script Execution", GridValues(Jobs, "Troubleshooter"))
                                                           Click(Jobs, "Troubleshooter", "Task/Script Execution")
-                                                          Wizard.NextStep()
+                                                          Dim NextButton = ExampleHostTests.Named(Wizard, "btnNext")
+                                                          Dim Area = ScreensHost.Main.Controls.OfType(Of MdiClient)().Single()
+                                                          Assert.True(Area.RectangleToScreen(Area.ClientRectangle).Contains(NextButton.RectangleToScreen(NextButton.ClientRectangle)), "Next in view")
+                                                          DirectCast(NextButton, IButtonControl).PerformClick()
                                                           Wizard.NextStep()
                                                           Dim Until = Date.Now.AddSeconds(60)
                                                           While Not TypeOf Wizard.CurrentStep Is FENSALIXTroubleshooterWizard_ResultsStep AndAlso Date.Now < Until
