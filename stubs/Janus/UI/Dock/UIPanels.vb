@@ -193,7 +193,8 @@ Namespace Windows.UI.Dock
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         End Sub
 
-        Private ReadOnly m_Tabs As New TabControl() With {.Dock = System.Windows.Forms.DockStyle.Fill, .Visible = False, .Multiline = True}
+        ' One row, scrolled by its arrows: Mono's rows of tabs put the second tab beside the first past the edge, cutting captions.
+        Private ReadOnly m_Tabs As New TabControl() With {.Dock = System.Windows.Forms.DockStyle.Fill, .Visible = False}
         Private m_GroupStyle As PanelGroupStyle = PanelGroupStyle.Tab
         Private m_Selected As UIPanelBase
 
