@@ -97,6 +97,25 @@ Public Class RecordToolsTests
     End Sub
 
     ''' <summary>
+    ''' A contact's Reports panel loads the reports that show on Contacts (the view of reports with their data source
+    ''' links, script 252), with no error.
+    ''' </summary>
+    <Fact>
+    Public Sub Contact_ReportsPanelLoadsWithNoError()
+        Dim List = OpenContact(CCCbaseMainForm.CCCPanelPage.Reports)
+        Dim Reports = DirectCast(ExampleHostTests.Named(FENSALIXFormLibrary.GetAllChildControls(Of CCCReportContextPanel)(ScreenTests.ScreensHost.Main, True).Single(Function(p) Not p.IsForMessages), "grdContextItem"), FENSALIXWinDataGrid)
+        For Try_ As Integer = 1 To 10
+            If Application.OpenForms.OfType(Of FENSALIXExceptionMessage)().Any() OrElse (Reports.DataTable IsNot Nothing AndAlso Reports.DataTable.HasLoadedData) Then Exit For
+            ScreenTests.Pump()
+        Next
+        Dim Errors = Application.OpenForms.OfType(Of FENSALIXExceptionMessage)().ToList()
+        Errors.ForEach(Sub(f) f.Close())
+        List.Close()
+        Assert.Empty(Errors)
+        Assert.True(Reports.DataTable.HasLoadedData)
+    End Sub
+
+    ''' <summary>
     ''' The spell checker on a note's text (the framework's word list): a misspelt word is flagged with its
     ''' suggestions, and the suggestion taken replaces it in the field.
     ''' </summary>
