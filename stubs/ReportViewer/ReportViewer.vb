@@ -29,7 +29,9 @@ Public Class ReportViewer
     Private m_LocalReport As New LocalReport
     Private m_ServerReport As New ServerReport
     Private m_DisplayMode As DisplayMode = DisplayMode.Normal
-    Private ReadOnly m_Output As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both,
+    ' Its border is the one the program's appearance gives text boxes: under Mono a new border recreates the box's window
+    ' and leaves its old scroll bars' windows behind, a stale strip over the first lines.
+    Private ReadOnly m_Output As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .BorderStyle = BorderStyle.FixedSingle,
                                                   .WordWrap = False, .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 9.0F)}
 
     Public Sub New()
