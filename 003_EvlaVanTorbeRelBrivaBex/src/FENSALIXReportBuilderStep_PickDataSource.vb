@@ -140,6 +140,12 @@ Public Class FENSALIXReportBuilderStep_PickDataSource
 
         Dim lobjSourceDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(lobjDataSourceTable)
 
+        ' The list shows the data sources' captions, wide enough to read, and the two columns below; the others are
+        ' still read, hidden.
+        For Each lobjColumn As FENSALIX_DataView_ColumnRow In lobjSourceDataView.Columns.SelectVisibleColumns()
+          lobjColumn.SetColumnAsHiddenButIncludeInSQLByDefault(False)
+        Next
+        lobjSourceDataView.Columns.EnsureColumnIsSelected(True, False, lobjDataSourceTable.CaptionColumn).ColumnWidth = 200
         lobjSourceDataView.Columns.EnsureColumnIsSelected(True, False, lobjDataSourceTable.DatabaseNameColumn).Caption = "Database Name (Logical)"
         lobjSourceDataView.Columns.EnsureColumnIsSelected(True, False, lobjDataSourceTable.IsFixedColumn)
 

@@ -10,7 +10,7 @@ Public Class ComboKeyTests
 
     ''' <summary>
     ''' A capital typed in the data source combo (Shift+C, whose KeyValue keeps the Shift bit under Mono) is taken as
-    ''' its letter, as the text box the user types in reports it.
+    ''' its letter, as the text box the user types in reports it; the list it opens shows the captions readable.
     ''' </summary>
     <Fact>
     Public Sub DataSourceCombo_TakesAShiftedLetter()
@@ -27,6 +27,15 @@ Public Class ComboKeyTests
             Dim Key As New KeyEventArgs(Keys.Shift Or Keys.C)
             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo.TextBox, {Key})
             Assert.True(Key.Handled)
+            ' Ctrl+Down opens the whole list: as wide as the combo (and a scroll bar), it shows the data sources'
+            ' captions wide enough to read, with the database and IsFixed, not every column of the data source list.
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo.TextBox, {New KeyEventArgs(Keys.Control Or Keys.Down)})
+            ScreenTests.Pump()
+            Dim List = Application.OpenForms.OfType(Of FENSALIXMultiColumnComboSearchableList)().Single()
+            Assert.InRange(List.Width, Combo.Width, Combo.Width + 40)
+            Dim Shown = List.Grid.DataGrid.RootTable.Columns.Cast(Of Janus.Windows.GridEX.GridEXColumn)().Where(Function(c) c.Visible).ToList()
+            Assert.Equal({"Caption", "Database Name (Logical)", "IsFixed"}, Shown.Select(Function(c) c.Caption))
+            Assert.InRange(Shown(0).Width, 200, List.Width)
         Finally
             ' Nothing is kept, so the wizard closes without asking.
             Builder.DataSet.RejectChanges()

@@ -248,12 +248,13 @@ Public Class CCC_DataView_ColumnDataTable
     End Sub
 
     ''' <summary>
-    ''' Selects a column the view needs for its SQL: a column not yet selected is added hidden.
+    ''' Selects a column the view needs for its SQL: a column not yet selected is added (hidden
+    ''' where the data source hides it); one already selected keeps its visibility.
     ''' </summary>
     Private Sub EnsureColumnIsIncluded(ByVal Col As ICCCAvailableColumn)
-        Dim Existed As Boolean = ContainsColumn(Col.ColumnName)
+        If ContainsColumn(Col.ColumnName) Then Exit Sub
         Dim Row As CCC_DataView_ColumnRow = EnsureColumnIsSelected(True, False, Col.ColumnName)
-        If Not Existed AndAlso Not Col.IsVisible Then Row.SetColumnAsHiddenButIncludeInSQLByDefault(False)
+        If Not Col.IsVisible Then Row.SetColumnAsHiddenButIncludeInSQLByDefault(False)
     End Sub
 
     ''' <summary>
