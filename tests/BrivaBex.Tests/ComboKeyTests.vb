@@ -27,13 +27,13 @@ Public Class ComboKeyTests
             Dim Key As New KeyEventArgs(Keys.Shift Or Keys.C)
             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo.TextBox, {Key})
             Assert.True(Key.Handled)
-            ' Ctrl+Down opens the whole list: as wide as the combo (and a scroll bar), it shows the data sources'
+            ' Ctrl+Down opens the whole list: as wide as the combo, or its columns where wider (and a scroll bar), it shows the data sources'
             ' captions wide enough to read, with the database and IsFixed, not every column of the data source list.
             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo.TextBox, {New KeyEventArgs(Keys.Control Or Keys.Down)})
             ScreenTests.Pump()
             Dim List = Application.OpenForms.OfType(Of FENSALIXMultiColumnComboSearchableList)().Single()
-            Assert.InRange(List.Width, Combo.Width, Combo.Width + 40)
             Dim Shown = List.Grid.DataGrid.RootTable.Columns.Cast(Of Janus.Windows.GridEX.GridEXColumn)().Where(Function(c) c.Visible).ToList()
+            Assert.InRange(List.Width, Combo.Width, Math.Max(Combo.Width, Shown.Sum(Function(c) c.Width)) + 40)
             Assert.Equal({"Caption", "Database Name (Logical)", "IsFixed"}, Shown.Select(Function(c) c.Caption))
             Assert.InRange(Shown(0).Width, 200, List.Width)
         Finally
