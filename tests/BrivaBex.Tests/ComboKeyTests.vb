@@ -24,12 +24,13 @@ Public Class ComboKeyTests
             Builder.NextStep()
             ScreenTests.Pump()
             Dim Combo = DirectCast(ExampleHostTests.Named(Builder.CurrentStep, "cboDataSourceID"), FENSALIXMultiColumnComboSearchable)
+            Dim KeyDown = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Dim Key As New KeyEventArgs(Keys.Shift Or Keys.C)
-            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo.TextBox, {Key})
+            KeyDown.Invoke(Combo.TextBox, {Key})
             Assert.True(Key.Handled)
             ' Ctrl+Down opens the whole list: as wide as the combo, or its columns where wider (and a scroll bar), it shows the data sources'
             ' captions wide enough to read, with the database and IsFixed, not every column of the data source list.
-            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Combo.TextBox, {New KeyEventArgs(Keys.Control Or Keys.Down)})
+            KeyDown.Invoke(Combo.TextBox, {New KeyEventArgs(Keys.Control Or Keys.Down)})
             ScreenTests.Pump()
             Dim List = Application.OpenForms.OfType(Of FENSALIXMultiColumnComboSearchableList)().Single()
             Dim Shown = List.Grid.DataGrid.RootTable.Columns.Cast(Of Janus.Windows.GridEX.GridEXColumn)().Where(Function(c) c.Visible).ToList()

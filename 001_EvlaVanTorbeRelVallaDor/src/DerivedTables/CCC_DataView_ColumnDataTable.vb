@@ -489,7 +489,9 @@ Public Class CCC_DataView_ColumnDataTable
 
         Dim Available As Integer = TotalWidth - HorizScrollOffset - Fixed.Sum(Function(r) r.GetFullWidthWithPadding())
         Available = Math.Max(Available, Adjustable.Sum(MinimumWidth))
-        Dim CurrentTotal As Integer = Adjustable.Sum(Function(r) Math.Max(r.ColumnWidth.GetValueOrDefault(), 10))
+        ' A column's share of the room is worked out as if it were at least this wide.
+        Const LeastShareWidth As Integer = 10
+        Dim CurrentTotal As Integer = Adjustable.Sum(Function(r) Math.Max(r.ColumnWidth.GetValueOrDefault(), LeastShareWidth))
 
         Dim Used As Integer = 0
         For i As Integer = 0 To Adjustable.Count - 1
@@ -497,7 +499,7 @@ Public Class CCC_DataView_ColumnDataTable
             If i = Adjustable.Count - 1 Then
                 Width = Available - Used
             Else
-                Width = CInt(Math.Floor(CDbl(Available) * Math.Max(Adjustable(i).ColumnWidth.GetValueOrDefault(), 10) / CurrentTotal))
+                Width = CInt(Math.Floor(CDbl(Available) * Math.Max(Adjustable(i).ColumnWidth.GetValueOrDefault(), LeastShareWidth) / CurrentTotal))
             End If
             Width = Math.Max(Width, MinimumWidth(Adjustable(i)))
             Used += Width

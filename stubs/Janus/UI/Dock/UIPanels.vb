@@ -232,11 +232,16 @@ Namespace Windows.UI.Dock
             Set(value As UIPanelBase)
                 If value Is m_Selected Then Return
                 m_Selected = value
-                If value IsNot Nothing AndAlso m_Tabs.TabPages.Contains(TryCast(value.Parent, TabPage)) Then m_Tabs.SelectedTab = DirectCast(value.Parent, TabPage)
+                Me.ShowSelectedTab()
                 RaiseEvent SelectedPanelChanged(Me, New PanelActionEventArgs(value))
                 If Me.Manager IsNot Nothing Then Me.Manager.RaiseGroupSelectedPanelChanged(Me, value)
             End Set
         End Property
+
+        ''' <summary>Brings the selected panel's tab to the front, where it has one.</summary>
+        Private Sub ShowSelectedTab()
+            If m_Selected IsNot Nothing AndAlso m_Tabs.TabPages.Contains(TryCast(m_Selected.Parent, TabPage)) Then m_Tabs.SelectedTab = DirectCast(m_Selected.Parent, TabPage)
+        End Sub
 
         ''' <summary>Places the member panels: tiled (the longest filling the rest, the others keeping their lengths
         ''' on either side of it), or a captioned tab each for the open ones (Tab and the other styles).</summary>
@@ -253,7 +258,7 @@ Namespace Windows.UI.Dock
                     page.Controls.Add(p)
                     If Not (TypeOf p Is UIPanel AndAlso DirectCast(p, UIPanel).Closed) Then m_Tabs.TabPages.Add(page)
                 Next
-                If m_Selected IsNot Nothing AndAlso m_Tabs.TabPages.Contains(TryCast(m_Selected.Parent, TabPage)) Then m_Tabs.SelectedTab = DirectCast(m_Selected.Parent, TabPage)
+                Me.ShowSelectedTab()
                 m_Tabs.Visible = True
                 m_Tabs.BringToFront()
             Else
