@@ -119,7 +119,7 @@ Public Class FENSALIXMenuCommandToolstrip
     End Sub
 
     Private Sub FENSALIXMenuCommandToolstrip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Click
-        ' No control is passed to the command.
-        m_cmd.Execute(Nothing)
+        ' The command acts for its owner (e.g. the grid whose menu this is), as a button passes itself.
+        m_cmd.Execute(TryCast(m_cmd.Owner, Control))
     End Sub
 End Class

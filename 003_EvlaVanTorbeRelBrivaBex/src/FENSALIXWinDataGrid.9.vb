@@ -7,7 +7,7 @@ Partial Public Class FENSALIXWinDataGrid
     Implements ICCCDataGrid, ICCCCommandOwner, ICCCBindableControl, ICCCGridColumnCustomEditorProvider, IBrivaBexStandardAppearanceLibraryCustomAppearance
 
 
-    Private _ShowRightClickMenu As Boolean
+    Private _ShowRightClickMenu As Boolean = True
 
     ''' <summary>Applies to all grids</summary>
     Private Sub FENSALIXWinDataGrid_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed

@@ -1,0 +1,122 @@
+Imports System.IO
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' The example's Contacts screen as a user works it with the mouse: the grid's right-click menu, a contact's
+''' attachments on the main form's panel.
+''' </summary>
+<Collection("Screens")>
+Public Class ContactsScreenTests
+    Implements IDisposable
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>The panel area is closed again, as the other screen tests find it.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ScreenTests.ScreensHost.Main.PanelIsOpen = False
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>A mouse message at a point of the control, handled as the window system delivers it.</summary>
+    Private Shared Sub Mouse(c As Control, Msg As Integer, Buttons As Integer, At As Drawing.Point)
+        Dim m = Message.Create(c.Handle, Msg, New IntPtr(Buttons), New IntPtr((At.Y << 16) Or (At.X And &HFFFF)))
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {m})
+        ScreenTests.Pump(100)
+    End Sub
+
+    Private Shared Sub LeftClick(c As Control, At As Drawing.Point)
+        Mouse(c, &H201, 1, At)
+        Mouse(c, &H202, 0, At)
+    End Sub
+
+    ''' <summary>The Contacts grid, loaded, with the row showing that last name clicked.</summary>
+    Private Shared Function ContactsGrid(LastName As String) As FENSALIXWinDataGrid
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Grid.WaitForDataToLoad()
+        ScreenTests.Click(Grid, "LastName", LastName)
+        Return Grid
+    End Function
+
+    ''' <summary>
+    ''' A right-click on a Contacts cell opens the grid's menu where the mouse is; its Commands offer Default Report and
+    ''' the Data Source Manager, and its Export to Excel writes the rows to the workbook named in the save dialog.
+    ''' </summary>
+    <Fact>
+    Public Sub GridMenu_OpensWhereRightClickedAndExportsToTheNamedWorkbook()
+        Dim Grid = ContactsGrid("Turing")
+        Dim Cells = Grid.DataGrid
+        Dim Row = Cells.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("LastName").Value) = "Turing")
+        Dim Box = Cells.GetCellDisplayRectangle(Row.Cells("City").ColumnIndex, Row.Index, False)
+        Dim At As New Drawing.Point(Box.X + Box.Width \ 2, Box.Y + Box.Height \ 2)
+        Cursor.Position = Cells.PointToScreen(At)
+        Mouse(Cells, &H204, 2, At)
+        Mouse(Cells, &H205, 0, At)
+        Dim Menu = Grid.ContextMenuStrip
+        Assert.True(Menu IsNot Nothing AndAlso Menu.Visible, "the menu is shown")
+        Assert.Equal(Cells.PointToScreen(At), Menu.Bounds.Location)
+        Dim Commands = Menu.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Commands")
+        Commands.ShowDropDown()
+        Dim Offered = Commands.DropDownItems.OfType(Of ToolStripMenuItem).Where(Function(i) i.Available AndAlso i.Enabled).Select(Function(i) i.Text).ToList()
+        Assert.Contains("Default Report", Offered)
+        Assert.Contains("Data Source Manager...", Offered)
+
+        Dim Workbook As String = Path.Combine(Path.GetTempPath(), "brivabex-grid-menu-contacts.xlsx")
+        File.Delete(Workbook)
+        ScreenTests.Answer(Sub() Commands.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Export to Excel...").PerformClick(), GetType(Form),
+                           Sub(f)
+                               FENSALIXFormLibrary.GetAllChildControls(Of ComboBox)(f, True).Single(Function(c) c.Text = "Contacts.xlsx").Text = Workbook
+                               FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).Single(Function(b) b.Text = "Save").PerformClick()
+                           End Sub)
+        Grid.FindForm().Close()
+        Using Zip As New IO.Compression.ZipArchive(File.OpenRead(Workbook))
+            Using Reader As New StreamReader(Zip.GetEntry("xl/sharedStrings.xml").Open())
+                Dim Strings As String = Reader.ReadToEnd()
+                Assert.Contains("<t>Lovelace</t>", Strings)
+                Assert.Contains("<t>Turing</t>", Strings)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' On an open contact, the user clicks the main form's panel (its tab strip, scrolled with its arrow to the
+    ''' Attachments tab) and that tab; a file added there is listed.
+    ''' </summary>
+    <Fact>
+    Public Sub Attachments_AFileAddedOnAnOpenContactIsListed()
+        Dim Minutes As String = Path.Combine(Path.GetTempPath(), "brivabex-contact-minutes.txt")
+        File.WriteAllText(Minutes, "Minutes of the meeting")
+        Dim Grid = ContactsGrid("Turing")
+        Grid.ViewDetailsCommand.Execute(Grid)
+        ScreenTests.Pump(600)
+
+        Dim Tabs = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(ScreenTests.ScreensHost.Main.pnlMain, True).First(Function(t) t.Visible)
+        Dim Page = Tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text.StartsWith("Attachments"))
+        For Scroll As Integer = 1 To 20
+            If Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page)).X < Tabs.Width - 60 Then Exit For
+            LeftClick(Tabs, New Drawing.Point(Tabs.Width - 8, 10))
+        Next
+        Dim Tab = Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page))
+        LeftClick(Tabs, New Drawing.Point(Tab.X + 10, Tab.Y + Tab.Height \ 2))
+        ScreenTests.Pump()
+        Dim Attachments = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXAttachmentContextPanel)(ScreenTests.ScreensHost.Main, True).Single()
+        Dim Shown As New List(Of String)
+        Try
+            ScreenTests.Answer(Sub() Attachments.AddCommand.Execute(Attachments), GetType(FENSALIXNewAttachmentForm),
+                               Sub(f)
+                                   DirectCast(ExampleHostTests.Named(f, "optLocal"), Janus.Windows.EditControls.UIRadioButton).Checked = True
+                                   ExampleHostTests.Named(f, "txtLocalFilename").Text = Minutes
+                                   ExampleHostTests.Named(f, "txtCaption").Text = "Minutes for Alan"
+                                   DirectCast(ExampleHostTests.Named(f, "btnOK"), Button).PerformClick()
+                               End Sub)
+            ScreenTests.Pump()
+            Shown = Attachments.ListViewAttachments.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        Finally
+            Grid.FindForm().Close()
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_RecordAttachment", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+        End Try
+        Assert.Contains("Minutes for Alan", Shown)
+    End Sub
+
+End Class
