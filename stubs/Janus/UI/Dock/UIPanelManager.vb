@@ -169,6 +169,10 @@ Namespace Windows.UI.Dock
             RaiseEvent GroupSelectedPanelChanged(Me, New GroupSelectedPanelChangedEventArgs(group, panel))
         End Sub
 
+        Friend Sub RaisePanelAutoHideActiveChanged(panel As UIPanelBase)
+            RaiseEvent PanelAutoHideActiveChanged(Me, New PanelActionEventArgs(panel))
+        End Sub
+
 #Region "Panel information from the designer"
 
         Public Sub BeginPanelInfo()

@@ -1,5 +1,6 @@
 ﻿' Stands in for the Janus WinForms controls (not served): the docking panels UIPanelBase, UIPanel, UIPanelGroup
-' and UIPanelInnerContainer, on WinForms panels. Dragging, floating and auto-hide are not rebuilt.
+' and UIPanelInnerContainer, on WinForms panels. Dragging, floating and auto-hide are not rebuilt (an auto-hiding panel
+' is drawn docked, and slides out on the user's first click into it).
 Namespace Windows.UI.Dock
 
     Public Delegate Sub PanelActionEventHandler(sender As Object, e As PanelActionEventArgs)
@@ -99,6 +100,13 @@ Namespace Windows.UI.Dock
 
         Protected Sub UpdateCaption()
             Me.CaptionLabel.Visible = m_CaptionVisible = InheritableBoolean.True AndAlso Not String.IsNullOrEmpty(Me.Text)
+        End Sub
+
+        ''' <summary>Auto-hide is not rebuilt, so a panel left to auto-hide is drawn docked: the user's first click into it
+        ''' (the focus entering it) is its sliding out, which Janus reports.</summary>
+        Protected Overrides Sub OnEnter(e As EventArgs)
+            MyBase.OnEnter(e)
+            If Me.AutoHide AndAlso Me.Manager IsNot Nothing Then Me.Manager.RaisePanelAutoHideActiveChanged(Me)
         End Sub
 
         ''' <summary>Closes the panel: hides it.</summary>
