@@ -65,6 +65,8 @@ Public Class CCCContainerForm
 
     Private Sub m_Form_TextChanged(sender As Object, e As EventArgs) Handles m_Form.TextChanged
         Me.Text = m_Form.Text
+        ' Mono draws the caption of a form that is not top level with its frame, which a new text leaves as it was.
+        If Me.IsHandleCreated Then GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")?.GetMethod("InvalidateNC", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)?.Invoke(Nothing, {Me.Handle})
     End Sub
 
     Private Sub m_Form_FormClosed(sender As Object, e As FormClosedEventArgs) Handles m_Form.FormClosed

@@ -397,6 +397,8 @@ Public Class FENSALIXNoteList
     End Sub
 
     Private Sub grdNotes_GridRefreshed(sender As Object, e As EventArgs) Handles grdNotes.GridLoaded
+        ' The grid's view picker was moved onto this panel (the grid's buttons panel is hidden), so its count is given here.
+        grdNotes.DataViewPickerControl.RecordCount = grdNotes.RecordCount
         RefreshNotesText()
         DisplayAlertsIfRequired()
 

@@ -4,7 +4,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 
 ''' <summary>
 ''' The example's Contacts screen as a user works it with the mouse: the grid's right-click menu, a contact's
-''' attachments on the main form's panel.
+''' attachments and notes on the main form's panel, and the details form's Previous button.
 ''' </summary>
 <Collection("Screens")>
 Public Class ContactsScreenTests
@@ -29,6 +29,19 @@ Public Class ContactsScreenTests
     Private Shared Sub LeftClick(c As Control, At As Drawing.Point)
         Mouse(c, &H201, 1, At)
         Mouse(c, &H202, 0, At)
+    End Sub
+
+    ''' <summary>The user's clicks on the main form's panel: its tab strip scrolled with its right arrow until the tab shows, and the tab.</summary>
+    Private Shared Sub ClickPanelTab(Caption As String)
+        Dim Tabs = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(ScreenTests.ScreensHost.Main.pnlMain, True).First(Function(t) t.Visible)
+        Dim Page = Tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text.StartsWith(Caption))
+        For Scroll As Integer = 1 To 20
+            If Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page)).X < Tabs.Width - 60 Then Exit For
+            LeftClick(Tabs, New Drawing.Point(Tabs.Width - 8, 10))
+        Next
+        Dim Tab = Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page))
+        LeftClick(Tabs, New Drawing.Point(Tab.X + 10, Tab.Y + Tab.Height \ 2))
+        ScreenTests.Pump()
     End Sub
 
     ''' <summary>The Contacts grid, loaded, with the row showing that last name clicked.</summary>
@@ -91,15 +104,7 @@ Public Class ContactsScreenTests
         Grid.ViewDetailsCommand.Execute(Grid)
         ScreenTests.Pump(600)
 
-        Dim Tabs = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(ScreenTests.ScreensHost.Main.pnlMain, True).First(Function(t) t.Visible)
-        Dim Page = Tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text.StartsWith("Attachments"))
-        For Scroll As Integer = 1 To 20
-            If Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page)).X < Tabs.Width - 60 Then Exit For
-            LeftClick(Tabs, New Drawing.Point(Tabs.Width - 8, 10))
-        Next
-        Dim Tab = Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page))
-        LeftClick(Tabs, New Drawing.Point(Tab.X + 10, Tab.Y + Tab.Height \ 2))
-        ScreenTests.Pump()
+        ClickPanelTab("Attachments")
         Dim Attachments = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXAttachmentContextPanel)(ScreenTests.ScreensHost.Main, True).Single()
         Dim Shown As New List(Of String)
         Try
@@ -117,6 +122,57 @@ Public Class ContactsScreenTests
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_RecordAttachment", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
         End Try
         Assert.Contains("Minutes for Alan", Shown)
+    End Sub
+
+    ''' <summary>
+    ''' A contact with two notes: on the panel's Notes tab, its Maintain tab lists them under a count of 2 rows.
+    ''' </summary>
+    <Fact>
+    Public Sub NotesMaintain_CountsTheContactsNotes()
+        Dim Grid = ContactsGrid("Hopper")
+        For Each Note In {"Phoned about the parcel", "Parcel arrived"}
+            FENSALIX_NoteDataTable.AddNewNote(Note, False, False, Grid.SelectedRow, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
+        Next
+        Dim Rows As Integer, Count As String
+        Try
+            Grid.ViewDetailsCommand.Execute(Grid)
+            ScreenTests.Pump(600)
+            ClickPanelTab("Notes")
+            Dim Notes = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXNoteList)(ScreenTests.ScreensHost.Main, True).Single()
+            Dim Pages = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(Notes, True).Single(Function(t) t.TabPages.Cast(Of TabPage).Any(Function(p) p.Text = "Maintain"))
+            Dim Tab = Pages.GetTabRect(Pages.TabPages.Cast(Of TabPage).ToList().FindIndex(Function(p) p.Text = "Maintain"))
+            LeftClick(Pages, New Drawing.Point(Tab.X + Tab.Width \ 2, Tab.Y + Tab.Height \ 2))
+            ScreenTests.Pump()
+            Rows = ScreenTests.GridValues(Notes.grdNotes, "Note").Count
+            Count = ExampleHostTests.Named(Notes.grdNotes.DataViewPickerControl, "lblDataFiltered").Text
+        Finally
+            Grid.FindForm().Close()
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_Note", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+        End Try
+        Assert.Equal(2, Rows)
+        Assert.StartsWith("2 rows", Count)
+    End Sub
+
+    ''' <summary>
+    ''' Previous on Grace Hopper's details shows Alan Turing's, titled as his, with nothing to save (Close, Apply off).
+    ''' </summary>
+    <Fact>
+    Public Sub DetailsPrevious_ShowsThePreviousContactUnchanged()
+        Dim Grid = ContactsGrid("Hopper")
+        Grid.ViewDetailsCommand.Execute(Grid)
+        ScreenTests.Pump(600)
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm).Single()
+        Dim Toolbar = Details.DetailsToolbar
+        DirectCast(Toolbar.PreviousRecordButton, Button).PerformClick()
+        ScreenTests.Pump(600)
+        Dim Title = Details.Text, LastName = Details.DataRow("LastName"), Changed = Details.HasUserEditedData
+        Dim Apply = DirectCast(ExampleHostTests.Named(Toolbar, "btnApply"), Control).Enabled
+        Details.Close()
+        Grid.FindForm().Close()
+        Assert.Equal("Turing", LastName)
+        Assert.Equal("Contacts Details (2)", Title)
+        Assert.False(Changed, "no edit")
+        Assert.False(Apply, "Apply off")
     End Sub
 
 End Class
