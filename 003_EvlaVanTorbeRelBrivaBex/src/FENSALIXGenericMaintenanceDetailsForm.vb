@@ -225,8 +225,8 @@ Public Class FENSALIXGenericMaintenanceDetailsForm
     End Property
 
     Protected Overrides Function GetUniqueStringForContext() As String
-        ' Adding DataSourceID keeps generic forms for different data sources apart.
-        Return Me.Name & "_" & DataSourceID.ToString
+        ' Adding DataSourceID keeps generic forms for different data sources apart; the base keeps the records apart.
+        Return MyBase.GetUniqueStringForContext() & "_" & DataSourceID.ToString
     End Function
 
 #End Region

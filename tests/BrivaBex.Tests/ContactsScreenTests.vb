@@ -125,15 +125,16 @@ Public Class ContactsScreenTests
     End Sub
 
     ''' <summary>
-    ''' A contact with two notes: on the panel's Notes tab, its Maintain tab lists them under a count of 2 rows.
+    ''' A contact with two notes: on the panel's Notes tab, its Maintain tab lists them under a count of 2 rows; after
+    ''' Previous on the details form it lists the previous contact's (none).
     ''' </summary>
     <Fact>
-    Public Sub NotesMaintain_CountsTheContactsNotes()
+    Public Sub NotesMaintain_CountsAndFollowsTheContactsNotes()
         Dim Grid = ContactsGrid("Hopper")
         For Each Note In {"Phoned about the parcel", "Parcel arrived"}
             FENSALIX_NoteDataTable.AddNewNote(Note, False, False, Grid.SelectedRow, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
         Next
-        Dim Rows As Integer, Count As String
+        Dim Rows, PreviousRows As Integer, Count As String
         Try
             Grid.ViewDetailsCommand.Execute(Grid)
             ScreenTests.Pump(600)
@@ -145,12 +146,16 @@ Public Class ContactsScreenTests
             ScreenTests.Pump()
             Rows = ScreenTests.GridValues(Notes.grdNotes, "Note").Count
             Count = ExampleHostTests.Named(Notes.grdNotes.DataViewPickerControl, "lblDataFiltered").Text
+            DirectCast(Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm).Single().DetailsToolbar.PreviousRecordButton, Button).PerformClick()
+            ScreenTests.Pump(1000)
+            PreviousRows = ScreenTests.GridValues(Notes.grdNotes, "Note").Count
         Finally
             Grid.FindForm().Close()
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_Note", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
         End Try
         Assert.Equal(2, Rows)
         Assert.StartsWith("2 rows", Count)
+        Assert.Equal(0, PreviousRows)
     End Sub
 
     ''' <summary>
