@@ -296,7 +296,8 @@ Public Class CCCFieldFactory
                 ParentDataSourceID = CType(Row.Table.DataSet, CCCDataViewDataSet).View(0).DataSourceID.Value
                 CCCLookupFieldLibrary.BuildSentMessagesListDropDownList(sentMessagesListMCC, ParentDataSourceID)
                 Control = sentMessagesListMCC
-            Case CCCFieldType.Calculation
+            Case CCCFieldType.Calculation, CCCFieldType.Expression, CCCFieldType.SQLExpression
+                ' An expression value (a filter's or a bulk update's) is typed in the expression field.
                 Dim lbcTemp As CCCExpressionField = CCCObjectFactory.CreateObject(Of CCCExpressionField)()
                 ' Plain calculations may use any column.
                 lbcTemp.Initialise(AvailableColumns, VallaDor.ColumnType.Unspecified, Nothing, MainDataTableName)

@@ -313,7 +313,15 @@ Namespace Windows.GridEX
             If Me.IsCurrentCellInEditMode Then Me.EndEdit()
             If MyBase.DataSource IsNot Nothing AndAlso Me.BindingContext IsNot Nothing Then
                 Dim cm = TryCast(Me.BindingContext(MyBase.DataSource), CurrencyManager)
-                If cm IsNot Nothing Then cm.EndCurrentEdit()
+                If cm Is Nothing Then Return True
+                ' A record the user added is committed once AddingRecord has not cancelled it, as Janus commits it.
+                Dim Added = TryCast(If(cm.Position >= 0 AndAlso cm.Position < cm.Count, cm.Current, Nothing), DataRowView)
+                If Added IsNot Nothing AndAlso Added.IsNew Then
+                    Dim args As New CancelEventArgs()
+                    RaiseEvent AddingRecord(Me, args)
+                    If args.Cancel Then Return False
+                End If
+                cm.EndCurrentEdit()
             End If
             Return True
         End Function
@@ -999,8 +1007,12 @@ Namespace Windows.GridEX
             Me.Controls.Remove(args.EditControl)
             RaiseEvent EndCustomEdit(Me, args)
             If args.DataChanged Then
-                args.Row.Cells(args.Column).Value = args.Value
+                Dim row = args.Row
+                ' A value given in the new record row adds the record first, as Janus adds it once the user edits that row.
+                If row.RowType = RowType.NewRecord Then MyBase.OnUserAddedRow(New DataGridViewRowEventArgs(row.DgvRow)) : row = Me.GetRow(row.Position)
+                row.Cells(args.Column).Value = args.Value
                 RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(args.Column))
+                RaiseEvent CellEdited(Me, New ColumnActionEventArgs(args.Column))
             End If
         End Sub
 
