@@ -314,9 +314,9 @@ Namespace Windows.GridEX
             If MyBase.DataSource IsNot Nothing AndAlso Me.BindingContext IsNot Nothing Then
                 Dim cm = TryCast(Me.BindingContext(MyBase.DataSource), CurrencyManager)
                 If cm Is Nothing Then Return True
-                ' A record the user added is committed once AddingRecord has not cancelled it, as Janus commits it.
+                ' A record the user added in a custom edit is committed once AddingRecord has not cancelled it, as Janus commits it.
                 Dim Added = TryCast(If(cm.Position >= 0 AndAlso cm.Position < cm.Count, cm.Current, Nothing), DataRowView)
-                If Added IsNot Nothing AndAlso Added.IsNew Then
+                If Added IsNot Nothing AndAlso Added Is m_AddedRecord AndAlso Added.IsNew Then
                     Dim args As New CancelEventArgs()
                     RaiseEvent AddingRecord(Me, args)
                     If args.Cancel Then Return False
@@ -983,6 +983,7 @@ Namespace Windows.GridEX
         End Sub
 
         Private m_CustomEdit As EndCustomEditEventArgs
+        Private m_AddedRecord As Object
 
         ' A Custom column: the InitCustomEdit handler hands a control, shown over the cell until it loses focus.
         Private Sub BeginCustomEdit(rowIndex As Integer, columnIndex As Integer, column As GridEXColumn)
@@ -1009,7 +1010,7 @@ Namespace Windows.GridEX
             If args.DataChanged Then
                 Dim row = args.Row
                 ' A value given in the new record row adds the record first, as Janus adds it once the user edits that row.
-                If row.RowType = RowType.NewRecord Then MyBase.OnUserAddedRow(New DataGridViewRowEventArgs(row.DgvRow)) : row = Me.GetRow(row.Position)
+                If row.RowType = RowType.NewRecord Then MyBase.OnUserAddedRow(New DataGridViewRowEventArgs(row.DgvRow)) : row = Me.GetRow(row.Position) : m_AddedRecord = row.DataRow
                 row.Cells(args.Column).Value = args.Value
                 RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(args.Column))
                 RaiseEvent CellEdited(Me, New ColumnActionEventArgs(args.Column))
