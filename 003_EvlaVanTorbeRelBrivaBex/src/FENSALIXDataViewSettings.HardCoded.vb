@@ -350,8 +350,13 @@ Partial Public Class FENSALIXDataViewSettings
     Protected Overridable Sub SetupFilter()
         If m_AllowFiltering Then
 
-            ' The filter grid's columns were in its lost design-time layout: its filters' own columns stand in.
-            If GridFilter.RootTable.Columns.Count = 0 Then GridFilter.SetDataBinding(DataSet.Filters, "")
+            ' The filter grid's columns were in its lost design-time layout: the filter's columns the code names stand in,
+            ' those of an advanced filter hidden until Advanced shows them.
+            If GridFilter.RootTable.Columns.Count = 0 Then
+                For Each ColumnName As String In {"ExpressionAndOr", "StartBrackets", "Expression1", "Operator", "Expression2Type", "Expression2", "EndBrackets"}
+                    GridFilter.RootTable.Columns.Add(ColumnName).Visible = {"Expression1", "Operator", "Expression2"}.Contains(ColumnName)
+                Next
+            End If
             'populate all available filter operators
             LoadFilterOperators()
 
