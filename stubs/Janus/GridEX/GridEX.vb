@@ -313,7 +313,15 @@ Namespace Windows.GridEX
             If Me.IsCurrentCellInEditMode Then Me.EndEdit()
             If MyBase.DataSource IsNot Nothing AndAlso Me.BindingContext IsNot Nothing Then
                 Dim cm = TryCast(Me.BindingContext(MyBase.DataSource), CurrencyManager)
-                If cm IsNot Nothing Then cm.EndCurrentEdit()
+                If cm Is Nothing Then Return True
+                ' A record the user added in a custom edit is committed once AddingRecord has not cancelled it, as Janus commits it.
+                Dim Added = TryCast(If(cm.Position >= 0 AndAlso cm.Position < cm.Count, cm.Current, Nothing), DataRowView)
+                If Added IsNot Nothing AndAlso Added Is m_AddedRecord AndAlso Added.IsNew Then
+                    Dim args As New CancelEventArgs()
+                    RaiseEvent AddingRecord(Me, args)
+                    If args.Cancel Then Return False
+                End If
+                cm.EndCurrentEdit()
             End If
             Return True
         End Function
@@ -975,6 +983,7 @@ Namespace Windows.GridEX
         End Sub
 
         Private m_CustomEdit As EndCustomEditEventArgs
+        Private m_AddedRecord As Object
 
         ' A Custom column: the InitCustomEdit handler hands a control, shown over the cell until it loses focus.
         Private Sub BeginCustomEdit(rowIndex As Integer, columnIndex As Integer, column As GridEXColumn)
@@ -999,8 +1008,12 @@ Namespace Windows.GridEX
             Me.Controls.Remove(args.EditControl)
             RaiseEvent EndCustomEdit(Me, args)
             If args.DataChanged Then
-                args.Row.Cells(args.Column).Value = args.Value
+                Dim row = args.Row
+                ' A value given in the new record row adds the record first, as Janus adds it once the user edits that row.
+                If row.RowType = RowType.NewRecord Then MyBase.OnUserAddedRow(New DataGridViewRowEventArgs(row.DgvRow)) : row = Me.GetRow(row.Position) : m_AddedRecord = row.DataRow
+                row.Cells(args.Column).Value = args.Value
                 RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(args.Column))
+                RaiseEvent CellEdited(Me, New ColumnActionEventArgs(args.Column))
             End If
         End Sub
 
