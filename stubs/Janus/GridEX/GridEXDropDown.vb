@@ -23,6 +23,22 @@ Namespace Windows.GridEX
             End Get
         End Property
 
+        ''' <summary>The combo this list drops from (Nothing for a grid's drop-down).</summary>
+        Friend Property Combo As EditControls.MultiColumnCombo
+
+        ''' <summary>
+        ''' Unbound mode: adds a row of values. A combo's list that has no columns (its design-time layout is lost) takes
+        ''' the combo's ValueMember and DisplayMember as its columns, in that order, only the DisplayMember shown.
+        ''' </summary>
+        Public Shadows Function AddItem(ParamArray values As Object()) As GridEXRow
+            If Me.RootTable.Columns.Count = 0 AndAlso Me.Combo IsNot Nothing Then
+                For Each Key In {Me.Combo.ValueMember, Me.Combo.DisplayMember}.Where(Function(k) k <> "").Distinct()
+                    Me.RootTable.Columns.Add(Key).Visible = (Key = Me.Combo.DisplayMember)
+                Next
+            End If
+            Return MyBase.AddItem(values)
+        End Function
+
         Public Property RowHeight As Integer
             Get
                 Return Me.RowTemplate.Height

@@ -33,6 +33,7 @@ Namespace Windows.GridEX.EditControls
         Public Sub New()
             Me.ButtonStyle = EditButtonStyle.DropDown
             m_List.Dock = DockStyle.Fill
+            m_List.Combo = Me
             ' The list lives in a drop-down that is not shown yet: its own binding context lets it hold rows already.
             m_List.BindingContext = New BindingContext()
             m_List.ReadOnly = True
