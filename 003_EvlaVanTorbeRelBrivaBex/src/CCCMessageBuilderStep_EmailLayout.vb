@@ -1228,6 +1228,8 @@ Public Class CCCMessageBuilderStep_EmailLayout
 
         'This is required because image.Images will not show v:imagedata images in MSO.
         Dim doc As HtmlDocument = HtmlTextBox1.webBrowserBody.Document
+        ' A browser with no engine (Mono's) has no document: it shows no images to load.
+        If doc Is Nothing Then Exit Sub
 
         For Each img As HtmlElement In doc.Images
             Call ProcessHtmlImageElementToLoad(img)

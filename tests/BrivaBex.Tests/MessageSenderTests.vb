@@ -35,13 +35,14 @@ Public Class MessageSenderTests
         Available.WaitForDataToLoad()
         Available.DataGrid.SelectedItems.Add(Enumerable.Range(0, Available.DataGrid.RowCount).First(Function(p) CStr(CType(Available.DataGrid.GetRow(p).DataRow, DataRowView)("DataSourceColumnName")) = "FirstName"))
         Columns.ColumnAllocateUnallocate_AllocateUnallocate(Nothing, New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
-        ' Criteria, filter and sort as they come; the layout in plain text (the HTML editor needs a web browser).
+        ' Criteria, filter and sort as they come; the e-mail step is reached with no error, and its layout taken in plain
+        ' text with the step's own radio button (the HTML editor needs a web browser).
         While Not TypeOf Builder.CurrentStep Is CCCMessageBuilderStep_EmailLayout
             Builder.NextStep()
             ScreenTests.Pump()
         End While
-        Application.OpenForms.OfType(Of FENSALIXExceptionMessage).ToList().ForEach(Sub(f) f.Close())
-        CObj(Builder.CurrentStep).SelectedEmailFormat = TextFormat.PlainTextFile
+        Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage))
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ExampleHostTests.Named(Builder.CurrentStep, "UiRadioButton3"), {EventArgs.Empty})
         ExampleHostTests.Named(Builder.CurrentStep, "txtToAddress").Text = "club@example.com"
         ExampleHostTests.Named(Builder.CurrentStep, "txtEmailSubject").Text = "Club news"
         ExampleHostTests.Named(Builder.CurrentStep, "txtPlainText").Text = "See the calendar."
