@@ -105,7 +105,7 @@ Public Class CCCMessageSenderStep_PreviewEmails
             'If there was an error generating an email message then Show the default values on this row
             Dim UnBoundRowsFilter As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(TempEmailTable)
             ' Rows with a non-empty ErrorMessage get the white and red format.
-            UnBoundRowsFilter.Filters.SetColumnFilter(TempEmailTable.ErrorMessageColumn, "", FilterOperator.OperatorNotEquals)
+            UnBoundRowsFilter.Filters.SetColumnFilter(TempEmailTable.ErrorMessageColumn, "", FilterOperator.OperatorNotIsBlank)
             Dim UnBoundRowsFormat As FENSALIX_DataView_ConditionalFormattingExpressionRow
             UnBoundRowsFormat = .Formats.AddRow(Color.White, Color.Red, False, False, False, UnBoundRowsFilter, "")
 

@@ -65,16 +65,33 @@ Public Class MessageSenderTests
             ScreenTests.Answer(Sub() Selection.MessageToolbar.SendEmailCommand.Execute(Selection.MessageToolbar), GetType(FENSALIXMessageSender),
                 Sub(f)
                     Dim Sender = DirectCast(f, FENSALIXMessageSender)
-                    Shown = Sender.CurrentStep.GetType().Name
-                    Errors = String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text))))
-                    MessageCount = CObj(Sender.MessageWriter).Data.MessageCount
-                    ' Next saves the previewed e-mails; the sending step runs and hands on to the final step.
-                    Sender.NextStep()
-                    ScreenTests.Pump()
-                    Ended = Sender.CurrentStep.GetType().Name
-                    Errors &= String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text)))) & Sender.SendingRules.GetBrokenRulesText()
-                    Sender.Close()
+                    Dim Previews = ScreenTests.Grid(Sender.CurrentStep, "grdEmails")
+                    ' The step generates the e-mails as it is reached (pumping messages meanwhile); its grid then lists them.
+                    Dim Until = Date.Now.AddSeconds(30)
+                    Dim Ready As New Timer With {.Interval = 200}
+                    AddHandler Ready.Tick, Sub()
+                                               If Previews.DataTable Is Nothing AndAlso Date.Now < Until Then Return
+                                               Ready.Dispose()
+                                               Try
+                                                   Shown = Sender.CurrentStep.GetType().Name
+                                                   Errors = String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text))))
+                                                   MessageCount = ScreenTests.GridValues(Previews, "RecipientAddress").Count
+                                                   ' Next saves the previewed e-mails; the sending step runs and hands on to the final step.
+                                                   Sender.NextStep()
+                                                   ScreenTests.Pump()
+                                                   Ended = Sender.CurrentStep.GetType().Name
+                                                   Errors &= String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text)))) & Sender.SendingRules.GetBrokenRulesText()
+                                               Catch ex As Exception
+                                                   Errors &= ex.Message
+                                               Finally
+                                                   Sender.Close()
+                                               End Try
+                                           End Sub
+                    Ready.Start()
                 End Sub)
+            While Application.OpenForms.OfType(Of FENSALIXMessageSender).Any()
+                ScreenTests.Pump(100)
+            End While
             Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
             Contacts.TableAdapter.Load(Contacts, FENSALIXDataViewDataSet.CreateDataViewDefault(Contacts))
             Assert.NotEmpty(Contacts.Rows)
