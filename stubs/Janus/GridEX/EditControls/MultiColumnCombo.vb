@@ -256,10 +256,11 @@ Namespace Windows.GridEX.EditControls
             Next
         End Sub
 
-        ''' <summary>True where text is typed that matches no record.</summary>
+        ''' <summary>True where text is typed that matches no record (nor the chosen record's display text).</summary>
         Public ReadOnly Property NotInList As Boolean
             Get
-                Return Me.TextBox.Text <> "" AndAlso Me.IndexOfValue(m_Value) < 0
+                Dim i = Me.IndexOfValue(m_Value)
+                Return Me.TextBox.Text <> "" AndAlso (i < 0 OrElse Not String.Equals(Convert.ToString(Member(m_List.GetRow(i).DataRow, Me.DisplayMember)), Me.TextBox.Text, StringComparison.CurrentCultureIgnoreCase))
             End Get
         End Property
 
