@@ -313,10 +313,13 @@ Namespace Windows.UI.CommandBars
             m_Strip = New ContextMenuStrip()
             Dim items = UICommandManager.BuildItems(Me.Commands, Me.CommandManager, True)
             m_Strip.Items.AddRange(items)
-            ' A click on an item reaches this menu's CommandClick as well as the manager's.
+            ' A click on an item reaches this menu's CommandClick as well as the manager's; the menu's is given the menu's own
+            ' command of that key (as Janus gives it), where the item holds the manager's.
             For Each it In AllItems(m_Strip.Items)
                 Dim cmd = TryCast(it.Tag, UICommand)
-                If cmd IsNot Nothing AndAlso cmd.Commands.Count = 0 Then AddHandler it.Click, Sub(s, e) RaiseEvent CommandClick(Me, New CommandEventArgs(cmd))
+                If cmd Is Nothing OrElse cmd.Commands.Count > 0 Then Continue For
+                Dim own = If(Me.Commands.Contains(cmd), cmd, If(Me.Commands.FirstOrDefault(Function(o) o.Key = cmd.Key), cmd))
+                AddHandler it.Click, Sub(s, e) RaiseEvent CommandClick(Me, New CommandEventArgs(own))
             Next
             AddHandler m_Strip.Closing, Sub(s, e)
                                             Dim args As New CommandClosingEventArgs(Nothing)
