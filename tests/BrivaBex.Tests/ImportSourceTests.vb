@@ -10,8 +10,9 @@ Public Class ImportSourceTests
     End Sub
 
     ''' <summary>
-    ''' The Source Format drop-down's button opens its list of formats; "Flat Text File (Delimited)" clicked in it is
-    ''' taken (the list closes) and shown in the drop-down, and Next (a file named) goes on to the fields step.
+    ''' A Source Format typed that is not in the list (CSV) is refused with the step's message; the drop-down's button
+    ''' opens its list of formats, "Flat Text File (Delimited)" clicked in it is taken (the list closes) and shown, and
+    ''' Next (a file named) goes on to the fields step, where the Down key in the Data Source drop-down takes Contacts from its list.
     ''' </summary>
     <Fact>
     Public Sub ImportDefinitionBuilder_SourceFormatPickedFromItsList()
@@ -19,13 +20,19 @@ Public Class ImportSourceTests
         File.WriteAllText(Csv, "FirstName,LastName" & vbCrLf & "Edsger,Dijkstra" & vbCrLf)
         Dim Selection = ScreenTests.OpenScreen(Of FENSALIXImportDefinitionBuilderSelectionForm)("Import Definitions")
         Dim Definitions = ScreenTests.Grid(Selection, "grdImportDefinition")
-        Dim Dropped As Boolean, Shown As String = Nothing, Reached As String = Nothing
+        Dim Refused As String = Nothing, Dropped As Boolean, Shown As String = Nothing, Reached As String = Nothing, Destination As Object = Nothing
         Try
             ScreenTests.Answer(Sub() Definitions.NewRecordCommand.Execute(Definitions),
                 GetType(FENSALIXImportDefinitionBuilder), Sub(f)
                                                               Dim Builder = DirectCast(f, FENSALIXImportDefinitionBuilder)
                                                               Dim Combo = DirectCast(ExampleHostTests.Named(Builder, "cboImportSourceType"), Janus.Windows.GridEX.EditControls.MultiColumnCombo)
                                                               Try
+                                                                  Combo.TextBox.Text = "CSV"
+                                                                  Builder.NextStep()
+                                                                  ScreenTests.Pump()
+                                                                  Dim Message = Application.OpenForms.Cast(Of Form).Where(Function(m) m IsNot Builder AndAlso FENSALIXFormLibrary.GetAllChildControls(Of Control)(m, True).Any(Function(c) c.Text.Contains("Please select an import source type from the list."))).ToList()
+                                                                  Refused = Builder.CurrentStep.StepName & " " & Message.Count
+                                                                  Message.ForEach(Sub(m) m.Close())
                                                                   Combo.Controls.OfType(Of Button)().Single().PerformClick()
                                                                   ScreenTests.Pump()
                                                                   Dim List = Combo.DropDownList
@@ -41,14 +48,22 @@ Public Class ImportSourceTests
                                                                   ExampleHostTests.Named(ExampleHostTests.Named(Builder, "CccFileOptions_FileType1"), "txtFilename").Text = Csv
                                                                   Builder.NextStep()
                                                                   Reached = Builder.CurrentStep.StepName
+                                                                  Dim Source = DirectCast(ExampleHostTests.Named(ExampleHostTests.Named(Builder, "ImportDataSourceDestinationPicker"), "cfcDataSourceID"), CCCField)
+                                                                  For Each Raise In {"OnKeyDown", "OnKeyUp"}
+                                                                      GetType(Control).GetMethod(Raise, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(CObj(Source.DataControl).TextBox, {New KeyEventArgs(Keys.Down)})
+                                                                  Next
+                                                                  ScreenTests.Pump()
+                                                                  Destination = Source.DataControl.Text
                                                               Finally
                                                                   Builder.ImportDefinition.RejectChanges()
                                                                   Builder.Close()
                                                               End Try
                                                           End Sub)
+            Assert.Equal("Specify File/Database Import Options 1", Refused)
             Assert.False(Dropped)
             Assert.Equal("Flat Text File (Delimited)", Shown)
             Assert.Equal("Define File/Database Import Fields", Reached)
+            Assert.Equal("Contacts", Destination)
         Finally
             Selection.Close()
             File.Delete(Csv)
