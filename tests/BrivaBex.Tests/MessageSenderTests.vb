@@ -35,13 +35,14 @@ Public Class MessageSenderTests
         Available.WaitForDataToLoad()
         Available.DataGrid.SelectedItems.Add(Enumerable.Range(0, Available.DataGrid.RowCount).First(Function(p) CStr(CType(Available.DataGrid.GetRow(p).DataRow, DataRowView)("DataSourceColumnName")) = "FirstName"))
         Columns.ColumnAllocateUnallocate_AllocateUnallocate(Nothing, New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
-        ' Criteria, filter and sort as they come; the layout in plain text (the HTML editor needs a web browser).
+        ' Criteria, filter and sort as they come; the e-mail step is reached with no error, and its layout taken in plain
+        ' text with the step's own radio button (the HTML editor needs a web browser).
         While Not TypeOf Builder.CurrentStep Is CCCMessageBuilderStep_EmailLayout
             Builder.NextStep()
             ScreenTests.Pump()
         End While
-        Application.OpenForms.OfType(Of FENSALIXExceptionMessage).ToList().ForEach(Sub(f) f.Close())
-        CObj(Builder.CurrentStep).SelectedEmailFormat = TextFormat.PlainTextFile
+        Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage))
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ExampleHostTests.Named(Builder.CurrentStep, "UiRadioButton3"), {EventArgs.Empty})
         ExampleHostTests.Named(Builder.CurrentStep, "txtToAddress").Text = "club@example.com"
         ExampleHostTests.Named(Builder.CurrentStep, "txtEmailSubject").Text = "Club news"
         ExampleHostTests.Named(Builder.CurrentStep, "txtPlainText").Text = "See the calendar."
@@ -64,16 +65,33 @@ Public Class MessageSenderTests
             ScreenTests.Answer(Sub() Selection.MessageToolbar.SendEmailCommand.Execute(Selection.MessageToolbar), GetType(FENSALIXMessageSender),
                 Sub(f)
                     Dim Sender = DirectCast(f, FENSALIXMessageSender)
-                    Shown = Sender.CurrentStep.GetType().Name
-                    Errors = String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text))))
-                    MessageCount = CObj(Sender.MessageWriter).Data.MessageCount
-                    ' Next saves the previewed e-mails; the sending step runs and hands on to the final step.
-                    Sender.NextStep()
-                    ScreenTests.Pump()
-                    Ended = Sender.CurrentStep.GetType().Name
-                    Errors &= String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text)))) & Sender.SendingRules.GetBrokenRulesText()
-                    Sender.Close()
+                    Dim Previews = ScreenTests.Grid(Sender.CurrentStep, "grdEmails")
+                    ' The step generates the e-mails as it is reached (pumping messages meanwhile); its grid then lists them.
+                    Dim Until = Date.Now.AddSeconds(30)
+                    Dim Ready As New Timer With {.Interval = 200}
+                    AddHandler Ready.Tick, Sub()
+                                               If Previews.DataTable Is Nothing AndAlso Date.Now < Until Then Return
+                                               Ready.Dispose()
+                                               Try
+                                                   Shown = Sender.CurrentStep.GetType().Name
+                                                   Errors = String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text))))
+                                                   MessageCount = ScreenTests.GridValues(Previews, "RecipientAddress").Count
+                                                   ' Next saves the previewed e-mails; the sending step runs and hands on to the final step.
+                                                   Sender.NextStep()
+                                                   ScreenTests.Pump()
+                                                   Ended = Sender.CurrentStep.GetType().Name
+                                                   Errors &= String.Join(vbLf, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Select(Function(x) String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(x, True).Select(Function(c) c.Text)))) & Sender.SendingRules.GetBrokenRulesText()
+                                               Catch ex As Exception
+                                                   Errors &= ex.Message
+                                               Finally
+                                                   Sender.Close()
+                                               End Try
+                                           End Sub
+                    Ready.Start()
                 End Sub)
+            While Application.OpenForms.OfType(Of FENSALIXMessageSender).Any()
+                ScreenTests.Pump(100)
+            End While
             Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
             Contacts.TableAdapter.Load(Contacts, FENSALIXDataViewDataSet.CreateDataViewDefault(Contacts))
             Assert.NotEmpty(Contacts.Rows)

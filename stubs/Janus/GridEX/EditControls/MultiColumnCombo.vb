@@ -33,6 +33,7 @@ Namespace Windows.GridEX.EditControls
         Public Sub New()
             Me.ButtonStyle = EditButtonStyle.DropDown
             m_List.Dock = DockStyle.Fill
+            m_List.Combo = Me
             ' The list lives in a drop-down that is not shown yet: its own binding context lets it hold rows already.
             m_List.BindingContext = New BindingContext()
             m_List.ReadOnly = True
@@ -255,10 +256,11 @@ Namespace Windows.GridEX.EditControls
             Next
         End Sub
 
-        ''' <summary>True where text is typed that matches no record.</summary>
+        ''' <summary>True where text is typed that matches no record (nor the chosen record's display text).</summary>
         Public ReadOnly Property NotInList As Boolean
             Get
-                Return Me.TextBox.Text <> "" AndAlso Me.IndexOfValue(m_Value) < 0
+                Dim i = Me.IndexOfValue(m_Value)
+                Return Me.TextBox.Text <> "" AndAlso (i < 0 OrElse Not String.Equals(Convert.ToString(Member(m_List.GetRow(i).DataRow, Me.DisplayMember)), Me.TextBox.Text, StringComparison.CurrentCultureIgnoreCase))
             End Get
         End Property
 
