@@ -49,8 +49,9 @@ Public Class FENSALIXTroubleshooterJobFactory
 
     ''' <summary>
     ''' Looks for jobs only in this assembly and creates each one just to read its name and
-    ''' description. Any exception, such as one from GetTypes or a JobName, gives an empty array
-    ''' rather than a partial list.
+    ''' description. Types of the assembly that cannot be loaded (an assembly it references lacks
+    ''' what they name) are passed over; any other exception, such as one from a JobName, gives an
+    ''' empty array rather than a partial list.
     ''' </summary>
     Public Shared Function GetAllTroubleshooterJobs() As FENSALIXTroubleshooterJobInfo()
         Try
@@ -60,7 +61,14 @@ Public Class FENSALIXTroubleshooterJobFactory
 
                 'Now go through each type to see if it is a FENSALIXBaseTroubleshootingJob
                 Dim assemblyDefinedTypes As New List(Of FENSALIXTroubleshooterJobInfo)()
-                For Each corvidType As Type In corvidAssembly.GetTypes()
+                Dim corvidTypes As Type()
+                Try
+                    corvidTypes = corvidAssembly.GetTypes()
+                Catch ex As System.Reflection.ReflectionTypeLoadException
+                    ' The types that did load, Nothing in place of each that did not.
+                    corvidTypes = ex.Types
+                End Try
+                For Each corvidType As Type In corvidTypes
                     If TypeIsAJob(corvidType) = True Then
                         Dim Job As FENSALIXBaseTroubleshootingJob = CreateJobFromType(corvidType)
                         ' Types that cannot be constructed are skipped without a message.
