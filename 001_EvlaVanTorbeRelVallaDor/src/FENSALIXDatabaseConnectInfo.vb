@@ -506,11 +506,13 @@ Public Class FENSALIXDatabaseConnectInfo
     End Sub
 
     ''' <summary>
-    ''' Returns the database version of this DBInfo.
+    ''' Returns the database version of this DBInfo, read from the database the first time it is
+    ''' asked for (Nothing where the database has no version).
     ''' </summary>
     Private m_DatabaseVersion As FENSALIXVersion = Nothing
     Public ReadOnly Property DatabaseVersion() As FENSALIXVersion
         Get
+            If Not Me.HasCalculatedDatabaseVersion Then Me.SetDatabaseVersion(FENSALIXVersionLibrary.GetDatabaseVersion(Me))
             Return Me.m_DatabaseVersion
         End Get
     End Property

@@ -827,9 +827,10 @@ Partial Class CCCbaseAboutBox
         '
         Me.lblVersion.BackColor = System.Drawing.Color.Transparent
         Me.lblVersion.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblVersion.Location = New System.Drawing.Point(99, 188)
+        ' The width of the header, and as tall as a line of its font: Mono draws no line of a label that it cannot show whole.
+        Me.lblVersion.Location = New System.Drawing.Point(0, 188)
         Me.lblVersion.Name = "lblVersion"
-        Me.lblVersion.Size = New System.Drawing.Size(309, 12)
+        Me.lblVersion.Size = New System.Drawing.Size(508, 20)
         Me.lblVersion.TabIndex = 13
         Me.lblVersion.Text = "Version: 0.0.0"
         Me.lblVersion.TextAlign = System.Drawing.ContentAlignment.MiddleCenter

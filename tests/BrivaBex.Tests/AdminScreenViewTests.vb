@@ -30,4 +30,37 @@ Public Class AdminScreenViewTests
         Assert.Equal({5, 5}, Listed.ToArray())
     End Sub
 
+    ''' <summary>The About box's header draws the program's version, whole, under its logos.</summary>
+    <Fact>
+    Public Sub AboutBox_HeaderDrawsTheVersion()
+        Dim Inked As Integer = -1
+        Dim Fits As Boolean
+        ScreenTests.Answer(Sub() ScreenTests.MenuItem("About").PerformClick(),
+                           GetType(CCCbaseAboutBox), Sub(f)
+                                                         Dim Version = ExampleHostTests.Named(f, "lblVersion")
+                                                         Fits = Version.PreferredSize.Width <= Version.Width AndAlso Version.PreferredSize.Height <= Version.Height
+                                                         Using Drawn As New Drawing.Bitmap(Version.Width, Version.Height)
+                                                             Version.DrawToBitmap(Drawn, New Drawing.Rectangle(Drawing.Point.Empty, Version.Size))
+                                                             Inked = Enumerable.Range(0, Drawn.Width * Drawn.Height).Count(Function(i) Drawn.GetPixel(i Mod Drawn.Width, i \ Drawn.Width).GetBrightness() < 0.5F)
+                                                         End Using
+                                                         f.Close()
+                                                     End Sub)
+        Assert.True(Inked > 0, "the version is drawn")
+        Assert.True(Fits, "the version fits its label")
+    End Sub
+
+    ''' <summary>The About box's databases tab gives each database's version (that of its framework scripts).</summary>
+    <Fact>
+    Public Sub AboutBox_DatabasesShowTheirVersion()
+        Dim Versions As New List(Of String)
+        ScreenTests.Answer(Sub() ScreenTests.MenuItem("About").PerformClick(),
+                           GetType(CCCbaseAboutBox), Sub(f)
+                                                         Dim Databases = DirectCast(f.Controls.Find("grdDBInfo", True).Single(), Janus.Windows.GridEX.GridEX)
+                                                         Versions.AddRange(Databases.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("DatabaseVersion").FormattedValue)))
+                                                         f.Close()
+                                                     End Sub)
+        Dim Scripts As String = FENSALIXVersionLibrary.GetDatabaseCAFVersion(FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "CCCFramework").ToString()
+        Assert.Equal({Scripts, Scripts}, Versions.ToArray())
+    End Sub
+
 End Class
