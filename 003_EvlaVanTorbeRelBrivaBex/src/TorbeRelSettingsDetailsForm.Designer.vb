@@ -53,7 +53,7 @@ Partial Class TorbeRelSettingsDetailsForm
         'cfcSystemSettingArea
         '
         Me.cfcSystemSettingArea.CaptionOverride = "Setting Area"
-        Me.cfcSystemSettingArea.ColumnNameForBinding = "SystemSettingAreaID"
+        Me.cfcSystemSettingArea.ColumnNameForBinding = "SystemSettingArea"
         Me.cfcSystemSettingArea.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cfcSystemSettingArea.IsReadOnlyOverride = True
         Me.cfcSystemSettingArea.IsRequiredFieldOverride = True
@@ -66,7 +66,7 @@ Partial Class TorbeRelSettingsDetailsForm
         'cfcSettingType
         '
         Me.cfcSettingType.CaptionOverride = "Setting Type"
-        Me.cfcSettingType.ColumnNameForBinding = "SystemSettingTypeID"
+        Me.cfcSettingType.ColumnNameForBinding = "SystemSettingType"
         Me.cfcSettingType.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cfcSettingType.IsReadOnlyOverride = True
         Me.cfcSettingType.IsRequiredFieldOverride = True

@@ -63,4 +63,39 @@ Public Class AdminScreenViewTests
         Assert.Equal({Scripts, Scripts}, Versions.ToArray())
     End Sub
 
+    ''' <summary>A user's double-click on the grid's cell of that column in the row showing that value.</summary>
+    Private Shared Sub DoubleClick(g As FENSALIXWinDataGrid, Column As String, Value As String)
+        ScreenTests.Click(g, Column, Value)
+        ' The mouse is still over the cell the click was on.
+        Dim At = g.DataGrid.PointToClient(Cursor.Position)
+        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New MouseEventArgs(MouseButtons.Left, 2, At.X, At.Y, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' The system settings list shows each setting's value in its Setting To Display column; a setting double-clicked
+    ''' opens its details, which name its area and type.
+    ''' </summary>
+    <Fact>
+    Public Sub SystemSettings_ListShowsTheValuesAndDetailsNameTheAreaAndType()
+        Dim Settings = ScreenTests.OpenScreen(Of TorbeRelSettingsListForm)("System Settings")
+        DirectCast(ExampleHostTests.Named(Settings, "cmbSystemArea"), Janus.Windows.GridEX.EditControls.MultiColumnCombo).Value = Guid.Empty
+        ScreenTests.Pump()
+        Dim List = ScreenTests.Grid(Settings, "grdSystemSettings")
+        Dim Shown = Function(Description As String) Convert.ToString(List.DataGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("Description").Value) = Description).Cells("SettingToDisplay").FormattedValue)
+        List.WaitForDataToLoad()
+        Dim Values = {Shown("Wrong passwords in a row before an account is locked"), Shown("Record the audit trail")}
+        Dim Named As New Dictionary(Of String, String)
+        ScreenTests.Answer(Sub() DoubleClick(List, "Description", "Wrong passwords in a row before an account is locked"),
+                           GetType(TorbeRelSettingsDetailsForm), Sub(f)
+                                                                     For Each Field In {"cfcSystemSettingArea", "cfcSettingType"}
+                                                                         Named(Field) = String.Join("|", FENSALIXFormLibrary.GetAllChildControls(Of Control)(ExampleHostTests.Named(f, Field), True).Where(Function(c) c.Visible).Select(Function(c) c.Text))
+                                                                     Next
+                                                                     f.Close()
+                                                                 End Sub)
+        Settings.Close()
+        Assert.Equal({"3", "1"}, Values)
+        Assert.Contains("Security", Named("cfcSystemSettingArea"))
+        Assert.Contains("Whole number", Named("cfcSettingType"))
+    End Sub
+
 End Class
