@@ -313,6 +313,9 @@ Public Class FENSALIXHelpTopicListForm
     Public Sub NavigateToSelectedRow()
         Dim ActiveRow As FENSALIX_HelpTopicRow = TryCast(grdHelpTopics.SelectedRow, FENSALIX_HelpTopicRow)
         If ActiveRow IsNot Nothing Then
+            ' The page is written before the browser is pointed at it, as for a topic selected by default (a browser with
+            ' no engine, as Mono's here, raises no Navigating that would write it).
+            FENSALIX_HelpTopicDataTable.EnsureHelpTopicsAreUpToDate(ActiveRow, True)
             webBrowserBody.Navigate(ActiveRow.GetFilePath)
         End If
     End Sub

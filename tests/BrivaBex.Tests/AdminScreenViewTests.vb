@@ -13,6 +13,71 @@ Public Class AdminScreenViewTests
     Public Sub New(Host As ScreenTests.ScreensHost)
     End Sub
 
+    ''' <summary>
+    ''' Runs Look on the help topics screen (opened from the Screens menu) with a topic and one under it, and a second
+    ''' topic, saved in the database.
+    ''' </summary>
+    Private Shared Sub WithHelpTopics(Look As Action(Of FENSALIXWinDataGrid))
+        Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Topics = {"'a1e5a1e5-0000-4000-8000-000000000001', NULL, 'Starting the program', '<p>Log in, then open a screen from the Screens menu.</p>', 1",
+                      "'a1e5a1e5-0000-4000-8000-000000000002', 'a1e5a1e5-0000-4000-8000-000000000001', 'The contacts grid', '<p>Double-click a contact to open it.</p>', 1",
+                      "'a1e5a1e5-0000-4000-8000-000000000003', NULL, 'Reports', '<p>Reports print the rows.</p>', 2"}
+        For Each Topic In Topics
+            CCCSQLUpgradeLibrary.ExecSQLCore("INSERT INTO _CCC_HelpTopic (HelpTopicID, ParentHelpTopicID, Title, ContentText, SortOrder, IsDeleted, IsDevelOnly, IsFixed) VALUES (" & Topic & ", 0, 0, 0)", Db, "", New FENSALIXBrokenRulesList, False)
+        Next
+        Try
+            Dim Help = ScreenTests.OpenScreen(Of FENSALIXHelpTopicListForm)("Help Topics")
+            Try
+                Look(ScreenTests.Grid(Help, "grdHelpTopics"))
+            Finally
+                Help.Close()
+            End Try
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_HelpTopic WHERE HelpTopicID LIKE 'a1e5a1e5-%'", Db, "", New FENSALIXBrokenRulesList, False)
+        End Try
+    End Sub
+
+    ''' <summary>The titles a user sees of these topics: the first shown column's cells of the shown rows, in order.</summary>
+    Private Shared Function ShownTitles(g As FENSALIXWinDataGrid) As String()
+        Dim First = g.DataGrid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).First()
+        Dim Ours = {"Starting the program", "The contacts grid", "Reports"}
+        Return g.DataGrid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible AndAlso Ours.Contains(Convert.ToString(r.Cells("Title").Value))).Select(Function(r) First.HeaderText & ": " & Convert.ToString(r.Cells(First.Index).FormattedValue)).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The help topics show as a tree of their titles: the topics at the top, a topic's + expanding it (a click on its
+    ''' row, then the right arrow key) to show the topic under it.
+    ''' </summary>
+    <Fact>
+    Public Sub HelpTopics_ShowTheTitlesAsATree()
+        Dim Collapsed As String() = Nothing, Expanded As String() = Nothing
+        WithHelpTopics(Sub(g)
+                           g.WaitForDataToLoad()
+                           ScreenTests.Pump()
+                           Collapsed = ShownTitles(g)
+                           ScreenTests.Click(g, "Title", "Starting the program")
+                           GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New KeyEventArgs(Keys.Right)})
+                           ScreenTests.Pump()
+                           Expanded = ShownTitles(g)
+                       End Sub)
+        Assert.Equal({"Title: Starting the program", "Title: Reports"}, Collapsed)
+        Assert.Equal({"Title: Starting the program", "Title: The contacts grid", "Title: Reports"}, Expanded)
+    End Sub
+
+    ''' <summary>A help topic clicked in the list is written as its page, with its text, where the screen's browser goes.</summary>
+    <Fact>
+    Public Sub HelpTopics_AClickedTopicIsWrittenAsItsPage()
+        Dim Page As String = Nothing
+        WithHelpTopics(Sub(g)
+                           g.WaitForDataToLoad()
+                           File.Delete(g.DataTable.Rows.Cast(Of CCC_HelpTopicRow).Single(Function(r) r.Title = "Reports").GetFilePath())
+                           ScreenTests.Click(g, "Title", "Reports")
+                           Page = DirectCast(g.SelectedRow, CCC_HelpTopicRow).GetFilePath()
+                       End Sub)
+        Assert.True(File.Exists(Page), Page)
+        Assert.Contains("Reports print the rows.", File.ReadAllText(Page))
+    End Sub
+
     ''' <summary>The troubleshooter opened again from the Screens menu lists its jobs again, not an empty list.</summary>
     <Fact>
     Public Sub Troubleshooter_OpenedAgainListsItsJobs()

@@ -1,7 +1,8 @@
 ' Stands in for the Janus WinForms controls (not served): the GridEX grid, written on a DataGridView.
 ' It binds its DataSource/DataMember through a private DataView, shows the columns of its RootTable,
 ' sorts by the RootTable's groups and sort keys, filters by its FilterCondition and edits rows in place.
-' Group rows, card view and hierarchies are not drawn: grouped columns only sort the rows.
+' Group rows, card view and child tables are not drawn: grouped columns only sort the rows; a self-referencing
+' table shows as a tree (GridEXTree.vb).
 Namespace Windows.GridEX
 
     Public Delegate Sub RowLoadEventHandler(sender As Object, e As RowLoadEventArgs)
@@ -200,7 +201,7 @@ Namespace Windows.GridEX
                 Me.BuildColumns()
                 If source IsNot Nothing Then
                     Me.ApplyViewSettingsCore()
-                    MyBase.DataSource = source
+                    MyBase.DataSource = If(source Is m_View, Me.TreeOrView(m_View), source)
                 End If
             Finally
                 m_Binding = False
@@ -693,6 +694,7 @@ Namespace Windows.GridEX
 
         Public Function MoveTo(position As Integer) As Boolean
             If position < 0 OrElse position >= MyBase.Rows.Count Then Return False
+            If Not MyBase.Rows(position).Visible Then Me.ShowTreeRow(position)
             Dim col = If(MyBase.CurrentCell IsNot Nothing, MyBase.CurrentCell.ColumnIndex, FirstVisibleColumnIndex())
             If col < 0 Then Return False
             MyBase.CurrentCell = MyBase.Rows(position).Cells(col)
@@ -836,9 +838,11 @@ Namespace Windows.GridEX
         End Function
 
         Public Sub ExpandRecords()
+            Me.SetAllTreeRowsExpanded(True)
         End Sub
 
         Public Sub CollapseRecords()
+            Me.SetAllTreeRowsExpanded(False)
         End Sub
 
         Public Sub ExpandGroups()
@@ -893,6 +897,7 @@ Namespace Windows.GridEX
 
         Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
             m_RowCache.Clear()
+            Me.ShowTreeRows()
             MyBase.OnDataBindingComplete(e)
         End Sub
 
@@ -1099,7 +1104,7 @@ Namespace Windows.GridEX
             MyBase.OnCellPainting(e)
             If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
-            If c Is Nothing Then Return
+            If c Is Nothing OrElse Me.PaintTreeCell(e) Then Return
             Using back As New SolidBrush(e.CellStyle.BackColor)
                 Dim args As New DrawGridAreaEventArgs(e.Graphics, e.CellBounds, GridArea.Cell, Me.GetRow(e.RowIndex), c, back)
                 RaiseEvent DrawGridArea(Me, args)

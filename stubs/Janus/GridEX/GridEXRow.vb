@@ -131,11 +131,16 @@ Namespace Windows.GridEX
 
         Public Property Expanded As Boolean
             Get
-                Return m_Expanded
+                Return m_Expanded OrElse m_Grid.IsTreeExpanded(Me)
             End Get
             Set(value As Boolean)
-                If value = m_Expanded Then Return
-                m_Expanded = value
+                If value = Me.Expanded Then Return
+                ' A tree row (of a self-referencing table) expands only where it has rows under it.
+                If m_Grid.HasTree Then
+                    If Not m_Grid.SetTreeExpanded(Me, value) Then Return
+                Else
+                    m_Expanded = value
+                End If
                 m_Grid.RaiseRowExpandState(Me, value)
             End Set
         End Property

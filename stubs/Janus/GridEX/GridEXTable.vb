@@ -101,6 +101,15 @@ Namespace Windows.GridEX
         Public Property PreviewRowLines As Integer
         Public Property PreviewRowFormatStyle As New GridEXFormatStyle()
         Public Property HierarchicalMode As HierarchicalMode
+            Get
+                Return m_HierarchicalMode
+            End Get
+            Set(value As HierarchicalMode)
+                m_HierarchicalMode = value
+                If m_Grid IsNot Nothing Then m_Grid.HierarchyChanged()
+            End Set
+        End Property
+        Private m_HierarchicalMode As HierarchicalMode
         Public Property CellLayoutMode As CellLayoutMode
         Public Property SelfReferencingSettings As New SelfReferencingSettings()
         Public Property CellToolTip As CellToolTip
@@ -298,7 +307,7 @@ Namespace Windows.GridEX
         End Sub
     End Class
 
-    ''' <summary>Parent/child link of a self-referencing table. The tree itself is not drawn: rows show as a list.</summary>
+    ''' <summary>Parent/child link of a self-referencing table, which the grid shows as a tree (GridEXTree.vb).</summary>
     Public Class SelfReferencingSettings
         Public Property ChildDataMember As String = ""
         Public Property ParentDataMember As String = ""
