@@ -44,7 +44,7 @@ Namespace Windows.GridEX
 
         Friend Function IsTreeExpanded(row As GridEXRow) As Boolean
             Dim drv = TryCast(row.DataRow, DataRowView)
-            Return drv IsNot Nothing AndAlso m_ExpandedIDs.Contains(TreeID(drv.Row))
+            Return m_Tree IsNot Nothing AndAlso drv IsNot Nothing AndAlso m_ExpandedIDs.Contains(TreeID(drv.Row))
         End Function
 
         ''' <summary>Expands or collapses a tree row; False where the row has no rows under it to show or hide.</summary>
