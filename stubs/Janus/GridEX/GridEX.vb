@@ -201,7 +201,7 @@ Namespace Windows.GridEX
                 Me.BuildColumns()
                 If source IsNot Nothing Then
                     Me.ApplyViewSettingsCore()
-                    MyBase.DataSource = If(source Is m_View, Me.TreeOrView(m_View), source)
+                    MyBase.DataSource = If(Me.TreeOrView(m_View), source)
                 End If
             Finally
                 m_Binding = False

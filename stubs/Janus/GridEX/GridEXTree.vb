@@ -26,7 +26,7 @@ Namespace Windows.GridEX
             End Get
         End Property
 
-        ''' <summary>What the DataGridView shows of the view: the view itself, or its rows in tree order.</summary>
+        ''' <summary>What the DataGridView shows of the view: the view itself, or its rows in tree order (Nothing without a view).</summary>
         Private Function TreeOrView(view As DataView) As Object
             If m_Tree IsNot Nothing Then m_Tree.Detach()
             m_Tree = If(Me.IsTree, New TreeRows(Me, view), Nothing)
