@@ -2,8 +2,8 @@ Imports EvlaVan.TorbeRel.VallaDor
 
 ''' <summary>
 ''' Finds and creates the details (data entry) form of a data source. A data source's details form
-''' is named after it: DataSourceName &amp; "DetailsForm", the name the generic details form gives
-''' itself as ScreenName.
+''' is named after it as its classes are, without underscores: "_CCC_HelpTopic" gives
+''' CCCHelpTopicDetailsForm (the object factory finds it under either spelling, FENSALIXHelpTopicDetailsForm).
 ''' </summary>
 Public Class FENSALIXDataEntryFormFactory
     Implements IDisposable
@@ -15,7 +15,7 @@ Public Class FENSALIXDataEntryFormFactory
     ''' <summary>The name of the form that edits rows of DataSource (its list form where ListForm is set).</summary>
     Public Shared Function GetFormNameForDataSource(ByVal DataSource As CCCDataSourceDataSet, ByVal ListForm As Boolean) As String
         If DataSource Is Nothing OrElse DataSource.DataSourceRow Is Nothing Then Return Nothing
-        Return DataSource.DataSourceRow.DataSourceName & If(ListForm, "ListForm", "DetailsForm")
+        Return DataSource.DataSourceRow.DataSourceName.Replace("_", "") & If(ListForm, "ListForm", "DetailsForm")
     End Function
 
     ''' <summary>The type of the details form named FormName, or Nothing where the program has none.</summary>

@@ -63,8 +63,8 @@ Public Class FENSALIXHelpTopicDetailsForm
         ModifyFilePathFolders(DataRow, htmlEditBox.HtmlText, False)
 
 
-        DataRow.ContentText = htmlEditBox.webBrowserBody.Document.Body.InnerHtml
-        DataRow.PlainText = FENSALIX_HelpTopicDataTable.CleanPlainText(htmlEditBox.webBrowserBody.Document.Body.InnerText)
+        DataRow.ContentText = htmlEditBox.HtmlText
+        DataRow.PlainText = FENSALIX_HelpTopicDataTable.CleanPlainText(htmlEditBox.GetAllPlainText())
         DataRow.LastModifiedBy = FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing)
         DataRow.LastModifiedDate = FENSALIXDateTimeLibrary.Now.AddSeconds(1)
 
@@ -79,7 +79,7 @@ Public Class FENSALIXHelpTopicDetailsForm
 
         ' This validates the live editor HTML. DataRow.ContentText is only updated in
         ' StoreChangesIfValid.
-        Dim text As String = htmlEditBox.webBrowserBody.Document.Body.InnerHtml
+        Dim text As String = htmlEditBox.HtmlText
 
         FENSALIX_HelpTopicDataTable.ValidateHelpTopicFileIDs(DataRow, text, broken)
 
@@ -109,6 +109,8 @@ Public Class FENSALIXHelpTopicDetailsForm
         Text = ModifyFilePathFolders_HrefCss(Text, KeepRootFolder)
 
         htmlEditBox.HtmlText = Text
+        ' With no browser engine (Mono) there is no document to rewrite: the markup is kept as it is.
+        If htmlEditBox.webBrowserBody.Document Is Nothing Then Return
 
         With htmlEditBox.webBrowserBody.Document
 

@@ -47,6 +47,8 @@ Public Class HTMLEditBox
     <DefaultValue("")>
     Public Property HtmlText As String
         Get
+            ' The markup typed in the code view, while it shows.
+            If tabView.SelectedTab Is pagHTMLCode Then Return txtHTMLCode.Text
             If webBrowserBody.Document IsNot Nothing AndAlso webBrowserBody.Document.Body IsNot Nothing Then
                 Return webBrowserBody.Document.Body.InnerHtml
             End If
@@ -106,7 +108,7 @@ Public Class HTMLEditBox
         If webBrowserBody.Document IsNot Nothing AndAlso webBrowserBody.Document.Body IsNot Nothing Then
             Return If(webBrowserBody.Document.Body.InnerText, "")
         End If
-        Dim strText As String = System.Text.RegularExpressions.Regex.Replace(m_strHtmlText, "<br\s*/?>|</p>|</div>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Dim strText As String = System.Text.RegularExpressions.Regex.Replace(HtmlText, "<br\s*/?>|</p>|</div>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         strText = System.Text.RegularExpressions.Regex.Replace(strText, "<[^>]*>", "")
         Return System.Net.WebUtility.HtmlDecode(strText).Trim()
     End Function

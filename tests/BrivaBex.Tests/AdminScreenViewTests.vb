@@ -78,6 +78,54 @@ Public Class AdminScreenViewTests
         Assert.Contains("Reports print the rows.", File.ReadAllText(Page))
     End Sub
 
+    ''' <summary>
+    ''' A user allowed to edit help (AllowEditHelp granted to a group of theirs) presses New… on the help topics with a topic
+    ''' selected: the topic's details open, and the title and text typed are saved as a topic under the selected one, which
+    ''' the tree then shows under it.
+    ''' </summary>
+    <Fact>
+    Public Sub HelpTopics_NewAddsATopicUnderTheSelectedOne()
+        Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Group As String = "'a1e5a1e5-0000-4000-8000-0000000000e0'"
+        For Each Statement In {"INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES (" & Group & ", 'Help editors', 0)",
+                               "INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID) SELECT UUID(), " & Group & ", SystemUserID FROM _CCC_SystemUser WHERE UserName = 'admin'",
+                               "INSERT INTO _CCC_Permission_GroupObjectAction (PermissionGroupObjectActionID, PermissionGroupID, PermissionObjectActionID) SELECT UUID(), " & Group & ", PermissionObjectActionID FROM _CCC_Permission_ObjectAction WHERE ObjectName = 'AllowEditHelp'"}
+            CCCSQLUpgradeLibrary.ExecSQLCore(Statement, Db, "", New FENSALIXBrokenRulesList, False)
+        Next
+        CCCPermissionsLibrary.ResetPermissionCache()
+        Dim Expanded As String() = Nothing
+        Try
+            WithHelpTopics(Sub(g)
+                               g.WaitForDataToLoad()
+                               ScreenTests.Click(g, "Title", "Reports")
+                               ScreenTests.Answer(Sub() g.NewRecordCommand.Execute(g),
+                                                  GetType(FENSALIXHelpTopicDetailsForm), Sub(f)
+                                                                                             Dim Title = FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True).First(Function(c) c.DataBindings("Value") IsNot Nothing AndAlso c.DataBindings("Value").BindingMemberInfo.BindingField = "Title")
+                                                                                             CallByName(Title, "Value", CallType.Set, "Printing a report")
+                                                                                             Title.DataBindings("Value").WriteValue()
+                                                                                             Dim Editor = DirectCast(ExampleHostTests.Named(f, "htmlEditBox"), HTMLEditBox)
+                                                                                             Editor.tabView.SelectedTab = Editor.pagHTMLCode
+                                                                                             Editor.txtHTMLCode.Text = "<p>Open the report, then press Print.</p>"
+                                                                                             DirectCast(f, CCCbaseDetailsForm).OKCommand.Execute(f)
+                                                                                         End Sub)
+                               ScreenTests.Pump()
+                               ScreenTests.Click(g, "Title", "Reports")
+                               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New KeyEventArgs(Keys.Right)})
+                               ScreenTests.Pump()
+                               Expanded = g.DataGrid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) Convert.ToString(r.Cells("Title").Value)).SkipWhile(Function(t) t <> "Reports").Take(2).ToArray()
+                           End Sub)
+            Dim Saved = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT ParentHelpTopicID, ContentText FROM _CCC_HelpTopic WHERE Title = 'Printing a report'", Db, "", Nothing).Rows.Cast(Of DataRow)
+            Assert.Equal({"a1e5a1e5-0000-4000-8000-000000000003|<p>Open the report, then press Print.</p>"}, Saved.Select(Function(r) Convert.ToString(r(0)) & "|" & Convert.ToString(r(1))).ToArray())
+            Assert.Equal({"Reports", "Printing a report"}, Expanded)
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_HelpTopic WHERE Title = 'Printing a report'", Db, "", New FENSALIXBrokenRulesList, False)
+            For Each Table In {"_CCC_Permission_GroupObjectAction", "_CCC_Permission_GroupUser", "_CCC_Permission_Group"}
+                CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM " & Table & " WHERE PermissionGroupID = " & Group, Db, "", New FENSALIXBrokenRulesList, False)
+            Next
+            CCCPermissionsLibrary.ResetPermissionCache()
+        End Try
+    End Sub
+
     ''' <summary>The troubleshooter opened again from the Screens menu lists its jobs again, not an empty list.</summary>
     <Fact>
     Public Sub Troubleshooter_OpenedAgainListsItsJobs()
