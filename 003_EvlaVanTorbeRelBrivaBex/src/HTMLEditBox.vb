@@ -42,17 +42,19 @@ Public Class HTMLEditBox
         tabView.TabPages.Add(pagHTMLCode)
         Controls.Add(tabView)
         Controls.Add(tlsEdit)
+        ' The markup typed in the code view is the markup held, where no browser document holds it.
+        AddHandler txtHTMLCode.TextChanged, Sub() If tabView.SelectedTab Is pagHTMLCode Then m_strHtmlText = txtHTMLCode.Text
     End Sub
 
     <DefaultValue("")>
     Public Property HtmlText As String
         Get
-            ' The markup typed in the code view, while it shows.
-            If tabView.SelectedTab Is pagHTMLCode Then Return txtHTMLCode.Text
             If webBrowserBody.Document IsNot Nothing AndAlso webBrowserBody.Document.Body IsNot Nothing Then
                 Return webBrowserBody.Document.Body.InnerHtml
             End If
-            Return m_strHtmlText
+            ' As a document's body would give it: of a whole page, what its body holds.
+            Dim Body = System.Text.RegularExpressions.Regex.Match(m_strHtmlText, "<body[^>]*>([\s\S]*)</body>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Return If(Body.Success, Body.Groups(1).Value, m_strHtmlText)
         End Get
         Set(ByVal value As String)
             m_strHtmlText = If(value, "")
