@@ -42,6 +42,8 @@ Public Class HTMLEditBox
         tabView.TabPages.Add(pagHTMLCode)
         Controls.Add(tabView)
         Controls.Add(tlsEdit)
+        ' The markup typed in the code view is the markup held, where no browser document holds it.
+        AddHandler txtHTMLCode.TextChanged, Sub() If tabView.SelectedTab Is pagHTMLCode Then m_strHtmlText = txtHTMLCode.Text
     End Sub
 
     <DefaultValue("")>
@@ -50,7 +52,9 @@ Public Class HTMLEditBox
             If webBrowserBody.Document IsNot Nothing AndAlso webBrowserBody.Document.Body IsNot Nothing Then
                 Return webBrowserBody.Document.Body.InnerHtml
             End If
-            Return m_strHtmlText
+            ' As a document's body would give it: of a whole page, what its body holds.
+            Dim Body = System.Text.RegularExpressions.Regex.Match(m_strHtmlText, "<body[^>]*>([\s\S]*)</body>", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+            Return If(Body.Success, Body.Groups(1).Value, m_strHtmlText)
         End Get
         Set(ByVal value As String)
             m_strHtmlText = If(value, "")
@@ -106,7 +110,7 @@ Public Class HTMLEditBox
         If webBrowserBody.Document IsNot Nothing AndAlso webBrowserBody.Document.Body IsNot Nothing Then
             Return If(webBrowserBody.Document.Body.InnerText, "")
         End If
-        Dim strText As String = System.Text.RegularExpressions.Regex.Replace(m_strHtmlText, "<br\s*/?>|</p>|</div>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        Dim strText As String = System.Text.RegularExpressions.Regex.Replace(HtmlText, "<br\s*/?>|</p>|</div>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         strText = System.Text.RegularExpressions.Regex.Replace(strText, "<[^>]*>", "")
         Return System.Net.WebUtility.HtmlDecode(strText).Trim()
     End Function
