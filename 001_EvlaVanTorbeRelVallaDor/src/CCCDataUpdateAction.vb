@@ -492,7 +492,7 @@ Public Class CCCDataUpdateAction
 
   ''' <summary>
   ''' rows must hold at least one row. Every row of the table with a match is written, not only
-  ''' rows, and AffectedRowMatrix is left as is, so these changes add nothing to the count.
+  ''' rows; those of rows whose value changes are flagged in AffectedRowMatrix.
   ''' </summary>
   Private Shared Sub UpdateColumnWithSQLExpression(ByVal rows As DataRow(), ByVal Column As DataColumn, ByVal Expression As String, ByRef AffectedRowMatrix() As Boolean)
     Dim t As CCCDataTable = TryCast(rows(0).Table, CCCDataTable)
@@ -525,6 +525,10 @@ Public Class CCCDataUpdateAction
         Dim uurow As CCCDataRow = uu.FindMatchingRow(row)
         ' Rows with no match in the result keep their value.
         If uurow IsNot Nothing Then
+          Dim i As Integer = Array.IndexOf(rows, r)
+          If i >= 0 AndAlso row(Column).ToString() <> uurow("TempCol___JustForDataUpdate").ToString() Then
+            AffectedRowMatrix(i) = True
+          End If
           row(Column) = uurow("TempCol___JustForDataUpdate")
         End If
       Next

@@ -55,7 +55,7 @@ Public Class CellEditTests
 
     ''' <summary>
     ''' Bulk Updates on a contact's City cell: the value typed in the column's value cell and applied to the selected row
-    ''' (confirmed) is saved for that row only.
+    ''' (confirmed) is saved for that row only, and the message says so.
     ''' </summary>
     <Fact>
     Public Sub BulkUpdate_AValueTypedInItsCellIsAppliedToTheSelectedRow()
@@ -63,6 +63,7 @@ Public Class CellEditTests
         Grid.WaitForDataToLoad()
         Grid.FindRow(Grid.DataTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("LastName")) = "Turing"), True)
         Grid.DataGrid.CurrentColumn = Grid.DataGrid.RootTable.Columns("City")
+        Dim Success As String = Nothing
         Assert.Equal(0, ExampleHostTests.WithAnswers(Sub() Grid.BulkUpdatesCommand.Execute(Grid),
             New ExampleHostTests.Answer(GetType(FENSALIXActionDataUpdatesForm), Sub(f)
                                                                                Dim Updates = DirectCast(f, FENSALIXActionDataUpdatesForm)
@@ -71,6 +72,7 @@ Public Class CellEditTests
                                                                                MoveTo(Updates.GridUpdateColumns, 0, "DBColumnName")
                                                                                Updates.optSelectedRows.Checked = True
                                                                                Updates.btnApply.PerformClick()
+                                                                               Success = ExampleHostTests.ShownText()
                                                                                f.Close()
                                                                            End Sub),
             New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "&Yes").PerformClick())))
@@ -80,6 +82,7 @@ Public Class CellEditTests
         Grid.FindForm().Close()
         Assert.Equal("Leeds", Cities("Turing"))
         Assert.Equal("London", Cities("Lovelace"))
+        Assert.Contains("Successfully updated 1 values in 1 rows.", Success)
     End Sub
 
 End Class
