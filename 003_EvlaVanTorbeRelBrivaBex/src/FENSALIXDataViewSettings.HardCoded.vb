@@ -356,6 +356,11 @@ Partial Public Class FENSALIXDataViewSettings
                 For Each ColumnName As String In {"ExpressionAndOr", "StartBrackets", "Expression1", "Operator", "Expression2Type", "Expression2", "EndBrackets"}
                     GridFilter.RootTable.Columns.Add(ColumnName).Visible = {"Expression1", "Operator", "Expression2"}.Contains(ColumnName)
                 Next
+                ' The operator is picked from the operators' drop-down (LoadFilterOperators), shown by its short description.
+                GridFilter.DropDowns("FilterOperator").ValueMember = "Operator"
+                GridFilter.DropDowns("FilterOperator").DisplayMember = "ShortDescription"
+                GridFilter.RootTable.Columns("Operator").EditType = Janus.Windows.GridEX.EditType.MultiColumnDropDown
+                GridFilter.RootTable.Columns("Operator").DropDown = GridFilter.DropDowns("FilterOperator")
             End If
             'populate all available filter operators
             LoadFilterOperators()

@@ -54,6 +54,37 @@ Public Class CellEditTests
     End Sub
 
     ''' <summary>
+    ''' View Settings' Filters tab: City picked in the new filter row's column cell, "not equals" picked from its operator
+    ''' cell's list, London typed in its value cell, the view saved, and the grid shows the contacts of another city (one
+    ''' with no city is left out, as "not equals" leaves out blanks).
+    ''' </summary>
+    <Fact>
+    Public Sub ViewSettings_AnOperatorPickedInTheFilterGridFiltersByIt()
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Grid.WaitForDataToLoad()
+        Grid.ViewSettingsCommand.Execute(Grid)
+        ScreenTests.Pump()
+        Dim Settings = Application.OpenForms.OfType(Of FENSALIXDataViewSettings).Single()
+        Settings.DataRow.DataViewName = "Not London contacts picked"
+        Dim FiltersTab = FENSALIXFormLibrary.GetAllChildControls(Of TabPage)(Settings, True).Single(Function(p) p.Text = "Filters")
+        DirectCast(FiltersTab.Parent, TabControl).SelectedTab = FiltersTab
+        Dim Filters = DirectCast(ExampleHostTests.Named(Settings, "GridFilter"), Janus.Windows.GridEX.GridEX)
+        BeginEdit(Filters, 0, "Expression1").Text = "City"
+        MoveTo(Filters, 0, "Operator")
+        BeginEdit(Filters, 0, "Operator")
+        Dim Operators = DirectCast(Filters.EditingControl, ComboBox)
+        Operators.SelectedIndex = Operators.FindStringExact("not equals")
+        MoveTo(Filters, 0, "Expression1")
+        BeginEdit(Filters, 0, "Expression2").Text = "London"
+        MoveTo(Filters, 0, "Operator")
+        Assert.Equal("not equals", Filters.Rows(0).Cells("Operator").FormattedValue)
+        Settings.OKCommand.Execute(Settings)
+        ScreenTests.Pump()
+        Assert.Equal({"Hopper", "Turing"}, ScreenTests.GridValues(Grid, "LastName").OrderBy(Function(n) n).ToArray())
+        Grid.FindForm().Close()
+    End Sub
+
+    ''' <summary>
     ''' Bulk Updates on a contact's City cell: the value typed in the column's value cell and applied to the selected row
     ''' (confirmed) is saved for that row only, and the message says so.
     ''' </summary>

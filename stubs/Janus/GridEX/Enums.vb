@@ -141,6 +141,7 @@ Namespace Windows.GridEX
         [DropDownList]
         [CalendarCombo]
         [CheckBox]
+        [MultiColumnDropDown]
     End Enum
 
     Public Enum EnterKeyBehavior

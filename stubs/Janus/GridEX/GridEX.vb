@@ -233,6 +233,8 @@ Namespace Windows.GridEX
                         cc.Items.Add(v)
                     Next
                     dc = cc
+                ElseIf c.DropDown IsNot Nothing Then
+                    dc = New DataGridViewComboBoxColumn() With {.CellTemplate = New DropDownCell(), .DataSource = c.DropDown.DataSource, .ValueMember = c.DropDown.ValueMember, .DisplayMember = c.DropDown.DisplayMember, .DisplayStyleForCurrentCellOnly = True}
                 Else
                     dc = New DataGridViewTextBoxColumn()
                 End If

@@ -130,6 +130,27 @@ Namespace Windows.GridEX
             End Set
         End Property
 
+        ''' <summary>The drop-down whose list the column's cells offer: its list as bound now, and again whenever it is bound anew.</summary>
+        Public Property DropDown As GridEXDropDown
+            Get
+                Return m_DropDown
+            End Get
+            Set(value As GridEXDropDown)
+                m_DropDown = value
+                If value IsNot Nothing Then AddHandler value.DataSourceChanged, Sub() Me.Update(AddressOf SetDropDownList)
+            End Set
+        End Property
+        Private m_DropDown As GridEXDropDown
+
+        ' The column's cells take the drop-down's list as it is bound now (Mono's combo column gives its list to new cells only).
+        Private Sub SetDropDownList(dc As DataGridViewColumn)
+            If Not TypeOf dc Is DataGridViewComboBoxColumn OrElse m_DropDown.DataSource Is Nothing Then Return
+            DirectCast(dc, DataGridViewComboBoxColumn).DataSource = m_DropDown.DataSource
+            For Each r As DataGridViewRow In dc.DataGridView.Rows
+                DirectCast(r.Cells(dc.Index), DataGridViewComboBoxCell).DataSource = m_DropDown.DataSource
+            Next
+        End Sub
+
         Public Property EditType As EditType
             Get
                 Return m_EditType

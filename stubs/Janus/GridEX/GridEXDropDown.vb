@@ -23,6 +23,10 @@ Namespace Windows.GridEX
             End Get
         End Property
 
+        ''' <summary>The field of the list a column linked to it keeps, and the one its cells show.</summary>
+        Public Property ValueMember As String
+        Public Property DisplayMember As String
+
         Public Property RowHeight As Integer
             Get
                 Return Me.RowTemplate.Height
@@ -32,6 +36,41 @@ Namespace Windows.GridEX
             End Set
         End Property
 
+    End Class
+
+    ''' <summary>
+    ''' A cell of a column linked to a drop-down: it shows the text of its value's item and keeps the value of the item
+    ''' picked, as a Janus drop-down column does (Mono's combo cell shows the value and keeps the text).
+    ''' </summary>
+    Friend Class DropDownCell
+        Inherits DataGridViewComboBoxCell
+
+        Private Function Find(Value As Object, FromMember As String, ToMember As String) As Object
+            Dim list = TryCast(ListBindingHelper.GetList(Me.DataSource), IList)
+            If list Is Nothing Then Return Nothing
+            Dim props = ListBindingHelper.GetListItemProperties(list)
+            Dim FromProp = props.Find(FromMember, True), ToProp = props.Find(ToMember, True)
+            If FromProp Is Nothing OrElse ToProp Is Nothing Then Return Nothing
+            For Each o In list
+                If Object.Equals(FromProp.GetValue(o), Value) Then Return ToProp.GetValue(o)
+            Next
+            Return Nothing
+        End Function
+
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, valueTypeConverter As TypeConverter, formattedValueTypeConverter As TypeConverter, context As DataGridViewDataErrorContexts) As Object
+            Return MyBase.GetFormattedValue(If(Find(value, Me.ValueMember, Me.DisplayMember), value), rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
+
+        ' The list opens on the cell's own item (Mono's editor opens on the first).
+        Public Overrides Sub InitializeEditingControl(rowIndex As Integer, initialFormattedValue As Object, dataGridViewCellStyle As DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            Dim Combo = TryCast(Me.DataGridView.EditingControl, ComboBox)
+            If Combo IsNot Nothing Then Combo.SelectedIndex = Combo.FindStringExact(Convert.ToString(initialFormattedValue))
+        End Sub
+
+        Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As TypeConverter, valueTypeConverter As TypeConverter) As Object
+            Return If(Find(formattedValue, Me.DisplayMember, Me.ValueMember), MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter))
+        End Function
     End Class
 
     ''' <summary>A grid's drop-downs, found by name; one its (lost) design-time layout named is made when first asked for.</summary>
