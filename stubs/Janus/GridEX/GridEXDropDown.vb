@@ -1,4 +1,4 @@
-' Stands in for the Janus WinForms controls (not served): GridEXDropDown, the grid shown by a MultiColumnCombo.
+' Stands in for the Janus WinForms controls (not served): GridEXDropDown, the grid shown by a MultiColumnCombo or by a grid's drop-down column (its cells, DropDownCell).
 Namespace Windows.GridEX
 
     Public Class GridEXDropDown
