@@ -6,6 +6,7 @@ Namespace Windows.GridEX.EditControls
 
         Private m_Value As Integer
         Private m_IsNull As Boolean
+        Private m_HasValue As Boolean
         Private m_Setting As Boolean
         Private ReadOnly m_Up As New System.Windows.Forms.Button() With {.Text = "+", .Dock = DockStyle.Top, .Height = 10, .TabStop = False}
         Private ReadOnly m_Down As New System.Windows.Forms.Button() With {.Text = "-", .Dock = DockStyle.Bottom, .Height = 10, .TabStop = False}
@@ -58,7 +59,9 @@ Namespace Windows.GridEX.EditControls
 
         Private Sub SetValue(value As Integer, isNull As Boolean)
             value = Math.Max(Me.Minimum, Math.Min(Me.Maximum, value))
-            Dim changed = value <> m_Value OrElse isNull <> m_IsNull
+            ' A box given no value yet that is given a null (a null bound) shows blank: it had no value to change.
+            Dim changed = (value <> m_Value OrElse isNull <> m_IsNull) AndAlso (m_HasValue OrElse Not isNull)
+            m_HasValue = True
             m_Value = value
             m_IsNull = isNull
             Me.ShowValue()
