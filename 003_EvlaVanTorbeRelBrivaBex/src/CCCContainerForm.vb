@@ -24,9 +24,11 @@ Public Class CCCContainerForm
         FormToContain.Show()
     End Sub
 
-    ''' <summary>Activates the container and the form it holds, which, not being top level, is given no activation of its own.</summary>
+    ''' <summary>Activates the container, in front in its caller, and the form it holds, which, not being top level, is given no activation (nor the keys) of its own.</summary>
     Public Shadows Sub Activate()
+        Me.BringToFront()
         MyBase.Activate()
+        m_Form.Focus()
         CCCbaseForm.ActivateForm(m_Form)
     End Sub
 

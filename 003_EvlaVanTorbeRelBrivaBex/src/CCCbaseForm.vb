@@ -652,7 +652,7 @@ Public Class CCCbaseForm
 
   Public Function ActivateAnyChildForms() As Boolean
     If Me.ChildForm IsNot Nothing AndAlso Not Me.ChildForm.IsDisposed Then
-      ActivateForm(Me.ChildForm)
+      ActivateForm(If(CCCContainerForm.GetContainerForm(Me.ChildForm), Me.ChildForm))
       Return True
     Else
       Return False

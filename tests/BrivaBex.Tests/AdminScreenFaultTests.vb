@@ -1,0 +1,110 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' Faults a user met on the administration screens: a task's details opened on its null numbers, the queued tasks'
+''' status and priority, who logged in, and the error window a form's opening shows (in front, closed by Escape).
+''' </summary>
+<Collection("Screens")>
+Public Class AdminScreenFaultTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    Private Shared Sub Exec(Sql As String)
+        CCCSQLUpgradeLibrary.ExecSQLCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+    End Sub
+
+    ''' <summary>What the grid's cells show in that column, once loaded.</summary>
+    Private Shared Function Shown(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
+        g.WaitForDataToLoad()
+        ScreenTests.Pump()
+        Return g.DataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(Column).FormattedValue)).ToList()
+    End Function
+
+    ''' <summary>A double-click on the grid's row showing that value, as a user opens its details.</summary>
+    Private Shared Sub DoubleClick(g As FENSALIXWinDataGrid, Column As String, Value As String)
+        Shown(g, Column)
+        ScreenTests.Click(g, Column, Value)
+        Dim At = g.DataGrid.PointToClient(Cursor.Position)
+        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New MouseEventArgs(MouseButtons.Left, 2, At.X, At.Y, 0)})
+        ScreenTests.Pump(1000)
+    End Sub
+
+    ''' <summary>A key pressed: it goes to the control that has the focus, as the keyboard's keys do.</summary>
+    Private Shared Sub Press(Key As Keys)
+        Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).FirstOrDefault(Function(c) c.Focused)
+        If Target Is Nothing Then Target = Form.ActiveForm
+        Dim KeyDown = Message.Create(Target.Handle, &H100, New IntPtr(Key), IntPtr.Zero)
+        Target.PreProcessMessage(KeyDown)
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>A task's details, opened by a double-click on its row, open on its null numbers (shown blank) with no error.</summary>
+    <Fact>
+    Public Sub TaskDetails_OpenOnNullNumbersWithNoError()
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy a new contact")
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Single()
+        Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
+        Assert.Equal("", DirectCast(ExampleHostTests.Named(Details, "fldMaxAllowedDuration"), CCCField).DataControl.Text)
+        Details.Close()
+        Tasks.Close()
+    End Sub
+
+    ''' <summary>A task executed is listed on the Queued Tasks tab with its status and priority.</summary>
+    <Fact>
+    Public Sub QueuedTasks_ShowTheStatusAndPriority()
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        Dim List = ScreenTests.Grid(Tasks, "grdConfiguredTasks")
+        Shown(List, "Description")
+        List.FindRow(List.DataTable.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Description")) = "Tidy a new contact"), True)
+        List.GetCommands(True).OfType(Of CCCTaskManager_ConfiguredTask_ExecuteCommand).Single().Execute(List)
+        Try
+            DirectCast(ExampleHostTests.Named(Tasks, "tabTask"), Janus.Windows.UI.Tab.UITab).SelectedTab = DirectCast(ExampleHostTests.Named(Tasks, "pgQueuedTask"), Janus.Windows.UI.Tab.UITabPage)
+            Dim Queued = ScreenTests.Grid(Tasks, "grdQueuedTasks")
+            Dim Row = Shown(Queued, "TaskDescription").IndexOf("Tidy a new contact")
+            Assert.True(Row >= 0)
+            Assert.Equal("Pending", Shown(Queued, "Status")(Row))
+            Assert.Equal("Medium", Shown(Queued, "Priority")(Row))
+        Finally
+            Tasks.Close()
+            Exec("DELETE FROM _CCC_Task_QueuedTask")
+        End Try
+    End Sub
+
+    ''' <summary>The login audit shows who logged in: the fixture's admin, in its Name column.</summary>
+    <Fact>
+    Public Sub LoginAudit_ShowsWhoLoggedIn()
+        Dim Audit = ScreenTests.OpenScreen(Of FENSALIXLoginAuditList)("Login Audit")
+        Assert.Contains("admin", Shown(ScreenTests.Grid(Audit, "grdLoginAudit"), "Name"))
+        Audit.Close()
+    End Sub
+
+    ''' <summary>
+    ''' An error while a task's details open (its trigger from another application's database, not enabled here) shows
+    ''' in front of the details, and Escape pressed on it closes it.
+    ''' </summary>
+    <Fact>
+    Public Sub ErrorWindow_OpensInFrontOfItsFormAndEscapeClosesIt()
+        Exec("CREATE TABLE TaskCopy AS SELECT * FROM _CCC_Task_ConfiguredTask WHERE Description = 'Tidy a new contact'")
+        Exec("UPDATE TaskCopy SET ConfiguredTaskID = UUID(), Description = 'Tidy an elsewhere contact', TriggerTypeID = 3, ApplicationTriggerDatabase = 'Elsewhere', ApplicationTriggerID = UUID()")
+        Exec("INSERT INTO _CCC_Task_ConfiguredTask SELECT * FROM TaskCopy")
+        Exec("DROP TABLE TaskCopy")
+        Try
+            Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+            DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy an elsewhere contact")
+            Dim ErrorWindow = Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Single()
+            Dim InFront = CCCContainerForm.GetContainerForm(ErrorWindow)
+            Dim Behind = CCCContainerForm.GetContainerForm(Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Single())
+            Assert.Same(Behind.Parent, InFront.Parent)
+            Assert.True(InFront.Parent.Controls.GetChildIndex(InFront) < InFront.Parent.Controls.GetChildIndex(Behind), "in front")
+            Press(Keys.Escape)
+            Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
+            Tasks.Close()
+        Finally
+            Exec("DELETE FROM _CCC_Task_ConfiguredTask WHERE Description = 'Tidy an elsewhere contact'")
+        End Try
+    End Sub
+
+End Class
