@@ -101,7 +101,8 @@ Public Class AdminScreenFaultTests
             Assert.True(InFront.Parent.Controls.GetChildIndex(InFront) < InFront.Parent.Controls.GetChildIndex(Behind), "in front")
             Press(Keys.Escape)
             Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
-            Tasks.Close()
+            ' The details' opening left a change (the trigger's ID, which the error was about): its loss confirmed.
+            ExampleHostTests.WithAnswers(Sub() Tasks.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
         Finally
             Exec("DELETE FROM _CCC_Task_ConfiguredTask WHERE Description = 'Tidy an elsewhere contact'")
         End Try
