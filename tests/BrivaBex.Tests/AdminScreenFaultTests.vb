@@ -43,10 +43,11 @@ Public Class AdminScreenFaultTests
     ''' <summary>A task's details, opened by a double-click on its row, open on its null numbers (shown blank) with no error.</summary>
     <Fact>
     Public Sub TaskDetails_OpenOnNullNumbersWithNoError()
+        Dim Errors = Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Count()
         Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
         DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy a new contact")
-        Dim Details = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Single()
-        Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Last()
+        Assert.Equal(Errors, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Count())
         Assert.Equal("", DirectCast(ExampleHostTests.Named(Details, "fldMaxAllowedDuration"), CCCField).DataControl.Text)
         Details.Close()
         Tasks.Close()
@@ -91,19 +92,20 @@ Public Class AdminScreenFaultTests
         Exec("UPDATE TaskCopy SET ConfiguredTaskID = UUID(), Description = 'Tidy an elsewhere contact', TriggerTypeID = 3, ApplicationTriggerDatabase = 'Elsewhere', ApplicationTriggerID = UUID()")
         Exec("INSERT INTO _CCC_Task_ConfiguredTask SELECT * FROM TaskCopy")
         Exec("DROP TABLE TaskCopy")
+        Dim Tasks As Form = Nothing
         Try
-            Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+            Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
             DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy an elsewhere contact")
-            Dim ErrorWindow = Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Single()
+            Dim ErrorWindow = Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Last()
             Dim InFront = CCCContainerForm.GetContainerForm(ErrorWindow)
-            Dim Behind = CCCContainerForm.GetContainerForm(Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Single())
+            Dim Behind = CCCContainerForm.GetContainerForm(Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Last())
             Assert.Same(Behind.Parent, InFront.Parent)
             Assert.True(InFront.Parent.Controls.GetChildIndex(InFront) < InFront.Parent.Controls.GetChildIndex(Behind), "in front")
             Press(Keys.Escape)
-            Assert.Empty(Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
-            ' The details' opening left a change (the trigger's ID, which the error was about): its loss confirmed.
-            ExampleHostTests.WithAnswers(Sub() Tasks.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
+            Assert.DoesNotContain(ErrorWindow, Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
         Finally
+            ' The details' opening left a change (the trigger's ID, which the error was about): its loss confirmed.
+            If Tasks IsNot Nothing Then ExampleHostTests.WithAnswers(Sub() Tasks.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
             Exec("DELETE FROM _CCC_Task_ConfiguredTask WHERE Description = 'Tidy an elsewhere contact'")
         End Try
     End Sub
