@@ -470,7 +470,7 @@ Public MustInherit Class CCCbaseImportController
          'There will be more sub-types eventually.
          If FENSALIXImportSession.CheckIsImportSourceFile(ImportSourceType) Then
             Return "File"
-         ElseIf ImportSourceType = EvlaVan.TorbeRel.VallaDor.ImportSourceType.Custom Then
+         ElseIf ImportSourceType = EvlaVan.TorbeRel.VallaDor.ImportSourceType.OLEDB Then
             Return "Database"
          Else
             Return "import Source"

@@ -86,12 +86,13 @@ End Enum
 
 #Region "Enum ImportSourceType"
 ''' <summary>
-''' No member has the value 3. Custom is 4, and the members after it take 5 to 9.
+''' Custom is 4, and the members after it take 5 to 9.
 ''' </summary>
 Public Enum ImportSourceType
     SQLServer = 0
     Access = 1
     Excel = 2
+    OLEDB = 3
     Custom = 4
     Delimited = 5
     FixedWidth = 6

@@ -790,7 +790,7 @@ Public Class FENSALIXImportSession
 
     Public Shared Function CheckIsImportSourceTypeOLEDBType(ByVal Type As ImportSourceType) As Boolean
         Select Case Type
-            Case ImportSourceType.Custom, ImportSourceType.Excel, ImportSourceType.Access, ImportSourceType.Custom
+            Case ImportSourceType.OLEDB, ImportSourceType.Excel, ImportSourceType.Access, ImportSourceType.Custom
                 Return True
             Case Else
                 Return False

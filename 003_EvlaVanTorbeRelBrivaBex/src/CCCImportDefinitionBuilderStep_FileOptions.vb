@@ -335,12 +335,12 @@ Public Class CCCImportDefinitionBuilderStep_FileOptions
         ' Each item is {value, description}, matching ValueMember "ImportSourceType" and
         ' DisplayMember "ImportSourceTypeDescription".
         Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Delimited, String.Format("Flat Text File ({0})", ImportSourceType.Delimited.ToString)})
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Custom, String.Format("Flat Text File ({0})", CCCStringLibrary.ChangeNameToFriendlyName(ImportSourceType.Custom.ToString))})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.FixedWidth, String.Format("Flat Text File ({0})", CCCStringLibrary.ChangeNameToFriendlyName(ImportSourceType.FixedWidth.ToString))})
         Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Custom, CCCStringLibrary.ChangeNameToFriendlyName(ImportSourceType.Custom.ToString)})
         Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Access, ImportSourceType.Access.ToString})
         Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Excel, ImportSourceType.Excel.ToString})
         Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.XML, ImportSourceType.XML.ToString})
-        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.Custom, ImportSourceType.Custom.ToString})
+        Me.cboImportSourceType.DropDownList.AddItem(New Object() {ImportSourceType.OLEDB, ImportSourceType.OLEDB.ToString})
     End Sub
 
 #End Region
