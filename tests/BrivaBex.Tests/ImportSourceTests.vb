@@ -11,8 +11,8 @@ Public Class ImportSourceTests
 
     ''' <summary>
     ''' A Source Format typed that is not in the list (CSV) is refused with the step's message; the drop-down's button
-    ''' opens its list of formats, "Flat Text File (Delimited)" clicked in it is taken (the list closes) and shown, and
-    ''' Next (a file named) goes on to the fields step, where the Down key in the Data Source drop-down takes Contacts from its list.
+    ''' opens its list of formats (each once), "Flat Text File (Delimited)" clicked in it is taken (the list closes) and shown, and
+    ''' Next (a file named) goes on to the fields step, where Contacts clicked in the Data Source drop-down's list (opened by its button) is taken.
     ''' </summary>
     <Fact>
     Public Sub ImportDefinitionBuilder_SourceFormatPickedFromItsList()
@@ -20,7 +20,7 @@ Public Class ImportSourceTests
         File.WriteAllText(Csv, "FirstName,LastName" & vbCrLf & "Edsger,Dijkstra" & vbCrLf)
         Dim Selection = ScreenTests.OpenScreen(Of FENSALIXImportDefinitionBuilderSelectionForm)("Import Definitions")
         Dim Definitions = ScreenTests.Grid(Selection, "grdImportDefinition")
-        Dim Refused As String = Nothing, Dropped As Boolean, Shown As String = Nothing, Reached As String = Nothing, Destination As Object = Nothing
+        Dim Refused As String = Nothing, Formats As String = Nothing, Dropped As Boolean, Shown As String = Nothing, Reached As String = Nothing, Destination As Object = Nothing
         Try
             ScreenTests.Answer(Sub() Definitions.NewRecordCommand.Execute(Definitions),
                 GetType(FENSALIXImportDefinitionBuilder), Sub(f)
@@ -36,6 +36,7 @@ Public Class ImportSourceTests
                                                                   Combo.Controls.OfType(Of Button)().Single().PerformClick()
                                                                   ScreenTests.Pump()
                                                                   Dim List = Combo.DropDownList
+                                                                  Formats = String.Join("|", List.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells.Cast(Of DataGridViewCell).Where(Function(c) c.Visible).Select(Function(c) Convert.ToString(c.Value)).FirstOrDefault()))
                                                                   Dim Row = List.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) c.Visible AndAlso Convert.ToString(c.Value) = "Flat Text File (Delimited)"))
                                                                   Dim Box = List.GetRowDisplayRectangle(Row.Index, False)
                                                                   Dim At As New Drawing.Point(Box.X + 10, Box.Y + Box.Height \ 2)
@@ -49,8 +50,13 @@ Public Class ImportSourceTests
                                                                   Builder.NextStep()
                                                                   Reached = Builder.CurrentStep.StepName
                                                                   Dim Source = DirectCast(ExampleHostTests.Named(ExampleHostTests.Named(Builder, "ImportDataSourceDestinationPicker"), "cfcDataSourceID"), CCCField)
-                                                                  For Each Raise In {"OnKeyDown", "OnKeyUp"}
-                                                                      GetType(Control).GetMethod(Raise, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(CObj(Source.DataControl).TextBox, {New KeyEventArgs(Keys.Down)})
+                                                                  Dim SourceCombo = DirectCast(Source.DataControl, Janus.Windows.GridEX.EditControls.MultiColumnCombo)
+                                                                  SourceCombo.Controls.OfType(Of Button)().Single().PerformClick()
+                                                                  ScreenTests.Pump()
+                                                                  Dim SourceRow = SourceCombo.DropDownList.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) c.Visible AndAlso Convert.ToString(c.Value) = "Contacts"))
+                                                                  Dim SourceBox = SourceCombo.DropDownList.GetRowDisplayRectangle(SourceRow.Index, False)
+                                                                  For Each Raise In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                                                                      GetType(Control).GetMethod(Raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(SourceCombo.DropDownList, {New MouseEventArgs(MouseButtons.Left, 1, SourceBox.X + 10, SourceBox.Y + SourceBox.Height \ 2, 0)})
                                                                   Next
                                                                   ScreenTests.Pump()
                                                                   Destination = Source.DataControl.Text
@@ -60,6 +66,7 @@ Public Class ImportSourceTests
                                                               End Try
                                                           End Sub)
             Assert.Equal("Specify File/Database Import Options 1", Refused)
+            Assert.Equal("Flat Text File (Delimited)|Flat Text File (Fixed Width)|Custom|Access|Excel|XML|OLEDB", Formats)
             Assert.False(Dropped)
             Assert.Equal("Flat Text File (Delimited)", Shown)
             Assert.Equal("Define File/Database Import Fields", Reached)

@@ -234,6 +234,8 @@ Namespace Windows.GridEX.EditControls
             Me.OnDropDown(EventArgs.Empty)
             Dim w = If(Me.DropDownWidth > 0, Me.DropDownWidth, Me.Width)
             Dim h = Math.Min(Math.Max(m_List.RowCount, 1), 10) * m_List.RowTemplate.Height + If(m_List.ColumnHeadersVisible, m_List.ColumnHeadersHeight, 0) + 4
+            ' Columns wider than the list take a horizontal scroll bar below the rows, not over them.
+            If CType(m_List, DataGridView).Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Sum(Function(c) c.Width) + If(m_List.RowHeadersVisible, m_List.RowHeadersWidth, 0) > w Then h += SystemInformation.HorizontalScrollBarHeight
             m_DropDown.Items(0).Size = New Size(w, h)
             m_DropDown.Size = New Size(w, h)
             m_DropDown.Show(Me, New Point(0, Me.Height))
