@@ -102,8 +102,9 @@ Public Class MessageSenderTests
             Dim Queued = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT EmailMessageStatusID, PendingID" & QueuedSQL, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
             Assert.Equal(Contacts.Rows.Count, Queued.Rows.Count)
             Assert.All(Queued.Rows.Cast(Of DataRow), Sub(r) Assert.True(Convert.ToInt32(r("EmailMessageStatusID")) = 0 AndAlso IsDBNull(r("PendingID"))))
-            Selection.Close()
         Finally
+            ' Closed whether or not the test passed, so the next test can open the Report Builder.
+            Selection.Close()
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_MessageData WHERE MessageID IN (SELECT EmailID" & QueuedSQL & ")", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE" & QueuedSQL, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
             CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Saved.ReportRow.ReportID.Value, True, Nothing)

@@ -72,6 +72,19 @@ Public Class ScreenTests
                                                End Sub)
             Main = New BrivaBexExample.MainForm()
             Main.Show()
+            ' A modal window left open two minutes (an error no test answered) would hang the run: it is closed and the
+            ' test fails with its text (Pump).
+            Dim Seen As New Dictionary(Of Form, Date)
+            Dim Watch As New Timer With {.Interval = 1000}
+            AddHandler Watch.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal AndAlso o.Visible).ToList()
+                                           If Not Seen.ContainsKey(f) Then Seen(f) = Date.Now
+                                           If Date.Now < Seen(f).AddMinutes(2) Then Continue For
+                                           Unanswered &= f.Text & ": " & String.Join(" | ", FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True).Select(Function(c) c.Text).Where(Function(t) t <> "")) & vbLf
+                                           f.Close()
+                                       Next
+                                   End Sub
+            Watch.Start()
             Pump()
         End Sub
     End Class
@@ -84,12 +97,18 @@ Public Class ScreenTests
         Assert.Equal(0, ExampleHostTests.WithAnswers(Work, New ExampleHostTests.Answer(FormType, Act)))
     End Sub
 
+    ''' <summary>The text of a modal window no test answered, closed by the host's watch.</summary>
+    Public Shared Unanswered As String
+
     Public Shared Sub Pump(Optional Milliseconds As Integer = 300)
         Dim Until = Date.Now.AddMilliseconds(Milliseconds)
         While Date.Now < Until
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
+        Dim Met = Unanswered
+        Unanswered = Nothing
+        Assert.True(Met Is Nothing, "A window no test answered was open two minutes: " & Met)
     End Sub
 
     ''' <summary>The Screens menu item of that caption, as the example names it.</summary>
