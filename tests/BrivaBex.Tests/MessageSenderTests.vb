@@ -37,7 +37,8 @@ Public Class MessageSenderTests
         Columns.ColumnAllocateUnallocate_AllocateUnallocate(Nothing, New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
         ' Criteria, filter and sort as they come; the e-mail step is reached with no error, and its layout taken in plain
         ' text with the step's own radio button (the HTML editor needs a web browser).
-        While Not TypeOf Builder.CurrentStep Is CCCMessageBuilderStep_EmailLayout
+        Dim StepsUntil = Date.Now.AddSeconds(60)
+        While Not TypeOf Builder.CurrentStep Is CCCMessageBuilderStep_EmailLayout AndAlso Date.Now < StepsUntil
             Builder.NextStep()
             ScreenTests.Pump()
         End While
@@ -89,7 +90,9 @@ Public Class MessageSenderTests
                                            End Sub
                     Ready.Start()
                 End Sub)
-            While Application.OpenForms.OfType(Of FENSALIXMessageSender).Any()
+            ' Bounded past the host's watch on a window no test answered (two minutes).
+            Dim SenderUntil = Date.Now.AddMinutes(3)
+            While Application.OpenForms.OfType(Of FENSALIXMessageSender).Any() AndAlso Date.Now < SenderUntil
                 ScreenTests.Pump(100)
             End While
             Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
