@@ -68,9 +68,10 @@ Public Class ReportBuilderTests
             For Each Contact As DataRow In Contacts.Rows
                 Assert.Contains(String.Join(vbTab, Contact("FirstName"), Contact("LastName"), Contact("City")), Shown)
             Next
-            Viewer.Close()
-            Selection.Close()
         Finally
+            ' Closed whether or not the test passed, so the next test can open the Report Builder.
+            Application.OpenForms.OfType(Of FENSALIXReportViewer).ToList().ForEach(Sub(v) v.Close())
+            Selection.Close()
             CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Saved.ReportRow.ReportID.Value, True, Nothing)
         End Try
     End Sub
