@@ -37,7 +37,8 @@ Public Class MessageSenderTests
         Columns.ColumnAllocateUnallocate_AllocateUnallocate(Nothing, New FENSALIXAllocateUnallocate.FENSALIXAllocateUnallocateEventArgs(CCCDataSetLibrary.CCCMoveAllocatedRows.AllocateSelectedRow))
         ' Criteria, filter and sort as they come; the e-mail step is reached with no error, and its layout taken in plain
         ' text with the step's own radio button (the HTML editor needs a web browser).
-        While Not TypeOf Builder.CurrentStep Is CCCMessageBuilderStep_EmailLayout
+        Dim StepsUntil = Date.Now.AddSeconds(60)
+        While Not TypeOf Builder.CurrentStep Is CCCMessageBuilderStep_EmailLayout AndAlso Date.Now < StepsUntil
             Builder.NextStep()
             ScreenTests.Pump()
         End While
@@ -89,7 +90,9 @@ Public Class MessageSenderTests
                                            End Sub
                     Ready.Start()
                 End Sub)
-            While Application.OpenForms.OfType(Of FENSALIXMessageSender).Any()
+            ' Bounded past the host's watch on a window no test answered (two minutes).
+            Dim SenderUntil = Date.Now.AddMinutes(3)
+            While Application.OpenForms.OfType(Of FENSALIXMessageSender).Any() AndAlso Date.Now < SenderUntil
                 ScreenTests.Pump(100)
             End While
             Dim Contacts = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(BrivaBexExample.MainForm.ExampleDataSourceName))
@@ -102,8 +105,9 @@ Public Class MessageSenderTests
             Dim Queued = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT EmailMessageStatusID, PendingID" & QueuedSQL, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
             Assert.Equal(Contacts.Rows.Count, Queued.Rows.Count)
             Assert.All(Queued.Rows.Cast(Of DataRow), Sub(r) Assert.True(Convert.ToInt32(r("EmailMessageStatusID")) = 0 AndAlso IsDBNull(r("PendingID"))))
-            Selection.Close()
         Finally
+            ' Closed whether or not the test passed, so the next test can open the Report Builder.
+            Selection.Close()
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_MessageData WHERE MessageID IN (SELECT EmailID" & QueuedSQL & ")", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
             CCCSQLUpgradeLibrary.ExecSQLCore("DELETE" & QueuedSQL, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
             CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Saved.ReportRow.ReportID.Value, True, Nothing)
