@@ -338,11 +338,6 @@ Public Class CCCField
                 ' it will not push the value back into the binding. The Finally below clears it
                 ' even when SetControlValue throws.
                 m_blnChangingValueInCode = True
-                ' Mono's binding, unlike .NET's, takes the value it gives the field straight back to the row, marking the
-                ' row changed: while the field is given the value its row holds, its binding leaves the row alone.
-                Dim b As Binding = Me.FindValueDataBinding
-                Dim Mode As DataSourceUpdateMode = If(b Is Nothing, DataSourceUpdateMode.Never, b.DataSourceUpdateMode)
-                If IsRowsValue(b, Value) Then b.DataSourceUpdateMode = DataSourceUpdateMode.Never
                 Try
 
                     Me.SetControlValue(Me.DataControl, Value, m_Row, Me.GetBoundColumnName, False)
@@ -354,20 +349,12 @@ Public Class CCCField
                 Finally
 
                     m_blnChangingValueInCode = False
-                    If b IsNot Nothing Then b.DataSourceUpdateMode = Mode
 
                 End Try
             End If
 
         End Set
     End Property
-    ''' <summary>Whether the value is the one the binding's current row holds (the value the binding shows).</summary>
-    Private Shared Function IsRowsValue(b As Binding, Value As Object) As Boolean
-        Dim Manager As BindingManagerBase = If(b Is Nothing, Nothing, b.BindingManagerBase)
-        If Manager Is Nothing OrElse Manager.Position < 0 Then Return False
-        Dim Shown As DataRowView = TryCast(Manager.Current, DataRowView)
-        Return Shown IsNot Nothing AndAlso Equals(If(Value, DBNull.Value), Shown(b.BindingMemberInfo.BindingField))
-    End Function
     Protected Overridable Sub SetControlValue(ByVal ctl As Control, ByVal Value As Object, ByVal Row As System.Data.DataRow, ByVal BoundColumnName As String, ByVal PlaceCursorAtEnd As Boolean)
         ' Escaping is removed only when the flag is set and the value is neither Nothing nor
         ' DBNull. CStr converts the value to text first.
