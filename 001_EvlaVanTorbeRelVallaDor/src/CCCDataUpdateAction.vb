@@ -381,7 +381,6 @@ Public Class CCCDataUpdateAction
     End If
 
     Dim AffectedRowMatrix(intsInMemoryData.Length - 1) As Boolean
-    ' SQL-only expression columns have no case here, so they add nothing to the count.
     For i = 0 To ActionDefinition.FENSALIX_ActionDataUpdateColumn.Count - 1
       Dim updatecolumn As CCC_ActionDataUpdateColumnRow = ActionDefinition.FENSALIX_ActionDataUpdateColumn.Item(i)
       Dim t As DataColumn = table.FindColumn(updatecolumn.DBColumnName, True)
@@ -398,6 +397,11 @@ Public Class CCCDataUpdateAction
             TestUpdateColumnWithExpression(intsInMemoryData, t, Expression, AffectedRowMatrix)
           Case ColumnType.HardCodedValue
             TestUpdateColumnWithValues(intsInMemoryData, t, updatecolumn.ValueExpression, AffectedRowMatrix)
+          Case ColumnType.SQLOnlyExpressionColumn
+            ' The database works this value out only when the update runs, so every row counts, as selected rows do.
+            For r As Integer = 0 To AffectedRowMatrix.Length - 1
+              AffectedRowMatrix(r) = True
+            Next
           Case Else
             'No occ!
         End Select

@@ -142,6 +142,11 @@ Public Class FENSALIXActionDataUpdatesForm
         vsCustomEditor.Initialise(GridUpdateColumns, "ValueExpression", "ValueExpressionType", "", "DBColumnName", m_view.GetAvailableColumnList, blnAllowValueExpressionParameters, m_view)
         ItemsToDispose.Add(vsCustomEditor)
 
+        ' The value's kind is shown and picked by its caption, as in the View Settings filter grid.
+        Dim typeCustomEditor As FENSALIXGridColumnCustomEditorExpressionType = FENSALIXObjectFactory.CreateObject(Of FENSALIXGridColumnCustomEditorExpressionType)(Me)
+        typeCustomEditor.Initialise(GridUpdateColumns, "ValueExpressionType", "", blnAllowValueExpressionParameters)
+        ItemsToDispose.Add(typeCustomEditor)
+
         Dim clrBackground As CCCHSLColour = CCCHSLColour.RGB_to_HSL(BrivaBexStandardAppearanceLibrary.ControlBackgroundColour)
 
         ' L is the HSL lightness, which is low for a dark background. For example, mid grey

@@ -70,9 +70,9 @@ Public Class FENSALIXGridColumnCustomEditorExpressionType
 
     ''' <summary>What value to set in the data row for the given edit control and column</summary>
     Protected Overrides Function GetEditControlValue(ctl As Windows.Forms.Control, row As DataRow, fldType As FENSALIXFieldType) As Object
-        ' The chosen kind is only written back once the row has an operator; otherwise the row
-        ' gets Nothing.
-        If row.IsNull(m_strOperatorColumnName) = False Then
+        ' The chosen kind is only written back once the row has an operator (or the grid has no
+        ' operator column, as a bulk update's); otherwise the row gets Nothing.
+        If Len(m_strOperatorColumnName) = 0 OrElse row.IsNull(m_strOperatorColumnName) = False Then
             Return FENSALIXFieldFactory.GetControlValue(ctl, fldType)
         Else
             Return Nothing

@@ -1,0 +1,93 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' Bulk Updates opened on the Contacts grid's City column, its update grid used as a user does: a cell clicked (its
+''' edit begun), a value given in the editor shown over it, another cell taken; then Apply Update... and the question
+''' answered.
+''' </summary>
+<Collection("Screens")>
+Public Class BulkUpdateScreenTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>The update grid's cell clicked; gives back the editor shown over it.</summary>
+    Private Shared Function BeginEdit(Grid As Janus.Windows.GridEX.GridEX, Column As String) As Control
+        Grid.CurrentCell = Grid.Rows(0).Cells(Column)
+        Grid.BeginEdit(True)
+        ScreenTests.Pump(100)
+        Return Grid.Controls.Cast(Of Control).Last(Function(c) c.Visible AndAlso c.Bounds.IntersectsWith(Grid.GetCellDisplayRectangle(Grid.Columns(Column).Index, 0, False)))
+    End Function
+
+    ''' <summary>The column cell taken, so the editor is left.</summary>
+    Private Shared Sub Leave(Grid As Janus.Windows.GridEX.GridEX)
+        Grid.CurrentCell = Grid.Rows(0).Cells("DBColumnName")
+        Grid.Select()
+        ScreenTests.Pump(100)
+    End Sub
+
+    ''' <summary>Bulk Updates opened on the Contacts grid with the City column selected; Act works its window.</summary>
+    Private Shared Function BulkUpdate(Act As Action(Of FENSALIXActionDataUpdatesForm), ParamArray Answers As ExampleHostTests.Answer()) As Integer
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Grid.WaitForDataToLoad()
+        Grid.DataGrid.CurrentColumn = Grid.DataGrid.RootTable.Columns("City")
+        Try
+            Return ExampleHostTests.WithAnswers(Sub() Grid.BulkUpdatesCommand.Execute(Grid),
+                {New ExampleHostTests.Answer(GetType(FENSALIXActionDataUpdatesForm), Sub(f)
+                                                                                    Try
+                                                                                        Act(DirectCast(f, FENSALIXActionDataUpdatesForm))
+                                                                                    Finally
+                                                                                        f.Close()
+                                                                                    End Try
+                                                                                End Sub)}.Concat(Answers).ToArray())
+        Finally
+            Grid.FindForm().Close()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The value's kind shows by its caption (a new column's value is an SQL expression), and another kind picked from
+    ''' its cell's list shows by its caption.
+    ''' </summary>
+    <Fact>
+    Public Sub TheValuesKindShowsItsCaptionAndAnotherIsPickedFromItsList()
+        Dim Shown As New List(Of String)
+        Assert.Equal(0, BulkUpdate(Sub(Updates)
+                                       Dim Cells = Updates.GridUpdateColumns
+                                       Shown.Add(Cells.Rows(0).Cells("ValueExpressionType").FormattedValue)
+                                       Dim Kinds = DirectCast(BeginEdit(Cells, "ValueExpressionType"), Janus.Windows.GridEX.EditControls.MultiColumnCombo)
+                                       Kinds.SelectedIndex = Enumerable.Range(0, Kinds.DropDownList.RowCount).First(Function(i) Kinds.DropDownList.GetRow(i).Cells("Caption").Text = "Value")
+                                       Leave(Cells)
+                                       Shown.Add(Cells.Rows(0).Cells("ValueExpressionType").FormattedValue)
+                                   End Sub))
+        Assert.Equal({"SQL Expression", "Value"}, Shown)
+    End Sub
+
+    ''' <summary>
+    ''' An SQL expression applied to All Visible Rows: the question counts every row and, answered Yes, each takes the
+    ''' value the database works out for it.
+    ''' </summary>
+    <Fact>
+    Public Sub AnSQLExpressionIsAppliedToAllVisibleRows()
+        Dim Query = Function() CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT City FROM Contacts ORDER BY ContactID", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0))).ToArray()
+        Dim Before = Query()
+        Dim Question As String = Nothing
+        Assert.Equal(0, BulkUpdate(Sub(Updates)
+                                       BeginEdit(Updates.GridUpdateColumns, "ValueExpression").Text = "CONCAT(City, '!')"
+                                       Leave(Updates.GridUpdateColumns)
+                                       Assert.True(Updates.optAllRows.Checked)
+                                       Updates.btnApply.PerformClick()
+                                   End Sub,
+            New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f)
+                                                                                  Question = ExampleHostTests.ShownText()
+                                                                                  FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "&Yes").PerformClick()
+                                                                              End Sub)))
+        Dim After = Query()
+        ' Put back, as the other tests expect.
+        CCCSQLUpgradeLibrary.ExecSQLCore("UPDATE Contacts SET City = LEFT(City, CHAR_LENGTH(City) - 1) WHERE City LIKE '%!'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+        Assert.Contains(Before.Length & " row(s) will be updated", Question)
+        Assert.Equal(Before.Select(Function(c) If(c = "", "", c & "!")), After)
+    End Sub
+
+End Class
