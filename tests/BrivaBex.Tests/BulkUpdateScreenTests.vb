@@ -47,21 +47,30 @@ Public Class BulkUpdateScreenTests
     End Function
 
     ''' <summary>
-    ''' The value's kind shows by its caption (a new column's value is an SQL expression), and another kind picked from
-    ''' its cell's list shows by its caption.
+    ''' The value's kind shows by its caption (a new column's value is an SQL expression), and another kind clicked in
+    ''' the list its cell's button opens shows by its caption.
     ''' </summary>
     <Fact>
     Public Sub TheValuesKindShowsItsCaptionAndAnotherIsPickedFromItsList()
         Dim Shown As New List(Of String)
+        Dim Opened As Boolean
         Assert.Equal(0, BulkUpdate(Sub(Updates)
                                        Dim Cells = Updates.GridUpdateColumns
                                        Shown.Add(Cells.Rows(0).Cells("ValueExpressionType").FormattedValue)
                                        Dim Kinds = DirectCast(BeginEdit(Cells, "ValueExpressionType"), Janus.Windows.GridEX.EditControls.MultiColumnCombo)
-                                       Kinds.SelectedIndex = Enumerable.Range(0, Kinds.DropDownList.RowCount).First(Function(i) Kinds.DropDownList.GetRow(i).Cells("Caption").Text = "Value")
+                                       Kinds.Controls.OfType(Of Button)().Single().PerformClick()
+                                       ScreenTests.Pump()
+                                       Opened = Kinds.DroppedDown
+                                       Dim List = Kinds.DropDownList
+                                       Dim Box = List.GetRowDisplayRectangle(List.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) c.Visible AndAlso Convert.ToString(c.Value) = "Value")).Index, False)
+                                       For Each Raise In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                                           GetType(Control).GetMethod(Raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(List, {New MouseEventArgs(MouseButtons.Left, 1, Box.X + 10, Box.Y + Box.Height \ 2, 0)})
+                                       Next
                                        Leave(Cells)
                                        Shown.Add(Cells.Rows(0).Cells("ValueExpressionType").FormattedValue)
                                    End Sub))
         Assert.Equal({"SQL Expression", "Value"}, Shown)
+        Assert.True(Opened)
     End Sub
 
     ''' <summary>

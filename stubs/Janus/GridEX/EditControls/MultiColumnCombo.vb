@@ -148,15 +148,20 @@ Namespace Windows.GridEX.EditControls
             End Set
         End Property
 
+        ' Its own: a DropDownList's text box is read only, yet its list still opens.
         Public Overrides Property [ReadOnly] As Boolean
             Get
-                Return MyBase.ReadOnly
+                Return m_ReadOnly
             End Get
             Set(value As Boolean)
+                m_ReadOnly = value
                 MyBase.ReadOnly = value
                 Me.TextBox.ReadOnly = value OrElse m_ComboStyle = ComboStyle.DropDownList
+                Me.EditButton.Enabled = Not value
             End Set
         End Property
+
+        Private m_ReadOnly As Boolean
 
         Private Function ValueOfRow(position As Integer) As Object
             Dim item = m_List.GetRow(position).DataRow
