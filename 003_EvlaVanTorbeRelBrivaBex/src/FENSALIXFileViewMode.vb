@@ -15,7 +15,7 @@ Public Class FENSALIXFileViewMode
     Private Sub SetupCombo()
         Me.cboView.Items.Clear()
         Me.cboView.Items.Add("Details", FileViewMode.Details)
-        Me.cboView.Items.Add("List", FileViewMode.Thumbnail)
+        Me.cboView.Items.Add("List", FileViewMode.List)
         Me.cboView.Items.Add("Thumbnail", FileViewMode.Thumbnail)
         SetupEventHandlers(False)
 

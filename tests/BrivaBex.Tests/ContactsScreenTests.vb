@@ -32,7 +32,7 @@ Public Class ContactsScreenTests
     End Sub
 
     ''' <summary>The user's clicks on the main form's panel: its tab strip scrolled with its right arrow until the tab shows, and the tab.</summary>
-    Private Shared Sub ClickPanelTab(Caption As String)
+    Friend Shared Sub ClickPanelTab(Caption As String)
         Dim Tabs = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(ScreenTests.ScreensHost.Main.pnlMain, True).First(Function(t) t.Visible)
         Dim Page = Tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text.StartsWith(Caption))
         For Scroll As Integer = 1 To 20

@@ -103,9 +103,9 @@ Namespace Windows.EditControls
             End Set
         End Property
 
-        ''' <summary>A drop-down button shows its context menu under itself when clicked.</summary>
+        ''' <summary>A drop-down button shows its context menu under itself when clicked, if the menu has commands; else it is a plain click.</summary>
         Protected Overrides Sub OnClick(e As EventArgs)
-            If Me.DropDownContextMenu IsNot Nothing AndAlso Me.ButtonStyle <> ButtonStyle.Button Then
+            If Me.DropDownContextMenu IsNot Nothing AndAlso Me.ButtonStyle <> ButtonStyle.Button AndAlso Me.DropDownContextMenu.Commands.Count > 0 Then
                 Me.DropDownContextMenu.Show(Me, New Point(0, Me.Height))
                 If Me.ButtonStyle = ButtonStyle.DropDownButton OrElse Me.ButtonStyle = ButtonStyle.DropDown Then Return
             End If

@@ -1,0 +1,101 @@
+Imports System.IO
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' A contact's attachments and notes on the main form's panel as a user works them: files added are listed with their
+''' size and name in the view picked from the panel's View list, and the notes panel's Add... button opens a new note.
+''' </summary>
+<Collection("Screens")>
+Public Class AttachmentScreenTests
+    Implements IDisposable
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>The panel area is closed again and the attachments gone, as the other screen tests find them.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ScreenTests.ScreensHost.Main.PanelIsOpen = False
+        ScreenTests.Pump()
+        CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_RecordAttachment", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+    End Sub
+
+    ''' <summary>Alan Turing's row clicked on the Contacts grid and his details opened, then that tab of the main form's panel clicked.</summary>
+    Private Shared Function OpenContact(Tab As String) As FENSALIXWinDataGrid
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)("Contacts").grdList
+        Grid.WaitForDataToLoad()
+        ScreenTests.Click(Grid, "LastName", "Turing")
+        Grid.ViewDetailsCommand.Execute(Grid)
+        ScreenTests.Pump(600)
+        ContactsScreenTests.ClickPanelTab(Tab)
+        Return Grid
+    End Function
+
+    Private Shared Function Panel(Of T As Control)() As T
+        Return FENSALIXFormLibrary.GetAllChildControls(Of T)(ScreenTests.ScreensHost.Main, True).Single()
+    End Function
+
+    ''' <summary>A file of that name and size added on the attachments panel: typed in the Add New Attachment form, then OK.</summary>
+    Private Shared Function AddFile(Attachments As FENSALIXAttachmentContextPanel, Name As String, Size As Integer) As String
+        Dim FilePath As String = Path.Combine(Path.GetTempPath(), Name)
+        File.WriteAllBytes(FilePath, New Byte(Size - 1) {})
+        ScreenTests.Answer(Sub() Attachments.AddCommand.Execute(Attachments), GetType(FENSALIXNewAttachmentForm),
+                           Sub(f)
+                               DirectCast(ExampleHostTests.Named(f, "optLocal"), Janus.Windows.EditControls.UIRadioButton).Checked = True
+                               ExampleHostTests.Named(f, "txtLocalFilename").Text = FilePath
+                               ExampleHostTests.Named(f, "txtCaption").Text = Name
+                               DirectCast(ExampleHostTests.Named(f, "btnOK"), Button).PerformClick()
+                           End Sub)
+        ScreenTests.Pump()
+        Return FilePath
+    End Function
+
+    ''' <summary>The view of that name picked from the panel's View list.</summary>
+    Private Shared Sub PickView(Attachments As FENSALIXAttachmentContextPanel, View As String)
+        Dim Views = DirectCast(ExampleHostTests.Named(Attachments, "cboView"), ComboBox)
+        Views.SelectedIndex = Views.FindStringExact(View)
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>
+    ''' A file added on a contact's attachments panel shows its size in the Details view (2 KB, where it showed 0 B) and
+    ''' keeps its name (what Save As offers), both read from the file saved.
+    ''' </summary>
+    <Fact>
+    Public Sub Attachments_DetailsViewShowsTheFilesSizeAndName()
+        Dim Grid = OpenContact("Attachments")
+        Dim Attachments = Panel(Of FENSALIXAttachmentContextPanel)()
+        AddFile(Attachments, "brivabex-alan-report.pdf", 2048)
+        PickView(Attachments, "Details")
+        Dim Item = Attachments.ListViewAttachments.Items.Cast(Of ListViewItem).Single()
+        Grid.FindForm().Close()
+        Assert.Equal("2 KB", Item.SubItems(1).Text)
+        Assert.Equal("brivabex-alan-report.pdf", DirectCast(Item.Tag, CCC_RecordAttachmentRow).OriginalFileName)
+    End Sub
+
+    ''' <summary>List picked from the View list shows the attachments as a list, where it showed them as thumbnails.</summary>
+    <Fact>
+    Public Sub Attachments_ListViewShowsAList()
+        Dim Grid = OpenContact("Attachments")
+        Dim Attachments = Panel(Of FENSALIXAttachmentContextPanel)()
+        AddFile(Attachments, "brivabex-alan-notes.txt", 10)
+        PickView(Attachments, "List")
+        Dim Shown = Attachments.ListViewAttachments.View
+        Grid.FindForm().Close()
+        Assert.Equal(View.List, Shown)
+    End Sub
+
+    ''' <summary>The notes panel's Add... button, clicked on an open contact, opens a new note's details.</summary>
+    <Fact>
+    Public Sub NotesAdd_OpensTheNoteDetails()
+        Dim Grid = OpenContact("Notes")
+        Dim Add = DirectCast(ExampleHostTests.Named(Panel(Of FENSALIXNoteList)(), "btnAddCmd"), Button)
+        Try
+            ScreenTests.Answer(Sub() Add.PerformClick(), GetType(FENSALIXNoteDetails),
+                               Sub(f) DirectCast(f, CCCbaseDetailsForm).CancelCommand.Execute(f))
+        Finally
+            Grid.FindForm().Close()
+        End Try
+    End Sub
+
+End Class
