@@ -85,6 +85,20 @@ Public Class AttachmentScreenTests
         Assert.Equal(View.List, Shown)
     End Sub
 
+    ''' <summary>
+    ''' The panel's Add... and Remove... buttons sit at its foot under the list, as anchored, where they stayed at their
+    ''' designed height over the third attachment of the list the panel stretched.
+    ''' </summary>
+    <Fact>
+    Public Sub Attachments_ButtonsSitUnderTheList()
+        Dim Grid = OpenContact("Attachments")
+        Dim Attachments = Panel(Of FENSALIXAttachmentContextPanel)()
+        Dim Tops = {"btnAddCmd", "btnRemoveCmd"}.Select(Function(n) ExampleHostTests.Named(Attachments, n).Top).ToList()
+        Dim ListBottom = Attachments.ListViewAttachments.Bottom
+        Grid.FindForm().Close()
+        Assert.All(Tops, Sub(t) Assert.InRange(t, ListBottom, Attachments.ClientSize.Height))
+    End Sub
+
     ''' <summary>The notes panel's Add... button, clicked on an open contact, opens a new note's details.</summary>
     <Fact>
     Public Sub NotesAdd_OpensTheNoteDetails()

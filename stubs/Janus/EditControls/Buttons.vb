@@ -115,8 +115,23 @@ Namespace Windows.EditControls
         ' WinForms keeps moving a hidden control with its anchors; Mono leaves it where it was and anchors it there when it
         ' is shown again. So its gaps to its parent's right and bottom edges are kept while it is hidden, and put back.
         Private m_HiddenGaps As Size?
+        Private m_Hidden As Boolean
+
+        ' A button hidden before it has a parent (as its designer's settings may hide it) takes its gaps at its parent's
+        ' first layout, once the designer has given the parent its size.
+        Protected Overrides Sub OnParentChanged(e As EventArgs)
+            MyBase.OnParentChanged(e)
+            If m_Hidden AndAlso m_HiddenGaps Is Nothing AndAlso Me.Parent IsNot Nothing Then AddHandler Me.Parent.Layout, AddressOf TakeHiddenGaps
+        End Sub
+
+        Private Sub TakeHiddenGaps(sender As Object, e As LayoutEventArgs)
+            Dim p = DirectCast(sender, Control)
+            RemoveHandler p.Layout, AddressOf TakeHiddenGaps
+            If m_Hidden AndAlso m_HiddenGaps Is Nothing AndAlso p Is Me.Parent Then m_HiddenGaps = New Size(p.ClientSize.Width - Me.Right, p.ClientSize.Height - Me.Bottom)
+        End Sub
 
         Protected Overrides Sub SetVisibleCore(value As Boolean)
+            m_Hidden = Not value
             Dim p = Me.Parent
             If p IsNot Nothing AndAlso Me.Dock = DockStyle.None Then
                 If Not value AndAlso m_HiddenGaps Is Nothing Then
