@@ -13,20 +13,23 @@ Public Class AttachmentScreenTests
     Public Sub New(Host As ScreenTests.ScreensHost)
     End Sub
 
-    ''' <summary>The panel area is closed again and the attachments gone, as the other screen tests find them.</summary>
+    ''' <summary>The contact's details and the panel area are closed again and the attachments gone, as the other screen tests find them.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm)().ToList().ForEach(Sub(f) f.Close())
         ScreenTests.ScreensHost.Main.PanelIsOpen = False
         ScreenTests.Pump()
         CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_RecordAttachment", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
     End Sub
 
-    ''' <summary>Alan Turing's row clicked on the Contacts grid and his details opened, then that tab of the main form's panel clicked.</summary>
+    ''' <summary>Alan Turing's row clicked on the Contacts grid and his details opened (the window in front), then that tab of the main form's panel clicked.</summary>
     Private Shared Function OpenContact(Tab As String) As FENSALIXWinDataGrid
         Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)("Contacts").grdList
         Grid.WaitForDataToLoad()
         ScreenTests.Click(Grid, "LastName", "Turing")
         Grid.ViewDetailsCommand.Execute(Grid)
         ScreenTests.Pump(600)
+        Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm)().Last().Activate()
+        ScreenTests.Pump()
         ContactsScreenTests.ClickPanelTab(Tab)
         Return Grid
     End Function
@@ -104,6 +107,11 @@ Public Class AttachmentScreenTests
     Public Sub NotesAdd_OpensTheNoteDetails()
         Dim Grid = OpenContact("Notes")
         Dim Add = DirectCast(ExampleHostTests.Named(Panel(Of FENSALIXNoteList)(), "btnAddCmd"), Button)
+        ' The panel takes up the contact, and its Add command, a timer's tick later.
+        For Try_ As Integer = 1 To 10
+            If Add.Visible AndAlso Add.Enabled Then Exit For
+            ScreenTests.Pump()
+        Next
         Try
             ScreenTests.Answer(Sub() Add.PerformClick(), GetType(FENSALIXNoteDetails),
                                Sub(f) DirectCast(f, CCCbaseDetailsForm).CancelCommand.Execute(f))

@@ -31,10 +31,14 @@ Public Class ContactsScreenTests
         Mouse(c, &H202, 0, At)
     End Sub
 
-    ''' <summary>The user's clicks on the main form's panel: its tab strip scrolled with its right arrow until the tab shows, and the tab.</summary>
+    ''' <summary>The user's clicks on the main form's panel: its tab strip scrolled with its left or right arrow until the tab shows, and the tab.</summary>
     Friend Shared Sub ClickPanelTab(Caption As String)
         Dim Tabs = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(ScreenTests.ScreensHost.Main.pnlMain, True).First(Function(t) t.Visible)
         Dim Page = Tabs.TabPages.Cast(Of TabPage).Single(Function(p) p.Text.StartsWith(Caption))
+        For Scroll As Integer = 1 To 20
+            If Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page)).X >= 0 Then Exit For
+            LeftClick(Tabs, New Drawing.Point(Tabs.Width - 25, 10))
+        Next
         For Scroll As Integer = 1 To 20
             If Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page)).X < Tabs.Width - 60 Then Exit For
             LeftClick(Tabs, New Drawing.Point(Tabs.Width - 8, 10))
