@@ -1071,6 +1071,37 @@ Namespace Windows.GridEX
             If Me.IsCurrentCellDirty AndAlso TypeOf MyBase.CurrentCell Is DataGridViewCheckBoxCell Then Me.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Sub
 
+        ' A drop-down cell's list opens on F4 (or Alt+Down), and while open takes the arrows (its editor has them first)
+        ' and closes on Enter or Escape keeping the item picked, as Janus does: Mono's grid has no F4 and moves the row.
+        ' Whether the list was open is read before the editor has the key (it closes itself on Enter).
+        Private m_ListOpen As Boolean
+
+        Protected Overrides Function ProcessKeyEventArgs(ByRef m As Message) As Boolean
+            Dim Combo = TryCast(Me.EditingControl, ComboBox)
+            m_ListOpen = Combo IsNot Nothing AndAlso Combo.DroppedDown
+            Return MyBase.ProcessKeyEventArgs(m)
+        End Function
+
+        Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+            Dim Combo = TryCast(Me.EditingControl, ComboBox), WasOpen = m_ListOpen
+            m_ListOpen = False
+            If TypeOf MyBase.CurrentCell Is DropDownCell AndAlso (e.KeyCode = Keys.F4 OrElse (e.Alt AndAlso (e.KeyCode = Keys.Down OrElse e.KeyCode = Keys.Up))) Then
+                If Combo Is Nothing AndAlso Me.BeginEdit(True) Then Combo = TryCast(Me.EditingControl, ComboBox)
+                If Combo IsNot Nothing Then Combo.DroppedDown = Not Combo.DroppedDown
+                Return True
+            End If
+            If Combo IsNot Nothing AndAlso (Combo.DroppedDown OrElse WasOpen) Then
+                Select Case e.KeyCode
+                    Case Keys.Up, Keys.Down, Keys.PageUp, Keys.PageDown, Keys.Home, Keys.End
+                        Return True
+                    Case Keys.Enter, Keys.Escape
+                        Combo.DroppedDown = False
+                        Return True
+                End Select
+            End If
+            Return MyBase.ProcessDataGridViewKey(e)
+        End Function
+
         Protected Overrides Sub OnCellContentClick(e As DataGridViewCellEventArgs)
             MyBase.OnCellContentClick(e)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return

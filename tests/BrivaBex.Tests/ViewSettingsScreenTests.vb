@@ -1,0 +1,76 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+
+''' <summary>
+''' View Settings' Filters tab, opened on the Contacts grid, worked with the keyboard as a user does: a cell clicked,
+''' then keys pressed, each going to the control that has the focus.
+''' </summary>
+<Collection("Screens")>
+Public Class ViewSettingsScreenTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    Private Shared Sub Send(c As Control, m As Message)
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {m})
+    End Sub
+
+    ''' <summary>A click on the cell of that column in that row: the grid takes the focus and the mouse's messages.</summary>
+    Private Shared Sub ClickCell(Grid As DataGridView, Row As Integer, Column As String)
+        Dim Box = Grid.GetCellDisplayRectangle(Grid.Columns(Column).Index, Row, False)
+        Dim At = New IntPtr(((Box.Y + Box.Height \ 2) << 16) Or (Box.X + Box.Width \ 3))
+        Grid.Focus()
+        Send(Grid, Message.Create(Grid.Handle, &H201, New IntPtr(1), At))
+        Send(Grid, Message.Create(Grid.Handle, &H202, IntPtr.Zero, At))
+        ScreenTests.Pump(100)
+    End Sub
+
+    ''' <summary>A key pressed: the focused control's key message, handled as the message loop does (its dialog keys first).</summary>
+    Private Shared Sub Press(Key As Keys)
+        Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).First(Function(c) c.Focused)
+        Dim KeyDown = Message.Create(Target.Handle, &H100, New IntPtr(Key), IntPtr.Zero)
+        If Not Target.PreProcessMessage(KeyDown) Then Send(Target, KeyDown)
+        ScreenTests.Pump(100)
+    End Sub
+
+    ''' <summary>The Filters tab of View Settings opened from the Contacts grid, City picked in its first row's column cell.</summary>
+    Private Shared Function FilterOnCity(Grid As FENSALIXWinDataGrid) As Janus.Windows.GridEX.GridEX
+        Grid.WaitForDataToLoad()
+        Grid.ViewSettingsCommand.Execute(Grid)
+        ScreenTests.Pump()
+        Dim Settings = Application.OpenForms.OfType(Of FENSALIXDataViewSettings).Single()
+        Dim FiltersTab = FENSALIXFormLibrary.GetAllChildControls(Of TabPage)(Settings, True).Single(Function(p) p.Text = "Filters")
+        DirectCast(FiltersTab.Parent, TabControl).SelectedTab = FiltersTab
+        ScreenTests.Pump()
+        Dim Filters = DirectCast(ExampleHostTests.Named(Settings, "GridFilter"), Janus.Windows.GridEX.GridEX)
+        Filters.CurrentCell = Filters.Rows(0).Cells("Expression1")
+        Filters.BeginEdit(True)
+        ScreenTests.Pump(100)
+        Filters.Controls.Cast(Of Control).Last(Function(c) c.Visible AndAlso c.Bounds.IntersectsWith(Filters.GetCellDisplayRectangle(Filters.Columns("Expression1").Index, 0, False))).Text = "City"
+        Return Filters
+    End Function
+
+    ''' <summary>
+    ''' The operator cell clicked, F4 opens its list; Down moves to the next operator in the list and Enter takes it: the
+    ''' cell shows "not equals", still the current cell (Mono's grid has no F4 and moved to the next row on Down).
+    ''' </summary>
+    <Fact>
+    Public Sub FilterOperator_PickedFromItsListWithTheKeyboard()
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Dim Filters = FilterOnCity(Grid)
+        Try
+            ClickCell(Filters, 0, "Operator")
+            Press(Keys.F4)
+            Dim Operators = TryCast(Filters.EditingControl, ComboBox)
+            Assert.True(Operators IsNot Nothing AndAlso Operators.DroppedDown, "F4 opens the operator's list")
+            Press(Keys.Down)
+            Press(Keys.Enter)
+            Assert.False(Operators.DroppedDown)
+            Assert.Equal(0, Filters.CurrentCell.RowIndex)
+            Assert.Equal("not equals", Filters.CurrentCell.EditedFormattedValue)
+        Finally
+            Filters.FindForm().Close()
+            Grid.FindForm().Close()
+        End Try
+    End Sub
+
+End Class
