@@ -438,7 +438,7 @@ Public Class FENSALIX_DataViewDataTable
             v.Filters.SetColumnFilter(.DataSourceIDColumn, DataSourceID.Value)
             v.Filters.SetColumnFilter(.IsSavedViewColumn, True)
             v.Filters.SetColumnFilter(.IsVisibleColumn, True)
-            v.Filters.SetColumnFilter(.DataViewNameColumn, Nothing, FilterOperator.OperatorGreaterThan)
+            v.Filters.SetColumnFilter(.DataViewNameColumn, Nothing, FilterOperator.OperatorNotIsBlank)
 
             'Only get Views with IsAvailableInViewPicker = True, if specified
             If FilterOnIsAvailableInViewPicker Then
@@ -483,7 +483,7 @@ Public Class FENSALIX_DataViewDataTable
                         "AND v.ObjectName = [_CCC_DataView].[ViewPermissionName] " & vbCrLf &
                         "AND v.UserName = '" & lUserName & "' )"
                     v.Filters.AddSQLExpression(lExistsSQL)
-                    v.Filters.SetColumnFilter(.ViewPermissionNameColumn, Nothing, FilterOperator.OperatorGreaterThan) 'Prevents grabbing blank ViewPermissionNames, begins with '_'
+                    v.Filters.SetColumnFilter(.ViewPermissionNameColumn, Nothing, FilterOperator.OperatorNotIsBlank) 'Prevents grabbing blank ViewPermissionNames, begins with '_'
                 End If
                 v.Filters.EndBracketBlock()
                 v.Filters.EndBracketBlock()

@@ -32,12 +32,51 @@ Public Class ViewSettingsScreenTests
         ScreenTests.Pump(100)
     End Sub
 
-    ''' <summary>The Filters tab of View Settings opened from the Contacts grid, City picked in its first row's column cell.</summary>
-    Private Shared Function FilterOnCity(Grid As FENSALIXWinDataGrid) As Janus.Windows.GridEX.GridEX
+    ''' <summary>View Settings opened on the Contacts grid from its Commands.</summary>
+    Private Shared Function OpenSettings(Grid As FENSALIXWinDataGrid) As FENSALIXDataViewSettings
         Grid.WaitForDataToLoad()
         Grid.ViewSettingsCommand.Execute(Grid)
         ScreenTests.Pump()
-        Dim Settings = Application.OpenForms.OfType(Of FENSALIXDataViewSettings).Single()
+        Return Application.OpenForms.OfType(Of FENSALIXDataViewSettings).Single()
+    End Function
+
+    ''' <summary>A click on the tab of that caption in its tab strip.</summary>
+    Private Shared Sub ClickTab(Settings As Form, Caption As String)
+        Dim Page = FENSALIXFormLibrary.GetAllChildControls(Of TabPage)(Settings, True).Single(Function(p) p.Text = Caption)
+        Dim Tabs = DirectCast(Page.Parent, TabControl)
+        Dim Box = Tabs.GetTabRect(Tabs.TabPages.IndexOf(Page))
+        Dim At = New IntPtr(((Box.Y + Box.Height \ 2) << 16) Or (Box.X + Box.Width \ 2))
+        Send(Tabs, Message.Create(Tabs.Handle, &H201, New IntPtr(1), At))
+        Send(Tabs, Message.Create(Tabs.Handle, &H202, IntPtr.Zero, At))
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>
+    ''' A view saved from View Settings is listed on the Views tab when View Settings is opened again, with no error (the
+    ''' list's own view filtered on a name "greater than" nothing, which its check refuses: "'Value' cannot be blank").
+    ''' </summary>
+    <Fact>
+    Public Sub ViewsTab_ListsTheSavedViewsWithNoError()
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Dim Settings = OpenSettings(Grid)
+        Settings.DataRow.DataViewName = "Views tab check"
+        Settings.OKCommand.Execute(Settings)
+        ScreenTests.Pump()
+        Dim Errors = Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Count()
+        Settings = OpenSettings(Grid)
+        Try
+            ClickTab(Settings, "Views")
+            Assert.Equal(Errors, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Count())
+            Assert.Contains("Views tab check", ScreenTests.GridValues(Settings.grdSavedViews, "DataViewName"))
+        Finally
+            Settings.Close()
+            Grid.FindForm().Close()
+        End Try
+    End Sub
+
+    ''' <summary>The Filters tab of View Settings opened from the Contacts grid, City picked in its first row's column cell.</summary>
+    Private Shared Function FilterOnCity(Grid As FENSALIXWinDataGrid) As Janus.Windows.GridEX.GridEX
+        Dim Settings = OpenSettings(Grid)
         Dim FiltersTab = FENSALIXFormLibrary.GetAllChildControls(Of TabPage)(Settings, True).Single(Function(p) p.Text = "Filters")
         DirectCast(FiltersTab.Parent, TabControl).SelectedTab = FiltersTab
         ScreenTests.Pump()
