@@ -26,10 +26,40 @@ Public Class ViewSettingsScreenTests
 
     ''' <summary>A key pressed: the focused control's key message, handled as the message loop does (its dialog keys first).</summary>
     Private Shared Sub Press(Key As Keys)
-        Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).First(Function(c) c.Focused)
+        Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).Last(Function(c) c.Focused)
         Dim KeyDown = Message.Create(Target.Handle, &H100, New IntPtr(Key), IntPtr.Zero)
         If Not Target.PreProcessMessage(KeyDown) Then Send(Target, KeyDown)
         ScreenTests.Pump(100)
+    End Sub
+
+    ''' <summary>Text typed: each letter's key goes to the focused control, then its character to the same control.</summary>
+    Private Shared Sub Type(Text As String)
+        For Each Letter In Text
+            Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).Last(Function(c) c.Focused)
+            Dim KeyDown = Message.Create(Target.Handle, &H100, New IntPtr(AscW(Char.ToUpperInvariant(Letter))), IntPtr.Zero)
+            If Not Target.PreProcessMessage(KeyDown) Then Send(Target, KeyDown)
+            Send(Target, Message.Create(Target.Handle, &H102, New IntPtr(AscW(Letter)), IntPtr.Zero))
+            ScreenTests.Pump(50)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The value cell of the City filter, taken with a click, with London typed: the cell keeps London once left (the
+    ''' first letter's key began its editor, and the letter itself was lost: "ondon").
+    ''' </summary>
+    <Fact>
+    Public Sub FilterValue_TypedInItsCellKeepsItsFirstLetter()
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Dim Filters = FilterOnCity(Grid)
+        Try
+            ClickCell(Filters, 0, "Expression2")
+            Type("London")
+            ClickCell(Filters, 0, "Operator")
+            Assert.Equal("London", Filters.Rows(0).Cells("Expression2").FormattedValue)
+        Finally
+            Filters.FindForm().Close()
+            Grid.FindForm().Close()
+        End Try
     End Sub
 
     ''' <summary>View Settings opened on the Contacts grid from its Commands.</summary>

@@ -1079,6 +1079,15 @@ Namespace Windows.GridEX
         Protected Overrides Function ProcessKeyEventArgs(ByRef m As Message) As Boolean
             Dim Combo = TryCast(Me.EditingControl, ComboBox)
             m_ListOpen = Combo IsNot Nothing AndAlso Combo.DroppedDown
+            ' The character of a key that began a Custom cell's edit goes on to its editor, as Mono's grid hands its own
+            ' editor its keys: it comes to the grid after its key (the editor then having the focus), and was lost.
+            If m.Msg = &H102 AndAlso m_CustomEdit IsNot Nothing Then
+                Dim Editor = m_CustomEdit.EditControl
+                Editor = If(TryCast(Editor, ContainerControl)?.ActiveControl, Editor)
+                Dim Typed = Message.Create(Editor.Handle, m.Msg, m.WParam, m.LParam)
+                GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Editor, New Object() {Typed})
+                Return True
+            End If
             Return MyBase.ProcessKeyEventArgs(m)
         End Function
 
