@@ -62,6 +62,26 @@ Public Class ViewSettingsScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' London typed in the City filter's value cell, then Tab: the value's editor is left, the cell keeping London (the
+    ''' grid moved its current cell and the editor stayed open, so a keyboard user could not leave it).
+    ''' </summary>
+    <Fact>
+    Public Sub FilterValue_LeftWithTheTabKey()
+        Dim Grid = ScreenTests.OpenScreen(Of FENSALIXGenericMaintenanceListAndDetailsForm)(BrivaBexExample.MainForm.ExampleDataSourceName).grdList
+        Dim Filters = FilterOnCity(Grid)
+        Try
+            ClickCell(Filters, 0, "Expression2")
+            Type("London")
+            Press(Keys.Tab)
+            Assert.True(Filters.ContainsFocus AndAlso Filters.Focused, "the grid has the focus again")
+            Assert.Equal("London", Filters.Rows(0).Cells("Expression2").FormattedValue)
+        Finally
+            Filters.FindForm().Close()
+            Grid.FindForm().Close()
+        End Try
+    End Sub
+
     ''' <summary>View Settings opened on the Contacts grid from its Commands.</summary>
     Private Shared Function OpenSettings(Grid As FENSALIXWinDataGrid) As FENSALIXDataViewSettings
         Grid.WaitForDataToLoad()

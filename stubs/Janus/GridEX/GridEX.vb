@@ -1108,6 +1108,9 @@ Namespace Windows.GridEX
                         Return True
                 End Select
             End If
+            ' Tab or Enter in a Custom cell's editor leaves it, the grid taking the focus back (which stores its value), as
+            ' Janus does: Mono's grid moved its current cell and left the editor open.
+            If m_CustomEdit IsNot Nothing AndAlso (e.KeyCode = Keys.Tab OrElse e.KeyCode = Keys.Enter) Then Me.Focus()
             Return MyBase.ProcessDataGridViewKey(e)
         End Function
 
