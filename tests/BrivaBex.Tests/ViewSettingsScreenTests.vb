@@ -1,8 +1,8 @@
 Imports EvlaVan.TorbeRel.BrivaBex
 
 ''' <summary>
-''' View Settings' Filters tab, opened on the Contacts grid, worked with the keyboard as a user does: a cell clicked,
-''' then keys pressed, each going to the control that has the focus.
+''' View Settings, opened on the Contacts grid, worked as a user does: its Filters tab's cells clicked, then keys pressed,
+''' each going to the control that has the focus; its Views tab clicked.
 ''' </summary>
 <Collection("Screens")>
 Public Class ViewSettingsScreenTests
