@@ -33,6 +33,13 @@ Public Class FENSALIXContextMenuForWinForms
     Public Overrides Function AddSubmenu(ByVal Caption As String, ByVal Icon As System.Drawing.Image) As FENSALIXMenu
         Dim m As New ToolStripMenuItem(Caption, Icon)
         m_MenuItems.Add(m)
+        ' With no room on its menu's right, Mono moves a submenu back onto the screen over the menu: it opens on the
+        ' menu's left instead, as in Windows (laid out again first: Mono counts an item's shortcut keys in the width only
+        ' once the item is placed on the submenu, by the first layout).
+        AddHandler m.DropDown.Opening, Sub()
+                                           m.DropDown.PerformLayout()
+                                           If m.Owner.Right + m.DropDown.Width > SystemInformation.VirtualScreen.Right Then m.DropDown.Left = Math.Max(0, m.Owner.Left - m.DropDown.Width)
+                                       End Sub
         Return New FENSALIXContextMenuForWinForms(m.DropDownItems)
     End Function
 
@@ -70,7 +77,43 @@ Public Class FENSALIXContextMenuForWinForms
     ''' </summary>
     Private Sub m_Menu_Opened(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_Menu.Opened
         HideDuplicateSeparators()
+        If m_Closer Is Nothing Then m_Closer = New MenuCloser(m_Menu) : Application.AddMessageFilter(m_Closer)
     End Sub
+
+    Private m_Closer As MenuCloser
+
+    Private Sub m_Menu_Closed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs) Handles m_Menu.Closed
+        Application.RemoveMessageFilter(m_Closer)
+        m_Closer = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Closes the menu on a click outside it and its submenus, or on Escape with no submenu open, as Windows does.
+    ''' Mono's message loop closes a submenu once shown (on such a click, or as the mouse moves on to another item)
+    ''' without handing the keyboard back to its menu, which then stayed open through clicks outside and Escape.
+    ''' </summary>
+    Private Class MenuCloser
+        Implements IMessageFilter
+        Private ReadOnly m_Menu As ToolStripDropDown
+
+        Public Sub New(ByVal Menu As ToolStripDropDown)
+            m_Menu = Menu
+        End Sub
+
+        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            If Not m_Menu.Visible Then Return False
+            If (m.Msg = &H201 OrElse m.Msg = &H204 OrElse m.Msg = &H207) AndAlso Not IsOver(m_Menu) Then m_Menu.Close(ToolStripDropDownCloseReason.AppClicked)
+            If m.Msg = &H100 AndAlso m.WParam.ToInt32() = Keys.Escape AndAlso Not m_Menu.Items.OfType(Of ToolStripMenuItem).Any(Function(i) i.HasDropDownItems AndAlso i.DropDown.Visible) Then
+                m_Menu.Close(ToolStripDropDownCloseReason.Keyboard)
+                Return True
+            End If
+            Return False
+        End Function
+
+        Private Shared Function IsOver(ByVal Menu As ToolStripDropDown) As Boolean
+            Return Menu.Visible AndAlso (Menu.Bounds.Contains(Control.MousePosition) OrElse Menu.Items.OfType(Of ToolStripMenuItem).Any(Function(i) i.HasDropDownItems AndAlso IsOver(i.DropDown)))
+        End Function
+    End Class
 
     Protected Sub HideDuplicateSeparators()
         'Now go through and remove all duplicate separators

@@ -838,6 +838,8 @@ Namespace Windows.GridEX
         ''' <summary>The grid row showing a bound item (a DataRowView, or the DataRow behind one).</summary>
         Public Function GetRow(dataItem As Object) As GridEXRow
             If dataItem Is Nothing Then Return Nothing
+            ' A DataRowView of the view the grid was given stands for its row (the grid shows its own copy of that view).
+            If TypeOf dataItem Is DataRowView Then dataItem = DirectCast(dataItem, DataRowView).Row
             For i = 0 To MyBase.Rows.Count - 1
                 Dim item = MyBase.Rows(i).DataBoundItem
                 If item Is dataItem Then Return Me.GetRow(i)
@@ -1076,6 +1078,15 @@ Namespace Windows.GridEX
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
             If c IsNot Nothing AndAlso c.ButtonStyle <> ButtonStyle.NoButton Then RaiseEvent ColumnButtonClick(Me, New ColumnActionEventArgs(c))
+        End Sub
+
+        ' A right-click on a selected row keeps the rows selected, as in Windows, for the menu it opens to act on them: Mono's
+        ' grid selects the clicked row alone on any button, as does the current column moved to the clicked cell.
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            Dim Kept = If(e.Button = MouseButtons.Right, MyBase.SelectedRows.Cast(Of DataGridViewRow)().ToList(), New List(Of DataGridViewRow))
+            Dim Clicked = MyBase.HitTest(e.X, e.Y).RowIndex
+            MyBase.OnMouseDown(e)
+            If Kept.Any(Function(r) r.Index = Clicked) Then Kept.ForEach(Sub(r) r.Selected = True)
         End Sub
 
         Protected Overrides Sub OnCellDoubleClick(e As DataGridViewCellEventArgs)
