@@ -338,6 +338,12 @@ Public Class CCCField
                 ' it will not push the value back into the binding. The Finally below clears it
                 ' even when SetControlValue throws.
                 m_blnChangingValueInCode = True
+                ' Mono's binding, unlike .NET's, takes the value it gives the field (its ValueChanged) straight back to the
+                ' row, and outside an edit that marks the row changed: its echo of the row's own value is held off.
+                Dim b As Binding = Me.FindValueDataBinding
+                Dim Shown As DataRowView = If(b Is Nothing OrElse b.BindingManagerBase Is Nothing OrElse b.BindingManagerBase.Position < 0, Nothing, TryCast(b.BindingManagerBase.Current, DataRowView))
+                Dim Hold As Boolean = Shown IsNot Nothing AndAlso Not Shown.IsEdit AndAlso b.DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged AndAlso Equals(If(Value, DBNull.Value), Shown(b.BindingMemberInfo.BindingField))
+                If Hold Then b.DataSourceUpdateMode = DataSourceUpdateMode.Never
                 Try
 
                     Me.SetControlValue(Me.DataControl, Value, m_Row, Me.GetBoundColumnName, False)
@@ -349,6 +355,7 @@ Public Class CCCField
                 Finally
 
                     m_blnChangingValueInCode = False
+                    If Hold Then b.DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged
 
                 End Try
             End If

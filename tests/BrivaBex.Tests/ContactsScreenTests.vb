@@ -158,4 +158,26 @@ Public Class ContactsScreenTests
         Assert.Equal(0, PreviousRows)
     End Sub
 
+    ''' <summary>
+    ''' Previous on Grace Hopper's details shows Alan Turing's, titled as his, with nothing to save (Close, Apply off).
+    ''' </summary>
+    <Fact>
+    Public Sub DetailsPrevious_ShowsThePreviousContactUnchanged()
+        Dim Grid = ContactsGrid("Hopper")
+        Grid.ViewDetailsCommand.Execute(Grid)
+        ScreenTests.Pump(600)
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm).Single()
+        Dim Toolbar = Details.DetailsToolbar
+        DirectCast(Toolbar.PreviousRecordButton, Button).PerformClick()
+        ScreenTests.Pump(600)
+        Dim Title = Details.Text, LastName = Details.DataRow("LastName"), Changed = Details.HasUserEditedData
+        Dim Apply = DirectCast(ExampleHostTests.Named(Toolbar, "btnApply"), Control).Enabled
+        Details.Close()
+        Grid.FindForm().Close()
+        Assert.Equal("Turing", LastName)
+        Assert.Equal("Contacts Details (2)", Title)
+        Assert.False(Changed, "no edit")
+        Assert.False(Apply, "Apply off")
+    End Sub
+
 End Class
