@@ -34,8 +34,11 @@ Public Class ImportWizardTests
         Dim Names As List(Of String) = Nothing
         Dim Closed As Boolean
         Try
-            ScreenTests.Answer(Sub() Definitions.NewRecordCommand.Execute(Definitions),
-                GetType(FENSALIXImportDefinitionBuilder), Sub(f)
+            ' The builder opens in the list's form, not modal: the user works in it once New has returned (a command run
+            ' while New's own opening still pumps messages is refused, as one command never runs inside another).
+            Definitions.NewRecordCommand.Execute(Definitions)
+            ScreenTests.Pump()
+            Dim Build As Action(Of Form) = Sub(f)
                                                               Dim Builder = DirectCast(f, FENSALIXImportDefinitionBuilder)
                                                               Names = StepNames(Builder)
                                                               Dim Options = ExampleHostTests.Named(Builder, "CccFileOptions_FileType1")
@@ -62,7 +65,8 @@ Public Class ImportWizardTests
                                                               Builder.NextStep()
                                                               Closed = Builder.IsDisposed
                                                               If Not Closed Then Builder.Close()
-                                                          End Sub)
+                                                          End Sub
+            Build(Application.OpenForms.OfType(Of FENSALIXImportDefinitionBuilder).Single())
             Assert.Equal({"Specify File/Database Import Options", "Define File/Database Import Fields", "Select Import Behaviour", "Final Step"}, Names)
             Assert.True(Closed)
             Assert.Equal({"City", "FirstName", "LastName"}, Query("SELECT f.DataSourceColumnName FROM _CCC_FileImportDefinition d JOIN _CCC_FileImportDefinition_LineFormat l ON l.FileImportDefinitionID = d.FileImportDefinitionID JOIN _CCC_FileImportDefinition_Field f ON f.FileImportDefinitionLineFormatID = l.FileImportDefinitionLineFormatID WHERE d.FileImportDefinitionName = 'Contacts CSV' ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
