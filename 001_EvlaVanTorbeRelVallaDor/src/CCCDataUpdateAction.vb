@@ -523,14 +523,20 @@ Public Class CCCDataUpdateAction
     Dim uu As CCCDataTable = TryCast(t.Clone, CCCDataTable)
     uu.TableAdapter.LoadFromCommandText(uu, sql)
 
+    ' Each of rows by its place in AffectedRowMatrix.
+    Dim Positions As New Dictionary(Of DataRow, Integer)
+    For n As Integer = 0 To rows.Length - 1
+      Positions(rows(n)) = n
+    Next
+
     Try
       For Each r As DataRow In t.Select
         Dim row As CCCDataRow = DirectCast(r, CCCDataRow)
         Dim uurow As CCCDataRow = uu.FindMatchingRow(row)
         ' Rows with no match in the result keep their value.
         If uurow IsNot Nothing Then
-          Dim i As Integer = Array.IndexOf(rows, r)
-          If i >= 0 AndAlso row(Column).ToString() <> uurow("TempCol___JustForDataUpdate").ToString() Then
+          Dim i As Integer
+          If Positions.TryGetValue(r, i) AndAlso row(Column).ToString() <> uurow("TempCol___JustForDataUpdate").ToString() Then
             AffectedRowMatrix(i) = True
           End If
           row(Column) = uurow("TempCol___JustForDataUpdate")
