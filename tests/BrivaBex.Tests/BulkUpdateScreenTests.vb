@@ -74,6 +74,40 @@ Public Class BulkUpdateScreenTests
     End Sub
 
     ''' <summary>
+    ''' The value cell clicked and XYZ typed, then Tab: the cell keeps XYZ (its first letter's key began the cell's editor,
+    ''' a text box within a text box, and the letter itself was lost: "YZ").
+    ''' </summary>
+    <Fact>
+    Public Sub AValueTypedInTheValueCellKeepsItsFirstLetter()
+        Dim Typed As Object = Nothing
+        Assert.Equal(0, BulkUpdate(Sub(Updates)
+                                       ViewSettingsScreenTests.ClickCell(Updates.GridUpdateColumns, 0, "ValueExpression")
+                                       ViewSettingsScreenTests.Type("XYZ")
+                                       ViewSettingsScreenTests.Press(Keys.Tab)
+                                       Typed = Updates.GridUpdateColumns.Rows(0).Cells("ValueExpression").Value
+                                   End Sub))
+        Assert.Equal("XYZ", Typed)
+    End Sub
+
+    ''' <summary>
+    ''' XYZ typed in the value cell, then Escape: the cell's edit ends, its value as before, and Bulk Updates stays open
+    ''' (the form's Cancel button had the key and closed it, losing its settings).
+    ''' </summary>
+    <Fact>
+    Public Sub EscapeInTheValueCellEndsItsEditOnly()
+        Dim Value As Object = Nothing
+        Assert.Equal(0, BulkUpdate(Sub(Updates)
+                                       ViewSettingsScreenTests.ClickCell(Updates.GridUpdateColumns, 0, "ValueExpression")
+                                       ViewSettingsScreenTests.Type("XYZ")
+                                       ViewSettingsScreenTests.Press(Keys.Escape)
+                                       Assert.True(Updates.Visible, "Bulk Updates stays open")
+                                       Assert.True(Updates.GridUpdateColumns.Focused, "the grid has the focus again, its editor left")
+                                       Value = Updates.GridUpdateColumns.Rows(0).Cells("ValueExpression").Value
+                                   End Sub))
+        Assert.Equal("", Value)
+    End Sub
+
+    ''' <summary>
     ''' An SQL expression applied to All Visible Rows: the question counts every row and, answered Yes, each takes the
     ''' value the database works out for it.
     ''' </summary>

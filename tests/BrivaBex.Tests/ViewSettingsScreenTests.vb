@@ -15,7 +15,7 @@ Public Class ViewSettingsScreenTests
     End Sub
 
     ''' <summary>A click on the cell of that column in that row: the grid takes the focus and the mouse's messages.</summary>
-    Private Shared Sub ClickCell(Grid As DataGridView, Row As Integer, Column As String)
+    Friend Shared Sub ClickCell(Grid As DataGridView, Row As Integer, Column As String)
         Dim Box = Grid.GetCellDisplayRectangle(Grid.Columns(Column).Index, Row, False)
         Dim At = New IntPtr(((Box.Y + Box.Height \ 2) << 16) Or (Box.X + Box.Width \ 3))
         Grid.Focus()
@@ -25,7 +25,7 @@ Public Class ViewSettingsScreenTests
     End Sub
 
     ''' <summary>A key pressed: the focused control's key message, handled as the message loop does (its dialog keys first).</summary>
-    Private Shared Sub Press(Key As Keys)
+    Friend Shared Sub Press(Key As Keys)
         Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).Last(Function(c) c.Focused)
         Dim KeyDown = Message.Create(Target.Handle, &H100, New IntPtr(Key), IntPtr.Zero)
         If Not Target.PreProcessMessage(KeyDown) Then Send(Target, KeyDown)
@@ -33,7 +33,7 @@ Public Class ViewSettingsScreenTests
     End Sub
 
     ''' <summary>Text typed: each letter's key goes to the focused control, then its character to the same control.</summary>
-    Private Shared Sub Type(Text As String)
+    Friend Shared Sub Type(Text As String)
         For Each Letter In Text
             Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).Last(Function(c) c.Focused)
             Dim KeyDown = Message.Create(Target.Handle, &H100, New IntPtr(AscW(Char.ToUpperInvariant(Letter))), IntPtr.Zero)

@@ -992,6 +992,7 @@ Namespace Windows.GridEX
         End Sub
 
         Private m_CustomEdit As EndCustomEditEventArgs
+        Private m_CustomEditCancelled As Boolean
         Private m_AddedRecord As Object
 
         ' A Custom column: the InitCustomEdit handler hands a control, shown over the cell until it loses focus.
@@ -1016,7 +1017,7 @@ Namespace Windows.GridEX
             RemoveHandler args.EditControl.Leave, AddressOf CustomEditLeave
             Me.Controls.Remove(args.EditControl)
             RaiseEvent EndCustomEdit(Me, args)
-            If args.DataChanged Then
+            If args.DataChanged AndAlso Not m_CustomEditCancelled Then
                 Dim row = args.Row
                 ' A value given in the new record row adds the record first, as Janus adds it once the user edits that row.
                 If row.RowType = RowType.NewRecord Then MyBase.OnUserAddedRow(New DataGridViewRowEventArgs(row.DgvRow)) : row = Me.GetRow(row.Position) : m_AddedRecord = row.DataRow
@@ -1081,11 +1082,11 @@ Namespace Windows.GridEX
         Protected Overrides Function ProcessKeyEventArgs(ByRef m As Message) As Boolean
             Dim Combo = TryCast(Me.EditingControl, ComboBox)
             m_ListOpen = Combo IsNot Nothing AndAlso Combo.DroppedDown
-            ' The character of a key that began a Custom cell's edit goes on to its editor, as Mono's grid hands its own
-            ' editor its keys: it comes to the grid after its key (the editor then having the focus), and was lost.
+            ' The character of a key that began a Custom cell's edit goes on to its editor's innermost active control, as Mono's grid
+            ' hands its own editor its keys: it comes to the grid after its key (the editor then having the focus), and was lost.
             If m.Msg = &H102 AndAlso m_CustomEdit IsNot Nothing Then
                 Dim Editor = m_CustomEdit.EditControl
-                Editor = If(TryCast(Editor, ContainerControl)?.ActiveControl, Editor)
+                Do While TryCast(Editor, ContainerControl)?.ActiveControl IsNot Nothing : Editor = DirectCast(Editor, ContainerControl).ActiveControl : Loop
                 Dim Typed = Message.Create(Editor.Handle, m.Msg, m.WParam, m.LParam)
                 GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Editor, New Object() {Typed})
                 Return True
@@ -1113,6 +1114,9 @@ Namespace Windows.GridEX
             ' Tab or Enter in a Custom cell's editor leaves it, the grid taking the focus back (which stores its value), as
             ' Janus does: Mono's grid moved its current cell and left the editor open.
             If m_CustomEdit IsNot Nothing AndAlso (e.KeyCode = Keys.Tab OrElse e.KeyCode = Keys.Enter) Then Me.Focus()
+            ' Escape in it ends the edit only, the cell keeping its value from before, as Janus does: the form's Cancel button had
+            ' the key and closed the form.
+            If m_CustomEdit IsNot Nothing AndAlso e.KeyCode = Keys.Escape Then m_CustomEditCancelled = True : Me.Focus() : m_CustomEditCancelled = False : Return True
             Return MyBase.ProcessDataGridViewKey(e)
         End Function
 
