@@ -63,7 +63,7 @@ Public Class TorbeRelSettingsListForm
 
         'Add the item
         Dim InitialRow As FENSALIX_SystemSettingAreaRow = CType(table.NewRowWithDefaults(), FENSALIX_SystemSettingAreaRow)
-        ' Set before LoadComboBox, which may raise ValueChanged and call LoadGrid.
+        ' Set before the combo is loaded and [All] picked in it, which raises ValueChanged and calls LoadGrid.
         ALLGUID = New Guid()
         InitialRow.SystemSettingAreaID = ALLGUID
         InitialRow.Description = "[All]"
@@ -77,6 +77,8 @@ Public Class TorbeRelSettingsListForm
         Dim lookups As FENSALIXLookup = New FENSALIXLookup(table, dataView)
         FENSALIXLookupFieldLibrary.LoadComboBox(Me.cmbSystemArea, lookups)
         FENSALIXJanusGridExLibrary.ExpandDropDownColumnsToFit(Me.cmbSystemArea)
+        ' [All] is picked, so the screen opens on every setting (ValueChanged calls LoadGrid).
+        Me.cmbSystemArea.Value = ALLGUID
 
         'Invalidate the cache for the data source
         FENSALIXDataCache.InvalidateCacheForDataSource(table, True)

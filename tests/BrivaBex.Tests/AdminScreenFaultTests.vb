@@ -3,7 +3,8 @@ Imports EvlaVan.TorbeRel.VallaDor
 
 ''' <summary>
 ''' Faults a user met on the administration screens: a task's details opened on its null numbers, the queued tasks'
-''' status and priority, who logged in, and the error window a form's opening shows (in front, closed by Escape).
+''' status and priority, who logged in, the error window a form's opening shows (in front, closed by Escape), and System
+''' Settings' area list.
 ''' </summary>
 <Collection("Screens")>
 Public Class AdminScreenFaultTests
@@ -108,6 +109,57 @@ Public Class AdminScreenFaultTests
             If Tasks IsNot Nothing Then ExampleHostTests.WithAnswers(Sub() Tasks.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
             Exec("DELETE FROM _CCC_Task_ConfiguredTask WHERE Description = 'Tidy an elsewhere contact'")
         End Try
+    End Sub
+
+    ''' <summary>System Settings' area combo: its list dropped by a click on its button (given back), a row of it clicked.</summary>
+    Private Shared Function DropDown(Area As Control) As DataGridView
+        Area.Controls.OfType(Of Button)().Single().PerformClick()
+        ScreenTests.Pump()
+        Return DirectCast(Area, FENSALIXMultiColumnCombo).DropDownList
+    End Function
+
+    Private Shared Sub Pick(Area As Control, Text As String)
+        Dim List = DropDown(Area)
+        Dim Row = List.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("Description").Value) = Text).Index
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(List, {New DataGridViewCellEventArgs(List.Columns("Description").Index, Row)})
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>System Settings shows every setting (of every area) on opening.</summary>
+    <Fact>
+    Public Sub SystemSettings_ShowEverySettingOnOpening()
+        Dim Settings = ScreenTests.OpenScreen(Of TorbeRelSettingsListForm)("System Settings")
+        Dim Rows = Shown(ScreenTests.Grid(Settings, "grdSystemSettings"), "Description")
+        Settings.Close()
+        Assert.Contains("Record the audit trail", Rows)
+        Assert.Contains("Wrong passwords in a row before an account is locked", Rows)
+    End Sub
+
+    ''' <summary>[All] picked in System Settings' area list after an area shows every area's settings again.</summary>
+    <Fact>
+    Public Sub SystemSettings_AllPickedAfterAnAreaShowsEverySetting()
+        Dim Settings = ScreenTests.OpenScreen(Of TorbeRelSettingsListForm)("System Settings")
+        Dim Area = ExampleHostTests.Named(Settings, "cmbSystemArea")
+        Dim Grid = ScreenTests.Grid(Settings, "grdSystemSettings")
+        Pick(Area, "Security")
+        Dim OfSecurity = Shown(Grid, "Description")
+        Pick(Area, "[All]")
+        Dim OfAll = Shown(Grid, "Description")
+        Settings.Close()
+        Assert.DoesNotContain("Record the audit trail", OfSecurity)
+        Assert.Contains("Record the audit trail", OfAll)
+    End Sub
+
+    ''' <summary>System Settings' area list, dropped by its button, lies inside its drop-down with every row in view.</summary>
+    <Fact>
+    Public Sub SystemSettings_AreaListDropsWithEveryRowInView()
+        Dim Settings = ScreenTests.OpenScreen(Of TorbeRelSettingsListForm)("System Settings")
+        Dim Area = ExampleHostTests.Named(Settings, "cmbSystemArea")
+        Dim List = DropDown(Area)
+        Dim Inside = List.Parent.ClientRectangle.Contains(List.Bounds) AndAlso List.DisplayedRowCount(False) = List.RowCount
+        DirectCast(Area, FENSALIXMultiColumnCombo).DroppedDown = False
+        Settings.Close()
+        Assert.True(Inside, "list at " & List.Bounds.ToString() & " in " & List.Parent.ClientRectangle.ToString())
     End Sub
 
 End Class

@@ -253,8 +253,8 @@ Public Class FENSALIXDataViewDataSet
     ''' <summary>The filter is applied in memory (ADO.NET) rather than in the database.</summary>
     Public Property FilterIsADONET As Boolean
 
-    ''' <summary>Whether new filter rows are editable by the user.</summary>
-    Public Property IsUserEditableDefaultValue As Boolean = True
+    ''' <summary>Whether new filter rows are editable by the user; not by default, so a filter set by code is one RemoveColumnFilter finds.</summary>
+    Public Property IsUserEditableDefaultValue As Boolean
 
     Public Property AllowCachingSelectedRows As Boolean
 

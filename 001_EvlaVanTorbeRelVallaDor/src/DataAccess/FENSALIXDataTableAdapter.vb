@@ -100,13 +100,13 @@ Namespace DataAccess
     End Sub
 
     ''' <summary>
-    ''' Binds the values of the view's column filters and the tenant to the parameters the SQL
-    ''' writer names in the WHERE clause.
+    ''' Binds the values of the view's system filters outside brackets (the only ones the SQL writer
+    ''' writes as parameters, never a conditional format's) and the tenant to the parameters it names.
     ''' </summary>
     Protected Overridable Sub AddFilterParameters(ByVal cmd As FENSALIXDataCommandParameters, ByVal data As FENSALIXDataTable, ByVal dataView As FENSALIXDataViewDataSet)
       If data Is Nothing OrElse Not data.AllowSQLParameters Then Exit Sub
       If dataView IsNot Nothing Then
-        For Each rowFilter As FENSALIX_DataView_FilterExpressionRow In dataView.Filters.Select()
+        For Each rowFilter As FENSALIX_DataView_FilterExpressionRow In dataView.Filters.SelectFiltersSystemAndNotInBrackets()
           If Len(rowFilter.Expression1) = 0 Then Continue For
           Dim col As ICCCAvailableColumn = dataView.FindAvailableColumnInfo(rowFilter.Expression1)
           If Not FENSALIX_DataView_FilterExpressionDataTable.DoesFilterWorkInSQLParameters(rowFilter._Operator, col) Then Continue For
