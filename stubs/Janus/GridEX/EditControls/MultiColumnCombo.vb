@@ -38,7 +38,8 @@ Namespace Windows.GridEX.EditControls
             m_List.BindingContext = New BindingContext()
             m_List.ReadOnly = True
             m_List.ColumnAutoResize = True
-            Dim host As New ToolStripControlHost(m_List) With {.AutoSize = False, .Margin = Padding.Empty, .Padding = Padding.Empty}
+            ' The list at its drop-down's top left (centred, Mono places it by the grid's first height, its rows below the edge).
+            Dim host As New ToolStripControlHost(m_List) With {.AutoSize = False, .Margin = Padding.Empty, .Padding = Padding.Empty, .ControlAlign = ContentAlignment.TopLeft}
             m_DropDown.Items.Add(host)
             AddHandler m_List.CellClick, Sub(s, e) If e.RowIndex >= 0 Then Me.PickRow(e.RowIndex)
             AddHandler m_List.KeyDown, AddressOf ListKeyDown

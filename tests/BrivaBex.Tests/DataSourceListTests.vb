@@ -1,0 +1,40 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>The builders' data source lists, opened by their drop-down buttons as a user opens them.</summary>
+<Collection("Screens")>
+Public Class DataSourceListTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>The import definition builder's fields step: its Data Source list, opened by its button, shows Contacts inside the list (not below its edge).</summary>
+    <Fact>
+    Public Sub ImportDefinitionBuilder_DataSourceListShowsContacts()
+        Dim Selection = ScreenTests.OpenScreen(Of FENSALIXImportDefinitionBuilderSelectionForm)("Import Definitions")
+        Dim Definitions = ScreenTests.Grid(Selection, "grdImportDefinition")
+        Try
+            Definitions.NewRecordCommand.Execute(Definitions)
+            ScreenTests.Pump()
+            Dim Builder = Application.OpenForms.OfType(Of FENSALIXImportDefinitionBuilder).Single()
+            Try
+                Builder.NextStep()
+                Dim Field = DirectCast(ExampleHostTests.Named(ExampleHostTests.Named(Builder, "ImportDataSourceDestinationPicker"), "cfcDataSourceID"), CCCField)
+                Dim Combo = DirectCast(Field.DataControl, Janus.Windows.GridEX.EditControls.MultiColumnCombo)
+                Combo.Controls.OfType(Of Button)().Single().PerformClick()
+                ScreenTests.Pump()
+                Dim List = Combo.DropDownList
+                Dim Row = List.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) c.Visible AndAlso Convert.ToString(c.FormattedValue) = "Contacts"))
+                Dim Shown = List.Parent.RectangleToScreen(List.Parent.ClientRectangle)
+                Assert.True(Shown.Contains(List.RectangleToScreen(List.GetRowDisplayRectangle(Row.Index, False))), "Contacts in view in the list " & Shown.ToString())
+                Combo.DroppedDown = False
+            Finally
+                Builder.ImportDefinition.RejectChanges()
+                Builder.Close()
+            End Try
+        Finally
+            Selection.Close()
+        End Try
+    End Sub
+
+End Class
