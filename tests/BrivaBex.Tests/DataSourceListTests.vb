@@ -37,4 +37,32 @@ Public Class DataSourceListTests
         End Try
     End Sub
 
+    ''' <summary>The message builder's data source list, opened by its button, shows each data source by its caption, none blank.</summary>
+    <Fact>
+    Public Sub MessageBuilder_DataSourceListShowsCaptions()
+        Dim Selection = ScreenTests.OpenScreen(Of CCCReportBuilderSelectionForm)("Report Builder")
+        Dim Tabs = DirectCast(ExampleHostTests.Named(Selection, "tabReportType"), Janus.Windows.UI.Tab.UITab)
+        Tabs.SelectedTab = Tabs.TabPages("pgMessage")
+        ScreenTests.Pump()
+        Dim Messages = ScreenTests.Grid(Selection, "grdMessages")
+        Messages.NewRecordCommand.Execute(Messages)
+        ScreenTests.Pump()
+        Dim Builder = Application.OpenForms.OfType(Of FENSALIXMessageBuilder).Last()
+        Try
+            Builder.NextStep()
+            ScreenTests.Pump()
+            Dim Combo = DirectCast(ExampleHostTests.Named(Builder.CurrentStep, "cboDataSourceID"), FENSALIXMultiColumnComboSearchable)
+            Combo.Controls.OfType(Of Button)().Single(Function(b) b.GetType() Is GetType(Button)).PerformClick()
+            ScreenTests.Pump()
+            Dim Grid = Application.OpenForms.OfType(Of FENSALIXMultiColumnComboSearchableList)().Single().Grid.DataGrid
+            Dim Captions = Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible).FormattedValue)).ToList()
+            Assert.Contains("Contacts", Captions)
+            Assert.DoesNotContain("", Captions)
+        Finally
+            Builder.DataSet.RejectChanges()
+            Builder.Close()
+            Selection.Close()
+        End Try
+    End Sub
+
 End Class
