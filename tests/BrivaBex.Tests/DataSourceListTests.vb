@@ -37,7 +37,7 @@ Public Class DataSourceListTests
         End Try
     End Sub
 
-    ''' <summary>The message builder's data source list, opened by its button, shows each data source by its caption, none blank.</summary>
+    ''' <summary>The message builder's data source list, opened by its button, shows each data source by its caption, none blank, in their order.</summary>
     <Fact>
     Public Sub MessageBuilder_DataSourceListShowsCaptions()
         Dim Selection = ScreenTests.OpenScreen(Of CCCReportBuilderSelectionForm)("Report Builder")
@@ -58,6 +58,7 @@ Public Class DataSourceListTests
             Dim Captions = Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible).FormattedValue)).ToList()
             Assert.Contains("Contacts", Captions)
             Assert.DoesNotContain("", Captions)
+            Assert.Equal(Captions.OrderBy(Function(c) c, StringComparer.CurrentCultureIgnoreCase), Captions)
         Finally
             Builder.DataSet.RejectChanges()
             Builder.Close()

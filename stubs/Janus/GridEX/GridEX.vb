@@ -52,6 +52,7 @@ Namespace Windows.GridEX
         Private m_DataMember As String = ""
         Private m_View As DataView
         Private m_BaseFilter As String = ""
+        Private m_BaseSort As String = ""
         Private m_UnboundTable As DataTable
         Private m_Binding As Boolean
         Private m_SelectedItems As GridEXSelectedItemCollection
@@ -186,10 +187,12 @@ Namespace Windows.GridEX
                 Dim list = Me.ResolveList()
                 m_View = Nothing
                 m_BaseFilter = ""
+                m_BaseSort = ""
                 Dim source As Object = list
                 Dim dv = TryCast(list, DataView)
                 If dv IsNot Nothing Then
                     m_BaseFilter = dv.RowFilter
+                    m_BaseSort = dv.Sort
                     m_View = New DataView(dv.Table, dv.RowFilter, dv.Sort, dv.RowStateFilter)
                     m_View.AllowNew = dv.AllowNew
                     source = m_View
@@ -282,6 +285,8 @@ Namespace Windows.GridEX
                 If k.Column IsNot Nothing Then parts.Add(SortPart(k.Column, k.SortOrder))
             Next
             Dim sortText = String.Join(", ", parts.Where(Function(p) p IsNot Nothing).ToArray())
+            ' No sort keys: the rows in the bound DataView's own order.
+            If sortText = "" Then sortText = m_BaseSort
             Try
                 m_View.Sort = sortText
             Catch ex As Exception
