@@ -244,8 +244,6 @@ Namespace Windows.GridEX.EditControls
             If CType(m_List, DataGridView).Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Sum(Function(c) c.Width) + If(m_List.RowHeadersVisible, m_List.RowHeadersWidth, 0) > w Then h += SystemInformation.HorizontalScrollBarHeight
             m_DropDown.Items(0).Size = New Size(w, h)
             m_DropDown.Size = New Size(w, h)
-            ' Mono's host leaves the list centred by its earlier size (offset, its rows cut off): it goes back to the corner.
-            m_List.Location = Point.Empty
             m_DropDown.Show(Me, New Point(0, Me.Height))
             m_List.Focus()
         End Sub
