@@ -2,7 +2,7 @@ Imports EvlaVan.TorbeRel.BrivaBex
 Imports EvlaVan.TorbeRel.VallaDor
 
 ''' <summary>
-''' Faults a user met on the administration screens: a task's details opened on its null numbers, the queued tasks'
+''' Faults a user met on the administration screens: a task's details opened on its null numbers, its owner, the queued tasks'
 ''' status and priority, who logged in, and the error window a form's opening shows (in front, closed by Escape).
 ''' </summary>
 <Collection("Screens")>
@@ -51,6 +51,36 @@ Public Class AdminScreenFaultTests
         Assert.Equal("", DirectCast(ExampleHostTests.Named(Details, "fldMaxAllowedDuration"), CCCField).DataControl.Text)
         Details.Close()
         Tasks.Close()
+    End Sub
+
+    ''' <summary>
+    ''' A task's owner is a system user picked by name: the owner box's button lists the users, a click on one's row picks
+    ''' it, and the task goes Next to the end and is saved with that owner.
+    ''' </summary>
+    <Fact>
+    Public Sub TaskDetails_OwnerIsPickedByNameAndSaved()
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy a new contact")
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Last()
+        Try
+            Dim Owner = Assert.IsType(Of FENSALIXMultiColumnComboSearchable)(DirectCast(ExampleHostTests.Named(Details, "fldTaskOwnerUserID"), CCCField).DataControl)
+            Owner.Controls.OfType(Of Button).Single().PerformClick()
+            ScreenTests.Pump()
+            ScreenTests.Click(Application.OpenForms.OfType(Of FENSALIXMultiColumnComboSearchableList).Last().Grid, "UserName", "admin")
+            Assert.Equal("admin", Owner.Text)
+            Dim Picked = Owner.GetSelectedRow()
+            For Each Button In {"btnNext", "btnNext", "btnFinish"}
+                DirectCast(ExampleHostTests.Named(Details, Button), IButtonControl).PerformClick()
+                ScreenTests.Pump()
+            Next
+            Assert.DoesNotContain(Details, Application.OpenForms.Cast(Of Form))
+            Dim Saved = FENSALIX_Task_ConfiguredTaskDataTable.GetConfiguredTaskRow(New Guid("5c0e7a31-2b4d-4f6e-8a1c-3d5e7f9a0b22"))
+            Assert.Equal(Picked("SystemUserID"), CObj(Saved.TaskOwnerUserID.Value))
+        Finally
+            If Not Details.IsDisposed Then ExampleHostTests.WithAnswers(Sub() Details.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
+            Tasks.Close()
+            Exec("UPDATE _CCC_Task_ConfiguredTask SET TaskOwnerUserID = NULL WHERE Description = 'Tidy a new contact'")
+        End Try
     End Sub
 
     ''' <summary>A task executed is listed on the Queued Tasks tab with its status and priority.</summary>
