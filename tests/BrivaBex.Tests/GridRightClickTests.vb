@@ -1,3 +1,4 @@
+Imports System.Runtime.InteropServices
 Imports EvlaVan.TorbeRel.BrivaBex
 
 ''' <summary>
@@ -23,7 +24,7 @@ Public Class GridRightClickTests
     End Sub
 
     ''' <summary>A window system message at a point of the control (the mouse there), filtered and handled as the message loop hands it on.</summary>
-    Private Shared Sub Send(c As Control, Msg As Integer, WParam As Integer, At As Drawing.Point)
+    Friend Shared Sub Send(c As Control, Msg As Integer, WParam As Integer, At As Drawing.Point)
         Cursor.Position = c.PointToScreen(At)
         Dim m = Message.Create(c.Handle, Msg, New IntPtr(WParam), New IntPtr((At.Y << 16) Or (At.X And &HFFFF)))
         If Not Application.FilterMessage(m) Then GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {m})
@@ -37,6 +38,23 @@ Public Class GridRightClickTests
         Assert.True(Grid.ContextMenuStrip.Visible, "the menu is shown")
         Return Grid.ContextMenuStrip
     End Function
+
+    <DllImport("libX11.so.6")> Private Shared Function XOpenDisplay(Name As IntPtr) As IntPtr
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XKeysymToKeycode(Display As IntPtr, Keysym As IntPtr) As Byte
+    End Function
+    <DllImport("libX11.so.6")> Private Shared Function XFlush(Display As IntPtr) As Integer
+    End Function
+    <DllImport("libXtst.so.6")> Private Shared Function XTestFakeKeyEvent(Display As IntPtr, Keycode As UInteger, Press As Boolean, Delay As IntPtr) As Integer
+    End Function
+    Private Shared ReadOnly Display As IntPtr = XOpenDisplay(IntPtr.Zero)
+
+    ''' <summary>The user's Ctrl key pressed or let go on the display (through the X server's test extension), whose state Mono's grid reads.</summary>
+    Private Shared Sub Ctrl(Press As Boolean)
+        XTestFakeKeyEvent(Display, XKeysymToKeycode(Display, New IntPtr(&HFFE3)), Press, IntPtr.Zero)
+        XFlush(Display)
+        ScreenTests.Pump(100)
+    End Sub
 
     Private Function Cell(LastName As String) As Drawing.Point
         Dim Cells = Grid.DataGrid
@@ -61,6 +79,21 @@ Public Class GridRightClickTests
         Assert.True(All.Length > 1, "Select All selects every row")
         RightClick(Cell("Turing"))
         Assert.Equal(All, Grid.SelectedRows.Select(Function(r) Convert.ToString(r("LastName"))).ToArray())
+    End Sub
+
+    ''' <summary>Turing clicked, then Lovelace clicked with Ctrl held: both rows are selected.</summary>
+    <Fact>
+    Public Sub CtrlClick_AddsTheRowToTheSelection()
+        Send(Grid.DataGrid, &H201, 1, Cell("Turing"))
+        Send(Grid.DataGrid, &H202, 0, Cell("Turing"))
+        Ctrl(True)
+        Try
+            Send(Grid.DataGrid, &H201, 9, Cell("Lovelace"))
+            Send(Grid.DataGrid, &H202, 8, Cell("Lovelace"))
+        Finally
+            Ctrl(False)
+        End Try
+        Assert.Equal({"Lovelace", "Turing"}, Grid.SelectedRows.Select(Function(r) Convert.ToString(r("LastName"))).OrderBy(Function(n) n).ToArray())
     End Sub
 
     ''' <summary>Commands shown and left (the mouse on to Find), a click on the grid outside the menu closes it.</summary>

@@ -22,7 +22,7 @@ Public Class ImportWizardTests
     End Function
 
     ''' <summary>
-    ''' The builder: a comma-delimited file with a header line, its fields three Contacts columns (one unique),
+    ''' The builder: a comma-delimited file with a header line, its fields three Contacts columns (one ticked unique),
     ''' inserted, saved by name with its fields; Run Import opens the import wizard on the saved definition.
     ''' </summary>
     <Fact>
@@ -57,7 +57,15 @@ Public Class ImportWizardTests
                                                                                                                              DirectCast(a, CCCbaseDetailsForm).OKCommand.Execute(a)
                                                                                                                          End Sub)
                                                               Next
-                                                              Fields.DataTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("DataSourceColumnName")) = "LastName")("IsOneOfUniqueFields") = True
+                                                              ' LastName made unique by one click on its box (the ID and name columns first narrowed, as a user drags their
+                                                              ' edges, so the box shows whole in the test's small window), the focus then taken by Next.
+                                                              Dim Cells = Fields.DataGrid
+                                                              Cells.Columns("FileImportDefinitionFieldID").Width = 10 : Cells.Columns("DataSourceColumnName").Width = 80
+                                                              Dim Box = Cells.GetCellDisplayRectangle(Cells.Columns("IsOneOfUniqueFields").Index, Cells.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("DataSourceColumnName").Value) = "LastName").Index, False)
+                                                              GridRightClickTests.Send(Cells, &H201, 1, New Drawing.Point(Box.X + Box.Width \ 2, Box.Y + Box.Height \ 2))
+                                                              GridRightClickTests.Send(Cells, &H202, 0, New Drawing.Point(Box.X + Box.Width \ 2, Box.Y + Box.Height \ 2))
+                                                              ExampleHostTests.Named(Builder, "btnNext").Select()
+                                                              Assert.True(CBool(Fields.DataTable.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("DataSourceColumnName")) = "LastName")("IsOneOfUniqueFields")), "the click ticked LastName's unique box")
                                                               Builder.NextStep()
                                                               DirectCast(ExampleHostTests.Named(Builder, "cboImportBehaviour"), Janus.Windows.EditControls.UIComboBox).SelectedValue = CByte(ImportBehaviour.Insert)
                                                               Builder.NextStep()

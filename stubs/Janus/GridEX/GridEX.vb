@@ -1117,19 +1117,29 @@ Namespace Windows.GridEX
         End Function
 
         Protected Overrides Sub OnCellContentClick(e As DataGridViewCellEventArgs)
+            Dim c = If(e.ColumnIndex >= 0, ColumnOf(MyBase.Columns(e.ColumnIndex)), Nothing)
+            ' A click on a Custom check box cell's box begins its edit and goes on to its editor, so one click ticks it, as in
+            ' Janus: Mono's cell ticked only itself, outside any edit, so the tick was drawn but never stored.
+            If c IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso c.EditType = EditType.Custom AndAlso TypeOf MyBase.Rows(e.RowIndex).Cells(e.ColumnIndex) Is DataGridViewCheckBoxCell Then
+                Me.BeginEdit(False)
+                If m_CustomEdit IsNot Nothing Then Me.InvokeOnClick(m_CustomEdit.EditControl, EventArgs.Empty)
+                Return
+            End If
             MyBase.OnCellContentClick(e)
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
-            Dim c = ColumnOf(MyBase.Columns(e.ColumnIndex))
             If c IsNot Nothing AndAlso c.ButtonStyle <> ButtonStyle.NoButton Then RaiseEvent ColumnButtonClick(Me, New ColumnActionEventArgs(c))
         End Sub
 
-        ' A right-click on a selected row keeps the rows selected, as in Windows, for the menu it opens to act on them: Mono's
-        ' grid selects the clicked row alone on any button, as does the current column moved to the clicked cell.
+        ' A right-click on a selected row keeps the rows selected, as in Windows, for the menu it opens to act on them, and a
+        ' Ctrl+click adds the row to them (or takes it out): Mono's grid selects the clicked row alone on any button, as does
+        ' the current column moved to the clicked cell (its Ctrl toggle then took that row out again).
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
-            Dim Kept = If(e.Button = MouseButtons.Right, MyBase.SelectedRows.Cast(Of DataGridViewRow)().ToList(), New List(Of DataGridViewRow))
+            Dim Ctrl = e.Button = MouseButtons.Left AndAlso Me.MultiSelect AndAlso (Control.ModifierKeys And Keys.Control) = Keys.Control
+            Dim Kept = If(e.Button = MouseButtons.Right OrElse Ctrl, MyBase.SelectedRows.Cast(Of DataGridViewRow)().ToList(), New List(Of DataGridViewRow))
             Dim Clicked = MyBase.HitTest(e.X, e.Y).RowIndex
             MyBase.OnMouseDown(e)
-            If Kept.Any(Function(r) r.Index = Clicked) Then Kept.ForEach(Sub(r) r.Selected = True)
+            If Ctrl OrElse Kept.Any(Function(r) r.Index = Clicked) Then Kept.ForEach(Sub(r) r.Selected = True)
+            If Ctrl AndAlso Clicked >= 0 Then MyBase.Rows(Clicked).Selected = Not Kept.Any(Function(r) r.Index = Clicked)
         End Sub
 
         Protected Overrides Sub OnCellDoubleClick(e As DataGridViewCellEventArgs)
