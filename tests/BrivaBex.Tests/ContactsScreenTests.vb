@@ -163,6 +163,27 @@ Public Class ContactsScreenTests
     End Sub
 
     ''' <summary>
+    ''' The mouse held over the Contacts button bar's icon-only Bulk Update button, after a click into the grid, shows the
+    ''' tooltip that names it (the screen sits inside the main form, an MDI child).
+    ''' </summary>
+    <Fact>
+    Public Sub BlankButton_HoveredShowsTheTooltipNamingIt()
+        Dim Grid = ContactsGrid("Turing")
+        Dim Button = ExampleHostTests.Named(Grid, "btnBulkUpdates")
+        Dim Tip = DirectCast(GetType(Janus.Windows.EditControls.UIButton).GetField("m_ToolTip", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Button), ToolTip)
+        Dim Shown As String = Nothing
+        AddHandler Tip.Popup, Sub(s, e) Shown = Tip.GetToolTip(e.AssociatedControl)
+        Dim At As New Drawing.Point(Button.Width \ 2, Button.Height \ 2)
+        Cursor.Position = Button.PointToScreen(At)
+        Mouse(Button, &H401, 0, At)
+        Mouse(Button, &H200, 0, At)
+        ScreenTests.Pump(Tip.InitialDelay + 600)
+        Mouse(Button, &H2A3, 0, At)
+        Grid.FindForm().Close()
+        Assert.Contains("Bulk Update", Shown)
+    End Sub
+
+    ''' <summary>
     ''' Previous on Grace Hopper's details shows Alan Turing's, titled as his, with nothing to save (Close, Apply off).
     ''' </summary>
     <Fact>

@@ -98,7 +98,8 @@ Namespace Windows.EditControls
             End Get
             Set(value As String)
                 m_ToolTipText = value
-                If m_ToolTip Is Nothing Then m_ToolTip = New ToolTip()
+                ' Always: Mono's tip shows otherwise only over the active form, never over a screen inside the main form (an MDI child).
+                If m_ToolTip Is Nothing Then m_ToolTip = New ToolTip() With {.ShowAlways = True}
                 m_ToolTip.SetToolTip(Me, value)
             End Set
         End Property
