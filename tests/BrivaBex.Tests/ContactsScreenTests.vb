@@ -184,6 +184,33 @@ Public Class ContactsScreenTests
     End Sub
 
     ''' <summary>
+    ''' On an open contact the user clicks the panel's Notes tab, scrolls its strip with the right arrow past Audit Records
+    ''' until the Attachments tab shows at its left, and clicks it: the strip keeps showing that tab, selected, over its page.
+    ''' </summary>
+    <Fact>
+    Public Sub PanelTabs_TheTabClickedStaysShownOverItsPage()
+        Dim Grid = ContactsGrid("Turing")
+        Grid.ViewDetailsCommand.Execute(Grid)
+        ScreenTests.Pump(600)
+        ClickPanelTab("Notes")
+        Dim Tabs = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(ScreenTests.ScreensHost.Main.pnlMain, True).First(Function(t) t.Visible)
+        ' The tab drawn at the point: the last placed on the strip (not left of it) under it.
+        Dim At As New Drawing.Point(20, 10)
+        Dim Under = Function() Tabs.TabPages.Cast(Of TabPage).LastOrDefault(Function(p) Tabs.GetTabRect(Tabs.TabPages.IndexOf(p)).X >= 0 AndAlso Tabs.GetTabRect(Tabs.TabPages.IndexOf(p)).Contains(At))
+        For Scroll As Integer = 1 To 20
+            If Under().Text.StartsWith("Attachments") Then Exit For
+            LeftClick(Tabs, New Drawing.Point(Tabs.Width - 8, 10))
+        Next
+        Dim Clicked = Under()
+        LeftClick(Tabs, At)
+        Dim Shown = Under()
+        Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm).Single().Close()
+        Grid.FindForm().Close()
+        Assert.Same(Clicked, Tabs.SelectedTab)
+        Assert.Same(Clicked, Shown)
+    End Sub
+
+    ''' <summary>
     ''' Previous on Grace Hopper's details shows Alan Turing's, titled as his, with nothing to save (Close, Apply off).
     ''' </summary>
     <Fact>

@@ -202,7 +202,17 @@ Namespace Windows.UI.Dock
         End Sub
 
         ' One row, scrolled by its arrows: Mono's rows of tabs put the second tab beside the first past the edge, cutting captions.
-        Private ReadOnly m_Tabs As New TabControl() With {.Dock = System.Windows.Forms.DockStyle.Fill, .Visible = False}
+        Private ReadOnly m_Tabs As New PanelTabs() With {.Dock = System.Windows.Forms.DockStyle.Fill, .Visible = False}
+
+        ' Mono's strip, scrolled past its selected tab, keeps that tab placed at its left edge, and scrolls to it when the next
+        ' tab is clicked (the strip naming another panel than the one shown): the tabs are placed for the new one first.
+        Private Class PanelTabs
+            Inherits TabControl
+            Protected Overrides Sub OnSelecting(e As TabControlCancelEventArgs)
+                MyBase.OnSelecting(e)
+                If Not e.Cancel Then Me.UpdateTabSelection(False)
+            End Sub
+        End Class
         Private m_GroupStyle As PanelGroupStyle = PanelGroupStyle.Tab
         Private m_Selected As UIPanelBase
 
