@@ -163,6 +163,54 @@ Public Class ContactsScreenTests
     End Sub
 
     ''' <summary>
+    ''' The mouse held over the Contacts button bar's icon-only Bulk Update button, after a click into the grid, shows the
+    ''' tooltip that names it (the screen sits inside the main form, an MDI child).
+    ''' </summary>
+    <Fact>
+    Public Sub BlankButton_HoveredShowsTheTooltipNamingIt()
+        Dim Grid = ContactsGrid("Turing")
+        Dim Button = ExampleHostTests.Named(Grid, "btnBulkUpdates")
+        Dim Tip = DirectCast(GetType(Janus.Windows.EditControls.UIButton).GetField("m_ToolTip", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Button), ToolTip)
+        Dim Shown As String = Nothing
+        AddHandler Tip.Popup, Sub(s, e) Shown = Tip.GetToolTip(e.AssociatedControl)
+        Dim At As New Drawing.Point(Button.Width \ 2, Button.Height \ 2)
+        Cursor.Position = Button.PointToScreen(At)
+        Mouse(Button, &H401, 0, At)
+        Mouse(Button, &H200, 0, At)
+        ScreenTests.Pump(Tip.InitialDelay + 600)
+        Mouse(Button, &H2A3, 0, At)
+        Grid.FindForm().Close()
+        Assert.Contains("Bulk Update", Shown)
+    End Sub
+
+    ''' <summary>
+    ''' On an open contact the user clicks the panel's Notes tab, scrolls its strip with the right arrow past Audit Records
+    ''' until the Attachments tab shows at its left, and clicks it: the strip keeps showing that tab, selected, over its page.
+    ''' </summary>
+    <Fact>
+    Public Sub PanelTabs_TheTabClickedStaysShownOverItsPage()
+        Dim Grid = ContactsGrid("Turing")
+        Grid.ViewDetailsCommand.Execute(Grid)
+        ScreenTests.Pump(600)
+        ClickPanelTab("Notes")
+        Dim Tabs = FENSALIXFormLibrary.GetAllChildControls(Of TabControl)(ScreenTests.ScreensHost.Main.pnlMain, True).First(Function(t) t.Visible)
+        ' The tab drawn at the point: the last placed on the strip (not left of it) under it.
+        Dim At As New Drawing.Point(20, 10)
+        Dim Under = Function() Tabs.TabPages.Cast(Of TabPage).LastOrDefault(Function(p) Tabs.GetTabRect(Tabs.TabPages.IndexOf(p)).X >= 0 AndAlso Tabs.GetTabRect(Tabs.TabPages.IndexOf(p)).Contains(At))
+        For Scroll As Integer = 1 To 20
+            If Under().Text.StartsWith("Attachments") Then Exit For
+            LeftClick(Tabs, New Drawing.Point(Tabs.Width - 8, 10))
+        Next
+        Dim Clicked = Under()
+        LeftClick(Tabs, At)
+        Dim Shown = Under()
+        Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm).Single().Close()
+        Grid.FindForm().Close()
+        Assert.Same(Clicked, Tabs.SelectedTab)
+        Assert.Same(Clicked, Shown)
+    End Sub
+
+    ''' <summary>
     ''' Previous on Grace Hopper's details shows Alan Turing's, titled as his, with nothing to save (Close, Apply off).
     ''' </summary>
     <Fact>
