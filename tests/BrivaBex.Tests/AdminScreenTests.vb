@@ -160,4 +160,20 @@ Public Class AdminScreenTests
         Assert.Equal("2", Shown("PriorityIDCCCField"))
     End Sub
 
+    ''' <summary>The task manager's configured tasks name a task's trigger type, and the script manager's scripts a script's type.</summary>
+    <Fact>
+    Public Sub TaskAndScriptManagers_NameTheTriggerAndScriptTypes()
+        Dim Shown = Function(g As FENSALIXWinDataGrid, Key As String, Value As String, Column As String)
+                        Assert.NotNull(RowOf(g, Key, Value))
+                        Return Convert.ToString(g.DataGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells(Key).Value) = Value).Cells(Column).FormattedValue)
+                    End Function
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        Dim Trigger = Shown(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy a new contact", "TriggerType")
+        Tasks.Close()
+        Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
+        Dim Kind = Shown(ScreenTests.Grid(Scripts, "grdScripts"), "ScriptName", "Surname in capitals", "ScriptType")
+        Scripts.Close()
+        Assert.Equal({"Data Source", "SQL"}, {Trigger, Kind})
+    End Sub
+
 End Class
