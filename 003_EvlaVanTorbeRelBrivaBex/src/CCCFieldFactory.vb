@@ -248,7 +248,7 @@ Public Class CCCFieldFactory
                 Control = CreateNumberWithDecimalsControl(ColumnName, FieldType, CustomFormat, Row, RangeMinValue, RangeMaxValue)
             Case CCCFieldType.SmallDateTime, CCCFieldType.DateTime, CCCFieldType.Date, CCCFieldType.Time, CCCFieldType.Timespan
                 Control = CreateDateTimeControl(ColumnName, FieldType, CustomFormat, RangeMinValue, RangeMaxValue, AvailableColumns)
-            Case CCCFieldType.Lookup, CCCFieldType.LookupButton, CCCFieldType.ComboButtonSearchable, CCCFieldType.Combo
+            Case CCCFieldType.Lookup, CCCFieldType.LookupSearch, CCCFieldType.LookupButton, CCCFieldType.ComboButtonSearchable, CCCFieldType.Combo
                 Dim ColumnInfo As ICCCAvailableColumn = Nothing
                 If AvailableColumns IsNot Nothing Then
                     ColumnInfo = AvailableColumns.FindByColumnName(ColumnName)
@@ -370,7 +370,7 @@ Public Class CCCFieldFactory
                 cboTemp.ComboStyle = ComboStyle.DropDownList
             End If
             Control = cboTemp
-        ElseIf ControlType = CCCFieldType.Lookup Then
+        ElseIf ControlType = CCCFieldType.Lookup OrElse ControlType = CCCFieldType.LookupSearch Then
             Dim lkpTemp As CCCLookup = CCCLookupFactory.GetLookupForControl(ColumnName, LookupDatabaseLogicalName, LookupDataSourceName, LookupKeyField, Row, MainDataTableName, AvailableColumns, ViewFromGrid, LookupDataViewID)
             ' GetLookupForControl may return Nothing, and the combo is then created without a
             ' lookup.

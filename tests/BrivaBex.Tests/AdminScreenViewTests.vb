@@ -78,13 +78,8 @@ Public Class AdminScreenViewTests
         Assert.Contains("Reports print the rows.", File.ReadAllText(Page))
     End Sub
 
-    ''' <summary>
-    ''' A user allowed to edit help (AllowEditHelp granted to a group of theirs) presses New… on the help topics with a topic
-    ''' selected: the topic's details open, and the title and text typed are saved as a topic under the selected one, which
-    ''' the tree then shows under it.
-    ''' </summary>
-    <Fact>
-    Public Sub HelpTopics_NewAddsATopicUnderTheSelectedOne()
+    ''' <summary>Runs Work with the fixture's admin allowed to edit help (AllowEditHelp granted to a group of theirs).</summary>
+    Private Shared Sub AsHelpEditor(Work As Action)
         Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
         Dim Group As String = "'a1e5a1e5-0000-4000-8000-0000000000e0'"
         For Each Statement In {"INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES (" & Group & ", 'Help editors', 0)",
@@ -93,37 +88,114 @@ Public Class AdminScreenViewTests
             CCCSQLUpgradeLibrary.ExecSQLCore(Statement, Db, "", New FENSALIXBrokenRulesList, False)
         Next
         CCCPermissionsLibrary.ResetPermissionCache()
-        Dim Expanded As String() = Nothing
         Try
-            WithHelpTopics(Sub(g)
-                               g.WaitForDataToLoad()
-                               ScreenTests.Click(g, "Title", "Reports")
-                               ScreenTests.Answer(Sub() g.NewRecordCommand.Execute(g),
-                                                  GetType(FENSALIXHelpTopicDetailsForm), Sub(f)
-                                                                                             Dim Title = FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True).First(Function(c) c.DataBindings("Value") IsNot Nothing AndAlso c.DataBindings("Value").BindingMemberInfo.BindingField = "Title")
-                                                                                             CallByName(Title, "Value", CallType.Set, "Printing a report")
-                                                                                             Title.DataBindings("Value").WriteValue()
-                                                                                             Dim Editor = DirectCast(ExampleHostTests.Named(f, "htmlEditBox"), HTMLEditBox)
-                                                                                             Editor.tabView.SelectedTab = Editor.pagHTMLCode
-                                                                                             Editor.txtHTMLCode.Text = "<p>Open the report, then press Print.</p>"
-                                                                                             DirectCast(f, CCCbaseDetailsForm).OKCommand.Execute(f)
-                                                                                         End Sub)
-                               ScreenTests.Pump()
-                               ScreenTests.Click(g, "Title", "Reports")
-                               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New KeyEventArgs(Keys.Right)})
-                               ScreenTests.Pump()
-                               Expanded = g.DataGrid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) Convert.ToString(r.Cells("Title").Value)).SkipWhile(Function(t) t <> "Reports").Take(2).ToArray()
-                           End Sub)
-            Dim Saved = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT ParentHelpTopicID, ContentText FROM _CCC_HelpTopic WHERE Title = 'Printing a report'", Db, "", Nothing).Rows.Cast(Of DataRow)
-            Assert.Equal({"a1e5a1e5-0000-4000-8000-000000000003|<p>Open the report, then press Print.</p>"}, Saved.Select(Function(r) Convert.ToString(r(0)) & "|" & Convert.ToString(r(1))).ToArray())
-            Assert.Equal({"Reports", "Printing a report"}, Expanded)
+            Work()
         Finally
-            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_HelpTopic WHERE Title = 'Printing a report'", Db, "", New FENSALIXBrokenRulesList, False)
             For Each Table In {"_CCC_Permission_GroupObjectAction", "_CCC_Permission_GroupUser", "_CCC_Permission_Group"}
                 CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM " & Table & " WHERE PermissionGroupID = " & Group, Db, "", New FENSALIXBrokenRulesList, False)
             Next
             CCCPermissionsLibrary.ResetPermissionCache()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A user allowed to edit help presses New… on the help topics with a topic selected: the topic's details open, and
+    ''' the title and text typed are saved as a topic under the selected one, which the tree then shows under it.
+    ''' </summary>
+    <Fact>
+    Public Sub HelpTopics_NewAddsATopicUnderTheSelectedOne()
+        Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Expanded As String() = Nothing
+        Try
+            AsHelpEditor(Sub() WithHelpTopics(Sub(g)
+                                                 g.WaitForDataToLoad()
+                                                 ScreenTests.Click(g, "Title", "Reports")
+                                                 ScreenTests.Answer(Sub() g.NewRecordCommand.Execute(g),
+                                                                    GetType(FENSALIXHelpTopicDetailsForm), Sub(f)
+                                                                                                               Dim Title = FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True).First(Function(c) c.DataBindings("Value") IsNot Nothing AndAlso c.DataBindings("Value").BindingMemberInfo.BindingField = "Title")
+                                                                                                               CallByName(Title, "Value", CallType.Set, "Printing a report")
+                                                                                                               Title.DataBindings("Value").WriteValue()
+                                                                                                               Dim Editor = DirectCast(ExampleHostTests.Named(f, "htmlEditBox"), HTMLEditBox)
+                                                                                                               Editor.tabView.SelectedTab = Editor.pagHTMLCode
+                                                                                                               Editor.txtHTMLCode.Text = "<p>Open the report, then press Print.</p>"
+                                                                                                               DirectCast(f, CCCbaseDetailsForm).OKCommand.Execute(f)
+                                                                                                           End Sub)
+                                                 ScreenTests.Pump()
+                                                 ScreenTests.Click(g, "Title", "Reports")
+                                                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New KeyEventArgs(Keys.Right)})
+                                                 ScreenTests.Pump()
+                                                 Expanded = g.DataGrid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) Convert.ToString(r.Cells("Title").Value)).SkipWhile(Function(t) t <> "Reports").Take(2).ToArray()
+                                             End Sub))
+            Dim Saved = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT ParentHelpTopicID, ContentText FROM _CCC_HelpTopic WHERE Title = 'Printing a report'", Db, "", Nothing).Rows.Cast(Of DataRow)
+            Assert.Equal({"a1e5a1e5-0000-4000-8000-000000000003|<p>Open the report, then press Print.</p>"}, Saved.Select(Function(r) Convert.ToString(r(0)) & "|" & Convert.ToString(r(1))).ToArray())
+            Assert.Equal({"Reports", "Printing a report"}, Expanded)
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_HelpTopic WHERE Title = 'Printing a report'", Db, "", New FENSALIXBrokenRulesList, False)
+        End Try
+    End Sub
+
+    ''' <summary>A topic under another, double-clicked in the expanded tree, opens its details, which name its parent by title.</summary>
+    <Fact>
+    Public Sub HelpTopics_DetailsNameTheParentByItsTitle()
+        Dim Parent As String = Nothing
+        AsHelpEditor(Sub() WithHelpTopics(Sub(g)
+                                             g.WaitForDataToLoad()
+                                             ScreenTests.Click(g, "Title", "Starting the program")
+                                             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New KeyEventArgs(Keys.Right)})
+                                             ScreenTests.Pump()
+                                             ScreenTests.Answer(Sub() DoubleClick(g, "Title", "The contacts grid"),
+                                                                GetType(FENSALIXHelpTopicDetailsForm), Sub(f)
+                                                                                                           ScreenTests.Pump()
+                                                                                                           Parent = DirectCast(ExampleHostTests.Named(f, "ParentHelpTopicIDFensalixField"), CCCField).DataControl.Text
+                                                                                                           f.Close()
+                                                                                                       End Sub)
+                                         End Sub))
+        Assert.Equal("Starting the program", Parent)
+    End Sub
+
+    ''' <summary>Picks that colour scheme on User Preferences' Colours tab and applies it, as a user does; gives the scheme it had.</summary>
+    Private Shared Function PickColourScheme(Scheme As String) As String
+        Dim Was As String = Nothing
+        ScreenTests.Answer(Sub() ScreenTests.MenuItem("User Preferences").PerformClick(),
+                           GetType(FENSALIXUserPreferences), Sub(f)
+                                                                 Dim Schemes = f.Controls.Find("cboColourScheme", True).Single()
+                                                                 Was = CStr(CallByName(Schemes, "SelectedValue", CallType.Get))
+                                                                 CallByName(Schemes, "SelectedValue", CallType.Set, Scheme)
+                                                                 DirectCast(f.Controls.Find("btnApply", True).Single(), Button).PerformClick()
+                                                                 f.Close()
+                                                             End Sub)
+        Return Was
+    End Function
+
+    ''' <summary>
+    ''' With the Dark colour scheme the expanded help tree draws the titles of the rows not selected (a topic under another,
+    ''' the next topic) in ink that shows on their cells' background.
+    ''' </summary>
+    <Fact>
+    Public Sub HelpTopics_DarkSchemeDrawsEveryTitle()
+        Dim Inked As New List(Of String)
+        Dim Was = PickColourScheme("Dark")
+        Try
+            WithHelpTopics(Sub(g)
+                               g.WaitForDataToLoad()
+                               ScreenTests.Click(g, "Title", "Starting the program")
+                               GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.DataGrid, {New KeyEventArgs(Keys.Right)})
+                               ScreenTests.Pump()
+                               Dim Cells = g.DataGrid
+                               Using Drawn As New Drawing.Bitmap(Cells.Width, Cells.Height)
+                                   Cells.DrawToBitmap(Drawn, New Drawing.Rectangle(Drawing.Point.Empty, Cells.Size))
+                                   For Each Row In Cells.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible AndAlso Not r.Selected)
+                                       Dim Box = Cells.GetCellDisplayRectangle(Row.Cells("Title").ColumnIndex, Row.Index, False)
+                                       Dim Back = Drawn.GetPixel(Box.Right - 3, Box.Top + 3)
+                                       Dim Ink = Enumerable.Range(Box.Top + 2, Box.Height - 4).Sum(Function(y) Enumerable.Range(Box.Left + 2, Box.Width - 4).Count(Function(x) Math.Abs(Drawn.GetPixel(x, y).GetBrightness() - Back.GetBrightness()) > 0.3F))
+                                       Inked.Add(Convert.ToString(Row.Cells("Title").Value) & ": " & If(Ink > 0, "inked", "blank"))
+                                   Next
+                               End Using
+                           End Sub)
+        Finally
+            PickColourScheme(Was)
+        End Try
+        Assert.Equal({"The contacts grid: inked", "Reports: inked"}, Inked.ToArray())
     End Sub
 
     ''' <summary>The troubleshooter opened again from the Screens menu lists its jobs again, not an empty list.</summary>

@@ -44,7 +44,7 @@ Public Enum FENSALIXFieldType
     Filter = 38
     Guid = 39
     HiddenData = 40
-    IDSearchable = 41
+    IDSearchable = LookupSearch
     IDText = 42
     IDTier1Combo = 43
     IDTier2Combo = 44

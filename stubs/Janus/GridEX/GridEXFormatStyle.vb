@@ -39,9 +39,9 @@ Namespace Windows.GridEX
         Public Property FontName As String
         Public Property ImageHorizontalAlignment As ImageHorizontalAlignment
 
-        ''' <summary>Puts the colours and font this style sets onto a cell style.</summary>
+        ''' <summary>Puts the colours and font this style sets onto a cell style (a fully transparent back colour sets none: the cell's own shows).</summary>
         Friend Sub ApplyTo(style As DataGridViewCellStyle)
-            If Not Me.BackColor.IsEmpty Then style.BackColor = Me.BackColor
+            If Not Me.BackColor.IsEmpty AndAlso Me.BackColor.A > 0 Then style.BackColor = Me.BackColor
             If Not Me.ForeColor.IsEmpty Then style.ForeColor = Me.ForeColor
             Dim baseFont = If(Me.Font, style.Font)
             If baseFont Is Nothing Then Return
