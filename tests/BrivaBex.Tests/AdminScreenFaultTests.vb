@@ -84,6 +84,33 @@ Public Class AdminScreenFaultTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Part of a user's name typed into a task's owner box lists the users it matches (of two), and Enter picks the one
+    ''' listed.
+    ''' </summary>
+    <Fact>
+    Public Sub TaskDetails_OwnerTypedInPartListsTheMatchingUsers()
+        Dim Users As FENSALIX_SystemUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SystemUserDataTable)()
+        Users.Rows.Add(Users.NewRow("bob", "Secret1"))
+        Users.TableAdapter.Save(Users)
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy a new contact")
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Last()
+        Try
+            Dim Owner = DirectCast(DirectCast(ExampleHostTests.Named(Details, "fldTaskOwnerUserID"), CCCField).DataControl, FENSALIXMultiColumnComboSearchable)
+            Owner.Focus()
+            ViewSettingsScreenTests.Type("bo")
+            ScreenTests.Pump(1500)
+            Assert.Equal({"bob"}, Shown(Application.OpenForms.OfType(Of FENSALIXMultiColumnComboSearchableList).Last().Grid, "UserName"))
+            Press(Keys.Enter)
+            Assert.Equal("bob", Owner.Text)
+        Finally
+            If Not Details.IsDisposed Then ExampleHostTests.WithAnswers(Sub() Details.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
+            Tasks.Close()
+            Exec("DELETE FROM _CCC_SystemUser WHERE UserName = 'bob'")
+        End Try
+    End Sub
+
     ''' <summary>A task executed is listed on the Queued Tasks tab with its status and priority.</summary>
     <Fact>
     Public Sub QueuedTasks_ShowTheStatusAndPriority()

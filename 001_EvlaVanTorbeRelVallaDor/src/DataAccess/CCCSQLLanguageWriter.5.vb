@@ -17,9 +17,9 @@ Namespace DataAccess
             TotalTextFind = 0 : TotalTextScoreSoFar = 0
 
             For Each dr In FilterRows
-                ' Only filter rows using the Is_Cleared_By_User operator with non-blank search
-                ' text take part in scoring.
-                If dr._Operator = FilterOperator.OperatorIsBlank AndAlso Len(Trim(dr.Expression2)) > 0 Then
+                ' Only filter rows using the Search For operator with non-blank search text
+                ' take part in scoring.
+                If dr._Operator = FilterOperator.OperatorSearchFor AndAlso Len(Trim(dr.Expression2)) > 0 Then
 
 
                     Dim ColumnsToSearchOn = GetColumnsToSearchOn([View], DataSourceDefinition, dr, AvailableColumns)
@@ -221,11 +221,11 @@ Namespace DataAccess
         End Function
 
         ''' <summary>
-        ''' This list is shared by every instance and must be assigned before any text scoring.
+        ''' This list is shared by every instance; it starts empty, so no word is ignored until one is added.
         ''' Entries only match when lower case, because lookups use the lower-cased value with the
         ''' list's case-sensitive Contains.
         ''' </summary>
-        Public Shared Property TextSearchWordsToIgnore As List(Of String)
+        Public Shared Property TextSearchWordsToIgnore As New List(Of String)
 
         ''' <summary>
         ''' Returns Nothing for ignored words. Otherwise it returns a CASE giving 100 for an exact
