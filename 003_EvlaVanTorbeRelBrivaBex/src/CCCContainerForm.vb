@@ -32,6 +32,12 @@ Public Class CCCContainerForm
         CCCbaseForm.ActivateForm(m_Form)
     End Sub
 
+    ''' <summary>The focus given to the container (as Mono gives it when its calling form is activated) goes on to the control the form it holds kept as its focused one (Mono has cleared the form's own active control by then).</summary>
+    Protected Overrides Sub OnGotFocus(e As EventArgs)
+        MyBase.OnGotFocus(e)
+        TryCast(m_Form, CCCbaseForm)?.RecallActiveControl()
+    End Sub
+
     ''' <summary>A container may be resized when the form it holds has a sizable border.</summary>
     Public ReadOnly Property AllowResize As Boolean
         Get

@@ -174,6 +174,8 @@ Public Class FENSALIXCustomDialogMessage
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        ' The control the calling form had focused is kept, to be given back once the message is answered.
+        TryCast(Me.m_ParentForm, CCCbaseForm)?.StoreActiveControl()
         'Change the shape of the form
         ChangeFormToCorrectSizedSpeechBubble()
         ' Positioning runs after the reshape because it depends on the final size.
@@ -374,6 +376,12 @@ Public Class FENSALIXCustomDialogMessage
             End While
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>Under Mono activation gives a form back no focused control (and none without a window manager): the calling form's is focused again.</summary>
+    Protected Overrides Sub OnClosed(ByVal e As EventArgs)
+        MyBase.OnClosed(e)
+        Me.m_ParentForm?.ActiveControl?.Focus()
     End Sub
 
     Private Sub btnX_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn1.Click, btn2.Click, btn3.Click, btn4.Click, btn5.Click

@@ -737,6 +737,9 @@ Public Class FENSALIXMessagePresentation
                             ' Show returns at once, so Refresh paints the persistent message
                             ' before control goes back to the caller.
                             Message1.Show(CallingForm)
+                            ' Mono's Show only maps the window, which a window manager leaves inactive: activated, as
+                            ' Show does on Windows, the message has the keys (and the modal form it came from lets it close).
+                            Message1.Activate()
                             Message1.Refresh()
                         Else
                             ' Only a FENSALIXMessage can fade. Any other form shown here just
