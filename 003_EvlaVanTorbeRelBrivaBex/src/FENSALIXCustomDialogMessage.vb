@@ -191,6 +191,9 @@ Public Class FENSALIXCustomDialogMessage
         ' MaximumSize of 500x1000 and the form's MinimumSize and MaximumSize bound the result.
         Dim szOldSize As Size = Me.lblMessage.Size
         Me.lblMessage.AutoSize = True 'This will let it figure out how big it needs to be
+        ' Mono sizes an autosized label to its text unwrapped, cut off at its MaximumSize: it is made at least the size of its
+        ' text wrapped at that width, as .NET sizes it.
+        Me.lblMessage.MinimumSize = Me.lblMessage.GetPreferredSize(Me.lblMessage.MaximumSize)
         Dim szNewSize As Size = Me.lblMessage.Size
 
         'Resize the entire size of the form

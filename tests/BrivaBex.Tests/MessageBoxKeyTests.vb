@@ -1,4 +1,5 @@
 Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
 
 ''' <summary>
 ''' The balloon message a form shows (the login's refusal, a details form's validation errors) answered from the
@@ -68,6 +69,45 @@ Public Class MessageBoxKeyTests
             For Each m In Application.OpenForms.OfType(Of FENSALIXMessage).ToList() : m.Close() : Next
             Details.Close()
             Grid.FindForm().Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The import definition builder with a field but none unique, Next on its Insert behaviour: the refusal's balloon shows
+    ''' its whole text, wrapped (its label kept one line 500 wide, the rest of the sentence cut off).
+    ''' </summary>
+    <Fact>
+    Public Sub ImportBuilderRefusal_ShowsItsWholeText()
+        Dim Csv As String = IO.Path.Combine(IO.Path.GetTempPath(), "brivabex-refusal-" & Process.GetCurrentProcess().Id & ".csv")
+        IO.File.WriteAllText(Csv, "LastName" & vbCrLf & "Dijkstra" & vbCrLf)
+        Dim Definitions = ScreenTests.Grid(ScreenTests.OpenScreen(Of FENSALIXImportDefinitionBuilderSelectionForm)("Import Definitions"), "grdImportDefinition")
+        Definitions.NewRecordCommand.Execute(Definitions)
+        ScreenTests.Pump()
+        Dim Builder = Application.OpenForms.OfType(Of FENSALIXImportDefinitionBuilder).Single()
+        Try
+            ExampleHostTests.Named(ExampleHostTests.Named(Builder, "CccFileOptions_FileType1"), "txtFilename").Text = Csv
+            Builder.NextStep()
+            DirectCast(ExampleHostTests.Named(ExampleHostTests.Named(Builder, "ImportDataSourceDestinationPicker"), "cfcDataSourceID"), CCCField).Value = CCCMetaData.FindDataSourceID(BrivaBexExample.MainForm.ExampleDataSourceName).Value
+            Dim Fields = ScreenTests.Grid(Builder, "grdField")
+            ScreenTests.Answer(Sub() Fields.NewRecordCommand.Execute(Fields), GetType(FENSALIXImportDefinitionBuilder_AddField),
+                               Sub(a)
+                                   Dim Available = DirectCast(ExampleHostTests.Named(ExampleHostTests.Named(a, "grdDataSourceColumns"), "GridAvailableColumns"), Janus.Windows.GridEX.GridEX)
+                                   Available.SelectedItems.Clear()
+                                   Available.SelectedItems.Add(Available.GetRows().First(Function(r) CStr(r.Cells("ColumnName").Value) = "LastName").Position)
+                                   DirectCast(a, CCCbaseDetailsForm).OKCommand.Execute(a)
+                               End Sub)
+            Builder.NextStep()
+            DirectCast(ExampleHostTests.Named(Builder, "cboImportBehaviour"), Janus.Windows.EditControls.UIComboBox).SelectedValue = CByte(ImportBehaviour.Insert)
+            Builder.NextStep()
+            ScreenTests.Pump()
+            Dim Text = DirectCast(ExampleHostTests.Named(Application.OpenForms.OfType(Of FENSALIXMessage).Single(), "lblMessage"), Label)
+            Assert.Contains("at least 1 column must be defined as being unique", Text.Text)
+            Dim Wrapped = TextRenderer.MeasureText(Text.Text, Text.Font, New Drawing.Size(Text.Width, 0), TextFormatFlags.WordBreak)
+            Assert.True(Wrapped.Height <= Text.Height, "the text wrapped is " & Wrapped.Height & " high, its label " & Text.Height)
+        Finally
+            For Each m In Application.OpenForms.OfType(Of FENSALIXMessage).ToList() : m.Close() : Next
+            ExampleHostTests.WithAnswers(Sub() Builder.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
+            Definitions.FindForm().Close()
         End Try
     End Sub
 
