@@ -174,6 +174,8 @@ Public Class FENSALIXCustomDialogMessage
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        ' The control the calling form had focused is kept, to be given back once the message is answered.
+        TryCast(Me.m_ParentForm, CCCbaseForm)?.StoreActiveControl()
         'Change the shape of the form
         ChangeFormToCorrectSizedSpeechBubble()
         ' Positioning runs after the reshape because it depends on the final size.
@@ -189,6 +191,9 @@ Public Class FENSALIXCustomDialogMessage
         ' MaximumSize of 500x1000 and the form's MinimumSize and MaximumSize bound the result.
         Dim szOldSize As Size = Me.lblMessage.Size
         Me.lblMessage.AutoSize = True 'This will let it figure out how big it needs to be
+        ' Mono sizes an autosized label to its text unwrapped, cut off at its MaximumSize: it is made at least the size of its
+        ' text wrapped at that width, as .NET sizes it.
+        Me.lblMessage.MinimumSize = Me.lblMessage.GetPreferredSize(Me.lblMessage.MaximumSize)
         Dim szNewSize As Size = Me.lblMessage.Size
 
         'Resize the entire size of the form
@@ -374,6 +379,12 @@ Public Class FENSALIXCustomDialogMessage
             End While
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>Under Mono activation gives a form back no focused control (and none without a window manager): the calling form's is focused again.</summary>
+    Protected Overrides Sub OnClosed(ByVal e As EventArgs)
+        MyBase.OnClosed(e)
+        Me.m_ParentForm?.ActiveControl?.Focus()
     End Sub
 
     Private Sub btnX_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn1.Click, btn2.Click, btn3.Click, btn4.Click, btn5.Click
