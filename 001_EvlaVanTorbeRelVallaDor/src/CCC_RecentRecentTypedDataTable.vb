@@ -162,7 +162,7 @@ Public Class CCC_RecentRecordDataTableAdapter
             Dim DateOfOldRecordsAllowed As Date? = CCCRecentRecordLibrary.FindDateOfOldestRecordsAllowed()
 
             ' load records for current user only
-            dataView.Filters.AddRow(LogicAndOr.And, recentRecords.SystemUserIDColumn, FilterOperator.OperatorEquals, data(True), False)
+            dataView.Filters.AddRow(LogicAndOr.And, recentRecords.SystemUserIDColumn, FilterOperator.OperatorEquals, data.GetCurrentSystemUserID(True), False)
 
             If DateOfOldRecordsAllowed IsNot Nothing Then
                 ' load records less than or equal to the oldest date allowed 

@@ -232,4 +232,26 @@ Public Class ContactsScreenTests
         Assert.False(Apply, "Apply off")
     End Sub
 
+    ''' <summary>
+    ''' Two contacts' details opened and closed: the panel's Recent Records tab lists both (by their key, the contacts having
+    ''' no description column), and Report Builder then opens from the Screens menu with that tab still shown.
+    ''' </summary>
+    <Fact>
+    Public Sub RecentRecords_ListsTheContactsOpenedAndReportBuilderOpens()
+        Dim Grid = ContactsGrid("Lovelace")
+        For Each LastName In {"Lovelace", "Berners-Lee"}
+            ScreenTests.Click(Grid, "LastName", LastName)
+            Grid.ViewDetailsCommand.Execute(Grid)
+            ScreenTests.Pump(600)
+            Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm).Single().Close()
+        Next
+        ClickPanelTab("Recent Records")
+        Dim Panel = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXRecentRecordContextPanel)(ScreenTests.ScreensHost.Main, True).Single()
+        Dim Listed = ScreenTests.GridValues(Panel.DataGrid, "RowDescription")
+        ScreenTests.OpenScreen(Of CCCReportBuilderSelectionForm)("Report Builder").Close()
+        Grid.FindForm().Close()
+        Assert.Contains("1", Listed)
+        Assert.Contains("4", Listed)
+    End Sub
+
 End Class
