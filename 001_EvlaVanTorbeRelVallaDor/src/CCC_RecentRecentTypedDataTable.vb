@@ -165,8 +165,8 @@ Public Class CCC_RecentRecordDataTableAdapter
             dataView.Filters.AddRow(LogicAndOr.And, recentRecords.SystemUserIDColumn, FilterOperator.OperatorEquals, data.GetCurrentSystemUserID(True), False)
 
             If DateOfOldRecordsAllowed IsNot Nothing Then
-                ' load records less than or equal to the oldest date allowed 
-                dataView.Filters.AddRow(LogicAndOr.And, recentRecords.LastAccessedColumn, FilterOperator.OperatorLessThanOrEquals, DateOfOldRecordsAllowed.Value, False)
+                ' load records no older than the oldest date allowed
+                dataView.Filters.AddRow(LogicAndOr.And, recentRecords.LastAccessedColumn, FilterOperator.OperatorGreaterThanOrEquals, DateOfOldRecordsAllowed.Value, False)
             End If
 
             dataView.Filters.EndBracketBlock()

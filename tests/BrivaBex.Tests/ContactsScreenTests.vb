@@ -254,4 +254,25 @@ Public Class ContactsScreenTests
         Assert.Contains("4", Listed)
     End Sub
 
+    ''' <summary>
+    ''' A contact opened in an earlier run of the program (its recent records saved as the main form saves them when it
+    ''' closes, the program's list then empty as a new start finds it): the Recent Records tab lists it, read back.
+    ''' </summary>
+    <Fact>
+    Public Sub RecentRecords_ListsTheContactsOpenedInAnEarlierRun()
+        Dim Grid = ContactsGrid("Turing")
+        Grid.ViewDetailsCommand.Execute(Grid)
+        ScreenTests.Pump(600)
+        Application.OpenForms.OfType(Of FENSALIXGenericMaintenanceDetailsForm).Single().Close()
+        Grid.FindForm().Close()
+        FENSALIXRecentRecordLibrary.SaveRecentRecords()
+        FENSALIXRecentRecordLibrary.RecentRecords(Nothing).ClearData()
+        Grid = ContactsGrid("Turing")
+        ClickPanelTab("Recent Records")
+        Dim Panel = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXRecentRecordContextPanel)(ScreenTests.ScreensHost.Main, True).Single()
+        Dim Listed = ScreenTests.GridValues(Panel.DataGrid, "RowDescription")
+        Grid.FindForm().Close()
+        Assert.Contains("2", Listed)
+    End Sub
+
 End Class
