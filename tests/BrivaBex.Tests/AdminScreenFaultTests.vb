@@ -219,4 +219,52 @@ Public Class AdminScreenFaultTests
         Assert.True(Inside, "list at " & List.Bounds.ToString() & " in " & List.Parent.ClientRectangle.ToString())
     End Sub
 
+    ''' <summary>
+    ''' Keys pressed in turn, each queued to the window with the focus as the window system queues it, while the message loop
+    ''' runs as Application.Run's does (it hands a shown drop-down the keys; DoEvents does not), until the keys are done.
+    ''' </summary>
+    Private Shared Sub Press(ParamArray Pressed As Keys())
+        Dim XplatUI = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI"), Flags = Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic
+        Dim Post = XplatUI.GetMethods(Flags).First(Function(m) m.Name = "PostMessage" AndAlso m.GetParameters().Length = 4)
+        Dim Queued As New Queue(Of Keys)(Pressed)
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick, Sub()
+                                   If Queued.Count = 0 Then t.Stop() : XplatUI.GetMethod("PostQuitMessage", Flags).Invoke(Nothing, {0}) : Return
+                                   Post.Invoke(Nothing, {XplatUI.GetMethod("GetFocus", Flags).Invoke(Nothing, Nothing), [Enum].ToObject(Post.GetParameters()(1).ParameterType, &H100), New IntPtr(Queued.Dequeue()), IntPtr.Zero})
+                               End Sub
+            t.Start()
+            ' Its end closes the loop's own form, which this loop has none of.
+            Try : GetType(Application).GetMethod("RunLoop", Flags).Invoke(Nothing, {True, New ApplicationContext()}) : Catch e As Reflection.TargetInvocationException When TypeOf e.InnerException Is NullReferenceException : End Try
+        End Using
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>
+    ''' System Settings' area list worked from the keyboard: F4 opens it, Down and Up move its highlight, Enter picks Screens and the
+    ''' grid shows its settings; back in the box, F4 opens the list again and Escape leaves it, Screens kept (Mono gave the shown
+    ''' drop-down the keys: Down did nothing and Enter closed it unpicked; closed, it kept them).
+    ''' </summary>
+    <Fact>
+    Public Sub SystemSettings_AreaPickedFromItsListWithTheKeyboard()
+        Dim Settings = ScreenTests.OpenScreen(Of TorbeRelSettingsListForm)("System Settings")
+        Dim Area = DirectCast(ExampleHostTests.Named(Settings, "cmbSystemArea"), FENSALIXMultiColumnCombo)
+        Dim Opened = 0
+        AddHandler Area.DropDown, Sub() Opened += 1
+        Try
+            Area.TextBox.Focus()
+            Press(Keys.F4, Keys.Down, Keys.Down, Keys.Down, Keys.Up, Keys.Enter)
+            Dim Rows = Shown(ScreenTests.Grid(Settings, "grdSystemSettings"), "Description")
+            Area.TextBox.Focus()
+            Press(Keys.F4, Keys.Down, Keys.Escape)
+            Assert.Equal("Screens", Area.Text)
+            Assert.Contains("Double-clicking a grid row opens its details", Rows)
+            Assert.DoesNotContain("Record the audit trail", Rows)
+            Assert.Equal(2, Opened)
+            Assert.False(Area.DroppedDown)
+        Finally
+            Area.DroppedDown = False
+            Settings.Close()
+        End Try
+    End Sub
+
 End Class
