@@ -43,12 +43,6 @@ Namespace Windows.GridEX.EditControls
             m_DropDown.Items.Add(host)
             AddHandler m_List.CellClick, Sub(s, e) If e.RowIndex >= 0 Then Me.PickRow(e.RowIndex)
             AddHandler m_List.KeyDown, AddressOf ListKeyDown
-            ' Mono gives the shown drop-down the keyboard: its keys are input keys, so they go on to the focused list; closed, it
-            ' lets the keyboard go as its own Escape does (Mono's Close keeps it, and the form's keys were lost) and the focus
-            ' goes back from the list to the text box (Mono moved it on to the next control).
-            AddHandler m_DropDown.PreviewKeyDown, Sub(s, e) e.IsInputKey = True
-            AddHandler m_DropDown.Closed, Sub(s, e) m_DropDown.PreProcessMessage(Message.Create(m_DropDown.Handle, &H100, New IntPtr(Keys.Escape), IntPtr.Zero))
-            AddHandler m_DropDown.Closed, Sub(s, e) If m_List.Focused Then Me.TextBox.Focus()
             AddHandler m_DropDown.Closed, Sub(s, e) RaiseEvent Closed(Me, EventArgs.Empty)
         End Sub
 
