@@ -50,8 +50,7 @@ Public Class FENSALIX_Task_ConfiguredTaskDataTable
     Row.TaskExpires = Nothing
     Row.IsFixed = False
     Row.PriorityID = TaskPriority.Medium
-    ' Owner and creator are taken from the current user, so UserProps must be set before a row is
-    ' added.
+    ' Owner and creator are taken from the current user.
     Row.TaskOwnerUserID = UserProps.CurrentUser.UserID
     Row.TriggerTypeID = TaskTriggerType.Scheduled
     Row.DisplayMessageToUseWhenTriggered = False

@@ -11,10 +11,10 @@ Public Class FENSALIXUserProps
     Public Property DBSuffix As String
     Public Property TokenString As String
 
-    ''' <summary>The user these props stand for.</summary>
-    Public ReadOnly Property CurrentUser As FENSALIXUserProps
+    ''' <summary>The logged-in user's props: the user's name and system user ID (Guid.Empty where the user has none).</summary>
+    Public Shared ReadOnly Property CurrentUser As FENSALIXUserProps
         Get
-            Return Me
+            Return New FENSALIXUserProps With {.UserName = FENSALIXAuthenticationLibrary.GetCurrentUserName(), .SystemUserID = FENSALIX_SystemUserDataTable.CurrentSystemUserID}
         End Get
     End Property
 
