@@ -12,8 +12,8 @@ Public Class FENSALIXScriptActionConfigurationPanel
         pnlLink.Visible = False
         cboLink.Enabled = False
 
-        ' Row-triggered tasks never load a link, so the panel stays hidden for them. Data imports
-        ' also need a trigger data source before a link is offered.
+        ' Manual and scheduled tasks have no trigger data source to link to, so the panel stays
+        ' hidden for them. Data source tasks also need a trigger data source before a link is offered.
         Select Case TaskType
             Case TaskTriggerType.DataSource
                 If ConfiguredTaskRow.TriggerDataSourceID.HasValue Then
@@ -21,7 +21,7 @@ Public Class FENSALIXScriptActionConfigurationPanel
                         LoadLinkDataSource()
                     End If
                 End If
-            Case TaskTriggerType.DataSource, TaskTriggerType.Scheduled
+            Case TaskTriggerType.Manual, TaskTriggerType.Scheduled
             Case Else
                 If SelectedScript.DataSourceID.HasValue Then LoadLinkDataSource()
         End Select

@@ -29,6 +29,28 @@ Public Class NewTaskTests
         Return Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Except(Open).SingleOrDefault()
     End Function
 
+    ''' <summary>
+    ''' On a new task's wizard: the description typed, the trigger type set to Manual, Next, the steps' New… clicked, the
+    ''' step's action type set to Script and the script picked from the Script box's list: the step's details form.
+    ''' </summary>
+    Private Shared Function ScriptStep(Wizard As Form, Description As String) As CCCbaseDetailsForm
+        Field(Wizard, "DescriptionFENSALIXField").Text = Description
+        DirectCast(Field(Wizard, "fldTriggerTypeID"), Janus.Windows.GridEX.EditControls.IntegerUpDown).Value = TaskTriggerType.Manual
+        Click(Wizard, "btnNext")
+        Click(ScreenTests.Grid(Wizard, "grdActions"), "btnNew")
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard_Step2_Actions_Details).Last()
+        DirectCast(Field(Details, "fldActionTypeID"), Janus.Windows.GridEX.EditControls.IntegerUpDown).Value = TaskActionType.Script
+        ScreenTests.Pump()
+        Dim Script = DirectCast(Field(Details, "fldActionID"), FENSALIXMultiColumnCombo)
+        Script.Controls.OfType(Of Button)().Single().PerformClick()
+        ScreenTests.Pump()
+        Dim List = Script.DropDownList
+        Dim Row = List.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("ScriptName").Value) = "Surname in capitals").Index
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(List, {New DataGridViewCellEventArgs(List.Columns("ScriptName").Index, Row)})
+        ScreenTests.Pump()
+        Return Details
+    End Function
+
     Private Shared Sub Discard(Wizard As Form, Tasks As Form, Description As String)
         If Wizard IsNot Nothing AndAlso Not Wizard.IsDisposed Then ExampleHostTests.WithAnswers(Sub() Wizard.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
         Tasks.Close()
@@ -47,6 +69,34 @@ Public Class NewTaskTests
             Assert.Equal("admin", Field(Wizard, "fldTaskOwnerUserID").Text)
         Finally
             Discard(Wizard, Tasks, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A Manual task's script step is saved with no link asked for (a manual task has no trigger data source to link
+    ''' to): the task goes to Finish, is listed as Manual beside the shipped task, and Execute queues it.
+    ''' </summary>
+    <Fact>
+    Public Sub AManualTaskWithAScriptStepIsSavedListedAndQueued()
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        Dim Wizard = NewTask(Tasks)
+        Try
+            Click(ScriptStep(Wizard, "Capitals on demand"), "btnOK")
+            Click(Wizard, "btnNext")
+            Click(Wizard, "btnFinish")
+            Assert.True(Wizard.IsDisposed, "the wizard closed")
+            Dim List = ScreenTests.Grid(Tasks, "grdConfiguredTasks")
+            ScreenTests.GridValues(List, "Description")
+            Dim Rows = List.DataGrid.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) Convert.ToString(r.Cells("Description").Value), Function(r) Convert.ToString(r.Cells("TriggerType").FormattedValue))
+            Assert.Equal("Manual", Rows("Capitals on demand"))
+            Assert.Equal("Data Source", Rows("Tidy a new contact"))
+            List.FindRow(List.DataTable.Rows.Cast(Of DataRow).First(Function(r) CStr(r("Description")) = "Capitals on demand"), True)
+            List.GetCommands(True).OfType(Of CCCTaskManager_ConfiguredTask_ExecuteCommand).Single().Execute(List)
+            ScreenTests.Pump()
+            Dim Queued As CCC_Task_QueuedTaskRow = FENSALIX_Task_QueuedTaskDataTable.GetNextQueuedTaskRow()
+            Assert.Equal("Capitals on demand", Queued.TaskDescription)
+        Finally
+            Discard(Wizard, Tasks, "Capitals on demand")
         End Try
     End Sub
 
