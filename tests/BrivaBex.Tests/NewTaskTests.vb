@@ -72,6 +72,21 @@ Public Class NewTaskTests
         End Try
     End Sub
 
+    ''' <summary>A step's Script box lists the scripts (it had no list), and the one clicked is named in the box and in the steps list.</summary>
+    <Fact>
+    Public Sub AStepsScriptIsPickedByName()
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        Dim Wizard = NewTask(Tasks)
+        Try
+            Dim Details = ScriptStep(Wizard, "Capitals by name")
+            Assert.Equal("Surname in capitals", Field(Details, "fldActionID").Text)
+            Click(Details, "btnOK")
+            Assert.Equal({"Surname in capitals"}, ScreenTests.GridValues(ScreenTests.Grid(Wizard, "grdActions"), "ActionDescription"))
+        Finally
+            Discard(Wizard, Tasks, "Capitals by name")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A Manual task's script step is saved with no link asked for (a manual task has no trigger data source to link
     ''' to): the task goes to Finish, is listed as Manual beside the shipped task, and Execute queues it.
