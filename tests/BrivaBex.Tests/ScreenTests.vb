@@ -48,8 +48,10 @@ Public Class ScreenTests
                 VallaDorExample.DatabaseCommands.Upgrade(DBInfo, Areas(i, 0), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Areas(i, 1)), Issues)
             Next
             Assert.True(Issues.IsAllValid, Issues.GetBrokenRulesText())
-            ' Definitions read while the scripts ran are let go, as a program started on the made database has none.
+            ' Definitions read while the scripts ran, and the user row an earlier class's database gave, are let go, as a
+            ' program started on the made database has none.
             FENSALIXDataCache.RemoveAllCacheData()
+            FENSALIXSessionStore.RemoveItem(FENSALIX_SystemUserDataTable.cstrCurrentUserRowCacheName)
             Dim Users As FENSALIX_SystemUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SystemUserDataTable)()
             Users.Rows.Add(Users.NewRow("admin", "Secret1"))
             Users.TableAdapter.Save(Users)
