@@ -17,14 +17,14 @@ Public Class AdminScreenFaultTests
     End Sub
 
     ''' <summary>What the grid's cells show in that column, once loaded.</summary>
-    Private Shared Function Shown(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
+    Friend Shared Function Shown(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
         g.WaitForDataToLoad()
         ScreenTests.Pump()
         Return g.DataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(Column).FormattedValue)).ToList()
     End Function
 
     ''' <summary>A double-click on the grid's row showing that value, as a user opens its details.</summary>
-    Private Shared Sub DoubleClick(g As FENSALIXWinDataGrid, Column As String, Value As String)
+    Friend Shared Sub DoubleClick(g As FENSALIXWinDataGrid, Column As String, Value As String)
         Shown(g, Column)
         ScreenTests.Click(g, Column, Value)
         Dim At = g.DataGrid.PointToClient(Cursor.Position)

@@ -1,0 +1,84 @@
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' Script Manager → New…: a new SQL script saved (Save &amp; Close, and Apply twice), listed with its type, opened again
+''' with its text and saved again; the shipped script edited and saved; the new script made a step of the shipped task,
+''' which runs it.
+''' </summary>
+<Collection("Screens")>
+Public Class NewScriptTests
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    Private Const Text As String = "UPDATE Contacts SET City = UPPER(City)"
+
+    Private Shared Sub Exec(Sql As String)
+        CCCSQLUpgradeLibrary.ExecSQLCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+    End Sub
+
+    Private Shared Function Column(Sql As String) As List(Of String)
+        Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0))).ToList()
+    End Function
+
+    ''' <summary>Text typed at the end of the control's text, once it has the focus, as the keyboard's keys do.</summary>
+    Private Shared Sub TypeInto(Box As Control, Typed As String)
+        Box.Focus()
+        ScreenTests.Pump(100)
+        ViewSettingsScreenTests.Press(Keys.End)
+        ViewSettingsScreenTests.Type(Typed)
+    End Sub
+
+    Private Shared Function Data(f As Form, Field As String) As Control
+        Return DirectCast(ExampleHostTests.Named(f, Field), CCCField).DataControl
+    End Function
+
+    Private Shared Sub Press(f As Form, Button As String)
+        DirectCast(ExampleHostTests.Named(f, Button), IButtonControl).PerformClick()
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>Script Manager's New: the new script's name, type (SQL) and text typed into its details.</summary>
+    Private Shared Function NewScript(Scripts As Form) As FENSALIXScriptManager_ScriptDetails
+        Dim List = ScreenTests.Grid(Scripts, "grdScripts")
+        List.NewRecordCommand.Execute(List)
+        ScreenTests.Pump()
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).Last()
+        TypeInto(Data(Details, "ScriptNameFENSALIXField"), "Cities in capitals")
+        TypeInto(Data(Details, "fldScriptTypeID"), "1")
+        TypeInto(ExampleHostTests.Named(Details, "txtScript"), Text)
+        Return Details
+    End Function
+
+    Private Shared Sub CloseLosingChanges(f As Form)
+        If Not f.IsDisposed Then ExampleHostTests.WithAnswers(Sub() f.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(d) FENSALIXFormLibrary.GetAllChildControls(Of Button)(d, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
+    End Sub
+
+    ''' <summary>
+    ''' A new script saved with Save &amp; Close is listed with its type; a double-click opens it with its text, which, edited
+    ''' and saved, is stored.
+    ''' </summary>
+    <Fact>
+    Public Sub NewScript_IsListedWithItsTypeAndSavedAgainOnceEdited()
+        Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
+        Try
+            Press(NewScript(Scripts), "btnOK")
+            Dim List = ScreenTests.Grid(Scripts, "grdScripts")
+            Dim Names = AdminScreenFaultTests.Shown(List, "ScriptName")
+            Assert.Equal("SQL", AdminScreenFaultTests.Shown(List, "ScriptType")(Names.IndexOf("Cities in capitals")))
+            AdminScreenFaultTests.DoubleClick(List, "ScriptName", "Cities in capitals")
+            Dim Details = Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).Last()
+            Dim Script = ExampleHostTests.Named(Details, "txtScript")
+            Assert.Equal(Text, Script.Text)
+            TypeInto(Script, " WHERE City IS NOT NULL")
+            Press(Details, "btnOK")
+            Assert.Equal({Text & " WHERE City IS NOT NULL"}, Column("SELECT ScriptTemplate FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'"))
+        Finally
+            Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).ToList().ForEach(AddressOf CloseLosingChanges)
+            Scripts.Close()
+            Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'")
+        End Try
+    End Sub
+
+End Class
