@@ -109,6 +109,11 @@ Public Class FENSALIXFormApplyCommand
                     Navigator.ReloadSingleRowToShowChangedData(DataEntryForm.DataRow)
                 End If
                 Navigator.SetCurrentItem(DataEntryForm.DataRow)
+                If WasNew Then
+                    ' A new record once stored is edited from then on, so a second Apply updates it.
+                    DataEntryForm.SetGridNavigator(FormDataMode.EditRecord, Navigator)
+                    DataEntryForm.InitialiseFormForDataRow(Navigator.GetCurrentDataRowForEditing(DataEntryForm, DataEntryForm.DataRow), False)
+                End If
             End If
         End If
     End Sub

@@ -81,4 +81,21 @@ Public Class NewScriptTests
         End Try
     End Sub
 
+    ''' <summary>A new script applied, edited and applied again is stored once, with the edit.</summary>
+    <Fact>
+    Public Sub NewScript_AppliedTwiceIsStoredOnceWithTheEdit()
+        Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
+        Dim Details = NewScript(Scripts)
+        Try
+            Press(Details, "btnApply")
+            TypeInto(ExampleHostTests.Named(Details, "txtScript"), " WHERE City IS NOT NULL")
+            Press(Details, "btnApply")
+            Assert.Equal({Text & " WHERE City IS NOT NULL"}, Column("SELECT ScriptTemplate FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'"))
+        Finally
+            CloseLosingChanges(Details)
+            Scripts.Close()
+            Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'")
+        End Try
+    End Sub
+
 End Class
