@@ -98,4 +98,22 @@ Public Class NewScriptTests
         End Try
     End Sub
 
+    ''' <summary>The shipped script, its text edited and saved, is stored with the data view of its filter kept.</summary>
+    <Fact>
+    Public Sub ShippedScript_EditedIsSavedWithItsFilterView()
+        Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
+        Try
+            AdminScreenFaultTests.DoubleClick(ScreenTests.Grid(Scripts, "grdScripts"), "ScriptName", "Surname in capitals")
+            Dim Details = Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).Last()
+            TypeInto(ExampleHostTests.Named(Details, "txtScript"), " AND 1 = 1")
+            Press(Details, "btnOK")
+            Assert.Equal({"UPDATE Contacts SET LastName = UPPER(LastName) WHERE ContactID = <data:ContactID> AND 1 = 1|Script filter"},
+                         Column("SELECT CONCAT(s.ScriptTemplate, '|', v.DataViewName) FROM _CCC_Task_ScriptDefinition s JOIN _CCC_DataView v ON v.DataViewID = s.FilterDataViewID WHERE s.ScriptName = 'Surname in capitals'"))
+        Finally
+            Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).ToList().ForEach(AddressOf CloseLosingChanges)
+            Scripts.Close()
+            Exec("UPDATE _CCC_Task_ScriptDefinition SET ScriptTemplate = 'UPDATE Contacts SET LastName = UPPER(LastName) WHERE ContactID = <data:ContactID>' WHERE ScriptName = 'Surname in capitals'")
+        End Try
+    End Sub
+
 End Class
