@@ -116,4 +116,51 @@ Public Class NewScriptTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A new script is picked by its name from the script list of a new step of the shipped task (its details, Task
+    ''' Step(s), New…); the step, saved with the task, is described by the script's name, and the task, as the worker runs
+    ''' it, runs the script.
+    ''' </summary>
+    <Fact>
+    Public Sub TaskStep_NewScriptPickedByNameIsRunByTheTask()
+        Dim Script As String = Guid.NewGuid().ToString()
+        Exec("INSERT INTO _CCC_Task_ScriptDefinition (ScriptDefinitionID, ScriptName, ScriptTypeID, ScriptTemplate, IsFixed) VALUES ('" & Script & "', 'Cities in capitals', 1, '" & Text & "', 0)")
+        Exec("UPDATE _CCC_Task_ConfiguredTask SET TaskOwnerUserID = (SELECT SystemUserID FROM _CCC_SystemUser WHERE UserName = 'admin') WHERE Description = 'Tidy a new contact'")
+        Exec("CREATE TABLE ContactsCopy AS SELECT * FROM Contacts")
+        Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+        Dim Picked As String = Nothing
+        Try
+            AdminScreenFaultTests.DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy a new contact")
+            Dim Wizard = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Last()
+            Press(Wizard, "btnNext")
+            Dim Steps = ScreenTests.Grid(Wizard, "grdActions")
+            ScreenTests.Answer(Sub() Steps.NewRecordCommand.Execute(Steps),
+                               GetType(FENSALIXTaskManager_TaskWizard_Step2_Actions_Details), Sub(f)
+                                                                                                  TypeInto(Data(f, "fldActionTypeID"), "4")
+                                                                                                  Dim Action = DirectCast(Data(f, "fldActionID"), FENSALIXMultiColumnComboSearchable)
+                                                                                                  Action.Focus()
+                                                                                                  Action.Controls.OfType(Of Button).Single().PerformClick()
+                                                                                                  ScreenTests.Pump()
+                                                                                                  ScreenTests.Click(Application.OpenForms.OfType(Of FENSALIXMultiColumnComboSearchableList).Last().Grid, "ScriptName", "Cities in capitals")
+                                                                                                  Picked = Action.Text
+                                                                                                  Press(f, "btnOK")
+                                                                                              End Sub)
+            Press(Wizard, "btnNext")
+            Press(Wizard, "btnFinish")
+            Assert.Equal("Cities in capitals", Picked)
+            Assert.Equal({"Cities in capitals"}, Column("SELECT ActionDescription FROM _CCC_Task_ConfiguredTask_Step WHERE ActionID = '" & Script & "'"))
+            Assert.Equal(0, VallaDorExample.TaskCommands.Tasks(BrivaBexExample.MainForm.ExampleDataSourceName))
+            Assert.All(Column("SELECT City FROM Contacts"), Sub(c) Assert.Equal(c.ToUpperInvariant(), c))
+        Finally
+            Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).ToList().ForEach(AddressOf CloseLosingChanges)
+            Tasks.Close()
+            Exec("DELETE FROM _CCC_Task_ConfiguredTask_Step WHERE ActionID = '" & Script & "'")
+            Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptDefinitionID = '" & Script & "'")
+            Exec("UPDATE _CCC_Task_ConfiguredTask SET TaskOwnerUserID = NULL WHERE Description = 'Tidy a new contact'")
+            Exec("DELETE FROM Contacts WHERE ContactID NOT IN (SELECT ContactID FROM ContactsCopy)")
+            Exec("UPDATE Contacts c JOIN ContactsCopy k ON k.ContactID = c.ContactID SET c.City = k.City")
+            Exec("DROP TABLE ContactsCopy")
+        End Try
+    End Sub
+
 End Class

@@ -32,7 +32,7 @@ Public Enum FENSALIXFieldType
     ComboBox = 26
     ComboBoxSearchable = 27
     ComboButtonSearchable = 28
-    ComboDropdownlist = 29
+    ComboDropdownlist = Lookup
     ComboLookup = 30
     ComboLookupBlank = 31
     ctlDatetime = 32
