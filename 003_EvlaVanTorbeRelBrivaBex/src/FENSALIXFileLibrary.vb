@@ -210,11 +210,6 @@ Public Class FENSALIXFileLibrary
                     Throw New FENSALIXBusinessException("Unable to save file to AWS: " & response.ToString())
                 End If
 
-                Dim stream As Stream = T.Result.ResponseStream
-                Dim streamReader As New StreamReader(stream)
-
-                Dim bytes As Byte() = CType(streamReader.BaseStream, Amazon.Runtime.Internal.Util.CachingWrapperStream).AllReadBytes.ToArray()
-
                 Dim strOriginalFileName As String = Path.GetFileName(M.OriginalFileName)
                 ' This relative path resolves against the process's current directory, and
                 ' GetFullPath below resolves it the same way.

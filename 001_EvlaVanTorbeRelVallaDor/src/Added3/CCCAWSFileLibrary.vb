@@ -6,7 +6,8 @@ Imports Amazon.S3.Model
 ''' <summary>
 ''' Keeps file contents in an Amazon S3 bucket. The bucket, its region and the access keys come
 ''' from the system settings AWSBucketName, AWSBucketRegion, AWSAccessKey and AWSSecretKey; a file
-''' row that names its own bucket, region or keys uses those instead.
+''' row that names its own bucket, region or keys uses those instead. AWSServiceURL, when set, is
+''' the address of an S3-compatible server used in place of Amazon's.
 ''' </summary>
 Public Class CCCAWSFileLibrary
     Inherits CCCbaseSharedReplaceableLibrary(Of CCCAWSFileLibrary)
@@ -47,6 +48,15 @@ Public Class CCCAWSFileLibrary
     End Property
 
     ''' <summary>
+    ''' Blank for Amazon's own S3, found by the region.
+    ''' </summary>
+    Public ReadOnly Property ServiceURL As String
+        Get
+            Return FENSALIXConfigLibrary.GetValue("AWSServiceURL")
+        End Get
+    End Property
+
+    ''' <summary>
     ''' A broken rule for each setting that is missing or names no known region; files can be
     ''' kept in S3 only when it is all valid.
     ''' </summary>
@@ -71,7 +81,7 @@ Public Class CCCAWSFileLibrary
     ''' <summary>
     ''' Uploads the file at FilePath as the row's object. A row without an object key gets one made
     ''' of its FileID and the file's extension, and a row without a bucket or region gets the
-    ''' configured ones, so the object can be found again.
+    ''' configured ones, so the object can be found again; the row's sizes are the file's.
     ''' </summary>
     Public Async Function UploadObjectAsync(ByVal FilePath As String, ByVal Row As FENSALIX_FileRow) As Task(Of PutObjectResponse)
         If FENSALIXBlankLibrary.IsBlank(Row.AWSFileKey) Then
@@ -80,6 +90,8 @@ Public Class CCCAWSFileLibrary
         End If
         If FENSALIXBlankLibrary.IsBlank(Row.AWSBucket) Then Row.AWSBucket = BucketName
         If FENSALIXBlankLibrary.IsBlank(Row.AWSBucketRegion) AndAlso BucketRegion IsNot Nothing Then Row.AWSBucketRegion = BucketRegion.SystemName
+        Row.Size = New FileInfo(FilePath).Length
+        Row.OriginalSize = Row.Size
 
         Using Client As AmazonS3Client = CreateClient(Row)
             Dim Request As New PutObjectRequest With {.BucketName = Row.GetBucketName(), .Key = Row.AWSFileKey, .FilePath = FilePath}
@@ -113,7 +125,9 @@ Public Class CCCAWSFileLibrary
         Dim Region As RegionEndpoint = If(FENSALIXBlankLibrary.IsBlankIgnoreSpaces(RegionName), BucketRegion, RegionEndpoint.GetBySystemName(RegionName.Trim))
         Dim RowAccessKey As String = GetRowValue(Row, Row.Table.AWSBucketAccessKeyColumn, AccessKey)
         Dim RowSecretKey As String = GetRowValue(Row, Row.Table.AWSBucketSecretKeyColumn, SecretKey)
-        Return New AmazonS3Client(RowAccessKey, RowSecretKey, Region)
+        If FENSALIXBlankLibrary.IsBlankIgnoreSpaces(ServiceURL) Then Return New AmazonS3Client(RowAccessKey, RowSecretKey, Region)
+        ' Such a server names the bucket in the path, not in the host name.
+        Return New AmazonS3Client(RowAccessKey, RowSecretKey, New AmazonS3Config With {.ServiceURL = ServiceURL.Trim, .ForcePathStyle = True, .AuthenticationRegion = Region?.SystemName})
     End Function
 
     ''' <summary>
