@@ -842,7 +842,8 @@ Public Class CCCbaseForm
     Next
 
     For Each objState As CCCControlState In m_lstControlStates
-      If objState.Control.Enabled = True Then
+      ' A window already open in front here (an error the child being opened showed while it was initialised) stays usable.
+      If objState.Control.Enabled = True AndAlso Not TypeOf objState.Control Is CCCContainerForm Then
         objState.Control.Enabled = False
       End If
     Next

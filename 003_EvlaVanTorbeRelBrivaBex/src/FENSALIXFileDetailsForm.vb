@@ -213,6 +213,7 @@ Public Class FENSALIXFileDetailsForm
 			DataRow.IsSystemFile = False
 			DataRow.OriginalSize = 0
 			DataRow.FileCreatedBy = "Test"
+			DataRow.CreatedBy = FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing)
 		Else
 			Me.grdReferences.Visible = False
 			Me.lblNoReferencesLoaded.Visible = True

@@ -10,6 +10,8 @@
         Dim objFile As EvlaVan.TorbeRel.VallaDor.FENSALIX_FileRow
 
         objFile = TryCast(Row, EvlaVan.TorbeRel.VallaDor.FENSALIX_FileRow)
+        ' Mono's binding hands a null size on as DBNull (.NET's gives Nothing), which Len refuses (Type mismatch).
+        If IsDBNull(Value) Then Value = Nothing
 
         If objFile IsNot Nothing Then
             If ShowCompressedSize Then
