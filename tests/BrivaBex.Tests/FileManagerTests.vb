@@ -1,0 +1,196 @@
+Imports System.IO
+Imports System.Reflection
+Imports EvlaVan.TorbeRel.BrivaBex
+Imports EvlaVan.TorbeRel.VallaDor
+
+''' <summary>
+''' The File Manager's files as a user adds them: New… on its New… button's list opens a new file's details, Browse…
+''' picks a file from disk, Save &amp; Close stores it and the list shows it with its name and size; a file double-clicked
+''' shows its details and what uses it; an error while a new file's details open can be answered, and its sound ends.
+''' </summary>
+<Collection("Screens")>
+Public Class FileManagerTests
+    Implements IDisposable
+
+    Public Sub New(Host As ScreenTests.ScreensHost)
+    End Sub
+
+    ''' <summary>The File Manager closed and the files and attachments this class made gone, as the other screen tests find them.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Application.OpenForms.OfType(Of FENSALIXFileManager)().ToList().ForEach(Sub(f) f.Close())
+        ScreenTests.Pump()
+        Exec("DELETE FROM _CCC_RecordAttachment WHERE RowDescription LIKE 'brivabex-file-%'")
+        Exec("DELETE FROM _CCC_File WHERE OriginalFileName LIKE 'brivabex-file-%'")
+    End Sub
+
+    Private Shared Sub Exec(Sql As String)
+        CCCSQLUpgradeLibrary.ExecSQLCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+    End Sub
+
+    ''' <summary>A file of that name and size in the temp folder.</summary>
+    Private Shared Function WriteFile(Name As String, Size As Integer) As String
+        Dim FilePath As String = Path.Combine(Path.GetTempPath(), Name)
+        File.WriteAllBytes(FilePath, Enumerable.Repeat(CByte(65), Size).ToArray())
+        Return FilePath
+    End Function
+
+    ''' <summary>The File Manager opened from the Screens menu, All Files picked.</summary>
+    Private Shared Function OpenFiles() As FENSALIXFileManager
+        Dim Files = ScreenTests.OpenScreen(Of FENSALIXFileManager)("File Manager")
+        DirectCast(ExampleHostTests.Named(Files, "optShowAllFiles"), FENSALIXRadioButton).Checked = True
+        ScreenTests.Pump()
+        Return Files
+    End Function
+
+    ''' <summary>What the grid's cells show in that column, once loaded.</summary>
+    Private Shared Function Shown(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
+        g.WaitForDataToLoad()
+        ScreenTests.Pump()
+        Return g.DataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(Column).FormattedValue)).ToList()
+    End Function
+
+    ''' <summary>New… picked from the list the File Manager's New… button drops; the new file's details, if they opened.</summary>
+    Private Shared Function NewFile(Files As FENSALIXFileManager) As FENSALIXFileDetailsForm
+        Dim Add = DirectCast(ExampleHostTests.Named(Files, "btnAddCmd"), Janus.Windows.EditControls.UIButton)
+        Add.PerformClick()
+        ScreenTests.Pump()
+        Dim Menu = DirectCast(GetType(Janus.Windows.UI.CommandBars.UIContextMenu).GetField("m_Strip", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Add.DropDownContextMenu), ContextMenuStrip)
+        Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "New...").PerformClick()
+        ScreenTests.Pump(600)
+        Return Application.OpenForms.OfType(Of FENSALIXFileDetailsForm).LastOrDefault()
+    End Function
+
+    ''' <summary>A key pressed: it goes to the control that has the focus, as the keyboard's keys do.</summary>
+    Private Shared Sub Press(Key As Keys)
+        Dim Target = If(Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).FirstOrDefault(Function(c) c.Focused), Form.ActiveForm)
+        Target.PreProcessMessage(Message.Create(Target.Handle, &H100, New IntPtr(Key), IntPtr.Zero))
+        ScreenTests.Pump()
+    End Sub
+
+    ''' <summary>New… opens File Details (New) with no error window (it opened behind one: Type mismatch).</summary>
+    <Fact>
+    Public Sub NewFile_OpensItsDetailsWithNoError()
+        Dim Errors = Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Count()
+        Dim Files = OpenFiles()
+        Dim Details = NewFile(Files)
+        Assert.Equal(Errors, Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Count())
+        Assert.Equal("File Details (New)", Details.Text)
+        Details.CancelCommand.Execute(Details)
+    End Sub
+
+    ''' <summary>
+    ''' A file picked with Browse… (its path typed in the dialog) and saved with Save &amp; Close is stored in the database
+    ''' and listed with its name and size, as is a second one.
+    ''' </summary>
+    <Fact>
+    Public Sub BrowsedFile_IsSavedAndListedWithItsNameAndSize()
+        Dim Files = OpenFiles()
+        For Each Added In {New With {.Name = "brivabex-file-plan.txt", .Size = 5200}, New With {.Name = "brivabex-file-budget.csv", .Size = 300}}
+            Dim Source = WriteFile(Added.Name, Added.Size)
+            Dim Details = NewFile(Files)
+            Dim Dialog = DirectCast(GetType(FENSALIXFileDetailsForm).GetProperty("OpenFileDialog1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Details), FileDialog)
+            ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Details, "btnBrowse"), IButtonControl).PerformClick(),
+                               GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic), Sub(d)
+                                                                                                          DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = Source
+                                                                                                          d.AcceptButton.PerformClick()
+                                                                                                      End Sub)
+            DirectCast(ExampleHostTests.Named(Details.DetailsToolbar, "btnOK"), Button).PerformClick()
+            ScreenTests.Pump()
+            Assert.DoesNotContain(Details, Application.OpenForms.Cast(Of Form))
+        Next
+        Dim Grid = ScreenTests.Grid(Files, "grdFiles")
+        Dim Names = Shown(Grid, "OriginalFileName"), Sizes = Shown(Grid, "OriginalSize")
+        Assert.Equal("5.08 KB", Sizes(Names.IndexOf("brivabex-file-plan.txt")))
+        Assert.Equal("300 bytes", Sizes(Names.IndexOf("brivabex-file-budget.csv")))
+        Dim Stored = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT LENGTH(File) FROM _CCC_File WHERE OriginalFileName = 'brivabex-file-plan.txt'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
+        Assert.Equal(5200L, Convert.ToInt64(Stored.Rows(0)(0)))
+    End Sub
+
+    ''' <summary>
+    ''' A file double-clicked in the list shows its details (its name and size), whose References tab lists the two
+    ''' contacts' attachments that use it.
+    ''' </summary>
+    <Fact>
+    Public Sub DoubleClickedFile_ShowsItsDetailsAndWhatUsesIt()
+        Dim FileID = FENSALIX_FileDataTable.AddFileToFileTable(WriteFile("brivabex-file-minutes.txt", 3000), False, "brivabex-file-minutes.txt").Value
+        For Each Contact In {"Turing", "Hopper"}
+            Exec("INSERT INTO _CCC_RecordAttachment (AttachmentID, DataSourceID, FileID, RowDescription, CreatedDate) SELECT UUID(), DataSourceID, '" & FileID.ToString() & "', 'brivabex-file-" & Contact & "', NOW() FROM _CCC_DataSource WHERE DataSourceName = 'Contacts'")
+        Next
+        Dim Files = OpenFiles()
+        Dim Grid = ScreenTests.Grid(Files, "grdFiles")
+        Shown(Grid, "OriginalFileName")
+        ScreenTests.Click(Grid, "OriginalFileName", "brivabex-file-minutes.txt")
+        Dim At = Grid.DataGrid.PointToClient(Cursor.Position)
+        GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Grid.DataGrid, {New MouseEventArgs(MouseButtons.Left, 2, At.X, At.Y, 0)})
+        ScreenTests.Pump(1000)
+        Dim Details = Application.OpenForms.OfType(Of FENSALIXFileDetailsForm).LastOrDefault()
+        Assert.NotNull(Details)
+        Try
+            Assert.Equal("brivabex-file-minutes.txt", DirectCast(ExampleHostTests.Named(Details, "fldFileName"), CCCField).DataControl.Text)
+            Assert.Equal("2.93 KB", DirectCast(ExampleHostTests.Named(Details, "fldFileSize"), CCCField).DataControl.Text)
+            Dim Tabs = DirectCast(ExampleHostTests.Named(Details, "tabMain"), Janus.Windows.UI.Tab.UITab)
+            Tabs.SelectedTab = DirectCast(ExampleHostTests.Named(Details, "pagReferences"), Janus.Windows.UI.Tab.UITabPage)
+            Dim References = ScreenTests.Grid(Details, "grdReferences")
+            Assert.Equal({"brivabex-file-Hopper", "brivabex-file-Turing"}, Shown(References, "LinkedToDescription").OrderBy(Function(s) s).ToArray())
+            Assert.Equal({"Contacts", "Contacts"}, Shown(References, "LinkedTo").ToArray())
+        Finally
+            Details.CancelCommand.Execute(Details)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' File Manager, New… while the new file's compression ratio's lookup names a data source that is not there (the
+    ''' metadata put back after): Act is given the error window the details' initialising shows, and the details.
+    ''' </summary>
+    Private Shared Sub WithErrorWhileNewFileOpens(Act As Action(Of FENSALIXExceptionMessage, FENSALIXFileDetailsForm))
+        Dim Ratio = "DataSourceID = '7cb726c4-3ae5-4d4c-b2b0-741a783b26e8' AND DataSourceColumnName = 'CompressionRatio'"
+        Exec("UPDATE _CCC_DataSource_Column SET LookupType = 0, LookupDataSourceName = '_CCC_NoSuchList', LookupDataSourceColumnName = 'Name' WHERE " & Ratio)
+        FENSALIXDataCache.RemoveAllCacheData()
+        Try
+            Dim Details = NewFile(OpenFiles())
+            Assert.Contains("_CCC_NoSuchList", ExampleHostTests.ShownText())
+            Act(Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Last(), Details)
+            Details.CancelCommand.Execute(Details)
+        Finally
+            Exec("UPDATE _CCC_DataSource_Column SET LookupType = NULL, LookupDataSourceName = NULL, LookupDataSourceColumnName = NULL WHERE " & Ratio)
+            FENSALIXDataCache.RemoveAllCacheData()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An error while a new file's details are initialised is shown in front of them, takes the keys, and Escape closes it
+    ''' (it took no click or key).
+    ''' </summary>
+    <Fact>
+    Public Sub ErrorWhileNewFileOpens_EscapeClosesIt()
+        WithErrorWhileNewFileOpens(Sub(ErrorWindow, Details)
+                                       Assert.True(ErrorWindow.Enabled, "the error window takes clicks and keys")
+                                       Dim InFront = CCCContainerForm.GetContainerForm(ErrorWindow), Behind = CCCContainerForm.GetContainerForm(Details)
+                                       Assert.True(InFront.Parent.Controls.GetChildIndex(InFront) < InFront.Parent.Controls.GetChildIndex(Behind), "in front")
+                                       Press(Keys.Escape)
+                                       Assert.DoesNotContain(ErrorWindow, Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
+                                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' With sounds on (User Preferences), the error window's sound ends: once the window is answered the program is idle
+    ''' (where Mono has no sound device, its player turned at full speed for ever).
+    ''' </summary>
+    <Fact>
+    Public Sub ErrorWhileNewFileOpens_ItsSoundEnds()
+        ScreenTests.Answer(Sub() ScreenTests.MenuItem("User Preferences").PerformClick(),
+                           GetType(FENSALIXUserPreferences), Sub(f)
+                                                                 DirectCast(ExampleHostTests.Named(f, "chkPlaySounds"), CheckBox).Checked = True
+                                                                 DirectCast(ExampleHostTests.Named(f, "btnApply"), Button).PerformClick()
+                                                                 f.Close()
+                                                             End Sub)
+        WithErrorWhileNewFileOpens(Sub(ErrorWindow, Details)
+                                       ErrorWindow.Close()
+                                       Dim Busy = Process.GetCurrentProcess().TotalProcessorTime
+                                       ScreenTests.Pump(2000)
+                                       Busy = Process.GetCurrentProcess().TotalProcessorTime - Busy
+                                       Assert.True(Busy.TotalSeconds < 1, "the program turned for " & Busy.TotalSeconds & " s of 2 s idle")
+                                   End Sub)
+    End Sub
+
+End Class
