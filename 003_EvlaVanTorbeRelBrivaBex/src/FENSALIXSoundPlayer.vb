@@ -3,9 +3,23 @@ Public Class FENSALIXSoundPlayer
 
     Public Shared ReadOnly Property PlaySounds() As Boolean
         Get
-            Return BrivaBexLibrary.PlaySounds
+            Return BrivaBexLibrary.PlaySounds AndAlso HasSoundDevice
         End Get
     End Property
+
+    ''' <summary>
+    ''' False under Mono where no sound device opens (as under Xvfb): its player then plays on a silent device that takes
+    ''' no sample, so a sound (a beep too) never ends and its thread turns at full speed for ever.
+    ''' </summary>
+    Private Shared ReadOnly HasSoundDevice As Boolean = FindSoundDevice()
+
+    Private Shared Function FindSoundDevice() As Boolean
+        Dim Silent As Type = GetType(Media.SoundPlayer).Assembly.GetType("Mono.Audio.AudioDevice")
+        If Silent Is Nothing Then Return True
+        Dim Device As Object = Silent.GetMethod("CreateDevice").Invoke(Nothing, {Nothing})
+        TryCast(Device, IDisposable)?.Dispose()
+        Return Device.GetType() IsNot Silent
+    End Function
 
     Public Shared Sub PlayOKSound()
 

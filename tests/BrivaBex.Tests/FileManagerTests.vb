@@ -6,7 +6,8 @@ Imports EvlaVan.TorbeRel.VallaDor
 ''' <summary>
 ''' The File Manager's files as a user adds them: New… on its New… button's list opens a new file's details, Browse…
 ''' picks a file from disk, Save &amp; Close stores it and the list shows it with its name and size; a file double-clicked
-''' shows its details and what uses it; an error while a new file's details open can be answered, and its sound ends.
+''' shows its details and what uses it; an error while a new file's details open can be answered; a file not picked is
+''' refused and its sound ends.
 ''' </summary>
 <Collection("Screens")>
 Public Class FileManagerTests
@@ -139,17 +140,24 @@ Public Class FileManagerTests
     End Sub
 
     ''' <summary>
-    ''' File Manager, New… while the new file's compression ratio's lookup names a data source that is not there (the
-    ''' metadata put back after): Act is given the error window the details' initialising shows, and the details.
+    ''' An error while a new file's details are initialised (its compression ratio's lookup names a data source that is not
+    ''' there; the metadata put back after) is shown in front of them, takes the keys, and Escape closes it (it took no
+    ''' click or key).
     ''' </summary>
-    Private Shared Sub WithErrorWhileNewFileOpens(Act As Action(Of FENSALIXExceptionMessage, FENSALIXFileDetailsForm))
+    <Fact>
+    Public Sub ErrorWhileNewFileOpens_EscapeClosesIt()
         Dim Ratio = "DataSourceID = '7cb726c4-3ae5-4d4c-b2b0-741a783b26e8' AND DataSourceColumnName = 'CompressionRatio'"
         Exec("UPDATE _CCC_DataSource_Column SET LookupType = 0, LookupDataSourceName = '_CCC_NoSuchList', LookupDataSourceColumnName = 'Name' WHERE " & Ratio)
         FENSALIXDataCache.RemoveAllCacheData()
         Try
             Dim Details = NewFile(OpenFiles())
             Assert.Contains("_CCC_NoSuchList", ExampleHostTests.ShownText())
-            Act(Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Last(), Details)
+            Dim ErrorWindow = Application.OpenForms.OfType(Of FENSALIXExceptionMessage).Last()
+            Assert.True(ErrorWindow.Enabled, "the error window takes clicks and keys")
+            Dim InFront = CCCContainerForm.GetContainerForm(ErrorWindow), Behind = CCCContainerForm.GetContainerForm(Details)
+            Assert.True(InFront.Parent.Controls.GetChildIndex(InFront) < InFront.Parent.Controls.GetChildIndex(Behind), "in front")
+            Press(Keys.Escape)
+            Assert.DoesNotContain(ErrorWindow, Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
             Details.CancelCommand.Execute(Details)
         Finally
             Exec("UPDATE _CCC_DataSource_Column SET LookupType = NULL, LookupDataSourceName = NULL, LookupDataSourceColumnName = NULL WHERE " & Ratio)
@@ -158,39 +166,33 @@ Public Class FileManagerTests
     End Sub
 
     ''' <summary>
-    ''' An error while a new file's details are initialised is shown in front of them, takes the keys, and Escape closes it
-    ''' (it took no click or key).
+    ''' With sounds on (User Preferences), a new file saved with none picked is refused ("File name is required."), and once
+    ''' the refusal is answered the program is idle: where Mono has no sound device, the sound it played turned at full
+    ''' speed for ever.
     ''' </summary>
     <Fact>
-    Public Sub ErrorWhileNewFileOpens_EscapeClosesIt()
-        WithErrorWhileNewFileOpens(Sub(ErrorWindow, Details)
-                                       Assert.True(ErrorWindow.Enabled, "the error window takes clicks and keys")
-                                       Dim InFront = CCCContainerForm.GetContainerForm(ErrorWindow), Behind = CCCContainerForm.GetContainerForm(Details)
-                                       Assert.True(InFront.Parent.Controls.GetChildIndex(InFront) < InFront.Parent.Controls.GetChildIndex(Behind), "in front")
-                                       Press(Keys.Escape)
-                                       Assert.DoesNotContain(ErrorWindow, Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
-                                   End Sub)
-    End Sub
-
-    ''' <summary>
-    ''' With sounds on (User Preferences), the error window's sound ends: once the window is answered the program is idle
-    ''' (where Mono has no sound device, its player turned at full speed for ever).
-    ''' </summary>
-    <Fact>
-    Public Sub ErrorWhileNewFileOpens_ItsSoundEnds()
+    Public Sub NoFilePicked_IsRefusedAndItsSoundEnds()
         ScreenTests.Answer(Sub() ScreenTests.MenuItem("User Preferences").PerformClick(),
                            GetType(FENSALIXUserPreferences), Sub(f)
                                                                  DirectCast(ExampleHostTests.Named(f, "chkPlaySounds"), CheckBox).Checked = True
                                                                  DirectCast(ExampleHostTests.Named(f, "btnApply"), Button).PerformClick()
                                                                  f.Close()
                                                              End Sub)
-        WithErrorWhileNewFileOpens(Sub(ErrorWindow, Details)
-                                       ErrorWindow.Close()
-                                       Dim Busy = Process.GetCurrentProcess().TotalProcessorTime
-                                       ScreenTests.Pump(2000)
-                                       Busy = Process.GetCurrentProcess().TotalProcessorTime - Busy
-                                       Assert.True(Busy.TotalSeconds < 1, "the program turned for " & Busy.TotalSeconds & " s of 2 s idle")
-                                   End Sub)
+        Dim Details = NewFile(OpenFiles())
+        Try
+            DirectCast(ExampleHostTests.Named(Details.DetailsToolbar, "btnOK"), Button).PerformClick()
+            ScreenTests.Pump()
+            Dim Refusal = Application.OpenForms.OfType(Of FENSALIXMessage).Single()
+            Assert.Contains("File name is required.", ExampleHostTests.Named(Refusal, "lblMessage").Text)
+            Press(Keys.Enter)
+            Dim Busy = Process.GetCurrentProcess().TotalProcessorTime
+            ScreenTests.Pump(2000)
+            Busy = Process.GetCurrentProcess().TotalProcessorTime - Busy
+            Assert.True(Busy.TotalSeconds < 1, "the program turned for " & Busy.TotalSeconds & " s of 2 s idle")
+        Finally
+            For Each m In Application.OpenForms.OfType(Of FENSALIXMessage).ToList() : m.Close() : Next
+            Details.CancelCommand.Execute(Details)
+        End Try
     End Sub
 
 End Class
