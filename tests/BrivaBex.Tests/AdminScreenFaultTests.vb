@@ -12,7 +12,7 @@ Public Class AdminScreenFaultTests
     Public Sub New(Host As ScreenTests.ScreensHost)
     End Sub
 
-    Private Shared Sub Exec(Sql As String)
+    Friend Shared Sub Exec(Sql As String)
         CCCSQLUpgradeLibrary.ExecSQLCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
     End Sub
 
@@ -33,7 +33,7 @@ Public Class AdminScreenFaultTests
     End Sub
 
     ''' <summary>A key pressed: it goes to the control that has the focus, as the keyboard's keys do.</summary>
-    Private Shared Sub Press(Key As Keys)
+    Friend Shared Sub Press(Key As Keys)
         Dim Target = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).FirstOrDefault(Function(c) c.Focused)
         If Target Is Nothing Then Target = Form.ActiveForm
         Dim KeyDown = Message.Create(Target.Handle, &H100, New IntPtr(Key), IntPtr.Zero)

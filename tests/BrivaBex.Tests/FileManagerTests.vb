@@ -20,12 +20,8 @@ Public Class FileManagerTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Application.OpenForms.OfType(Of FENSALIXFileManager)().ToList().ForEach(Sub(f) f.Close())
         ScreenTests.Pump()
-        Exec("DELETE FROM _CCC_RecordAttachment WHERE RowDescription LIKE 'brivabex-file-%'")
-        Exec("DELETE FROM _CCC_File WHERE OriginalFileName LIKE 'brivabex-file-%'")
-    End Sub
-
-    Private Shared Sub Exec(Sql As String)
-        CCCSQLUpgradeLibrary.ExecSQLCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+        AdminScreenFaultTests.Exec("DELETE FROM _CCC_RecordAttachment WHERE RowDescription LIKE 'brivabex-file-%'")
+        AdminScreenFaultTests.Exec("DELETE FROM _CCC_File WHERE OriginalFileName LIKE 'brivabex-file-%'")
     End Sub
 
     ''' <summary>A file of that name and size in the temp folder.</summary>
@@ -43,29 +39,25 @@ Public Class FileManagerTests
         Return Files
     End Function
 
-    ''' <summary>What the grid's cells show in that column, once loaded.</summary>
-    Private Shared Function Shown(g As FENSALIXWinDataGrid, Column As String) As List(Of String)
-        g.WaitForDataToLoad()
-        ScreenTests.Pump()
-        Return g.DataGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(Column).FormattedValue)).ToList()
-    End Function
-
     ''' <summary>New… picked from the list the File Manager's New… button drops; the new file's details, if they opened.</summary>
-    Private Shared Function NewFile(Files As FENSALIXFileManager) As FENSALIXFileDetailsForm
+    Friend Shared Function NewFile(Files As FENSALIXFileManager) As FENSALIXFileDetailsForm
         Dim Add = DirectCast(ExampleHostTests.Named(Files, "btnAddCmd"), Janus.Windows.EditControls.UIButton)
         Add.PerformClick()
         ScreenTests.Pump()
         Dim Menu = DirectCast(GetType(Janus.Windows.UI.CommandBars.UIContextMenu).GetField("m_Strip", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Add.DropDownContextMenu), ContextMenuStrip)
         Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "New...").PerformClick()
-        ScreenTests.Pump(600)
+        ScreenTests.Pump(1000)
         Return Application.OpenForms.OfType(Of FENSALIXFileDetailsForm).LastOrDefault()
     End Function
 
-    ''' <summary>A key pressed: it goes to the control that has the focus, as the keyboard's keys do.</summary>
-    Private Shared Sub Press(Key As Keys)
-        Dim Target = If(Application.OpenForms.Cast(Of Form).SelectMany(Function(f) FENSALIXFormLibrary.GetAllChildControls(Of Control)(f, True)).FirstOrDefault(Function(c) c.Focused), Form.ActiveForm)
-        Target.PreProcessMessage(Message.Create(Target.Handle, &H100, New IntPtr(Key), IntPtr.Zero))
-        ScreenTests.Pump()
+    ''' <summary>The Browse… button's file dialog answered: the file's path typed as its name, then Open.</summary>
+    Friend Shared Sub Browse(Details As FENSALIXFileDetailsForm, Source As String)
+        Dim Dialog = DirectCast(GetType(FENSALIXFileDetailsForm).GetProperty("OpenFileDialog1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Details), FileDialog)
+        ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Details, "btnBrowse"), IButtonControl).PerformClick(),
+                           GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic), Sub(d)
+                                                                                                      DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = Source
+                                                                                                      d.AcceptButton.PerformClick()
+                                                                                                  End Sub)
     End Sub
 
     ''' <summary>New… opens File Details (New) with no error window (it opened behind one: Type mismatch).</summary>
@@ -89,18 +81,13 @@ Public Class FileManagerTests
         For Each Added In {New With {.Name = "brivabex-file-plan.txt", .Size = 5200}, New With {.Name = "brivabex-file-budget.csv", .Size = 300}}
             Dim Source = WriteFile(Added.Name, Added.Size)
             Dim Details = NewFile(Files)
-            Dim Dialog = DirectCast(GetType(FENSALIXFileDetailsForm).GetProperty("OpenFileDialog1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Details), FileDialog)
-            ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Details, "btnBrowse"), IButtonControl).PerformClick(),
-                               GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic), Sub(d)
-                                                                                                          DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = Source
-                                                                                                          d.AcceptButton.PerformClick()
-                                                                                                      End Sub)
+            Browse(Details, Source)
             DirectCast(ExampleHostTests.Named(Details.DetailsToolbar, "btnOK"), Button).PerformClick()
             ScreenTests.Pump()
             Assert.DoesNotContain(Details, Application.OpenForms.Cast(Of Form))
         Next
         Dim Grid = ScreenTests.Grid(Files, "grdFiles")
-        Dim Names = Shown(Grid, "OriginalFileName"), Sizes = Shown(Grid, "OriginalSize")
+        Dim Names = AdminScreenFaultTests.Shown(Grid, "OriginalFileName"), Sizes = AdminScreenFaultTests.Shown(Grid, "OriginalSize")
         Assert.Equal("5.08 KB", Sizes(Names.IndexOf("brivabex-file-plan.txt")))
         Assert.Equal("300 bytes", Sizes(Names.IndexOf("brivabex-file-budget.csv")))
         Dim Stored = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT LENGTH(File) FROM _CCC_File WHERE OriginalFileName = 'brivabex-file-plan.txt'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
@@ -115,15 +102,11 @@ Public Class FileManagerTests
     Public Sub DoubleClickedFile_ShowsItsDetailsAndWhatUsesIt()
         Dim FileID = FENSALIX_FileDataTable.AddFileToFileTable(WriteFile("brivabex-file-minutes.txt", 3000), False, "brivabex-file-minutes.txt").Value
         For Each Contact In {"Turing", "Hopper"}
-            Exec("INSERT INTO _CCC_RecordAttachment (AttachmentID, DataSourceID, FileID, RowDescription, CreatedDate) SELECT UUID(), DataSourceID, '" & FileID.ToString() & "', 'brivabex-file-" & Contact & "', NOW() FROM _CCC_DataSource WHERE DataSourceName = 'Contacts'")
+            AdminScreenFaultTests.Exec("INSERT INTO _CCC_RecordAttachment (AttachmentID, DataSourceID, FileID, RowDescription, CreatedDate) SELECT UUID(), DataSourceID, '" & FileID.ToString() & "', 'brivabex-file-" & Contact & "', NOW() FROM _CCC_DataSource WHERE DataSourceName = 'Contacts'")
         Next
         Dim Files = OpenFiles()
         Dim Grid = ScreenTests.Grid(Files, "grdFiles")
-        Shown(Grid, "OriginalFileName")
-        ScreenTests.Click(Grid, "OriginalFileName", "brivabex-file-minutes.txt")
-        Dim At = Grid.DataGrid.PointToClient(Cursor.Position)
-        GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Grid.DataGrid, {New MouseEventArgs(MouseButtons.Left, 2, At.X, At.Y, 0)})
-        ScreenTests.Pump(1000)
+        AdminScreenFaultTests.DoubleClick(Grid, "OriginalFileName", "brivabex-file-minutes.txt")
         Dim Details = Application.OpenForms.OfType(Of FENSALIXFileDetailsForm).LastOrDefault()
         Assert.NotNull(Details)
         Try
@@ -132,8 +115,8 @@ Public Class FileManagerTests
             Dim Tabs = DirectCast(ExampleHostTests.Named(Details, "tabMain"), Janus.Windows.UI.Tab.UITab)
             Tabs.SelectedTab = DirectCast(ExampleHostTests.Named(Details, "pagReferences"), Janus.Windows.UI.Tab.UITabPage)
             Dim References = ScreenTests.Grid(Details, "grdReferences")
-            Assert.Equal({"brivabex-file-Hopper", "brivabex-file-Turing"}, Shown(References, "LinkedToDescription").OrderBy(Function(s) s).ToArray())
-            Assert.Equal({"Contacts", "Contacts"}, Shown(References, "LinkedTo").ToArray())
+            Assert.Equal({"brivabex-file-Hopper", "brivabex-file-Turing"}, AdminScreenFaultTests.Shown(References, "LinkedToDescription").OrderBy(Function(s) s).ToArray())
+            Assert.Equal({"Contacts", "Contacts"}, AdminScreenFaultTests.Shown(References, "LinkedTo").ToArray())
         Finally
             Details.CancelCommand.Execute(Details)
         End Try
@@ -147,7 +130,7 @@ Public Class FileManagerTests
     <Fact>
     Public Sub ErrorWhileNewFileOpens_EscapeClosesIt()
         Dim Ratio = "DataSourceID = '7cb726c4-3ae5-4d4c-b2b0-741a783b26e8' AND DataSourceColumnName = 'CompressionRatio'"
-        Exec("UPDATE _CCC_DataSource_Column SET LookupType = 0, LookupDataSourceName = '_CCC_NoSuchList', LookupDataSourceColumnName = 'Name' WHERE " & Ratio)
+        AdminScreenFaultTests.Exec("UPDATE _CCC_DataSource_Column SET LookupType = 0, LookupDataSourceName = '_CCC_NoSuchList', LookupDataSourceColumnName = 'Name' WHERE " & Ratio)
         FENSALIXDataCache.RemoveAllCacheData()
         Try
             Dim Details = NewFile(OpenFiles())
@@ -156,11 +139,11 @@ Public Class FileManagerTests
             Assert.True(ErrorWindow.Enabled, "the error window takes clicks and keys")
             Dim InFront = CCCContainerForm.GetContainerForm(ErrorWindow), Behind = CCCContainerForm.GetContainerForm(Details)
             Assert.True(InFront.Parent.Controls.GetChildIndex(InFront) < InFront.Parent.Controls.GetChildIndex(Behind), "in front")
-            Press(Keys.Escape)
+            AdminScreenFaultTests.Press(Keys.Escape)
             Assert.DoesNotContain(ErrorWindow, Application.OpenForms.OfType(Of FENSALIXExceptionMessage)())
             Details.CancelCommand.Execute(Details)
         Finally
-            Exec("UPDATE _CCC_DataSource_Column SET LookupType = NULL, LookupDataSourceName = NULL, LookupDataSourceColumnName = NULL WHERE " & Ratio)
+            AdminScreenFaultTests.Exec("UPDATE _CCC_DataSource_Column SET LookupType = NULL, LookupDataSourceName = NULL, LookupDataSourceColumnName = NULL WHERE " & Ratio)
             FENSALIXDataCache.RemoveAllCacheData()
         End Try
     End Sub
@@ -184,7 +167,7 @@ Public Class FileManagerTests
             ScreenTests.Pump()
             Dim Refusal = Application.OpenForms.OfType(Of FENSALIXMessage).Single()
             Assert.Contains("File name is required.", ExampleHostTests.Named(Refusal, "lblMessage").Text)
-            Press(Keys.Enter)
+            AdminScreenFaultTests.Press(Keys.Enter)
             Dim Busy = Process.GetCurrentProcess().TotalProcessorTime
             ScreenTests.Pump(2000)
             Busy = Process.GetCurrentProcess().TotalProcessorTime - Busy

@@ -15,10 +15,6 @@ Public Class FileStorageAWSTests
     Public Sub New(Host As ScreenTests.ScreensHost)
     End Sub
 
-    Private Shared Sub Exec(Sql As String)
-        CCCSQLUpgradeLibrary.ExecSQLCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
-    End Sub
-
     ''' <summary>The system settings read again, as the program's start reads them.</summary>
     Private Shared Sub ReadSettings()
         FENSALIXConfigLibrary.SetFENSALIXSettingsValues()
@@ -26,7 +22,7 @@ Public Class FileStorageAWSTests
 
     ''' <summary>The AWS settings back to blank (as shipped) and read again.</summary>
     Private Shared Sub ClearSettings()
-        Exec("UPDATE _CCC_SystemSettings SET Value = NULL WHERE Code LIKE 'AWS%'")
+        AdminScreenFaultTests.Exec("UPDATE _CCC_SystemSettings SET Value = NULL WHERE Code LIKE 'AWS%'")
         ReadSettings()
     End Sub
 
@@ -35,16 +31,6 @@ Public Class FileStorageAWSTests
         ScreenTests.Pump()
     End Sub
 
-    ''' <summary>File Manager's New... button, New... on its menu: the new file's details.</summary>
-    Private Shared Function NewFile(Files As FENSALIXFileManager) As FENSALIXFileDetailsForm
-        Files.btnAddCmd.PerformClick()
-        ScreenTests.Pump()
-        Dim Menu = DirectCast(GetType(Janus.Windows.UI.CommandBars.UIContextMenu).GetField("m_Strip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Files.btnAddCmd.DropDownContextMenu), ContextMenuStrip)
-        Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "New...").PerformClick()
-        ScreenTests.Pump(1000)
-        Return Application.OpenForms.OfType(Of FENSALIXFileDetailsForm).Last()
-    End Function
-
     Private Shared Sub CloseForm(f As Form)
         If Not f.IsDisposed Then f.Close()
         ScreenTests.Pump()
@@ -52,11 +38,7 @@ Public Class FileStorageAWSTests
 
     ''' <summary>A setting of System Settings opened by a double-click on its row, its value typed, Save &amp; Close.</summary>
     Private Shared Sub SetSetting(Grid As FENSALIXWinDataGrid, Description As String, Value As String)
-        Grid.WaitForDataToLoad()
-        ScreenTests.Click(Grid, "Description", Description)
-        Dim At = Grid.DataGrid.PointToClient(Cursor.Position)
-        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Grid.DataGrid, {New MouseEventArgs(MouseButtons.Left, 2, At.X, At.Y, 0)})
-        ScreenTests.Pump(1000)
+        AdminScreenFaultTests.DoubleClick(Grid, "Description", Description)
         Dim Details = Application.OpenForms.OfType(Of TorbeRelSettingsDetailsForm).Last()
         ExampleHostTests.Named(Details, "txtSetting").Text = Value
         DirectCast(ExampleHostTests.Named(Details.DetailsToolbar, "btnOK"), Button).PerformClick()
@@ -78,13 +60,13 @@ Public Class FileStorageAWSTests
             Next
             ReadSettings()
             Files = ScreenTests.OpenScreen(Of FENSALIXFileManager)("File Manager")
-            Dim Details = NewFile(Files)
+            Dim Details = FileManagerTests.NewFile(Files)
             Assert.False(ExampleHostTests.Named(Details, "optAWSBucket").Enabled)
             Assert.Contains("The AWS bucket region 'nowhere-1' is not a known region.", DirectCast(ExampleHostTests.Named(Details, "FensalixTooltipAWS"), FENSALIXTooltip).Tooltip)
             CloseForm(Details)
             SetSetting(Grid, "AWS S3 bucket region, e.g. eu-west-2", "eu-west-2")
             ReadSettings()
-            Details = NewFile(Files)
+            Details = FileManagerTests.NewFile(Files)
             Assert.True(ExampleHostTests.Named(Details, "optAWSBucket").Enabled)
             CloseForm(Details)
         Finally
@@ -97,7 +79,7 @@ Public Class FileStorageAWSTests
     ''' <summary>The AWS settings pointing at the local server, set and read as a start reads them, and its bucket made.</summary>
     Private Shared Sub UseLocalServer()
         For Each Setting In {"AWSBucketName=" & Bucket, "AWSBucketRegion=us-east-1", "AWSAccessKey=test", "AWSSecretKey=test", "AWSServiceURL=" & Server}
-            Exec("UPDATE _CCC_SystemSettings SET Value = '" & Setting.Split("="c)(1) & "' WHERE Code = '" & Setting.Split("="c)(0) & "'")
+            AdminScreenFaultTests.Exec("UPDATE _CCC_SystemSettings SET Value = '" & Setting.Split("="c)(1) & "' WHERE Code = '" & Setting.Split("="c)(0) & "'")
         Next
         ReadSettings()
         Using S3 = Client()
@@ -109,16 +91,6 @@ Public Class FileStorageAWSTests
     Private Shared Function Client() As Amazon.S3.AmazonS3Client
         Return New Amazon.S3.AmazonS3Client("test", "test", New Amazon.S3.AmazonS3Config With {.ServiceURL = Server, .ForcePathStyle = True})
     End Function
-
-    ''' <summary>The Browse... button's file dialog answered: the file's path typed as its name, then Open.</summary>
-    Private Shared Sub Browse(Details As FENSALIXFileDetailsForm, FilePath As String)
-        ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Details, "btnBrowse"), Button).PerformClick(), GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic),
-                           Sub(f)
-                               Dim Label = FENSALIXFormLibrary.GetAllChildControls(Of Label)(f, True).First(Function(l) l.Text = "File name:")
-                               FENSALIXFormLibrary.GetAllChildControls(Of ComboBox)(f, True).First(Function(c) Math.Abs(c.Top - Label.Top) < 10).Text = FilePath
-                               FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "Open").PerformClick()
-                           End Sub)
-    End Sub
 
     ''' <summary>
     ''' A file browsed on a new file's details, AWS Bucket picked, Save &amp; Close: the server has it in the bucket, and the
@@ -134,9 +106,9 @@ Public Class FileStorageAWSTests
             UseLocalServer()
             Files = ScreenTests.OpenScreen(Of FENSALIXFileManager)("File Manager")
             Click(Files.optShowAllFiles)
-            Details = NewFile(Files)
+            Details = FileManagerTests.NewFile(Files)
             Click(ExampleHostTests.Named(Details, "optAWSBucket"))
-            Browse(Details, FilePath)
+            FileManagerTests.Browse(Details, FilePath)
             DirectCast(ExampleHostTests.Named(Details.DetailsToolbar, "btnOK"), Button).PerformClick()
             ScreenTests.Pump(1000)
             Dim Row = ScreenTests.GridValues(Files.grdFiles, "OriginalFileName").IndexOf(Path.GetFileName(FilePath))

@@ -14,10 +14,6 @@ Public Class NewScriptTests
 
     Private Const Text As String = "UPDATE Contacts SET City = UPPER(City)"
 
-    Private Shared Sub Exec(Sql As String)
-        CCCSQLUpgradeLibrary.ExecSQLCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
-    End Sub
-
     Private Shared Function Column(Sql As String) As List(Of String)
         Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0))).ToList()
     End Function
@@ -30,28 +26,19 @@ Public Class NewScriptTests
         ViewSettingsScreenTests.Type(Typed)
     End Sub
 
-    Private Shared Function Data(f As Form, Field As String) As Control
-        Return DirectCast(ExampleHostTests.Named(f, Field), CCCField).DataControl
-    End Function
-
-    Private Shared Sub Press(f As Form, Button As String)
-        DirectCast(ExampleHostTests.Named(f, Button), IButtonControl).PerformClick()
-        ScreenTests.Pump()
-    End Sub
-
     ''' <summary>Script Manager's New: the new script's name, type (SQL) and text typed into its details.</summary>
     Private Shared Function NewScript(Scripts As Form) As FENSALIXScriptManager_ScriptDetails
         Dim List = ScreenTests.Grid(Scripts, "grdScripts")
         List.NewRecordCommand.Execute(List)
         ScreenTests.Pump()
         Dim Details = Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).Last()
-        TypeInto(Data(Details, "ScriptNameFENSALIXField"), "Cities in capitals")
-        TypeInto(Data(Details, "fldScriptTypeID"), "1")
+        TypeInto(NewTaskTests.Field(Details, "ScriptNameFENSALIXField"), "Cities in capitals")
+        TypeInto(NewTaskTests.Field(Details, "fldScriptTypeID"), "1")
         TypeInto(ExampleHostTests.Named(Details, "txtScript"), Text)
         Return Details
     End Function
 
-    Private Shared Sub CloseLosingChanges(f As Form)
+    Friend Shared Sub CloseLosingChanges(f As Form)
         If Not f.IsDisposed Then ExampleHostTests.WithAnswers(Sub() f.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(d) FENSALIXFormLibrary.GetAllChildControls(Of Button)(d, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
     End Sub
 
@@ -63,7 +50,7 @@ Public Class NewScriptTests
     Public Sub NewScript_IsListedWithItsTypeAndSavedAgainOnceEdited()
         Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
         Try
-            Press(NewScript(Scripts), "btnOK")
+            NewTaskTests.Click(NewScript(Scripts), "btnOK")
             Dim List = ScreenTests.Grid(Scripts, "grdScripts")
             Dim Names = AdminScreenFaultTests.Shown(List, "ScriptName")
             Assert.Equal("SQL", AdminScreenFaultTests.Shown(List, "ScriptType")(Names.IndexOf("Cities in capitals")))
@@ -72,12 +59,12 @@ Public Class NewScriptTests
             Dim Script = ExampleHostTests.Named(Details, "txtScript")
             Assert.Equal(Text, Script.Text)
             TypeInto(Script, " WHERE City IS NOT NULL")
-            Press(Details, "btnOK")
+            NewTaskTests.Click(Details, "btnOK")
             Assert.Equal({Text & " WHERE City IS NOT NULL"}, Column("SELECT ScriptTemplate FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'"))
         Finally
             Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).ToList().ForEach(AddressOf CloseLosingChanges)
             Scripts.Close()
-            Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'")
+            AdminScreenFaultTests.Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'")
         End Try
     End Sub
 
@@ -87,14 +74,14 @@ Public Class NewScriptTests
         Dim Scripts = ScreenTests.OpenScreen(Of CCCScriptManagerList)("Script Manager")
         Dim Details = NewScript(Scripts)
         Try
-            Press(Details, "btnApply")
+            NewTaskTests.Click(Details, "btnApply")
             TypeInto(ExampleHostTests.Named(Details, "txtScript"), " WHERE City IS NOT NULL")
-            Press(Details, "btnApply")
+            NewTaskTests.Click(Details, "btnApply")
             Assert.Equal({Text & " WHERE City IS NOT NULL"}, Column("SELECT ScriptTemplate FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'"))
         Finally
             CloseLosingChanges(Details)
             Scripts.Close()
-            Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'")
+            AdminScreenFaultTests.Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptName = 'Cities in capitals'")
         End Try
     End Sub
 
@@ -106,13 +93,13 @@ Public Class NewScriptTests
             AdminScreenFaultTests.DoubleClick(ScreenTests.Grid(Scripts, "grdScripts"), "ScriptName", "Surname in capitals")
             Dim Details = Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).Last()
             TypeInto(ExampleHostTests.Named(Details, "txtScript"), " AND 1 = 1")
-            Press(Details, "btnOK")
+            NewTaskTests.Click(Details, "btnOK")
             Assert.Equal({"UPDATE Contacts SET LastName = UPPER(LastName) WHERE ContactID = <data:ContactID> AND 1 = 1|Script filter"},
                          Column("SELECT CONCAT(s.ScriptTemplate, '|', v.DataViewName) FROM _CCC_Task_ScriptDefinition s JOIN _CCC_DataView v ON v.DataViewID = s.FilterDataViewID WHERE s.ScriptName = 'Surname in capitals'"))
         Finally
             Application.OpenForms.OfType(Of FENSALIXScriptManager_ScriptDetails).ToList().ForEach(AddressOf CloseLosingChanges)
             Scripts.Close()
-            Exec("UPDATE _CCC_Task_ScriptDefinition SET ScriptTemplate = 'UPDATE Contacts SET LastName = UPPER(LastName) WHERE ContactID = <data:ContactID>' WHERE ScriptName = 'Surname in capitals'")
+            AdminScreenFaultTests.Exec("UPDATE _CCC_Task_ScriptDefinition SET ScriptTemplate = 'UPDATE Contacts SET LastName = UPPER(LastName) WHERE ContactID = <data:ContactID>' WHERE ScriptName = 'Surname in capitals'")
         End Try
     End Sub
 
@@ -124,31 +111,26 @@ Public Class NewScriptTests
     <Fact>
     Public Sub TaskStep_NewScriptPickedByNameIsRunByTheTask()
         Dim Script As String = Guid.NewGuid().ToString()
-        Exec("INSERT INTO _CCC_Task_ScriptDefinition (ScriptDefinitionID, ScriptName, ScriptTypeID, ScriptTemplate, IsFixed) VALUES ('" & Script & "', 'Cities in capitals', 1, '" & Text & "', 0)")
-        Exec("UPDATE _CCC_Task_ConfiguredTask SET TaskOwnerUserID = (SELECT SystemUserID FROM _CCC_SystemUser WHERE UserName = 'admin') WHERE Description = 'Tidy a new contact'")
-        Exec("CREATE TABLE ContactsCopy AS SELECT * FROM Contacts")
+        AdminScreenFaultTests.Exec("INSERT INTO _CCC_Task_ScriptDefinition (ScriptDefinitionID, ScriptName, ScriptTypeID, ScriptTemplate, IsFixed) VALUES ('" & Script & "', 'Cities in capitals', 1, '" & Text & "', 0)")
+        AdminScreenFaultTests.Exec("UPDATE _CCC_Task_ConfiguredTask SET TaskOwnerUserID = (SELECT SystemUserID FROM _CCC_SystemUser WHERE UserName = 'admin') WHERE Description = 'Tidy a new contact'")
+        AdminScreenFaultTests.Exec("CREATE TABLE ContactsCopy AS SELECT * FROM Contacts")
         Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
         Dim Picked As String = Nothing
         Try
             AdminScreenFaultTests.DoubleClick(ScreenTests.Grid(Tasks, "grdConfiguredTasks"), "Description", "Tidy a new contact")
             Dim Wizard = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).Last()
-            Press(Wizard, "btnNext")
+            NewTaskTests.Click(Wizard, "btnNext")
             Dim Steps = ScreenTests.Grid(Wizard, "grdActions")
             ScreenTests.Answer(Sub() Steps.NewRecordCommand.Execute(Steps),
                                GetType(FENSALIXTaskManager_TaskWizard_Step2_Actions_Details), Sub(f)
-                                                                                                  TypeInto(Data(f, "fldActionTypeID"), "4")
-                                                                                                  Dim Action = DirectCast(Data(f, "fldActionID"), FENSALIXMultiColumnCombo)
-                                                                                                  Action.Controls.OfType(Of Button).Single().PerformClick()
-                                                                                                  ScreenTests.Pump()
-                                                                                                  Dim List = Action.DropDownList
-                                                                                                  Dim Row = List.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("ScriptName").Value) = "Cities in capitals").Index
-                                                                                                  GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(List, {New DataGridViewCellEventArgs(List.Columns("ScriptName").Index, Row)})
-                                                                                                  ScreenTests.Pump()
+                                                                                                  TypeInto(NewTaskTests.Field(f, "fldActionTypeID"), "4")
+                                                                                                  Dim Action = DirectCast(NewTaskTests.Field(f, "fldActionID"), FENSALIXMultiColumnCombo)
+                                                                                                  NewTaskTests.Pick(Action, "ScriptName", "Cities in capitals")
                                                                                                   Picked = Action.Text
-                                                                                                  Press(f, "btnOK")
+                                                                                                  NewTaskTests.Click(f, "btnOK")
                                                                                               End Sub)
-            Press(Wizard, "btnNext")
-            Press(Wizard, "btnFinish")
+            NewTaskTests.Click(Wizard, "btnNext")
+            NewTaskTests.Click(Wizard, "btnFinish")
             Assert.Equal("Cities in capitals", Picked)
             Assert.Equal({"Cities in capitals"}, Column("SELECT ActionDescription FROM _CCC_Task_ConfiguredTask_Step WHERE ActionID = '" & Script & "'"))
             Assert.Equal(0, VallaDorExample.TaskCommands.Tasks(BrivaBexExample.MainForm.ExampleDataSourceName))
@@ -156,12 +138,12 @@ Public Class NewScriptTests
         Finally
             Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard).ToList().ForEach(AddressOf CloseLosingChanges)
             Tasks.Close()
-            Exec("DELETE FROM _CCC_Task_ConfiguredTask_Step WHERE ActionID = '" & Script & "'")
-            Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptDefinitionID = '" & Script & "'")
-            Exec("UPDATE _CCC_Task_ConfiguredTask SET TaskOwnerUserID = NULL WHERE Description = 'Tidy a new contact'")
-            Exec("DELETE FROM Contacts WHERE ContactID NOT IN (SELECT ContactID FROM ContactsCopy)")
-            Exec("UPDATE Contacts c JOIN ContactsCopy k ON k.ContactID = c.ContactID SET c.City = k.City")
-            Exec("DROP TABLE ContactsCopy")
+            AdminScreenFaultTests.Exec("DELETE FROM _CCC_Task_ConfiguredTask_Step WHERE ActionID = '" & Script & "'")
+            AdminScreenFaultTests.Exec("DELETE FROM _CCC_Task_ScriptDefinition WHERE ScriptDefinitionID = '" & Script & "'")
+            AdminScreenFaultTests.Exec("UPDATE _CCC_Task_ConfiguredTask SET TaskOwnerUserID = NULL WHERE Description = 'Tidy a new contact'")
+            AdminScreenFaultTests.Exec("DELETE FROM Contacts WHERE ContactID NOT IN (SELECT ContactID FROM ContactsCopy)")
+            AdminScreenFaultTests.Exec("UPDATE Contacts c JOIN ContactsCopy k ON k.ContactID = c.ContactID SET c.City = k.City")
+            AdminScreenFaultTests.Exec("DROP TABLE ContactsCopy")
         End Try
     End Sub
 

@@ -12,11 +12,11 @@ Public Class NewTaskTests
     Public Sub New(Host As ScreenTests.ScreensHost)
     End Sub
 
-    Private Shared Function Field(f As Control, Name As String) As Control
+    Friend Shared Function Field(f As Control, Name As String) As Control
         Return DirectCast(ExampleHostTests.Named(f, Name), CCCField).DataControl
     End Function
 
-    Private Shared Sub Click(f As Control, Button As String)
+    Friend Shared Sub Click(f As Control, Button As String)
         DirectCast(ExampleHostTests.Named(f, Button), IButtonControl).PerformClick()
         ScreenTests.Pump()
     End Sub
@@ -41,21 +41,25 @@ Public Class NewTaskTests
         Dim Details = Application.OpenForms.OfType(Of FENSALIXTaskManager_TaskWizard_Step2_Actions_Details).Last()
         DirectCast(Field(Details, "fldActionTypeID"), Janus.Windows.GridEX.EditControls.IntegerUpDown).Value = TaskActionType.Script
         ScreenTests.Pump()
-        Dim Script = DirectCast(Field(Details, "fldActionID"), FENSALIXMultiColumnCombo)
-        Script.Controls.OfType(Of Button)().Single().PerformClick()
-        ScreenTests.Pump()
-        Dim List = Script.DropDownList
-        Dim Row = List.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells("ScriptName").Value) = "Surname in capitals").Index
-        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(List, {New DataGridViewCellEventArgs(List.Columns("ScriptName").Index, Row)})
-        ScreenTests.Pump()
+        Pick(DirectCast(Field(Details, "fldActionID"), FENSALIXMultiColumnCombo), "ScriptName", "Surname in capitals")
         Return Details
     End Function
 
+    ''' <summary>The box's button clicked and, in the list it drops, the row showing that value in that column clicked.</summary>
+    Friend Shared Sub Pick(Box As FENSALIXMultiColumnCombo, Column As String, Value As String)
+        Box.Controls.OfType(Of Button)().Single().PerformClick()
+        ScreenTests.Pump()
+        Dim List = Box.DropDownList
+        Dim Row = List.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells(Column).Value) = Value).Index
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(List, {New DataGridViewCellEventArgs(List.Columns(Column).Index, Row)})
+        ScreenTests.Pump()
+    End Sub
+
     Private Shared Sub Discard(Wizard As Form, Tasks As Form, Description As String)
-        If Wizard IsNot Nothing AndAlso Not Wizard.IsDisposed Then ExampleHostTests.WithAnswers(Sub() Wizard.Close(), New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text.Contains("lose changes")).PerformClick()))
+        If Wizard IsNot Nothing Then NewScriptTests.CloseLosingChanges(Wizard)
         Tasks.Close()
         For Each Statement In {"DELETE FROM _CCC_Task_QueuedTask", "DELETE s FROM _CCC_Task_ConfiguredTask_Step s JOIN _CCC_Task_ConfiguredTask t ON t.ConfiguredTaskID = s.ConfiguredTaskID WHERE t.Description = '" & Description & "'", "DELETE FROM _CCC_Task_ConfiguredTask WHERE Description = '" & Description & "'"}
-            CCCSQLUpgradeLibrary.ExecSQLCore(Statement, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+            AdminScreenFaultTests.Exec(Statement)
         Next
     End Sub
 
