@@ -125,9 +125,10 @@ Public Class CCCAWSFileLibrary
         Dim Region As RegionEndpoint = If(FENSALIXBlankLibrary.IsBlankIgnoreSpaces(RegionName), BucketRegion, RegionEndpoint.GetBySystemName(RegionName.Trim))
         Dim RowAccessKey As String = GetRowValue(Row, Row.Table.AWSBucketAccessKeyColumn, AccessKey)
         Dim RowSecretKey As String = GetRowValue(Row, Row.Table.AWSBucketSecretKeyColumn, SecretKey)
-        If FENSALIXBlankLibrary.IsBlankIgnoreSpaces(ServiceURL) Then Return New AmazonS3Client(RowAccessKey, RowSecretKey, Region)
+        Dim URL As String = ServiceURL
+        If FENSALIXBlankLibrary.IsBlankIgnoreSpaces(URL) Then Return New AmazonS3Client(RowAccessKey, RowSecretKey, Region)
         ' Such a server names the bucket in the path, not in the host name.
-        Return New AmazonS3Client(RowAccessKey, RowSecretKey, New AmazonS3Config With {.ServiceURL = ServiceURL.Trim, .ForcePathStyle = True, .AuthenticationRegion = Region?.SystemName})
+        Return New AmazonS3Client(RowAccessKey, RowSecretKey, New AmazonS3Config With {.ServiceURL = URL.Trim, .ForcePathStyle = True, .AuthenticationRegion = Region?.SystemName})
     End Function
 
     ''' <summary>
