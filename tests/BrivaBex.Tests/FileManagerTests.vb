@@ -6,8 +6,8 @@ Imports EvlaVan.TorbeRel.VallaDor
 ''' <summary>
 ''' The File Manager's files as a user adds them: New… on its New… button's list opens a new file's details, Browse…
 ''' picks a file from disk, Save &amp; Close stores it and the list shows it with its name and size; a file double-clicked
-''' shows its details and what uses it; an error while a new file's details open can be answered; a file not picked is
-''' refused and its sound ends.
+''' shows its details and what uses it; a file selected is deleted once confirmed; an error while a new file's details open
+''' can be answered; a file not picked is refused and its sound ends.
 ''' </summary>
 <Collection("Screens")>
 Public Class FileManagerTests
@@ -21,6 +21,7 @@ Public Class FileManagerTests
         Application.OpenForms.OfType(Of FENSALIXFileManager)().ToList().ForEach(Sub(f) f.Close())
         ScreenTests.Pump()
         AdminScreenFaultTests.Exec("DELETE FROM _CCC_RecordAttachment WHERE RowDescription LIKE 'brivabex-file-%'")
+        AdminScreenFaultTests.Exec("DELETE FROM _CCC_Envelope_Attachment")
         AdminScreenFaultTests.Exec("DELETE FROM _CCC_File WHERE OriginalFileName LIKE 'brivabex-file-%'")
     End Sub
 
@@ -120,6 +121,32 @@ Public Class FileManagerTests
         Finally
             Details.CancelCommand.Execute(Details)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A file selected in the list and deleted with the grid's Delete… button: Cancel at the confirmation keeps it;
+    ''' Confirm Delete takes it and its envelope attachment from the list, _CCC_File and _CCC_Envelope_Attachment, and the
+    ''' other file and its attachment stay (it threw: no definition of the envelope attachments the delete clears first).
+    ''' </summary>
+    <Fact>
+    Public Sub SelectedFile_DeletedOnlyWhenConfirmed()
+        For Each Name In {"brivabex-file-old.txt", "brivabex-file-kept.txt"}
+            Dim FileID = FENSALIX_FileDataTable.AddFileToFileTable(WriteFile(Name, 100), False, Name).Value
+            AdminScreenFaultTests.Exec("INSERT INTO _CCC_Envelope_Attachment (EnvelopeAttachmentID, FileID, OriginalFileName) VALUES (UUID(), '" & FileID.ToString() & "', '" & Name & "')")
+        Next
+        Dim Grid = ScreenTests.Grid(OpenFiles(), "grdFiles")
+        For Each Answer In {"&Cancel", "Confirm &Delete"}
+            ScreenTests.Click(Grid, "OriginalFileName", "brivabex-file-old.txt")
+            ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Grid, "btnDelete"), Button).PerformClick(),
+                               GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = Answer).PerformClick())
+            ScreenTests.Pump()
+            Dim Stored = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT OriginalFileName FROM _CCC_File WHERE OriginalFileName LIKE 'brivabex-file-%' ORDER BY 1", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
+            Dim Expected = If(Answer = "&Cancel", {"brivabex-file-kept.txt", "brivabex-file-old.txt"}, {"brivabex-file-kept.txt"})
+            Assert.Equal(Expected, Stored.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+            Dim Attached = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT OriginalFileName FROM _CCC_Envelope_Attachment ORDER BY 1", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
+            Assert.Equal(Expected, Attached.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+            Assert.Equal(Expected, AdminScreenFaultTests.Shown(Grid, "OriginalFileName").Where(Function(n) n.StartsWith("brivabex-file-")).OrderBy(Function(n) n).ToArray())
+        Next
     End Sub
 
     ''' <summary>

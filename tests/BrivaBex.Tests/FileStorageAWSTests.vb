@@ -167,4 +167,37 @@ Public Class FileStorageAWSTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A file kept in the bucket, selected in the File Manager, Delete… and Confirm Delete: its row and the bucket's object
+    ''' are gone (the object went, then the delete threw and left the row naming it).
+    ''' </summary>
+    <Fact>
+    Public Sub AWSBucket_FileDeletedLeavesTheBucket()
+        Dim FilePath = Path.Combine(Path.GetTempPath(), "brivabex-aws-old-" & Process.GetCurrentProcess().Id & ".txt")
+        File.WriteAllText(FilePath, "An old file kept in the bucket")
+        Dim Files As FENSALIXFileManager = Nothing
+        Try
+            UseLocalServer()
+            Dim Kept As FENSALIX_FileDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_FileDataTable)()
+            Dim Row = Kept.NewRow(FilePath, False, FileStorageType.AWSBucket)
+            Kept.AddRow(Row)
+            Kept.TableAdapter.Save(Kept)
+            Files = ScreenTests.OpenScreen(Of FENSALIXFileManager)("File Manager")
+            Click(Files.optShowAllFiles)
+            Files.grdFiles.WaitForDataToLoad()
+            ScreenTests.Click(Files.grdFiles, "OriginalFileName", Path.GetFileName(FilePath))
+            ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Files.grdFiles, "btnDelete"), Button).PerformClick(),
+                               GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "Confirm &Delete").PerformClick())
+            ScreenTests.Pump()
+            Assert.DoesNotContain(Path.GetFileName(FilePath), ScreenTests.GridValues(Files.grdFiles, "OriginalFileName"))
+            Assert.Equal(0L, Convert.ToInt64(CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT COUNT(*) FROM _CCC_File WHERE FileID = '" & Row.FileID.ToString() & "'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows(0)(0)))
+            Using S3 = Client()
+                Assert.Equal(0, S3.ListObjectsAsync(Bucket).Result.S3Objects.Where(Function(o) o.Key = Row.AWSFileKey).Count())
+            End Using
+        Finally
+            If Files IsNot Nothing Then Files.Close()
+            ClearSettings()
+        End Try
+    End Sub
+
 End Class
