@@ -61,6 +61,13 @@ Public Class FileManagerTests
                                                                                                   End Sub)
     End Sub
 
+    ''' <summary>The grid's Delete… button clicked on the selected file, the confirmation answered with that button.</summary>
+    Friend Shared Sub Delete(Grid As FENSALIXWinDataGrid, Answer As String)
+        ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Grid, "btnDelete"), Button).PerformClick(),
+                           GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = Answer).PerformClick())
+        ScreenTests.Pump()
+    End Sub
+
     ''' <summary>New… opens File Details (New) with no error window (it opened behind one: Type mismatch).</summary>
     <Fact>
     Public Sub NewFile_OpensItsDetailsWithNoError()
@@ -137,14 +144,10 @@ Public Class FileManagerTests
         Dim Grid = ScreenTests.Grid(OpenFiles(), "grdFiles")
         For Each Answer In {"&Cancel", "Confirm &Delete"}
             ScreenTests.Click(Grid, "OriginalFileName", "brivabex-file-old.txt")
-            ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Grid, "btnDelete"), Button).PerformClick(),
-                               GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = Answer).PerformClick())
-            ScreenTests.Pump()
-            Dim Stored = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT OriginalFileName FROM _CCC_File WHERE OriginalFileName LIKE 'brivabex-file-%' ORDER BY 1", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
+            Delete(Grid, Answer)
             Dim Expected = If(Answer = "&Cancel", {"brivabex-file-kept.txt", "brivabex-file-old.txt"}, {"brivabex-file-kept.txt"})
-            Assert.Equal(Expected, Stored.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
-            Dim Attached = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT OriginalFileName FROM _CCC_Envelope_Attachment ORDER BY 1", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing)
-            Assert.Equal(Expected, Attached.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray())
+            Assert.Equal(Expected, NewScriptTests.Column("SELECT OriginalFileName FROM _CCC_File WHERE OriginalFileName LIKE 'brivabex-file-%' ORDER BY 1"))
+            Assert.Equal(Expected, NewScriptTests.Column("SELECT OriginalFileName FROM _CCC_Envelope_Attachment ORDER BY 1"))
             Assert.Equal(Expected, AdminScreenFaultTests.Shown(Grid, "OriginalFileName").Where(Function(n) n.StartsWith("brivabex-file-")).OrderBy(Function(n) n).ToArray())
         Next
     End Sub

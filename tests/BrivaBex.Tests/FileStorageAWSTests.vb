@@ -186,9 +186,7 @@ Public Class FileStorageAWSTests
             Click(Files.optShowAllFiles)
             Files.grdFiles.WaitForDataToLoad()
             ScreenTests.Click(Files.grdFiles, "OriginalFileName", Path.GetFileName(FilePath))
-            ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Files.grdFiles, "btnDelete"), Button).PerformClick(),
-                               GetType(FENSALIXCustomDialogMessage), Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "Confirm &Delete").PerformClick())
-            ScreenTests.Pump()
+            FileManagerTests.Delete(Files.grdFiles, "Confirm &Delete")
             Assert.DoesNotContain(Path.GetFileName(FilePath), ScreenTests.GridValues(Files.grdFiles, "OriginalFileName"))
             Assert.Equal(0L, Convert.ToInt64(CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT COUNT(*) FROM _CCC_File WHERE FileID = '" & Row.FileID.ToString() & "'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows(0)(0)))
             Using S3 = Client()

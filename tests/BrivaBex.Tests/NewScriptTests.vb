@@ -14,7 +14,7 @@ Public Class NewScriptTests
 
     Private Const Text As String = "UPDATE Contacts SET City = UPPER(City)"
 
-    Private Shared Function Column(Sql As String) As List(Of String)
+    Friend Shared Function Column(Sql As String) As List(Of String)
         Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore(Sql, FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0))).ToList()
     End Function
 
