@@ -27,7 +27,7 @@ Public Enum ReportFormat As Byte
     SMS
     Email
     Notification
-    ChartOnlyOrDashboard = 8
+    ChartOnlyOrDashboard
     Envelope
 Teams
 End Enum
