@@ -46,15 +46,17 @@ Public Class CCCAttachmentThumbnailGenerator
         CCCCheck.CheckCondition(ThumbnailSideLength >= 32, "The width must be at least 32")
         Dim arrReturn(-1) As Byte
         Dim myThumbnailCallback As System.Drawing.Image.GetThumbnailImageAbort = New System.Drawing.Image.GetThumbnailImageAbort(AddressOf ThumbnailCallback)
-        Dim imgRaw As Image = Image.FromStream(ImageData)
-        ' The output is always 96 by 96 pixels and is JPEG-encoded, whatever the source format.
-        Dim imgThumb As Image = imgRaw.GetThumbnailImage(96, 96, myThumbnailCallback, System.IntPtr.Zero)
+        Using imgRaw As Image = Image.FromStream(ImageData)
+        ' The output is ThumbnailSideLength pixels square and is JPEG-encoded, whatever the source format.
+        Using imgThumb As Image = imgRaw.GetThumbnailImage(ThumbnailSideLength, ThumbnailSideLength, myThumbnailCallback, System.IntPtr.Zero)
         Dim instream As Stream = New MemoryStream
         imgThumb.Save(instream, ImageFormat.Jpeg)
         instream.Position = 0
         ' Sizes the array to exactly the encoded length.
         ReDim arrReturn(CInt(instream.Length - 1))
         instream.Read(arrReturn, 0, CInt(instream.Length))
+        End Using
+        End Using
 
         Return arrReturn
     End Function
