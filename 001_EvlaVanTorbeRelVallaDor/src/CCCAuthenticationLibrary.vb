@@ -251,16 +251,17 @@ Public Class CCCAuthenticationLibrary
     End Function
 
     Public Shared Function AuthenticateUserWithLDAP(ByVal LDAPPath As String, ByVal username As String, ByVal password As String) As Boolean
-        Dim rootEntry As New DirectoryEntry(LDAPPath, username, password, AuthenticationTypes.Secure)
+        Using rootEntry As New DirectoryEntry(LDAPPath, username, password, AuthenticationTypes.Secure)
 
         Try
-            Dim mySearcher As New DirectorySearcher(rootEntry)
+            Using mySearcher As New DirectorySearcher(rootEntry)
 
             ' DirectoryEntry binds lazily, so FindOne is what actually sends the credentials.
             ' Its result is not inspected; getting past this call is what the True stands for.
             Dim results As SearchResult = mySearcher.FindOne()
 
             Return True ' User exists and credentials are OK
+            End Using
         Catch dsce As DirectoryServicesCOMException
             ' Any DirectoryServicesCOMException is taken as a rejected user name or password.
             ' Every other exception is reported as a connection problem.
@@ -268,6 +269,7 @@ Public Class CCCAuthenticationLibrary
         Catch ex As Exception
             Throw New CCCTechnicalException("Problems were encountered connecting to LDAP server '" & LDAPPath & "' to authenticate network logon:" & ex.Message, ex)
         End Try
+        End Using
 
 
     End Function
