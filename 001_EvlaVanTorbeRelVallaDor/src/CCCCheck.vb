@@ -275,6 +275,11 @@ Public Class CCCCheck
             End If
           Next
 
+          If intDifferenceStart IsNot Nothing Then
+            ' The difference runs to the end of the string
+            StringNotMatching(ExpectedValue, ActualValue, ValueName, ExpectedValue.Length, intDifferenceStart.Value)
+          End If
+
           Return
 
         End If
@@ -602,8 +607,14 @@ Public Class CCCCheck
   Public Shared Sub CheckNotSameData(ExpectedValue As DataTable, ActualValue As DataTable, ValueName As String)
 
     Dim xml1 = New System.IO.StringWriter
-    ' Unlike CheckSameData, no columns are removed and no table name is set before writing.
-    ' WriteXml cannot write a DataTable that has no TableName.
+    ' Unlike CheckSameData, no columns are removed before writing.
+    ' WriteXml cannot write a DataTable that has no TableName, so unnamed tables get the same name.
+    If Len(ExpectedValue.TableName) = 0 Then
+      ExpectedValue.TableName = "Table1"
+    End If
+    If Len(ActualValue.TableName) = 0 Then
+      ActualValue.TableName = "Table1"
+    End If
     ExpectedValue.WriteXml(xml1)
     Dim xml2 = New System.IO.StringWriter
     ActualValue.WriteXml(xml2)
