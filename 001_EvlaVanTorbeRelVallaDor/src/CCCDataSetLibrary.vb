@@ -412,7 +412,7 @@ Public Class CCCDataSetLibrary
                 ' moving down: each selected row only ever swaps with an unselected neighbour that
                 ' has already been pushed past the rows handled before it.
                 Dim CurrentRowSortKvp As DataRow = CType(LinkList.GetByIndex(I), DataRow)
-                Dim CurrentRowOrder As Integer = CType(CurrentRowSortKvp.Item(OrderColumnName), Integer)
+                Dim CurrentRowOrder As Integer = If(CCCDataTypeConverter.TryConvert(Of Integer?)(CurrentRowSortKvp.Item(OrderColumnName)), 1)
                 Dim RowFilter As String = "(" & OrderColumnName & " < " & CurrentRowOrder & ")"
                 If Len(AdditionalRowFilter) > 0 Then
                     RowFilter &= " AND (" & AdditionalRowFilter & ")"
