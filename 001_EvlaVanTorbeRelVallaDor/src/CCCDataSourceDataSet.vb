@@ -1321,9 +1321,9 @@ Public Class CCCDataSourceDataSet
                 End If
 
                 Dim strSQLType As String = DataTypeToSQLType(colCol.CodeDataType, maxLen)
-                ' Every column is nullable, so empty source cells can be stored. A "]" inside a
-                ' name is doubled to keep the bracket quoting intact.
-                strSQL.Append("[").Append(colCol.DataSourceColumnName.Replace("]", "]]")).Append("] ").Append(strSQLType).Append(" NULL")
+                ' Every column is nullable, so empty source cells can be stored. The name is
+                ' formatted the same way as in the INSERT, so both refer to the same column.
+                strSQL.Append(FormatOLEDBTableOrColumnName(colCol.DataSourceColumnName)).Append(" ").Append(strSQLType).Append(" NULL")
 
                 blnIsFirstColumn = False
             End If
