@@ -2597,7 +2597,7 @@ Public Class CCCDataTable
                     ' display column has a value, so rows that already have a key keep it.
                     If (CCCBlankLibrary.IsBlank(Row(setDestColumn)) AndAlso Not CCCBlankLibrary.IsBlank(Row.Item(linkedColumn))) Then
                         ' Look up the key value in the linked table using the value of the linked column
-                        Row.Item(linkedKeyColumn) = SearchInListAddIfNotExist(CCCDataTypeConverter.Convert(Of String)(Row.Item(linkedColumn)), LinkedDataSourceCCol.LinkLinkedTable, LinkedDataSourceCCol.LinkColumnToUseFromLinkedTable, LinkedDataSourceCCol.LinkKeyColumnInLinkedTable, LinkedDataSourceCCol.LookupDatabaseLogicalName, Row)
+                        Row.Item(setDestColumn) = SearchInListAddIfNotExist(CCCDataTypeConverter.Convert(Of String)(Row.Item(linkedColumn)), LinkedDataSourceCCol.LinkLinkedTable, LinkedDataSourceCCol.LinkColumnToUseFromLinkedTable, LinkedDataSourceCCol.LinkKeyColumnInLinkedTable, LinkedDataSourceCCol.LookupDatabaseLogicalName, Row)
 
                     ElseIf (CCCBlankLibrary.IsBlank(Row(setDestColumn)) AndAlso CCCBlankLibrary.IsBlank(Row.Item(linkedColumn))) Then
                         Dim relatedLinkedCol As IEnumerable(Of CCC_DataSource_ColumnRow) = Me.DataSourceDefinition.Columns.GetColumnsByColumnType(ColumnType.LinkedColumn, False).Where(Function(r) Object.Equals(r.LinkKeyColumnFromThisDataSource, LinkedDataSourceCCol.LinkKeyColumnFromThisDataSource) AndAlso Object.Equals(r.LinkKeyColumnInLinkedTable, LinkedDataSourceCCol.LinkKeyColumnFromThisDataSource))
@@ -2605,8 +2605,8 @@ Public Class CCCDataTable
                             'Find the column in the dataset
                             If (IsColumnAvailableInCurrentDataSource(dataSourceCol)) Then
                                 Dim sinkDestColumn As CCCDataColumn = Me.FindColumn(dataSourceCol.DataSourceColumnName, True)
-                                If (Not CCCBlankLibrary.IsBlank(Row.Item(linkedColumn))) Then
-                                    Row.Item(setDestColumn) = SearchInListAddIfNotExist(CCCDataTypeConverter.Convert(Of String)(Row.Item(setDestColumn)), dataSourceCol.LinkLinkedTable, dataSourceCol.LinkColumnToUseFromLinkedTable, dataSourceCol.LinkKeyColumnInLinkedTable, dataSourceCol.LookupDatabaseLogicalName, Row)
+                                If (sinkDestColumn IsNot Nothing AndAlso Not CCCBlankLibrary.IsBlank(Row.Item(sinkDestColumn))) Then
+                                    Row.Item(setDestColumn) = SearchInListAddIfNotExist(CCCDataTypeConverter.Convert(Of String)(Row.Item(sinkDestColumn)), dataSourceCol.LinkLinkedTable, dataSourceCol.LinkColumnToUseFromLinkedTable, dataSourceCol.LinkKeyColumnInLinkedTable, dataSourceCol.LookupDatabaseLogicalName, Row)
                                 End If
                             End If
                         Next
@@ -2647,7 +2647,7 @@ Public Class CCCDataTable
         End If
         If Not myLinkColumnName Is Nothing AndAlso Not CCCBlankLibrary.IsBlank(currentRow(myLinkColumnName)) Then
             'add linkedColumn and the corresponding Value to the dicitonary 
-            dictUniqueColumns.Add(strPK, currentRow(PKcol).ToString)
+            dictUniqueColumns.Add(strPK, currentRow(myLinkColumnName).ToString)
         Else
             'Search for the unique columns and add them to the dictonary with the value
             Dim lstUniqueColumnSet As List(Of List(Of ICCCAvailableColumn)) = tblName.GetListOfUniqueColumnSets()
