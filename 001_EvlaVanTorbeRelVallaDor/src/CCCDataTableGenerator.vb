@@ -837,7 +837,7 @@ Public Class CCCDataTableGenerator
             ).ToArray
         Dim sql2 As String = dtEditable.TableAdapter.BulkInsertOrReplace_GetSQL(dtEditable, BulkSQLTemplateType.InsertUpdate, SQLLanguageWriter, Nothing)
         Dim sqlRows As String = dtEditable.TableAdapter.BulkInsertOrReplace_GetRowsSQL(dtEditable, dsrc1, Nothing, Nothing, SQLLanguageWriter, Nothing)
-        Dim replace2 As String = sql2.Replace("<VALUES>", sqlRows)
+        Dim replace2 As String = If(dsrc1.Length > 0, sql2.Replace("<VALUES>", sqlRows), "")
 
         'Ensure the links are up to date for 
         Dim sqllinks1 As String = ""
@@ -869,12 +869,18 @@ Public Class CCCDataTableGenerator
         ' Column rows are deleted when their name is no longer listed, and also when the name
         ' is kept but the ID is not, so a column re-created with a new ID leaves no old row.
         ' Options rows are matched by name only.
-        Dim SQLDeleteOld As String = "DELETE FROM _CCC_DataSource_Column WHERE DataSourceID = '" & DataSourceID.ToString &
+        Dim SQLDeleteOld As String
+        If sbColList.Length = 0 Then
+            SQLDeleteOld = "DELETE FROM _CCC_DataSource_Column WHERE DataSourceID = '" & DataSourceID.ToString & "';" &
+                vbCrLf & "DELETE FROM _CCC_DataSource_Column_Options WHERE DataSourceID = '" & DataSourceID.ToString & "';"
+        Else
+            SQLDeleteOld = "DELETE FROM _CCC_DataSource_Column WHERE DataSourceID = '" & DataSourceID.ToString &
                 "' AND DataSourceColumnName NOT IN (" & sbColList.ToString & ");" &
                 vbCrLf & "DELETE FROM _CCC_DataSource_Column_Options WHERE DataSourceID = '" & DataSourceID.ToString &
                 "' AND DataSourceColumnName NOT IN (" & sbColList.ToString & ");" &
                 vbCrLf & "DELETE FROM _CCC_DataSource_Column WHERE DataSourceID = '" & DataSourceID.ToString &
                 "' AND DataSourceColumnID NOT IN (" & sbColListIDs.ToString & ");"
+        End If
         '***************************************************************************************************
         Dim sql As String =
             replace1 & vbCrLf &
@@ -1371,6 +1377,7 @@ Public Class CCCDataTableGenerator
         End If
         If DoWrite Then
             System.IO.File.WriteAllText(CodePath, NewCode)
+            CodeWasWritten = True
         End If
         Return CodeWasWritten
     End Function
