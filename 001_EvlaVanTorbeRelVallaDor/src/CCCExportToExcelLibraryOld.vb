@@ -40,7 +40,7 @@ Public Class CCCExportToExcelLibraryOld
 			sw.WriteLine("<Worksheet ss:Name=""Export"">")
 		End If
 		sw.WriteLine("<Names>")
-		sw.WriteLine("<NamedRange ss:Name=""_FilterDatabase"" ss:RefersTo=""='Configured Task'!R1C1:R1C" & cols.Count & """")
+		sw.WriteLine("<NamedRange ss:Name=""_FilterDatabase"" ss:RefersTo=""='" & If(Len(View.Table.TableName) > 0, CCCStringLibrary.TruncateText(31, View.Table.TableName, False), "Export") & "'!R1C1:R1C" & cols.Count & """")
 		sw.WriteLine("ss:Hidden=""1""/>")
 		sw.WriteLine("</Names>")
 
@@ -234,7 +234,7 @@ Public Class CCCExportToExcelLibraryOld
 				' whatever the current culture.
 				strValue = String.Format("{0:yyyy}-{0:MM}-{0:dd}T{0:HH}:{0:mm}:{0:ss}.{0:fff}", dteValue)
 			ElseIf row(vCol.DataViewColumnName) IsNot Nothing Then
-				strValue = row(vCol.DataViewColumnName).ToString
+				strValue = Convert.ToString(row(vCol.DataViewColumnName), If(IsColumnTypeNumber(vCol.AvailableColumn), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.CultureInfo.CurrentCulture))
 			End If
 		End If
 		Return SanitizeStringForXML(strValue)
