@@ -118,13 +118,16 @@ Public Class CCCFieldLayoutDataSet
                 ' case-sensitive, so resource names must use that form.
                 Dim resourceNames As IEnumerable(Of String) = executingAssembly.GetManifestResourceNames().Where(Function(r) r.EndsWith(".cccfl.json") AndAlso r.Contains(FieldLayoutID.ToString()))
                 If resourceNames.Count() > 0 Then
-                    Dim resourceStream As System.IO.Stream = executingAssembly.GetManifestResourceStream(resourceNames.ElementAtOrDefault(0))
+                    Using resourceStream As System.IO.Stream = executingAssembly.GetManifestResourceStream(resourceNames.ElementAtOrDefault(0))
+                        Using reader As New System.IO.StreamReader(resourceStream)
 
-                    Dim fl As CCCFieldLayoutDataSet = CCCDataSerializationLibraryJSON.GetValueFromString(Of CCCFieldLayoutDataSet)(New System.IO.StreamReader(resourceStream).ReadToEnd, Nothing)
-                    fl.UserProps = Me.UserProps
+                            Dim fl As CCCFieldLayoutDataSet = CCCDataSerializationLibraryJSON.GetValueFromString(Of CCCFieldLayoutDataSet)(reader.ReadToEnd, Nothing)
+                            fl.UserProps = Me.UserProps
 
-                    ' The parsed layout is merged into this set rather than replacing it.
-                    Me.Merge(fl)
+                            ' The parsed layout is merged into this set rather than replacing it.
+                            Me.Merge(fl)
+                        End Using
+                    End Using
                 End If
             End If
         End If
@@ -179,7 +182,7 @@ Public Class CCCFieldLayoutDataSet
                         ' FieldOrder counts from 1 in the order given by
                         ' LoadFields_OrderedColumns; three columns get 1, 2 and 3.
                         Dim counter As Integer = 1
-                        For Each dsc As CCC_DataSource_ColumnRow In LoadFields_OrderedColumns(dsds)
+                        For Each dsc As CCC_DataSource_ColumnRow In If(dsds Is Nothing, System.Linq.Enumerable.Empty(Of CCC_DataSource_ColumnRow)(), LoadFields_OrderedColumns(dsds))
                             Dim row As CCC_FieldLayoutFieldRow = Nothing
                             row = flfdt.NewRowFromDsc(dsc)
                             row.FieldLayoutID = flr.FieldLayoutID
@@ -215,8 +218,10 @@ Public Class CCCFieldLayoutDataSet
     Public Overrides Sub Save()
         MyBase.Save()
 
-        ' Runs after the base save. It needs a loaded layout row.
-        EnsurePermssionRecordsForFieldLayoutAreThere(Me.FieldLayoutRow)
+        ' Runs after the base save, only when a layout row is loaded.
+        If Me.FieldLayoutRow IsNot Nothing Then
+            EnsurePermssionRecordsForFieldLayoutAreThere(Me.FieldLayoutRow)
+        End If
     End Sub
 
     ''' <summary>
