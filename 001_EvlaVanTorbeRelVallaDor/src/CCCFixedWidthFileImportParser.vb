@@ -32,7 +32,7 @@ Public Class CCCFixedWidthFileImportParser
                 ' empty string.
                 DataRow(i) = LineText.Substring(StartPosition - 1, Length).Trim
             Else
-                rules.Add(String.Format("Field {0} (which should be at located at characters {1} to {2}) cannot be read because the line is not wide enough (Line is only {3} chars wide)", i, fDef.FieldStartPosition.Value, fDef.FieldStartPosition.Value + fDef.FieldLength.Value, LineText.Length))
+                rules.Add(String.Format("Field {0} (which should be at located at characters {1} to {2}) cannot be read because the line is not wide enough (Line is only {3} chars wide)", i, fDef.FieldStartPosition.Value, fDef.FieldStartPosition.Value + fDef.FieldLength.Value - 1, LineText.Length))
             End If
         Next
         Return DataRow
