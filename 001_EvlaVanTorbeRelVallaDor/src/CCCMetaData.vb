@@ -1140,13 +1140,14 @@ Public Class CCCMetaData
 			Dim strReportResourceName As String = Assembly.GetManifestResourceNames.Where(Function(r As String) r.EndsWith(".cccrpt.xml") AndAlso r.IndexOf(ReportID.ToString) > 0).FirstOrDefault()
 			If strReportResourceName IsNot Nothing Then
 
-				Dim strm As Stream = Assembly.GetManifestResourceStream(strReportResourceName)
+				Using strm As Stream = Assembly.GetManifestResourceStream(strReportResourceName)
 
 				' Compatibility fields are added before ReadXml so older XML fits the current
 				' schema. The definition is then fixed up with no database, because none is
 				' involved for an embedded file.
 				Report.AddFieldsForBackwardsCompatibility(False)
 				Report.ReadXml(strm)
+				End Using
 				Report.FixReportDefinitionForBackwardsCompatibility(Nothing)
 
 				' When the embedded XML holds a different ReportID, the already filled Report
@@ -1177,7 +1178,7 @@ Public Class CCCMetaData
 			params.AddParameter("@ReportID", ReportID)
 
 			If CCCFeatures.UseMultiTenantID Then
-				params.AddParameter("@TenantID", UserProps.TenantID)
+				params.AddParameter("@TenantID", If(UserProps IsNot Nothing, UserProps.TenantID, Nothing))
 			End If
 
 			DataCommandLibrary.CommandExecuteFillDataSet(params, Report, GetTableListForReportDefinitionGet(Report, DBInfo))
@@ -1279,9 +1280,10 @@ Public Class CCCMetaData
 
 		Dim query = Assembly.GetManifestResourceNames.Where(Function(r As String) r.EndsWith(".cccrpt.json") AndAlso r.Contains(ReportID.ToString))
 		If query.Count > 0 Then
-			Dim strm As Stream = Assembly.GetManifestResourceStream(query.ElementAtOrDefault(0))
-
-			Dim dsReport As CCCReportDataSet = CCCDataSerializationLibraryJSON.GetValueFromString(Of CCCReportDataSet)(New StreamReader(strm).ReadToEnd(), Nothing)
+			Dim dsReport As CCCReportDataSet
+			Using strm As Stream = Assembly.GetManifestResourceStream(query.ElementAtOrDefault(0)), reader As New StreamReader(strm)
+				dsReport = CCCDataSerializationLibraryJSON.GetValueFromString(Of CCCReportDataSet)(reader.ReadToEnd(), Nothing)
+			End Using
 			dsReport.UserProps = UserProps
 			Return dsReport
 		End If
@@ -1593,8 +1595,8 @@ Public Class CCCMetaData
 			' Ignore the Lookup Database as all CCC DataSources (Where CCC_DataSource.DatabaseName=NULL) get loaded onto ALL DATABASES.
 			cccds = m_lstDataSourcesFromDLLs(DataSourceID).Load()
 
-		ElseIf Not CCCDataCache.DisableAllCaching AndAlso m_lstFixedDataSources.ContainsKey(DataSourceID) Then
-			cccds = m_lstFixedDataSources(DataSourceID)
+		ElseIf Not CCCDataCache.DisableAllCaching Then
+			m_lstFixedDataSources.TryGetValue(DataSourceID, cccds)
 		End If
 
 		If cccds Is Nothing Then
