@@ -543,7 +543,7 @@ Public Class CCCMetaDataLibrary
 			' For Date Fields - work out the options from the column name and update them
 			' if they differ and we are updating options
 			' ------------------------------------------------------------------------------
-			If UpdateDateTimeOptions = True AndAlso String.Equals(colSchemaMain.CodeDataType, "System.Date", StringComparison.OrdinalIgnoreCase) Then
+			If UpdateDateTimeOptions = True AndAlso String.Equals(colSchemaMain.CodeDataType, "System.DateTime", StringComparison.OrdinalIgnoreCase) Then
 				Dim newDateTimeOptions As DateTimeOptions
 
 				' ------------------------------------------------------------------------------
@@ -757,7 +757,7 @@ Public Class CCCMetaDataLibrary
 			' - Text Type primary key that is not an autonumber
 			' - or the column is named code or description
 			' ------------------------------------------------------------------------------
-			If rowsDSC.Count(Function(r) r.IsDescriptionColumn.GetValueOrDefault()) = 0 Then
+			If rowsDSC.Count(Function(r) r.RowState <> DataRowState.Deleted AndAlso r.RowState <> DataRowState.Detached AndAlso r.IsDescriptionColumn.GetValueOrDefault()) = 0 Then
 				If UpdateIsDescriptionColumn = True Then
 					If rowUpdateDSC.DefaultFieldOrder Is Nothing = True AndAlso rowUpdateDSC.IsDescriptionColumn = True = False Then
 						' AndAlso binds tighter than OrElse. A column qualifies if it is a
@@ -1032,6 +1032,13 @@ Public Class CCCMetaDataLibrary
 				' Catches instances when the users modified file has missing values for required
 				' fields.
 				' ------------------------------------------------------------------------------
+				With DataSource
+					.DataSetName = "FENSALIXDataSourceDataSetEditable"
+					.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
+					.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
+					.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
+				End With
+				SetAllColumnsAsLoaded(DataSource)
 				DataSource.AttemptFillInRequiredFields()
 				CCCDataSetLibrary.ClearDataSetErrors(DataSource)
 				DataSource.EnforceConstraints = True
@@ -1267,10 +1274,10 @@ Public Class CCCMetaDataLibrary
 			If dsds IsNot Nothing Then
 				DataSourceRow.Table.TableAdapter.Save(DataSourceRow.Table, New DataRow() {DataSourceRow})
 
-				Dim ColRows = From r In dsds.Columns Where r.DataSourceID.GetValueOrDefault() = DataSourceRow.DataSourceID.GetValueOrDefault()
+				Dim ColRows = From r In dsds.Columns Where If(r.RowState = DataRowState.Deleted, r(dsds.Columns.DataSourceIDColumn, DataRowVersion.Original).Equals(DataSourceRow.DataSourceID.GetValueOrDefault()), r.DataSourceID.GetValueOrDefault() = DataSourceRow.DataSourceID.GetValueOrDefault())
 				' Only links where this data source is the parent are saved. Links loaded
 				' because it is the child are not written.
-				Dim LinkRows = From r In dsds.Links Where r.ParentDataSourceID.GetValueOrDefault() = DataSourceRow.DataSourceID.GetValueOrDefault()
+				Dim LinkRows = From r In dsds.Links Where If(r.RowState = DataRowState.Deleted, r(dsds.Links.ParentDataSourceIDColumn, DataRowVersion.Original).Equals(DataSourceRow.DataSourceID.GetValueOrDefault()), r.ParentDataSourceID.GetValueOrDefault() = DataSourceRow.DataSourceID.GetValueOrDefault())
 
 				dsds.Columns.TableAdapter.Save(dsds.Columns, ColRows.ToArray)
 				dsds.Links.TableAdapter.Save(dsds.Links, LinkRows.ToArray)
