@@ -99,8 +99,13 @@ Public Class CCCOLEDBAccessConnectionType
             ' single value.
             Return String.Format("Provider=Microsoft.ACE.OLEDB.{0}.0;Data Source=""{1}"";Persist Security Info=False", OLEDBVersionNumber, DataSource)
         Else
-            Return String.Format("Provider=Microsoft.ACE.OLEDB.{0}.0;Data Source=""{1}"";Jet OLEDB:Password={2}", OLEDBVersionNumber, DataSource, Password)
+            Return String.Format("Provider=Microsoft.ACE.OLEDB.{0}.0;Data Source=""{1}"";Jet OLEDB:Password={2}", OLEDBVersionNumber, DataSource, QuoteConnectionStringValue(Password))
         End If
+    End Function
+
+    ' Wraps a value in double quotes, doubling any embedded double quotes, so it stays a single value.
+    Private Shared Function QuoteConnectionStringValue(Value As String) As String
+        Return """" & Value.Replace("""", """""") & """"
     End Function
     Public Overrides ReadOnly Property DataSourceCaption As String
         Get
