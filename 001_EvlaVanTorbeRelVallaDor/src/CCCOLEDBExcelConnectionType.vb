@@ -110,9 +110,9 @@ Public Class CCCOLEDBExcelConnectionType
   Protected Overrides Function GenerateConnectionString() As String
     Dim strConString As String
     ' A blank data source, or a name ending in .xlsx or .xlsm, selects the ACE 12.0 provider.
-    ' Everything else, including .xls, uses Jet 4.0. Like is case-sensitive unless Option Compare
-    ' Text is in effect.
-    Dim allisanexcel2007filetype As Boolean = (Len(Trim(Me.DataSource)) = 0) OrElse (Me.DataSource Like "*.xlsx") OrElse (Me.DataSource Like "*.xlsm")
+    ' Everything else, including .xls, uses Jet 4.0. The extension is matched without regard to
+    ' letter case.
+    Dim allisanexcel2007filetype As Boolean = (Len(Trim(Me.DataSource)) = 0) OrElse (LCase(Me.DataSource) Like "*.xlsx") OrElse (LCase(Me.DataSource) Like "*.xlsm")
 
     ' HDR follows FileContainsRowHeader. IMEX=1 asks the provider to read columns of mixed types
     ' as text.
