@@ -48,13 +48,13 @@ Public Class CCCOLEDBImportParser
         Dim sb As New StringBuilder()
 
         For Each value As Object In values
-            ' A comma goes in only once text exists. {1, Nothing, "A"} gives "1,,A", but {Nothing,
-            ' "A"} gives "A". DBNull values print as empty and are treated the same way.
-            If sb.Length > 0 Then sb.Append(",")
+            ' A comma goes before every value and the leading one is dropped. {1, Nothing, "A"} gives "1,,A",
+            ' and {Nothing, "A"} gives ",A". DBNull values print as empty and are treated the same way.
+            sb.Append(",")
             If Not value Is Nothing Then sb.Append(value.ToString)
         Next
 
-        Dim str As String = sb.ToString()
+        Dim str As String = sb.ToString(1, sb.Length - 1)
 
         Return str
     End Function
