@@ -97,6 +97,14 @@ Public Class CCCOLEDBSQLServerConnectionType
 
   Protected m_starsinastring As String = "********" ' default to 8 stars
 
+  ' Wraps a connection string value in double quotes when it holds characters that would
+  ' otherwise end or alter the value; embedded double quotes are doubled.
+  Private Shared Function QuoteConnectionStringValue(ByVal value As String) As String
+    If String.IsNullOrEmpty(value) Then Return value
+    If value.IndexOfAny(New Char() {";"c, "'"c, """"c}) < 0 AndAlso value.Trim() = value Then Return value
+    Return """" & value.Replace("""", """""") & """"
+  End Function
+
   Protected Overrides Function GenerateConnectionString() As String
     Dim strConnection As String
     'Using trusted connection...
@@ -109,7 +117,7 @@ Public Class CCCOLEDBSQLServerConnectionType
     Else
       'Using user id and passsword
       strConnection = String.Format("Provider=" & SQlServerProviderName & ";Data Source={0};Initial Catalog={1};User Id={2};Password={3}", _
-                                    DataSource, DatabaseName, Username, Password)
+                                    DataSource, DatabaseName, QuoteConnectionStringValue(Username), QuoteConnectionStringValue(Password))
     End If
     Return strConnection
   End Function
@@ -127,7 +135,7 @@ Public Class CCCOLEDBSQLServerConnectionType
     Else
       'Using user id and passsword
       strConnection = String.Format("Provider=" & SQlServerProviderName & ";Data Source={0};Initial Catalog={1};User Id={2};Password={3}", _
-                                    DataSource, DatabaseName, Username, m_starsinastring)
+                                    DataSource, DatabaseName, QuoteConnectionStringValue(Username), m_starsinastring)
     End If
     Return strConnection
   End Function
