@@ -392,6 +392,15 @@ Public Class CCCPermissionsLibrary
                 Return Not RequirePermissionsObjectToExist
             End If
         Else
+            If DataSourceID.HasValue OrElse ScreenID.HasValue Then
+                Dim dicPermissions As New Dictionary(Of String, Boolean)
+                LoadPermissionsInToCache(LoadUserPermissions(UserName), dicPermissions)
+                Dim strKey As String = GetCacheKeyFromParameters(ObjectName, ActionName, ObjectType, DataSourceID.GetValueOrDefault, ScreenID.GetValueOrDefault)
+                If dicPermissions.ContainsKey(strKey) Then
+                    Return dicPermissions(strKey)
+                End If
+                Return Not RequirePermissionsObjectToExist
+            End If
             Dim bIsAllowed = GetUserPermissionForAction(UserName, ObjectName, ActionName, ObjectType, UserProps)
             If bIsAllowed Is Nothing Then
                 Return Not RequirePermissionsObjectToExist
@@ -719,22 +728,24 @@ Public Class CCCPermissionsLibrary
     End Sub
 
     Protected Overridable Function GetPermissionGroupsCore() As CCC_Permission_GroupDataTable
+        Dim dstGroups As CCC_Permission_GroupDataTable = m_dstPermissionGroups
         'all data access should be within transactions
         Using oSC As New CCCTransactionScope(CCCDatabaseConnectInfo.DefaultDatabaseDBInfo)
             ' The groups are read once and shared by every caller until ClearPermissionGroupsCache
             ' sets the field back to Nothing. Callers receive the shared table itself.
-            If m_dstPermissionGroups Is Nothing Then
-                m_dstPermissionGroups = CCCObjectFactory.CreateObject(Of CCC_Permission_GroupDataTable)
+            If dstGroups Is Nothing Then
+                dstGroups = CCCObjectFactory.CreateObject(Of CCC_Permission_GroupDataTable)
                 Dim oLF As CCCSQLLanguageFormatter = CCCSQLLanguageFormatter.CreateLanguageFormatter(oSC.DBInfo)
                 Dim dpsList = New CCCDataCommandParameters("SELECT * FROM _CCC_Permission_Group " & oLF.SQLServerNOLOCKHint, CommandType.Text, "_CCC_Permission_Group")
 
-                GetInstance.DataCommandLibrary.CommandExecuteFillDataTable(dpsList, m_dstPermissionGroups)
+                GetInstance.DataCommandLibrary.CommandExecuteFillDataTable(dpsList, dstGroups)
+                m_dstPermissionGroups = dstGroups
             End If
 
             oSC.Complete()
         End Using
 
-        Return m_dstPermissionGroups
+        Return dstGroups
     End Function
 
 #End Region
