@@ -258,7 +258,7 @@ Public Class CCCRDLCGauge
                         End If
                     End If
 
-                    WriteGaugesSectionGauge(xmlWriter, MainGaugeColumn, Left, Top, Parent)
+                    WriteGaugesSectionGauge(xmlWriter, MainGaugeColumn, Top, Left, Parent)
                 End If
             Next
 
@@ -1738,6 +1738,7 @@ Public Class CCCRDLCGauge
             ''
             For Each GP In GaugePointers
 
+                pointerWidth = 15
                 Dim DataFieldExpression = GP.DataFieldExpression
                 Dim GaugeCount = GP.GaugeCount
 
