@@ -264,6 +264,7 @@ Public Class CCCRDLCMatrix
                                     .WriteElementString("KeepTogether", "true")
                                     .WriteEndElement()
                                 Next
+                                sngHeightSoFar += 25
                             End If
 
 
@@ -568,12 +569,12 @@ Public Class CCCRDLCMatrix
             ' column per stat. Each row adds 25 to the height.
             If IsVertical Then
                 For Each ReportColumn As CCC_Report_ColumnRow In Me.MatrixColumnTable_StatsRows
-                    Dim FieldName As String = CCCRDLLibrary.CleanColumnName(ReportColumn.Caption)
+                    Dim DataViewColumn As CCC_DataView_ColumnRow = Me.ViewForReport.Columns.FindByCaption(ReportColumn.Caption)
+                    Dim FieldName As String = CCCRDLLibrary.CleanColumnName(DataViewColumn.DataViewColumnName.Replace(" ", ""))
                     ' The aggregate comes from the column's matrix aggregation type, in the
                     ' form used for in-memory ADO.NET filtering.
                     Dim FieldExpression As String = CCCRDLLibrary.FormatFieldAggregateValueString(DataAccess.CCCSQLLanguageWriter.GetAggregateFunction(ReportColumn.MatrixAggregationTypeID, DataFilteringType.ADO_NET_InMemory), FieldName)
 
-                    Dim DataViewColumn As CCC_DataView_ColumnRow = Me.ViewForReport.Columns.FindByCaption(ReportColumn.Caption)
 
                     .WriteStartElement("TablixRow")
                     .WriteElementString("Height", CCCRDLLibrary.FormatMeasurementForRDL(25))
@@ -597,10 +598,10 @@ Public Class CCCRDLCMatrix
                 .WriteStartElement("TablixCells")
 
                 For Each ReportColumn As CCC_Report_ColumnRow In Me.MatrixColumnTable_StatsRows
-                    Dim FieldName As String = CCCRDLLibrary.CleanColumnName(ReportColumn.Caption)
+                    Dim DataViewColumn As CCC_DataView_ColumnRow = Me.ViewForReport.Columns.FindByCaption(ReportColumn.Caption)
+                    Dim FieldName As String = CCCRDLLibrary.CleanColumnName(DataViewColumn.DataViewColumnName.Replace(" ", ""))
                     Dim FieldExpression As String = CCCRDLLibrary.FormatFieldAggregateValueString(DataAccess.CCCSQLLanguageWriter.GetAggregateFunction(ReportColumn.MatrixAggregationTypeID, DataFilteringType.ADO_NET_InMemory), FieldName)
 
-                    Dim DataViewColumn As CCC_DataView_ColumnRow = Me.ViewForReport.Columns.FindByCaption(ReportColumn.Caption)
 
 
                     Me.WriteTablixBody_TablixCell(xmlWriter, False, String.Format("txtStats{0}", FieldName), FieldExpression, 0, 0, True, ReportColumn, False, ReportColumn.ColumntoCopyFrom)
