@@ -227,7 +227,7 @@ Public Class CCCRDLCSubReport
             m_intReportCounter += 1
 
             ' InitialiseDrilldown row only if not a drilldown report 
-            If rowSubReport.IsDrillthroughReport = False Then
+            If rowSubReport.IsDrillthroughReport.GetValueOrDefault() = False Then
                 ' The content row must precede its spacer row to line up with the member pairs in
                 ' WriteTablixRowHierarchy.
                 WriteSubReport_SubReportRowTablix(xmlWriter, rowSubReport, intSubReportCount)
