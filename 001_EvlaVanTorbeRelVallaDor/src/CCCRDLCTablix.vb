@@ -873,14 +873,18 @@ Partial Public Class CCCRDLCTablix
                 Report.Columns.FindByCaption(rowDataViewColumn.Caption)
 
 
-            ' Group heading columns get no body column.
-            If rowReportColumn.ReportHeadingLevel.HasValue Then
+            ' With headings on, group heading columns get no body column.
+            If ReportRow.PaperHasHeading.GetValueOrDefault AndAlso TableGroupCount > 0 AndAlso
+                    rowReportColumn.ReportHeadingLevel.HasValue Then
                 'Heading Column
             Else
-                ' The indent goes to the first non-heading column whose measured width is
-                ' positive. bolFirstIndentItem is Nothing until then, True for that column and
-                ' False afterwards.
+                ' The indent goes to the first written non-heading column whose measured width
+                ' is positive. bolFirstIndentItem is Nothing until then, True for that column
+                ' and False afterwards.
                 If Not bolFirstIndentItem.HasValue AndAlso
+                    rowDataViewColumn.IsVisible.GetValueOrDefault AndAlso
+                    Not rowReportColumn.IsHidden.GetValueOrDefault AndAlso
+                    rowReportColumn.FieldWidth.GetValueOrDefault > 0 AndAlso
                     GetColumnWidth(ReportIsPaperWithHeadingsAndSetToUseCollapsibleHeadings, rowReportColumn, rowDataViewColumn, False) > 0 Then
                     bolFirstIndentItem = True
                 End If
@@ -1803,7 +1807,6 @@ Partial Public Class CCCRDLCTablix
                 End If
                 .WriteEndElement() 'End TablixCells
                 .WriteElementString("Height", CCCRDLLibrary.FormatMeasurementForRDL(SubReport.sngHeightSoFar))
-                sngHeightSoFar += SubReport.sngHeightSoFar
                 .WriteEndElement() 'End TablixRow
             End If
         End With
@@ -1947,8 +1950,13 @@ Partial Public Class CCCRDLCTablix
                     If IsGroundTotal Then
                         strFieldName &= "__Grouping0"
                     Else
-                        Dim strSubGroupLevel As String = TextBoxName.Replace("txtSub_", "")
-                        strSubGroupLevel = strSubGroupLevel.Substring(0, strSubGroupLevel.IndexOf("_"))
+                        Dim strSubGroupLevel As String
+                        If TextBoxName.StartsWith("txtSub_", StringComparison.Ordinal) Then
+                            strSubGroupLevel = TextBoxName.Replace("txtSub_", "")
+                            strSubGroupLevel = strSubGroupLevel.Substring(0, strSubGroupLevel.IndexOf("_"))
+                        Else
+                            strSubGroupLevel = CStr(Report.Columns.GetActualGroupLevel(ViewForReport, CurrentGroupLevel, TableGroupCount))
+                        End If
                         strFieldName &= "__Grouping" & strSubGroupLevel
                     End If
                     strFieldName = CCCRDLLibrary.CleanColumnName(strFieldName)
