@@ -282,7 +282,6 @@ Public Class CCCRDLCTablix_GroupTablix
             ' With collapsible headings the filler width comes from the parent table's column
             ' widths rather than from the gap to TableWidth.
             sngBlankColumnWidth = Me.FindSubTablixFinalColumnSize(sngWidthSoFar, Me.ParentColumnWidthList)
-            m_sngMainTablixWidthNotIncludingBlankColumn += sngBlankColumnWidth
 
         Else
             ' Add in extra 0-cell column, if required to fill to page width_____________________________________________________________________________________________________________________________
