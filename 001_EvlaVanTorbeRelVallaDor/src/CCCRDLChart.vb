@@ -823,10 +823,7 @@ Public Class CCCRDLChart
 			'Start Series Tag
 			Dim rowReportColumn As CCC_Report_ColumnRow = Report.Columns.FindByCaption(Column.Caption)
 			Dim strChartDataValueAndPercentage As String = WriteChartDataSection_GetChartDataValue(rowReportColumn, Column)
-			Dim intSeparatorIndex As Integer = strChartDataValueAndPercentage.IndexOf(","c)
-			' Only the first comma splits the pair, so the value half must not contain a comma.
-			' The percentage half may contain one, and does through its ", "Chart1"" scope
-			' argument.
+			Dim intSeparatorIndex As Integer = GetChartDataValueSeparatorIndex(strChartDataValueAndPercentage)
 			Dim strChartDataValue As String = strChartDataValueAndPercentage.Substring(0, intSeparatorIndex)
 			Dim strChartDataValuePercentage As String = strChartDataValueAndPercentage.Substring(intSeparatorIndex + 1)
 
@@ -867,7 +864,7 @@ Public Class CCCRDLChart
 			' GetValidColumnNameForChartOnlyOrDashboardReport.
 			If rowReportColumnForBubbles IsNot Nothing Then
 				Dim strChartDataValueWholeTable As String = WriteChartDataSection_GetChartDataValue(rowReportColumnForBubbles, Nothing)
-				Dim intSeparatorIndexForBubbles As Integer = strChartDataValueWholeTable.IndexOf(","c)
+				Dim intSeparatorIndexForBubbles As Integer = GetChartDataValueSeparatorIndex(strChartDataValueWholeTable)
 				Dim strChartDataValueForBubbles As String = strChartDataValueWholeTable.Substring(0, intSeparatorIndexForBubbles)
 				Dim strChartDataValueForBubblesPercentage As String = strChartDataValueWholeTable.Substring(intSeparatorIndexForBubbles + 1)
 				ChartWriter.WriteElementString("Size", strChartDataValueForBubbles)
@@ -1075,7 +1072,7 @@ Public Class CCCRDLChart
 				End Select
 
 				ChartWriter.WriteElementString("Type", strMarkerType)
-				ChartWriter.WriteElementString("Size", ChartDataMarkerSizePoints & "pt")
+				ChartWriter.WriteElementString("Size", ChartDataMarkerSizePoints.ToString(System.Globalization.CultureInfo.InvariantCulture) & "pt")
 			Else
 				'Add marker to get rid of warning ela.
 				ChartWriter.WriteStartElement("ChartMarker")
@@ -1130,6 +1127,21 @@ Public Class CCCRDLChart
 		ChartWriter.WriteEndElement()	'ChartData
 	End Sub
 
+
+	''' <summary>
+	''' Where the value and percentage pair from WriteChartDataSection_GetChartDataValue splits.
+	''' When both halves are the same expression, the middle comma splits the pair. Otherwise
+	''' only the first comma does, so the value half must not contain a comma. The percentage
+	''' half may contain one, and does through its ", "Chart1"" scope argument.
+	''' </summary>
+	Private Shared Function GetChartDataValueSeparatorIndex(ByVal ChartDataValueAndPercentage As String) As Integer
+		Dim intHalfLength As Integer = ChartDataValueAndPercentage.Length \ 2
+		If ChartDataValueAndPercentage.Length Mod 2 = 1 AndAlso ChartDataValueAndPercentage(intHalfLength) = ","c _
+		AndAlso ChartDataValueAndPercentage.Substring(0, intHalfLength) = ChartDataValueAndPercentage.Substring(intHalfLength + 1) Then
+			Return intHalfLength
+		End If
+		Return ChartDataValueAndPercentage.IndexOf(","c)
+	End Function
 
 	''' <summary>
 	''' Return whole table of Chart Values for each data item - for categorys/axis ticks marks (therefore series = columns
