@@ -107,7 +107,7 @@ Public Class CCCRDLLibrary
         Dim rowTemplate As FENSALIX_Report_TemplateRow = FENSALIX_Report_TemplateDataTable.FindRowForTemplateName(MyReportDefinition.ReportRow.PaperReportTemplateName, UserProps)
         ' A report whose template cannot be found is treated as valid. Only a template that
         ' mentions the 2005 RDL namespace, in any case, is rejected.
-        If rowTemplate Is Nothing Then
+        If rowTemplate Is Nothing OrElse rowTemplate.TemplateRDL Is Nothing Then
             Return True
         Else
             Return rowTemplate.TemplateRDL.IndexOf("http://schemas.microsoft.com/sqlserver/reporting/2005", StringComparison.OrdinalIgnoreCase) < 0
@@ -143,7 +143,7 @@ Public Class CCCRDLLibrary
     Public Shared Function FormatMeasurementForRDL(ByVal MeasurementInPixels As Single) As String
         ' Pixels are turned into cm by dividing by c_decPixelsPerCM. For example, the default
         ' text box height of 25 px becomes about 0.6458cm.
-        Return (MeasurementInPixels / CCCRDLLibrary.c_decPixelsPerCM).ToString & "cm"
+        Return (MeasurementInPixels / CCCRDLLibrary.c_decPixelsPerCM).ToString(System.Globalization.CultureInfo.InvariantCulture) & "cm"
     End Function
 
 
@@ -216,7 +216,7 @@ Public Class CCCRDLLibrary
         ' is dropped.
         aryString = aryString.Append(Hex(Colour))
         ' Hex() gives output as AARRGGBB. We need RRGGBB, so remove AA part
-        If aryString.ToString.StartsWith("ff", StringComparison.OrdinalIgnoreCase) Then
+        If aryString.Length = 8 AndAlso aryString.ToString.StartsWith("ff", StringComparison.OrdinalIgnoreCase) Then
             aryString = aryString.Remove(0, 2)
         End If
         ' Now we need to insert the # at the start
@@ -230,12 +230,12 @@ Public Class CCCRDLLibrary
 
     Public Shared Function FormatFontSizeForRDL(ByVal FontSize As Single) As String
         Dim aryString As New StringBuilder
-        Return aryString.Append(FontSize).Append("pt").ToString()
+        Return aryString.Append(FontSize.ToString(System.Globalization.CultureInfo.InvariantCulture)).Append("pt").ToString()
     End Function
 
     Public Shared Function FormatSizeToCMForRDL(ByVal Height As Single) As String
         Dim aryStrings As New StringBuilder
-        Return aryStrings.Append(Height).Append("cm").ToString()
+        Return aryStrings.Append(Height.ToString(System.Globalization.CultureInfo.InvariantCulture)).Append("cm").ToString()
     End Function
 
     Public Shared Function GetSizeFromCMForRDL(ByVal Size As String) As Decimal
