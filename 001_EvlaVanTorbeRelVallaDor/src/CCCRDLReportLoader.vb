@@ -164,7 +164,7 @@ Public Class CCCRDLReportLoader
             ' Warnings do not block loading. Any other broken rule skips the load and ends in the
             ' exception below, which carries the rules.
             If FENSALIXBrokenRulesList.GetRulesAreAllValidAllowWarnings(brl) Then
-                Using dstCurrentReport As FENSALIXReportDataSet = m_ReportViews.Report
+                Dim dstCurrentReport As FENSALIXReportDataSet = m_ReportViews.Report
                     ' Work on copies so that loading never changes the user's own views.
                     Using dtvReportCriteriaView As FENSALIXDataViewDataSet = m_ReportViews.UserDataViewReport.Copy()
                         If m_ReportViews.UserDataViewReport IsNot Nothing Then
@@ -200,7 +200,6 @@ Public Class CCCRDLReportLoader
                             Return
                         End Using
                     End Using
-                End Using
             End If
             Throw New FENSALIXDataValidationException("Unable to load report", brl, Nothing)
         Finally
@@ -267,16 +266,19 @@ Public Class CCCRDLReportLoader
 
         Dim rpHelper As CCCbaseReportViewerHelper = Me.ReportViewerHelper
         rpHelper.RefToCurrentReportDataLoader = ReportDataLoader
-        rpHelper.RenderReport(Format, OutputStream)
+        Try
+            rpHelper.RenderReport(Format, OutputStream)
 
-        If m_ReportViews IsNot Nothing AndAlso m_ReportViews.Report IsNot Nothing Then m_ReportViews.Report.CheckCancelCurrentReportOrMessage()
+            If m_ReportViews IsNot Nothing AndAlso m_ReportViews.Report IsNot Nothing Then m_ReportViews.Report.CheckCancelCurrentReportOrMessage()
 
-        OutputStream.Flush()
-        If CloseOutputStream = True Then
-            OutputStream.Dispose()
-        End If
+            OutputStream.Flush()
+        Finally
+            If CloseOutputStream = True Then
+                OutputStream.Dispose()
+            End If
 
-        DisposeReportViewer()
+            DisposeReportViewer()
+        End Try
     End Sub
 
 
