@@ -12,7 +12,7 @@ Public Class CCCRTFRegExLibrary
 	''' word, so "\cbpat1" is not taken as "\cb". "\clcbpatraw3" still matches because the
 	''' engine backtracks from "clcbpat" to "clcbpatraw".
 	''' </summary>
-	Private Const cstrRTFColourTagNames As String = "cb|" & _
+	Private Const cstrRTFColourTagNames As String = "cb|highlight|chcbpat|chcfpat|brdrcf|" & _
 													"cf|clcbpat|" & _
 													"clcbpatraw"
 
@@ -90,7 +90,7 @@ Public Class CCCRTFRegExLibrary
 
 		sbRegEx.Append("(")
 		sbRegEx.Append(strSectionStartRegEx)
-		sbRegEx.Append("(")
+		sbRegEx.Append("(?>(")
 		sbRegEx.Append("[^\{\}]*")
 		sbRegEx.Append("(")
 		sbRegEx.Append("\{[^\{\}]*")
@@ -102,7 +102,7 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append(")")
 		sbRegEx.Append("*")
 		sbRegEx.Append(")")
-		sbRegEx.Append("*\}")
+		sbRegEx.Append("*)\}")
 		sbRegEx.Append(")")
 
 		Return sbRegEx.ToString
@@ -216,7 +216,7 @@ Public Class CCCRTFRegExLibrary
 		' delimiter is required, so any word beginning with nonshppict also matches.
 		sbRegEx.Append("\{\\nonshppict")
 
-		sbRegEx.Append("(")     ''most likely content
+		sbRegEx.Append("(?>(")     ''most likely content
 		sbRegEx.Append("[^\{\}]*")
 		sbRegEx.Append("(")     ''possible sub-group
 		sbRegEx.Append("\{")
@@ -234,7 +234,7 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append("*")
 
 		sbRegEx.Append(")")
-		sbRegEx.Append("*")
+		sbRegEx.Append("*)")
 
 		sbRegEx.Append("\}")
 
@@ -388,11 +388,11 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append("*")
 		sbRegEx.Append(")")
 		' Only "\f" and "\af" followed by digits match, so "\fs20" and "\fcharset0" are not
-		' counted. The delimiter (backslash, brace or whitespace) is consumed and is part of
-		' the match.
+		' counted. A brace or whitespace delimiter is consumed and is part of the match, while
+		' a backslash delimiter is only looked ahead at and left for the next control word.
 		sbRegEx.Append("\\(a)?f")
 		sbRegEx.Append("[0-9]+")
-		sbRegEx.Append("[\\\}\{\s]")
+		sbRegEx.Append("(?:[\}\{\s]|(?=\\))")
 
 		Return sbRegEx.ToString
 	End Function
@@ -456,10 +456,10 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append("\\(")
 		sbRegEx.Append(cstrRTFColourTagNames)
 		sbRegEx.Append(")")
-		' The delimiter is consumed, so a match value such as "\cf2 " ends with it, and the
-		' digits begin at offset 3.
+		' A brace or whitespace delimiter is consumed, so a match value such as "\cf2 " ends
+		' with it, and the digits begin at offset 3. A backslash delimiter is left for the next match.
 		sbRegEx.Append("[0-9]+")
-		sbRegEx.Append("[\\\}\{\s]") 'I had alos considered using \d which in 
+		sbRegEx.Append("(?:[\}\{\s]|(?=\\))") 'I had alos considered using \d which in 
 		' most cases effectiely doe the same job if it apears at the end of a tag it sterm would trail
 		' a period and a digit would acutally end the tag.  Howver you could not do this when teh tag was not
 		' at the end fo the string.  This is correct O.K. . . . BUT...
@@ -578,7 +578,7 @@ Public Class CCCRTFRegExLibrary
 		')*
 		'\}								the Closing group identifier
 
-		sbRegEx.Append("(")
+		sbRegEx.Append("(?>(")
 		sbRegEx.Append("[^\{\}]*")
 		sbRegEx.Append("(")     ''possible sub-group
 		sbRegEx.Append("\{")
@@ -588,7 +588,7 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append(")")
 		sbRegEx.Append("*")
 		sbRegEx.Append(")")	 ''possible sub-group content
-		sbRegEx.Append("*")
+		sbRegEx.Append("*)")
 		sbRegEx.Append("\}")
 
 		Return sbRegEx.ToString
@@ -602,7 +602,7 @@ Public Class CCCRTFRegExLibrary
 		' position. Any word beginning with pict also starts a match.
 		sbRegEx.Append("\\pict")
 
-		sbRegEx.Append("(")
+		sbRegEx.Append("(?>(")
 		sbRegEx.Append("[^\{\}]*")
 		sbRegEx.Append("(")
 		sbRegEx.Append("\{")
@@ -611,7 +611,7 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append(")")
 		sbRegEx.Append("*")
 		sbRegEx.Append(")")
-		sbRegEx.Append("*")
+		sbRegEx.Append("*)")
 		sbRegEx.Append("\}")
 
 		Return sbRegEx.ToString
@@ -631,7 +631,7 @@ Public Class CCCRTFRegExLibrary
 		'This site includes a list of often used TeX symbols.  Most of these are only available in math mode or when the *amssymb* package has been used.}
 		sbRegEx.Append("\\s[npv]")
 		sbRegEx.Append("(")
-		sbRegEx.Append("[^\{\}]*")
+		sbRegEx.Append("(?>[^\{\}]*)")
 		sbRegEx.Append(")")
 		sbRegEx.Append("*")
 		sbRegEx.Append("\}")
@@ -647,7 +647,7 @@ Public Class CCCRTFRegExLibrary
 		' deeper level does not.
 		sbRegEx.Append("\{\\info")
 
-		sbRegEx.Append("(")
+		sbRegEx.Append("(?>(")
 		sbRegEx.Append("[^\{\}]*")
 		sbRegEx.Append("(")
 		sbRegEx.Append("\{")
@@ -656,7 +656,7 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append(")")
 		sbRegEx.Append("*")
 		sbRegEx.Append(")")
-		sbRegEx.Append("*")
+		sbRegEx.Append("*)")
 		sbRegEx.Append("\}")
 
 		Return sbRegEx.ToString
@@ -668,7 +668,7 @@ Public Class CCCRTFRegExLibrary
 		' group gives no match.
 		sbRegEx.Append("\{\\stylesheet")
 
-		sbRegEx.Append("(")
+		sbRegEx.Append("(?>(")
 		sbRegEx.Append("[^\{\}]*")
 		sbRegEx.Append("(")
 		sbRegEx.Append("\{")
@@ -677,7 +677,7 @@ Public Class CCCRTFRegExLibrary
 		sbRegEx.Append(")")
 		sbRegEx.Append("*")
 		sbRegEx.Append(")")
-		sbRegEx.Append("*")
+		sbRegEx.Append("*)")
 		sbRegEx.Append("\}")
 
 		Return sbRegEx.ToString
