@@ -1856,7 +1856,7 @@ Public Class CCCReportDataSet
             ' set the defaut reportview
             If row.ReportDataViewID.HasValue Then
                 For Each viewrow As CCC_DataViewRow In .Views
-                    If viewrow.DataViewID.HasValue AndAlso viewrow.DataViewID.Value = row.ReportDataViewID.Value AndAlso viewrow.ReportID <> row.ReportID Then
+                    If viewrow.DataViewID.HasValue AndAlso viewrow.DataViewID.Value = row.ReportDataViewID.Value AndAlso Not Nullable.Equals(viewrow.ReportID, row.ReportID) Then
                         viewrow.ReportID = row.ReportID
                     End If
 
@@ -2005,12 +2005,12 @@ Public Class CCCReportDataSet
 
                 If String.Equals(row1.ColumnExpressionText, CCCMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase) Then
                     'Remove the "_CCC_DataSource_Snapshot." prefix that some gauge columns had stored on earlier CAF versions
-                    If Len(row1.ReportColumnExpressionText) > 0 AndAlso row1.ReportColumnExpressionText.IndexOf("_CCC_DataSource_Snapshot", StringComparison.OrdinalIgnoreCase) > 0 Then
+                    If Len(row1.ReportColumnExpressionText) > 0 AndAlso row1.ReportColumnExpressionText.IndexOf("_CCC_DataSource_Snapshot", StringComparison.OrdinalIgnoreCase) >= 0 Then
                         ' The whole stored expression is cleared, not just the prefix, when the
-                        ' snapshot table name appears after position 0.
+                        ' snapshot table name appears anywhere in it.
                         row1.ReportColumnExpressionText = Nothing
                     End If
-                    If Len(row1.ReportColumnExpressionTextChart) > 0 AndAlso row1.ReportColumnExpressionTextChart.IndexOf("_CCC_DataSource_Snapshot", StringComparison.OrdinalIgnoreCase) > 0 Then
+                    If Len(row1.ReportColumnExpressionTextChart) > 0 AndAlso row1.ReportColumnExpressionTextChart.IndexOf("_CCC_DataSource_Snapshot", StringComparison.OrdinalIgnoreCase) >= 0 Then
                         row1.ReportColumnExpressionTextChart = Nothing
                     End If
                 End If
@@ -3081,9 +3081,9 @@ Public Class CCCReportDataSet
 
         Dim CanBeBlank As Boolean? = rowCriteria._Operator = FilterOperator.OperatorIsBlank
 
-        ' Counts are checked when MaxValues is set, or when the operator is IsNull and MinValues
-        ' is set. With any other operator, MinValues on its own is not checked.
-        If (CanBeBlank AndAlso rowCriteria.MinValues IsNot Nothing) OrElse rowCriteria.MaxValues IsNot Nothing Then
+        ' Counts are checked when MaxValues is set, or when MinValues is set and the operator is
+        ' not IsNull. IsNull criteria have no values, so MinValues on its own is not checked.
+        If (Not CanBeBlank.GetValueOrDefault() AndAlso rowCriteria.MinValues IsNot Nothing) OrElse rowCriteria.MaxValues IsNot Nothing Then
             Dim aValues() As String
             ' Len treats Nothing as 0, so a blank or null value counts as zero values. Example:
             ' MinValues 2 with one value gives the "at least 2" rule.
