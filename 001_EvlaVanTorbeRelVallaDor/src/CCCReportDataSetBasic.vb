@@ -167,7 +167,7 @@ Public Class CCCReportDataSetBasic
     Try
       Me.EnforceConstraints = True
     Catch ex As Exception
-
+      Throw
     End Try
   End Sub
 End Class
