@@ -29,14 +29,13 @@ Public Class CCCReportImportExportDataSet
   End Property
 
   Public Shared Function FindReport(ByVal ReportID As Guid, ByVal EnsureDocumentTextIsLoaded As Boolean) As CCCReportImportExportDataSet
-    ' Any failure while loading returns Nothing, so callers cannot tell a missing report from a
-    ' load error.
+    ' Any failure while loading is passed on to the caller with its cause.
     Try
       Dim ds As CCCReportImportExportDataSet = CCCObjectFactory.CreateObject(Of CCCReportImportExportDataSet)()
       ds.Load(ReportID, EnsureDocumentTextIsLoaded)
       Return ds
     Catch ex As Exception
-      Return Nothing
+      Throw
     End Try
   End Function
 
