@@ -242,11 +242,11 @@ Public Class CCCReportUserViews
                                 Continue For
                             Catch exA As Exception
                                 CCCApplicationLoggingLibrary.WriteException(ex, "NOTE: Also tried it with 'SELECT ' in front of the SQL Expression as well.", Nothing)
-                                strValue = str
+                                strValue = If(Len(strValue) > 0, strValue & "," & str, str)
                                 Continue For
                             End Try
                         End If
-                        strValue = str
+                        strValue = If(Len(strValue) > 0, strValue & "," & str, str)
                     End Try
 
                 Next
@@ -730,10 +730,10 @@ Public Class CCCReportUserViews
                                                         cols, _
                                                         vw, _
                                                         col.LookupDataViewID)
-            Dim BindingIsOnNonPK As Boolean? = If(lu Is Nothing, col.IsPrimaryKey, False)
+            Dim BindingIsOnNonPK As Boolean? = If(lu Is Nothing, Not col.IsPrimaryKey, True)
 
             'Set this to null if the Cols isn't an available column
-            Dim BindingIsOnPK As Boolean? = If(BindingIsOnNonPK = True, False, If(cols Is Nothing, False, BindingIsOnNonPK))
+            Dim BindingIsOnPK As Boolean? = If(BindingIsOnNonPK = True, False, If(cols Is Nothing, False, Not BindingIsOnNonPK))
 
             If BindingIsOnPK IsNot Nothing AndAlso BindingIsOnPK = True AndAlso
                cols?.GetAllColumns().Where(Function(c) c.IsPrimaryKey.GetValueOrDefault()).Count = 1 Then
@@ -797,6 +797,7 @@ Public Class CCCReportUserViews
                     'Gotta be in the View Data Source
                     'NO, DONT DO THIS, AS THE COLUMN MUST BE IN THE LOOKUP NODE
                 ElseIf intCritLinks = cintMaxLinksInCriteriaLinkDescription Then
+                    Lookup.DataView.Filters.SetColumnFilter(colLook, row.Expression2, row._Operator.GetValueOrDefault())
                     intExcessCriteriaApplied = intExcessCriteriaApplied + 1
                 Else
                     Lookup.DataView.Filters.SetColumnFilter(colLook, row.Expression2, row._Operator.GetValueOrDefault())
@@ -875,8 +876,8 @@ Public Class CCCReportUserViews
         For Each r As CCC_DataView_ColumnRow In UserDataViewReport.Columns.Where(Function(c As CCC_DataView_ColumnRow, bool As Integer) c.IsVisible.GetValueOrDefault())
             Report_ColumnRow = Report.Columns.FindByCaption(r.Caption)
             If Not Report_ColumnRow Is Nothing Then
-                If Report_ColumnRow.ColumnAggregationTypeID = AggregateFunction.None OrElse
-                   Report_ColumnRow.ChartAggregationTypeID = AggregateFunction.None Then
+                If Report_ColumnRow.ColumnAggregationTypeID.GetValueOrDefault() = AggregateFunction.None AndAlso
+                   Report_ColumnRow.ChartAggregationTypeID.GetValueOrDefault() = AggregateFunction.None Then
                     Dim strColumnName As String = r.Caption
                     strColumnName = CCCStringLibrary.EnsureStringIsNotEnclosed(strColumnName, "", ":")
                     If Not CCCBlankLibrary.IsBlank(str) Then
