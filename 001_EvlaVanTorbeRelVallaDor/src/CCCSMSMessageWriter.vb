@@ -220,7 +220,7 @@ Public Class CCCSMSMessageWriter
   Public Shared Sub SendAdHocSMS(ByVal MobileNumber As String, ByVal Message As String, ByVal MessageName As String)
     ' MessageName also fills RowPrimaryKeyValue and RowDescription, and no data source is
     ' linked.
-    SendAdHocSMS(MobileNumber, Message, MessageName, Nothing, MessageName, Nothing)
+    SendAdHocSMS(MobileNumber, Message, MessageName, Nothing, MessageName, MessageName)
   End Sub
 
   Public Shared Sub SendAdHocSMS(ByVal MobileNumber As String, ByVal Message As String, ByVal MessageName As String, ByVal DataSource As FENSALIXDataSourceDataSet, ByVal RowPrimaryKeyValue As Object, ByVal RowDescription As String)
