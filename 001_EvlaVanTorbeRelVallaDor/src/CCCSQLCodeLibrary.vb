@@ -157,7 +157,7 @@ Public Class CCCSQLCodeLibrary
 
         ' Check the start tag <ERROR>
         If Not Message.StartsWith(strRootName, StringComparison.OrdinalIgnoreCase) AndAlso _
-           Message.IndexOf(strRootName) <> -1 Then
+           Message.IndexOf(strRootName, StringComparison.OrdinalIgnoreCase) <> -1 Then
 
             ' The Error Message does not start with <ERROR> but it has it somewhere in it.
             ' So remove the start part and still include the <ERORR>
@@ -167,7 +167,7 @@ Public Class CCCSQLCodeLibrary
         End If
 
         ' Check of the </ERROR>
-        Dim intPosition As Integer = strMessage.IndexOf(String.Format("</{0}>", RootNodeName))
+        Dim intPosition As Integer = strMessage.IndexOf(String.Format("</{0}>", RootNodeName), StringComparison.OrdinalIgnoreCase)
         If intPosition <> -1 Then
             ' We have a </ERROR> Get position afterwards 
             intPosition = intPosition + 8
@@ -301,9 +301,8 @@ Public Class CCCSQLCodeLibrary
         Dim intTagStart As Integer
         Dim strExtraInformation As String = String.Empty
 
-        ' Case-sensitive search, so text before "<ERROR>" is not found and an empty string is
-        ' returned.
-        intTagStart = Message.IndexOf(String.Format("<{0}>", RootNodeName))
+        ' The tag is found in any case, so text before "<ERROR>" is returned too.
+        intTagStart = Message.IndexOf(String.Format("<{0}>", RootNodeName), StringComparison.OrdinalIgnoreCase)
         If intTagStart <> -1 Then
             strExtraInformation = strExtraInformation + Message.Substring(0, intTagStart)
         End If
