@@ -54,6 +54,8 @@ Public Class CCCSQLLanguageWriter_UniqueLinkList
         'if we have a local copy and we are using a local copy of the marix then we dont need to 
         ' add this join
 
+        Call FENSALIXCheck.CheckCondition(Len(objSourceColumn.LinkKeyColumnFromThisDataSource) > 0, "If Column type is specified as 'Linked Column' then LinkKeyColumnFromThisDataSource must be specified ({0})", objSourceColumn.Caption)
+
         strSourceColumnName = objSourceColumn.LinkKeyColumnFromThisDataSource.Split(","c)(0)
 
         ' Only the first key of a comma-separated LinkKeyColumnFromThisDataSource is looked up,
