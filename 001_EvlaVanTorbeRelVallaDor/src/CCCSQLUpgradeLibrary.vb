@@ -99,9 +99,9 @@ END"
                                                           DBInfoForDatabase.LoginName,
                                                           "<fallback-sa-password>")
                 ExecSQLCore(sql, DBInfoMaster, "", issuesInternal, False, False)
-                ' DBInfoForDatabase keeps this password afterwards, whether or not the retry
+                ' DBInfoForDatabase keeps this password afterwards when the retry
                 ' succeeded.
-                DBInfoForDatabase.Password = "<fallback-sa-password>"
+                If issuesInternal.IsAllValid Then DBInfoForDatabase.Password = "<fallback-sa-password>"
             End If
             issues.AppendRules(issuesInternal)
         End If
@@ -500,12 +500,14 @@ END"
             End If
             dtVersion = GetDatabaseVersionCCCFrameworkCoreLoadRecord(DBInfo, DatabaseAreaLogicalName)
         Catch ex As Exception
-            ' A match needs the phrase after position 0 of the message. Any other exception is
-            ' swallowed and leaves dtVersion Nothing.
-            If ex.Message.IndexOf("Invalid object name", StringComparison.OrdinalIgnoreCase) > 0 OrElse
-                    ex.Message.IndexOf("doesn't exist", StringComparison.OrdinalIgnoreCase) > 0 Then
+            ' A missing table (SQL Server or MySQL wording) makes the table. Any other exception is
+            ' rethrown.
+            If ex.Message.IndexOf("Invalid object name", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
+                    ex.Message.IndexOf("doesn't exist", StringComparison.OrdinalIgnoreCase) >= 0 Then
                 AddVersionTableToDatabase(DBInfo)
                 dtVersion = GetDatabaseVersionCCCFrameworkCoreLoadRecord(DBInfo, DatabaseAreaLogicalName)
+            Else
+                Throw
             End If
         End Try
 
@@ -1115,8 +1117,9 @@ CREATE TABLE `" & VersionTableName & "` (
                 'This should create DS
                 Dim ds As CCCDataSourceDataSetEditable = New CCCDataSourceDataSetEditable
                 ds.UserProps = GetUserPropsForUpgrade(UserProps)
-                Dim st As System.IO.FileStream = New System.IO.FileStream(FilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
-                CCCMetaDataLibrary.DataSourceReadXML(ds, st)
+                Using st As System.IO.FileStream = New System.IO.FileStream(FilePath, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
+                    CCCMetaDataLibrary.DataSourceReadXML(ds, st)
+                End Using
                 'Replace 'TenantID' with 'TenantKeepMeID' and 'AddTenantKeepMeID' back to 'AddTenantID'
                 For Each row As CCC_DataSourceRow In ds.DataSource.Select()
                     ' IndexOf > 0 skips text where TenantID is at position 0. The second
@@ -1166,9 +1169,9 @@ CREATE TABLE `" & VersionTableName & "` (
             CurrentDT.TableAdapter.SetDBInfo(DBInfo)
             CurrentDT.TableAdapter.AllowIdentityInsert = True
             CurrentDT.AllowTenantID0 = True
-            ' The bulk insert-or-replace runs as soon as the file is read, even when
-            ' ExecuteNow is False. Generating scripts therefore still writes this data.
-            CurrentDT.TableAdapter.BulkInsertOrReplace(CurrentDT, Nothing, Nothing, Nothing)
+            ' The bulk insert-or-replace runs as soon as the file is read, only when
+            ' ExecuteNow is True. Generating scripts does not write this data.
+            If ExecuteNow Then CurrentDT.TableAdapter.BulkInsertOrReplace(CurrentDT, Nothing, Nothing, Nothing)
             xmlFileContents = True
         ElseIf FilePath.EndsWith(".data.json", StringComparison.OrdinalIgnoreCase) Then
             Dim TableName As String = CCCStringLibrary.Replace(FileName, ".data.json", "", StringComparison.OrdinalIgnoreCase)
@@ -1193,7 +1196,7 @@ CREATE TABLE `" & VersionTableName & "` (
             CurrentDT.TableAdapter.SetDBInfo(DBInfo)
             CurrentDT.TableAdapter.AllowIdentityInsert = True
             CurrentDT.AllowTenantID0 = True
-            CurrentDT.TableAdapter.BulkInsertOrReplace(CurrentDT, Nothing, Nothing, Nothing)
+            If ExecuteNow Then CurrentDT.TableAdapter.BulkInsertOrReplace(CurrentDT, Nothing, Nothing, Nothing)
             xmlFileContents = True
         Else
             sql = ReadAllText(FilePath)
@@ -1252,10 +1255,10 @@ CREATE TABLE `" & VersionTableName & "` (
             ' The path is read from the LinkInfo local base path. Only the HasLinkTargetIDList
             ' flag is checked before it.
             Dim hasLinkTargetIdList As Boolean = (linkFlagsOct And &H1) = &H1
+            ' These 52 bytes and the 24 already read make up the fixed 76-byte header.
+            fs.ReadBytes(52)
             If hasLinkTargetIdList Then
-                ' These 52 bytes and the 24 already read make up the fixed 76-byte header, and
-                ' the UInt16 that follows is the size of the ID list to skip.
-                fs.ReadBytes(52)
+                ' The UInt16 that follows is the size of the ID list to skip.
                 fs.ReadBytes(fs.ReadUInt16())
             End If
             Dim fileStart As UInt32 = fs.ReadUInt32()
@@ -1483,10 +1486,9 @@ CREATE TABLE `" & VersionTableName & "` (
                         Dim FileOtherScript As String = GetPathToOtherScript(OriginalFileName, TagValue)
                         Dim sqlOtherScript As String = ReadAllText(FileOtherScript)
 
-                        ' The statements returned here are not added to resultList, so the
-                        ' referenced script reaches the database only when ExecuteNow is True
-                        ' and is absent from generated files.
-                        GenerateSQL(OtherFiles, sqlOtherScript, JustDoBasicChanges, DBInfo, FileOtherScript, issues, PerformSplits, ExecuteNow, Version, Nothing, Nothing)
+                        ' The statements returned here are added to resultList, so the
+                        ' referenced script also appears in generated files.
+                        resultList.AddRange(GenerateSQL(OtherFiles, sqlOtherScript, JustDoBasicChanges, DBInfo, FileOtherScript, issues, PerformSplits, ExecuteNow, Version, Nothing, Nothing))
 
                     End If
 
@@ -1915,6 +1917,7 @@ CREATE TABLE `" & VersionTableName & "` (
             ' Walks up one folder at a time until a folder holding a .sln file is found.
             Do
                 strSolutionFolder = System.IO.Path.GetDirectoryName(strSolutionFolder)
+                If Len(strSolutionFolder) = 0 Then Exit Do
 
                 Dim Files As String() = System.IO.Directory.GetFiles(strSolutionFolder, "*.sln")
                 If Files.Length > 0 Then
