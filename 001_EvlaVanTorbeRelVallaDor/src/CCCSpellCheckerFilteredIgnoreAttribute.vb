@@ -15,7 +15,7 @@ Public Class CCCSpellCheckerFilteredIgnoreAttribute
     Properties = 4
     Events = 8
     Fields = 16
-    Constructors = 16
+    Constructors = 32
 
   End Enum
 
@@ -76,7 +76,7 @@ Public Class CCCSpellCheckerFilteredIgnoreAttribute
       Me.m_blnAppliesTo_Properties = ((LimitTo And LimitToEnum.Properties) > 0)
       Me.m_blnAppliesTo_Constructors = ((LimitTo And LimitToEnum.Constructors) > 0)
       Me.m_blnAppliesTo_Events = ((LimitTo And LimitToEnum.Events) > 0)
-      Me.m_blnAppliesTo_Fields = ((LimitTo And LimitToEnum.Constructors) > 0)
+      Me.m_blnAppliesTo_Fields = ((LimitTo And LimitToEnum.Fields) > 0)
     End If
 
     Me.m_FilterType = FilterType
