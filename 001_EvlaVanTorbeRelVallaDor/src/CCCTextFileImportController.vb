@@ -26,7 +26,9 @@ Public Class CCCTextFileImportController
         FileToImport.Position = 0
         ' The reader is left unclosed so FileToImport stays usable. It reads ahead in blocks, so
         ' the position afterwards is past the first line, not at its end.
-        Dim FirstLineOfFile As String = (New System.IO.StreamReader(FileToImport)).ReadLine
+        Dim strRowDelimiter As String = ImportDefinitionRow.RowDelimiter
+        If Len(strRowDelimiter) = 0 Then strRowDelimiter = vbCrLf
+        Dim FirstLineOfFile As String = ReadLine(New System.IO.StreamReader(FileToImport, CCCFileEncodingLibrary.GetFileEncoding(Source)), strRowDelimiter, ImportDefinitionRow.TextQualifier)
         ' must re-set, as importer might serialize during validation and expect to pick ip here
         FileToImport.Position = 0
         Dim objBrokenRulesList As CCCBrokenRulesList = New CCCBrokenRulesList(GetUserProps)
@@ -320,7 +322,6 @@ Public Class CCCTextFileImportController
     ''' exists and when temp tables are used.
     ''' </summary>
     Public Overrides Sub CloseImport(ByVal blnClearTempData As Boolean)
-        CheckCancelCurrentImportForSession()
         If FileToImport IsNot Nothing Then
             FileToImport.Close()
         End If
