@@ -264,7 +264,7 @@ Public Class CCCXMLImportController
 
     ' Latches True after the first record that passes with at most warnings; later failing
     ' records do not reset it.
-    HasAtLeastOneRowBeenImported = HasAtLeastOneRowBeenImported OrElse rules.IsAllValidAllowWarnings
+    HasAtLeastOneRowBeenImported = HasAtLeastOneRowBeenImported OrElse (rules IsNot Nothing AndAlso rules.IsAllValidAllowWarnings)
 
     Return rules
   End Function
