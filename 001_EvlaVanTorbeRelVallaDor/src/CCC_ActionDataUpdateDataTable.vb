@@ -29,7 +29,7 @@ Public Class CCC_ActionDataUpdateDataTable
     End Property
     
     Private Function New_CCC_ActionDataUpdateRow(ByVal DataSourceID As Guid) As CCC_ActionDataUpdateRow
-        Dim newCCC_ActionDataUpdateRow As CCC_ActionDataUpdateRow = Me.New_CCC_ActionDataUpdateRow(DataSourceID)
+        Dim newCCC_ActionDataUpdateRow As CCC_ActionDataUpdateRow = DirectCast(Me.NewRow(), CCC_ActionDataUpdateRow)
         newCCC_ActionDataUpdateRow.DataSourceID  = DataSourceID
         Return newCCC_ActionDataUpdateRow
     End Function
@@ -46,7 +46,7 @@ Public Class CCC_ActionDataUpdateDataTable
     
     Public Function Add_CCC_ActionDataUpdateRow(ByVal DataSourceID As Guid) As CCC_ActionDataUpdateRow
         Dim aRow As CCC_ActionDataUpdateRow = Me.New_CCC_ActionDataUpdateRow(DataSourceID)
-        Me.Add_CCC_ActionDataUpdateRow(DataSourceID)
+        Me.Rows.Add(aRow)
         Return aRow
     End Function
     
