@@ -217,7 +217,7 @@ Public Class CCC_DataSourceDataTable
                 Return DataSourceObjectType.SQLText
             End If
         End If
-        If (Me.OLEDBFilePathColumn.IsColumnLoaded OrElse Me.SQLTextColumn.IsColumnLoadedIgnore) OrElse row.RowState = DataRowState.Added Then
+        If (Me.OLEDBFilePathColumn.IsColumnLoaded OrElse Me.OLEDBFilePathColumn.IsColumnLoadedIgnore) OrElse row.RowState = DataRowState.Added Then
             If Not CCCBlankLibrary.IsBlank(row.OLEDBFilePath) Then
                 ' With OLEDB sources turned off, a file path gives Standard without consulting
                 ' the stored type.
