@@ -1208,10 +1208,10 @@ Public Class CCC_DataSource_ColumnRow
                         ' ColumnType must have a value when the level is Automatic, because .Value
                         ' on an empty Nullable throws InvalidOperationException.
                         If Me.ColumnType.Value = Global.EvlaVan.TorbeRel.VallaDor.ColumnType.DBColumn Then
-                            ' IsPrimaryKey must also have a value here for the same reason. A
+                            ' A Nothing IsPrimaryKey counts as not the key. A
                             ' DBColumn is editable unless it is the key. For example, a non-key
                             ' DBColumn gives True and the key column gives False.
-                            Return Not Me.IsPrimaryKey.Value
+                            Return Not Me.IsPrimaryKey.GetValueOrDefault
                         Else
                             Return False
                         End If
@@ -1614,13 +1614,13 @@ Public Class CCC_DataSource_ColumnRow
     Public ReadOnly Property GetByteArrayFieldType As EvlaVan.TorbeRel.VallaDor.ByteArrayFieldType
         Get
 
-            ' When no type is stored, the type is guessed from the caption. Caption must not be
-            ' Nothing on this path, because ToLower is called on it.
+            ' When no type is stored, the type is guessed from the caption. A Nothing Caption is
+            ' treated as empty text on this path.
             If CCCBlankLibrary.IsBlank(ByteArrayFieldType) = True Then
 
                 ' The caption is lower-cased so the keyword checks match any casing. For example,
                 ' "Company LOGO" becomes "company logo" and is treated as an image.
-                Dim CaptionText As String = Me.Caption.ToLower
+                Dim CaptionText As String = If(Me.Caption, String.Empty).ToLower
 
                 ' These are substring tests, so words that contain a keyword also match. For
                 ' example, "Iconography" contains "icon" and is treated as an image.
