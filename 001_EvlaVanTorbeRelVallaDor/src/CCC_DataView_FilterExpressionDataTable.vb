@@ -546,15 +546,15 @@ Public Class CCC_DataView_FilterExpressionDataTable
     ''' <param name="FilterIDs">FilterExpressionIDs used to check whether they exist in a DV</param>
     ''' <returns>This function returns a boolean value where True shows all FilterIDs exist &amp; False shows one or more FilterIDs don't exist.</returns>
     Public Function DoAllFiltersExist(FilterIDs As List(Of Guid)) As Boolean
-        ' The loop below returns False as soon as a row of this table has an ID that is not in
-        ' FilterIDs, and True for an empty table. An empty Guid in the list throws before any row
-        ' is looked at.
+        ' The loop below returns False as soon as an ID in FilterIDs has no row in this table,
+        ' and True for an empty list. An empty Guid in the list throws before any row is looked
+        ' at.
         CCCCheck.CheckNotNothing(FilterIDs, "FilterIDs")
         For Each FilterID As Guid In FilterIDs
             CCCCheck.CheckCondition(FilterID <> Guid.Empty, "At least one of the FilterIDs in 'FilterIDs' was empty")
         Next
-        For Each existingFilterExpressionRow As CCC_DataView_FilterExpressionRow In Me.Rows
-            If Not FilterIDs.IndexOf(existingFilterExpressionRow.DataViewFilterExpressionID.Value) >= 0 Then
+        For Each FilterID As Guid In FilterIDs
+            If Me.FindByDataViewFilterExpressionID(FilterID) Is Nothing Then
                 Return False
             End If
         Next
@@ -1903,7 +1903,7 @@ Public Class CCC_DataView_FilterExpressionDataTable
         'The actual value of the primary key might have been changed.
         'Therefore if their is an original version, we should use that
         'to perform the filter
-        If Row.RowState = DataRowState.Deleted Then
+        If Row.RowState = DataRowState.Deleted OrElse Row.RowState = DataRowState.Modified Then
             RowVersion = DataRowVersion.Original
         Else
             RowVersion = DataRowVersion.Default
@@ -2078,11 +2078,11 @@ Public Class CCC_DataView_FilterExpressionDataTable
             ' SelectOrdered, and marks it for SelectFiltersSystemAndNotInBrackets. The row is also
             ' inserted at position 0 of Rows.
             ExpressionRow.ExpressionOrder = CShort(-1)
+            Me.Rows.InsertAt(ExpressionRow, 0)
             If ParentFilterID <> Guid.Empty Then
                 LinkFilters(ParentFilterID, ExpressionRow.DataViewFilterExpressionID.Value)
             End If
 
-            Me.Rows.InsertAt(ExpressionRow, 0)
             Return ExpressionRow
         Else
             ColumnFilterExpression.Expression2 = ExpressionText
