@@ -57,6 +57,7 @@ Public Class CCC_HelpTopicDataTableAdapter
                     ' tag starting at index 10 and closing at index 60 gives a 51-character
                     ' substring with both brackets included.
                     Dim imageTagEndLocation As Integer = content.IndexOf(">", imageTagStartLocation + 5, StringComparison.OrdinalIgnoreCase)
+                    If imageTagEndLocation < 0 Then Exit While
                     Dim imageTag As String = content.Substring(imageTagStartLocation, imageTagEndLocation - imageTagStartLocation + 1)
 
                     Dim imageFile As CCC_HelpTopicFileRow = FindUnusedHelpTopicFileRow(imageTag)
@@ -119,6 +120,7 @@ Public Class CCC_HelpTopicDataTableAdapter
                 While imageTagStartLocation >= 0
 
                     Dim imageTagEndLocation As Integer = content.IndexOf(">", imageTagStartLocation + 5, StringComparison.OrdinalIgnoreCase)
+                    If imageTagEndLocation < 0 Then Exit While
                     Dim imageTag As String = content.Substring(imageTagStartLocation, imageTagEndLocation - imageTagStartLocation + 1)
 
                     Dim imageFile As CCC_HelpTopicFileRow = FindUnusedHelpTopicFileRow(imageTag)
