@@ -116,10 +116,10 @@ Public Class baseCCC_Permission_GroupGroupDataTable
     ''' <summary>
     ''' Rebinds the column fields to the columns this table actually holds, matched by name.
     ''' Only columnChildGroupName's ownership is tested, and it stands in for all seven fields.
-    ''' That field must be set before this runs; InitClass sets it first.
+    ''' When that field is Nothing, all fields are rebound again; InitClass sets it first.
     ''' </summary>
     Public Overrides Sub InitVars()
-        If (Me.columnChildGroupName.Table IsNot Me) Then
+        If (Me.columnChildGroupName Is Nothing OrElse Me.columnChildGroupName.Table IsNot Me) Then
             Me.columnChildGroupName = CType(Columns("ChildGroupName"), CCCDataColumn)
             ' Any lookup can return Nothing when the column is absent. The field is then left
             ' Nothing, and its metadata is skipped rather than throwing.
