@@ -15,9 +15,14 @@ Public Class CCC_Reference_SystemValueDataTable
 
   Public Overrides Sub CustomDefaultValues(Row As CCC_Reference_SystemValueRow)
     Row.IsFixed = False
-    ' Every new row gets this same key. A second new row added before the first is renamed would
-    ' break the primary key constraint.
-    Row.SystemValueID = "NewSystemValue"
+    ' Every new row gets a key that no other row in the table is using yet.
+    Dim newID As String = "NewSystemValue"
+    Dim suffix As Integer = 1
+    While Me.Any(Function(r) r IsNot Row AndAlso r.RowState <> DataRowState.Deleted AndAlso String.Equals(r.SystemValueID, newID, StringComparison.OrdinalIgnoreCase))
+      suffix += 1
+      newID = "NewSystemValue" & suffix
+    End While
+    Row.SystemValueID = newID
     Row.CodeDataType = "System.String"  ' Default to String so when C# CodeType is String we don't get a C# 8.0 nullable issue
     Row.IsCAF = False
     Row.IsEditable = True
