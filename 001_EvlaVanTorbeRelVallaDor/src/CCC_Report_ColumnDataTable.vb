@@ -1165,6 +1165,7 @@ Public Class CCC_Report_ColumnDataTable
 
 			End If
 		Catch ex As Exception
+			Row.BrokenRules.Add($"Report column '{Row.Caption}' could not be validated: {ex.Message}", EnforcementLevel.WarningEnforcement)
 		End Try
 
 	End Sub
