@@ -106,9 +106,10 @@ Public Class CCC_Report_TemplateDataTable
                 row.IsFixed = True
                 row.IsCAF = True
                 dt.Rows.Add(row)
-                ' AcceptChanges marks the row Unchanged, so it reads as already loaded rather
-                ' than as a pending insert.
+                ' AcceptChanges clears the load changes and SetAdded then marks the row as a
+                ' pending insert, so the caller can insert it to get a stored ID.
                 dt.AcceptChanges()
+                row.SetAdded()
                 RowTemplate = row
             End If
         End If
