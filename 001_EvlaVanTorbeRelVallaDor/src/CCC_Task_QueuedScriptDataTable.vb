@@ -135,8 +135,8 @@ Public Class CCC_Task_QueuedScriptDataTable
 
   ''' <summary>
   ''' Every script of the task gets StatusID Cancelling and all of them are written in one Save.
-  ''' IsScriptCancelled reads that status. If loading or saving throws, the exception is caught
-  ''' and the method returns normally.
+  ''' IsScriptCancelled reads that status. If loading or saving throws, the exception is passed
+  ''' on to the caller.
   ''' </summary>
   Public Shared Sub SetQueuedScriptsForQueuedTaskAsCancelled(ByVal QueuedTaskID As Guid)
     Try
@@ -153,6 +153,7 @@ Public Class CCC_Task_QueuedScriptDataTable
       Next
       colQueuedScripts.TableAdapter.Save(colQueuedScripts)
     Catch ex As Exception
+      Throw
 
     End Try
 
