@@ -105,20 +105,28 @@ Public Class CCC_vReferencedFilesDataTable
        End Property
        
        ''' <summary>
-       ''' Unlike the other accessors, this returns the cached field with no re-lookup; only
-       ''' InitClass and InitVars set it.
+       ''' Like the other accessors, this re-resolves the cached field by name when it belongs
+       ''' to another table.
        ''' </summary>
        Public ReadOnly Property EntityTypeColumn As CCCDataColumn
            Get
+               If ((Me.columnEntityType Is Nothing)  _
+                           OrElse (Not (Me.columnEntityType.Table) Is Me)) Then 
+                   Me.columnEntityType = Me.FindColumn("EntityType", True)
+               End If
                Return Me.columnEntityType
            End Get
        End Property
        
        ''' <summary>
-       ''' Same as EntityTypeColumn: the cached field is returned with no re-lookup.
+       ''' Same as EntityTypeColumn: the cached field is re-resolved when it belongs to another table.
        ''' </summary>
        Public ReadOnly Property FileIDColumn As CCCDataColumn
            Get
+               If ((Me.columnFileID Is Nothing)  _
+                           OrElse (Not (Me.columnFileID.Table) Is Me)) Then 
+                   Me.columnFileID = Me.FindColumn("FileID", True)
+               End If
                Return Me.columnFileID
            End Get
        End Property
