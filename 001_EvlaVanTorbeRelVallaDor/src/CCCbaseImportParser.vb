@@ -163,7 +163,6 @@ Public MustInherit Class CCCbaseImportParser
                 ' file's values for it can be written.
                 If m_Cols(i).AutoIncrement = True Then
                     data.TableAdapter.AllowIdentityInsert = True
-                    Exit For
                 End If
             End If
         Next
@@ -374,7 +373,7 @@ Public MustInherit Class CCCbaseImportParser
             If Not IsBlankIgnoreSpaces(v) Then
                 v = FENSALIXDataTypeConverter.Convert(v, uniqueCol.DataType)
             End If
-            params.AddParameter("@" & uniqueCol.ColumnName, v, DataAccess.ParameterDirection.Input, True, Nothing, 0)
+            params.AddParameter(GetParameterName(uniqueCol), v, DataAccess.ParameterDirection.Input, True, Nothing, 0)
         Next
         Return params
     End Function
