@@ -874,9 +874,10 @@ SkipMainBody:
                 ' no persons info means cannot send message
                 Dim strMissingKeyInErr As String = "No person record was found to send message to for at least 1 row of data"
 
-                ' This rule stays local to this row: with no message row, the block below that
-                ' records failures is not reached.
+                ' With no message row the block below that records failures is not reached,
+                ' so the rule is recorded in the reasons list here.
                 MessageRules.Add(strMissingKeyInErr)
+                ReasonsMessagesNotSent.AppendRules(MessageRules)
 
             Else
                 ' Create new messages row
