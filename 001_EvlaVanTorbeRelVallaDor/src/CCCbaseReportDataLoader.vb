@@ -873,8 +873,8 @@ Public MustInherit Class CCCbaseReportDataLoader
 				If strBuilder.Length = 0 Then
 					strBuilder.Append("'Total: '")
 				End If
-				strBuilder.Append(" + '" & rowReportHeadingColumn.Caption)
-				strBuilder.Append("(' + IsNull([" & rowReportHeadingColumn.Caption & "], '') + '),'")
+				strBuilder.Append(" + '" & rowReportHeadingColumn.Caption.Replace("'", "''"))
+				strBuilder.Append("(' + IsNull([" & rowReportHeadingColumn.Caption.Replace("\", "\\").Replace("]", "\]") & "], '') + '),'")
 			End If
 		Next
 
