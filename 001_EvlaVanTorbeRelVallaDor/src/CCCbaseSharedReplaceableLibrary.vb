@@ -16,6 +16,11 @@ Public Class CCCbaseSharedReplaceableLibrary(Of T As {New, IDisposable})
     Private Shared m_Instance As T = Nothing
 
     ''' <summary>
+    ''' Guards creation of the global instance.
+    ''' </summary>
+    Private Shared ReadOnly m_InstanceLock As New Object()
+
+    ''' <summary>
     ''' This exists to allow one-off instances to be setup.
     ''' This can be used if need to written using this library but for some
     ''' reason need to be able to run at the same time.
@@ -33,10 +38,12 @@ Public Class CCCbaseSharedReplaceableLibrary(Of T As {New, IDisposable})
 
     Public Shared Function GetInstance() As T
         ''' Checks to see if there is a Global Instance and if not then creates a new object.
-        If CCCbaseSharedReplaceableLibrary(Of T).m_Instance Is Nothing Then
-            ' Created on first use even when this thread has a local instance.
-            CCCbaseSharedReplaceableLibrary(Of T).m_Instance = FENSALIXObjectFactory.CreateObject(Of T)()
-        End If
+        SyncLock CCCbaseSharedReplaceableLibrary(Of T).m_InstanceLock
+            If CCCbaseSharedReplaceableLibrary(Of T).m_Instance Is Nothing Then
+                ' Created on first use even when this thread has a local instance.
+                CCCbaseSharedReplaceableLibrary(Of T).m_Instance = FENSALIXObjectFactory.CreateObject(Of T)()
+            End If
+        End SyncLock
 
         ''' Then it returns the local instance if there is one or if not then it returns the Global Instance.
         If CCCbaseSharedReplaceableLibrary(Of T).m_LocalInstance IsNot Nothing Then
