@@ -41,8 +41,8 @@ Public Class CCCFilterValue
       End If
       Dim lngNewFilterListValue As CCCFilterValue
       For Each lngFilterRow As CCC_DataView_FilterExpressionRow In Filter.Filters.Rows
-        If lngFilterRow.IsUserEditable.HasValue = False OrElse lngFilterRow.IsUserEditable.GetValueOrDefault = True Then
-          If lngFilterRow.RowState <> DataRowState.Deleted Then
+        If lngFilterRow.RowState <> DataRowState.Deleted Then
+          If lngFilterRow.IsUserEditable.HasValue = False OrElse lngFilterRow.IsUserEditable.GetValueOrDefault = True Then
             ' Together with the test above, only rows whose IsUserEditable is explicitly True are
             ' copied. A null value passes the first test but stops here.
             If lngFilterRow.IsUserEditable.HasValue Then
