@@ -788,7 +788,7 @@ Namespace DataAccess
                             ElseIf DateValue.TimeOfDay.TotalMilliseconds = 0 Then
                                 strValue = FormatDateValue(DateValue, DateTimeOptions.DateOnly)
                             Else
-                                strValue = FormatDateValue(DateValue, DateTimeOptions.DateAndTime)
+                                strValue = FormatDateValue(DateValue, DateTimeOptions.DateAndTimeWithMilliseconds)
                             End If
 
                             strValue = strValue.Replace("#", "")
@@ -958,7 +958,7 @@ Namespace DataAccess
 
         Private Function Format(Value As Object, strFormat As String) As String
 
-            Return String.Format("{0:" & strFormat & "}", Value).Replace("-", "/")
+            Return String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:" & strFormat & "}", Value).Replace("-", "/")
 
         End Function
 
