@@ -127,7 +127,7 @@ Namespace DataAccess
         Friend Overrides ReadOnly Property TypeNameForCastAsInteger As String
             Get
                 ' MySQL CAST accepts SIGNED or UNSIGNED for integers, not INT.
-                Return "UNSIGNED"
+                Return "SIGNED"
             End Get
         End Property
 
@@ -172,9 +172,9 @@ Namespace DataAccess
                 Case DateTimeOptions.DateOnly
                     theString = "CONVERT(" & DateExpression & ",CHAR)"
                 Case DateTimeOptions.TimeOnly
-                    theString = "CAST(DATEPART(hh," & DateExpression & ") AS CHAR(2)) + ':' + CAST(DATEPART(ss," & DateExpression & ") AS CHAR(2))"
+                    theString = "DATE_FORMAT(" & DateExpression & ",'%H:%i')"
                 Case Else
-                    theString = "CONVERT(varchar(20)," & DateExpression & ",103) + ' ' + CAST(DATEPART(hh," & DateExpression & ") AS VARCHAR(2)) + ':' + CAST(DATEPART(ss," & DateExpression & ") AS VARCHAR(2))"
+                    theString = "DATE_FORMAT(" & DateExpression & ",'%d/%m/%Y %H:%i')"
             End Select
 
             Return theString
