@@ -404,6 +404,8 @@ ContinueFunction:
           If ColumnDataType.Equals(GetType(Date)) OrElse ColumnDataType.Equals(GetType(DateTime)) Then
             Dim d As New Date(2000, 1, 1, 0, 0, 0)
             s = d.ToString
+          ElseIf ColumnDataType.Equals(GetType(String)) Then
+            s = String.Empty
           Else
             s = Activator.CreateInstance(ColumnDataType).ToString
           End If
