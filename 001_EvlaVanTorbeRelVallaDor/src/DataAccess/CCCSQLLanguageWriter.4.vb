@@ -385,7 +385,7 @@ Partial Public Class CCCSQLLanguageWriter
     ' 0, the term becomes "([P].[TenantID] = [C].[TenantID] OR [P].TenantID = 0)". The parentheses
     ' keep the OR from breaking out of the surrounding AND chain. If either data source cannot be
     ' found, the plain equality stays and gets no parentheses.
-    If UseMultiTenantID AndAlso (strColParent = "TenantID") AndAlso (strColChild = "TenantID") Then
+    If UseMultiTenantID AndAlso (rowLink IsNot Nothing) AndAlso (strColParent = "TenantID") AndAlso (strColChild = "TenantID") Then
       ' if the link is against Virtual Data Source which by default has TenantID set to System.TenantID (TFS-36695)
       ' we should use table's TenantID instead of System's
       If (ParentDatasource Is Nothing) Then
@@ -594,7 +594,7 @@ Partial Public Class CCCSQLLanguageWriter
     ' Rows with a PendingID are excluded, except for notification reports.
     If rowSummaryReport IsNot Nothing Then
       strWhere = String.Format("{0}EXISTS (SELECT * FROM " & m_SQLFormatter.FormatDBObjectName("{1}") & ".[dbo]." & m_SQLFormatter.FormatDBObjectName("_CCC_MessageData") & " msg " &
-                        IIf(rowSummaryReport.ReportRow.IsNotification.Value, "WHERE msg.ReportID='{2}' ", "WHERE msg.PendingID IS NULL AND msg.ReportID='{2}' ").ToString &
+                        IIf(rowSummaryReport.ReportRow.IsNotification.GetValueOrDefault(), "WHERE msg.ReportID='{2}' ", "WHERE msg.PendingID IS NULL AND msg.ReportID='{2}' ").ToString &
                         "AND msg.DataSourceID IN ({3}) AND msg.RowPrimaryKeyValue={4}." & m_SQLFormatter.FormatDBObjectName("{5}") & ")",
                         IIf(CCC_DataView_FilterExpressionDataTable.DoesFilterOperatorIncludeNegative(rowFilter._Operator.Value), "NOT ", ""), strCCCMessageStoreDB, ReportID,
                         strEquivalentDatasourcesIDsCSV, strFilteredTableDBName, strFilteredDataSourcePKName)
@@ -691,7 +691,7 @@ Partial Public Class CCCSQLLanguageWriter
         End If
 
         strWhere = String.Format("{0}EXISTS (SELECT * FROM " & m_SQLFormatter.FormatDBObjectName("{1}") & ".[dbo]." & m_SQLFormatter.FormatDBObjectName("{2}") & " msg " &
-                          IIf(rowSummaryReport.ReportRow.IsNotification.Value, "WHERE msg.ReportID='{3}' ", "WHERE msg.PendingID IS NULL AND msg.ReportID='{3}' ").ToString &
+                          IIf(rowSummaryReport.ReportRow.IsNotification.GetValueOrDefault(), "WHERE msg.ReportID='{3}' ", "WHERE msg.PendingID IS NULL AND msg.ReportID='{3}' ").ToString &
                           "AND msg.DataSourceID IN ({4}) AND msg.RowPrimaryKeyValue={5})",
                           IIf(CCC_DataView_FilterExpressionDataTable.DoesFilterOperatorIncludeNegative(rowFilter._Operator.Value), "NOT ", ""), strCCCMessageStoreDB, strMessageUnit, ReportID,
                           strDataSourceID, strParentDataSourceKey)
