@@ -625,7 +625,7 @@ Namespace DataAccess
                                 ElseIf IncludeKeywordORDERBY Then
                                     stbSortOrder.Append("ORDER BY ")
                                 End If
-                                stbSortOrder.AppendFormat("{0} {1}", strColumnExpression, IIf(drSort.SortDirection.Value = SortDirection.Ascending, "ASC", "DESC"))
+                                stbSortOrder.AppendFormat("{0} {1}", strColumnExpression, IIf(drSort.SortDirection.GetValueOrDefault(SortDirection.Ascending) = SortDirection.Ascending, "ASC", "DESC"))
                             End If
                         End If
                     End If
