@@ -88,7 +88,7 @@ Namespace DataAccess
 
                 sb.AppendLine(BuildFromClauseMain(DataSourceDefinition, DataViewDefinition, IncludeKeyWordFROM, True, DBInfoDataWillComeFrom, DBInfoQueryWillBeExecutedUsing, AllowSQLParameters))
                 sb.AppendLine(" LEFT JOIN ")
-                sb.AppendLine(BuildFromClauseMain(DataSourceDefinition, DataViewDefinition, IncludeKeyWordFROM, False, DBInfoDataWillComeFrom, DBInfoQueryWillBeExecutedUsing, AllowSQLParameters))
+                sb.AppendLine(BuildFromClauseMain(DataSourceDefinition, DataViewDefinition, False, False, DBInfoDataWillComeFrom, DBInfoQueryWillBeExecutedUsing, AllowSQLParameters))
                 sb.AppendLine(" ON ")
 
                 Dim bFirst As Boolean = True
