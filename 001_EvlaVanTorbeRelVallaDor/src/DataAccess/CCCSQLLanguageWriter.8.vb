@@ -312,7 +312,7 @@ Namespace DataAccess
 
                     If sb.Length Then sb.Append(", ")
                     Dim LiteralValueInSQL As String = SQLLanguageFormatter.GetLiteralValue(tableRow.ValueExpression, True, col, True)
-                    sb.AppendFormat(String.Format("{0}={1}", ColumnExpression, LiteralValueInSQL))
+                    sb.Append(String.Format("{0}={1}", ColumnExpression, LiteralValueInSQL))
                 ElseIf tableRow.ValueExpressionType = ValueExpressionType.DBColumn Then
                     Dim refcol As ICCCAvailableColumn = filter.GetAvailableColumnList.FindByColumnName(tableRow.ValueExpression)
                     FENSALIXCheck.CheckCondition(refcol IsNot Nothing, "'" & tableRow.ValueExpression & "' ExpressionColumnName is missing")
@@ -333,7 +333,7 @@ Namespace DataAccess
 
                     If sb.Length Then sb.Append(", ")
                     Dim FixedUpExpression As String = m_SQLFormatter.FixColumnExpression(str1)
-                    sb.AppendFormat(String.Format("{0}={1}", ColumnExpression, FixedUpExpression))
+                    sb.Append(String.Format("{0}={1}", ColumnExpression, FixedUpExpression))
                 Else
                     Throw New FENSALIXBusinessException("Invalid ColumnType (" & tableRow.ValueExpressionType.GetValueOrDefault().ToString & ") for Data Update")
                 End If
@@ -584,9 +584,9 @@ Namespace DataAccess
             End If
             If m_tblSystemValues Is Nothing Then
                 m_tblSystemValues = FENSALIXMetaData.GetSystemValues(UserProps)
+                m_SystemValuesAccessTime = FENSALIXDateTimeLibrary.Now
             End If
 
-            m_SystemValuesAccessTime = FENSALIXDateTimeLibrary.Now
             Return m_tblSystemValues
         End Function
 
