@@ -548,7 +548,7 @@ Partial Public Class CCCSQLLanguageWriter
 
 
         ' Start of section to add the bottom level data row to the total query string.
-        Dim addDataRowsBottom As Boolean? = Not (AggregateLevelCollapsedByDefault AndAlso iLastCollapsedGroupLevel < aryGroupingColumns.Length)
+        Dim addDataRowsBottom As Boolean? = Not (AggregateLevelCollapsedByDefault.GetValueOrDefault AndAlso iLastCollapsedGroupLevel < aryGroupingColumns.Length)
         If addDataRowsBottom Then
 
             If sqlAllParts.Length > 0 Then sqlAllParts.AppendLine().AppendLine("UNION ALL").AppendLine()
