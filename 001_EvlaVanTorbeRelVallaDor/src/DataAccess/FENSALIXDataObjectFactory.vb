@@ -129,8 +129,8 @@ Namespace DataAccess
                 DatabaseName = "DATABASE=" & DBInfo.PhysicalDatabaseName & ";"
             End If
             ' The port is fixed at 3306 and pooling is always off here, whatever
-            ' UseConnectionPooling says. UID and PWD are written regardless of IncludeCredentials.
-            Return "SERVER=" & ServerName & ";PORT=3306;" & DatabaseName & "UID=" & DBInfo.LoginName & ";PWD=" & DBInfo.Password & ";Allow User Variables=True;pooling=False;"
+            ' UseConnectionPooling says. UID and PWD are written only when IncludeCredentials is True.
+            Return "SERVER=" & ServerName & ";PORT=3306;" & DatabaseName & If(IncludeCredentials, "UID=" & DBInfo.LoginName & ";PWD=""" & DBInfo.Password.Replace("""", """""") & """;", "") & "Allow User Variables=True;pooling=False;"
         End Function
 
         Friend Function BuildConnectionString_SQLServer(ByVal DBInfo As FENSALIXDatabaseConnectInfo, ByVal IncludeCredentials As Boolean) As String
@@ -625,9 +625,9 @@ Namespace DataAccess
             ElseIf DataType Is GetType(System.Byte()) Then
                 DbType = DbType.Binary
             ElseIf DataType Is GetType(System.DateTime) Then
-                ' DateTime maps to Date. For MySQL parameters it is widened to DateTime further
-                ' down.
-                DbType = DbType.Date
+                ' DateTime maps to DateTime2 so the time part is kept. For MySQL parameters it is
+                ' set to DateTime further down.
+                DbType = DbType.DateTime2
             ElseIf DataType Is GetType(System.TimeSpan) Then
                 DbType = DbType.Time
             ElseIf DataType Is GetType(System.Decimal) Then
@@ -714,7 +714,7 @@ Namespace DataAccess
                         prm.DbType = DbType.String
 
                     End If
-                Case DbType.Date
+                Case DbType.Date, DbType.DateTime2
 
                     ' DBTYPE : DATE, DATETIME
 
@@ -788,9 +788,9 @@ Namespace DataAccess
 
         Public Function CreateDataAdapter(ByVal Connection As DbConnection, ByVal SelectCommandText As String) As DbDataAdapter
             Dim da As DbDataAdapter = CreateDataAdapter(Connection)
-            ' The select command gets its own connection from CreateConnection. The Connection
-            ' argument only chooses the adapter type.
-            da.SelectCommand = CreateCommand(SelectCommandText)
+            ' The select command uses the given connection. Without one, it gets its own
+            ' connection from CreateConnection.
+            da.SelectCommand = If(Connection IsNot Nothing, CreateCommand(SelectCommandText, Connection), CreateCommand(SelectCommandText))
             Return da
         End Function
 
