@@ -18,8 +18,8 @@ Namespace DataAccess
         Public Sub New(ByVal Columns As String)
             Dim ListItems As String() = Columns.Split(","c)
             For Each ColumnName As String In ListItems
+                ColumnName = ColumnName.Trim
                 If Len(ColumnName) > 0 Then
-                    ColumnName = ColumnName.Trim
                     Me.Add(ColumnName)
                 End If
             Next
@@ -31,8 +31,8 @@ Namespace DataAccess
         Public Sub New(ByVal Columns As String, ByVal IndexName As String)
             Dim ListItems As String() = Columns.Split(","c)
             For Each ColumnName As String In ListItems
+                ColumnName = ColumnName.Trim
                 If Len(ColumnName) > 0 Then
-                    ColumnName = ColumnName.Trim
                     Me.Add(ColumnName)
                 End If
             Next
