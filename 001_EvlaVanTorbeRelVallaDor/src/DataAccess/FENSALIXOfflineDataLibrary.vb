@@ -116,9 +116,6 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                 ' primary key is in place.
                 CreateOfflineDataSnapshot_MakeColumnsNullable(DataSource, strTempTableName)
 
-                strStep = "adding indexes to snapshotted data snapshot"
-                CreateOfflineDataSnapshot_AddIndexes(DataSource, strTempTableName, False)
-
                 strStep = "adding ColumnStore indexes to snapshotted data snapshot"
 
                 Try
@@ -138,6 +135,8 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                     DeleteAnyExistingOfflineData(DataSource)
                     strStep = "rename snapshotted temp table"
                     RenameOfflineTempTable(DataSource)
+                    strStep = "adding indexes to snapshotted data snapshot"
+                    CreateOfflineDataSnapshot_AddIndexes(DataSource, False)
                 End If
             Else
                 strStep = "removing old snapshotted temp table"
@@ -586,7 +585,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
 
     Public Shared Function GetIsSnapshotOverdue(ByVal LastSnapshotDate As DateTime, ByVal frequency As SnapshotFrequency) As Boolean
         Dim blnIsOverdue As Boolean = False
-        Dim currTime As DateTime = Now
+        Dim currTime As DateTime = If(GetUseNewOfflineCode(), UtcNow, Now)
         Select Case frequency
             Case SnapshotFrequency.Monthly
                 ' Each window is shortened by 6 hours. For example, a daily snapshot taken 19
@@ -678,7 +677,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         ' LastSnapshotTime also passes.
         If m_intMaxAgeOfSnapshot.HasValue AndAlso m_intMaxAgeOfSnapshot.Value > 0 Then
             If rowSnapShot.LastSnapshotTime.HasValue Then
-                Dim NowLocal As Global.System.DateTime = Now
+                Dim NowLocal As Global.System.DateTime = If(GetUseNewOfflineCode(), UtcNow, Now)
                 ' CLng rounds the age to whole days using banker's rounding. With MaxAgeOfSnapshot
                 ' = 3, an age of 3.4 days rounds to 3 and is still valid, while 3.6 rounds to 4
                 ' and is not.
