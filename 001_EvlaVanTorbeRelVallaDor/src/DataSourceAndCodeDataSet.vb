@@ -176,9 +176,9 @@ Public Class DataSourceAndCodeDataTable
         ' first row of this data set.
         r.OriginalDataSource = ds
         r.HasXML = True
-        SetRowCodeAttributes(r, CodeFolder, SolutionFolder, Dbinfos, DefaultDBInfo)
         ' An entry that ends in .xml gives a row without code.
         r.HasCode = codfile.EndsWith(".cccdt.vb", StringComparison.OrdinalIgnoreCase)
+        SetRowCodeAttributes(r, CodeFolder, SolutionFolder, Dbinfos, DefaultDBInfo)
         Try
           AddRow(r)
         Catch ex As Exception
@@ -265,6 +265,7 @@ Public Class DataSourceAndCodeDataTable
     If CCCDesignTimeLibrary.UseXMLFilesAsDefinativeSourceOfMetaData AndAlso row.OriginalDataSource IsNot Nothing Then
       Dim r3 As DataSourceAndCodeRow
       r3 = TryCast(row.OriginalDataSource.DataSource.Select.FirstOrDefault, DataSourceAndCodeRow)
+      If r3 IsNot Nothing Then
       r3.HasCode = row.HasCode
       r3.HasXML = row.HasXML
       r3.HasChanged = False
@@ -275,6 +276,7 @@ Public Class DataSourceAndCodeDataTable
       r3.CodeDesignerPath = row.CodeDesignerPath
       r3.TableAdapterPath = row.TableAdapterPath
       r3.TableAdapterDesignerPath = row.TableAdapterDesignerPath
+      End If
     End If
   End Sub
   ''' <summary>
@@ -495,7 +497,7 @@ Public Class DataSourceAndCodeRow
     ' CType throws if the table does not belong to a CCCDataSourceDataSetEditable.
     Dim ds2 As CCCDataSourceDataSetEditable = CType(Table.DataSet, CCCDataSourceDataSetEditable)
     ' GetValueOrDefault makes a null DataSourceID compare as 0.
-    If ds2.Columns.Where(Function(r) r.DataSourceID.GetValueOrDefault = Me.DataSourceID.GetValueOrDefault).Count = 0 Then
+    If ds IsNot Nothing AndAlso ds2.Columns.Where(Function(r) r.DataSourceID.GetValueOrDefault = Me.DataSourceID.GetValueOrDefault).Count = 0 Then
       ds2.Columns.Merge(ds.Columns)
       ds2.Links.Merge(ds.Links)
     End If
