@@ -205,27 +205,47 @@ Public Class FENSALIXActionDataLibrary
         Return serializer
     End Function
 
+    Private Shared ReadOnly _typeSerializers As New Dictionary(Of Type, Xml.Serialization.XmlSerializer)
+    Private Shared ReadOnly _extraTypeSerializers As New Dictionary(Of String, Xml.Serialization.XmlSerializer)
+
     ''' <summary>
     ''' FromTypes returns one serializer per type given. With a single type, index 0 is the
     ''' serializer for ActionDataType.
     ''' </summary>
     Friend Shared Function GetSerializer(ByVal ActionDataType As Type) As Xml.Serialization.XmlSerializer
-        Dim serializer As Xml.Serialization.XmlSerializer
-        Dim serializers As Xml.Serialization.XmlSerializer() = Xml.Serialization.XmlSerializer.FromTypes(New Type() {ActionDataType})
-        If (serializers IsNot Nothing AndAlso Enumerable.Count(serializers) > 0) Then
-            serializer = serializers(0)
-        Else
-            serializer = Nothing
-        End If
+        Dim serializer As Xml.Serialization.XmlSerializer = Nothing
+        SyncLock _typeSerializers
+            If _typeSerializers.TryGetValue(ActionDataType, serializer) Then
+                Return serializer
+            End If
+            Dim serializers As Xml.Serialization.XmlSerializer() = Xml.Serialization.XmlSerializer.FromTypes(New Type() {ActionDataType})
+            If (serializers IsNot Nothing AndAlso Enumerable.Count(serializers) > 0) Then
+                serializer = serializers(0)
+            Else
+                serializer = Nothing
+            End If
+            _typeSerializers(ActionDataType) = serializer
+        End SyncLock
         Return serializer
     End Function
 
     ''' <summary>
-    ''' The framework does not cache serializers built with extra types, so each call builds a new
-    ''' one.
+    ''' The framework does not cache serializers built with extra types, so they are cached here
+    ''' by the type and its extra types.
     ''' </summary>
     Friend Shared Function GetSerializer(ByVal ActionDataType As Type, ByVal extraTypes As Type()) As Xml.Serialization.XmlSerializer
-        Return New Xml.Serialization.XmlSerializer(ActionDataType, extraTypes)
+        Dim key As String = ActionDataType.AssemblyQualifiedName
+        If extraTypes IsNot Nothing Then
+            key &= "|" & String.Join("|", extraTypes.Select(Function(t) If(t IsNot Nothing, t.AssemblyQualifiedName, "")))
+        End If
+        Dim serializer As Xml.Serialization.XmlSerializer = Nothing
+        SyncLock _extraTypeSerializers
+            If Not _extraTypeSerializers.TryGetValue(key, serializer) Then
+                serializer = New Xml.Serialization.XmlSerializer(ActionDataType, extraTypes)
+                _extraTypeSerializers(key) = serializer
+            End If
+        End SyncLock
+        Return serializer
     End Function
 
 #End Region
