@@ -83,7 +83,10 @@ Public Class FENSALIXActionLogRollback
 
             Dim result As New FENSALIXBrokenRulesList()
 
-            For Each row As FENSALIX_ActionLogRowRow In m_al.FENSALIX_ActionLogRow.Select
+            ' Entries are replayed newest first so repeated changes to a column unwind in order.
+            Dim logRows As DataRow() = m_al.FENSALIX_ActionLogRow.Select
+            Array.Reverse(logRows)
+            For Each row As FENSALIX_ActionLogRowRow In logRows
                 Dim table As ActionLogTableDetails = m_DistinctTableList(row.DataSourceID)
                 Dim sortCol As String = table.Table.PrimaryKey(0).ColumnName
                 ' Quotes are doubled so a key with an apostrophe stays a valid literal: O'Neil
