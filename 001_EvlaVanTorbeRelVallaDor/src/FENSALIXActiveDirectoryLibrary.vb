@@ -615,11 +615,12 @@ Public Class FENSALIXActiveDirectoryLibrary
             table.AllowReloadData = False
             table.InferMissingMetaData()
         Catch ex As Exception
-            ' Only the "server is not operational" failure is rethrown. Any other failure is
-            ' swallowed, and the table is returned as built so far, without the loaded flags.
+            ' The "server is not operational" failure is rethrown as a technical exception. Any
+            ' other failure is rethrown as it is.
             If ex.Message.Contains("The server is not operational") Then
                 Throw New FENSALIXTechnicalException("The Active Directory Server was not accessible. Please make sure the 'Domain Name' is correct.")
             End If
+            Throw
         Finally
             ' SearchResultCollection and DirectorySearcher hold unmanaged directory handles,
             ' so both are disposed whether or not the search succeeded.
@@ -727,6 +728,7 @@ Public Class FENSALIXActiveDirectoryLibrary
             If ex.Message.Contains("The server is not operational") Then
                 Throw New FENSALIXTechnicalException("The Active Directory Server was not accessible. Please make sure the 'Domain Name' is correct.")
             End If
+            Throw
         Finally
             If (results IsNot Nothing) Then
                 results.Dispose()
