@@ -341,6 +341,9 @@ Public Class FENSALIXApplicationLoggingLibrary
 
         If (Len(strFileLocation) > 0) Then
             strOldLogFileLocation = strFileLocation.Replace("Log.txt", "Log.old.txt")
+            If String.Equals(strOldLogFileLocation, strFileLocation, StringComparison.OrdinalIgnoreCase) Then
+                strOldLogFileLocation = IO.Path.ChangeExtension(strFileLocation, ".old" & IO.Path.GetExtension(strFileLocation))
+            End If
 
             'Temporarily disable logging trace messages to the log file
             Dim blnTraceMessages As Boolean = m_blnLogTraceMessages
