@@ -217,13 +217,14 @@ Public Class FENSALIXAuditTrail
 		Dim currentobj As ICCCAuditTrailWriter = AuditTrailWriter
 		If Not currentobj Is Nothing Then
 
-			' The update step runs first, and its errors are swallowed outside development, so
+			' The update step runs first, and its errors are logged and not rethrown outside development, so
 			' the audit trail and action log below are still written.
 			If Not FENSALIXAuditTrailWriter.RecordAuditInSeparateThread Then
 				' Ensure that the Last Updated By and Last Updated Date have been updated, even if there is an exception subsequently
 				Try
 					currentobj.WriteAuditTrailRecords_UpdateRecords(m_Records, DBInfo)
 				Catch ex As Exception
+					FENSALIXApplicationLoggingLibrary.WriteException(ex, "Error updating last updated fields for audit trail records")
 					If FENSALIXEnvironmentLibrary.IsDevelopmentEnvironment() Then
 						Throw
 					End If
