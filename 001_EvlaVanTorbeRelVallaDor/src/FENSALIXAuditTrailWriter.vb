@@ -60,12 +60,14 @@ Public Class FENSALIXAuditTrailWriter
         Dim CurrentAuditRow As FENSALIXAuditRowList
 
         'Get all audit records from Audit Queue
-        While AuditQueue.Count() > 0
-            ' Drains the whole queue, so this work item may write lists queued by other calls.
-            ' Later work items can then find the queue empty and only decrement the counter.
-            CurrentAuditRow = AuditQueue.Dequeue
-            RecordsToWrite.Add(CurrentAuditRow)
-        End While
+        SyncLock AuditQueue
+            While AuditQueue.Count() > 0
+                ' Drains the whole queue, so this work item may write lists queued by other calls.
+                ' Later work items can then find the queue empty and only decrement the counter.
+                CurrentAuditRow = AuditQueue.Dequeue
+                RecordsToWrite.Add(CurrentAuditRow)
+            End While
+        End SyncLock
 
         If RecordsToWrite.Count() > 0 Then
             'MUST DEQUEUE ITEMS NEARLY IMMEDIATELY AS WriteAuditTrailRecords() ROUTINE MIGHT CALL ITSELF IF THERE IS AN ERROR WRITING TO THE DATABASE SO THE AUDIT DATA CAN BE WRITTEN TO THE ALTERNATE DATABASE)
@@ -79,16 +81,20 @@ Public Class FENSALIXAuditTrailWriter
 
                 'If one thread dies then we just go on as the next records might succeed
                 Try
-                    WriteAuditTrailRecords_UpdateRecords(Records, DBInfo)
-                Catch ex As Exception
-                    ' Outside development, lookup failures are swallowed so that the audit
-                    ' rows are still written.
-                    If IsDevelopmentEnvironment() Then Throw
-                End Try
+                    Try
+                        WriteAuditTrailRecords_UpdateRecords(Records, DBInfo)
+                    Catch ex As Exception
+                        ' Outside development, lookup failures are swallowed so that the audit
+                        ' rows are still written.
+                        If IsDevelopmentEnvironment() Then Throw
+                    End Try
 
-                ' Runs even if the description lookup failed, so the rows are still written,
-                ' just without lookup descriptions.
-                WriteAuditTrailRecordsWriteData(Records, DBInfo)
+                    ' Runs even if the description lookup failed, so the rows are still written,
+                    ' just without lookup descriptions.
+                    WriteAuditTrailRecordsWriteData(Records, DBInfo)
+                Catch exWrite As Exception
+                    WriteApplicationLogEntry("Failed to write audit trail records to database: " & exWrite.Message, LogMessageType.Warning)
+                End Try
 
             Next
         End If
@@ -144,7 +150,9 @@ Public Class FENSALIXAuditTrailWriter
 
             ' Empty lists are not queued, so the counter is not incremented for them.
             If Records.Count <> 0 Then
-                AuditQueue.Enqueue(Records)
+                SyncLock AuditQueue
+                    AuditQueue.Enqueue(Records)
+                End SyncLock
 
                 System.Threading.Interlocked.Increment(m_intAuditQueue)
 
@@ -271,10 +279,10 @@ Public Class FENSALIXAuditTrailWriter
                     SetCommandParameterValue(Cmd, "@ChangeType", CInt(DetailCmd.ChangeType))
                     SetCommandParameterValue(Cmd, "@WhereClause", DetailCmd.RowWhereClause)
 
-                    SetCommandParameterValue(Cmd, "@ModifiedBy", NoBlank(DetailCmd.ModifiedBy, "Unknown"))
+                    SetCommandParameterValue(Cmd, "@ModifiedBy", If(Len(Record.ForSavingDataUserName) > 0, Record.ForSavingDataUserName, NoBlank(DetailCmd.ModifiedBy, "Unknown")))
                     ' A row with no ModifiedOn gets the time of the insert.
                     SetCommandParameterValue(Cmd, "@ModifiedOn", NoBlank(DetailCmd.ModifiedOn, FENSALIXDateTimeLibrary.Now))
-                    SetCommandParameterValue(Cmd, "@Context", DetailCmd.Context)
+                    SetCommandParameterValue(Cmd, "@Context", If(Len(Record.ForSavingDataContext) > 0, Record.ForSavingDataContext, DetailCmd.Context))
                     SetCommandParameterValue(Cmd, "@ProductName", GetProductNameForAuditTrail)
 
                     Dim ChangeInfo As String = DetailCmd.ChangeInfo
