@@ -507,8 +507,9 @@ Public Class FENSALIXAzureADWriter
 			rowDataObject = Nothing
 			If rowObjectData.Count > 0 Then
                    Try
-                       If rowObjectData.ContainsKey(DataRow(PrimaryKeyColumn).ToString & DataRow(parentKeyColumn).ToString & rowDataSourceObject.AzureADDataSourceObjectID.ToString) Then
-                           rowDataObject = rowObjectData.Item(DataRow(PrimaryKeyColumn).ToString & DataRow(parentKeyColumn).ToString & rowDataSourceObject.AzureADDataSourceObjectID.ToString)(0)
+                       Dim parentKeyValue As String = If(parentKeyColumn Is Nothing, "", DataRow(parentKeyColumn).ToString)
+                       If rowObjectData.ContainsKey(DataRow(PrimaryKeyColumn).ToString & parentKeyValue & rowDataSourceObject.AzureADDataSourceObjectID.ToString) Then
+                           rowDataObject = rowObjectData.Item(DataRow(PrimaryKeyColumn).ToString & parentKeyValue & rowDataSourceObject.AzureADDataSourceObjectID.ToString)(0)
                        End If
                    Catch ex As Exception
                    End Try
@@ -813,13 +814,6 @@ Public Class FENSALIXAzureADWriter
 
                    Else
                        'We have already processed this Teams Object (Row primarykey and Teams ID combination) 
-                       rowDataObject = m_AzureADTeams.TeamsObject.NewRow
-                       rowDataObject.AzureADTeamsID = TeamsRowID.GetValueOrDefault
-                       rowDataObject.ObjectRowPrimaryKeyValue = value.ObjectRowPrimaryKeyValue
-                       rowDataObject.TeamsObjectName = value.ObjectName
-                       rowDataObject.AzureADObjectTypeID = value.AzureADObjectTypeID
-                       UpdateTeamsObjectAzureAD(rowDataObject, value.AzureADObjectTypeID)
-                       m_AzureADTeams.TeamsObject.AddRow(rowDataObject)
                    End If
 
                End If
@@ -979,10 +973,11 @@ Public Class FENSALIXAzureADWriter
 		Next
 		If (AzureADObjectType = EvlaVan.TorbeRel.VallaDor.AzureADObjectType.ChannelMember) Then
 			' After the member pass, each live channel gets a placeholder member if it has no
-			' live member row whose TeamsObjectName equals its name. The placeholder is named
+			' live member row whose TeamsObjectName equals its name and no placeholder of its
+			' own. The placeholder is named
 			' by the system value AzureADPrimaryUserUPN.
 			For Each rowTeamsObject As FENSALIX_AzureADTeams_ObjectRow In m_AzureADTeams.TeamsObject.Where(Function(d) d.AzureADObjectTypeID.GetValueOrDefault = EvlaVan.TorbeRel.VallaDor.AzureADObjectType.Channel AndAlso Not (d.AzureADProcessingStatusID.GetValueOrDefault = AzureADProcessingStatus.Deleted))
-				Dim noChannels As Boolean = Not (m_AzureADTeams.ChannelObject.Where(Function(d) d.AzureADObjectTypeID.GetValueOrDefault = EvlaVan.TorbeRel.VallaDor.AzureADObjectType.ChannelMember AndAlso Not (d.AzureADProcessingStatusID.GetValueOrDefault = AzureADProcessingStatus.Deleted) AndAlso d.TeamsObjectName = rowTeamsObject.TeamsObjectName).Any())
+				Dim noChannels As Boolean = Not (m_AzureADTeams.ChannelObject.Where(Function(d) d.AzureADObjectTypeID.GetValueOrDefault = EvlaVan.TorbeRel.VallaDor.AzureADObjectType.ChannelMember AndAlso Not (d.AzureADProcessingStatusID.GetValueOrDefault = AzureADProcessingStatus.Deleted) AndAlso (d.TeamsObjectName = rowTeamsObject.TeamsObjectName OrElse (d.TeamsObjectName = "Dummy" AndAlso d.AzureADTeamsObjectID.GetValueOrDefault = rowTeamsObject.AzureADTeamsObjectID.GetValueOrDefault))).Any())
 				If noChannels Then
 					'Add the users to the channel member so that a dynamic list can be created even if there are no channel members within those propects
 					rowODataObject = m_AzureADTeams.ChannelObject.NewRow
