@@ -55,7 +55,7 @@ Public MustInherit Class FENSALIXBaseDocumentCombiner
     Public Overridable Sub CombineDocumentsToFile(ByVal DocumentRows() As FENSALIX_DocumentRow, ByVal Filename As String)
         ' FileMode.CreateNew fails if the file exists, so it is deleted first. The directory is
         ' only created when there was no file to delete.
-        If System.IO.File.Exists(Filename) Then System.IO.File.Delete(Filename) Else If Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(Filename)) Then System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Filename))
+        If System.IO.File.Exists(Filename) Then System.IO.File.Delete(Filename) Else If Not String.IsNullOrEmpty(System.IO.Path.GetDirectoryName(Filename)) AndAlso Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(Filename)) Then System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Filename))
         Dim objStream As New IO.FileStream(Filename, FileMode.CreateNew)
         CombineDocuments(DocumentRows, objStream)
         ' The base CombineDocuments has already disposed the stream, and Close on a disposed
@@ -64,7 +64,7 @@ Public MustInherit Class FENSALIXBaseDocumentCombiner
 
     End Sub
     Public Overridable Sub CombineEnvelopeDocumentsToFile(ByVal DocumentRows() As FENSALIX_EnvelopeRow, ByVal Filename As String)
-        If System.IO.File.Exists(Filename) Then System.IO.File.Delete(Filename) Else If Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(Filename)) Then System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Filename))
+        If System.IO.File.Exists(Filename) Then System.IO.File.Delete(Filename) Else If Not String.IsNullOrEmpty(System.IO.Path.GetDirectoryName(Filename)) AndAlso Not System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(Filename)) Then System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Filename))
         Dim objStream As New IO.FileStream(Filename, FileMode.CreateNew)
         CombineEnvelopeDocuments(DocumentRows, objStream)
         objStream.Close()
@@ -285,6 +285,7 @@ Public MustInherit Class FENSALIXBaseDocumentCombiner
 
             'Now add documents
 
+            Dim blnFirst As Boolean = True
             For r As Integer = 0 To DocumentRows.Length - 1
                 'Load up the document body text in batches
                 EnsureBodyTextIsLoadedForAtLeastCurrentRow(DocumentRows, r)
@@ -295,9 +296,10 @@ Public MustInherit Class FENSALIXBaseDocumentCombiner
                 ' filter by format, so rows are skipped here only when an array is passed in
                 ' directly.
                 If currentDocument.BodyFormatID.Value = GetDocumentType() Then
-                    If r <> 0 Then 'first document has no break before text, all others do
+                    If Not blnFirst Then 'first document has no break before text, all others do
                         ResponseStream.Write(Me.GetSectionBreak)
                     End If
+                    blnFirst = False
                     Dim strBodyText As String = GetCustomisedBodyText(currentDocument.Body)
                     ' Stored documents use their own printed date and creator, while raw text uses
                     ' the current time and user.
@@ -326,14 +328,16 @@ Public MustInherit Class FENSALIXBaseDocumentCombiner
             Dim ResponseStream As StreamWriter = New StreamWriter(Stream)
             ResponseStream.Write(Me.GetHeader())
             'Now add documents
+            Dim blnFirst As Boolean = True
             For r As Integer = 0 To DocumentRows.Length - 1
                 'Load up the document body text in batches
                 EnsureBodyTextIsLoadedForAtLeastCurrentRow(DocumentRows, r)
                 Dim currentDocument As FENSALIX_EnvelopeRow = DocumentRows(r)
                 If currentDocument.BodyFormatID.Value = GetDocumentType() Then
-                    If r <> 0 Then 'first document has no break before text, all others do
+                    If Not blnFirst Then 'first document has no break before text, all others do
                         ResponseStream.Write(Me.GetSectionBreak)
                     End If
+                    blnFirst = False
                     ' Envelopes skip the printed date and creator substitution, so they never need
                     ' a parser.
                     Dim strBodyText As String = GetCustomisedBodyText(currentDocument.Body)
