@@ -88,7 +88,7 @@ Public Class FENSALIXColumnNameRepairer
 			End If
 		Else
 			' A match that differs only in case still takes the column's own spelling.
-			If Not String.Equals(ColumnName, foundCol.ColumnName, StringComparison.OrdinalIgnoreCase) Then
+			If Not String.Equals(ColumnName, foundCol.ColumnName, StringComparison.Ordinal) Then
 				ColumnName = foundCol.ColumnName
 			End If
 		End If
