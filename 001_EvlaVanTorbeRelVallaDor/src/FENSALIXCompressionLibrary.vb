@@ -311,7 +311,7 @@ Public Class FENSALIXCompressionLibrary
     ''' </summary>
     Public Shared ReadOnly Property Encoding() As System.Text.Encoding
         Get
-            If m_enc Is Nothing Then m_enc = New System.Text.ASCIIEncoding
+            If m_enc Is Nothing Then m_enc = New System.Text.UTF8Encoding(False)
             Return m_enc
         End Get
     End Property
