@@ -243,9 +243,6 @@ Public Class FENSALIXConfigLibrary
         FENSALIXAuthenticationLibrary.PasswordPolicy.RequireNumbers = FENSALIXDataTypeConverter.Convert(Of Boolean)(FENSALIXConfigLibrary.GetValue("RequireNumbers"))
         FENSALIXAuthenticationLibrary.PasswordPolicy.RequireSymbols = FENSALIXDataTypeConverter.Convert(Of Boolean)(FENSALIXConfigLibrary.GetValue("RequireSymbols"))
 
-        FENSALIXAuthenticationLibrary.UseLDAP = FENSALIXDataTypeConverter.Convert(Of Boolean)(FENSALIXConfigLibrary.GetValue("AuthenticateUsingLDAP"))
-        FENSALIXAuthenticationLibrary.LDAPPath = FENSALIXConfigLibrary.GetValue("LDAPServerPath")
-
         FENSALIXFeatures.MessageExpiryDays = CInt(FENSALIXConfigLibrary.GetValue("MessageExpiryDays"))
 
         ' Only a present key changes ShouldOptimiseForMSWord. Otherwise it keeps its current
@@ -517,9 +514,9 @@ Public Class FENSALIXConfigLibrary
     ''' <remarks></remarks>
     Public ReadOnly Property GetUserDefinedCommandLineArgs() As String()
         Get
-            ' With only the program path it is returned whole. Otherwise the last three are
-            ' dropped, so five arguments give the first two.
-            If CommandLineArguments.Length = 1 Then
+            ' With only the program path, or one argument after it, it is returned whole. Otherwise
+            ' the last three are dropped, so five arguments give the first two.
+            If CommandLineArguments.Length <= 2 Then
                 Return CommandLineArguments
             Else
                 Dim args(CommandLineArguments.Length - 3 - 1) As String
