@@ -188,6 +188,7 @@ Public Class FENSALIXConfiguredTaskDataSet
         'if all data view filters have been removed, make sure to remove data views too
         If Me.Filters.Rows.Count = 0 AndAlso Me.Task(0).IsNull(Me.Task.TriggerFilterDataViewIDColumn) = False Then
             Me.Task(0).TriggerFilterDataViewID = Nothing
+            Me.Task(0).TriggerAfterFilterDataViewID = Nothing
             Me.Task(0).EndEdit()
 
             For Each dbRow As DataRow In View.Select
