@@ -153,6 +153,8 @@ Public Class FENSALIXDataCachePermanentStorage
                     UpdatesTable.AcceptChanges()
                 Catch ex As Exception
                     'Swallow as all we care about here is whether it worked or not
+                    UpdatesTable.Clear()
+                    UpdatesTable.EndLoadData()
                 End Try
             End If
 
