@@ -968,10 +968,10 @@ Public Class FENSALIXDataCache
     Public Shared Property SignificantDataThreshold As Integer = 100
 
     Protected Overridable Function DoesItemContainAnySignificantDataCore(ByVal CacheItem As FENSALIXCacheItem) As Boolean
-        ' Significance is fixed at more than 100 characters of InternalData. Smaller items are
+        ' Significance is more than SignificantDataThreshold characters of InternalData. Smaller items are
         ' never counted by GetCountOfItemsThatCouldBeOptimised and never marked by
         ' OptimiseCache, however many there are.
-        Return Len(CacheItem.InternalData) > 100
+        Return Len(CacheItem.InternalData) > SignificantDataThreshold
     End Function
 
     ''' <summary>
@@ -1216,6 +1216,10 @@ Public Class FENSALIXDataCache
     Protected Overridable Sub StoreDataFromTableCore(ByVal table As FENSALIXDataTable, ByVal Params As FENSALIXDataCommandParameters, ByVal DBInfo As FENSALIXDatabaseConnectInfo)
 
         Dim CacheLevel As CacheLevel = GetCacheLevel(Params, table, False, DBInfo)
+        If (DBInfo Is Nothing) AndAlso (CacheLevel <> CacheLevel.Never) Then
+            DBInfo = FENSALIXDataCache.GetDatabaseConnectInfo(table)
+            CacheLevel = GetCacheLevel(Params, table, False, DBInfo)
+        End If
 
         ' OnlyEmptyResults stores a table only when it has no rows. Every other level stores
         ' whatever the table holds.
