@@ -79,7 +79,7 @@ Public Class FENSALIXDataSerializationLibrary
         Writer.WriteLine()
 
         If ShouldRecordChanges Then
-            For Each row As DataRow In table.Select("", "", DataViewRowState.None)
+            For Each row As DataRow In table.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted)
                 Select Case row.RowState
                     Case DataRowState.Added
                         If row.HasVersion(DataRowVersion.Current) Then
@@ -114,7 +114,7 @@ Public Class FENSALIXDataSerializationLibrary
     ''' "512&lt;US&gt;16&lt;US&gt;..." (Current, Modified).
     ''' </summary>
     Private Shared Sub WriteRowData(ByVal Writer As TextWriter, ByVal Row As DataRow, ByVal cols As IEnumerable(Of DataColumn), ByVal RowVersion As DataRowVersion, ByVal RowState As Nullable(Of DataRowState))
-        If Row Is Nothing OrElse Row.RowState = DataRowState.Deleted Then
+        If Row Is Nothing Then
             Exit Sub
         End If
         Dim first As Boolean
@@ -239,7 +239,9 @@ Public Class FENSALIXDataSerializationLibrary
 
             line = Reader.ReadLine()
         End While
-        table.AcceptChanges()
+        If HeadersFields Is Nothing OrElse HeadersFields(0) <> "_RowVersion" Then
+            table.AcceptChanges()
+        End If
 
         'Mark DataTable as “loaded”, if DataSet is not present, otherwise DataSet code is responsible for calling EndLoadData()
         If table.DataSet Is Nothing Then
@@ -274,9 +276,11 @@ Public Class FENSALIXDataSerializationLibrary
                         Exit Select
                     Case Else
                         Dim Value As Object = GetValueFromString(strValue, col.DataType)
-                        ' Null results are not assigned, so the column keeps its default value.
+                        ' Null results are not assigned to a new row, so the column keeps its default value.
                         If Value Is Nothing = False Then
                             row(col) = Value
+                        ElseIf row.RowState <> DataRowState.Detached Then
+                            row(col) = DBNull.Value
                         End If
                 End Select
             End If
