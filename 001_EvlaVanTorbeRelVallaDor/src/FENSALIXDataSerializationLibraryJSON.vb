@@ -62,8 +62,9 @@ Public Class FENSALIXDataSerializationLibraryJSON
                 ' table stays trimmed after serializing.
                 RemoveColumnsNotNeededInJSONResponse(o)
             ElseIf ds IsNot Nothing Then
-                For Each t As FENSALIXDataTable In ds.Tables
-                    RemoveColumnsNotNeededInJSONResponse(t)
+                For Each dt As DataTable In ds.Tables
+                    Dim t As FENSALIXDataTable = TryCast(dt, FENSALIXDataTable)
+                    If t IsNot Nothing Then RemoveColumnsNotNeededInJSONResponse(t)
                 Next
             End If
         End If
@@ -332,7 +333,7 @@ Public Class FENSALIXDataSerializationLibraryJSON
         lstDisjointTables.Remove(t0)
 
         For Each tbl As DataTable In lstDisjointTables
-            Dim nt As FENSALIXDataTable = TryCast(tbl, FENSALIXDataTable)
+            Dim nt As DataTable = tbl
 
             ' Each unrelated table is written as an array property named after the table, holding
             ' all its rows.
@@ -359,7 +360,7 @@ Public Class FENSALIXDataSerializationLibraryJSON
     ''' <param name="tbl"></param>
     ''' <remarks></remarks>
     Public Shared Sub WriteJson_DataRow_ChildData_NotInRelations(ByVal writer As JsonWriter, ByVal serializer As JsonSerializer, ByVal tbl As DataTable, ByVal ds As FENSALIXDataSet)
-        Dim nt As FENSALIXDataTable = TryCast(tbl, FENSALIXDataTable)
+        Dim nt As DataTable = tbl
         ' Writes every row of tbl as an array property named after the table; ds is not used here.
         writer.WritePropertyName(nt.TableName)
         writer.WriteStartArray()
