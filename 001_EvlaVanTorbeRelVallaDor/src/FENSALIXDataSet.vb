@@ -212,9 +212,10 @@ Partial Public Class FENSALIXDataSet
                 objNewDataSet = MyBase.Copy
             Catch ex As Exception
                 Throw
+            Finally
+                EndLoadData()
             End Try
 
-            EndLoadData()
 
             For Each CurTable As Object In objNewDataSet.Tables
                 Dim NewDSTable As FENSALIXDataTable = TryCast(CurTable, FENSALIXDataTable)
@@ -962,6 +963,7 @@ Partial Public Class FENSALIXDataSet
             OldEnforceConstraints = EnforceConstraints
             EnforceConstraints = False
 
+            Try
             Using TS As New FENSALIXTransactionScope()
 
                 JustBeforeSaveTableData()
@@ -999,12 +1001,14 @@ Partial Public Class FENSALIXDataSet
             End Using
             'Changes are not accepted automatically after saving
 
+            Finally
             Try
                 ' A failure to re-enable constraints is logged, not thrown, so Save still
                 ' returns normally.
                 EnforceConstraints = OldEnforceConstraints
             Catch ex As Exception
                 WriteException(ex)
+            End Try
             End Try
         End Using
     End Sub
@@ -1301,7 +1305,7 @@ Partial Public Class FENSALIXDataSet
     End Function
 
     Public Overridable Function FindTableByDataSourceName(DataSourceName As String) As FENSALIXDataTable
-        For Each RawTable As FENSALIXDataTable In Me.Tables
+        For Each RawTable As DataTable In Me.Tables
             Dim TableToFilterBy As FENSALIXDataTable = TryCast(RawTable, FENSALIXDataTable)
             If TableToFilterBy IsNot Nothing Then
                 If String.Equals(TableToFilterBy.DataSourceName, DataSourceName, StringComparison.OrdinalIgnoreCase) Then Return TableToFilterBy
@@ -1363,8 +1367,9 @@ Partial Public Class FENSALIXDataSet
 #Region "Summarise Changes for notification purposes"
     Public Overridable Function SummariseChanges() As String
         Dim Summary As New System.Text.StringBuilder
-        For Each Table As FENSALIXDataTable In Me.Tables
-            AddSummaryForDataTableChanges(Summary, Table)
+        For Each CurTable As DataTable In Me.Tables
+            Dim Table As FENSALIXDataTable = TryCast(CurTable, FENSALIXDataTable)
+            If Table IsNot Nothing Then AddSummaryForDataTableChanges(Summary, Table)
         Next
         Return Summary.ToString()
     End Function
@@ -1392,8 +1397,8 @@ Partial Public Class FENSALIXDataSet
         Dim lstTables As New List(Of FENSALIXDataTable)
         Dim foundParent As Boolean = False
         For Each rel As DataRelation In GetRelationsInInsertOrder()
-            If rel.ParentTable.TableName = ChildTable.TableName OrElse foundParent = False Then
-                Dim ChildTable2 As FENSALIXDataTable = TryCast(rel.ChildTable, FENSALIXDataTable)
+            If rel.ChildTable.TableName = ChildTable.TableName OrElse foundParent Then
+                Dim ChildTable2 As FENSALIXDataTable = TryCast(rel.ParentTable, FENSALIXDataTable)
                 If ChildTable2 IsNot Nothing AndAlso ChildTable2 IsNot ChildTable Then lstTables.Add(ChildTable2)
             End If
         Next
