@@ -49,6 +49,7 @@ Public Class FENSALIXDataSetConverter
 
       ElseIf reader.TokenType = Newtonsoft.Json.JsonToken.StartObject Then
 
+        Dim startDepth As Integer = reader.Depth
         reader.Read()
         ' This 'GoTo' turned out to be a lot faster than my 'TempList'
         GoTo CheckForObjectToRead
@@ -91,7 +92,7 @@ LoopStart:
         End If
 
         ' This is so we can keep reading and loop :)
-        Do While reader.TokenType <> JsonToken.PropertyName AndAlso reader.TokenType <> JsonToken.None
+        Do While reader.TokenType <> JsonToken.PropertyName AndAlso reader.TokenType <> JsonToken.None AndAlso Not (reader.TokenType = JsonToken.EndObject AndAlso reader.Depth = startDepth)
           reader.Read()
         Loop
 
