@@ -72,10 +72,10 @@ Public Class FENSALIXDataSourceDataSetEditable
 			FENSALIXMetaData.EnsureDataSourceOptionsAreCreated(gID.Value, Nothing)
 			Me.LoadRelatedChildData(Me.DataSource)
 		Else
-			For Each r In Me.DataSourceColumnOptions
+			For Each r In Me.DataSourceColumnOptions.Select()
 				r.Delete()
 			Next
-			For Each r In Me.DataSourceOptions
+			For Each r In Me.DataSourceOptions.Select()
 				r.Delete()
 			Next
 		End If
@@ -277,14 +277,14 @@ Public Class FENSALIXDataSourceDataSetEditable
 					cRow.DBIsRequired = False
 					cRow.IsAutonumber = False
 					cRow.IsPrimaryKey = False
-					cRow.ColumnExpressionText = Nothing
-
-				Case ColumnType.LinkedColumn
 					cRow.LinkColumnToUseFromLinkedTable = Nothing
 					cRow.LinkDatabaseName = Nothing
 					cRow.LinkKeyColumnFromThisDataSource = Nothing
 					cRow.LinkKeyColumnInLinkedTable = Nothing
 					cRow.LinkLinkedTable = Nothing
+
+				Case ColumnType.LinkedColumn
+					cRow.ColumnExpressionText = Nothing
 					cRow.DBIsRequired = False
 					cRow.IsAutonumber = False
 					cRow.IsPrimaryKey = False
