@@ -50,7 +50,7 @@ Public Class FENSALIXDataTableConverter
       ' This form matches what WriteJson produces when NeedsToWriteTableObject is True.
       If reader.TokenType = JsonToken.PropertyName Then
         TableName = CStr(reader.Value)
-        Dim userprops = ParentRow.Table.UserProps
+        Dim userprops = If(ParentRow IsNot Nothing, ParentRow.Table.UserProps, Nothing)
         dt = FENSALIXDataTableFactory.CreateDataTable(FENSALIXMetaData.FindDataSource(TableName, Nothing, userprops, Nothing))
         reader.Read()
       Else
@@ -294,7 +294,7 @@ Public Class FENSALIXDataTableConverter
         If rel IsNot Nothing Then
           dt2 = TryCast(dt.DataSet.FindTableByTableName(rel.ChildTable.TableName), FENSALIXDataTable)
           If dt2 IsNot Nothing Then
-            dsudl = ds.FindDataSourceLink(rel.ChildTable.TableName, False, False)
+            If ds IsNot Nothing Then dsudl = ds.FindDataSourceLink(rel.ChildTable.TableName, False, False)
             PropertyName = dt2.TableName
           End If
         End If
@@ -312,7 +312,11 @@ Public Class FENSALIXDataTableConverter
             dsds = FENSALIXMetaData.FindDataSource(dsudl.ChildDataSourceID.GetValueOrDefault, ds.UserProps, Nothing)
           End If
         Else
-          dsds = FENSALIXMetaData.FindDataSource(PropertyName, Nothing, ds.UserProps, Nothing)
+          If ds IsNot Nothing Then
+            dsds = FENSALIXMetaData.FindDataSource(PropertyName, Nothing, ds.UserProps, Nothing)
+          Else
+            dsds = FENSALIXMetaData.FindDataSource(PropertyName, Nothing, dt.UserProps, Nothing)
+          End If
         End If
         If dsds IsNot Nothing Then
           ' A table already in the set for that data source is reused, so sibling rows add to
