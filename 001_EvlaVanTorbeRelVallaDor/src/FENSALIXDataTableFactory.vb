@@ -10,9 +10,9 @@ Public Class FENSALIXCaseInsensitiveEqualityComparer
 	End Function
 
 	Public Overloads Function GetHashCode(obj As String) As Integer Implements IEqualityComparer(Of String).GetHashCode
-		' Hashing the lowercased text keeps names that differ only in case in the same bucket,
+		' Hashing with the ordinal ignore-case rule keeps names that differ only in case in the same bucket,
 		' matching Equals. A Nothing key throws here.
-		Return obj.ToString().ToLower().GetHashCode()
+		Return StringComparer.OrdinalIgnoreCase.GetHashCode(obj)
 	End Function
 End Class
 
