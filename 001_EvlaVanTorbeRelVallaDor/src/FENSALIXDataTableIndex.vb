@@ -43,8 +43,18 @@ Public Class FENSALIXDataTableIndex(Of R As DataRow, K)
       If e.Action = DataRowAction.Add Then
         If Not Me.m_Index Is Nothing Then
           Dim row As R = DirectCast(e.Row, R)
-          ' Dictionary.Add throws if another row already has this key.
-          Me.m_Index.Add(Me.GetKeyValue(row), row)
+          ' A null key, or a key that another row already has, cannot be indexed, so the index
+          ' no longer reflects the table.
+          If row.IsNull(Me.m_col) Then
+            Me.IndexIsValid = False
+          Else
+            Dim KeyValue As K = Me.GetKeyValue(row)
+            If Me.m_Index.ContainsKey(KeyValue) Then
+              Me.IndexIsValid = False
+            Else
+              Me.m_Index.Add(KeyValue, row)
+            End If
+          End If
         End If
       ElseIf e.Action = DataRowAction.Change Then
         Dim row As R = DirectCast(e.Row, R)
@@ -65,6 +75,9 @@ Public Class FENSALIXDataTableIndex(Of R As DataRow, K)
             Dim oldValue As K = objOriginalValue
             'Remove the old value from the index.
             If oldValue IsNot Nothing Then
+              If Not Me.IsCaseSensitive Then
+                oldValue = Me.MakeValueCaseInsensitive(oldValue)
+              End If
               Me.m_Index.Remove(oldValue)
             End If
             'Add the row.
@@ -101,6 +114,7 @@ Public Class FENSALIXDataTableIndex(Of R As DataRow, K)
     If Not Me.m_Index Is Nothing Then
       Me.m_Index = Nothing
     End If
+    Me.m_blnIndexIsValid = False
   End Sub
 #End Region
 
