@@ -450,14 +450,15 @@ Public Class FENSALIXDataTableValidation
 
                 Dim dstFilter As FENSALIXDataViewDataSet = dstDataValidationRule.GetDataViewForValidationRule(dvrRow)
                 If dstFilter IsNot Nothing AndAlso dstFilter.Filters.Count > 0 Then
+                    Dim arrInvalidRows As DataRow()
                     If dvrRow.TypeOfFilteringToUse.HasValue = False OrElse dvrRow.TypeOfFilteringToUse.Value = DataFilteringType.ADO_NET_InMemory Then
-                        ' InvalidRows is assigned here and read by the loop just below, so the
+                        ' arrInvalidRows is assigned here and read by the loop just below, so the
                         ' rows checked belong to the current rule only.
-                        InvalidRows = ADONetFiltering(Table, dstFilter, dvrRow, OptionalIndividualRow)
+                        arrInvalidRows = ADONetFiltering(Table, dstFilter, dvrRow, OptionalIndividualRow)
                     Else
-                        InvalidRows = SQLFiltering(Table, dstFilter, dvrRow, OptionalIndividualRow)
+                        arrInvalidRows = SQLFiltering(Table, dstFilter, dvrRow, OptionalIndividualRow)
                     End If
-                    For Each dr As FENSALIXDataRow In InvalidRows
+                    For Each dr As FENSALIXDataRow In arrInvalidRows
                         Dim blnAdd As Boolean = False
 
                         If dr.RowState = DataRowState.Added Then
@@ -516,6 +517,7 @@ Public Class FENSALIXDataTableValidation
     ''' is rethrown as a business exception naming the rule.
     ''' </summary>
     Public Shared Function ADONetFiltering(ByVal Table As FENSALIXDataTable, ByVal dstFilter As FENSALIXDataViewDataSet, ByVal dvrRow As FENSALIX_DataValidationRuleRow, ByVal OptionalIndividualRow As FENSALIXDataRow) As DataRow()
+        Dim arrRows As DataRow() = Nothing
         Try
             Dim strFilter As String = dstFilter.GetADONETWhereClause()
             Dim strWhole As StringBuilder = New StringBuilder(Len(strFilter) + 2)
@@ -537,12 +539,13 @@ Public Class FENSALIXDataTableValidation
             'an OR statement has lower priority than an AND statement and this message will add ' AND ' on
             'the end of the filter
             strWhole.Insert(0, "(").Append(")")
-            InvalidRows = Table.Select(strWhole.ToString, "", DataViewRowState.CurrentRows)
+            arrRows = Table.Select(strWhole.ToString, "", DataViewRowState.CurrentRows)
+            InvalidRows = arrRows
         Catch ex As Exception
             Throw New FENSALIXBusinessException(String.Format("Error encountered whilst processing Administrator Specified validation rules: '{0}' (Validation Rule: '{1}')",
                 ex.Message, dvrRow.MessageText), ex)
         End Try
-        Return InvalidRows
+        Return arrRows
     End Function
 
     ''' <summary>
@@ -554,6 +557,7 @@ Public Class FENSALIXDataTableValidation
     Public Shared Function SQLFiltering(ByVal Table As FENSALIXDataTable, ByVal dstFilter As FENSALIXDataViewDataSet, ByVal dvrRow As FENSALIX_DataValidationRuleRow, ByVal OptionalIndividualRow As FENSALIXDataRow) As DataRow()
         Dim lang As CCCSQLLanguageWriter = Table.TableAdapter.SQLLanguageWriter
         Dim blnHasBrokenRule As Boolean = False
+        Dim arrRows As DataRow() = New DataRow() {}
 
         'Note: In SQL Filtering, if one broken rule is true for whole table, no row is added to broken rules even if
         'that row has the error. In ADO.NET filtering, each row is checked and invalid rows gets added to the broken rule list
@@ -619,14 +623,15 @@ Public Class FENSALIXDataTableValidation
                         lstRows.Add(Row)
                     End If
                 Next
-                InvalidRows = lstRows.ToArray()
+                arrRows = lstRows.ToArray()
+                InvalidRows = arrRows
             End If
         Catch ex As Exception
             Throw New FENSALIXBusinessException(String.Format("Error encountered whilst processing Administrator Specified validation rules: '{0}' (Validation Rule: '{1}')",
                 ex.Message, dvrRow.MessageText), ex)
         End Try
 
-        Return InvalidRows
+        Return arrRows
     End Function
 
     ''' <summary>
