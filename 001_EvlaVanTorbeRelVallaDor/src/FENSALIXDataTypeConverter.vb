@@ -207,7 +207,7 @@ Public Class FENSALIXDataTypeConverter
         ' Strings are enumerable as characters, so they're excluded here and split on commas
         ' instead, e.g. "1,2,3" gives three elements.
         If SourceValue.GetType IsNot GetType(String) AndAlso SourceValue.GetType.GetInterface(GetType(IEnumerable).FullName) IsNot Nothing Then
-            Values = TryCast(SourceValue, Object())
+            Values = CType(SourceValue, IEnumerable).Cast(Of Object)().ToArray()
         Else
             Dim strValue As String = SourceValue.ToString
             DestinationType.GetInterface(GetType(IEnumerable).FullName)
@@ -302,7 +302,7 @@ Public Class FENSALIXDataTypeConverter
                 If DestinationType.GetInterface(GetType(IEnumerable).FullName) IsNot Nothing Then
                     objNewValue = FENSALIXDataTypeConverter.ConvertToIEnumerable(SourceValue, DestinationType)
                 Else
-                    objNewValue = ConvertCore(SourceValue, SourceType, UnderlyingType)
+                    objNewValue = System.Convert.ChangeType(SourceValue, DestinationType, Globalization.CultureInfo.CurrentCulture)
                 End If
             End If
         ElseIf DestinationType.IsEnum Then
