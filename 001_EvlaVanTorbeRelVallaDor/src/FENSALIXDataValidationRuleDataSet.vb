@@ -93,7 +93,7 @@ Public Class FENSALIXDataValidationRuleDataSet
         For Each FilterRow As FENSALIX_DataView_FilterExpressionRow In Me.Filters.SelectOrdered(DataViewID)
             FilterRow.Delete()
         Next
-        For Each ViewRow As FENSALIX_DataViewRow In Me.View
+        For Each ViewRow As FENSALIX_DataViewRow In Me.View.Select()
             If ViewRow.DataViewID = DataViewID Then ViewRow.Delete()
         Next
     End Sub
@@ -247,7 +247,7 @@ Public Class FENSALIXDataValidationRuleDataSet
                 End If
                 If DataViewID <> Guid.Empty Then
                     Dim OriginalDataViewRow As FENSALIX_DataViewRow = Me.View.FindByDataViewID(DataViewID)
-                    If OriginalDataViewRow IsNot Nothing Then
+                    If OriginalDataViewRow IsNot Nothing AndAlso modRow.RowState <> DataRowState.Deleted Then
                         modRow.DataviewID = OriginalDataViewRow.DataViewID
                         ' The view takes the rule's IsFixed value so both are saved with the same
                         ' setting.
