@@ -221,7 +221,7 @@ Public Class FENSALIXDataViewValidationLibrary
         ' Try in two different ways to make the criteria valid.
         cmd.CommandText = SQL_WithSingleTestCriteriaVals
         ex = ValidateDataView_FilterRowRunSQL(dt, View, cmd, ReportViewBelongsTo, Rules)
-        If Len(ex) = 0 AndAlso Not String.Equals(SQL_WithSingleTestCriteriaVals, SQL_BlankSearchValues, StringComparison.OrdinalIgnoreCase) Then
+        If Len(ex) > 0 AndAlso Not String.Equals(SQL_WithSingleTestCriteriaVals, SQL_BlankSearchValues, StringComparison.OrdinalIgnoreCase) Then
             cmd.CommandText = SQL_BlankSearchValues
             ex = ValidateDataView_FilterRowRunSQL(dt, View, cmd, ReportViewBelongsTo, Rules)
             SQLCriteriaValues = ReportViewBelongsTo.ReplaceCriteriaValueTags(WhereClause, Nothing, Nothing, FENSALIXReportDataSet.ValuesToUse.BlankValueIfPossible)
