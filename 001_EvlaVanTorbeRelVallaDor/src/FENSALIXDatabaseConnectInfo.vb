@@ -91,7 +91,7 @@ Public Class FENSALIXDatabaseConnectInfo
              ", ServerName:" & ServerName &
              ", UseTrustedConnection:" & UseTrustedConnection.ToString &
              ", UserName:" & LoginName &
-             ", Password:" & Password &
+             ", Password:********" &
              ", Provider:" & m_ProviderName
         End Get
     End Property
@@ -332,7 +332,7 @@ Public Class FENSALIXDatabaseConnectInfo
     ''' Hashes the same key that GetIsForSameDatabase compares.
     ''' </summary>
     Public Overrides Function GetHashCode() As Integer
-        Return (GetUniqueString.GetHashCode())
+        Return StringComparer.OrdinalIgnoreCase.GetHashCode(GetUniqueString())
     End Function
 
     ''' <summary>
@@ -425,6 +425,7 @@ Public Class FENSALIXDatabaseConnectInfo
     Public Sub New(ByVal DBInfoToCopyFrom As FENSALIXDatabaseConnectInfo)
         Me.New(DBInfoToCopyFrom.LogicalDatabaseName, DBInfoToCopyFrom.ServerName, DBInfoToCopyFrom.PhysicalDatabaseName, _
             DBInfoToCopyFrom.UseTrustedConnection, DBInfoToCopyFrom.LoginName, DBInfoToCopyFrom.Password)
+        Me.m_blnPasswordBeenDecrypted = True
         Me.SupportsReports = DBInfoToCopyFrom.SupportsReports
         Me.SupportsTasks = DBInfoToCopyFrom.SupportsTasks
         Me.CanWriteAuditTrail = DBInfoToCopyFrom.CanWriteAuditTrail
@@ -658,11 +659,11 @@ Public Class FENSALIXDatabaseConnectInfo
             Else
                 Dim ExecuteScalarResult As Integer
                 Try
-                    ' Any exception counts as 0, so the result is cached as False for the life
-                    ' of this instance.
+                    ' Any exception answers False for this call only; nothing is cached, so a
+                    ' later call queries again.
                     ExecuteScalarResult = CommandLib.CommandExecuteScalar(Of Integer)(CommandParams)
                 Catch ex As Exception
-                    ExecuteScalarResult = 0
+                    Return False
                 End Try
                 ' Only a count of exactly 1 means the SnapshotID column exists on
                 ' _FENSALIX_DataSource_OfflineInfo.
@@ -751,6 +752,7 @@ Public Class FENSALIXDatabaseConnectInfo
             NewDBInfo = New FENSALIXDatabaseConnectInfo(DBInfoOriginal.LogicalDatabaseName,
                                                 NewServerName,
                                                 NewDBName, DBInfoOriginal.UseTrustedConnection, DBInfoOriginal.LoginName, DBInfoOriginal.Password)
+            NewDBInfo.m_blnPasswordBeenDecrypted = True
             NewDBInfo.ProviderName = DBInfoOriginal.ProviderName
             NewDBInfo.SupportsReports = DBInfoOriginal.SupportsReports
             NewDBInfo.SupportsTasks = DBInfoOriginal.SupportsTasks
