@@ -20,7 +20,9 @@ Public Class FENSALIXDatabaseConnectInfoList
         Get
             If m_lstDBInfos Is Nothing Then
                 SyncLock m_lstDBInfoLock
-                    m_lstDBInfos = New List(Of FENSALIXDatabaseConnectInfo)()
+                    If m_lstDBInfos Is Nothing Then
+                        m_lstDBInfos = New List(Of FENSALIXDatabaseConnectInfo)()
+                    End If
                 End SyncLock
             End If
             Return (m_lstDBInfos)
@@ -30,7 +32,9 @@ Public Class FENSALIXDatabaseConnectInfoList
         Get
             If m_lstDisabledDBInfos Is Nothing Then
                 SyncLock m_lstDBInfoLock
-                    m_lstDisabledDBInfos = New List(Of FENSALIXDatabaseConnectInfo)()
+                    If m_lstDisabledDBInfos Is Nothing Then
+                        m_lstDisabledDBInfos = New List(Of FENSALIXDatabaseConnectInfo)()
+                    End If
                 End SyncLock
             End If
             Return (m_lstDisabledDBInfos)
@@ -322,11 +326,13 @@ Public Class FENSALIXDatabaseConnectInfoList
     Public Shared Function FindDatabaseConnectInfoForPhysicalDBName(ByVal PhysicalDatabaseName As String) As FENSALIXDatabaseConnectInfo
         CheckInitialised()
 
-        For Each DatabaseInfo As FENSALIXDatabaseConnectInfo In DatabaseConnectInfoList
-            If String.Equals(DatabaseInfo.PhysicalDatabaseName, PhysicalDatabaseName, StringComparison.OrdinalIgnoreCase) Then
-                Return DatabaseInfo
-            End If
-        Next
+        SyncLock m_lstDBInfoLock
+            For Each DatabaseInfo As FENSALIXDatabaseConnectInfo In DatabaseConnectInfoList
+                If String.Equals(DatabaseInfo.PhysicalDatabaseName, PhysicalDatabaseName, StringComparison.OrdinalIgnoreCase) Then
+                    Return DatabaseInfo
+                End If
+            Next
+        End SyncLock
 
         Return Nothing
     End Function
@@ -515,6 +521,7 @@ Public Class FENSALIXDatabaseConnectInfoList
             Dim lstDBInfos As New List(Of FENSALIXDatabaseConnectInfo)
             lstDBInfos.Clear()
 
+            SyncLock m_lstDBInfoLock
             If (IncludeSystemDatabases) Then
                 For Each DBInfo As FENSALIXDatabaseConnectInfo In DatabaseConnectInfoList
                     If DBInfo.IsSystem Then
@@ -530,6 +537,7 @@ Public Class FENSALIXDatabaseConnectInfoList
                     End If
                 Next
             End If
+            End SyncLock
 
             DBInfos = lstDBInfos.ToArray()
         End If
@@ -613,7 +621,9 @@ Public Class FENSALIXDatabaseConnectInfoList
     ''' resolvable.
     ''' </summary>
     Public Shared Sub Clear()
-        DatabaseConnectInfoList.Clear()
+        SyncLock m_lstDBInfoLock
+            DatabaseConnectInfoList.Clear()
+        End SyncLock
     End Sub
 
     Public Shared Sub Remove(ByVal DBInfo As FENSALIXDatabaseConnectInfo)
