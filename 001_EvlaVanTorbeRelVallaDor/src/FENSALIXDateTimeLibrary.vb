@@ -74,7 +74,7 @@ Public Class FENSALIXDateTimeLibrary
             m_dtDateTimeOverride = value
             ' This offset is the one in force now, not on the override date. For example, at
             ' UTC+1 an override of 12:00 gives a UTC override of 11:00.
-            Dim tsDifference As TimeSpan = DateTime.Now.Subtract(DateTime.UtcNow)
+            Dim tsDifference As TimeSpan = TimeZoneInfo.Local.GetUtcOffset(DateTime.UtcNow)
             If value.HasValue Then
                 UtcDateTimeOverride = value.Value.Subtract(tsDifference)
             Else
