@@ -211,7 +211,7 @@ Public Class FENSALIXDevelStartupOptions
       MyList.Add("DBUserName" & ":" & DatabaseConnectionsUserNameOverride)
     End If
     If Len(DatabaseConnectionsPasswordOverride) > 0 Then
-      MyList.Add("DBPassword" & ":" & DatabaseConnectionsPasswordOverride)
+      MyList.Add("DBPassword" & ":" & "*****")
     End If
     If Len(DBNameMainOverride) > 0 Then
       MyList.Add("DBNameMain" & ":" & DBNameMainOverride)
