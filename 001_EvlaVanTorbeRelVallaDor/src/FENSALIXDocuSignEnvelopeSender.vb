@@ -103,7 +103,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
         Catch ex As Exception
 
             If Not IsSecondAttempt Then
-                ConfigureAPI(True)
+                Return ConfigureAPI(True)
             End If
             Throw New FENSALIXMessageSendingFailedException(ex.Message, ex)
 
@@ -148,6 +148,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
 
             If Not IsSecondAttempt Then
                 AccessToken(True)
+                Return
             End If
             Throw New FENSALIXMessageSendingFailedException(ex.Message, ex)
 
@@ -450,15 +451,20 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
                     ' FileMode.Create overwrites any earlier file with the same document name.
                     attachemntPath = Path.GetTempPath() & doc.Name & ".pdf"
 
-                    fileStream = New FileStream(attachemntPath, FileMode.Create)
+                    Try
+                        fileStream = New FileStream(attachemntPath, FileMode.Create)
 
-                    ' Rewinds the stream so the copy starts from the first byte.
-                    download.Seek(0, SeekOrigin.Begin)
-                    download.CopyTo(fileStream)
-                    fileStream.Close()
-                    fileStream.Dispose()
-                    download.Close()
-                    download.Dispose()
+                        ' Rewinds the stream so the copy starts from the first byte.
+                        download.Seek(0, SeekOrigin.Begin)
+                        download.CopyTo(fileStream)
+                    Finally
+                        If fileStream IsNot Nothing Then
+                            fileStream.Close()
+                            fileStream.Dispose()
+                        End If
+                        download.Close()
+                        download.Dispose()
+                    End Try
                 End If
 
             Next
