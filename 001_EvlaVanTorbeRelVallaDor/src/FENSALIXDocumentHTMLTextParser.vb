@@ -49,9 +49,10 @@ Public Class FENSALIXDocumentHTMLTextParser : Inherits FENSALIXDocumentXMLParser
 
 	Public Overrides Function FixValueFormatting(ByVal ValueText As String) As String
 		Dim strRet As String = MyBase.FixValueFormatting(ValueText)
-		'Need to handle standalone LFs in HTML as these are treated as whitespace - replace pairs of LF and CR w/ break
+		'Need to handle standalone LFs in HTML as these are treated as whitespace - replace pairs of LF and CR, and standalone LFs, w/ break
 		'Clearing preceeeding/suffixed CRs for each LF unecessary - as these are suppressed
 		strRet = strRet.Replace(vbCrLf, "<br />")
+		strRet = strRet.Replace(vbLf, "<br />")
 		Return strRet
 	End Function
 End Class
