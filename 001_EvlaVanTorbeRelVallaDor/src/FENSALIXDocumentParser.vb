@@ -22,6 +22,7 @@ Public MustInherit Class FENSALIXDocumentParser
             'We have a width and/or height
             If (ImageData IsNot Nothing) AndAlso (ImageData.Length > 0) Then
                 Dim Image As Image = Image.FromStream(New MemoryStream(ImageData))
+                Try
 
                 Dim Output As New MemoryStream
                 Dim NewWidth As Integer = 0
@@ -47,9 +48,14 @@ Public MustInherit Class FENSALIXDocumentParser
                 ' A computed length of 0 skips the resize, but the bytes below still come from
                 ' GetByteArrayFromImage.
                 If (NewWidth > 0) AndAlso (NewHeight > 0) Then
-                    Image = New Bitmap(Image, NewWidth, NewHeight)
+                    Dim Original As Image = Image
+                    Image = New Bitmap(Original, NewWidth, NewHeight)
+                    Original.Dispose()
                 End If
                 ImageData = FENSALIXImageLibrary.GetByteArrayFromImage(Image)
+                Finally
+                    Image.Dispose()
+                End Try
             End If
         End If
 
