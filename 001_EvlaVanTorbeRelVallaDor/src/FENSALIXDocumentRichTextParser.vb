@@ -335,7 +335,7 @@ Public Class FENSALIXDocumentRichTextParser
                         Case Else
                             'we may need to convert amonst other things: &  < > and ASC>127 values
                             'The code below will add on average 3 characters to the value - in the conversaion, but is soo much quicker
-                            sbResult.Append("\'" & Hex(Asc(ValueText(intPos))))
+                            sbResult.Append("\'" & Hex(Asc(ValueText(intPos))).PadLeft(2, "0"c))
                     End Select
 
                     ' The next plain run starts after the escaped character, or after the LF when
@@ -364,14 +364,14 @@ Public Class FENSALIXDocumentRichTextParser
         ImageData = ResizeImageIfNeeded(ImageData, Width, Height)
 
         Try
-            Dim objImage As Image = Image.FromStream(New System.IO.MemoryStream(ImageData))
-            Dim ms As New System.IO.MemoryStream()
+            Using objStream As New System.IO.MemoryStream(ImageData), objImage As Image = Image.FromStream(objStream), ms As New System.IO.MemoryStream()
 
             SaveJPGWithCompressionSetting(objImage, ms, 100)
 
             ' Doubled braces are literal braces in String.Format. The picture data is written as
             ' hex digits.
             Return String.Format("{{\pict\jpegblip {0}}}", ByteArrayToHexString(ms.ToArray()))
+            End Using
 
         Catch ex As Exception
             ' Failures are returned as visible text in the document rather than thrown.
