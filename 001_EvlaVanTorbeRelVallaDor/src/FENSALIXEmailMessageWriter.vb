@@ -46,9 +46,9 @@ Public Class FENSALIXEmailMessageWriter
                                        UseUserSignature As Boolean,
                                        UseGlobalSignature As Boolean
                                       )
+        InitialiseForProcessing(MessageDefinition, UserViewReport, UserViewDataSource)
         Me.UseUserSignature = UseUserSignature
         Me.UseGlobalSignature = UseGlobalSignature
-        InitialiseForProcessing(MessageDefinition, UserViewReport, UserViewDataSource)
     End Sub
 
     Public Overrides Sub InitialiseForProcessing(MessageDefinition As FENSALIXReportDataSet,
@@ -528,7 +528,7 @@ Public Class FENSALIXEmailMessageWriter
     End Sub
 
     Public Shared Sub SendAdHocEmail(ToAddress As String, FromAddress As String, CCAddress As String, BCCAddress As String, Subject As String, Message As String, MessageName As String, EmailBodyFormat As TextFormat, strAttachmentToAdd As String)
-        SendAdHocEmail(ToAddress, FromAddress, CCAddress, BCCAddress, Subject, Message, Nothing, EmailBodyFormat, strAttachmentToAdd, Nothing)
+        SendAdHocEmail(ToAddress, FromAddress, CCAddress, BCCAddress, Subject, Message, MessageName, EmailBodyFormat, strAttachmentToAdd, Nothing)
     End Sub
 
     Public Shared Sub SendAdHocEmail(ToAddress As String, FromAddress As String, CCAddress As String, BCCAddress As String, Subject As String, Message As String, MessageName As String, EmailBodyFormat As TextFormat, strAttachmentToAdd As String, QueuedTaskID As Guid?)
