@@ -266,7 +266,7 @@ Public Class FENSALIXEmailSMTP
 
     ''' <summary>
     ''' The value is trimmed and upper-cased before matching. Selecting BigEndianUnicode needs the
-    ''' exact text BIGEDIANUNICODE. Empty or unrecognised values fall back to Encoding.Default,
+    ''' text BIGENDIANUNICODE or BIGEDIANUNICODE. Empty or unrecognised values fall back to Encoding.Default,
     ''' which on .NET Framework is the system ANSI code page.
     ''' </summary>
     Protected Overridable Function GetEncodingFromConfig() As Text.Encoding
@@ -274,7 +274,7 @@ Public Class FENSALIXEmailSMTP
         If Len(Encoding) > 0 Then
             Select Case Encoding
                 Case "ASCII" : Return System.Text.Encoding.ASCII
-                Case "BIGEDIANUNICODE" : Return System.Text.Encoding.BigEndianUnicode
+                Case "BIGEDIANUNICODE", "BIGENDIANUNICODE" : Return System.Text.Encoding.BigEndianUnicode
                 Case "UNICODE" : Return System.Text.Encoding.Unicode
                 Case "UTF32" : Return System.Text.Encoding.UTF32
                 Case "UTF7" : Return System.Text.Encoding.UTF7
@@ -539,9 +539,10 @@ Public Class FENSALIXEmailSMTP
                         tw.WriteLine(ex.Message)
                         tw.WriteLine("-----------------------------")
                         tw.Flush()
-                        ' BinaryWriter.Write(String) writes a length prefix before the UTF-8 text,
-                        ' so the error file starts with one or more length bytes.
-                        bw.Write(tw.ToString)
+                        ' The text is written as raw UTF-8 bytes, so the error file has no
+                        ' length prefix.
+                        Dim bytError() As Byte = System.Text.Encoding.UTF8.GetBytes(tw.ToString)
+                        bw.Write(bytError, 0, bytError.Length)
                     End Using
                     strFileOnlyName = String.Format("{0}_Error.txt", strFileOnlyName)
                 End Try
