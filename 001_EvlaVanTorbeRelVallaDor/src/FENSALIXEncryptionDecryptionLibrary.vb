@@ -319,7 +319,12 @@ Public Class FENSALIXEncryptionDecryptionLibrary
                 Dim Data() As Byte
                 Using CStream As CryptoStream = New CryptoStream(DecryptedMS, Decryptor, CryptoStreamMode.Read)
                     ReDim Data(0 To EncryptedData.Length - 1)
-                    Dim intTotalBytesRead As Integer = CStream.Read(Data, 0, Data.Length)
+                    Dim intTotalBytesRead As Integer = 0
+                    Dim intBytesRead As Integer
+                    Do
+                        intBytesRead = CStream.Read(Data, intTotalBytesRead, Data.Length - intTotalBytesRead)
+                        intTotalBytesRead += intBytesRead
+                    Loop While intBytesRead > 0 AndAlso intTotalBytesRead < Data.Length
                     ReDim Preserve Data(0 To intTotalBytesRead - 1)
                 End Using
                 Return Data
