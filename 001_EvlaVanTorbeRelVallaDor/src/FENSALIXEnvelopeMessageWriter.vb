@@ -83,14 +83,16 @@ Public Class FENSALIXEnvelopeMessageWriter
 
             ' The preview is the first 1000 plain-text characters; a 2500-character body keeps
             ' characters 1 to 1000. Any other format leaves the preview unset.
-            Select Case row.BodyFormatID.Value
-                Case TextFormat.PlainTextFile
-                    row.BodyPlainTextPreview = Left(row.Body, 1000)
-                Case TextFormat.HTML
-                    row.BodyPlainTextPreview = Left(FENSALIXDocumentLibrary.ConvertHTMLToPlainText(row.Body), 1000)
-                Case TextFormat.RichTextFile
-                    row.BodyPlainTextPreview = Left(FENSALIXDocumentLibrary.ConvertRichtextToPlainText(row.Body), 1000)
-            End Select
+            If row.BodyFormatID.HasValue Then
+                Select Case row.BodyFormatID.Value
+                    Case TextFormat.PlainTextFile
+                        row.BodyPlainTextPreview = Left(row.Body, 1000)
+                    Case TextFormat.HTML
+                        row.BodyPlainTextPreview = Left(FENSALIXDocumentLibrary.ConvertHTMLToPlainText(row.Body), 1000)
+                    Case TextFormat.RichTextFile
+                        row.BodyPlainTextPreview = Left(FENSALIXDocumentLibrary.ConvertRichtextToPlainText(row.Body), 1000)
+                End Select
+            End If
         End If
 
         ' Only the first execution context is checked, by substring. Validation only rebuilds
@@ -145,6 +147,7 @@ Public Class FENSALIXEnvelopeMessageWriter
                     Else
                         row.ErrorMessage = objRecipient.Subject & " - Subject is blank or invalid."
                     End If
+                    SaveToBrokenRulesList = New FENSALIXBrokenRulesList
                     SaveToBrokenRulesList.Add(New FENSALIXBrokenRule(objRecipient.Subject & " - Subject is blank or invalid.", EnforcementLevel.WarningEnforcement))
                     If Not KeyValuesNotProcessed.Contains(row.EnvelopeID.ToString) Then KeyValuesNotProcessed.Add(row.EnvelopeID.ToString)
                     ReasonsMessagesNotSent.AppendRules(SaveToBrokenRulesList)
@@ -457,7 +460,7 @@ Public Class FENSALIXEnvelopeMessageWriter
                     Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(AddedFiles)
                     view.Columns.AddPKColumns()
                     ' Only the key, name and size columns of the source files are requested.
-                    view.Columns.EnsureColumnsAreSelected(True, False, AddedFiles.OriginalFileNameColumn, AddedFiles.SizeColumn)
+                    view.Columns.EnsureColumnsAreSelected(True, False, AddedFiles.OriginalFileNameColumn, AddedFiles.OriginalSizeColumn, AddedFiles.SizeColumn)
                     view.Filters.AddRow(LogicAndOr.And, AddedFiles.FileIDColumn, FilterOperator.OperatorInList, strFileIDs, False)
                     AddedFiles.TableAdapter.Load(AddedFiles, view)
 
