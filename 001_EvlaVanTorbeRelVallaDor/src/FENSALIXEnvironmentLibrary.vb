@@ -74,7 +74,7 @@ Public Class FENSALIXEnvironmentLibrary
                     Try
                         strDomainName = System.Environment.UserDomainName
                     Catch ex As Exception
-                        strMachineName = ""
+                        strDomainName = ""
                     End Try
                     If Len(strDomainName) > 0 Then
                         m_strFullMachineName = String.Format("{0}\{1}", strDomainName, strMachineName)
@@ -263,6 +263,7 @@ Public Class FENSALIXEnvironmentLibrary
             MappedDriveLetter = MappedDriveLetter.Replace("\", "")
             Dim RemotePath As String = GetUNCPathOfMappedDriveLetter(MappedDriveLetter)
             If ReplaceDriveLetterWithUNC Then
+                If Len(RemotePath) = 0 Then Return FileNameAndPath
                 Return FileNameAndPath.Replace(MappedDriveLetter, RemotePath)
             Else
                 Return RemotePath
@@ -279,7 +280,7 @@ Public Class FENSALIXEnvironmentLibrary
         ' The return code is not checked. If nothing is left once the space padding is removed,
         ' the trim below is skipped and an empty string is returned.
         WNetGetConnection(MappedDriveLetter, sRemoteName, nLen)
-        sRemoteName = sRemoteName.Replace(" ", "")
+        sRemoteName = sRemoteName.TrimEnd(" "c)
         If Not FENSALIXBlankLibrary.IsBlank(sRemoteName) Then
             'Remove the last character
             sRemoteName = Left(sRemoteName, Len(sRemoteName) - 1)
