@@ -117,7 +117,7 @@ Public Class FENSALIXExportLibrary
     'Delete any preexisting file
     If File.Exists(DestinationPath) Then
       File.Delete(DestinationPath)
-    ElseIf Not Directory.Exists(Path.GetDirectoryName(DestinationPath)) Then
+    ElseIf Not String.IsNullOrEmpty(Path.GetDirectoryName(DestinationPath)) AndAlso Not Directory.Exists(Path.GetDirectoryName(DestinationPath)) Then
       Directory.CreateDirectory(Path.GetDirectoryName(DestinationPath))
     End If
 
@@ -143,7 +143,7 @@ Public Class FENSALIXExportLibrary
           WriteDelimitedFile(ExportStream, data, ",", rptDefinition.ExportUseQuotes.Value, rptDefinition.ExportIncludeHeader.Value, ReportDefinition, UserViewForReport)
 
         Case ExportFormat.ExportTabDelimited
-          Dim sDelimiter As String = ""
+          Dim sDelimiter As String = ControlChars.Tab
 
           'Make sure no one accidentially puts in a \t for the field delimiter
           If Len(rptDefinition.ExportColumnDelimiter) > 0 Then
@@ -376,7 +376,7 @@ Public Class FENSALIXExportLibrary
 
           If UseQuotes Then
             sw.Write(String.Format("""{0}""", sColData))
-          ElseIf Len(sColData) > 0 AndAlso sColData.IndexOf(Delimiter) > 0 Then
+          ElseIf Len(sColData) > 0 AndAlso Len(Delimiter) > 0 AndAlso sColData.IndexOf(Delimiter) >= 0 Then
             sw.Write(String.Format("""{0}""", sColData))
           Else
             sw.Write(sColData)
@@ -405,11 +405,11 @@ Public Class FENSALIXExportLibrary
           Dim sColData As String = FENSALIXFieldLibrary.FormatValue(dr, col, Nothing)
           ' With UseQuotes, only String columns are quoted, whereas the header quotes every
           ' caption. Other types are quoted only when the formatted value contains the delimiter
-          ' after position 0. For example, "a,b" with "," is written as "a,b" inside double
+          ' anywhere. For example, "a,b" with "," is written as "a,b" inside double
           ' quotes.
           If UseQuotes AndAlso col.DataType Is GetType(System.String) Then
             sw.Write(String.Format("""{0}""", sColData))
-          ElseIf Len(sColData) > 0 AndAlso sColData.IndexOf(Delimiter) > 0 Then
+          ElseIf Len(sColData) > 0 AndAlso Len(Delimiter) > 0 AndAlso sColData.IndexOf(Delimiter) >= 0 Then
             sw.Write(String.Format("""{0}""", sColData))
           Else
             sw.Write(sColData)
@@ -617,10 +617,10 @@ Public Class FENSALIXExportLibrary
                 '_{FileImportDefinition_LineFormat.LineFormat}
 
                 Dim fileOpenMode As FileMode = FileMode.Create
-                ' The first line format creates or truncates the file. Later line formats open
-                ' the same path without truncating it.
+                ' The first line format creates or truncates the file. Later line formats append
+                ' to the end of the same path.
                 If iLineFormatCount > 1 Then
-                  fileOpenMode = FileMode.OpenOrCreate
+                  fileOpenMode = FileMode.Append
                 End If
 
                 Dim bUseTextQualifier As Boolean = False
