@@ -32,7 +32,7 @@ Public Class FENSALIXExportToExcelLibrary
             File.Delete(Filename)
         Else
             ' Second, create the folder if it doesn't exist
-            If Not Directory.Exists(Path.GetDirectoryName(Filename)) Then
+            If Not String.IsNullOrEmpty(Path.GetDirectoryName(Filename)) AndAlso Not Directory.Exists(Path.GetDirectoryName(Filename)) Then
                 ' Reached only when no file existed, since an existing file implies its folder
                 ' exists.
                 Directory.CreateDirectory(Path.GetDirectoryName(Filename))
