@@ -70,6 +70,7 @@ Public Class FENSALIXFeatureUsageLibrary
     Get
       ' Usage is counted on the day the feature closed, so a session that crosses midnight
       ' counts against the later date.
+      If m_datEndTime = Date.MinValue Then Return FENSALIXDateTimeLibrary.Now.Date
       Return m_datEndTime.Date
     End Get
   End Property
