@@ -1268,8 +1268,6 @@ Public Class FENSALIXFieldLibrary
 
 	Public Shared Function GetColumnNamesFromExpression(ByVal ExpressionText As String,
 	                                                    Optional AvailableColumns As ICCCAvailableColumnList = Nothing) As List(Of String)
-		FensalixCheck.CheckNotNothing(AvailableColumns, "AvailableColumns")
-
 		Dim ColumnList As List(Of String) = GetAllPossibleColumnNamesFromExpression(ExpressionText)
 
 		If AvailableColumns Is Nothing Then
