@@ -118,8 +118,8 @@ Public Class FENSALIXFileImportDefinitionDataSet
 
 	Public Sub SetDefaultForImportBehaviour()
 
-		' Every Nothing result throws below, including the unknown data source and no
-		' destination cases.
+		' A Nothing result throws below, with its own message for an unknown data source.
+		' When no live line format has a destination, nothing is changed.
 		Dim blnTempTables = ShouldUseTempTables()
 		If blnTempTables.HasValue Then
 			If blnTempTables Then
@@ -127,7 +127,18 @@ Public Class FENSALIXFileImportDefinitionDataSet
 				ImportDefinition(0).ImportBehaviour = ImportBehaviour.Insert
 			End If
 		Else
-			Throw New FENSALIXBusinessException("You are using Multi-Import Destination imports, however some destination tables are temp tables whilst others are not")
+			Dim blnAnyDataSource = False
+			For Each lineformat As FENSALIX_FileImportDefinition_LineFormatRow In LineFormats
+				If lineformat.RowState <> DataRowState.Deleted AndAlso lineformat.DataSourceID.HasValue Then
+					blnAnyDataSource = True
+					If FENSALIXMetaData.FindDataSource(lineformat.DataSourceID.Value, UserProps) Is Nothing Then
+						Throw New FENSALIXBusinessException("A destination data source used by this import could not be found")
+					End If
+				End If
+			Next
+			If blnAnyDataSource Then
+				Throw New FENSALIXBusinessException("You are using Multi-Import Destination imports, however some destination tables are temp tables whilst others are not")
+			End If
 		End If
 	End Sub
 
