@@ -113,7 +113,7 @@ Public Class FENSALIXFilePathLibrary
 
     ' File.Copy does not create missing folders, so the target folder must exist first. An
     ' existing target is overwritten by default.
-    EnsureFolderExists(ToPath)
+    EnsureFolderExists(Path.GetDirectoryName(ToPath) & Path.DirectorySeparatorChar)
     File.Copy(FromPath, ToPath, Overwrite)
   End Sub
 
