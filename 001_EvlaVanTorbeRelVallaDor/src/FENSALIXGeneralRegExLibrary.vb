@@ -365,7 +365,7 @@ Public Class FENSALIXGeneralRegExLibrary
         Get
             If m_TimeRegEx Is Nothing Then
                 ' Accepts three forms, e.g. "07:30", "07:30:15" and "07:30:15.250".
-                m_TimeRegEx = FENSALIXRegExUtils.CreateRegExObject("^^[0-2][0-9]:[0-5][0-9]$|^[0-2][0-9]:[0-5][0-9]:[0-5][0-9]$|^[0-2][0-9]:[0-5][0-9]:[0-5][0-9].[0-9][0-9][0-9]$", False)
+                m_TimeRegEx = FENSALIXRegExUtils.CreateRegExObject("^^(?:[01][0-9]|2[0-3]):[0-5][0-9]$|^(?:[01][0-9]|2[0-3]):[0-5][0-9]:[0-5][0-9]$|^(?:[01][0-9]|2[0-3]):[0-5][0-9]:[0-5][0-9]\.[0-9][0-9][0-9]$", False)
             End If
             Return m_TimeRegEx
         End Get
