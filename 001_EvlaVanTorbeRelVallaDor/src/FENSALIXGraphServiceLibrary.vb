@@ -241,10 +241,9 @@ Public Class FENSALIXGraphServiceLibrary : Inherits CCCbaseSharedReplaceableLibr
         If objEvent.Start IsNot Nothing Then
             ' A value equal to its default (Nothing) counts as unset and drops dateTime.
             If objEvent.Start.DateTime <> Nothing Then
-                ' In a custom format, "/" is the current culture's date separator and "HH" is
-                ' 24-hour time. The text is two digits each for month, day and year, then the
-                ' time, with the separator following the thread culture.
-                strStart = strStart.Replace("<DateTime>", objEvent.Start.DateTime.ToString("MM/dd/yy HH:mm:ss"))
+                ' The text is ISO 8601 with a four-digit year and 24-hour time, formatted with the
+                ' invariant culture so the thread culture does not affect it.
+                strStart = strStart.Replace("<DateTime>", objEvent.Start.DateTime.ToString("yyyy-MM-dd'T'HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture))
             Else
                 strStart = strStart.Replace("""dateTime"": ""<DateTime>"",", "")
             End If
@@ -262,9 +261,9 @@ Public Class FENSALIXGraphServiceLibrary : Inherits CCCbaseSharedReplaceableLibr
                                                  }
                                                   "
         If objEvent.End IsNot Nothing Then
-            ' The same default-value and culture rules apply as for Start.
+            ' The same default-value and format rules apply as for Start.
             If objEvent.End.DateTime <> Nothing Then
-                strEnd = strEnd.Replace("<DateTime>", objEvent.End.DateTime.ToString("MM/dd/yy HH:mm:ss"))
+                strEnd = strEnd.Replace("<DateTime>", objEvent.End.DateTime.ToString("yyyy-MM-dd'T'HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture))
             Else
                 strEnd = strEnd.Replace("""dateTime"": ""<DateTime>"",", "")
             End If
@@ -289,7 +288,7 @@ Public Class FENSALIXGraphServiceLibrary : Inherits CCCbaseSharedReplaceableLibr
         End If
 
         Dim strAllowNewTimeProposals As String = """allowNewTimeProposals"": ""<AllowNewTimeProposals>"""
-        If objEvent.TransactionId IsNot Nothing Then
+        If objEvent.AllowNewTimeProposals = True Then
             strAllowNewTimeProposals = strAllowNewTimeProposals.Replace("<AllowNewTimeProposals>", objEvent.AllowNewTimeProposals.ToString)
             strPayload = MergePayLoad(strPayload, strAllowNewTimeProposals)
         End If
@@ -297,7 +296,7 @@ Public Class FENSALIXGraphServiceLibrary : Inherits CCCbaseSharedReplaceableLibr
         ' transactionId is never sent when update is True.
         If Not update Then
             Dim strTransID As String = """transactionId"":""<TransactionID>"""
-            If objEvent.AllowNewTimeProposals = True Then
+            If objEvent.TransactionId IsNot Nothing Then
                 strTransID = strTransID.Replace("<TransactionID>", JsonEscape(objEvent.TransactionId))
                 strPayload = MergePayLoad(strPayload, strTransID)
             End If
