@@ -295,10 +295,10 @@ Public Class FENSALIXLookupFactory
                     'The owner of the view must also be the current system user.
                     Dim SystemUserIDMatches As Boolean? = DataSourceIDMatches AndAlso oDataViewLookup.SystemUserID.GetValueOrDefault = FENSALIX_SystemUserDataTable.SystemUserID
                     ' A saved view is applied only when both its data source and its owner match.
-                    ' A Nothing result passes this test but is stopped by the IsNot Nothing test
-                    ' below, so nothing is applied.
+                    ' A Nothing result (data source not set) also passes this test, so the view
+                    ' is applied.
                     If SystemUserIDMatches Is Nothing OrElse SystemUserIDMatches.Value Then
-                        If oDataViewLookup.IsSavedView.GetValueOrDefault AndAlso SystemUserIDMatches IsNot Nothing Then
+                        If oDataViewLookup.IsSavedView.GetValueOrDefault Then
                             If oDataViewLookup.IncludesFilter Then
                                 ' Every filter in the lookup view is made non-editable, not only
                                 ' the imported ones. AcceptChanges keeps these flag changes from
@@ -325,7 +325,7 @@ Public Class FENSALIXLookupFactory
                 End If
             End If
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
