@@ -41,15 +41,15 @@ Public Class FENSALIXMessageLibrary
       Return m_strDefaultEmailFont
     End Get
     Set(ByVal value As String)
-      m_strDefaultEmailFont = value
-
       Try
         ' Constructing the FontFamily throws for a font name that is not installed. That error is
         ' rethrown as a business exception.
-        Dim objFont As System.Drawing.FontFamily = New System.Drawing.FontFamily(m_strDefaultEmailFont)
+        Dim objFont As System.Drawing.FontFamily = New System.Drawing.FontFamily(value)
       Catch ex As Exception
         Throw New FENSALIXBusinessException("An error occurred whilst setting the 'DefaultEmailMessageFontName': " & ex.Message, ex)
       End Try
+
+      m_strDefaultEmailFont = value
     End Set
   End Property
 
@@ -553,10 +553,14 @@ Public Class FENSALIXMessageLibrary
 
       ''' Process invalid 'Message Commands' 
       Dim cmdLocation As FENSALIXTagLocation = objParser.GetLocationOfTagByStartText(DocumentText.ToString, "cmd", True)
-      ' Every tag starting with "cmd" that the parser returns is reported with the given
-      ' enforcement level.
+      ' Every tag starting with "cmd" that the parser returns and that is not in the list of
+      ' message commands is reported with the given enforcement level.
+      Dim strValidCommands As String() = GetListOfMessageCommands()
       Do Until cmdLocation Is Nothing
-        objBrokenRules.Add("Command '<" & cmdLocation.GetTextAtLocationCleaned & ">' is not recognised as a valid command.", EnforcementLevel)
+        Dim strCmdTag As String = "<" & cmdLocation.GetTextAtLocationCleaned & ">"
+        If (Not Array.Exists(strValidCommands, Function(c As String) String.Equals(c, strCmdTag, StringComparison.OrdinalIgnoreCase))) Then
+          objBrokenRules.Add("Command '" & strCmdTag & "' is not recognised as a valid command.", EnforcementLevel)
+        End If
         cmdLocation = objParser.GetLocationOfTagByStartText(DocumentText.ToString, "cmd", cmdLocation.EndPosition, True)
       Loop
     End If
