@@ -7,6 +7,8 @@ Public Class FENSALIXObjectFactory
 
 	Private Shared m_Instance As FENSALIXObjectFactory
 
+	Private Shared ReadOnly m_InstanceLock As New Object()
+
 	<ThreadStatic>
 	Private Shared m_LocalInstance As FENSALIXObjectFactory
 
@@ -19,9 +21,11 @@ Public Class FENSALIXObjectFactory
 		' The global instance is created lazily on first use. Because New makes the new
 		' factory this thread's local instance, the first calling thread also gets it as its
 		' local instance.
-		If m_Instance Is Nothing Then
-			m_Instance = New FENSALIXObjectFactory()
-		End If
+		SyncLock m_InstanceLock
+			If m_Instance Is Nothing Then
+				m_Instance = New FENSALIXObjectFactory()
+			End If
+		End SyncLock
 		' A thread-local instance always takes precedence over the global one.
 		If Not m_LocalInstance Is Nothing Then
 			Return m_LocalInstance
@@ -194,7 +198,9 @@ Public Class FENSALIXObjectFactory
 			ContextObjectType = Context.GetType
 		End If
 
-		CreatableType = m_ReplacementTypes.FindReplacementType(RequiredType, ContextObjectType)
+		SyncLock m_ReplacementTypes
+			CreatableType = m_ReplacementTypes.FindReplacementType(RequiredType, ContextObjectType)
+		End SyncLock
 
 		' A non-empty thread-local list overrides the main list completely. If there is no
 		' match in it, the result is Nothing even when the main list had a match.
@@ -253,7 +259,9 @@ Public Class FENSALIXObjectFactory
 
 	Protected Overridable Sub ProcessType(ByVal typ As Type)
 		FENSALIXSharedReplaceableLibraryTypes.AddIfRequired(typ)
-		ReplacementTypes.AddIfRequired(typ)
+		SyncLock m_ReplacementTypes
+			ReplacementTypes.AddIfRequired(typ)
+		End SyncLock
 	End Sub
 
 	Protected Overridable Sub AddReplacementTypeCore(ByVal TypeToReplace As Type, ByVal ReplacementType As Type, ByVal FilterForContextObjectTypes() As Type)
@@ -261,7 +269,9 @@ Public Class FENSALIXObjectFactory
 		FENSALIXCheck.CheckNotNothing(TypeToReplace, "TypeToReplace")
 		FENSALIXCheck.CheckNotNothing(ReplacementType, "ReplacementType")
 
-		m_ReplacementTypes.Add(TypeToReplace, ReplacementType, FilterForContextObjectTypes)
+		SyncLock m_ReplacementTypes
+			m_ReplacementTypes.Add(TypeToReplace, ReplacementType, FilterForContextObjectTypes)
+		End SyncLock
 
 	End Sub
 
