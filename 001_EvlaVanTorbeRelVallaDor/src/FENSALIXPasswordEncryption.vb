@@ -401,6 +401,7 @@ Public MustInherit Class CCCbasePasswordEncryptor
             Dim random As New RNGCryptoServiceProvider
             Dim Salt(SaltLengthBytes - 1) As Byte
             random.GetBytes(Salt)
+            random.Dispose()
             FENSALIXCheck.CheckCondition(Salt.Length = SaltLengthBytes, "Expected random salt length to be {0}, however it was {1}", SaltLengthBytes, Salt.Length)
             m_Salt = FENSALIXObjectFactory.CreateObject(Of FENSALIXPasswordEncryptorByteList)(Me)
             m_Salt.Initialise(Salt)
