@@ -43,8 +43,9 @@ Public Class FENSALIXPermissionObjectDataSet
     End If
 
     ' Uses the original name so a renamed report still finds its stored rows. A newly added
-    ' report row has no original version, and reading it throws.
-    Dim strOriginalName As String = CStr(Report.ReportRow(Report.Report.ReportNameColumn, DataRowVersion.Original))
+    ' report row has no original version, so its current name is used.
+    Dim nameVersion As DataRowVersion = If(Report.ReportRow.HasVersion(DataRowVersion.Original), DataRowVersion.Original, DataRowVersion.Current)
+    Dim strOriginalName As String = CStr(Report.ReportRow(Report.Report.ReportNameColumn, nameVersion))
 
     '-- We never allow Open or Edit security to be turned off for Messages or Reports
     With ObjectAction
