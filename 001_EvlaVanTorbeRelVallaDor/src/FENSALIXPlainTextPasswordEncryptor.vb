@@ -25,7 +25,7 @@ Public Class FENSALIXPlainTextPasswordEncryptor
     Protected Overrides Function ComputePasswordVerifier( _
             ByVal strPassword As String) As Byte()
 
-        Return Text.Encoding.ASCII.GetBytes(strPassword)
+        Return Text.Encoding.UTF8.GetBytes(strPassword)
     End Function
 
     Protected Overrides ReadOnly Property AlgorithmType() As TorbeRel.VallaDor.PasswordEncryptionAlgorithm
