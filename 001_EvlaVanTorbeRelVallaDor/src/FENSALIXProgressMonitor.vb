@@ -177,10 +177,10 @@ Public Class FENSALIXProgressMonitor
     ''' cached percent is then refreshed before this task raises its event and leaves the list.
     ''' </summary>
     Public Sub SetTaskToComplete()
+        FENSALIXTrace.TraceMessage("Task completed (Duration {1}): '{0}'", Me.ProgressMessage, FENSALIXDateTimeLibrary.Now.Subtract(m_StartTime))
         m_ProgressMessage = "Finished"
         m_ProgressPercent = 100
         m_FinalProgressPercent = 100
-        FENSALIXTrace.TraceMessage("Task completed (Duration {1}): '{0}'", Me.ProgressMessage, FENSALIXDateTimeLibrary.Now.Subtract(m_StartTime))
 
         Dim FENSALIXProgressParent As FENSALIXProgressMonitor = m_ProgressMonitorList.FindParentTask(Me)
         If FENSALIXProgressParent IsNot Nothing Then
