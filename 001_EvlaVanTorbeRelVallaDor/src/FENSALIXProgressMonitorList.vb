@@ -91,7 +91,7 @@ Public Class FENSALIXProgressMonitorList
     End Property
     Friend Function FindChildTask(parentTask As FENSALIXProgressMonitor) As FENSALIXProgressMonitor
         Dim ParentPos As Integer = m_CurrentTasks.IndexOf(parentTask)
-        If ParentPos < m_CurrentTasks.Count - 1 Then
+        If ParentPos >= 0 AndAlso ParentPos < m_CurrentTasks.Count - 1 Then
             Return m_CurrentTasks(ParentPos + 1)
         End If
         Return Nothing
