@@ -39,7 +39,7 @@ Public Class CCCHTMLRegExLibrary
   Public Shared ReadOnly Property HEADSectionRegEx() As Regex
     Get
       If m_HEADSectionRegEx Is Nothing Then
-        m_HEADSectionRegEx = FENSALIXRegExUtils.CreateRegExObject(GenerateHEADSectionRegEx, True)
+        m_HEADSectionRegEx = FENSALIXRegExUtils.CreateRegExObject(GenerateHEADSectionRegEx, True, True)
       End If
       Return m_HEADSectionRegEx
     End Get
@@ -76,7 +76,7 @@ Public Class CCCHTMLRegExLibrary
   Public Shared ReadOnly Property ScriptSectionRegEx() As Regex
     Get
       If m_ScriptSectionRegEx Is Nothing Then
-        m_ScriptSectionRegEx = FENSALIXRegExUtils.CreateRegExObject(GenerateScriptSectionRegEx, True)
+        m_ScriptSectionRegEx = FENSALIXRegExUtils.CreateRegExObject(GenerateScriptSectionRegEx, True, True)
       End If
       Return m_ScriptSectionRegEx
     End Get
@@ -113,7 +113,7 @@ Public Class CCCHTMLRegExLibrary
   Public Shared ReadOnly Property StyleSectionRegEx() As Regex
     Get
       If m_StyleSectionRegEx Is Nothing Then
-        m_StyleSectionRegEx = FENSALIXRegExUtils.CreateRegExObject(GenerateStyleSectionRegEx, True)
+        m_StyleSectionRegEx = FENSALIXRegExUtils.CreateRegExObject(GenerateStyleSectionRegEx, True, True)
       End If
       Return m_StyleSectionRegEx
     End Get
@@ -431,7 +431,7 @@ Public Class CCCHTMLRegExLibrary
   Public Shared ReadOnly Property AnchorRegEx() As Regex
     Get
       If m_AnchorRegEx Is Nothing Then
-        m_AnchorRegEx = FENSALIXRegExUtils.CreateRegExObject("<A[^>]+name=(.+?).*?>", True)
+        m_AnchorRegEx = FENSALIXRegExUtils.CreateRegExObject("<A[^>]+name=[\""']?([^\""'\s>]+).*?>", True)
       End If
       Return m_AnchorRegEx
     End Get
@@ -499,9 +499,9 @@ Public Class CCCHTMLRegExLibrary
     objSBRegEx.Append(strTagName)
     objSBRegEx.Append(Chr(62))
     objSBRegEx.Append(")")
-    ' The two-argument CreateRegExObject never sets Singleline, so the dot does not cross
-    ' newlines. A section matches only when both tags sit on one line. Because .* is greedy, the
-    ' match runs from the first opening tag to the last closing tag on that line.
+    ' The section patterns are built with Singleline, so the dot crosses newlines and a section
+    ' may span several lines. Because .* is greedy, the match runs from the first opening tag to
+    ' the last closing tag in the text.
     objSBRegEx.Append(".*")
     objSBRegEx.Append("(")
     objSBRegEx.Append("</")
