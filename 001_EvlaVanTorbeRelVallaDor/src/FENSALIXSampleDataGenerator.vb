@@ -788,7 +788,7 @@ Public Class FENSALIXSampleDataGenerator
         If UseCalmelix Then
             Return GetSurname(RandomNumberGenerator, True) & "@staffmail.example"
         Else
-            If Random.Next(0, 2) = 0 Then
+            If RandomNumberGenerator.Next(0, 2) = 0 Then
                 Return GetForenameM(RandomNumberGenerator) & "@mailbox.example"
             Else
                 Return GetForenameF(RandomNumberGenerator) & "@mailbox.example"
