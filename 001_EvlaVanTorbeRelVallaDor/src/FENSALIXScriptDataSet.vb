@@ -128,11 +128,16 @@ Public Class FENSALIXScriptDataSet : Inherits FENSALIXDataSet
         ' replace them instead of adding to them.
         Me.RemoveViewForDatasource()
 
+        ' The existing view row takes the imported ID, so the script and filters keep a parent row.
+        If Me.View.Rows.Count > 0 Then
+            Me.View(0).DataViewID = ViewDefinition.GetMainDataViewRow.DataViewID
+        End If
+
         Me.Filters.ImportFilterRows(ViewDefinition.Filters.SelectOrdered(ViewDefinition.GetMainDataViewRow), _
                                       False, GenerateNewPKValues)
 
 
-        ' Only the ID is taken over here; no view row is copied into View.
+        ' Only the ID is taken over here; no view row is copied into View, the existing one is re-keyed.
         Me.Script(0).FilterDataViewID = ViewDefinition.GetMainDataViewRow.DataViewID
 
 
@@ -278,9 +283,12 @@ Public Class FENSALIXScriptDataSet : Inherits FENSALIXDataSet
     Public Sub RemoveViewForDatasource()
 
         Dim guidDVID As Guid
-        ' Expects a script row with a FilterDataViewID; only Filters rows are removed, and the
-        ' View row stays.
-        guidDVID = Me.Script(0).FilterDataViewID
+        ' Expects a script row; with no FilterDataViewID nothing is removed. Only Filters rows are
+        ' removed, and the View row stays.
+        If Not Me.Script(0).FilterDataViewID.HasValue Then
+            Return
+        End If
+        guidDVID = Me.Script(0).FilterDataViewID.Value
 
         Me.Filters.RemoveRows(Me.Filters.SelectOrdered(guidDVID))
 
@@ -300,6 +308,7 @@ Public Class FENSALIXScriptDataSet : Inherits FENSALIXDataSet
     End Property
 
     Dim m_dsDefinition As FENSALIXDataSourceDataSet
+    Private m_objDefinitionSourceID As Object
 
     ''' <summary>
     ''' The DataSource that we have defined in this DataSet
@@ -314,10 +323,11 @@ Public Class FENSALIXScriptDataSet : Inherits FENSALIXDataSet
 
         If (Script(0).DataSourceID.HasValue) Then
 
-            ' Once loaded, the definition is reused while DataSourceID has any value; only a null
+            ' Once loaded, the definition is reused while DataSourceID keeps the same value; a null
             ' DataSourceID clears it.
-            If m_dsDefinition Is Nothing Then
+            If m_dsDefinition Is Nothing OrElse Not Object.Equals(m_objDefinitionSourceID, Script(0).DataSourceID.Value) Then
                 m_dsDefinition = FENSALIXMetaData.GetDataSource(Script(0).DataSourceID.Value, Me.UserProps, Nothing)
+                m_objDefinitionSourceID = Script(0).DataSourceID.Value
             End If
         Else
             m_dsDefinition = Nothing
