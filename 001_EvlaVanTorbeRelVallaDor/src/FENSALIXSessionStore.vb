@@ -54,6 +54,7 @@ Public Class FENSALIXSessionStore
             If result Is Nothing Then
                 Return Nothing
             Else
+                GetItemCore_AddToSessionList(Key, result)
                 Return CType(result, T)
             End If
         Catch ex As Exception
@@ -115,8 +116,8 @@ Public Class FENSALIXSessionStore
     Public Overridable Function GetAllSessionValues() As FENSALIXSessionKeyValue()
         Dim ReturnArrayToMake As New List(Of FENSALIXSessionKeyValue)
         If m_DefaultStore Is Nothing = False Then
-            For Each Key As String In m_DefaultStore.Keys
-                ReturnArrayToMake.Add(New FENSALIXSessionKeyValue(Key, m_DefaultStore(Key)))
+            For Each Pair As KeyValuePair(Of String, Object) In m_DefaultStore.ToArray()
+                ReturnArrayToMake.Add(New FENSALIXSessionKeyValue(Pair.Key, Pair.Value))
             Next
         End If
 
@@ -195,8 +196,11 @@ Public Class FENSALIXSessionStore
             Dim myreturn As ConcurrentDictionary(Of String, FENSALIXSessionStoreItemInfo) = GetItemCore(Of ConcurrentDictionary(Of String, FENSALIXSessionStoreItemInfo))("___SessionList")
 
             If myreturn Is Nothing Then
-                myreturn = New ConcurrentDictionary(Of String, FENSALIXSessionStoreItemInfo)
-                SetItemCore(Of ConcurrentDictionary(Of String, FENSALIXSessionStoreItemInfo))("___SessionList", myreturn, True)
+                Dim NewList As New ConcurrentDictionary(Of String, FENSALIXSessionStoreItemInfo)
+                myreturn = CType(m_DefaultStore.GetOrAdd("___SessionList", NewList), ConcurrentDictionary(Of String, FENSALIXSessionStoreItemInfo))
+                If myreturn Is NewList Then
+                    SetItemCore(Of ConcurrentDictionary(Of String, FENSALIXSessionStoreItemInfo))("___SessionList", myreturn, True)
+                End If
             End If
 
             Return myreturn
