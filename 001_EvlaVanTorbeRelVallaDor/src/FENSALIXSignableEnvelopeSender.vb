@@ -369,6 +369,7 @@ Public Class FENSALIXSignableEnvelopeSender
             'Adds the parties and documents
             multipartFormData.Append(String.Format(m_parameterWrapper, "envelope_parties", envelopePartiesJsonString))
             multipartFormData.Append(String.Format(m_parameterWrapper, "envelope_documents", envelopeDocumentsJSONString))
+            multipartFormData.Append("--" + vbCrLf)
 
             ' The whole hand-built multipart text goes as the raw request body, with the same
             ' boundary the header names.
@@ -449,8 +450,7 @@ Public Class FENSALIXSignableEnvelopeSender
     ''' <remarks>
     ''' </remarks>
     Private Sub SetEnvelopeRecipientRowStatus(ByVal tblEnvelopeRecipient As FENSALIX_EnvelopeRecipientDataTable, ByVal recipients() As EnvelopePartiesResponse, ByVal envelopeDocuments() As EnvelopeDocumentsResponse)
-        ' Rows are matched to parties by e-mail. Only the row side is lower-cased, so a party
-        ' e-mail returned with capitals never matches.
+        ' Rows are matched to parties by e-mail, ignoring case on both sides.
         Try
             If Not tblEnvelopeRecipient Is Nothing Then
                 For Each RowEnvelopeRecipient As FENSALIX_EnvelopeRecipientRow In tblEnvelopeRecipient.Select
@@ -458,7 +458,7 @@ Public Class FENSALIXSignableEnvelopeSender
                     ' envelope_parties without a check.
                     If recipients.Count > 0 Then
                         For Each item As EnvelopePartiesResponse In recipients
-                            If RowEnvelopeRecipient.EmailAddress.ToLower = item.contact_email Then
+                            If String.Equals(RowEnvelopeRecipient.EmailAddress, item.contact_email, StringComparison.OrdinalIgnoreCase) Then
 
                                 ' A row takes a party_id only while it has none or already has
                                 ' that same one. Once bound, it is not moved to another party
@@ -531,7 +531,7 @@ Public Class FENSALIXSignableEnvelopeSender
             ' This is an exact, case-sensitive match against "signed". Any other status returns
             ' the envelope's own document instead of the signed PDF.
             If RowEnvelope.EnvelopeSigningStatus = "signed" Then
-                Dim client As New WebClient()
+                Using client As New WebClient()
                 ' If the envelopes is already signed, we just need to download the file and return that.
                 Dim tempFolder As String = System.IO.Path.GetFullPath(System.IO.Path.GetTempPath())
                 ' GetTempPath ends with a separator, so plain concatenation is enough. GetFullPath
@@ -544,6 +544,7 @@ Public Class FENSALIXSignableEnvelopeSender
                 End If
                 ' DownloadFile overwrites an existing file of the same title in the temp folder.
                 client.DownloadFile(pdfFENSALIXUrl, documentToSave)
+                End Using
             Else
                 ' If not signed, use the document of the envelope
                 tempDocument = GetDocument(RowEnvelope)
