@@ -10,7 +10,7 @@ Public Class FENSALIXStringEscapingLibrary
         If Len(Message) = 0 Then
             Return ""
         Else
-            Message = Message.Replace("'", "\'")
+            Message = Message.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, "\r").Replace(vbLf, "\n").Replace(ChrW(&H2028), "\u2028").Replace(ChrW(&H2029), "\u2029")
             Return Message
 
         End If
