@@ -131,6 +131,7 @@ Public Class FENSALIXTransactionScope
 
     Private m_DBTransaction As DbTransaction
     Private m_IsComplete As Boolean
+    Private m_blnRolledBack As Boolean
 
     Private Sub BeginTransaction()
         Dim AncestorTransaction As FENSALIXTransactionScope = FENSALIXTransactionScope.CurrentTransactionScope
@@ -225,6 +226,9 @@ Public Class FENSALIXTransactionScope
 
 
                     If blnCommit Then
+                        If m_blnRolledBack Then
+                            Throw New FENSALIXTechnicalException("Transaction was rolled back without an exception being thrown. (Possibly transaction.Complete was not called before the end of Using block)")
+                        End If
                         ' Audit records and task triggers below are still written when no DB
                         ' transaction was ever attached. If Commit throws they are skipped.
                         If m_DBTransaction IsNot Nothing AndAlso DBConnection IsNot Nothing Then
@@ -237,6 +241,7 @@ Public Class FENSALIXTransactionScope
                                 'This is OK in some cases such as when the Transaction object fell off the stack and has already been committed however we still try to commit it again
 
                             Catch ex As Exception
+                                DBConnection.Dispose()
                                 Throw
                             End Try
 
@@ -265,10 +270,16 @@ Public Class FENSALIXTransactionScope
                         Try
                             'Transaction hasn't committed so roll it back
                             m_DBTransaction.Rollback()
-                            DBConnection.Dispose()
+                            For Each Transaction As FENSALIXTransactionScope In TransactionScopeList
+                                If Transaction.m_DBTransaction Is m_DBTransaction Then
+                                    Transaction.m_blnRolledBack = True
+                                End If
+                            Next
                             FENSALIXTrace.TraceMessage("Transaction rolled back and connection closed")
                         Catch ex As Exception
                             'This is OK in some cases such as when the Transaction object fell off the stack and has already been committed or rolled back
+                        Finally
+                            DBConnection.Dispose()
                         End Try
                     End If
                 End If
@@ -427,8 +438,8 @@ Public Class FENSALIXTransactionScope
 
                     Else    'Not Deleted Rows
 
-                        ' Kept and deleted rows become separate entries but are imported into the
-                        ' same NewTable.
+                        ' Kept and deleted rows become separate entries and are imported into
+                        ' separate tables.
                         Dim theseRows = From row As DataRow In Rows Where row.RowState <> DataRowState.Deleted
                         If theseRows.Count > 0 Then
                             Dim ds As New FENSALIXTaskLibrary.FENSALIXDataRecordsSaved()
@@ -447,6 +458,7 @@ Public Class FENSALIXTransactionScope
                         ' The query is lazy. Count and For Each each re-filter Rows.
                         theseRows = From row As DataRow In Rows Where row.RowState = DataRowState.Deleted
                         If theseRows.Count > 0 Then
+                            NewTable = TryCast(Rows(0).Table.Clone, FENSALIXDataTable)
                             Dim ds As New FENSALIXTaskLibrary.FENSALIXDataRecordsSaved()
                             For Each Row As DataRow In theseRows
                                 NewTable.ImportRow(Row)
