@@ -37,13 +37,20 @@ Public Class FENSALIXUserAppLocalFileStorageProvider
         Return Path.Combine(GetAppSubDirectoryName(AreaName), RelativeStorageFilePath)
     End Function
 
+    ''' <summary>
+    ''' Any failure returns "", which the application log takes as no log location.
+    ''' </summary>
     Public Shared Function GetAppDataDirectoryName() As String
-        Return GetAppSubDirectoryName("Data")
+        Try
+            Return GetAppSubDirectoryName("Data")
+        Catch ex As Exception
+            Return ""
+        End Try
     End Function
 
     ''' <summary>
-    ''' Any failure returns "", and GetFullPath then yields the relative path alone, resolved
-    ''' against the current directory.
+    ''' Any failure is raised to the caller, so no path is resolved against the current
+    ''' directory.
     ''' </summary>
     Public Shared Function GetAppSubDirectoryName(ByVal SubDirectoryName As String) As String
         FENSALIXCheck.CheckNotNothing(FENSALIXEnvironmentLibrary.ApplicationInfo_CompanyFolderName, "FENSALIXEnvironmentLibrary.ApplicationInfo_CompanyFolderName")
@@ -60,7 +67,7 @@ Public Class FENSALIXUserAppLocalFileStorageProvider
 
             Return AppFolderPath
         Catch ex As Exception
-            Return ""
+            Throw
         End Try
     End Function
 
