@@ -14,8 +14,12 @@ Public Class FENSALIXValueConverter
 
     If reader.Value IsNot Nothing AndAlso reader.Value.GetType Is GetType(String) Then
       ' Enclosing double quotes are stripped before conversion. Tokens that are not strings are
-      ' returned as they are, with Nothing for a JSON null.
+      ' changed to the target type where possible, with Nothing for a JSON null.
       Return FENSALIXDataTypeConverter.Convert(FENSALIXStringLibrary.EnsureStringIsNotEnclosed(reader.Value.ToString, """"), objectType)
+    ElseIf reader.Value IsNot Nothing AndAlso TypeOf reader.Value Is IConvertible AndAlso GetType(IConvertible).IsAssignableFrom(If(Nullable.GetUnderlyingType(objectType), objectType)) Then
+      Dim targetType As Type = If(Nullable.GetUnderlyingType(objectType), objectType)
+      If targetType.IsEnum Then Return [Enum].ToObject(targetType, reader.Value)
+      Return System.Convert.ChangeType(reader.Value, targetType, Globalization.CultureInfo.InvariantCulture)
     Else
       Return reader.Value
     End If
