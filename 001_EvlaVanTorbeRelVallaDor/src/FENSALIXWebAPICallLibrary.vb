@@ -60,7 +60,7 @@ Public Class FENSALIXWebAPICallLibrary
 
             Dim jo As JObject = TryCast(JsonConvert.DeserializeObject(response), JObject)
             tok.TokenString = jo.Property("access_token").Value.Value(Of String)
-            tok.LifeTimeOfWebTokenInMinutes = jo.Property("expires_in").Value.Value(Of System.Nullable(Of Double))
+            tok.LifeTimeOfWebTokenInMinutes = jo.Value(Of System.Nullable(Of Double))("expires_in")
             Return tok
         Catch ex As Exception
             Return New APIToken With {.TokenString = response}
@@ -85,7 +85,7 @@ Public Class FENSALIXWebAPICallLibrary
     Public Shared Function GetAPIURIForCompassSystemAPIUserToken(OriginalUserName As String) As String
         Dim Password As String = CompassSystemAPIUserPassword
         Dim UserName As String = CompassSystemAPIUserName
-        Dim result = "Token?username=" & UserName & "&password=" & Password
+        Dim result = "Token?username=" & Uri.EscapeDataString(UserName) & "&password=" & Uri.EscapeDataString(Password)
         ' originalusername is added only when it is not blank after trimming.
         If Len(Trim(OriginalUserName)) > 0 Then
             result = result & "&originalusername=" & Trim(OriginalUserName)
@@ -149,7 +149,7 @@ Public Class FENSALIXWebAPICallLibrary
         ' OptionalApplicationBaseURI is used only when the configured URL could not be read or
         ' was empty.
         If Len(APIURL) = 0 AndAlso Len(OptionalApplicationBaseURI) > 0 Then
-            FENSALIXStringLibrary.EnsureStringIsEnclosed(OptionalApplicationBaseURI, "/", "")
+            OptionalApplicationBaseURI = FENSALIXStringLibrary.EnsureStringIsEnclosed(OptionalApplicationBaseURI, "", "/")
             ' Ends the base with "api/" so that "Notification" is appended under the API path.
             OptionalApplicationBaseURI = FENSALIXStringLibrary.EnsureStringIsEnclosed(OptionalApplicationBaseURI, "", "api/")
             APIURL = OptionalApplicationBaseURI
@@ -236,13 +236,14 @@ Public Class FENSALIXWebAPICallLibrary
             End If
         End If
 
-        Dim client As HttpClient = New HttpClient()
-        client.DefaultRequestHeaders.Accept.Add(New MediaTypeWithQualityHeaderValue("application/json"))
-        If tok IsNot Nothing AndAlso Len(tok.TokenString) > 0 Then
-            client.DefaultRequestHeaders.Add("Authorization", "Bearer " & tok.TokenString)
-        End If
+        Using client As HttpClient = New HttpClient()
+            client.DefaultRequestHeaders.Accept.Add(New MediaTypeWithQualityHeaderValue("application/json"))
+            If tok IsNot Nothing AndAlso Len(tok.TokenString) > 0 Then
+                client.DefaultRequestHeaders.Add("Authorization", "Bearer " & tok.TokenString)
+            End If
 
-        Return MakeAPICallCoreGetResponse(client, request)
+            Return MakeAPICallCoreGetResponse(client, request)
+        End Using
 
     End Function
 
