@@ -21,7 +21,9 @@ Public Class FENSALIXWebServicesLibrary
         Else
             clConnect.Proxy = WebRequest.DefaultWebProxy
             ' The proxy uses the same default credentials as the client.
-            clConnect.Proxy.Credentials = clConnect.Credentials
+            If clConnect.Proxy IsNot Nothing Then
+                clConnect.Proxy.Credentials = clConnect.Credentials
+            End If
         End If
 
         ' ASCII encoding turns any non-ASCII character into "?".
@@ -50,7 +52,7 @@ Public Class FENSALIXWebServicesLibrary
             End Try
 
             'returned value
-            strResultAsString = System.Text.Encoding.ASCII.GetString(clResult)
+            strResultAsString = System.Text.Encoding.UTF8.GetString(clResult)
 
             Dim x As New System.Xml.XmlDocument
             ' DTD and external entity references in the reply are not fetched.
