@@ -153,7 +153,7 @@ Public Class baseFENSALIX_Dashboard_DashboardTemplateDataTable
   Public Overrides Sub InitVars()
     ' CreatedBy acts as the marker for all fields. When it already belongs to this table, none of
     ' the fields are rebound.
-    If columnCreatedBy.Table IsNot Me Then
+    If columnCreatedBy Is Nothing OrElse columnCreatedBy.Table IsNot Me Then
       ' Looking up a missing column name yields Nothing, so each column is configured only when it
       ' is present.
       columnCreatedBy = DirectCast(Columns("CreatedBy"), FENSALIXDataColumn)
