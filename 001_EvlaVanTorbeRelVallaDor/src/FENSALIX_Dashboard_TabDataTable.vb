@@ -146,7 +146,7 @@ Public Class FENSALIX_Dashboard_TabDataTable
             TabRow = TabRows(0)
 
             'Only update when something changed.
-            If Not TabRow.Caption = Caption OrElse Not TabRow.TabOrder = TabOrder OrElse Not TabRow.IsLocked = IsLocked Then
+            If Not TabRow.Caption = Caption OrElse Not TabRow.TabOrder = TabOrder OrElse Not TabRow.IsLocked = IsLocked OrElse Not TabRow.IsTabTemplate = IsTabTemplate Then
                 TabRow.Caption = Caption
                 TabRow.TabOrder = TabOrder
                 TabRow.IsLocked = IsLocked
