@@ -45,7 +45,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 
 	Public Shared Function FindWidget(ByVal WidgetID As Guid) As FENSALIX_Dashboard_WidgetRow
 
-		Using Table As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
+		Dim Table As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
 			Using DataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Table)
 				DataView.Columns.AddAllColumns(False, True)
 				DataView.Filters.SetColumnFilter(Table.WidgetIDColumn, WidgetID)
@@ -58,7 +58,6 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 					Return Nothing
 				End If
 			End Using
-		End Using
 	End Function
 
 
@@ -87,7 +86,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 	''' <returns></returns>
 	''' <remarks></remarks>
 	Public Shared Function GetWidgetDataTableForWidgetChartSettings(ByVal WidgetID As Guid) As FENSALIX_Dashboard_WidgetDataTable
-		Using table As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
+		Dim table As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
 			Using dataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(table)
 				' Primary key columns are selected so the row can be saved back by
 				' UpdateSingleWidgetChartSettings.
@@ -104,7 +103,6 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 				table.TableAdapter.Load(table, dataView)
 				Return table
 			End Using
-		End Using
 	End Function
 
 	Public Sub UpdateSingleWidgetChartSettings(ByVal Caption As String, ByVal MinScale As Decimal?, ByVal MaxScale As Decimal?, ByVal Criteria As String, ByVal WidgetOptions As String)
@@ -466,7 +464,7 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 			' Nothing is returned when no loaded widget shows a fixed report, without any query.
 			If WidgetRecords.Length > 0 Then
 				Dim strReports As String = FENSALIXDataSetLibrary.GetListFromColumnAndRows(WidgetTable.ReportIDColumn, WidgetRecords, False, False)
-				Using ReportTable As FENSALIX_ReportDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)()
+				Dim ReportTable As FENSALIX_ReportDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)()
 					Using ReportDataView As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(ReportTable)
 						With ReportTable
 							' Permissions are skipped so a replacement is found even for a report
@@ -483,7 +481,6 @@ Public Class FENSALIX_Dashboard_WidgetDataTable
 						ReportTable.TableAdapter.Load(ReportTable, ReportDataView)
 						Return ReportTable
 					End Using
-				End Using
 			Else
 				Return Nothing
 			End If
