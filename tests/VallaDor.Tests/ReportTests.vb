@@ -197,4 +197,220 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ''' <summary>An .xls export (Excel 2003 XML) names its own worksheet in its filter range, _FilterDatabase.</summary>
+    <Fact>
+    Public Sub Export_AsExcel2003_ItsFilterRangeNamesItsOwnSheet()
+        Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", Path.Combine(Folder, "london.xls"), "City = London").Item1)
+
+        Dim Workbook As XDocument = XDocument.Load(Path.Combine(Folder, "london.xls"))
+        Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
+        Dim Sheet As String = Workbook.Root.Element(ss + "Worksheet").Attribute(ss + "Name").Value
+        Assert.StartsWith("='" & Sheet & "'!", Workbook.Descendants(ss + "NamedRange").Single().Attribute(ss + "RefersTo").Value)
+    End Sub
+
+End Class
+
+    Private ReadOnly Db As ExampleDatabase
+    Private ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "vallador_test_report_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New(Db As ExampleDatabase)
+        Me.Db = Db
+        Directory.CreateDirectory(Folder)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>Runs a command of the example on the test database; returns its exit code and what it printed.</summary>
+    Private Function Run(Command As Func(Of String(), Integer), ParamArray args As String()) As Tuple(Of Integer, String)
+        Assert.True(Db.Issues.IsAllValid, Db.Issues.GetBrokenRulesText())
+        Dim Printed As New StringWriter
+        Dim Before As TextWriter = Console.Out
+        Console.SetOut(Printed)
+        Try
+            Return Tuple.Create(Command(args), Printed.ToString())
+        Finally
+            Console.SetOut(Before)
+        End Try
+    End Function
+
+    Private Function Contacts(Optional Filter As String = "") As CCCDataTable
+        Return DatabaseCommands.LoadView("Contacts", Filter, "")
+    End Function
+
+    Private Function ImportLogRows() As DataTable
+        Return CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT ImportedBy, OriginalSource FROM _CCC_FileImportLog", ExampleHost.DBInfo, "", Nothing)
+    End Function
+
+    Private Function WriteFile(Name As String, ParamArray Lines As String()) As String
+        Dim FileName As String = Path.Combine(Folder, Name)
+        File.WriteAllText(FileName, String.Join(vbLf, Lines) & vbLf)
+        Return FileName
+    End Function
+
+    ''' <summary>
+    ''' The first report of a data source is saved and loaded back by name, the next is only loaded; the RDL holds a
+    ''' table of the data source's columns and a data set with a field for each, and the rows read follow the filter.
+    ''' </summary>
+    <Fact>
+    Public Sub Report_IsSavedAndLoadedByName_AndItsRDLHoldsTheColumnsAndDataSet()
+        Dim First = Run(AddressOf ReportCommands.Report, "Contacts", Path.Combine(Folder, "all.rdl"))
+        Dim Second = Run(AddressOf ReportCommands.Report, "Contacts", Path.Combine(Folder, "london.rdl"), "City = London")
+
+        Assert.Equal(0, First.Item1)
+        Assert.Contains("saved report definition 'Contacts report'", First.Item2)
+        Assert.DoesNotContain("saved", Second.Item2)
+        Assert.Contains("loaded report definition 'Contacts report' by name (15 columns)", Second.Item2)
+        Assert.Contains(Contacts().Rows.Count & " rows of data", First.Item2)
+        Assert.Contains(Contacts("City = London").Rows.Count & " rows of data", Second.Item2)
+
+        Dim Rdl As XDocument = XDocument.Load(Path.Combine(Folder, "london.rdl"))
+        Dim ns As XNamespace = Rdl.Root.Name.Namespace
+        Assert.Equal({"ContactID", "FirstName", "LastName", "Email", "Phone", "City", "AlertNotes", "AllNotes", "CountOfAlertNotes", "CountOfCompleteNotes",
+                      "CountOfConfidentialNotes", "CountOfNotes", "CountOfToDoNotes", "RecordCount", "TableSinglePKValue"}, Rdl.Descendants(ns + "Field").Select(Function(f) f.Attribute("Name").Value).ToArray())
+        Assert.Equal("DataSet1", Rdl.Descendants(ns + "DataSet").Single().Attribute("Name").Value)
+        Assert.Equal(6, Rdl.Descendants(ns + "Tablix").Single().Descendants(ns + "TablixColumn").Count())
+        Assert.Contains("=Fields!City.Value", Rdl.Descendants(ns + "Value").Select(Function(v) v.Value))
+    End Sub
+
+    ''' <summary>
+    ''' The notes columns the metadata adds are worked out by the SQL (the shipped view _CCC_vNoteInfo): a contact with two
+    ''' notes, one an alert, has Count Of Notes 2 and Count Of Alert Notes 1, one with none 0, and each row's Record Count is
+    ''' 1, in the exported file and in the report's rows.
+    ''' </summary>
+    <Fact>
+    Public Sub NotesAndRecordCountColumns_HoldTheirValues_InExportAndReport()
+        Dim Alan As FENSALIXDataRow = Contacts("LastName = Turing").Rows.Cast(Of FENSALIXDataRow).Single()
+        FENSALIX_NoteDataTable.AddNewNote("Call back on Monday", False, False, Alan, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
+        FENSALIX_NoteDataTable.AddNewNote("Owes the club a book", True, False, Alan, Nothing, Nothing, False, Nothing, False, Nothing, Nothing)
+
+        Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", Path.Combine(Folder, "notes.csv")).Item1)
+        Dim Csv As New List(Of String())
+        Using Parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(Path.Combine(Folder, "notes.csv")) With {.HasFieldsEnclosedInQuotes = True}
+            Parser.SetDelimiters(",")
+            While Not Parser.EndOfData
+                Csv.Add(Parser.ReadFields())
+            End While
+        End Using
+        Dim Values = Function(LastName As String) {"Count Of Notes", "Count Of Alert Notes", "Record Count"}.Select(Function(c) Csv.Single(Function(r) r(2) = LastName)(Array.IndexOf(Csv(0), c))).ToArray()
+        Assert.Equal({"2", "1", "1"}, Values("Turing"))
+        Assert.Equal({"0", "0", "1"}, Values("Hopper"))
+
+        Dim Made As Boolean = CCCMetaData.FindReport("Contacts report") Is Nothing
+        Dim Report As CCCReportDataSet = ReportCommands.GetOrCreateReport("Contacts")
+        Try
+            Dim Rows As DataTable = CCCbaseReportDataLoader.CreateReportLoader(Report, False).GetReportDataForChartAndPaper(Report, Report.CreateDefaultUserViewForReport(),
+                Report.CreateDefaultUserViewForReportDataSource(), RDLDataRegion.AllDataRegion, False).PaperDataTable
+            Dim Shown = Function(LastName As String) Rows.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("LastName")) = LastName).Select(Function(r) {CInt(r("Count Of Notes")), CInt(r("Count Of Alert Notes"))}).Single()
+            Assert.Equal({2, 1}, Shown("Turing"))
+            Assert.Equal({0, 0}, Shown("Hopper"))
+        Finally
+            ' The report test sees the report made first.
+            If Made Then CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Report.ReportRow.ReportID.Value, True, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>A file's rows go into the data source's table through the framework's save (its audit trail too), and the import log names the file and the framework's current user.</summary>
+    <Fact>
+    Public Sub Import_SavesTheFilesRows_AndWritesTheImportLog()
+        Dim FileName As String = WriteFile("new.csv", "FirstName,LastName,Email,City", "Edsger,Dijkstra,edsger@example.org,Austin", "Barbara,Liskov,barbara@example.org,Boston")
+
+        Dim Result = Run(AddressOf ReportCommands.Import, "Contacts", FileName)
+
+        Assert.Equal(0, Result.Item1)
+        Assert.Contains("imported 2 rows", Result.Item2)
+        Dim Imported As DataRow = Contacts("City = Austin").Rows.Cast(Of DataRow).Single()
+        Assert.Equal("Dijkstra", CStr(Imported("LastName")))
+        Dim Audit As DataTable = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT RowDescription FROM _CCC_AuditTrail WHERE TableName = 'Contacts' AND ChangeType = 1", ExampleHost.DBInfo, "", Nothing)
+        Assert.Contains(CStr(Imported("ContactID")), Audit.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("RowDescription"))))
+        Dim Log As DataRow = ImportLogRows().Rows.Cast(Of DataRow).Single(Function(r) CStr(r("OriginalSource")) = FileName)
+        Assert.Equal(CCCAuthenticationLibrary.GetCurrentUserName(), CStr(Log("ImportedBy")))
+    End Sub
+
+    ''' <summary>
+    ''' A value the column refuses (text in the number column) is reported against its line as the controller words
+    ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_RefusedValue_IsReportedWithItsLine_AndNothingIsSaved()
+        Dim FileName As String = WriteFile("bad.csv", "ContactID,FirstName,LastName,City", "101,Ken,Thompson,Murray Hill", "one,Dennis,Ritchie,Murray Hill")
+        Dim Before As Integer = Contacts().Rows.Count
+
+        Dim Result = Run(AddressOf ReportCommands.Import, "Contacts", FileName)
+
+        Assert.Equal(1, Result.Item1)
+        Assert.Contains("line 3: - Error encountered placing value 'one' into column Column 1 (ContactID)", Result.Item2)
+        Assert.DoesNotContain("line 2", Result.Item2)
+        Assert.Equal(Before, Contacts().Rows.Count)
+        Assert.DoesNotContain(ImportLogRows().Rows.Cast(Of DataRow), Function(r) CStr(r("OriginalSource")) = FileName)
+    End Sub
+
+    ''' <summary>The filtered view is written delimited, as XML, fixed width (each field its column's width) and as an Excel workbook.</summary>
+    <Fact>
+    Public Sub Export_WritesTheViewDelimited_AsXML_FixedWidth_AndAsExcel()
+        For Each Extension As String In {"csv", "xml", "txt", "xlsx"}
+            Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", Path.Combine(Folder, "london." & Extension), "City = London").Item1)
+        Next
+
+        Dim Csv As String() = File.ReadAllLines(Path.Combine(Folder, "london.csv"))
+        Assert.StartsWith("""ContactID"",""FirstName"",""LastName""", Csv(0))
+        Assert.Equal({"1,""Ada"",""Lovelace""", "4,""Tim"",""Berners-Lee"""}, Csv.Skip(1).Select(Function(l) String.Join(",", l.Split(","c).Take(3))).ToArray())
+
+        Dim Xml As XDocument = XDocument.Load(Path.Combine(Folder, "london.xml"))
+        Assert.Equal({"Lovelace", "Berners-Lee"}, Xml.Root.Elements().Select(Function(e) e.Element("LastName").Value).ToArray())
+
+        Dim Fixed As String() = File.ReadAllLines(Path.Combine(Folder, "london.txt"))
+        Assert.Equal(3, Fixed.Length)
+        Assert.Equal("Ada" & Space(47) & "Lovelace" & Space(42) & "ada@example.org", Fixed(1).Substring(1, 115))
+
+        Using Workbook As New IO.Compression.ZipArchive(File.OpenRead(Path.Combine(Folder, "london.xlsx")))
+            Using Reader As New StreamReader(Workbook.GetEntry("xl/sharedStrings.xml").Open())
+                Dim Strings As String = Reader.ReadToEnd()
+                Assert.Contains("<t>Lovelace</t>", Strings)
+                Assert.DoesNotContain("<t>Turing</t>", Strings)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>An .xls export (Excel 2003 XML) names its own worksheet in its filter range, _FilterDatabase.</summary>
+    <Fact>
+    Public Sub Export_AsExcel2003_ItsFilterRangeNamesItsOwnSheet()
+        Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", Path.Combine(Folder, "london.xls"), "City = London").Item1)
+
+        Dim Workbook As XDocument = XDocument.Load(Path.Combine(Folder, "london.xls"))
+        Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
+        Dim Sheet As String = Workbook.Root.Element(ss + "Worksheet").Attribute(ss + "Name").Value
+        Assert.StartsWith("='" & Sheet & "'!", Workbook.Descendants(ss + "NamedRange").Single().Attribute(ss + "RefersTo").Value)
+    End Sub
+
+    ''' <summary>
+    ''' On a report without headings, a column given a heading level is an ordinary column: the RDL's table has a column
+    ''' for each cell of its rows.
+    ''' </summary>
+    <Fact>
+    Public Sub Report_HeadingLevelWithHeadingsOff_TableHasAColumnForEachCell()
+        Dim Definition As New CCCReportDataSet(CCCMetaData.GetDataSource(CCCMetaData.FindDataSourceID("Contacts").Value))
+        With Definition.ReportRow
+            .ReportName = "Contacts without headings"
+            .ReportTypeID = ReportType.Standard
+            .ReportSourceID = ReportSource.Standard
+            .IsPaper = True
+            .PaperHasHeading = False
+        End With
+        For Each Column As CCC_DataSource_ColumnRow In Definition.DataSourceDefinition.Columns.SelectOrdered()
+            If {"LastName", "City"}.Contains(Column.DataSourceColumnName) Then Definition.Columns.EnsureColumnIsAdded(Column, False, True, False, True)
+        Next
+        Definition.Columns.FindByCaption("City").ReportHeadingLevel = 1
+        Dim Generator As CCCRDLGenerator = FENSALIXObjectFactory.CreateObject(Of CCCRDLGenerator)()
+        Generator.Initialise(Definition, Definition.CreateDefaultUserViewForReport(), Definition.CreateDefaultUserViewForReportDataSource(), RDLDataRegion.AllDataRegion)
+
+        Dim Rdl As XDocument = XDocument.Parse(Generator.GetRDL())
+        Dim ns As XNamespace = Rdl.Root.Name.Namespace
+        Dim Body As XElement = Rdl.Descendants(ns + "Tablix").Single().Element(ns + "TablixBody")
+        Dim Columns As Integer = Body.Descendants(ns + "TablixColumn").Count()
+        Assert.Contains("=Fields!City.Value", Body.Descendants(ns + "Value").Select(Function(v) v.Value))
+        Assert.All(Body.Descendants(ns + "TablixRow"), Sub(Row) Assert.Equal(Columns, Row.Element(ns + "TablixCells").Elements(ns + "TablixCell").Count()))
+    End Sub
+
 End Class
