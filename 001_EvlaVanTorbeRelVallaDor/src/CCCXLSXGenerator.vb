@@ -402,10 +402,10 @@ Public Class CCCXLSXGenerator
             If IsColumnTypeDateTime(vCol.AvailableColumn) Then
                 ' Dates are written as OLE Automation serial days, which Excel shows as dates once
                 ' a date style is applied; 2000-01-01 12:00 becomes 36526.5.
-                strValue = CStr(CType(row(vCol.DataViewColumnName), Date).ToOADate())
+                strValue = CType(row(vCol.DataViewColumnName), Date).ToOADate().ToString(System.Globalization.CultureInfo.InvariantCulture)
             Else
                 If row(vCol.DataViewColumnName) IsNot Nothing Then
-                    strValue = row(vCol.DataViewColumnName).ToString()
+                    strValue = Convert.ToString(row(vCol.DataViewColumnName), If(IsColumnTypeNumber(vCol.AvailableColumn), System.Globalization.CultureInfo.InvariantCulture, System.Globalization.CultureInfo.CurrentCulture))
                 End If
             End If
         End If
