@@ -237,4 +237,28 @@ Public Class ReportTests
         Assert.All(Body.Descendants(ns + "TablixRow"), Sub(Row) Assert.Equal(Columns, Row.Element(ns + "TablixCells").Elements(ns + "TablixCell").Count()))
     End Sub
 
+    ''' <summary>
+    ''' A report with totals on its heading gets, for each row, its heading's total label: the heading column's caption
+    ''' and value, an apostrophe in the caption too.
+    ''' </summary>
+    <Fact>
+    Public Sub Report_TotalsOnHeading_LabelEachRow_WhenTheHeadingsCaptionHasAnApostrophe()
+        Dim Made As Boolean = CCCMetaData.FindReport("Contacts report") Is Nothing
+        Dim Report As CCCReportDataSet = ReportCommands.GetOrCreateReport("Contacts")
+        Try
+            ' As the report builder edits a saved report (in memory here, not saved).
+            CCCDataSetLibrary.MakeDataSetEditable(Report)
+            Dim City As FENSALIX_Report_ColumnRow = Report.Columns.FindByDataSourceColumnName("City", False)
+            City.Caption = "Contact's City"
+            City.ReportHeadingLevel = 1
+            City.FieldWidth = 100
+            Report.ReportRow.PaperShowTotalsOnHeading = 1
+            Dim Rows As DataTable = CCCbaseReportDataLoader.CreateReportLoader(Report, False).GetReportDataForChartAndPaper(Report, Report.CreateDefaultUserViewForReport(),
+                Report.CreateDefaultUserViewForReportDataSource(), RDLDataRegion.AllDataRegion, False).PaperDataTable
+            Assert.Equal("Total: Contact's City(London)", CStr(Rows.Rows.Cast(Of DataRow).First(Function(r) CStr(r("LastName")) = "Lovelace")("GroupTotalHeadingLableLevel1")))
+        Finally
+            If Made Then CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(Report.ReportRow.ReportID.Value, True, Nothing)
+        End Try
+    End Sub
+
 End Class
