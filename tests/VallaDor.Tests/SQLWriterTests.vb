@@ -88,4 +88,19 @@ Public Class SQLWriterTests
         Assert.Contains("WHERE ([_FENSALIX_SMSReceived].[MobileNo] = '07700 900123')", SelectSQL(table, def, view, SqlServer))
     End Sub
 
+    ''' <summary>
+    ''' A text column filtered to a list holding only a blank still gives its WHERE clause: the column equal to the
+    ''' empty text.
+    ''' </summary>
+    <Fact>
+    Public Sub InListFilterOfABlank_OnATextColumn_IsWritten()
+        Dim def As CCCDataSourceDataSet = Nothing
+        Dim table = CreateTable(def)
+        Dim view = FENSALIXDataViewDataSet.CreateDataView(table)
+        view.Columns.EnsureColumnsAreSelected(False, False, table.MessageColumn)
+        view.Filters.AddRow(LogicAndOr.And, table.MobileNoColumn, FilterOperator.OperatorInList, "", False)
+
+        Assert.Contains("[_FENSALIX_SMSReceived].[MobileNo] = ''", SelectSQL(table, def, view, SqlServer))
+    End Sub
+
 End Class
