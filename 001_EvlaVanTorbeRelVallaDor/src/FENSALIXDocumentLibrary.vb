@@ -427,7 +427,7 @@ Public Class FENSALIXDocumentLibrary
 		If File.Exists(DestinationPath) Then
 			File.Delete(DestinationPath)
 		Else
-			If Not Directory.Exists(Path.GetDirectoryName(DestinationPath)) Then
+			If Not String.IsNullOrEmpty(Path.GetDirectoryName(DestinationPath)) AndAlso Not Directory.Exists(Path.GetDirectoryName(DestinationPath)) Then
 				Directory.CreateDirectory(Path.GetDirectoryName(DestinationPath))
 			End If
 		End If
