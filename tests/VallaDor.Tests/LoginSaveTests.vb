@@ -165,4 +165,26 @@ Public Class LoginSaveTests
         Assert.True(CCCPermissionsLibrary.DoesUserHavePermission("dora", "Contacts", "Delete", PermissionObjectType.DataSource))
     End Sub
 
+    ''' <summary>
+    ''' A table saved on another user's behalf (its ForSavingDataUserName set, as a service saving for a user does): the
+    ''' audit trail names that user.
+    ''' </summary>
+    <Fact>
+    Public Sub Save_ForAnotherUser_NamesThatUserInTheAuditTrail()
+        UserCommands.LoadSystemSettings()
+        Dim Contacts As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource("Contacts"))
+        Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Contacts)
+        View.Columns.AddDBColumns(False, False)
+        Contacts.TableAdapter.Load(Contacts, View)
+        Contacts.ForSavingDataUserName = "carol"
+        Contacts.Rows(0)("City") = "Ripon"
+        Try
+            Contacts.TableAdapter.Save(Contacts)
+            Assert.Equal("carol", CStr(Query("SELECT ModifiedBy FROM _CCC_AuditTrail WHERE TableName = 'Contacts' AND ChangeInfo LIKE '%Ripon%'").Rows(0)(0)))
+        Finally
+            ' The other tests count the audit trail's Contacts rows.
+            Query("DELETE FROM _CCC_AuditTrail WHERE TableName = 'Contacts' AND ChangeInfo LIKE '%Ripon%'")
+        End Try
+    End Sub
+
 End Class
