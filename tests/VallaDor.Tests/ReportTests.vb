@@ -261,4 +261,17 @@ Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A workbook named without a folder, as the README's "export Contacts out.xlsx", is written in the current folder.</summary>
+    <Fact>
+    Public Sub Export_ToExcel_NamedWithoutAFolder_IsWrittenInTheCurrentFolder()
+        Dim Before As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Folder
+        Try
+            Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", "out.xlsx", "City = London").Item1)
+        Finally
+            Environment.CurrentDirectory = Before
+        End Try
+        Assert.True(File.Exists(Path.Combine(Folder, "out.xlsx")))
+    End Sub
+
 End Class
