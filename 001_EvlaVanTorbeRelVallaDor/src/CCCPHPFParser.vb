@@ -69,7 +69,7 @@ Public Class CCCPHPFParser
                 ' No hash evaluated yet, try to populate from other fields
                 If m_Algorithm.Value = PasswordEncryptionAlgorithm.None Then
                     ' A plain text password encryptor algorithm was parsed
-                    Return System.Text.Encoding.ASCII.GetString(m_PasswordVerifier.ToArray)
+                    Return System.Text.Encoding.UTF8.GetString(m_PasswordVerifier.ToArray)
                 Else
                     Dim strbdPasswordHash As New System.Text.StringBuilder()
                     strbdPasswordHash.Append("$")
@@ -276,7 +276,7 @@ Public Class CCCPHPFParser
                 Try
                     ' No idea what this is, put it straight into the Password Veirifer
                     m_PasswordVerifier = FENSALIXObjectFactory.CreateObject(Of FENSALIXPasswordEncryptorByteList)()
-                    m_PasswordVerifier.Initialise(System.Text.Encoding.ASCII.GetBytes(strPasswordHash))
+                    m_PasswordVerifier.Initialise(System.Text.Encoding.UTF8.GetBytes(strPasswordHash))
                     m_Algorithm = PasswordEncryptionAlgorithm.None
                 Catch ex As Exception
                     m_PasswordVerifier = Nothing
