@@ -187,4 +187,19 @@ Public Class LoginSaveTests
         End Try
     End Sub
 
+    ''' A password an older store kept as plain text, with a letter beyond ASCII, logs in with itself, and a
+    ''' password differing only in that letter is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub PlainTextPassword_LogsInOnlyWithItsOwnLetters()
+        Dim Code As Integer
+        Run(Function() UserCommands.AddUser("elle", "Elle#2026"), Code)
+        Dim Password As String = "Cr" & ChrW(&HE8) & "me#2026"
+        Query("UPDATE _CCC_SystemUser SET Password = '" & Password & "' WHERE UserName = 'elle'")
+
+        Assert.Contains("The user name or password is invalid.", Run(Function() UserCommands.Login("elle", "Cr" & ChrW(&HEA) & "me#2026"), Code))
+        Assert.Contains("Logged in as 'elle'", Run(Function() UserCommands.Login("elle", Password), Code))
+        Assert.Equal(0, Code)
+    End Sub
+
 End Class

@@ -274,4 +274,19 @@ Public Class ReportTests
         Assert.True(File.Exists(Path.Combine(Folder, "out.xlsx")))
     End Sub
 
+    ''' <summary>
+    ''' A report not yet saved, as the report builder's permissions step has it, loads the Open and Edit actions it
+    ''' will get.
+    ''' </summary>
+    <Fact>
+    Public Sub NewReport_LoadsItsOpenAndEditPermissions()
+        Assert.True(Db.Issues.IsAllValid, Db.Issues.GetBrokenRulesText())
+        Dim NewReport As New CCCReportDataSet(CCCMetaData.GetDataSource(CCCMetaData.FindDataSourceID("Contacts").Value))
+        NewReport.ReportRow.ReportName = "Contacts by city"
+        Dim Permissions As New FENSALIXPermissionObjectDataSet
+        Permissions.LoadForReport(NewReport, False)
+        Assert.Equal({"Edit", "Open"}, Permissions.ObjectAction.Select().Select(Function(r) r.ActionName).OrderBy(Function(a) a).ToArray())
+        Assert.All(Permissions.ObjectAction.Select(), Sub(r) Assert.Equal("Contacts by city", r.ObjectName))
+    End Sub
+
 End Class
