@@ -27,7 +27,7 @@ Public Class CCCDataViewImportExportDataSet
     End Property
 
     ''' <summary>
-    ''' Any failure while creating or loading returns Nothing, not only a missing view.
+    ''' Any failure while creating or loading is passed on to the caller with its cause.
     ''' </summary>
     Public Shared Function FindDataView(DataViewID As Guid) As CCCDataViewImportExportDataSet
         Try
@@ -37,7 +37,7 @@ Public Class CCCDataViewImportExportDataSet
 
             Return ds
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
