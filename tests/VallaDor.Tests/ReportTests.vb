@@ -289,4 +289,23 @@ Public Class ReportTests
         Assert.All(Permissions.ObjectAction.Select(), Sub(r) Assert.Equal("Contacts by city", r.ObjectName))
     End Sub
 
+    ''' <summary>Made where decimals are written with a comma (de-DE), the RDL still gives its sizes as RDL reads them, with a point.</summary>
+    <Fact>
+    Public Sub Report_UnderACommaDecimalCulture_WritesItsSizesWithAPoint()
+        Dim Made As Boolean = CCCMetaData.FindReport("Contacts report") Is Nothing
+        Dim Before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal(0, Run(AddressOf ReportCommands.Report, "Contacts", Path.Combine(Folder, "de.rdl")).Item1)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Before
+            ' The report test sees the report made first.
+            If Made Then CType(FENSALIXObjectFactory.CreateObject(Of FENSALIX_ReportDataTable)().TableAdapter, FENSALIX_ReportDataTableAdapter).DeleteReportData(CCCMetaData.FindReport("Contacts report").ReportRow.ReportID.Value, True, Nothing)
+        End Try
+
+        Dim Sizes As String() = XDocument.Load(Path.Combine(Folder, "de.rdl")).Descendants().Where(Function(e) Not e.HasElements AndAlso (e.Value.EndsWith("cm") OrElse e.Value.EndsWith("pt"))).Select(Function(e) e.Value).ToArray()
+        Assert.NotEmpty(Sizes)
+        Assert.All(Sizes, Sub(s) Assert.Matches("^[0-9]+(\.[0-9]+)?(cm|pt)$", s))
+    End Sub
+
 End Class
