@@ -206,19 +206,21 @@ Partial Public Class FENSALIX_DataSource_LinkDataTable
 					Dim ChildCalcName = GetCalculatedLinkName(row, True)
 					' The column is read-only, so it is unlocked only long enough to store the
 					' calculated name and then locked again.
+					Dim ChildRowWasUnchanged = row.RowState = DataRowState.Unchanged
 					Me.ChildDataSourceLinkNameColumn.ReadOnly = False
 					row.ChildDataSourceLinkName = ChildCalcName
-					' Accepting the change keeps the filled-in name from showing as a pending edit
-					' on the row.
-					row.AcceptChanges()
+					' When the row had no other pending changes, accepting the change keeps the
+					' filled-in name from showing as a pending edit on the row.
+					If ChildRowWasUnchanged Then row.AcceptChanges()
 					Me.ChildDataSourceLinkNameColumn.ReadOnly = True
 				End If
 				If Len(row.ParentDataSourceLinkName) = 0 Then
 					' Force the row to calc and save this name now
 					Dim ParentCalcName = GetCalculatedLinkName(row, False)
+					Dim ParentRowWasUnchanged = row.RowState = DataRowState.Unchanged
 					Me.ParentDataSourceLinkNameColumn.ReadOnly = False
 					row.ParentDataSourceLinkName = ParentCalcName
-					row.AcceptChanges()
+					If ParentRowWasUnchanged Then row.AcceptChanges()
 					Me.ParentDataSourceLinkNameColumn.ReadOnly = True
 				End If
 				Dim ChildLinkName As String = row.ChildDataSourceLinkName
@@ -270,12 +272,14 @@ Partial Public Class FENSALIX_DataSource_LinkDataTable
 		' reloads it.
 		If Me.m_DataSourceList Is Nothing Then Me.m_DataSourceList = FENSALIXMetaData.GetDataSourceList(True, Me.UserProps)
 		Dim DataSourceList = Me.m_DataSourceList
-		' Both IDs are read with .Value, so a link missing either data source ID throws here.
+		' A link missing either data source ID has no calculated name.
+		If Not link.ParentDataSourceID.HasValue OrElse Not link.ChildDataSourceID.HasValue Then Return Nothing
 		Return FENSALIXMetaData.GetLinkDescription(link.ParentDataSourceID.Value, link.ChildDataSourceID.Value, link.ParentKeyFields, link.ChildKeyFields, MainDataSourceIsParent, False, DataSourceList)
 	End Function
 	Public Function GetCalculatedLinkDescription(link As FENSALIX_DataSource_LinkRow, MainDataSourceIsParent As Boolean) As String
 		If Me.m_DataSourceList Is Nothing Then Me.m_DataSourceList = FENSALIXMetaData.GetDataSourceList(True, Me.UserProps)
 		Dim DataSourceList = Me.m_DataSourceList
+		If Not link.ParentDataSourceID.HasValue OrElse Not link.ChildDataSourceID.HasValue Then Return Nothing
 		Return FENSALIXMetaData.GetLinkDescription(link.ParentDataSourceID.Value, link.ChildDataSourceID.Value, link.ParentKeyFields, link.ChildKeyFields, MainDataSourceIsParent, True, DataSourceList)
 	End Function
 	Public Function GetCalculatedDataSourceName(link As FENSALIX_DataSource_LinkRow, MainDataSourceIsParent As Boolean) As String
