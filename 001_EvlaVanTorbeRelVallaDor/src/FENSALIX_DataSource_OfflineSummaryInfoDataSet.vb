@@ -189,7 +189,12 @@ Public Class baseFENSALIX_DataSource_OfflineSummaryInfoDataTable
     End Function
 
     Public Function FindByDataSourceID(ByVal DataSourceID As System.Guid) As FENSALIX_DataSource_OfflineSummaryInfoRow
-        Return DirectCast(Me.Rows.Find(New Object() {DataSourceID}), FENSALIX_DataSource_OfflineSummaryInfoRow)
+        For Each row As FENSALIX_DataSource_OfflineSummaryInfoRow In Me.Rows
+            If row.RowState <> DataRowState.Deleted AndAlso DataSourceID.Equals(row(Me.DataSourceIDColumn)) Then
+                Return row
+            End If
+        Next
+        Return Nothing
     End Function
 
 End Class
