@@ -6,14 +6,14 @@ Public Class FENSALIX_DataSource_SnapshotDataTableAdapter
     Public Sub DeleteRedundantSnapshots()
         'Unused snapshots are those that are no longer referenced by any OfflineInfo records
         Dim Command As String =
-            "SELECT DSS.* " &
+            "DELETE DSS " &
             "FROM dbo.[_FENSALIX_DataSource_Snapshot] AS DSS " &
             "LEFT JOIN  (SELECT DISTINCT SnapshotID FROM dbo.[_FENSALIX_DataSource_OfflineInfo] WHERE SnapshotID <> 0 AND IsManualSnapshot <> 1) AS DSOI " &
                     "ON DSOI.SnapshotID = DSS.SnapshotID " &
             "WHERE DSOI.SnapshotID IS NULL AND DSS.SnapshotID <> 0 "
-        ' Returns snapshots that no OfflineInfo row references. References from manual
-        ' snapshots and from ID 0 do not count, so such a snapshot is still returned. The
-        ' nightly snapshot (ID 0) itself is never returned.
+        ' Deletes snapshots that no OfflineInfo row references. References from manual
+        ' snapshots and from ID 0 do not count, so such a snapshot is still deleted. The
+        ' nightly snapshot (ID 0) itself is never deleted.
         Dim NewCommandParameters As New FENSALIXDataCommandParameters(Command, CommandType.Text, "_FENSALIX_DataSource_Snapshot", UserProps)
         ' The join covers every snapshot and OfflineInfo row, so the long-operations timeout
         ' is used.
@@ -40,7 +40,7 @@ Public Class FENSALIX_DataSource_SnapshotDataTableAdapter
                       "SET IDENTITY_INSERT _FENSALIX_DataSource_Snapshot OFF " &
                       "END "
 
-            Dim NewCommandParameters As New FENSALIXDataCommandParameters(Command, CommandType.Text, "_FENSALIX_DataSource_Snapshot", Me.UserProps)
+            Dim NewCommandParameters As New FENSALIXDataCommandParameters(Command, CommandType.Text, "_FENSALIX_DataSource_Snapshot", UserProps)
             DataCommandLibrary.CommandExecute(NewCommandParameters)
         End If
     End Sub
