@@ -76,7 +76,7 @@ Public Class FENSALIX_DataViewDataTableAdapter
 
         ' The default-flag expressions are only rewritten when the view selects one of those
         ' columns. Other loads run without the extra subqueries.
-        If tblMain IsNot Nothing AndAlso dataView.Columns.Select().Where(Function(r As FENSALIX_DataView_ColumnRow) r.DataViewColumnName = tblMain.IsMyDefaultViewColumn.ColumnName OrElse r.DataViewColumnName = tblMain.IsDefaultViewColumn.ColumnName OrElse r.DataViewColumnName = tblMain.IsDefaultViewColumn.ColumnName).Count() > 0 Then
+        If tblMain IsNot Nothing AndAlso dataView.Columns.Select().Where(Function(r As FENSALIX_DataView_ColumnRow) r.DataViewColumnName = tblMain.IsMyDefaultViewColumn.ColumnName OrElse r.DataViewColumnName = tblMain.IsDefaultViewColumn.ColumnName OrElse r.DataViewColumnName = tblMain.IsFixedDefaultViewColumn.ColumnName).Count() > 0 Then
             Dim dsDataSource As FENSALIXDataSourceDataSet
             tblMain.InferMissingMetaData()
             dsDataSource = tblMain.DataSourceDefinition
