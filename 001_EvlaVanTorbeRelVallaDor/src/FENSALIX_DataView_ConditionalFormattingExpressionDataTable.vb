@@ -156,13 +156,13 @@ Public Class FENSALIX_DataView_ConditionalFormattingExpressionDataTable
         If MaxExpressionOrder = 0 Then
           m_intNextExpressionOrder = 1
         Else
-          m_intNextExpressionOrder = CByte(MaxExpressionOrder + 1)
+          m_intNextExpressionOrder = CByte(Math.Min(MaxExpressionOrder + 1, Byte.MaxValue))
         End If
       End If
     End If
 
     row.ExpressionOrder = m_intNextExpressionOrder
-    m_intNextExpressionOrder += 1
+    If m_intNextExpressionOrder < Byte.MaxValue Then m_intNextExpressionOrder += 1
 
   End Sub
 
