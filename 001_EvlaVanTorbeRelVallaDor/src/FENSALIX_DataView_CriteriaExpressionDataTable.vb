@@ -787,14 +787,14 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
                         If row.CustomCriteriaType.Value = CustomCriteriaDataType.Date Then
                             FormatMask = "dd/MM/yyyy"
                         ElseIf row.CustomCriteriaType.Value = CustomCriteriaDataType.DateTime Then
-                            FormatMask = "dd/MM/yyyy hh:mm"
+                            FormatMask = "dd/MM/yyyy HH:mm"
                         ElseIf row.CustomCriteriaType.Value = CustomCriteriaDataType.DateTimeSeconds Then
-                            FormatMask = "dd/MM/yyyy hh:mm:ss"
+                            FormatMask = "dd/MM/yyyy HH:mm:ss"
                         End If
                     End If
 
                     If Strings.Len(FormatMask) = 0 Then
-                        FormatMask = "dd/MM/yyyy hh:mm"
+                        FormatMask = "dd/MM/yyyy HH:mm"
                     End If
 
                     ' The mask is placed in a composite format, so "dd/MM/yyyy" becomes
@@ -1123,8 +1123,16 @@ Public Class FENSALIX_DataView_CriteriaExpressionDataTable
 
             Dim FilterDataTable As FENSALIX_DataView_FilterExpressionDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataView_FilterExpressionDataTable)(Me)
 
+            Dim MainDataViewRow As FENSALIX_DataViewRow = Nothing
+            If Me.DataSet IsNot Nothing Then
+                MainDataViewRow = Me.DataSet.GetMainDataViewRow
+            End If
+            If MainDataViewRow Is Nothing Then
+                Return NewList
+            End If
+
             'Select, Convert and Join criteria groups with AND
-            For Each Row As FENSALIX_DataView_CriteriaExpressionRow In Me.SelectOrdered(Me.DataSet.GetMainDataViewRow)
+            For Each Row As FENSALIX_DataView_CriteriaExpressionRow In Me.SelectOrdered(MainDataViewRow)
                 ' Rows targeting Custom never become filters. Rows without a value are skipped
                 ' unless the operator tests for blank or not blank.
                 If Row.CriteriaFilterTarget.GetValueOrDefault <> CriteriaFilterTarget.Custom Then
