@@ -75,7 +75,7 @@ Public Class baseFENSALIX_DataView_UsageDataTable
   ''' table, nothing is redone.
   ''' </summary>
   Public Overrides Sub InitVars()
-    If (columnDataViewID.Table IsNot Me) Then
+    If (columnDataViewID Is Nothing OrElse columnDataViewID.Table IsNot Me) Then
       columnDataViewID = CType(MyBase.Columns("DataViewID"), FENSALIXDataColumn)
       If (Not (columnDataViewID) Is Nothing) Then
         columnDataViewID.DataSourceColumnID = New Guid("6075da7c-5121-4331-b72f-1578605ed9b0")
