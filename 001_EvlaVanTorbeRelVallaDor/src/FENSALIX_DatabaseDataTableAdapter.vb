@@ -36,9 +36,11 @@ Public Class FENSALIX_DatabaseDataTableAdapter
     Public Overrides Sub Save(data As FENSALIXDataTable, rows As System.Data.DataRow())
 
         ' Only added or modified rows with a non-empty password and no trusted connection are
-        ' encrypted before the base save. Every other row has its encrypted flag cleared. Len of
+        ' encrypted before the base save. Deleted rows are left untouched; every other row has its
+        ' encrypted flag cleared. Len of
         ' Nothing is 0, so a missing password counts as empty.
         For Each row As FENSALIX_DatabaseRow In rows
+            If row.RowState = DataRowState.Deleted Then Continue For
             ' encrypt "Iet password" if we are not using IntegratedSecurity
             If Not row.UseTrustedConnection.GetValueOrDefault() AndAlso
                     Len(row.Password) > 0 AndAlso
