@@ -22,6 +22,7 @@ Public Class FENSALIX_EmailDataTableAdapter
 
   Public Overrides Sub Save(ByVal data As CCCDataTable, ByVal rows() As DataRow)
     For Each row As FENSALIX_EmailRow In rows
+      If row.RowState = DataRowState.Deleted Then Continue For
       ' The preview is taken from the raw body before sanitising. Left returns the whole text when
       ' it is shorter than 1000 characters.
       Select Case row.BodyFormatID.Value
@@ -119,8 +120,21 @@ Public Class FENSALIX_EmailDataTableAdapter
           DT2.Clear()
           DT2.TableAdapter.Load(DT2, vwFiles)
 
+          ' now check each file would not be used by this data source - for example by an email recipient
+          Dim R2 As FENSALIX_Report_MessageAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_MessageAttachmentDataTable)()
+          Dim VIW2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(R2)
+
+          VIW2.Filters.SetColumnFilter(R2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
+          VIW2.Columns.AddPKColumns()
+          VIW2.Columns.AddDescriptionColumns()
+          VIW2.Columns.EnsureColumnIsSelected(False, False, R2.FileIDColumn)
+
+          R2.Load(VIW2)
+
           For Each r As FENSALIX_FileRow In DT2
-            r.Delete()
+            If R2.Select().Where(Function(row As FENSALIX_Report_MessageAttachmentRow) row.FileID.GetValueOrDefault = r.FileID.GetValueOrDefault).FirstOrDefault Is Nothing Then
+              r.Delete()
+            End If
           Next
 
           DT2.TableAdapter.Save(DT2)
