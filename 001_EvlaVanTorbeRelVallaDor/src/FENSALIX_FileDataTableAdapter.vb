@@ -293,6 +293,10 @@ Public Class FENSALIX_FileDataTableAdapter
    Public Overridable Async Function UploadFileToAWS(row As FENSALIX_FileRow) As Task(Of AmazonWebServiceResponse)
       Dim Response As AmazonWebServiceResponse
       If row.RowState = DataRowState.Added OrElse row.RowState = DataRowState.Modified Then
+         If row.IsCompressed AndAlso row.File IsNot Nothing Then
+            Call FENSALIXCompressionLibrary.DecompressFile(row.File, Nothing, row.File)
+            row.Size = row.File.Length
+         End If
          row.IsCompressed = False
          row.CompressionRatio = Nothing
          row.FileStorageType = FileStorageType.AWSBucket
