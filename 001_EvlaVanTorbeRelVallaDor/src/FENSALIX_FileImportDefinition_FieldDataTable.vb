@@ -121,8 +121,8 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
         Filter &= " AND " & Me.FieldOrderColumn.ColumnName & "=" & CStr(FieldOrder - 1)
         Dim rows() As FENSALIX_FileImportDefinition_FieldRow = Me.Select(Filter)
         ' A start position is the previous start plus the previous length. For example, start 1
-        ' and length 10 give 11. If there is no single predecessor with a length, the result is 0.
-        If rows.Length = 1 AndAlso rows(0).FieldLength.HasValue Then
+        ' and length 10 give 11. If there is no single predecessor with a start and a length, the result is 0.
+        If rows.Length = 1 AndAlso rows(0).FieldLength.HasValue AndAlso rows(0).FieldStartPosition.HasValue Then
             Return rows(0).FieldStartPosition.Value + rows(0).FieldLength.Value
         Else
             Return 0
@@ -228,7 +228,7 @@ Public Class FENSALIX_FileImportDefinition_FieldDataTable
                 End If
                 ' Only the field ordered first is checked for a positive start. Later starts are
                 ' taken from the chain of lengths.
-                If Row.FieldOrder.Value = 1 AndAlso Not Row.FieldStartPosition.Value > 0 Then
+                If Row.FieldOrder.Value = 1 AndAlso Row.FieldStartPosition.HasValue AndAlso Not Row.FieldStartPosition.Value > 0 Then
                     Row.BrokenRules.Add("The first ordered field must have a Field Start Position greater than 0.", EnforcementLevel.StrictEnforcement)
                 End If
                 If Not Row.FieldLength.HasValue Then
