@@ -63,8 +63,7 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
     Public ReadOnly Property AvailableCreditsColumn As FENSALIXDataColumn
         Get
             ' The cached column is looked up again by name when it is unset or no longer
-            ' belongs to this table. The other accessors follow the same rule, except
-            ' ModemStatusIDColumn and StatusTypeColumn.
+            ' belongs to this table. The other accessors follow the same rule.
             If (Me.columnAvailableCredits Is Nothing OrElse columnAvailableCredits.Table IsNot Me) Then
                 Me.columnAvailableCredits = MyBase.FindColumn("AvailableCredits", True)
             End If
@@ -127,11 +126,14 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
     End Property
 
     ''' <summary>
-    ''' Unlike most accessors, this returns the field as InitClass or InitVars last set it, with
-    ''' no lookup by name.
+    ''' Like the other accessors, this looks the column up again by name when the field is
+    ''' unset or belongs to another table.
     ''' </summary>
     Public ReadOnly Property ModemStatusIDColumn As FENSALIXDataColumn
         Get
+            If (Me.columnModemStatusID Is Nothing OrElse columnModemStatusID.Table IsNot Me) Then
+                Me.columnModemStatusID = MyBase.FindColumn("ModemStatusID", True)
+            End If
             Return Me.columnModemStatusID
         End Get
     End Property
@@ -164,11 +166,14 @@ Public Class baseFENSALIX_GSMModemStatusDataTable
     End Property
 
     ''' <summary>
-    ''' As with ModemStatusIDColumn, there is no lookup by name here, so this reflects the last
-    ''' assignment made by InitClass or InitVars.
+    ''' As with ModemStatusIDColumn, the column is looked up again by name when the field is
+    ''' unset or belongs to another table.
     ''' </summary>
     Public ReadOnly Property StatusTypeColumn As FENSALIXDataColumn
         Get
+            If (Me.columnStatusType Is Nothing OrElse columnStatusType.Table IsNot Me) Then
+                Me.columnStatusType = MyBase.FindColumn("StatusType", True)
+            End If
             Return Me.columnStatusType
         End Get
     End Property
