@@ -189,9 +189,9 @@ Public Class baseFENSALIX_HelpTopicContextDataSourceDataTable
     ''' </summary>
     Public Overrides Sub InitVars()
 
-        ' Requires columnDataSourceCaption to be non-Nothing; InitClass sets it before the first
-        ' call. If it already belongs to this table, all fields are taken as current.
-        If columnDataSourceCaption.Table Is Me Then Return
+        ' columnDataSourceCaption may be Nothing when that column was removed as not needed. If it
+        ' already belongs to this table, all fields are taken as current.
+        If columnDataSourceCaption IsNot Nothing AndAlso columnDataSourceCaption.Table Is Me Then Return
         ' The DataColumnCollection indexer returns Nothing for an unknown name, hence the guard on
         ' each block.
         columnDataSourceCaption = CType(Columns("DataSourceCaption"), FENSALIXDataColumn)
