@@ -98,7 +98,7 @@ Public Class FENSALIX_HelpTopicFileDataTable
            strPath = EnsurePathStartsAboutOrFile(strPath)
            urlResults = New System.Uri(strPath)
            If blnRequireURIIsFileToBeTrue AndAlso urlResults.IsFile = False Then
-               strPath = strPath.Replace("about:", "")
+               strPath = Strings.Replace(strPath, "about:", "", , , CompareMethod.Text)
                urlResults = New System.Uri(strPath)
            End If
            Return urlResults
