@@ -117,10 +117,13 @@ Public Class FENSALIX_ListItemDataTable
 	Public Sub AddListItems(rows As FENSALIX_ListItemRow())
 		FENSALIXCheck.CheckNotNothing(rows, "rows")
 		BeginLoadData()
-		For Each row As FENSALIX_ListItemRow In rows
-			AddRow(row)
-		Next
-		EndLoadData()
+		Try
+			For Each row As FENSALIX_ListItemRow In rows
+				AddRow(row)
+			Next
+		Finally
+			EndLoadData()
+		End Try
 	End Sub
 
 	''' <summary>
