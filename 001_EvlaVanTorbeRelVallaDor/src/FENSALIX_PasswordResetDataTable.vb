@@ -26,9 +26,10 @@ Public Class FENSALIX_PasswordResetDataTable
 	''' </summary>
 	Private Shared m_SecureRNG As System.Security.Cryptography.RNGCryptoServiceProvider = Nothing
 	''' <summary>
-	''' Shared by all callers. Cleared at the start of each request and set only after the reset
-	''' email was sent.
+	''' Held per thread, so each caller sees only the key from its own request. Cleared at the
+	''' start of each request and set only after the reset email was sent.
 	''' </summary>
+	<ThreadStatic>
 	Private Shared m_LastGeneratedResetKey As String = Nothing
 
 #End Region
