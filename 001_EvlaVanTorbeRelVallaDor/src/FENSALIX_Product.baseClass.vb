@@ -115,7 +115,10 @@ Public Class baseFENSALIX_ProductDataTable
     Return New FENSALIX_ProductRow(builder)
   End Function
   Public Function FindByCode(Code As String) As FENSALIX_ProductRow
-    Return CType(Me.Rows.Find(New Object() {Code}), FENSALIX_ProductRow)
+    For Each row As FENSALIX_ProductRow In Me.Rows
+      If row.RowState <> DataRowState.Deleted AndAlso row.Code = Code Then Return row
+    Next
+    Return Nothing
   End Function
 
 End Class
