@@ -250,6 +250,7 @@ Public Class FENSALIX_RecentRecordDataTable
         tblLoader.RowLoadLimit = FENSALIXRecentRecordLibrary.MaxNumberOfRecentRecords
         dvLoader.Columns.AddAllColumns
         dvLoader.Filters.SetColumnFilter(Me.DataSourceIDColumn, DataSourceID)
+        dvLoader.Filters.SetColumnFilter(Me.SystemUserIDColumn, FENSALIX_SystemUserDataTable.CurrentSystemUserID, FilterOperator.OperatorEquals)
         dvLoader.SortOrders.SetColumnSortOrder(SortDirection.Descending, tblLoader.LastAccessedColumn)
         tblLoader.TableAdapter.Load(tblLoader, dvLoader)
 
