@@ -502,6 +502,8 @@ Partial Public Class FENSALIX_ReportDataTable
         Return dstView
     End Function
 
+    Private m_DocumentTextLoadedReportIDs As New System.Collections.Generic.HashSet(Of Guid)
+
     ''' <summary>
     ''' ensures the documenttext is loaded
     ''' </summary>
@@ -513,8 +515,8 @@ Partial Public Class FENSALIX_ReportDataTable
             'if the document is already loaded don't load it again
             If Len(FENSALIXDataTypeConverter.Convert(Of String)(row(row.Table.DocumentTextColumn))) <> 0 Then Exit Sub
 
-            'if someone else has already loaded it for us, don't load it again
-            If row.Table.DocumentTextColumn.IsColumnLoaded Then Exit Sub
+            'if this row's text has already been loaded, don't load it again
+            If row.Table.m_DocumentTextLoadedReportIDs.Contains(row.ReportID) Then Exit Sub
 
             'only load if it is a document, can also be an envelope
             If row.RowState = DataRowState.Added Then
@@ -558,9 +560,10 @@ Partial Public Class FENSALIX_ReportDataTable
             End If
             row.Table.DocumentTextColumn.ReadOnly = blnWasReadOnly
             ' The column is marked as loaded even when the stored text is empty. The length
-            ' check above then passes on the next call, and this flag makes it exit instead of
-            ' querying again.
+            ' check above then passes on the next call, and the record of this row's ID makes
+            ' it exit instead of querying again.
             row.Table.DocumentTextColumn.IsColumnLoaded = True
+            row.Table.m_DocumentTextLoadedReportIDs.Add(row.ReportID)
         End If
     End Sub
 
