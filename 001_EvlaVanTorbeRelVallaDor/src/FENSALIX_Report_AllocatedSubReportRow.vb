@@ -419,9 +419,8 @@ Public Class FENSALIX_Report_AllocatedSubReportRow
 
                 'Use the parent's report width rather than a width passed in (maybe from caption column width)
                 Dim ReportWidthToPass As Single? = Parent.GetReportWidth()
-                ' IncludeLastPageNotes.Value throws InvalidOperationException when the column
-                ' is null, so the column must hold a value before the first call.
-                .Initialise(Report, Nothing, Nothing, RDLDataRegion.AllDataRegion, Me, ReportWidthToPass, Me.IncludeLastPageNotes.Value, 5)
+                ' A null IncludeLastPageNotes column counts as False.
+                .Initialise(Report, Nothing, Nothing, RDLDataRegion.AllDataRegion, Me, ReportWidthToPass, Me.IncludeLastPageNotes.GetValueOrDefault(), 5)
             End With
 
             m_CCCRDLGenerator = Generator
