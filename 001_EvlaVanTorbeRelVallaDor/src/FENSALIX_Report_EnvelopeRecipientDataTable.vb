@@ -33,6 +33,8 @@ Public Class FENSALIX_Report_EnvelopeRecipientDataTable
     ' The check on envelopeRecipients runs before any SequenceNumber is changed.
     FENSALIXCheck.CheckNotNothing(envelopeRecipients, "Links")
 
+    Dim orderedEnvelopeRecipients As List(Of FENSALIX_Report_EnvelopeRecipientRow) = Me.Select().Where(Function(r) r.SequenceNumber.HasValue).OrderBy(Function(r) r.SequenceNumber.Value).ToList()
+
     'InPlace clear criteria effective order because instead of updating we need to insert criteria in this order
     For Each envelopeRecipient As FENSALIX_Report_EnvelopeRecipientRow In Me
       envelopeRecipient.SequenceNumber = Nothing
@@ -41,7 +43,7 @@ Public Class FENSALIX_Report_EnvelopeRecipientDataTable
     ' Numbering starts at 1 and rises by one per row, in ascending order of the existing sequence.
     currentEffectiveOrder = 1
     'update the effective order
-    For Each envelopeRecipient As FENSALIX_Report_EnvelopeRecipientRow In Me.Select().Where(Function(r) r.SequenceNumber.HasValue).OrderBy(Function(r) r.SequenceNumber.Value)
+    For Each envelopeRecipient As FENSALIX_Report_EnvelopeRecipientRow In orderedEnvelopeRecipients
       envelopeRecipient.SequenceNumber = currentEffectiveOrder
       currentEffectiveOrder += 1
     Next
