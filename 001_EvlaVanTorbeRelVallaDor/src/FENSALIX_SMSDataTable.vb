@@ -104,8 +104,11 @@ Public Class FENSALIX_SMSDataTable
             End If
         Next
 
-        ' The copy must read as a fresh unsent message, so creation and send details are
-        ' cleared and the status goes back to Pending.
+        ' The copy must read as a fresh unsent message, so creation, send, error, delivery and
+        ' pending details are cleared and the status goes back to Pending.
+        NewSMSRow(Me.ErrorMessageColumn) = DBNull.Value
+        NewSMSRow(Me.PendingIDColumn) = DBNull.Value
+        NewSMSRow.Delivered = False
         NewSMSRow.CreatedDate = Nothing
         NewSMSRow.CreatedBy = Nothing
         NewSMSRow.SentDate = Nothing
