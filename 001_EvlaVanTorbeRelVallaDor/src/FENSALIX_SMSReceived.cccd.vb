@@ -216,11 +216,11 @@ Public Class baseFENSALIX_SMSReceivedDataTable
 
     ''' <summary>
     ''' Categories stands in for all six fields: the columns are read again from Columns only when
-    ''' columnCategories belongs to another table. columnCategories must not be Nothing on entry.
+    ''' columnCategories is Nothing or belongs to another table.
     ''' Each lookup can yield Nothing when the column is absent, so each result is checked.
     ''' </summary>
     Public Overrides Sub InitVars()
-        If columnCategories.Table IsNot Me Then
+        If columnCategories Is Nothing OrElse columnCategories.Table IsNot Me Then
             columnCategories = CType(Columns("Categories"), CCCDataColumn)
             If columnCategories IsNot Nothing Then
                 columnCategories.DataSourceColumnID = New System.Guid("83e9aeeb-bb45-402d-a1e9-aefd5d7d5932")
