@@ -98,7 +98,11 @@ Public Class FENSALIX_SystemSettingsDataTable
 
             ' An unknown code saves nothing and raises no error. No row is inserted.
             If SettingRow IsNot Nothing Then
-                SettingRow.Value = FENSALIXDataTypeConverter.Convert(Of String)(SettingValue)
+                If SettingRow.SystemSettingTypeID.HasValue AndAlso GetSystemSettingTypeName(SettingRow.SystemSettingTypeID.Value, .UserProps) = "encrypted" Then
+                    SettingRow.EncryptedSetting = FENSALIXDataEncryption.AESEncryptString(FENSALIXDataTypeConverter.Convert(Of String)(SettingValue))
+                Else
+                    SettingRow.Value = FENSALIXDataTypeConverter.Convert(Of String)(SettingValue)
+                End If
                 SettingRow.LastModifiedDate = FENSALIXDateTimeLibrary.Now
                 SettingRow.LastModifiedBy = FENSALIXAuthenticationLibrary.GetUserNameForAuditTrail(.UserProps)
                 .DisableDataValidation = True
