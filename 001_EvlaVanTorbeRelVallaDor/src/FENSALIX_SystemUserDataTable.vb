@@ -512,6 +512,7 @@ Public Class FENSALIX_SystemUserDataTable
     Try
       SystemUserTable.TableAdapter.Save(SystemUserTable)
     Catch ex As Exception
+      Throw
     End Try
 
     ' The first row is returned, whether new or existing, or Nothing if the table holds no rows.
