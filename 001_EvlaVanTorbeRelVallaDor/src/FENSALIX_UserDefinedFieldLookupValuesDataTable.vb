@@ -124,7 +124,7 @@ Partial Public Class FENSALIX_UserDefinedFieldLookupValuesDataTable
         ' the formatter before being embedded.
         Dim sqlFormatter As CCCSQLLanguageFormatterADONET = FENSALIXObjectFactory.CreateObject(Of CCCSQLLanguageFormatterADONET)()
         ' if the same value exists in a deleted row and the current row is an added row - this is an undo of a remove/delete
-        Dim checkDeleted As FENSALIX_UserDefinedFieldLookupValuesRow() = RowToIgnore.Table.Select(RowToIgnore.Table.ValueColumn.ColumnName + "='" + sqlFormatter.SanitiseSQLValueString(Value, True) + "'", "", DataViewRowState.Deleted)
+        Dim checkDeleted As FENSALIX_UserDefinedFieldLookupValuesRow() = RowToIgnore.Table.Select(RowToIgnore.Table.ValueColumn.ColumnName + "='" + sqlFormatter.SanitiseSQLValueString(Value, True) + "' AND " + RowToIgnore.Table.DataSourceColumnNameColumn.ColumnName + "='" + sqlFormatter.SanitiseSQLValueString(RowToIgnore.DataSourceColumnName, True) + "'", "", DataViewRowState.Deleted)
         ' An added row whose value matches a deleted row counts as undoing that delete, so no
         ' duplicate is reported.
         If RowToIgnore.RowState = DataRowState.Added AndAlso checkDeleted IsNot Nothing AndAlso checkDeleted.Length > 0 Then
