@@ -32,8 +32,8 @@ Public Class FENSALIX_WebHomePagePersonalisationDataTable
 #End Region
 
   ''' <summary>
-  ''' Loads this user's rows into a new table. A row is returned only when exactly one matches;
-  ''' zero or several matches both give Nothing.
+  ''' Loads this user's rows into a new table. The first row is returned when one or more match;
+  ''' zero matches give Nothing.
   ''' </summary>
   Private Shared Function FindWebPersonalisationRow(ByVal SystemUserID As Guid) As FENSALIX_WebHomePagePersonalisationRow
     Dim dtWebPartPers As FENSALIX_WebHomePagePersonalisationDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_WebHomePagePersonalisationDataTable)()
@@ -41,7 +41,7 @@ Public Class FENSALIX_WebHomePagePersonalisationDataTable
     DVDS.Columns.AddAllColumns(False, False)
     DVDS.Filters.SetColumnFilter(dtWebPartPers.SystemUserIDColumn, SystemUserID)
     dtWebPartPers.TableAdapter.Load(dtWebPartPers, DVDS)
-    If dtWebPartPers.Count = 1 Then
+    If dtWebPartPers.Count >= 1 Then
       Return dtWebPartPers(0)
     Else
       Return Nothing
@@ -53,7 +53,7 @@ Public Class FENSALIX_WebHomePagePersonalisationDataTable
     If Row IsNot Nothing Then
       Row.UseClassic = blnUseClassic
     Else
-      ' Nothing means no single row was found. A new row is built and must be added to its table
+      ' Nothing means no row was found. A new row is built and must be added to its table
       ' before the save below.
       Row = FENSALIXObjectFactory.CreateObject(Of FENSALIX_WebHomePagePersonalisationDataTable)().NewRowWithDefaults()
       Row.SystemUserID = SystemUserID
