@@ -169,12 +169,12 @@ Public Class baseFENSALIX_WebPartDataTable
     End Property
 
     ''' <summary>
-    ''' The lookups run again only when the cached DefaultZoneID column no longer belongs to
-    ''' this table. Each Guid here must match the one given to the same column in InitClass, or
+    ''' The lookups run again only when the cached DefaultZoneID column is unset or no longer
+    ''' belongs to this table. Each Guid here must match the one given to the same column in InitClass, or
     ''' the data layer maps the wrong column.
     ''' </summary>
     Public Overrides Sub InitVars()
-        If (Me.columnDefaultZoneID.Table IsNot Me) Then
+        If (Me.columnDefaultZoneID Is Nothing) OrElse (Me.columnDefaultZoneID.Table IsNot Me) Then
             Me.columnDefaultZoneID = CType(Me.Columns("DefaultZoneID"), FENSALIXDataColumn)
             If (Me.columnDefaultZoneID IsNot Nothing) Then
                 Me.columnDefaultZoneID.DataSourceColumnID = New Guid("d642cddf-260a-4c3e-bed0-55147a2c9bac")
