@@ -97,7 +97,7 @@ Public Class FENSALIXReportDataCollection
         str = SubReportName
         ' Trailing characters are stripped one at a time while they read as numeric: "Sales12"
         ' tries "Sales1", then "Sales".
-        While IsNumeric(Right(SubReportName, intCounter))
+        While intCounter <= Len(SubReportName) AndAlso IsNumeric(Right(SubReportName, intCounter))
             Dim lst As List(Of FENSALIXReportDataItem)
             lst = New List(Of FENSALIXReportDataItem)
             str = SubReportName.Substring(0, Len(SubReportName) - intCounter)
