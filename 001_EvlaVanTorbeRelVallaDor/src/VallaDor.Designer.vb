@@ -9,7 +9,7 @@ Public Class FENSALIX_DataValidationRuleDataTableAdapter
 
     Public Sub DeleteRule(ByVal DataValidationRuleID As Guid, Optional ByVal UserProps As FENSALIXUserProps = Nothing)
         Dim Cmd As FENSALIXDataCommandParameters
-        Cmd = New FENSALIXDataCommandParameters("", CommandType.Text, "_FENSALIX_DataValidationRule", Nothing)
+        Cmd = New FENSALIXDataCommandParameters("", CommandType.Text, "_FENSALIX_DataValidationRule", UserProps)
         Cmd.CommandText = "DECLARE @DataViewID UNIQUEIDENTIFIER; SELECT @DataViewID= DataViewID FROM _FENSALIX_DataValidationRule WHERE DataValidationRuleID=@DataValidationRuleID; DELETE FROM _FENSALIX_DataValidationRule WHERE DataValidationRuleID=@DataValidationRuleID; EXEC dbo._FENSALIX_DataViewDefinitionDelete @DataViewID, 1 ; "
         Cmd.AddParameter("@DataValidationRuleID", DataValidationRuleID)
         DataCommandLibrary.CommandExecute(Cmd)
