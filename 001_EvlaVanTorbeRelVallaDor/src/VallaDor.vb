@@ -95,7 +95,7 @@ Public Class FENSALIXExcelSharedStrings
         Try
 
             m_stmWriter.WriteLine("<?xml version=""1.0"" encoding=""UTF-8"" standalone=""yes""?>")
-            m_stmWriter.WriteLine("<sst xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"" count=""5"" uniqueCount=""5"">")
+            m_stmWriter.WriteLine("<sst xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"">")
 
             m_clnSharedStrings.Clear()
 
@@ -328,9 +328,9 @@ Public Class CCCXLSXStyle
                 stmWriter.WriteLine("<font>")
                 stmWriter.WriteLine("<sz val=""" + CStr(m_lstFonts(intFontCtr).SizeInPoints) + """/>")
                 stmWriter.WriteLine("<name val=""" + m_lstFonts(intFontCtr).FontFamily.Name + """/>")
-                ' This is an exact comparison, so only plain Bold writes b. Bold combined with
-                ' italic or underline writes no b element.
-                If m_lstFonts(intFontCtr).Style = FontStyle.Bold Then
+                ' Any style that includes Bold writes b, including Bold combined with italic
+                ' or underline.
+                If m_lstFonts(intFontCtr).Bold Then
                     stmWriter.WriteLine("<b/>")
                 End If
                 stmWriter.WriteLine("</font>")
