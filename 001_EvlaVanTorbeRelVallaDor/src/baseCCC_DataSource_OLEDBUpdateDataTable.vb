@@ -115,7 +115,7 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
     ''' already point here. A column that is absent leaves its field Nothing.
     ''' </summary>
     Public Overrides Sub InitVars()
-        If columnDataSourceCaption.Table Is Me Then Exit Sub 'Only set up the columns if this table isn't already set up.
+        If columnDataSourceCaption IsNot Nothing AndAlso columnDataSourceCaption.Table Is Me Then Exit Sub 'Only set up the columns if this table isn't already set up.
 
         columnDataSourceCaption = DirectCast(Columns("DataSourceCaption"), CCCDataColumn) 'PropertyDataType = DBTypeString , PropertySize = 128, PropertyIsNullable = True ,ColumnCaption = Caption we display to users.
         If (columnDataSourceCaption IsNot Nothing) Then
@@ -222,7 +222,10 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
     End Function
 
     Public Function FindByDataSourceID(ByVal DataSourceID As System.Guid) As CCC_DataSource_OLEDBUpdateRow
-        Return DirectCast(Me.Rows.Find(New Object() {DataSourceID}), CCC_DataSource_OLEDBUpdateRow)
+        For Each row As CCC_DataSource_OLEDBUpdateRow In Me.Rows
+            If row.RowState <> System.Data.DataRowState.Deleted AndAlso DataSourceID.Equals(row(columnDataSourceID)) Then Return row
+        Next
+        Return Nothing
     End Function
 
 
