@@ -159,6 +159,9 @@ Public Class baseCCC_ListDataTable
 
     Public ReadOnly Property NumberColumn() As CCCDataColumn
         Get
+            If (Me.columnNumber Is Nothing OrElse Me.columnNumber.Table IsNot Me) Then
+                Me.columnNumber = MyBase.FindColumn("Number", True)
+            End If
             Return Me.columnNumber
         End Get
     End Property
