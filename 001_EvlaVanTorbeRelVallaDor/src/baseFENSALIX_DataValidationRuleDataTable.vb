@@ -169,7 +169,7 @@ Public Class baseFENSALIX_DataValidationRuleDataTable
     ' When the cached field already belongs to this table, every field is taken as bound and
     ' nothing is looked up again. Otherwise each field is re-read by name from Columns. A column
     ' that is not present leaves its field Nothing, and its settings are skipped.
-    If columnAppliesToModifiedData.Table Is Me Then Exit Sub
+    If columnAppliesToModifiedData IsNot Nothing AndAlso columnAppliesToModifiedData.Table Is Me Then Exit Sub
     columnAppliesToModifiedData = MyBase.Columns("AppliesToModifiedData")
     If columnAppliesToModifiedData IsNot Nothing Then
       ' The GUIDs and DBIsRequired flags set here must match those given to the same columns in
