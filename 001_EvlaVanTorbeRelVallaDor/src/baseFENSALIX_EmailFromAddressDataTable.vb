@@ -78,8 +78,8 @@ Public Class baseFENSALIX_EmailFromAddressDataTable
     Public Overrides Sub InitVars()
         ' Fields are rebound only when the Description field no longer belongs to this table.
         ' InitClass sets every field before it calls InitVars, so on that first call nothing is
-        ' changed. m_DescriptionColumn must therefore be set before InitVars runs.
-        If Not m_DescriptionColumn.Table Is Me Then
+        ' changed. An unset m_DescriptionColumn also causes every field to be rebound.
+        If m_DescriptionColumn Is Nothing OrElse Not m_DescriptionColumn.Table Is Me Then
             ' Columns returns Nothing for a missing name, so each guard below skips a column the
             ' table does not hold.
             Me.m_DescriptionColumn = CType(Me.Columns("Description"), FENSALIXDataColumn)
