@@ -201,7 +201,7 @@ Public Class baseFENSALIX_FieldLayoutFieldDataTable
 	Public Overrides Sub InitVars()
 		' The whole rebind is keyed on CreatedBy alone. If CreatedBy already belongs to this
 		' table, no other field is refreshed, even if it points at a column of another table.
-		If Not (Me.columnCreatedBy.Table Is Me) Then
+		If Me.columnCreatedBy Is Nothing OrElse Not (Me.columnCreatedBy.Table Is Me) Then
 			Me.columnCreatedBy = CType(Me.Columns("CreatedBy"), FENSALIXDataColumn)
 			' Columns may be missing here because CanRemoveColumnsNotNeeded is set, so each
 			' field is checked for Nothing before use. When a column is absent, its field
