@@ -171,7 +171,7 @@ Public Class baseFENSALIX_Permission_GroupObjectActionDataTable
 	''' redone, so the fields must be rebound together, never one at a time.
 	''' </summary>
 	Public Overrides Sub InitVars()
-		If columnActionName.Table Is Me Then Return
+		If (columnActionName Is Nothing = False) AndAlso (columnActionName.Table Is Me) Then Return
 		columnActionName = MyBase.Columns("ActionName")
 		' A name missing from the collection gives Nothing. The field is then left Nothing and its
 		' settings are skipped rather than failing.
