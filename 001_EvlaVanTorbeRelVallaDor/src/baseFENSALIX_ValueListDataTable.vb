@@ -78,7 +78,7 @@ Partial Public Class baseFENSALIX_ValueListDataTable
     Public Overrides Sub InitVars()
 
         ' If we've already initialized this construct, get outta here.
-        If columnLastModifiedDate.Table Is Me Then Exit Sub
+        If Not columnLastModifiedDate Is Nothing AndAlso columnLastModifiedDate.Table Is Me Then Exit Sub
 
         ' Re-binds the fields to the columns present in this table. The GUIDs and required flags
         ' must stay in step with InitClass.
