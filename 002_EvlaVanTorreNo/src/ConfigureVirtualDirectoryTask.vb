@@ -127,7 +127,7 @@ Public Class ConfigureVirtualDirectoryTask
 
     ''' <summary>
     ''' Returns True, and sets m_OldPath, only when the current path exists locally and differs from
-    ''' HomeDir.
+    ''' HomeDir and does not hold it.
     ''' </summary>
     Protected Overridable Function IsHomeDirMoving(ByVal SelectedWebsite As Website, ByVal AppName As String, ByVal HomeDir As String) As Boolean
         FENSALIXCheck.CheckNotNothing(HomeDir, "HomeDir")
@@ -152,7 +152,8 @@ Public Class ConfigureVirtualDirectoryTask
                             strPath = strPath.TrimEnd("\"c)
                             Dim strHomeDir As String = Path.GetFullPath(HomeDir)
                             strHomeDir = strHomeDir.TrimEnd("\"c)
-                            If Not strPath.Equals(strHomeDir) Then
+                            If Not strPath.Equals(strHomeDir, StringComparison.OrdinalIgnoreCase) AndAlso
+                                Not strHomeDir.StartsWith(strPath & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
                                 m_OldPath = strPath
                                 Result = True
                             End If
