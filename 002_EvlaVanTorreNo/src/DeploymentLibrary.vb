@@ -1153,15 +1153,17 @@ Public Class DeploymentLibrary
         ' Nothing, so DoesIISAppplicationPoolExist reports False.
         If IISManager.IISVersion > 5 Then
             'App Pools are not legacy and only exist in IIS6 and above
-            Dim deITEMPPool As DirectoryEntry = New DirectoryEntry("IIS://localhost/W3SVC/AppPools")
-            For Each deChildEntry As DirectoryEntry In deITEMPPool.Children
-                ' The comparison ignores case. The returned entry is a child of a
-                ' DirectoryEntry that is never disposed here.
-                If deChildEntry.Name.ToLower = Name.ToLower Then
-                    deFoundAppPool = deChildEntry
-                    Exit For
-                End If
-            Next
+            Using deITEMPPool As DirectoryEntry = New DirectoryEntry("IIS://localhost/W3SVC/AppPools")
+                For Each deChildEntry As DirectoryEntry In deITEMPPool.Children
+                    ' The comparison ignores case. Entries that do not match are disposed,
+                    ' and the returned entry is left for the caller.
+                    If deChildEntry.Name.ToLower = Name.ToLower Then
+                        deFoundAppPool = deChildEntry
+                        Exit For
+                    End If
+                    deChildEntry.Dispose()
+                Next
+            End Using
         End If
 
         Return deFoundAppPool
