@@ -63,8 +63,9 @@ Public Class DeploymentResourcesLibrary
             Else
                 ImageSizeAppendedName = OriginalImageName
             End If
-            ' The colour arguments are not part of the key. The first call for a name and size
-            ' decides the colours returned until ClearImages runs.
+            ' The colour arguments are appended to the key, so each colour setting is cached apart
+            ' until ClearImages runs.
+            ImageSizeAppendedName &= "|" & UseStandardImageColour.ToString & "|" & ControlColourToReplace.ToString
             m_ResourceImages.TryGetValue(ImageSizeAppendedName, img)
             If img Is Nothing Then
                 ' A failed load is not cached, so it is retried on each call and returns Nothing.
