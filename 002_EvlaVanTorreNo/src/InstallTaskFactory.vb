@@ -81,7 +81,7 @@ Public Class InstallTaskFactory
                 Catch ex As Exception
                     ' Invoke wraps the setter's exception, so its InnerException carries the
                     ' setter's own error.
-                    Throw New FENSALIXTechnicalException("Error invoking property '" & propname & "' on " & taskname, ex.InnerException)
+                    Throw New FENSALIXTechnicalException("Error invoking property '" & propname & "' on " & taskname, If(TypeOf ex Is TargetInvocationException, ex.InnerException, ex))
                 End Try
             ElseIf childnode.NodeType <> System.Xml.XmlNodeType.Comment AndAlso childnode.Attributes.Count > 0 Then
                 'find the matching method
