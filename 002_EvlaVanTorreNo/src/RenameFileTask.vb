@@ -29,11 +29,11 @@ Public Class RenameFileTask
 #End Region
 #Region "Methods"
 	Public Overrides Sub ExecuteTask()
-		' Names differing only in case count as the same file and are left alone. Otherwise an
-		' existing target is deleted first, because File.Move will not overwrite.
+		' Names differing only in case count as the same file and are left alone. Otherwise, when the
+		' old file is present, an existing target is deleted first, because File.Move will not overwrite.
 		If Not m_NewFilename.Equals(m_OldFilename, StringComparison.OrdinalIgnoreCase) Then
-			'-delete the new file if it already exists
-			If File.Exists(m_NewFilename) Then
+			'-delete the new file if it already exists and the old file is there to replace it
+			If File.Exists(m_OldFilename) AndAlso File.Exists(m_NewFilename) Then
 				File.Delete(m_NewFilename)
 			End If
 
