@@ -53,6 +53,7 @@ Public Class StartProcessTask
       ' A non-zero exit code is treated like a start failure and surfaces as a
       ' FENSALIXTechnicalException that gives the command line.
       If proc.ExitCode <> 0 Then
+        proc.Close()
         Throw New Exception
       End If
       proc.Close()
