@@ -74,6 +74,7 @@ Public Class Website
                 Try
                     WebsiteRoot.Invoke("Delete", {VirDir.SchemaClassName, VirtualDirectoryName})
                     WebsiteRoot.CommitChanges()
+                    m_VirtualDirectories.Remove(VirDir)
                     Return
                 Catch ex As Exception
                     Throw New FENSALIXTechnicalException("Error deleting virtual directory '" & VirtualDirectoryName & "'", ex)
@@ -85,17 +86,23 @@ Public Class Website
     Public Overridable Sub StartWebsite()
         Dim entry As String = "IIS://localhost/W3SVC/" & WebsiteID
         Dim de As DirectoryEntry = New DirectoryEntry(entry)
-        de.Invoke("start", New Object() {})
-        de.Close()
-        de.Dispose()
+        Try
+            de.Invoke("start", New Object() {})
+        Finally
+            de.Close()
+            de.Dispose()
+        End Try
     End Sub
 
     Public Overridable Sub StopWebsite()
         Dim entry As String = "IIS://localhost/W3SVC/" & WebsiteID
         Dim de As DirectoryEntry = New DirectoryEntry(entry)
-        de.Invoke("stop", New Object() {})
-        de.Close()
-        de.Dispose()
+        Try
+            de.Invoke("stop", New Object() {})
+        Finally
+            de.Close()
+            de.Dispose()
+        End Try
     End Sub
 
     Public Overridable Sub ConfigureVirtualDirectory(ByVal VirtualDirectoryName As String, ByVal HomeDir As String, ByVal UseWinAuth As Boolean, ByVal ApplicationPoolName As String)
@@ -110,7 +117,10 @@ Public Class Website
 
             ' An existing directory of the same name (any case) is reconfigured in place;
             ' otherwise a new IIsWebVirtualDir node is added.
-            If NewVirDir Is Nothing Then NewVirDir = WebsiteRoot.Children.Add(VirtualDirectoryName, "IIsWebVirtualDir")
+            If NewVirDir Is Nothing Then
+                NewVirDir = WebsiteRoot.Children.Add(VirtualDirectoryName, "IIsWebVirtualDir")
+                m_VirtualDirectories.Add(NewVirDir)
+            End If
             SetDirectoryPropertyValue(NewVirDir, "Path", HomeDir)
 
             'http://support.microsoft.com/kb/247689
@@ -149,15 +159,15 @@ Public Class Website
 
 
     ''' <summary>
-    ''' Only the first value of a property that already has values is overwritten. An empty or
-    ''' missing collection logs a warning and returns without throwing, so the caller cannot tell
-    ''' the value was not set.
+    ''' Only the first value of a property that already has values is overwritten. An empty
+    ''' collection gets the value added. A missing collection logs a warning and returns without
+    ''' throwing, so the caller cannot tell the value was not set.
     ''' </summary>
     Protected Overridable Sub SetDirectoryPropertyValue(ByVal Directory As DirectoryEntry, ByVal PropertyName As String, ByVal Value As Object)
         Dim PVC As PropertyValueCollection = Directory.Properties(PropertyName)
-        If PVC IsNot Nothing AndAlso PVC.Count > 0 Then
+        If PVC IsNot Nothing Then
             Try
-                PVC(0) = Value
+                If PVC.Count > 0 Then PVC(0) = Value Else PVC.Value = Value
             Catch ex As Exception
                 Throw New FENSALIXTechnicalException("Error occurred setting virtual directory property '" & PropertyName & "'.", ex)
             End Try
@@ -205,6 +215,7 @@ Public Class Website
             p.Refresh()
             Threading.Thread.Sleep(1000)
         End While
+        p.Dispose()
 
         'Second step - register the ASP.Net with the newly created webpage
 
@@ -217,6 +228,7 @@ Public Class Website
             p.Refresh()
             Threading.Thread.Sleep(1000)
         End While
+        p.Dispose()
     End Sub
 
     Public Overridable Function FindVirtualDirectory(ByVal VirtualDirectoryName As String) As DirectoryEntry
