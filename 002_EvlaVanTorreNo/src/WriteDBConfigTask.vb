@@ -176,7 +176,7 @@ Public Class WriteDBConfigTask
             End If
         End If
 
-        If FENSALIXBlankLibrary.IsBlank(LoginVarName) = False Then
+        If FENSALIXBlankLibrary.IsBlank(PasswordVarName) = False Then
             Dim VarName As String = EnsureDollarAdded(PasswordVarName)
 
             If Vars.ContainsKey(VarName) Then
@@ -247,8 +247,8 @@ Public Class WriteDBConfigTask
             sb.AppendFormat("{0}{0}<add key=""Connection.{1}.TrustedConnection"" value=""True"" />", vbTab, LogicalDBName).AppendLine()
         Else
             sb.AppendFormat("{0}{0}<add key=""Connection.{1}.TrustedConnection"" value=""False"" />", vbTab, LogicalDBName).AppendLine()
-            sb.AppendFormat("{0}{0}<add key=""Connection.{1}.Login"" value=""{2}"" />", vbTab, LogicalDBName, Login).AppendLine()
-            sb.AppendFormat("{0}{0}<add key=""Connection.{1}.Password"" value=""{2}"" />", vbTab, LogicalDBName, Password).AppendLine()
+            sb.AppendFormat("{0}{0}<add key=""Connection.{1}.Login"" value=""{2}"" />", vbTab, LogicalDBName, System.Security.SecurityElement.Escape(Login)).AppendLine()
+            sb.AppendFormat("{0}{0}<add key=""Connection.{1}.Password"" value=""{2}"" />", vbTab, LogicalDBName, System.Security.SecurityElement.Escape(Password)).AppendLine()
         End If
 
 
