@@ -152,7 +152,7 @@ Public Class baseSetupWizard
             m_Install = CCCObjectFactory.CreateObject(Of Install)()
 			' Uses the first .install file in the folder. With none, indexing (0) throws.
 			m_Install.InitialiseInstall(Directory.GetFiles(strDevdir, "*.install", SearchOption.TopDirectoryOnly)(0))
-			LoadVars(strDevdir)
+			LoadVars(Directory.GetFiles(strDevdir, "*.install", SearchOption.TopDirectoryOnly)(0))
 			m_Install.Vars.RootDir = DebugScriptPath
 		Else
             m_Install = CCCObjectFactory.CreateObject(Of Install)()
@@ -248,25 +248,33 @@ Public Class baseSetupWizard
             Stream = asm.GetManifestResourceStream("EvlaVan.TorreNo.x86." & DLLName)
         End If
 
-        ' A VB array bound is the last index, so Length - 1 gives exactly Length bytes; a
-        ' 4096-byte resource gives buff(0 To 4095).
-        Dim buff(Stream.Length() - 1) As Byte
+        Try
+            ' A VB array bound is the last index, so Length - 1 gives exactly Length bytes; a
+            ' 4096-byte resource gives buff(0 To 4095).
+            Dim buff(Stream.Length() - 1) As Byte
 
-        If buff Is Nothing Then
-            Throw New CCCTechnicalException(String.Format("Cannot allocated buffer of length({0}).", Stream.Length()))
-        End If
+            If buff Is Nothing Then
+                Throw New CCCTechnicalException(String.Format("Cannot allocated buffer of length({0}).", Stream.Length()))
+            End If
 
-        Stream.Read(buff, 0, buff.Length)
+            Stream.Read(buff, 0, buff.Length)
 
-        Dim Filename As String = Path.Combine(My.Application.Info.DirectoryPath, DLLName)
+            Dim Filename As String = Path.Combine(My.Application.Info.DirectoryPath, DLLName)
 
-        ' FileMode.Create replaces any file of the same name in the application folder.
-        Dim fs As New FileStream(Filename, FileMode.Create)
-        fs.Write(buff, 0, buff.Length)
-        fs.Close()
-        fs.Dispose()
-        Stream.Close()
-        Stream.Dispose()
+            ' FileMode.Create replaces any file of the same name in the application folder.
+            Dim fs As New FileStream(Filename, FileMode.Create)
+            Try
+                fs.Write(buff, 0, buff.Length)
+            Finally
+                fs.Close()
+                fs.Dispose()
+            End Try
+        Finally
+            If Stream IsNot Nothing Then
+                Stream.Close()
+                Stream.Dispose()
+            End If
+        End Try
 
     End Sub
 
