@@ -75,9 +75,10 @@ Public MustInherit Class baseWorkerServiceTask
             ' wrapped as well.
             Try
                 'now we are ok to execute service code
-                Dim Controller As New System.ServiceProcess.ServiceController(ServiceName)
-                FENSALIXTrace.TraceMessage("About to execute service task: " + Description)
-                ExecuteServiceTaskCore(Controller)
+                Using Controller As New System.ServiceProcess.ServiceController(ServiceName)
+                    FENSALIXTrace.TraceMessage("About to execute service task: " + Description)
+                    ExecuteServiceTaskCore(Controller)
+                End Using
             Catch ex As System.ServiceProcess.TimeoutException
                 Try
                     If Vars.CheckCondition(ErrorOnTimeout) Then
@@ -85,7 +86,7 @@ Public MustInherit Class baseWorkerServiceTask
                     Else
                         FENSALIXApplicationLoggingLibrary.WriteApplicationLogEntry(ex.Message, LogMessageType.Error)
                     End If
-                Catch exLog As Exception
+                Catch exLog As Exception When Not TypeOf exLog Is FENSALIXTechnicalException
 
                 End Try
             Catch ex As System.ComponentModel.Win32Exception
