@@ -17,8 +17,8 @@ Public Class iwServerConnectionDetails
 
     Protected m_Install As Install
     ''' <summary>
-    ''' Filled on the first call to GetCompassSystemUserPassword and returned from then on, even if
-    ''' the server or database name changes later.
+    ''' Filled on the first call to GetCompassSystemUserPassword that connects and returned from then
+    ''' on, even if the server or database name changes later.
     ''' </summary>
     Protected m_DefaultLoginPassword As String = Nothing       'for use with CompassSystemUser
 
@@ -654,6 +654,10 @@ Public Class iwServerConnectionDetails
             Rules.AppendRules(ValidateDatabaseProperties(svrConnection, Me.DatabaseName))
         End If
 
+        If svrConnection IsNot Nothing Then
+            svrConnection.Disconnect()
+        End If
+
         Return Rules
     End Function
 
@@ -817,6 +821,7 @@ Public Class iwServerConnectionDetails
             conn.Connect()
             done = True
             m_DefaultLoginPassword = Pass2
+            conn.Disconnect()
         Catch ex As ConnectionFailureException
             done = False
         End Try
@@ -828,6 +833,7 @@ Public Class iwServerConnectionDetails
                 conn.Connect()
                 done = True
                 m_DefaultLoginPassword = Pass1
+                conn.Disconnect()
             Catch ex As ConnectionFailureException
                 done = False
             End Try
@@ -835,9 +841,9 @@ Public Class iwServerConnectionDetails
 
         'If connection failed set new Password Version default
         If done = False AndAlso FENSALIXBlankLibrary.IsBlank(m_DefaultLoginPassword) Then
-            ' If neither password connects, the switched version's password is cached, so later
-            ' calls return it without trying again.
-            m_DefaultLoginPassword = Pass2
+            ' If neither password connects, the switched version's password is returned without
+            ' being cached, so later calls try again.
+            Return Pass2
         End If
 
         Return m_DefaultLoginPassword
