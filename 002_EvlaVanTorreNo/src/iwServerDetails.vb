@@ -123,14 +123,17 @@ Public Class iwServerDetails
         ' The connection is only tried once the required fields are filled, so an empty server
         ' name never reaches Connect.
         If brokenRules.IsAllValid Then
+            Dim testConnection As ServerConnection = Me.ServerConnection
             Try
                 ' Only ConnectionFailureException is turned into a broken rule. Any other
                 ' exception from Connect reaches the caller.
-                Me.ServerConnection.Connect()
+                testConnection.Connect()
             Catch sqle As Microsoft.SqlServer.Management.Common.ConnectionFailureException
                 brokenRules.Add( _
                  "Failed to connect to server " & txtServer.Text & ControlChars.NewLine & _
                  DirectCast(sqle, Exception).GetBaseException.Message)
+            Finally
+                testConnection.Disconnect()
             End Try
         End If
 

@@ -49,6 +49,12 @@ Namespace Common
             If String.IsNullOrWhiteSpace(ServerInstance) Then Throw New ConnectionFailureException("Failed to connect to server: no server named.")
         End Sub
 
+        ''' <summary>
+        ''' The stand-in holds nothing open: disconnecting does nothing.
+        ''' </summary>
+        Public Sub Disconnect()
+        End Sub
+
         Public Function IsInFixedServerRole(ByVal Role As FixedServerRoles) As Boolean
             Return True
         End Function
