@@ -248,7 +248,7 @@ Public Class iwWebFolderPath
         End If
 
         'Check Path Exists
-        If m_CheckPathExists Then
+        If m_CheckPathExists AndAlso Not IsBlank(WebPath) Then
             ' Creation failures are caught inside as rules. Of the rest, only
             ' NotSupportedException becomes a rule, and any other exception propagates.
             Try
