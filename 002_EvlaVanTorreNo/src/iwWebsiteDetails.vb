@@ -384,7 +384,7 @@ Public Class iwWebsiteDetails
         If Not IsBlank(strSiteID) AndAlso IsNumeric(strSiteID) AndAlso Not IsBlank(strWebAppName) Then
             ' A Nothing result means the site has no such virtual directory, and then the path is
             ' left alone.
-            Dim objWebSite As DirectoryServices.DirectoryEntry = DeploymentLibrary.FindVirtualDirectory(strWebAppName, CInt(strSiteID))
+            Using objWebSite As DirectoryServices.DirectoryEntry = DeploymentLibrary.FindVirtualDirectory(strWebAppName, CInt(strSiteID))
 
             If objWebSite IsNot Nothing Then
                 Dim objValue As DirectoryServices.PropertyValueCollection = objWebSite.Properties("Path")
@@ -409,6 +409,7 @@ Public Class iwWebsiteDetails
                     txtWebPath.SetWebPathFromInstallVar(Install)
                 End If
             End If
+            End Using
         End If
     End Sub
 
