@@ -27,8 +27,10 @@ Public Class iwWorkerServiceAccountDetails
 
         ' Typed values are kept so that SetSecurityAccountOptions can put them back into the boxes
         ' after the user switches to local system and back again.
-        m_strUserName = txtUserName.Text
-        m_strPassword = txtPassword.Text
+        If optUser.Checked Then
+            m_strUserName = txtUserName.Text
+            m_strPassword = txtPassword.Text
+        End If
 
         If optUser.Checked Then
             ' Credentials are checked only for a named account. Local system has no username or
