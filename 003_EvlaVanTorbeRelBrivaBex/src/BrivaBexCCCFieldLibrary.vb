@@ -44,6 +44,7 @@ Public Class BrivaBexCCCFieldLibrary
             ' against that box's MinValue and MaxValue.
             If Not FENSALIXField.DataControl Is Nothing AndAlso FENSALIXTypeLibrary.IsSameOrInheritedFrom(FENSALIXField.DataControl.GetType, GetType(FENSALIXNumericEditBox)) _
                 AndAlso Not FENSALIXField.IsReadOnly AndAlso Not FENSALIXField.IsHiddenField AndAlso FENSALIXFormLibrary.IsControlAvailableToUser(FENSALIXField) Then
+                ValueAsDecimal = Nothing
                 Try
                     ValueAsDecimal = FENSALIXDataTypeConverter.Convert(Of System.Nullable(Of Decimal))(FENSALIXField.Value)
                 Catch ex As Exception
@@ -80,7 +81,7 @@ Public Class BrivaBexCCCFieldLibrary
             If ValueToFormat > 3600 Then
                 ' Hours are truncated and the leftover minutes rounded, so 3725 gives "1 hr(s) 2
                 ' min(s)". Exactly 3600 is not above the threshold and gives "60 min(s)".
-                FieldFormatTimeDuration = Convert.ToInt32(Math.Truncate(ValueToFormat / 3600)) & " hr(s) " & CInt(Convert.ToInt32(ValueToFormat) Mod 3600 / 60) & " min(s)"
+                FieldFormatTimeDuration = Convert.ToInt32(Math.Truncate(ValueToFormat / 3600)) & " hr(s) " & CInt((Convert.ToInt32(ValueToFormat) Mod 3600) / 60) & " min(s)"
             ElseIf ValueToFormat > 60 Then
                 ' Minutes are truncated, so 119 gives "1 min(s)".
                 FieldFormatTimeDuration = Convert.ToInt32(Math.Truncate(ValueToFormat / 60)) & " min(s)"
