@@ -286,7 +286,7 @@ Public Class BrivaBexDesignTimeLibrary
             ' "CustomerDataTable", "CustomerRow" and "CustomerDetailsForm" all reduce to
             ' "Customer" before the SQL conversion.
             GeneralDataObjectName = FENSALIXStringLibrary.Replace(GeneralDataObjectName, "DataTable", "", StringComparison.OrdinalIgnoreCase)      ' remove the suffix DataTable 
-            GeneralDataObjectName = FENSALIXStringLibrary.Replace(GeneralDataObjectName, "Row", "", StringComparison.OrdinalIgnoreCase)           ' remove the suffix Row
+            If GeneralDataObjectName.EndsWith("Row", StringComparison.OrdinalIgnoreCase) Then GeneralDataObjectName = GeneralDataObjectName.Substring(0, GeneralDataObjectName.Length - 3)           ' remove the suffix Row
             GeneralDataObjectName = FENSALIXStringLibrary.Replace(GeneralDataObjectName, "DetailsForm", "", StringComparison.OrdinalIgnoreCase)   ' remove the suffix DetailsForm
             GeneralDataObjectName = FENSALIXMetaData.GetTableSQLName(GeneralDataObjectName)                                                      ' convert to SQL format
         End If
@@ -391,7 +391,7 @@ Public Class BrivaBexDesignTimeLibrary
             ' case, on a server other than "(local)".
             If m_IsCAFApp.HasValue = False Then
                 Dim dbConnectInfo As FENSALIXDatabaseConnectInfo = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
-                If String.Compare(dbConnectInfo.LogicalDatabaseName, "FENSALIXFramework", StringComparison.OrdinalIgnoreCase) = 0 AndAlso dbConnectInfo.ServerName.ToLower <> "(local)" Then
+                If dbConnectInfo IsNot Nothing AndAlso String.Compare(dbConnectInfo.LogicalDatabaseName, "FENSALIXFramework", StringComparison.OrdinalIgnoreCase) = 0 AndAlso dbConnectInfo.ServerName.ToLower <> "(local)" Then
                     m_IsCAFApp = True
                 Else
                     m_IsCAFApp = False
