@@ -333,14 +333,16 @@ Public Class BrivaBexLibrary
         Dim rc As New Rectangle(X, Y, Width, Height)
         ' A Width or Height of 0 makes the Bitmap constructor throw ArgumentException;
         ' Format32bppRgb stores no alpha channel.
-        Dim Image1 As Bitmap = New Bitmap(rc.Width, rc.Height, Imaging.PixelFormat.Format32bppRgb)
-        Dim g As Graphics = Graphics.FromImage(Image1)
+        Using Image1 As Bitmap = New Bitmap(rc.Width, rc.Height, Imaging.PixelFormat.Format32bppRgb)
+        Using g As Graphics = Graphics.FromImage(Image1)
 
         'Apply the screen image
         g.CopyFromScreen(X, Y, 0, 0, rc.Size, CopyPixelOperation.SourceCopy)
 
         'Output an image to the file
         Image1.Save(Filename, Format)
+        End Using
+        End Using
     End Sub
 
 
