@@ -736,9 +736,9 @@ Public Class BrivaBexStandardAppearanceLibrary
                     End If
 
                     ' The low-lightness and low-saturation test runs first. A colour with S below
-                    ' 0.2 gets white text even when its L is above 0.8. Only colours that fall in
+                    ' 0.2 gets white text only when its L is not above 0.8. Only colours that fall in
                     ' neither band are clamped to a brightness from 0 to 0.65.
-                    If HslColour.L < 0.2 OrElse HslColour.S < 0.2 Then
+                    If HslColour.L < 0.2 OrElse (HslColour.S < 0.2 AndAlso HslColour.L <= 0.8) Then
                         outColour = Color.White
                     ElseIf HslColour.L > 0.8 OrElse HslColour.S > 0.8 Then
                         outColour = Color.Black
@@ -1867,6 +1867,7 @@ Public Class BrivaBexStandardAppearanceLibrary
                         , FocusColour, HighlightPenWidth, ButtonBorderStyle.Solid _
                         , FocusColour, HighlightPenWidth, ButtonBorderStyle.Solid _
                         , FocusColour, HighlightPenWidth, ButtonBorderStyle.Solid)
+        IG.Dispose()
     End Sub
 
     Private Shared Sub ControlLostFocus(sender As Object, e As EventArgs)
@@ -1877,7 +1878,10 @@ Public Class BrivaBexStandardAppearanceLibrary
         Dim IG As Graphics = ctl.Parent.CreateGraphics
         Dim ARectangle = New Rectangle(ctl.Location.X - HighlightPenWidth, ctl.Location.Y - HighlightPenWidth + HighlightPenWidth, _
                                         ctl.Width, ctl.Height + HighlightPenWidth)
-        IG.DrawRectangle(New Pen(ctl.Parent.BackColor, HighlightPenWidth), ARectangle)
+        Using ErasePen As New Pen(ctl.Parent.BackColor, HighlightPenWidth)
+            IG.DrawRectangle(ErasePen, ARectangle)
+        End Using
+        IG.Dispose()
 
         ' The rectangle drawn above only partly covers the focus border. The full Refresh repaints
         ' the parent and removes any remaining pixels.
@@ -2082,10 +2086,14 @@ Public Class BrivaBexStandardAppearanceLibrary
                         ' If the bold Arial font cannot be created, regular Arial is tried. If
                         ' both fail, the column keeps its existing font.
                         Try
-                            .CellStyle.Font = GetScaledFont(New Font("Arial", 8, FontStyle.Bold, GraphicsUnit.Point))
+                            Using ArialFont As New Font("Arial", 8, FontStyle.Bold, GraphicsUnit.Point)
+                                .CellStyle.Font = GetScaledFont(ArialFont)
+                            End Using
                         Catch ex2 As Exception
                             Try
-                                .CellStyle.Font = GetScaledFont(New Font("Arial", 8, FontStyle.Regular, GraphicsUnit.Point))
+                                Using ArialFont As New Font("Arial", 8, FontStyle.Regular, GraphicsUnit.Point)
+                                    .CellStyle.Font = GetScaledFont(ArialFont)
+                                End Using
                             Catch ex1 As Exception
 
                                 'Handles error that font does not exist on the current machine.
