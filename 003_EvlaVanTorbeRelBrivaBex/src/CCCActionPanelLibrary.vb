@@ -7,7 +7,7 @@ Public Class CCCActionPanelLibrary
     ''' Refills CriteriaList with data source criteria first, then report criteria. With both views
     ''' Nothing the list is left as it is.
     ''' </summary>
-    Public Shared Sub SaveCriteria(ByVal CriteriaList As List(Of CCCCriteriaValue), ByVal CriteriaDataSource As CCCDataViewDataSet, ByVal CriteriaReport As CCCDataViewDataSet)
+    Public Shared Sub SaveCriteria(ByRef CriteriaList As List(Of CCCCriteriaValue), ByVal CriteriaDataSource As CCCDataViewDataSet, ByVal CriteriaReport As CCCDataViewDataSet)
         If (CriteriaDataSource Is Nothing) AndAlso (CriteriaReport Is Nothing) Then Return
         If CriteriaList Is Nothing Then
             CriteriaList = CCCObjectFactory.CreateObject(Of List(Of CCCCriteriaValue))()
