@@ -50,6 +50,7 @@ Public Class CCCActiveDirectoryExportConfigurationPanel_StringBuilder
                             txtLDAP_OU.Text = Trim(txt)
                         ElseIf txt.ToLower.Contains("dc=") Then
 
+                            countDC = countDC + 1
                             If countDC = 2 Then
                                 txtLDAP_DC1.Text = txt.Split("="c)(1)
                             ElseIf countDC = 3 Then
@@ -59,9 +60,10 @@ Public Class CCCActiveDirectoryExportConfigurationPanel_StringBuilder
                                 txtLDAP_DC2.Text = String.Empty
                             End If
 
+                        Else
+                            txtLDAP_OU.Text = String.Concat(txtLDAP_OU.Text, ",", Trim(txt))
                         End If
 
-                        countDC = countDC + 1
                     Next
 
                 Else
