@@ -19,8 +19,8 @@ Partial Public Class CCCAllocateUnallocateVertical
     End Sub
 
     Private Sub SetButtons()
-        btnDown.ImageIndex = 0
-        btnUp.ImageIndex = 1
+        If btnDown.Image Is Nothing Then btnDown.ImageIndex = 0
+        If btnUp.Image Is Nothing Then btnUp.ImageIndex = 1
         btnDown.ToolTipText = "Allocate selection"
         btnUp.ToolTipText = "Un-Allocate selection"
     End Sub
@@ -65,6 +65,7 @@ Partial Public Class CCCAllocateUnallocateVertical
     End Sub
 
     Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
+        MyBase.OnEnabledChanged(e)
         ' Both buttons follow the control's own Enabled state.
         btnDown.Enabled = Enabled
         btnUp.Enabled = Enabled
