@@ -546,21 +546,21 @@ Public Class CCCApplicationStartup
             strScriptPurpose = "Drop (ready for Upgrade to re-create)"
             Try
                 InitialiseApplication_RunDBDrop_RunScripts(ErrorsWhenRunningUpgradeScripts, ScriptsInfo)
-
-                If ErrorsWhenRunningUpgradeScripts.Count > 0 Then
-                    If CCCMessagePresentation.ShowAskCustomQuestion("Errors running " & strScriptPurpose & " scripts:" & vbNewLine & String.Join(vbNewLine, ErrorsWhenRunningUpgradeScripts), strScriptPurpose & " Scripts", Nothing, Nothing, New CCCButtonOption("Start Anyway", "Start Anyway"), New CCCButtonOption("Exit", "Exit"), Nothing, Nothing, Nothing).Caption = "Exit" Then
-                        'Stop the program starting
-                        Throw New CCCTechnicalException("Exiting Application")
-                    End If
-                Else
-                    If Len(strScriptPurpose) > 0 Then
-                        Dim strNewLine = vbNewLine & String.Join(vbNewLine, ScriptsInfo)
-                        CCCMessagePresentation.ShowMessage("Just ran " & strScriptPurpose & " scripts with no errors..." & vbNewLine & strNewLine, strScriptPurpose & " Scripts", Nothing, Nothing, MessageIconType.InfoMessage, MessageType.FadingMessage)
-                    End If
-                End If
             Catch ex As Exception
                 ErrorsWhenRunningUpgradeScripts.Add("Error in code during Drop Database scripts: " & ex.Message)
             End Try
+
+            If ErrorsWhenRunningUpgradeScripts.Count > 0 Then
+                If CCCMessagePresentation.ShowAskCustomQuestion("Errors running " & strScriptPurpose & " scripts:" & vbNewLine & String.Join(vbNewLine, ErrorsWhenRunningUpgradeScripts), strScriptPurpose & " Scripts", Nothing, Nothing, New CCCButtonOption("Start Anyway", "Start Anyway"), New CCCButtonOption("Exit", "Exit"), Nothing, Nothing, Nothing).Caption = "Exit" Then
+                    'Stop the program starting
+                    Throw New CCCTechnicalException("Exiting Application")
+                End If
+            Else
+                If Len(strScriptPurpose) > 0 Then
+                    Dim strNewLine = vbNewLine & String.Join(vbNewLine, ScriptsInfo)
+                    CCCMessagePresentation.ShowMessage("Just ran " & strScriptPurpose & " scripts with no errors..." & vbNewLine & strNewLine, strScriptPurpose & " Scripts", Nothing, Nothing, MessageIconType.InfoMessage, MessageType.FadingMessage)
+                End If
+            End If
         End If
     End Sub
 
