@@ -65,7 +65,11 @@ Public Class CCCAssignUserToGroup
             Return ValidationErrors
         End If
 
-        If Me.UserIsAssignedToGroup() Then
+        ' An existing record whose group has not changed would find itself, so it is not checked
+        Dim GroupIsUnchanged As Boolean = Me.FormDataMode <> FormDataMode.NewRecord AndAlso DataRow.HasVersion(System.Data.DataRowVersion.Original) AndAlso _
+            DataRow(DirectCast(DataRow.Table, VallaDor.FENSALIX_Permission_GroupUserDataTable).PermissionGroupIDColumn, System.Data.DataRowVersion.Original).Equals(Me.PermissionGroupIDCCCField.Value)
+
+        If Not GroupIsUnchanged AndAlso Me.UserIsAssignedToGroup() Then
             ValidationErrors.Add("The User is already assigned to the selected Permission Group.")
             Return ValidationErrors
         Else
