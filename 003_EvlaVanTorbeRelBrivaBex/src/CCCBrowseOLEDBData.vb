@@ -163,6 +163,11 @@ Public Class CCCBrowseOLEDBData
     ''' The two options are exclusive, so this one event fires whichever option the user picks.
     ''' </summary>
     Private Sub optShowTopRecords_CheckedChanged(sender As System.Object, e As System.EventArgs)
-        Me.LoadData()
+        Try
+            Me.ClearErrorMessage()
+            Me.LoadData()
+        Catch ex As Exception
+            Me.DisplayErrorMessage(ex)
+        End Try
     End Sub
 End Class
