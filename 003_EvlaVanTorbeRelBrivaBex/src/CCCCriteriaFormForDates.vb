@@ -82,7 +82,7 @@ Public Class CCCCriteriaFormForDates
                         optEqualsDuring.Checked = True
                         calenderDuringDateTime.Value = FENSALIXDataTypeConverter.Convert(Of Date)(Values(0))
                         calenderDuringDateTime.IsNullDate = False
-                    ElseIf CriteriaExpressionRow.Expression2DisplayValues.Contains("AND") Then
+                    ElseIf CriteriaExpressionRow.Expression2DisplayValues.StartsWith("Between", StringComparison.OrdinalIgnoreCase) AndAlso CriteriaExpressionRow.Expression2DisplayValues.Contains("AND") Then
                         optBetweenPeriods.Checked = True
                         Values = CriteriaExpressionRow.Expression2DisplayValues.Split(" ")
 
@@ -123,7 +123,6 @@ Public Class CCCCriteriaFormForDates
                     txtToPeriodNumber.Text = vals(1).Trim()
                     cmbToPeriod.SelectedIndex = GetPeriodIndex(vals(2))
                     cmbToAgoAhead.SelectedIndex = GetAgoAheadIndex(vals(3))
-                    optFromPeriod.Checked = True
                     optToPeriod.Checked = True
                 Else
                     optToDate.Checked = True
@@ -177,7 +176,7 @@ Public Class CCCCriteriaFormForDates
             ' The first two characters (the index digit and "[") and the final "]" are removed.
             ' For example, "0[2,6]" has length 6, so Mid(s, 3, 3) gives "2,6". The stored numbers
             ' start at 1, so 1 is subtracted to get the list item index.
-            Dim Values() As String = Mid(CriteriaExpressionRow.AdditionalExpression2, 3, CriteriaExpressionRow.AdditionalExpression2.Length - 3).Split(",")
+            Dim Values() As String = Mid(CriteriaExpressionRow.AdditionalExpression2, 3, CriteriaExpressionRow.AdditionalExpression2.Length - 3).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
             For Each i In Values
 
                 chkBoxAdditionalValues.SetItemChecked(Convert.ToInt16(i) - 1, True)
