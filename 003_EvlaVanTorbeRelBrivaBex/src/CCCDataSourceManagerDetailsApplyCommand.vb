@@ -27,10 +27,11 @@ Public Class CCCDataSourceManagerDetailsApplyCommand
             Return m_blnIsVisibleOverride
         End Get
         Set(ByVal value As Boolean?)
+            Dim blnHadValue As Boolean = m_blnIsVisibleOverride.HasValue
             m_blnIsVisibleOverride = value
-            ' Only a value raises OnPropertiesChanged. Setting Nothing goes back to the computed
-            ' state without raising it.
-            If m_blnIsVisibleOverride.HasValue Then
+            ' A value raises OnPropertiesChanged. Setting Nothing goes back to the computed
+            ' state and raises it only when an override was held before.
+            If m_blnIsVisibleOverride.HasValue OrElse blnHadValue Then
                 Me.OnPropertiesChanged()
             End If
         End Set
@@ -41,8 +42,9 @@ Public Class CCCDataSourceManagerDetailsApplyCommand
             Return m_blnIsEnabledOverride
         End Get
         Set(ByVal value As Boolean?)
+            Dim blnHadValue As Boolean = m_blnIsEnabledOverride.HasValue
             m_blnIsEnabledOverride = value
-            If m_blnIsEnabledOverride.HasValue Then
+            If m_blnIsEnabledOverride.HasValue OrElse blnHadValue Then
                 Me.OnPropertiesChanged()
             End If
         End Set
