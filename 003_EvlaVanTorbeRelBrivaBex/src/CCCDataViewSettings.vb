@@ -376,11 +376,15 @@ Partial Public Class FENSALIXDataViewSettings
     ''' </summary>
     Protected Overridable Sub WriteViewDefinition()
         Dim OriginalDataSet = TryCast(DataSet.OriginalDataSet, CCCDataViewDataSet)
+        Dim BackupOfOriginalDataSet = OriginalDataSet.Copy()
         OriginalDataSet.Clear()
         Try
             DataSet.AcceptChanges()
             OriginalDataSet.Merge(DataSet)
         Catch ex As Exception
+            OriginalDataSet.Clear()
+            OriginalDataSet.Merge(BackupOfOriginalDataSet)
+            Throw
         End Try
         'only report has a current view with a current chlid view if its details are ok
         Dim ColumnChanges = DataSet.Columns.HasChanges
@@ -390,11 +394,15 @@ Partial Public Class FENSALIXDataViewSettings
         Dim FormatChanges = DataSet.Formats.HasChanges
         If EditableCopyOfViewAdvancedDataSource IsNot Nothing Then
             OriginalDataSet = TryCast(EditableCopyOfViewAdvancedDataSource.OriginalDataSet, CCCDataViewDataSet)
+            BackupOfOriginalDataSet = OriginalDataSet.Copy()
             OriginalDataSet.Clear()
             Try
                 EditableCopyOfViewAdvancedDataSource.AcceptChanges()
                 OriginalDataSet.Merge(EditableCopyOfViewAdvancedDataSource)
             Catch ex As Exception
+                OriginalDataSet.Clear()
+                OriginalDataSet.Merge(BackupOfOriginalDataSet)
+                Throw
             End Try
         End If
 
