@@ -25,9 +25,8 @@ Public Class CCCDefaultReportGenerator
 			ReportName = DefaultReportName
 		End If
 
-		' The report is always built by the shared instance, even when this object is a local
-		' instance.
-		Dim r = CCCbaseSharedReplaceableLibrary(Of CCCDefaultReportGenerator).GetInstance().CreateReportFromView(View, ReportName)
+		' The report is built by this instance, so local instances and overrides are honoured.
+		Dim r = Me.CreateReportFromView(View, ReportName)
 
 		' The user views are made after the report exists, so they contain the criteria that
 		' SetCriteriaValuesFromView fills in.
@@ -135,7 +134,7 @@ Public Class CCCDefaultReportGenerator
 					AvailableReportWidth += 330
 				End If
 
-				If View.View(0).ShouldSizeColumnstoFitGrid Then
+				If View.View(0).ShouldSizeColumnstoFitGrid AndAlso ReportWidth > 0 Then
 					' The scale factor can shrink or stretch columns. For example, a
 					' ReportWidth of 1100 on landscape gives 1012 / 1100 ≈ 0.92, so a column
 					' 100 wide becomes 92.
