@@ -912,8 +912,13 @@ Public Class CCCDesignTimeDataSources
                                 id = linkrow.ParentDataSourceID
                             End If
                             Dim datasourcerow As DataSourceAndCodeRow = TryCast(datasource.FindByDataSourceID(id.GetValueOrDefault()), DataSourceAndCodeRow)
+                            If datasourcerow Is Nothing Then Continue For
                             If datasourcerow.OriginalDataSource Is Nothing Then
-                                datasourcerow.OriginalDataSource = Nothing
+                                Dim newds As New DataSourceAndCodeDataSet
+                                newds.DataSource.ImportRow(datasourcerow)
+                                newds.LoadChildDataForDataSourceID(datasourcerow.DataSourceID.GetValueOrDefault())
+                                datasourcerow.OriginalDataSource = newds
+                                DataSourceAndCodeDataTable.FindDBInfo(datasourcerow, CCCDatabaseConnectInfoList.GetDatabaseConnectInfos(), CCCDatabaseConnectInfo.DefaultDatabaseDBInfo)
                             End If
                             Dim ds As DataSourceAndCodeDataSet = datasourcerow.OriginalDataSource
                             Dim dslinkrow As CCC_DataSource_LinkRow =
@@ -999,7 +1004,7 @@ Public Class CCCDesignTimeDataSources
         ' CCCDataSourceAdd dialog instead.
         e.Cancel = True
         Try
-            Dim frm As New CCCDataSourceAdd
+            Using frm As New CCCDataSourceAdd
             frm.Initialise(Me, GetDefaultFolder())
             frm.CallingForm = Me
             frm.StartPosition = FormStartPosition.CenterParent
@@ -1076,6 +1081,7 @@ Public Class CCCDesignTimeDataSources
                     Next
                 End If
             End If
+            End Using
         Catch ex As Exception
             CCCMessagePresentation.ShowExceptionMessage(ex, Me, Nothing)
         End Try
