@@ -599,6 +599,8 @@ Public Class CCCField
 
         If Me.m_Control IsNot Nothing Then
             Me.Controls.Remove(Me.m_Control)
+            Me.RemoveControlValueChangedEventHandler(Me.m_Control)
+            Me.m_Control.Dispose()
         End If
 
         Me.m_Control = Nothing
@@ -914,6 +916,7 @@ Public Class CCCField
 
     Protected Overridable Sub RemoveControlValueChangedEventHandler(ByVal Control As Control)
         Dim cmb As CCCMultiColumnCombo = TryCast(Control, CCCMultiColumnCombo)
+        Dim csc As CCCMultiColumnComboSearchable = TryCast(Control, CCCMultiColumnComboSearchable)
         Dim txtInt32 As Janus.Windows.GridEX.EditControls.IntegerUpDown = TryCast(Control, Janus.Windows.GridEX.EditControls.IntegerUpDown)
         Dim txtFloating As Janus.Windows.GridEX.EditControls.NumericEditBox = TryCast(Control, Janus.Windows.GridEX.EditControls.NumericEditBox)
         Dim txtEdit As Janus.Windows.GridEX.EditControls.EditBase = TryCast(Control, Janus.Windows.GridEX.EditControls.EditBase)
@@ -925,6 +928,8 @@ Public Class CCCField
 
         If cmb IsNot Nothing Then
             RemoveHandler cmb.SelectedValueChanged, AddressOf InternalControlValueChanged
+        ElseIf csc IsNot Nothing Then
+            RemoveHandler csc.SelectedValueChanged, AddressOf InternalControlValueChanged
         ElseIf txtInt32 IsNot Nothing Then
             RemoveHandler txtInt32.BindableValueChanged, AddressOf InternalControlValueChanged
         ElseIf txtFloating IsNot Nothing Then
@@ -1586,6 +1591,7 @@ Public Class CCCField
             ' SetupFindButton calls SizeFindButton, which moves the button to the right edge. Left
             ' is set afterwards so the laid-out position wins.
             Me.SetupFindButton()
+            btnFind_Width = btnFind.Width
             btnFind.Left = NextPosition
             ' The positions chain left to right: find button, spell-check button, info icon. The
             ' returned value is just past the last visible one.
@@ -1734,7 +1740,7 @@ Public Class CCCField
                 If sz.Width < m_Control.Width Then
                     m_Control.Width = sz.Width
                 ElseIf m_Control.Width < m_intInitialControlWidth Then
-                    m_Control.Width = m_intInitialControlWidth
+                    m_Control.Width = Math.Min(m_intInitialControlWidth, sz.Width)
                 End If
             End If
 
