@@ -672,10 +672,10 @@ Public Class CCCFieldFactory
             value = CType(ctl, CCCMultiColumnComboSearchable).SelectedValue
         ElseIf IsSameOrInheritedFrom(thisType, GetType(CCCMultiSelectField)) = True Then
             value = CType(ctl, CCCMultiSelectField).SelectedValue
-        ElseIf IsSameOrInheritedFrom(thisType, GetType(EditBox)) = True Then 'CCCIntegerUpDown inherits from EditBox too.
-            value = CType(ctl, EditBox).Text
         ElseIf IsSameOrInheritedFrom(thisType, GetType(CCCIntegerUpDown)) = True Then
             value = CType(ctl, CCCIntegerUpDown).BindableValue
+        ElseIf IsSameOrInheritedFrom(thisType, GetType(EditBox)) = True Then 'CCCIntegerUpDown inherits from EditBox too.
+            value = CType(ctl, EditBox).Text
         ElseIf IsSameOrInheritedFrom(thisType, GetType(NumericEditBox)) = True Then
             value = CType(ctl, NumericEditBox).Value
         Else
@@ -811,6 +811,13 @@ Public Class CCCFieldFactory
             CType(ctl, CCCMultiColumnComboSearchable).SetSelectedValue(Value, TryCast(Row, CCCDataRow), BoundColumnName)
         ElseIf IsSameOrInheritedFrom(thisType, GetType(CCCMultiSelectField)) = True Then
             CType(ctl, CCCMultiSelectField).SelectedValue = CCCDataTypeConverter.TryConvert(Of String)(CCCBlankLibrary.NoBlank(Value, ""))
+        ElseIf IsSameOrInheritedFrom(thisType, GetType(CCCIntegerUpDown)) = True Then
+            With CType(ctl, CCCIntegerUpDown)
+                .BindableValue = CCCDataTypeConverter.TryConvert(Of Integer?)(Value)
+                If PlaceCursorAtEnd Then
+                    .SelectionStart = .Text.Length
+                End If
+            End With
         ElseIf IsSameOrInheritedFrom(thisType, GetType(EditBox)) = True Then
             With CType(ctl, Janus.Windows.GridEX.EditControls.EditBox)
                 If Value IsNot Nothing AndAlso Value.GetType = GetType(System.Guid) Then
@@ -833,13 +840,6 @@ Public Class CCCFieldFactory
                     .SelectionStart = .Text.Length
                 Else
                     .Value = Value
-                End If
-            End With
-        ElseIf IsSameOrInheritedFrom(thisType, GetType(CCCIntegerUpDown)) = True Then
-            With CType(ctl, CCCIntegerUpDown)
-                .BindableValue = CCCDataTypeConverter.TryConvert(Of Integer?)(Value)
-                If PlaceCursorAtEnd Then
-                    .SelectionStart = .Text.Length
                 End If
             End With
         ElseIf IsSameOrInheritedFrom(thisType, GetType(CCCCalendarCombo)) = True Then
