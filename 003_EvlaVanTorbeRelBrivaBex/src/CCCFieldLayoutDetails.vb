@@ -294,7 +294,7 @@ Public Class CCCFieldLayoutDetails
         Dim MaxOrder As CCC_FieldLayoutFieldRow
 
         ' FieldOrder is sorted ascending, so the last row has the highest order in the tab.
-        MaxOrder = (From ro In DataSet.FieldLayoutField Select ro Where ro.TabName = nr.TabName Order By ro.FieldOrder).LastOrDefault
+        MaxOrder = (From ro In DataSet.FieldLayoutField Select ro Where ro.RowState <> DataRowState.Deleted AndAlso ro.TabName = nr.TabName Order By ro.FieldOrder).LastOrDefault
 
         If MaxOrder IsNot Nothing Then
             nr.FieldOrder = NoBlank(MaxOrder.FieldOrder, 0) + 1
@@ -347,7 +347,7 @@ Public Class CCCFieldLayoutDetails
                 ' Rows added earlier in this loop are counted too, so several columns get
                 ' consecutive orders. For example, if the tab's highest order is 4, three new
                 ' columns get 5, 6 and 7.
-                LastFieldInTab = (From ro In fld Select ro Where ro.TabName = fldRow.TabName Order By ro.FieldOrder).LastOrDefault
+                LastFieldInTab = (From ro In fld Select ro Where ro.RowState <> DataRowState.Deleted AndAlso ro.TabName = fldRow.TabName Order By ro.FieldOrder).LastOrDefault
 
                 If LastFieldInTab IsNot Nothing Then
                     fldRow.FieldOrder = NoBlank(LastFieldInTab.FieldOrder, 0) + 1
@@ -543,9 +543,11 @@ Public Class CCCFieldLayoutDetails
 
             ' One table per listed data source is created with a single row of default values. The
             ' first of these rows drives the preview.
-            Dim arr As String() = strDataSources.Split(","c)
+            Dim arr As String() = If(Len(strDataSources) > 0, strDataSources.Split(","c), New String() {})
 
             For Each DataSoureceName As String In arr
+                If Len(DataSoureceName) = 0 Then Continue For
+
                 Dim dt As CCCDataTable = CCCDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource(DataSoureceName))
 
                 Dim r As CCCDataRow = dt.NewRowWithDefaults
@@ -557,6 +559,11 @@ Public Class CCCFieldLayoutDetails
                 If FirstRow Is Nothing Then FirstRow = r
 
             Next
+
+            If FirstRow Is Nothing Then
+                CCCMessagePresentation.ShowMessage("Unable to Preview Field Layout: the Field Layout Area has no Data Sources.", "Field Layout Invalid", Me, btnPreview)
+                Exit Sub
+            End If
 
 
             f.Text = "Field Layout Preview: " & Layout.FieldLayoutName & " (" & Layout.FieldLayoutArea & ")"
@@ -766,8 +773,8 @@ Public Class CCCFieldLayoutDetails
 
         Dim br As CCCBrokenRulesList = MyBase.StoreChangesIfValid(IgnoreDataConflicts)
 
-        If DoBulkInsert Then
-            ' The file is written after the base save, whatever that save returned. Its errors are
+        If DoBulkInsert AndAlso br.IsAllValid Then
+            ' The file is written after the base save, only when that save passed. Its errors are
             ' added to the same list.
             br.AppendRules(SaveToFile)
         End If
