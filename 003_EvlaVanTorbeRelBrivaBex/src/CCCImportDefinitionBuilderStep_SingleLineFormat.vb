@@ -137,10 +137,10 @@ Public Class CCCImportDefinitionBuilderStep_SingleLineFormat
             ' Rows are trimmed only once every rule passes.
             If e.BrokenRules.IsAllValid Then
                 ' We only need 1 row
-                Do While MyImportDefinition.LineFormats.Rows.Count > 1
-                    ' Rows past the first are removed outright rather than marked deleted, so row
-                    ' 0, the one the panel was bound to, is the only row kept.
-                    MyImportDefinition.LineFormats.Rows.RemoveAt(1)
+                Do While MyImportDefinition.LineFormats.Select().Length > 1
+                    ' Live rows past the first are marked deleted so the removal is saved, and the
+                    ' first live row, the one the panel was bound to, is the only row kept.
+                    MyImportDefinition.LineFormats.Select()(1).Delete()
                 Loop
 
                 MyImportDefinition.SetDefaultForImportBehaviour()
