@@ -163,7 +163,7 @@ Public Class CCCImportReportCommand
 
                     ' One scope per file. The attached files and the report definition are saved
                     ' inside it, and Complete is only reached when both saves return without an
-                    ' exception.
+                    ' exception and the report definition was actually saved.
                     Using TransactionScope As New CCCTransactionScope
 
                         If ReportDefinition.Report(0).IsMessage IsNot Nothing AndAlso ReportDefinition.Report(0).IsMessage Then
@@ -175,7 +175,9 @@ Public Class CCCImportReportCommand
 
                         tReportID = SaveReportDefinitionFile(ReportDefinition, ctl, brokenRules)
 
-                        TransactionScope.Complete()
+                        If tReportID.HasValue Then
+                            TransactionScope.Complete()
+                        End If
 
                     End Using
 
@@ -302,7 +304,7 @@ Public Class CCCImportReportCommand
                 Select Case m_strImportAction
                     Case "Replace", "Replace All"
                         'Find the report to be replaced
-                        If CCC_ReportDataTable.DoesUserHavePermissionToEditReport(ReportDefinition.ReportRow()) Then
+                        If CCC_ReportDataTable.DoesUserHavePermissionToEditReport(dstExistingReport.Report(0)) Then
 
                             '    Get rid of the existing report
                             ReportDefinition.Report.TableAdapter.DeleteReportData(tImportedReportID, True, Nothing)
