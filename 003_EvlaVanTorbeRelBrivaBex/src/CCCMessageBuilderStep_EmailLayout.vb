@@ -277,6 +277,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
     ''' method.
     ''' </summary>
     Protected Overrides Sub OnWizardArriveAtStep(ByVal sender As Object, ByVal e As WizardArgs)
+        m_lstLoadAttachmentErrors = Nothing
         If Not CCCEnvironmentLibrary.IsDesignTime Then
             LoadAttachments()
         End If
@@ -969,7 +970,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
         Dim uriValue As New Uri(strPath)
         If blnRequireURIIsFileToBeTrue AndAlso Not uriValue.IsFile Then
             'Remove about: and try again to read it as an URI
-            strPath = strPath.Replace("about:", "")
+            strPath = Strings.Replace(strPath, "about:", "", , , CompareMethod.Text)
             uriValue = New Uri(strPath)
         End If
         Return uriValue
@@ -1090,6 +1091,10 @@ Public Class CCCMessageBuilderStep_EmailLayout
                             'That row was removed from FileStore
                             'We give it a new FileID
                             ResultsFileRow = AddEmbeddedImageToFileStore(strLocalPath)
+                            If ResultsFileRow Is Nothing Then
+                                lst.Add(String.Format("The embedded image File '{0}' was not found.", strLocalPath))
+                                Return lst
+                            End If
                             AddNewFileAsEmbeddedAttachment(ResultsFileRow.FileID.Value)
                         Else
                             'File already exists. Use them.
@@ -1217,7 +1222,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
             Catch ex As InvalidCastException
                 m_lstLoadAttachmentErrors.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strPath) & vbCrLf & "Embedded Image not found", EnforcementLevel.WarningEnforcement)
             Catch ex2 As Exception
-
+                m_lstLoadAttachmentErrors.Add(String.Format("The embedded image ({0}) in this message cannot be found.", strPath) & vbCrLf & ex2.Message, EnforcementLevel.WarningEnforcement)
             End Try
         End If
     End Sub
