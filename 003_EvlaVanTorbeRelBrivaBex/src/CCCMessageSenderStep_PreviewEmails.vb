@@ -206,15 +206,18 @@ Public Class CCCMessageSenderStep_PreviewEmails
         End If
     End Sub
 
+    Private LastRepaintedProgress As Integer
+
     Private Sub ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
-        ' The delta is taken before the new value is assigned, so it measures the jump since the
-        ' last repaint check. For example, going from 40 to 47 gives 7 and forces a repaint, while
+        ' The delta is taken against the value shown at the last repaint, so it measures the jump
+        ' since that repaint. For example, going from 40 to 47 gives 7 and forces a repaint, while
         ' going from 40 to 43 does not.
-        Dim ProgressDelta As Integer = Math.Abs(ProgressBarLoadingData.Value - e.ProgressPercentage)
+        Dim ProgressDelta As Integer = Math.Abs(LastRepaintedProgress - e.ProgressPercentage)
         ProgressBarLoadingData.Value = e.ProgressPercentage
         ' The bar is repainted and messages are pumped only on jumps of more than 5 points, not on
         ' every progress report.
         If ProgressDelta > 5 Then
+            LastRepaintedProgress = e.ProgressPercentage
             ProgressBarLoadingData.Update()
             Windows.Forms.Application.DoEvents()
         End If
