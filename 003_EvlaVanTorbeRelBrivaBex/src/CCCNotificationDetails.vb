@@ -16,7 +16,7 @@ Public Class CCCNotificationDetails
         ' Disabling the group keeps the user combo unusable even if the CheckedChanged handler
         ' below re-enables it.
         grpNotificationFor.Enabled = Not MakeFieldsReadOnly
-        cboUsers.Enabled = Not MakeFieldsReadOnly
+        cboUsers.Enabled = Not MakeFieldsReadOnly AndAlso Row.SystemUserID IsNot Nothing
         rdbUser.Checked = (Row.SystemUserID IsNot Nothing)
         rdbEveryone.Checked = Row.SystemUserID Is Nothing
         cboUsers.SelectedValue = Row.SystemUserID
