@@ -261,9 +261,13 @@ Public Class CCCPercentExpressionWizard_ColumnNameAndFormatStep
             sbBuffer.Append(" * 100 ")
         End If
 
-        ' The outer cast keeps two decimal places of the result. Without the multiply, a ratio
-        ' such as 0.4969 is held as 0.50.
-        sbBuffer.Append("AS DECIMAL(19,2))")
+        ' The outer cast keeps two decimal places of the percentage. Without the multiply, a ratio
+        ' such as 0.4969 keeps four decimal places, which is two of the formatted percentage.
+        If IncludeMultiplyBy100 Then
+            sbBuffer.Append("AS DECIMAL(19,2))")
+        Else
+            sbBuffer.Append("AS DECIMAL(19,4))")
+        End If
         sbBuffer.Append(" End")
 
         Return sbBuffer.ToString
