@@ -19,8 +19,6 @@ Public Class CCCPrintDocumentMessageCommand
     End Sub
 
     Protected Overrides Sub LogFeatureUsage(ByVal Report As VallaDor.CCCReportDataSet)
-        MyBase.LogFeatureUsage(Report)
-
         With VallaDor.FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIXFeatureUsageLibrary)(Me)
             .StartTime = VallaDor.FENSALIXDateTimeLibrary.Now
             .EndTime = VallaDor.FENSALIXDateTimeLibrary.Now
