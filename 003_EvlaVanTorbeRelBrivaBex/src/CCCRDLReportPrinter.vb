@@ -75,8 +75,10 @@ Public Class CCCRDLReportPrinter
     ''' becomes False.
     ''' </summary>
     Private Sub PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
+        m_streams(m_currentPageIndex).Position = 0
         Dim pageImage As New Metafile(m_streams(m_currentPageIndex))
         ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        pageImage.Dispose()
         m_currentPageIndex += 1
         ev.HasMorePages = (m_currentPageIndex < m_streams.Count)
     End Sub
