@@ -140,13 +140,15 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
     Private Sub SetupTotalsGroupBox()
 
+        ' The total aggregation is left out here, because it can still change on this form;
+        ' SetupCustomTotalExpression enables the button only while it is Percentage.
         Dim AllowEditPercentageWizard = DataSet.ReportRow.IsPaper.GetValueOrDefault AndAlso
-           DataRow.ColumnTotalAggregationTypeID.HasValue AndAlso
            Not DataRow.IsHidden.GetValueOrDefault AndAlso
            Not DataRow.ReportHeadingLevel.HasValue
 
 
         btnEditPercentage.Command = EditPercentageByWizardCommand
+        btnEditPercentage.Visible = AllowEditPercentageWizard
 
 
         SetupCustomTotalExpression(DataRow.ColumnTotalAggregationTypeID)
@@ -249,11 +251,13 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
             ' the hosting base form.
             If Not CCCFormLibrary.FindParent(Of Janus.Windows.GridEX.GridEX)(Me) Is Nothing Then
                 VC.ShowDialog(FindForm())
+                VC.Dispose()
             Else
                 CCCForm.OpenChildForm(VC)
             End If
         Else
             VC.ShowDialog(FindForm())
+            VC.Dispose()
         End If
 
 
