@@ -89,7 +89,14 @@ Public Class CCCReportMessageAttachmentPicker
             RemoveHandler Control.MouseDown, AddressOf Me.TextBox_MouseClick
         Next
 
+        Dim Removed(pnlAttachment.Controls.Count - 1) As Windows.Forms.Control
+        pnlAttachment.Controls.CopyTo(Removed, 0)
         pnlAttachment.Controls.Clear()
+        For Each Control In Removed
+            Dim RemovedFont As Font = Control.Font
+            Control.Dispose()
+            RemovedFont.Dispose()
+        Next
         pnlAttachment.AutoSizeMode = Windows.Forms.AutoSizeMode.GrowAndShrink
         pnlAttachment.AutoSizeMode = Windows.Forms.AutoSizeMode.GrowOnly
         ' 23 matches the designed height, so the panel shrinks back to one row after boxes are
@@ -126,8 +133,8 @@ Public Class CCCReportMessageAttachmentPicker
             Return
         End If
 
-        'Fill the array with the Rows of the Table
-        Attachments = m_tblAllocatedSubReports.Select("")
+        'Fill the array with the attachment Rows of the Table
+        Attachments = (From r In m_tblAllocatedSubReports Where r.IsAttachment = True).ToArray()
 
         For Counter = 0 To Attachments.Length - 1
             Attachment = Attachments(Counter)
@@ -185,7 +192,7 @@ Public Class CCCReportMessageAttachmentPicker
         Dim Attachments As IEnumerable(Of CCC_Report_AllocatedSubReportRow)
         Dim Attachment As CCC_Report_AllocatedSubReportRow
 
-        Attachments = From r In m_tblAllocatedSubReports Where r.IsAttachment = True
+        Attachments = (From r In m_tblAllocatedSubReports Where r.IsAttachment = True).ToList()
 
         For Each Attachment In Attachments
             m_tblAllocatedSubReports.RemoveRow(Attachment)
@@ -279,6 +286,9 @@ Public Class CCCReportMessageAttachmentPicker
 
             RemoveHandler SelectedAttachmentTextBox.MouseDown, AddressOf Me.TextBox_MouseClick
             pnlAttachment.Controls.Remove(Me.SelectedAttachmentTextBox)
+            Dim RemovedFont As Font = SelectedAttachmentTextBox.Font
+            SelectedAttachmentTextBox.Dispose()
+            RemovedFont.Dispose()
             SelectedAttachmentTextBox = Nothing
 
             OnAttachmentsChanged()
@@ -306,6 +316,8 @@ Public Class CCCReportMessageAttachmentPicker
         G = Graphics.FromImage(B)
 
         Size = G.MeasureString(Caption, CaptionFont)
+        G.Dispose()
+        B.Dispose()
         ' CInt rounds the measured width, which is then trimmed by 5 pixels. A measured width of
         ' 62.4 gives 62 - 5 = 57.
         Width = CInt(Size.Width) - 5
