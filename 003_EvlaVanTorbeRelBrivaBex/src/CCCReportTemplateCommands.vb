@@ -165,7 +165,7 @@ Public Class CCCConvertDocReportToDocMessage
     Dim objObjectDS As New CCCPermissionObjectDataSet
     ' At this point IsMessage still holds the original report value, before it is set to True
     ' below.
-    objObjectDS.LoadForReport(objReportDS, objReportDS.Report(0).IsMessage.Value)
+    objObjectDS.LoadForReport(objReportDS, objReportDS.Report(0).IsMessage.GetValueOrDefault)
     'Make Data Editable
     CCCDataSetLibrary.MakeDataSetEditable(objReportDS)
     'Change Report to Document Message
