@@ -394,7 +394,7 @@ Public Class CCCScriptManager_Script_ExecuteCommand
         ' The writer works on this copy and not on the dataset that CCCMetaData returned.
         ScriptDefinition = StoredScriptDataSet.Copy
 
-        CCCDataSetLibrary.MakeDataSetEditable(StoredScriptDataSet)
+        CCCDataSetLibrary.MakeDataSetEditable(ScriptDefinition)
     End Sub
 
 
