@@ -74,7 +74,8 @@ Public Class CCCTriggerActionConfigurationPanel
                 cboApplicationTriggerID.HasLoadedDropDownList = False
                 cboApplicationTriggerID.Enabled = Not IsPanelReadonly
             Catch ex As Exception
-                ' An unreachable database disables the trigger list instead of raising an error.
+                ' An unreachable database disables the trigger list and clears the chosen trigger instead of raising an error.
+                cboApplicationTriggerID.SelectedValue = Nothing
                 cboApplicationTriggerID.Enabled = False
             End Try
 
