@@ -193,7 +193,7 @@ Public Class CCCbaseActionConfigurationPanel(Of T As {CCCbaseActionData, New})
     Protected Overrides Sub StoreActionDataInRow()
         If m_ActionData IsNot Nothing Then
             ConfiguredTaskStepRow.ActionData = FENSALIXActionDataLibrary(Of T).GetXMLFromAction(ActionData)
-        Else
+        ElseIf Len(ConfiguredTaskStepRow.ActionData) = 0 Then
             ConfiguredTaskStepRow.ActionData = Nothing
         End If
     End Sub
