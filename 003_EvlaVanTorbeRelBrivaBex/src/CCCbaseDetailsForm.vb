@@ -34,9 +34,11 @@ Partial Public Class CCCbaseDetailsForm
         SetGridNavigator(FormDataMode, DataGridNavigator)
         Dim MakeFieldsReadOnly As Boolean = (FormDataMode = FormDataMode.ReadOnlyRecord)
         ' The execution context carries the form and screen names while the row is bound.
+        m_blnIsInitialisingFormForDataRow = True
         Using CreateExecutionContext()
             InitialiseFormForDataRowCore(Row, MakeFieldsReadOnly)
         End Using
+        m_blnIsInitialisingFormForDataRow = False
     End Sub
 
     <Browsable(False)>
@@ -1187,7 +1189,7 @@ Partial Public Class CCCbaseDetailsForm
         ' inner data grids and no Janus tabs.
         Dim Table = DataTable
         If Table IsNot Nothing Then
-            If Table.DataSourceDefinitionRow.IsSimpleLookup = True Then
+            If Table.DataSourceDefinitionRow IsNot Nothing AndAlso Table.DataSourceDefinitionRow.IsSimpleLookup = True Then
                 Return True
             End If
         End If
