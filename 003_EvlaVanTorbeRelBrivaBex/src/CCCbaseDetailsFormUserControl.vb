@@ -35,8 +35,11 @@ Partial Public Class CCCbaseDetailsFormUserControl
     ''' </summary>
     Public Sub CallToInitialiseFormForDataRow(ByVal Row As Object, ByVal MakeFieldsReadOnly As Boolean)
         m_blnIsInitialisingFormForDataRow = True
-        InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
-        m_blnIsInitialisingFormForDataRow = False
+        Try
+            InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
+        Finally
+            m_blnIsInitialisingFormForDataRow = False
+        End Try
     End Sub
 
     Protected Overridable Sub InitialiseFormForDataRow(ByVal Row As Object, ByVal MakeFieldsReadOnly As Boolean)
