@@ -624,11 +624,10 @@ Public Class CCCbaseForm
 
   ''' <summary>
   ''' This descends through nested container controls to the innermost focused control. If
-  ''' ActiveControl itself is not a container, nothing is recorded and RecallActiveControl later
-  ''' does nothing.
+  ''' ActiveControl itself is not a container, ActiveControl itself is recorded.
   ''' </summary>
   Public Sub StoreActiveControl()
-    Dim ctrlActive As Control = Nothing
+    Dim ctrlActive As Control = Me.ActiveControl
     Dim ctrlTemp As Control = Me.ActiveControl
     While ctrlTemp IsNot Nothing
       Dim container As IContainerControl = TryCast(ctrlTemp, IContainerControl)
