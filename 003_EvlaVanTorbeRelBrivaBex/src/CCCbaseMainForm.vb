@@ -130,11 +130,17 @@ Public Class CCCbaseMainForm
     Public Overridable Sub SetStandardAppearanceMenuStrip(m As MenuStrip)
         ' For normal menu strips
         SetStandardFormAppearance(m)
-        ' Adds to the strip's current padding instead of setting a fixed value, so every call
-        ' grows it. A top of 2 becomes 10 on the first call and 18 on a second.
-        Dim p As New Padding(m.Padding.Left, m.Padding.Top + 8, m.Padding.Right, m.Padding.Bottom + 5)
+        ' Adds to the strip's padding as it was on the first call, so repeated calls give the
+        ' same result. A top of 2 becomes 10 on every call.
+        If Not m_BaseMenuStripPadding.ContainsKey(m) Then
+            m_BaseMenuStripPadding(m) = m.Padding
+        End If
+        Dim b As Padding = m_BaseMenuStripPadding(m)
+        Dim p As New Padding(b.Left, b.Top + 8, b.Right, b.Bottom + 5)
         m.Padding = p
     End Sub
+
+    Private m_BaseMenuStripPadding As New Dictionary(Of MenuStrip, Padding)
 
     Public Overridable Sub SetStandardAppearanceStatusStrip(ss As StatusStrip)
         SetStandardFormAppearance(ss)
@@ -423,7 +429,7 @@ Public Class CCCbaseMainForm
         Dim ss As String = ""
         If cp IsNot Nothing Then
             ss = cp.Name
-        Else
+        ElseIf pnlMain.SelectedPanel IsNot Nothing Then
             ss = pnlMain.SelectedPanel.Name
         End If
         If Len(ss) > 0 Then
@@ -1067,18 +1073,32 @@ Public Class CCCbaseMainForm
 
     Public Overridable Sub RemoveAllPanels()
         Try
-            Me.pnlHelpContainer.Controls.Clear()
-            Me.pnlContextListContainer.Controls.Clear()
-            Me.pnlContextReportContainer.Controls.Clear()
-            Me.pnlContextMsgContainer.Controls.Clear()
-            Me.pnlNotesContainer.Controls.Clear()
-            Me.pnlContextAttachmentContainer.Controls.Clear()
-            Me.pnlContextRecentContainer.Controls.Clear()
-            Me.pnlContextCmdsContainer.Controls.Clear()
-            Me.pnlAuditContainer.Controls.Clear()
-            Me.pnlContextCustomContainer.Controls.Clear()
+            HelpPanel = Nothing
+            NoteListPanel = Nothing
+            ListPanel = Nothing
+            RecentRecordsPanel = Nothing
+            AttachmentPanel = Nothing
+            AuditPanel = Nothing
+            DisposeChildControls(Me.pnlHelpContainer)
+            DisposeChildControls(Me.pnlContextListContainer)
+            DisposeChildControls(Me.pnlContextReportContainer)
+            DisposeChildControls(Me.pnlContextMsgContainer)
+            DisposeChildControls(Me.pnlNotesContainer)
+            DisposeChildControls(Me.pnlContextAttachmentContainer)
+            DisposeChildControls(Me.pnlContextRecentContainer)
+            DisposeChildControls(Me.pnlContextCmdsContainer)
+            DisposeChildControls(Me.pnlAuditContainer)
+            DisposeChildControls(Me.pnlContextCustomContainer)
         Catch ex As Exception
+            TraceMessage("RemoveAllPanels error: {0}", ex.Message)
         End Try
+    End Sub
+
+    Private Shared Sub DisposeChildControls(ByVal Container As Control)
+        ' Disposing a child also removes it from the container.
+        Do While Container.Controls.Count > 0
+            Container.Controls(0).Dispose()
+        Loop
     End Sub
 #End Region
 
@@ -1382,6 +1402,9 @@ Public Class CCCbaseMainForm
             For Each strPathElement As String In arrPathElements
                 If currentMenuItem Is Nothing Then
                     Dim menu As MenuStrip = FindMainMenuStrip()
+                    If menu Is Nothing Then
+                        Exit For
+                    End If
                     Dim found As Boolean = False
                     For Each tsmi As ToolStripItem In menu.Items
                         Dim mi As ToolStripMenuItem = TryCast(tsmi, ToolStripMenuItem)
