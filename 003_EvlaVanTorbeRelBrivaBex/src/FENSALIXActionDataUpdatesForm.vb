@@ -393,7 +393,7 @@ Public Class FENSALIXActionDataUpdatesForm
         ' kept only when its DBColumnName matches the first cell of some grid row, so DBColumnName
         ' must stay the first column of the layout. AllowColumnDrag is off in the designer.
         For Each r As FENSALIX_ActionDataUpdateColumnRow In ActionDataUpdateDataSet.Tables("FENSALIX_ActionDataUpdateColumn").Rows
-            If Not r Is Nothing Then
+            If Not r Is Nothing AndAlso r.RowState <> DataRowState.Deleted Then
                 If Not r.DBColumnName Is Nothing Then
                     blnExists = False
                     For Each gridRow As Janus.Windows.GridEX.GridEXRow In GridUpdateColumns.GetRows
@@ -423,11 +423,11 @@ Public Class FENSALIXActionDataUpdatesForm
 
                 ' Do a test run of the bulk update in order to determine to the number of rows affected
                 ' We also pass in information about which rows are selected (if the check box is ticked)
-                Dim intNumberRowsBeingUpdated As Integer = m_DataUpdateAction.TestExecuteAction(Me.m_table, Me.m_view, m_DataListCalledFrom.SelectedRows, Me.optSelectedRows.Checked)
+                Dim intNumberRowsBeingUpdated As Integer = m_DataUpdateAction.TestExecuteAction(Me.m_table, Me.m_view, If(m_DataListCalledFrom IsNot Nothing, m_DataListCalledFrom.SelectedRows, Nothing), Me.optSelectedRows.Checked)
                 If intNumberRowsBeingUpdated = 0 Then
                     Me.Cursor = Cursors.Default
                     Dim strWarningMsg As String = "No rows will be updated."
-                    If m_DataListCalledFrom.RecordCount > 0 Then
+                    If m_DataListCalledFrom IsNot Nothing AndAlso m_DataListCalledFrom.RecordCount > 0 Then
                         strWarningMsg &= vbCrLf & "All rows to be updated already contain the specified value(s)."
                     End If
                     FENSALIXMessagePresentation.ShowMessage(strWarningMsg, "Unable to perform update", Me.FindForm, btnApply, MessageIconType.WarningMessage, MessageType.FadingMessage)
@@ -442,7 +442,7 @@ Public Class FENSALIXActionDataUpdatesForm
                 Me.Cursor = Cursors.WaitCursor
                 Using New FENSALIXExecutionContext("BulkUpdates")
                     Dim ValidationRules As FENSALIXBrokenRulesList
-                    ValidationRules = m_DataUpdateAction.ValidateAction(Me.m_table, Me.m_view, m_DataListCalledFrom.SelectedRows, Me.optSelectedRows.Checked)
+                    ValidationRules = m_DataUpdateAction.ValidateAction(Me.m_table, Me.m_view, If(m_DataListCalledFrom IsNot Nothing, m_DataListCalledFrom.SelectedRows, Nothing), Me.optSelectedRows.Checked)
 
                     ' The user reviews the broken rules, and the update goes ahead only if the
                     ' returned list is all valid.
@@ -456,7 +456,7 @@ Public Class FENSALIXActionDataUpdatesForm
                             ' skips it and leaves m_HasUpdatedData unchanged.
                             Using objTrans As New FENSALIXTransactionScope
                                 objTrans.LogComments = Me.txtComments.Text
-                                m_DataUpdateAction.ExecuteAction(Me.m_table, Me.m_view, m_DataListCalledFrom.SelectedRows, Me.optSelectedRows.Checked)
+                                m_DataUpdateAction.ExecuteAction(Me.m_table, Me.m_view, If(m_DataListCalledFrom IsNot Nothing, m_DataListCalledFrom.SelectedRows, Nothing), Me.optSelectedRows.Checked)
 
                                 objTrans.Complete(m_strContextName)
                             End Using
@@ -787,7 +787,7 @@ Public Class FENSALIXActionDataUpdatesForm
             Dim lstUpdateActions As List(Of FENSALIXDataUpdateActionWithFilter) = GetListOfSavedActionsWithFilters()
             Using New FENSALIXExecutionContext("BulkUpdates")
                 For Each objActionWithFilter As FENSALIXDataUpdateActionWithFilter In lstUpdateActions
-                    blnalid = objActionWithFilter.DataUpdateAction.ActionDefinition.Validate
+                    blnalid.AppendRules(objActionWithFilter.DataUpdateAction.ActionDefinition.Validate)
                 Next
                 If blnalid.IsAllValid Then
 
@@ -802,7 +802,7 @@ Public Class FENSALIXActionDataUpdatesForm
                             intNumberRowsBeingUpdated = objActionWithFilter.DataUpdateAction.TestExecuteAction(Me.m_table, objActionWithFilter.SavedFilter, Nothing, False)
                             strMsg &= " - " & intNumberRowsBeingUpdated & " rows will be updated in Saved Filtered Action " & objActionWithFilter.FilteredActionName & vbCr
                         Next
-                        strMsg.TrimEnd(vbCrLf)
+                        strMsg = strMsg.TrimEnd(vbCrLf.ToCharArray)
                         If FENSALIXMessagePresentation.ShowAskQuestion("Please confirm that you would like to run the selected " & lstUpdateActions.Count.ToString & " saved filtered actions: " & vbCrLf & strMsg, "Confirm Update", Me, btnApplySavedFilteredUpdate) Then
                             Dim intActualRowsUpdated As Integer = 0
                             Dim intActualColumnsUpdated As Integer = 0
