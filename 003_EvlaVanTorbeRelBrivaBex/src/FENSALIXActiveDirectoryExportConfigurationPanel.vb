@@ -88,12 +88,11 @@ Public Class FENSALIXActiveDirectoryExportConfigurationPanel
         With ActionData
             'populate comboboxes
             If .DatasourceID <> FENSALIXDataViewDataSet.uidDEFAULTSYSTEM Then
+                ' Setting the combo raises cboDataSource_ValueChanged, which initialises the panel
+                ' with False. The filter panel is then loaded again with the saved filter (True).
+                cboDataSource.Value = .DatasourceID
                 'load the drilldown fields for the table and set the filter
                 InitialiseFilterPanel(.DatasourceID, True)
-                ' The filter panel is first loaded with the saved filter (True). Setting the combo
-                ' afterwards raises cboDataSource_ValueChanged, which initialises the panel again
-                ' with False.
-                cboDataSource.Value = .DatasourceID
             End If
 
             txtOU.Text = .ActionData
@@ -103,8 +102,7 @@ Public Class FENSALIXActiveDirectoryExportConfigurationPanel
             txtFirstnames.Text = .Firstnames
             txtSurname.Text = .Surname
 
-            ' The script is rebuilt once all six fields are set. Setting txtToAddress on its own
-            ' does not trigger a rebuild.
+            ' The script is rebuilt once all six fields are set.
             BuildScript()
         End With
     End Sub
@@ -253,6 +251,7 @@ Public Class FENSALIXActiveDirectoryExportConfigurationPanel
     End Sub
 
     Private Sub txtToAddress_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtToAddress.TextChanged
+        BuildScript()
         OnActionDataChanged()
     End Sub
 
