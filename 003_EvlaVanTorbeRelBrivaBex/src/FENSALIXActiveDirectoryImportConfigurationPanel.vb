@@ -293,6 +293,10 @@ Public Class FENSALIXActiveDirectoryImportConfigurationPanel
     End Sub
 
     Private Sub chkOverwrite_CheckedChanged(sender As Object, e As EventArgs) Handles chkOverwrite.CheckedChanged
+        If Me.Created Then
+            Me.ActionData.OverwriteExisting = Me.chkOverwrite.Checked
+            Me.txtPSScript_Users.Text = PowershellScript_Users
+        End If
         OnActionDataChanged()
     End Sub
 
