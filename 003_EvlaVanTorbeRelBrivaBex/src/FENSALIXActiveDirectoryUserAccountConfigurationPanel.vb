@@ -139,11 +139,11 @@ Public Class FENSALIXActiveDirectoryUserAccountConfigurationPanel
         ' ID every control keeps its designer state, with Disable Account checked and all fields
         ' empty.
         If Not AD.DatasourceID = FENSALIXDataViewDataSet.uidDEFAULTSYSTEM Then
+            cboDataSource.Value = AD.DatasourceID
+
             ' True imports the saved ActionData.DatasourceFilter into the filter panel. A data
             ' source picked later in the combo passes False instead.
             InitialiseFilterPanel(AD.DatasourceID, True)
-
-            cboDataSource.Value = AD.DatasourceID
 
             txtToAddress.Text = AD.ToAddress
             Select Case AD.ActionOption
