@@ -33,6 +33,8 @@ Public Class FENSALIXAddFileCommand
         FileDialog.Filter = "All files (*.*)|*.*"
         FileDialog.Multiselect = True
 
+        Try
+
         ' Cancelling skips both the reload and the row search.
         If FileDialog.ShowDialog(ctl.FindForm) = DialogResult.OK Then
             Dim NewFileID As Guid
@@ -65,6 +67,9 @@ Public Class FENSALIXAddFileCommand
                 FENSALIXJanusGridExLibrary.FindRow(CType(Grid, FENSALIXWinDataGrid).DataGrid, "FileID", NewFileID)
             End If
         End If
+        Finally
+            FileDialog.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
