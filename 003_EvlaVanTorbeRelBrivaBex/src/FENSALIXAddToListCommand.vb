@@ -60,7 +60,7 @@ Public Class FENSALIXAddToListCommand
 
       ' Rows already in the list are not counted. For example, with 10 items before and 5
       ' selected, 3 of them already present, the count after is 12, so 2 were added.
-      Dim intNoActuallyAdded As Integer = intNoAfter - intNoBefore
+      Dim intNoActuallyAdded As Integer = If(SelectedListRow.Number Is Nothing, -1, intNoAfter - intNoBefore)
 
       Dim strMessage As String = ""
 
