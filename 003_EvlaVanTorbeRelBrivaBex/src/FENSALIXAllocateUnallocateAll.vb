@@ -73,13 +73,15 @@ Partial Public Class FENSALIXAllocateUnallocateAll
     End Sub
 
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
-        Me.Size = New Size(25, 53)
+        Me.Size = New Size(26, 101)
+        MyBase.OnResize(e)
     End Sub
 
     Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
+        MyBase.OnEnabledChanged(e)
         btnAllocateAll.Enabled = MyBase.Enabled
         btnAllocate.Enabled = MyBase.Enabled
-        btnAllocateAll.Enabled = MyBase.Enabled
+        btnUnAllocate.Enabled = MyBase.Enabled
         btnUnAllocateAll.Enabled = MyBase.Enabled
 
         Me.Refresh()
