@@ -76,14 +76,16 @@ Partial Public Class FENSALIXAllocateUnallocateAllVertical
     End Sub
 
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
-        Me.Size = New Size(25, 53)
+        Me.Size = New Size(101, 26)
+        MyBase.OnResize(e)
     End Sub
 
     Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
         btnAllocateAll.Enabled = MyBase.Enabled
         btnAllocate.Enabled = MyBase.Enabled
-        btnAllocateAll.Enabled = MyBase.Enabled
+        btnUnallocate.Enabled = MyBase.Enabled
         btnUnallocateAll.Enabled = MyBase.Enabled
+        MyBase.OnEnabledChanged(e)
 
         Me.Refresh()
     End Sub
