@@ -278,17 +278,17 @@ Partial Public Class FENSALIXAttachmentContextPanel
             End If
 
 
-            Dim objImage As New Bitmap(objFileIcon.Icon.ToBitmap)
             Dim bmp As New Bitmap(96, 96)
 
             'Get a graphics object from the image so we can draw on it
-            Dim g As Graphics = Graphics.FromImage(bmp)
+            Using bmpIcon As Bitmap = objFileIcon.Icon.ToBitmap, objImage As New Bitmap(bmpIcon), g As Graphics = Graphics.FromImage(bmp)
 
             ' This centres the icon on the 96x96 canvas, which matches ImageList1.ImageSize. For a
             ' 32x32 icon: 96/2 - 32/2 = 32, so it is drawn at (32, 32).
             Dim xPos As Integer = CInt((bmp.Width / 2) - (objFileIcon.Icon.Width / 2))
             Dim yPos As Integer = CInt((bmp.Height / 2) - (objFileIcon.Icon.Height / 2))
             g.DrawImage(objImage, xPos, yPos)
+            End Using
 
             'add the icon image to the imagelist
             Dim iCurrentMaxImage As Integer = ImageList1.Images.Count + 1
@@ -667,7 +667,7 @@ Partial Public Class FENSALIXAttachmentContextPanel
     End Sub
 
     Protected Overridable Function FindPathToSaveFileTo(ByVal rowAttachment As FENSALIX_RecordAttachmentRow) As String
-        Dim dlg As New SaveFileDialog
+        Using dlg As New SaveFileDialog
         dlg.Title = "Save Attachment"
         dlg.SupportMultiDottedExtensions = True
 
@@ -694,6 +694,7 @@ Partial Public Class FENSALIXAttachmentContextPanel
             ' An empty string means the dialog was cancelled. The caller checks Len for this.
             Return ""
         End If
+        End Using
     End Function
 
     Protected Overridable Sub SaveSelectedFileAs()
