@@ -82,6 +82,7 @@ Public Class FENSALIXAuditDetails
         LoadAuditTrailGrid()
         SetFormTitle()
 
+        MyBase.OnLoad(e)
     End Sub
 #End Region
 
