@@ -178,19 +178,24 @@ Public Class FENSALIXAuditDetailsControl
                             sbDescription.AppendFormat("On {0}", CType(row, DataRow)(col).ToString)
                         End If
 
+                        Dim fModifiedBy As Boolean = False
                         col = .Table.FindModifiedByAuditColumn()
                         If Not col Is Nothing AndAlso Len(CType(row, DataRow)(col).ToString) > 0 Then
                             If sbDescription.Length > 0 Then
                                 sbDescription.Append(", ")
                             End If
                             sbDescription.AppendFormat("Last Modified: {0}", CType(row, DataRow)(col).ToString)
+                            fModifiedBy = True
                         End If
 
                         col = .Table.FindModifiedDateAuditColumn()
                         If Not col Is Nothing AndAlso Len(CType(row, DataRow)(col).ToString) > 0 Then
-                            If sbDescription.Length > 0 Then
+                            If fModifiedBy Then
                                 sbDescription.Append(" ")
                             Else
+                                If sbDescription.Length > 0 Then
+                                    sbDescription.Append(", ")
+                                End If
                                 sbDescription.AppendFormat("Last Modified ")
                             End If
                             sbDescription.AppendFormat("On {0}", CType(row, DataRow)(col).ToString)
