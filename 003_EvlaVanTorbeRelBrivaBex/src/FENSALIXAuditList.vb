@@ -181,7 +181,7 @@ Public Class FENSALIXAuditList
            schAuditList.VisibleDateRangeEnd > datTo.Value Then
 
             ' This flag stops datX_ValueChanged from reloading after each of the two date
-            ' assignments, so the grid and schedule reload only once, below.
+            ' assignments, so the grids and schedule reload only once, below.
             m_IsUpdatingDatesInCode = True
 
             datFrom.Value = schAuditList.VisibleDateRangeStart.AddDays(-30)
@@ -191,6 +191,7 @@ Public Class FENSALIXAuditList
 
             LoadGrid()
             LoadSchedule()
+            LoadAuditTrailAPIGrid()
         End If
 
     End Sub
