@@ -223,6 +223,8 @@ Public Class FENSALIXAuditRecordPanel
         '-- Hide Audit panels initially
         panelBasicAudit.Visible = False
         panelFullAuditTrail.Visible = False
+
+        MyBase.OnLoad(e)
     End Sub
 
     Protected Overridable Sub LoadAuditTrailGrid()
@@ -388,6 +390,7 @@ Public Class FENSALIXAuditRecordPanel
             ' happens only when a current context exists.
             Dim objAuditManagerAlreadyOpen As FENSALIXAuditList = TryCast(FENSALIXFormOpener.FindAnotherFormAlreadyOpen(objAuditManager), FENSALIXAuditList)
             If objAuditManagerAlreadyOpen IsNot Nothing Then
+                objAuditManager.Dispose()
                 objAuditManager = objAuditManagerAlreadyOpen
             End If
             ' Points the explorer at the current context's data source, whether it was newly
