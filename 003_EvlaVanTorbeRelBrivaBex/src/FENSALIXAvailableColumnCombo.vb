@@ -144,7 +144,7 @@ Public Class FENSALIXAvailableColumnCombo
         Dim fieldCanBeSelected As Boolean = True
 
         'search for column in AvailableColumns object
-        Dim acCurrentColumn As EvlaVan.TorbeRel.VallaDor.ICCCAvailableColumn = m_AvailableColumns.FindByColumnName(m_DropDown.SelectedColumnName)
+        Dim acCurrentColumn As EvlaVan.TorbeRel.VallaDor.ICCCAvailableColumn = m_AvailableColumns.FindByColumnName(CType(MyBase.SelectedValue, String))
 
         ' A name not found in m_AvailableColumns is allowed, because fieldCanBeSelected stays
         ' True.
