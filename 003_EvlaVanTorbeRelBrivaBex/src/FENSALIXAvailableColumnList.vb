@@ -372,6 +372,7 @@ Public Class FENSALIXAvailableColumnList
     Private Sub RefreshList_RefreshAll()
         m_blnSuppressColumnChangedEvent = True
         RefreshList_RefreshGridSettings()
+        m_blnSuppressColumnChangedEvent = True
         RefreshList_ReloadAvailableColumns()
         m_blnSuppressColumnChangedEvent = False
     End Sub
