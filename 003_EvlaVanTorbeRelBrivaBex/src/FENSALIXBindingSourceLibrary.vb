@@ -24,7 +24,9 @@ Public Class FENSALIXBindingSourceLibrary
     FENSALIXCheck.CheckNotNothing(DataRow, "DataRow")
 
     Dim sw As Stopwatch = Stopwatch.StartNew()
+    Dim LayoutResumed As Boolean = False
     ParentControl.SuspendLayout()
+    Try
 
     ' Add all the binding source to a list so we can refer to them.   We typically have pne binding source per table that we data bind to.
     Dim BindingSources As List(Of BindingSource) = GetBindingSources(ParentControl)
@@ -39,7 +41,7 @@ Public Class FENSALIXBindingSourceLibrary
     ' This is reached when no source matches the row's table and the form has no components
     ' container to add one to.
     If DataRowBindingSource Is Nothing Then
-      Throw New FENSALIXTechnicalException("Unable to locate or create a binding source for the form :" & ParentControl.FindForm.GetType.Name)
+      Throw New FENSALIXTechnicalException("Unable to locate or create a binding source for the form :" & If(ParentControl.FindForm IsNot Nothing, ParentControl.FindForm.GetType.Name, ParentControl.GetType.Name))
     End If
 
     Dim ListOfExceptions As New List(Of Exception)
@@ -118,6 +120,9 @@ Public Class FENSALIXBindingSourceLibrary
                   End If
 
                   BndSource = SetTableBindingSource(BoundTable, BindingSources, ParentControl, RowUsedToSrtoreReadOnlyValue)
+                  If BoundTable.Rows.Count > 1 AndAlso RowUsedToSrtoreReadOnlyValue IsNot Nothing AndAlso RowUsedToSrtoreReadOnlyValue.Table IsNot BoundTable Then
+                    RowUsedToSrtoreReadOnlyValue = Nothing
+                  End If
                 Else
                   BndSource = DataRowBindingSource
                   TableName = BoundTable.TableName
@@ -153,6 +158,7 @@ Public Class FENSALIXBindingSourceLibrary
     Try
       ' Layout is resumed before the sources are reset, so the controls refresh once against the
       ' final data sources.
+      LayoutResumed = True
       ParentControl.ResumeLayout(True) ' This may make all the lookups resets or it may be optimised.  
       For Each bndSrc As BindingSource In BindingSources
         ' True means metadata changed, so bound controls re-read the schema as well as the
@@ -177,6 +183,12 @@ Public Class FENSALIXBindingSourceLibrary
       Throw New FENSALIXTechnicalException(ex.GetBrokenRulesText)
 
     End If
+
+    Finally
+      If Not LayoutResumed Then
+        ParentControl.ResumeLayout(False)
+      End If
+    End Try
 
   End Sub
 
@@ -563,12 +575,22 @@ Public Class FENSALIXBindingSourceLibrary
       If DataRow Is Nothing Then
         tblBindingSource.Position = 0
       ElseIf DataRow.Table Is DataTable Then
-        tblBindingSource.Position = DataRow.Table.Rows.IndexOf(DataRow)
+        tblBindingSource.Position = FindRowPosition(tblBindingSource, DataRow)
       End If
     End If
 
     Return tblBindingSource
 
+  End Function
+
+  Public Shared Function FindRowPosition(ByVal bndSrc As BindingSource, ByVal Row As DataRow) As Integer
+    For i As Integer = 0 To bndSrc.Count - 1
+      Dim drv As DataRowView = TryCast(bndSrc(i), DataRowView)
+      If drv IsNot Nothing AndAlso drv.Row Is Row Then
+        Return i
+      End If
+    Next
+    Return -1
   End Function
 
 
