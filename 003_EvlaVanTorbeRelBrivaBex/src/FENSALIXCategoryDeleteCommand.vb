@@ -10,7 +10,7 @@ Public Class FENSALIXCategoryDeleteCommand
         Dim checkedItems As New List(Of String)()
         ' Category names are collected rather than rows, so matching rows can be found again in
         ' the table after the base delete has run.
-        For Each row As FENSALIX_CategoryRow In Me.Grid.SelectedRows
+        For Each row As FENSALIX_CategoryRow In CType(auditColumn.DataTable, FENSALIX_CategoryDataTable).Rows
             If auditColumn.IsRowChecked(row) Then
                 checkedItems.Add(row.Category)
             End If
