@@ -53,12 +53,16 @@ Public Class FENSALIXCategoryPicker
                 If Me.DoesControlLiveInGrid Then
                     Me.UpdateLocation(objCategoryListForm)
                     objCategoryListForm.ShowDialog(objParent)
+                    RemoveHandler objCategoryListForm.FormClosed, AddressOf FENSALIXCategoryListForm_Closed
+                    objCategoryListForm.Dispose()
                 Else
                     '' Otherwise open this form as a child form
                     objParent.OpenChildForm(objCategoryListForm)
                 End If
             Else
                 objCategoryListForm.ShowDialog(Me.FindForm)
+                RemoveHandler objCategoryListForm.FormClosed, AddressOf FENSALIXCategoryListForm_Closed
+                objCategoryListForm.Dispose()
             End If
         End If
     End Sub
