@@ -97,7 +97,7 @@ Public Class FENSALIXCodeCheckIgnoreFiltersForm
     Value = Trim(Value)
 
     ' Strip out any line breaks and tabs.
-    If Len(Value) = 0 Then
+    If String.IsNullOrWhiteSpace(Value) Then
       Return Nothing
     Else
       Return Value.Replace(vbNewLine, "").Replace(vbLf & vbCr, "").Replace(vbCr, "").Replace(vbLf, "").Replace(vbTab, "")
