@@ -133,8 +133,8 @@ Public Class FENSALIXColumnPickerPanel
     End Sub
 
     Private Sub m_CallingForm_ChildFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
-        ' The handler sits on the parent form and is never removed, so it can fire after this
-        ' control is disposed. Skip the rebuild then.
+        ' The handler sits on the parent form, so it can fire while this control is being
+        ' disposed. Skip the rebuild then.
         If Not IsDisposed Then
             Dim frmSettings As FENSALIXDataViewSettings = TryCast(sender, FENSALIXDataViewSettings)
             ' Every child form of the parent raises this event. Only the settings dialog closed
@@ -143,6 +143,12 @@ Public Class FENSALIXColumnPickerPanel
                frmSettings.DialogResult = DialogResult.OK Then
                 BuildColumnsList()
             End If
+        End If
+    End Sub
+
+    Private Sub FENSALIXColumnPickerPanel_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If m_CallingForm IsNot Nothing Then
+            RemoveHandler m_CallingForm.ChildFormClosed, AddressOf m_CallingForm_ChildFormClosed
         End If
     End Sub
 
