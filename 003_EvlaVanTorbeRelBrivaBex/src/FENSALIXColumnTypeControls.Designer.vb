@@ -372,7 +372,7 @@ Partial Class FENSALIXColumnTypeControls
         Me.pnlDataSourceColumns.Controls.Add(Me.IsPrimaryKeyFENSALIXField)
         Me.pnlDataSourceColumns.Location = New System.Drawing.Point(3, 22)
         Me.pnlDataSourceColumns.Name = "pnlDataSourceColumns"
-        Me.pnlDataSourceColumns.Size = New System.Drawing.Size(343, 51)
+        Me.pnlDataSourceColumns.Size = New System.Drawing.Size(343, 77)
         Me.pnlDataSourceColumns.TabIndex = 2
         '
         'IsAutonumberFENSALIXField
