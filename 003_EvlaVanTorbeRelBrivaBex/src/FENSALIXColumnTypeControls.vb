@@ -342,8 +342,20 @@ Public Class FENSALIXColumnTypeControls
   End Sub
 
   Private Sub UpdateIsLinkedInnerJoin()
-    Dim LinkedRow As FENSALIXDatabaseSchemaDataSet.DBColumnsRow = TryCast(FENSALIXDataSetLibrary.FindDataRow(cboKeyColumnInLinkedTable.Value), FENSALIXDatabaseSchemaDataSet.DBColumnsRow)
-    Dim ColRow As FENSALIX_DataSource_ColumnRow = TryCast(FENSALIXDataSetLibrary.FindDataRow(cboLinkedColumnFromThisDataSource.Value), FENSALIX_DataSource_ColumnRow)
+    Dim LinkedRow As FENSALIXDatabaseSchemaDataSet.DBColumnsRow = Nothing
+    Dim LinkedColumns As DataTable = TryCast(cboColumnToUseFromLinkedTable.DataSource, DataTable)
+    If LinkedColumns IsNot Nothing AndAlso cboKeyColumnInLinkedTable.Value IsNot Nothing Then
+      For Each Column As FENSALIXDatabaseSchemaDataSet.DBColumnsRow In LinkedColumns.Rows
+        If String.Equals(Column.ColumnName, CStr(cboKeyColumnInLinkedTable.Value)) Then
+          LinkedRow = Column
+          Exit For
+        End If
+      Next Column
+    End If
+    Dim ColRow As FENSALIX_DataSource_ColumnRow = Nothing
+    If cboLinkedColumnFromThisDataSource.Value IsNot Nothing Then
+      ColRow = TryCast(DataSet.OriginalDataSet, FENSALIXDataSourceDataSetEditable).Columns.FindByDataSourceColumnName(CStr(cboLinkedColumnFromThisDataSource.Value))
+    End If
     If LinkedRow IsNot Nothing AndAlso ColRow IsNot Nothing Then
       If ColRow.DBIsRequired.GetValueOrDefault() Then
         ' Inner join is only switched on here, never off. It needs a required, non-primary-key
