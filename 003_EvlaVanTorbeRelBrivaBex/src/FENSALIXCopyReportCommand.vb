@@ -44,8 +44,8 @@ Public Class FENSALIXCopyReportCommand
 
         SelectedReport = GetSelectedReport(True)
         ReportPermissions = New FENSALIXPermissionObjectDataSet
-        ' IsMessage must have a value here; reading Value of an empty Nullable throws.
-        ReportPermissions.LoadForReport(SelectedReport, SelectedReport.Report(0).IsMessage.Value)
+        ' A null IsMessage is treated as a report.
+        ReportPermissions.LoadForReport(SelectedReport, SelectedReport.Report(0).IsMessage.GetValueOrDefault)
 
         ' Check that we can open the selected report
         If Not GetIsEnabled() Then
