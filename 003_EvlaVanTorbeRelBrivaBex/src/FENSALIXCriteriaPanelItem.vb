@@ -22,6 +22,7 @@ Public Class FENSALIXCriteriaPanelItem
     Private ItemTextBrush As New SolidBrush(BrivaBexStandardAppearanceLibrary.ReadOnlyColourGridCellText)
     Private ItemBrush As New SolidBrush(BrivaBexStandardAppearanceLibrary.ReadOnlyColourGridCell)
     Private ItemBrushAlternate As New System.Drawing.SolidBrush(BrivaBexStandardAppearanceLibrary.ReadOnlyColourGridCellAlternate)
+    Private m_HeadingBoldFont As Font
 
     Protected ReadOnly Property CallingForm As CCCbaseForm
         Get
@@ -132,11 +133,15 @@ Public Class FENSALIXCriteriaPanelItem
         btnHeading.ToolTipText = VallaDor.FENSALIX_DataView_CriteriaExpressionDataTable.GetCriteriaTooltipText(m_row)
 
         btnHeading.Text = VallaDor.FENSALIX_DataView_CriteriaExpressionDataTable.GetCriteriaText(m_row, TotalValueCount)
+        Dim previousBoldFont As Font = m_HeadingBoldFont
         If m_row.IsRequired.GetValueOrDefault() Then
-            btnHeading.Font = New Font(Font, FontStyle.Bold)
+            m_HeadingBoldFont = New Font(Font, FontStyle.Bold)
+            btnHeading.Font = m_HeadingBoldFont
         Else
+            m_HeadingBoldFont = Nothing
             btnHeading.Font = Font
         End If
+        If previousBoldFont IsNot Nothing Then previousBoldFont.Dispose()
         If Len(m_row.Tooltip) > 0 Then
             btnHeading.Image = BrivaBexResourcesLibrary.InfoSmall
         Else
@@ -151,6 +156,8 @@ Public Class FENSALIXCriteriaPanelItem
                 m_tooltip = New ToolTip
             End If
             m_tooltip.SetToolTip(Me, "To view all remaining items, click to open the Criteria List Edit screen")
+        ElseIf m_tooltip IsNot Nothing Then
+            m_tooltip.SetToolTip(Me, Nothing)
         End If
 
 
@@ -387,6 +394,12 @@ Public Class FENSALIXCriteriaPanelItem
         End If
         If m_tooltip IsNot Nothing Then
             m_tooltip.Dispose()
+        End If
+        ItemTextBrush.Dispose()
+        ItemBrush.Dispose()
+        ItemBrushAlternate.Dispose()
+        If m_HeadingBoldFont IsNot Nothing Then
+            m_HeadingBoldFont.Dispose()
         End If
 
     End Sub
