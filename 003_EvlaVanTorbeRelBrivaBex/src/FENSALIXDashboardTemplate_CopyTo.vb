@@ -21,7 +21,7 @@ Public Class FENSALIXDashboardTemplate_CopyTo
 
     Public Overridable Sub SetTitles(ByVal TabTemplate As FENSALIX_Dashboard_TabRow)
         lblTitle.Text = "Select the users you wish to copy the dashboard template '" + TabTemplate.TemplateName + "' to."
-        Me.Name = "Copy Dashboard Template To ..."
+        Me.Text = "Copy Dashboard Template To ..."
     End Sub
 
     Public ReadOnly Property SelectedUsers As List(Of Guid)
@@ -56,8 +56,11 @@ Public Class FENSALIXDashboardTemplate_CopyTo
 
                 ' Replace the Dashbord Template of the selection users
                 Me.FindForm.Cursor = Cursors.WaitCursor
-                EvlaVan.TorbeRel.VallaDor.FENSALIXDashboardLibrary.CopyDashboardTemplateTo(m_Tab.TabTemplateID.Value, SelectedUsers, False)
-                Me.FindForm.Cursor = Cursors.Default
+                Try
+                    EvlaVan.TorbeRel.VallaDor.FENSALIXDashboardLibrary.CopyDashboardTemplateTo(m_Tab.TabTemplateID.Value, SelectedUsers, False)
+                Finally
+                    Me.FindForm.Cursor = Cursors.Default
+                End Try
 
                 FENSALIXMessagePresentation.ShowMessage("The dashboard template was successfully copied to the selected users.", "Success", Me.FindForm, btnCopyTo, MessageIconType.InfoMessage)
                 ' Clearing the selection means the next Copy To cannot rerun on the same users
