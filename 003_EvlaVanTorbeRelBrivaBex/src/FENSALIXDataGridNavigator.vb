@@ -280,10 +280,10 @@ Public Class FENSALIXDataGridNavigator
                         Dim KeyFilter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(RowTable)
                         KeyFilter.Columns.AddPKColumns()
                         For Each KeyColumn As System.Data.DataColumn In RowTable.PrimaryKey
-                            ' Key values are read from the grid's selected row and matched by
-                            ' column name.
-                            If SelectedRow.Table.Columns.Contains(KeyColumn.ColumnName) Then
-                                Dim KeyValue As Object = SelectedRow.Item(KeyColumn.ColumnName)
+                            ' Key values are read from the current row (the grid's selection, or
+                            ' the form's row) and matched by column name.
+                            If CurrentRow.Table.Columns.Contains(KeyColumn.ColumnName) Then
+                                Dim KeyValue As Object = CurrentRow.Item(KeyColumn.ColumnName)
                                 ' A key column that exists but is blank was not loaded by the
                                 ' grid. Filtering on it would fetch the wrong rows, so loading
                                 ' stops here.
@@ -471,7 +471,7 @@ Public Class FENSALIXAutoDataGridNavigator(Of R As FENSALIXDataRow, T As FENSALI
 
         ' The fallback goes through this navigator's ReloadCurrentRowToShowChangedData, which
         ' passes the selected row back into this method rather than straight to the grid.
-        If ShouldReloadSingleRowToShowChangedData Then
+        If Row IsNot Nothing AndAlso ShouldReloadSingleRowToShowChangedData Then
 
             If Row.Table.GetType Is DataTable.GetType() Then
                 MyBase.ReloadSingleRowToShowChangedData(Row)
