@@ -158,7 +158,9 @@ Public Class FENSALIXDataSourceAdd
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         Try
             Dim SolutionDir As String = FENSALIXStartupLibrary.SolutionDir
-            If Len(txtCodeFolder.Text) > 0 Then
+            If Len(txtCodeFolder.Text) > 0 AndAlso System.IO.Path.GetPathRoot(txtCodeFolder.Text).Length > 1 Then
+                FolderBrowserDialog1.SelectedPath = txtCodeFolder.Text
+            ElseIf Len(txtCodeFolder.Text) > 0 Then
                 FolderBrowserDialog1.SelectedPath = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(SolutionDir, "", "\") & FENSALIXStringLibrary.EnsureStringIsEnclosed(txtCodeFolder.Text, "\", "")
             Else
                 FolderBrowserDialog1.SelectedPath = SolutionDir
@@ -168,7 +170,7 @@ Public Class FENSALIXDataSourceAdd
                 ' The stored folder is made relative to SolutionDir, and the comparison ignores
                 ' case. For example, with SolutionDir "C:\Sol" and a chosen folder "C:\Sol\Gen",
                 ' the result is "\Gen". Folders outside the solution stay absolute.
-                If SelectedDir.StartsWith(SolutionDir, StringComparison.OrdinalIgnoreCase) Then
+                If SelectedDir.StartsWith(SolutionDir, StringComparison.OrdinalIgnoreCase) AndAlso (SelectedDir.Length = SolutionDir.Length OrElse SolutionDir.EndsWith("\") OrElse SelectedDir.Chars(SolutionDir.Length) = System.IO.Path.DirectorySeparatorChar) Then
                     SelectedDir = SelectedDir.Substring(SolutionDir.Length)
                 End If
                 txtCodeFolder.Text = SelectedDir
