@@ -391,8 +391,9 @@ Public Class FENSALIXDataSourceManager
             Return m_cmdValidationRuleImportCommand
         End Get
         Set(value As FENSALIXValidationRuleImportCommand)
+            grdValidationRules.GetCommands(True).ReplaceCommand(m_cmdValidationRuleImportCommand, value)
             m_cmdValidationRuleImportCommand = value
-            SetupCommands()
+            SetupValidationRulesCommands()
 
         End Set
     End Property
@@ -413,8 +414,9 @@ Public Class FENSALIXDataSourceManager
 
         End Get
         Set(value As FENSALIXValidationRuleExportCommand)
+            grdValidationRules.GetCommands(True).ReplaceCommand(m_cmdValidationRuleExportCommand, value)
             m_cmdValidationRuleExportCommand = value
-            SetupCommands()
+            SetupValidationRulesCommands()
 
         End Set
     End Property
@@ -435,8 +437,9 @@ Public Class FENSALIXDataSourceManager
 
         End Get
         Set(value As FENSALIXValidationRuleCopyCommand)
+            grdValidationRules.GetCommands(True).ReplaceCommand(m_cmdValidationRuleCopyCommand, value)
             m_cmdValidationRuleCopyCommand = value
-            SetupCommands()
+            SetupValidationRulesCommands()
 
         End Set
     End Property
