@@ -425,11 +425,14 @@ Public Class FENSALIXDataSourceManagerWizardStep_PickDatabase
     Private Sub SetupOLEDBPassword()
         ' AndAlso keeps SelectedFileType from being read unless File is checked, since its getter
         ' checks the feature flag and the file type selection.
-        lblOLEDBPassword.Visible = optFile.Checked AndAlso SelectedFileType = DataSourceObjectType.Access
-        txtOLEDBPassword.Visible = optFile.Checked AndAlso SelectedFileType = DataSourceObjectType.Access
-        ' The box is cleared on every call, so switching options, changing database, changing file
-        ' type or arriving at the step empties the password.
-        txtOLEDBPassword.Clear()
+        Dim ShowPassword As Boolean = optFile.Checked AndAlso SelectedFileType = DataSourceObjectType.Access
+        lblOLEDBPassword.Visible = ShowPassword
+        txtOLEDBPassword.Visible = ShowPassword
+        ' The box is cleared only when the password does not apply, so an Access password is
+        ' kept while File and Access stay chosen.
+        If Not ShowPassword Then
+            txtOLEDBPassword.Clear()
+        End If
     End Sub
 
     Private Sub FensalixFilePicker1_FileChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FensalixFilePicker1.FileChanged
