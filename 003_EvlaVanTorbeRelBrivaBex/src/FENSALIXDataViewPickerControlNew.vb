@@ -104,6 +104,7 @@ Public Class FENSALIXDataViewPickerControlNew
 
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        MyBase.OnLoad(e)
         SetUpControls()
     End Sub
 
@@ -116,6 +117,7 @@ Public Class FENSALIXDataViewPickerControlNew
     End Sub
 
     Private m_blnIsInitialising As Boolean
+    Private m_LabelFont As Font
 
     ''' <summary>
     ''' Is the initialisation method still being called. Set to true while being initialised to avoid problems initialising it and filling the view/column lists
@@ -224,17 +226,21 @@ Public Class FENSALIXDataViewPickerControlNew
             End If
         End If
 
+        Dim oldFont As Font = m_LabelFont
         If DisplayIsFiltered Then
-            lblDataFiltered.Font = New Font("Tahoma", 6, FontStyle.Bold, GraphicsUnit.Point)
+            m_LabelFont = New Font("Tahoma", 6, FontStyle.Bold, GraphicsUnit.Point)
+            lblDataFiltered.Font = m_LabelFont
             btnViewSettings.Image = BrivaBexResourcesLibrary.ViewSettingsFilteredPurple
             strFiltered = "(Filtered)"
             btnViewSettings.ToolTipText = "Open Data View Settings screen" & vbCrLf & "(View is currently filtered to hide some of the data rows)"
         Else
-            lblDataFiltered.Font = New Font("Tahoma", 6.5, FontStyle.Regular, GraphicsUnit.Point)
+            m_LabelFont = New Font("Tahoma", 6.5, FontStyle.Regular, GraphicsUnit.Point)
+            lblDataFiltered.Font = m_LabelFont
             btnViewSettings.Image = BrivaBexResourcesLibrary.ViewSettings
             strFiltered = ""
             btnViewSettings.ToolTipText = "Open Data View Settings screen"
         End If
+        If oldFont IsNot Nothing Then oldFont.Dispose()
         btnViewSettings.ToolTipText &= vbCrLf & "(Shortcut Keys: Ctl+Alt + V)"
 
         lblDataFiltered.Text = strQty
@@ -350,10 +356,10 @@ Public Class FENSALIXDataViewPickerControlNew
                             linkedDataSourceView = FENSALIXDataViewDataSet.LoadDataView(ReplaceOptionRow.LinkedDataSourceDataViewID.Value, Nothing)
                         End If
                         If linkedDataSourceView IsNot Nothing Then
-                            ' Only the filter and criteria flags are passed through for the linked
-                            ' data source view. Sort, columns and formatting come from the report
+                            ' Only the filter, criteria and column flags are passed through for the
+                            ' linked data source view. Sort and formatting come from the report
                             ' import further down.
-                            UserViews.UserDataViewDataSource.ImportUserView(linkedDataSourceView, DoFilter, DoCriteria, False, False, False, False)
+                            UserViews.UserDataViewDataSource.ImportUserView(linkedDataSourceView, DoFilter, DoCriteria, False, DoColumns, False, False)
 
                             With UserViews.UserDataViewDataSource.GetMainDataViewRow
                                 ' Marking the data source view as saved under the linked ID lets
