@@ -303,11 +303,11 @@ Partial Public Class FENSALIXDataViewSettings
             chkLoadSaveFilter.Left += chkLoadSaveSortOrder.Width
         End If
         If Not m_AllowCriteria Then
-            chkLoadSaveColumnSelection.Left += chkLoadSaveSortOrder.Width
+            chkLoadSaveColumnSelection.Left += chkLoadSaveCriteria.Width
             chkLoadSaveFilter.Left += chkLoadSaveCriteria.Width
         End If
         If Not m_AllowFiltering Then
-            chkLoadSaveColumnSelection.Left += chkLoadSaveSortOrder.Width
+            chkLoadSaveColumnSelection.Left += chkLoadSaveFilter.Width
         End If
 
         IncludesColumnsFENSALIXField.Enabled = m_AllowColumnSelection
