@@ -322,12 +322,14 @@ Partial Public Class FENSALIXDataViewSettings_ConditionalFormattingPanel
 			Dim RepDataView As FENSALIXDataViewSettings = TryCast(sender, FENSALIXDataViewSettings)
 			Dim RepReportChoice As FENSALIXBrowseDataTable = TryCast(sender, FENSALIXBrowseDataTable)
 			' With True, a rule is created when the editor was opened from the not-yet-added
-			' row, so the imported filter has a row to attach to.
-			Dim rowConditional As FENSALIX_DataView_ConditionalFormattingExpressionRow = SelectedConditionalFormattingRow(True)
+			' row and a filter is about to be imported, so the filter has a row to attach to.
+			Dim rowConditional As FENSALIX_DataView_ConditionalFormattingExpressionRow
 			' The filter is imported only when the settings editor closed with OK.
 			If RepDataView IsNot Nothing AndAlso RepDataView.DialogResult = Windows.Forms.DialogResult.OK Then
+				rowConditional = SelectedConditionalFormattingRow(True)
 				MyDataView.Formats.ImportFilterForConditionalFormatRow(rowConditional, RepDataView.DataSet)
 			ElseIf RepReportChoice IsNot Nothing Then
+				rowConditional = SelectedConditionalFormattingRow(True)
 				MyDataView.Formats.ImportFilterForConditionalFormatRow(rowConditional, RepReportChoice.FensalixWinDataGrid1.DataView)
 			End If
 		End If
