@@ -314,7 +314,10 @@ Public Class FENSALIXDataViewSettings_FiltersPanel
         Dim ViewDataForm As FENSALIXBrowseDataTable = TryCast(sender, FENSALIXBrowseDataTable)
         If ViewDataForm IsNot Nothing Then
             Dim BrowseDataView = ViewDataForm.UserView
-            MergeDataView(BrowseDataView)
+            Dim MergeRules = MergeDataView(BrowseDataView)
+            If Not MergeRules.IsAllValidAllowWarnings Then
+                FENSALIXMessagePresentation.ShowValidationMessage(MergeRules, Me.ParentForm, btnBrowseData)
+            End If
         End If
 
     End Sub
@@ -338,7 +341,7 @@ Public Class FENSALIXDataViewSettings_FiltersPanel
             Filters.ImportFilterRows(v.Filters.Select(), False)
         End If
 
-        Return BrokenRules
+        Return BrokenRulesUpdate
     End Function
 
 End Class
