@@ -107,6 +107,7 @@ Public Class FENSALIXEditBox : Inherits Janus.Windows.GridEX.EditControls.EditBo
     Public ReadOnly Property IsJustDisplayingWaterMarkText As Boolean
         Get
             If Len(MyBase.TextBox.Text) = 0 Then Return True
+            If IsUsingWatermarkText AndAlso Len(m_Text) = 0 AndAlso MyBase.TextBox.Text = m_WatermarkText Then Return True
             Return False
         End Get
     End Property
