@@ -182,9 +182,9 @@ Public Class FENSALIXEditBoxOld
     End Sub
 
     Private Sub FENSALIXEditBox_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyClass.KeyDown
-        ' Ctrl+X is taken over only when the clear button is on. It clears the whole text
+        ' Ctrl+X is taken over only when the clear button is on and the box is editable. It clears the whole text
         ' whatever the selection, and is marked handled.
-        If e.Control AndAlso e.KeyCode = System.Windows.Forms.Keys.X AndAlso Me.GetHasClearButton Then
+        If e.Control AndAlso e.KeyCode = System.Windows.Forms.Keys.X AndAlso Me.GetHasClearButton AndAlso Not Me.ReadOnly Then
             e.Handled = True
             Me.ClearText()
         End If
