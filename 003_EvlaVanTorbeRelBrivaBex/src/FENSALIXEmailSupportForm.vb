@@ -227,20 +227,20 @@ Public Class FENSALIXEmailSupportForm
                     Dim sEmailSubject As String = FENSALIXBlankLibrary.NoBlank(EmailTitle, "Support Email")
 
                     Dim sAdditionalTechnicalDetailsText As String = ""
-                    If FENSALIXFeatures.AllowSendingErrorMessagesToSupport Then
+                    If Not FENSALIXFeatures.AllowSendingErrorMessagesToSupport Then
                         sAdditionalTechnicalDetailsText = sAdditionalTechnicalDetailsText & _
                                 "NOTE: If you have entered the 'SendSupportEmailsToEmailAddress' system setting then it will enable the built in support email that contains important technical details." & vbNewLine
                     End If
-                    ' Spaces in the log path are escaped so the mailto URL is not cut short. For
-                    ' example, "C:\My Logs" becomes "C:\My%20Logs".
+                    ' The log path is added as it is, because the subject and body are escaped
+                    ' as a whole before they go into the mailto URL.
                     sAdditionalTechnicalDetailsText = sAdditionalTechnicalDetailsText & _
-                    "Please enter a description of your support issue here, don't forget to attach the log file if there was an error message, see " & FENSALIXApplicationLoggingLibrary.ApplicationLogLocation.Replace(" ", "%20") & " ... " & vbNewLine & _
+                    "Please enter a description of your support issue here, don't forget to attach the log file if there was an error message, see " & FENSALIXApplicationLoggingLibrary.ApplicationLogLocation & " ... " & vbNewLine & _
                     "------------"
                     Dim sBody As String = sAdditionalTechnicalDetailsText
 
                     ' A mailto URL makes Process.Start open the default mail client. If none is
                     ' registered, the exception is reported by the handler below.
-                    Process.Start("mailto:" & sSupportEmailAddress & "?subject=" & sEmailSubject & "&body=" & sBody)
+                    Process.Start("mailto:" & sSupportEmailAddress & "?subject=" & Uri.EscapeDataString(sEmailSubject) & "&body=" & Uri.EscapeDataString(sBody))
             End Select
 
         Catch ex As Exception
