@@ -130,7 +130,7 @@ Partial Class FENSALIXEnvelopeDetails
         'btnPreviewDoc
         '
         Me.btnPreviewDoc.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.btnPreviewDoc.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnPreviewDoc.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnPreviewDoc.Location = New System.Drawing.Point(212, 343)
         Me.btnPreviewDoc.Name = "btnPreviewDoc"
         Me.btnPreviewDoc.Size = New System.Drawing.Size(96, 32)
