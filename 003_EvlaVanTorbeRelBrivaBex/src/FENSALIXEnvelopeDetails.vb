@@ -223,8 +223,8 @@ Public Class FENSALIXEnvelopeDetails
     Protected Overridable Sub SaveDocumentChanges(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         If m_AllowEditEnvelope Then
             Try
-                ' Any exception in this block, including the row check and the database save, ends
-                ' in the "in use" warning.
+                ' A file access error in this block ends in the "in use" warning. Any other error,
+                ' including the row check and the database save, is shown and cancels the save.
                 Using fstr As New IO.FileStream(m_CurrentDocEditFilename, IO.FileMode.Open)
 
                     Dim sr As New IO.StreamReader(fstr, FENSALIXStringLibrary.GetDefaultASCIITextEncoding())
@@ -277,9 +277,13 @@ Public Class FENSALIXEnvelopeDetails
                                 "Document is Blank", Me.FindForm(), Me.btnPreviewDoc, MessageIconType.WarningMessage)
                     End If
                 End Using
-            Catch ex As Exception
+            Catch ex As IO.IOException
                 FENSALIXMessagePresentation.ShowMessage("Document is currently in use. Please close the document first", _
                      "Document is Open", Me.FindForm(), Me.btnPreviewDoc, MessageIconType.WarningMessage)
+            Catch ex As Exception
+                e.Cancel = True
+                FENSALIXMessagePresentation.ShowMessage(ex.Message, _
+                     "Document Not Saved", Me.FindForm(), Me.btnPreviewDoc, MessageIconType.ErrorMessage)
             End Try
         Else
             FENSALIXMessagePresentation.ShowMessage("Could not save the document as it opened as readonly mode.", _
