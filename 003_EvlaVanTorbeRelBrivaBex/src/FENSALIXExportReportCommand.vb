@@ -131,6 +131,7 @@ Public Class FENSALIXExportReportCommand
                             Try
                                 File.Copy(relatedFile.URL, filePath, True)
                             Catch ex As Exception
+                                Throw New IOException(ex.Message, ex)
                             End Try
                             Continue For
                         End If
@@ -189,6 +190,9 @@ Public Class FENSALIXExportReportCommand
         If Grid.IsSingleRecordSelected Then
             'Get the currently selected report's DataSet
             SelectedReportDS = SelectedReport
+            If SelectedReportDS Is Nothing Then
+                Exit Sub
+            End If
             ReportName = SelectedReportDS.ReportRow.ReportName
             If FENSALIXFeatures.CanEmbedReportsInXML Then
                 ' Appending the ReportID keeps file names distinct for reports that share a name.
@@ -228,6 +232,7 @@ Public Class FENSALIXExportReportCommand
 
             If FolderDialog.ShowDialog() = DialogResult.OK Then
                 OutputFilePath = ""
+                Dim UsedFilePaths As New System.Collections.Generic.HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
 
                 For Each DataRow As FENSALIXDataRow In Grid.SelectedRows
                     SelectedReportsDS = FENSALIXReportImportExportDataSet.FindReport(DirectCast(DataRow("ReportID"), Guid), True)
@@ -238,9 +243,13 @@ Public Class FENSALIXExportReportCommand
                     If FENSALIXFeatures.CanEmbedReportsInXML Then
                         ReportName = ReportName & "." & SelectedReportsDS.ReportRow.ReportID.ToString()
                     End If
-                    ' Without the ReportID suffix, reports sharing a name map to the same path and
-                    ' the later one is written over the earlier.
+                    ' Without the ReportID suffix, reports sharing a name map to the same path, so a
+                    ' repeated path gets the ReportID appended.
                     OutputFilePath = Path.Combine(FolderDialog.SelectedPath, FENSALIXStringLibrary.RemoveCharactersFromString(Path.GetInvalidFileNameChars(), ReportName) & ".cccrpt.xml")
+                    If Not UsedFilePaths.Add(OutputFilePath) Then
+                        OutputFilePath = Path.Combine(FolderDialog.SelectedPath, FENSALIXStringLibrary.RemoveCharactersFromString(Path.GetInvalidFileNameChars(), ReportName & "." & SelectedReportsDS.ReportRow.ReportID.ToString()) & ".cccrpt.xml")
+                        UsedFilePaths.Add(OutputFilePath)
+                    End If
                     ' Only IOException is caught: a failed report is reported and the loop goes on
                     ' to the next one.
                     Try
