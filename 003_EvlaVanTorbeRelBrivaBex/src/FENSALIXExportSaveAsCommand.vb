@@ -32,7 +32,7 @@ Public Class FENSALIXExportSaveAsCommand
     Dim ReportType As String = FENSALIXExportLibrary.GetFileExtension(Report)
 
     Dim FN As String
-    Dim SFD As SaveFileDialog = New SaveFileDialog()
+    Using SFD As SaveFileDialog = New SaveFileDialog()
     SFD.FileName = FileName & "." & ReportType
     SFD.CheckPathExists = True
     ' Any exception from setting AutoUpgradeEnabled is ignored, so the dialog still opens.
@@ -53,6 +53,7 @@ Public Class FENSALIXExportSaveAsCommand
       ' This message is reached only after GenerateExportToFile returns without throwing.
       FENSALIXMessagePresentation.ShowMessage("Exported file '" & FN & "'", "Export Success", ctl.FindForm(), ctl, MessageIconType.InfoMessage, MessageType.FadingMessage)
     End If
+    End Using
 
   End Sub
 
