@@ -184,11 +184,13 @@ Public Class FENSALIXExpressionField
             ' a child form.
             If Not FENSALIXFormLibrary.FindParent(Of Janus.Windows.GridEX.GridEX)(Me) Is Nothing Then
                 objExpressionEdit.ShowDialog(Me.FindForm())
+                objExpressionEdit.Dispose()
             Else
                 objParentForm.OpenChildForm(objExpressionEdit)
             End If
         Else
             objExpressionEdit.ShowDialog(Me.FindForm())
+            objExpressionEdit.Dispose()
         End If
 
     End Sub
