@@ -258,8 +258,8 @@ Public Class FENSALIXExpressionFieldEdit
             txtFunctionDesc.Top = pnlCore.Top + pnlCore.Height
             m_GroupByExpressions = Nothing
         Else
-            btnExecute.Visible = True
-            pnlAggFunctions.Visible = True
+            btnExecute.Visible = (m_ExpressionEditMode <> ExpressionEditMode.RDLExpression)
+            pnlAggFunctions.Visible = (m_ExpressionEditMode <> ExpressionEditMode.RDLExpression)
         End If
 
         ' Runs after the panels are moved so the description box fills the gap down to the label.
@@ -464,7 +464,7 @@ Public Class FENSALIXExpressionFieldEdit
 
         Dim cbrBrokenRulesList As New FENSALIXBrokenRulesList
 
-        ' There is no RDL branch, so in RDL mode a non-blank expression leaves the list empty.
+        ' RDL expressions cannot be run here, so RDL mode always reports a broken rule.
         If FENSALIXBlankLibrary.IsBlank(Me.ExpressionText) Then
             cbrBrokenRulesList.Add("You must enter some text for the Expression")
 
@@ -475,6 +475,10 @@ Public Class FENSALIXExpressionFieldEdit
         ElseIf m_ExpressionEditMode = ExpressionEditMode.SQL Then
 
             cbrBrokenRulesList.AppendRules(FENSALIXExpressionValidation.ExecuteExpressionSQL(Me.ExpressionText, m_ColumnCaption, Me.m_AvailableColumns, Me.m_ExpressionDataType, Me.DataSourceName, m_dstReport, Me.ReportView, Me.m_FieldOperator))
+
+        ElseIf m_ExpressionEditMode = ExpressionEditMode.RDLExpression Then
+
+            cbrBrokenRulesList.Add("RDL expressions cannot be run against the datasource.")
 
         End If
 
