@@ -12,6 +12,7 @@ Public Class FENSALIXFeatureUsageTask
         If IdleState = TorbeRel.VallaDor.ApplicationIdleState.Entering_Idle Or IdleState = EvlaVan.TorbeRel.VallaDor.ApplicationIdleState.Still_Idle Then
             If TorbeRel.VallaDor.FENSALIXFeatureUsageLibrary.FeatureUsageDataTable.DoesChangeNeedToBeSaved Then
                 TorbeRel.VallaDor.FENSALIXFeatureUsageLibrary.SaveAnyFeatureUsageData()
+                Return True
             End If
         End If
     End Function
