@@ -1272,8 +1272,8 @@ Public Class FENSALIXDocumentLibrary
 						' found a match - replace all SystemValueTagDisplayValues with actual value
 						SystemValueValue = GetDataValue(dr.CodeDataType, dr.SystemValue)    ' convert from String to appropriate data type for conversion below
 						' Custom system values of type System.DateTime without a format use
-						' "dd/MM/yyyy hh:mm", which is a 12-hour clock.
-						strTagValueFormatSpecifier = EnsureSystemValueHasFormatIfRequired(strTagValueFormatSpecifier, dr.CodeDataType, "dd/MM/yyyy hh:mm")
+						' "dd/MM/yyyy HH:mm", a 24-hour clock.
+						strTagValueFormatSpecifier = EnsureSystemValueHasFormatIfRequired(strTagValueFormatSpecifier, dr.CodeDataType, "dd/MM/yyyy HH:mm")
 
 						'format the value if we have a format specifier otherwise return the original value
 						If Len(strTagValueFormatSpecifier) > 0 Then
