@@ -101,6 +101,22 @@ Public Class LoginSaveTests
         Assert.Contains(Trail.Rows.Cast(Of DataRow)(), Function(r) CInt(r(0)) = AuditTrailChangeType.Delete)
     End Sub
 
+    ''' <summary>
+    ''' A database connection saved with its password, which the save encrypts, is deleted by a later save.
+    ''' </summary>
+    <Fact>
+    Public Sub Save_DeletesADatabaseConnectionSavedWithItsPassword()
+        Dim FilePath As String = Path.GetTempFileName()
+        Dim Code As Integer
+        File.WriteAllLines(FilePath, {"insert | DatabaseName=archive | ServerName=localhost | LoginName=archiver | Password=Arch#2026 | UseTrustedConnection=False"})
+        Assert.StartsWith("Saved _CCC_Database: 1 inserted", Run(Function() SaveCommands.Save("_CCC_Database", FilePath), Code))
+        Assert.True(CBool(Query("SELECT IsPasswordEncrypted FROM _CCC_Database WHERE DatabaseName = 'archive'").Rows(0)(0)))
+
+        File.WriteAllLines(FilePath, {"delete | DatabaseName=archive"})
+        Assert.StartsWith("Saved _CCC_Database: 0 inserted, 0 updated, 1 deleted", Run(Function() SaveCommands.Save("_CCC_Database", FilePath), Code))
+        Assert.Equal(0, Query("SELECT * FROM _CCC_Database WHERE DatabaseName = 'archive'").Rows.Count)
+    End Sub
+
     <Fact>
     Public Sub WrongPasswordsInARow_LockTheAccount()
         Dim Code As Integer
