@@ -520,7 +520,7 @@ Public MustInherit Class CCCbaseReportViewerHelper
             rdl.ScaleRangeMinimumValueOverride = ScaleRangeMinimumValueOverride
             rdl.TargetDashboardHeight = Me.TargetDashboardHeight
             rdl.TargetDashboardWidth = Me.TargetDashboardWidth
-            rdl.Initialise(clonedSubreport, Nothing, Nothing, RDLDataRegion.TableOnly, row, SubreportWidth, row.IncludeLastPageNotes, ReportDataLoader.SubReportDataCollection.SubreportCounter)
+            rdl.Initialise(clonedSubreport, Nothing, Nothing, RDLDataRegion.TableOnly, row, SubreportWidth, row.IncludeLastPageNotes.GetValueOrDefault(), ReportDataLoader.SubReportDataCollection.SubreportCounter)
 
             Using rdlStream As StreamReader = rdl.GetRDLAsStreamReader()
                 If Len(MainReport.ReportRow.PaperLayoutCustom) > 0 AndAlso Not m_blnHasResetSubreportCounterForCustomLayout Then
