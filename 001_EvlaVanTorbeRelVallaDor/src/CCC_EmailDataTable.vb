@@ -129,8 +129,10 @@ Public Class CCC_EmailDataTable
             End If
         Next Column
 
-        ' The copy is treated as a new unsent message, so audit and send fields are cleared
-        ' and status returns to Pending.
+        ' The copy is treated as a new unsent message, so audit, send, error and pending fields
+        ' are cleared and status returns to Pending.
+        NewEmailRow(Me.ErrorMessageColumn) = DBNull.Value
+        NewEmailRow(Me.PendingIDColumn) = DBNull.Value
         NewEmailRow.CreatedDate = Nothing
         NewEmailRow.CreatedBy = Nothing
         NewEmailRow.SentDate = Nothing
