@@ -182,6 +182,21 @@ Public Class LoginSaveTests
     End Sub
 
     ''' <summary>
+    ''' A setting of the encrypted type, changed through the settings table, reads back as its new value and is kept
+    ''' encrypted, not as plain text.
+    ''' </summary>
+    <Fact>
+    Public Sub EncryptedSetting_Changed_ReadsBackItsNewValue_AndIsNotStoredAsPlainText()
+        Query("INSERT INTO _CCC_SystemSettings (SystemSettingID, Code, Description, Value, CanBeBlank, IsCAF, IsInUse, UserCanChange, SystemSettingAreaID, SystemSettingTypeID) VALUES " &
+              "('c0000000-0000-0000-0000-000000000001', 'TestSecret', 'A secret', NULL, 1, 0, 1, 1, 'eb932819-c8e2-4341-aa9d-9bf8e8fd000f', '4a6b6344-fd78-4809-b391-d413fb08dd46')")
+        FENSALIX_SystemSettingsDataTable.UpdateSetting("TestSecret", "Open Sesame")
+        Assert.Equal("Open Sesame", FENSALIX_SystemSettingsDataTable.GetSystemSetting("TestSecret"))
+        Dim Row As DataRow = Query("SELECT Value, EncryptedSetting FROM _CCC_SystemSettings WHERE Code = 'TestSecret'").Rows(0)
+        Assert.True(IsDBNull(Row(0)))
+        Assert.False(IsDBNull(Row(1)))
+    End Sub
+
+    ''' <summary>
     ''' A table saved on another user's behalf (its ForSavingDataUserName set, as a service saving for a user does): the
     ''' audit trail names that user.
     ''' </summary>
