@@ -150,6 +150,29 @@ Public Class TorreNoTests
         Assert.NotNull(metabase.SelectSingleNode("//node[@name='AppPools']/node[@name='ProAPI Application Pool']"))
     End Sub
 
+    ' Installed again into a folder inside the one the virtual directory had, the new folder's files stay.
+    <Fact>
+    Public Sub ProAPIInstall_AgainIntoSubfolder_KeepsTheNewFiles()
+        IISHome()
+        Dim webPath As String = NewFolder("web")
+        Dim first As Install = ProAPIInstall()
+        first.Vars.RootDir = InstallerFolderWithProAPI()
+        first.Vars.SetVar("$WebPath", webPath)
+        first.Vars.SetVar("$WebSiteID", "1")
+        first.Vars.SetVar("$WebAuthenticationMode", "Windows")
+        first.Execute()
+
+        Dim newPath As String = Path.Combine(webPath, "current")
+        Dim second As Install = ProAPIInstall()
+        second.Vars.RootDir = InstallerFolderWithProAPI()
+        second.Vars.SetVar("$WebPath", newPath)
+        second.Vars.SetVar("$WebSiteID", "1")
+        second.Vars.SetVar("$WebAuthenticationMode", "Windows")
+        second.Execute()
+
+        Assert.Equal("ProAPI", File.ReadAllText(Path.Combine(newPath, "bin", "ProAPI.dll")))
+    End Sub
+
     ' A site that IIS does not have stops the install at the virtual directory.
     <Fact>
     Public Sub ProAPIInstall_UnknownWebsite_Fails()
