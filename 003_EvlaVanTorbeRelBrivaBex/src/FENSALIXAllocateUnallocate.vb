@@ -69,8 +69,8 @@ Partial Public Class FENSALIXAllocateUnallocate
     End Sub
 
     Private Sub SetButtons()
-        Me.btnRight.ImageIndex = 0
-        Me.btnLeft.ImageIndex = 1
+        If Me.btnRight.Image Is Nothing Then Me.btnRight.ImageIndex = 0
+        If Me.btnLeft.Image Is Nothing Then Me.btnLeft.ImageIndex = 1
         Me.btnRight.ToolTipText = "Allocate selection"
         Me.btnLeft.ToolTipText = "Un-Allocate selection"
     End Sub
