@@ -139,6 +139,30 @@ Public Class AdminScreenTests
         End Try
     End Sub
 
+    ''' <summary>A run's details on the task manager's history tab show its duration in hours and the minutes left over.</summary>
+    <Fact>
+    Public Sub TaskManager_HistoryDetailsShowTheRunsDuration()
+        Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Run As String = Guid.NewGuid().ToString()
+        CCCSQLUpgradeLibrary.ExecSQLCore("INSERT INTO _CCC_Task_QueuedTaskHistory (QueuedTaskHistoryID, Description, Status, StatusID, StartedDate, EndedDate, QueuedDate, Duration) VALUES ('" & Run & "', 'Tidy a long contact list', 'Errors', 3, NOW(), NOW(), NOW(), 3725)", Db, "", New FENSALIXBrokenRulesList, False)
+        Try
+            Dim Tasks = ScreenTests.OpenScreen(Of CCCTaskManagerList)("Task Manager")
+            ShowTab(Tasks, "tabTask", "pgTaskHistory")
+            Dim History = ScreenTests.Grid(Tasks, "grdQueuedTaskHistory")
+            History.FindRow(RowOf(History, "Description", "Tidy a long contact list"), True)
+            Dim Shown As String = Nothing
+            ScreenTests.Answer(Sub() History.ViewDetailsCommand.Execute(History),
+                               GetType(FENSALIXTaskManager_QueuedTaskHistoryDetails), Sub(f)
+                                                                                          Shown = ExampleHostTests.Named(f, "txtDuration").Text
+                                                                                          f.Close()
+                                                                                      End Sub)
+            Tasks.Close()
+            Assert.Equal("1 hr(s) 2 min(s)", Shown)
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_Task_QueuedTaskHistory WHERE QueuedTaskHistoryID = '" & Run & "'", Db, "", New FENSALIXBrokenRulesList, False)
+        End Try
+    End Sub
+
     ''' <summary>A configured task's details show what its row holds: its alert level and longest duration, null, blank; its priority, the value.</summary>
     <Fact>
     Public Sub TaskManager_DetailsShowTheTasksValues()
