@@ -44,6 +44,11 @@ Public Class CCCContextPanelUpdater
         SetUIPanelCaption()
     End Sub
 
+    Private Sub m_ContextPanel_Disposed(sender As Object, e As EventArgs) Handles m_ContextPanel.Disposed
+        ' A disposed panel (see CCCbaseMainForm.RemoveAllPanels) takes no more selection changes.
+        m_UIPanelGroup = Nothing
+    End Sub
+
     Private Sub SetUIPanelCaption()
         If CCCEnvironmentLibrary.IsDesignTime Then Exit Sub
 
