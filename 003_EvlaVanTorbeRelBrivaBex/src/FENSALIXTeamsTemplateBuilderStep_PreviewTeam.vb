@@ -65,14 +65,17 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PreviewTeam
         LoadTeams()
     End Sub
 
+    Private LastRepaintedProgress As Integer
+
     Private Sub ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
 
         ' Repaints and pumps messages only on jumps over 5 points (40 to 43 just sets Value; 40 to
         ' 47 also repaints). This lets the loading panel redraw while generation runs on the UI
         ' thread. Value must stay within the bar's Minimum..Maximum or the assignment throws.
-        Dim DeltaPercentageProcessed As Integer = Math.Abs(ProgressBarLoadingData.Value - e.ProgressPercentage)
+        Dim DeltaPercentageProcessed As Integer = Math.Abs(LastRepaintedProgress - e.ProgressPercentage)
         ProgressBarLoadingData.Value = e.ProgressPercentage
         If DeltaPercentageProcessed > 5 Then
+            LastRepaintedProgress = e.ProgressPercentage
             ProgressBarLoadingData.Update()
             Application.DoEvents()
         End If
