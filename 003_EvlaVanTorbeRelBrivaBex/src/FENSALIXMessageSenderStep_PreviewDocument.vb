@@ -141,16 +141,19 @@ Public Class FENSALIXMessageSenderStep_PreviewDocument
 #End Region
 
 #Region " Progress Changed  "
+    Private LastRepaintedProgress As Integer
+
     Private Sub ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
 
         ' Pump messages only on jumps of more than 5 points. For example, going from 40 to 43 just
         ' sets the bar, while going from 40 to 47 also repaints the form.
-        Dim percentage_delta As Integer = Math.Abs(CInt(Me.ProgressBarLoadingData.Value) - e.ProgressPercentage)
+        Dim percentage_delta As Integer = Math.Abs(LastRepaintedProgress - e.ProgressPercentage)
 
         Me.ProgressBarLoadingData.Value = e.ProgressPercentage
 
         If percentage_delta > 5 Then
 
+            LastRepaintedProgress = e.ProgressPercentage
             Application.DoEvents()
 
         End If
@@ -303,14 +306,21 @@ Public Class FENSALIXMessageSenderStep_PreviewDocument
 
             End Using
 
-        Catch ex As Exception
-            ' Every failure above ends here, including the check for a missing row, and is shown
-            ' with this same warning.
+        Catch ex As IO.IOException
+            ' A file access error is shown as the document being in use.
             FENSALIXMessagePresentation.ShowMessage("Document is currently in use. Please close the document first", _
                                                     "Document is Open", _
                                                     Me.FindForm, _
                                                     Me.btnPreview, _
                                                     MessageIconType.WarningMessage)
+        Catch ex As Exception
+            ' Any other error, including the check for a missing row, is shown and cancels the save.
+            e.Cancel = True
+            FENSALIXMessagePresentation.ShowMessage(ex.Message, _
+                                                    "Document Not Saved", _
+                                                    Me.FindForm, _
+                                                    Me.btnPreview, _
+                                                    MessageIconType.ErrorMessage)
 
 
         End Try
