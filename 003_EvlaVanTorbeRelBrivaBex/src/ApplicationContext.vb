@@ -247,13 +247,13 @@ Public Class CCCRemoveItemsFromListCommand
         End If
         ' Example: a list of 10 with 3 rows selected, 2 of them in the list, reloads to 8. That
         ' gives 2 removed and the text "2 of the 3 selected rows".
-        Dim numberOfItemsRemoved As Integer = previousNumberOfItemsInList - newNumberOfItemsInList
+        Dim numberOfItemsRemoved As Integer = If(SelectedListRow.Number.HasValue, previousNumberOfItemsInList - newNumberOfItemsInList, -1)
 
         Dim message As String = ""
 
         ' With nothing selected, 0 equals 0 and this "All selected rows" text is shown. A negative
-        ' difference, such as an empty Number before and a set one after, falls to the generic
-        ' success text.
+        ' difference, such as an empty Number before and a set one after, or an empty Number after,
+        ' falls to the generic success text.
         If numberOfItemsRemoved = numItems Then
             message = String.Format("All selected rows in '{0}' successfully removed from list '{1}'.", context.ContextDescription, SelectedListRow.ListName)
         ElseIf numberOfItemsRemoved > 0 Then
