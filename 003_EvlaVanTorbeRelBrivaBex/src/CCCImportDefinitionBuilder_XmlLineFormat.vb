@@ -99,9 +99,9 @@ Public Class CCCImportDefinitionBuilder_XmlLineFormat
 
         Dim srcLineFormats As BindingSource = CCC_FileImportDefinition_LineFormatDataTableBindingSource
         srcLineFormats.DataSource = m_rowLineFormat.Table
-        ' The binding source is pointed at this row's index in its own table, so the bound fields
-        ' edit this row. For example, the third row gives Position 2.
-        srcLineFormats.Position = m_rowLineFormat.Table.Rows.IndexOf(m_rowLineFormat)
+        ' The binding source is pointed at this row's position in its own list, so the bound fields
+        ' edit this row.
+        srcLineFormats.Position = CCCBindingSourceLibrary.FindRowPosition(srcLineFormats, m_rowLineFormat)
 
         'Now bind the data context
         srcLineFormats.ResetBindings(False)
