@@ -102,7 +102,7 @@ Public Class FENSALIXImportDefinitionBuilder_LineFormat
         ' this line format. Position is -1 if the row is not in the table.
         With Me.FENSALIX_FileImportDefinition_LineFormatDataTableBindingSource
             .DataSource = m_rowLineFormat.Table
-            .Position = m_rowLineFormat.Table.Rows.IndexOf(m_rowLineFormat)
+            .Position = FENSALIXBindingSourceLibrary.FindRowPosition(Me.FENSALIX_FileImportDefinition_LineFormatDataTableBindingSource, m_rowLineFormat)
             .ResetBindings(False)
         End With
 
