@@ -128,7 +128,7 @@ Public Class FENSALIXImportDefinitionBuilder_OLEDBLineFormat
             .DataSource = m_rowLineFormat.Table
             ' Not sure why we have to reset the position of the datasource
             ' on the binding manager after setting the object - but we do
-            .Position = m_rowLineFormat.Table.Rows.IndexOf(m_rowLineFormat)
+            .Position = FENSALIXBindingSourceLibrary.FindRowPosition(FENSALIX_FileImportDefinition_LineFormatDataTableBindingSource, m_rowLineFormat)
 
             ' Rebind controls
             .ResetBindings(False)
