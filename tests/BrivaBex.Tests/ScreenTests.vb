@@ -341,6 +341,34 @@ Public Class ScreenTests
         Audit.Close()
     End Sub
 
+    ''' <summary>
+    ''' On the audit list, the calendar moved to a day before the From date widens the dates around that day, and the API
+    ''' log tab then lists a call made on that day.
+    ''' </summary>
+    <Fact>
+    Public Sub AuditList_CalendarMovedBeforeTheDatesListsThatDaysApiCalls()
+        FENSALIXThreadLibrary.SetCultureOfCurrentThread()
+        Dim Day = FENSALIXDateTimeLibrary.Today.AddDays(-200)
+        AdminScreenFaultTests.Exec("INSERT INTO _CCC_AuditTrail_API (AuditTrailAPIID, RequestDateTime, RequestURL, UserName) VALUES (4040, '" & Day.AddHours(10).ToString("yyyy-MM-dd HH:mm:ss") & "', '/api/v1/Students', 'admin')")
+        Dim Audit = FENSALIXObjectFactory.CreateObject(Of FENSALIXAuditList)(ScreensHost.Main)
+        Try
+            FENSALIXFormOpener.OpenFormMDI(Audit)
+            Pump()
+            Assert.DoesNotContain("/api/v1/Students", GridValues(Audit.grdAuditAPIList, "RequestURL"))
+            Dim Tabs = DirectCast(ExampleHostTests.Named(Audit, "tabDetails"), Janus.Windows.UI.Tab.UITab)
+            Tabs.SelectedTab = Tabs.TabPages("pagAuditSchedule")
+            Pump()
+            DirectCast(ExampleHostTests.Named(Audit, "schAuditList"), FENSALIXSchedule).Schedule.Date = Day
+            Pump()
+            Tabs.SelectedTab = Tabs.TabPages("pagAuditTrialAPI")
+            Pump()
+            Assert.Contains("/api/v1/Students", GridValues(Audit.grdAuditAPIList, "RequestURL"))
+        Finally
+            Audit.Close()
+            AdminScreenFaultTests.Exec("DELETE FROM _CCC_AuditTrail_API WHERE AuditTrailAPIID = 4040")
+        End Try
+    End Sub
+
     ''' <summary>An e-mail queued through the framework is listed on the message explorer's e-mail queue, opened as the message sender opens it.</summary>
     <Fact>
     Public Sub MessageExplorer_ListsAQueuedEmail()
