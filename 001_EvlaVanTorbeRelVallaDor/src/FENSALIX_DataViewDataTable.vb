@@ -593,7 +593,7 @@ Public Class FENSALIX_DataViewDataTable
             Dim lDataSet = TryCast(Me.DataSet, FENSALIXReportDataSet)
             If Not lDataSet Is Nothing Then
                 'Only Report View 
-                If lDataSet.ViewForReportHasChanged Then lSummary.AppendLine($" - Report Filter/Sort{IIf(lDataSet.ReportRow.IsMessage.Value, "", "/Format")}: Modified")
+                If lDataSet.ViewForReportHasChanged Then lSummary.AppendLine($" - Report Filter/Sort{IIf(lDataSet.ReportRow.IsMessage.GetValueOrDefault, "", "/Format")}: Modified")
                 If lDataSet.ViewForReportDatasourceHasChanged Then lSummary.AppendLine(" - Data Source Filter: Modified")
             Else
                 lSummary.Append(MyBase.GetSummaryForDataTableChanges(AddedRows, ModifiedRows, DeletedRows))
