@@ -33,7 +33,7 @@ Partial Class FENSALIXMessageSenderStep_PreviewDocument
         'btnPreview
         '
         Me.btnPreview.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnPreview.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnPreview.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnPreview.Location = New System.Drawing.Point(595, 396)
         Me.btnPreview.Name = "btnPreview"
         Me.btnPreview.Size = New System.Drawing.Size(96, 32)
