@@ -189,12 +189,7 @@ Public Class baseFENSALIX_DataSource_OfflineSummaryInfoDataTable
     End Function
 
     Public Function FindByDataSourceID(ByVal DataSourceID As System.Guid) As FENSALIX_DataSource_OfflineSummaryInfoRow
-        For Each row As FENSALIX_DataSource_OfflineSummaryInfoRow In Me.Rows
-            If row.RowState <> DataRowState.Deleted AndAlso DataSourceID.Equals(row(Me.DataSourceIDColumn)) Then
-                Return row
-            End If
-        Next
-        Return Nothing
+        Return Me.FirstOrDefault(Function(row) DataSourceID.Equals(row(Me.DataSourceIDColumn)))
     End Function
 
 End Class

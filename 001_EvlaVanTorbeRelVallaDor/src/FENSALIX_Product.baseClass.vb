@@ -115,10 +115,7 @@ Public Class baseFENSALIX_ProductDataTable
     Return New FENSALIX_ProductRow(builder)
   End Function
   Public Function FindByCode(Code As String) As FENSALIX_ProductRow
-    For Each row As FENSALIX_ProductRow In Me.Rows
-      If row.RowState <> DataRowState.Deleted AndAlso row.Code = Code Then Return row
-    Next
-    Return Nothing
+    Return Me.FirstOrDefault(Function(row) row.Code = Code)
   End Function
 
 End Class

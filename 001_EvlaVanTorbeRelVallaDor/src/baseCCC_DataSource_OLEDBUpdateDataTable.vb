@@ -222,10 +222,7 @@ Public Class baseCCC_DataSource_OLEDBUpdateDataTable
     End Function
 
     Public Function FindByDataSourceID(ByVal DataSourceID As System.Guid) As CCC_DataSource_OLEDBUpdateRow
-        For Each row As CCC_DataSource_OLEDBUpdateRow In Me.Rows
-            If row.RowState <> System.Data.DataRowState.Deleted AndAlso DataSourceID.Equals(row(columnDataSourceID)) Then Return row
-        Next
-        Return Nothing
+        Return Me.FirstOrDefault(Function(row) DataSourceID.Equals(row(columnDataSourceID)))
     End Function
 
 

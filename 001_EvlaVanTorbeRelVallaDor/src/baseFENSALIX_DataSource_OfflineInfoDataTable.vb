@@ -576,10 +576,7 @@ Public Class baseFENSALIX_DataSource_OfflineInfoDataTable
     End Function
 
     Public Function FindByDataSourceID(ByVal DataSourceID As System.Guid) As FENSALIX_DataSource_OfflineInfoRow
-        For Each row As DataRow In Rows
-            If row.RowState <> DataRowState.Deleted AndAlso DataSourceID.Equals(row(columnDataSourceID)) Then Return CType(row, FENSALIX_DataSource_OfflineInfoRow)
-        Next
-        Return Nothing
+        Return Me.FirstOrDefault(Function(row) DataSourceID.Equals(row(columnDataSourceID)))
     End Function
 
     ''' <summary>

@@ -292,12 +292,7 @@ Public Class baseFENSALIX_vNoteInfoDataTable
     End Function
 
     Public Function FindByDataSourceID(ByVal DataSourceID As Global.System.Guid) As FENSALIX_vNoteInfoRow
-        For Each row As Global.System.Data.DataRow In MyBase.Rows
-            If row.RowState <> Global.System.Data.DataRowState.Deleted AndAlso DataSourceID.Equals(row(Me.columnDataSourceID)) Then
-                Return CType(row, FENSALIX_vNoteInfoRow)
-            End If
-        Next
-        Return Nothing
+        Return Me.FirstOrDefault(Function(row) DataSourceID.Equals(row(Me.columnDataSourceID)))
     End Function
 
 End Class

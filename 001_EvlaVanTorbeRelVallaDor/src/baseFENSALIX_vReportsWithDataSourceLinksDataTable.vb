@@ -795,12 +795,7 @@ Public Class baseFENSALIX_vReportsWithDataSourceLinksDataTable
     End Function
     
     Public Function FindByDataSourceLinkID(ByVal DataSourceLinkID As Global.System.Guid) As FENSALIX_vReportsWithDataSourceLinksRow
-        For Each row As Global.System.Data.DataRow In Me.Rows
-            If ((row.RowState <> Global.System.Data.DataRowState.Deleted) AndAlso row(Me.columnDataSourceLinkID).Equals(DataSourceLinkID)) Then
-                Return CType(row,FENSALIX_vReportsWithDataSourceLinksRow)
-            End If
-        Next
-        Return Nothing
+        Return Me.FirstOrDefault(Function(row) row(Me.columnDataSourceLinkID).Equals(DataSourceLinkID))
     End Function
     
     ''' <summary>
