@@ -119,26 +119,7 @@ Public Class FENSALIX_EmailDataTableAdapter
           DT2.HasLoadedData = False
           DT2.Clear()
           DT2.TableAdapter.Load(DT2, vwFiles)
-
-          ' now check each file would not be used by this data source - for example by an email recipient
-          Dim R2 As FENSALIX_Report_MessageAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_MessageAttachmentDataTable)()
-          Dim VIW2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(R2)
-
-          VIW2.Filters.SetColumnFilter(R2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
-          VIW2.Columns.AddPKColumns()
-          VIW2.Columns.AddDescriptionColumns()
-          VIW2.Columns.EnsureColumnIsSelected(False, False, R2.FileIDColumn)
-
-          R2.Load(VIW2)
-
-          For Each r As FENSALIX_FileRow In DT2
-            If R2.Select().Where(Function(row As FENSALIX_Report_MessageAttachmentRow) row.FileID.GetValueOrDefault = r.FileID.GetValueOrDefault).FirstOrDefault Is Nothing Then
-              r.Delete()
-            End If
-          Next
-
-          DT2.TableAdapter.Save(DT2)
-          DT2.AcceptChanges()
+          DeleteFilesNotUsedByReportMessages(DT2, sb.ToString)
           n = 0
           sb.Clear()
 
@@ -150,29 +131,7 @@ Public Class FENSALIX_EmailDataTableAdapter
         DT2.HasLoadedData = False
         DT2.Clear()
         DT2.TableAdapter.Load(DT2, vwFiles)
-
-        ' now check each file would not be used by this data source - for example by an email recipient
-        If DT2.Rows.Count > 0 Then
-          Dim R2 As FENSALIX_Report_MessageAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_MessageAttachmentDataTable)()
-          Dim VIW2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(R2)
-
-          VIW2.Filters.SetColumnFilter(R2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
-          VIW2.Columns.AddPKColumns()
-          VIW2.Columns.AddDescriptionColumns()
-          VIW2.Columns.EnsureColumnIsSelected(False, False, R2.FileIDColumn)
-
-          R2.Load(VIW2)
-
-          For Each r As FENSALIX_FileRow In DT2
-            If R2.Select().Where(Function(row As FENSALIX_Report_MessageAttachmentRow) row.FileID.GetValueOrDefault = r.FileID.GetValueOrDefault).FirstOrDefault Is Nothing Then
-              r.Delete()
-            End If
-          Next
-
-          DT2.TableAdapter.Save(DT2)
-          DT2.AcceptChanges()
-
-        End If
+        DeleteFilesNotUsedByReportMessages(DT2, sb.ToString)
         n = 0
         sb.Clear()
 
@@ -184,6 +143,35 @@ Public Class FENSALIX_EmailDataTableAdapter
     ' Any failure in file cleanup above is ignored, so the emails are still deleted.
     MyBase.Delete(data, filter, IncludeChildData)
 
+  End Sub
+
+  ''' <summary>
+  ''' Deletes and saves the loaded files of one batch (FileIDs, a comma-separated list) that no
+  ''' report message attachment uses.
+  ''' </summary>
+  Private Shared Sub DeleteFilesNotUsedByReportMessages(ByVal DT2 As FENSALIX_FileDataTable, ByVal FileIDs As String)
+    ' now check each file would not be used by this data source - for example by an email recipient
+    If DT2.Rows.Count > 0 Then
+      Dim R2 As FENSALIX_Report_MessageAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_MessageAttachmentDataTable)()
+      Dim VIW2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(R2)
+
+      VIW2.Filters.SetColumnFilter(R2.FileIDColumn, FileIDs, FilterOperator.OperatorInList)
+      VIW2.Columns.AddPKColumns()
+      VIW2.Columns.AddDescriptionColumns()
+      VIW2.Columns.EnsureColumnIsSelected(False, False, R2.FileIDColumn)
+
+      R2.Load(VIW2)
+
+      For Each r As FENSALIX_FileRow In DT2
+        If R2.Select().Where(Function(row As FENSALIX_Report_MessageAttachmentRow) row.FileID.GetValueOrDefault = r.FileID.GetValueOrDefault).FirstOrDefault Is Nothing Then
+          r.Delete()
+        End If
+      Next
+
+      DT2.TableAdapter.Save(DT2)
+      DT2.AcceptChanges()
+
+    End If
   End Sub
 
   Public Sub SetEmailStatusPending(ByVal PendingID As Guid, ByVal DueDate As Date)

@@ -509,11 +509,7 @@ Public Class FENSALIX_SystemUserDataTable
     End If
     ' The audit trail is skipped for this save.
     SystemUserTable.IgnoreAuditTrail = True
-    Try
-      SystemUserTable.TableAdapter.Save(SystemUserTable)
-    Catch ex As Exception
-      Throw
-    End Try
+    SystemUserTable.TableAdapter.Save(SystemUserTable)
 
     ' The first row is returned, whether new or existing, or Nothing if the table holds no rows.
     SystemUserTable.AcceptChanges()
