@@ -170,7 +170,7 @@ Public Class FENSALIXDataSourceAdd
                 ' The stored folder is made relative to SolutionDir, and the comparison ignores
                 ' case. For example, with SolutionDir "C:\Sol" and a chosen folder "C:\Sol\Gen",
                 ' the result is "\Gen". Folders outside the solution stay absolute.
-                If SelectedDir.StartsWith(SolutionDir, StringComparison.OrdinalIgnoreCase) AndAlso (SelectedDir.Length = SolutionDir.Length OrElse SolutionDir.EndsWith("\") OrElse SelectedDir.Chars(SolutionDir.Length) = System.IO.Path.DirectorySeparatorChar) Then
+                If SelectedDir.StartsWith(SolutionDir, StringComparison.OrdinalIgnoreCase) AndAlso (SelectedDir.Length = SolutionDir.Length OrElse SolutionDir.EndsWith(System.IO.Path.DirectorySeparatorChar) OrElse SelectedDir.Chars(SolutionDir.Length) = System.IO.Path.DirectorySeparatorChar) Then
                     SelectedDir = SelectedDir.Substring(SolutionDir.Length)
                 End If
                 txtCodeFolder.Text = SelectedDir
