@@ -349,7 +349,7 @@ Public Class FENSALIXFieldLayoutControl
         Dim NextFENSALIXFieldLocation As Point = New Point
 
         If LastFENSALIXFieldPosition.HasValue Then
-            NextFENSALIXFieldLocation = New Point(LastFENSALIXFieldPosition.Value.X, LastFENSALIXFieldPosition.Value.Y + BrivaBex.BrivaBexStandardAppearanceLibrary.GetScaledValue(m_FieldVerticalSpace))
+            NextFENSALIXFieldLocation = New Point(LastFENSALIXFieldPosition.Value.X, LastFENSALIXFieldPosition.Value.Y + If(ThisControlsPlaceOnRow = 1, BrivaBex.BrivaBexStandardAppearanceLibrary.GetScaledValue(m_FieldVerticalSpace), 0))
         Else
             ' The first field on a tab starts 8 pixels below the top padding.
             NextFENSALIXFieldLocation = New Point(Me.Padding.Left, Me.Padding.Top + 8)
