@@ -40,7 +40,7 @@ Public Class FENSALIXFieldLayoutDataSource
         End If
 
         ' Len counts Nothing as zero, so a missing ScreenExtraInfo hides the help icon.
-        If Len(FieldLayoutMainRow.ScreenExtraInfo) > 0 Then
+        If Len(FieldLayoutMainRow?.ScreenExtraInfo) > 0 Then
             TooltipFieldLayoutArea.Visible = True
             TooltipFieldLayoutArea.Tooltip = FieldLayoutMainRow.ScreenExtraInfo
         Else
