@@ -58,7 +58,10 @@ Public Class FENSALIXFieldLayoutDataSourceDetails
 
     Public Overrides Function GetScreenCaption() As String
         Dim FieldLayoutName As String = (From Row As FENSALIX_FieldLayoutRow In ctl.FieldLayout.FieldLayout.Select).FirstOrDefault?.FieldLayoutName
-        Return MyBase.GetScreenCaption()
+        Dim ScreenCaption As String = MyBase.GetScreenCaption()
+        ' The base caption already holds the name when it falls back to ScreenName.
+        If String.IsNullOrEmpty(FieldLayoutName) OrElse ScreenCaption.Contains(FieldLayoutName) Then Return ScreenCaption
+        Return ScreenCaption & " - " & FieldLayoutName
     End Function
 
     Protected Overridable ReadOnly Property FieldLayoutName As String
