@@ -2,6 +2,7 @@ Imports EvlaVan.TorbeRel.VallaDor
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Text
+Imports System.Collections.Generic
 
 Public Class FENSALIXFileAttachmentPicker
     Inherits CCCbaseSystemUserControl
@@ -92,13 +93,25 @@ Public Class FENSALIXFileAttachmentPicker
     Protected Overridable Sub Reset()
 
         Dim objControl As Control
+        Dim lstRemoved As New List(Of Control)
+        Dim lstFonts As New List(Of Font)
         For Each objControl In pnlAttachment.Controls
             ' Each AddHandler in AddAttachmentDescription gets its matching RemoveHandler before
             ' the boxes are dropped.
             RemoveHandler objControl.MouseDown, AddressOf TextBox_MouseClick
             RemoveHandler objControl.DoubleClick, AddressOf Attachment_DoubleClick
+            lstRemoved.Add(objControl)
+            If objControl.Font IsNot pnlAttachment.Font AndAlso Not lstFonts.Contains(objControl.Font) Then
+                lstFonts.Add(objControl.Font)
+            End If
         Next
         pnlAttachment.Controls.Clear()
+        For Each objControl In lstRemoved
+            objControl.Dispose()
+        Next
+        For Each fntOwn As Font In lstFonts
+            fntOwn.Dispose()
+        Next
 
         'This resets the panel back to its original state
         pnlAttachment.AutoSizeMode = AutoSizeMode.GrowAndShrink
@@ -432,11 +445,13 @@ Public Class FENSALIXFileAttachmentPicker
     'an estimated width based on the text of the attachment.
     Private Function GuessColumnWidthForText(ByVal Caption As String, ByVal CaptionFont As Font) As Integer
 
-        Dim b As New Bitmap(1, 1)
-        Dim g As Graphics = Graphics.FromImage(b)
-        ' The 1x1 bitmap only supplies a Graphics to measure with. A measured width of 100.6
-        ' becomes CInt 101, minus 5 = 96.
-        Return CInt(g.MeasureString(Caption, CaptionFont).Width) - 5
+        Using b As New Bitmap(1, 1)
+            Using g As Graphics = Graphics.FromImage(b)
+                ' The 1x1 bitmap only supplies a Graphics to measure with. A measured width of 100.6
+                ' becomes CInt 101, minus 5 = 96.
+                Return CInt(g.MeasureString(Caption, CaptionFont).Width) - 5
+            End Using
+        End Using
 
     End Function
 
