@@ -109,7 +109,7 @@ Public Class FENSALIXFileDetailsForm
 		Dim result As FENSALIXBrokenRulesList = MyBase.ValidateForm
 		If Me.FormDataMode = BrivaBex.FormDataMode.NewRecord Then
 			' A file name is not needed for Link Only, where the URL holds the path.
-			If Me.fldFileName.Value Is String.Empty AndAlso Not Me.optLinkOnly.Checked Then
+			If String.IsNullOrEmpty(Convert.ToString(Me.fldFileName.Value)) AndAlso Not Me.optLinkOnly.Checked Then
 				result.Add(String.Format("File name is required."), VallaDor.EnforcementLevel.StrictEnforcement)
 			End If
 		End If
