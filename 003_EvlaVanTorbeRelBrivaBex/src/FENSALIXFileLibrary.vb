@@ -129,8 +129,7 @@ Public Class FENSALIXFileLibrary
         ' name then get separate copies, and the shell still picks the program by extension.
         If Not blnUseOriginalFileName Then
             If FileID.HasValue Then
-                Dim strFilenameNoExt As String = Path.GetFileNameWithoutExtension(OriginalFileName)
-                strFilename = strFilename.Replace(strFilenameNoExt, FileID.Value.ToString)
+                strFilename = FileID.Value.ToString & Path.GetExtension(strFilename)
             End If
         End If
 
@@ -223,21 +222,25 @@ Public Class FENSALIXFileLibrary
                 Dim Array As Byte() = r.ReadBytes(CInt(r.BaseStream.Length))
 
                 Dim memoryStream = New MemoryStream(Array, 0, Array.Length)
-                ' OpenFileFromStream writes its own copy to open, so the downloaded file is only
-                ' an intermediate and can be removed afterwards.
-                OpenFileFromStream(OutputPath, M.FileID, M.OriginalFileName, memoryStream, blnUseOriginalFileName)
-                ' The reader holds the downloaded file open, so it must be closed before the
-                ' delete below.
-                r.Close()
-                memoryStream.Close()
-                ' A failed delete is ignored, so a cleanup problem never hides a file that has
-                ' already opened.
                 Try
-                    If File.Exists(strFullPath) Then
-                        File.Delete(strFullPath)
-                    End If
-                Catch ex As Exception
+                    ' OpenFileFromStream writes its own copy to open, so the downloaded file is only
+                    ' an intermediate and can be removed afterwards.
+                    OpenFileFromStream(OutputPath, M.FileID, M.OriginalFileName, memoryStream, blnUseOriginalFileName)
+                Finally
+                    ' The reader holds the downloaded file open, so it must be closed before the
+                    ' delete below.
+                    r.Close()
+                    memoryStream.Close()
+                    response.Dispose()
+                    ' A failed delete is ignored, so a cleanup problem never hides a file that has
+                    ' already opened.
+                    Try
+                        If File.Exists(strFullPath) Then
+                            File.Delete(strFullPath)
+                        End If
+                    Catch ex As Exception
 
+                    End Try
                 End Try
             Else
                 ' Files held in the database are opened from their stored bytes.
@@ -323,8 +326,7 @@ Public Class FENSALIXFileLibrary
             ' Same naming rule as OpenFileFromStream: the stem becomes the FileID unless the
             ' original name is asked for.
             If Not blnUseOriginalFilename Then
-                Dim strFilenameNoExt As String = IO.Path.GetFileNameWithoutExtension(File.OriginalFileName)
-                strFilename = strFilename.Replace(strFilenameNoExt, File.FileID.ToString())
+                strFilename = File.FileID.ToString() & IO.Path.GetExtension(strFilename)
             End If
             Dim strOutputFilename As String = IO.Path.Combine(Path, strFilename)
             If IsLinkedFile(File) Then
