@@ -52,7 +52,7 @@ Public Class FENSALIXFileOptions_OLEDBType
         ' one row.
         Dim row As FENSALIX_FileImportDefinitionRow = Me.m_Wizard.ImportDefinition.ImportDefinition(0)
 
-        If Len(row.ImportSourceType.GetValueOrDefault.ToString) > 0 Then
+        If row.ImportSourceType.HasValue Then
             Try
                 Me.ctlConnectionStringEditor.SetParameters( _
                     row.ImportSourceType.GetValueOrDefault().ToString(), _
@@ -144,6 +144,9 @@ Public Class FENSALIXFileOptions_OLEDBType
             row.OLEDBTrustedAuth = Nothing
             row.OLEDBUser = Nothing
             row.OLEDBPassword = Nothing
+            row.FileNameFormat = Nothing
+            ' False, not Nothing: the file type panel reads this flag through Value.
+            row.IncludesRowHeader = False
         End If
 
     End Sub
