@@ -90,9 +90,9 @@ Public Class FENSALIXFontPicker : Inherits FENSALIXComboBox
     Private Sub OpenFontBrowsingDialog()
         With m_dlg
             Dim objOriginalFont As Font = m_dlg.Font
-            ' The font is preloaded only when the dialog's font already has this name. A failing
+            ' The font is preloaded only when the dialog's font has a different name. A failing
             ' Font constructor is ignored, and the dialog keeps its font.
-            If objOriginalFont.Name = Me.BindableValue Then
+            If objOriginalFont.Name <> Me.BindableValue Then
                 Try
                     If Not Me.AllowChangeFontSize Then
                         m_dlg.Font = New Font(Me.BindableValue, 12, GraphicsUnit.Point)
