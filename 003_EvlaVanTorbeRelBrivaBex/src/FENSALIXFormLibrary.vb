@@ -20,8 +20,18 @@ Public Class FENSALIXFormLibrary
     End Try
   End Sub
 
+  Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
   Public Shared Function GetIconFromImage(ByVal Image As System.Drawing.Bitmap) As System.Drawing.Icon
-    Return System.Drawing.Icon.FromHandle(Image.GetHicon)
+    Dim hIcon As IntPtr = Image.GetHicon
+    Try
+      Using tmp As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon)
+        Return CType(tmp.Clone, System.Drawing.Icon)
+      End Using
+    Finally
+      ' DestroyIcon is in Windows' user32 only: elsewhere the call throws and the icon is lost.
+      If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
+    End Try
   End Function
 
 #End Region
@@ -244,7 +254,7 @@ Public Class FENSALIXFormLibrary
       ElseIf ctl.DataBindings.Count >= 1 Then
         bind = FENSALIXFormLibrary.FindValueDataBinding(ctl)
       End If
-      If bind IsNot Nothing Then
+      If bind IsNot Nothing AndAlso Not dict.ContainsKey(bind.BindingMemberInfo.BindingField) Then
         dict.Add(bind.BindingMemberInfo.BindingField, ctl)
       End If
     Next
