@@ -74,7 +74,14 @@ Public Class FENSALIXFormOpener
         ' The container goes through the MDI path first, so the permission and duplicate rules
         ' apply to it by its caption.
         OpenFormMDI(frmMDIChild)
-        frmMDIChild.OpenChildForm(ChildForm)
+        If frmMDIChild.Visible Then
+            frmMDIChild.OpenChildForm(ChildForm)
+        Else
+            ' A container of that caption is already open and was activated instead. It holds its
+            ' own child and takes no second one, so neither the new container nor this child is shown.
+            frmMDIChild.Dispose()
+            ChildForm.Dispose()
+        End If
     End Sub
 
 #End Region
