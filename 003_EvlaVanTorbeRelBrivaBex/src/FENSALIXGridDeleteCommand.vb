@@ -277,6 +277,7 @@ Public Class FENSALIXGridDeleteCommand
       For i As Integer = 0 To rows.Length - 1 Step FENSALIXGridDeleteCommand.DeleteBatchSize
         Dim filterRowCount As Integer = Math.Min(batch.Length, rows.Length - i)
 
+        If filterRowCount < batch.Length Then ReDim batch(filterRowCount - 1)
         System.Array.ConstrainedCopy(rows, i, batch, 0, filterRowCount)
 
         ' Filters are cleared on each pass so each Delete call sees only the current batch's key
@@ -323,7 +324,7 @@ Public Class FENSALIXGridDeleteCommand
               ' Rows still in the table after the adapter delete are removed so the grid stops
               ' showing them. Errors are ignored.
               For Each row As DataRow In rows
-                If Me.Table.Rows.Contains(row) Then
+                If Me.Table.Rows.IndexOf(row) >= 0 Then
                   Me.Table.Rows.Remove(row)
                 End If
               Next
