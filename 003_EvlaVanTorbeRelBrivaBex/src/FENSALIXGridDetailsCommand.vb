@@ -92,7 +92,7 @@ Public Class FENSALIXGridDetailsCommand
     Dim dataEntryForm As ICCCDataEntryForm = Me.GetDataEntryForm()
 
     FENSALIXTrace.TraceMessage("Created details form", sw)
-    FENSALIXCheck.CheckCondition((Not (dataEntryForm Is Nothing)), "A details form could not be created for table '{0}'", Me.Table.TableName)
+    FENSALIXCheck.CheckCondition((Not (dataEntryForm Is Nothing)), "A details form could not be created for table '{0}'", If(Me.Table Is Nothing, String.Empty, Me.Table.TableName))
 
     Dim dataMode As FormDataMode
     ' With no Table the form always opens read-only.
