@@ -91,7 +91,7 @@ Public Class FENSALIXGroupBox
                     'and assign that to the binding value
                     m_intBindableValue = GetOptionValue(rdoCurr)
 
-                    If DataBindings.Count > 0 Then
+                    If DataBindings.Count > 0 AndAlso DataBindings("BindableValue") IsNot Nothing Then
                         ' This pushes the value to the data source now instead of waiting for
                         ' validation.
                         DataBindings("BindableValue").WriteValue()
