@@ -149,7 +149,7 @@ Public Class FENSALIXHelpExportCommand
 
         ParentHelpTopicRow = HTTable.FindByHelpTopicID(ParentHelpTopicRow.ParentHelpTopicID.Value)
 
-        HeadingLevel += 1
+        If ParentHelpTopicRow IsNot Nothing Then HeadingLevel += 1
 
       Loop
     End If
@@ -162,10 +162,10 @@ Public Class FENSALIXHelpExportCommand
     ' Get the heading level.
     Dim HeadingLevel As Integer = GetHeadingLevel(SelectedRow)
 
-    Const HTMLHeaderLevels As Integer = 7
+    Const HTMLHeaderLevels As Integer = 6
 
 
-    ' Levels deeper than 7 are written as 7.
+    ' Levels deeper than 6 are written as 6.
     If HeadingLevel > HTMLHeaderLevels Then
       HeadingLevel = HTMLHeaderLevels
     End If
