@@ -20,7 +20,7 @@ Public Class FENSALIXHelpTopicFileDetailsForm
 
   Public Overrides Sub InitialiseFormForDataRow(ByVal Row As FENSALIX_HelpTopicFileRow, ByVal MakeFieldsReadOnly As Boolean)
     'cascade the readonly setting for system records to every field on the form
-    MakeFieldsReadOnly = (Row.IsFixed.GetValueOrDefault AndAlso Not FENSALIX_HelpTopicDataTable.AllowEditSystemHelp)
+    MakeFieldsReadOnly = MakeFieldsReadOnly OrElse (Row.IsFixed.GetValueOrDefault AndAlso Not FENSALIX_HelpTopicDataTable.AllowEditSystemHelp)
     ' The permission lines below run after this call, so they set the final state of these two
     ' fields.
     MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
