@@ -269,7 +269,9 @@ Public Class FENSALIXHelpTopicListForm
             Dim BMP As New Bitmap(10, 10)
             Dim g As Graphics = Graphics.FromImage(BMP)
             ' Filled with a 10x10 bitmap that the MDI client tiles as its background.
-            g.FillRectangle(New SolidBrush(BrivaBexStandardAppearanceLibrary.ControlBackgroundDarkDarkColour), 0, 0, 10, 10)
+            Using BackBrush As New SolidBrush(BrivaBexStandardAppearanceLibrary.ControlBackgroundDarkDarkColour)
+                g.FillRectangle(BackBrush, 0, 0, 10, 10)
+            End Using
             g.Flush()
             g.Dispose()
             MdiClient.BackgroundImage = BMP
@@ -571,7 +573,16 @@ Public Class FENSALIXHelpTopicListForm
         ' The embedded browser never opens its own window; the clicked link's href goes to the
         ' shell instead.
         e.Cancel = True
-        System.Diagnostics.Process.Start(webBrowserBody.Document.ActiveElement.GetAttribute("href"))
+        Dim ActiveElement As HtmlElement = Nothing
+        If webBrowserBody.Document IsNot Nothing Then
+            ActiveElement = webBrowserBody.Document.ActiveElement
+        End If
+        If ActiveElement IsNot Nothing Then
+            Dim Href As String = ActiveElement.GetAttribute("href")
+            If Len(Href) > 0 Then
+                System.Diagnostics.Process.Start(Href)
+            End If
+        End If
     End Sub
 
     Protected Overrides Sub OnClosing(e As System.ComponentModel.CancelEventArgs)
