@@ -99,7 +99,7 @@ Public Class FENSALIXImageField
 
     Sub BrowseForImage()
 
-        Dim o As New OpenFileDialog()
+        Using o As New OpenFileDialog()
 
         o.AutoUpgradeEnabled = True
 
@@ -117,7 +117,7 @@ Public Class FENSALIXImageField
             FileName = Nothing
         End If
 
-        o.Dispose()
+        End Using
     End Sub
 
     ''' <summary>
