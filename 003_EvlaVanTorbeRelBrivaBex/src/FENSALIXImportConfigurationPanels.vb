@@ -281,6 +281,7 @@ Public Class FENSALIXMessageActionConfigurationPanel
         Dim Report As FENSALIXReportDataSet = Me.SelectedReport
         If Report Is Nothing Then
             ' With no report the criteria panel is still initialised, with no views.
+            m_Views = Nothing
             pnlCriteria.Initialise(Nothing)
         Else
             m_Views = Report.InitialiseAndSetupCriteria(m_CriteriaValues, ActionData.Criteria, True)
