@@ -138,9 +138,10 @@ Public Class FENSALIXImportDataSourceCommand
                     & " - Replace: Replace the existing data source (Delete the existing data source)", DataSourceDefinition.DataSource(0).DataSourceName)
                 End If
 
-                ' The user is asked unless the held answer ends in "All"; after "Replace All"
-                ' later clashes are replaced without a prompt.
-                If Len(m_strImportAction) = 0 OrElse Not m_strImportAction.EndsWith("All") Then
+                ' The user is asked unless the held answer ends in "All" and the existing source is
+                ' not a system source; after "Replace All" later non-system clashes are replaced
+                ' without a prompt.
+                If Len(m_strImportAction) = 0 OrElse Not m_strImportAction.EndsWith("All") OrElse IsSystemDataSource Then
                     Dim response As FENSALIXButtonOption
 
                     If IsSystemDataSource Then
@@ -174,10 +175,10 @@ Public Class FENSALIXImportDataSourceCommand
                             importedDataSourceName = dataSourceName & " (Imported " & FENSALIXDateTimeLibrary.Today & ")"
                         End If
 
-                        DataSourceDefinition.DataSource(0).Caption = importedDataSourceName
+                        DataSourceDefinition.DataSource(0).DataSourceName = importedDataSourceName
                     Case "Replace", "Replace All"
                         'delete lock rows in order to allow insert of replacementstring
-                        Dim DataSourceID = DataSourceDefinition.DataSource(0).DataSourceID
+                        Dim DataSourceID As Guid? = strDataSourceLock.DataSourceRow.DataSourceID
                         FENSALIXMetaDataLibrary.DeleteDataSource(DataSourceID.Value, True)
                     Case "Cancel"
                         Return Nothing
