@@ -246,8 +246,8 @@ Public Class FENSALIXImportDefinitionBuilderStep_ImportBehaviour
             Dim ShouldValidateBaseImportBehaviour As Boolean = False
 
             ' Ignored and deleted line formats need no unique column.
-            If lineformat.IgnoreLine Then Continue For
             If lineformat.RowState = DataRowState.Deleted Then Continue For
+            If lineformat.IgnoreLine Then Continue For
 
             Select Case CurrentlySelectedImportBehaviour
                 Case ImportBehaviour.UpdateWhereExists, ImportBehaviour.UpdateWhereExists
