@@ -227,7 +227,7 @@ Public Class FENSALIXImportDefinitionBuilder_AddField
                 If sbFilter.Length > 0 Then
                     sbFilter.Append(",")
                 End If
-                sbFilter.AppendFormat("'{0}'", rowField.OLEDBColumnName)
+                sbFilter.AppendFormat("'{0}'", rowField.OLEDBColumnName.Replace("'", "''"))
             End If
         Next
         Return sbFilter.ToString
