@@ -136,7 +136,7 @@ Public Class FENSALIXImportDefinitionBuilder_LineFormat
 
     ''' <summary>[Purpose : Manages the status of the Buttons based on the data values.]</summary>
     Private Sub SetupControls()
-        If Not MyImportDefinition.ImportDefinition(0).IsMultiLineFile Then optIgnoreLine.Enabled = False
+        If Not MyImportDefinition.ImportDefinition(0).IsMultiLineFile.GetValueOrDefault Then optIgnoreLine.Enabled = False
 
         lblFields.Visible = Not optIgnoreLine.Checked
         FieldOrderUpDown.Visible = Not optIgnoreLine.Checked
