@@ -96,6 +96,10 @@ Partial Public Class FENSALIXImportDefinitionBuilder_LineFormatDetails
             Return brs
         End If
 
+        If brs Is Nothing Then
+            Return MyBase.ValidateForm
+        End If
+
         brs.AppendRules(MyBase.ValidateForm)
 
         Return brs
