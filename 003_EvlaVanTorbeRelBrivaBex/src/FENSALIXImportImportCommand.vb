@@ -87,7 +87,7 @@ Public Class FENSALIXImportImportCommand
                             strImportDefinitionNamePrev = strImportDefinitionNamePrev.Substring(0, ImportDefinition.ImportDefinition.FileImportDefinitionNameColumn.MaxLength - sizeImportedDate)
                         End If
                         ImportDefinition.ImportDefinition(0).FileImportDefinitionName = strImportDefinitionNamePrev + " (Imported " + GetImportedDate() + ")"
-                        ImportDefinition.ImportDefinition(0).FileImportDefinitionID = Guid.NewGuid
+                        AssignNewImportIDToImport(ImportDefinition)
                     Case "Replace"
                         ' The existing definition with the clashing name is deleted by its ID.
                         ' The imported one keeps the ID it has in the file.
