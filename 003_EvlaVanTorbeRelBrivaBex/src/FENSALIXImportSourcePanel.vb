@@ -319,8 +319,8 @@ Public Class FENSALIXImportSourcePanel
         End If
         If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.PromptForNewConnection) Then
             ' user allowed to enter filename - make it so
-            txtFileName.ReadOnly = False
-            btnBrowse.Enabled = True
+            txtFileName.ReadOnly = m_blnIsReadOnly
+            btnBrowse.Enabled = Not (m_blnIsReadOnly)
             lblSourceEditMode.Visible = False
         ElseIf (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection) Then
             txtFileName.ReadOnly = True
@@ -356,7 +356,7 @@ Public Class FENSALIXImportSourcePanel
 
         If (Not ImpDef.ImportDefinition(0).FileNameOrConnectionMode.HasValue OrElse ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.PromptForNewConnection) Then
             ' user allowed to enter filename - make it so
-            CCCOLEDBConnectionStringEditor1.IsReadOnly = False
+            CCCOLEDBConnectionStringEditor1.IsReadOnly = m_blnIsReadOnly
 
             lblSourceEditMode.Visible = False
         ElseIf (ImpDef.ImportDefinition(0).FileNameOrConnectionMode.Value = ImportFileNameOrConnectionMode.CannotModifyConnection) Then
