@@ -38,7 +38,7 @@ Public Class FENSALIXImportValidateCommand : Inherits CCCbaseGridCommand
                 Next
             End If
 
-            If ImportBrokenRules.IsAllValid Then
+            If ImportBrokenRules Is Nothing OrElse ImportBrokenRules.IsAllValid Then
                 ' Successful imports add an Information entry, so they appear in the summary
                 ' alongside any errors.
                 Errors.Add(String.Format("'{0}' has been validated successfully.", SelectedImport.FileImportDefinitionName), EnforcementLevel.WarningEnforcement)
