@@ -219,7 +219,7 @@ Public Class FENSALIXImportWizardStep_ImportOptionPanelUnit
             ' definition's default.
             If Me.ImportOptionPanel IsNot Nothing AndAlso Me.ImportOptionPanel.ImportData IsNot Nothing Then
                 ' We have an import panel that has information stored (from previous iteration) that has a 'Stored' Import Behaviour
-                Me.cboImportBehaviour.SelectedValue = Me.ImportOptionPanel.ImportData.ImportBehaviour
+                Me.cboImportBehaviour.SelectedValue = EvlaVan.TorbeRel.VallaDor.CCCStringLibrary.ChangeNameToFriendlyName(Me.ImportOptionPanel.ImportData.ImportBehaviour.ToString)
             ElseIf Len(CurrentImportBehaviourString) > 0 Then
                 Try
                     ' A failed selection is ignored and the combo is left empty. ValidatePanel
