@@ -1,5 +1,6 @@
 Imports EvlaVan.TorbeRel.VallaDor
 Imports Janus.Windows.UI.Tab
+Imports System.Collections.Generic
 
 ''' <summary>
 ''' Wizard step that shows one tab for each import that either lets the user change its behaviour or
@@ -68,7 +69,14 @@ Public Class FENSALIXImportWizardStep_ImportOptions
 
     Public Overridable Sub CreateControls()
         'Remove previous tabs
+        Dim OldTabPages As New List(Of FENSALIXImportWizardStep_ImportOption_Tabpage)
+        For Each OldTabPage As FENSALIXImportWizardStep_ImportOption_Tabpage In tabImportOption.TabPages
+            OldTabPages.Add(OldTabPage)
+        Next
         tabImportOption.TabPages.Clear()
+        For Each OldTabPage As FENSALIXImportWizardStep_ImportOption_Tabpage In OldTabPages
+            OldTabPage.Dispose()
+        Next
         For Each objImportController As CCCbaseImportController In MyWizard.ImportSession.FileImportControllers
             ' Only the first definition row of each controller's dataset is read.
             Dim ImportDefinitionRow As FENSALIX_FileImportDefinitionRow = objImportController.ImportDefinition.ImportDefinition(0)
