@@ -58,7 +58,9 @@ Public Class FENSALIXImportWizardStep_ImportSummary
 
     Protected Overridable Sub SetupGridIcons()
         ' This grid uses icons, display them...
+        Dim oldImageList As ImageList = Me.GridImportFileList.ImageList
         Me.GridImportFileList.ImageList = New ImageList()
+        If oldImageList IsNot Nothing Then oldImageList.Dispose()
         ' Set the colour depth before adding any images. Changing it on an ImageList that already
         ' holds images clears them.
         Me.GridImportFileList.ImageList.ColorDepth = ColorDepth.Depth32Bit
