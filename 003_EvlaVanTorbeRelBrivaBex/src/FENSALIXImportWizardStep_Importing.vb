@@ -3,6 +3,8 @@ Imports EvlaVan.TorbeRel.VallaDor
 Public Class FENSALIXImportWizardStep_Importing
     Inherits FENSALIXBaseWizardStep
 
+    Private _arrivalCount As Integer
+
     Shadows ReadOnly Property MyWizard() As ICCCImportDefinitionBuilderWizard
         Get
             Return CType(MyBase.MyWizard, ICCCImportDefinitionBuilderWizard)
@@ -18,7 +20,8 @@ Public Class FENSALIXImportWizardStep_Importing
 
         If e.Direction = NavigationDirection.Forward Then
 
-
+            _arrivalCount += 1
+            Dim myArrival As Integer = _arrivalCount
             UiProgressBar1.Value = 0
 
             lblProgress.Text = ""
@@ -37,9 +40,12 @@ Public Class FENSALIXImportWizardStep_Importing
 
             ' This runs only after the loop exits, so the forward check in OnWizardValidateStep is
             ' not blocked.
-            MyBase.MyWizard.NextStep() 'Keep chaining together import.
+            If myArrival = _arrivalCount AndAlso Me.IsCurrentStep AndAlso Not Me.IsDisposed Then
+                MyBase.MyWizard.NextStep() 'Keep chaining together import.
+            End If
 
         ElseIf e.Direction = NavigationDirection.Backward Then
+            _arrivalCount += 1
             UiProgressBar1.Value = 0
             lblProgress.Text = ""
             If MyImportSession IsNot Nothing Then
