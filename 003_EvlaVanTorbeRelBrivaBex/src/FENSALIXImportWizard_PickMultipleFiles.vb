@@ -362,14 +362,9 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
                         FileImportDefinitions.Rows.Count = 1 Then
                     Dim CurrentFileImportDefinitionID As Guid = _
                         CType(FileImportDefinitions(0).FileImportDefinitionID, Guid)
-                    ' Load failures are swallowed and treated as nothing selected. AddItem then
-                    ' shows the "You must select an import" message, and Open Example opens
-                    ' nothing.
-                    Try
-                        Return FENSALIXMetaData.GetImport(CurrentFileImportDefinitionID, Nothing)
-                    Catch ex As Exception
-                        Return Nothing
-                    End Try
+                    ' Load failures are passed on to the caller rather than being treated as
+                    ' nothing selected.
+                    Return FENSALIXMetaData.GetImport(CurrentFileImportDefinitionID, Nothing)
                 Else
                     Return Nothing
                 End If
@@ -579,9 +574,11 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
             ElseIf (Not FENSALIXBlankLibrary.IsBlank(e.Value)) And FENSALIXBlankLibrary.IsBlank(NewValue) Then
 
                 e.DataChanged = True
-                ' When NewValue is Nothing, only the cell value is cleared to DBNull.
-                ' row.ImportDefinition and row.ConnectionType are not touched in this path.
+                ' When NewValue is Nothing, the cell value is cleared to DBNull and
+                ' row.ImportDefinition and row.ConnectionType are cleared as well.
                 If NewValue Is Nothing Then
+                    row.ImportDefinition = Nothing
+                    row.ConnectionType = Nothing
                     e.Value = DBNull.Value
                 Else
 
