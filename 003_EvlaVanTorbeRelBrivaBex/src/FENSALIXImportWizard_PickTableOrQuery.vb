@@ -103,7 +103,11 @@ Public Class FENSALIXImportWizard_PickTableOrQuery
             optTable.Enabled = Not value
             optQuery.Enabled = Not value
             txtOLEDBSource.ReadOnly = value
-            btnEditQuery.Enabled = Not value
+            If value OrElse m_Source Is Nothing OrElse Not optQuery.Checked Then
+                btnEditQuery.Enabled = Not value
+            Else
+                optTable_CheckedChanged(optTable, System.EventArgs.Empty)
+            End If
 
             m_blnIsReadOnly = value
 
