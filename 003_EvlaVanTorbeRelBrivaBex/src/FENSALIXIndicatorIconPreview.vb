@@ -408,7 +408,7 @@ Public Class FENSALIXIndicatorIconPreview
     ''' <remarks></remarks>
     Private Sub btnCAFDevelOptions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCAFDevelOptions.Click
         If m_blnCAFDevelOnlyFeaturesAreAvailable Then
-            ContextMenuStripCAFDevelOptions.Show(btnCAFDevelOptions, New System.Drawing.Point(btnCAFDevelOptions.Bottom, btnCAFDevelOptions.Right), ToolStripDropDownDirection.BelowRight)
+            ContextMenuStripCAFDevelOptions.Show(btnCAFDevelOptions, New System.Drawing.Point(0, btnCAFDevelOptions.Height), ToolStripDropDownDirection.BelowRight)
         End If
     End Sub
 
