@@ -403,10 +403,10 @@ Public Class FENSALIXJanusGridExLibrary
                 Dim val = e.Row.Cells(ColumnName).Value
                 If Not FENSALIXBlankLibrary.IsBlank(val) Then
                     ' The value is in seconds. 5430 shows "1 hr(s) 30 min(s)", because the
-                    ' remainder 1830 / 60 = 30.5 and CInt rounds half to even. Exactly 3600
+                    ' remainder 1830 is divided by 60 with the fraction dropped. Exactly 3600
                     ' falls to the minutes branch as "60 min(s)".
                     If CDec(val) > 3600 Then
-                        e.Row.Cells(ColumnName).Text = Convert.ToInt32(Math.Truncate((CDec(val) / 3600))) & " hr(s) " & CInt((CInt(val) Mod 3600) / 60) & " min(s)"
+                        e.Row.Cells(ColumnName).Text = Convert.ToInt32(Math.Truncate((CDec(val) / 3600))) & " hr(s) " & ((CInt(val) Mod 3600) \ 60) & " min(s)"
                     ElseIf CDec(val) > 60 Then
                         e.Row.Cells(ColumnName).Text = Convert.ToInt32(Math.Truncate((CDec(val) / 60))) & " min(s)"
                     Else
@@ -424,7 +424,7 @@ Public Class FENSALIXJanusGridExLibrary
     Public Shared Sub SetupGridExGroup(ByVal Grid As GridEX, ByVal ShowByGrouping As Boolean, ByVal GroupingColumnName As String, ByVal HideGroupPrefix As Boolean)
 
         If ShowByGrouping Then
-            AddGridExGroup(Grid, HideGroupPrefix, False, GroupingColumnName, SortOrder.Ascending)
+            AddGridExGroup(Grid, HideGroupPrefix, True, GroupingColumnName, SortOrder.Ascending)
         Else
             ' Removes only custom groups and groups not of type FENSALIXJanusGridExGroup;
             ' other groups stay.
