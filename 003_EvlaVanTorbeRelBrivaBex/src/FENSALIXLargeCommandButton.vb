@@ -33,7 +33,9 @@ Public Class FENSALIXLargeCommandButton
 	''' </summary>
 	Protected Overrides Sub OnResize(e As EventArgs)
 		If MyBase.Created Then
+			Dim oldImage As Image = MyBase.Image
 			MyBase.Image = Nothing
+			If oldImage IsNot Nothing Then oldImage.Dispose()
 			Me.SetProperties()
 		End If
 		MyBase.OnResize(e)
@@ -74,6 +76,7 @@ Public Class FENSALIXLargeCommandButton
 			End If
 			If ImageToUse IsNot Nothing Then
 				g.DrawImage(ImageToUse, 4, 2, 16, 16)
+				If ImageToUse IsNot MyBase.Command.Icon Then ImageToUse.Dispose()
 			End If
 
 			Dim TextColour As Color
@@ -96,7 +99,12 @@ Public Class FENSALIXLargeCommandButton
 				str = str.Replace("&", "").Replace("...", "")
 
 				Dim b As New SolidBrush(TextColour)
-				g.DrawString(str, BrivaBexStandardAppearanceLibrary.GetScaledFont(New Font("Tahoma", 8, FontStyle.Regular, GraphicsUnit.Point)), b, 22.0F, 2.0F)
+				Dim fontName As New Font("Tahoma", 8, FontStyle.Regular, GraphicsUnit.Point)
+				Dim fontNameScaled As Font = BrivaBexStandardAppearanceLibrary.GetScaledFont(fontName)
+				g.DrawString(str, fontNameScaled, b, 22.0F, 2.0F)
+				If fontNameScaled IsNot fontName Then fontNameScaled.Dispose()
+				fontName.Dispose()
+				b.Dispose()
 			End If
 
 			strDescription = MyBase.Command.GetCommandDescription
@@ -104,9 +112,13 @@ Public Class FENSALIXLargeCommandButton
 			If Len(strDescription) > 0 Then
 				' An alpha of 150 out of 255 draws the description fainter than the name.
 				Dim bDescription As New SolidBrush(Color.FromArgb(150, UnselectedColour))
-				g.DrawString(strDescription, BrivaBexStandardAppearanceLibrary.GetScaledFont( _
-				 New Font("Tahoma", 7, FontStyle.Regular, GraphicsUnit.Point)), bDescription, _
+				Dim fontDescription As New Font("Tahoma", 7, FontStyle.Regular, GraphicsUnit.Point)
+				Dim fontDescriptionScaled As Font = BrivaBexStandardAppearanceLibrary.GetScaledFont(fontDescription)
+				g.DrawString(strDescription, fontDescriptionScaled, bDescription, _
 				 New RectangleF(23.0F, YPos, bm.Width - 28, bm.Height - 20))
+				If fontDescriptionScaled IsNot fontDescription Then fontDescriptionScaled.Dispose()
+				fontDescription.Dispose()
+				bDescription.Dispose()
 			End If
 
 			Dim shortcutKeys As List(Of Keys) = Me.Command.GetShortCutKeys
@@ -118,13 +130,18 @@ Public Class FENSALIXLargeCommandButton
 				' Only the first shortcut is shown, right-aligned 2 pixels inside the bitmap's
 				' right edge.
 				shortcut = GetShortCutKeyText(shortcutKeys(0))
-				fontAccelerator = BrivaBexStandardAppearanceLibrary.GetScaledFont(New Font("Tahoma", 7, FontStyle.Regular, GraphicsUnit.Point))
+				Dim fontAcceleratorBase As New Font("Tahoma", 7, FontStyle.Regular, GraphicsUnit.Point)
+				fontAccelerator = BrivaBexStandardAppearanceLibrary.GetScaledFont(fontAcceleratorBase)
 				bShortcut = New SolidBrush(UnselectedColour)
 				size = g.MeasureString(shortcut, fontAccelerator, New PointF(0, 0), StringFormat.GenericDefault)
 				g.DrawString(shortcut, fontAccelerator, bShortcut, bm.Width - size.Width - 2, 4)
+				If fontAccelerator IsNot fontAcceleratorBase Then fontAccelerator.Dispose()
+				fontAcceleratorBase.Dispose()
+				bShortcut.Dispose()
 			End If
 
 			g.Flush()
+			g.Dispose()
 
 			MyBase.ImageSize = bm.Size
 			MyBase.Image = bm
