@@ -173,7 +173,9 @@ Public Class FENSALIXListContextPanel
          grdList.DataViewPickerControl.RecordCount = grdList.RecordCount
 
       Catch ex As Exception
-         'temporarily ignore (concurrency exception) as will load if have permission at another level
+         'record the error and clear the stored data source so the next check loads again
+         FENSALIXTrace.TraceMessage("List load failed: {0} on Context Panel: {1}", ex.Message, Me.Name)
+         m_uidCurrentDatasource = Guid.Empty
       End Try
    End Sub
 
