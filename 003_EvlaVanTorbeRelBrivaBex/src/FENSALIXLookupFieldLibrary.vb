@@ -124,10 +124,15 @@ Public Class FENSALIXLookupFieldLibrary
             ' IN ('A','B').
             Dim listColumnNames As List(Of String) = GetListOfCompatibleColumns(ColumnDataType, AvailableColumns)
             Dim sColumnNames As String = String.Join(",", listColumnNames)
-            If Len(sColumnNames) > 0 AndAlso Len(sFilter) > 0 Then
+            If Len(sFilter) > 0 Then
                 sFilter &= " AND "
             End If
-            sFilter &= String.Format("[DataViewColumnName] IN ({0})", sColumnNames)
+            If Len(sColumnNames) > 0 Then
+                sFilter &= String.Format("[DataViewColumnName] IN ({0})", sColumnNames)
+            Else
+                ' No column converts to the type, so the filter matches no rows.
+                sFilter &= "1 = 0"
+            End If
         End If
 
         ' Only current rows are shown, so deleted rows in the column table are left out.
