@@ -75,7 +75,7 @@ Public Class FENSALIXMakeChartAvailableFromDashboardOptions
 
     Private Sub chkDashboards_CheckedChanged(sender As Object, e As EventArgs) Handles chkDashboards.CheckedChanged
         ' Changes made before the control is created, such as SetValues during form load, raise no
-        ' ValueChanged and do not update the drop-down's enabled state.
+        ' ValueChanged here; SetValues updates the drop-down's enabled state itself.
         If Me.Created Then
             SetUpAlternateReportDropDown(LoadList:=False)
             '-- Raise the changed event		
@@ -107,6 +107,7 @@ Public Class FENSALIXMakeChartAvailableFromDashboardOptions
         CheckIsInitialised()
 
         chkDashboards.Checked = ShowInDashboard
+        SetUpAlternateReportDropDown(LoadList:=False)
 
         If ShowInDashboard AndAlso AlternateReportID.HasValue Then
             cboDashboardAlternateReportID.SelectedValue = AlternateReportID.Value
