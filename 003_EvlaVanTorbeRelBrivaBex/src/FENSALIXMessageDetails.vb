@@ -13,7 +13,7 @@ Public Class FENSALIXMessageDetails
     Private m_AllowEditEmail As Boolean = False
     Private m_AllowDisplayError As Boolean = False
     Private m_blnHideAttachmentPanelIfNoAttachments As Boolean = True
-    Private m_strLocalFilePath As String
+    Private m_lstLocalFilePaths As New System.Collections.Generic.List(Of String)
     Private tblAttachments As FENSALIX_EmailAttachmentDataTable
     ''' <summary>
     ''' Defaults to viewing only, with the error icon allowed.
@@ -64,21 +64,17 @@ Public Class FENSALIXMessageDetails
         End Set
     End Property
 
-    Protected Overrides Sub OnLoad(e As System.EventArgs)
-
-        MyBase.OnLoad(e)
-
-        m_blnHideAttachmentPanelIfNoAttachments = True
-
-
-    End Sub
     ''' <summary>
-    ''' Runs for each row loaded. The temp image from the previous row is cleared first. Stored
+    ''' Runs for each row loaded. The temp images from the previous row are cleared first. Stored
     ''' bodies have LF turned into CRLF for display, so a, LF, b becomes a, CR, LF, b.
     ''' </summary>
     Public Overloads Overrides Sub InitialiseFormForDataRowCore(ByVal Row As Object, ByVal MakeFieldsReadOnly As Boolean)
 
         ClearTempImages()
+
+        RemoveHandler EditBox1.TextChanged, AddressOf EditBox1_TextChanged
+        RemoveHandler FensalixRichTextEditorControl1.RtfChanged, AddressOf FensalixRichTextEditorControl1_TextChanged
+        RemoveHandler HtmlEditBox1.HTMLTextChanged, AddressOf HtmlEditBox1_HTMLTextChanged
 
         Dim udtDataRow As FENSALIX_EmailRow = Row
 
@@ -224,9 +220,8 @@ Public Class FENSALIXMessageDetails
                     strLocalFileName &= strFileExt
 
                     Dim strLocalFilePath As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), strLocalFileName)
-                    ' Only the most recent temp path is kept, so ClearTempImages removes just that
-                    ' one file.
-                    Me.m_strLocalFilePath = strLocalFilePath
+                    ' Every temp path is kept, so ClearTempImages removes all of these files.
+                    m_lstLocalFilePaths.Add(strLocalFilePath)
 
                     ' Deleted first so DecompressFile and WriteAllBytes always start with no file
                     ' at this path.
@@ -337,7 +332,7 @@ Public Class FENSALIXMessageDetails
                     strLocalFileName &= strFileExt
 
                     Dim strLocalFilePath As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), strLocalFileName)
-                    Me.m_strLocalFilePath = strLocalFilePath
+                    m_lstLocalFilePaths.Add(strLocalFilePath)
 
                     If System.IO.File.Exists(strLocalFilePath) Then
                         System.IO.File.Delete(strLocalFilePath)
@@ -645,14 +640,16 @@ Public Class FENSALIXMessageDetails
     End Sub
 
     ''' <summary>
-    ''' File.Exists returns False for Nothing, so this does nothing before any embedded image has
-    ''' been written.
+    ''' The list is empty before any embedded image has been written, so this does nothing then.
     ''' </summary>
     Private Sub ClearTempImages()
 
-        If System.IO.File.Exists(m_strLocalFilePath) Then
-            System.IO.File.Delete(m_strLocalFilePath)
-        End If
+        For Each strPath As String In m_lstLocalFilePaths
+            If System.IO.File.Exists(strPath) Then
+                System.IO.File.Delete(strPath)
+            End If
+        Next
+        m_lstLocalFilePaths.Clear()
 
     End Sub
 
