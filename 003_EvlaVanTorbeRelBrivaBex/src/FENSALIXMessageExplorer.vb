@@ -206,7 +206,7 @@ Partial Public Class FENSALIXMessageExplorer
         Dim TeamsMessageFilter As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(TeamsMessageTable)
 
         'Get the datasource_link that links the tables in the message data
-        LinkToTableRow = EnvelopeTable.DataSourceDefinition.Links.FindByLinkName("_FENSALIX_MessageData_MessageID")
+        LinkToTableRow = TeamsMessageTable.DataSourceDefinition.Links.FindByLinkName("_FENSALIX_MessageData_MessageID")
         ' Same shape as envelopes: no link branch, only the equivalent sources plus the
         ' message-data link.
         With TeamsMessageFilter.Filters
@@ -1052,7 +1052,7 @@ Partial Public Class FENSALIXMessageExplorer
         'Setup which commands should be on the Queue grid, then load gridview from database
         SetupQueuedEnvelopeGridCommands()
         Dim EnvelopeData2 As FENSALIX_EnvelopeDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_EnvelopeDataTable)(Me)
-        Dim view2 As FENSALIXDataViewDataSet = EnvelopeData.GetMessageExplorerQueueDataView(m_ViewEnvelope)
+        Dim view2 As FENSALIXDataViewDataSet = EnvelopeData2.GetMessageExplorerQueueDataView(m_ViewEnvelope)
         'To display error
         With view2.Columns.EnsureColumnIsSelected(True, False, EnvelopeData2.ErrorMessageColumn)
             .Caption = "Info"
