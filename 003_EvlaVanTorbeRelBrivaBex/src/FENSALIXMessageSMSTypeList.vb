@@ -24,8 +24,8 @@ Public Class FENSALIXMessageSMSTypeList
             smsSenderType = "(Unknown)"
             Me.pnlLabel.Visible = False
             grdMessageSMSTypes.Top = 6
-            ' Keeps a 6-pixel margin at both the top and the bottom of the form height.
-            grdMessageSMSTypes.Height = Me.Height - 12
+            ' Keeps a 6-pixel margin at both the top and the bottom of the client area height.
+            grdMessageSMSTypes.Height = Me.ClientSize.Height - 12
         End If
         Me.txtProvider.Text = smsSenderType
     End Sub
