@@ -417,6 +417,7 @@ Public Class FENSALIXMultiColumnCombo : Inherits MultiColumnCombo
                     Me.Refresh()
                     SetContextMenu()
                 Catch ex As Exception
+                    m_blnTextChangingInCode = False
                     ' In the designer the error is shown instead of thrown, so the designer
                     ' keeps running.
                     If FENSALIXEnvironmentLibrary.IsDesignTime Then
@@ -499,7 +500,7 @@ Public Class FENSALIXMultiColumnCombo : Inherits MultiColumnCombo
             EnsureDropDownListIsLoaded(False)
         End If
         'The control also has a manual editbox that has to be edited directly
-        If Not m_blnHasLoadedDropDownList Then
+        If Not m_blnHasLoadedDropDownList OrElse Len(TextToDisplay) > 0 Then
             m_blnTextChangingInCode = True
             If FENSALIXBlankLibrary.IsBlank(Value) Then
                 Me.Text = Nothing
