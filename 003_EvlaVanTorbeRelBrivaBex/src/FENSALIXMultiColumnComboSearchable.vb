@@ -413,7 +413,11 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
                 .GridRefresh()
                 UpdateListLocation()
 
-                If .IsDisposed OrElse Me.IsDisposed Then Exit Sub
+                If .IsDisposed OrElse Me.IsDisposed Then
+                    m_IsLoadingDropDownList = False
+                    m_blnTextChangingInCode = False
+                    Exit Sub
+                End If
 
                 If Not .Visible Then
                     .Show(ContainerForm)
@@ -1183,7 +1187,7 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
         ' Escape and Enter are used up only while the list is open. Otherwise they reach the base
         ' control, for example the form's cancel or accept buttons.
         If keyData = Keys.Escape Then
-            If List.Visible Then
+            If List IsNot Nothing AndAlso List.Visible Then
                 Me.HideDropDownList()
                 Return True
             Else
@@ -1191,7 +1195,7 @@ Partial Public Class FENSALIXMultiColumnComboSearchable
             End If
 
         ElseIf keyData = Keys.Enter Then
-            If List.Visible Then
+            If List IsNot Nothing AndAlso List.Visible Then
                 Me.SetSelectedRow()
                 HideDropDownList()
                 Return True
