@@ -193,6 +193,11 @@ Public Class FENSALIXMultiColumnComboSearchableList
                 SelectedRowGroupCol.Caption = "Selected Row"
             End If
 
+            For Each otherRow As DataRow In tbl.Rows
+                If otherRow IsNot newRow AndAlso otherRow.RowState <> DataRowState.Deleted AndAlso Not IsDBNull(otherRow(SelectedRowGroupFlagCol)) AndAlso CBool(otherRow(SelectedRowGroupFlagCol)) Then
+                    otherRow(SelectedRowGroupFlagCol) = False
+                End If
+            Next
             newRow(SelectedRowGroupFlagCol) = True
 
             'Add Grid Column to the list
@@ -214,10 +219,10 @@ Public Class FENSALIXMultiColumnComboSearchableList
                 NewGrp.GroupFormatMode = FormatMode.UseStringFormat
             End If
 
-            ' The imported row is counted once, so GridLoaded's row-limit test allows for it, and
-            ' the width is recalculated because a group was added.
-            If grdSearch.m_intRowLoadLimitExtraRowsAdded = 0 Then
-                grdSearch.m_intRowLoadLimitExtraRowsAdded = 1
+            ' Each imported row is counted once, so GridLoaded's row-limit test allows for it, and
+            ' the width is recalculated when the group is first added.
+            grdSearch.m_intRowLoadLimitExtraRowsAdded += 1
+            If grdSearch.m_intRowLoadLimitExtraRowsAdded = 1 Then
                 UpdateWidth(m_field.Width)
             End If
 
