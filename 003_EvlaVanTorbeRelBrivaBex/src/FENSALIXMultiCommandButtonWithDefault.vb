@@ -49,7 +49,7 @@ Public Class FENSALIXMultiCommandButtonWithDefault
         Dim FENSALIXCommandControl = Me
         ' A click while the drop-down is shown is ignored, so choosing a menu item does not also
         ' run the default command.
-        If FENSALIXCommandControl.Enabled And FENSALIXCommandControl.Visible And m_DefaultCmd IsNot Nothing And Not FENSALIXCommandControl.DropDownContextMenu.IsVisible Then
+        If FENSALIXCommandControl.Enabled AndAlso FENSALIXCommandControl.Visible AndAlso m_DefaultCmd IsNot Nothing AndAlso (FENSALIXCommandControl.DropDownContextMenu Is Nothing OrElse Not FENSALIXCommandControl.DropDownContextMenu.IsVisible) Then
             Try
                 FENSALIXTrace.TraceMessage("Executing Default Command")
                 m_DefaultCmd.Execute(Me)
