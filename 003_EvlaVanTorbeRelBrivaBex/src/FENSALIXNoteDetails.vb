@@ -399,9 +399,8 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
 
     ''' <summary>
     ''' This runs after the base has stored the changes. When the note is not confidential or has no
-    ''' groups, the permission rows are removed so they are not orphaned. Any exception in this
-    ''' block is caught and ignored, so the stored save stands even if the cleanup or the list
-    ''' reload fails.
+    ''' groups, the permission rows are removed so they are not orphaned. The list is reloaded even
+    ''' if the cleanup fails, and any exception from the cleanup is passed on to the caller.
     ''' </summary>
     Protected Overrides Sub OnChangesStored()
         MyBase.OnChangesStored()
@@ -410,12 +409,14 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
             'NOTE as we can multiple permission groups to a note we do not need the focus 
             'to stay on the group of fields and can just store the data.
 
-            If DataRow.IsConfidential.Value = False OrElse _
+            If DataRow.IsConfidential.GetValueOrDefault = False OrElse _
                DataSet.CountOfPermissionGroupObjectActions = 0 Then
                 'If neither of these tables have data remove any data from these
                 'two tables. So this data will not be orphaned in these two tables.
                 DeletePermissionRows()
             End If
+
+        Finally
             ' The list that opened this form reloads so it shows the saved change.
             If OKCommand.DataEntryForm IsNot Nothing Then
                 'Refresh all data in the dataset for the note list page
@@ -423,9 +424,6 @@ Partial Public Class FENSALIXNoteDetails : Inherits FENSALIXNoteDetailsFormInner
                     OKCommand.DataEntryForm.DataGridNavigator.ReloadListToShowChangedData()
                 End If
             End If
-
-        Catch ex As Exception
-            'Do nothing wasn't there when it was deleted.
         End Try
     End Sub
 
