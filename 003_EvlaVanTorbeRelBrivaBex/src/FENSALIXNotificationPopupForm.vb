@@ -1,5 +1,4 @@
 Imports EvlaVan.TorbeRel.VallaDor
-Imports System.Threading
 
 Public Class FENSALIXNotificationPopupForm
     Inherits CCCbaseForm
@@ -36,18 +35,25 @@ Public Class FENSALIXNotificationPopupForm
         StartFadeAway()
     End Sub
 
+    Private mOpenedByClick As Boolean = False
+
     Private Sub FENSALIXNotificationPopupForm_Click(sender As Object, e As EventArgs) Handles Me.Click
+        mOpenedByClick = True
         OpenNotificationsForm()
     End Sub
 
     Private Sub FENSALIXNotificationPopupForm_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
-        OpenNotificationsForm()
+        If (Not mOpenedByClick) Then
+            OpenNotificationsForm()
+        End If
     End Sub
 
     Private Sub OpenNotificationsForm()
         Dim oform As New FENSALIXNotifications
         Dim CCCbaseMainFormInstance As CCCbaseMainForm = TryCast(BrivaBexLibrary.MainForm(), CCCbaseMainForm)
-        CCCbaseMainFormInstance.OpenFormMDI(oform)
+        If (CCCbaseMainFormInstance IsNot Nothing) Then
+            CCCbaseMainFormInstance.OpenFormMDI(oform)
+        End If
     End Sub
 
     Public Sub StartFadeAway()
@@ -55,16 +61,18 @@ Public Class FENSALIXNotificationPopupForm
         ' without a second delay.
         If (Me.Opacity = 1) Then
             Application.DoEvents() 'Allow the form to be displayed before the fade away - this is also to allow for a 5 second delay with a message box or login where the form will become visible but, if we are not careful, disappear again before ever becoming visible. The delay it then due to the code waiting until the message box/login is closed.
-            Thread.Sleep(5000)
+            Timer1.Interval = 5000
+        Else
+            Timer1.Interval = 100
         End If
 
-        Timer1.Interval = 100
         Timer1.Start()
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
         ' At 100 ms a tick, 1.0 down to 0.4 takes 60 ticks (about 6 s), then 0.05 steps reach 0.1
         ' in about 6 more, and the form closes.
+        Timer1.Interval = 100
         If (Me.Opacity > 0.4) Then
             Opacity -= 0.01
         ElseIf ((Me.Opacity <= 0.4) And (Me.Opacity > 0.1)) Then
