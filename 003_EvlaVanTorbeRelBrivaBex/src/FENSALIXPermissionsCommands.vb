@@ -31,16 +31,20 @@ Public Class FENSALIXPermissionGroupImportCommand
     Dim intCount As Integer = 0
 
     If dlg.ShowDialog() = DialogResult.OK Then
-      ' There is no handler here, so an exception from ReadXml ends the loop and later files are
-      ' not read.
+      ' An exception from reading or saving one file is shown, and the remaining files are still
+      ' read.
       For Each strFileName In dlg.FileNames
-        Dim dstPermissions As FENSALIXPermissionGroupDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXPermissionGroupDataSet)(Me)
-        dstPermissions.ReadXml(strFileName)
-        Dim intTempPermissionGroupID As Guid? = SavePermissionGroupDataWithPrompt(dstPermissions)
-        If intTempPermissionGroupID.HasValue Then
-          intPermissionGroupID = intTempPermissionGroupID
-          intCount += 1
-        End If
+        Try
+          Dim dstPermissions As FENSALIXPermissionGroupDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXPermissionGroupDataSet)(Me)
+          dstPermissions.ReadXml(strFileName)
+          Dim intTempPermissionGroupID As Guid? = SavePermissionGroupDataWithPrompt(dstPermissions)
+          If intTempPermissionGroupID.HasValue Then
+            intPermissionGroupID = intTempPermissionGroupID
+            intCount += 1
+          End If
+        Catch ex As Exception
+          FENSALIXMessagePresentation.ShowExceptionMessage(ex, ctl.FindForm(), ctl)
+        End Try
       Next
 
       ' If every group was skipped, nothing is reloaded and no message is shown.
@@ -100,9 +104,16 @@ Public Class FENSALIXPermissionGroupImportCommand
   Protected Overridable Function SavePermissionGroupData(ByVal dstPermissions As FENSALIXPermissionGroupDataSet) As Guid?
     dstPermissions.RemoveFixedData()
     dstPermissions.EnsureRequiredFieldsAreFilledIn()
+    Dim drSaved = dstPermissions.Group.Select()(0)
+    For Each drGroup In dstPermissions.Group.Select()
+      If drGroup.RowState = DataRowState.Added Then
+        drSaved = drGroup
+        Exit For
+      End If
+    Next
     dstPermissions.Save()
-    ' Only the first group row's ID is returned, even when a file holds several groups.
-    Return dstPermissions.Group()(0).PermissionGroupID
+    ' Only the first added group row's ID is returned, even when a file holds several groups.
+    Return drSaved.PermissionGroupID
   End Function
 End Class
 
