@@ -65,7 +65,7 @@ Public Class FENSALIXPrintableFilePath
 
     Public ReadOnly Property SupportsPrint() As Boolean Implements TorbeRel.VallaDor.ICCCPrintableItem.SupportsPrint
         Get
-            Return False
+            Return True
         End Get
     End Property
 
