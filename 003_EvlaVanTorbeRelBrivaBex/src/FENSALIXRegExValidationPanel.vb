@@ -159,12 +159,12 @@ Public Class FENSALIXRegExValidationPanel
       fldMessage.Value = RowValidationRegexMessage
       ' Passing True makes a null level read as NotEnforced, so .Value cannot fail.
       EnforcementLevel = RowValidationRegexEnforcementLevel(True)   ' true here forces Not Enforced to be returned if nothing set
-      ' This must be set before the required-field flags below, because they read
-      ' optRegexNotEnforced.Checked.
-      Me.RegexEnforcementLevel = EnforcementLevel.Value
       ' Passing True makes a null rule type read as GoodFilter, so .Value cannot fail.
       RuleType = RowValidationRegexRuleType(True)   ' true here forces Good Filter to be returned if nothing set
       Me.RegexValidationRuleType = RuleType.Value
+      ' This must be set before the required-field flags below, because they read
+      ' optRegexNotEnforced.Checked.
+      Me.RegexEnforcementLevel = EnforcementLevel.Value
 
       ' set up check box
       chkUseDefaultRegexValidation.Enabled = (Not Me.IsDesignTimeTool)
