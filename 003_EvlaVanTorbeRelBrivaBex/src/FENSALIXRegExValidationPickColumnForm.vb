@@ -173,10 +173,12 @@ Public Class FENSALIXRegExValidationPickColumnForm
             Dim SelectedColumnOptionsRows As IEnumerable(Of FENSALIX_DataSource_Column_OptionsRow)
             SelectedColumnOptionsRows = From M In DataSet.DataSourceColumnOptions
                                         Where M.DataSourceColumnOptionsID.Value = row.DataSourceColumnOptionsID.Value
-            ' The grid row is replaced only when exactly one matching row is found in the freshly
-            ' loaded set.
+            ' The grid row is replaced by the matching row only when exactly one is found in the
+            ' freshly loaded set; otherwise it is cleared.
             If SelectedColumnOptionsRows IsNot Nothing AndAlso SelectedColumnOptionsRows.Count = 1 Then
                 row = SelectedColumnOptionsRows(0)
+            Else
+                row = Nothing
             End If
             If row Is Nothing Then
                 FENSALIXMessagePresentation.ShowMessage("Could not load the column information to edit", "No Column Info", Me, btnOK, MessageIconType.ErrorMessage, MessageType.DialogMessage)
@@ -258,6 +260,9 @@ Public Class FENSALIXRegExValidationPickColumnForm
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub grdColumns_DoubleClick(sender As Object, e As EventArgs) Handles grdColumns.DoubleClick
+
+        btnOK.Enabled = False
+        btnCancel.Enabled = False
 
         ShowColumnOptionsDetailsForm()
 
