@@ -24,9 +24,10 @@ Public Class FENSALIXReportAllocatedLinkDetailsForm
 	Private Sub UpdateInfo()
 		Dim links = DataSourceLinkIDCCCField.Lookup.DataTable
 
-		' Expects the data control to be a FENSALIXMultiColumnComboSearchable with a row
-		' selected.
+		' Expects the data control to be a FENSALIXMultiColumnComboSearchable; does nothing
+		' when no row is selected.
 		Dim selectedRow = TryCast(DataSourceLinkIDCCCField.DataControl, FENSALIXMultiColumnComboSearchable).GetSelectedRow(Of FENSALIX.FENSALIX_DataSource_LinkRow)()
+		If selectedRow Is Nothing Then Return
 		ChildKeyFieldsFensalixField.Value = selectedRow.ChildKeyFields
 
 		' The bound row gets the same child key fields that the field displays.
