@@ -138,13 +138,15 @@ Public Class FENSALIXReportBuilderColumnPreview
         Me.grdPreview.GroupIndent = 25
 
         Me.grdPreview.RootTable.CustomGroups.Clear()
-        ' Only columns with a heading level. The last row's level is the upper bound below.
+        ' Only columns with a heading level. The highest level among them is the upper bound below.
         Dim rows() As FENSALIX_Report_ColumnRow = Me.m_dstReport.Columns.SelectOrdered("NOT " & Me.m_dstReport.Columns.ReportHeadingLevelColumn.ColumnName & " Is Null")
         If rows.Length > 0 Then
             Dim l As Byte? = rows(rows.Length - 1).ReportHeadingLevel
+            For Each r As FENSALIX_Report_ColumnRow In rows
+                If r.ReportHeadingLevel.Value > l.Value Then l = r.ReportHeadingLevel
+            Next
             If l.HasValue Then
-                ' Levels run from 1 up to the last row's level. A level of 0 adds no groups, and a
-                ' higher level on an earlier row is left out.
+                ' Levels run from 1 up to the highest level. A level of 0 adds no groups.
                 For i As Byte = 1 To l.Value
                     Dim cols As New List(Of Janus.Windows.GridEX.GridEXColumn)
                     For Each drc As FENSALIX_Report_ColumnRow In rows
@@ -245,17 +247,20 @@ Public Class FENSALIXReportBuilderColumnPreview
 
     Private Sub GridEXPreview_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdPreview.DoubleClick
 
+        Dim cccea As FENSALIXReportColumnEventArgs = Nothing
         Try
 
             If Me.grdPreview.HitTest() = GridArea.ColumnHeader AndAlso Not Me.grdPreview.ColumnFromPoint() Is Nothing Then
                 Dim drc As FENSALIX_Report_ColumnRow = Me.m_dstReport.Columns.FindByCaption(Me.grdPreview.ColumnFromPoint.Caption)
                 ' drc is Nothing when the caption matches no report column.
-                Dim cccea As New FENSALIXReportColumnEventArgs(drc)
-                RaiseEvent ColumnDoubleClick(Me, cccea)
+                cccea = New FENSALIXReportColumnEventArgs(drc)
             End If
         Catch NotReallyAnError As NullReferenceException
             'Just wasn't over a column... no big deal
         End Try
+        If cccea IsNot Nothing Then
+            RaiseEvent ColumnDoubleClick(Me, cccea)
+        End If
 
     End Sub
 End Class
