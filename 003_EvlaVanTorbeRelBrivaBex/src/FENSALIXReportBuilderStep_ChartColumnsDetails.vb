@@ -419,7 +419,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
             End If
         End If
         ' The table-level chart option rules run whatever the earlier results were.
-        BrokenRules.AppendRules(Me.DataRow.Table.ValidateReportColumnChartOptions(Me.MyReportDataset.DataSourceDefinition, Me.DataRow))
+        BrokenRules.AppendRules(Me.DataRow.Table.ValidateReportColumnChartOptions(If(Me.MyReportDataset, Me.DataSet).DataSourceDefinition, Me.DataRow))
 
         ' The linked reports are checked only when the allocated sub-report row is still found in
         ' the dataset.
@@ -634,6 +634,7 @@ Public Class FENSALIXReportBuilderStep_ChartColumnsDetails
             End If
 
             ShowHideOptionsForGaugeTypes()
+            SetGaugeArrangementOptions()
 
             SetupIndicatorIconTabAndCheckBox()
         End If
