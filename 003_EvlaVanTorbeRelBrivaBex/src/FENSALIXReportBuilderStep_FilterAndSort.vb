@@ -269,7 +269,7 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
 
 	''' <summary>
 	''' Validation is staged. The library checks run only after the view's own Validate passes. The
-	''' report view is only checked once the data source view is fully valid. Import happens only
+	''' report view is only checked once the data source view has no errors. Import happens only
 	''' when there are no errors; warnings are allowed.
 	''' </summary>
 	Private Function MergeDataViewsToReport() As FENSALIXBrokenRulesList
@@ -281,7 +281,7 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
             dataViewDataSourceRules.AppendRules(FENSALIXDataViewValidationLibrary.ValidateDataView(True, DataSourceView, True, False, False, False, MyReportDefinition))
         End If
 		Dim dataViewRules As New FENSALIXBrokenRulesList
-        If dataViewDataSourceRules.IsAllValid Then
+        If dataViewDataSourceRules.IsAllValidAllowWarnings Then
             dataViewRules.AppendRules(ReportView.Validate())
             If dataViewRules.IsAllValid Then
                 dataViewRules.AppendRules(FENSALIXDataViewValidationLibrary.ValidateDataView(True, ReportView, True, False, False, False, MyReportDefinition))
