@@ -140,7 +140,7 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
             tabLayout.SelectedTab = pagAuto
             pagCustom.TabVisible = False
             btnTitleFormat.Visible = True
-            btnPaperNotes.Visible = True
+            btnPaperNotes.Visible = (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso (Me.MyReportDefinition.ReportRow.IsPaper.Value OrElse Me.MyReportDefinition.ReportRow.IsChart.Value))
 
             If optTabular.Checked Then
                 pagTabular.TabVisible = True
