@@ -637,12 +637,14 @@ Public Class FENSALIXReportBuilderStep_PickColumns
         Else
             If (Me.ActiveGrid Is Me.grdReportColumns) Then
                 'didn't find it, do we need to look in the other one (if used in MatchReportColumn, for instance)
-                Me.tabColumnType.SelectedTab = Me.pagStatColumns
-                Me.grdStatColumns.FindRow(e.ReportColumn)
-                Me.grdStatColumns.ViewDetailsCommand.Execute(Me.grdStatColumns)
+                If Me.pagStatColumns.TabVisible AndAlso Me.grdStatColumns.FindRow(e.ReportColumn) Then
+                    Me.tabColumnType.SelectedTab = Me.pagStatColumns
+                    Me.grdStatColumns.ViewDetailsCommand.Execute(Me.grdStatColumns)
+                End If
             Else
-                Me.grdReportColumns.FindRow(e.ReportColumn)
-                Me.grdReportColumns.ViewDetailsCommand.Execute(Me.grdReportColumns)
+                If Me.grdReportColumns.FindRow(e.ReportColumn) Then
+                    Me.grdReportColumns.ViewDetailsCommand.Execute(Me.grdReportColumns)
+                End If
             End If
         End If
     End Sub
