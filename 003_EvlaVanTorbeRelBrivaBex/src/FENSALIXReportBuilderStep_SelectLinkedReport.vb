@@ -43,10 +43,10 @@ Partial Public Class FENSALIXReportBuilderStep_SelectLinkedReport
         ' disabled.
         If Len(objReportSource.LinkedReportDatabase) = 0 Then
             Me.cboReport.Enabled = False
-        End If
 
-        'Setup testo on Standard reports limitation
-        Me.SetupReportListNote(False)
+            'Setup testo on Standard reports limitation
+            Me.SetupReportListNote(False)
+        End If
     End Sub
 
     Private Sub SetupReportListNote(ByVal Visible As Boolean)
