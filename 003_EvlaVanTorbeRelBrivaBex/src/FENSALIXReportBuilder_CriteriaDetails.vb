@@ -458,13 +458,15 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
                 dt = FindDataSourceColumnTable(DataSourceID.Value, Nothing)
             End If
 
-            Dim dv = FENSALIXDataViewDataSet.CreateDataView(dt)
-            dv.Columns.EnsureColumnsAreSelected(True, False, dt.CaptionColumn)
-            Dim Col = dv.Columns.EnsureColumnIsSelected(True, False, dt.DescriptiveTextColumn)
-            Col.UseIndicatorIcon = True
-            Col.ColumnWidth = 30
-            dv.SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Ascending, dt.CaptionColumn)
-            lookup = New FENSALIXLookup(dt, dv, dt.DataSourceColumnNameColumn)
+            If dt IsNot Nothing Then
+                Dim dv = FENSALIXDataViewDataSet.CreateDataView(dt)
+                dv.Columns.EnsureColumnsAreSelected(True, False, dt.CaptionColumn)
+                Dim Col = dv.Columns.EnsureColumnIsSelected(True, False, dt.DescriptiveTextColumn)
+                Col.UseIndicatorIcon = True
+                Col.ColumnWidth = 30
+                dv.SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Ascending, dt.CaptionColumn)
+                lookup = New FENSALIXLookup(dt, dv, dt.DataSourceColumnNameColumn)
+            End If
 
             cboLookupDataSourceColumnName.Lookup = lookup
         End If
