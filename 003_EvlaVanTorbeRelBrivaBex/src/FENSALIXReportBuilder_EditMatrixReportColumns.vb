@@ -100,6 +100,7 @@ Public Class FENSALIXReportBuilder_EditMatrixReportColumns
 
         Dim AdjacentRow As Integer
         Dim SelectedItems = grdAvailableColumns.DataGrid.SelectedItems
+        If SelectedItems.Count = 0 Then Exit Sub
         ' A selected group header row cancels the whole move.
         For Each item As GridEXSelectedItem In SelectedItems
             If item.RowType <> Janus.Windows.GridEX.RowType.Record Then Exit Sub
@@ -190,14 +191,12 @@ Public Class FENSALIXReportBuilder_EditMatrixReportColumns
 
     Protected Friend Overrides Function StoreChangesIfValid(IgnoreDataConflicts As Boolean) As FENSALIXBrokenRulesList
 
-        MyBase.StoreChangesIfValid(IgnoreDataConflicts)
-
         'Ensure previous brokenrules are cleared first
         Dim AggregationColumnBrokenRules = ValidateMatrixColumns()
-        ' Nothing is returned when all rules pass.
+        ' The changes are stored only when all rules pass.
         If Not AggregationColumnBrokenRules.IsAllValid Then Return AggregationColumnBrokenRules
 
-        Return Nothing
+        Return MyBase.StoreChangesIfValid(IgnoreDataConflicts)
 
     End Function
 
