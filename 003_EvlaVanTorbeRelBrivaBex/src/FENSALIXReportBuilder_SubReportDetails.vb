@@ -683,7 +683,7 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
 
             ReadFENSALIXFieldValueFromBindingSource(ParentKeyFieldsFENSALIXField)
         End If
-        If ChildDataSourceIDFensalixField.Enabled Then
+        If ChildKeyFieldsFensalixField.Enabled Then
             ChildKeyFieldsFensalixField.ReloadDropDownList()
             ReadFENSALIXFieldValueFromBindingSource(ChildKeyFieldsFensalixField)
         End If
