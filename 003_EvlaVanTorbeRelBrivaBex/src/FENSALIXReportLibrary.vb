@@ -183,7 +183,7 @@ Public Class FENSALIXReportLibrary
 
             ' Initialise and Load data chunks
             With MessageWriter
-                .InitialiseForProcessing(DataSet, UserViewForReport, UserViewForReportDataSource)
+                .InitialiseForProcessing(DataSet, DataSource, ViewLinkFromParent)
                 .LoadDataForProcessing()
 
                 ' See if user wants to proceed
@@ -476,8 +476,11 @@ Public Class FENSALIXReportLibrary
                     LocalReportObject = Helper.LocalReport
 
                     Dim ReportPrinter As New CCCRDLReportPrinter(LocalReportObject, ReportDefinition.Report(0).PaperReportTemplateName)
-                    ReportPrinter.Print()
-                    ReportPrinter.Dispose()
+                    Try
+                        ReportPrinter.Print()
+                    Finally
+                        ReportPrinter.Dispose()
+                    End Try
 
                 ElseIf ReportDefinition.Report(0).ReportSourceID = ReportSource.SQLReportServices Then
                     ' SharePoint reports can only be printed from the preview.
@@ -731,7 +734,7 @@ Public Class FENSALIXReportLibrary
     ''' <returns>List of main report names where referenced</returns>
     ''' <remarks></remarks>
     Public Shared Function GetMainReportNamesThatReferenceSubReport(ByVal SubReportID As Guid) As String()
-        Dim tblMainReports As FENSALIX_Report_AllocatedSubReportDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_AllocatedSubReportDataTable)(MessageCountGenerateWarningThreshold)
+        Dim tblMainReports As FENSALIX_Report_AllocatedSubReportDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_AllocatedSubReportDataTable)(Nothing)
         Dim vwMainReports As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblMainReports)
         vwMainReports.Columns.AddAllColumns(False, False)
         vwMainReports.Filters.SetColumnFilter(tblMainReports.SubReportIDColumn, SubReportID)
