@@ -54,6 +54,10 @@ Public Class FENSALIXReportMessageLinkPanel
             ' ConfiguredTaskRow is dereferenced here. The step row must belong to a configured
             ' task dataset with at least one task row whenever Report is given.
             Dim tblLinks As FENSALIX_vDataSourceLinkDataTable = FENSALIX_vDataSourceLinkDataTable.GetDataSourceLinks_MatchingLinks(DataSourceID, ConfiguredTaskRow.TriggerDataSourceID)
+            Dim blnCustomLink As Boolean = False
+            If DataSourceID = ConfiguredTaskRow.TriggerDataSourceID Then
+                blnCustomLink = AppendDataSourceLinkForSameDataSource(tblLinks)
+            End If
             Dim dvLinks As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(tblLinks)
 
             'Select the columns to display...
@@ -77,7 +81,7 @@ Public Class FENSALIXReportMessageLinkPanel
             Me.cboLink.EnsureDropDownListIsLoaded(False)
             ' When no link is stored, the lookup uses the default Guid. A stored link missing from
             ' the list falls back to the single remaining link if there is exactly one. Otherwise
-            ' it falls back to the custom entry when both data sources match, or to no selection.
+            ' it falls back to the custom entry when it was added to the list, or to no selection.
             If tblLinks.FindByDataSourceLinkID(LinkID.GetValueOrDefault) Is Nothing Then
                 'The row cannot be found for the selected link.
                 'This could be because of one of the following:
@@ -88,7 +92,7 @@ Public Class FENSALIXReportMessageLinkPanel
                     Me.cboLink.SelectedValue = tblLinks(0).DataSourceLinkID
                 Else
                     'Set the selected value to nothing or custom link
-                    If DataSourceID = ConfiguredTaskRow.TriggerDataSourceID Then
+                    If blnCustomLink Then
                         Me.cboLink.SelectedValue = FENSALIXDataViewDataSet.uidCUSTOM
                     Else
                         Me.cboLink.SelectedValue = Nothing
