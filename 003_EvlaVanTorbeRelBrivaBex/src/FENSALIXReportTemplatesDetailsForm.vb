@@ -163,9 +163,9 @@ Public Class FENSALIXReportTemplatesDetailsForm
             End If
 
             ' Get a file stream from the user-specified file
-            Using stmContent As System.IO.Stream = New System.IO.FileStream(FileName, IO.FileMode.Open)
+            Using stmContent As System.IO.Stream = New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
 
-                Dim Reader As New IO.StreamReader(stmContent, System.Text.Encoding.ASCII)
+                Dim Reader As New IO.StreamReader(stmContent, System.Text.Encoding.UTF8)
                 stmContent.Position = 0
                 Dim NewRDLContents As String = Reader.ReadToEnd()
 
@@ -194,8 +194,10 @@ Public Class FENSALIXReportTemplatesDetailsForm
     End Sub
 
     Private Sub RecordChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim Reader As New System.IO.StringReader(DataRow.TemplateRDL)
-        UpdatePreviewFromXML(Reader)
+        If DataRow.TemplateRDL IsNot Nothing Then
+            Dim Reader As New System.IO.StringReader(DataRow.TemplateRDL)
+            UpdatePreviewFromXML(Reader)
+        End If
     End Sub
 
 
