@@ -686,7 +686,7 @@ Public Class FENSALIXReportViewer
                 HasNonHeadingColumns = 0
                 For Each vc As EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In .UserDataViewReport.Columns
                     Dim rc As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow = .Report.Columns.FindByCaption(vc.Caption)
-                    If Not rc.IsHidden.GetValueOrDefault Then
+                    If rc IsNot Nothing AndAlso Not rc.IsHidden.GetValueOrDefault Then
                         If rc.ReportHeadingLevel Is Nothing Then
                             HasNonHeadingColumns += 1
                         End If
