@@ -297,6 +297,8 @@ Public Class FENSALIXReportViewerHelperWinForms
                         .LocalReport.EnableHyperlinks = True
                     End If
                 End If
+                LocalReportStack.Clear()
+                LocalReportStack.Push(.LocalReport)
             End With
 
             'still show it to user, so at least they don't get just blank report
@@ -330,12 +332,8 @@ Public Class FENSALIXReportViewerHelperWinForms
     End Sub
 
     Protected Sub BookmarkNavigationEventHandler(ByVal sender As Object, ByVal e As Microsoft.Reporting.WinForms.BookmarkNavigationEventArgs)
-        ' The panels are disabled before the bookmark is processed. BackToParentReport restores
-        ' them once the top-level report is showing again.
-        If Me.ReportViewerScreen IsNot Nothing Then
-            Me.ReportViewerScreen.DisableControlPanels()
-        End If
-
+        ' The panels are disabled once the bookmark has opened a drill-through report.
+        ' BackToParentReport restores them once the top-level report is showing again.
         Dim ReportDisplayName As String
         Try
             ReportDisplayName = ProcessBookmarkNavigationForDrillThrough(e.BookmarkId)
@@ -349,6 +347,9 @@ Public Class FENSALIXReportViewerHelperWinForms
         ' the viewer's own bookmark jump. Len treats Nothing as zero, so other bookmarks navigate
         ' normally.
         If Len(ReportDisplayName) > 0 Then
+            If Me.ReportViewerScreen IsNot Nothing Then
+                Me.ReportViewerScreen.DisableControlPanels()
+            End If
             Me.m_ReportViewer.LocalReport.DisplayName = ReportDisplayName
             e.Cancel = True
         End If
@@ -371,6 +372,7 @@ Public Class FENSALIXReportViewerHelperWinForms
 
         If Not m_ReportViewer Is Nothing Then
             RemoveHandler m_ReportViewer.ReportError, AddressOf ReportErrorEventHandler
+            RemoveHandler m_ReportViewer.RenderingComplete, AddressOf RenderingCompleteEventHandler
             RemoveHandler m_ReportViewer.BookmarkNavigation, AddressOf BookmarkNavigationEventHandler
         End If
 
