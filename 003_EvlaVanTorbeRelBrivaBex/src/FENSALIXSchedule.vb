@@ -220,22 +220,22 @@ Public Property FilterAndReloadBasedOnDate() As Boolean
                 AllowEditingFieldEditable.Key = "_AllowEditingFieldEditable"
                 AllowEditingFieldEditable.FormatStyle.BackColor = BrivaBexStandardAppearanceLibrary.EditableColourField
                 AllowEditingFieldEditable.FormatStyle.ForeColor = BrivaBexStandardAppearanceLibrary.EditableColourFieldText
-                If Not Me.m_Schedule.FormatConditions.Contains(AllowEditingFieldEditable.Key) Then
-                    Me.m_Schedule.FormatConditions.Add(AllowEditingFieldEditable)
-                End If
+                If Me.m_Schedule.FormatConditions.Contains(AllowEditingFieldEditable.Key) Then Me.m_Schedule.FormatConditions.Remove(Me.m_Schedule.FormatConditions(AllowEditingFieldEditable.Key))
+                Me.m_Schedule.FormatConditions.Add(AllowEditingFieldEditable)
 
                 Dim AllowEditingFieldReadOnly As Janus.Windows.Schedule.ScheduleFormatCondition = New Janus.Windows.Schedule.ScheduleFormatCondition(AllowEditingField, Janus.Windows.Schedule.ConditionOperator.Equal, False)
                 AllowEditingFieldReadOnly.Key = "_AllowEditingFieldReadOnly"
                 AllowEditingFieldReadOnly.FormatStyle.BackColor = BrivaBexStandardAppearanceLibrary.ReadOnlyColourField
                 AllowEditingFieldReadOnly.FormatStyle.ForeColor = BrivaBexStandardAppearanceLibrary.ReadOnlyColourFieldText
-                If Not Me.m_Schedule.FormatConditions.Contains(AllowEditingFieldReadOnly.Key) Then
-                    Me.m_Schedule.FormatConditions.Add(AllowEditingFieldReadOnly)
-                End If
+                If Me.m_Schedule.FormatConditions.Contains(AllowEditingFieldReadOnly.Key) Then Me.m_Schedule.FormatConditions.Remove(Me.m_Schedule.FormatConditions(AllowEditingFieldReadOnly.Key))
+                Me.m_Schedule.FormatConditions.Add(AllowEditingFieldReadOnly)
 
             Else
                 ' Passing Nothing unbinds the field and switches the per-row check off in
                 ' AppointmentChanging.
                 If Me.m_Schedule.Fields.Contains("_AllowEditingField") Then Me.m_Schedule.Fields.Remove(Me.m_Schedule.Fields("_AllowEditingField"))
+                If Me.m_Schedule.FormatConditions.Contains("_AllowEditingFieldEditable") Then Me.m_Schedule.FormatConditions.Remove(Me.m_Schedule.FormatConditions("_AllowEditingFieldEditable"))
+                If Me.m_Schedule.FormatConditions.Contains("_AllowEditingFieldReadOnly") Then Me.m_Schedule.FormatConditions.Remove(Me.m_Schedule.FormatConditions("_AllowEditingFieldReadOnly"))
                 Me.m_AllowEditingColumn = Nothing
             End If
         End Set
@@ -308,7 +308,9 @@ Public Property FilterAndReloadBasedOnDate() As Boolean
     Private Sub UpdateEndTimeValues(ByVal Table As FENSALIXDataTable)
         UpdateTableColumns(Table)
         For Each Row As DataRow In Table.Select()
+            Dim WasUnchanged As Boolean = (Row.RowState = DataRowState.Unchanged)
             UpdateEndTimeValues(Row)
+            If WasUnchanged Then Row.AcceptChanges()
         Next
     End Sub
 
@@ -534,8 +536,8 @@ Public Property ToDate() As Date?
 
             ' Rows are read in start-time then text order, so all rows of one day arrive together.
             ' Select returns a separate array, so rows can be removed from the table inside this
-            ' loop. The counter restarts at 0 on the first row of each day, so a row is removed
-            ' once 201 rows of that day have been kept.
+            ' loop. The counter restarts at 1 on the first row of each day, so a row is removed
+            ' once 200 rows of that day have been kept.
             Const MaxRowsOnOneDay As Integer = 200
             Dim RowsOnOneDay As Integer = 0
 
@@ -550,13 +552,14 @@ Public Property ToDate() As Date?
                     RowsOnOneDay = RowsOnOneDay + 1
                 Else
                     ' A day that went over the cap gets one extra all-day appointment stating how
-                    ' many rows it had. It is only built when the next day begins.
+                    ' many rows it had. It is built when the next day begins, or after the loop
+                    ' for the last day.
                     If (RowsOnOneDay > MaxRowsOnOneDay) Then
                         Dim DateCollisonAppointment As Janus.Windows.Schedule.ScheduleAppointment = New Janus.Windows.Schedule.ScheduleAppointment(PreviousDate.Value.Date, PreviousDate.Value.Date.AddDays(1), CStr(RowsOnOneDay) & " rows on this date (Only " & CStr(MaxRowsOnOneDay) & " being displayed")
                         AppointmentsToBeReplaced.Add(DateCollisonAppointment)
                     End If
 
-                    RowsOnOneDay = 0
+                    RowsOnOneDay = 1
                 End If
 
                 If (RowsOnOneDay > MaxRowsOnOneDay) Then
@@ -566,6 +569,11 @@ Public Property ToDate() As Date?
 
                 PreviousDate = CurrentDate
             Next
+
+            If (RowsOnOneDay > MaxRowsOnOneDay) Then
+                Dim DateCollisonAppointment As Janus.Windows.Schedule.ScheduleAppointment = New Janus.Windows.Schedule.ScheduleAppointment(PreviousDate.Value.Date, PreviousDate.Value.Date.AddDays(1), CStr(RowsOnOneDay) & " rows on this date (Only " & CStr(MaxRowsOnOneDay) & " being displayed")
+                AppointmentsToBeReplaced.Add(DateCollisonAppointment)
+            End If
 
             Me.m_Schedule.EndEdit()
             Me.m_Schedule.SetDataBinding(Me.DataTable, "")
@@ -872,6 +880,7 @@ Public Property ToDate() As Date?
 
                 Dim Appointment As ScheduleAppointment = e.Appointment
                 Dim DataRow As FENSALIXDataRow = TryCast(FENSALIXDataSetLibrary.FindDataRow(Appointment.DataRow), FENSALIXDataRow)
+                If DataRow Is Nothing Then Return
 
                 Select Case e.PropertyChanged
                     Case AppointmentChange.StartTime, AppointmentChange.EndTime, AppointmentChange.All
@@ -890,6 +899,9 @@ Public Property ToDate() As Date?
                             Else
                                 Appointment.EndTime = Appointment.EndTime.Date
                             End If
+                            If Not Me.m_OptionalEndTimeColumn Is Nothing Then
+                                DataRow.Item(Me.m_OptionalEndTimeColumn) = Appointment.EndTime.AddDays(-1)
+                            End If
                         Else
                             DataRow.Item(Me.m_Schedule.StartTimeMember) = Appointment.StartTime
 
@@ -897,6 +909,8 @@ Public Property ToDate() As Date?
                             ' zero-length end set when the data was loaded.
                             If Me.m_OptionalEndTimeColumn Is Nothing Then
                                 Appointment.EndTime = Appointment.StartTime
+                            ElseIf Appointment.StartTime.TimeOfDay.TotalSeconds = 0 AndAlso Appointment.EndTime.TimeOfDay.TotalSeconds = 0 AndAlso Not DataRow.IsNull(Me.m_OptionalEndTimeColumn) Then
+                                DataRow.Item(Me.m_OptionalEndTimeColumn) = Appointment.EndTime.AddDays(-1).Add(DirectCast(DataRow.Item(Me.m_OptionalEndTimeColumn), DateTime).TimeOfDay)
                             Else
                                 DataRow.Item(Me.m_OptionalEndTimeColumn) = Appointment.EndTime
                             End If
@@ -1319,7 +1333,8 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
             End Try
         End If
 
-        If Me.SelectedRow.RowPrimaryKey Is PKValue Then
+        Dim SelectedRow As FENSALIXDataRow = Me.SelectedRow
+        If SelectedRow IsNot Nothing AndAlso Object.Equals(SelectedRow.RowPrimaryKey, PKValue) Then
             Return True
         Else
             Return False
@@ -1431,8 +1446,9 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
     Private ReadOnly Property IsDataPresentBeforeBeginningOfCurrentData() As Boolean
         Get
             If Not Me.m_IsDataPresentBeforeBeginningOfCurrentData.HasValue Then
-                ' Needs at least one loaded row: OrderedData(0) throws on an empty view. The
-                ' result is cached until LoadData clears it.
+                ' With no loaded row there is no start to compare against, so False is returned.
+                ' The result is cached until LoadData clears it.
+                If Me.OrderedData.Count = 0 Then Return False
                 Dim CurrentDateValue As Date? = DirectCast(Me.OrderedData(0).Row.Item(Me.m_StartTimeColumn), Date?)
 
                 ' Check the data before beginning date
@@ -1860,6 +1876,9 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
         Row.Item(m_Schedule.StartTimeMember) = Me.m_Schedule.SelectedDays.Start
         If Len(m_Schedule.EndTimeMember) > 0 Then
             Row.Item(m_Schedule.EndTimeMember) = Me.m_Schedule.SelectedDays.[End]
+        End If
+        If Not Me.m_OptionalEndTimeColumn Is Nothing Then
+            Row.Item(Me.m_OptionalEndTimeColumn.ColumnName) = Me.m_Schedule.SelectedDays.[End]
         End If
         OnCustomDefaultValues(New FENSALIXDataRowEventArgs(Row, Me, DataEntryForm))
     End Sub
