@@ -17,13 +17,13 @@ Public Class FENSALIXScriptActionConfigurationPanel
         Select Case TaskType
             Case TaskTriggerType.DataSource
                 If ConfiguredTaskRow.TriggerDataSourceID.HasValue Then
-                    If SelectedScript.DataSourceID.HasValue Then
+                    If SelectedScript IsNot Nothing AndAlso SelectedScript.DataSourceID.HasValue Then
                         LoadLinkDataSource()
                     End If
                 End If
             Case TaskTriggerType.Manual, TaskTriggerType.Scheduled
             Case Else
-                If SelectedScript.DataSourceID.HasValue Then LoadLinkDataSource()
+                If SelectedScript IsNot Nothing AndAlso SelectedScript.DataSourceID.HasValue Then LoadLinkDataSource()
         End Select
 
         ' This must run after loading, because LoadLinkDataSource re-enables the combo.
