@@ -250,7 +250,7 @@ Public Class FENSALIXScriptManager_ScriptDetails
         Else
             pnlDataSourceFilter.Enabled = True
             SetupDataSourceControls(True)
-            btnParse.Enabled = True
+            btnParse.Enabled = (ScriptType = TaskScriptType.SQL)
             txtScript.ReadOnly = False
             BrivaBexStandardAppearanceLibrary.SetStandardFormAppearance(txtScript)
             optTemplate.Enabled = True
