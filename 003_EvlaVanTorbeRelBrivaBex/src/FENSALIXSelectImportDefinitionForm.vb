@@ -34,7 +34,11 @@ Public Class FENSALIXSelectImportDefinitionForm
 
         With SelectedImportDefinition
             ' Only the first definition row sets up the source panel.
-            InitialiseImportSourcePanel(.ImportDefinition(0))
+            If .ImportDefinition.Rows.Count > 0 Then
+                InitialiseImportSourcePanel(.ImportDefinition(0))
+            Else
+                InitialiseImportSourcePanel(Nothing)
+            End If
         End With
     End Sub
 
