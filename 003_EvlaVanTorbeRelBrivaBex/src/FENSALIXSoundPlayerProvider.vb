@@ -14,7 +14,7 @@ Public Class FENSALIXSoundPlayerProvider
 		Dim SoundStream = My.Resources.ResourceManager.GetStream(SoundResourceName, My.Resources.Culture)
 
 		If SoundStream IsNot Nothing Then
-			PlaySound(SoundStream)
+			ThreadPool.QueueUserWorkItem(AddressOf FENSALIXSoundPlayerProvider.PlayResourceSoundWaitToComplete, SoundStream)
 		Else
 			FENSALIXCheck.DeveloperWarning("Sound resource '" & SoundResourceName & "' not found")
 		End If
@@ -30,5 +30,11 @@ Public Class FENSALIXSoundPlayerProvider
 		FENSALIXThreadLibrary.SetCultureOfCurrentThread()
 
 		My.Computer.Audio.Play(CType(sound, Stream), AudioPlayMode.WaitToComplete)
+	End Sub
+
+	Private Shared Sub PlayResourceSoundWaitToComplete(sound As Object)
+		Using SoundStream = CType(sound, Stream)
+			PlaySoundWaitToComplete(SoundStream)
+		End Using
 	End Sub
 End Class
