@@ -142,12 +142,21 @@ Public Class FENSALIXSpellCheckCore
 	End Sub
 
 	''' <summary>
-	''' The length compared against MaxLength is that of the RTF markup string being assigned.
+	''' The length compared against MaxLength is that of the plain text the RTF markup displays.
 	''' </summary>
 	Protected Overridable Sub SetResultText_RichTextBox(Control As System.Windows.Forms.RichTextBox, Value As String)
-		If TruncateTextIfNecessary(Value, Control.MaxLength) Then
-			Control.Rtf = Value
-		End If
+		Using rtbResult As New System.Windows.Forms.RichTextBox()
+			rtbResult.Rtf = Value
+			Dim strPlainText As String = rtbResult.Text
+			Dim intOriginalLength As Integer = strPlainText.Length
+			If TruncateTextIfNecessary(strPlainText, Control.MaxLength) Then
+				If Len(strPlainText) < intOriginalLength Then
+					rtbResult.Select(Len(strPlainText), intOriginalLength - Len(strPlainText))
+					rtbResult.SelectedText = ""
+				End If
+				Control.Rtf = rtbResult.Rtf
+			End If
+		End Using
 	End Sub
 
 	''' <summary>
