@@ -13,6 +13,7 @@ Public Class FENSALIXStartupLibrary
 
     Private Shared m_MyApplicationAssemblyType As Type
     Private Shared m_IsLaunchedWithinAssembly As Boolean = False
+    Private Shared m_MyApplication As Object
 
 #Region "Properties"
 
@@ -41,9 +42,12 @@ Public Class FENSALIXStartupLibrary
         ' calls OnShutdown method of instance of MyApplication class
         If FENSALIXBlankLibrary.IsBlank(MyApplicationAssemblyType) = False Then
             Dim myAppAssemblyMyAppOnShutdownMethodInfo As System.Reflection.MethodInfo = MyApplicationAssemblyType.GetMethod("OnShutdown", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance)
-            ' OnShutdown runs on a newly created instance, not the one created in
-            ' Application_Startup, so it cannot see state set on that instance.
-            Dim myApplication As Object = FENSALIXObjectFactory.CreateObject(MyApplicationAssemblyType, Nothing)
+            ' OnShutdown runs on the instance created in Application_Startup, so it sees
+            ' state set on that instance; a new one is created only if none was kept.
+            Dim myApplication As Object = m_MyApplication
+            If myApplication Is Nothing Then
+                myApplication = FENSALIXObjectFactory.CreateObject(MyApplicationAssemblyType, Nothing)
+            End If
 
             ' Call "My.MyApplication" OnShutdown
             myAppAssemblyMyAppOnShutdownMethodInfo.Invoke(myApplication, New Object() {})
@@ -73,6 +77,7 @@ Public Class FENSALIXStartupLibrary
 
             ' creates instance of MyApplication class          
             Dim objMyApplication As Object = FENSALIXObjectFactory.CreateObject(MyApplicationAssemblyType, Nothing)
+            m_MyApplication = objMyApplication
 
             ' if being launched within Assembly
             'Splash screen will show here
