@@ -49,7 +49,7 @@ Public Class FENSALIXStatColumnWizard_DataSource
         If e.Direction = NavigationDirection.Forward Then
             Me.InitialiseDataSourcePicker(Me.MainDataSource)
             Me.InitialiseAggregateFunctions()
-        Else
+        ElseIf Me.MyWizard.Column IsNot Nothing Then
             'retriveing back to the step
             Me.GridAvailableColumns.Find(Me.GridAvailableColumns.RootTable.Columns("ColumnName"), Janus.Windows.GridEX.ConditionOperator.Equal, Me.MyWizard.Column.ColumnName, 0, 1)
         End If
