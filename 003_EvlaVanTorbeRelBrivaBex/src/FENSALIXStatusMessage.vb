@@ -25,7 +25,7 @@ Public Class FENSALIXStatusMessage
 
 				' Caps history at 21 older entries plus "...". With 30 messages, entries 28 down
 				' to 8 are shown.
-				If Messages.Count - 2 - ixStack >= 20 Then
+				If Messages.Count - 2 - ixStack >= 20 AndAlso ixStack > 0 Then
 					str.AppendLine("...")
 					Exit For
 				End If
