@@ -315,10 +315,13 @@ Friend Class FENSALIXTeamsTemplateBuilderStep_ObjectUserControl
 
     Private Sub cboDataSource_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDataSource.SelectedValueChanged
         If Not m_blnIsInitialised Then
+            Dim objPreviousLinkID As Object = m_DataRow.DataSourceLinkID
             Call UpdateDataRow()
 
             'Step 1: Initialise the filter panel
-            Call InitialiseFilterPanel(pnlDataSourceFilter, m_DataRow.DataSourceID)
+            If Not Object.Equals(objPreviousLinkID, m_DataRow.DataSourceLinkID) Then
+                Call InitialiseFilterPanel(pnlDataSourceFilter, m_DataRow.DataSourceID)
+            End If
 
         End If
     End Sub
@@ -367,8 +370,8 @@ Friend Class FENSALIXTeamsTemplateBuilderStep_ObjectUserControl
 
 
         ' A comparison involving Nothing yields Nothing, which If treats as False, so the second
-        ' clause catches a link being set or cleared. When both are Nothing the branch still runs.
-        If (m_DataRow.DataSourceLinkID <> CType(cboDataSource.SelectedValue, Guid?)) OrElse (cboDataSource.SelectedValue Is Nothing OrElse m_DataRow.DataSourceLinkID Is Nothing) Then
+        ' clause catches a link being set or cleared. When both are Nothing the branch does not run.
+        If (m_DataRow.DataSourceLinkID <> CType(cboDataSource.SelectedValue, Guid?)) OrElse ((cboDataSource.SelectedValue Is Nothing) <> (m_DataRow.DataSourceLinkID Is Nothing)) Then
             'We need to see if we need to confirm datasource link change at this level
 
             If m_AzureADObjectType = AzureADObjectType.Team Then
