@@ -199,7 +199,7 @@ Public Class FENSALIXTeamsTemplateBuilderStep_PickDataSource
 					End If
 
 					Dim selRow As FENSALIX_DataSourceRow = TryCast(cboDataSourceID.GetSelectedRow, FENSALIX_DataSourceRow)
-					Dim bWillBeRemoved As Boolean = If(selRow.WarningWillBeRemoved.HasValue, selRow.WarningWillBeRemoved.Value, False)
+					Dim bWillBeRemoved As Boolean = If(selRow IsNot Nothing AndAlso selRow.WarningWillBeRemoved.HasValue, selRow.WarningWillBeRemoved.Value, False)
 					If bWillBeRemoved Then
 						e.BrokenRules.Add("The selected built-in data source will be removed from the system at some point in the future and is recommended not to be used.", EnforcementLevel.WarningEnforcement)
 					End If
