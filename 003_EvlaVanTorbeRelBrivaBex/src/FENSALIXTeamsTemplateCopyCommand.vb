@@ -43,9 +43,6 @@ Public Class FENSALIXTeamsTemplateCopyCommand
         FENSALIXDataSetLibrary.ChangeRowsGUIDPrimaryKey(TemplateCopy.AzureAD_DataSource)
         FENSALIXDataSetLibrary.ChangeRowsGUIDPrimaryKey(TemplateCopy.Objects)
         FENSALIXDataSetLibrary.ChangeRowsGUIDPrimaryKey(TemplateCopy.View)
-        For Each ShiftColumn As FENSALIX_DataViewRow In TemplateCopy.View
-            ShiftColumn.DataViewName = "test: " & ShiftColumn.DataViewID.ToString()
-        Next
         FENSALIXDataSetLibrary.ChangeRowsGUIDPrimaryKey(TemplateCopy.Filter)
 
         ' Marked as Added so saving inserts the copy as a new template instead of updating the
