@@ -60,6 +60,7 @@
     End Sub
 
     Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
+        MyBase.OnEnabledChanged(e)
         btnUp.Enabled = Me.Enabled
         btnDown.Enabled = Me.Enabled
         Me.Refresh()
