@@ -65,6 +65,7 @@ Public Class FENSALIXUpdatePromptNew
                 VallaDor.CCCbaseSharedReplaceableLibrary(Of VallaDor.FENSALIXDatabaseSchemaLibrary).GetInstance.FillDBColumns(schema.DBColumns, ds.DataSourceName, ds.DBInfo, True, True)
             End If
             UpdateDataSourceColumns(ds, tDSC, changes, schema, False)
+            UpdateDataSourceLinks(ds, tDSC, changes, schema, False)
 
         Next
         Dim sb As New System.Text.StringBuilder
