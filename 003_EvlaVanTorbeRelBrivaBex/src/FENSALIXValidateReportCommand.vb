@@ -40,7 +40,7 @@ Public Class FENSALIXValidateReportCommand
                     b.Description = "Error in " & LCase(strRptType) & " '" & rptname & "': " & b.Description
                 Next
             End If
-            If blr.IsAllValid() Then
+            If blr Is Nothing OrElse blr.IsAllValid() Then
                 ' Success lines share the list with broken rules, so one dialog shows both passed
                 ' and failed definitions.
                 blrVal.Add(String.Format("'{0}' has been validated successfully.", rptname))
