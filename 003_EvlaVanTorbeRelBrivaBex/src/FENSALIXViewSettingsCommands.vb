@@ -182,6 +182,8 @@ Public Class FENSALIXExportDataViewCommand
             result = False
         End If
 
+        If Grid Is Nothing OrElse Not IsVisible Then Return False
+
         If (Grid.AreMultipleRecordsSelected) Then
             For Each r As FENSALIX_DataViewRow In Grid.SelectedRows
                 ' A null DataViewID compares as its default value. One System View, or a fixed
