@@ -71,9 +71,11 @@ Public Class FENSALIXWatermarkTextBox
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal args As PaintEventArgs)
         If Len(WaterMarkText) > 0 Then
-            Dim font As New Font(Me.Font.FontFamily, Me.Font.Size, Me.Font.Style, Me.Font.Unit)
-            Dim brush As New SolidBrush(WaterMarkColor)
-            args.Graphics.DrawString(If(waterMarkTextEnabled, WaterMarkText, Me.Text), font, brush, New PointF(0, 0))
+            Using font As New Font(Me.Font.FontFamily, Me.Font.Size, Me.Font.Style, Me.Font.Unit)
+                Using brush As New SolidBrush(WaterMarkColor)
+                    args.Graphics.DrawString(If(waterMarkTextEnabled, WaterMarkText, Me.Text), font, brush, New PointF(0, 0))
+                End Using
+            End Using
         End If
         MyBase.OnPaint(args)
     End Sub
