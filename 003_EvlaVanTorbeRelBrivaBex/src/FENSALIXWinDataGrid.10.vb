@@ -97,8 +97,11 @@ Partial Public Class FENSALIXWinDataGrid
                         ' While this flag is set, column validation is skipped for the row being
                         ' merged. It must be cleared again straight after the merge.
                         m_blnIsReloadingSingleRow = True
-                        FENSALIXDataSetLibrary.LoadDataRow(DataTable, td.Rows(0), True, dvds)
-                        m_blnIsReloadingSingleRow = False
+                        Try
+                            FENSALIXDataSetLibrary.LoadDataRow(DataTable, td.Rows(0), True, dvds)
+                        Finally
+                            m_blnIsReloadingSingleRow = False
+                        End Try
                     End If
                 End If
             Else
