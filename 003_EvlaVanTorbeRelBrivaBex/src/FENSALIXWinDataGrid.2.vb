@@ -161,7 +161,7 @@ Partial Public Class FENSALIXWinDataGrid
                 blnCheck = r.IsChecked
             End If
 
-            Me.CheckOrUncheckSelectedRows(Not blnCheck)
+            Me.CheckOrUncheckSelectedRows(Not blnCheck.GetValueOrDefault)
         End If
     End Sub
 
