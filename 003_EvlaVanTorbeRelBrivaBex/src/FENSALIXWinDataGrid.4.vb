@@ -19,8 +19,6 @@ Partial Public Class FENSALIXWinDataGrid
     ''' the current column to the one under the mouse, so a context menu acts on that column.
     ''' </summary>
     Private Sub DataGrid_MouseDown(sender As Object, e As MouseEventArgs)
-        Me.OnMouseDown(e)
-
         'Ensure the correct cell is selected before invoking a context menu
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim ptClicked As System.Drawing.Point
@@ -31,6 +29,8 @@ Partial Public Class FENSALIXWinDataGrid
                     m_DataGrid.CurrentColumn = m_DataGrid.ColumnFromPoint(ptClicked.X, ptClicked.Y)
             End Select
         End If
+
+        Me.OnMouseDown(e)
     End Sub
 
     ''' <summary>
@@ -599,6 +599,7 @@ Partial Public Class FENSALIXWinDataGrid
         AddHandler grid.MouseDown, AddressOf DataGrid_MouseDown
         AddHandler grid.MouseEnter, AddressOf DataGrid_MouseEnter
         AddHandler grid.MouseHover, AddressOf DataGrid_MouseHover
+        AddHandler grid.MouseLeave, AddressOf DataGrid_MouseLeave
         AddHandler grid.SelectionChanged, AddressOf DataGrid_SelectionChanged
         AddHandler grid.SortKeysChanged, AddressOf DataGrid_SortKeysChanged
         AddHandler grid.EditingCell, AddressOf DataGrid_EditingCell
