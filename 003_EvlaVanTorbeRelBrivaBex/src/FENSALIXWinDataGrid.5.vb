@@ -91,7 +91,7 @@ Partial Public Class FENSALIXWinDataGrid
                 End If
 
                 If ReportDataSet.Report().Item(0).PaperHasHeading.Value Then
-                    If ReportDataSet.Report().Item(0).PaperShowTotalsOnHeading IsNot Nothing Then
+                    If ReportDataSet.Report().Item(0).PaperShowTotalsOnHeading.GetValueOrDefault() > 0 Then
                         ' Report columns are matched to grid columns by Caption, not by data
                         ' column name. A report column with no matching grid column gets no
                         ' total.
@@ -485,7 +485,7 @@ Partial Public Class FENSALIXWinDataGrid
 
                         For Each Grp In .Groups
                             Dim JanusGroup As FENSALIXJanusGridExGroup = TryCast(Grp, FENSALIXJanusGridExGroup)
-                            If JanusGroup Is Nothing OrElse JanusGroup.IsCustomGroup = True Then
+                            If JanusGroup IsNot Nothing AndAlso JanusGroup.IsCustomGroup = False Then
                                 intWidth -= 16
                             End If
                         Next
@@ -659,6 +659,8 @@ Partial Public Class FENSALIXWinDataGrid
                     .ParentRootMode = ParentRootMode.Hide
 
                 End With
+
+                m_DataGrid.RootTable.HierarchicalMode = HierarchicalMode.None
             End If
 
         End If
