@@ -733,8 +733,10 @@ Partial Public Class FENSALIXWinDataGrid
                     ' and is told so.
                     If Not blnAllowUserToChangeView AndAlso FENSALIXPermissionsLibrary.DoesUserHavePermission(FENSALIXAuthenticationLibrary.GetCurrentUserName(Nothing), "ManageDefaultViews", "Allow", "Action", True) Then
                         blnAllowUserToChangeView = True
-                        FENSALIXMessagePresentation.ShowMessage("This Default View (" & DefaultView.View.GetMainDataViewRow.DataViewName & ") has been flagged as being fixed so Users wouldn't usually be allowed to change this view." + vbNewLine + _
+                        If (Not DefaultView Is Nothing) Then
+                            FENSALIXMessagePresentation.ShowMessage("This Default View (" & DefaultView.View.GetMainDataViewRow.DataViewName & ") has been flagged as being fixed so Users wouldn't usually be allowed to change this view." + vbNewLine + _
                                                         "NOTE: You have the 'ManageDefaultViews', 'Allow', 'Action' permission so you will be allowed to change views.", "View Editing Allowed", BrivaBexLibrary.MainForm, Nothing, MessageIconType.InfoMessage, MessageType.PersistantMessage)
+                        End If
 
                     End If
 
