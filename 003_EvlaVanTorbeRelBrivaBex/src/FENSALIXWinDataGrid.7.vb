@@ -403,13 +403,14 @@ Partial Public Class FENSALIXWinDataGrid
                                 ' The selection is captured before the grid is rebuilt and
                                 ' restored after it, because SetupJanusGrid rebuilds the columns.
                                 Call Me.SetupJanusGrid()
-                                'now the grid is setup, reset the selected row so all the correct controls show
-                                ReselectPreviousRow(oldState)
 
                                 ' try to fix grid row not selected bug
                                 If Me.m_DataGrid.Row > 0 Then
                                     Me.m_DataGrid.Row = 0
                                 End If
+
+                                'now the grid is setup, reset the selected row so all the correct controls show
+                                ReselectPreviousRow(oldState)
 
                                 'Then load the data.
                                 'In order to find out which fields to include in the query
@@ -731,8 +732,11 @@ Partial Public Class FENSALIXWinDataGrid
                     Catch ex As Exception
                         Throw
                     End Try
-
+                Else
+                    m_blnIsLoadingGrid = False
                 End If
+            Else
+                m_blnIsLoadingGrid = False
             End If
         End SyncLock
 
