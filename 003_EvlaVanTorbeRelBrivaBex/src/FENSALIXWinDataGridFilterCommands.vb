@@ -58,7 +58,7 @@ Public Class FENSALIXGridFilterBySelectionCommand
 				If IsReport Then
 					Dim DataSet As FENSALIXDataViewDataSet = WinDataGrid.DataView
 					If DataSet IsNot Nothing Then
-						Dim AC As ICCCAvailableColumn = DataSet.FindAvailableColumnInfo(cnrmCol.Caption)
+						Dim AC As ICCCAvailableColumn = DataSet.FindAvailableColumnInfo(WinDataGrid.SelectedColumn.Caption)
 						' ToLower makes the type-name comparison case-insensitive.
 						If AC IsNot Nothing AndAlso AC.IsReportColumn AndAlso Len(AC.CodeDataType) > 0 AndAlso AC.CodeDataType.ToLower = "system.boolean" Then
 							Dim SQLWriter As DataAccess.CCCSQLLanguageWriter = FENSALIXObjectFactory.CreateObject(Of DataAccess.CCCSQLLanguageWriter)(Me)
