@@ -287,9 +287,11 @@ Public Class TorbeRelSettingsDetailsForm
 
                 End If
 
-                ' Only a missing value forces an empty selection here.
+                ' A missing value forces an empty selection; otherwise the stored value is selected.
                 If Row.Value Is Nothing Then
                     mccboSetting.SelectedValue = ""
+                Else
+                    mccboSetting.SelectedValue = Row.Value
                 End If
 
                 cboSetting.Visible = False
