@@ -133,7 +133,7 @@ Public Class TorbeRelSignaturesForm
         Using ts As New FENSALIXTransactionScope()
             br = UpdateDefaultSignatures()
             If br.IsAllValid Then br.AddRange(MyBase.StoreChangesIfValid(IgnoreDataConflicts))
-            ts.Complete()
+            If br.IsAllValid Then ts.Complete()
         End Using
         Return br
 
