@@ -139,6 +139,7 @@ Public Class FENSALIXConfiguredTaskDeleteCommand
                 ' user, and any other error is rethrown formatted.
                 If ex.Message.Contains("The DELETE statement conflicted with the REFERENCE constraint ""FK__FENSALIX_Task_QueuedTask__ConfiguredTaskID""") = True Then
                     FENSALIXMessagePresentation.ShowMessage("Cannot delete the task as it is currently being queued for execution.", "Deleting Not Allowed", CallingControl.FindForm, CallingControl)
+                    Return
                 Else
                     Throw CCCSQLErrorFormatter.CreateMeaningfulException(ex, configuredTask, Nothing, Nothing)
                 End If
@@ -180,6 +181,7 @@ Public Class FENSALIXConfiguredTaskDeleteCommand
             Catch ex As Exception
                 If ex.Message.Contains("The DELETE statement conflicted with the REFERENCE constraint ""FK__FENSALIX_Task_QueuedTask__ConfiguredTaskID""") = True Then
                     FENSALIXMessagePresentation.ShowMessage("Cannot delete one of the selected tasks as it is currently being queued for execution.", "Deleting Not Allowed", CallingControl.FindForm, CallingControl)
+                    Return
                 Else
                     Throw CCCSQLErrorFormatter.CreateMeaningfulException(ex, configuredTask, Nothing, Nothing)
                 End If
