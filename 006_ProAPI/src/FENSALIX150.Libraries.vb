@@ -282,10 +282,18 @@ Public Class FENSALIXStringLibrary
             If strPhraseWord.Equals(strWordWithoutPunctuation, StringComparison.OrdinalIgnoreCase) = True Then
                 intWordsFound += 1
             Else
+                Dim intMatched As Integer = intWordsFound
                 intWordsFound = 0
-                If arrStrings(0).Equals(strWordWithoutPunctuation, StringComparison.OrdinalIgnoreCase) = True Then
-                    intWordsFound = 1
-                End If
+                For intLength As Integer = intMatched To 1 Step -1
+                    Dim blnPrefixMatches As Boolean = arrStrings(intLength - 1).Equals(strWordWithoutPunctuation, StringComparison.OrdinalIgnoreCase)
+                    For intOffset As Integer = 0 To intLength - 2
+                        If arrStrings(intOffset).Equals(arrStrings(intMatched - intLength + 1 + intOffset), StringComparison.OrdinalIgnoreCase) = False Then blnPrefixMatches = False
+                    Next
+                    If blnPrefixMatches Then
+                        intWordsFound = intLength
+                        Exit For
+                    End If
+                Next
             End If
 
             If intWordsFound = arrStrings.Length Then   'Match!
