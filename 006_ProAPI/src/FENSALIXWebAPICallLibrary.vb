@@ -192,6 +192,7 @@ Public Class FENSALIXWebAPICallLibrary
                 Dim handler = New System.Net.Http.HttpClientHandler()
                 'Relaxes SSL validation in the development mode for loopback targets only.
                 handler.ServerCertificateCustomValidationCallback = Function(message As HttpRequestMessage, cert As System.Security.Cryptography.X509Certificates.X509Certificate2, chain As System.Security.Cryptography.X509Certificates.X509Chain, policyErrors As System.Net.Security.SslPolicyErrors) policyErrors = System.Net.Security.SslPolicyErrors.None OrElse (message IsNot Nothing AndAlso message.RequestUri IsNot Nothing AndAlso message.RequestUri.IsLoopback)
+                apiClient.Dispose()
                 apiClient = New System.Net.Http.HttpClient(handler)
             End If
             ' Set this to something sensible in accordance with the API documentation! 
@@ -231,11 +232,15 @@ Public Class FENSALIXWebAPICallLibrary
 
             Dim responseMessage As Net.Http.HttpResponseMessage
 
-            If UseMockAPICallsToProProducts Then
-                responseMessage = MockAPICallCoreGetResponse(request)
-            Else
-                responseMessage = Await apiClient.SendAsync(request)
-            End If
+            Try
+                If UseMockAPICallsToProProducts Then
+                    responseMessage = MockAPICallCoreGetResponse(request)
+                Else
+                    responseMessage = Await apiClient.SendAsync(request)
+                End If
+            Finally
+                apiClient.Dispose()
+            End Try
 
             If responseMessage.StatusCode = Net.HttpStatusCode.OK Then
                 Return responseMessage
