@@ -208,8 +208,8 @@ Public Class Helper
     ''' <returns>True if the exception is of the pre-formatted type; otherwise, false.</returns>
     Public Shared Function IsErrorPreFormatted(ex As Exception) As Boolean
         If TypeOf ex Is HttpResponseException Then
-            Dim responseMessage As String = DirectCast(ex, HttpResponseException).Response.Content.ReadAsStringAsync().Result
             Try
+                Dim responseMessage As String = DirectCast(ex, HttpResponseException).Response.Content.ReadAsStringAsync().Result
                 Dim responseObject As JObject = JObject.Parse(responseMessage)
                 ' This is a substring match, so any type containing the prefix counts. A body that
                 ' is not JSON is swallowed and gives False.
