@@ -185,8 +185,8 @@ Public Class OpenApiValidator
     Private Function validateParameters(request As Net.Http.HttpRequestMessage, operationSpec As OpenApiOperation, Optional pathParameter As String = Nothing) As ValidationResult
         Dim providedQueryParameters As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
-        ' - Get query parameters from the request (case-insensitive)
-        providedQueryParameters = request.GetQueryNameValuePairs().ToDictionary(Function(k) k.Key, Function(v) v.Value, StringComparer.OrdinalIgnoreCase)
+        ' - Get query parameters from the request (case-insensitive); a repeated name is comma-joined, as it is forwarded
+        providedQueryParameters = request.GetQueryNameValuePairs().GroupBy(Function(k) k.Key, StringComparer.OrdinalIgnoreCase).ToDictionary(Function(g) g.Key, Function(g) String.Join(",", g.Select(Function(v) v.Value)), StringComparer.OrdinalIgnoreCase)
 
         ' - Collect validation issues
         Dim issues As New List(Of ValidationIssue)
@@ -339,8 +339,8 @@ Public Class OpenApiValidator
             For Each acceptHeader In request.Headers.Accept
                 If acceptHeader IsNot Nothing AndAlso Not String.IsNullOrEmpty(acceptHeader.MediaType) AndAlso acceptHeader.MediaType <> "*/*" Then
 
-                    ' - Compare the media types directly here
-                    If supportedMediaTypes.Contains(acceptHeader.MediaType, StringComparer.OrdinalIgnoreCase) Then
+                    ' - Compare the media types here; a type wildcard such as "application/*" matches by prefix
+                    If supportedMediaTypes.Contains(acceptHeader.MediaType, StringComparer.OrdinalIgnoreCase) OrElse (acceptHeader.MediaType.EndsWith("/*") AndAlso supportedMediaTypes.Any(Function(t) t.StartsWith(acceptHeader.MediaType.Substring(0, acceptHeader.MediaType.Length - 1), StringComparison.OrdinalIgnoreCase))) Then
                         isMediaTypeValid = True
                     End If
                 Else
