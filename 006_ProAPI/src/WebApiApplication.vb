@@ -125,7 +125,7 @@ Public Class WebApiApplication
     Private Sub ValidateForwardedHeader(forwardedValue As String)
         If String.IsNullOrEmpty(forwardedValue) Then Exit Sub
 
-        Dim parts As String() = forwardedValue.Split(";"c)
+        Dim parts As String() = forwardedValue.Split({";"c, ","c})
 
         For Each part As String In parts
             If part.Trim().StartsWith("host=", StringComparison.OrdinalIgnoreCase) Then
