@@ -79,9 +79,9 @@ Public Class BrivaBexCCCFieldLibrary
 
         Try
             If ValueToFormat > 3600 Then
-                ' Hours are truncated and the leftover minutes rounded, so 3725 gives "1 hr(s) 2
+                ' Hours and leftover minutes are truncated, so 3725 gives "1 hr(s) 2
                 ' min(s)". Exactly 3600 is not above the threshold and gives "60 min(s)".
-                FieldFormatTimeDuration = Convert.ToInt32(Math.Truncate(ValueToFormat / 3600)) & " hr(s) " & CInt((Convert.ToInt32(ValueToFormat) Mod 3600) / 60) & " min(s)"
+                FieldFormatTimeDuration = Convert.ToInt32(Math.Truncate(ValueToFormat / 3600)) & " hr(s) " & ((Convert.ToInt32(ValueToFormat) Mod 3600) \ 60) & " min(s)"
             ElseIf ValueToFormat > 60 Then
                 ' Minutes are truncated, so 119 gives "1 min(s)".
                 FieldFormatTimeDuration = Convert.ToInt32(Math.Truncate(ValueToFormat / 60)) & " min(s)"
