@@ -1499,7 +1499,19 @@ Public Class CCCStringLibrary
             If FormatCharacters(FormattedCharactersIndice).Equals(strCaseInsensativeFormattedText, StringComparison.OrdinalIgnoreCase) Then
                 FormattedCharactersIndice += 1
             Else
+                'Keep the longest end of the partial match that still begins the phrase
+                Dim MatchedIndice As Integer = FormattedCharactersIndice
                 FormattedCharactersIndice = 0
+                For Length As Integer = MatchedIndice To 1 Step -1
+                    Dim PrefixMatches As Boolean = FormatCharacters(Length - 1).Equals(strCaseInsensativeFormattedText, StringComparison.OrdinalIgnoreCase)
+                    For Offset As Integer = 0 To Length - 2
+                        If Not FormatCharacters(Offset).Equals(FormatCharacters(MatchedIndice - Length + 1 + Offset), StringComparison.OrdinalIgnoreCase) Then PrefixMatches = False
+                    Next
+                    If PrefixMatches Then
+                        FormattedCharactersIndice = Length
+                        Exit For
+                    End If
+                Next
             End If
 
 
