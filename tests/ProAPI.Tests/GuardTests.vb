@@ -38,6 +38,15 @@ Public Class GuardTests
     End Sub
 
     <Fact>
+    Public Sub RepeatedQueryParameterIsValidatedAsForwarded()
+        Dim r = Send("GET", "http://localhost/api/v1/Students?page=1&pageSize=10&PageSize=20", "{""data"":[]}")
+
+        Assert.Equal(HttpStatusCode.BadRequest, r.Response.StatusCode)
+        Assert.Equal("pageSize: Parameter must be an integer.", Json(r.Response)("issues").Select(Function(i) i("fieldName").ToString() & ": " & i("error").ToString()).Single())
+        Assert.Null(r.Forwarded)
+    End Sub
+
+    <Fact>
     Public Sub PathParameterOfTheWrongTypeIs400()
         Dim r = Send("GET", "http://localhost/api/v1/Fees/abc", "{""data"":[]}")
 
