@@ -47,6 +47,14 @@ Public Class GuardTests
     End Sub
 
     <Fact>
+    Public Sub AcceptOfATypeWildcardIsForwarded()
+        Dim r = Send("GET", "http://localhost/api/v1/Students", "{""data"":[],""pagination"":{}}", accept:="application/*")
+
+        Assert.Equal(HttpStatusCode.OK, r.Response.StatusCode)
+        Assert.NotNull(r.Forwarded)
+    End Sub
+
+    <Fact>
     Public Sub PathParameterOfTheWrongTypeIs400()
         Dim r = Send("GET", "http://localhost/api/v1/Fees/abc", "{""data"":[]}")
 
