@@ -208,4 +208,21 @@ Public Class FileManagerTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A stored file whose name stem also begins its extension ("doc.docx"), written out under its FileID, keeps its
+    ''' extension: "&lt;FileID&gt;.docx" (the stem was replaced inside the extension too, "&lt;FileID&gt;.&lt;FileID&gt;x").
+    ''' </summary>
+    <Fact>
+    Public Sub StoredFile_WrittenUnderItsFileIDKeepsItsExtension()
+        Dim Folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "brivabex-file-written")).FullName
+        Dim Source = Path.Combine(Folder, "doc.docx")
+        File.WriteAllBytes(Source, Enumerable.Repeat(CByte(66), 700).ToArray())
+        Dim Files As FENSALIX_FileDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_FileDataTable)()
+        Dim Row = Files.NewRow(Source, False, FileStorageType.DataBase)
+        Dim Written = FENSALIXFileLibrary.WriteFile(Folder, Row)
+        Assert.Equal(Row.FileID.ToString() & ".docx", Path.GetFileName(Written))
+        Assert.Equal(File.ReadAllBytes(Source), File.ReadAllBytes(Written))
+        Directory.Delete(Folder, True)
+    End Sub
+
 End Class
