@@ -53,6 +53,30 @@ Public Class AdminScreenTests
         End Try
     End Sub
 
+    ''' <summary>A lookup setting (a column of a data source) opened from the list shows its stored value in its details.</summary>
+    <Fact>
+    Public Sub SystemSettings_LookupSettingDetailsShowTheStoredValue()
+        Dim Setting As String = Guid.NewGuid().ToString()
+        CCCSQLUpgradeLibrary.ExecSQLCore("INSERT INTO _CCC_SystemSettings (SystemSettingID, Code, Description, Value, CanBeBlank, IsCAF, IsInUse, UserCanChange, SystemSettingAreaID, SystemSettingTypeID, LookupColumnsDataSourceID) VALUES ('" & Setting & "', 'UserContactColumn', 'Column a user is contacted by', 'EmailAddress', 1, 1, 1, 1, '9ed8d7be-b676-4fa3-baa8-f2a520c9889d', '64fec0fe-69b6-438b-85cb-bcc4f32d0d00', '10c67475-9a5e-4128-9607-25d098eefe6e')", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+        Try
+            Dim Settings = ScreenTests.OpenScreen(Of TorbeRelSettingsListForm)("System Settings")
+            DirectCast(ExampleHostTests.Named(Settings, "cmbSystemArea"), Janus.Windows.GridEX.EditControls.MultiColumnCombo).Value = Guid.Empty
+            ScreenTests.Pump()
+            Dim List = ScreenTests.Grid(Settings, "grdSystemSettings")
+            List.FindRow(RowOf(List, "Description", "Column a user is contacted by"), True)
+            Dim Shown As Object = Nothing
+            ScreenTests.Answer(Sub() List.ViewDetailsCommand.Execute(List),
+                               GetType(TorbeRelSettingsDetailsForm), Sub(f)
+                                                                         Shown = DirectCast(ExampleHostTests.Named(f, "mccboSetting"), FENSALIXMultiColumnCombo).SelectedValue
+                                                                         f.Close()
+                                                                     End Sub)
+            Settings.Close()
+            Assert.Equal("EmailAddress", Convert.ToString(Shown))
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_SystemSettings WHERE SystemSettingID = '" & Setting & "'", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", New FENSALIXBrokenRulesList, False)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A shipped action granted to a group on the permission screen (the group's details, its actions tab) is saved, and the
     ''' group's users have it.
