@@ -9,9 +9,9 @@ Public Class FENSALIXHelpTopicDetailsForm
 
         FENSALIX_HelpTopicDataTable.EnsureHelpTopicsAreUpToDate(Row, True)
 
-        ' The caller's MakeFieldsReadOnly value is discarded. The form is read-only only for a
-        ' fixed topic when the user lacks AllowEditSystemHelp. A null IsFixed counts as not fixed.
-        MakeFieldsReadOnly = Row.IsFixed.GetValueOrDefault AndAlso Not FENSALIX_HelpTopicDataTable.AllowEditSystemHelp
+        ' The caller's MakeFieldsReadOnly value is kept. The form is also read-only for a fixed
+        ' topic when the user lacks AllowEditSystemHelp. A null IsFixed counts as not fixed.
+        MakeFieldsReadOnly = MakeFieldsReadOnly OrElse (Row.IsFixed.GetValueOrDefault AndAlso Not FENSALIX_HelpTopicDataTable.AllowEditSystemHelp)
         MyBase.InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
 
 
