@@ -411,6 +411,7 @@ Public Class CCCReportActionConfigurationPanel
             m_Views = Report.InitialiseAndSetupCriteria(m_CriteriaValues, ActionData.Criteria, True)
             Me.pnlCriteria.Initialise(m_Views)
         Else
+            m_Views = Nothing
             Me.pnlCriteria.Initialise(Nothing)
         End If
 
