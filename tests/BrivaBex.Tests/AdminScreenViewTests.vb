@@ -153,6 +153,22 @@ Public Class AdminScreenViewTests
         Assert.Equal("Starting the program", Parent)
     End Sub
 
+    ''' <summary>A help topic's file (not a fixed one) opened in its details with read-only fields shows its caption read-only.</summary>
+    <Fact>
+    Public Sub HelpTopicFile_OpenedReadOnly_ItsCaptionStaysReadOnly()
+        Dim Files = FENSALIXObjectFactory.CreateObject(Of FENSALIX_HelpTopicFileDataTable)()
+        Dim Row = DirectCast(Files.NewRow(), FENSALIX_HelpTopicFileRow)
+        Row.IsFixed = False
+        Files.Rows.Add(Row)
+        Dim Details = FENSALIXObjectFactory.CreateObject(Of FENSALIXHelpTopicFileDetailsForm)()
+        Try
+            Details.InitialiseFormForDataRow(Row, True)
+            Assert.True(DirectCast(ExampleHostTests.Named(Details, "FileCaptionFensalixField"), CCCField).IsReadOnly)
+        Finally
+            Details.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>Picks that colour scheme on User Preferences' Colours tab and applies it, as a user does; gives the scheme it had.</summary>
     Private Shared Function PickColourScheme(Scheme As String) As String
         Dim Was As String = Nothing
