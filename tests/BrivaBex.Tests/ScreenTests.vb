@@ -369,6 +369,30 @@ Public Class ScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The audit list's calendar shows a change made today, and the rows it loaded are left as they were read, with
+    ''' nothing changed for a save to find.
+    ''' </summary>
+    <Fact>
+    Public Sub AuditList_CalendarShowsTodaysChangeWithNothingChanged()
+        FENSALIXThreadLibrary.SetCultureOfCurrentThread()
+        AdminScreenFaultTests.Exec("INSERT INTO _CCC_AuditTrail (AuditTrailID, TableName, RowDescription, ChangeInfo, ModifiedBy, ModifiedOn) VALUES (4041, 'Contacts', 'Calendar check', 'Phone changed', 'admin', '" & FENSALIXDateTimeLibrary.Now.ToString("yyyy-MM-dd HH:mm:ss") & "')")
+        Dim Audit = FENSALIXObjectFactory.CreateObject(Of FENSALIXAuditList)(ScreensHost.Main)
+        Try
+            FENSALIXFormOpener.OpenFormMDI(Audit)
+            Pump()
+            Dim Tabs = DirectCast(ExampleHostTests.Named(Audit, "tabDetails"), Janus.Windows.UI.Tab.UITab)
+            Tabs.SelectedTab = Tabs.TabPages("pagAuditSchedule")
+            Pump()
+            Dim Calendar = DirectCast(ExampleHostTests.Named(Audit, "schAuditList"), FENSALIXSchedule)
+            Assert.Contains("Calendar check", Calendar.DataTable.Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r("RowDescription"))))
+            Assert.Null(Calendar.DataTable.GetChanges())
+        Finally
+            Audit.Close()
+            AdminScreenFaultTests.Exec("DELETE FROM _CCC_AuditTrail WHERE AuditTrailID = 4041")
+        End Try
+    End Sub
+
     ''' <summary>An e-mail queued through the framework is listed on the message explorer's e-mail queue, opened as the message sender opens it.</summary>
     <Fact>
     Public Sub MessageExplorer_ListsAQueuedEmail()
