@@ -1016,29 +1016,15 @@ Public Class CCCMetaDataLibrary
 					.BeginLoadData()
 					.ReadXml(xmlstream)
 					.EndLoadData()
-
-					' ------------------------------------------------------------------------------
-					' Set dataset, table, and column names back to original default value.
-					' ------------------------------------------------------------------------------
-					.DataSetName = "FENSALIXDataSourceDataSetEditable"
-					.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
-					.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
-					.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
 				End With
-				SetAllColumnsAsLoaded(DataSource)
+				RestoreDataSourceNamesAfterRead(DataSource)
 			Catch ex As System.Data.ConstraintException
 
 				' ------------------------------------------------------------------------------
 				' Catches instances when the users modified file has missing values for required
 				' fields.
 				' ------------------------------------------------------------------------------
-				With DataSource
-					.DataSetName = "FENSALIXDataSourceDataSetEditable"
-					.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
-					.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
-					.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
-				End With
-				SetAllColumnsAsLoaded(DataSource)
+				RestoreDataSourceNamesAfterRead(DataSource)
 				DataSource.AttemptFillInRequiredFields()
 				CCCDataSetLibrary.ClearDataSetErrors(DataSource)
 				DataSource.EnforceConstraints = True
@@ -1046,6 +1032,20 @@ Public Class CCCMetaDataLibrary
 		End Using
 		' Loaded rows are marked Unchanged, so a later save does not insert them again.
 		DataSource.AcceptChanges()
+	End Sub
+
+	''' <summary>
+	''' Sets the dataset and table names that DataSourceReadXML renamed for the read back to their
+	''' original default values, and marks all columns as loaded.
+	''' </summary>
+	Private Shared Sub RestoreDataSourceNamesAfterRead(ByVal DataSource As CCCDataSourceDataSetEditable)
+		With DataSource
+			.DataSetName = "FENSALIXDataSourceDataSetEditable"
+			.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
+			.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
+			.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
+		End With
+		SetAllColumnsAsLoaded(DataSource)
 	End Sub
 
 	''' <summary>
