@@ -1324,7 +1324,7 @@ Public Class CCCDataTableGenerator
     End Function
 
     Public Overridable Sub GenerateSQLDataScript_Write(intRowsSoFar As Integer, IsMySQL As Boolean, sb As StringBuilder, intFileNumber As Integer,
-        strFilePathBase As String, TimeWasUpdated As Date, strVersionAndDate As String, strFileExtention As String, rules As CCCBrokenRulesList)
+        strFilePathBase As String, TimeWasUpdated As Date, strVersionAndDate As String, strFileExtension As String, rules As CCCBrokenRulesList)
 
         Dim strHeader As String = "-- " & intRowsSoFar.ToString & " Rows of Data updated on " & TimeWasUpdated.ToString & vbCrLf
         If IsMySQL Then
@@ -1342,7 +1342,7 @@ Public Class CCCDataTableGenerator
         If intFileNumber > 1 Then
             filepath = filepath & "_" & intFileNumber.ToString
         End If
-        filepath = filepath & strVersionAndDate & strFileExtention
+        filepath = filepath & strVersionAndDate & strFileExtension
         AttemptToWriteCode(sb.ToString, filepath, OverwriteExistingCode.Always, rules)
     End Sub
 

@@ -1822,15 +1822,15 @@ Public Class CCCRDLCGauge
                 ' Edge Intensivity
                 ''
                 'Flat, 3D subtle or 3D obvious
-                Dim IntEdgeIntensivity As Integer = 0
+                Dim IntEdgeIntensity As Integer = 0
                 ' The 3D option becomes the pointer's shadow offset: 0, 2 or 3.
                 Select Case ReportRow.Chart3DOptions.GetValueOrDefault
                     Case Chart3DOptions.None
-                        IntEdgeIntensivity = 0
+                        IntEdgeIntensity = 0
                     Case Chart3DOptions.Subtle3D
-                        IntEdgeIntensivity = 2
+                        IntEdgeIntensity = 2
                     Case Chart3DOptions.Obvious3D
-                        IntEdgeIntensivity = 3
+                        IntEdgeIntensity = 3
                 End Select
 
 
@@ -1850,7 +1850,7 @@ Public Class CCCRDLCGauge
                                                     , BackgroundGradientTypeValues:="None" _
                                                     , BackgroundGradientEndColourValue:=CCCRDLLibrary.FormatColourForRDL(MarkerColourValue) _
                                                     , BackgroundHatchTypeValue:="None" _
-                                                    , ShadowOffsetValue:=IntEdgeIntensivity)
+                                                    , ShadowOffsetValue:=IntEdgeIntensity)
 
                 ''
                 ' Gauge values

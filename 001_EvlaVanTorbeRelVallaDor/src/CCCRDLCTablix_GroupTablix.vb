@@ -325,7 +325,7 @@ Public Class CCCRDLCTablix_GroupTablix
         Dim intColumnCount As Integer = 0
         Dim sngLastColumnWidthSoFar As Single = 0.0
         Dim sngColumnWidth As Single = 0.0
-        Dim intHierachy As Integer = Me.TableGroupCount
+        Dim intHierarchy As Integer = Me.TableGroupCount
         Dim m_isNewRow As Boolean = True
         Dim lstColumnandWidth As New System.Collections.ArrayList
         Dim decIndent As Decimal = 0.0
@@ -369,11 +369,11 @@ Public Class CCCRDLCTablix_GroupTablix
                                 FirstWidth(1) = sngLastColumnWidthSoFar
                                 lstColumnandWidth.Add(FirstWidth)
 
-                                Dim SecondtWidth(1) As Single
+                                Dim SecondWidth(1) As Single
                                 'Add the current column and it width
-                                SecondtWidth(0) = sngColumnWidth * 2
-                                SecondtWidth(1) = sngLastColumnWidthSoFar * 2
-                                lstColumnandWidth.Add(SecondtWidth)
+                                SecondWidth(0) = sngColumnWidth * 2
+                                SecondWidth(1) = sngLastColumnWidthSoFar * 2
+                                lstColumnandWidth.Add(SecondWidth)
 
                                 If intColumnCount > 0 Then
                                     'Set the left indent size to 0 if column count > 0
@@ -483,8 +483,8 @@ Public Class CCCRDLCTablix_GroupTablix
 
 
             ' Only a positive group count replaces GroupRowCount.
-            If intHierachy > 0 Then
-                Me.GroupRowCount = intHierachy
+            If intHierarchy > 0 Then
+                Me.GroupRowCount = intHierarchy
             End If
 
             Me.RowHierarchy_RowCount = numRow

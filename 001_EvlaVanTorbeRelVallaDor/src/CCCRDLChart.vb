@@ -543,9 +543,9 @@ Public Class CCCRDLChart
 	''' Writes category hierarchy part of chart to the RDL writer based on a list of columns
 	''' </summary>
 	''' <param name="ChartWriter"></param>
-	''' <param name="CategorySufix">A suffix appended to the category name, e.g. "X" will give a child X</param>
+	''' <param name="CategorySuffix">A suffix appended to the category name, e.g. "X" will give a child X</param>
 	''' <remarks></remarks>
-	Protected Overridable Sub WriteChartCategoryHierarchySection_SubCategorySection(ByVal ChartWriter As XmlWriter, ByVal lstColumns As ArrayList, ByVal CategorySufix As String)
+	Protected Overridable Sub WriteChartCategoryHierarchySection_SubCategorySection(ByVal ChartWriter As XmlWriter, ByVal lstColumns As ArrayList, ByVal CategorySuffix As String)
 
 		'Start Category Hierarchy Tag
 		ChartWriter.WriteStartElement("ChartMembers")
@@ -555,7 +555,7 @@ Public Class CCCRDLChart
 		' written, so the chart still has one category member.
 		If lstColumns.Count = 0 Then
 			ChartWriter.WriteStartElement("Group")
-			ChartWriter.WriteAttributeString("Name", "Chart" & GetRDLSuffix() & "_Category" & CategorySufix & "Group1")
+			ChartWriter.WriteAttributeString("Name", "Chart" & GetRDLSuffix() & "_Category" & CategorySuffix & "Group1")
 
 			ChartWriter.WriteStartElement("GroupExpressions")
 			ChartWriter.WriteElementString("GroupExpression", "")
@@ -591,7 +591,7 @@ Public Class CCCRDLChart
 			' Groups are numbered by depth, starting at 1. With three category columns the calls
 			' see 3, 2 and 1 remaining columns, so they write Group1, Group2 and Group3 while
 			' m_ChartColumnCount stays 3.
-			WriteChartCategoryHierarchySection_SubCategorySection_GroupSection(ChartWriter, m_ChartColumnCount - lstColumns.Count + 1, strDataViewColumnName, CategorySufix)
+			WriteChartCategoryHierarchySection_SubCategorySection_GroupSection(ChartWriter, m_ChartColumnCount - lstColumns.Count + 1, strDataViewColumnName, CategorySuffix)
 
 
 			If Not IsLastColumn Then
@@ -641,13 +641,13 @@ Public Class CCCRDLChart
 	''' <param name="ChartWriter"></param>
 	''' <param name="GroupCount"></param>
 	''' <param name="DataViewColumnName">Column name of the datasource columnm</param>
-	''' <param name="CategorySufix">A suffix appended to the category name, e.g. "X" will give a child X</param>
+	''' <param name="CategorySuffix">A suffix appended to the category name, e.g. "X" will give a child X</param>
 	''' <remarks></remarks>
-	Protected Overridable Sub WriteChartCategoryHierarchySection_SubCategorySection_GroupSection(ByVal ChartWriter As XmlWriter, ByVal GroupCount As Integer, ByVal DataViewColumnName As String, ByVal CategorySufix As String)
+	Protected Overridable Sub WriteChartCategoryHierarchySection_SubCategorySection_GroupSection(ByVal ChartWriter As XmlWriter, ByVal GroupCount As Integer, ByVal DataViewColumnName As String, ByVal CategorySuffix As String)
 		Dim strExpression As String = "=Fields!" & CCCRDLLibrary.CleanColumnName(DataViewColumnName) & ".Value" ' therefore cannot assume columnname = caption 
 
 		ChartWriter.WriteStartElement("Group")
-		ChartWriter.WriteAttributeString("Name", "Chart" & GetRDLSuffix() & "_Category" & CategorySufix & "Group" & GroupCount.ToString)
+		ChartWriter.WriteAttributeString("Name", "Chart" & GetRDLSuffix() & "_Category" & CategorySuffix & "Group" & GroupCount.ToString)
 
 		ChartWriter.WriteStartElement("GroupExpressions")
 		ChartWriter.WriteElementString("GroupExpression", strExpression)
@@ -1176,36 +1176,36 @@ Public Class CCCRDLChart
 					strChartDataValue = "=" & ColumnName
 					' In this branch the value is the raw field with no aggregate, and the
 					' percentage always uses SUM.
-					Dim strAggregrateFunction = ""
-					If Len(strAggregrateFunction) = 0 Then
-						strAggregrateFunction = "SUM"
+					Dim strAggregateFunction = ""
+					If Len(strAggregateFunction) = 0 Then
+						strAggregateFunction = "SUM"
 					End If
 					' Example for a field Amount:
 					' =SUM(Fields!Amount.Value)/SUM(Fields!Amount.Value, "Chart1"), which is the
 					' point's share of the total in scope Chart1.
-					Dim strChartDataValuePercentage As String = "=" & strAggregrateFunction & "(" & ColumnName & ")/" & strAggregrateFunction & "(" & ColumnName & ", ""Chart1"")"
+					Dim strChartDataValuePercentage As String = "=" & strAggregateFunction & "(" & ColumnName & ")/" & strAggregateFunction & "(" & ColumnName & ", ""Chart1"")"
 					Return strChartDataValue & "," & strChartDataValuePercentage
 				Else
 
 					' An empty aggregate name falls back to SUM.
-					Dim strAggregrateFunction = CCCSQLLanguageWriter.GetAggregateFunction(rowReportColumn.ChartAggregationTypeID.GetValueOrDefault(), DataFilteringType.ADO_NET_InMemory)
-					If Len(strAggregrateFunction) = 0 Then
-						strAggregrateFunction = "SUM"
+					Dim strAggregateFunction = CCCSQLLanguageWriter.GetAggregateFunction(rowReportColumn.ChartAggregationTypeID.GetValueOrDefault(), DataFilteringType.ADO_NET_InMemory)
+					If Len(strAggregateFunction) = 0 Then
+						strAggregateFunction = "SUM"
 					End If
 
 					Dim ColumnName As String = "Fields!" & CCCRDLLibrary.CleanColumnName(CCCRDLLibrary.GetValidColumnNameForChartOnlyOrDashboardReport(rowReportColumn)) & ".Value"
 
-					strChartDataValue = "=" & strAggregrateFunction & "(" & ColumnName & ")"
-					Dim strChartDataValuePercentage As String = strChartDataValue & "/" & strAggregrateFunction & "(" & ColumnName & ", ""Chart1"")"
+					strChartDataValue = "=" & strAggregateFunction & "(" & ColumnName & ")"
+					Dim strChartDataValuePercentage As String = strChartDataValue & "/" & strAggregateFunction & "(" & ColumnName & ", ""Chart1"")"
 					Return strChartDataValue & "," & strChartDataValuePercentage
 
 				End If
 
 			Else
 
-				Dim strAggregrateFunction = CCCSQLLanguageWriter.GetAggregateFunction(rowReportColumn.ChartAggregationTypeID.GetValueOrDefault(), DataFilteringType.ADO_NET_InMemory)
-				If Len(strAggregrateFunction) = 0 Then
-					strAggregrateFunction = "SUM"
+				Dim strAggregateFunction = CCCSQLLanguageWriter.GetAggregateFunction(rowReportColumn.ChartAggregationTypeID.GetValueOrDefault(), DataFilteringType.ADO_NET_InMemory)
+				If Len(strAggregateFunction) = 0 Then
+					strAggregateFunction = "SUM"
 				End If
 
 				Dim strColumnNameUsed As String
@@ -1217,8 +1217,8 @@ Public Class CCCRDLChart
 
 				Dim ColumnName As String = "Fields!" & strColumnNameUsed & ".Value"
 
-				strChartDataValue = "=" & strAggregrateFunction & "(" & ColumnName & ")"
-				Dim strChartDataValuePercentage = strChartDataValue & "/" & strAggregrateFunction & "(" & ColumnName & ", ""Chart1"")"
+				strChartDataValue = "=" & strAggregateFunction & "(" & ColumnName & ")"
+				Dim strChartDataValuePercentage = strChartDataValue & "/" & strAggregateFunction & "(" & ColumnName & ", ""Chart1"")"
 				Return strChartDataValue & "," & strChartDataValuePercentage
 
 

@@ -152,28 +152,28 @@ Public Class CCCRDLLibrary
         RDLMeasurement = Trim(RDLMeasurement)
         If Len(RDLMeasurement) = 0 Then Throw New FENSALIXBusinessException("Invalid RDL measurement - Value cannot be blank")
         Dim blnUnitStripped As Boolean = True
-        Dim decMultipler As Decimal
+        Dim decMultiplier As Decimal
         If Len(RDLMeasurement) >= 2 Then
             ' The unit is the last two characters, in any case. If they are not a known unit,
             ' the whole string is read as a number in cm, as is a string of one character.
             Select Case LCase(RDLMeasurement.Substring(Len(RDLMeasurement) - 2, 2))
                 Case "cm"
-                    decMultipler = 1
+                    decMultiplier = 1
                 Case "mm"
-                    decMultipler = 0.1
+                    decMultiplier = 0.1
                 Case "in"
-                    decMultipler = 2.54
+                    decMultiplier = 2.54
                 Case "pt"
                     ' 1pt is 2.54 / 72 cm, and 1pc is 12pt, which is 0.4233 cm.
-                    decMultipler = 0.0352777777777778D
+                    decMultiplier = 0.0352777777777778D
                 Case "pc"
-                    decMultipler = 0.423333333333333D
+                    decMultiplier = 0.423333333333333D
                 Case Else
-                    decMultipler = 1
+                    decMultiplier = 1
                     blnUnitStripped = False
             End Select
         Else
-            decMultipler = 1
+            decMultiplier = 1
             blnUnitStripped = False
         End If
         Dim strNumericValue As String
@@ -188,7 +188,7 @@ Public Class CCCRDLLibrary
         ' blank.
         If Len(strNumericValue) > 0 Then
             Try
-                decResult = CDec(strNumericValue) * decMultipler
+                decResult = CDec(strNumericValue) * decMultiplier
             Catch ex As Exception
                 Throw New FENSALIXBusinessException("Invalid RDL measurement, " & RDLMeasurement & ". Error: " & ex.Message, ex)
             End Try

@@ -7,7 +7,7 @@ Imports System.Text.RegularExpressions
 Public Class CCCRTFColourReferences
 
 #Region " Declarations "
-    Dim m_lstColourRefernces As List(Of CCCRTFColourReference) = New List(Of CCCRTFColourReference)
+    Dim m_lstColourReferences As List(Of CCCRTFColourReference) = New List(Of CCCRTFColourReference)
 #End Region
 
 #Region " Constants "
@@ -22,7 +22,7 @@ End Sub
 
 #Region " Methods "
 Public Sub Clear()
-m_lstColourRefernces.Clear()
+m_lstColourReferences.Clear()
 End Sub
 
 Public Sub ExtractColourReferencesFromDocument(ByVal strRTFDocumentText As String)
@@ -47,7 +47,7 @@ If match.Success Then
 				' The stored text is the matched control word with its delimiter,
 				' while the positions refer to the whole document.
 				Dim colourReference As CCCRTFColourReference = New CCCRTFColourReference(match.Value, intIndexStartPosition, intIndexStartPosition + intLen - 1, intColourIndex)
-				m_lstColourRefernces.Add(colourReference)
+				m_lstColourReferences.Add(colourReference)
 			End If
 		Catch ex As Exception
 			'if we cannot convert the digit value to a colour index number then we just won't treat it
@@ -62,7 +62,7 @@ End Sub
 #Region " Properties "
 Public ReadOnly Property ColourReferenceCount() As Integer
 Get
-Return m_lstColourRefernces.Count
+Return m_lstColourReferences.Count
 End Get
 End Property
 
@@ -72,7 +72,7 @@ Get
 ' ColourReferenceCount - 1.
 FENSALIXCheck.CheckCondition(ColourReferenceCount > 0, "No colour references")
 FENSALIXCheck.CheckWithinRange(0, ColourReferenceCount - 1, i, "i")
-Return m_lstColourRefernces(i)
+Return m_lstColourReferences(i)
 End Get
 End Property
 #End Region

@@ -3204,20 +3204,20 @@ Public Class CCCReportDataSet
                 Dim intSearchStartPos As Integer = -1
                 Dim intTagStartPos As Integer
                 Dim intTagEndPos As Integer
-                Dim lstInvalidSytemValues As New List(Of String)
+                Dim lstInvalidSystemValues As New List(Of String)
                 intTagStartPos = FullNoteText.IndexOf("<SystemValue:", StringComparison.OrdinalIgnoreCase)
                 While intTagStartPos >= 0 AndAlso intTagStartPos <= Len(FullNoteText) ' IndexOf(<text>) will return -1 if the text is not found.
                     intTagEndPos = FullNoteText.IndexOf(">", intTagStartPos)
                     ' Tags 255 characters or longer are skipped. A tag with no '>' gives an end of
                     ' -1; Substring then throws and the catch returns an error rule.
                     If intTagEndPos - intTagStartPos < 255 Then 'DO NOT support values containing a > sign.
-                        lstInvalidSytemValues.Add(FullNoteText.Substring(intTagStartPos, intTagEndPos - intTagStartPos + 1))
+                        lstInvalidSystemValues.Add(FullNoteText.Substring(intTagStartPos, intTagEndPos - intTagStartPos + 1))
                     End If
                     intTagStartPos = FullNoteText.IndexOf("<SystemValue:", intTagEndPos, StringComparison.OrdinalIgnoreCase)
                 End While
 
-                If lstInvalidSytemValues.Count > 0 Then
-                    Return New CCCBrokenRule("The following system values from the report notes are invalid: " & String.Join(",", lstInvalidSytemValues.ToArray), EnforcementLevel.StrictEnforcement)
+                If lstInvalidSystemValues.Count > 0 Then
+                    Return New CCCBrokenRule("The following system values from the report notes are invalid: " & String.Join(",", lstInvalidSystemValues.ToArray), EnforcementLevel.StrictEnforcement)
                 Else
                     Return Nothing
                 End If

@@ -737,7 +737,7 @@ CREATE TABLE `" & VersionTableName & "` (
         Dim resultList As New List(Of String)
         For Each File As String In files
 
-            Dim VesionFromFile As CCCVersion = GetVersionFromFile(File, Folder, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA)
+            Dim VersionFromFile As CCCVersion = GetVersionFromFile(File, Folder, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA)
             Dim FileFolderName As String = System.IO.Path.GetFileName(System.IO.Path.GetDirectoryName(File))
             Dim FileName As String = System.IO.Path.GetFileName(File)
 
@@ -762,15 +762,15 @@ CREATE TABLE `" & VersionTableName & "` (
                     'Add all files if there is no version 
                     'This happens when Version is not in Database, i.e Row removed or new section in database, i.e Data with no matching Object
                     resultList.AddRange(GenerateSQLFromFile(OtherFiles, File, False, DBInfo, issues, PerformSplits, ExecuteNow, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA, UserProps))
-                ElseIf VesionFromFile Is Nothing Then
+                ElseIf VersionFromFile Is Nothing Then
                     resultList.AddRange(GenerateSQLFromFile(OtherFiles, File, False, DBInfo, issues, PerformSplits, ExecuteNow, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA, UserProps))
                 ElseIf FileName.IndexOf("999 Script Update Version Number.", StringComparison.OrdinalIgnoreCase) >= 0 AndAlso
-                    VesionFromFile.Revision = 999 Then
+                    VersionFromFile.Revision = 999 Then
 
                     ' The version-bump script runs only when it is newer than the current
                     ' version. Afterwards the stored version is re-read and whichever is
                     ' higher is kept.
-                    If VesionFromFile > Version Then
+                    If VersionFromFile > Version Then
                         resultList.AddRange(GenerateSQLFromFile(OtherFiles, File, False, DBInfo, issues, PerformSplits, ExecuteNow, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA, UserProps))
 
                         Dim NewVersion As CCCVersion = GetDatabaseUpgradeVersion(DBInfo, Version.LogicalName)
@@ -778,15 +778,15 @@ CREATE TABLE `" & VersionTableName & "` (
                         ' If the stored row is already past this file, it is adopted as is.
                         ' Otherwise Version takes the file's numbers and, only with
                         ' ExecuteNow, the row is rewritten.
-                        If NewVersion > VesionFromFile Then
+                        If NewVersion > VersionFromFile Then
                             'Not got all the upgrade files defined yet (Dev version numbers)
                             Version = NewVersion
                         Else
                             '  We bumping the core version, so starts with a clean app, and then bump the version number
-                            Version.MajorVersion = VesionFromFile.MajorVersion
-                            Version.MinorVersion = VesionFromFile.MinorVersion
-                            Version.Revision = VesionFromFile.Revision
-                            Version.Build = VesionFromFile.Build
+                            Version.MajorVersion = VersionFromFile.MajorVersion
+                            Version.MinorVersion = VersionFromFile.MinorVersion
+                            Version.Revision = VersionFromFile.Revision
+                            Version.Build = VersionFromFile.Build
                             'Need to Increment Version Number in VersionTable
                             If ExecuteNow Then
                                 UpdateCurrentVersionRowFromVersionClass(DBInfo, UserProps, Version)
@@ -794,13 +794,13 @@ CREATE TABLE `" & VersionTableName & "` (
                         End If
                     End If
                 ElseIf FileName.IndexOf("Update Version Number", StringComparison.OrdinalIgnoreCase) < 0 AndAlso
-                        VesionFromFile.Revision <> 999 Then
+                        VersionFromFile.Revision <> 999 Then
                     ' Ordinary files (not named "Update Version Number" and revision not 999)
                     ' run when newer than the version last applied, through
                     ' GenerateSQLFromFilesSub, which records history and the version.
-                    If VesionFromFile > Version Then
-                        resultList.AddRange(GenerateSQLFromFilesSub(File, OtherFiles, DBInfo, UserProps, issues, ExecuteNow, PerformSplits, VesionFromFile, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA))
-                    ElseIf ReRunUpgradeFilesUsingBuildNumber AndAlso VesionFromFile.Build > 0 Then
+                    If VersionFromFile > Version Then
+                        resultList.AddRange(GenerateSQLFromFilesSub(File, OtherFiles, DBInfo, UserProps, issues, ExecuteNow, PerformSplits, VersionFromFile, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA))
+                    ElseIf ReRunUpgradeFilesUsingBuildNumber AndAlso VersionFromFile.Build > 0 Then
                         'Where files have a version number, i.e. 3.32.7.5, but have already been run
                         '  in the latest build, run the version collection for all builds above there current build...
                         'This way, if a change is made on 1.2.3.3 and is also moved to 1.3, it will run the 1.3 as well
@@ -808,7 +808,7 @@ CREATE TABLE `" & VersionTableName & "` (
                         ' Matches history rows whose Version begins with this file's
                         ' Major.Minor.Revision. Only top-level scripts are considered (no
                         ' parent IDs).
-                        Dim TagName As String = VesionFromFile.MajorVersion.ToString & "." & VesionFromFile.MinorVersion.ToString & "." & VesionFromFile.Revision.ToString & ".%"
+                        Dim TagName As String = VersionFromFile.MajorVersion.ToString & "." & VersionFromFile.MinorVersion.ToString & "." & VersionFromFile.Revision.ToString & ".%"
                         Dim DatabaseAreaLogicalName As String = Version.LogicalName
                         Dim p As CCCDataCommandParameters = New CCCDataCommandParameters("SELECT * FROM _CCC_DatabaseUpgrade_History WHERE " &
                                                                                                  "Version LIKE '" & TagName & "' AND " &
@@ -825,13 +825,13 @@ CREATE TABLE `" & VersionTableName & "` (
                                 ' A row with a Build at or above the file's counts as already
                                 ' run. For example, a file with Build 7 is skipped if a row
                                 ' has Build 9 and is rerun if rows only reach Build 5.
-                                If VesionFromFile.Build > 0 AndAlso VesionFromFile.Build <= VersionObject.Build Then
+                                If VersionFromFile.Build > 0 AndAlso VersionFromFile.Build <= VersionObject.Build Then
                                     FoundVersion = True
                                 End If
                             End If
                         Next
                         If FoundVersion = False Then
-                            resultList.AddRange(GenerateSQLFromFilesSub(File, OtherFiles, DBInfo, UserProps, issues, ExecuteNow, PerformSplits, VesionFromFile, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA))
+                            resultList.AddRange(GenerateSQLFromFilesSub(File, OtherFiles, DBInfo, UserProps, issues, ExecuteNow, PerformSplits, VersionFromFile, Version, FolderForUPDATE_OBJECTS, FolderForUPDATE_DATA))
                         End If
 
                     End If
@@ -938,7 +938,7 @@ CREATE TABLE `" & VersionTableName & "` (
                                        ByVal issues As CCCBrokenRulesList,
                                        ExecuteNow As Boolean,
                                        PerformSplits As Boolean,
-                                       VesionFromFile As CCCVersion,
+                                       VersionFromFile As CCCVersion,
                                        Version As CCCVersion,
                                        Optional FolderForUPDATE_OBJECTS As String = Nothing,
                                        Optional FolderForUPDATE_DATA As String = Nothing) As List(Of String)
@@ -946,10 +946,10 @@ CREATE TABLE `" & VersionTableName & "` (
         ' Version is the caller's object and is changed in place, so each later file in
         ' GenerateSQLFromFiles is compared with the file just run, and the caller sees the
         ' final value.
-        Version.MajorVersion = VesionFromFile.MajorVersion
-        Version.MinorVersion = VesionFromFile.MinorVersion
-        Version.Revision = VesionFromFile.Revision
-        Version.Build = VesionFromFile.Build
+        Version.MajorVersion = VersionFromFile.MajorVersion
+        Version.MinorVersion = VersionFromFile.MinorVersion
+        Version.Revision = VersionFromFile.Revision
+        Version.Build = VersionFromFile.Build
 
         'Create an entry in the OtherFiles List for the OtherFiles
         Dim OtherFilesLocal As List(Of FileScript) = New List(Of FileScript)

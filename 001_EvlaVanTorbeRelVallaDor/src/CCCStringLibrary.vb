@@ -1485,25 +1485,25 @@ Public Class CCCStringLibrary
         For i As Integer = 0 To lstWholeInputText.Count - 1
 
             'Build word without its trailing white space
-            Dim strCaseInsensativeFormattedText As String = lstWholeInputText(i)
+            Dim strCaseInsensitiveFormattedText As String = lstWholeInputText(i)
             ' Strips the trailing whitespace so only the word part is compared. A token that
             ' is all whitespace keeps its full text.
             For intNumOfCharacters As Integer = lstWholeInputText(i).Length - 1 To 0 Step -1
                 If (lstWholeInputText(i)(intNumOfCharacters) <> " "c AndAlso lstWholeInputText(i)(intNumOfCharacters) <> ControlChars.Cr AndAlso lstWholeInputText(i)(intNumOfCharacters) <> ControlChars.Lf AndAlso lstWholeInputText(i)(intNumOfCharacters) <> ControlChars.Tab) Then
-                    strCaseInsensativeFormattedText = (lstWholeInputText(i)).Substring(0, intNumOfCharacters + 1)
+                    strCaseInsensitiveFormattedText = (lstWholeInputText(i)).Substring(0, intNumOfCharacters + 1)
                     Exit For
                 End If
             Next
 
             'Compare case insensitive format characters, as all get lower cased on document save
-            If FormatCharacters(FormattedCharactersIndice).Equals(strCaseInsensativeFormattedText, StringComparison.OrdinalIgnoreCase) Then
+            If FormatCharacters(FormattedCharactersIndice).Equals(strCaseInsensitiveFormattedText, StringComparison.OrdinalIgnoreCase) Then
                 FormattedCharactersIndice += 1
             Else
                 'Keep the longest end of the partial match that still begins the phrase
                 Dim MatchedIndice As Integer = FormattedCharactersIndice
                 FormattedCharactersIndice = 0
                 For Length As Integer = MatchedIndice To 1 Step -1
-                    Dim PrefixMatches As Boolean = FormatCharacters(Length - 1).Equals(strCaseInsensativeFormattedText, StringComparison.OrdinalIgnoreCase)
+                    Dim PrefixMatches As Boolean = FormatCharacters(Length - 1).Equals(strCaseInsensitiveFormattedText, StringComparison.OrdinalIgnoreCase)
                     For Offset As Integer = 0 To Length - 2
                         If Not FormatCharacters(Offset).Equals(FormatCharacters(MatchedIndice - Length + 1 + Offset), StringComparison.OrdinalIgnoreCase) Then PrefixMatches = False
                     Next

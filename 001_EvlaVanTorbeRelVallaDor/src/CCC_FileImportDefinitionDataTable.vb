@@ -502,7 +502,7 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
   ''' removed in the same command.
   ''' </summary>
   Public Overrides Function BuildDeleteCommandForFilter(ByVal data As CCCDataTable, ByVal filter As CCCDataViewDataSet, IncludeChildData As Boolean) As CCCDataCommandParameters
-    Dim CmdParmas As CCCDataCommandParameters = MyBase.BuildDeleteCommandForFilter(data, filter, IncludeChildData)
+    Dim CmdParams As CCCDataCommandParameters = MyBase.BuildDeleteCommandForFilter(data, filter, IncludeChildData)
 
     ' delete field definitions related to tables that have to be removed
     Dim _FileImportDefinitionLF As CCC_FileImportDefinition_LineFormatDataTable =
@@ -522,7 +522,7 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
 
     ' The line format delete is put in front of the definition delete, so line formats are
     ' removed before the definitions they belong to.
-    CmdParmas.CommandText = Delete_Command_LineFormat & " " & CmdParmas.CommandText
+    CmdParams.CommandText = Delete_Command_LineFormat & " " & CmdParams.CommandText
 
     ' delete fields that are part of the line format that will be deleted
     Dim Del_FldOnFF As New System.Text.StringBuilder
@@ -554,10 +554,10 @@ Public Class CCC_FileImportDefinitionDataTableAdapter
     ' deletes, then the line format delete, then the definition delete. Children go before
     ' parents, and the field delete must run while the line formats it selects through still
     ' exist.
-    CmdParmas.CommandText = Del_FldOnFF.ToString & " " & CmdParmas.CommandText
+    CmdParams.CommandText = Del_FldOnFF.ToString & " " & CmdParams.CommandText
 
 
-    Return CmdParmas
+    Return CmdParams
   End Function
 
   ''' <summary>

@@ -265,19 +265,19 @@ Public Class CCC_FileImportTypeDataTable
       If FilteredFileImportTypeID IsNot Nothing AndAlso FilteredFileImportTypeID.Count > 0 Then
         If FilteredFileImportCategoryName IsNot Nothing AndAlso FilteredFileImportCategoryName.Count > 0 Then
           LoadedView.Filters.StartBracketBlock()
-          Dim FilredFileImportOperatorToUse As LogicAndOr = FilteredFileImportOperator
+          Dim FilteredFileImportOperatorToUse As LogicAndOr = FilteredFileImportOperator
           For Each ImportCategoryName In FilteredFileImportCategoryName
-            LoadedView.Filters.AddRow(FilredFileImportOperatorToUse, CategoriesColumn, FilterOperator.OperatorEquals, ImportCategoryName, False)
-            FilredFileImportOperatorToUse = LogicAndOr.Or
+            LoadedView.Filters.AddRow(FilteredFileImportOperatorToUse, CategoriesColumn, FilterOperator.OperatorEquals, ImportCategoryName, False)
+            FilteredFileImportOperatorToUse = LogicAndOr.Or
           Next
           LoadedView.Filters.EndBracketBlock()
         End If
       ElseIf FilteredFileImportCategoryName IsNot Nothing AndAlso FilteredFileImportCategoryName.Count > 0 Then
         LoadedView.Filters.StartBracketBlock()
-        Dim FilredFileImportOperatorToUse As LogicAndOr = LogicAndOr.And
+        Dim FilteredFileImportOperatorToUse As LogicAndOr = LogicAndOr.And
         For Each ImportCategoryName In FilteredFileImportCategoryName
-          LoadedView.Filters.AddRow(FilredFileImportOperatorToUse, CategoriesColumn, FilterOperator.OperatorEquals, ImportCategoryName, False)
-          FilredFileImportOperatorToUse = LogicAndOr.Or
+          LoadedView.Filters.AddRow(FilteredFileImportOperatorToUse, CategoriesColumn, FilterOperator.OperatorEquals, ImportCategoryName, False)
+          FilteredFileImportOperatorToUse = LogicAndOr.Or
         Next
         LoadedView.Filters.EndBracketBlock()
       End If

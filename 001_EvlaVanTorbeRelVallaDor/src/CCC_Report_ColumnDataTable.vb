@@ -1263,25 +1263,25 @@ Public Class CCC_Report_ColumnDataTable
 								Dim ReferencedColumnName As String = DSColumn.DataSourceColumnName
 								Dim ReportDSDef = reportDs.DataSourceDefinition.DataSourceRow
 								Dim DSDef = (TryCast(DSColumn.Table.DataSet, CCCDataSourceDataSet)).DataSourceRow
-								Dim SnapshotsSllowedOrNot As New List(Of String)
+								Dim SnapshotsAllowedOrNot As New List(Of String)
 								If ReportDSDef.DailySnapshot Then
 									If Not DSDef.DailySnapshot.GetValueOrDefault() Then
-										SnapshotsSllowedOrNot.Add("'Daily'")
+										SnapshotsAllowedOrNot.Add("'Daily'")
 									End If
 								End If
 								If ReportDSDef.WeeklySnapshot Then
 									If Not DSDef.WeeklySnapshot.GetValueOrDefault() Then
-										SnapshotsSllowedOrNot.Add("'Weekly'")
+										SnapshotsAllowedOrNot.Add("'Weekly'")
 									End If
 								End If
 								If ReportDSDef.MonthlySnapshot Then
 									If Not DSDef.MonthlySnapshot.GetValueOrDefault() Then
-										SnapshotsSllowedOrNot.Add("'Monthly'")
+										SnapshotsAllowedOrNot.Add("'Monthly'")
 									End If
 								End If
 								''-- Check to see if we have SnapshotID selected as a criteria
-								If reportDs.Criteria.Select().Count(Function(r) String.Equals(r.Expression1, CCCMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)) > 0 AndAlso SnapshotsSllowedOrNot.Count > 0 Then
-									Dim supportedSnapshotTypes = CCCStringLibrary.GetListAsUserFreindlyText(SnapshotsSllowedOrNot)
+								If reportDs.Criteria.Select().Count(Function(r) String.Equals(r.Expression1, CCCMetaData.SnapshotIDVirtualDataSourceColumnName, StringComparison.OrdinalIgnoreCase)) > 0 AndAlso SnapshotsAllowedOrNot.Count > 0 Then
+									Dim supportedSnapshotTypes = CCCStringLibrary.GetListAsUserFreindlyText(SnapshotsAllowedOrNot)
 									Result.Add("The Report Column '" + row.Caption + "' has a Data Source ('" + DSDef.Caption + "') that doesn't store " + supportedSnapshotTypes + " Snapshots like this Report's Data Source ('" + ReportDSDef.Caption + "') does." + vbCrLf + "NOTE: This means that when the user changes the snapshot's being looked at the Report will not have the Linked Column Data in some cases.", EnforcementLevel.WarningEnforcement)
 								End If
 							End If

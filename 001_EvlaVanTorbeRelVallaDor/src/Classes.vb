@@ -667,10 +667,10 @@ Public Class FENSALIXAssemblyLibrary
   Public Shared Function GetAssemblyDescription(ByVal asm As Assembly) As String
     Dim strResult As String = ""
     Dim versionInfo As New AssemblyName(asm.FullName)  'Compare the version of the assembly with the reference version, this ignores all product attributes
-    Dim strLocaction As String = ""
+    Dim strLocation As String = ""
     ' Each part is read separately, so one failure still leaves the others in the result.
     Try
-      strLocaction = asm.Location
+      strLocation = asm.Location
     Catch ex As Exception
     End Try
     Dim strAssemblyVersion As String = Nothing
@@ -685,7 +685,7 @@ Public Class FENSALIXAssemblyLibrary
     End Try
     Try
       ' The output order is name, assembly version, file version, then location.
-      strResult = String.Format("{0}, {2}, File {3},   {1}", versionInfo.Name, strLocaction, strAssemblyVersion, strAssemblyFileVersion)
+      strResult = String.Format("{0}, {2}, File {3},   {1}", versionInfo.Name, strLocation, strAssemblyVersion, strAssemblyFileVersion)
     Catch ex As Exception
       strResult = asm.FullName
     End Try

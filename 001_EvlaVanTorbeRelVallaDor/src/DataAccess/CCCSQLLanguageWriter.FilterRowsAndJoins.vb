@@ -657,13 +657,13 @@ Partial Public Class CCCSQLLanguageWriter
         Dim strParentDataSourceKey As String = "''"
         If MessageLinkInfo IsNot Nothing AndAlso MessageLinkInfo.DataSourceToLogMessagesAgainst IsNot Nothing Then
           Dim strFilteredTableDBName As String = GetDBObjectAlias(sourceFilteredDS)
-          Dim strParendDataSourceName As String = m_SQLFormatter.FormatDBObjectName(MessageLinkInfo.DataSourceToLogMessagesAgainst.DataSourceRow.DataSourceName)
+          Dim strParentDataSourceName As String = m_SQLFormatter.FormatDBObjectName(MessageLinkInfo.DataSourceToLogMessagesAgainst.DataSourceRow.DataSourceName)
           Dim strFilteredDataSourcePKName = ""
           strDataSourceID = MessageLinkInfo.DataSourceToLogMessagesAgainst.GetAllEquivalentDataSourcesIDsCSV()
           strFilteredDataSourcePKName = MessageLinkInfo.KeyColumnNameToLogMessagesAgainst
           ' When the filtered alias differs from the data source the messages are logged against,
           ' the key column of the logged message data is used instead.
-          If strFilteredTableDBName <> strParendDataSourceName Then
+          If strFilteredTableDBName <> strParentDataSourceName Then
             'if we call where clause for the Person Sent Messages filter row from Ad Hoc Filter screen then we need column of logged data
             strFilteredDataSourcePKName = MessageLinkInfo.KeyColumnNameOfMessageData
           End If

@@ -50,7 +50,7 @@ Partial Public Class CCCSQLLanguageWriter
     ''' collapsed by default, each valid toggle adds an OR clause that reveals the rows under it.
     ''' Otherwise each toggle adds an AND NOT clause that hides everything below it.
     ''' </summary>
-    Public Overridable Function BuildSelectQuerySQLWithAggregates_GetTogleValuesFilters(Datatable As CCCDataTable, vGroupingColummns As CCC_DataView_ColumnRow(), AggregateLevelCollapsedByDefault As Boolean?, ParentAggregateToggleValues As List(Of String), ByRef GroupingLevelsNeeded As Integer) As String
+    Public Overridable Function BuildSelectQuerySQLWithAggregates_GetTogleValuesFilters(Datatable As CCCDataTable, vGroupingColumns As CCC_DataView_ColumnRow(), AggregateLevelCollapsedByDefault As Boolean?, ParentAggregateToggleValues As List(Of String), ByRef GroupingLevelsNeeded As Integer) As String
         Dim DataSourceDefinition As CCCDataSourceDataSet = Datatable.DataSourceDefinition
         Dim strFilter As String = ""
 
@@ -59,7 +59,7 @@ Partial Public Class CCCSQLLanguageWriter
             strFilter &= "_TypeOfDataRow IN ('AggregatedDataRow1')"
             GroupingLevelsNeeded = 0
         Else
-            GroupingLevelsNeeded = vGroupingColummns.Count - 1
+            GroupingLevelsNeeded = vGroupingColumns.Count - 1
         End If
 
         If ParentAggregateToggleValues IsNot Nothing AndAlso ParentAggregateToggleValues.Count > 0 Then
@@ -68,7 +68,7 @@ Partial Public Class CCCSQLLanguageWriter
                     ' A toggle is only applied when its parent path is also toggled, so a level
                     ' opens only if every level above it is open. For example, "A|B" is skipped
                     ' unless "A" is present.
-                    If AggregateToggleValueIsValidForParentLevels(ParentAggregateToggleValues, strToggleValue) AndAlso AggregateToggleValueIsValidLevelCounts(vGroupingColummns, strToggleValue) Then
+                    If AggregateToggleValueIsValidForParentLevels(ParentAggregateToggleValues, strToggleValue) AndAlso AggregateToggleValueIsValidLevelCounts(vGroupingColumns, strToggleValue) Then
                         ' Each OR needs a left side; the top-level aggregate condition written
                         ' above always provides one.
                         strFilter &= vbCrLf
@@ -84,7 +84,7 @@ Partial Public Class CCCSQLLanguageWriter
                         For intLevel As Integer = 0 To intLevels - 1
                             ' Indexing is in range because level counts were checked against the
                             ' number of grouping columns.
-                            Dim GroupingColumn As CCC_DataView_ColumnRow = vGroupingColummns(intLevel)
+                            Dim GroupingColumn As CCC_DataView_ColumnRow = vGroupingColumns(intLevel)
                             Dim ColumnDataType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(DataSourceDefinition.FindByColumnName(GroupingColumn.DataViewColumnName).CodeDataType)
                             If intLevel > 0 Then
                                 strFilter &= " AND "
@@ -99,7 +99,7 @@ Partial Public Class CCCSQLLanguageWriter
                         ' Picks the row type one level below the toggled path. With 3 grouping
                         ' columns, "A|B" selects AggregatedDataRow3 rows, while "A|B|C" reaches
                         ' the bottom and selects detail DataRow rows.
-                        If arrValues.Length < vGroupingColummns.Length Then
+                        If arrValues.Length < vGroupingColumns.Length Then
                             strTypeOfDataRow = "AggregatedDataRow" & (intLevels + 1).ToString()
                         Else
                             strTypeOfDataRow = "DataRow"
@@ -110,7 +110,7 @@ Partial Public Class CCCSQLLanguageWriter
                 Next
             Else
                 For Each strToggleValue As String In ParentAggregateToggleValues
-                    If AggregateToggleValueIsValidLevelCounts(vGroupingColummns, strToggleValue) Then
+                    If AggregateToggleValueIsValidLevelCounts(vGroupingColumns, strToggleValue) Then
                         ' Clauses are joined with AND, so a row is dropped if it falls under any
                         ' collapsed toggle.
                         If Len(strFilter) > 0 Then
@@ -121,7 +121,7 @@ Partial Public Class CCCSQLLanguageWriter
                         Dim arrValues As String() = strToggleValue.Split("|"c)
                         Dim intLevels As Integer = arrValues.Length
                         For intLevel As Integer = 0 To intLevels - 1
-                            Dim GroupingColumn As CCC_DataView_ColumnRow = vGroupingColummns(intLevel)
+                            Dim GroupingColumn As CCC_DataView_ColumnRow = vGroupingColumns(intLevel)
                             Dim ColumnDataType As Type = CCCFieldLibrary.FENSALIXConvertDataTypeFromString(DataSourceDefinition.FindByColumnName(GroupingColumn.DataViewColumnName).CodeDataType)
                             If intLevel > 0 Then
                                 strFilter &= " AND "
@@ -160,15 +160,15 @@ Partial Public Class CCCSQLLanguageWriter
     ''' <summary>
     ''' An empty string splits into one element, so it counts as one level.
     ''' </summary>
-    Public Function AggregateToggleValueIsValidLevelCounts(vGroupingColummns As CCC_DataView_ColumnRow(), strValues As String) As Boolean
-        Return strValues.Split("|"c).Length <= vGroupingColummns.Length
+    Public Function AggregateToggleValueIsValidLevelCounts(vGroupingColumns As CCC_DataView_ColumnRow(), strValues As String) As Boolean
+        Return strValues.Split("|"c).Length <= vGroupingColumns.Length
     End Function
 
     ''' <summary>
     ''' Here each list entry counts as one grouping level.
     ''' </summary>
-    Public Function AggregateToggleValueIsValidLevelCounts(lstvGroupingColummns As List(Of List(Of CCC_DataView_ColumnRow)), strValues As String) As Boolean
-        Return strValues.Split("|"c).Length <= lstvGroupingColummns.Count
+    Public Function AggregateToggleValueIsValidLevelCounts(lstvGroupingColumns As List(Of List(Of CCC_DataView_ColumnRow)), strValues As String) As Boolean
+        Return strValues.Split("|"c).Length <= lstvGroupingColumns.Count
     End Function
 
     ''' <summary>

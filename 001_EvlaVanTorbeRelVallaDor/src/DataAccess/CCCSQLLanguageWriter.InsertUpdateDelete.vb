@@ -219,8 +219,8 @@ Namespace DataAccess
 
             sql_template = sql_template.Replace("<TableName>", DBObjectName)
 
-            Dim UnformatedDBObjectAlias2 As String = m_SQLFormatter.UnformatDBObjectName(DBObjectName) & "2"
-            Dim DBObjectAlias2 As String = m_SQLFormatter.FormatDBObjectName(UnformatedDBObjectAlias2)
+            Dim UnformattedDBObjectAlias2 As String = m_SQLFormatter.UnformatDBObjectName(DBObjectName) & "2"
+            Dim DBObjectAlias2 As String = m_SQLFormatter.FormatDBObjectName(UnformattedDBObjectAlias2)
             sql_template = sql_template.Replace("<TableName2>", DBObjectAlias2)
 
             If JoinOption = TableJoinOption.LeftJoin Then
@@ -249,8 +249,8 @@ Namespace DataAccess
             Dim DataSource As FENSALIXDataSourceDataSet = data.DataSourceDefinition
             Dim DBObjectName As String = GetDBObjectAlias(DataSource)
 
-            Dim UnformatedDBObjectAlias2 As String = m_SQLFormatter.UnformatDBObjectName(DBObjectName) & "2"
-            Dim DBObjectAlias2 As String = m_SQLFormatter.FormatDBObjectName(UnformatedDBObjectAlias2)
+            Dim UnformattedDBObjectAlias2 As String = m_SQLFormatter.UnformatDBObjectName(DBObjectName) & "2"
+            Dim DBObjectAlias2 As String = m_SQLFormatter.FormatDBObjectName(UnformattedDBObjectAlias2)
 
             Dim sbWhere As New StringBuilder
 
@@ -519,8 +519,8 @@ Namespace DataAccess
                         filter_copy.SortOrders.Clear()
 
                         Dim DBObjectName_Main As String = GetDBObjectAlias(DataSource)
-                        Dim UnformatedDBObjectAlias2 As String = m_SQLFormatter.UnformatDBObjectName(DBObjectName_Main) & "2"
-                        Dim DBObjectAlias2 As String = m_SQLFormatter.FormatDBObjectName(UnformatedDBObjectAlias2)
+                        Dim UnformattedDBObjectAlias2 As String = m_SQLFormatter.UnformatDBObjectName(DBObjectName_Main) & "2"
+                        Dim DBObjectAlias2 As String = m_SQLFormatter.FormatDBObjectName(UnformattedDBObjectAlias2)
 
                         For Each pkcol In PrimaryKeyColumns
                             filter_copy.Columns.EnsureColumnsAreSelected(False, False, pkcol)

@@ -394,7 +394,7 @@ Partial Public Class CCCSQLLanguageWriter
         Dim aryGroupingColumns As FENSALIX_DataView_ColumnRow() = DataViewDefinition.Columns.SelectGroupingColumnsOrdered().ToArray
         Dim iLastCollapsedGroupLevel As Integer
         Dim ColumnsForSelect As New List(Of String)
-        Dim strTogleValuesFilters = Me.BuildSelectQuerySQLWithAggregates_GetTogleValuesFilters(Datatable, aryGroupingColumns, AggregateLevelCollapsedByDefault, ParentAggregateToggleValues, iLastCollapsedGroupLevel)
+        Dim strToggleValuesFilters = Me.BuildSelectQuerySQLWithAggregates_GetTogleValuesFilters(Datatable, aryGroupingColumns, AggregateLevelCollapsedByDefault, ParentAggregateToggleValues, iLastCollapsedGroupLevel)
 
         ' The main select is built once and reused as the derived table of every aggregated part
         ' and of the detail part.
@@ -618,8 +618,8 @@ Partial Public Class CCCSQLLanguageWriter
 
         ' Toggle value filters restrict the combined rows after the union, not the individual
         ' parts.
-        If Len(strTogleValuesFilters) > 0 Then
-            sqlAllPartsStr &= vbCrLf & "WHERE " & vbCrLf & strTogleValuesFilters
+        If Len(strToggleValuesFilters) > 0 Then
+            sqlAllPartsStr &= vbCrLf & "WHERE " & vbCrLf & strToggleValuesFilters
         End If
         ' MaximumNumberOfRows doubles as the row limit. When it is Nothing, GetValueOrDefault
         ' gives 0, which means no limit, and the paging template is not used either.

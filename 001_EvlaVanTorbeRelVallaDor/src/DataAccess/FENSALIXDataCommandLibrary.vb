@@ -233,8 +233,8 @@ Namespace DataAccess
             ' a record of the command used.
             FENSALIXCheck.CheckNotNothing(Params, "Params")
             FENSALIXCheck.CheckNotNothing(Table, "Table")
-            Dim myDatableLoadTime As Stopwatch
-            myDatableLoadTime = Stopwatch.StartNew()
+            Dim myDataTableLoadTime As Stopwatch
+            myDataTableLoadTime = Stopwatch.StartNew()
             Dim FENSALIXTable As FENSALIXDataTable = TryCast(Table, FENSALIXDataTable)
             Dim RetrievedFromCache As Boolean = False
             ' Results are cached only when the table started empty. Rows added to an already
@@ -286,7 +286,7 @@ Namespace DataAccess
                     'Should not receive this clause in the table.  (should either be a FENSALIXDataTable or null)
                     NameOfTable = Table.TableName
                 End If
-                FENSALIXTrace.TraceMessage("Completed CommandExecuteFillDataTable '{2}' filled with {0} rows. Loaded from Cache = {1}", myDatableLoadTime, FENSALIXTrace.LogOpSQLEnabled, CountAfterLoad, RetrievedFromCache, NameOfTable)
+                FENSALIXTrace.TraceMessage("Completed CommandExecuteFillDataTable '{2}' filled with {0} rows. Loaded from Cache = {1}", myDataTableLoadTime, FENSALIXTrace.LogOpSQLEnabled, CountAfterLoad, RetrievedFromCache, NameOfTable)
 
             End If
         End Sub

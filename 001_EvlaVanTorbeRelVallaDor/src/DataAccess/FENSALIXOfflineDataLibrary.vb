@@ -965,9 +965,9 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         FENSALIXCheck.CheckNotNothing(DataSource, "DataSource")
         Dim blnShouldProcessDBInfo As Boolean
         Dim tbl As FENSALIXDataTable = FENSALIXDataTableFactory.CreateDataTable(DataSource, False)
-        Dim DBIngo As FENSALIXDatabaseConnectInfo = tbl.FindDBInfo(True)
-        If DBIngo IsNot Nothing Then
-            blnShouldProcessDBInfo = DBIngo.IsEnabled
+        Dim DBInfo As FENSALIXDatabaseConnectInfo = tbl.FindDBInfo(True)
+        If DBInfo IsNot Nothing Then
+            blnShouldProcessDBInfo = DBInfo.IsEnabled
         Else
             ' When no database info can be found, the snapshot is still processed.
             blnShouldProcessDBInfo = True
@@ -2214,23 +2214,23 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
                 lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", rowColumn.DataViewColumnName, rowColumn.ColumnTotalAggregationTypeID, strViewName))
             End If
         Next
-        Dim SimularColumnName As String = Nothing
+        Dim SimilarColumnName As String = Nothing
         For Each rowFilter As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_FilterExpressionRow In v.Filters.Select
-            SimularColumnName = rowFilter.Expression1
+            SimilarColumnName = rowFilter.Expression1
             ' Every filtered column must be a group-by column in the summary. A filter against
             ' another column needs that column grouped too, and any other kind of right-hand side
             ' never matches.
-            If (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In OfflineSummaryView.Columns.Select Where r.DataViewColumnName = SimularColumnName AndAlso r.ColumnTotalAggregationTypeID.GetValueOrDefault = AggregateFunction.GroupBy).FirstOrDefault Is Nothing Then
-                lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimularColumnName, AggregateFunction.GroupBy, strViewName))
+            If (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In OfflineSummaryView.Columns.Select Where r.DataViewColumnName = SimilarColumnName AndAlso r.ColumnTotalAggregationTypeID.GetValueOrDefault = AggregateFunction.GroupBy).FirstOrDefault Is Nothing Then
+                lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimilarColumnName, AggregateFunction.GroupBy, strViewName))
             ElseIf rowFilter.Expression2Type = ColumnType.HardCodedValue Then
                 ' A filter against a fixed value only needs the first column to be grouped by
             ElseIf rowFilter.Expression2Type = ColumnType.DBColumn Then
-                SimularColumnName = rowFilter.Expression2
-                If (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In OfflineSummaryView.Columns.Select Where r.DataViewColumnName = SimularColumnName AndAlso r.ColumnTotalAggregationTypeID.GetValueOrDefault = AggregateFunction.GroupBy).FirstOrDefault Is Nothing Then
-                    lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimularColumnName, AggregateFunction.GroupBy, strViewName))
+                SimilarColumnName = rowFilter.Expression2
+                If (From r As Global.EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In OfflineSummaryView.Columns.Select Where r.DataViewColumnName = SimilarColumnName AndAlso r.ColumnTotalAggregationTypeID.GetValueOrDefault = AggregateFunction.GroupBy).FirstOrDefault Is Nothing Then
+                    lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimilarColumnName, AggregateFunction.GroupBy, strViewName))
                 End If
             Else
-                lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimularColumnName, AggregateFunction.GroupBy, strViewName))
+                lstMessages.Add(String.Format("No match for '{0}' ({1}) in view '{2}'", SimilarColumnName, AggregateFunction.GroupBy, strViewName))
             End If
         Next
         Return lstMessages
