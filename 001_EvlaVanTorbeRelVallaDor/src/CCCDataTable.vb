@@ -3422,8 +3422,7 @@ Public Class CCCDataTable
     Public Overridable Function GetDistinctOf(ByVal column As CCCDataColumn) As List(Of Object)
         ' Distinct compares the boxed values with Object.Equals, so all DBNull values collapse
         ' into one entry.
-        Dim lst As List(Of Object) = Me.AsEnumerable.Select(Function(s) s(column)).Distinct.ToList
-        Return lst
+        Return Me.AsEnumerable.Select(Function(s) s(column)).Distinct.ToList
     End Function
 
     Public Overridable Function GetEventColumnName(ByVal ColumnName As String) As String

@@ -40,8 +40,7 @@ Public Class CCCRDLReportLoader
 
 #Region "Create Report Viewer"
     Private Function CreateReportViewerHelper() As CCCbaseReportViewerHelper
-        Dim ReportViewerHelper As CCCbaseReportViewerHelper = FENSALIXObjectFactory.CreateObject(Of CCCbaseReportViewerHelper)(ReportViewHelperTypeName, AssemblyType.Unspecified, Me)
-        Return ReportViewerHelper
+        Return FENSALIXObjectFactory.CreateObject(Of CCCbaseReportViewerHelper)(ReportViewHelperTypeName, AssemblyType.Unspecified, Me)
     End Function
 
     ''' <summary>

@@ -323,8 +323,7 @@ Public Class CCCSQLErrorFormatter
         ' The table caption fills the first slot. With table caption "Contact Phone" and
         ' column caption "Extension" this gives "The Contact Phone field 'Extension' cannot be
         ' blank."
-        Dim newMessage As String = String.Format("The {1} field '{0}' cannot be blank.", fieldcaption, DataSourceDefinition.DataSourceRow.Caption)
-        Return newMessage
+        Return String.Format("The {1} field '{0}' cannot be blank.", fieldcaption, DataSourceDefinition.DataSourceRow.Caption)
     End Function
     ''' <summary>
     ''' Finds a unique index by name only, in any table. Columns come back in key order. Quotes

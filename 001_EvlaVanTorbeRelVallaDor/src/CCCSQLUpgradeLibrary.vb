@@ -663,8 +663,7 @@ CREATE TABLE `" & VersionTableName & "` (
         End If
 
         ' Arguments are passed as major, minor, Build, then Revision.
-        Dim v As CCCVersion = New CCCVersion(MajorVersion, MinorVersion, Build.GetValueOrDefault(), Revision.GetValueOrDefault())
-        Return v
+        Return New CCCVersion(MajorVersion, MinorVersion, Build.GetValueOrDefault(), Revision.GetValueOrDefault())
     End Function
 
     Public Shared Sub ExecSQLFromFiles(ByVal Folder As String,
@@ -1572,8 +1571,7 @@ CREATE TABLE `" & VersionTableName & "` (
         ' A leading "\" would make Path.Combine treat the tag as rooted and drop OriginalFile,
         ' so it is stripped.
         TagValue = CCCStringLibrary.EnsureStringIsNotEnclosed(TagValue, "\", "")
-        Dim FileOtherScript As String = System.IO.Path.Combine(OriginalFile, TagValue)
-        Return FileOtherScript
+        Return System.IO.Path.Combine(OriginalFile, TagValue)
     End Function
 
     ''' <summary>

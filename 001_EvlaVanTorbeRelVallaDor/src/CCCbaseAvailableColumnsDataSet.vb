@@ -231,8 +231,7 @@ Public MustInherit Class CCCbaseAvailableColumnsDataSet
     ''' </summary>
     Public Shared Function FindDataSourceColumnForAvailableColumn(ByVal AvailableCol As ICCCAvailableColumn, ByVal ds As FENSALIXDataSourceDataSet) As FENSALIX_DataSource_ColumnRow
         If TypeOf (AvailableCol) Is FENSALIX_DataSource_ColumnRow Then
-            Dim DSColumn As FENSALIX_DataSource_ColumnRow = DirectCast(AvailableCol, FENSALIX_DataSource_ColumnRow)
-            Return DSColumn
+            Return DirectCast(AvailableCol, FENSALIX_DataSource_ColumnRow)
         ElseIf TypeOf (AvailableCol) Is FENSALIX_Report_ColumnRow Then
             Dim RepColumn As FENSALIX_Report_ColumnRow = DirectCast(AvailableCol, FENSALIX_Report_ColumnRow)
 

@@ -662,8 +662,7 @@ Public Class CCCbaseRDL
             Dim strLinkedFilterDescriptionForReport As String = GetLinkedFilterDescriptionForReport()
 
             'Create the text which will be inserted into the header and footer (with any place-holders being substituted with the appropriate text values)
-            Dim strFooterPaperText As String = Report.GetNotesText(ReportRow.PaperLastPageNotes, strFilterDescriptionsForLowerFooter, strUserFilterDescriptionForReport, strCriteriaDescriptionForReport, strLinkedFilterDescriptionForReport)
-            Return strFooterPaperText
+            Return Report.GetNotesText(ReportRow.PaperLastPageNotes, strFilterDescriptionsForLowerFooter, strUserFilterDescriptionForReport, strCriteriaDescriptionForReport, strLinkedFilterDescriptionForReport)
         Else
             Return String.Empty
         End If

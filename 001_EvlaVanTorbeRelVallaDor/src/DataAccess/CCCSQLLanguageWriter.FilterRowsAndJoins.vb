@@ -109,8 +109,7 @@ Partial Public Class CCCSQLLanguageWriter
     End If
 
     ' A missing operator is passed on as the enum's default value.
-    Dim strWhereClause As String = GetWhereClause(Expression1, DBType, columnInfo, FilterOperator.GetValueOrDefault(), strValue2, Type2, strSourceDBObjectAlias)
-    Return strWhereClause
+    Return GetWhereClause(Expression1, DBType, columnInfo, FilterOperator.GetValueOrDefault(), strValue2, Type2, strSourceDBObjectAlias)
   End Function
 
   '''<summary>

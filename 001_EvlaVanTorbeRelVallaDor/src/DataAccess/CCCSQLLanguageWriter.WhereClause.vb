@@ -483,8 +483,7 @@ ContinueFunction:
       strGreaterThanCompare = m_SQLFormatter.FilterOperatorGetExpression(FilterOperator.OperatorGreaterThanOrEquals, Nothing)
       strLessThanCompare = m_SQLFormatter.FilterOperatorGetExpression(FilterOperator.OperatorLessThanOrEquals, Nothing)
 
-      Dim strResult As String = String.Format("{0}({1} {2} {3} AND {1} {4} {5})", strNotExpression, strColumnName, strGreaterThanCompare, strEqualCompare, strLessThanCompare, strEndOfDayCompare)
-      Return strResult
+      Return String.Format("{0}({1} {2} {3} AND {1} {4} {5})", strNotExpression, strColumnName, strGreaterThanCompare, strEqualCompare, strLessThanCompare, strEndOfDayCompare)
 
     End Function
 

@@ -2149,8 +2149,7 @@ Public Class FENSALIXOfflineDataLibrary : Inherits CCCbaseDataLibrary(Of FENSALI
         params.AddParameter("@DataSourceName", DataSourceName)
         params.AddParameter("@DataSourceColumnName", DataSourceColumnName)
         ' Returns whatever the schema view holds. Callers treat a blank result as "no override".
-        Dim strColumnType As String = DataCommandLibrary.CommandExecuteScalar(Of String)(params)
-        Return strColumnType
+        Return DataCommandLibrary.CommandExecuteScalar(Of String)(params)
     End Function
 
     Public Overridable Function FindOfflineAggregatedTableView(ByVal t As FENSALIXDataTable, ByVal v As FENSALIXDataViewDataSet) As FENSALIXDataViewDataSet
