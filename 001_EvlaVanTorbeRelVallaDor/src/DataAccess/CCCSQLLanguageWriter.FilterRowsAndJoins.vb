@@ -243,7 +243,7 @@ Partial Public Class CCCSQLLanguageWriter
           If sb.Length > 0 Then
             sb.Append(" AND ")
           End If
-          Dim strJoinTerm As String = BuildJoinClauseForLink_ColumnJoin(rowLinkToUse, CStr(strOrigAliasName), strPKColumnName, CStr(strLinkedDatasourceDBName), strPKColumnName)
+          Dim strJoinTerm As String = BuildJoinClauseForLink_ColumnJoin(rowLinkToUse, strOrigAliasName, strPKColumnName, strLinkedDatasourceDBName, strPKColumnName)
           sb.Append(strJoinTerm)
           dvSubQuery.Columns.EnsureColumnIsSelected(True, False, strPKColumnName)
 
@@ -328,7 +328,7 @@ Partial Public Class CCCSQLLanguageWriter
 
       ' if the link is against Virtual Data Source which by default has TenantID set to System.TenantID (TFS-36695)
       'we should use table's TenantID instead of System's
-      Dim strJoinTerm As String = BuildJoinClauseForLink_ColumnJoin(rowLink, CStr(ParentDataSourceName), strParent, CStr(ChildDataSourceName), strChild)
+      Dim strJoinTerm As String = BuildJoinClauseForLink_ColumnJoin(rowLink, ParentDataSourceName, strParent, ChildDataSourceName, strChild)
       sb.Append(strJoinTerm)
     Next
 

@@ -139,7 +139,7 @@ Namespace DataAccess
             ' blanks from defeating the equality and prefix tests.
             FieldName = String.Format("RTRIM(CAST({0} AS {1}))", FieldName, m_SQLFormatter.TypeNameForCastAsString)
 
-            Dim TextToSearch As String = CStr(rowExpr.Expression2)
+            Dim TextToSearch As String = rowExpr.Expression2
 
             'Remove any enclosed single quotes if present
             TextToSearch = Trim(TextToSearch)
