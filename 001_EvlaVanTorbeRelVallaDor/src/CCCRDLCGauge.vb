@@ -136,11 +136,11 @@ Public Class CCCRDLCGauge
             If LoadInDashboard Then
                 ' Same formula as GaugeHeight in WriteGauge but without the added 12.9033.
                 ' Example at height 9: 335.62.
-                HeightSoFar = CSng((TargetDashboardHeight - 0.33) * 38.71)
+                HeightSoFar = CSng((TargetDashboardHeight - 0.33) * CCCRDLLibrary.c_decPixelsPerCM)
 
             Else
                 ' ChartHeight must have a value here as well.
-                HeightSoFar = CSng(Report.ReportRow.ChartHeight.Value * 38.71D)
+                HeightSoFar = CSng(Report.ReportRow.ChartHeight.Value * CCCRDLLibrary.c_decPixelsPerCM)
             End If
             xmlblock.sngHeightSoFar = HeightSoFar
 
@@ -382,11 +382,11 @@ Public Class CCCRDLCGauge
         If LoadInDashboard Then
             ' Example with the default TargetDashboardHeight of 9: (9 - 0.33) * 38.71 =
             ' 335.62, plus 12.9033 (one third of 38.71), gives a GaugeHeight of about 348.52.
-            GaugeHeight = CSng(((TargetDashboardHeight - 0.33) * 38.71) + 12.903333333333332)
+            GaugeHeight = CSng(((TargetDashboardHeight - 0.33) * CCCRDLLibrary.c_decPixelsPerCM) + 12.903333333333332)
         Else
             ' ChartHeight must have a value here, because reading Value of an empty Nullable
             ' throws InvalidOperationException.
-            GaugeHeight = CSng((Me.ReportRow.ChartHeight.Value * 38.71D) + 12.903333333333333333333333333D)
+            GaugeHeight = CSng((Me.ReportRow.ChartHeight.Value * CCCRDLLibrary.c_decPixelsPerCM) + 12.903333333333333333333333333D)
         End If
 
         With xmlWriter

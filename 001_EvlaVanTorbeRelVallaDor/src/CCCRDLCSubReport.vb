@@ -569,13 +569,13 @@ Public Class CCCRDLCSubReport
                 ' <TablixColumn>
                 .WriteStartElement("TablixColumn")
                 ' <Width>' col_width' </Width>
-                .WriteElementString("Width", FormatMeasurementForRDL(CSng(indent * CDec(38.71))))
+                .WriteElementString("Width", FormatMeasurementForRDL(CSng(indent * CCCRDLLibrary.c_decPixelsPerCM)))
                 ' </TablixColumn>
                 .WriteEndElement()
 
                 ' <TablixColumn>
                 .WriteStartElement("TablixColumn")
-                .WriteElementString("Width", FormatMeasurementForRDL(ReportWidth - CSng(indent * CDec(38.71))))
+                .WriteElementString("Width", FormatMeasurementForRDL(ReportWidth - CSng(indent * CCCRDLLibrary.c_decPixelsPerCM)))
                 ' </TablixColumn>
                 .WriteEndElement()
             Else

@@ -169,7 +169,7 @@ Public Class CCCRDLChart
 			CCCRDLLibrary.WriteInvalidRDLDataRegionMessage(xmlblock, ReportWidth, "Chart", "No Chart Available - At least one Statistical Column must be selected")
 
 			'So the next data region is drawn in the right location
-			Dim sngChartHeight As Single = Me.Report.ReportRow.ChartHeight.Value * 38.71D
+			Dim sngChartHeight As Single = Me.Report.ReportRow.ChartHeight.Value * CCCRDLLibrary.c_decPixelsPerCM
 			xmlblock.sngHeightSoFar = sngChartHeight
 
 		End If
@@ -188,7 +188,7 @@ Public Class CCCRDLChart
 		Dim RDLWriter As XmlWriter = xmlblock.XmlWriter
 
 		'div100 by 2.54 by 10 to get cm from mm, then to get rdl all dimensions must be in cm, then time by 10 to make tenth of mm and /10 to move decimal point.
-		Dim Height As Single = ReportRow.ChartHeight.Value * 38.71D + 38.71D / 3
+		Dim Height As Single = ReportRow.ChartHeight.Value * CCCRDLLibrary.c_decPixelsPerCM + CCCRDLLibrary.c_decPixelsPerCM / 3
 
 		'Chart start tag
 		RDLWriter.WriteStartElement("Chart")
