@@ -2513,7 +2513,7 @@ Partial Public Class CCCRDLCTablix
                 End If
                 ' -16777216 equals &HFF000000, the value Color.Black.ToArgb returns. It is
                 ' used when no colour is set anywhere.
-                Dim TextColorBGR As Integer = -16777216
+                Dim TextColorBGR As Integer = CCCRDLLibrary.c_DefaultColour
 
                 If ReportColumn.TextFontColour.HasValue Then
                     TextColorBGR = CInt(ReportColumn.TextFontColour)
