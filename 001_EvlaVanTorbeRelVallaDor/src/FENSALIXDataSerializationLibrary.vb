@@ -18,15 +18,15 @@ Public Class FENSALIXDataSerializationLibrary
     ''' These control characters are not expected inside ordinary text. Changing any of them breaks
     ''' reading data written with the old value.
     ''' </summary>
-    Public Shared FieldDelimiter As Char = Convert.ToChar(CInt(31))
-    Public Shared CrLfReplacement As Char = Convert.ToChar(CInt(30))
-    Public Shared RecordSetDelimiter As String = Convert.ToChar(CInt(29))
+    Public Shared FieldDelimiter As Char = Convert.ToChar(31)
+    Public Shared CrLfReplacement As Char = Convert.ToChar(30)
+    Public Shared RecordSetDelimiter As String = Convert.ToChar(29)
     ''' <summary>
     ''' A field holding only NothingValue means null and one holding only EmptyValue means an empty
     ''' string or byte array, so the two stay distinct after a round trip.
     ''' </summary>
-    Public Shared NothingValue As String = Convert.ToChar(CInt(0))
-    Public Shared EmptyValue As String = Convert.ToChar(CInt(1))
+    Public Shared NothingValue As String = Convert.ToChar(0)
+    Public Shared EmptyValue As String = Convert.ToChar(1)
 
     Public Shared Sub WriteTableData(ByVal Writer As TextWriter, ByVal table As DataTable, ByVal IncludeSchemaInfo As Boolean, ByVal IncludeNonLoadedColumns As Boolean)
         WriteTableData(Writer, table, IncludeSchemaInfo, IncludeNonLoadedColumns, False)

@@ -16,6 +16,6 @@ End Sub
     End Sub
     Public Overrides Sub CustomDefaultValues(ByVal Row As FENSALIX_AzureAD_DataSourceRow)
         FENSALIXCheck.CheckNotNothing(Row, "Row")
-        Row.AutoCreate = New Nullable(Of Boolean)(CBool(CType(True, Boolean)))
+        Row.AutoCreate = New Nullable(Of Boolean)(True)
     End Sub
 End Class

@@ -181,7 +181,7 @@ Public Class FENSALIX_DataViewDataTable
                     Dim lViewContext As String = ""
                     ' Row can be Nothing here. Then lViewContext stays empty and no screen row is
                     ' added.
-                    If Not Row Is Nothing Then lViewContext = CStr(Row.ViewContext)
+                    If Not Row Is Nothing Then lViewContext = Row.ViewContext
                     ' The row's current ViewContext is added as a screen when the loaded list
                     ' lacks it, so the lookup can still show the stored value.
                     If lDataSourceID.HasValue AndAlso Len(lViewContext) > 0 AndAlso

@@ -75,14 +75,14 @@ Public Class FENSALIX_Reference_TextCaseDataTable
                     'This code is only executed the first time we come to this column.
                     Me.columnCaption.DataSourceColumnID = New Guid("470a29c5-a6b0-4ec5-8f1d-9b85230bdf46")
                     Me.columnCaption.ColumnType = ColumnType.DBColumn
-                    Me.columnCaption.DBIsRequired = New System.Nullable(Of Boolean)(CType(True, Boolean))
+                    Me.columnCaption.DBIsRequired = New System.Nullable(Of Boolean)(True)
                 End If
                 Me.columnTextCaseID = CType(Me.Columns("TextCaseID"), FENSALIXDataColumn)
                 If Not (Me.columnTextCaseID Is Nothing) Then
                     'This code is only executed the first time we come to this column.
                     Me.columnTextCaseID.DataSourceColumnID = New Guid("0d21f41a-ed5a-4d72-b965-afdede07f663")
                     Me.columnTextCaseID.ColumnType = ColumnType.DBColumn
-                    Me.columnTextCaseID.DBIsRequired = New System.Nullable(Of Boolean)(CType(True, Boolean))
+                    Me.columnTextCaseID.DBIsRequired = New System.Nullable(Of Boolean)(True)
                 End If
             End If
         End Sub
@@ -92,12 +92,12 @@ Public Class FENSALIX_Reference_TextCaseDataTable
 			Me.columnCaption = New FENSALIXDataColumn("Caption", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("470a29c5-a6b0-4ec5-8f1d-9b85230bdf46"))
 			Me.Columns.Add(Me.columnCaption)
 			Me.columnCaption.ColumnType = ColumnType.DBColumn
-			Me.columnCaption.DBIsRequired = New System.Nullable(Of Boolean)(CType(True,Boolean))
+			Me.columnCaption.DBIsRequired = New System.Nullable(Of Boolean)(True)
 			Me.columnCaption.MaxLength = 32
 			Me.columnTextCaseID = New FENSALIXDataColumn("TextCaseID", GetType(Byte), Nothing, System.Data.MappingType.Element, New guid("0d21f41a-ed5a-4d72-b965-afdede07f663"))
 			Me.Columns.Add(Me.columnTextCaseID)
 			Me.columnTextCaseID.ColumnType = ColumnType.DBColumn
-			Me.columnTextCaseID.DBIsRequired = New System.Nullable(Of Boolean)(CType(True,Boolean))
+			Me.columnTextCaseID.DBIsRequired = New System.Nullable(Of Boolean)(True)
 			Me.columnTextCaseID.AllowDBNull = false
 			Me.Constraints.Add(New UniqueConstraint("PK_FENSALIX_Reference_TextCase", New DataColumn() {Me.columnTextCaseID}, true))
 			Me.InitVars

@@ -26,7 +26,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Guid))(Me.GetItemData(Me.Table.ChildDataSourceIDColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ChildDataSourceIDColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChildDataSourceIDColumn, value)
 		End Set
 	End Property
 
@@ -35,7 +35,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ChildDataSourceLinkCaptionColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ChildDataSourceLinkCaptionColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChildDataSourceLinkCaptionColumn, value)
 		End Set
 	End Property
 
@@ -48,7 +48,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ChildKeyFieldsColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ChildKeyFieldsColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ChildKeyFieldsColumn, value)
 		End Set
 	End Property
 
@@ -57,7 +57,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Int32))(Me.GetItemData(Me.Table.CountOfMessagesColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.CountOfMessagesColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.CountOfMessagesColumn, value)
 		End Set
 	End Property
 
@@ -66,7 +66,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Guid))(Me.GetItemData(Me.Table.DataSourceIDColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.DataSourceIDColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.DataSourceIDColumn, value)
 		End Set
 	End Property
 
@@ -79,7 +79,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Guid))(Me.GetItemData(Me.Table.DataSourceLinkIDColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.DataSourceLinkIDColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.DataSourceLinkIDColumn, value)
 		End Set
 	End Property
 
@@ -88,7 +88,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.DataSourceNameColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.DataSourceNameColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.DataSourceNameColumn, value)
 		End Set
 	End Property
 
@@ -97,7 +97,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsChartColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsChartColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsChartColumn, value)
 		End Set
 	End Property
 
@@ -106,7 +106,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsDocumentColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsDocumentColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsDocumentColumn, value)
 		End Set
 	End Property
 
@@ -115,7 +115,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsEmailColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsEmailColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsEmailColumn, value)
 		End Set
 	End Property
 
@@ -124,7 +124,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsEnvelopeColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsEnvelopeColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsEnvelopeColumn, value)
 		End Set
 	End Property
 
@@ -133,7 +133,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsExportColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsExportColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsExportColumn, value)
 		End Set
 	End Property
 
@@ -142,7 +142,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsFixedColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsFixedColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsFixedColumn, value)
 		End Set
 	End Property
 
@@ -151,7 +151,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsGridColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsGridColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsGridColumn, value)
 		End Set
 	End Property
 
@@ -160,7 +160,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsLinkedToDataSourceScreensColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsLinkedToDataSourceScreensColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsLinkedToDataSourceScreensColumn, value)
 		End Set
 	End Property
 
@@ -173,7 +173,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsMessageColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsMessageColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsMessageColumn, value)
 		End Set
 	End Property
 
@@ -182,7 +182,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsNotificationColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsNotificationColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsNotificationColumn, value)
 		End Set
 	End Property
 
@@ -191,7 +191,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsPaperColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsPaperColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsPaperColumn, value)
 		End Set
 	End Property
 
@@ -200,7 +200,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsReportColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsReportColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsReportColumn, value)
 		End Set
 	End Property
 
@@ -209,7 +209,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsSMSColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsSMSColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsSMSColumn, value)
 		End Set
 	End Property
 
@@ -218,7 +218,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Boolean))(Me.GetItemData(Me.Table.IsTeamsColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.IsTeamsColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.IsTeamsColumn, value)
 		End Set
 	End Property
 
@@ -231,7 +231,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.LinkNameColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.LinkNameColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.LinkNameColumn, value)
 		End Set
 	End Property
 
@@ -240,7 +240,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Guid))(Me.GetItemData(Me.Table.ParentDataSourceIDColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ParentDataSourceIDColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ParentDataSourceIDColumn, value)
 		End Set
 	End Property
 
@@ -249,7 +249,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ParentDataSourceLinkCaptionColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ParentDataSourceLinkCaptionColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ParentDataSourceLinkCaptionColumn, value)
 		End Set
 	End Property
 
@@ -258,7 +258,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ParentKeyFieldsColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ParentKeyFieldsColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ParentKeyFieldsColumn, value)
 		End Set
 	End Property
 
@@ -270,7 +270,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Object)(Me.GetItemData(Me.Table.PrintableItemColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.PrintableItemColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.PrintableItemColumn, value)
 		End Set
 	End Property
 
@@ -288,7 +288,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Guid))(Me.GetItemData(Me.Table.ReportIDColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ReportIDColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportIDColumn, value)
 		End Set
 	End Property
 
@@ -297,7 +297,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of Guid))(Me.GetItemData(Me.Table.ReportIDToReplaceColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ReportIDToReplaceColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportIDToReplaceColumn, value)
 		End Set
 	End Property
 
@@ -310,7 +310,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ReportNameColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ReportNameColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportNameColumn, value)
 		End Set
 	End Property
 
@@ -319,7 +319,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of Nullable(Of ReportSource))(Me.GetItemData(Me.Table.ReportSourceIDColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ReportSourceIDColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ReportSourceIDColumn, value)
 		End Set
 	End Property
 
@@ -332,7 +332,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.ScreenContextColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.ScreenContextColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.ScreenContextColumn, value)
 		End Set
 	End Property
 
@@ -341,7 +341,7 @@ Public Class FENSALIX_vReportsWithDataSourceLinksRow
 			Return FENSALIXDataTypeConverter.Convert(Of String)(Me.GetItemData(Me.Table.TooltipColumn))
 		End Get
 		Set
-			FENSALIXDataSetLibrary.SetRowItemData(CType(Me, DataRow), Me.Table.TooltipColumn, value)
+			FENSALIXDataSetLibrary.SetRowItemData(Me, Me.Table.TooltipColumn, value)
 		End Set
 	End Property
 
