@@ -343,8 +343,7 @@ Public Class FENSALIXCompressionLibrary
         ' Drops exactly two characters, so this must stay in step with the length of
         ' m_CompressedStringHeader.
         StrCompressed = StrCompressed.Substring(2)
-        Dim Bytes As Byte() = Convert.FromBase64String(StrCompressed)
-        Return Bytes
+        Return Convert.FromBase64String(StrCompressed)
     End Function
 
 

@@ -384,8 +384,7 @@ Public Class FENSALIXConfiguredTaskDataSet
     ''' Currently always returns an empty list.
     ''' </summary>
     Public Shared Function ValidateTaskTrigger(ByVal rowTask As FENSALIX_Task_ConfiguredTaskRow) As FENSALIXBrokenRulesList
-        Dim ret As FENSALIXBrokenRulesList = FENSALIXObjectFactory.CreateObject(Of FENSALIXBrokenRulesList)()
-        Return ret
+        Return FENSALIXObjectFactory.CreateObject(Of FENSALIXBrokenRulesList)()
     End Function
 
     Public Shared Function ValidateTaskDataSource(ByVal rowTask As FENSALIX_Task_ConfiguredTaskRow) As FENSALIXBrokenRulesList

@@ -48,8 +48,7 @@ Public Class FENSALIXDataEncryption
         Dim DecMS As New MemoryStream(Message)
         Dim DecCS As New CryptoStream(DecMS, Sym.CreateDecryptor(), CryptoStreamMode.Read)
         Dim rdr As New StreamReader(DecCS)
-        Dim strData As String = rdr.ReadToEnd()
-        Return strData
+        Return rdr.ReadToEnd()
     End Function
 
     Public Shared Function Encrypt(ByVal StringToEncrypt As String) As String

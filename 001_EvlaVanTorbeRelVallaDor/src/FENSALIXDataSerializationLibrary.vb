@@ -390,8 +390,7 @@ Public Class FENSALIXDataSerializationLibrary
                 If b.Length = 0 Then
                     Return EmptyValue
                 Else
-                    Dim base64 As String = FENSALIXDataTypeConverter.Convert(Of String)(Value)
-                    Return base64
+                    Return FENSALIXDataTypeConverter.Convert(Of String)(Value)
                 End If
             End If
         End If

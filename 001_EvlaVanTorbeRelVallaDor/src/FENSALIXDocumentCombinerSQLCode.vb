@@ -18,8 +18,7 @@ Public Class FENSALIXDocumentCombinerSQLCode
     Public Shared Function RunQueryScalar(strQuery As String) As Object
         Dim objDCP As New FENSALIXDataCommandParameters(strQuery, DataAccess.CommandType.Text, "", Nothing)
         Dim Tmp As FENSALIXDocumentCombinerSQLCode = CreateInstance()
-        Dim objReturnValue As Object = Tmp.DataCommandLibrary.CommandExecuteScalar(objDCP)
-        Return objReturnValue
+        Return Tmp.DataCommandLibrary.CommandExecuteScalar(objDCP)
     End Function
 #End Region
 End Class

@@ -981,8 +981,7 @@ Public Class FENSALIXFieldLibrary
 					Return 0
 
 				Else
-					Dim NumDecimals As Integer = Format.Substring(PointIndex + 1).Length
-					Return NumDecimals
+					Return Format.Substring(PointIndex + 1).Length
 
 				End If
 			End If

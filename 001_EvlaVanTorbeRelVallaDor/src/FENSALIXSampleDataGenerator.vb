@@ -83,8 +83,7 @@ Public Class FENSALIXSampleDataGenerator
     Public Function GetRandomNumber(Optional Min As Integer = 1, Optional Max As Integer = 100) As Integer
         Dim RandomSeed As Integer = GetRandomSeed()
         Dim rng As New System.Random(RandomSeed)
-        Dim RetVal As Integer = rng.Next(Min, Max)
-        Return RetVal
+        Return rng.Next(Min, Max)
     End Function
 
     Public Shared Function GetRandomValue(ColInfo As ICCCAvailableColumn, ColumnName As String, Type As Type) As Object

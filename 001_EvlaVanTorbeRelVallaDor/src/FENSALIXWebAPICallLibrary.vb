@@ -274,8 +274,7 @@ Public Class FENSALIXWebAPICallLibrary
             Dim response As HttpResponseMessage = MakeAPICall(request, False, Nothing)
 
             If response.StatusCode = HttpStatusCode.OK Then
-                Dim tok = FENSALIXWebAPICallLibrary.GetTokenFromResponse(response.Content.ReadAsStringAsync.Result)
-                Return tok
+                Return FENSALIXWebAPICallLibrary.GetTokenFromResponse(response.Content.ReadAsStringAsync.Result)
             Else
                 Return Nothing
             End If

@@ -117,8 +117,7 @@ Public Class FENSALIX_CategoryDataTable
 	End Function
 
 	Public Function CategoryNameExists(ByVal strCategoryName As String) As Boolean
-		Dim bln As Boolean = FindByCategoryName(strCategoryName).Length > 0
-		Return bln
+		Return FindByCategoryName(strCategoryName).Length > 0
 	End Function
 
 End Class

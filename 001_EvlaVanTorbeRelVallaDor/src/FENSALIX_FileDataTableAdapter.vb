@@ -312,8 +312,7 @@ Public Class FENSALIX_FileDataTableAdapter
       Return Response
    End Function
    Public Overridable Async Function DeleteFileFromAWS(row As FENSALIX_FileRow) As Task(Of AmazonWebServiceResponse)
-      Dim Response As DeleteObjectResponse = Await CCCAWSFileLibrary.GetInstance.DeleteObjectAsync(row)
-      Return Response
+      Return Await CCCAWSFileLibrary.GetInstance.DeleteObjectAsync(row)
    End Function
 
 #End Region

@@ -76,8 +76,7 @@ Public Class FENSALIX_FileImportDefinitionDataTable
    Public Shared Function FindImportDefinitionID(FileImportDefinitionName As String) As Guid?
       Dim DT As FENSALIX_FileImportDefinitionDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_FileImportDefinitionDataTable)()
       DT.UserProps = FENSALIXUserPropsHolder.CurrentUserProps
-      Dim ID As Guid? = DT.TableAdapter.DLookup(Of Guid?)(DT.FileImportDefinitionIDColumn, DT.FileImportDefinitionNameColumn, FileImportDefinitionName)
-      Return ID
+      Return DT.TableAdapter.DLookup(Of Guid?)(DT.FileImportDefinitionIDColumn, DT.FileImportDefinitionNameColumn, FileImportDefinitionName)
 
    End Function
    Public Shared Function DoesImportDefinitionExist(FileImportDefinitionID As Guid) As Boolean
@@ -86,8 +85,7 @@ Public Class FENSALIX_FileImportDefinitionDataTable
       ' exact ID exists.
       Dim ID As Guid? = DT.TableAdapter.DLookup(Of Guid?)(DT.FileImportDefinitionIDColumn,
                                                                 DT.FileImportDefinitionIDColumn, FileImportDefinitionID)
-      Dim Result = ID.HasValue
-      Return Result
+      Return ID.HasValue
    End Function
 
    Public Shared Function FindImportDefinitions(ImportTypeID As Guid) As FENSALIX_FileImportDefinitionDataTable
@@ -147,8 +145,7 @@ Public Class FENSALIX_FileImportDefinitionDataTable
    End Function
 
    Public Shared Function GetImportBehaviourDatatable() As FENSALIXDataTable
-      Dim dt = FENSALIX_FileImportDefinitionDataTableAdapter.GetImportBehaviourDatatable()
-      Return dt
+      Return FENSALIX_FileImportDefinitionDataTableAdapter.GetImportBehaviourDatatable()
    End Function
    Public Shared ReadOnly Property ImportBehaviourColumnName() As String
       Get

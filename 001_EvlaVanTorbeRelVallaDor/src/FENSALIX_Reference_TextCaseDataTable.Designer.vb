@@ -104,8 +104,7 @@ Public Class FENSALIX_Reference_TextCaseDataTable
 		End Sub
 		
 		Protected Overrides Function NewRowFromBuilder(ByVal builder As DataRowBuilder) As DataRow
-			Dim row As FENSALIX_Reference_TextCaseRow = New FENSALIX_Reference_TextCaseRow(builder)
-			Return row
+			Return New FENSALIX_Reference_TextCaseRow(builder)
 		End Function
 		
 		Public Function FindByTextCaseID(ByVal TextCaseID As Byte) As FENSALIX_Reference_TextCaseRow
