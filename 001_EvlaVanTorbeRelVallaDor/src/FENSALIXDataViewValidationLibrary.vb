@@ -50,7 +50,7 @@ Public Class FENSALIXDataViewValidationLibrary
             For Each ThisFilterRow In View.Filters
                 If Len(ThisFilterRow.Expression2) > 0 Then
                     FilterTypeID = ThisFilterRow.Expression2Type
-                    If FilterTypeID = 5 Then
+                    If FilterTypeID = ColumnType.SQLOnlyExpressionColumn Then
                         ' The expression is wrapped as a one-column SELECT so the checker sees a
                         ' whole statement. For example, "A + 1" becomes "SELECT A + 1 AS
                         ' [Expression Column] ". Only expressions whose Expression2Type is 5 are

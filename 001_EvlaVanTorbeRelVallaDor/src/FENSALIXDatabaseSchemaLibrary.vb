@@ -163,7 +163,7 @@ Public  Class FENSALIXDatabaseSchemaLibrary
 		' A schema is only loaded for provider type 0. For any other provider, a cache miss
 		' returns Nothing. When UseCachedSchema is False, a fresh schema is still loaded and
 		' then replaces the cached entry.
-		If schema Is Nothing AndAlso dbinfo.GetProviderType = 0 Then
+		If schema Is Nothing AndAlso dbinfo.GetProviderType = FENSALIXDatabaseConnectInfo.ProviderType.SQLServer Then
 			schema = New FENSALIXDatabaseSchemaDataSet
 			FillDBTable(schema.DBTables, TableName, dbinfo, True)
 

@@ -53,7 +53,7 @@ Public Class FENSALIXEnvelopeMessageWriter
         ' Checked once per data row, so a cancel takes effect between envelopes.
         If MessageDefinition IsNot Nothing Then MessageDefinition.CheckCancelCurrentReportOrMessage()
         Dim row As FENSALIX_EnvelopeRow = CType(MessageTable, FENSALIX_EnvelopeDataTable).NewRow(MessageDefinition, "", 1, "", PendingID, KeyValue, RowDescription, Me.UserViewForReportDataSource)
-        row.EnvelopeSendingStatusID = 0
+        row.EnvelopeSendingStatusID = EnvelopeMessageSendingStatus.Pending
 
         If Me.MessageDefinition.EnvelopeRecipients IsNot Nothing Then
             Dim listOfItems As String

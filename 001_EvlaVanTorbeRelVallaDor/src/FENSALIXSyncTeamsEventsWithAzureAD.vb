@@ -242,8 +242,8 @@ Public Class FENSALIXSyncTeamsEventsWithAzureAD
         ' The filter value is the source table's qualified first primary key column, not a
         ' literal. This makes the subquery correlated: it matches store rows that already hold
         ' this source row's key for this data source.
-        vEventNotExists.Filters.AddRow(0, tEventNotExists.RowPrimaryKeyValueColumn, 0, tmFilterColumnValue).Expression2Type = 5
-        vEventNotExists.Filters.AddRow(0, tEventNotExists.DataSourceIDColumn, 0, tblEvent.DataSourceID)
+        vEventNotExists.Filters.AddRow(LogicAndOr.And, tEventNotExists.RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, tmFilterColumnValue).Expression2Type = ColumnType.SQLOnlyExpressionColumn
+        vEventNotExists.Filters.AddRow(LogicAndOr.And, tEventNotExists.DataSourceIDColumn, FilterOperator.OperatorEquals, tblEvent.DataSourceID)
         vEventNotExists.IgnoreSortOrder = True
         Dim tmWhereNotExistsPart1 As String = tEventNotExists.TableAdapter.BuildSelectCommand(tEventNotExists, tEventNotExists.DataSourceDefinition, vEventNotExists, False, tEventNotExists.GetDBInfoDataWillComeFrom).CommandText
 
@@ -478,8 +478,8 @@ Public Class FENSALIXSyncTeamsEventsWithAzureAD
         vAttendeeNotExists.Columns.EnsureColumnsAreSelected(True, False, tAttendeeNotExists.RowPrimaryKeyValueColumn, tAttendeeNotExists.DataSourceIDColumn)
         Dim AttendeePrimaryKey = tblAttendee.PrimaryKey.FirstOrDefault().ColumnName
         Dim tmFilterColumnValue = SqlLanguageFormatter.FormatDBObjectName(tmTableAlias) & "." & SqlLanguageFormatter.FormatDBObjectName(AttendeePrimaryKey)
-        vAttendeeNotExists.Filters.AddRow(0, tAttendeeNotExists.RowPrimaryKeyValueColumn, 0, tmFilterColumnValue).Expression2Type = 5
-        vAttendeeNotExists.Filters.AddRow(0, tAttendeeNotExists.DataSourceIDColumn, 0, tblAttendee.DataSourceID)
+        vAttendeeNotExists.Filters.AddRow(LogicAndOr.And, tAttendeeNotExists.RowPrimaryKeyValueColumn, FilterOperator.OperatorEquals, tmFilterColumnValue).Expression2Type = ColumnType.SQLOnlyExpressionColumn
+        vAttendeeNotExists.Filters.AddRow(LogicAndOr.And, tAttendeeNotExists.DataSourceIDColumn, FilterOperator.OperatorEquals, tblAttendee.DataSourceID)
         vAttendeeNotExists.IgnoreSortOrder = True
         Dim tmWhereNotExistsResult1 = tAttendeeNotExists.TableAdapter.BuildSelectCommand(tAttendeeNotExists, tAttendeeNotExists.DataSourceDefinition, vAttendeeNotExists, False, tAttendeeNotExists.GetDBInfoDataWillComeFrom)
         Dim tmWhereNotExistsPart1 As String = tmWhereNotExistsResult1.CommandText

@@ -203,79 +203,79 @@ Public Class baseFENSALIX_Task_ScriptDefinitionDataTable
             columnCategories = Columns("Categories")
             If columnCategories IsNot Nothing Then
                 columnCategories.DataSourceColumnID = New System.Guid("b7063206-3bf6-4819-b340-2d8495306e4f")
-                columnCategories.ColumnType = 1
+                columnCategories.ColumnType = ColumnType.DBColumn
                 columnCategories.DBIsRequired = False
             End If
             columnCreatedBy = Columns("CreatedBy")
             If columnCreatedBy IsNot Nothing Then
                 columnCreatedBy.DataSourceColumnID = New System.Guid("9f6b9793-95b6-45ea-a384-d9e5ab263d81")
-                columnCreatedBy.ColumnType = 1
+                columnCreatedBy.ColumnType = ColumnType.DBColumn
                 columnCreatedBy.DBIsRequired = False
             End If
             columnCreatedDate = Columns("CreatedDate")
             If columnCreatedDate IsNot Nothing Then
                 columnCreatedDate.DataSourceColumnID = New System.Guid("12e0cf17-3e9d-4441-9a91-f55e11fd043d")
-                columnCreatedDate.ColumnType = 1
+                columnCreatedDate.ColumnType = ColumnType.DBColumn
                 columnCreatedDate.DBIsRequired = False
             End If
             columnDataSourceID = Columns("DataSourceID")
             If columnDataSourceID IsNot Nothing Then
                 columnDataSourceID.DataSourceColumnID = New System.Guid("f34ccdba-a434-4ed6-bc5a-a169a662f915")
-                columnDataSourceID.ColumnType = 1
+                columnDataSourceID.ColumnType = ColumnType.DBColumn
                 columnDataSourceID.DBIsRequired = False
             End If
             columnFilterDataViewID = Columns("FilterDataViewID")
             If columnFilterDataViewID IsNot Nothing Then
                 columnFilterDataViewID.DataSourceColumnID = New System.Guid("1681df32-f6e6-4920-9827-bc5887d9e32e")
-                columnFilterDataViewID.ColumnType = 1
+                columnFilterDataViewID.ColumnType = ColumnType.DBColumn
                 columnFilterDataViewID.DBIsRequired = False
             End If
             columnIsFixed = Columns("IsFixed")
             If columnIsFixed IsNot Nothing Then
                 columnIsFixed.DataSourceColumnID = New System.Guid("5715b28f-f133-4683-a49f-8eead2762e37")
-                columnIsFixed.ColumnType = 1
+                columnIsFixed.ColumnType = ColumnType.DBColumn
                 columnIsFixed.DBIsRequired = True
             End If
             columnLastModifiedBy = Columns("LastModifiedBy")
             If columnLastModifiedBy IsNot Nothing Then
                 columnLastModifiedBy.DataSourceColumnID = New System.Guid("83866c55-1d22-436b-bff0-3c7d6c4197af")
-                columnLastModifiedBy.ColumnType = 1
+                columnLastModifiedBy.ColumnType = ColumnType.DBColumn
                 columnLastModifiedBy.DBIsRequired = False
             End If
             columnLastModifiedDate = Columns("LastModifiedDate")
             If columnLastModifiedDate IsNot Nothing Then
                 columnLastModifiedDate.DataSourceColumnID = New System.Guid("9de91cc6-58b8-4fa3-9f5e-1106da114154")
-                columnLastModifiedDate.ColumnType = 1
+                columnLastModifiedDate.ColumnType = ColumnType.DBColumn
                 columnLastModifiedDate.DBIsRequired = False
             End If
             columnScriptDefinitionID = Columns("ScriptDefinitionID")
             If columnScriptDefinitionID IsNot Nothing Then
                 columnScriptDefinitionID.DataSourceColumnID = New System.Guid("d3787221-cd37-44fa-b4a8-15891aaf2783")
-                columnScriptDefinitionID.ColumnType = 1
+                columnScriptDefinitionID.ColumnType = ColumnType.DBColumn
                 columnScriptDefinitionID.DBIsRequired = True
             End If
             columnScriptName = Columns("ScriptName")
             If columnScriptName IsNot Nothing Then
                 columnScriptName.DataSourceColumnID = New System.Guid("04698fb7-a2e7-4618-9cee-eebcafcf12e3")
-                columnScriptName.ColumnType = 1
+                columnScriptName.ColumnType = ColumnType.DBColumn
                 columnScriptName.DBIsRequired = True
             End If
             columnScriptTemplate = Columns("ScriptTemplate")
             If columnScriptTemplate IsNot Nothing Then
                 columnScriptTemplate.DataSourceColumnID = New System.Guid("b5907c68-cc10-49fb-95ac-7ea659c81e27")
-                columnScriptTemplate.ColumnType = 1
+                columnScriptTemplate.ColumnType = ColumnType.DBColumn
                 columnScriptTemplate.DBIsRequired = True
             End If
             columnScriptType = Columns("ScriptType")
             If columnScriptType IsNot Nothing Then
                 columnScriptType.DataSourceColumnID = New System.Guid("d44460dd-a4a0-4c17-a2d8-e2c8f1e9f8b4")
-                columnScriptType.ColumnType = 5
+                columnScriptType.ColumnType = ColumnType.SQLOnlyExpressionColumn
                 columnScriptType.DBIsRequired = False
             End If
             columnScriptTypeID = Columns("ScriptTypeID")
             If columnScriptTypeID IsNot Nothing Then
                 columnScriptTypeID.DataSourceColumnID = New System.Guid("262409df-0146-4e75-b485-479a6231e6d7")
-                columnScriptTypeID.ColumnType = 1
+                columnScriptTypeID.ColumnType = ColumnType.DBColumn
                 columnScriptTypeID.DBIsRequired = True
             End If
         End If
@@ -285,61 +285,61 @@ Public Class baseFENSALIX_Task_ScriptDefinitionDataTable
         Me.CanRemoveColumnsNotNeeded = True
         columnCategories = New FENSALIXDataColumn("Categories", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("b7063206-3bf6-4819-b340-2d8495306e4f"))
         Columns.Add(columnCategories)
-        columnCategories.ColumnType = 1
+        columnCategories.ColumnType = ColumnType.DBColumn
         columnCategories.DBIsRequired = False
         columnCategories.MaxLength = 255
         columnCreatedBy = New FENSALIXDataColumn("CreatedBy", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("9f6b9793-95b6-45ea-a384-d9e5ab263d81"))
         Columns.Add(columnCreatedBy)
-        columnCreatedBy.ColumnType = 1
+        columnCreatedBy.ColumnType = ColumnType.DBColumn
         columnCreatedBy.DBIsRequired = False
         columnCreatedBy.MaxLength = 50
         columnCreatedDate = New FENSALIXDataColumn("CreatedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("12e0cf17-3e9d-4441-9a91-f55e11fd043d"))
         Columns.Add(columnCreatedDate)
-        columnCreatedDate.ColumnType = 1
+        columnCreatedDate.ColumnType = ColumnType.DBColumn
         columnCreatedDate.DBIsRequired = False
         columnDataSourceID = New FENSALIXDataColumn("DataSourceID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("f34ccdba-a434-4ed6-bc5a-a169a662f915"))
         Columns.Add(columnDataSourceID)
-        columnDataSourceID.ColumnType = 1
+        columnDataSourceID.ColumnType = ColumnType.DBColumn
         columnDataSourceID.DBIsRequired = False
         columnFilterDataViewID = New FENSALIXDataColumn("FilterDataViewID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("1681df32-f6e6-4920-9827-bc5887d9e32e"))
         Columns.Add(columnFilterDataViewID)
-        columnFilterDataViewID.ColumnType = 1
+        columnFilterDataViewID.ColumnType = ColumnType.DBColumn
         columnFilterDataViewID.DBIsRequired = False
         columnIsFixed = New FENSALIXDataColumn("IsFixed", GetType(Boolean), Nothing, System.Data.MappingType.Element, New System.Guid("5715b28f-f133-4683-a49f-8eead2762e37"))
         Columns.Add(columnIsFixed)
-        columnIsFixed.ColumnType = 1
+        columnIsFixed.ColumnType = ColumnType.DBColumn
         columnIsFixed.DBIsRequired = True
         columnLastModifiedBy = New FENSALIXDataColumn("LastModifiedBy", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("83866c55-1d22-436b-bff0-3c7d6c4197af"))
         Columns.Add(columnLastModifiedBy)
-        columnLastModifiedBy.ColumnType = 1
+        columnLastModifiedBy.ColumnType = ColumnType.DBColumn
         columnLastModifiedBy.DBIsRequired = False
         columnLastModifiedBy.MaxLength = 50
         columnLastModifiedDate = New FENSALIXDataColumn("LastModifiedDate", GetType(DateTime), Nothing, System.Data.MappingType.Element, New System.Guid("9de91cc6-58b8-4fa3-9f5e-1106da114154"))
         Columns.Add(columnLastModifiedDate)
-        columnLastModifiedDate.ColumnType = 1
+        columnLastModifiedDate.ColumnType = ColumnType.DBColumn
         columnLastModifiedDate.DBIsRequired = False
         columnScriptDefinitionID = New FENSALIXDataColumn("ScriptDefinitionID", GetType(System.Guid), Nothing, System.Data.MappingType.Element, New System.Guid("d3787221-cd37-44fa-b4a8-15891aaf2783"))
         Columns.Add(columnScriptDefinitionID)
-        columnScriptDefinitionID.ColumnType = 1
+        columnScriptDefinitionID.ColumnType = ColumnType.DBColumn
         columnScriptDefinitionID.DBIsRequired = True
         columnScriptDefinitionID.AllowDBNull = False
         columnScriptName = New FENSALIXDataColumn("ScriptName", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("04698fb7-a2e7-4618-9cee-eebcafcf12e3"))
         Columns.Add(columnScriptName)
-        columnScriptName.ColumnType = 1
+        columnScriptName.ColumnType = ColumnType.DBColumn
         columnScriptName.DBIsRequired = True
         columnScriptName.MaxLength = 128
         columnScriptTemplate = New FENSALIXDataColumn("ScriptTemplate", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("b5907c68-cc10-49fb-95ac-7ea659c81e27"))
         Columns.Add(columnScriptTemplate)
-        columnScriptTemplate.ColumnType = 1
+        columnScriptTemplate.ColumnType = ColumnType.DBColumn
         columnScriptTemplate.DBIsRequired = True
         columnScriptType = New FENSALIXDataColumn("ScriptType", GetType(String), Nothing, System.Data.MappingType.Element, New System.Guid("d44460dd-a4a0-4c17-a2d8-e2c8f1e9f8b4"))
         Columns.Add(columnScriptType)
-        columnScriptType.ColumnType = 5
+        columnScriptType.ColumnType = ColumnType.SQLOnlyExpressionColumn
         columnScriptType.DBIsRequired = False
         columnScriptType.MaxLength = 20
         columnScriptTypeID = New FENSALIXDataColumn("ScriptTypeID", GetType(Integer), Nothing, System.Data.MappingType.Element, New System.Guid("262409df-0146-4e75-b485-479a6231e6d7"))
         Columns.Add(columnScriptTypeID)
-        columnScriptTypeID.ColumnType = 1
+        columnScriptTypeID.ColumnType = ColumnType.DBColumn
         columnScriptTypeID.DBIsRequired = True
 
         Dim pk(0) As DataColumn
