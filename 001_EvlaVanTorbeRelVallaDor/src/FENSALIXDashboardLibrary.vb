@@ -36,29 +36,29 @@ Public Class FENSALIXDashboardLibrary
             strUserFilter &= IIf(strUserFilter.Length > 0, ",", "").ToString & "'" & gSystemUserID.ToString() & "'"
         Next
         If Not FENSALIXBlankLibrary.IsBlank(strUserFilter) Then
-            Dim objDasboardTabDataTable As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
-            Dim objDasboardTabDataView = FENSALIXDataViewDataSet.CreateDataView(objDasboardTabDataTable)
-            objDasboardTabDataView.Columns.EnsureColumnsAreSelected(False, False, objDasboardTabDataTable.SystemUserIDColumn, objDasboardTabDataTable.TabIDColumn)
-            objDasboardTabDataView.Filters.SetColumnFilter(objDasboardTabDataTable.SystemUserIDColumn, strUserFilter, FilterOperator.OperatorInList)
-            objDasboardTabDataTable.TableAdapter.Load(objDasboardTabDataTable, objDasboardTabDataView)
-            If objDasboardTabDataTable.Rows.Count <> 0 Then
+            Dim objDashboardTabDataTable As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
+            Dim objDashboardTabDataView = FENSALIXDataViewDataSet.CreateDataView(objDashboardTabDataTable)
+            objDashboardTabDataView.Columns.EnsureColumnsAreSelected(False, False, objDashboardTabDataTable.SystemUserIDColumn, objDashboardTabDataTable.TabIDColumn)
+            objDashboardTabDataView.Filters.SetColumnFilter(objDashboardTabDataTable.SystemUserIDColumn, strUserFilter, FilterOperator.OperatorInList)
+            objDashboardTabDataTable.TableAdapter.Load(objDashboardTabDataTable, objDashboardTabDataView)
+            If objDashboardTabDataTable.Rows.Count <> 0 Then
                 ' Tab IDs of all the loaded tabs, used as the In filter for both deletes
                 ' below.
-                Dim strDisplayCriteriaID As String = FENSALIXDataSetLibrary.GetListFromColumn(objDasboardTabDataTable.TabIDColumn, False, False)
+                Dim strDisplayCriteriaID As String = FENSALIXDataSetLibrary.GetListFromColumn(objDashboardTabDataTable.TabIDColumn, False, False)
 
                 ' Widgets are deleted before their tabs. If the tab delete fails, no widget is
                 ' left pointing at a deleted tab.
-                Dim objDasboardTabWidgetDataTable As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
-                Dim objDasboardTabWidgetDataView = FENSALIXDataViewDataSet.CreateDataView(objDasboardTabWidgetDataTable)
-                objDasboardTabWidgetDataView.Columns.EnsureColumnsAreSelected(False, False, objDasboardTabWidgetDataTable.TabIDColumn)
-                objDasboardTabWidgetDataView.Filters.SetColumnFilter(objDasboardTabWidgetDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.OperatorInList)
-                objDasboardTabWidgetDataTable.TableAdapter.Delete(objDasboardTabWidgetDataTable, objDasboardTabWidgetDataView)
+                Dim objDashboardTabWidgetDataTable As FENSALIX_Dashboard_WidgetDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_WidgetDataTable)()
+                Dim objDashboardTabWidgetDataView = FENSALIXDataViewDataSet.CreateDataView(objDashboardTabWidgetDataTable)
+                objDashboardTabWidgetDataView.Columns.EnsureColumnsAreSelected(False, False, objDashboardTabWidgetDataTable.TabIDColumn)
+                objDashboardTabWidgetDataView.Filters.SetColumnFilter(objDashboardTabWidgetDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.OperatorInList)
+                objDashboardTabWidgetDataTable.TableAdapter.Delete(objDashboardTabWidgetDataTable, objDashboardTabWidgetDataView)
 
-                Dim objDasboardTabDataTable2 As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
-                Dim objDasboardTabDataView2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(objDasboardTabDataTable2)
-                objDasboardTabDataView2.Columns.EnsureColumnsAreSelected(False, False, objDasboardTabDataTable.TabIDColumn)
-                objDasboardTabDataView2.Filters.SetColumnFilter(objDasboardTabDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.OperatorInList)
-                objDasboardTabDataTable2.TableAdapter.Delete(objDasboardTabDataTable2, objDasboardTabDataView2)
+                Dim objDashboardTabDataTable2 As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)()
+                Dim objDashboardTabDataView2 As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(objDashboardTabDataTable2)
+                objDashboardTabDataView2.Columns.EnsureColumnsAreSelected(False, False, objDashboardTabDataTable.TabIDColumn)
+                objDashboardTabDataView2.Filters.SetColumnFilter(objDashboardTabDataTable.TabIDColumn, strDisplayCriteriaID, FilterOperator.OperatorInList)
+                objDashboardTabDataTable2.TableAdapter.Delete(objDashboardTabDataTable2, objDashboardTabDataView2)
             End If
         End If
     End Sub

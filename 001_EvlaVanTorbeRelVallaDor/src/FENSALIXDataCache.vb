@@ -663,11 +663,11 @@ Public Class FENSALIXDataCache
         ' The sync time is recorded even when databases were skipped for an invalid connection
         ' or their sync failed. Either way, IsCacheDueForSynchronisation stays False for
         ' another TimeBetweenCacheSync.
-        m_TimeCacheLastSyncronised = GetLocalTimeNow()
+        m_TimeCacheLastSynchronised = GetLocalTimeNow()
 
     End Sub
 
-    Private Shared m_TimeCacheLastSyncronised As DateTime
+    Private Shared m_TimeCacheLastSynchronised As DateTime
 
     ''' <summary>
     ''' When the cache was last synchronised between multiple database sources (either on the same workstation or
@@ -676,7 +676,7 @@ Public Class FENSALIXDataCache
     ''' <remarks></remarks>
     Public Shared ReadOnly Property TimeCacheLastSynchronised() As DateTime
         Get
-            Return m_TimeCacheLastSyncronised
+            Return m_TimeCacheLastSynchronised
         End Get
     End Property
 

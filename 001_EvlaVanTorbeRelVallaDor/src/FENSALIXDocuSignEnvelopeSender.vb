@@ -437,7 +437,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
     ''' </summary>
     Public Overrides Function DownloadCompletedEnvelopeMessage(RowEnvelope As FENSALIX_EnvelopeRow) As String
         Try
-            Dim attachemntPath As String = Nothing
+            Dim attachmentPath As String = Nothing
             Dim fileStream As FileStream = Nothing
             Dim download As MemoryStream
 
@@ -449,10 +449,10 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
                     download = eApi.GetDocument(m_accountID, listDocs.EnvelopeId, doc.DocumentId)
 
                     ' FileMode.Create overwrites any earlier file with the same document name.
-                    attachemntPath = Path.GetTempPath() & doc.Name & ".pdf"
+                    attachmentPath = Path.GetTempPath() & doc.Name & ".pdf"
 
                     Try
-                        fileStream = New FileStream(attachemntPath, FileMode.Create)
+                        fileStream = New FileStream(attachmentPath, FileMode.Create)
 
                         ' Rewinds the stream so the copy starts from the first byte.
                         download.Seek(0, SeekOrigin.Begin)
@@ -469,7 +469,7 @@ Partial Public Class FENSALIXDocuSignEnvelopeSender
 
             Next
 
-            Return attachemntPath
+            Return attachmentPath
 
 
         Catch ex As DocuSign.eSign.Client.ApiException

@@ -514,7 +514,7 @@ End Function
         Dim locStart As FENSALIXTagLocation
         Dim locEnd As FENSALIXTagLocation = Nothing
 
-        Dim strSectionSeepratorText As String
+        Dim strSectionSeparatorText As String
         Dim strPostRepeatBlockText As String
         Dim intEnd As Integer
         Dim intStart As Integer
@@ -568,16 +568,16 @@ End If
                     ' tag. For example, a separator ending at 40 and an end tag starting at 50
                     ' give Substring(41, 9), covering positions 41 to 49. Its single-value
                     ' tags are resolved once here, not per row.
-                    strSectionSeepratorText = SourceText.Substring(locSeparator.EndPosition + 1, locEnd.StartPosition - (locSeparator.EndPosition + 1))
-                    strSectionSeepratorText = FENSALIXDocumentLibrary.ReplaceSingleValueTags(strSectionSeepratorText, DocumentParser, ReportDefinition, ReportView, UserViewForReport, UserViewForReportDataSource, False, userProps)
+                    strSectionSeparatorText = SourceText.Substring(locSeparator.EndPosition + 1, locEnd.StartPosition - (locSeparator.EndPosition + 1))
+                    strSectionSeparatorText = FENSALIXDocumentLibrary.ReplaceSingleValueTags(strSectionSeparatorText, DocumentParser, ReportDefinition, ReportView, UserViewForReport, UserViewForReportDataSource, False, userProps)
                 Else
                     intEnd = locEnd.StartPosition - 1
-                    strSectionSeepratorText = ""
+                    strSectionSeparatorText = ""
                 End If
 
             Else
                 intEnd = locEnd.StartPosition - 1
-                strSectionSeepratorText = ""
+                strSectionSeparatorText = ""
             End If
 
             'Create and store the repeat block
@@ -588,7 +588,7 @@ End If
             strBlockText = SourceText.Substring(locStart.EndPosition + 1, intEnd - locStart.EndPosition)
             'Remove the initial blank line
             strBlockText = DocumentParser.RemoveInitialNewLine(strBlockText)
-            Dim drb As FENSALIXDocumentRepeatBlock = CreateChildRepeatBlock(CurrentData, strColumnsToGroup, strBlockText, strSectionSeepratorText, ReportDefinition, ReportView, UserViewForReport, UserViewForReportDataSource, DocumentParser)
+            Dim drb As FENSALIXDocumentRepeatBlock = CreateChildRepeatBlock(CurrentData, strColumnsToGroup, strBlockText, strSectionSeparatorText, ReportDefinition, ReportView, UserViewForReport, UserViewForReportDataSource, DocumentParser)
             lstRepeatBlocks.Add(drb)
             intStart = locEnd.EndPosition + 1
 
@@ -1110,8 +1110,8 @@ End If
 
         ' Prefix is everything up to and including the first colon of the tag text. With no
         ' colon, IndexOf gives -1, so the prefix is empty.
-        Dim delimeterPosition As Integer = locTag.ToString.IndexOf(":") + 1
-        Dim Prefix As String = locTag.ToString.Substring(0, delimeterPosition)
+        Dim delimiterPosition As Integer = locTag.ToString.IndexOf(":") + 1
+        Dim Prefix As String = locTag.ToString.Substring(0, delimiterPosition)
         Dim strData As String = locTag.GetDataFieldName
 
         strColumnName = strData.ToLower()

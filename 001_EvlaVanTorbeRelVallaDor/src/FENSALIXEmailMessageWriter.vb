@@ -12,9 +12,9 @@ Public Class FENSALIXEmailMessageWriter
 #Region " Member Variables "
     Private m_blnUseUserSignature As Boolean
     Private m_blnUseGlobalSignature As Boolean
-    Private m_strToAddesss As String
-    Private m_strCCAddesss As String
-    Private m_strBCCAddesss As String
+    Private m_strToAddress As String
+    Private m_strCCAddress As String
+    Private m_strBCCAddress As String
     Private m_strSubjectTextTemplate As String
     Private m_strFromAddress As String
 #End Region
@@ -271,10 +271,10 @@ Public Class FENSALIXEmailMessageWriter
 #Region "ToAddressTemplate"
     Public Property ToAddressTemplate() As String
         Get
-            Return Me.m_strToAddesss
+            Return Me.m_strToAddress
         End Get
         Set(value As String)
-            Me.m_strToAddesss = value
+            Me.m_strToAddress = value
         End Set
     End Property
 
@@ -284,11 +284,11 @@ Public Class FENSALIXEmailMessageWriter
     Public Property CCAddressTemplate() As String
 
         Get
-            Return Me.m_strCCAddesss
+            Return Me.m_strCCAddress
         End Get
 
         Set(value As String)
-            Me.m_strCCAddesss = value
+            Me.m_strCCAddress = value
         End Set
     End Property
 #End Region
@@ -296,10 +296,10 @@ Public Class FENSALIXEmailMessageWriter
 #Region " BCCAddressTemplate"
     Public Property BCCAddressTemplate() As String
         Get
-            Return Me.m_strBCCAddesss
+            Return Me.m_strBCCAddress
         End Get
         Set(value As String)
-            Me.m_strBCCAddesss = value
+            Me.m_strBCCAddress = value
         End Set
     End Property
 

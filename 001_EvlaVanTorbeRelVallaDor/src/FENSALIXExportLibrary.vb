@@ -494,17 +494,17 @@ Public Class FENSALIXExportLibrary
 
     Try
 
-      Dim ImportDefinion As FENSALIX_FileImportDefinitionRow = Import.ImportDefinition(0)
+      Dim ImportDefinition As FENSALIX_FileImportDefinitionRow = Import.ImportDefinition(0)
 
       ' Only Delimited, FixedWidth and Excel imports produce files. Any other source type
       ' returns an empty list without adding a broken rule.
-      Select Case ImportDefinion.ImportSourceType.GetValueOrDefault
+      Select Case ImportDefinition.ImportSourceType.GetValueOrDefault
         Case ImportSourceType.Delimited, ImportSourceType.FixedWidth, ImportSourceType.Excel
 
-          If Not FENSALIXBlankLibrary.IsBlank(ImportDefinion.FileNameFormat) Then
+          If Not FENSALIXBlankLibrary.IsBlank(ImportDefinition.FileNameFormat) Then
 
             ' Each ";"-separated file name format produces its own sample file.
-            Dim aFNF As String() = ImportDefinion.FileNameFormat.Split(";"c)
+            Dim aFNF As String() = ImportDefinition.FileNameFormat.Split(";"c)
 
             For Each sFNF As String In aFNF
 
@@ -538,7 +538,7 @@ Public Class FENSALIXExportLibrary
 
                 'OK now write the data - we need to be able to handle the different worksheets
 
-                If ImportDefinion.ImportSourceType = ImportSourceType.Excel Then
+                If ImportDefinition.ImportSourceType = ImportSourceType.Excel Then
                   ' For an Excel "Table" source the "$" is stripped, so "Rates$" becomes
                   ' "Rates". Otherwise the sheet is named by position: Sheet1, Sheet2, and so
                   ' on.
@@ -562,13 +562,13 @@ Public Class FENSALIXExportLibrary
                   Dim ColumnName As String = FieldDef.DataSourceColumnName
                   ' Excel columns are named by OLEDBColumnName, and all other types by
                   ' DataSourceColumnName.
-                  If ImportDefinion.ImportSourceType = ImportSourceType.Excel Then
+                  If ImportDefinition.ImportSourceType = ImportSourceType.Excel Then
                     ColumnName = FieldDef.OLEDBColumnName
                   End If
 
                   ' Fixed-width columns always stay String. Other types take the data source
                   ' column's CodeDataType when it is set.
-                  If ImportDefinion.ImportSourceType <> ImportSourceType.FixedWidth Then
+                  If ImportDefinition.ImportSourceType <> ImportSourceType.FixedWidth Then
                     If Not DSCol Is Nothing Then
                       If Not FENSALIXBlankLibrary.IsBlank(DSCol.CodeDataType) Then
                         colType = System.Type.GetType(DSCol.CodeDataType)
@@ -600,7 +600,7 @@ Public Class FENSALIXExportLibrary
                 ImportDefinitionTable.AcceptChanges()
                 ImportDefinitionTable.InferMissingMetaData()
 
-                If Not ImportDefinion.IncludesRowHeader.GetValueOrDefault Then
+                If Not ImportDefinition.IncludesRowHeader.GetValueOrDefault Then
                   FENSALIXSampleDataGenerator.AddSampleDataUsingHeader(ImportDefinitionTable, 3)
                 Else
                   FENSALIXSampleDataGenerator.AddSampleData(ImportDefinitionTable, 3)
@@ -626,24 +626,24 @@ Public Class FENSALIXExportLibrary
                 Dim bUseTextQualifier As Boolean = False
                 ' Quoting is only turned on for a " or ' qualifier. WriteDelimitedFile always
                 ' wraps values in double quotes.
-                If ImportDefinion.ImportSourceType = ImportSourceType.Delimited AndAlso Not FENSALIXBlankLibrary.IsBlank(ImportDefinion.TextQualifier) Then
-                  If ImportDefinion.TextQualifier.Equals("""") OrElse ImportDefinion.TextQualifier.Equals("'") Then
+                If ImportDefinition.ImportSourceType = ImportSourceType.Delimited AndAlso Not FENSALIXBlankLibrary.IsBlank(ImportDefinition.TextQualifier) Then
+                  If ImportDefinition.TextQualifier.Equals("""") OrElse ImportDefinition.TextQualifier.Equals("'") Then
                     bUseTextQualifier = True
                   End If
                 End If
 
                 Using fs As New FileStream(sTempFileName, fileOpenMode)
-                  Select Case ImportDefinion.ImportSourceType.GetValueOrDefault
+                  Select Case ImportDefinition.ImportSourceType.GetValueOrDefault
                     Case ImportSourceType.Excel
                       Dim dv As New DataView(ImportDefinitionTable)
 
                       FENSALIXExportToExcelLibrary.ExportTableToExcel(dv, importDataView, True, fs, Nothing)
 
                     Case ImportSourceType.Delimited
-                      FENSALIXExportLibrary.WriteDelimitedFile(fs, ImportDefinitionTable, ImportDefinion.FieldDelimiter, bUseTextQualifier, ImportDefinion.IncludesRowHeader.GetValueOrDefault, importDataView)
+                      FENSALIXExportLibrary.WriteDelimitedFile(fs, ImportDefinitionTable, ImportDefinition.FieldDelimiter, bUseTextQualifier, ImportDefinition.IncludesRowHeader.GetValueOrDefault, importDataView)
 
                     Case ImportSourceType.FixedWidth
-                      FENSALIXExportLibrary.WriteFixedWidthFile(fs, ImportDefinitionTable, ImportDefinion.IncludesRowHeader.GetValueOrDefault, importDataView)
+                      FENSALIXExportLibrary.WriteFixedWidthFile(fs, ImportDefinitionTable, ImportDefinition.IncludesRowHeader.GetValueOrDefault, importDataView)
 
                   End Select
                 End Using

@@ -905,8 +905,8 @@ Public Class FENSALIXMessageLibrary
     ' Suppress runs the command outside any ambient transaction, so it is not rolled back with a
     ' caller's work.
     Using objTransaction As New FENSALIXTransactionScope(objMessageStoreDB, DataAccess.TransactionScopeOption.Suppress)
-      Dim objCmdParamters As New FENSALIXDataCommandParameters(strSQL, System.Data.CommandType.Text, Nothing, Msg.UserProps)
-      CCCbaseSharedReplaceableLibrary(Of FENSALIXMessageLibrary).GetInstance.DataCommandLibrary.CommandExecute(objCmdParamters)
+      Dim objCmdParameters As New FENSALIXDataCommandParameters(strSQL, System.Data.CommandType.Text, Nothing, Msg.UserProps)
+      CCCbaseSharedReplaceableLibrary(Of FENSALIXMessageLibrary).GetInstance.DataCommandLibrary.CommandExecute(objCmdParameters)
     End Using
   End Sub
 
@@ -996,8 +996,8 @@ Public Class FENSALIXMessageLibrary
               "AND (DSL.ParentKeyFields IS NULL OR LOWER(REPLACE(DSL.ParentKeyFields,' ','')) = '" & strPKFieldName.Replace(" ", "").Trim().ToLower() & "' )"
 
             Using objTransaction As New FENSALIXTransactionScope(objMessageStoreDB, DataAccess.TransactionScopeOption.Suppress)
-              Dim objCmdParamters As New FENSALIXDataCommandParameters(strUpdateSQL, System.Data.CommandType.Text, Nothing, Msg.UserProps)
-              CCCbaseSharedReplaceableLibrary(Of FENSALIXMessageLibrary).GetInstance.DataCommandLibrary.CommandExecute(objCmdParamters)
+              Dim objCmdParameters As New FENSALIXDataCommandParameters(strUpdateSQL, System.Data.CommandType.Text, Nothing, Msg.UserProps)
+              CCCbaseSharedReplaceableLibrary(Of FENSALIXMessageLibrary).GetInstance.DataCommandLibrary.CommandExecute(objCmdParameters)
             End Using
           End If
         End If

@@ -1,17 +1,17 @@
 Public Class FENSALIXTeamsMessageWriter
     Inherits CCCbaseMessageWriter
 
-    Private m_strToAddesss As String
+    Private m_strToAddress As String
 
     Public Sub New()
     End Sub
 
     Public Property ToAddressTemplate As String
         Get
-            Return m_strToAddesss
+            Return m_strToAddress
         End Get
         Set(value As String)
-            m_strToAddesss = value
+            m_strToAddress = value
         End Set
     End Property
 

@@ -62,8 +62,8 @@ Public Class FENSALIX_EmailDataTableAdapter
 
       'Load info about the files (attachments) associated with the  message we are deleting
 
-      For Each AttachementRow As FENSALIX_EmailAttachmentRow In DT
-        IDsToDelete.Add(AttachementRow.FileID.Value)
+      For Each AttachmentRow As FENSALIX_EmailAttachmentRow In DT
+        IDsToDelete.Add(AttachmentRow.FileID.Value)
       Next
 
     Catch ex As Exception
