@@ -199,7 +199,7 @@ Public Class CCCCriteriaFormForDates
             If optFromDate.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalenderFromDate)
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorGreaterThanOrEquals ' ">="
-                CriteriaExpressionRow.Expression2DisplayValues = "From " & GetFormatedDateValues(GetValue(CalenderFromDate))
+                CriteriaExpressionRow.Expression2DisplayValues = "From " & GetFormattedDateValues(GetValue(CalenderFromDate))
             ElseIf optFromPeriod.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtFromPeriodNumber.Text, cmbFromAgoAhead.SelectedIndex, cmbFromPeriod.SelectedIndex).ToString()
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorGreaterThanOrEquals ' ">="
@@ -209,7 +209,7 @@ Public Class CCCCriteriaFormForDates
             If optToDate.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalenderToDate)
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThanOrEquals ' "<="
-                CriteriaExpressionRow.Expression2DisplayValues = "To " & GetFormatedDateValues(GetValue(CalenderToDate))
+                CriteriaExpressionRow.Expression2DisplayValues = "To " & GetFormattedDateValues(GetValue(CalenderToDate))
             ElseIf optToPeriod.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtToPeriodNumber.Text, cmbToAgoAhead.SelectedIndex, cmbToPeriod.SelectedIndex).ToString()
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorLessThanOrEquals ' "<="
@@ -220,7 +220,7 @@ Public Class CCCCriteriaFormForDates
             If optBetweenDates.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalenderBetweenTimeFrom) & "," & GetValue(CalenderBetweenTimeTo)
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween ' "Between"
-                CriteriaExpressionRow.Expression2DisplayValues = "Between " & GetFormatedDateValues(GetValue(CalenderBetweenTimeFrom)) & " AND " & GetFormatedDateValues(GetValue(CalenderBetweenTimeTo))
+                CriteriaExpressionRow.Expression2DisplayValues = "Between " & GetFormattedDateValues(GetValue(CalenderBetweenTimeFrom)) & " AND " & GetFormattedDateValues(GetValue(CalenderBetweenTimeTo))
                 CriteriaExpressionRow.BetweenFlag = 1
             ElseIf optBetweenPeriods.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtBetweenPeriodFrom.Text, cmbBetweenAgoAheadFrom.SelectedIndex, cmbBetweenPeriodFrom.SelectedIndex).ToString() & "," & getAgoAheadDate(txtBetweenPeriodTo.Text, cmbBetweenAgoAheadTo.SelectedIndex, cmbBetweenPeriodTo.SelectedIndex).ToString()
@@ -233,14 +233,14 @@ Public Class CCCCriteriaFormForDates
                 ' ends of the range are the same value.
                 CriteriaExpressionRow.Expression2 = GetValue(CalendarBetweenInDay) & "," & GetValue(CalendarBetweenInDay).Replace("00:00:00.0000000", "23:59:59.9999")
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween ' "Between"
-                CriteriaExpressionRow.Expression2DisplayValues = "In Day " & GetFormatedDateValues(GetValue(CalendarBetweenInDay))
+                CriteriaExpressionRow.Expression2DisplayValues = "In Day " & GetFormattedDateValues(GetValue(CalendarBetweenInDay))
                 CriteriaExpressionRow.BetweenFlag = 3
             End If
         ElseIf optEqualsTop.Checked Then
             If optEqualsDate.Checked = True Then
                 CriteriaExpressionRow.Expression2 = GetValue(CalendeEqualsDate)
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorEquals ' "="
-                CriteriaExpressionRow.Expression2DisplayValues = "Equals " & GetFormatedDateValues(GetValue(CalendeEqualsDate))
+                CriteriaExpressionRow.Expression2DisplayValues = "Equals " & GetFormattedDateValues(GetValue(CalendeEqualsDate))
             ElseIf optEqualsPeriods.Checked = True Then
                 CriteriaExpressionRow.Expression2 = getAgoAheadDate(txtEqualsPeriodNumber.Text, cmbEqualsAgoAhead.SelectedIndex, cmbEqualsPeriods.SelectedIndex).ToString()
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorEquals ' "="
@@ -251,7 +251,7 @@ Public Class CCCCriteriaFormForDates
                 ' it is found under the IsBetween branch by its "During" prefix, not under
                 ' IsEqualTo.
                 CriteriaExpressionRow._Operator = FilterOperator.OperatorBetween ' "Between"
-                CriteriaExpressionRow.Expression2DisplayValues = "During the Day " & GetFormatedDateValues(GetValue(calenderDuringDateTime))
+                CriteriaExpressionRow.Expression2DisplayValues = "During the Day " & GetFormattedDateValues(GetValue(calenderDuringDateTime))
             Else
                 ' The Equals group falls back to IsBlank when none of its date, period or During
                 ' options is checked.
@@ -635,7 +635,7 @@ Public Class CCCCriteriaFormForDates
     ''' If neither the column nor CustomCriteriaType gives a format, the format stays empty and
     ''' Date.ToString uses the general format.
     ''' </summary>
-    Private Function GetFormatedDateValues(ByVal dVal As String) As String
+    Private Function GetFormattedDateValues(ByVal dVal As String) As String
         Dim DateVal As Date = FENSALIXDataTypeConverter.Convert(Of Date)(dVal)
         Dim format As String = CCCFieldLibrary.GetFormat(ReportUserViews.GetAvailableColumn(CriteriaExpressionRow))
 

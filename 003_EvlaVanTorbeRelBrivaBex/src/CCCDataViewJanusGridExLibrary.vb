@@ -628,13 +628,13 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
     End Function
 
     Private Shared Function ShouldCustomDrawGridColumn(ByVal col As GridEXColumn, viewcol As VallaDor.FENSALIX_DataView_ColumnRow) As Boolean
-        If col.ColumnType = ColumnType.Text AndAlso Not viewcol.UseIndicatorIcon.GetValueOrDefault AndAlso Not GridHasCollapisbleSections(col.GridEX) Then
+        If col.ColumnType = ColumnType.Text AndAlso Not viewcol.UseIndicatorIcon.GetValueOrDefault AndAlso Not GridHasCollapsibleSections(col.GridEX) Then
             Return True
         End If
         Return False
     End Function
 
-    Private Shared Function GridHasCollapisbleSections(ByVal Grid As GridEX) As Boolean
+    Private Shared Function GridHasCollapsibleSections(ByVal Grid As GridEX) As Boolean
         Dim GridHasCollapsibleSectionsFlag As Boolean = False
         ' Self-referencing settings with a child or parent member mean the grid shows
         ' collapsible hierarchy rows.

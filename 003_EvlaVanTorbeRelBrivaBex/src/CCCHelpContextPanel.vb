@@ -181,19 +181,19 @@ Public Class CCCHelpContextPanel
 
             Dim ccf As CCCbaseForm = TryCast(Context, CCCbaseForm)
             If ccf IsNot Nothing Then
-                Dim AdditionalcceHelpContexts As IEnumerable(Of String) = Nothing
+                Dim AdditionalHelpContexts As IEnumerable(Of String) = Nothing
                 'gets any aditional contexts
                 Try
                     ' A failing form override is logged, and the default contexts are still used.
-                    AdditionalcceHelpContexts = ccf.GetHelpAdditionalContexts
+                    AdditionalHelpContexts = ccf.GetHelpAdditionalContexts
                 Catch ex As Exception
                     CCCApplicationLoggingLibrary.WriteException(ex, "Calling CCCbaseForm.GetAdditionalHelpContexts in GetHelpContexts", Nothing)
                 End Try
 
-                If AdditionalcceHelpContexts IsNot Nothing Then
-                    For Each strAdditionalcceHelpContexts As String In AdditionalcceHelpContexts
-                        If Len(strAdditionalcceHelpContexts) > 0 Then
-                            ContextNames.Add(strAdditionalcceHelpContexts)
+                If AdditionalHelpContexts IsNot Nothing Then
+                    For Each strAdditionalHelpContext As String In AdditionalHelpContexts
+                        If Len(strAdditionalHelpContext) > 0 Then
+                            ContextNames.Add(strAdditionalHelpContext)
                         End If
                     Next
                 End If
@@ -388,17 +388,17 @@ Public Class CCCHelpContextPanel
         DataSourceIDs.AddRange(GetContextDefaultDataSourceIDs(Context))
         Dim ccf As CCCbaseForm = TryCast(Context, CCCbaseForm)
         If ccf IsNot Nothing Then
-            Dim AdditionalcceHelpContextDataSourceIDs As IEnumerable(Of Guid) = Nothing
+            Dim AdditionalHelpContextDataSourceIDs As IEnumerable(Of Guid) = Nothing
             Try
-                AdditionalcceHelpContextDataSourceIDs = ccf.GetHelpAdditionalContextDataSourceIDs
+                AdditionalHelpContextDataSourceIDs = ccf.GetHelpAdditionalContextDataSourceIDs
             Catch ex As Exception
                 CCCApplicationLoggingLibrary.WriteException(ex, "Calling CCCbaseForm.GetHelpContextDataSourceIDs in GetContextDataSourceIDs", Nothing)
             End Try
-            If AdditionalcceHelpContextDataSourceIDs IsNot Nothing Then
+            If AdditionalHelpContextDataSourceIDs IsNot Nothing Then
                 ' Additional IDs from the form are added as given, without skipping Guid.Empty or
                 ' duplicates.
-                For Each AdditionalcceHelpContextDataSourceID As Guid In AdditionalcceHelpContextDataSourceIDs
-                    DataSourceIDs.Add(AdditionalcceHelpContextDataSourceID)
+                For Each AdditionalHelpContextDataSourceID As Guid In AdditionalHelpContextDataSourceIDs
+                    DataSourceIDs.Add(AdditionalHelpContextDataSourceID)
                 Next
             End If
         End If

@@ -129,7 +129,7 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
         Dim intMessageCount As Integer = 0
         ' Error rows have just been taken out of the table, so only the remaining rows are
         ' counted.
-        Dim intActualSMsCout As Integer = 0
+        Dim intActualSMSCount As Integer = 0
         With CType(Me.grdSMS.DataTable, CCC_SMSDataTable)
             'Get messages count
             intMessageCount = .Count
@@ -139,12 +139,12 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
                 ' Each row's SMSCount is the number of SMS parts its text needs. If the total
                 ' exceeds the row count, at least one message is long: rows with counts 1, 2 and 1
                 ' give 4 parts for 3 messages.
-                intActualSMsCout += r.SMSCount.Value
+                intActualSMSCount += r.SMSCount.Value
             Next
         End With
 
         'Any long message check
-        If intActualSMsCout > intMessageCount Then
+        If intActualSMSCount > intMessageCount Then
             ' With the AllowSendingLongSMSMessages permission the long-message rule is only a
             ' warning. Without it the rule is critical and the step cannot go forward until those
             ' rows are removed.
@@ -157,7 +157,7 @@ Partial Public Class CCCMessageSenderStep_PreviewSMS
                 strErrorLevel = EnforcementLevel.StrictEnforcement
                 strLongSMSErrorAdditional = ". You can not proceed without removing these messages as you do not have the permission, AllowSendingLongSMSMessages"
             End If
-            bList.Add(String.Format("The {0} message(s) you are sending will require {1} actual SMS message(s) to be sent as at least one message is too long to be sent as a single SMS message{2}", intMessageCount, intActualSMsCout, strLongSMSErrorAdditional), strErrorLevel)
+            bList.Add(String.Format("The {0} message(s) you are sending will require {1} actual SMS message(s) to be sent as at least one message is too long to be sent as a single SMS message{2}", intMessageCount, intActualSMSCount, strLongSMSErrorAdditional), strErrorLevel)
         End If
 
         'Put into the SMS properties

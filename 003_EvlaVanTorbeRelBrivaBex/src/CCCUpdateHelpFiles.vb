@@ -1138,9 +1138,9 @@ Public Class CCCUpdateHelpFiles
                     TopicText &= "</UL>" & vbCrLf
                 End If
                 If TypeOf Method Is Reflection.MethodInfo AndAlso CType(Method, Reflection.MethodInfo).ReturnType IsNot GetType(Void) Then
-                    Dim RetrunType As String = GetHelpTopicLinkOrTextForType(tblHelp, CType(Method, Reflection.MethodInfo).ReturnType)
+                    Dim ReturnType As String = GetHelpTopicLinkOrTextForType(tblHelp, CType(Method, Reflection.MethodInfo).ReturnType)
                     TopicText &= "Returns:" & vbCrLf & "<UL>"
-                    TopicText &= "<LI><strong>" & RetrunType & "</strong>"
+                    TopicText &= "<LI><strong>" & ReturnType & "</strong>"
                     Dim itemReturns = item.Value.Where(Function(o) o.Key = "returns").FirstOrDefault
                     If itemReturns.Key IsNot Nothing Then
                         TopicText &= " " & itemReturns.Value

@@ -32,7 +32,7 @@ Public Class CCCbaseForm
 #End Region
 
 
-  Private ReadOnly Property AlowDock() As Boolean
+  Private ReadOnly Property AllowDock() As Boolean
     Get
       Dim container As CCCbaseMainForm = TryCast(BrivaBexLibrary.MainForm, CCCbaseMainForm)
       Dim form As CCCbaseForm = Me.FindOriginalCallingForm()
@@ -46,7 +46,7 @@ Public Class CCCbaseForm
   End Property
 
   Private Sub RightClickTitleBarMenu_DockClick(sender As Object, e As EventArgs)
-    If AlowDock Then
+    If AllowDock Then
       Dim container As CCCbaseMainForm = TryCast(BrivaBexLibrary.MainForm, CCCbaseMainForm)
       If container IsNot Nothing Then
         Dim form As CCCbaseForm = FindOriginalCallingForm()
@@ -311,7 +311,7 @@ Public Class CCCbaseForm
 
     ' On a dockable root form a right-click in the title bar shows the Dock menu, and the message
     ' is not passed to the base class, so its default handling is skipped.
-    If (m.Msg = WM_NCRBUTTONDOWN) AndAlso Me.AlowDock Then
+    If (m.Msg = WM_NCRBUTTONDOWN) AndAlso Me.AllowDock Then
       CCCApplicationEvents.UpdateIsApplicationIdle(False)
       Me.SetupRightClickTitleBarMenu()
       Me.m_RightClickTitleBarMenu.Show(MousePosition)

@@ -157,7 +157,7 @@ Public Class DeveloperSQLQueryForm
     ''' The security checker runs first and for every query, even with full access, so its message
     ''' wins. The SELECT-only rule applies only when the login did not grant full access.
     ''' </summary>
-    Private Sub ValidateSQLIsALlowed(SQL As String)
+    Private Sub ValidateSQLIsAllowed(SQL As String)
         CheckOtherIssues(SQL)
         If (m_blnAllowDeveloperSQLQueryFullAccess = False) AndAlso (Not IsSQLASelectStatement(SQL)) Then
             Throw New Exception("SECURITY ERROR: Currently configured to only allow SELECT queries (Note: SELECT INTO is also not allowed)")
@@ -175,7 +175,7 @@ Public Class DeveloperSQLQueryForm
         Application.DoEvents()
 
         Try
-            ValidateSQLIsALlowed(SQL)
+            ValidateSQLIsAllowed(SQL)
 
             Dim tbl As FENSALIXDataTable = FENSALIXObjectFactory.CreateObject(Of CCCSQLLibrary)(Me).RunQuery(DBInfo, SQL)
             Dim objFENSALIXDataViewDataSet As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(tbl)
