@@ -293,8 +293,7 @@ Public Class CCCShowNotInListCommand
     Protected Overrides Function GetFilterRow(view As CCCDataViewDataSet, ListID As Guid) As CCC_DataView_FilterExpressionRow
 
         ' The NotInList operator excludes list members instead of filtering to them.
-        Dim filter As CCC_DataView_FilterExpressionRow = view.Filters.AddRow(ListID, FilterOperator.OperatorNotInList)
-        Return filter
+        Return view.Filters.AddRow(ListID, FilterOperator.OperatorNotInList)
 
     End Function
 

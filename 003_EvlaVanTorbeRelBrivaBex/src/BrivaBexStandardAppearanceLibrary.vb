@@ -474,8 +474,7 @@ Public Class BrivaBexStandardAppearanceLibrary
 
         Public ReadOnly Property FENSALIXToolstripColourLeftHandPanel As Color
             Get
-                Dim LeftHandPanelColour = CCCHSLColour.BlendColours(BrivaBexStandardAppearanceLibrary.ControlBackgroundColour, BrivaBexStandardAppearanceLibrary.ControlBackgroundLightColour, 5)
-                Return LeftHandPanelColour
+                Return CCCHSLColour.BlendColours(BrivaBexStandardAppearanceLibrary.ControlBackgroundColour, BrivaBexStandardAppearanceLibrary.ControlBackgroundLightColour, 5)
             End Get
         End Property
 

@@ -49,8 +49,7 @@ Public Class CCCDefaultReportPrintableItem
     Private Function GetViewForReport() As CCCDataViewDataSet
         ' The data comes from the report toolbar's view for this context, not from the context
         ' itself.
-        Dim clnDataView As CCCDataViewDataSet = m_ReportContext.ReportToolbar.GetView(m_Context)
-        Return clnDataView
+        Return m_ReportContext.ReportToolbar.GetView(m_Context)
     End Function
 
     Public ReadOnly Property SupportsPreview() As Boolean Implements ICCCPrintableItem.SupportsPreview

@@ -28,8 +28,7 @@ Public Class CCCPermissionsList
     End Function
 
     Protected Overridable Function CreateGroupsDataView(ByVal tbl As CCC_Permission_GroupDataTable) As CCCDataViewDataSet
-        Dim V As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataViewDefault(tbl)
-        Return V
+        Return CCCDataViewDataSet.CreateDataViewDefault(tbl)
     End Function
 
     Protected Overridable Function CreateActionsDataView(ByVal tbl As CCC_Permission_ObjectActionDataTable) As CCCDataViewDataSet
