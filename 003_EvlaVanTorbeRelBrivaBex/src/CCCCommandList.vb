@@ -211,7 +211,7 @@ Public Class CCCCommandList
     ' appears earlier.
     For Each objThisCommand In Me
       If objThisCommand.GetType Is CommandType Then
-        objRequestedCommand = TryCast(objThisCommand, ICCCCommand)
+        objRequestedCommand = objThisCommand
         Exit For
       End If
     Next
@@ -227,7 +227,7 @@ Public Class CCCCommandList
             objRequestedCommand = Nothing
             Exit For
           Else
-            objRequestedCommand = TryCast(objTestCommand, ICCCCommand)
+            objRequestedCommand = objTestCommand
           End If
         End If
       Next

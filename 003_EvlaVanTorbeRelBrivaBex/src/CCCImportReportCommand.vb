@@ -15,7 +15,7 @@ Public Class CCCImportReportCommand
     Public Sub New(ByVal CommandDescription As String)
 
         MyBase.New()
-        MyBase.SetProperties("Import...", CommandDescription, BrivaBexResourcesLibrary.Import, New Keys() {CType(Keys.Control Or Keys.I Or Keys.Alt, Keys)})
+        MyBase.SetProperties("Import...", CommandDescription, BrivaBexResourcesLibrary.Import, New Keys() {Keys.Control Or Keys.I Or Keys.Alt})
 
     End Sub
 
@@ -37,7 +37,7 @@ Public Class CCCImportReportCommand
         CCCCheck.CheckCondition(dstReport.Report(0).IsMessage AndAlso dstReport.Report(0).IsEmail, "Can only Import Embedded Resources for email messages")
 
         'Save the Files associated with this message (if any)
-        Dim fileTable As CCC_FileDataTable = CType(CCCObjectFactory.CreateObject(Of CCC_FileDataTable)(Me), CCC_FileDataTable)
+        Dim fileTable As CCC_FileDataTable = CCCObjectFactory.CreateObject(Of CCC_FileDataTable)(Me)
 
         'Iterate through all of the files in the sub directory and import any that need importing
         Dim strExportedAttachedEntityFilePath As String = CCC_FileDataTable.GetExportedAttachedEntityFilePath(strImportFilePath)
@@ -151,7 +151,7 @@ Public Class CCCImportReportCommand
                     ' Kept outside the loop so the error message can name the file that failed.
                     strImportFile = importfilename
 
-                    Dim ReportDefinition As CCCReportImportExportDataSet = CType(CCCObjectFactory.CreateObject(Of CCCReportImportExportDataSet)(Me), CCCReportImportExportDataSet)
+                    Dim ReportDefinition As CCCReportImportExportDataSet = CCCObjectFactory.CreateObject(Of CCCReportImportExportDataSet)(Me)
                     ' Compatibility fields must be added before ReadXml so older files load into
                     ' the expected columns. The fix-up below runs after the data is read.
                     ReportDefinition.AddFieldsForBackwardsCompatibility(False)
@@ -195,7 +195,7 @@ Public Class CCCImportReportCommand
 
                 'Ensure that the object actions for the report are present if any report
                 'was inserted as a result
-                Dim action As CCC_Permission_ObjectActionDataTable = CType(CCCObjectFactory.CreateObject(Of CCC_Permission_ObjectActionDataTable)(Me), CCC_Permission_ObjectActionDataTable)
+                Dim action As CCC_Permission_ObjectActionDataTable = CCCObjectFactory.CreateObject(Of CCC_Permission_ObjectActionDataTable)(Me)
                 ' Runs once after the loop, and only when every chosen file was saved.
                 action.TableAdapter.EnsureReportActionsArePresent()
 
@@ -370,7 +370,7 @@ Public Class CCCImportReportCommand
     ''' Grants the group both the Open and the Edit action for the named report or message.
     ''' </summary>
     Private Sub AddReportToGroup(ReportID As Guid, GroupID As Guid)
-        Dim dtReport As CCC_ReportDataTable = CType(CCCObjectFactory.CreateObject(Of CCC_ReportDataTable)(Me), CCC_ReportDataTable)
+        Dim dtReport As CCC_ReportDataTable = CCCObjectFactory.CreateObject(Of CCC_ReportDataTable)(Me)
         Dim dstReport As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dtReport)
         dstReport.Columns.EnsureColumnsAreSelected(False, False, New DataColumn() {dtReport.ReportNameColumn, dtReport.IsMessageColumn})
         dstReport.Filters.SetColumnFilter(dtReport.ReportIDColumn, ReportID, FilterOperator.OperatorEquals)
@@ -387,7 +387,7 @@ Public Class CCCImportReportCommand
         dtReport.TableAdapter.Load(dtReport, dstReport)
         CCCCheck.CheckCondition(dtReport.Count = 1, GetReportOrMessageText() & " with id '{0}' not found", ReportID)
 
-        Dim dtPermissionObjectAction As CCC_Permission_ObjectActionDataTable = CType(CCCObjectFactory.CreateObject(Of CCC_Permission_ObjectActionDataTable)(Me), CCC_Permission_ObjectActionDataTable)
+        Dim dtPermissionObjectAction As CCC_Permission_ObjectActionDataTable = CCCObjectFactory.CreateObject(Of CCC_Permission_ObjectActionDataTable)(Me)
         Dim dstPermissionObjectAction As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(dtPermissionObjectAction)
         dstPermissionObjectAction.Columns.EnsureColumnIsSelected(False, False, dtPermissionObjectAction.PermissionObjectActionIDColumn)
         dstPermissionObjectAction.Filters.SetColumnFilter(dtPermissionObjectAction.ObjectNameColumn, dtReport(0).ReportName, FilterOperator.OperatorEquals)
@@ -408,7 +408,7 @@ Public Class CCCImportReportCommand
         dtPermissionObjectAction.TableAdapter.Load(dtPermissionObjectAction, dstPermissionObjectAction)
         CCCCheck.CheckCondition(dtPermissionObjectAction.Count = 2, "Could not find Permission Object Action for " & GetReportOrMessageText() & " '{0}'", CType(dtReport(0), CCC_ReportRow).ReportName)
 
-        Dim dtPermissionGroup_ObjectAction As CCC_Permission_GroupObjectActionDataTable = CType(CCCObjectFactory.CreateObject(Of CCC_Permission_GroupObjectActionDataTable)(Me), CCC_Permission_GroupObjectActionDataTable)
+        Dim dtPermissionGroup_ObjectAction As CCC_Permission_GroupObjectActionDataTable = CCCObjectFactory.CreateObject(Of CCC_Permission_GroupObjectActionDataTable)(Me)
 
         Dim rowPermissionGroup_ObjectAction As CCC_Permission_GroupObjectActionRow = dtPermissionGroup_ObjectAction.NewRow
         rowPermissionGroup_ObjectAction.PermissionGroupObjectActionID = System.Guid.NewGuid()

@@ -576,7 +576,7 @@ Public Class CCCReportBuilderStep_ChartLayout
             hasChanged = False
             ' The computed Axis column is added to the table once and stays for later visits.
             ' Adding it a second time would throw a duplicate-name exception.
-            If DirectCast(.Contains(AxisColumnName), Boolean) = False Then
+            If .Contains(AxisColumnName) = False Then
                 .Add(AxisColumnName, GetType(String), AxisColumnExpression)
                 hasChanged = True
             End If

@@ -390,7 +390,7 @@ Public Class CCCScriptManager_Script_ExecuteCommand
 
     Private Sub InitialiseScriptDefinition()
         ' Get data for the stored script
-        Dim StoredScriptDataSet As CCCScriptDataSet = CCCMetaData.GetScript(CType(CurrentScriptDefinitionRow, CCC_Task_ScriptDefinitionRow).ScriptDefinitionID.GetValueOrDefault())
+        Dim StoredScriptDataSet As CCCScriptDataSet = CCCMetaData.GetScript(CurrentScriptDefinitionRow.ScriptDefinitionID.GetValueOrDefault())
         ' The writer works on this copy and not on the dataset that CCCMetaData returned.
         ScriptDefinition = StoredScriptDataSet.Copy
 

@@ -385,7 +385,7 @@ End Class
 Public Class FENSALIXReportFeatureUsageCommand
     Inherits CCCbaseReportGridCommand
     Public Sub New()
-        SetProperties("Feature Usage...", "Show feature usage logging information for the selected Report/Message", BrivaBexResourcesLibrary.InfoSmall, {CType(Keys.F Or Keys.Control Or Keys.Alt, Keys)})
+        SetProperties("Feature Usage...", "Show feature usage logging information for the selected Report/Message", BrivaBexResourcesLibrary.InfoSmall, {Keys.F Or Keys.Control Or Keys.Alt})
     End Sub
 
     Protected Overrides Sub ExecuteCore(ctl As Control)
