@@ -1374,7 +1374,7 @@ Public Class CCCbaseForm
   ''' included. By default nothing starts in the development environment.
   ''' </summary>
   Protected Sub StartBackgroundProcess(IntervalInSeconds As Integer, OnlyStartIfNotRunningInDevel As Boolean)
-    CCCCheck.CheckWithinRange(1L, 2147483647L, CLng(IntervalInSeconds), "IntervalInSeconds")
+    CCCCheck.CheckWithinRange(1L, Integer.MaxValue, CLng(IntervalInSeconds), "IntervalInSeconds")
     If Me.m_BackgroundWorker IsNot Nothing AndAlso Me.m_BackgroundWorker.IsBusy Then
 
     ElseIf OnlyStartIfNotRunningInDevel AndAlso CCCEnvironmentLibrary.IsDevelopmentEnvironment Then
