@@ -1777,8 +1777,8 @@ Public Class CCCbaseMainForm
         Dim lstSearchItems As List(Of String) = CCCDataTable.GetSearchScoreFilterTexts(SearchTexts)
         For Each strSearchText As String In lstSearchItems
             Dim sd As Integer
-            Dim itsd As Integer
-            Dim kesd As Integer
+            Dim keysd As Integer
+            Dim tooltipsd As Integer
             Dim tpsd As Integer
 
             ' Each term's score is the best of three: the full score against the item text, 0.6 of
@@ -1787,14 +1787,14 @@ Public Class CCCbaseMainForm
             ' 80 on the text; the second scores 10 on the text, 50 on the key (giving 30) and 0 on
             ' the tooltip. The result is (80 + 30) / 2 = 55, which clears the threshold of 20.
             sd = CCCDataTable.GetSearchScore(CCCTypeLibrary.StringType, strText, strSearchText)
-            itsd = CInt(0.6D * CCCDataTable.GetSearchScore(CCCTypeLibrary.StringType, strKey, strSearchText))
-            kesd = CInt(0.3D * CCCDataTable.GetSearchScore(CCCTypeLibrary.StringType, strToolTip, strSearchText))
+            keysd = CInt(0.6D * CCCDataTable.GetSearchScore(CCCTypeLibrary.StringType, strKey, strSearchText))
+            tooltipsd = CInt(0.3D * CCCDataTable.GetSearchScore(CCCTypeLibrary.StringType, strToolTip, strSearchText))
             tpsd = sd
-            If itsd > tpsd Then
-                tpsd = itsd
+            If keysd > tpsd Then
+                tpsd = keysd
             End If
-            If kesd > tpsd Then
-                tpsd = kesd
+            If tooltipsd > tpsd Then
+                tpsd = tooltipsd
             End If
             intScore += tpsd
         Next
