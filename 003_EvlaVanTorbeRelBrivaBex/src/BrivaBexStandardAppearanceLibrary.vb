@@ -2577,9 +2577,7 @@ Public Class BrivaBexStandardAppearanceLibrary
         ' Point-sized fonts already grow with the screen DPI, so only the part of the scale beyond
         ' the machine DPI is applied. At 144 dpi in LocalMachine mode, 1.5 / 1.5 gives 1. With
         ' Custom 1.25 at 96 dpi the factor is 1.25. With Custom 1.25 at 120 dpi it is 1.
-        Dim scaleForFonts As Single = GetScale() / (GetLocalMachineDpi() / 96)
-
-        Return scaleForFonts
+        Return GetScale() / (GetLocalMachineDpi() / 96)
 
     End Function
 

@@ -59,9 +59,7 @@ Public Class CCCReportBuilder_CriteriaLinkDetails
         ' Find the criteria row we are linked FROM
         Dim reportDs As CCCReportDataSet = TryCast(Me.DataSet.OriginalDataSet, CCCReportDataSet)
 
-        Dim criteriaRow As VallaDor.CCC_DataView_CriteriaExpressionRow = reportDs.Criteria.FindByDataViewCriteriaExpressionID(Me.DataRow.DataViewCriteriaExpressionID.GetValueOrDefault())
-
-        Return criteriaRow
+        Return reportDs.Criteria.FindByDataViewCriteriaExpressionID(Me.DataRow.DataViewCriteriaExpressionID.GetValueOrDefault())
     End Function
 
     ''' <summary>
