@@ -783,13 +783,13 @@ Public Class FENSALIXActionDataUpdatesForm
 
     Private Sub btnApplySavedFilteredUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApplySavedFilteredUpdate.Click
         If grdSavedFilteredUpdates.SelectedRows.Length > 0 Then
-            Dim blnalid As New FENSALIXBrokenRulesList
+            Dim clsBrokenRules As New FENSALIXBrokenRulesList
             Dim lstUpdateActions As List(Of FENSALIXDataUpdateActionWithFilter) = GetListOfSavedActionsWithFilters()
             Using New FENSALIXExecutionContext("BulkUpdates")
                 For Each objActionWithFilter As FENSALIXDataUpdateActionWithFilter In lstUpdateActions
-                    blnalid.AppendRules(objActionWithFilter.DataUpdateAction.ActionDefinition.Validate)
+                    clsBrokenRules.AppendRules(objActionWithFilter.DataUpdateAction.ActionDefinition.Validate)
                 Next
-                If blnalid.IsAllValid Then
+                If clsBrokenRules.IsAllValid Then
 
                     Try
                         Me.Cursor = Cursors.WaitCursor
@@ -836,7 +836,7 @@ Public Class FENSALIXActionDataUpdatesForm
                         Me.Cursor = Cursors.Default
                     End Try
                 Else
-                    FENSALIXMessagePresentation.ShowValidationMessage(blnalid, Me, btnApplySavedFilteredUpdate)
+                    FENSALIXMessagePresentation.ShowValidationMessage(clsBrokenRules, Me, btnApplySavedFilteredUpdate)
                 End If
 
             End Using

@@ -154,7 +154,7 @@ Partial Public Class FENSALIXAllocateUnallocate
     ''' Each branch must remove the same event that AddAvailableEventHandlersToGrid attached for
     ''' that type. An unrecognised type is simply forgotten.
     ''' </summary>
-    Private Sub ClearAvailableEventHandersIfNecessary()
+    Private Sub ClearAvailableEventHandlersIfNecessary()
         If m_AvailableGrid IsNot Nothing Then
             ' Cycle through different types
             If FENSALIXTypeLibrary.IsSameOrInheritedFrom(m_AvailableGrid, GetType(FENSALIXAvailableColumnList)) Then
@@ -269,7 +269,7 @@ Partial Public Class FENSALIXAllocateUnallocate
 #End Region
 
 #Region "Clear Allocated Event Handlers"
-    Private Sub ClearAllocatedEventHandersIfNecessary()
+    Private Sub ClearAllocatedEventHandlersIfNecessary()
         If m_AllocatedGrid IsNot Nothing Then
             ' Cycle through different types
             If FENSALIXTypeLibrary.IsSameOrInheritedFrom(m_AllocatedGrid, GetType(FENSALIXAvailableColumnList)) Then
@@ -473,8 +473,8 @@ Partial Public Class FENSALIXAllocateUnallocate
     ''' </summary>
     Public Sub ClearAvailableAllocatedGrid()
         ' Clear both available and allocated grids
-        ClearAvailableEventHandersIfNecessary()
-        ClearAllocatedEventHandersIfNecessary()
+        ClearAvailableEventHandlersIfNecessary()
+        ClearAllocatedEventHandlersIfNecessary()
     End Sub
 #End Region
 

@@ -57,19 +57,19 @@ Public Class FENSALIXBindingSourceLibrary
         If BindableControl IsNot Nothing Then
 
           Dim BoundTable As DataTable = FindBoundTableForControl(ctl) ' First see if the control is already bound to a table 
-          Dim RowUsedToSrtoreReadOnlyValue As FENSALIXDataRow = Nothing
+          Dim RowUsedToStoreReadOnlyValue As FENSALIXDataRow = Nothing
           ' Choosing the row that holds the read-only value: an unbound control uses the main
           ' row, a control bound to the main table uses the main row, and a table with exactly
           ' one row uses that row. Otherwise the row is ambiguous, so none is passed.
           If BoundTable Is Nothing Then
             BoundTable = DataRow.Table
-            RowUsedToSrtoreReadOnlyValue = DataRow
+            RowUsedToStoreReadOnlyValue = DataRow
           ElseIf BoundTable Is DataRow.Table Then
-            RowUsedToSrtoreReadOnlyValue = DataRow
+            RowUsedToStoreReadOnlyValue = DataRow
           ElseIf BoundTable.Rows.Count = 1 Then
-            RowUsedToSrtoreReadOnlyValue = CType(BoundTable.Rows(0), FENSALIXDataRow)
+            RowUsedToStoreReadOnlyValue = CType(BoundTable.Rows(0), FENSALIXDataRow)
           Else
-            RowUsedToSrtoreReadOnlyValue = Nothing
+            RowUsedToStoreReadOnlyValue = Nothing
           End If
 
 
@@ -77,7 +77,7 @@ Public Class FENSALIXBindingSourceLibrary
           If Len(BoundColumnName) > 0 Then
             Dim BoundColumn As DataColumn = FENSALIXDataSetLibrary.FindColumn(BoundTable, BoundColumnName, True)
             If BoundColumn IsNot Nothing Then
-              BindableControl.InitialiseControl(CType(BoundColumn, FENSALIXDataColumn), MakeFieldsReadOnly, RowUsedToSrtoreReadOnlyValue)
+              BindableControl.InitialiseControl(CType(BoundColumn, FENSALIXDataColumn), MakeFieldsReadOnly, RowUsedToStoreReadOnlyValue)
             Else
               Throw New FENSALIXTechnicalException(BoundColumnName & " could not be bound for control '" & ctl.Name & "' because the column does not exist in the data source '" & BoundTable.TableName & "'")
             End If
@@ -114,14 +114,14 @@ Public Class FENSALIXBindingSourceLibrary
                   If BoundTable Is Nothing Then
                     Throw New FENSALIXTechnicalException("'" & ColumnName & "' could not be bound for control '" & ctl.Name & "' because the data source '" & TableName & "' does not exist in the form's dataset")
                   ElseIf BoundTable.Rows.Count = 1 Then
-                    RowUsedToSrtoreReadOnlyValue = CType(BoundTable.Rows(0), FENSALIXDataRow)
-                  ElseIf BoundTable.Rows.Count = 0 AndAlso RowUsedToSrtoreReadOnlyValue IsNot Nothing AndAlso BoundTable.GetType IsNot RowUsedToSrtoreReadOnlyValue.Table.GetType Then
-                    RowUsedToSrtoreReadOnlyValue = Nothing
+                    RowUsedToStoreReadOnlyValue = CType(BoundTable.Rows(0), FENSALIXDataRow)
+                  ElseIf BoundTable.Rows.Count = 0 AndAlso RowUsedToStoreReadOnlyValue IsNot Nothing AndAlso BoundTable.GetType IsNot RowUsedToStoreReadOnlyValue.Table.GetType Then
+                    RowUsedToStoreReadOnlyValue = Nothing
                   End If
 
-                  BndSource = SetTableBindingSource(BoundTable, BindingSources, ParentControl, RowUsedToSrtoreReadOnlyValue)
-                  If BoundTable.Rows.Count > 1 AndAlso RowUsedToSrtoreReadOnlyValue IsNot Nothing AndAlso RowUsedToSrtoreReadOnlyValue.Table IsNot BoundTable Then
-                    RowUsedToSrtoreReadOnlyValue = Nothing
+                  BndSource = SetTableBindingSource(BoundTable, BindingSources, ParentControl, RowUsedToStoreReadOnlyValue)
+                  If BoundTable.Rows.Count > 1 AndAlso RowUsedToStoreReadOnlyValue IsNot Nothing AndAlso RowUsedToStoreReadOnlyValue.Table IsNot BoundTable Then
+                    RowUsedToStoreReadOnlyValue = Nothing
                   End If
                 Else
                   BndSource = DataRowBindingSource
@@ -131,7 +131,7 @@ Public Class FENSALIXBindingSourceLibrary
                 Dim BoundColumn As DataColumn = FENSALIXDataSetLibrary.FindColumn(BoundTable, ColumnName, True)
                 If BoundColumn IsNot Nothing Then
                   CCCfld.DataBindings.Add(New Windows.Forms.Binding("Value", BndSource, ColumnName, True))
-                  BindableControl.InitialiseControl(CType(BoundColumn, FENSALIXDataColumn), MakeFieldsReadOnly, RowUsedToSrtoreReadOnlyValue)
+                  BindableControl.InitialiseControl(CType(BoundColumn, FENSALIXDataColumn), MakeFieldsReadOnly, RowUsedToStoreReadOnlyValue)
                 Else
                   Throw New FENSALIXTechnicalException("'" & ColumnName & "' could not be bound for control '" & ctl.Name & "' because the column does not exist in the data source '" & TableName & "'")
                 End If

@@ -84,9 +84,9 @@ Public Class FENSALIXDefaultViewManager
     ''' ScreenContext may still be Nothing here. It is passed on to the details form as it stands.
     ''' </summary>
     Private Sub grdDefaultViews_CreateDetailsForm(ByVal sender As Object, ByVal e As BrivaBexDetailsFormEventArgs) Handles grdDefaultViews.CreateDetailsForm
-        Dim CCCDVDDV As FENSALIXDataSourceColumnOptionsDefaultViewsDetails = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataSourceColumnOptionsDefaultViewsDetails)(Me)
-        CCCDVDDV.Initialise(MyDataSourceID, ScreenContext)
-        e.DetailsForm = CCCDVDDV
+        Dim frmDefaultViewsDetails As FENSALIXDataSourceColumnOptionsDefaultViewsDetails = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataSourceColumnOptionsDefaultViewsDetails)(Me)
+        frmDefaultViewsDetails.Initialise(MyDataSourceID, ScreenContext)
+        e.DetailsForm = frmDefaultViewsDetails
     End Sub
 
 End Class

@@ -262,10 +262,10 @@ Public Class FENSALIXEnvelopeDetails
 
                             ' The cached grid row also gets the new body, so it matches the
                             ' database. Nothing is updated unless exactly one row matches.
-                            Dim SelectedDocuementRows As FENSALIXDataRow() = _
+                            Dim SelectedDocumentRows As FENSALIXDataRow() = _
                                 DirectCast(grdDocuments.DataTable, FENSALIX_EnvelopeDataTable).Select(String.Concat("[EnvelopeID]='", DocumentTable(0).EnvelopeID.ToString(), "'"))
-                            If SelectedDocuementRows.Length() = 1 Then
-                                CType(SelectedDocuementRows(0), FENSALIX_EnvelopeRow).Body = DocumentTable(0).Body
+                            If SelectedDocumentRows.Length() = 1 Then
+                                CType(SelectedDocumentRows(0), FENSALIX_EnvelopeRow).Body = DocumentTable(0).Body
                             End If
 
                         Else

@@ -30,13 +30,13 @@ Public Class FENSALIXFieldLayoutControl
             End If
             ' Removing before adding keeps exactly one subscription when this runs again for each
             ' new row.
-            RemoveHandler ctlFieldControl.ValueChanged, AddressOf ValueVhanged
-            AddHandler ctlFieldControl.ValueChanged, AddressOf ValueVhanged
+            RemoveHandler ctlFieldControl.ValueChanged, AddressOf FieldControl_ValueChanged
+            AddHandler ctlFieldControl.ValueChanged, AddressOf FieldControl_ValueChanged
         Next
         EnsureIsSetupForDataRow(TryCast(Row, EvlaVan.TorbeRel.VallaDor.FENSALIXDataRow))
     End Sub
 
-    Private Sub ValueVhanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FieldControl_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
         Dim uiTabDetails As Janus.Windows.UI.Tab.UITabPage = Me.FensalixTab1.TabPages.Item(0)
         Dim currentControl As FENSALIXField = TryCast(sender, FENSALIXField)
         If TypeOf currentControl.DataControl Is FENSALIXMultiColumnComboSearchable Then
