@@ -98,8 +98,8 @@ Partial Public Class FENSALIXDataViewSettings
                 .DataViewID = Guid.NewGuid
                 ' The link is set before StoreChanges below, so the saved view row already points
                 ' at the new data source row.
-                CType(rowToSave, FENSALIX_DataViewRow).LinkedDataSourceDataViewID = .DataViewID
-                .UserName = CType(rowToSave, FENSALIX_DataViewRow).UserName
+                rowToSave.LinkedDataSourceDataViewID = .DataViewID
+                .UserName = rowToSave.UserName
                 .SystemUserID = rowToSave.SystemUserID
                 .IsFixed = rowToSave.IsFixed
                 .IsAvailableInViewPicker = False

@@ -487,14 +487,14 @@ Public Class FENSALIXFormShowDataSourceManagerCommand
         Dim fld As FENSALIXField = TryCast(ctl, FENSALIXField)
         If fld IsNot Nothing Then
           If fld.DataControl IsNot Nothing AndAlso fld.DataControl.Focused Then
-            Return CType(ctl, Control)
+            Return ctl
           End If
         End If
         If ctl.Focused Then
-          Return CType(ctl, Control)
+          Return ctl
         End If
         If ctl IsNot Nothing AndAlso ctl.Focused Then
-          Return CType(ctl, Control)
+          Return ctl
         End If
       Next
       Return Nothing

@@ -154,7 +154,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 
 			Dim fmt As String = ""
 			If (Not bIsReportColumnExpressionTextSet) Then
-				fmt = FENSALIXFieldLibrary.GetFormat(DirectCast(ColInfo, ICCCAvailableColumn))
+				fmt = FENSALIXFieldLibrary.GetFormat(ColInfo)
 			End If
 			' When the control type is None, a read-only coloured label is shown instead of an
 			' editor.

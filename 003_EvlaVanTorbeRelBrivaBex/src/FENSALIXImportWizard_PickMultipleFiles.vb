@@ -78,7 +78,7 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
     Protected m_ShouldDisableSelectButton As Boolean = False
     Public Overridable Property ShouldDisableSelectButton() As Boolean
         Get
-            Return CBool(m_ShouldDisableSelectButton)
+            Return m_ShouldDisableSelectButton
         End Get
         Set(ByVal Value As Boolean)
             m_ShouldDisableSelectButton = Value
@@ -91,7 +91,7 @@ Public Class FENSALIXImportWizard_PickMultipleFiles
     Protected m_ShouldHideOpenExampleButton As Boolean = False
     Public Overridable Property ShouldHideOpenExampleButton() As Boolean
         Get
-            Return CBool(m_ShouldHideOpenExampleButton)
+            Return m_ShouldHideOpenExampleButton
         End Get
         Set(ByVal Value As Boolean)
             m_ShouldHideOpenExampleButton = Value
