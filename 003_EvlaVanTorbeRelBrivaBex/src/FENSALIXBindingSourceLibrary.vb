@@ -446,8 +446,7 @@ Public Class FENSALIXBindingSourceLibrary
 
   Public Shared Function FindBindingSource(ByVal Table As DataTable, ByVal ParentControl As Windows.Forms.Control) As BindingSource
     Dim BindingSources As List(Of BindingSource) = GetBindingSources(ParentControl)
-    Dim bindingSource As BindingSource = FindBindingSource(Table, BindingSources)
-    Return bindingSource
+    Return FindBindingSource(Table, BindingSources)
   End Function
 
   ''' <summary>

@@ -44,9 +44,7 @@ Public Class FENSALIXCriteriaFormFactory
                 End If
                 Return dateForm
             Case VallaDor.CriteriaType.NumberPicker
-                Dim NumberForm As FENSALIXCriteriaFormForNumbers
-                NumberForm = VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForNumbers)
-                Return NumberForm
+                Return VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForNumbers)
             Case VallaDor.CriteriaType.BooleanPicker
                 Return VallaDor.FENSALIXObjectFactory.CreateObject(Of FENSALIXCriteriaFormForBooleans)
             Case VallaDor.CriteriaType.SnapshotId

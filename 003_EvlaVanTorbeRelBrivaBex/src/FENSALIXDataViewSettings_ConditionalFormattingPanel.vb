@@ -157,8 +157,7 @@ Partial Public Class FENSALIXDataViewSettings_ConditionalFormattingPanel
 			' Negative positions, such as the one set on load, are not records and give
 			' Nothing.
 			If GridConditionalFormatting.Row >= 0 Then
-				Dim SelRow As FENSALIX_DataView_ConditionalFormattingExpressionRow = CType(FENSALIXJanusGridExLibrary.FindDataRowForGridRow(GridConditionalFormatting.GetRow), FENSALIX_DataView_ConditionalFormattingExpressionRow)
-				Return SelRow
+				Return CType(FENSALIXJanusGridExLibrary.FindDataRowForGridRow(GridConditionalFormatting.GetRow), FENSALIX_DataView_ConditionalFormattingExpressionRow)
 			Else
 				Return Nothing
 			End If
