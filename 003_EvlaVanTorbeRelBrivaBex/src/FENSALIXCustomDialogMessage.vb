@@ -68,7 +68,7 @@ Public Class FENSALIXCustomDialogMessage
         Else
             'The default, we need to figure out if we should show it now
             blnShowCopyButton = FENSALIXFeatures.ShowCopyButtonByDefaultForAllPopUpMessages OrElse _
-                                IconType = 0 OrElse _
+                                IconType = MessageIconType.ErrorMessage OrElse _
                                 IconType = MessageIconType.WarningMessage
         End If
 

@@ -43,11 +43,11 @@ Public Class FENSALIXFileDetailsForm
 			' Storage codes are 0 = Database, 1 = Link Only, 2 = AWS Bucket, matching the
 			' values written in SaveDataSetChanges. Any other value shows as Database.
 			Select Case DataRow.FileStorageType
-				Case 2
+				Case FileStorageType.AWSBucket
 					Me.optAWSBucket.Checked = True
-				Case 0
+				Case FileStorageType.Database
 					Me.optDatabase.Checked = True
-				Case 1
+				Case FileStorageType.LinkOnly
 					Me.optLinkOnly.Checked = True
 				Case Else
 					Me.optDatabase.Checked = True
@@ -130,16 +130,16 @@ Public Class FENSALIXFileDetailsForm
 				.OriginalFileName = System.IO.Path.GetFileName(.FilePathUploadedFrom)
 
 				If Me.optDatabase.Checked Then
-					.FileStorageType = 0
+					.FileStorageType = FileStorageType.Database
 					.SetFileData()
 				ElseIf Me.optAWSBucket.Checked Then
-					.FileStorageType = 2
+					.FileStorageType = FileStorageType.AWSBucket
 					.AWSBucket = CCCAWSFileLibrary.GetInstance.BucketName
 					.AWSBucketRegion = CCCAWSFileLibrary.GetInstance.BucketRegion.SystemName
 					.AWSBucketAccessKey = CCCAWSFileLibrary.GetInstance.AccessKey.ToString
 					.AWSBucketSecretKey = CCCAWSFileLibrary.GetInstance.SecretKey.ToString
 				ElseIf Me.optLinkOnly.Checked Then
-					.FileStorageType = 1
+					.FileStorageType = FileStorageType.LinkOnly
 				End If
 
 			End If
