@@ -114,7 +114,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 			ElseIf (ColInfo IsNot Nothing) Then
 				fldType = FENSALIXFieldLibrary.GetFieldType(ColInfo)
 			End If
-			Dim dtOptions As DateTimeOptions = 0
+			Dim dtOptions As DateTimeOptions = DateTimeOptions.Unspecified
 
 			Dim DefaultLookupDatabaseLogicalName As String = ""
 			Dim DefaultLookupDataSourceName As String = ""
@@ -238,7 +238,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 			' The value is converted before it is handed to the base class, because the
 			' control expects the field's type.
 			InitialValue = Me.ConvertInitialValue(fldType, row, InitialValue)
-			Dim dtOptions As DateTimeOptions = 0
+			Dim dtOptions As DateTimeOptions = DateTimeOptions.Unspecified
 			If (ColInfo IsNot Nothing) Then
 				If (ColInfo.DateTimeOptions.HasValue = True) Then
 					dtOptions = ColInfo.DateTimeOptions
@@ -345,7 +345,7 @@ Public Class FENSALIXGridColumnCustomEditorViewSettings
 		Dim dt As Type
 		' reset dt to be the type of the expression as well as the type of the column
 		dt = MyBase.GetColumnDataType(columnInfo, row)
-		Dim dtOptions As DateTimeOptions = 0
+		Dim dtOptions As DateTimeOptions = DateTimeOptions.Unspecified
 		Dim otherColumnName As String = Me.GetOtherColumnName(row)
 		Dim expressionType As ColumnType = Me.GetExpressionType(row)
 		Dim filterOperator = Me.GetOperator(row)
