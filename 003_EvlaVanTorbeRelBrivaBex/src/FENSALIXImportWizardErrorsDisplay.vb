@@ -33,23 +33,23 @@ Public Class FENSALIXImportWizardErrorsDisplay
             ' The rows are filled in memory above, so the table is flagged as already loaded.
             errorsList.AllowReloadData = False
             errorsList.HasLoadedData = True
-            Dim erroDV As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(errorsList)
+            Dim errorDV As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(errorsList)
 
-            Dim colError As FENSALIX_DataView_ColumnRow = erroDV.Columns.EnsureColumnIsSelected(True, False, "LineErrorLevel")
+            Dim colError As FENSALIX_DataView_ColumnRow = errorDV.Columns.EnsureColumnIsSelected(True, False, "LineErrorLevel")
             ' The blank caption and width of 18 leave room only for the severity icon set in
             ' grdErrors_FormattingRow.
             colError.Caption = " "
             colError.ColumnWidth = 18
-            erroDV.Columns.EnsureColumnIsSelected(True, False, "DestinationName").Caption = "Destination"
-            erroDV.Columns.EnsureColumnIsSelected(True, False, "LineNumber").Caption = "Line"
-            erroDV.Columns.EnsureColumnIsSelected(True, False, "ErrorDescription").Caption = "Error Description"
-            erroDV.Columns.EnsureColumnIsSelected(True, False, "LineText").Caption = "Line Text"
+            errorDV.Columns.EnsureColumnIsSelected(True, False, "DestinationName").Caption = "Destination"
+            errorDV.Columns.EnsureColumnIsSelected(True, False, "LineNumber").Caption = "Line"
+            errorDV.Columns.EnsureColumnIsSelected(True, False, "ErrorDescription").Caption = "Error Description"
+            errorDV.Columns.EnsureColumnIsSelected(True, False, "LineText").Caption = "Line Text"
 
             ' Rows are sorted by destination and then by line number.
-            erroDV.SortOrders.SetColumnSortOrder(SortDirection.Ascending, "DestinationName")
-            erroDV.SortOrders.SetColumnSortOrder(SortDirection.Ascending, "LineNumber")
+            errorDV.SortOrders.SetColumnSortOrder(SortDirection.Ascending, "DestinationName")
+            errorDV.SortOrders.SetColumnSortOrder(SortDirection.Ascending, "LineNumber")
 
-            grdErrors.SetDataSource(errorsList, erroDV)
+            grdErrors.SetDataSource(errorsList, errorDV)
         End If
     End Sub
 

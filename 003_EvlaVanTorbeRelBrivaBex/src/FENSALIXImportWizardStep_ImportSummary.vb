@@ -93,7 +93,7 @@ Public Class FENSALIXImportWizardStep_ImportSummary
     End Sub
 
     Protected Overrides Sub OnWizardValidateStep(ByVal sender As Object, ByVal e As WizardArgs)
-        Dim DoSummbuilder As New StringBuilder
+        Dim NotImportedSummaryBuilder As New StringBuilder
 
         If e.Direction = NavigationDirection.Forward Then
             ' Validating moving FROM this step onto the next one (not moving onto this one!)
@@ -110,8 +110,8 @@ Public Class FENSALIXImportWizardStep_ImportSummary
 
                     Dim data As String = controller.GetDataThatWillNotBeImportedSummary()
                     If Len(data) > 0 Then
-                        DoSummbuilder.Append("- ")
-                        DoSummbuilder.AppendLine(data)
+                        NotImportedSummaryBuilder.Append("- ")
+                        NotImportedSummaryBuilder.AppendLine(data)
                     End If
                 End If
             Next
@@ -121,8 +121,8 @@ Public Class FENSALIXImportWizardStep_ImportSummary
             ' removed.
             If BrokenRules.IsAllValid = False Then
                 If BrokenRules.IsAllValidAllowWarnings Then
-                    If DoSummbuilder.Length > 0 Then
-                        e.BrokenRules.Add("One or more files contain warnings. The following data won't be imported due to errors:" & vbNewLine & DoSummbuilder.ToString, EnforcementLevel.WarningEnforcement)
+                    If NotImportedSummaryBuilder.Length > 0 Then
+                        e.BrokenRules.Add("One or more files contain warnings. The following data won't be imported due to errors:" & vbNewLine & NotImportedSummaryBuilder.ToString, EnforcementLevel.WarningEnforcement)
                     Else
                         e.BrokenRules.Add("One or more files contain warnings.", EnforcementLevel.WarningEnforcement)
                     End If
@@ -345,10 +345,10 @@ Public Class FENSALIXImportWizardStep_ImportSummary
             Next
 
             ' Only add the error column if the table has one...
-            Dim slast As FENSALIXDataColumn = table.FindColumn("@HasError@", True)
-            If slast IsNot Nothing Then
+            Dim colHasError As FENSALIXDataColumn = table.FindColumn("@HasError@", True)
+            If colHasError IsNot Nothing Then
                 ' The error column gets a fixed width of 400.
-                dvds.Columns.EnsureColumnIsSelected(True, False, slast).ColumnWidth = 400
+                dvds.Columns.EnsureColumnIsSelected(True, False, colHasError).ColumnWidth = 400
             End If
 
             ' Restricts the preview to the rows for this file's UniqueFileID. This only happens
