@@ -72,7 +72,7 @@ Public Class FENSALIXExportDataSourceCommand
                         End If
                     End Try
                 Next
-                FENSALIXMessagePresentation.ShowMessage("Exported " & Me.Grid.SelectedRows.Length.ToString & " data source(s) to:" & Chr(13) & Chr(10) & dlgFolder.SelectedPath, "Export success", ctl.FindForm, ctl, MessageIconType.InfoMessage, MessageType.FadingMessage)
+                FENSALIXMessagePresentation.ShowMessage("Exported " & Me.Grid.SelectedRows.Length.ToString & " data source(s) to:" & vbCrLf & dlgFolder.SelectedPath, "Export success", ctl.FindForm, ctl, MessageIconType.InfoMessage, MessageType.FadingMessage)
             End If
         End If
     End Sub

@@ -81,9 +81,9 @@ Public Class FENSALIXImportDataSourceCommand
                 ' message. Any other broken rules are thrown below and reach the general catch as
                 ' an Import Error.
                 If lstImportedDataSources.Count = 0 AndAlso Not FENSALIXBrokenRulesList.GetRulesAreAllValid(brokenRules) AndAlso FENSALIXBrokenRulesList.GetRulesAreAllValidAllowWarnings(brokenRules) Then
-                    FENSALIXMessagePresentation.ShowMessage(dlgFile.FileNames.Length & " data source(s) were not imported. At least one warning was produced; " & Chr(13) & Chr(10) & brokenRules.GetBrokenRulesText(), "Nothing Imported - Warnings", ctl.FindForm, ctl, MessageIconType.WarningMessage, MessageType.FadingMessage)
+                    FENSALIXMessagePresentation.ShowMessage(dlgFile.FileNames.Length & " data source(s) were not imported. At least one warning was produced; " & vbCrLf & brokenRules.GetBrokenRulesText(), "Nothing Imported - Warnings", ctl.FindForm, ctl, MessageIconType.WarningMessage, MessageType.FadingMessage)
                 ElseIf Not FENSALIXBrokenRulesList.GetRulesAreAllValid(brokenRules) AndAlso FENSALIXBrokenRulesList.GetRulesAreAllValidAllowWarnings(brokenRules) Then
-                    FENSALIXMessagePresentation.ShowMessage(lstImportedDataSources.Count & " data source(s) successfully imported. However at least one warning was produced; " & Chr(13) & Chr(10) & brokenRules.GetBrokenRulesText(), "Successfully Imported with Warnings", ctl.FindForm, ctl, MessageIconType.WarningMessage, MessageType.FadingMessage)
+                    FENSALIXMessagePresentation.ShowMessage(lstImportedDataSources.Count & " data source(s) successfully imported. However at least one warning was produced; " & vbCrLf & brokenRules.GetBrokenRulesText(), "Successfully Imported with Warnings", ctl.FindForm, ctl, MessageIconType.WarningMessage, MessageType.FadingMessage)
                 Else
                     If Not FENSALIXBrokenRulesList.GetRulesAreAllValid(brokenRules) Then
                         Throw New FENSALIXBusinessException(brokenRules.GetBrokenRulesText)
