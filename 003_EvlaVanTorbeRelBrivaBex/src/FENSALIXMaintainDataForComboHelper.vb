@@ -105,7 +105,7 @@ Public Class FENSALIXMaintainDataForComboHelper
             ' 9 give "4,7,9". A single selected row takes the else branch and assigns its key
             ' unconverted.
             If Me.SupportsMultipleRows AndAlso SelectedRows.Count > 1 Then
-                Dim ValueList As String = CStr("")
+                Dim ValueList As String = ""
 
                 For Each CurrentRow As FENSALIXDataRow In SelectedRows
                     If Len(ValueList) > 0 Then ValueList &= ","

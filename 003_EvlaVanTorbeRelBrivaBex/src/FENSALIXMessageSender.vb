@@ -481,7 +481,7 @@ Public Class FENSALIXMessageSender
         dvEmailAttachments = FENSALIXDataViewDataSet.CreateDataView(dtMessageAttachments)
         dvEmailAttachments.Columns.AddAllColumns()
         ' Only this report's attachments are loaded, filtered by ReportID.
-        dvEmailAttachments.Filters.SetColumnFilter(DirectCast(dtMessageAttachments, baseFENSALIX_Report_MessageAttachmentDataTable).ReportIDColumn, Me.ReportDefinition.ReportID)
+        dvEmailAttachments.Filters.SetColumnFilter(dtMessageAttachments.ReportIDColumn, Me.ReportDefinition.ReportID)
 
         dtMessageAttachments.TableAdapter.Load(dtMessageAttachments, dvEmailAttachments)
 

@@ -130,7 +130,7 @@ Public Class FENSALIXMessageSenderStep_PreviewMessage
     Private Sub ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
         ' The bar is repainted only after a jump of more than 5 points (10 to 17 repaints, 10 to
         ' 13 does not). The value must stay within the bar's range of 0 to 100.
-        Dim last As Integer = Math.Abs(CInt((ProgressBarLoadingData.Value - e.ProgressPercentage)))
+        Dim last As Integer = Math.Abs(ProgressBarLoadingData.Value - e.ProgressPercentage)
         ProgressBarLoadingData.Value = e.ProgressPercentage
         If last > 5 Then
             ProgressBarLoadingData.Update()

@@ -764,7 +764,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                 Throw New FENSALIXPermissionException("You do not have permission to open the selected attachment", Nothing)
             End If
         Else
-            FENSALIXMessagePresentation.ShowMessage("Please select a file before trying to open it", "No File Selected", DirectCast(Me.btnOpenFile, Control).FindForm, Me.btnOpenFile, MessageIconType.ErrorMessage)
+            FENSALIXMessagePresentation.ShowMessage("Please select a file before trying to open it", "No File Selected", Me.btnOpenFile.FindForm, Me.btnOpenFile, MessageIconType.ErrorMessage)
         End If
     End Sub
 End Class

@@ -120,7 +120,7 @@ Public Class FENSALIXNotifications
             'allow some space between messages.
             If top > oForm.Top Then
                 Dim bottom As Integer = top + oForm.Height
-                If CInt(BrivaBexLibrary.MainForm().Top + BrivaBexLibrary.MainForm().Height) >= bottom Then
+                If BrivaBexLibrary.MainForm().Top + BrivaBexLibrary.MainForm().Height >= bottom Then
                     oForm.Top = top
                 End If
             End If

@@ -335,7 +335,7 @@ Public Class FENSALIXPermissionGroupDetails
 
                 ' Delete rows
                 For Each row As VallaDor.FENSALIX_Permission_GroupUserRow In tblMapping.Select()
-                    DirectCast(row, System.Data.DataRow).Delete()
+                    row.Delete()
                 Next
 
                 tblMapping.Save()
@@ -549,7 +549,7 @@ Public Class FENSALIXPermissionGroupDetails
 
                     ' Delete rows
                     For Each row As VallaDor.FENSALIX_Permission_GroupObjectActionRow In tblActions.Select()
-                        DirectCast(row, System.Data.DataRow).Delete()
+                        row.Delete()
                     Next
 
                     tblActions.Save()

@@ -79,7 +79,7 @@ Public Class FENSALIXRegExValidationPickColumnForm
             ColumnOptionsDT = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataSource_Column_OptionsDataTable)()
         End If
 
-        Dim ColumnOptionsDV As FENSALIXDataViewDataSet = CType(grdColumns.GetView(ColumnOptionsDT), FENSALIXDataViewDataSet)
+        Dim ColumnOptionsDV As FENSALIXDataViewDataSet = grdColumns.GetView(ColumnOptionsDT)
 
         If DataSourceID.HasValue Then
             ColumnOptionsDV.Filters.SetColumnFilter(ColumnOptionsDT.DataSourceIDColumn, DataSourceID.Value)

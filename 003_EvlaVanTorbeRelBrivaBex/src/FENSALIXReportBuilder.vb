@@ -236,7 +236,7 @@ Public Class FENSALIXReportBuilder
             ' The field is read directly, so if the getter was never called, Nothing is passed as
             ' the command to replace. The collection is updated before the field, so the two stay
             ' in step.
-            Commands.ReplaceCommand(CType(m_cmdPreviewPaperReport, ICCCCommand), CType(Value, ICCCCommand))
+            Commands.ReplaceCommand(m_cmdPreviewPaperReport, Value)
             m_cmdPreviewPaperReport = Value
         End Set
     End Property
@@ -252,7 +252,7 @@ Public Class FENSALIXReportBuilder
             Return m_cmdPreviewDocumentReport
         End Get
         Set(ByVal Value As FENSALIXPreviewDocumentReportContextCommand)
-            Commands.ReplaceCommand(CType(m_cmdPreviewDocumentReport, ICCCCommand), CType(Value, ICCCCommand))
+            Commands.ReplaceCommand(m_cmdPreviewDocumentReport, Value)
             m_cmdPreviewDocumentReport = Value
         End Set
     End Property
@@ -268,7 +268,7 @@ Public Class FENSALIXReportBuilder
             Return m_cmdPreviewExportReport
         End Get
         Set(ByVal Value As FENSALIXPreviewExportReportContextCommand)
-            Commands.ReplaceCommand(CType(m_cmdPreviewExportReport, ICCCCommand), CType(Value, ICCCCommand))
+            Commands.ReplaceCommand(m_cmdPreviewExportReport, Value)
             m_cmdPreviewExportReport = Value
         End Set
     End Property
@@ -284,7 +284,7 @@ Public Class FENSALIXReportBuilder
             Return m_cmdPreviewGridReport
         End Get
         Set(ByVal Value As FENSALIXPreviewGridReportContextCommand)
-            Commands.ReplaceCommand(CType(m_cmdPreviewGridReport, ICCCCommand), CType(Value, ICCCCommand))
+            Commands.ReplaceCommand(m_cmdPreviewGridReport, Value)
             m_cmdPreviewGridReport = Value
         End Set
     End Property
@@ -301,7 +301,7 @@ Public Class FENSALIXReportBuilder
             Return m_cmdPreviewPrintableItem
         End Get
         Set(ByVal Value As FENSALIXPreviewPrintableItemContextCommand)
-            Commands.ReplaceCommand(CType(m_cmdPreviewPrintableItem, ICCCCommand), CType(Value, ICCCCommand))
+            Commands.ReplaceCommand(m_cmdPreviewPrintableItem, Value)
             m_cmdPreviewPrintableItem = Value
         End Set
     End Property
@@ -317,7 +317,7 @@ Public Class FENSALIXReportBuilder
             Return m_cmdPreviewSSRSReport
         End Get
         Set(ByVal Value As FENSALIXPreviewSSRSReportContextCommand)
-            Commands.ReplaceCommand(CType(m_cmdPreviewSSRSReport, ICCCCommand), CType(Value, ICCCCommand))
+            Commands.ReplaceCommand(m_cmdPreviewSSRSReport, Value)
             m_cmdPreviewSSRSReport = Value
         End Set
     End Property
@@ -333,7 +333,7 @@ Public Class FENSALIXReportBuilder
             Return m_cmdPreviewURLReport
         End Get
         Set(ByVal Value As FENSALIXPreviewURLReportContextCommand)
-            Commands.ReplaceCommand(CType(m_cmdPreviewURLReport, ICCCCommand), CType(Value, ICCCCommand))
+            Commands.ReplaceCommand(m_cmdPreviewURLReport, Value)
             m_cmdPreviewURLReport = Value
         End Set
     End Property

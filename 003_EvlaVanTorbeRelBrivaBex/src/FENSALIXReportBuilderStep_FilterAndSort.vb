@@ -434,7 +434,7 @@ Public Class FENSALIXReportBuilderStep_FilterAndSort
         If Not ValidationRules.IsAllValid Then
             ' An invalid view opens nothing; the message is anchored to the button that was
             ' clicked.
-            FENSALIXMessagePresentation.ShowValidationMessage(ValidationRules, ParentForm, CType(If(IsDataSourceView, btnBrowseDataSource, btnBrowseReportData), Control))
+            FENSALIXMessagePresentation.ShowValidationMessage(ValidationRules, ParentForm, If(IsDataSourceView, btnBrowseDataSource, btnBrowseReportData))
             Return
         End If
 

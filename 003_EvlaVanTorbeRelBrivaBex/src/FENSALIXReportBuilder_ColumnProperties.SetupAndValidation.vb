@@ -406,7 +406,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
         If TypeOf Me.DataSet.OriginalDataSet Is FENSALIXReportDataSet AndAlso DataRow.RowState = DataRowState.Added Then
             If DataRow.ColumnAggregationTypeID IsNot Nothing AndAlso CByte(DataRow.ColumnAggregationTypeID) = 0 Then
-                Dim D As FENSALIX_Report_ColumnDataTable = CType(DirectCast(Me.DataSet.OriginalDataSet, FENSALIXReportDataSet).Columns, FENSALIX_Report_ColumnDataTable)
+                Dim D As FENSALIX_Report_ColumnDataTable = DirectCast(Me.DataSet.OriginalDataSet, FENSALIXReportDataSet).Columns
 
                 ' Every visible column whose aggregation type is not 0 moves one place later. For
                 ' example, aggregated columns at orders 1, 2 and 3 become 2, 3 and 4, and the new

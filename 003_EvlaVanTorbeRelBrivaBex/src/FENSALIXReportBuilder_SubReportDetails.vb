@@ -51,7 +51,7 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
 
     Public ReadOnly Property MyReportDataSet As FENSALIXReportDataSet
         Get
-            Return DirectCast(Me.DataSet, FENSALIXReportDataSet)
+            Return Me.DataSet
         End Get
     End Property
 

@@ -87,7 +87,7 @@ Public Class FENSALIXReportTemplatesDetailsForm
 
     Private ReadOnly Property DataRow As FENSALIX_Report_TemplateRow
         Get
-            Return CType(MyBase.DataRow, FENSALIX_Report_TemplateRow)
+            Return MyBase.DataRow
         End Get
     End Property
 

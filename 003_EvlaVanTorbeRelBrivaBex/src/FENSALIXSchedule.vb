@@ -1298,8 +1298,8 @@ Public Property NewRecordCommand() As FENSALIXGridNewRecordCommand
             For Each App As ScheduleAppointment In m_Schedule.Appointments
                 Dim AppRow As FENSALIXDataRow = TryCast(FENSALIXDataSetLibrary.FindDataRow(App.DataRow), FENSALIXDataRow)
 
-                If FENSALIXDataSetLibrary.GetIsPrimaryKeyEqual(CType(AppRow, DataRow), RowToFind) Then
-                    RequiredAppointment = CType(App, ScheduleAppointment)
+                If FENSALIXDataSetLibrary.GetIsPrimaryKeyEqual(AppRow, RowToFind) Then
+                    RequiredAppointment = App
                     Exit For
                 End If
             Next

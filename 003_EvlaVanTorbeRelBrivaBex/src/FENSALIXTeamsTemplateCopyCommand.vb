@@ -32,7 +32,7 @@ Public Class FENSALIXTeamsTemplateCopyCommand
             Dim TemplateName As String = .TemplateName
             ' The prefixed name is kept within the column's MaxLength so a long source name still
             ' fits when saved.
-            .TemplateName = FENSALIXStringLibrary.TruncateText(CType(CType(.Table, FENSALIX_AzureAD_DataSourceDataTable).TemplateNameColumn, DataColumn).MaxLength, "Copy of " & TemplateName, True)
+            .TemplateName = FENSALIXStringLibrary.TruncateText(.Table.TemplateNameColumn.MaxLength, "Copy of " & TemplateName, True)
             .LastModifiedBy = Nothing ' Just in case these values were copied along with the row
             .LastModifiedDate = Nothing 'Just in case these values were copied along with the row
             .FilterTeamsBasedOnFirstDataSource = TemplateToCopy.AzureAD_DataSource(0).FilterTeamsBasedOnFirstDataSource

@@ -14,7 +14,7 @@ Public Class FENSALIXTwoFactorAuthentication
 #Region " Private Sub btnVerify_Click(..) Handles btnVerify.Click ... End Sub "
     Private Sub btnVerify_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnVerify.Click
         ' A blank code is rejected here and is never passed to the verification library.
-        If FENSALIXBlankLibrary.IsBlank(CType(txtAuthenticationCode.Text, Object)) = False Then
+        If FENSALIXBlankLibrary.IsBlank(txtAuthenticationCode.Text) = False Then
             Dim strCurrentUser As String = EvlaVan.TorbeRel.VallaDor.CCCAuthenticationLibrary.GetCurrentUserName(Nothing)
             Dim blnIsVerified As Boolean = EvlaVan.TorbeRel.VallaDor.FENSALIXTwoFactorAuthenticationLibrary.VerifyVerificationCode(New EvlaVan.TorbeRel.VallaDor.CCCAuthenticationLibrary().GetUserFromFullUserName(strCurrentUser), txtAuthenticationCode.Text)
 

@@ -43,15 +43,15 @@ Public Class FENSALIXViewSettingsColumnDetails
     Private Sub SetupCombo()
 
         ' Without an original data set the column-set combo gets no lookup.
-        If DirectCast(DataRow.Table.DataSet, FENSALIXDataSet).OriginalDataSet IsNot Nothing Then
-            Dim ds = TryCast(DirectCast(DataRow.Table.DataSet, FENSALIXDataSet).OriginalDataSet, FENSALIXDataViewDataSet)
+        If DataRow.Table.DataSet.OriginalDataSet IsNot Nothing Then
+            Dim ds = TryCast(DataRow.Table.DataSet.OriginalDataSet, FENSALIXDataViewDataSet)
 
             Dim ColumnSetValues As New List(Of String)
             ' Keeps the first spelling of each column set and skips case-insensitive repeats and
             ' blanks; "Totals" then "TOTALS" yields only "Totals".
-            For Each dr As FENSALIX_DataView_ColumnRow In CType(ds, FENSALIXDataSet).Tables("CCC_DataView_Column").Rows
+            For Each dr As FENSALIX_DataView_ColumnRow In ds.Tables("CCC_DataView_Column").Rows
                 If FENSALIXBlankLibrary.IsBlank(dr.ColumnSets) Then Continue For
-                Dim lowerCaseVersion = CStr(dr.ColumnSets).ToLower
+                Dim lowerCaseVersion = dr.ColumnSets.ToLower
                 If ColumnSetValues.ConvertAll(Function(low) low.ToLowerInvariant).ToList.Contains(lowerCaseVersion) Then
                     Continue For
                 End If

@@ -274,7 +274,7 @@ Partial Public Class FENSALIXWinDataGrid
         ' Linked column defaults are set first, so OnCustomDefaultValues handlers can override
         ' them.
         SetDefaultValuesFromLinkedColumn(Row)
-        Dim drea As New FENSALIXDataRowEventArgs(Row, CType(Me, ICCCDataGrid), DataEntryForm)
+        Dim drea As New FENSALIXDataRowEventArgs(Row, Me, DataEntryForm)
         OnCustomDefaultValues(drea)
     End Sub
 

@@ -106,7 +106,7 @@ Partial Public Class FENSALIXWinDataGrid
     ''' </summary>
     Protected Overridable Sub StoreDataViewAsSystemView()
         Me.m_view.GetMainDataViewRow.ShouldSizeColumnstoFitGrid = Me.m_blnSizeColumnstoFitGrid
-        Me.m_ViewDefault = CType(m_view.Copy(), FENSALIXDataViewDataSet)
+        Me.m_ViewDefault = m_view.Copy()
         Me.m_ViewDefault.RemoveAllNonUserExpressions()
         ' Every system default view carries this fixed ID.
         Me.m_ViewDefault.GetMainDataViewRow.DataViewID = FENSALIXDataViewDataSet.uidDEFAULTSYSTEM

@@ -220,8 +220,8 @@ Partial Public Class FENSALIXWinDataGrid
         Dim firstVisibleRow As Integer = Me.m_DataGrid.VerticalScrollPosition
         Dim firstVisibleColumn As Integer = Me.m_DataGrid.HorizontalScrollPosition
 
-        Dim hScrollBarVisible As Boolean = CType(Me.m_DataGrid, ScrollableBase).HorizontalScroll.Visible
-        Dim visibleRectangle As Rectangle = CType(Me.m_DataGrid, ScrollableBase).ClientRectangle
+        Dim hScrollBarVisible As Boolean = Me.m_DataGrid.HorizontalScroll.Visible
+        Dim visibleRectangle As Rectangle = Me.m_DataGrid.ClientRectangle
         Dim blnHasReachedTheEnd As Boolean
         If m_DataGrid.TotalRow = InheritableBoolean.True Then
             'The last row is a total row

@@ -767,7 +767,7 @@ Partial Public Class FENSALIXWinDataGrid
     End Sub
 
     Protected Overridable Sub CheckDataView(ByVal View As FENSALIXDataViewDataSet)
-        Dim objBrokenRulesList As FENSALIXBrokenRulesList = CType(View, FENSALIXDataSet).Validate(True)
+        Dim objBrokenRulesList As FENSALIXBrokenRulesList = View.Validate(True)
         ' Warnings are allowed. Only broken rules raise the exception.
         If (objBrokenRulesList.IsAllValidAllowWarnings = False) Then
             Throw New FENSALIXInvalidDataViewException("The data view is not valid:" & objBrokenRulesList.GetBrokenRulesText)
