@@ -62,8 +62,7 @@ Public Class FENSALIXGridFilterBySelectionCommand
 						' ToLower makes the type-name comparison case-insensitive.
 						If AC IsNot Nothing AndAlso AC.IsReportColumn AndAlso Len(AC.CodeDataType) > 0 AndAlso AC.CodeDataType.ToLower = "system.boolean" Then
 							Dim SQLWriter As DataAccess.CCCSQLLanguageWriter = FENSALIXObjectFactory.CreateObject(Of DataAccess.CCCSQLLanguageWriter)(Me)
-							Dim b As Boolean? = SQLWriter.FindBooleanStringValueAsBoolean(AC.TextFieldFormat, CStr(value))
-							Return b
+							Return SQLWriter.FindBooleanStringValueAsBoolean(AC.TextFieldFormat, CStr(value))
 						End If
 					End If
 				End If

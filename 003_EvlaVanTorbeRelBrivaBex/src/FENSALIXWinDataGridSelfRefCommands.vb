@@ -68,8 +68,7 @@ Public Class FENSALIXGridRestoreSystemViewCommand
 	End Function
 	Public Overrides Function GetIsEnabled() As Boolean
 		Dim bEnableViewSelector As Boolean = Grid.DataViewPickerControl.SelectingViewsIsEnabled
-		Dim bEnableThisCommand As Boolean = MyBase.GetIsEnabled AndAlso bEnableViewSelector
-		Return bEnableThisCommand
+		Return MyBase.GetIsEnabled AndAlso bEnableViewSelector
 	End Function
 	Public Overrides Function GetIsVisible() As Boolean
 		Return MyBase.GetIsVisible AndAlso Grid.IsReport = False
