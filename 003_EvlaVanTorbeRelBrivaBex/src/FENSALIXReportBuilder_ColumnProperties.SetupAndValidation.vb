@@ -474,7 +474,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
 
                 ' Set the Data Type and Aggregate Options
                 ' so they are consistent
-                Dim aggFunction As VallaDor.AggregateFunction = 0
+                Dim aggFunction As VallaDor.AggregateFunction = VallaDor.AggregateFunction.None
                 Try
                     aggFunction = FENSALIXDataTypeConverter.TryConvert(Of VallaDor.AggregateFunction)(Me.ColumnAggregationTypeIDCccField.Value)
                 Catch ex As Exception
@@ -483,7 +483,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                 ' With aggregate 0 or an unreadable aggregate value, the column's own type is
                 ' used. Any other aggregate takes the type that aggregate produces for this
                 ' column.
-                If aggFunction <> 0 Then
+                If aggFunction <> VallaDor.AggregateFunction.None Then
 
                     SavedDataType = FENSALIXFieldLibrary.GetDataTypeForAggregateFunction(CByte(Me.ColumnAggregationTypeIDCccField.Value), Row)
 

@@ -47,7 +47,7 @@ Partial Public Class FENSALIXReportBuilder_SubReportDetails
     End Function
 
 #Region " Linked Report Functionality "
-    Public Property SubReportFilterType As FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType = 0
+    Public Property SubReportFilterType As FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType = FENSALIX_Report_AllocatedSubReportDataTable.SubReportFilterType.None
 
     Public ReadOnly Property MyReportDataSet As FENSALIXReportDataSet
         Get
