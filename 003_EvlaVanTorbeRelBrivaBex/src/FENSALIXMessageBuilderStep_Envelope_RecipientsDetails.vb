@@ -129,19 +129,19 @@ Public Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
 
         ' This works on a copy, so removing rows does not touch the person data source definition.
         Dim test As FENSALIX_DataSource_ColumnDataTable = TryCast(RecipientsDefinition.Columns.Copy, FENSALIX_DataSource_ColumnDataTable)
-        Dim ColumList As New List(Of FENSALIXDataRow)
+        Dim ColumnList As New List(Of FENSALIXDataRow)
         For Each row As FENSALIX_DataSource_ColumnRow In test.Rows
             ' Only Data columns of type System.Boolean are kept. Other rows are collected first
             ' and removed after the loop, so the table's rows are not changed while they are being
             ' enumerated.
             If Not row.ColumnType = ColumnType.DBColumn Or Not row.CodeDataType.ToString.Equals("System.Boolean") Then
-                ColumList.Add(row)
+                ColumnList.Add(row)
             End If
         Next
-        For Each o As FENSALIXDataRow In ColumList
-            Dim thingtoremov As FENSALIXDataRow = test.FindMatchingRow(o)
-            If thingtoremov IsNot Nothing Then
-                test.RemoveRow(thingtoremov)
+        For Each o As FENSALIXDataRow In ColumnList
+            Dim thingtoremove As FENSALIXDataRow = test.FindMatchingRow(o)
+            If thingtoremove IsNot Nothing Then
+                test.RemoveRow(thingtoremove)
             End If
         Next
 
@@ -156,9 +156,9 @@ Public Class FENSALIXMessageBuilderStep_Envelope_RecipientsDetails
             End If
         Next
         For Each o As FENSALIXDataRow In DateColList
-            Dim thingtoremov As FENSALIXDataRow = Date_RecipientsDefinition.FindMatchingRow(o)
-            If thingtoremov IsNot Nothing Then
-                Date_RecipientsDefinition.RemoveRow(thingtoremov)
+            Dim thingtoremove As FENSALIXDataRow = Date_RecipientsDefinition.FindMatchingRow(o)
+            If thingtoremove IsNot Nothing Then
+                Date_RecipientsDefinition.RemoveRow(thingtoremove)
             End If
         Next
 

@@ -1170,7 +1170,7 @@ Public Class FENSALIXMessagePresentation
 
         ' The report column and the original ColumnInfo are kept here because ColumnInfo may
         ' be replaced below by the metadata definition.
-        Dim AreporlingColumn As FENSALIX_Report_ColumnRow = TryCast(ColumnInfo, FENSALIX_Report_ColumnRow)
+        Dim AReportingColumn As FENSALIX_Report_ColumnRow = TryCast(ColumnInfo, FENSALIX_Report_ColumnRow)
         Dim OriginalColumnInfo As ICCCAvailableColumn = ColumnInfo
 
         If ColumnInfo IsNot Nothing Then
@@ -1186,10 +1186,10 @@ Public Class FENSALIXMessagePresentation
             End If
             If DataSourcez IsNot Nothing Then
                 ColumnInfo = DataSourcez.FindByColumnName(ColumnInfo.ColumnName)
-            ElseIf AreporlingColumn IsNot Nothing Then
-                If AreporlingColumn.ColumnExpressionType = ColumnType.DBColumn Then
+            ElseIf AReportingColumn IsNot Nothing Then
+                If AReportingColumn.ColumnExpressionType = ColumnType.DBColumn Then
                     'get the Info from the metadata.
-                    ColumnInfo = AreporlingColumn.Table.FindDataSourceColumnDefinition(AreporlingColumn)
+                    ColumnInfo = AReportingColumn.Table.FindDataSourceColumnDefinition(AReportingColumn)
                 End If
             End If
 
@@ -1218,11 +1218,11 @@ Public Class FENSALIXMessagePresentation
         Message.AppendLine()
 
         Dim DataSourceColumn As FENSALIX_DataSource_ColumnRow = TryCast(ColumnInfo, FENSALIX_DataSource_ColumnRow)
-        If AreporlingColumn IsNot Nothing Then
+        If AReportingColumn IsNot Nothing Then
 
-            If AreporlingColumn.ColumnExpressionType = ColumnType.DBColumn Then
+            If AReportingColumn.ColumnExpressionType = ColumnType.DBColumn Then
                 'get the Info from the metadata.
-                DataSourceColumn = AreporlingColumn.Table.FindDataSourceColumnDefinition(AreporlingColumn)
+                DataSourceColumn = AReportingColumn.Table.FindDataSourceColumnDefinition(AReportingColumn)
             End If
 
         End If
@@ -1409,14 +1409,14 @@ Public Class FENSALIXMessagePresentation
             Message.AppendLine()
             Message.AppendLine()
 
-        ElseIf AreporlingColumn IsNot Nothing Then
+        ElseIf AReportingColumn IsNot Nothing Then
 
 
             MadeMessage = True
 
-            If AreporlingColumn.ColumnExpressionType = ColumnType.SQLOnlyExpressionColumn Then
+            If AReportingColumn.ColumnExpressionType = ColumnType.SQLOnlyExpressionColumn Then
                 'get the Info from the metadata.
-                Message.AppendLine("Report Column SQL Expression " & vbNewLine & AreporlingColumn.ColumnExpressionText)
+                Message.AppendLine("Report Column SQL Expression " & vbNewLine & AReportingColumn.ColumnExpressionText)
 
             End If
 

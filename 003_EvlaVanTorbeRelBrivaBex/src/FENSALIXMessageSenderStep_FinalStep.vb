@@ -80,7 +80,7 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                     End If
 
                     Dim strMessage As New System.Text.StringBuilder()
-                    Dim strMessasgeWarning As String
+                    Dim strMessageWarning As String
                     ' Only the first report item decides which message type is reported. The first
                     ' flag that is true wins.
                     With .ReportDefinition.Report.Item(0)
@@ -144,11 +144,11 @@ Public Class FENSALIXMessageSenderStep_FinalStep
                         Me.FensalixErrorPanelErrors.AddErrorLine(strMessage.ToString, FENSALIXErrorPanel.FENSALIXErrorPanelErrorType.TypeError)
                     End If
 
-                    strMessasgeWarning = .MessageWriter.GetWarningsForMessagesNotSent()
+                    strMessageWarning = .MessageWriter.GetWarningsForMessagesNotSent()
                     ' Len returns 0 for Nothing, so a missing warning string is skipped like an
                     ' empty one.
-                    If Len(strMessasgeWarning) > 0 Then
-                        Me.FensalixErrorPanelErrors.AddErrorLine(strMessasgeWarning, FENSALIXErrorPanel.FENSALIXErrorPanelErrorType.TypeWarning)
+                    If Len(strMessageWarning) > 0 Then
+                        Me.FensalixErrorPanelErrors.AddErrorLine(strMessageWarning, FENSALIXErrorPanel.FENSALIXErrorPanelErrorType.TypeWarning)
                     End If
                 End If
 

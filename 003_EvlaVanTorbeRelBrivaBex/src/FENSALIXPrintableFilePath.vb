@@ -48,10 +48,10 @@ Public Class FENSALIXPrintableFilePath
         Try
             FENSALIXShellLibrary.PrintFile(m_strFilePath)
         Catch ex As Exception
-            Dim blnHanlded As Boolean
-            blnHanlded = FENSALIXShellLibrary.ShowCannotPrintMessage(ex, Nothing, Nothing)
+            Dim blnHandled As Boolean
+            blnHandled = FENSALIXShellLibrary.ShowCannotPrintMessage(ex, Nothing, Nothing)
 
-            If blnHanlded Then
+            If blnHandled Then
                 FENSALIXShellLibrary.OpenFile(m_strFilePath)
             End If
         End Try

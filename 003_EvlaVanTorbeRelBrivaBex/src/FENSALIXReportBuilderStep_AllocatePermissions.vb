@@ -210,7 +210,7 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
     End If
 
     Dim viwAvailableGroups As FENSALIXDataViewDataSet
-    Dim viwAvaliableGroupsEdit As FENSALIXDataViewDataSet
+    Dim viwAvailableGroupsEdit As FENSALIXDataViewDataSet
 
     If MyWizard.ReportPermissions IsNot Nothing Then
       ' LoadGrids runs on every forward arrival and every allocation, so without this flag the
@@ -241,12 +241,12 @@ Public Class FENSALIXReportBuilderStep_AllocatePermissions
     viwAvailableGroups.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, m_tblAvailablePermissionGroupsOpen.GroupNameColumn)
     Me.grdPermissionsOpen.SetDataSource(m_tblAvailablePermissionGroupsOpen, viwAvailableGroups)
 
-    viwAvaliableGroupsEdit = FENSALIXDataViewDataSet.CreateDataView(m_tblAvailablePermissionGroupsEdit)
-    viwAvaliableGroupsEdit.Filters.SetColumnFilter(m_tblAvailablePermissionGroupsEdit.PermissionGroupIDColumn, mstrEdit, FilterOperator.OperatorNotInList)
+    viwAvailableGroupsEdit = FENSALIXDataViewDataSet.CreateDataView(m_tblAvailablePermissionGroupsEdit)
+    viwAvailableGroupsEdit.Filters.SetColumnFilter(m_tblAvailablePermissionGroupsEdit.PermissionGroupIDColumn, mstrEdit, FilterOperator.OperatorNotInList)
 
-    viwAvaliableGroupsEdit.Columns.EnsureColumnIsSelected(True, False, m_tblAvailablePermissionGroupsEdit.GroupNameColumn)
-    viwAvaliableGroupsEdit.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, m_tblAvailablePermissionGroupsEdit.GroupNameColumn)
-    Me.grdPermissionsEdit.SetDataSource(m_tblAvailablePermissionGroupsEdit, viwAvaliableGroupsEdit)
+    viwAvailableGroupsEdit.Columns.EnsureColumnIsSelected(True, False, m_tblAvailablePermissionGroupsEdit.GroupNameColumn)
+    viwAvailableGroupsEdit.SortOrders.SetColumnsSortOrder(SortDirection.Ascending, m_tblAvailablePermissionGroupsEdit.GroupNameColumn)
+    Me.grdPermissionsEdit.SetDataSource(m_tblAvailablePermissionGroupsEdit, viwAvailableGroupsEdit)
   End Sub
 
 

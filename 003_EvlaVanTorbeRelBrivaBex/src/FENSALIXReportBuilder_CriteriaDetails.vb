@@ -536,14 +536,14 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
         ' unfinished default does not block storing the row before the picker opens. Disposing the
         ' context ends the skip.
         Using DefaultValue = New FENSALIXExecutionContext("IgnoreDefaultValue")
-            Dim ValidaionRules = ValidateForm()
+            Dim ValidationRules = ValidateForm()
             ' Changes are stored first so the picker works on the saved row. The picker only opens
             ' if the resulting rule list is all valid.
-            If ValidaionRules.IsAllValidAllowWarnings Then
-                ValidaionRules = StoreChangesIfValid(True)
+            If ValidationRules.IsAllValidAllowWarnings Then
+                ValidationRules = StoreChangesIfValid(True)
             End If
 
-            If ValidaionRules.IsAllValid Then
+            If ValidationRules.IsAllValid Then
 
                 ' Switching from an expression to a fixed value discards the old expression, its
                 ' display text and its operator.
@@ -562,7 +562,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
                 frm.Initialise(DataRow, m_UserViews)
 
             Else
-                FENSALIXMessagePresentation.ShowValidationMessage(ValidaionRules, Me, btnDefaultValue)
+                FENSALIXMessagePresentation.ShowValidationMessage(ValidationRules, Me, btnDefaultValue)
             End If
         End Using
     End Sub
@@ -570,11 +570,11 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
 #Region "Pick Expression"
     Private Sub btnExpression_Click(sender As System.Object, e As System.EventArgs) Handles btnExpression.Click
         Using DefaultValue = New FENSALIXExecutionContext("IgnoreDefaultValue")
-            Dim ValidaionRules = ValidateForm()
-            If ValidaionRules.IsAllValidAllowWarnings Then
-                ValidaionRules = StoreChangesIfValid(True)
+            Dim ValidationRules = ValidateForm()
+            If ValidationRules.IsAllValidAllowWarnings Then
+                ValidationRules = StoreChangesIfValid(True)
             End If
-            If ValidaionRules.IsAllValid Then
+            If ValidationRules.IsAllValid Then
                 ' Switching from a fixed value to an expression discards the old value, its
                 ' display text and its operator.
                 If DataRow.Expression2Type = ColumnType.HardCodedValue Then
@@ -595,7 +595,7 @@ Public Class FENSALIXReportBuilder_CriteriaDetails
                 expressionPicker.Initialise(DataRow.Expression2, Nothing, ColumnType.ExpressionColumn, ColumnDataType, Nothing, Nothing, Nothing, Nothing, Nothing, [Operator])
                 OpenChildForm(expressionPicker)
             Else
-                FENSALIXMessagePresentation.ShowValidationMessage(ValidaionRules, Me, btnExpression)
+                FENSALIXMessagePresentation.ShowValidationMessage(ValidationRules, Me, btnExpression)
             End If
         End Using
     End Sub

@@ -555,8 +555,8 @@ Public Property ToDate() As Date?
                     ' many rows it had. It is built when the next day begins, or after the loop
                     ' for the last day.
                     If (RowsOnOneDay > MaxRowsOnOneDay) Then
-                        Dim DateCollisonAppointment As Janus.Windows.Schedule.ScheduleAppointment = New Janus.Windows.Schedule.ScheduleAppointment(PreviousDate.Value.Date, PreviousDate.Value.Date.AddDays(1), CStr(RowsOnOneDay) & " rows on this date (Only " & CStr(MaxRowsOnOneDay) & " being displayed")
-                        AppointmentsToBeReplaced.Add(DateCollisonAppointment)
+                        Dim DateCollisionAppointment As Janus.Windows.Schedule.ScheduleAppointment = New Janus.Windows.Schedule.ScheduleAppointment(PreviousDate.Value.Date, PreviousDate.Value.Date.AddDays(1), CStr(RowsOnOneDay) & " rows on this date (Only " & CStr(MaxRowsOnOneDay) & " being displayed")
+                        AppointmentsToBeReplaced.Add(DateCollisionAppointment)
                     End If
 
                     RowsOnOneDay = 1
@@ -571,8 +571,8 @@ Public Property ToDate() As Date?
             Next
 
             If (RowsOnOneDay > MaxRowsOnOneDay) Then
-                Dim DateCollisonAppointment As Janus.Windows.Schedule.ScheduleAppointment = New Janus.Windows.Schedule.ScheduleAppointment(PreviousDate.Value.Date, PreviousDate.Value.Date.AddDays(1), CStr(RowsOnOneDay) & " rows on this date (Only " & CStr(MaxRowsOnOneDay) & " being displayed")
-                AppointmentsToBeReplaced.Add(DateCollisonAppointment)
+                Dim DateCollisionAppointment As Janus.Windows.Schedule.ScheduleAppointment = New Janus.Windows.Schedule.ScheduleAppointment(PreviousDate.Value.Date, PreviousDate.Value.Date.AddDays(1), CStr(RowsOnOneDay) & " rows on this date (Only " & CStr(MaxRowsOnOneDay) & " being displayed")
+                AppointmentsToBeReplaced.Add(DateCollisionAppointment)
             End If
 
             Me.m_Schedule.EndEdit()

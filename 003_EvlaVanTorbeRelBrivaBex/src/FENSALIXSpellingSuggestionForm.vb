@@ -82,7 +82,7 @@ Public Class FENSALIXSpellingSuggestionForm
         End Get
     End Property
 
-    Private ReadOnly Property CurrentWordIsSoubledWord As Boolean
+    Private ReadOnly Property CurrentWordIsDoubledWord As Boolean
         Get
             Return m_blnCurrentWordIsDoubledWord
         End Get
@@ -140,7 +140,7 @@ Public Class FENSALIXSpellingSuggestionForm
 
     Private Enum CurrentWordStatusEnum
         Valid
-        Mispelt
+        Misspelt
         Doubled
     End Enum
 
@@ -239,7 +239,7 @@ Public Class FENSALIXSpellingSuggestionForm
         ' Now test if the word is valid.
         If Not IsCurrentWordValid_TestWord(Word) Then
             ' Word is not valid, may not be correct
-            Return CurrentWordStatusEnum.Mispelt
+            Return CurrentWordStatusEnum.Misspelt
         End If
 
         ' The word may be correct as a word, however we need to check the following things:
@@ -302,7 +302,7 @@ Public Class FENSALIXSpellingSuggestionForm
                         Text = String.Format("Spell Check, Doubled Word '{0}'", CurrentWordCleaned)
                         btnDeleteWord.Visible = True
                         Return True
-                    Case CurrentWordStatusEnum.Mispelt
+                    Case CurrentWordStatusEnum.Misspelt
                         m_blnCurrentWordIsDoubledWord = False
                         Text = String.Format("Spell Check, Unknown Word '{0}'", CurrentWordCleaned)
                         btnDeleteWord.Visible = False

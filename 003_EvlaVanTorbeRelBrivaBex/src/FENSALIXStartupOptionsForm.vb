@@ -271,8 +271,8 @@ Public Class FENSALIXStartupOptionsForm
         ' The script names the default database as [Server].LogicalName and runs on the chosen
         ' connection, so the rows are the differences between the two.
         Dim xScript As String = FENSALIXMetaData.GetSyncMetaDataViewScript(FENSALIXStringLibrary.EnsureStringIsEnclosed(xDefaultDBInfo.ServerName, "[", "]") & "." & xDefaultDBInfo.LogicalDatabaseName)
-        Dim xDataAccss = New FENSALIXDataCommandParameters(xScript, CommandType.Text, Nothing, Nothing)
-        Dim xDataTable As DataTable = xScriptLibrary.CommandLibrary.CommandExecuteDataTable(xDataAccss)
+        Dim xDataAccess = New FENSALIXDataCommandParameters(xScript, CommandType.Text, Nothing, Nothing)
+        Dim xDataTable As DataTable = xScriptLibrary.CommandLibrary.CommandExecuteDataTable(xDataAccess)
         If xDataTable.Rows.Count = 0 Then
             xScriptList.Add("Data Source data was all up to date")
         Else

@@ -42,7 +42,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step2_Actions_Details
         End If
 
         Me.SetupConfigPanel(False)
-        Me.SetupACtionIDFieldFindButton()
+        Me.SetupActionIDFieldFindButton()
 
         If Me.DataRow.ShouldContinueToNextStepWhenError.GetValueOrDefault Then
             Me.optImmediately.Checked = True
@@ -91,7 +91,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step2_Actions_Details
         If Me.fldActionTypeID.IsUserEnteringValue Then
             Me.SetupConfigPanel(True)
         End If
-        Me.SetupACtionIDFieldFindButton()
+        Me.SetupActionIDFieldFindButton()
     End Sub
 
     Private Sub fldActionID_FindButtonClicked(sender As System.Object, e As System.EventArgs) Handles fldActionID.FindButtonClicked
@@ -265,7 +265,7 @@ Public Class FENSALIXTaskManager_TaskWizard_Step2_Actions_Details
         Return form
     End Function
 
-    Private Sub SetupACtionIDFieldFindButton()
+    Private Sub SetupActionIDFieldFindButton()
         'we only want to allow Maintain_Data for step 1 where its a trigger
         If Me.DataRow.ActionTypeID.HasValue Then
             ' With no action type set, the find button setting is left as it was.

@@ -34,18 +34,18 @@ Public Class FENSALIXValidationRuleBuilderStep_AddFilter
 
         ' The lookup lists only fixed data sources that are not temporary tables, sorted by
         ' caption.
-        Dim DataSourceFiletrTable As FENSALIX_DataSourceDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataSourceDataTable)(Me)
+        Dim DataSourceFilterTable As FENSALIX_DataSourceDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataSourceDataTable)(Me)
 
 
-        Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DataSourceFiletrTable)
-        With DataSourceFiletrTable
+        Dim view As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(DataSourceFilterTable)
+        With DataSourceFilterTable
             view.Columns.EnsureColumnsAreSelected(False, False, .DataSourceIDColumn)
             view.Columns.EnsureColumnsAreSelected(True, False, .CaptionColumn)
             view.Filters.SetColumnFilter(.IsFixedColumn, True)
             view.Filters.SetColumnFilter(.IsTempTableColumn, False)
             view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, .CaptionColumn)
         End With
-        Dim lookup As New FENSALIXLookup(DataSourceFiletrTable, view)
+        Dim lookup As New FENSALIXLookup(DataSourceFilterTable, view)
 
         cboDataSourceID.Lookup = lookup
     End Sub

@@ -94,14 +94,14 @@ Public Class FENSALIXViewSettingsColumnDetails
     End Sub
 
     Private Sub btnFromCaption_Click(sender As Object, e As EventArgs) Handles btnFromCaption.Click
-        UpdateAutoAdjustFiedlWidthBasedOnCaptionOrValue(False)
+        UpdateAutoAdjustFieldWidthBasedOnCaptionOrValue(False)
     End Sub
 
     Private Sub btnFromValue_Click(sender As Object, e As EventArgs) Handles btnFromValue.Click
-        UpdateAutoAdjustFiedlWidthBasedOnCaptionOrValue(True)
+        UpdateAutoAdjustFieldWidthBasedOnCaptionOrValue(True)
     End Sub
 
-    Private Sub UpdateAutoAdjustFiedlWidthBasedOnCaptionOrValue(blnColumnWidthFromValue As Boolean)
+    Private Sub UpdateAutoAdjustFieldWidthBasedOnCaptionOrValue(blnColumnWidthFromValue As Boolean)
         ' Auto-adjust is cleared in both field and row so the computed width is what stays.
         AutoAdjustFieldWidthFensalixField.Value = False
         DataRow.AutoAdjustFieldWidth = False

@@ -92,7 +92,7 @@ Public Class FENSALIXWatermarkTextBox
         If Len(Me.Text) <= 0 Then
             EnableWaterMark()
         Else
-            DisbaleWaterMark()
+            DisableWaterMark()
         End If
     End Sub
 
@@ -100,14 +100,14 @@ Public Class FENSALIXWatermarkTextBox
         If Len(WaterMarkText) > 0 Then
             oldFont = New Font(Me.Font.FontFamily, Me.Font.Size, Me.Font.Style, Me.Font.Unit)
             ' UserPaint routes drawing through OnPaint so the hint can be painted;
-            ' DisbaleWaterMark turns it off to hand painting back to the native edit box.
+            ' DisableWaterMark turns it off to hand painting back to the native edit box.
             SetStyle(ControlStyles.UserPaint, True)
             waterMarkTextEnabled = True
             Refresh()
         End If
     End Sub
 
-    Private Sub DisbaleWaterMark()
+    Private Sub DisableWaterMark()
         If Len(WaterMarkText) > 0 Then
             waterMarkTextEnabled = False
             SetStyle(ControlStyles.UserPaint, False)
