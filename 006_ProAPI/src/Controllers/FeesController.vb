@@ -10,7 +10,7 @@ Public Class FeesController
 
         ' An omitted feeId becomes Nothing through ?.ToString(). Query names are mapped through
         ' the Fees table.
-        Return Await MyBase.MakeCustomRequest("~/api/v1/apiFeeData/data", "Fees.json", ProProduct.ProSolution, APIPAarameters.Fees, ("feeId", feeId?.ToString()))
+        Return Await MyBase.MakeCustomRequest("~/api/v1/apiFeeData/data", "Fees.json", ProProduct.ProSolution, APIParameters.Fees, ("feeId", feeId?.ToString()))
     End Function
 
 End Class

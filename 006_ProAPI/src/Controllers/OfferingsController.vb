@@ -10,7 +10,7 @@ Public Class OfferingsController
 
         ' Unlike the other controllers, no file name is passed. An omitted offeringId becomes
         ' Nothing through ?.ToString().
-        Return Await MyBase.MakeCustomRequest("~/api/v1/apiOfferingPICS/data", Nothing, ProProduct.ProSolution, APIPAarameters.OfferingPICS,
+        Return Await MyBase.MakeCustomRequest("~/api/v1/apiOfferingPICS/data", Nothing, ProProduct.ProSolution, APIParameters.OfferingPICS,
                                  ("offeringId", offeringId?.ToString()))
     End Function
 

@@ -10,7 +10,7 @@ Public Class OrganisationsController
 
         ' An omitted organisationId becomes Nothing through ?.ToString(). Query names are mapped
         ' through the Organisations table.
-        Return Await MyBase.MakeCustomRequest("~/api/v1/apiOrganisation/data", "Organisations.json", ProProduct.ProSolution, APIPAarameters.Organisations,
+        Return Await MyBase.MakeCustomRequest("~/api/v1/apiOrganisation/data", "Organisations.json", ProProduct.ProSolution, APIParameters.Organisations,
                                        ("organisationId", organisationId?.ToString()))
     End Function
 

@@ -10,7 +10,7 @@ Public Class PaymentsController
 
         ' An omitted feePaymentId becomes Nothing through ?.ToString(). Query names are mapped
         ' through the Payments table.
-        Return Await MyBase.MakeCustomRequest("~/api/v1/apiPaymentData/data", "Payments.json", ProProduct.ProSolution, APIPAarameters.Payments,
+        Return Await MyBase.MakeCustomRequest("~/api/v1/apiPaymentData/data", "Payments.json", ProProduct.ProSolution, APIParameters.Payments,
                                        ("feePaymentId", feePaymentId?.ToString()))
     End Function
 

@@ -10,7 +10,7 @@ Public Class StudentsController
 
         ' refNo is a string and is passed as given, with no conversion, unlike the numeric ids
         ' elsewhere.
-        Return Await MyBase.MakeCustomRequest("~/api/v1/apiStudent/data", "Students.json", ProProduct.ProSolution, APIPAarameters.Students,
+        Return Await MyBase.MakeCustomRequest("~/api/v1/apiStudent/data", "Students.json", ProProduct.ProSolution, APIParameters.Students,
                                        ("refNo", refNo))
     End Function
 

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Maps the query parameter names this service accepts to the names the data endpoints use.
 ''' </summary>
-Public Class APIPAarameters
+Public Class APIParameters
 
     'Map http parameters to query parameters
     Public Shared ReadOnly Students As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From
