@@ -1430,7 +1430,7 @@ Public Class DeploymentLibrary
         ' A blank name throws before IIS is queried.
         FENSALIXCheck.CheckNotBlank(VirtualDirectoryName, "Virtual Directory Name")
 
-        Dim deVritualDirectory As DirectoryEntry = Nothing
+        Dim deVirtualDirectory As DirectoryEntry = Nothing
 
         Dim iisIISManager As IISManager = FENSALIXObjectFactory.CreateObject(Of IISManager)()
 
@@ -1440,9 +1440,9 @@ Public Class DeploymentLibrary
             Dim webWebsiteToPeek As Website = iisIISManager.Websites.FindByID(WebSiteID)
 
             If webWebsiteToPeek IsNot Nothing Then
-                deVritualDirectory = webWebsiteToPeek.FindVirtualDirectory(VirtualDirectoryName)
-                If deVritualDirectory IsNot Nothing Then
-                    Return deVritualDirectory
+                deVirtualDirectory = webWebsiteToPeek.FindVirtualDirectory(VirtualDirectoryName)
+                If deVirtualDirectory IsNot Nothing Then
+                    Return deVirtualDirectory
                 End If
             Else
                 Throw New FENSALIXTechnicalException("The specified website was not found in IIS")
