@@ -7,7 +7,7 @@ Public Class FENSALIXWebAPICallLibrary
 
     Public Shared Property UseMockAPICallsToProProducts As Boolean
 
-    Public Shared MockResponces As New List(Of System.Net.Http.HttpResponseMessage)
+    Public Shared MockResponses As New List(Of System.Net.Http.HttpResponseMessage)
     Public Shared MockRequests As New List(Of System.Net.Http.HttpRequestMessage)
 
     Public Shared ProProductUrlMappings As New Dictionary(Of String, ProProduct)
@@ -17,9 +17,9 @@ Public Class FENSALIXWebAPICallLibrary
 
         Dim ReturnValue As System.Net.Http.HttpResponseMessage = Nothing
 
-        If MockResponces IsNot Nothing AndAlso MockResponces.Count > 0 Then
-            ReturnValue = MockResponces.LastOrDefault
-            MockResponces.Remove(ReturnValue)
+        If MockResponses IsNot Nothing AndAlso MockResponses.Count > 0 Then
+            ReturnValue = MockResponses.LastOrDefault
+            MockResponses.Remove(ReturnValue)
         End If
 
         If ReturnValue Is Nothing Then

@@ -44,9 +44,9 @@ Public Module Pipeline
     Public Function Send(method As String, url As String, Optional productReply As String = Nothing, Optional productStatus As HttpStatusCode = HttpStatusCode.OK,
                          Optional token As String = "good", Optional accept As String = Nothing, Optional body As String = Nothing) As (Response As HttpResponseMessage, Forwarded As HttpRequestMessage)
         ProAPI.FENSALIXWebAPICallLibrary.MockRequests.Clear()
-        ProAPI.FENSALIXWebAPICallLibrary.MockResponces.Clear()
+        ProAPI.FENSALIXWebAPICallLibrary.MockResponses.Clear()
         If productReply IsNot Nothing Then
-            ProAPI.FENSALIXWebAPICallLibrary.MockResponces.Add(New HttpResponseMessage(productStatus) With {.Content = New StringContent(productReply, Encoding.UTF8, "application/json")})
+            ProAPI.FENSALIXWebAPICallLibrary.MockResponses.Add(New HttpResponseMessage(productStatus) With {.Content = New StringContent(productReply, Encoding.UTF8, "application/json")})
         End If
 
         Dim request As New HttpRequestMessage(New HttpMethod(method), url)
