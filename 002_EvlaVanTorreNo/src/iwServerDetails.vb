@@ -131,7 +131,7 @@ Public Class iwServerDetails
             Catch sqle As Microsoft.SqlServer.Management.Common.ConnectionFailureException
                 brokenRules.Add( _
                  "Failed to connect to server " & txtServer.Text & ControlChars.NewLine & _
-                 DirectCast(sqle, Exception).GetBaseException.Message)
+                 sqle.GetBaseException.Message)
             Finally
                 testConnection.Disconnect()
             End Try
