@@ -13,9 +13,7 @@ Namespace Controllers
         ''' </summary>
         Public Async Function GetApplicantPICSAsync(enrolmentRequestId As Integer) As Task(Of Object)
 
-            Dim currentRequest = Await MyBase.MakeCustomRequest(ProProduct.ProSolution)
-
-            Return currentRequest
+            Return Await MyBase.MakeCustomRequest(ProProduct.ProSolution)
 
         End Function
 
