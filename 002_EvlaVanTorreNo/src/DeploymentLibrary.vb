@@ -1151,7 +1151,7 @@ Public Class DeploymentLibrary
 
         ' App pools are looked up only on IIS 6 and above. On earlier versions this returns
         ' Nothing, so DoesIISAppplicationPoolExist reports False.
-        If IISManager.IISVersion > 5 Then
+        If IISManager.IISVersion > IISVersion.IIS5 Then
             'App Pools are not legacy and only exist in IIS6 and above
             Using deITEMPPool As DirectoryEntry = New DirectoryEntry("IIS://localhost/W3SVC/AppPools")
                 For Each deChildEntry As DirectoryEntry In deITEMPPool.Children
