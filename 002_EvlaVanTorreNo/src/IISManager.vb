@@ -136,7 +136,7 @@ Public Class IISManager
     Public Overridable ReadOnly Property ApplicationPools() As List(Of DirectoryServices.DirectoryEntry)
         Get
 
-            If CType(IISVersion, Integer) > IISVersion.IIS5 Then
+            If IISVersion > IISVersion.IIS5 Then
                 If m_ApplicationPools.Count = 0 Then
                     Dim DirectoryEntry As DirectoryServices.DirectoryEntry
                     For Each DirectoryEntry In AppPoolContainer.Children
@@ -166,7 +166,7 @@ Public Class IISManager
 
             ' Versions of IIS below version 5 (XP Pro, 2000 etc) don't have these properties,
             ' so check at runtime
-            If CType(IISVersion, Integer) > IISVersion.IIS5 Then
+            If IISVersion > IISVersion.IIS5 Then
 
                 appPool.Properties("ManagedRuntimeVersion")(0) = NETFrameworkVersion
 
@@ -198,7 +198,7 @@ Public Class IISManager
 
         ' For version 5 or below this always returns Nothing, so CreateApplicationPool always
         ' adds a new pool. Names are compared case-insensitively.
-        If CType(IISVersion, Integer) > IISVersion.IIS5 Then
+        If IISVersion > IISVersion.IIS5 Then
             'Pre-7
             Dim directoryEntry As DirectoryServices.DirectoryEntry
 
