@@ -1153,8 +1153,8 @@ Public Class DeploymentLibrary
         ' Nothing, so DoesIISAppplicationPoolExist reports False.
         If IISManager.IISVersion > IISVersion.IIS5 Then
             'App Pools are not legacy and only exist in IIS6 and above
-            Using deITEMPPool As DirectoryEntry = New DirectoryEntry("IIS://localhost/W3SVC/AppPools")
-                For Each deChildEntry As DirectoryEntry In deITEMPPool.Children
+            Using deAppPools As DirectoryEntry = New DirectoryEntry("IIS://localhost/W3SVC/AppPools")
+                For Each deChildEntry As DirectoryEntry In deAppPools.Children
                     ' The comparison ignores case. Entries that do not match are disposed,
                     ' and the returned entry is left for the caller.
                     If deChildEntry.Name.ToLower = Name.ToLower Then
