@@ -1017,14 +1017,16 @@ Public Class CCCMetaDataLibrary
 					.ReadXml(xmlstream)
 					.EndLoadData()
 				End With
-				RestoreDataSourceNamesAfterRead(DataSource)
+				RestoreDefaultDataSourceNames(DataSource)
+				SetAllColumnsAsLoaded(DataSource)
 			Catch ex As System.Data.ConstraintException
 
 				' ------------------------------------------------------------------------------
 				' Catches instances when the users modified file has missing values for required
 				' fields.
 				' ------------------------------------------------------------------------------
-				RestoreDataSourceNamesAfterRead(DataSource)
+				RestoreDefaultDataSourceNames(DataSource)
+				SetAllColumnsAsLoaded(DataSource)
 				DataSource.AttemptFillInRequiredFields()
 				CCCDataSetLibrary.ClearDataSetErrors(DataSource)
 				DataSource.EnforceConstraints = True
@@ -1035,17 +1037,16 @@ Public Class CCCMetaDataLibrary
 	End Sub
 
 	''' <summary>
-	''' Sets the dataset and table names that DataSourceReadXML renamed for the read back to their
-	''' original default values, and marks all columns as loaded.
+	''' Sets the dataset and table names that DataSourceReadXML and DataSourceGetXML rename for the
+	''' XML back to their original default values.
 	''' </summary>
-	Private Shared Sub RestoreDataSourceNamesAfterRead(ByVal DataSource As CCCDataSourceDataSetEditable)
+	Private Shared Sub RestoreDefaultDataSourceNames(ByVal DataSource As CCCDataSourceDataSetEditable)
 		With DataSource
 			.DataSetName = "FENSALIXDataSourceDataSetEditable"
 			.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
 			.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
 			.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
 		End With
-		SetAllColumnsAsLoaded(DataSource)
 	End Sub
 
 	''' <summary>
@@ -1123,15 +1124,12 @@ Public Class CCCMetaDataLibrary
 			' Copy dataset to xml.
 			' ------------------------------------------------------------------------------
 			ReturnXML = .GetXml()
-
-			' ------------------------------------------------------------------------------
-			' Set dataset, table, and column names back to original default value.
-			' ------------------------------------------------------------------------------
-			.DataSetName = "FENSALIXDataSourceDataSetEditable"
-			.Tables("_CCC_DataSource").TableName = "FENSALIX_DataSource"
-			.Tables("_CCC_DataSource_Column").TableName = "FENSALIX_DataSource_Column"
-			.Tables("_CCC_DataSource_Link").TableName = "FENSALIX_DataSource_Link"
 		End With
+
+		' ------------------------------------------------------------------------------
+		' Set dataset, table, and column names back to original default value.
+		' ------------------------------------------------------------------------------
+		RestoreDefaultDataSourceNames(dataset)
 		Return ReturnXML
 	End Function
 
