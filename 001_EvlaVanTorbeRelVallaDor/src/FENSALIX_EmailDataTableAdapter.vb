@@ -113,13 +113,7 @@ Public Class FENSALIX_EmailDataTableAdapter
         n += 1
 
         If n = ChunkSize Then
-          vwFiles.Filters.SetColumnFilter(DT2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
-
-          ' Clearing before each load keeps rows from the previous batch out of this one.
-          DT2.HasLoadedData = False
-          DT2.Clear()
-          DT2.TableAdapter.Load(DT2, vwFiles)
-          DeleteFilesNotUsedByReportMessages(DT2, sb.ToString)
+          DeleteFilesNotUsedByReportMessages(DT2, vwFiles, sb.ToString)
           n = 0
           sb.Clear()
 
@@ -127,11 +121,7 @@ Public Class FENSALIX_EmailDataTableAdapter
       Next
 
       If n > 0 Then
-        vwFiles.Filters.SetColumnFilter(DT2.FileIDColumn, sb.ToString, FilterOperator.OperatorInList)
-        DT2.HasLoadedData = False
-        DT2.Clear()
-        DT2.TableAdapter.Load(DT2, vwFiles)
-        DeleteFilesNotUsedByReportMessages(DT2, sb.ToString)
+        DeleteFilesNotUsedByReportMessages(DT2, vwFiles, sb.ToString)
         n = 0
         sb.Clear()
 
@@ -146,10 +136,17 @@ Public Class FENSALIX_EmailDataTableAdapter
   End Sub
 
   ''' <summary>
-  ''' Deletes and saves the loaded files of one batch (FileIDs, a comma-separated list) that no
-  ''' report message attachment uses.
+  ''' Loads the files of one batch (FileIDs, a comma-separated list) through vwFiles, then deletes
+  ''' and saves those that no report message attachment uses.
   ''' </summary>
-  Private Shared Sub DeleteFilesNotUsedByReportMessages(ByVal DT2 As FENSALIX_FileDataTable, ByVal FileIDs As String)
+  Private Shared Sub DeleteFilesNotUsedByReportMessages(ByVal DT2 As FENSALIX_FileDataTable, ByVal vwFiles As FENSALIXDataViewDataSet, ByVal FileIDs As String)
+    vwFiles.Filters.SetColumnFilter(DT2.FileIDColumn, FileIDs, FilterOperator.OperatorInList)
+
+    ' Clearing before each load keeps rows from the previous batch out of this one.
+    DT2.HasLoadedData = False
+    DT2.Clear()
+    DT2.TableAdapter.Load(DT2, vwFiles)
+
     ' now check each file would not be used by this data source - for example by an email recipient
     If DT2.Rows.Count > 0 Then
       Dim R2 As FENSALIX_Report_MessageAttachmentDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Report_MessageAttachmentDataTable)()
