@@ -25,14 +25,12 @@ Public Class iwWorkerServiceAccountDetails
     Public Overridable Function ValidateInstallControl() As CCCBrokenRulesList Implements IiwControl.ValidateInstallControl
         ValidateInstallControl = New CCCBrokenRulesList
 
-        ' Typed values are kept so that SetSecurityAccountOptions can put them back into the boxes
-        ' after the user switches to local system and back again.
         If optUser.Checked Then
+            ' Typed values are kept so that SetSecurityAccountOptions can put them back into the boxes
+            ' after the user switches to local system and back again.
             m_strUserName = txtUserName.Text
             m_strPassword = txtPassword.Text
-        End If
 
-        If optUser.Checked Then
             ' Credentials are checked only for a named account. Local system has no username or
             ' password to check.
             If Not DeploymentLibrary.IsUserValid(txtUserName.Text, txtPassword.Text) Then
