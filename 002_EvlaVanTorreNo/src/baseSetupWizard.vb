@@ -151,8 +151,9 @@ Public Class baseSetupWizard
 			Dim strDevdir As String = Directory.GetParent(My.Application.Info.DirectoryPath).Parent.FullName
             m_Install = CCCObjectFactory.CreateObject(Of Install)()
 			' Uses the first .install file in the folder. With none, indexing (0) throws.
-			m_Install.InitialiseInstall(Directory.GetFiles(strDevdir, "*.install", SearchOption.TopDirectoryOnly)(0))
-			LoadVars(Directory.GetFiles(strDevdir, "*.install", SearchOption.TopDirectoryOnly)(0))
+			Dim strInstallFile As String = Directory.GetFiles(strDevdir, "*.install", SearchOption.TopDirectoryOnly)(0)
+			m_Install.InitialiseInstall(strInstallFile)
+			LoadVars(strInstallFile)
 			m_Install.Vars.RootDir = DebugScriptPath
 		Else
             m_Install = CCCObjectFactory.CreateObject(Of Install)()
