@@ -490,6 +490,20 @@ Public Class CCCDesignTimeDataSources
         End Try
     End Sub
 
+    ''' <summary>
+    ''' When the row has no OriginalDataSource, builds it from the row plus its child data loaded
+    ''' from the database, and resolves DBInfo for the row.
+    ''' </summary>
+    Private Shared Sub EnsureOriginalDataSource(row As DataSourceAndCodeRow)
+        If row.OriginalDataSource Is Nothing Then
+            Dim ds As New DataSourceAndCodeDataSet
+            ds.DataSource.ImportRow(row)
+            ds.LoadChildDataForDataSourceID(row.DataSourceID.GetValueOrDefault())
+            row.OriginalDataSource = ds
+            DataSourceAndCodeDataTable.FindDBInfo(row, CCCDatabaseConnectInfoList.GetDatabaseConnectInfos(), CCCDatabaseConnectInfo.DefaultDatabaseDBInfo)
+        End If
+    End Sub
+
     Public Function UpdateRow(row As DataSourceAndCodeRow, rules As CCCBrokenRulesList) As Boolean
         ' Returns True whenever the row was deleted or changed, even if saving it failed, because
         ' failures go into rules. IsDeleted is checked first, so a row flagged both deleted and
@@ -499,17 +513,9 @@ Public Class CCCDesignTimeDataSources
             Return True
         ElseIf row.HasChanged Then
             Dim owner As CCCDataSourceDataSetEditable
-            ' In XML-definitive mode generation works from OriginalDataSource. When that is
-            ' missing, it is built from this row plus its child data loaded from the database, and
-            ' DBInfo is resolved for the row.
+            ' In XML-definitive mode generation works from OriginalDataSource.
             If CCCDesignTimeLibrary.UseXMLFilesAsDefinativeSourceOfMetaData Then
-                If row.OriginalDataSource Is Nothing Then
-                    Dim ds As New DataSourceAndCodeDataSet
-                    ds.DataSource.ImportRow(row)
-                    ds.LoadChildDataForDataSourceID(row.DataSourceID.GetValueOrDefault())
-                    row.OriginalDataSource = ds
-                    DataSourceAndCodeDataTable.FindDBInfo(row, CCCDatabaseConnectInfoList.GetDatabaseConnectInfos(), CCCDatabaseConnectInfo.DefaultDatabaseDBInfo)
-                End If
+                EnsureOriginalDataSource(row)
                 owner = row.OriginalDataSource
             Else
                 owner = row.DataSource
@@ -913,13 +919,7 @@ Public Class CCCDesignTimeDataSources
                             End If
                             Dim datasourcerow As DataSourceAndCodeRow = TryCast(datasource.FindByDataSourceID(id.GetValueOrDefault()), DataSourceAndCodeRow)
                             If datasourcerow Is Nothing Then Continue For
-                            If datasourcerow.OriginalDataSource Is Nothing Then
-                                Dim newds As New DataSourceAndCodeDataSet
-                                newds.DataSource.ImportRow(datasourcerow)
-                                newds.LoadChildDataForDataSourceID(datasourcerow.DataSourceID.GetValueOrDefault())
-                                datasourcerow.OriginalDataSource = newds
-                                DataSourceAndCodeDataTable.FindDBInfo(datasourcerow, CCCDatabaseConnectInfoList.GetDatabaseConnectInfos(), CCCDatabaseConnectInfo.DefaultDatabaseDBInfo)
-                            End If
+                            EnsureOriginalDataSource(datasourcerow)
                             Dim ds As DataSourceAndCodeDataSet = datasourcerow.OriginalDataSource
                             Dim dslinkrow As CCC_DataSource_LinkRow =
                                 ds.Links.FindByDataSourceLinkID(linkrow.DataSourceLinkID.GetValueOrDefault())
