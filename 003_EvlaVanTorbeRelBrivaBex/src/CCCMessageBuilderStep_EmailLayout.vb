@@ -932,50 +932,6 @@ Public Class CCCMessageBuilderStep_EmailLayout
 
 #Region "Embedded Images"
 
-    ''' <summary>
-    ''' Adds 'about:' to the beginning of an Image SRC tag
-    ''' If "C:\Folder1\Folder2\Image.JPG" is passed in, 
-    '''  "about:C:\Folder1\Folder2\Image.JPG" will be returned.
-    ''' </summary>
-    ''' <param name="strPath"></param>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Private Function EnsurePathStartsAboutOrFile(ByVal strPath As String) As String
-        ' The prefix lets the Uri constructor accept bare or relative paths. For example,
-        ' "img/a.png" becomes "about:img/a.png", whose LocalPath is "img/a.png".
-        strPath = Trim(strPath)
-        If strPath.StartsWith("about:", StringComparison.OrdinalIgnoreCase) OrElse _
-    strPath.StartsWith("file:", StringComparison.OrdinalIgnoreCase) Then
-            Return strPath
-        Else
-            Return "about:" & strPath
-        End If
-    End Function
-
-    ''' <summary>
-    ''' Creates a URI from an Image/@SRC setting
-    ''' </summary>
-    ''' <param name="strPath">The Image/@SRC setting</param>
-    ''' <param name="blnRequireURIIsFileToBeTrue">Whether about: is valid or not.
-    ''' False to allow about: and file:. true to allow file: only.
-    ''' </param>
-    ''' <returns>A URI object</returns>
-    ''' <remarks></remarks>
-    Private Function GetURIFromImageSRCTag(ByVal strPath As String, ByVal blnRequireURIIsFileToBeTrue As Boolean) As Uri
-        ' When a file URI is required and the "about:" form did not produce one, the prefix is
-        ' removed and the text is parsed again. For example, "about:C:\x\a.jpg" becomes
-        ' "C:\x\a.jpg", a file URI. On that second parse the text must be absolute, because the
-        ' Uri constructor rejects relative strings.
-        strPath = EnsurePathStartsAboutOrFile(strPath)
-        Dim uriValue As New Uri(strPath)
-        If blnRequireURIIsFileToBeTrue AndAlso Not uriValue.IsFile Then
-            'Remove about: and try again to read it as an URI
-            strPath = Strings.Replace(strPath, "about:", "", , , CompareMethod.Text)
-            uriValue = New Uri(strPath)
-        End If
-        Return uriValue
-    End Function
-
     Private Sub UpdateEmbeddedImagesInImportedFile(ByVal strPathOfImportedFile As String)
         'Reading embedded resource again from the dropped HTML file.
         'Convert file paths to be relative to the payload file
@@ -985,7 +941,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
         'we'll need to see images from here, and repeat them in the .All/v:imagedata routine
         For Each iHTML As HtmlElement In doc.Images
             Dim src As String = iHTML.GetAttribute("src")
-            Dim strPath As String = GetURIFromImageSRCTag(src, False).LocalPath
+            Dim strPath As String = FENSALIX_HelpTopicFileDataTable.GetURIFromImageSRCTag(src, False).LocalPath
 
             If Not CCCValidationLibrary.URLIsValid(strPath) Then
                 Dim strNewPath As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(strPathOfImportedFile), strPath)
@@ -999,7 +955,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
         For Each item As HtmlElement In doc.All
             If Trim(LCase(item.TagName)) = "imagedata" Then
                 Dim src As String = item.GetAttribute("src")
-                Dim strPath As String = GetURIFromImageSRCTag(src, False).LocalPath
+                Dim strPath As String = FENSALIX_HelpTopicFileDataTable.GetURIFromImageSRCTag(src, False).LocalPath
 
                 If Not CCCValidationLibrary.URLIsValid(strPath) Then
                     Dim strNewPath As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(strPathOfImportedFile), strPath)
@@ -1067,7 +1023,7 @@ Public Class CCCMessageBuilderStep_EmailLayout
         Dim strPath As String = imgElement.GetAttribute("src")
 
         If Not CCCValidationLibrary.URLIsValid(strPath) Then
-            Dim uriValue As Uri = GetURIFromImageSRCTag(strPath, True)
+            Dim uriValue As Uri = FENSALIX_HelpTopicFileDataTable.GetURIFromImageSRCTag(strPath, True)
             Dim strLocalPath As String = uriValue.LocalPath
             Dim strLocalFileNameWithoutExt As String = Path.GetFileNameWithoutExtension(strLocalPath)
             Dim FileID As Nullable(Of Guid) = FindLocalFileasGuid(strLocalFileNameWithoutExt)
