@@ -50,9 +50,8 @@ Public Class FENSALIX_SystemSettingsDataTable
         ' The type lookup reuses the row's user context.
         Dim UserProps = Row.Table.UserProps
         Dim Result As String
-        ' Encrypted settings are read from EncryptedSetting, never from Value. The lowercase
-        ' literal depends on the lowercasing done in GetSystemSettingTypeName.
-        If Row.SystemSettingTypeID.HasValue AndAlso GetSystemSettingTypeName(Row.SystemSettingTypeID.Value, UserProps) = "encrypted" Then
+        ' Encrypted settings are read from EncryptedSetting, never from Value.
+        If IsEncryptedSetting(Row, UserProps) Then
             Result = FENSALIXDataEncryption.AESDecryptString(Row.EncryptedSetting)
         Else
             Result = Row.Value
@@ -60,6 +59,14 @@ Public Class FENSALIX_SystemSettingsDataTable
 
         Return FENSALIXDataTypeConverter.Convert(Of T)(Result)
 
+    End Function
+
+    ''' <summary>
+    ''' Whether the row's setting type is "encrypted". The lowercase literal depends on the
+    ''' lowercasing done in GetSystemSettingTypeName.
+    ''' </summary>
+    Private Shared Function IsEncryptedSetting(ByVal Row As FENSALIX_SystemSettingsRow, ByVal UserProps As FENSALIXUserProps) As Boolean
+        Return Row.SystemSettingTypeID.HasValue AndAlso GetSystemSettingTypeName(Row.SystemSettingTypeID.Value, UserProps) = "encrypted"
     End Function
 
     Public Shared Function GetSystemSettingTypeName(ByVal SystemSettingTypeID As Guid?, Optional ByVal UserProps As FENSALIXUserProps = Nothing) As String
@@ -98,7 +105,7 @@ Public Class FENSALIX_SystemSettingsDataTable
 
             ' An unknown code saves nothing and raises no error. No row is inserted.
             If SettingRow IsNot Nothing Then
-                If SettingRow.SystemSettingTypeID.HasValue AndAlso GetSystemSettingTypeName(SettingRow.SystemSettingTypeID.Value, .UserProps) = "encrypted" Then
+                If IsEncryptedSetting(SettingRow, .UserProps) Then
                     SettingRow.EncryptedSetting = FENSALIXDataEncryption.AESEncryptString(FENSALIXDataTypeConverter.Convert(Of String)(SettingValue))
                 Else
                     SettingRow.Value = FENSALIXDataTypeConverter.Convert(Of String)(SettingValue)
