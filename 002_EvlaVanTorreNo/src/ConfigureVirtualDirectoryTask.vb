@@ -93,9 +93,8 @@ Public Class ConfigureVirtualDirectoryTask
 
     Public Overrides Sub ExecuteTask()
         If IISManager.IISPresent Then
-            ' Pools are only created when the IIS version is above 5. IISVersion must convert to
-            ' an integer, or CInt throws.
-            If CInt(IISManager.IISVersion) > IISVersion.IIS5 Then
+            ' Pools are only created when the IIS version is above 5.
+            If IISManager.IISVersion > IISVersion.IIS5 Then
                 m_IISManager.CreateApplicationPool(AppPoolName, NETFrameworkVersion, ApplicationPoolMode)
             End If
             Dim OurWebsite As Website = m_IISManager.Websites.FindByID(WebsiteID)
