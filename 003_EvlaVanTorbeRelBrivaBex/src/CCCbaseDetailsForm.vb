@@ -34,11 +34,7 @@ Partial Public Class CCCbaseDetailsForm
         SetGridNavigator(FormDataMode, DataGridNavigator)
         Dim MakeFieldsReadOnly As Boolean = (FormDataMode = FormDataMode.ReadOnlyRecord)
         ' The execution context carries the form and screen names while the row is bound.
-        m_blnIsInitialisingFormForDataRow = True
-        Using CreateExecutionContext()
-            InitialiseFormForDataRowCore(Row, MakeFieldsReadOnly)
-        End Using
-        m_blnIsInitialisingFormForDataRow = False
+        InitialiseFormForDataRow(Row, MakeFieldsReadOnly)
     End Sub
 
     <Browsable(False)>
