@@ -324,7 +324,6 @@ Public Class FENSALIXDataViewSettings_FiltersPanel
 
 
     Private Function MergeDataView(ByVal v As FENSALIXDataViewDataSet) As FENSALIXBrokenRulesList
-        Dim BrokenRules As FENSALIXBrokenRulesList = New FENSALIXBrokenRulesList()
         Dim BrokenRulesUpdate As FENSALIXBrokenRulesList = New FENSALIXBrokenRulesList()
 
         BrokenRulesUpdate.AppendRules(v.Validate())
