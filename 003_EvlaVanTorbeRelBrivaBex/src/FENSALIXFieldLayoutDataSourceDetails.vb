@@ -57,7 +57,6 @@ Public Class FENSALIXFieldLayoutDataSourceDetails
     End Sub
 
     Public Overrides Function GetScreenCaption() As String
-        Dim FieldLayoutName As String = (From Row As FENSALIX_FieldLayoutRow In ctl.FieldLayout.FieldLayout.Select).FirstOrDefault?.FieldLayoutName
         Dim ScreenCaption As String = MyBase.GetScreenCaption()
         ' The base caption already holds the name when it falls back to ScreenName.
         If String.IsNullOrEmpty(FieldLayoutName) OrElse ScreenCaption.Contains(FieldLayoutName) Then Return ScreenCaption
