@@ -388,7 +388,7 @@ Public Class FENSALIXImportWizardStep_PickFiles
         Dim dt As FENSALIX_FileImportDefinitionDataTable = FENSALIX_FileImportDefinitionDataTable.FindImportDefinitions(CType(grdImportType.SelectedRow, FENSALIX_FileImportTypeRow).FileImportTypeID.GetValueOrDefault, MyWizard.ShowNonFixedImportOnly)
         If dt IsNot Nothing Then
             If dt.Rows.Count = 1 Then
-                If dt(0).FileNameOrConnectionMode.ToString().Equals("CannotModifyConnection") Then
+                If dt(0).FileNameOrConnectionMode = ImportFileNameOrConnectionMode.CannotModifyConnection Then
                     Return True
                 Else
                     Return False
