@@ -423,7 +423,7 @@ Public Class FENSALIXActionDataUpdatesForm
 
                 ' Do a test run of the bulk update in order to determine to the number of rows affected
                 ' We also pass in information about which rows are selected (if the check box is ticked)
-                Dim intNumberRowsBeingUpdated As Integer = m_DataUpdateAction.TestExecuteAction(Me.m_table, Me.m_view, If(m_DataListCalledFrom IsNot Nothing, m_DataListCalledFrom.SelectedRows, Nothing), Me.optSelectedRows.Checked)
+                Dim intNumberRowsBeingUpdated As Integer = m_DataUpdateAction.TestExecuteAction(Me.m_table, Me.m_view, m_DataListCalledFrom?.SelectedRows, Me.optSelectedRows.Checked)
                 If intNumberRowsBeingUpdated = 0 Then
                     Me.Cursor = Cursors.Default
                     Dim strWarningMsg As String = "No rows will be updated."
@@ -442,7 +442,7 @@ Public Class FENSALIXActionDataUpdatesForm
                 Me.Cursor = Cursors.WaitCursor
                 Using New FENSALIXExecutionContext("BulkUpdates")
                     Dim ValidationRules As FENSALIXBrokenRulesList
-                    ValidationRules = m_DataUpdateAction.ValidateAction(Me.m_table, Me.m_view, If(m_DataListCalledFrom IsNot Nothing, m_DataListCalledFrom.SelectedRows, Nothing), Me.optSelectedRows.Checked)
+                    ValidationRules = m_DataUpdateAction.ValidateAction(Me.m_table, Me.m_view, m_DataListCalledFrom?.SelectedRows, Me.optSelectedRows.Checked)
 
                     ' The user reviews the broken rules, and the update goes ahead only if the
                     ' returned list is all valid.
@@ -456,7 +456,7 @@ Public Class FENSALIXActionDataUpdatesForm
                             ' skips it and leaves m_HasUpdatedData unchanged.
                             Using objTrans As New FENSALIXTransactionScope
                                 objTrans.LogComments = Me.txtComments.Text
-                                m_DataUpdateAction.ExecuteAction(Me.m_table, Me.m_view, If(m_DataListCalledFrom IsNot Nothing, m_DataListCalledFrom.SelectedRows, Nothing), Me.optSelectedRows.Checked)
+                                m_DataUpdateAction.ExecuteAction(Me.m_table, Me.m_view, m_DataListCalledFrom?.SelectedRows, Me.optSelectedRows.Checked)
 
                                 objTrans.Complete(m_strContextName)
                             End Using
