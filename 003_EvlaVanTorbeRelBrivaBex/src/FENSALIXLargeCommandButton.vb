@@ -102,7 +102,7 @@ Public Class FENSALIXLargeCommandButton
 				Dim fontName As New Font("Tahoma", 8, FontStyle.Regular, GraphicsUnit.Point)
 				Dim fontNameScaled As Font = BrivaBexStandardAppearanceLibrary.GetScaledFont(fontName)
 				g.DrawString(str, fontNameScaled, b, 22.0F, 2.0F)
-				If fontNameScaled IsNot fontName Then fontNameScaled.Dispose()
+				fontNameScaled.Dispose()
 				fontName.Dispose()
 				b.Dispose()
 			End If
@@ -116,7 +116,7 @@ Public Class FENSALIXLargeCommandButton
 				Dim fontDescriptionScaled As Font = BrivaBexStandardAppearanceLibrary.GetScaledFont(fontDescription)
 				g.DrawString(strDescription, fontDescriptionScaled, bDescription, _
 				 New RectangleF(23.0F, YPos, bm.Width - 28, bm.Height - 20))
-				If fontDescriptionScaled IsNot fontDescription Then fontDescriptionScaled.Dispose()
+				fontDescriptionScaled.Dispose()
 				fontDescription.Dispose()
 				bDescription.Dispose()
 			End If
@@ -135,7 +135,7 @@ Public Class FENSALIXLargeCommandButton
 				bShortcut = New SolidBrush(UnselectedColour)
 				size = g.MeasureString(shortcut, fontAccelerator, New PointF(0, 0), StringFormat.GenericDefault)
 				g.DrawString(shortcut, fontAccelerator, bShortcut, bm.Width - size.Width - 2, 4)
-				If fontAccelerator IsNot fontAcceleratorBase Then fontAccelerator.Dispose()
+				fontAccelerator.Dispose()
 				fontAcceleratorBase.Dispose()
 				bShortcut.Dispose()
 			End If
