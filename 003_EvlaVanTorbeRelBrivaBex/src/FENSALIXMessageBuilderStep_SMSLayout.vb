@@ -21,12 +21,6 @@ Public Class FENSALIXMessageBuilderStep_SMSLayout
 	End Sub
 
 	Public Shadows Sub Initialise(ByVal RestrictedFeaturesMode As Boolean)
-		' This call is required by the Windows Form Designer when the controls do not yet exist.
-		If Me.Controls.Count = 0 Then
-			InitializeComponent()
-		End If
-
-
 		Me.RestrictedFeaturesMode = RestrictedFeaturesMode
 	End Sub
 
