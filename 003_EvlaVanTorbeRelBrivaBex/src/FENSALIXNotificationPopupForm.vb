@@ -35,17 +35,8 @@ Public Class FENSALIXNotificationPopupForm
         StartFadeAway()
     End Sub
 
-    Private mOpenedByClick As Boolean = False
-
     Private Sub FENSALIXNotificationPopupForm_Click(sender As Object, e As EventArgs) Handles Me.Click
-        mOpenedByClick = True
         OpenNotificationsForm()
-    End Sub
-
-    Private Sub FENSALIXNotificationPopupForm_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
-        If (Not mOpenedByClick) Then
-            OpenNotificationsForm()
-        End If
     End Sub
 
     Private Sub OpenNotificationsForm()
