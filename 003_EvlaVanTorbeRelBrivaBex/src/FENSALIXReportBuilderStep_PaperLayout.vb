@@ -13,6 +13,14 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
     Private m_DefaultTemplate As String = "StdA4PortraitTemplate"
     Private m_ReportViewerHelper As FENSALIXReportViewerHelperWinForms
     ''' <summary>
+    ''' Paper notes are offered for paper and chart reports, unless the report builder is restricted.
+    ''' </summary>
+    Private ReadOnly Property ShouldShowPaperNotes As Boolean
+        Get
+            Return Not FENSALIXFeatures.RestrictedReportBuilder AndAlso (Me.MyReportDefinition.ReportRow.IsPaper.Value OrElse Me.MyReportDefinition.ReportRow.IsChart.Value)
+        End Get
+    End Property
+    ''' <summary>
     ''' The tab strips are hidden because the option buttons, through SetupControls, choose the
     ''' visible page. Row 0 is fixed at 160 px, which overrides the designer's 180 and leaves the
     ''' rest to the preview.
@@ -22,7 +30,7 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
         tabAuto.ShowTabs = False
         pnlLayout.RowStyles(0).SizeType = SizeType.Absolute
         pnlLayout.RowStyles(0).Height = 160
-        btnPaperNotes.Visible = (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso (Me.MyReportDefinition.ReportRow.IsPaper.Value OrElse Me.MyReportDefinition.ReportRow.IsChart.Value))
+        btnPaperNotes.Visible = ShouldShowPaperNotes
     End Sub
 
     ''' <summary>
@@ -140,7 +148,7 @@ Public Class FENSALIXReportBuilderStep_PaperLayout
             tabLayout.SelectedTab = pagAuto
             pagCustom.TabVisible = False
             btnTitleFormat.Visible = True
-            btnPaperNotes.Visible = (Not FENSALIXFeatures.RestrictedReportBuilder AndAlso (Me.MyReportDefinition.ReportRow.IsPaper.Value OrElse Me.MyReportDefinition.ReportRow.IsChart.Value))
+            btnPaperNotes.Visible = ShouldShowPaperNotes
 
             If optTabular.Checked Then
                 pagTabular.TabVisible = True
