@@ -129,11 +129,6 @@ Public Class FENSALIXRegExValidationPickColumnForm
     ''' <remarks></remarks>
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
 
-        ' Both buttons stay disabled while the details form is open. The failure paths below
-        ' enable them again, and success closes this dialog.
-        btnOK.Enabled = False
-        btnCancel.Enabled = False
-
         ShowColumnOptionsDetailsForm()
 
     End Sub
@@ -143,6 +138,11 @@ Public Class FENSALIXRegExValidationPickColumnForm
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub ShowColumnOptionsDetailsForm()
+
+        ' Both buttons stay disabled while the details form is open. The failure paths below
+        ' enable them again, and success closes this dialog.
+        btnOK.Enabled = False
+        btnCancel.Enabled = False
 
         Dim row As FENSALIX_DataSource_Column_OptionsRow
         ' Nothing when no row is selected or the selection is not a column options row.
@@ -260,9 +260,6 @@ Public Class FENSALIXRegExValidationPickColumnForm
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub grdColumns_DoubleClick(sender As Object, e As EventArgs) Handles grdColumns.DoubleClick
-
-        btnOK.Enabled = False
-        btnCancel.Enabled = False
 
         ShowColumnOptionsDetailsForm()
 
