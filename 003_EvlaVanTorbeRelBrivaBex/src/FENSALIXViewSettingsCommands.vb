@@ -174,15 +174,9 @@ Public Class FENSALIXExportDataViewCommand
     Public Overrides Function GetIsEnabled() As Boolean
         Dim result As Boolean = MyBase.GetIsEnabled
         ' A hidden command is never enabled, whatever the selection is.
-        If IsVisible Then
-            result = result And Grid IsNot Nothing _
-                     AndAlso (Grid.IsSingleRecordSelected OrElse Grid.AreMultipleRecordsSelected) _
-                     AndAlso Grid.SelectedRow IsNot Nothing
-        Else
-            result = False
-        End If
-
         If Grid Is Nothing OrElse Not IsVisible Then Return False
+        result = result AndAlso (Grid.IsSingleRecordSelected OrElse Grid.AreMultipleRecordsSelected) _
+                 AndAlso Grid.SelectedRow IsNot Nothing
 
         If (Grid.AreMultipleRecordsSelected) Then
             For Each r As FENSALIX_DataViewRow In Grid.SelectedRows
