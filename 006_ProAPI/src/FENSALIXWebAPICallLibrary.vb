@@ -186,14 +186,15 @@ Public Class FENSALIXWebAPICallLibrary
 
             requestUri = sb.Uri
 
-            Dim apiClient As New System.Net.Http.HttpClient
+            Dim apiClient As System.Net.Http.HttpClient
 
             If OriginalRequest.RequestUri.AbsoluteUri.Contains("://localhost") Then
                 Dim handler = New System.Net.Http.HttpClientHandler()
                 'Relaxes SSL validation in the development mode for loopback targets only.
                 handler.ServerCertificateCustomValidationCallback = Function(message As HttpRequestMessage, cert As System.Security.Cryptography.X509Certificates.X509Certificate2, chain As System.Security.Cryptography.X509Certificates.X509Chain, policyErrors As System.Net.Security.SslPolicyErrors) policyErrors = System.Net.Security.SslPolicyErrors.None OrElse (message IsNot Nothing AndAlso message.RequestUri IsNot Nothing AndAlso message.RequestUri.IsLoopback)
-                apiClient.Dispose()
                 apiClient = New System.Net.Http.HttpClient(handler)
+            Else
+                apiClient = New System.Net.Http.HttpClient
             End If
             ' Set this to something sensible in accordance with the API documentation! 
             apiClient.DefaultRequestHeaders.Accept.Clear()
