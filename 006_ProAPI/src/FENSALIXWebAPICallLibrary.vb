@@ -67,6 +67,7 @@ Public Class FENSALIXWebAPICallLibrary
                 Try
                     Dim TokenHandler As New Microsoft.IdentityModel.JsonWebTokens.JsonWebTokenHandler()
                     Dim jwt As Microsoft.IdentityModel.JsonWebTokens.JsonWebToken = TokenHandler.ReadJsonWebToken(encodedToken)
+                    Microsoft.IdentityModel.Tokens.Validators.ValidateLifetime(jwt.ValidFrom, If(jwt.ValidTo = Date.MinValue, New Date?, jwt.ValidTo), jwt, New Microsoft.IdentityModel.Tokens.TokenValidationParameters With {.RequireExpirationTime = False})
                     ValidateTokenClaims(jwt, ProAPIRequest, Product)
 
                     ' Continue with further processing if token is valid

@@ -6,7 +6,8 @@ Public Class GuardTests
     <Theory>
     <InlineData(Nothing)>
     <InlineData("{""iss"":""https://id.example"",""azp"":""client-1""}")>
-    Public Sub MissingTokenOrClaimIs401AndNothingIsForwarded(claims As String)
+    <InlineData("{""iss"":""https://id.example"",""azp"":""client-1"",""organisation_reference"":""ORG1"",""exp"":1000000000}")>
+    Public Sub MissingTokenOrClaimOrExpiredTokenIs401AndNothingIsForwarded(claims As String)
         Dim r = Send("GET", "http://localhost/api/v1/Students", "{""data"":[]}", token:=If(claims Is Nothing, Nothing, Jwt(claims)))
 
         Assert.Equal(HttpStatusCode.Unauthorized, r.Response.StatusCode)
