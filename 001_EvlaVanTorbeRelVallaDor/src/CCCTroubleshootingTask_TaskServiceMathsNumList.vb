@@ -50,10 +50,10 @@ Public Class CCCTroubleshootingTask_TaskServiceMathsNumList
             End If
           End If
         Next
+      End If
 
-        If (ContainsUnexpectedData = True) Then
-          Issues.BrokenRules.Add("The table _CCC_Maths_NumberList does not have the correct data so scheduled tasks may not execute as expected", EnforcementLevel.StrictEnforcement)
-        End If
+      If (ContainsUnexpectedData = True) Then
+        Issues.BrokenRules.Add("The table _CCC_Maths_NumberList does not have the correct data so scheduled tasks may not execute as expected", EnforcementLevel.StrictEnforcement)
       End If
     End If
 

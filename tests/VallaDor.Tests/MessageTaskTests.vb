@@ -255,6 +255,20 @@ Public Class MessageTaskTests
         End Try
     End Sub
 
+    ''' <summary>A number table short of its last row is reported by the task and script job.</summary>
+    <Fact>
+    Public Sub Troubleshooter_ReportsANumberTableShortOfARow()
+        Query("DELETE FROM _CCC_Maths_NumberList WHERE Number = 65536")
+        Dim Domain As AppDomain = AppDomain.CreateDomain("troubleshooter", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Try
+            Dim Runner = CType(Domain.CreateInstanceAndUnwrap(GetType(TroubleshooterRunner).Assembly.FullName, GetType(TroubleshooterRunner).FullName), TroubleshooterRunner)
+            Assert.Contains("_CCC_Maths_NumberList does not have the correct data", Runner.Run(Db.SmtpPort).Single(Function(j) j.StartsWith("Task/Script Execution")))
+        Finally
+            AppDomain.Unload(Domain)
+            Query("INSERT INTO _CCC_Maths_NumberList (Number, Dummy) VALUES (65536, 1)")
+        End Try
+    End Sub
+
     ''' <summary>Runs the troubleshooter jobs in the domain it is made in: each job's name, then its findings.</summary>
     Public Class TroubleshooterRunner
         Inherits MarshalByRefObject
