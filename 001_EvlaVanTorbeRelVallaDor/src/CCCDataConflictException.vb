@@ -90,7 +90,7 @@ Public Class CCCDataConflictException
 
                 If Audit.Count > 0 Then
                     'clear changes so they aren't saved
-                    Audit.Clear()
+                    Audit.AcceptChanges()
                 End If
                 Audit.TableAdapter.Load(Audit, AuditView)
             Next

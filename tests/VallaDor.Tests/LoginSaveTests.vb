@@ -233,4 +233,34 @@ Public Class LoginSaveTests
         Assert.Equal(0, Code)
     End Sub
 
+    ''' <summary>The contacts as a data view of their columns loads them.</summary>
+    Private Shared Function LoadContacts(ByRef View As FENSALIXDataViewDataSet) As CCCDataTable
+        Dim Contacts As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource("Contacts"))
+        View = FENSALIXDataViewDataSet.CreateDataView(Contacts)
+        View.Columns.AddDBColumns(False, False)
+        Contacts.TableAdapter.Load(Contacts, View)
+        Return Contacts
+    End Function
+
+    ''' <summary>A conflict over two contacts that were both saved since: the audit records to overwrite are both rows'.</summary>
+    <Fact>
+    Public Sub DataConflict_OverTwoRows_FindsTheAuditRecordsOfBoth()
+        UserCommands.LoadSystemSettings()
+        Dim Contacts As CCCDataTable = LoadContacts(Nothing)
+        Dim Cities = {Contacts.Rows(0)("City"), Contacts.Rows(1)("City")}
+        Contacts.Rows(0)("City") = "Whitby"
+        Contacts.Rows(1)("City") = "Whitby"
+        Try
+            Contacts.TableAdapter.Save(Contacts)
+            Dim Conflict As New CCCDataConflictException({DirectCast(Contacts.Rows(0), FENSALIXDataRow), DirectCast(Contacts.Rows(1), FENSALIXDataRow)})
+            Assert.Equal(2, Conflict.GetAuditRecordsToOverwrite().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("WhereClause"))).Distinct().Count())
+        Finally
+            Contacts.Rows(0)("City") = Cities(0)
+            Contacts.Rows(1)("City") = Cities(1)
+            Contacts.TableAdapter.Save(Contacts)
+            ' The other tests count the audit trail's Contacts rows.
+            Query("DELETE FROM _CCC_AuditTrail WHERE TableName = 'Contacts' AND ChangeInfo LIKE '%Whitby%'")
+        End Try
+    End Sub
+
 End Class
