@@ -495,10 +495,15 @@ Public Class CCCDataUpdateAction
   End Sub
 
   ''' <summary>
-  ''' rows must hold at least one row. Every row of the table with a match is written, not only
-  ''' rows; those of rows whose value changes are flagged in AffectedRowMatrix.
+  ''' Every row of the table with a match is written, not only rows; those of rows whose value
+  ''' changes are flagged in AffectedRowMatrix.
   ''' </summary>
   Private Shared Sub UpdateColumnWithSQLExpression(ByVal rows As DataRow(), ByVal Column As DataColumn, ByVal Expression As String, ByRef AffectedRowMatrix() As Boolean)
+    ' Returns early on an empty array, because the table is taken from rows(0).
+    If rows.Length = 0 Then
+      Return
+    End If
+
     Dim t As CCCDataTable = TryCast(rows(0).Table, CCCDataTable)
     Dim ds As CCCDataSourceDataSet = t.DataSourceDefinition
     Dim v As CCCDataViewDataSet = CCCDataViewDataSet.CreateDataView(t)

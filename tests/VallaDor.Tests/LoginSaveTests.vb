@@ -263,4 +263,21 @@ Public Class LoginSaveTests
         End Try
     End Sub
 
+    ''' <summary>An update in memory by a SQL expression, with a filter that matches no contact, changes nothing.</summary>
+    <Fact>
+    Public Sub BulkUpdateInMemory_SQLExpression_NoRowMatched_ChangesNothing()
+        Dim View As FENSALIXDataViewDataSet = Nothing
+        Dim Contacts As CCCDataTable = LoadContacts(View)
+        Dim Action As FENSALIXActionDataUpdateDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXActionDataUpdateDataSet)()
+        Action.InitialiseDataAction(Contacts.DataSourceDefinition)
+        Action.FENSALIX_ActionDataUpdateColumn.AddColumnUpdateRow(Contacts.FindColumn("City"), ColumnType.SQLOnlyExpressionColumn, "'Leeds'", False)
+        Dim Update As CCCDataUpdateAction = FENSALIXObjectFactory.CreateObject(Of CCCDataUpdateAction)()
+        Update.Initialise(Action, True, False)
+        View.Filters.SetColumnFilter(Contacts.FindColumn("City"), "Nowhere")
+
+        Update.ExecuteAction(Contacts, View)
+        Assert.Equal(0, Update.NumberRowsLastUpdated)
+        Assert.Null(Contacts.GetChanges())
+    End Sub
+
 End Class
