@@ -103,4 +103,22 @@ Public Class SQLWriterTests
         Assert.Contains("[_FENSALIX_SMSReceived].[MobileNo] = ''", SelectSQL(table, def, view, SqlServer))
     End Sub
 
+    ''' <summary>
+    ''' A local value tag is replaced by its value, and by an empty value where the local value is
+    ''' Nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub LocalValueTags_AreReplaced_EvenWhereAValueIsNothing()
+        Dim def As CCCDataSourceDataSet = Nothing
+        Dim table = CreateTable(def)
+        Dim view = FENSALIXDataViewDataSet.CreateDataView(table)
+        view.Columns.EnsureColumnsAreSelected(False, False, table.MessageColumn)
+        view.LocalValues("Mobile") = "07700 900123"
+        view.LocalValues("Sender") = Nothing
+        view.Filters.AddRow(LogicAndOr.And, table.MobileNoColumn, FilterOperator.OperatorEquals, "<localvalue:Mobile>", False).Expression2Type = ColumnType.SQLOnlyExpressionColumn
+        view.Filters.AddRow(LogicAndOr.And, table.MessageColumn, FilterOperator.OperatorEquals, "<localvalue:Sender>", False).Expression2Type = ColumnType.SQLOnlyExpressionColumn
+
+        Assert.EndsWith("WHERE ([_FENSALIX_SMSReceived].[MobileNo] = '07700 900123' AND [_FENSALIX_SMSReceived].[Message] LIKE '')", SelectSQL(table, def, view, SqlServer))
+    End Sub
+
 End Class

@@ -163,7 +163,7 @@ Namespace DataAccess
         For Each strName As String In LocalValues.Keys
           Dim objLocalValue As Object = LocalValues(strName)
 
-          Dim strValueAsString As String = SQLLanguageFormatter.FormatFilterValue(objLocalValue.GetType, objLocalValue, FilterOperator.OperatorNone, True)
+          Dim strValueAsString As String = SQLLanguageFormatter.FormatFilterValue(If(objLocalValue?.GetType, GetType(Object)), objLocalValue, FilterOperator.OperatorNone, True)
 
           Expression = FENSALIXDocumentLibrary.ReplaceTagValues(Expression, String.Format("localvalue:{0}", strName), strValueAsString)
         Next
