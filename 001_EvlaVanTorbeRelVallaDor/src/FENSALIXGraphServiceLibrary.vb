@@ -165,9 +165,9 @@ Public Class FENSALIXGraphServiceLibrary : Inherits CCCbaseSharedReplaceableLibr
 
                 Dim attachmentFormat = "       
                                                {  ""@odata.type"" : ""#microsoft.graph.fileAttachment"",
-                                                   ""name"" : ""SimpleText.txt"",
-                                                   ""contentType"" : ""text/plain"",
-                                                   ""contentBytes"" : ""ContentBytes"" }
+                                                   ""name"" : """ & JsonEscape(System.IO.Path.GetFileName(FENSALIXEmailAttachment.OriginalFileName)) & """,
+                                                   ""contentType"" : ""application/octet-stream"",
+                                                   ""contentBytes"" : """ & Convert.ToBase64String(Bytes) & """ }
                                               "
                 'Append attachment to attachments above
                 If oBodyBuilder.Length > 0 Then
@@ -952,10 +952,10 @@ Public Class FENSALIXGraphServiceLibrary : Inherits CCCbaseSharedReplaceableLibr
                                 ""address"" : ""{2}""
                                                 }}
                             }}
-                            ]{3}
+                            ]{3}{4}
                            }}, 
                                ""saveToSentItems"": ""false""
-                            }}", JsonEscape(objEmail.Subject), JsonEscape(objEmail.Body), JsonEscape(objEmail.RecipientAddress), strCCRecipient)
+                            }}", JsonEscape(objEmail.Subject), JsonEscape(objEmail.Body), JsonEscape(objEmail.RecipientAddress), strCCRecipient, AttachmentPayload)
         ' sendMail answers with an empty body, which deserialises to Nothing, so EmailSent is
         ' Nothing even on success.
         EmailSent = Await HttpPost(Of Message)("/me/sendMail", payload, True)

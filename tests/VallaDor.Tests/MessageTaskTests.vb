@@ -122,6 +122,23 @@ Public Class MessageTaskTests
         Assert.False(IsDBNull(Row("SentDate")))
     End Sub
 
+    ''' <summary>The Microsoft Graph sender's attachments carry the stored file's name and its bytes.</summary>
+    <Fact>
+    Public Sub Email_GraphAttachment_CarriesTheFile()
+        Dim Attachment As String = Path.Combine(Db.MailFolder & "_graph.txt")
+        File.WriteAllText(Attachment, "the graph text")
+        Try
+            Assert.Equal(0, MessageCommands.Email("someone@example.org", "Through Graph", "The body", Attachment))
+        Finally
+            File.Delete(Attachment)
+        End Try
+
+        Dim EmailID As New Guid(Query("SELECT EmailID FROM _CCC_Email WHERE Subject = 'Through Graph'").Rows(0)(0).ToString())
+        Dim Sent = Newtonsoft.Json.Linq.JObject.Parse("{" & FENSALIXGraphServiceLibrary.GetFileAttachment(EmailID).Substring(1) & "}")("attachments").Single()
+        Assert.Equal(Path.GetFileName(Attachment), CStr(Sent("name")))
+        Assert.Equal("the graph text", System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(CStr(Sent("contentBytes")))))
+    End Sub
+
     ''' <summary>sms: the message is queued in the message store, pending and due.</summary>
     <Fact>
     Public Sub Sms_IsQueuedPending()
