@@ -76,7 +76,7 @@ Public Class FENSALIX_AzureADTeamsDataTable
         CurrentDataView.Columns.AddDBColumns(False, False)
 
         CurrentDataView.Filters.SetColumnFilter(Me.ExpiresOnColumn, Nothing, FilterOperator.OperatorNotIsBlank)
-        CurrentDataView.Filters.SetColumnFilter(Me.ExpiresOnColumn, Now, FilterOperator.OperatorEquals)
+        CurrentDataView.Filters.SetColumnFilter(Me.ExpiresOnColumn, Now, FilterOperator.OperatorLessThanOrEquals)
         ' Rows already marked by UpdateRowStatus_Expire drop out of this view.
         CurrentDataView.Filters.SetColumnFilter(Me.AzureADSendingStatusIDColumn, AzureADSendingStatus.Expired, FilterOperator.OperatorNotEquals)
 

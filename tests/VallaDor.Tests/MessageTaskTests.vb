@@ -139,6 +139,16 @@ Public Class MessageTaskTests
         Assert.Equal("the graph text", System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(CStr(Sent("contentBytes")))))
     End Sub
 
+    ''' <summary>The expiry view holds the team whose expiry has passed, not the one still to expire.</summary>
+    <Fact>
+    Public Sub Teams_ExpiryView_HoldsTheExpiredTeam()
+        Query("INSERT INTO _CCC_AzureADTeams (AzureADTeamsID, TeamName, AzureADSendingStatusID, ExpiresOn) VALUES " &
+              "(UUID(), 'Expired team', 1, NOW() - INTERVAL 1 DAY), (UUID(), 'Later team', 1, NOW() + INTERVAL 1 DAY)")
+        Dim Teams As FENSALIX_AzureADTeamsDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_AzureADTeamsDataTable)()
+        Teams.TableAdapter.Load(Teams, Teams.GetExpiresOnTeamsDataView())
+        Assert.Equal({"Expired team"}, Teams.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TeamName"))).ToArray())
+    End Sub
+
     ''' <summary>sms: the message is queued in the message store, pending and due.</summary>
     <Fact>
     Public Sub Sms_IsQueuedPending()
