@@ -26,7 +26,7 @@ Public Class FENSALIX_Dashboard_WidgetTypeDataTable
         Return New Guid("23b4c29a-ba8e-4d20-9bdf-eeadd9fb57ed")
     End Function
     Public Shared Function GetCustomWidgetTypeID() As Guid
-        Return Guid.NewGuid()
+        Return New Guid("e3d93754-f3ee-4a9c-a9f8-f22651c74a2a")
     End Function
 
     Public Shared Function FindWidgetType(ByVal WidgetTypeID As Guid) As FENSALIX_Dashboard_WidgetTypeRow
