@@ -14,8 +14,8 @@ Public Class FENSALIX_SystemUserDataTableAdapter
 
     Dim dtPermissionGroupUsers As FENSALIX_Permission_GroupUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Permission_GroupUserDataTable)(Me)
     Dim dstViewPermissionGroupUsers As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtPermissionGroupUsers)
-    ' Copied before the IsFixed row is added below, so this view carries only the caller's
-    ' criteria.
+    ' Copied before the IsFixed row is added below, so this view carries the caller's criteria;
+    ' the deleted users' IDs are set on it further down.
     dstViewPermissionGroupUsers.Filters.ImportFilterRows(filter.Filters.Select(), False, False)
 
     Dim dtSystemUsers As FENSALIX_SystemUserDataTable = CType(data, FENSALIX_SystemUserDataTable)
@@ -26,19 +26,29 @@ Public Class FENSALIX_SystemUserDataTableAdapter
     ' changed.
     Dim cmdUsers As FENSALIXDataCommandParameters = MyBase.BuildDeleteCommandForFilter(dtSystemUsers, filter, IncludeChildData)
 
+    ' The users this deletes: the rows below go only with them, so a fixed user keeps its own.
+    Dim dtDeletedUsers As FENSALIX_SystemUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SystemUserDataTable)(Me)
+    Dim dstViewDeletedUsers As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(dtDeletedUsers)
+    dstViewDeletedUsers.Filters.ImportFilterRows(filter.Filters.Select(), False, False)
+    dtDeletedUsers.Load(dstViewDeletedUsers)
+    Dim UserIDList As String = FENSALIXDataSetLibrary.GetListFromColumn(dtDeletedUsers.SystemUserIDColumn, False, False)
+    dstViewPermissionGroupUsers.Filters.SetColumnFilter(dtPermissionGroupUsers.SystemUserIDColumn, UserIDList, FilterOperator.OperatorInList)
+
     ' Also Delete all the dashboard Tabs for this user
     Dim dtHomePagePersonalisation As FENSALIX_WebHomePagePersonalisationDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_WebHomePagePersonalisationDataTable)(Me)
     Dim dstViewHomePagePersonalisation As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(dtHomePagePersonalisation)
     dstViewHomePagePersonalisation.Filters.ImportFilterRows(filter.Filters.Select(), False, False)
-    ' The IsFixed row was just imported with the caller's criteria and is removed again, so only
-    ' the caller's user criteria apply to this table.
+    ' The IsFixed row was just imported with the caller's criteria and is removed again, as this
+    ' table has no such column: the deleted users' IDs stand for it.
     dstViewHomePagePersonalisation.Filters.RemoveColumnFilter(dtSystemUsers.IsFixedColumn)
+    dstViewHomePagePersonalisation.Filters.SetColumnFilter(dtHomePagePersonalisation.SystemUserIDColumn, UserIDList, FilterOperator.OperatorInList)
 
     Dim dtTabs As FENSALIX_Dashboard_TabDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_Dashboard_TabDataTable)(Me)
     Dim dstViewTabs As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataViewDefault(dtTabs)
 
     dstViewTabs.Filters.ImportFilterRows(filter.Filters.Select(), False, False)
     dstViewTabs.Filters.RemoveColumnFilter(dtSystemUsers.IsFixedColumn)
+    dstViewTabs.Filters.SetColumnFilter(dtTabs.SystemUserIDColumn, UserIDList, FilterOperator.OperatorInList)
     ' Tabs are loaded now because widgets are selected through their TabIDs, not by user.
     dtTabs.Load(dstViewTabs)
 
