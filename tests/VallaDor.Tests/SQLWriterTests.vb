@@ -121,4 +121,16 @@ Public Class SQLWriterTests
         Assert.EndsWith("WHERE ([_FENSALIX_SMSReceived].[MobileNo] = '07700 900123' AND [_FENSALIX_SMSReceived].[Message] LIKE '')", SelectSQL(table, def, view, SqlServer))
     End Sub
 
+    ''' <summary>With no data view, the select reads every column of the data source.</summary>
+    <Fact>
+    Public Sub NoDataView_SelectsTheDataSourceColumns()
+        Dim def As CCCDataSourceDataSet = Nothing
+        Dim table = CreateTable(def)
+
+        Assert.Equal("SELECT [_FENSALIX_SMSReceived].[Categories] AS [Categories], [_FENSALIX_SMSReceived].[Message] AS [Message], [_FENSALIX_SMSReceived].[MobileNo] AS [MobileNo], " &
+                     "[_FENSALIX_SMSReceived].[ReceivedDate] AS [ReceivedDate], [_FENSALIX_SMSReceived].[SMSReceivedID] AS [SMSReceivedID], [_FENSALIX_SMSReceived].[UniqueMessageID] AS [UniqueMessageID] " &
+                     "FROM [ProSuite]..[_FENSALIX_SMSReceived] As [_FENSALIX_SMSReceived] WITH (NOLOCK)",
+                     SelectSQL(table, def, Nothing, SqlServer))
+    End Sub
+
 End Class

@@ -151,6 +151,11 @@ Partial Public Class CCCSQLLanguageWriter
         Dim sw As Stopwatch = Stopwatch.StartNew
         FENSALIXCheck.CheckNotNothing(DataSourceDefinition, "DataSourceDefinition")
 
+        ' With no data view, the query is built from a view of every column of the data source.
+        If DataViewDefinition Is Nothing Then
+            DataViewDefinition = FENSALIXDataViewDataSet.CreateDataView(DataSourceDefinition, UserProps)
+            DataViewDefinition.Columns.AddAllColumns()
+        End If
         If DataViewDefinition IsNot Nothing Then
             'Step Zero: Run checks on our dataview, to ensure DataView, DataViewViews etc. are all consistent.
             DataViewDefinition.RunChecks()
