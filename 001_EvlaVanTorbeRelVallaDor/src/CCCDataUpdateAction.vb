@@ -495,8 +495,8 @@ Public Class CCCDataUpdateAction
   End Sub
 
   ''' <summary>
-  ''' Every row of the table with a match is written, not only rows; those of rows whose value
-  ''' changes are flagged in AffectedRowMatrix.
+  ''' Each of rows with a match is written; those whose value changes are flagged in
+  ''' AffectedRowMatrix.
   ''' </summary>
   Private Shared Sub UpdateColumnWithSQLExpression(ByVal rows As DataRow(), ByVal Column As DataColumn, ByVal Expression As String, ByRef AffectedRowMatrix() As Boolean)
     ' Returns early on an empty array, because the table is taken from rows(0).
@@ -535,7 +535,7 @@ Public Class CCCDataUpdateAction
     Next
 
     Try
-      For Each r As DataRow In t.Select
+      For Each r As DataRow In rows
         Dim row As CCCDataRow = DirectCast(r, CCCDataRow)
         Dim uurow As CCCDataRow = uu.FindMatchingRow(row)
         ' Rows with no match in the result keep their value.

@@ -263,9 +263,12 @@ Public Class LoginSaveTests
         End Try
     End Sub
 
-    ''' <summary>An update in memory by a SQL expression, with a filter that matches no contact, changes nothing.</summary>
+    ''' <summary>
+    ''' An update in memory by a SQL expression changes the contacts its filter matches and no other: nothing when it
+    ''' matches none.
+    ''' </summary>
     <Fact>
-    Public Sub BulkUpdateInMemory_SQLExpression_NoRowMatched_ChangesNothing()
+    Public Sub BulkUpdateInMemory_SQLExpression_ChangesOnlyTheFilteredRows()
         Dim View As FENSALIXDataViewDataSet = Nothing
         Dim Contacts As CCCDataTable = LoadContacts(View)
         Dim Action As FENSALIXActionDataUpdateDataSet = FENSALIXObjectFactory.CreateObject(Of FENSALIXActionDataUpdateDataSet)()
@@ -278,6 +281,11 @@ Public Class LoginSaveTests
         Update.ExecuteAction(Contacts, View)
         Assert.Equal(0, Update.NumberRowsLastUpdated)
         Assert.Null(Contacts.GetChanges())
+
+        View.Filters.Clear()
+        View.Filters.SetColumnFilter(Contacts.FindColumn("LastName"), "Lovelace")
+        Update.ExecuteAction(Contacts, View)
+        Assert.Equal("Lovelace", Contacts.GetChanges().Rows.Cast(Of DataRow)().Single()("LastName"))
     End Sub
 
 End Class
