@@ -643,6 +643,9 @@ Namespace DataAccess
       Dim DBInfo As FENSALIXDatabaseConnectInfo = data.GetDBInfoQueryWillBeExecutedUsing()
       Using ts As New FENSALIXTransactionScope(DBInfo)
         Dim Level As AuditTrailLevel = GetAuditTrailLevel(data)
+        ' Built first, because an adapter may narrow the filter here (the users' one leaves fixed
+        ' users out), and the rows read below must be those the command deletes.
+        Dim cmd As FENSALIXDataCommandParameters = BuildDeleteCommandForFilter(data, filter, IncludeChildData)
         Dim DeletedRows As DataRow() = New DataRow() {}
         If data.PrimaryKey.Length > 0 Then
           DeletedRows = GetRowsFromFilter(data, filter)
@@ -657,7 +660,6 @@ Namespace DataAccess
           End If
         End If
 
-        Dim cmd As FENSALIXDataCommandParameters = BuildDeleteCommandForFilter(data, filter, IncludeChildData)
         If Len(cmd.CommandText) > 0 Then DataCommandLibrary.CommandExecute(cmd, data)
 
         If DeletedRows.Length > 0 Then ts.AddDataSavedRecords(DeletedRows, True, data.UserProps)
