@@ -9,6 +9,7 @@ Imports System.Text
 Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
 	Private m_LinkedDataRow As FENSALIXDataRow = Nothing
     Private m_RowToEdit As FENSALIX_RecordAttachmentRow = Nothing
+    Private m_AllowSetPermissions As Boolean = False
 
     Private ReadOnly Property IsEditingAttachment() As Boolean
         Get
@@ -155,6 +156,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
         m_Permissions = Nothing
         m_LinkedDataRow = LinkedDataRow
         m_RowToEdit = RowToEdit
+        m_AllowSetPermissions = AllowSetPermissions
         If RowToEdit IsNot Nothing Then
 
             ' When editing, the read-only group reflects how the file is already stored, because
@@ -194,8 +196,8 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
 
         If AllowSetPermissions = False Then
             chkIsConfidential.Visible = False
-            ' Cleared when hidden so that btnOK_Click never treats the attachment as confidential
-            ' when permissions are not allowed.
+            ' Cleared when hidden so that btnOK_Click never makes a new attachment confidential
+            ' when permissions are not allowed. An edited one keeps its stored flag.
             chkIsConfidential.Checked = False
         Else
             chkIsConfidential.Visible = True
@@ -407,7 +409,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
             m_RowToEdit.Categories = txtCategories.Text
             m_RowToEdit.Caption = txtCaption.Text
             m_RowToEdit.Notes = txtNotes.Text
-            m_RowToEdit.IsConfidential = chkIsConfidential.Checked
+            If m_AllowSetPermissions Then m_RowToEdit.IsConfidential = chkIsConfidential.Checked
             Try
                 ' The attachment row is saved before the permissions. If the permission save
                 ' throws, the message is shown and the dialog stays open, but the attachment

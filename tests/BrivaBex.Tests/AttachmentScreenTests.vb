@@ -89,6 +89,31 @@ Public Class AttachmentScreenTests
     End Sub
 
     ''' <summary>
+    ''' A confidential attachment's notes edited by a user who may not set permissions (the Is Confidential box hidden and
+    ''' unchecked) are saved and the attachment stays confidential, where saving the edit made it open to everyone.
+    ''' </summary>
+    <Fact>
+    Public Sub EditWithoutPermissions_KeepsTheAttachmentConfidential()
+        Dim Grid = OpenContact("Attachments")
+        Dim Attachments = Panel(Of FENSALIXAttachmentContextPanel)()
+        AddFile(Attachments, "brivabex-alan-salary.txt", 10)
+        Dim Row = DirectCast(Attachments.ListViewAttachments.Items(0).Tag, CCC_RecordAttachmentRow)
+        Row.IsConfidential = True
+        Row.Table.TableAdapter.Save(Row.Table)
+        Dim Edit = FENSALIXObjectFactory.CreateObject(Of FENSALIXNewAttachmentForm)(Attachments)
+        Edit.Initialise(Nothing, True, True, False, Row)
+        ScreenTests.Answer(Sub() FENSALIXFormOpener.OpenFormModal(Edit, Attachments.FindForm()), GetType(FENSALIXNewAttachmentForm),
+                           Sub(f)
+                               ExampleHostTests.Named(f, "txtNotes").Text = "Seen by the board"
+                               DirectCast(ExampleHostTests.Named(f, "btnOK"), Button).PerformClick()
+                           End Sub)
+        Grid.FindForm().Close()
+        Dim Saved = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT Notes, IsConfidential FROM _CCC_RecordAttachment", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows(0)
+        Assert.Equal("Seen by the board", Convert.ToString(Saved(0)))
+        Assert.True(Convert.ToBoolean(Saved(1)))
+    End Sub
+
+    ''' <summary>
     ''' The panel's Add... and Remove... buttons sit at its foot under the list, as anchored, where they stayed at their
     ''' designed height over the third attachment of the list the panel stretched.
     ''' </summary>
