@@ -137,8 +137,9 @@ Public Class CCC_EnvelopeDataTable
         view.Filters.EndBracketBlock()
         view.Filters.EndBracketBlock()
 
-        ' When RowLoadLimit caps the load, this order decides which rows are taken.
-        view.SortOrders.SetColumnSortOrder(SortDirection.Descending, EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn)
+        ' When RowLoadLimit caps the load, this order decides which rows are taken: never
+        ' checked envelopes (no update date) first, then the longest unchecked.
+        view.SortOrders.SetColumnSortOrder(SortDirection.Ascending, EnvelopeTable.EnvelopeSigningStatusUpdateDateColumn)
         ' With no value, no limit is set here and the table keeps its current RowLoadLimit.
         If (intMaximumToSendNow.HasValue) Then
             EnvelopeTable.RowLoadLimit = intMaximumToSendNow.Value
