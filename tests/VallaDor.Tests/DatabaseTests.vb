@@ -145,4 +145,16 @@ Public Class DatabaseTests
         Assert.Equal("1.0.1.0", Version.ToString())
     End Sub
 
+    ''' <summary>A version row's major and minor are compared with a script's version as numbers: 10.0 and 9.10 are above 9.2.</summary>
+    <Fact>
+    Public Sub VersionRow_ComparesWithAScriptsVersionAsNumbers()
+        Dim Row As CCC_VersionRow = FENSALIXObjectFactory.CreateObject(Of FENSALIX_VersionDataTable)().NewRow()
+        Row.MajorVersion = 9
+        Row.MinorVersion = 2
+
+        Assert.True(Row.IsMainVersionSameOrGreater("10.0"))
+        Assert.True(Row.IsMainVersionSameOrGreater("9.10"))
+        Assert.False(Row.IsMainVersionSameOrGreater("9.1"))
+    End Sub
+
 End Class
