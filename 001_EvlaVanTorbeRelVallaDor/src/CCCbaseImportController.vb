@@ -86,6 +86,8 @@ Public MustInherit Class CCCbaseImportController
 
    Public Overridable Sub Initialise_ImportParsers()
 
+      ' A second Initialise builds the parsers afresh, not beside the earlier ones.
+      ImportParsers.Clear()
       For Each lf As FENSALIX_FileImportDefinition_LineFormatRow In ImportDefinition.LineFormats.SelectOrdered
          Dim tbl As FENSALIXDataTable = Nothing
 
@@ -177,9 +179,8 @@ Public MustInherit Class CCCbaseImportController
    End Function
 
    ''' <summary>
-   ''' Parsers are only ever added. Initialise_ImportParsers appends without clearing and Reset
-   ''' leaves the list alone, so calling Initialise again on the same instance adds a second set of
-   ''' parsers.
+   ''' Initialise_ImportParsers clears the list and adds a parser for each line format; Reset
+   ''' leaves the list alone.
    ''' </summary>
    Private m_lstImportParsers As New List(Of CCCbaseImportParser)
    Public ReadOnly Property ImportParsers() As List(Of CCCbaseImportParser)

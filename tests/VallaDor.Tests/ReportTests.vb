@@ -152,6 +152,23 @@ Public Class ReportTests
         Assert.Equal(CCCAuthenticationLibrary.GetCurrentUserName(), CStr(Log("ImportedBy")))
     End Sub
 
+    ''' <summary>A controller initialised for one file, then checked against a second (which initialises it again), imports the second file's rows.</summary>
+    <Fact>
+    Public Sub Import_ControllerCheckedAgainstASecondFile_ImportsIt()
+        Dim First As String = WriteFile("first.csv", "FirstName,LastName,Email,City", "John,Backus,john@example.org,Ithaca")
+        Dim Second As String = WriteFile("second.csv", "FirstName,LastName,Email,City", "Frances,Allen,frances@example.org,Peru")
+        UserCommands.LoadSystemSettings()
+        Dim Definition As FENSALIXFileImportDefinitionDataSet = ReportCommands.RunImport("Contacts", First).ImportDefinition
+        Dim Controller As CCCTextFileImportController = FENSALIXObjectFactory.CreateObject(Of CCCTextFileImportController)()
+        Controller.Initialise(First, Definition)
+
+        Controller.GetIsMatchingImport(Second, Definition)
+        Controller.PerformImporting()
+
+        Assert.Equal(ImportStage.Completed, Controller.ImportStage)
+        Assert.Equal("Allen", CStr(Contacts("City = Peru").Rows(0)("LastName")))
+    End Sub
+
     ''' <summary>
     ''' A value the column refuses (text in the number column) is reported against its line as the controller words
     ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
