@@ -90,10 +90,9 @@ Public Class FENSALIXImportSession
         If Me.AvailableImportDefinitions.Count > 0 Then
             '  Find the matching subset from the available importdefinitions list
             If dicFileImportDefinitionIDs Is Nothing Then
-                ' This returns the AvailableImportDefinitions list itself, not a new list. A
-                ' caller that removes items in place, as RemoveFilteredOutImportDefinitions
-                ' does, changes the session's list.
-                Return Me.AvailableImportDefinitions
+                ' A copy of the list, so a caller that removes items in place, as
+                ' RemoveFilteredOutImportDefinitions does, leaves the session's list whole.
+                Return New List(Of FENSALIXFileImportDefinitionDataSet)(Me.AvailableImportDefinitions)
             Else
                 For Each ifdDataSet As FENSALIXFileImportDefinitionDataSet In Me.AvailableImportDefinitions
                     ' Every definition data set is expected to hold at least one

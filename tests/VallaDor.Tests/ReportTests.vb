@@ -169,6 +169,21 @@ Public Class ReportTests
         Assert.Equal("Allen", CStr(Contacts("City = Peru").Rows(0)("LastName")))
     End Sub
 
+    ''' <summary>An import session's file name filter for a category that none of its definitions has leaves them in the session.</summary>
+    <Fact>
+    Public Sub ImportSession_FilterForACategory_KeepsTheSessionsDefinitions()
+        Dim Definition As New FENSALIXFileImportDefinitionDataSet()
+        Dim Row As CCC_FileImportDefinitionRow = Definition.ImportDefinition.NewRow
+        Row.FileImportDefinitionName = "Contacts CSV"
+        Row.FileNameFormat = "*.CSV"
+        Definition.ImportDefinition.Rows.Add(Row)
+        Dim Session As New FENSALIXImportSession()
+        Session.AvailableImportDefinitions.Add(Definition)
+
+        Assert.Equal("All files (*.*)|*.*", Session.GetFileNameFilter(New List(Of String) From {"Bank"}, Nothing, LogicAndOr.And))
+        Assert.Contains("Contacts CSV (*.CSV)", Session.GetFileNameFilter())
+    End Sub
+
     ''' <summary>
     ''' A value the column refuses (text in the number column) is reported against its line as the controller words
     ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
