@@ -213,8 +213,8 @@ Public Class FENSALIXDataCachePermanentStorage
                                                         FENSALIXDataTypeConverter.Convert(Of String)(item.CacheLevel))
 
                         ' Fields are DatabaseKey, DataSourceName, CommandText and CacheLevel
-                        ' in that order, joined by FieldDelimiter. RetrieveData splits the
-                        ' line and reads the fields by the same positions.
+                        ' in that order, joined by FieldDelimiter. RetrieveData splits them
+                        ' and reads the fields by the same positions.
                         stmWriter.WriteLine(strMetaData) 'Put the metadata on the first line
                         stmWriter.Write(item.Data) 'Everything after the first line is our actual data
                         stmWriter.Flush()
@@ -247,15 +247,19 @@ Public Class FENSALIXDataCachePermanentStorage
                         Try
                             Using stmRead As System.IO.Stream = .GetReadableFileStream(m_strCacheAreaName, strFilePath)
                                 Dim stmReader As New System.IO.StreamReader(stmRead)
-                                ' Fields 0 to 2 must be present. A shorter line throws, is
-                                ' caught below and the file is deleted.
-                                Dim metaData() As String = stmReader.ReadLine.Split(FENSALIXDataSerializationLibrary.FieldDelimiter)
+                                ' Fields 0 to 3 must be present. A shorter file throws, is
+                                ' caught below and the file is deleted. The command text may
+                                ' span lines, so the fields are split from the whole file: the
+                                ' fourth is the cache level, the line break WriteLine put after
+                                ' it, then the data.
+                                Dim metaData() As String = stmReader.ReadToEnd.Split({FENSALIXDataSerializationLibrary.FieldDelimiter}, 4)
+                                Dim levelAndData() As String = metaData(3).Split({Environment.NewLine}, 2, StringSplitOptions.None)
+                                metaData(3) = levelAndData(0)
 
                                 'Create the object first
-                                DataRead = New FENSALIXCacheItem(stmReader.ReadToEnd, metaData(0), metaData(1), metaData(2))
+                                DataRead = New FENSALIXCacheItem(levelAndData(1), metaData(0), metaData(1), metaData(2))
 
-                                ' A file with no fourth field, or with one that cannot be
-                                ' converted, is treated as Always.
+                                ' A fourth field that cannot be converted is treated as Always.
                                 If metaData.Length >= 4 Then
                                     Try
                                         DataRead.CacheLevel = FENSALIXDataTypeConverter.Convert(Of CacheLevel)(metaData(3))

@@ -145,6 +145,21 @@ Public Class DatabaseTests
         Assert.Equal("1.0.1.0", Version.ToString())
     End Sub
 
+    ''' <summary>Data cached on disk for a command whose text spans lines is read back for that command.</summary>
+    <Fact>
+    Public Sub DiskCache_CommandTextOverSeveralLines_IsReadBack()
+        Dim Store As New FENSALIXDataCachePermanentStorage()
+        Dim Key As String = "vallador_test_cache_" & Guid.NewGuid().ToString("N")
+        Dim CommandText As String = "SELECT Name" & vbCrLf & "FROM Contacts"
+        Store.EnsureItemIsStored(New CCCCacheItem("Ada" & vbLf & "Tim", Key, "Contacts", CommandText, CacheLevel.Always))
+        Try
+            Dim Item As CCCCacheItem = Store.RetrieveData(Key, "Contacts", CommandText)
+            Assert.Equal("Ada" & vbLf & "Tim", Item?.Data)
+        Finally
+            Store.RemoveDataForDataSource(Key, "Contacts")
+        End Try
+    End Sub
+
     ''' <summary>A version row's major and minor are compared with a script's version as numbers: 10.0 and 9.10 are above 9.2.</summary>
     <Fact>
     Public Sub VersionRow_ComparesWithAScriptsVersionAsNumbers()
