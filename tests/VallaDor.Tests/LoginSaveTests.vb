@@ -203,10 +203,7 @@ Public Class LoginSaveTests
     <Fact>
     Public Sub Save_ForAnotherUser_NamesThatUserInTheAuditTrail()
         UserCommands.LoadSystemSettings()
-        Dim Contacts As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource("Contacts"))
-        Dim View As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(Contacts)
-        View.Columns.AddDBColumns(False, False)
-        Contacts.TableAdapter.Load(Contacts, View)
+        Dim Contacts As CCCDataTable = LoadContacts(Nothing)
         Contacts.ForSavingDataUserName = "carol"
         Contacts.Rows(0)("City") = "Ripon"
         Try

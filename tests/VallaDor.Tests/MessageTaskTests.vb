@@ -125,7 +125,7 @@ Public Class MessageTaskTests
     ''' <summary>The Microsoft Graph sender's attachments carry the stored file's name and its bytes.</summary>
     <Fact>
     Public Sub Email_GraphAttachment_CarriesTheFile()
-        Dim Attachment As String = Path.Combine(Db.MailFolder & "_graph.txt")
+        Dim Attachment As String = Db.MailFolder & "_graph.txt"
         File.WriteAllText(Attachment, "the graph text")
         Try
             Assert.Equal(0, MessageCommands.Email("someone@example.org", "Through Graph", "The body", Attachment))
