@@ -156,16 +156,14 @@ Partial Public Class CCCSQLLanguageWriter
             DataViewDefinition = FENSALIXDataViewDataSet.CreateDataView(DataSourceDefinition, UserProps)
             DataViewDefinition.Columns.AddAllColumns()
         End If
-        If DataViewDefinition IsNot Nothing Then
-            'Step Zero: Run checks on our dataview, to ensure DataView, DataViewViews etc. are all consistent.
-            DataViewDefinition.RunChecks()
+        'Step Zero: Run checks on our dataview, to ensure DataView, DataViewViews etc. are all consistent.
+        DataViewDefinition.RunChecks()
 
-            DataViewDefinition.Columns.AllowCachingSelectedRows = True
-            DataViewDefinition.Criteria.AllowCachingSelectedRows = True
-            DataViewDefinition.Filters.AllowCachingSelectedRows = True
-            DataViewDefinition.SortOrders.AllowCachingSelectedRows = True
-            DataViewDefinition.Formats.AllowCachingSelectedRows = True
-        End If
+        DataViewDefinition.Columns.AllowCachingSelectedRows = True
+        DataViewDefinition.Criteria.AllowCachingSelectedRows = True
+        DataViewDefinition.Filters.AllowCachingSelectedRows = True
+        DataViewDefinition.SortOrders.AllowCachingSelectedRows = True
+        DataViewDefinition.Formats.AllowCachingSelectedRows = True
 
         ' When no connection info is given, it is found from the data source definition.
         If DBInfoDataWillComeFrom Is Nothing Then
