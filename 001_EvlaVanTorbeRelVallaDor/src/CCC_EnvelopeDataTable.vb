@@ -23,6 +23,9 @@ Public Class CCC_EnvelopeDataTable
         NewEnvelopeRow.DataSourceID = DataSourceDefinition.DataSourceRow.DataSourceID
         NewEnvelopeRow.RowPrimaryKeyValue = RowPrimaryKeyValue
         NewEnvelopeRow.RowDescription = RowDescription
+        NewEnvelopeRow.Body = Body
+        NewEnvelopeRow.BodyFormatID = CByte(BodyFormatID)
+        NewEnvelopeRow.BodyPlainTextPreview = BodyPlainTextPreview
         NewEnvelopeRow.CreatedBy = GetCurrentUserName()
         NewEnvelopeRow.CreatedDate = CCCDateTimeLibrary.Now()
         NewEnvelopeRow.PendingID = PendingID

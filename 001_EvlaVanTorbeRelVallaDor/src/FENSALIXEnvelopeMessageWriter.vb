@@ -70,7 +70,7 @@ Public Class FENSALIXEnvelopeMessageWriter
 
         'Fill in the body
         MessageDefinition.Report.EnsureDocumentTextIsLoaded(MessageDefinition.ReportRow, False)
-        ' If no document text is loaded, Body and the preview stay unset.
+        ' If no document text is loaded, Body and the preview stay as NewRow set them, empty.
         If MessageDefinition.ReportRow.DocumentText IsNot Nothing Then
             Dim strDocumentText As String = MessageDefinition.ReportRow.DocumentText
 

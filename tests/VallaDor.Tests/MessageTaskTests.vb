@@ -223,6 +223,16 @@ Public Class MessageTaskTests
         Assert.DoesNotContain(ReceivedMail(), Function(m) m.Contains("Subject: Too late"))
     End Sub
 
+    ''' <summary>An envelope made for a message's report row holds the body, format and preview it is given.</summary>
+    <Fact>
+    Public Sub Envelope_NewRow_HoldsItsBody()
+        Dim Report As New CCCReportDataSet(CCCMetaData.FindDataSource("Contacts"))
+        Report.ReportRow.ReportSourceID = ReportSource.Standard
+        Dim Envelope As FENSALIX_EnvelopeRow = FENSALIXObjectFactory.CreateObject(Of CCC_EnvelopeDataTable)().NewRow(Report, "<p>Sign here</p>", TextFormat.HTML, "Sign here", Guid.NewGuid(), "1", "Ada Lovelace", Nothing)
+
+        Assert.Equal({"<p>Sign here</p>", "4", "Sign here"}, {Envelope.Body, CStr(Envelope.BodyFormatID), Envelope.BodyPlainTextPreview})
+    End Sub
+
     ''' <summary>The framework's validation refuses a number that is no phone number: nothing is queued.</summary>
     <Fact>
     Public Sub Sms_NotAPhoneNumber_IsRefused()
