@@ -231,6 +231,7 @@ Public MustInherit Class CCCbaseImportController
       'these variables are particular to controller instances (whereas the
       'behavioural stuff state is at the Business Object (Adaptor) level
       HasAtLeastOneRowBeenImported = False
+      ValidationRules = Nothing
       'reset the dataset too:
       DataSet.Clear()
    End Sub
@@ -655,8 +656,8 @@ Public MustInherit Class CCCbaseImportController
    End Property
 
    Public Function EnsureValidated() As FENSALIXBrokenRulesList
-      ' The first non-Nothing result is kept, and neither Reset nor Initialise clears it. The base
-      ' Validate returns Nothing, so without an override Validate runs again on every call.
+      ' The first non-Nothing result is kept until Reset (which Initialise calls) clears it. The
+      ' base Validate returns Nothing, so without an override Validate runs again on every call.
       If ValidationRules Is Nothing Then
          ValidationRules = Validate()
       End If
@@ -679,8 +680,7 @@ Public MustInherit Class CCCbaseImportController
    Public Overridable Function GetIsMatchingImport(ByVal FileFullPath As String, ByVal ImportDefinition As FENSALIXFileImportDefinitionDataSet) As FENSALIXBrokenRulesList
       'NOTE: this Initialise CAN'T CHECK FOR OLEDB DB SOURCE OVERRIDES!!!
       Me.Initialise(FileFullPath, ImportDefinition)
-      ' Initialise resets this controller and builds new parsers, but a validation result cached
-      ' earlier on this instance is still returned as it is.
+      ' Initialise resets this controller, its cached validation result too, and builds new parsers.
       Return EnsureValidated() 'the derived classes will be validating and validation that does not involve importering data
    End Function
 #End Region

@@ -184,6 +184,19 @@ Public Class ReportTests
         Assert.Contains("Contacts CSV (*.CSV)", Session.GetFileNameFilter())
     End Sub
 
+    ''' <summary>A controller checked against a file that matches its definition, then against one a field short, refuses the second.</summary>
+    <Fact>
+    Public Sub Import_ControllerCheckedAgainstAFileAFieldShort_RefusesIt()
+        Dim Header As String = WriteFile("header.csv", "FirstName,LastName,Email,City")
+        Dim FieldShort As String = WriteFile("short.csv", "FirstName,LastName,Email", "Niklaus,Wirth,niklaus@example.org")
+        UserCommands.LoadSystemSettings()
+        Dim Definition As FENSALIXFileImportDefinitionDataSet = ReportCommands.RunImport("Contacts", Header).ImportDefinition
+        Dim Controller As CCCTextFileImportController = FENSALIXObjectFactory.CreateObject(Of CCCTextFileImportController)()
+
+        Assert.True(Controller.GetIsMatchingImport(Header, Definition).IsAllValid)
+        Assert.Contains("does not have the correct number of fields", Controller.GetIsMatchingImport(FieldShort, Definition).GetBrokenRulesText())
+    End Sub
+
     ''' <summary>
     ''' A value the column refuses (text in the number column) is reported against its line as the controller words
     ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
