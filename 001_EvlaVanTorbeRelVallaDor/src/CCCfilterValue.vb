@@ -31,7 +31,7 @@ Public Class CCCFilterValue
     End If
   End Sub
 
-  Public Shared Sub AddFilterToList(FilterList As List(Of CCCFilterValue), Filter As CCCDataViewDataSet)
+  Public Shared Sub AddFilterToList(ByRef FilterList As List(Of CCCFilterValue), Filter As CCCDataViewDataSet)
     If Filter IsNot Nothing Then
       If FilterList Is Nothing Then
         FilterList = CCCObjectFactory.CreateObject(Of List(Of CCCFilterValue))()

@@ -122,6 +122,19 @@ Public Class SQLWriterTests
     End Sub
 
     ''' <summary>With no data view, the select reads every column of the data source.</summary>
+    ''' <summary>A data view's user filter is copied into the filter list, made for a caller that has none.</summary>
+    <Fact>
+    Public Sub UserFilter_IsCopiedIntoANewFilterList()
+        Dim def As CCCDataSourceDataSet = Nothing
+        Dim table = CreateTable(def)
+        Dim view = FENSALIXDataViewDataSet.CreateDataView(table)
+        view.Filters.AddRow(LogicAndOr.And, table.MobileNoColumn, FilterOperator.OperatorEquals, "07700 900123", True)
+        Dim Filters As List(Of CCCFilterValue) = Nothing
+
+        CCCFilterValue.AddFilterToList(Filters, view)
+        Assert.Equal("07700 900123", CStr(Filters.Single().Value))
+    End Sub
+
     <Fact>
     Public Sub NoDataView_SelectsTheDataSourceColumns()
         Dim def As CCCDataSourceDataSet = Nothing
