@@ -445,9 +445,16 @@ Public Class FENSALIXImportSession
                 End If
             Next
         End If
-        ' iCurrentTypeIndex was taken from positions before this removal. Definitions added by
-        ' the ignore-file-name pass never set it.
+        ' iCurrentTypeIndex was taken from positions before this removal, so it is found again
+        ' afterwards by its definition, and cleared if that was removed. Definitions added by the
+        ' ignore-file-name pass never set it.
+        Dim DefaultImportDefinition As FENSALIXFileImportDefinitionDataSet = Nothing
+        If iCurrentTypeIndex.HasValue Then DefaultImportDefinition = lstMatchingImportDefinitions(iCurrentTypeIndex.Value)
         Me.RemoveFilteredOutImportDefinitions(lstMatchingImportDefinitions, FilteredFileImportCategoryName, FilteredFileImportTypeID, FilteredFileImportOperator)
+        If DefaultImportDefinition IsNot Nothing Then
+            iCurrentTypeIndex = lstMatchingImportDefinitions.IndexOf(DefaultImportDefinition)
+            If iCurrentTypeIndex.Value < 0 Then iCurrentTypeIndex = Nothing
+        End If
         Dim MatchingImportDefinitions As New MatchingImportDefinitionCollection(iCurrentTypeIndex, lstMatchingImportDefinitions.ToArray)
         Return MatchingImportDefinitions
     End Function

@@ -197,6 +197,26 @@ Public Class ReportTests
         Assert.Contains("does not have the correct number of fields", Controller.GetIsMatchingImport(FieldShort, Definition).GetBrokenRulesText())
     End Sub
 
+    ''' <summary>A type filter that drops a definition matching before the one chosen as the default keeps that one the default.</summary>
+    <Fact>
+    Public Sub ImportSession_FilterDroppingAnEarlierMatch_KeepsTheDefault()
+        Dim FileName As String = WriteFile("typed.csv", "FirstName,LastName,Email,City")
+        UserCommands.LoadSystemSettings()
+        Dim Other As FENSALIXFileImportDefinitionDataSet = ReportCommands.RunImport("Contacts", FileName).ImportDefinition
+        Dim Chosen As FENSALIXFileImportDefinitionDataSet = ReportCommands.RunImport("Contacts", FileName).ImportDefinition
+        Chosen.ImportDefinition(0).FirstLineFormat = "FirstName,*"
+        Dim TypeRow As FENSALIX_FileImportTypeRow = Chosen.ImportType.NewRow()
+        TypeRow.Name = "Contacts import"
+        Chosen.ImportType.Rows.Add(TypeRow)
+        Dim TypeID As Guid = Guid.NewGuid()
+        CCCSQLUpgradeLibrary.ExecSQLDataTableCore("INSERT INTO _CCC_FileImportType (FileImportTypeID, Name) VALUES ('" & TypeID.ToString() & "', 'Contacts import')", ExampleHost.DBInfo, "", Nothing)
+        Dim Session As New FENSALIXImportSession()
+        Session.AvailableImportDefinitions.AddRange({Other, Chosen})
+
+        Dim Matches = Session.GetSuggestionsForMatchingImportDefinition(FileName, Nothing, Nothing, New List(Of Guid) From {TypeID}, LogicAndOr.And)
+        Assert.Same(Chosen, Matches(Matches.IndexOfDefaultImport.Value))
+    End Sub
+
     ''' <summary>
     ''' A value the column refuses (text in the number column) is reported against its line as the controller words
     ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
