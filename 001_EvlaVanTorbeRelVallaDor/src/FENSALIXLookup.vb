@@ -111,6 +111,8 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
             'Create Lookup
             Lookup = FENSALIXLookupFactory.GetLookupForControl(col.ColumnName, col.LookupDatabaseLogicalName, col.LookupDataSourceName, col.LookupDataSourceColumnName, Nothing, Nothing, AvailableColumns, Nothing, Nothing)
         End If
+        ' Without a lookup (no lookup type, or none could be made) the value is shown as it is.
+        If Lookup Is Nothing Then Return Value
         Return GetDisplayLookupList(col, Lookup, Value)
     End Function
 

@@ -217,6 +217,13 @@ Public Class ReportTests
         Assert.Same(Chosen, Matches(Matches.IndexOfDefaultImport.Value))
     End Sub
 
+    ''' <summary>The display text of a value in a column with no lookup is the value itself.</summary>
+    <Fact>
+    Public Sub DisplayLookupList_ColumnWithoutALookup_IsTheValue()
+        Dim Definition As CCCDataSourceDataSet = CCCMetaData.FindDataSource("Contacts")
+        Assert.Equal("London", FENSALIXLookup.GetDisplayLookupList(Definition.Columns.FindByDataSourceColumnName("City"), "London", Definition))
+    End Sub
+
     ''' <summary>
     ''' A value the column refuses (text in the number column) is reported against its line as the controller words
     ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
