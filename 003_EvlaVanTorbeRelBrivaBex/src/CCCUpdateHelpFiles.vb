@@ -770,8 +770,10 @@ Public Class CCCUpdateHelpFiles
             Dim className = ObjectItem.Key
             Dim objectDetail = ObjectItem.Value
 
-            ' This returns Nothing when the type is not found in the assembly.
+            ' This returns Nothing when the type is not found in the assembly (such as a nested
+            ' type, which the doc file writes with dots): that class is passed over.
             Dim objType = DLLFile.GetType(className, False)
+            If objType Is Nothing Then Continue For
             Dim rowHelp = tblHelp.Select.Where(Function(r) r.OriginalFileName = className).FirstOrDefault
 
             ' A new class topic is only created when the class's own remarks start with

@@ -169,6 +169,26 @@ Public Class AdminScreenViewTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Help from a DLL's doc file: a featured class the assembly lookup cannot resolve (a nested one, which the doc file
+    ''' writes with dots) is passed over with no error.
+    ''' </summary>
+    <Fact>
+    Public Sub DLLHelp_ANestedClassIsPassedOver()
+        Dim Dll = GetType(ScreenTests).Assembly
+        Dim Doc = Dll.Location.Replace(".dll", ".xml")
+        File.WriteAllText(Doc, "<doc><members><member name=""T:BrivaBex.Tests.ScreenTests.ScreensHost""><remarks>Featured:the host</remarks></member></members></doc>")
+        Dim Topics = FENSALIXObjectFactory.CreateObject(Of FENSALIX_HelpTopicDataTable)()
+        Try
+            Using Update As New CCCUpdateHelpFiles
+                GetType(CCCUpdateHelpFiles).GetMethod("ImportDLLXml", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Update, {Topics, Dll})
+            End Using
+        Finally
+            File.Delete(Doc)
+        End Try
+        Assert.Equal(0, Topics.Rows.Count)
+    End Sub
+
     ''' <summary>Picks that colour scheme on User Preferences' Colours tab and applies it, as a user does; gives the scheme it had.</summary>
     Private Shared Function PickColourScheme(Scheme As String) As String
         Dim Was As String = Nothing
