@@ -1097,7 +1097,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
                 Select Case ControlType
                     Case VallaDor.FENSALIXFieldType.CCCDateField
                         .EditType = EditType.CalendarCombo
-                        .ColumnType = ColumnType.CheckBox
+                        .ColumnType = ColumnType.Text
 
                     Case VallaDor.FENSALIXFieldType.CCCTextField
                         If VallaDor.FENSALIXBlankLibrary.IsBlank(EditableColumn.LookupDataSourceName) Then
