@@ -220,7 +220,8 @@ Public Class FENSALIXCriteriaFormForSnapshotID
                 Dim keysTable As VallaDor.FENSALIX_DataSource_OfflineInfoDataTable = VallaDor.FENSALIXObjectFactory.CreateObject(Of VallaDor.FENSALIX_DataSource_OfflineInfoDataTable)()
                 Dim keysView As VallaDor.FENSALIXDataViewDataSet = VallaDor.FENSALIXDataViewDataSet.CreateDataView(keysTable)
                 keysView.Columns.EnsureColumnsAreSelected(False, False, keysTable.LastSnapshotTimeColumn, keysTable.SnapshotIDColumn, keysTable.DailySnapshotColumn, keysTable.WeeklySnapshotColumn, keysTable.MonthlySnapshotColumn)
-                keysView.SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Ascending, keysTable.LastSnapshotTimeColumn)
+                keysView.Filters.SetColumnFilter(keysTable.DataSourceIDColumn, m_DatasourceID)
+                keysView.SortOrders.SetColumnSortOrder(VallaDor.SortDirection.Descending, keysTable.LastSnapshotTimeColumn)
 
                 If optMostRecent.Checked Then
                     keysView.Filters.SetColumnFilter(keysTable.SnapshotIDColumn, 0)
@@ -246,8 +247,8 @@ Public Class FENSALIXCriteriaFormForSnapshotID
                     keysTable.TableAdapter.Load(keysTable, keysView)
 
                     ' Distinct comes before Take so repeated snapshot IDs do not use up the count.
-                    ' For IDs 5, 5, 7, 9 with number 2 the result is "5", "7", in the
-                    ' LastSnapshotTime ascending order set above.
+                    ' For IDs 9, 9, 7, 5 with number 2 the result is "9", "7", the most recent
+                    ' first, in the LastSnapshotTime descending order set above.
                     Dim objlist As List(Of String) = (From row As VallaDor.CCC_DataSource_OfflineInfoRow In keysTable
                                          Select row.SnapshotID Distinct).Take(number).ToList.ConvertAll(Function(i As Integer?) i.ToString())
 

@@ -83,6 +83,39 @@ Public Class GridCommandTests
     End Sub
 
     ''' <summary>
+    ''' A snapshot criterion (a lookup on the offline info), given Last 2 Days in the form the factory picks for it, keeps
+    ''' the two most recent of the grid's four daily snapshots, not another data source's later one.
+    ''' </summary>
+    <Fact>
+    Public Sub SnapshotCriteriaForm_LastPeriodKeepsTheMostRecentSnapshots()
+        Dim Grid = ContactsGrid()
+        Dim View = Grid.DataView
+        Dim DB = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        CCCSQLUpgradeLibrary.ExecSQLCore("INSERT INTO _CCC_DataSource_OfflineInfo (DataSourceID, SnapshotID, LastSnapshotTime, DailySnapshot) VALUES " &
+            String.Join(",", {1, 2, 3, 4}.Select(Function(i) String.Format("('{0}', {1}, '2024-01-0{1}', 1)", Grid.DataTable.DataSourceID, i))) &
+            ", ('" & Guid.Empty.ToString() & "', 5, '2024-01-05', 1)", DB, "", New FENSALIXBrokenRulesList, False)
+        Dim Criterion = View.Criteria.NewRow()
+        Criterion.DataViewID = View.GetMainDataViewRow().DataViewID
+        Criterion.Expression1 = "ContactID"
+        Criterion.CriteriaName = "Snapshot"
+        Criterion.CriteriaTypeID = CriteriaTypeOverride.DataSourceLookup
+        Criterion.LookupDataSourceID = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DataSource_OfflineInfoDataTable)().DataSourceID
+        Criterion.LookupDataSourceColumnName = "SnapshotID"
+        Criterion.IsUserEditable = True
+        View.Criteria.AddRow(Criterion)
+        Dim Criteria = FENSALIXCriteriaFormFactory.CreateCriteriaForm(Criterion, New CCCReportUserViews(View))
+        DirectCast(Grid.FindForm(), CCCbaseForm).OpenChildForm(Criteria, Criterion.DataViewCriteriaExpressionID.ToString(), Nothing)
+        Criteria.Initialise(Criterion, New CCCReportUserViews(View))
+        Assert.IsType(Of FENSALIXCriteriaFormForSnapshotID)(Criteria).optPeriod.Checked = True
+        ExampleHostTests.Named(Criteria, "txtNumber").Text = "2"
+        DirectCast(ExampleHostTests.Named(Criteria, "btnOK"), Button).PerformClick()
+        CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_DataSource_OfflineInfo", DB, "", New FENSALIXBrokenRulesList, False)
+        Assert.Equal("Last 2 Days", Criterion.Expression2DisplayValues)
+        Assert.Equal("4,3", Criterion.Expression2)
+        Grid.FindForm().Close()
+    End Sub
+
+    ''' <summary>
     ''' View settings: a filter added in the grid's view settings (City equals London, as a row of its filter grid) and
     ''' applied reloads the grid with only the rows it keeps.
     ''' </summary>
