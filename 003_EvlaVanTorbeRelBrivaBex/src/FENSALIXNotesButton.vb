@@ -20,7 +20,7 @@ Public Class FENSALIXNotesButton
         Dim AlertCount As Integer
         If NoteInfo IsNot Nothing Then
             TotalCount = NoteInfo.CountOfNotes.GetValueOrDefault
-            AlertCount = NoteInfo.CountOfNotes.GetValueOrDefault
+            AlertCount = NoteInfo.CountOfAlertNotes.GetValueOrDefault
         End If
 
         ' With no note info or a null count, TotalCount stays 0, so the button is hidden.
