@@ -304,15 +304,15 @@ Public Class FENSALIXMessageBuilderStep_PickDataSource
                 If eResult.Caption = "Clear Message" Then
                     MyReportDefinition.InitialiseReport(DataSourceDS, False)
                 Else
+                    ' This lookup comes before InitialiseReport, so it finds the old data source
+                    ' the report's DataSourceID still names.
+                    Dim dsOldDatasource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(CurrentReport.DataSourceID.GetValueOrDefault)
                     'Delete the existing report and reinitialise
                     MyReportDefinition.InitialiseReport(DataSourceDS, True)
 
                     'attempt to fix up the message
                     Dim renamer As FENSALIXColumnNameRepairer = FENSALIXObjectFactory.CreateObject(Of FENSALIXColumnNameRepairer)(Me)
-                    ' This lookup comes after InitialiseReport, so it uses the report's
-                    ' DataSourceID as it now stands.
-                    Dim dsNewDatasource As FENSALIXDataSourceDataSet = FENSALIXMetaData.FindDataSource(CurrentReport.DataSourceID.GetValueOrDefault)
-                    renamer.Initialise(DataSourceDS, dsNewDatasource, Nothing)
+                    renamer.Initialise(DataSourceDS, dsOldDatasource, Nothing)
                     MyReportDefinition.AttemptToFixReportForDataSource(renamer)
 
                     ' The changes dialog appears only if the repairer altered something.
