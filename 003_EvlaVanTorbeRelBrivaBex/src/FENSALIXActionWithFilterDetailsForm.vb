@@ -200,19 +200,25 @@ Public Class FENSALIXActionWithFilterDetailsForm
     End Sub
 
     ''' <summary>
-    ''' Keeps the first owned View and Update rows on the action's data source. With no such rows,
-    ''' FirstOrDefault returns Nothing and the assignment throws.
+    ''' Keeps the first owned View and Update rows on the action's data source. With no such rows
+    ''' (a saved row that links to an existing view or update loads none) there is nothing to keep.
     ''' </summary>
     Private Sub DataSourceIDFensalixField_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataSourceIDFensalixField.ValueChanged
         Dim vw As VallaDor.FENSALIX_ActionWithFilterRow = Me.DataRow
         Dim ds As VallaDor.FENSALIXActionWithFilterDataSet = Me.DataSet
 
         If Not ds Is Nothing Then
-            ds.View.Select.FirstOrDefault().DataSourceID = vw.DataSourceID
+            Dim DataView As VallaDor.FENSALIX_DataViewRow = ds.View.Select.FirstOrDefault()
+            If Not DataView Is Nothing Then
+                DataView.DataSourceID = vw.DataSourceID
+            End If
         End If
 
         If Not ds Is Nothing Then
-            DirectCast(ds, VallaDor.FENSALIXActionDataUpdateDataSet).Update.Select.FirstOrDefault().DataSourceID = vw.DataSourceID
+            Dim DataUpdate = DirectCast(ds, VallaDor.FENSALIXActionDataUpdateDataSet).Update.Select.FirstOrDefault()
+            If Not DataUpdate Is Nothing Then
+                DataUpdate.DataSourceID = vw.DataSourceID
+            End If
         End If
     End Sub
 

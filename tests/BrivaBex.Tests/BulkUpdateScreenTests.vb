@@ -133,4 +133,32 @@ Public Class BulkUpdateScreenTests
         Assert.Equal(Before.Select(Function(c) If(c = "", "", c & "!")), After)
     End Sub
 
+    ''' <summary>
+    ''' A saved filtered update that links to an existing view and update (so owns neither), opened from its tab's list,
+    ''' shows its details and no error.
+    ''' </summary>
+    <Fact>
+    Public Sub ASavedFilteredUpdateThatLinksOpensWithoutError()
+        Dim DB = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        CCCSQLUpgradeLibrary.ExecSQLCore("INSERT INTO _CCC_ActionWithFilter (ActionWithFilterID, ActionWithFilterName, ContainsFilters, ContainsUpdates, DataSourceID) SELECT UUID(), 'Linked', 0, 0, DataSourceID FROM _CCC_DataSource WHERE DataSourceName = 'Contacts'", DB, "", New FENSALIXBrokenRulesList, False)
+        Dim Shown As String = Nothing
+        Try
+            Assert.Equal(0, BulkUpdate(Sub(Updates)
+                                           DirectCast(ExampleHostTests.Named(Updates, "tabs"), Janus.Windows.UI.Tab.UITab).SelectedTab = DirectCast(ExampleHostTests.Named(Updates, "pagSavedFilteredUpdateDefinitions"), Janus.Windows.UI.Tab.UITabPage)
+                                           Dim Saved = ScreenTests.Grid(Updates, "grdSavedFilteredUpdates")
+                                           Saved.WaitForDataToLoad()
+                                           Saved.ViewDetailsCommand.Execute(Saved)
+                                           ScreenTests.Pump()
+                                       End Sub,
+                New ExampleHostTests.Answer(GetType(FENSALIXActionWithFilterDetailsForm), Sub(f)
+                                                                                           Shown = ExampleHostTests.ShownText()
+                                                                                           f.Close()
+                                                                                       End Sub)))
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_ActionWithFilter", DB, "", New FENSALIXBrokenRulesList, False)
+        End Try
+        Assert.Contains("Linked", Shown)
+        Assert.DoesNotContain("Object reference not set", Shown)
+    End Sub
+
 End Class
