@@ -384,8 +384,10 @@ Public Class FENSALIXPermissionUserDetails
             If UserGroupUserIDs.Length > 0 Then
                 Dim v_PermissionUserGroup As FENSALIXDataViewDataSet = FENSALIXDataViewDataSet.CreateDataView(table)
                 v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.PermissionGroupUserIDColumn, FilterOperator.OperatorInList, UserGroupUserIDs.ToString, False)
+                v_PermissionUserGroup.Filters.StartBracketBlock()
                 v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.IsFixedColumn, FilterOperator.OperatorIsBlank, Nothing, False)
-                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.And, table.IsFixedColumn, FilterOperator.OperatorEquals, False, False)
+                v_PermissionUserGroup.Filters.AddRow(LogicAndOr.Or, table.IsFixedColumn, FilterOperator.OperatorEquals, False, False)
+                v_PermissionUserGroup.Filters.EndBracketBlock()
                 v_PermissionUserGroup.Columns.AddDescriptionColumns()
                 v_PermissionUserGroup.Columns.AddPKColumns()
 
