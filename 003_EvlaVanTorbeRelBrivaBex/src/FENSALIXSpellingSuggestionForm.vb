@@ -325,10 +325,11 @@ Public Class FENSALIXSpellingSuggestionForm
             ' original word with or without one trailing period, so "teh" also matches "teh.".
             If strReplaceWord = OriginalWord OrElse strReplaceWord = FENSALIXStringLibrary.EnsureStringIsNotEnclosed(OriginalWord, StartString:="", EndString:=".") Then
                 If Len(strReplaceWith) > 0 Then
+                    Dim strReplacement As String = strReplaceWith
                     If OriginalWord.EndsWith(".") Then
-                        strReplaceWith = FENSALIXStringLibrary.EnsureStringIsEnclosed(strReplaceWith, StartString:="", EndString:=".")
+                        strReplacement = FENSALIXStringLibrary.EnsureStringIsEnclosed(strReplacement, StartString:="", EndString:=".")
                     End If
-                    m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).ReplacementWord = Trim(strReplaceWith)
+                    m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).ReplacementWord = Trim(strReplacement)
                     m_SpellChecker.SpellCheckTextProcessor.WordList.Item(intIndex).WordAction = FENSALIXSpellCheckWordItem.FENSALIXWordAction.Replace
                     ' Each occurrence counts as one change, and the count decides what FormClosing
                     ' does.

@@ -117,17 +117,20 @@ Public Class RecordToolsTests
 
     ''' <summary>
     ''' The spell checker on a note's text (the framework's word list): a misspelt word is flagged with its
-    ''' suggestions, and the suggestion taken replaces it in the field.
+    ''' suggestions, and the suggestion taken replaces it in the field (Replace All: every occurrence, each keeping its own
+    ''' sentence-ending period or none).
     ''' </summary>
-    <Fact>
-    Public Sub NoteText_SpellCheckFlagsAMisspeltWordAndAppliesTheCorrection()
+    <Theory>
+    <InlineData("btnReplace", "Phoned about the recieved parcel", "Phoned about the received parcel")>
+    <InlineData("btnReplaceAll", "Phoned when recieved. Then recieved the parcel", "Phoned when received. Then received the parcel")>
+    Public Sub NoteText_SpellCheckFlagsAMisspeltWordAndAppliesTheCorrection(Button As String, Typed As String, Expected As String)
         Dim List = OpenContact(CCCbaseMainForm.CCCPanelPage.Notes)
         Dim Flagged As String = Nothing
         Dim Suggested As New List(Of String)
         Dim Corrected As Object = Nothing
         AddNote(Sub(f)
                     Dim Note = NoteField(f)
-                    Note.Value = "Phoned about the recieved parcel"
+                    Note.Value = Typed
                     Dim Check = FENSALIXFormLibrary.GetAllChildControls(Of FENSALIXSpellCheckButton)(Note, True).Single()
                     ScreenTests.Answer(Sub() Check.SpellCheckCore.InitiateSpellChecking(), GetType(FENSALIXSpellingSuggestionForm),
                                        Sub(s)
@@ -140,7 +143,7 @@ Public Class RecordToolsTests
                                            End While
                                            Suggested.AddRange(Offered.Items.Cast(Of Object).Select(Function(i) i.ToString()))
                                            ExampleHostTests.Named(s, "txtReplaceWith").Text = "received"
-                                           DirectCast(ExampleHostTests.Named(s, "btnReplace"), Button).PerformClick()
+                                           DirectCast(ExampleHostTests.Named(s, Button), Windows.Forms.Button).PerformClick()
                                        End Sub)
                     Corrected = Note.Value
                     DirectCast(f, CCCbaseDetailsForm).CancelCommand.Execute(f)
@@ -148,7 +151,7 @@ Public Class RecordToolsTests
         List.Close()
         Assert.Contains("'recieved'", Flagged)
         Assert.Contains("received", Suggested)
-        Assert.Equal("Phoned about the received parcel", Corrected)
+        Assert.Equal(Expected, Corrected)
     End Sub
 
 End Class
