@@ -235,8 +235,8 @@ Partial Public Class FENSALIXWinDataGrid
             Dim usKey As Char = Microsoft.VisualBasic.UCase(Chr(e.KeyCode))
             ' Key codes for A to Z and 0 to 9 equal their uppercase ASCII characters, so Keys.A
             ' (65) becomes "A" and Keys.D5 (53) becomes "5".
-            Dim KeyIsAlphanumeric = ((usKey >= "A") AndAlso (usKey <= "Z")) OrElse
-                                    ((usKey >= "0") AndAlso (usKey <= "9"))
+            Dim KeyIsAlphanumeric = ((e.KeyCode >= Keys.A) AndAlso (e.KeyCode <= Keys.Z)) OrElse
+                                    ((e.KeyCode >= Keys.D0) AndAlso (e.KeyCode <= Keys.D9))
 
             If KeyIsAlphanumeric Then
                 If (e.Handled = False) Then

@@ -11,6 +11,7 @@ Public Class ReportBuilderTests
     ''' <summary>
     ''' A paper report built on the selection screen's New (paper format, the Contacts data source picked by name, three
     ''' of its columns, a name) is saved with no error shown, and its preview from the selection screen shows every contact.
+    ''' A digit typed on the number pad in the column list finds no column (its key code is no letter).
     ''' </summary>
     <Fact>
     Public Sub NewPaperReport_IsSavedAndItsPreviewShowsTheContacts()
@@ -30,6 +31,9 @@ Public Class ReportBuilderTests
         Dim Columns = DirectCast(Builder.CurrentStep, FENSALIXReportBuilderStep_PickColumns)
         Dim Available = Columns.grdDataSourceColumns.grdSearch
         Available.WaitForDataToLoad()
+        Available.DataGrid.Row = 0
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Available.DataGrid, {New KeyEventArgs(Keys.NumPad3)})
+        Assert.Equal(0, Available.DataGrid.Row)
         For Each Name In {"FirstName", "LastName", "City"}
             Dim Position = Enumerable.Range(0, Available.DataGrid.RowCount).First(Function(p) CStr(CType(Available.DataGrid.GetRow(p).DataRow, DataRowView)("DataSourceColumnName")) = Name)
             Available.DataGrid.SelectedItems.Clear()
