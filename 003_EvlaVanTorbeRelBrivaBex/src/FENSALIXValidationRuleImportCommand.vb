@@ -48,8 +48,8 @@ Public Class FENSALIXValidationRuleImportCommand
                     Throw
                 Catch ex As Exception
                     ' Any other failure becomes a Severe broken rule, and the remaining files are
-                    ' still processed.
-                    BrokenRules.Add("Error whilst importing the validation rule (" & FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(dstValidationRuleDefinition.ValidationRule(0)) & ") - " & ex.Message, EnforcementLevel.StrictEnforcement)
+                    ' still processed. A file that gave no rule row is named by its file name.
+                    BrokenRules.Add("Error whilst importing the validation rule (" & If(dstValidationRuleDefinition.ValidationRule.Count > 0, FENSALIX_DataValidationRuleDataTable.GetRuleDescriptionForMessageFromRow(dstValidationRuleDefinition.ValidationRule(0)), Path.GetFileName(strFileName)) & ") - " & ex.Message, EnforcementLevel.StrictEnforcement)
                 End Try
                 'Reset the dataset ready for the next dataset
                 dstValidationRuleDefinition.Clear()

@@ -80,4 +80,43 @@ Public Class ReportBuilderTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The data source manager (the builder's Maintain data source button) imports validation rule files: a file that
+    ''' holds no rule is reported on the import's summary, naming the file.
+    ''' </summary>
+    <Fact>
+    Public Sub DataSourceManager_ValidationRuleImportReportsAFileWithNoRule()
+        Dim RuleFile = IO.Path.Combine(IO.Path.GetTempPath(), "brivabex-norule.cccvr.xml")
+        IO.File.WriteAllText(RuleFile, "<FENSALIXDataValidationRuleDataSet />")
+        Dim Selection = ScreenTests.OpenScreen(Of CCCReportBuilderSelectionForm)("Report Builder")
+        Dim Reports = ScreenTests.Grid(Selection, "grdReports")
+        Reports.NewRecordCommand.Execute(Reports)
+        ScreenTests.Pump()
+        Dim Builder = Application.OpenForms.OfType(Of FENSALIXReportBuilder).Last()
+        DirectCast(ExampleHostTests.Named(Builder.CurrentStep, "chkPaper"), CheckBox).Checked = True
+        Builder.NextStep()
+        ScreenTests.Pump()
+        DirectCast(ExampleHostTests.Named(Builder.CurrentStep, "btnMaintainDataSource"), Button).PerformClick()
+        ScreenTests.Pump()
+        Dim Manager = Application.OpenForms.OfType(Of FENSALIXDataSourceManager).Last()
+        Dim DialogForm = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
+        Dim Summary As String = Nothing
+        Assert.Equal(0, ExampleHostTests.WithAnswers(Sub() Manager.ValidationRuleImportCommand.Execute(ScreenTests.Grid(Manager, "grdValidationRules")),
+            New ExampleHostTests.Answer(DialogForm, Sub(d)
+                                                        Dim Dialog = DialogForm.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
+                                                        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = RuleFile
+                                                        d.AcceptButton.PerformClick()
+                                                    End Sub),
+            New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f)
+                                                                                  Summary = ExampleHostTests.ShownText()
+                                                                                  DirectCast(ExampleHostTests.Named(f, "btn1"), Janus.Windows.EditControls.UIButton).PerformClick()
+                                                                              End Sub)))
+        Manager.Close()
+        ScreenTests.Answer(Sub() Builder.Close(), GetType(FENSALIXCustomDialogMessage),
+                           Sub(f) FENSALIXFormLibrary.GetAllChildControls(Of Button)(f, True).First(Function(b) b.Text = "&Confirm lose changes").PerformClick())
+        Selection.Close()
+        Assert.Contains("Imported with Errors", Summary)
+        Assert.Contains("brivabex-norule.cccvr.xml", Summary)
+    End Sub
+
 End Class
