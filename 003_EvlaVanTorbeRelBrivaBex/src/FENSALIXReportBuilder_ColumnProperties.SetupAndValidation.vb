@@ -248,7 +248,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
             End If
 
 
-            If Me.cboCodeDataType.SelectedValue IsNot "System.Byte()" Then
+            If Me.cboCodeDataType.SelectedValue <> "System.Byte()" Then
                 CccFieldImageDisplay.Enabled = False
                 CccFieldImageDisplay.IsReadOnlyOverride = True
                 ' The option is unchecked as well as disabled, so a disabled option cannot stay
@@ -431,7 +431,7 @@ Partial Public Class FENSALIXReportBuilder_ColumnProperties
                     Me.cboCodeDataType.SelectedValue = CodeDataType
                 End If
 
-                If Me.cboCodeDataType.SelectedValue IsNot "System.Byte()" Then
+                If Me.cboCodeDataType.SelectedValue <> "System.Byte()" Then
                     CccFieldImageDisplay.Enabled = False
                     CccFieldImageDisplay.IsReadOnlyOverride = True
                     Me.optShowAsImage.Checked = False
