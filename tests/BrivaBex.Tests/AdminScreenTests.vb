@@ -117,6 +117,36 @@ Public Class AdminScreenTests
         End Try
     End Sub
 
+    ''' <summary>A user's details (Permissions, Users, its Groups tab) open, and a group unallocated there is left.</summary>
+    <Fact>
+    Public Sub Permissions_UserDetailsLeaveAGroup()
+        Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Group As String = Guid.NewGuid().ToString()
+        For Each Statement In {"INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES ('" & Group & "', 'Help editors', 0)",
+                               "INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID, PermissionGroupName, IsFixed) SELECT UUID(), '" & Group & "', SystemUserID, 'Help editors', 0 FROM _CCC_SystemUser WHERE UserName = 'admin'"}
+            CCCSQLUpgradeLibrary.ExecSQLCore(Statement, Db, "", New FENSALIXBrokenRulesList, False)
+        Next
+        Try
+            Dim Permissions = ScreenTests.OpenScreen(Of CCCPermissionsList)("Permissions")
+            Dim Users = Permissions.GridUsers
+            Users.FindRow(RowOf(Users, "UserName", "admin"), True)
+            ScreenTests.Answer(Sub() Users.ViewDetailsCommand.Execute(Users),
+                               GetType(FENSALIXPermissionUserDetails), Sub(f)
+                                                                           Dim Details = DirectCast(f, FENSALIXPermissionUserDetails)
+                                                                           ShowTab(f, "tabUser", "UiTabPage2")
+                                                                           Details.grdUserGroups.FindRow(RowOf(Details.grdUserGroups, "PermissionGroupName", "Help editors"), True)
+                                                                           Details.AllocUnAlloc.UnAllocateSelectedRow()
+                                                                           f.Close()
+                                                                       End Sub)
+            Permissions.Close()
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM _CCC_Permission_GroupUser WHERE PermissionGroupID = '" & Group & "'"))
+        Finally
+            For Each Table In {"_CCC_Permission_GroupUser", "_CCC_Permission_Group"}
+                CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM " & Table & " WHERE PermissionGroupID = '" & Group & "'", Db, "", New FENSALIXBrokenRulesList, False)
+            Next
+        End Try
+    End Sub
+
     ''' <summary>The configured task selected on the task manager, executed, is queued for the worker, which takes it.</summary>
     <Fact>
     Public Sub TaskManager_ExecuteQueuesTheTaskForTheWorker()
