@@ -352,6 +352,10 @@ Public Class FENSALIXPermissionUserDetails
                 Dim NewRow As FENSALIX_Permission_GroupUserRow = table.NewRow
                 NewRow.SystemUserID = DataRow.SystemUserID
                 NewRow.PermissionGroupID = DirectCast(selectedRow.RowPrimaryKey, Guid)
+                NewRow.PermissionGroupName = DirectCast(selectedRow, FENSALIX_Permission_GroupRow).GroupName
+                NewRow.UserName = DataRow.UserName
+                NewRow.UserSurname = DataRow.Surname
+                NewRow.UserFirstNames = DataRow.FirstNames
                 table.AddRow(NewRow)
             Next
             table.TableAdapter.Save(table)

@@ -117,12 +117,15 @@ Public Class AdminScreenTests
         End Try
     End Sub
 
-    ''' <summary>A user's details (Permissions, Users, its Groups tab) open, and a group unallocated there is left.</summary>
+    ''' <summary>
+    ''' A user's details (Permissions, Users, its Groups tab) open; a group unallocated there is left, and one allocated is
+    ''' joined under its name and the user's.
+    ''' </summary>
     <Fact>
-    Public Sub Permissions_UserDetailsLeaveAGroup()
+    Public Sub Permissions_UserDetailsLeaveAndJoinAGroup()
         Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
-        Dim Group As String = Guid.NewGuid().ToString()
-        For Each Statement In {"INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES ('" & Group & "', 'Help editors', 0)",
+        Dim Group As String = Guid.NewGuid().ToString(), Joined As String = Guid.NewGuid().ToString()
+        For Each Statement In {"INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES ('" & Group & "', 'Help editors', 0), ('" & Joined & "', 'Report editors', 0)",
                                "INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID, PermissionGroupName, IsFixed) SELECT UUID(), '" & Group & "', SystemUserID, 'Help editors', 0 FROM _CCC_SystemUser WHERE UserName = 'admin'"}
             CCCSQLUpgradeLibrary.ExecSQLCore(Statement, Db, "", New FENSALIXBrokenRulesList, False)
         Next
@@ -136,13 +139,15 @@ Public Class AdminScreenTests
                                                                            ShowTab(f, "tabUser", "UiTabPage2")
                                                                            Details.grdUserGroups.FindRow(RowOf(Details.grdUserGroups, "PermissionGroupName", "Help editors"), True)
                                                                            Details.AllocUnAlloc.UnAllocateSelectedRow()
+                                                                           Details.grdAvailabelGroups.FindRow(RowOf(Details.grdAvailabelGroups, "GroupName", "Report editors"), True)
+                                                                           Details.AllocUnAlloc.AllocateSelectedRow()
                                                                            f.Close()
                                                                        End Sub)
             Permissions.Close()
-            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM _CCC_Permission_GroupUser WHERE PermissionGroupID = '" & Group & "'"))
+            Assert.Equal("Report editors admin", Scalar("SELECT GROUP_CONCAT(PermissionGroupName, ' ', UserName) FROM _CCC_Permission_GroupUser WHERE PermissionGroupID IN ('" & Group & "', '" & Joined & "')"))
         Finally
             For Each Table In {"_CCC_Permission_GroupUser", "_CCC_Permission_Group"}
-                CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM " & Table & " WHERE PermissionGroupID = '" & Group & "'", Db, "", New FENSALIXBrokenRulesList, False)
+                CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM " & Table & " WHERE PermissionGroupID IN ('" & Group & "', '" & Joined & "')", Db, "", New FENSALIXBrokenRulesList, False)
             Next
         End Try
     End Sub
