@@ -325,8 +325,10 @@ Public Class FENSALIXPermissionGroupDetails
                 View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblMapping.PermissionGroupUserIDColumn, VallaDor.FilterOperator.OperatorInList, strListOfRowsToDelete.ToString(), False)
                 ' These IsFixed filters repeat the check in the loop above; a null IsFixed counts
                 ' as not fixed.
+                View.Filters.StartBracketBlock()
                 View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblMapping.IsFixedColumn, VallaDor.FilterOperator.OperatorIsBlank, Nothing, False)
-                View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblMapping.IsFixedColumn, VallaDor.FilterOperator.OperatorEquals, False, False)
+                View.Filters.AddRow(VallaDor.LogicAndOr.[Or], tblMapping.IsFixedColumn, VallaDor.FilterOperator.OperatorEquals, False, False)
+                View.Filters.EndBracketBlock()
 
                 View.Columns.AddDescriptionColumns()
                 View.Columns.AddPKColumns()
@@ -539,8 +541,10 @@ Public Class FENSALIXPermissionGroupDetails
                     View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblActions.PermissionGroupObjectActionIDColumn, VallaDor.FilterOperator.OperatorInList, strListOfRowsToDelete.ToString(), False)
                     ' Repeats the fixed check of the loop above at load time; a null IsFixed
                     ' counts as not fixed.
+                    View.Filters.StartBracketBlock()
                     View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblActions.IsFixedColumn, VallaDor.FilterOperator.OperatorIsBlank, Nothing, False)
-                    View.Filters.AddRow(VallaDor.LogicAndOr.[And], tblActions.IsFixedColumn, VallaDor.FilterOperator.OperatorEquals, False, False)
+                    View.Filters.AddRow(VallaDor.LogicAndOr.[Or], tblActions.IsFixedColumn, VallaDor.FilterOperator.OperatorEquals, False, False)
+                    View.Filters.EndBracketBlock()
 
                     View.Columns.AddDescriptionColumns()
                     View.Columns.AddPKColumns()

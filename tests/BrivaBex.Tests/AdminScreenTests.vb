@@ -79,14 +79,19 @@ Public Class AdminScreenTests
 
     ''' <summary>
     ''' A shipped action granted to a group on the permission screen (the group's details, its actions tab) is saved, and the
-    ''' group's users have it.
+    ''' group's users have it; a non-fixed user and action unallocated there are removed.
     ''' </summary>
     <Fact>
     Public Sub Permissions_AnActionGrantedToAGroupIsSaved()
         Dim Db = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
         Dim Group As Guid = Guid.NewGuid()
+        Dim Users As FENSALIX_SystemUserDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_SystemUserDataTable)()
+        Users.Rows.Add(Users.NewRow("bob", "Secret1"))
+        Users.TableAdapter.Save(Users)
         For Each Statement In {"INSERT INTO _CCC_Permission_Group (PermissionGroupID, GroupName, IsFixed) VALUES ('" & Group.ToString() & "', 'Help editors', 0)",
-                               "INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID) SELECT UUID(), '" & Group.ToString() & "', SystemUserID FROM _CCC_SystemUser WHERE UserName = 'admin'"}
+                               "INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID) SELECT UUID(), '" & Group.ToString() & "', SystemUserID FROM _CCC_SystemUser WHERE UserName = 'admin'",
+                               "INSERT INTO _CCC_Permission_GroupUser (PermissionGroupUserID, PermissionGroupID, SystemUserID, UserName, IsFixed) SELECT UUID(), '" & Group.ToString() & "', SystemUserID, UserName, 0 FROM _CCC_SystemUser WHERE UserName = 'bob'",
+                               "INSERT INTO _CCC_Permission_GroupObjectAction (PermissionGroupObjectActionID, PermissionGroupID, PermissionObjectActionID, IsFixed) SELECT UUID(), '" & Group.ToString() & "', PermissionObjectActionID, 0 FROM _CCC_Permission_ObjectAction WHERE ObjectName = 'PrivilegedUser'"}
             CCCSQLUpgradeLibrary.ExecSQLCore(Statement, Db, "", New FENSALIXBrokenRulesList, False)
         Next
         Try
@@ -98,21 +103,29 @@ Public Class AdminScreenTests
             ScreenTests.Answer(Sub() Groups.ViewDetailsCommand.Execute(Groups),
                                GetType(FENSALIXPermissionGroupDetails), Sub(f)
                                                                             Dim Details = DirectCast(f, FENSALIXPermissionGroupDetails)
+                                                                            Details.tabDetails.SelectedTab = Details.pagUsers
+                                                                            ScreenTests.Pump()
+                                                                            Details.grdGroupUsers.FindRow(RowOf(Details.grdGroupUsers, "UserName", "bob"), True)
+                                                                            Details.allocUsers.UnAllocateSelectedRow()
                                                                             Details.tabDetails.SelectedTab = Details.pagActions
                                                                             ScreenTests.Pump()
+                                                                            Details.grdGroupItems.FindRow(RowOf(Details.grdGroupItems, "ObjectName", "PrivilegedUser"), True)
+                                                                            Details.allocItems.UnAllocateSelectedRow()
                                                                             Dim Available = ScreenTests.Grid(f, "grdAvailableItems")
                                                                             Available.FindRow(RowOf(Available, "ObjectName", "AllowEditHelp"), True)
                                                                             DirectCast(ExampleHostTests.Named(f, "allocItems"), FENSALIXAllocateUnallocate).AllocateSelectedRow()
                                                                             f.Close()
                                                                         End Sub)
             Permissions.Close()
-            Assert.Equal("AllowEditHelp", Scalar("SELECT oa.ObjectName FROM _CCC_Permission_GroupObjectAction goa JOIN _CCC_Permission_ObjectAction oa ON oa.PermissionObjectActionID = goa.PermissionObjectActionID WHERE goa.PermissionGroupID = '" & Group.ToString() & "'"))
+            Assert.Equal("AllowEditHelp", Scalar("SELECT GROUP_CONCAT(oa.ObjectName) FROM _CCC_Permission_GroupObjectAction goa JOIN _CCC_Permission_ObjectAction oa ON oa.PermissionObjectActionID = goa.PermissionObjectActionID WHERE goa.PermissionGroupID = '" & Group.ToString() & "'"))
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM _CCC_Permission_GroupUser WHERE PermissionGroupID = '" & Group.ToString() & "'"))
             CCCPermissionsLibrary.ResetPermissionCache()
             Assert.True(CCCPermissionsLibrary.DoesUserHavePermission("admin", "AllowEditHelp", "Allow", "Action", True))
         Finally
             For Each Table In {"_CCC_Permission_GroupObjectAction", "_CCC_Permission_GroupUser", "_CCC_Permission_Group"}
                 CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM " & Table & " WHERE PermissionGroupID = '" & Group.ToString() & "'", Db, "", New FENSALIXBrokenRulesList, False)
             Next
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_SystemUser WHERE UserName = 'bob'", Db, "", New FENSALIXBrokenRulesList, False)
             CCCPermissionsLibrary.ResetPermissionCache()
         End Try
     End Sub
