@@ -114,6 +114,16 @@ Public Class ExampleHostTests
         Return String.Join(vbLf, Texts)
     End Function
 
+    ''' <summary>The form a file dialog shows (Mono's CommonDialog.DialogForm).</summary>
+    Public Shared ReadOnly FileDialogForm As Type = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic)
+
+    ''' <summary>A file dialog's form answered: the file's path typed as its name, then its accept button.</summary>
+    Public Shared Sub AnswerFileDialog(d As Form, FilePath As String)
+        Dim Dialog = FileDialogForm.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d)
+        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = FilePath
+        d.AcceptButton.PerformClick()
+    End Sub
+
     ''' <summary>The control of that name on the form (its designer's field may be Friend).</summary>
     Public Shared Function Named(f As Control, Name As String) As Control
         Return f.Controls.Find(Name, True).Single()

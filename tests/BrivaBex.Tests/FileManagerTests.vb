@@ -53,12 +53,8 @@ Public Class FileManagerTests
 
     ''' <summary>The Browse… button's file dialog answered: the file's path typed as its name, then Open.</summary>
     Friend Shared Sub Browse(Details As FENSALIXFileDetailsForm, Source As String)
-        Dim Dialog = DirectCast(GetType(FENSALIXFileDetailsForm).GetProperty("OpenFileDialog1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Details), FileDialog)
         ScreenTests.Answer(Sub() DirectCast(ExampleHostTests.Named(Details, "btnBrowse"), IButtonControl).PerformClick(),
-                           GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic), Sub(d)
-                                                                                                      DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = Source
-                                                                                                      d.AcceptButton.PerformClick()
-                                                                                                  End Sub)
+                           ExampleHostTests.FileDialogForm, Sub(d) ExampleHostTests.AnswerFileDialog(d, Source))
     End Sub
 
     ''' <summary>The grid's Delete… button clicked on the selected file, the confirmation answered with that button.</summary>

@@ -90,15 +90,11 @@ Public Class ImportWizardTests
                                                    FirstStep = Wizard.CurrentStep
                                                    ' The CSV added through the file picker's dialog (Select Files... on its button's menu), matched to the definition; Next imports it.
                                                    Dim Files = DirectCast(Wizard.CurrentStep.GetType().GetProperty("FensalixImportWizard_PickMultipleFiles_Type", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Wizard.CurrentStep), Control)
-                                                   Dim Browse = DirectCast(Files.GetType().GetProperty("BrowseFiles", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Files), FileDialog)
                                                    Dim SelectFiles = DirectCast(ExampleHostTests.Named(Files, "btnSelectFiles"), Janus.Windows.EditControls.UIButton)
                                                    SelectFiles.PerformClick()
                                                    Dim Menu = DirectCast(GetType(Janus.Windows.UI.CommandBars.UIContextMenu).GetField("m_Strip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(SelectFiles.DropDownContextMenu), ContextMenuStrip)
                                                    ScreenTests.Answer(Sub() Menu.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "Select Files...").PerformClick(),
-                                                       GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic), Sub(d)
-                                                                                                                                                 DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Browse), ComboBox).Text = Csv
-                                                                                                                                                 d.AcceptButton.PerformClick()
-                                                                                                                                             End Sub)
+                                                       ExampleHostTests.FileDialogForm, Sub(d) ExampleHostTests.AnswerFileDialog(d, Csv))
                                                    Wizard.NextStep()
                                                    Summary = Wizard.CurrentStep
                                                    Wizard.NextStep()

@@ -99,14 +99,9 @@ Public Class ReportBuilderTests
         DirectCast(ExampleHostTests.Named(Builder.CurrentStep, "btnMaintainDataSource"), Button).PerformClick()
         ScreenTests.Pump()
         Dim Manager = Application.OpenForms.OfType(Of FENSALIXDataSourceManager).Last()
-        Dim DialogForm = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
         Dim Summary As String = Nothing
         Assert.Equal(0, ExampleHostTests.WithAnswers(Sub() Manager.ValidationRuleImportCommand.Execute(ScreenTests.Grid(Manager, "grdValidationRules")),
-            New ExampleHostTests.Answer(DialogForm, Sub(d)
-                                                        Dim Dialog = DialogForm.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
-                                                        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dialog), ComboBox).Text = RuleFile
-                                                        d.AcceptButton.PerformClick()
-                                                    End Sub),
+            New ExampleHostTests.Answer(ExampleHostTests.FileDialogForm, Sub(d) ExampleHostTests.AnswerFileDialog(d, RuleFile)),
             New ExampleHostTests.Answer(GetType(FENSALIXCustomDialogMessage), Sub(f)
                                                                                   Summary = ExampleHostTests.ShownText()
                                                                                   DirectCast(ExampleHostTests.Named(f, "btn1"), Janus.Windows.EditControls.UIButton).PerformClick()
