@@ -76,9 +76,9 @@ Partial Public Class baseProAPIController
                 Dim templatePagination As JObject = CType(templateJson("pagination"), JObject)
                 Dim resultPagination As JObject = CType(resultObj("pagination"), JObject)
 
-                ' Pagination is written only when the template has a "pagination" key; an
-                ' empty one copies the result's pagination.
-                If templatePagination IsNot Nothing Then
+                ' Pagination is written only when both the template and the result have a
+                ' "pagination" key; an empty one in the template copies the result's pagination.
+                If templatePagination IsNot Nothing AndAlso resultPagination IsNot Nothing Then
                     If templatePagination.Properties().Any() Then
                         Dim newPagination As JObject = CType(templatePagination.DeepClone(), JObject)
                         replacePlaceholders(newPagination, resultPagination)

@@ -76,6 +76,14 @@ Public Class DataRouteTests
     End Sub
 
     <Fact>
+    Public Sub ListWithoutPaginationKeepsItsData()
+        Dim r = Send("GET", "http://localhost/api/v1/Organisations", "{""data"":[{""organisationId"":3,""name"":""Northfield Academy""}]}")
+
+        Assert.Equal(HttpStatusCode.OK, r.Response.StatusCode)
+        Assert.Equal("Northfield Academy", Json(r.Response)("data")(0)("name").ToString())
+    End Sub
+
+    <Fact>
     Public Sub OfferingPICSPassesTheAnswerThrough()
         Dim reply = "{""data"":[{""offeringId"":11,""code"":""HSC-L3""}],""pagination"":{""page"":1}}"
         Dim r = Send("GET", "http://localhost/api/v1/Offerings/OfferingPICS/11", reply)
