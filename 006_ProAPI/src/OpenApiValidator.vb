@@ -98,7 +98,7 @@ Public Class OpenApiValidator
                     ' Templated paths are tried in definition order. The first template whose
                     ' segments fit decides the result.
                     If pathKey.Contains("{") Then
-                        Dim pathParameter As String = matchAndExtractPathParameter(pathKey, requestedPath)
+                        Dim pathParameter As Dictionary(Of String, String) = matchAndExtractPathParameter(pathKey, requestedPath)
 
                         If pathParameter IsNot Nothing Then
                             ' A template that fits the path but lacks the method returns 405 at
@@ -146,13 +146,13 @@ Public Class OpenApiValidator
     End Function
 
     ''' <summary>
-    ''' Validates the path by comparing the incoming request path with the OpenAPI spec path and extracting the path parameter.
-    ''' Returns the extracted path parameter if it matches, otherwise returns null.
+    ''' Validates the path by comparing the incoming request path with the OpenAPI spec path and extracting the path parameters.
+    ''' Returns the extracted path parameters by placeholder name if it matches, otherwise returns null.
     ''' </summary>
     ''' <param name="pathPattern">The OpenAPI spec path with placeholders (e.g., '/users/{id}')</param>
     ''' <param name="requestPath">The actual request path (e.g., '/users/123')</param>
-    ''' <returns>The extracted path parameter or null if it doesn't match</returns>
-    Private Function matchAndExtractPathParameter(pathPattern As String, requestPath As String) As String
+    ''' <returns>The extracted path parameters or null if it doesn't match</returns>
+    Private Function matchAndExtractPathParameter(pathPattern As String, requestPath As String) As Dictionary(Of String, String)
         ' Split keeps empty segments, so a trailing slash adds one: "/users/123/" has 4 segments
         ' against 3 for "/users/{id}".
         Dim patternSegments As String() = pathPattern.Split("/"c)
@@ -163,26 +163,26 @@ Public Class OpenApiValidator
             Return Nothing ' - Paths do not match if the segment count is different
         End If
 
-        Dim pathParameter As String = Nothing
+        Dim pathParameter As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         For i As Integer = 0 To patternSegments.Length - 1
             ' - If the pattern segment is a placeholder (e.g., '{id}'), extract the value from the request
             If patternSegments(i).StartsWith("{") AndAlso patternSegments(i).EndsWith("}") Then
-                ' Only one value is kept; with several placeholders the last wins, e.g.
-                ' "/a/{x}/{y}" against "/a/1/2" returns "2".
-                pathParameter = requestSegments(i) ' Store the path parameter value (e.g., "123")
+                ' Each value is kept under its placeholder's name, e.g. "/a/{x}/{y}" against
+                ' "/a/1/2" gives x = "1" and y = "2".
+                pathParameter(patternSegments(i).Trim("{"c, "}"c)) = requestSegments(i) ' Store the path parameter value (e.g., "123")
             ElseIf Not String.Equals(patternSegments(i), requestSegments(i), StringComparison.OrdinalIgnoreCase) Then
                 Return Nothing ' - If any part of the path doesn't match, return Nothing
             End If
         Next
 
-        ' Stays Nothing if no whole segment is a placeholder, which the caller treats as no match.
-        Return pathParameter
+        ' Nothing if no whole segment is a placeholder, which the caller treats as no match.
+        Return If(pathParameter.Count > 0, pathParameter, Nothing)
     End Function
 
     ''' <summary>
     ''' Validates the parameters, optionally including path parameters.
     ''' </summary>
-    Private Function validateParameters(request As Net.Http.HttpRequestMessage, operationSpec As OpenApiOperation, Optional pathParameter As String = Nothing) As ValidationResult
+    Private Function validateParameters(request As Net.Http.HttpRequestMessage, operationSpec As OpenApiOperation, Optional pathParameter As Dictionary(Of String, String) = Nothing) As ValidationResult
         Dim providedQueryParameters As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
         ' - Get query parameters from the request (case-insensitive); a repeated name is comma-joined, as it is forwarded
@@ -208,10 +208,10 @@ Public Class OpenApiValidator
 
             Dim parameterName = parameter.Name
             Dim isPathParameter As Boolean = parameter.In = ParameterLocation.Path
-            ' Path parameters always count as provided and all receive the single value extracted
-            ' from the URL.
+            ' Path parameters always count as provided and each receives the value of its own
+            ' placeholder in the URL.
             Dim parameterProvided = isPathParameter OrElse providedQueryParameters.ContainsKey(parameterName)
-            Dim parameterValue = If(isPathParameter, pathParameter, If(providedQueryParameters.ContainsKey(parameterName), providedQueryParameters(parameterName), Nothing))
+            Dim parameterValue = If(isPathParameter, If(pathParameter IsNot Nothing AndAlso pathParameter.ContainsKey(parameterName), pathParameter(parameterName), Nothing), If(providedQueryParameters.ContainsKey(parameterName), providedQueryParameters(parameterName), Nothing))
 
             ' - Check for required parameters
             If parameter.Required AndAlso String.IsNullOrEmpty(parameterValue) Then

@@ -63,4 +63,27 @@ Public Class GuardTests
         Assert.Equal("feeId", Json(r.Response)("issues")(0)("fieldName").ToString())
     End Sub
 
+    <Theory>
+    <InlineData("11/Students/S1002", HttpStatusCode.OK)>
+    <InlineData("abc/Students/7", HttpStatusCode.BadRequest)>
+    Public Sub EachPathParameterIsCheckedAgainstItsOwnSegment(rest As String, expected As HttpStatusCode)
+        Dim definition As String = Path.GetTempFileName()
+        File.WriteAllText(definition, "openapi: 3.0.1
+info: {title: Offerings, version: '1'}
+paths:
+  /Offerings/{offeringId}/Students/{refNo}:
+    get:
+      parameters:
+        - {name: offeringId, in: path, required: true, schema: {type: integer}}
+        - {name: refNo, in: path, required: true, schema: {type: string, maxLength: 5}}
+      responses: {'200': {description: OK}}
+")
+        Dim request As New HttpRequestMessage(HttpMethod.Get, "http://localhost/api/v1/Offerings/" & rest)
+        request.SetRequestContext(New Web.Http.Controllers.HttpRequestContext With {.VirtualPathRoot = "/"})
+        Dim result = New ProAPI.OpenApiValidator(definition).ValidateRequest(request)
+        File.Delete(definition)
+
+        Assert.Equal(expected, result.StatusCode)
+    End Sub
+
 End Class
