@@ -183,9 +183,9 @@ Partial Public Class baseProAPIController
                 If valueText.StartsWith("<") AndAlso valueText.EndsWith(">") Then
 
                     Dim placeholder As String = valueText.Trim("<"c, ">"c)
-                    ' Only the text between the first and second colon is used as the format,
-                    ' so "<start:HH:mm>" formats with "HH".
-                    Dim parts As String() = placeholder.Split(":"c)
+                    ' Everything after the first colon is the format, so "<start:HH:mm>"
+                    ' formats with "HH:mm".
+                    Dim parts As String() = placeholder.Split({":"c}, 2)
                     Dim fieldName As String = parts(0)
                     ' The JObject indexer matches field names case-sensitively.
                     Dim resultValue As JToken = resultItem(fieldName)

@@ -84,6 +84,17 @@ Public Class DataRouteTests
     End Sub
 
     <Fact>
+    Public Sub PlaceholderFormatMayHoldColons()
+        Dim template As String = Path.GetTempFileName()
+        File.WriteAllText(template, "{""data"":[{""start"":""<startsAt:HH:mm>""}]}")
+        Dim convert = GetType(ProAPI.baseProAPIController).GetMethod("convertToTemplate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim result As ProAPI.ValidationResult = convert.Invoke(New ProAPI.baseProAPIController(), {"{""data"":[{""startsAt"":""2024-09-09T13:45:00""}]}", template, False})
+        File.Delete(template)
+
+        Assert.Equal("13:45", JObject.Parse(result.DataOrMessage)("start").ToString())
+    End Sub
+
+    <Fact>
     Public Sub OfferingPICSPassesTheAnswerThrough()
         Dim reply = "{""data"":[{""offeringId"":11,""code"":""HSC-L3""}],""pagination"":{""page"":1}}"
         Dim r = Send("GET", "http://localhost/api/v1/Offerings/OfferingPICS/11", reply)
