@@ -279,6 +279,8 @@ Partial Public Class baseProAPIController
             Dim requestBody As String = Await currentRequest.Content.ReadAsStringAsync()
             forwardRequest.Content = New StringContent(requestBody)
             For Each header In currentRequest.Content.Headers
+                ' The original's value replaces the one StringContent sets (Content-Type text/plain).
+                forwardRequest.Content.Headers.Remove(header.Key)
                 forwardRequest.Content.Headers.TryAddWithoutValidation(header.Key, String.Join(",", header.Value))
             Next
         End If
