@@ -536,8 +536,8 @@ Public Class CCCXLSXGenerator
             stmWriter.WriteLine("<cols>")
             For intColumnIndex As Integer = 0 To clnColumns.Count - 1
                 ' min and max are 1-based column numbers; setting them equal gives each column its
-                ' own width.
-                stmWriter.WriteLine("<col customWidth=""1"" width=""" & GetExcelColumnWidth(clnColumns(intColumnIndex)) & """ max=""" & intColumnIndex + 1 & """ min=""" & intColumnIndex + 1 & """/>")
+                ' own width. The width is written with a point, as the XML reads it, in any culture.
+                stmWriter.WriteLine("<col customWidth=""1"" width=""" & GetExcelColumnWidth(clnColumns(intColumnIndex)).ToString(System.Globalization.CultureInfo.InvariantCulture) & """ max=""" & intColumnIndex + 1 & """ min=""" & intColumnIndex + 1 & """/>")
             Next
             stmWriter.WriteLine("</cols>")
             stmWriter.WriteLine("<sheetData>")

@@ -361,14 +361,18 @@ Public Class ReportTests
         Assert.All(Permissions.ObjectAction.Select(), Sub(r) Assert.Equal("Contacts by city", r.ObjectName))
     End Sub
 
-    ''' <summary>Made where decimals are written with a comma (de-DE), the RDL still gives its sizes as RDL reads them, with a point.</summary>
+    ''' <summary>
+    ''' Made where decimals are written with a comma (de-DE), the RDL still gives its sizes as RDL reads them, with a point,
+    ''' and so does a workbook its column widths.
+    ''' </summary>
     <Fact>
-    Public Sub Report_UnderACommaDecimalCulture_WritesItsSizesWithAPoint()
+    Public Sub ReportAndWorkbook_UnderACommaDecimalCulture_WriteTheirSizesWithAPoint()
         Dim Made As Boolean = CCCMetaData.FindReport("Contacts report") Is Nothing
         Dim Before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
             Assert.Equal(0, Run(AddressOf ReportCommands.Report, "Contacts", Path.Combine(Folder, "de.rdl")).Item1)
+            Assert.Equal(0, Run(AddressOf ReportCommands.Export, "Contacts", Path.Combine(Folder, "de.xlsx")).Item1)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Before
             ' The report test sees the report made first.
@@ -378,6 +382,12 @@ Public Class ReportTests
         Dim Sizes As String() = XDocument.Load(Path.Combine(Folder, "de.rdl")).Descendants().Where(Function(e) Not e.HasElements AndAlso (e.Value.EndsWith("cm") OrElse e.Value.EndsWith("pt"))).Select(Function(e) e.Value).ToArray()
         Assert.NotEmpty(Sizes)
         Assert.All(Sizes, Sub(s) Assert.Matches("^[0-9]+(\.[0-9]+)?(cm|pt)$", s))
+        Using Workbook As New IO.Compression.ZipArchive(File.OpenRead(Path.Combine(Folder, "de.xlsx")))
+            Dim Sheet As XDocument = XDocument.Load(Workbook.GetEntry("xl/worksheets/sheet1.xml").Open())
+            Dim Widths As String() = Sheet.Descendants(Sheet.Root.Name.Namespace + "col").Select(Function(c) c.Attribute("width").Value).ToArray()
+            Assert.NotEmpty(Widths)
+            Assert.All(Widths, Sub(w) Assert.Matches("^[0-9]+(\.[0-9]+)?$", w))
+        End Using
     End Sub
 
 End Class
