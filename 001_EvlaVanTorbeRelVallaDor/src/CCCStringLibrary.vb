@@ -665,12 +665,12 @@ Public Class CCCStringLibrary
 
         ' Matching here ignores case. EnsureStringIsEnclosed and IsStringEnclosed use a
         ' case-sensitive StartsWith.
+        ' A value shorter than the two markers together is not enclosed, as IsStringEnclosed
+        ' has it, so "'" with "'" is left as it is.
         If Value.StartsWith(StartString, StringComparison.OrdinalIgnoreCase) AndAlso
-            Value.EndsWith(EndString, StringComparison.OrdinalIgnoreCase) _
+            Value.EndsWith(EndString, StringComparison.OrdinalIgnoreCase) AndAlso
+            Len(Value) >= Len(StartString) + Len(EndString) _
         Then
-            ' When the value is shorter than the two markers together but starts and ends with
-            ' them, the length goes negative and Substring throws. For example, "'" with "'"
-            ' throws.
             Value = Value.Substring(Len(StartString), Len(Value) - (Len(StartString) + Len(EndString)))
         End If
 

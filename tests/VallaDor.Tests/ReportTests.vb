@@ -390,4 +390,15 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ''' <summary>A report column looked up by a caption of a single quote is not found; a quoted caption finds its column.</summary>
+    <Fact>
+    Public Sub Report_FindByCaption_OfASingleQuote_FindsNoColumn()
+        Dim Definition As New CCCReportDataSet(CCCMetaData.GetDataSource(CCCMetaData.FindDataSourceID("Contacts").Value))
+        For Each Column As CCC_DataSource_ColumnRow In Definition.DataSourceDefinition.Columns.SelectOrdered()
+            If Column.DataSourceColumnName = "City" Then Definition.Columns.EnsureColumnIsAdded(Column, False, True, False, True)
+        Next
+        Assert.Null(Definition.Columns.FindByCaption("'"))
+        Assert.NotNull(Definition.Columns.FindByCaption("'City'"))
+    End Sub
+
 End Class
