@@ -32,12 +32,13 @@ Public Class FENSALIXDataSerializationLibraryJSON
                 s.Converters.Add(FENSALIXValueJsonConverter)
                 ' DateFormatString takes precedence for writing dates; its seven fraction digits
                 ' keep the full 100 ns tick, so a value such as 12:30:45.1234567 survives a round
-                ' trip unchanged.
+                ' trip unchanged, and K writes the kind: Z for Utc, the offset for Local, nothing
+                ' for unspecified.
                 s.DateFormatHandling = DateFormatHandling.IsoDateFormat
                 ' On reading, the DateTimeKind found in the text (Utc, Local or unspecified) is
                 ' kept rather than converted.
                 s.DateTimeZoneHandling = DateTimeZoneHandling.RoundtripKind
-                s.DateFormatString = "yyyy-MM-ddTHH:mm:ss.fffffff"
+                s.DateFormatString = "yyyy-MM-ddTHH:mm:ss.fffffffK"
 
                 m_Settings = s
             End If

@@ -401,4 +401,14 @@ Public Class ReportTests
         Assert.NotNull(Definition.Columns.FindByCaption("'City'"))
     End Sub
 
+    ''' <summary>A UTC and a local date, written to JSON and read back (as a saved report's JSON is), keep their time and kind.</summary>
+    <Fact>
+    Public Sub Json_UtcAndLocalDates_ReadBackAsTheSameTimeAndKind()
+        For Each Value As Date In {New Date(2026, 3, 1, 12, 30, 45, DateTimeKind.Utc), New Date(2026, 7, 1, 9, 15, 0, DateTimeKind.Local)}
+            Dim Back As Date = FENSALIXDataSerializationLibraryJSON.GetValueFromString(Of Date)(FENSALIXDataSerializationLibraryJSON.GetStringFromValue(Value))
+            Assert.Equal(Value.Kind, Back.Kind)
+            Assert.Equal(Value.ToUniversalTime(), Back.ToUniversalTime())
+        Next
+    End Sub
+
 End Class
