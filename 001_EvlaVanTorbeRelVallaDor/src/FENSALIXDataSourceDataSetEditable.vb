@@ -351,7 +351,7 @@ Public Class FENSALIXDataSourceDataSetEditable
 	End Function
 
 	Public Function GetColumnsAsTable(ByVal IncludeHiddenColumns As Boolean, ByVal OriginalView As FENSALIXDataViewDataSet) As FENSALIX_DataView_ColumnDataTable Implements ICCCAvailableColumnList.GetColumnsAsTable
-		Return FENSALIXDataSourceDataSet.GetAvailableColumnsFromDataSource(Me.Columns.Select, True, OriginalView)
+		Return FENSALIXDataSourceDataSet.GetAvailableColumnsFromDataSource(Me.Columns.Select, IncludeHiddenColumns, OriginalView)
 	End Function
 
 End Class

@@ -146,4 +146,17 @@ Public Class SQLWriterTests
                      SelectSQL(table, def, Nothing, SqlServer))
     End Sub
 
+    ''' <summary>An editable data source's columns, asked for without its hidden ones, leave those out.</summary>
+    <Fact>
+    Public Sub EditableDataSource_ColumnsWithoutTheHidden_LeaveThemOut()
+        Dim def As CCCDataSourceDataSet = Nothing
+        Dim table = CreateTable(def)
+        Dim Editable As FENSALIXDataSourceDataSetEditable = FENSALIXObjectFactory.CreateObject(Of FENSALIXDataSourceDataSetEditable)()
+        Editable.Columns.Add_CCC_DataSource_ColumnRow(table.MobileNoColumn, True)
+        Editable.Columns.Add_CCC_DataSource_ColumnRow(table.MessageColumn, False)
+
+        Assert.Equal({"MobileNo"}, Editable.GetColumnsAsTable(False, Nothing).Select().Select(Function(r) r.DataViewColumnName).ToArray())
+        Assert.Equal(2, Editable.GetColumnsAsTable(True, Nothing).Rows.Count)
+    End Sub
+
 End Class
