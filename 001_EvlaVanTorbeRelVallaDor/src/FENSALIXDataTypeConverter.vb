@@ -692,9 +692,8 @@ Public Class FENSALIXDataTypeConverter
                 End If
             End If
 
-            ' AndAlso binds tighter than OrElse, so this is True for any Double source, for Single
-            ' to Double, and for any Single destination whatever the source.
-            If FromDataType Is FENSALIXTypeLibrary.DoubleType OrElse (FromDataType Is FENSALIXTypeLibrary.SingleType AndAlso ToDataType Is FENSALIXTypeLibrary.DoubleType OrElse ToDataType Is FENSALIXTypeLibrary.SingleType) Then
+            ' Double and Single convert to each other.
+            If (FromDataType Is FENSALIXTypeLibrary.DoubleType OrElse FromDataType Is FENSALIXTypeLibrary.SingleType) AndAlso (ToDataType Is FENSALIXTypeLibrary.DoubleType OrElse ToDataType Is FENSALIXTypeLibrary.SingleType) Then
                 Return True
 
             ElseIf FromDataType Is GetType(Char) AndAlso ToDataType Is FENSALIXTypeLibrary.StringType Then

@@ -159,4 +159,16 @@ Public Class SQLWriterTests
         Assert.Equal(2, Editable.GetColumnsAsTable(True, Nothing).Rows.Count)
     End Sub
 
+    ''' <summary>A Double converts implicitly to no date or guid, and text to a Single only for an optimistic caller.</summary>
+    <Fact>
+    Public Sub ImplicitConversion_FromADoubleOrToASingle_FollowsBothTypes()
+        Assert.False(FENSALIXDataTypeConverter.AllowImplicitConvert(GetType(Double), GetType(DateTime), False))
+        Assert.False(FENSALIXDataTypeConverter.AllowImplicitConvert(GetType(Double), GetType(Guid), False))
+        Assert.False(FENSALIXDataTypeConverter.AllowImplicitConvert(GetType(String), GetType(Single), False))
+        Assert.True(FENSALIXDataTypeConverter.AllowImplicitConvert(GetType(String), GetType(Single), True))
+        Assert.True(FENSALIXDataTypeConverter.AllowImplicitConvert(GetType(Single), GetType(Double), False))
+        Assert.True(FENSALIXDataTypeConverter.AllowImplicitConvert(GetType(Double), GetType(Single), False))
+        Assert.True(FENSALIXDataTypeConverter.AllowImplicitConvert(GetType(Double), GetType(Decimal), False))
+    End Sub
+
 End Class
