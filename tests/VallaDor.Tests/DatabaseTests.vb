@@ -160,6 +160,17 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ''' <summary>A decimal above a million with three places, and a double beyond any decimal, cast for MySQL read back as they were.</summary>
+    <Fact>
+    Public Sub MySQLCast_OfADecimalOrADouble_KeepsItsValue()
+        Dim Formatter As New CCCSQLLanguageFormatterMySQL()
+        Dim Row As DataRow = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT " & Formatter.AddCastExpression("1234567.891", GetType(Decimal)) & " AS D, " &
+                                                                       Formatter.AddCastExpression("1.5E+300", GetType(Double)) & " AS F", Db.DBInfo, "", Nothing).Rows(0)
+
+        Assert.Equal(1234567.891D, CDec(Row("D")))
+        Assert.Equal(1.5E+300, CDbl(Row("F")))
+    End Sub
+
     ''' <summary>A version row's major and minor are compared with a script's version as numbers: 10.0 and 9.10 are above 9.2.</summary>
     <Fact>
     Public Sub VersionRow_ComparesWithAScriptsVersionAsNumbers()

@@ -189,8 +189,10 @@ Namespace DataAccess
                 Return "CAST(" & Expression & " AS CHAR)"
             ElseIf DataType Is FENSALIXTypeLibrary.DateType Then
                 Return "CAST(" & Expression & " AS DATETIME)"
-            ElseIf DataType Is FENSALIXTypeLibrary.DecimalType OrElse DataType Is FENSALIXTypeLibrary.DoubleType OrElse DataType Is FENSALIXTypeLibrary.SingleType Then
-                Return "CAST(" & Expression & " AS DECIMAL(8,2))"
+            ElseIf DataType Is FENSALIXTypeLibrary.DecimalType Then
+                Return "CAST(" & Expression & " AS DECIMAL(65,30))"
+            ElseIf DataType Is FENSALIXTypeLibrary.DoubleType OrElse DataType Is FENSALIXTypeLibrary.SingleType Then
+                Return "CAST(" & Expression & " AS DOUBLE)"
             ElseIf DataType Is FENSALIXTypeLibrary.StringType Then
                 Return "CAST(" & Expression & " AS CHAR)"
             ElseIf DataType Is GetType(Integer) OrElse DataType Is GetType(Short) OrElse DataType Is GetType(Long) Then
