@@ -976,14 +976,13 @@ Public MustInherit Class CCCbaseImportController
          Next
       Next
       ' The whole summary, including validation rules appended earlier, is replaced by one
-      ' Information item. Its count covers every entry in the lines list, warning-only lines
-      ' included.
+      ' Information item. Its count covers the lines in error; warning-only lines were kept.
       ImportErrorsSummary.Clear()
-      ImportErrorsSummary.Add("WARNING: " & m_ImportErrorsIndividualLines.Count & " rows have not been imported due to the previously reported errors.", EnforcementLevel.WarningEnforcement)
+      ImportErrorsSummary.Add("WARNING: " & m_ImportErrorsIndividualLines.CountOfErrors & " rows have not been imported due to the previously reported errors.", EnforcementLevel.WarningEnforcement)
       For Each rErr As FENSALIXImportRowErrorsList.FENSALIXImportRowError In m_ImportErrorsIndividualLines.Values
-         ' Every line whose rules are not all valid has them replaced by a single
-         ' Information-level message that carries the original text.
-         If rErr.LineBrokenRules.IsAllValid Then Continue For
+         ' Every line in error has its rules replaced by a single Information-level message
+         ' that carries the original text.
+         If rErr.LineBrokenRules.IsAllValidAllowWarnings Then Continue For
 
          Dim ErrMsg As String = rErr.LineBrokenRulesText
          rErr.LineBrokenRules.Clear()

@@ -230,6 +230,29 @@ Public Class LoginSaveTests
         Assert.Equal(0, Code)
     End Sub
 
+    ''' <summary>
+    ''' An import previewed with a line that has only a warning (its city cut to the column's length) and one in error (no
+    ''' last name), then saved: the warning line is saved and not reported as not imported; only the error line is.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportSavedAfterPreview_ReportsOnlyTheErrorLinesAsNotImported()
+        Dim FilePath As String = Path.GetTempFileName()
+        File.WriteAllLines(FilePath, {"FirstName,LastName,Email,City", "Charles,Babbage,charles@example.org," & New String("x"c, 60), "Nobody,,nobody@example.org,Paris"})
+        UserCommands.LoadSystemSettings()
+        Dim Controller As CCCTextFileImportController = ReportCommands.RunImport("Contacts", FilePath)
+        Try
+            Controller.PerformImporting()
+
+            Assert.Equal(1, Query("SELECT * FROM Contacts WHERE LastName = 'Babbage'").Rows.Count)
+            Assert.Contains("WARNING: 1 rows have not been imported", Controller.ImportErrorsSummary.GetBrokenRulesText())
+            Assert.DoesNotContain("not imported", Controller.ImportErrorsIndividualLines.Values.Single(Function(l) l.LineNumber = 2).LineBrokenRules.GetBrokenRulesText())
+        Finally
+            ' The other tests count the contacts' audit trail.
+            Query("DELETE FROM _CCC_AuditTrail WHERE TableName = 'Contacts' AND RowDescription IN (SELECT ContactID FROM Contacts WHERE LastName = 'Babbage')")
+            Query("DELETE FROM Contacts WHERE LastName = 'Babbage'")
+        End Try
+    End Sub
+
     ''' <summary>The contacts as a data view of their columns loads them.</summary>
     Private Shared Function LoadContacts(ByRef View As FENSALIXDataViewDataSet) As CCCDataTable
         Dim Contacts As CCCDataTable = FENSALIXDataTableFactory.CreateDataTable(CCCMetaData.FindDataSource("Contacts"))
