@@ -389,7 +389,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         ' Conditions on the old columns are cleared along with the columns they referred to.
         DataGrid.RootTable.FormatConditions.Clear()
         DataGrid.RootTable.Columns.Clear()
-        DataGrid.RootTable.Columns.Add(CheckboxColumn)
+        If CheckboxColumn IsNot Nothing Then DataGrid.RootTable.Columns.Add(CheckboxColumn)
 
         DataGrid.GroupByBoxVisible = False
         DataGrid.RootTable.AllowGroup = True

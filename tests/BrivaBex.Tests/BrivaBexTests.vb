@@ -62,4 +62,14 @@ Public Class BrivaBexTests
         Assert.Equal("Apple", EvlaVan.TorbeRel.FENSALIXSpelling.CleanWord("(Apple),"))
     End Sub
 
+    ''' <summary>A heading layout is built on a grid that has no details button column, with no empty column added for it.</summary>
+    <Fact>
+    Public Sub GridColumns_HeadingsOnAGridWithNoDetailsColumn()
+        Dim t As FENSALIX_DictionaryDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DictionaryDataTable)()
+        t.InferMissingMetaData()
+        Dim Grid As New Janus.Windows.GridEX.GridEX With {.RootTable = New Janus.Windows.GridEX.GridEXTable()}
+        CCCDataViewJanusGridExLibrary.AddColumnsForHeadings(Grid, New CCCReportDataSet(), FENSALIXDataViewDataSet.CreateDataViewDefault(t), t, False)
+        Assert.DoesNotContain(Nothing, Grid.RootTable.Columns.Cast(Of Janus.Windows.GridEX.GridEXColumn))
+    End Sub
+
 End Class
