@@ -324,7 +324,8 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
                 If viewCol.IsVisible Then
                     gridCol = GridTable.Columns(viewCol.DataViewColumnName)
-                    gridCol.Width = viewCol.ColumnWidth.Value
+                    ' With no stored width the column keeps the one AddColumnCore gave it.
+                    If viewCol.ColumnWidth.HasValue Then gridCol.Width = viewCol.ColumnWidth.Value
                     ColSet = New GridEXColumnSet
                     ColSet = GridTable.ColumnSets(ColumnSetName)
                     ' Each column widens the named set by one slot and sits on row 0 in the
