@@ -142,12 +142,11 @@ Public Class CCCRSSLibrary
 
         If col IsNot Nothing Then
             Try
-                ' One catch covers the whole loop, so a pubDate that does not parse ends it,
-                ' and the rows after it get no Date and no link fallback.
                 For Each dr As FENSALIXDataRow In col.Rows
-                    ' DateTime.Parse uses the current culture; a missing pubDate gives an
-                    ' empty string, which throws.
-                    dr(DateColumnName) = DateTime.Parse(dr(pubDateColumnName).ToString)
+                    ' Parsed in the current culture; a missing or unparsable pubDate leaves
+                    ' the row's Date blank and the loop goes on.
+                    Dim PubDate As DateTime
+                    If DateTime.TryParse(dr(pubDateColumnName).ToString, PubDate) Then dr(DateColumnName) = PubDate
                     If FENSALIXBlankLibrary.IsBlank(dr(LinkColumnName)) Then
                         ' Items without a link point at the feed itself, so every processed
                         ' row has an address.

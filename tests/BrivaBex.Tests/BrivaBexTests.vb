@@ -72,4 +72,25 @@ Public Class BrivaBexTests
         Assert.DoesNotContain(Nothing, Grid.RootTable.Columns.Cast(Of Janus.Windows.GridEX.GridEXColumn))
     End Sub
 
+    ''' <summary>
+    ''' A news feed whose second item has no publish date: the item after it still gets its date, and the feed's address
+    ''' as the link it lacks.
+    ''' </summary>
+    <Fact>
+    Public Sub RSSFeed_ItemsAfterOneWithNoDateAreDatedAndLinked()
+        Dim Feed As String = IO.Path.Combine(IO.Path.GetTempPath(), "brivabex-feed.xml")
+        IO.File.WriteAllText(Feed, "<rss version=""2.0""><channel><title>News</title>" &
+            "<item><title>One</title><pubDate>Mon, 02 Mar 2026 12:00:00 GMT</pubDate><link>http://localhost/one</link></item>" &
+            "<item><title>Two</title><link>http://localhost/two</link></item>" &
+            "<item><title>Three</title><pubDate>Wed, 04 Mar 2026 12:00:00 GMT</pubDate></item></channel></rss>")
+        CCCRSSLibrary.RSSFeedURL = Feed
+        Try
+            Dim Three = CCCRSSLibrary.GetFENSALIXDataTableForTableWithNoMetaData().Rows.Cast(Of DataRow).Single(Function(r) CStr(r("title")) = "Three")
+            Assert.Equal(New Date(2026, 3, 4), CDate(Three("Date")).Date)
+            Assert.Equal(Feed, CStr(Three("link")))
+        Finally
+            CCCRSSLibrary.RSSFeedURL = Nothing
+        End Try
+    End Sub
+
 End Class
