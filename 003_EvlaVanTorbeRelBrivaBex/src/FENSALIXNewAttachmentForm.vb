@@ -378,6 +378,7 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
 
 #Region " Private Data "
     Private m_SelectedFiles() As FENSALIX_FileRow = Nothing
+    Private m_AttachedPaths As New List(Of String)
     Private m_Permissions As FENSALIXPermissionObjectDataSet = Nothing
 
 #End Region
@@ -478,7 +479,8 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                         For Each aPath As String In PathList
                             ' Linked paths refused by IsOkToAddLinkedFile are skipped without
                             ' adding a broken rule.
-                            If chkAddAsLinked.Checked = False OrElse FENSALIXFileLibrary.IsOkToAddLinkedFile(aPath, btnOK) Then
+                            ' A path attached by an earlier OK in this dialog is not attached again.
+                            If Not m_AttachedPaths.Contains(aPath) AndAlso (chkAddAsLinked.Checked = False OrElse FENSALIXFileLibrary.IsOkToAddLinkedFile(aPath, btnOK)) Then
                                 If optAWSBucket.Checked Then
                                     FileStorageTypeSelected = FileStorageType.AWSBucket
                                 ElseIf optDatabase.Checked Then
@@ -492,10 +494,11 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                                     BrokenRules.AddRange(FENSALIXAttachmentLibrary.AddAttachmentFromLocalFile(System.IO.Path.GetFileName(aPath), aPath, AddToRow, FileStorageTypeSelected, txtCategories.Text, txtNotes.Text, IsConfidentialAttachment, GroupIDs.ToArray))
                                 End If
 
-                                ' BrokenRules accumulates over every path, so once one path fails,
-                                ' later paths may still be attached but are not added to
-                                ' SelectedFileList.
-                                If BrokenRules Is Nothing OrElse BrokenRules.IsAllValid Then
+                                ' BrokenRules accumulates over every path, so this path's own result
+                                ' is read from LastAddedFileID, which the add sets only on success: a
+                                ' path attached after another failed is kept too.
+                                If FENSALIXAttachmentLibrary.LastAddedFileID.HasValue Then
+                                    m_AttachedPaths.Add(aPath)
                                     ' Load file just added
                                     Dim NewFileRow As FENSALIX_FileRow = Nothing
                                     ' LastAddedFileID is read straight after each add so that it

@@ -114,6 +114,35 @@ Public Class AttachmentScreenTests
     End Sub
 
     ''' <summary>
+    ''' Two files added at once, the second not there: the first is attached and the second refused; the second put
+    ''' there and OK clicked again attaches it alone, where the first was attached a second time.
+    ''' </summary>
+    <Fact>
+    Public Sub AddTwoFilesOneMissing_OKAgainAttachesEachOnce()
+        Dim Grid = OpenContact("Attachments")
+        Dim Attachments = Panel(Of FENSALIXAttachmentContextPanel)()
+        Dim Paths = {"brivabex-alan-a.txt", "brivabex-alan-b.txt"}.Select(Function(n) Path.Combine(Path.GetTempPath(), n)).ToArray()
+        File.WriteAllBytes(Paths(0), New Byte(9) {})
+        File.Delete(Paths(1))
+        Dim Refusal As String = Nothing
+        ScreenTests.Answer(Sub() Attachments.AddCommand.Execute(Attachments), GetType(FENSALIXNewAttachmentForm),
+                           Sub(f)
+                               DirectCast(ExampleHostTests.Named(f, "optLocal"), Janus.Windows.EditControls.UIRadioButton).Checked = True
+                               ExampleHostTests.Named(f, "txtLocalFilename").Text = """" & String.Join(""";""", Paths) & """"
+                               DirectCast(ExampleHostTests.Named(f, "btnOK"), Button).PerformClick()
+                               Dim Message = Application.OpenForms.OfType(Of FENSALIXMessage).Single()
+                               Refusal = ExampleHostTests.Named(Message, "lblMessage").Text
+                               Message.Close()
+                               File.WriteAllBytes(Paths(1), New Byte(9) {})
+                               DirectCast(ExampleHostTests.Named(f, "btnOK"), Button).PerformClick()
+                           End Sub)
+        Grid.FindForm().Close()
+        Assert.Contains(Paths(1), Refusal)
+        Dim Names = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT Caption FROM _CCC_RecordAttachment ORDER BY Caption", FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo, "", Nothing).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))
+        Assert.Equal({"brivabex-alan-a.txt", "brivabex-alan-b.txt"}, Names)
+    End Sub
+
+    ''' <summary>
     ''' The panel's Add... and Remove... buttons sit at its foot under the list, as anchored, where they stayed at their
     ''' designed height over the third attachment of the list the panel stretched.
     ''' </summary>
