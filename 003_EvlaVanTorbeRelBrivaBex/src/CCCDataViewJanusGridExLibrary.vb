@@ -554,17 +554,17 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
 
         If Not IgnorePermissions Then
             Select Case GetFieldPermissions(col)
-                ' NoAccess leaves the column unchanged here.
-                Case VallaDor.FieldPermissions.FieldDataHidden
+                ' An editable field leaves the column unchanged here.
+                Case VallaDor.FieldPermissions.FieldEditable
                     'no further action.
-                Case VallaDor.FieldPermissions.FieldReadonly
-                    ' Read-only and data-only permissions switch off IsEditable on the view
+                Case VallaDor.FieldPermissions.FieldDataHidden
+                    ' Read-only and hidden-data permissions switch off IsEditable on the view
                     ' row itself. AddColumnsCore reads IsEditable only after this call
                     ' returns, so the permission check must run before the editability check
                     ' there.
                     viewcol.IsEditable = False
                     colGrid.ColumnType = ColumnType.Text
-                    ' Data-only columns are forced to plain text and tagged "hide_data".
+                    ' Hidden-data columns are forced to plain text and tagged "hide_data".
                     colGrid.Tag = ("hide_data")
                 Case VallaDor.FieldPermissions.FieldReadonly
                     viewcol.IsEditable = False

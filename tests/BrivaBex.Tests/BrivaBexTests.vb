@@ -73,6 +73,39 @@ Public Class BrivaBexTests
     End Sub
 
     ''' <summary>
+    ''' A grid column whose data the user may not see is blanked, and one the user may only read shows its data, not
+    ''' editable, where each got the other's treatment.
+    ''' </summary>
+    <Fact>
+    Public Sub GridColumns_FieldPermissionsBlankOnlyHiddenData()
+        Dim t As FENSALIX_DictionaryDataTable = FENSALIXObjectFactory.CreateObject(Of FENSALIX_DictionaryDataTable)()
+        t.InferMissingMetaData()
+        Dim Word = FENSALIXDataViewDataSet.CreateDataViewDefault(t).Columns.FindByDataViewColumnName("Word")
+        Dim Blanked As New List(Of Boolean)
+        For Each Permission In {FieldPermissions.FieldDataHidden, FieldPermissions.FieldReadonly}
+            Word.IsEditable = True
+            Using New GridPermissions(Permission)
+                Blanked.Add(FENSALIXWinDataGrid.DoesColumnNeedBlankingOut(CCCDataViewJanusGridExLibrary.AddColumn(New Janus.Windows.GridEX.GridEXTable(), Word, False)))
+            End Using
+        Next
+        Assert.Equal({True, False}, Blanked)
+        Assert.False(Word.IsEditable.Value)
+    End Sub
+
+    ''' <summary>The grid's column layout as it is for a user given that permission on every column.</summary>
+    Private Class GridPermissions
+        Inherits CCCDataViewJanusGridExLibrary
+        Private ReadOnly Given As FieldPermissions
+        Public Sub New(Given As FieldPermissions)
+            MyBase.New(True)
+            Me.Given = Given
+        End Sub
+        Protected Overrides Function GetFieldPermissions(col As ICCCAvailableColumn) As FieldPermissions
+            Return Given
+        End Function
+    End Class
+
+    ''' <summary>
     ''' A news feed whose second item has no publish date: the item after it still gets its date, and the feed's address
     ''' as the link it lacks.
     ''' </summary>
