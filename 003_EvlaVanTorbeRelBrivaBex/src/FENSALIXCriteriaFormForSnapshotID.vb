@@ -230,7 +230,7 @@ Public Class FENSALIXCriteriaFormForSnapshotID
                     ' hand-pick grid filters 0 out.
                     CriteriaExpressionRow.Expression2 = "0"
                 Else
-                    Dim number As Integer = Integer.Parse(txtNumber.Text)
+                    Dim number As Integer = CInt(Decimal.Parse(txtNumber.Text))
 
                     Select Case Me.cmbPeriodType.SelectedIndex
                         Case 0
@@ -285,9 +285,12 @@ Public Class FENSALIXCriteriaFormForSnapshotID
         EvlaVan.TorbeRel.VallaDor.CCCReportDataSet.ValidateCriteriaRow(CriteriaExpressionRow, currentlist)
 
         If optPeriod.Checked Then
-            ' Period Number must be at least 1 and has no upper bound. Decimal.Parse throws on
-            ' non-numeric text.
+            ' Period Number must be a whole number, at least 1, and has no upper bound. Decimal.Parse
+            ' throws on non-numeric text.
             EvlaVan.TorbeRel.VallaDor.FENSALIXValidationLibrary.ValidateDecimalWithinRange(1, Nothing, Decimal.Parse(txtNumber.Text), "Period Number", VallaDor.EnforcementLevel.StrictEnforcement, currentlist)
+            If Decimal.Parse(txtNumber.Text) Mod 1 <> 0 Then
+                currentlist.Add("'Period Number' must be a whole number.", VallaDor.EnforcementLevel.StrictEnforcement)
+            End If
         End If
 
         Return currentlist

@@ -84,7 +84,8 @@ Public Class GridCommandTests
 
     ''' <summary>
     ''' A snapshot criterion (a lookup on the offline info), given Last 2 Days in the form the factory picks for it, keeps
-    ''' the two most recent of the grid's four daily snapshots, not another data source's later one.
+    ''' the two most recent of the grid's four daily snapshots, not another data source's later one. Last 2.5 Days is
+    ''' refused, the form kept open (its number, read as a whole number, threw as OK saved it).
     ''' </summary>
     <Fact>
     Public Sub SnapshotCriteriaForm_LastPeriodKeepsTheMostRecentSnapshots()
@@ -107,6 +108,11 @@ Public Class GridCommandTests
         DirectCast(Grid.FindForm(), CCCbaseForm).OpenChildForm(Criteria, Criterion.DataViewCriteriaExpressionID.ToString(), Nothing)
         Criteria.Initialise(Criterion, New CCCReportUserViews(View))
         Assert.IsType(Of FENSALIXCriteriaFormForSnapshotID)(Criteria).optPeriod.Checked = True
+        ExampleHostTests.Named(Criteria, "txtNumber").Text = "2.5"
+        DirectCast(ExampleHostTests.Named(Criteria, "btnOK"), Button).PerformClick()
+        ScreenTests.Pump()
+        Assert.Contains("whole number", ExampleHostTests.ShownText())
+        Assert.False(Criteria.IsDisposed)
         ExampleHostTests.Named(Criteria, "txtNumber").Text = "2"
         DirectCast(ExampleHostTests.Named(Criteria, "btnOK"), Button).PerformClick()
         CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_DataSource_OfflineInfo", DB, "", New FENSALIXBrokenRulesList, False)
