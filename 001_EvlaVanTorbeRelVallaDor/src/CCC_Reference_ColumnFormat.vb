@@ -109,6 +109,8 @@ Public Class baseCCC_Reference_ColumnFormatDataTable
 
     Private Sub InitClass()
         CanRemoveColumnsNotNeeded = True
+        ' Format expressions differ by case alone, as d (short date) and D (long date) do.
+        CaseSensitive = True
         columnColumnFormatExpression = New CCCDataColumn("ColumnFormatExpression", GetType(String), Nothing, System.Data.MappingType.Element, New Guid("7afd7a47-4be1-4c42-8e4f-65e737633c46"))
         Columns.Add(columnColumnFormatExpression)
         columnColumnFormatExpression.ColumnType = ColumnType.DBColumn

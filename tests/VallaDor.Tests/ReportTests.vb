@@ -224,6 +224,14 @@ Public Class ReportTests
         Assert.Equal("London", FENSALIXLookup.GetDisplayLookupList(Definition.Columns.FindByDataSourceColumnName("City"), "London", Definition))
     End Sub
 
+    ''' <summary>The column formats a report column offers hold both d (short date) and D (long date).</summary>
+    <Fact>
+    Public Sub ColumnFormats_HoldFormatsDifferingOnlyInCase()
+        Dim Formats = CCCMetaData.GetColumnFormats()
+        Assert.Equal("Short date", Formats.FindByColumnFormatExpression("d").Description)
+        Assert.Equal("Long date", Formats.FindByColumnFormatExpression("D").Description)
+    End Sub
+
     ''' <summary>
     ''' A value the column refuses (text in the number column) is reported against its line as the controller words
     ''' it; the import stops before saving, so neither the file's good rows nor a log row are written.
