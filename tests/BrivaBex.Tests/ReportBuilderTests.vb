@@ -81,6 +81,18 @@ Public Class ReportBuilderTests
     End Sub
 
     ''' <summary>
+    ''' A report column's details (the columns step's Add Expr... and a column's details) and the paper layout's title
+    ''' format are made, their Bold boxes bound to the row's bold through BindableValue.
+    ''' </summary>
+    <Fact>
+    Public Sub ColumnPropertiesAndTitleFormat_AreMadeWithTheirBoldBoxesBound()
+        Using Props = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilder_ColumnProperties)(), Title = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportBuilder_ReportTitleFormat)()
+            Assert.Equal("TextIsBold", ExampleHostTests.Named(Props, "chkTextFontBold").DataBindings("BindableValue").BindingMemberInfo.BindingField)
+            Assert.Equal("TitleIsBold", ExampleHostTests.Named(Title, "chkTextFontBold").DataBindings("BindableValue").BindingMemberInfo.BindingField)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The data source manager (the builder's Maintain data source button) imports validation rule files: a file that
     ''' holds no rule is reported on the import's summary, naming the file.
     ''' </summary>

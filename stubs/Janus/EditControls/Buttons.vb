@@ -1,4 +1,4 @@
-' Stands in for the Janus WinForms controls (not served): UIButton, UICheckBox, UIRadioButton and UIColorButton on the plain WinForms buttons.
+' Stands in for the Janus WinForms controls (not served): UIButton, UICheckBox (its BindableValue for data binding), UIRadioButton and UIColorButton on the plain WinForms buttons.
 Imports Janus.Windows.UI
 
 Namespace Windows.EditControls
@@ -193,6 +193,29 @@ Namespace Windows.EditControls
 
     Public Class UICheckBox
         Inherits UICheckBase
+
+        Public Event BindableValueChanged As EventHandler
+
+        ''' <summary>The value for data binding: the checked state, DBNull where the box is indeterminate; a null sets it indeterminate on a three-state box, else unchecked.</summary>
+        <Bindable(True)>
+        Public Property BindableValue As Object
+            Get
+                If Me.CheckState = System.Windows.Forms.CheckState.Indeterminate Then Return DBNull.Value
+                Return Me.Checked
+            End Get
+            Set(value As Object)
+                If value Is Nothing OrElse TypeOf value Is DBNull Then
+                    Me.CheckState = If(Me.ThreeState, System.Windows.Forms.CheckState.Indeterminate, System.Windows.Forms.CheckState.Unchecked)
+                Else
+                    Me.CheckState = If(Convert.ToBoolean(value), System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked)
+                End If
+            End Set
+        End Property
+
+        Protected Overrides Sub OnCheckStateChanged(e As EventArgs)
+            MyBase.OnCheckStateChanged(e)
+            RaiseEvent BindableValueChanged(Me, EventArgs.Empty)
+        End Sub
     End Class
 
     ''' <summary>A check box drawn and behaving as a radio button: checking it unchecks the others of its container.</summary>
