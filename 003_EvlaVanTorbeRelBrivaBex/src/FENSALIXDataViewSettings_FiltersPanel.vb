@@ -76,6 +76,17 @@ Public Class FENSALIXDataViewSettings_FiltersPanel
     Public Overridable Sub SetupFilter()
         ' Nothing is set up without a DataSet, or when filtering is turned off.
         If m_AllowFiltering AndAlso (DataSet IsNot Nothing) Then
+            ' The filter grid's columns were in its lost design-time layout: they stand in as on the view settings' filter
+            ' grid, those of an advanced filter hidden until Advanced shows them, the operator picked from its drop-down.
+            If GridFilter.RootTable.Columns.Count = 0 Then
+                For Each ColumnName As String In {"ExpressionAndOr", "StartBrackets", "Expression1", "Operator", "Expression2Type", "Expression2", "EndBrackets"}
+                    GridFilter.RootTable.Columns.Add(ColumnName).Visible = {"Expression1", "Operator", "Expression2"}.Contains(ColumnName)
+                Next
+                GridFilter.DropDowns("FilterOperator").ValueMember = "Operator"
+                GridFilter.DropDowns("FilterOperator").DisplayMember = "ShortDescription"
+                GridFilter.RootTable.Columns("Operator").EditType = EditType.MultiColumnDropDown
+                GridFilter.RootTable.Columns("Operator").DropDown = GridFilter.DropDowns("FilterOperator")
+            End If
             LoadFilterOperators()
             If m_GridAllowReloadData Then
                 lblFilterInfo.Text = "SQL Server filtering"

@@ -20,9 +20,9 @@ Public Class BulkUpdateScreenTests
         Return Grid.Controls.Cast(Of Control).Last(Function(c) c.Visible AndAlso c.Bounds.IntersectsWith(Grid.GetCellDisplayRectangle(Grid.Columns(Column).Index, 0, False)))
     End Function
 
-    ''' <summary>The column cell taken, so the editor is left.</summary>
-    Private Shared Sub Leave(Grid As Janus.Windows.GridEX.GridEX)
-        Grid.CurrentCell = Grid.Rows(0).Cells("DBColumnName")
+    ''' <summary>The column cell (or another) taken, so the editor is left.</summary>
+    Private Shared Sub Leave(Grid As Janus.Windows.GridEX.GridEX, Optional Column As String = "DBColumnName")
+        Grid.CurrentCell = Grid.Rows(0).Cells(Column)
         Grid.Select()
         ScreenTests.Pump(100)
     End Sub
@@ -159,6 +159,50 @@ Public Class BulkUpdateScreenTests
         End Try
         Assert.Contains("Linked", Shown)
         Assert.DoesNotContain("Object reference not set", Shown)
+    End Sub
+
+    ''' <summary>
+    ''' New on the saved filtered updates' tab (it failed as the filter grid had no columns), a name given, Filters and
+    ''' Updates ticked, City equals London typed in the filter grid and City's update given: Save &amp; Close saves it with
+    ''' its filter.
+    ''' </summary>
+    <Fact>
+    Public Sub ANewFilteredUpdateIsSavedWithTheFilterTypedInIt()
+        Dim DB = FENSALIXDatabaseConnectInfo.MainSystemDatabaseDBInfo
+        Dim Saved As DataTable
+        Dim Tab = Sub(f As Form, Page As String) DirectCast(ExampleHostTests.Named(f, "FensalixTab1"), Janus.Windows.UI.Tab.UITab).SelectedTab = DirectCast(ExampleHostTests.Named(f, Page), Janus.Windows.UI.Tab.UITabPage)
+        Try
+            Assert.Equal(0, BulkUpdate(Sub(Updates)
+                                           DirectCast(ExampleHostTests.Named(Updates, "tabs"), Janus.Windows.UI.Tab.UITab).SelectedTab = DirectCast(ExampleHostTests.Named(Updates, "pagSavedFilteredUpdateDefinitions"), Janus.Windows.UI.Tab.UITabPage)
+                                           Dim List = ScreenTests.Grid(Updates, "grdSavedFilteredUpdates")
+                                           List.WaitForDataToLoad()
+                                           List.NewRecordCommand.Execute(List)
+                                           ScreenTests.Pump()
+                                       End Sub,
+                New ExampleHostTests.Answer(GetType(FENSALIXActionWithFilterDetailsForm), Sub(f)
+                                                                                           Dim Details = DirectCast(f, FENSALIXActionWithFilterDetailsForm)
+                                                                                           Details.DataRow.ActionWithFilterName = "London only"
+                                                                                           For Each Tick In {"fldContainsFilters", "fldContainsUpdates"}
+                                                                                               FENSALIXFormLibrary.GetAllChildControls(Of CheckBox)(ExampleHostTests.Named(Details, Tick), True).Single().Checked = True
+                                                                                           Next
+                                                                                           Tab(Details, "pagFilters")
+                                                                                           Dim Filters = DirectCast(ExampleHostTests.Named(Details, "GridFilter"), Janus.Windows.GridEX.GridEX)
+                                                                                           BeginEdit(Filters, "Expression1").Text = "City"
+                                                                                           Leave(Filters, "Operator")
+                                                                                           BeginEdit(Filters, "Expression2").Text = "London"
+                                                                                           Leave(Filters, "Operator")
+                                                                                           Tab(Details, "pagUpdates")
+                                                                                           BeginEdit(Details.GridUpdateColumns, "DBColumnName").Text = "City"
+                                                                                           Leave(Details.GridUpdateColumns)
+                                                                                           BeginEdit(Details.GridUpdateColumns, "ValueExpression").Text = "'Paris'"
+                                                                                           Leave(Details.GridUpdateColumns)
+                                                                                           Details.OKCommand.Execute(Details)
+                                                                                       End Sub)))
+            Saved = CCCSQLUpgradeLibrary.ExecSQLDataTableCore("SELECT a.ActionWithFilterName, f.Expression1, f.Operator, f.Expression2 FROM _CCC_ActionWithFilter a JOIN _CCC_DataView_FilterExpression f ON f.DataViewID = a.DataViewID WHERE a.ContainsFilters = 1", DB, "", Nothing)
+        Finally
+            CCCSQLUpgradeLibrary.ExecSQLCore("DELETE FROM _CCC_ActionWithFilter", DB, "", New FENSALIXBrokenRulesList, False)
+        End Try
+        Assert.Equal({"London only", "City", "OperatorEquals", "London"}, Saved.Rows.Cast(Of DataRow).Single().ItemArray.Select(AddressOf Convert.ToString))
     End Sub
 
 End Class
