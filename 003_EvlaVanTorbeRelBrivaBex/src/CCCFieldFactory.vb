@@ -246,7 +246,7 @@ Public Class CCCFieldFactory
                 Control = CreateNumberControl(ColumnName, FieldType, CustomFormat, Row, RangeMinValue, RangeMaxValue)
             Case CCCFieldType.Decimal
                 Control = CreateNumberWithDecimalsControl(ColumnName, FieldType, CustomFormat, Row, RangeMinValue, RangeMaxValue)
-            Case CCCFieldType.SmallDateTime, CCCFieldType.DateTime, CCCFieldType.Date, CCCFieldType.Time, CCCFieldType.Timespan
+            Case CCCFieldType.SmallDateTime, CCCFieldType.DateTime, CCCFieldType.DateTimeWithSeconds, CCCFieldType.Date, CCCFieldType.Time, CCCFieldType.TimeWithSeconds, CCCFieldType.Timespan
                 Control = CreateDateTimeControl(ColumnName, FieldType, CustomFormat, RangeMinValue, RangeMaxValue, AvailableColumns)
             Case CCCFieldType.Lookup, CCCFieldType.LookupSearch, CCCFieldType.LookupButton, CCCFieldType.ComboButtonSearchable, CCCFieldType.Combo
                 Dim ColumnInfo As ICCCAvailableColumn = Nothing
@@ -420,7 +420,7 @@ Public Class CCCFieldFactory
                 tscTemp2.ControlType = ControlType
                 Control = tscTemp2
 
-            Case CCCFieldType.SmallDateTime, CCCFieldType.DateTime
+            Case CCCFieldType.SmallDateTime, CCCFieldType.DateTime, CCCFieldType.DateTimeWithSeconds
                 Dim IncludeSeconds As Boolean = False
                 ' A recognised standard format is cleared here so the CCCDateTimeCalendarCombo
                 ' below is used. Any other non-empty format falls through to a CCCCalendarCombo
@@ -437,9 +437,9 @@ Public Class CCCFieldFactory
                     CustomFormat = Nothing
                     IncludeSeconds = True
                 End If
-                ' DateTime always includes seconds, whatever format was recognised above. Only
-                ' SmallDateTime follows the recognised format's choice.
-                If ControlType = CCCFieldType.DateTime Then
+                ' DateTime (and DateTimeWithSeconds) always includes seconds, whatever format was
+                ' recognised above. Only SmallDateTime follows the recognised format's choice.
+                If ControlType = CCCFieldType.DateTime OrElse ControlType = CCCFieldType.DateTimeWithSeconds Then
                     IncludeSeconds = True
                 End If
                 If Len(CustomFormat) > 0 Then
@@ -464,7 +464,7 @@ Public Class CCCFieldFactory
 
                     Control = tscTemp2
                 End If
-            Case CCCFieldType.Time, CCCFieldType.Timespan
+            Case CCCFieldType.Time, CCCFieldType.TimeWithSeconds, CCCFieldType.Timespan
                 Dim tscTemp2 As CCCCalendarCombo = CCCObjectFactory.CreateObject(Of CCCCalendarCombo)(Me)
                 tscTemp2.Nullable = True
                 tscTemp2.IsNullDate = True
@@ -477,7 +477,7 @@ Public Class CCCFieldFactory
                 tscTemp2.ControlType = ControlType
                 If ControlType = CCCFieldType.Time Then
                     ' Time fields always use "HH:mm", replacing any format the caller passed.
-                    ' Timespan keeps the caller's format.
+                    ' Timespan and TimeWithSeconds keep the caller's format.
                     CustomFormat = "HH:mm"
                 End If
                 If ColumnInfo IsNot Nothing Then

@@ -116,4 +116,16 @@ Public Class CellEditTests
         Assert.Contains("Successfully updated 1 values in 1 rows.", Success)
     End Sub
 
+    ''' <summary>
+    ''' The editor a value cell shows for a date and time with seconds (a task's TaskExpires) and for a time with seconds is
+    ''' a date editor, as for a plain date and time or time (there was none, and the cell's edit failed).
+    ''' </summary>
+    <Fact>
+    Public Sub ADateOrTimeWithSecondsValueIsEditedInADateEditor()
+        For Each Kind In {FENSALIXFieldType.DateTimeWithSeconds, FENSALIXFieldType.TimeWithSeconds}
+            Dim Editor = CCCFieldFactory.CreateEditControl("TaskExpires", Kind, Nothing, "", "", "", 0, "", Nothing, Nothing, "", Nothing, Nothing, Nothing, Nothing, Nothing)
+            Assert.Equal("datTaskExpires", Editor?.Name)
+        Next
+    End Sub
+
 End Class
