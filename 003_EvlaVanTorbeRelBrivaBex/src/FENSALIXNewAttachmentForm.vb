@@ -500,12 +500,9 @@ Public Class FENSALIXNewAttachmentForm : Inherits CCCbaseForm
                                 If FENSALIXAttachmentLibrary.LastAddedFileID.HasValue Then
                                     m_AttachedPaths.Add(aPath)
                                     ' Load file just added
-                                    Dim NewFileRow As FENSALIX_FileRow = Nothing
                                     ' LastAddedFileID is read straight after each add so that it
                                     ' refers to the file just attached in this pass of the loop.
-                                    If FENSALIXAttachmentLibrary.LastAddedFileID.HasValue Then
-                                        NewFileRow = FENSALIX_FileDataTable.FindFileByFileID(FENSALIXAttachmentLibrary.LastAddedFileID.Value)
-                                    End If
+                                    Dim NewFileRow As FENSALIX_FileRow = FENSALIX_FileDataTable.FindFileByFileID(FENSALIXAttachmentLibrary.LastAddedFileID.Value)
                                     If NewFileRow Is Nothing Then
                                         BrokenRules.Add("Could not locate the file that was just added", EnforcementLevel.StrictEnforcement)
                                     Else
