@@ -350,18 +350,8 @@ Partial Public Class FENSALIXDataViewSettings
     Protected Overridable Sub SetupFilter()
         If m_AllowFiltering Then
 
-            ' The filter grid's columns were in its lost design-time layout: the filter's columns the code names stand in,
-            ' those of an advanced filter hidden until Advanced shows them.
-            If GridFilter.RootTable.Columns.Count = 0 Then
-                For Each ColumnName As String In {"ExpressionAndOr", "StartBrackets", "Expression1", "Operator", "Expression2Type", "Expression2", "EndBrackets"}
-                    GridFilter.RootTable.Columns.Add(ColumnName).Visible = {"Expression1", "Operator", "Expression2"}.Contains(ColumnName)
-                Next
-                ' The operator is picked from the operators' drop-down (LoadFilterOperators), shown by its short description.
-                GridFilter.DropDowns("FilterOperator").ValueMember = "Operator"
-                GridFilter.DropDowns("FilterOperator").DisplayMember = "ShortDescription"
-                GridFilter.RootTable.Columns("Operator").EditType = Janus.Windows.GridEX.EditType.MultiColumnDropDown
-                GridFilter.RootTable.Columns("Operator").DropDown = GridFilter.DropDowns("FilterOperator")
-            End If
+            ' The filter grid's columns were in its lost design-time layout.
+            FENSALIXDataViewSettings_FiltersPanel.AddLostFilterColumns(GridFilter)
             'populate all available filter operators
             LoadFilterOperators()
 

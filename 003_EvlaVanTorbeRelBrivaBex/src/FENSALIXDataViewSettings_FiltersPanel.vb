@@ -73,20 +73,27 @@ Public Class FENSALIXDataViewSettings_FiltersPanel
         End Get
     End Property
 
+    ''' <summary>
+    ''' A filter grid's columns were in its lost design-time layout: the filter's columns the code names stand in, those
+    ''' of an advanced filter hidden until Advanced shows them. Used here and by the view settings' filter grid.
+    ''' </summary>
+    Friend Shared Sub AddLostFilterColumns(ByVal GridFilter As GridEX)
+        If GridFilter.RootTable.Columns.Count = 0 Then
+            For Each ColumnName As String In {"ExpressionAndOr", "StartBrackets", "Expression1", "Operator", "Expression2Type", "Expression2", "EndBrackets"}
+                GridFilter.RootTable.Columns.Add(ColumnName).Visible = {"Expression1", "Operator", "Expression2"}.Contains(ColumnName)
+            Next
+            ' The operator is picked from the operators' drop-down (LoadFilterOperators), shown by its short description.
+            GridFilter.DropDowns("FilterOperator").ValueMember = "Operator"
+            GridFilter.DropDowns("FilterOperator").DisplayMember = "ShortDescription"
+            GridFilter.RootTable.Columns("Operator").EditType = EditType.MultiColumnDropDown
+            GridFilter.RootTable.Columns("Operator").DropDown = GridFilter.DropDowns("FilterOperator")
+        End If
+    End Sub
+
     Public Overridable Sub SetupFilter()
         ' Nothing is set up without a DataSet, or when filtering is turned off.
         If m_AllowFiltering AndAlso (DataSet IsNot Nothing) Then
-            ' The filter grid's columns were in its lost design-time layout: they stand in as on the view settings' filter
-            ' grid, those of an advanced filter hidden until Advanced shows them, the operator picked from its drop-down.
-            If GridFilter.RootTable.Columns.Count = 0 Then
-                For Each ColumnName As String In {"ExpressionAndOr", "StartBrackets", "Expression1", "Operator", "Expression2Type", "Expression2", "EndBrackets"}
-                    GridFilter.RootTable.Columns.Add(ColumnName).Visible = {"Expression1", "Operator", "Expression2"}.Contains(ColumnName)
-                Next
-                GridFilter.DropDowns("FilterOperator").ValueMember = "Operator"
-                GridFilter.DropDowns("FilterOperator").DisplayMember = "ShortDescription"
-                GridFilter.RootTable.Columns("Operator").EditType = EditType.MultiColumnDropDown
-                GridFilter.RootTable.Columns("Operator").DropDown = GridFilter.DropDowns("FilterOperator")
-            End If
+            AddLostFilterColumns(GridFilter)
             LoadFilterOperators()
             If m_GridAllowReloadData Then
                 lblFilterInfo.Text = "SQL Server filtering"
