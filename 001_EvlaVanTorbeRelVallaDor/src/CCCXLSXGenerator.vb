@@ -53,6 +53,7 @@ Public Class CCCXLSXGenerator
         styles.SaveStyles(ExcelFileItemPath(ExcelFileItemType.Styles, strSheetName))
         WriteCore(ExcelFileItemPath(ExcelFileItemType.Core, strSheetName))
         WriteRels(ExcelFileItemPath(ExcelFileItemType.Rels, strSheetName))
+        WriteTheme(ExcelFileItemPath(ExcelFileItemType.Theme, strSheetName))
 
         Dim file As New Ionic.Zip.ZipFile()
         ' The folder layout becomes the package part names, so xl\worksheets\sheet1.xml is stored
@@ -101,6 +102,7 @@ Public Class CCCXLSXGenerator
         SharedStrings
         Styles
         Workbook
+        Theme
     End Enum
 
     Private Shared ReadOnly Property RootTempPath As String
@@ -141,6 +143,8 @@ Public Class CCCXLSXGenerator
                     Return IO.Path.Combine(RootTempPath, "xl\_rels\workbook.xml.rels")
                 Case ExcelFileItemType.Worksheet
                     Return IO.Path.Combine(RootTempPath, "xl\worksheets\sheet1.xml")
+                Case ExcelFileItemType.Theme
+                    Return IO.Path.Combine(RootTempPath, "xl\theme\theme1.xml")
                 Case Else
                     FENSALIXCheck.CheckCondition(False, "Unknown Item Type")
                     Return Nothing
@@ -672,6 +676,51 @@ Public Class CCCXLSXGenerator
             stmWriter.WriteLine("<Relationship Id=""rId2"" Type=""http://schemas.openxmlformats.org/package/2006/relationships/metadata/core-properties"" Target=""docProps/core.xml""/>")
             stmWriter.WriteLine("<Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument"" Target=""xl/workbook.xml""/>")
             stmWriter.WriteLine("</Relationships>")
+
+        Finally
+            CloseStreams(stmFile, stmWriter)
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' The theme part that the workbook relationships and the content types name: the standard
+    ''' colour, font and format schemes that defaultThemeVersion 124226 refers to.
+    ''' </summary>
+    Public Shared Sub WriteTheme(ByVal strFilename As String)
+        Dim stmFile As System.IO.FileStream = Nothing
+        Dim stmWriter As System.IO.StreamWriter = Nothing
+        Try
+            stmFile = CreateFileStream(strFilename)
+            stmWriter = CreateStreamWriter(stmFile)
+
+            stmWriter.WriteLine("<?xml version=""1.0"" encoding=""UTF-8"" standalone=""yes""?>")
+            stmWriter.WriteLine("<a:theme xmlns:a=""http://schemas.openxmlformats.org/drawingml/2006/main"" name=""Office Theme""><a:themeElements>")
+            stmWriter.WriteLine("<a:clrScheme name=""Office"">")
+            stmWriter.WriteLine("<a:dk1><a:sysClr val=""windowText"" lastClr=""000000""/></a:dk1>")
+            stmWriter.WriteLine("<a:lt1><a:sysClr val=""window"" lastClr=""FFFFFF""/></a:lt1>")
+            stmWriter.WriteLine("<a:dk2><a:srgbClr val=""1F497D""/></a:dk2>")
+            stmWriter.WriteLine("<a:lt2><a:srgbClr val=""EEECE1""/></a:lt2>")
+            stmWriter.WriteLine("<a:accent1><a:srgbClr val=""4F81BD""/></a:accent1>")
+            stmWriter.WriteLine("<a:accent2><a:srgbClr val=""C0504D""/></a:accent2>")
+            stmWriter.WriteLine("<a:accent3><a:srgbClr val=""9BBB59""/></a:accent3>")
+            stmWriter.WriteLine("<a:accent4><a:srgbClr val=""8064A2""/></a:accent4>")
+            stmWriter.WriteLine("<a:accent5><a:srgbClr val=""4BACC6""/></a:accent5>")
+            stmWriter.WriteLine("<a:accent6><a:srgbClr val=""F79646""/></a:accent6>")
+            stmWriter.WriteLine("<a:hlink><a:srgbClr val=""0000FF""/></a:hlink>")
+            stmWriter.WriteLine("<a:folHlink><a:srgbClr val=""800080""/></a:folHlink>")
+            stmWriter.WriteLine("</a:clrScheme>")
+            stmWriter.WriteLine("<a:fontScheme name=""Office"">")
+            stmWriter.WriteLine("<a:majorFont><a:latin typeface=""Cambria""/><a:ea typeface=""""/><a:cs typeface=""""/></a:majorFont>")
+            stmWriter.WriteLine("<a:minorFont><a:latin typeface=""Calibri""/><a:ea typeface=""""/><a:cs typeface=""""/></a:minorFont>")
+            stmWriter.WriteLine("</a:fontScheme>")
+            stmWriter.WriteLine("<a:fmtScheme name=""Office"">")
+            stmWriter.WriteLine("<a:fillStyleLst><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill></a:fillStyleLst>")
+            stmWriter.WriteLine("<a:lnStyleLst><a:ln w=""9525""><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill></a:ln><a:ln w=""9525""><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill></a:ln><a:ln w=""9525""><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill></a:ln></a:lnStyleLst>")
+            stmWriter.WriteLine("<a:effectStyleLst><a:effectStyle><a:effectLst/></a:effectStyle><a:effectStyle><a:effectLst/></a:effectStyle><a:effectStyle><a:effectLst/></a:effectStyle></a:effectStyleLst>")
+            stmWriter.WriteLine("<a:bgFillStyleLst><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill><a:solidFill><a:schemeClr val=""phClr""/></a:solidFill></a:bgFillStyleLst>")
+            stmWriter.WriteLine("</a:fmtScheme>")
+            stmWriter.WriteLine("</a:themeElements></a:theme>")
 
         Finally
             CloseStreams(stmFile, stmWriter)

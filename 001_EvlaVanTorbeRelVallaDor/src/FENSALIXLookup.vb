@@ -439,8 +439,9 @@ Imports EvlaVan.TorbeRel.VallaDor.DataAccess
     Public ReadOnly Property LookupIsOnSinglePrimaryKeyColumn() As Boolean
         Get
             ' True only when the table has one primary key column and the value member's source
-            ' column is flagged as the primary key.
-            Return Me.DataTable.PrimaryKey.Length = 1 AndAlso Me.LookupValueMemberColumn.DataSourceColumnInfo IsNot Nothing AndAlso Me.LookupValueMemberColumn.DataSourceColumnInfo.IsPrimaryKey
+            ' column is flagged as the primary key. A value member that is not a column of the
+            ' table gives False.
+            Return Me.DataTable.PrimaryKey.Length = 1 AndAlso Me.LookupValueMemberColumn IsNot Nothing AndAlso Me.LookupValueMemberColumn.DataSourceColumnInfo IsNot Nothing AndAlso Me.LookupValueMemberColumn.DataSourceColumnInfo.IsPrimaryKey
         End Get
     End Property
 

@@ -475,7 +475,7 @@ Public Class CCCDataViewJanusGridExLibrary : Inherits VallaDor.CCCbaseSharedRepl
         End If
 
         For Each col As VallaDor.FENSALIX_DataView_ColumnRow In view.Columns.SelectOrdered
-            Dim ReportCol As VallaDor.FENSALIX_Report_ColumnRow = Report.Columns.FindByCaption(col.Caption)
+            Dim ReportCol As VallaDor.FENSALIX_Report_ColumnRow = Report.Columns.FindByCaption(col.DataViewColumnName)
             ' Only report columns without a heading level are added as ordinary visible
             ' columns. The heading columns were already added, hidden, above.
             If ReportCol IsNot Nothing AndAlso ReportCol.ReportHeadingLevel Is Nothing Then

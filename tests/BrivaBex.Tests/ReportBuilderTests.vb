@@ -126,4 +126,23 @@ Public Class ReportBuilderTests
         Assert.Contains("brivabex-norule.cccvr.xml", Summary)
     End Sub
 
+    ''' <summary>
+    ''' A report grid with headings keeps a detail column whose caption the user changed in the view: the report column is
+    ''' found by the view column's name, as the heading columns are.
+    ''' </summary>
+    <Fact>
+    Public Sub HeadingsGrid_KeepsADetailColumnWithItsOwnCaption()
+        Dim Definition As New CCCReportDataSet(CCCMetaData.GetDataSource(CCCMetaData.FindDataSourceID(BrivaBexExample.MainForm.ExampleDataSourceName).Value))
+        Definition.ReportRow.ReportName = "Contacts by city"
+        For Each Column As CCC_DataSource_ColumnRow In Definition.DataSourceDefinition.Columns.SelectOrdered()
+            If {"LastName", "City"}.Contains(Column.DataSourceColumnName) Then Definition.Columns.EnsureColumnIsAdded(Column, False, True, False, True)
+        Next
+        Definition.Columns.FindByCaption("City").ReportHeadingLevel = 1
+        Dim View = Definition.CreateDefaultUserViewForReport()
+        View.Columns.FindByDataViewColumnName("LastName").Caption = "Surname"
+        Dim Grid As New Janus.Windows.GridEX.GridEX With {.RootTable = New Janus.Windows.GridEX.GridEXTable()}
+        CCCDataViewJanusGridExLibrary.AddColumnsForHeadings(Grid, Definition, View, New DataTable(), False)
+        Assert.True(Grid.RootTable.Columns("LastName").Visible)
+    End Sub
+
 End Class

@@ -224,6 +224,14 @@ Public Class ReportTests
         Assert.Equal("London", FENSALIXLookup.GetDisplayLookupList(Definition.Columns.FindByDataSourceColumnName("City"), "London", Definition))
     End Sub
 
+    ''' <summary>A lookup whose value member is not a column of its table, keyed on one column, is not on its primary key.</summary>
+    <Fact>
+    Public Sub Lookup_ValueMemberNotInItsTable_IsNotOnItsPrimaryKey()
+        Dim Table As CCCDataTable = Contacts()
+        Assert.Equal(1, Table.PrimaryKey.Length)
+        Assert.False(New FENSALIXLookup(Table, FENSALIXDataViewDataSet.CreateDataViewDefault(Table), "Surname").LookupIsOnSinglePrimaryKeyColumn)
+    End Sub
+
     ''' <summary>The column formats a report column offers hold both d (short date) and D (long date).</summary>
     <Fact>
     Public Sub ColumnFormats_HoldFormatsDifferingOnlyInCase()
@@ -274,6 +282,10 @@ Public Class ReportTests
                 Assert.Contains("<t>Lovelace</t>", Strings)
                 Assert.DoesNotContain("<t>Turing</t>", Strings)
             End Using
+            ' Each part the workbook's relationships name is in the package.
+            For Each Target In XDocument.Load(Workbook.GetEntry("xl/_rels/workbook.xml.rels").Open()).Root.Elements().Select(Function(r) r.Attribute("Target").Value)
+                Assert.NotNull(Workbook.GetEntry("xl/" & Target))
+            Next
         End Using
     End Sub
 
