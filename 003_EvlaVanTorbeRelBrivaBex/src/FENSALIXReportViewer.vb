@@ -685,7 +685,7 @@ Public Class FENSALIXReportViewer
             If .Report.Report.Item(0).PaperHasHeading.GetValueOrDefault AndAlso .Report.Report.Item(0).CanChangeColumns.GetValueOrDefault Then
                 HasNonHeadingColumns = 0
                 For Each vc As EvlaVan.TorbeRel.VallaDor.FENSALIX_DataView_ColumnRow In .UserDataViewReport.Columns
-                    Dim rc As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow = .Report.Columns.FindByCaption(vc.Caption)
+                    Dim rc As EvlaVan.TorbeRel.VallaDor.FENSALIX_Report_ColumnRow = .Report.Columns.FindByCaption(vc.DataViewColumnName)
                     If rc IsNot Nothing AndAlso Not rc.IsHidden.GetValueOrDefault Then
                         If rc.ReportHeadingLevel Is Nothing Then
                             HasNonHeadingColumns += 1

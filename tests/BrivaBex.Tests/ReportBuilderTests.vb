@@ -143,6 +143,14 @@ Public Class ReportBuilderTests
         Dim Grid As New Janus.Windows.GridEX.GridEX With {.RootTable = New Janus.Windows.GridEX.GridEXTable()}
         CCCDataViewJanusGridExLibrary.AddColumnsForHeadings(Grid, Definition, View, New DataTable(), False)
         Assert.True(Grid.RootTable.Columns("LastName").Visible)
+        ' The report viewer, whose columns the user may change, counts it as a column that is no heading.
+        Definition.ReportRow.PaperHasHeading = True
+        Definition.ReportRow.CanChangeColumns = True
+        Using Viewer = FENSALIXObjectFactory.CreateObject(Of FENSALIXReportViewer)()
+            Viewer.Initialise(Definition, View, Definition.CreateDefaultUserViewForReportDataSource(), ReportFormat.Paper, False, True)
+            Dim Rules = DirectCast(GetType(FENSALIXReportViewer).GetMethod("ValidateReportHeadingColumns", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Viewer, Nothing), FENSALIXBrokenRulesList)
+            Assert.True(Rules.IsAllValid, Rules.GetBrokenRulesText())
+        End Using
     End Sub
 
 End Class
